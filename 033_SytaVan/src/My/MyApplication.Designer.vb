@@ -1,0 +1,5 @@
+Namespace My
+
+    Partial Friend Class MyApplication
+    End Class
+End Namespace

@@ -1,0 +1,774 @@
+Partial Class FRMCSSTAA
+    Inherits FRM__CHIL
+
+#Region " Codice generato da Progettazione Windows Form "
+    Public Overridable Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMCSSTAA))
+        Me.SolnonexBarManager1 = New SytaVan.SOLNONEXBarManager
+        Me.tlbMain = New SytaVan.SOLNONEXBar
+        Me.tlbZoom = New SytaVan.SOLNONEXBarButtonItem
+        Me.tlbStrumenti = New SytaVan.SOLNONEXBarSubItem
+        Me.tlbImpostaStampante = New SytaVan.SOLNONEXBarButtonItem
+        Me.tlbStampa = New SytaVan.SOLNONEXBarButtonItem
+        Me.tlbStampaVideo = New SytaVan.SOLNONEXBarButtonItem
+        Me.tlbStampaGriglia = New SytaVan.SOLNONEXBarButtonItem
+        Me.tlbGuida = New SytaVan.SOLNONEXBarButtonItem
+        Me.tlbEsci = New SytaVan.SOLNONEXBarButtonItem
+        Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl
+        Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl
+        Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl
+        Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl
+        Me.lbStatus = New SytaVan.SOLNONEXLabel
+        Me.tsStaa = New SytaVan.SOLNONEXTabControl
+        Me.SolnonexTabPage8 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag7 = New SytaVan.SOLNONEXPanel
+        Me.fmTipoContratto2 = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Assnol1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Assnol0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmTipoSoggetto = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Clifor1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Clifor0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmFlag2 = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Flag21 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Flag20 = New SytaVan.SOLNONEXCheckBox
+        Me.fmFlag1 = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Flag11 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Flag10 = New SytaVan.SOLNONEXCheckBox
+        Me.cmdReset7 = New SytaVan.SOLNONEXButton
+        Me.fmAssistenzaBloccata = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Assbloc1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Assbloc0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmRinnovo = New SytaVan.SOLNONEXGroupBox
+        Me.fmDataScadenza = New SytaVan.SOLNONEXGroupBox
+        Me.edNnr_Datascadfin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckNnr_Datascad = New SytaVan.SOLNONEXCheckBox
+        Me.lbNnr_Datascadfin = New SytaVan.SOLNONEXLabel
+        Me.lbNnr_Datascadini = New SytaVan.SOLNONEXLabel
+        Me.edNnr_Datascadini = New SytaVan.SOLNONEXTextBoxData
+        Me.fmDataDecorrenza = New SytaVan.SOLNONEXGroupBox
+        Me.edNnr_Datadecfin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckNnr_Datadec = New SytaVan.SOLNONEXCheckBox
+        Me.lbNnr_Datadecfin = New SytaVan.SOLNONEXLabel
+        Me.lbNnr_Datadecini = New SytaVan.SOLNONEXLabel
+        Me.edNnr_Datadecini = New SytaVan.SOLNONEXTextBoxData
+        Me.lbXx_codcage2 = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codcage = New SytaVan.SOLNONEXLabel
+        Me.lbNnr_Codcage2 = New SytaVan.SOLNONEXLabel
+        Me.lbNnr_Codcage = New SytaVan.SOLNONEXLabel
+        Me.edNnr_Codcage2 = New SytaVan.SOLNONEXTextBoxNum
+        Me.edNnr_Codcage = New SytaVan.SOLNONEXTextBoxNum
+        Me.fmPeriodoFatturazione = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnr_Periodfc5 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Periodfc4 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Periodfc3 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Periodfc2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Periodfc1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Periodfc0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmSelezionaPeriodo = New SytaVan.SOLNONEXGroupBox
+        Me.lbNnr_Annocorr = New SytaVan.SOLNONEXLabel
+        Me.lbNnr_Percorr = New SytaVan.SOLNONEXLabel
+        Me.edNnr_Annocorr = New SytaVan.SOLNONEXTextBoxNum
+        Me.edNnr_Percorr = New SytaVan.SOLNONEXTextBoxNum
+        Me.ckNnr_SelezionaPeriodo = New SytaVan.SOLNONEXCheckBox
+        Me.fmStatuts4 = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnr_Statusp2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Statusp1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnr_Statusp0 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRinnovi = New SytaVan.SOLNONEXCheckBox
+        Me.fmTipoContratto = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Tipocon2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Tipocon1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Tipocon0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmStatuts3 = New SytaVan.SOLNONEXGroupBox
+        Me.ckNnc_Status5 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Status3 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Status4 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Status2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Status1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckNnc_Status0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbXx_opabitNnc = New SytaVan.SOLNONEXLabel
+        Me.lbNnc_Opabit = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Opabit = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbXx_codcenaNnc = New SytaVan.SOLNONEXLabel
+        Me.lbNnc_Codcena = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Codcena = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbNnc_Datascanini = New SytaVan.SOLNONEXLabel
+        Me.lbNnc_Datascanfin = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Datascanfin = New SytaVan.SOLNONEXTextBoxData
+        Me.edNnc_Datascanini = New SytaVan.SOLNONEXTextBoxData
+        Me.lbNnc_Datadec1ini = New SytaVan.SOLNONEXLabel
+        Me.lbNnc_Datadec1fin = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Datadec1fin = New SytaVan.SOLNONEXTextBoxData
+        Me.edNnc_Datadec1ini = New SytaVan.SOLNONEXTextBoxData
+        Me.lbNnc_Datastipini = New SytaVan.SOLNONEXLabel
+        Me.lbNnc_Datastipfin = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Datastipfin = New SytaVan.SOLNONEXTextBoxData
+        Me.edNnc_Datastipini = New SytaVan.SOLNONEXTextBoxData
+        Me.lbXx_codnntc = New SytaVan.SOLNONEXLabel
+        Me.lbNnc_Codnntc = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Codnntc = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbNnc_Numcontrfin = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Numcontrfin = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbNnc_Numcontrini = New SytaVan.SOLNONEXLabel
+        Me.edNnc_Numcontrini = New SytaVan.SOLNONEXTextBoxNum
+        Me.SolnonexTabPage1 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag1 = New SytaVan.SOLNONEXPanel
+        Me.cmdReset1 = New SytaVan.SOLNONEXButton
+        Me.ckCoddest = New SytaVan.SOLNONEXCheckBox
+        Me.lbConto = New SytaVan.SOLNONEXLabel
+        Me.lbCodchia = New SytaVan.SOLNONEXLabel
+        Me.lbCodlead = New SytaVan.SOLNONEXLabel
+        Me.lbXx_coddest = New SytaVan.SOLNONEXLabel
+        Me.lbXx_conto = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codchia = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codlead = New SytaVan.SOLNONEXLabel
+        Me.edCoddest = New SytaVan.SOLNONEXTextBoxNum
+        Me.edConto = New SytaVan.SOLNONEXTextBoxNum
+        Me.edCodchia = New SytaVan.SOLNONEXTextBoxNum
+        Me.edCodlead = New SytaVan.SOLNONEXTextBoxNum
+        Me.cmdFiltriLeads = New SytaVan.SOLNONEXButton
+        Me.ckSelFiltriLeads = New SytaVan.SOLNONEXCheckBox
+        Me.fmTipoStampa = New SytaVan.SOLNONEXGroupBox
+        Me.ckReportBSCSGCHI = New SytaVan.SOLNONEXCheckBox
+        Me.opTipoStampa12 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa11 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa10 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa9 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa8 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa7 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa6 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa5 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa4 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa3 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa2 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa1 = New SytaVan.SOLNONEXRadioButton
+        Me.opTipoStampa0 = New SytaVan.SOLNONEXRadioButton
+        Me.SolnonexTabPage3 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag2 = New SytaVan.SOLNONEXPanel
+        Me.edOp_Numcontrp = New SytaVan.SOLNONEXTextBoxNum
+        Me.cmdReset2 = New SytaVan.SOLNONEXButton
+        Me.edOp_Idprepag = New SytaVan.SOLNONEXTextBoxNum
+        Me.fmAperturaCommessa = New SytaVan.SOLNONEXGroupBox
+        Me.edOp_Commecafin = New SytaVan.SOLNONEXTextBoxNum
+        Me.edOp_Commecaini = New SytaVan.SOLNONEXTextBoxNum
+        Me.ckOp_Apcomm1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Apcomm0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Commecafin = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Commecaini = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Numcontrp = New SytaVan.SOLNONEXLabel
+        Me.fmDataScadenzaChiamata = New SytaVan.SOLNONEXGroupBox
+        Me.lbOp_Datscadfin = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Datscadini = New SytaVan.SOLNONEXLabel
+        Me.edOp_Datscadfin = New SytaVan.SOLNONEXTextBoxData
+        Me.edOp_Datscadini = New SytaVan.SOLNONEXTextBoxData
+        Me.ckOp_Datscad = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Idprepag = New SytaVan.SOLNONEXLabel
+        Me.fmDataChiusura = New SytaVan.SOLNONEXGroupBox
+        Me.lbOp_Datchiufin = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Datchiuini = New SytaVan.SOLNONEXLabel
+        Me.edOp_Datchiufin = New SytaVan.SOLNONEXTextBoxData
+        Me.edOp_Datchiuini = New SytaVan.SOLNONEXTextBoxData
+        Me.ckOp_Datchiu = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Numcontr = New SytaVan.SOLNONEXLabel
+        Me.fmStatus = New SytaVan.SOLNONEXGroupBox
+        Me.ckOp_Status11 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status5 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status4 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status10 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status9 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status3 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status8 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status7 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status6 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Status0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmPriorità = New SytaVan.SOLNONEXGroupBox
+        Me.ckOp_Prior2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Prior1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Prior0 = New SytaVan.SOLNONEXCheckBox
+        Me.edOp_Numcontr = New SytaVan.SOLNONEXTextBoxNum
+        Me.fmAssegnato = New SytaVan.SOLNONEXGroupBox
+        Me.ckOp_Assegnato1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Assegnato0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Datchiafin = New SytaVan.SOLNONEXLabel
+        Me.fmResoMerce = New SytaVan.SOLNONEXGroupBox
+        Me.ckOp_Rma1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Rma0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Datchiaini = New SytaVan.SOLNONEXLabel
+        Me.fmRestituitoCLav = New SytaVan.SOLNONEXGroupBox
+        Me.ckOp_Restmat1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Restmat0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Opricc = New SytaVan.SOLNONEXLabel
+        Me.fmArrivatoCLav = New SytaVan.SOLNONEXGroupBox
+        Me.ckOp_Arrmat1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckOp_Arrmat0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbOp_Opinc = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Opresp = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Oggetto = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Matric1 = New SytaVan.SOLNONEXLabel
+        Me.lbOp_Codart = New SytaVan.SOLNONEXLabel
+        Me.lbXx_opricc = New SytaVan.SOLNONEXLabel
+        Me.lbXx_opincOp = New SytaVan.SOLNONEXLabel
+        Me.lbXx_opresp = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codartOp = New SytaVan.SOLNONEXLabel
+        Me.edOp_Datchiafin = New SytaVan.SOLNONEXTextBoxData
+        Me.edOp_Datchiaini = New SytaVan.SOLNONEXTextBoxData
+        Me.edOp_Opricc = New SytaVan.SOLNONEXTextBoxNum
+        Me.edOp_Opinc = New SytaVan.SOLNONEXTextBoxNum
+        Me.edOp_Opresp = New SytaVan.SOLNONEXTextBoxNum
+        Me.edOp_Oggetto = New SytaVan.SOLNONEXTextBoxStr
+        Me.edOp_Matric1 = New SytaVan.SOLNONEXTextBoxStr
+        Me.edOp_Codart = New SytaVan.SOLNONEXTextBoxStr
+        Me.SolnonexTabPage4 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag3 = New SytaVan.SOLNONEXPanel
+        Me.cmdReset3 = New SytaVan.SOLNONEXButton
+        Me.fmOfferta = New SytaVan.SOLNONEXGroupBox
+        Me.ckRi_Conferm1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Conferm0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbRi_Codmaga = New SytaVan.SOLNONEXLabel
+        Me.fmScaricato = New SytaVan.SOLNONEXGroupBox
+        Me.ckRi_Scamat1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Scamat0 = New SytaVan.SOLNONEXCheckBox
+        Me.edRi_Codart = New SytaVan.SOLNONEXTextBoxStr
+        Me.fmFatturato = New SytaVan.SOLNONEXGroupBox
+        Me.ckRi_Fatturato1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Fatturato0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbRi_Codart = New SytaVan.SOLNONEXLabel
+        Me.fmGeneratoImpegno = New SytaVan.SOLNONEXGroupBox
+        Me.ckRi_Genimp1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Genimp0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbXx_CodartRi = New SytaVan.SOLNONEXLabel
+        Me.fmTipoAddebito = New SytaVan.SOLNONEXGroupBox
+        Me.ckRi_Tipoadde8 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde7 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde6 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde5 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde4 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde3 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRi_Tipoadde0 = New SytaVan.SOLNONEXCheckBox
+        Me.lbXx_codmaga = New SytaVan.SOLNONEXLabel
+        Me.edRi_Codmaga = New SytaVan.SOLNONEXTextBoxNum
+        Me.SolnonexTabPage5 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag4 = New SytaVan.SOLNONEXPanel
+        Me.edAp_Commeca = New SytaVan.SOLNONEXTextBoxNum
+        Me.cmdReset4 = New SytaVan.SOLNONEXButton
+        Me.fmStatusChiusura = New SytaVan.SOLNONEXGroupBox
+        Me.ckAp_Flevas1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckAp_Flevas0 = New SytaVan.SOLNONEXCheckBox
+        Me.edAp_Codtaco = New SytaVan.SOLNONEXTextBoxNum
+        Me.fmDataPrevista = New SytaVan.SOLNONEXGroupBox
+        Me.ckAp_Dataprev = New SytaVan.SOLNONEXCheckBox
+        Me.lbAp_Dataprevfin = New SytaVan.SOLNONEXLabel
+        Me.lbAp_Dataprevini = New SytaVan.SOLNONEXLabel
+        Me.edAp_Dataprevfin = New SytaVan.SOLNONEXTextBoxData
+        Me.edAp_Dataprevini = New SytaVan.SOLNONEXTextBoxData
+        Me.edAp_Oggetto = New SytaVan.SOLNONEXTextBoxStr
+        Me.lbXx_codtchi = New SytaVan.SOLNONEXLabel
+        Me.lbXx_commeca = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codcenaAp = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codtaco = New SytaVan.SOLNONEXLabel
+        Me.lbXx_OpincAp = New SytaVan.SOLNONEXLabel
+        Me.edAp_Opinc = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAp_Idprepag = New SytaVan.SOLNONEXLabel
+        Me.edAp_Codcena = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAp_Codtchi = New SytaVan.SOLNONEXLabel
+        Me.edAp_Codtchi = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAp_Codcena = New SytaVan.SOLNONEXLabel
+        Me.edAp_Idprepag = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAp_Opinc = New SytaVan.SOLNONEXLabel
+        Me.lbAp_Commeca = New SytaVan.SOLNONEXLabel
+        Me.lbAp_Oggetto = New SytaVan.SOLNONEXLabel
+        Me.lbAp_Codtaco = New SytaVan.SOLNONEXLabel
+        Me.SolnonexTabPage6 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag5 = New SytaVan.SOLNONEXPanel
+        Me.cmdReset5 = New SytaVan.SOLNONEXButton
+        Me.fmFatturatoAc = New SytaVan.SOLNONEXGroupBox
+        Me.ckAc_Fatturato1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckAc_Fatturato0 = New SytaVan.SOLNONEXCheckBox
+        Me.edAc_Commeca = New SytaVan.SOLNONEXTextBoxNum
+        Me.fmEvasione = New SytaVan.SOLNONEXGroupBox
+        Me.ckAc_Salcon1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckAc_Salcon0 = New SytaVan.SOLNONEXCheckBox
+        Me.edAc_Codtaco = New SytaVan.SOLNONEXTextBoxNum
+        Me.fmDataEsecuzione = New SytaVan.SOLNONEXGroupBox
+        Me.ckAc_Dataesec = New SytaVan.SOLNONEXCheckBox
+        Me.lbAc_Dataesecfin = New SytaVan.SOLNONEXLabel
+        Me.lbAc_Dataesecini = New SytaVan.SOLNONEXLabel
+        Me.edAc_Dataesecfin = New SytaVan.SOLNONEXTextBoxData
+        Me.edAc_Dataesecini = New SytaVan.SOLNONEXTextBoxData
+        Me.edAc_Oggetto = New SytaVan.SOLNONEXTextBoxStr
+        Me.lbXx_CodtchiAc = New SytaVan.SOLNONEXLabel
+        Me.lbXx_CommecaAc = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codcenaAc = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codtacoAc = New SytaVan.SOLNONEXLabel
+        Me.lbXx_opincAc = New SytaVan.SOLNONEXLabel
+        Me.edAc_Opinc = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAc_Idprepag = New SytaVan.SOLNONEXLabel
+        Me.edAc_Codcena = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAc_Codtchi = New SytaVan.SOLNONEXLabel
+        Me.edAc_Codtchi = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAc_Codcena = New SytaVan.SOLNONEXLabel
+        Me.edAc_Idprepag = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbAc_Opinc = New SytaVan.SOLNONEXLabel
+        Me.lbAc_Commeca = New SytaVan.SOLNONEXLabel
+        Me.lbAc_Oggetto = New SytaVan.SOLNONEXLabel
+        Me.lbAc_Codtaco = New SytaVan.SOLNONEXLabel
+        Me.edAc_Codattp = New SytaVan.SOLNONEXTextBoxNum
+        Me.lbXx_Codattp = New SytaVan.SOLNONEXLabel
+        Me.lbAc_Codattp = New SytaVan.SOLNONEXLabel
+        Me.SolnonexTabPage7 = New SytaVan.SOLNONEXTabPage
+        Me.pnPag6 = New SytaVan.SOLNONEXPanel
+        Me.fmSelezionaPadre = New SytaVan.SOLNONEXGroupBox
+        Me.lbRl_Matricp = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Codartp = New SytaVan.SOLNONEXLabel
+        Me.edRl_Matricp = New SytaVan.SOLNONEXTextBoxStr
+        Me.lbXx_codartp = New SytaVan.SOLNONEXLabel
+        Me.edRl_Codartp = New SytaVan.SOLNONEXTextBoxStr
+        Me.ckRl_Codartp = New SytaVan.SOLNONEXCheckBox
+        Me.fmTipoMatricola = New SytaVan.SOLNONEXGroupBox
+        Me.ckRl_Tipomatr1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRl_Tipomatr0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmStatus2 = New SytaVan.SOLNONEXGroupBox
+        Me.ckRl_Status4 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRl_Status3 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRl_Status2 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRl_Status1 = New SytaVan.SOLNONEXCheckBox
+        Me.ckRl_Status0 = New SytaVan.SOLNONEXCheckBox
+        Me.fmDataDisintallazione = New SytaVan.SOLNONEXGroupBox
+        Me.edRl_Dtdisinfin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckRl_Dtdisin = New SytaVan.SOLNONEXCheckBox
+        Me.lbRl_Dtdisinfin = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Dtdisinini = New SytaVan.SOLNONEXLabel
+        Me.edRl_Dtdisinini = New SytaVan.SOLNONEXTextBoxData
+        Me.fmDataAcquisto = New SytaVan.SOLNONEXGroupBox
+        Me.edRl_Dtacqffin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckRl_dtacqf = New SytaVan.SOLNONEXCheckBox
+        Me.lbRl_Dtacqffin = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Dtacqfini = New SytaVan.SOLNONEXLabel
+        Me.edRl_Dtacqfini = New SytaVan.SOLNONEXTextBoxData
+        Me.fmDataManutenzione2 = New SytaVan.SOLNONEXGroupBox
+        Me.edRl_Datman2fin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckRl_Datman2 = New SytaVan.SOLNONEXCheckBox
+        Me.lbRl_Datman2fin = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Datman2ini = New SytaVan.SOLNONEXLabel
+        Me.edRl_Datman2ini = New SytaVan.SOLNONEXTextBoxData
+        Me.fmDataManutenzione = New SytaVan.SOLNONEXGroupBox
+        Me.edRl_Datman1fin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckRl_Datman1 = New SytaVan.SOLNONEXCheckBox
+        Me.lbRl_Datman1fin = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Datman1ini = New SytaVan.SOLNONEXLabel
+        Me.edRl_Datman1ini = New SytaVan.SOLNONEXTextBoxData
+        Me.fmDataRilascio = New SytaVan.SOLNONEXGroupBox
+        Me.edRl_Dtrilasciofin = New SytaVan.SOLNONEXTextBoxData
+        Me.ckRl_Dtrilascio = New SytaVan.SOLNONEXCheckBox
+        Me.lbRl_Dtrilasciofin = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Dtrilascioini = New SytaVan.SOLNONEXLabel
+        Me.edRl_Dtrilascioini = New SytaVan.SOLNONEXTextBoxData
+        Me.lbXx_incarass = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Incarass = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Matricfin = New SytaVan.SOLNONEXLabel
+        Me.lbRl_Matricini = New SytaVan.SOLNONEXLabel
+        Me.edRl_Incarass = New SytaVan.SOLNONEXTextBoxNum
+        Me.edRl_Matricfin = New SytaVan.SOLNONEXTextBoxStr
+        Me.edRl_Matricini = New SytaVan.SOLNONEXTextBoxStr
+        Me.lbRl_Codart = New SytaVan.SOLNONEXLabel
+        Me.lbXx_codartRl = New SytaVan.SOLNONEXLabel
+        Me.edRl_Codart = New SytaVan.SOLNONEXTextBoxStr
+        Me.ckRl_Estensioni = New SytaVan.SOLNONEXCheckBox
+        Me.ckRl_SelCodart = New SytaVan.SOLNONEXCheckBox
+        Me.cmdRl_Estensioni = New SytaVan.SOLNONEXButton
+        Me.cmdRl_Selcodart = New SytaVan.SOLNONEXButton
+        Me.cmdReset6 = New SytaVan.SOLNONEXButton
+        Me.SolnonexTabPage2 = New SytaVan.SOLNONEXTabPage
+        Me.pnFiltri2 = New SytaVan.SOLNONEXPanel
+        Me.cmdLock = New SytaVan.SOLNONEXButton
+        Me.grFiltri1 = New SytaVan.SOLNONEXGrid
+        Me.grvFiltri1 = New SytaVan.SOLNONEXGridView
+        Me.xx_nome = New SytaVan.SOLNONEXGridColumn
+        Me.xx_valoreda = New SytaVan.SOLNONEXGridColumn
+        Me.xx_valorea = New SytaVan.SOLNONEXGridColumn
+        Me.pnTop = New SytaVan.SOLNONEXPanel
+        Me.lbData = New SytaVan.SOLNONEXLabel
+        Me.edData = New SytaVan.SOLNONEXTextBoxData
+        Me.lbTitolo = New SytaVan.SOLNONEXLabel
+        Me.edTitolo = New SytaVan.SOLNONEXTextBoxStr
+        Me.cmdApriFiltri = New SytaVan.SOLNONEXButton
+        Me.cbFiltro = New SytaVan.SOLNONEXComboBox
+        Me.lbFiltri = New SytaVan.SOLNONEXLabel
+        Me.lbConfermata = New SytaVan.SOLNONEXLabel
+        Me.cbAp_confermato = New SytaVan.SOLNONEXComboBox
+        CType(Me.dttSmartArt, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.SolnonexBarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.tsStaa, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.tsStaa.SuspendLayout()
+        Me.SolnonexTabPage8.SuspendLayout()
+        CType(Me.pnPag7, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag7.SuspendLayout()
+        CType(Me.fmTipoContratto2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmTipoContratto2.SuspendLayout()
+        CType(Me.ckNnc_Assnol1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Assnol0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmTipoSoggetto, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmTipoSoggetto.SuspendLayout()
+        CType(Me.ckNnc_Clifor1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Clifor0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmFlag2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmFlag2.SuspendLayout()
+        CType(Me.ckNnc_Flag21.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Flag20.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmFlag1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmFlag1.SuspendLayout()
+        CType(Me.ckNnc_Flag11.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Flag10.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmAssistenzaBloccata, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmAssistenzaBloccata.SuspendLayout()
+        CType(Me.ckNnc_Assbloc1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Assbloc0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmRinnovo, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmRinnovo.SuspendLayout()
+        CType(Me.fmDataScadenza, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataScadenza.SuspendLayout()
+        CType(Me.edNnr_Datascadfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Datascad.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnr_Datascadini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataDecorrenza, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataDecorrenza.SuspendLayout()
+        CType(Me.edNnr_Datadecfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Datadec.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnr_Datadecini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnr_Codcage2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnr_Codcage.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmPeriodoFatturazione, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmPeriodoFatturazione.SuspendLayout()
+        CType(Me.ckNnr_Periodfc5.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Periodfc4.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Periodfc3.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Periodfc2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Periodfc1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Periodfc0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmSelezionaPeriodo, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmSelezionaPeriodo.SuspendLayout()
+        CType(Me.edNnr_Annocorr.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnr_Percorr.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_SelezionaPeriodo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmStatuts4, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmStatuts4.SuspendLayout()
+        CType(Me.ckNnr_Statusp2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Statusp1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnr_Statusp0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRinnovi.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmTipoContratto, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmTipoContratto.SuspendLayout()
+        CType(Me.ckNnc_Tipocon2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Tipocon1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Tipocon0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmStatuts3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmStatuts3.SuspendLayout()
+        CType(Me.ckNnc_Status5.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Status3.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Status4.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Status2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Status1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckNnc_Status0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Opabit.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Codcena.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Datascanfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Datascanini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Datadec1fin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Datadec1ini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Datastipfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Datastipini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Codnntc.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Numcontrfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edNnc_Numcontrini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage1.SuspendLayout()
+        CType(Me.pnPag1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag1.SuspendLayout()
+        CType(Me.ckCoddest.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edCoddest.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edConto.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edCodchia.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edCodlead.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckSelFiltriLeads.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmTipoStampa, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmTipoStampa.SuspendLayout()
+        CType(Me.ckReportBSCSGCHI.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa12.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa11.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa10.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa9.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa8.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa7.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa6.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa5.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa4.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa3.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.opTipoStampa0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage3.SuspendLayout()
+        CType(Me.pnPag2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag2.SuspendLayout()
+        CType(Me.edOp_Numcontrp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Idprepag.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmAperturaCommessa, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmAperturaCommessa.SuspendLayout()
+        CType(Me.edOp_Commecafin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Commecaini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Apcomm1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Apcomm0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataScadenzaChiamata, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataScadenzaChiamata.SuspendLayout()
+        CType(Me.edOp_Datscadfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Datscadini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Datscad.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataChiusura, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataChiusura.SuspendLayout()
+        CType(Me.edOp_Datchiufin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Datchiuini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Datchiu.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmStatus, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmStatus.SuspendLayout()
+        CType(Me.ckOp_Status11.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status5.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status4.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status10.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status9.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status3.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status8.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status7.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status6.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Status0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmPriorità, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmPriorità.SuspendLayout()
+        CType(Me.ckOp_Prior2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Prior1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Prior0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Numcontr.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmAssegnato, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmAssegnato.SuspendLayout()
+        CType(Me.ckOp_Assegnato1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Assegnato0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmResoMerce, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmResoMerce.SuspendLayout()
+        CType(Me.ckOp_Rma1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Rma0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmRestituitoCLav, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmRestituitoCLav.SuspendLayout()
+        CType(Me.ckOp_Restmat1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Restmat0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmArrivatoCLav, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmArrivatoCLav.SuspendLayout()
+        CType(Me.ckOp_Arrmat1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckOp_Arrmat0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Datchiafin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Datchiaini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Opricc.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Opinc.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Opresp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Oggetto.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Matric1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edOp_Codart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage4.SuspendLayout()
+        CType(Me.pnPag3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag3.SuspendLayout()
+        CType(Me.fmOfferta, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmOfferta.SuspendLayout()
+        CType(Me.ckRi_Conferm1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Conferm0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmScaricato, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmScaricato.SuspendLayout()
+        CType(Me.ckRi_Scamat1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Scamat0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRi_Codart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmFatturato, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmFatturato.SuspendLayout()
+        CType(Me.ckRi_Fatturato1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Fatturato0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmGeneratoImpegno, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmGeneratoImpegno.SuspendLayout()
+        CType(Me.ckRi_Genimp1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Genimp0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmTipoAddebito, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmTipoAddebito.SuspendLayout()
+        CType(Me.ckRi_Tipoadde8.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde7.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde6.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde5.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde4.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde3.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRi_Tipoadde0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRi_Codmaga.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage5.SuspendLayout()
+        CType(Me.pnPag4, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag4.SuspendLayout()
+        CType(Me.edAp_Commeca.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmStatusChiusura, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmStatusChiusura.SuspendLayout()
+        CType(Me.ckAp_Flevas1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckAp_Flevas0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Codtaco.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataPrevista, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataPrevista.SuspendLayout()
+        CType(Me.ckAp_Dataprev.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Dataprevfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Dataprevini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Oggetto.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Opinc.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Codcena.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Codtchi.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAp_Idprepag.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage6.SuspendLayout()
+        CType(Me.pnPag5, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag5.SuspendLayout()
+        CType(Me.fmFatturatoAc, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmFatturatoAc.SuspendLayout()
+        CType(Me.ckAc_Fatturato1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckAc_Fatturato0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Commeca.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmEvasione, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmEvasione.SuspendLayout()
+        CType(Me.ckAc_Salcon1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckAc_Salcon0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Codtaco.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataEsecuzione, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataEsecuzione.SuspendLayout()
+        CType(Me.ckAc_Dataesec.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Dataesecfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Dataesecini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Oggetto.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Opinc.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Codcena.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Codtchi.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Idprepag.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edAc_Codattp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage7.SuspendLayout()
+        CType(Me.pnPag6, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnPag6.SuspendLayout()
+        CType(Me.fmSelezionaPadre, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmSelezionaPadre.SuspendLayout()
+        CType(Me.edRl_Matricp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Codartp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Codartp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmTipoMatricola, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmTipoMatricola.SuspendLayout()
+        CType(Me.ckRl_Tipomatr1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Tipomatr0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmStatus2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmStatus2.SuspendLayout()
+        CType(Me.ckRl_Status4.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Status3.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Status2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Status1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Status0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataDisintallazione, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataDisintallazione.SuspendLayout()
+        CType(Me.edRl_Dtdisinfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Dtdisin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Dtdisinini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataAcquisto, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataAcquisto.SuspendLayout()
+        CType(Me.edRl_Dtacqffin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_dtacqf.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Dtacqfini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataManutenzione2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataManutenzione2.SuspendLayout()
+        CType(Me.edRl_Datman2fin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Datman2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Datman2ini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataManutenzione, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataManutenzione.SuspendLayout()
+        CType(Me.edRl_Datman1fin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Datman1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Datman1ini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fmDataRilascio, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.fmDataRilascio.SuspendLayout()
+        CType(Me.edRl_Dtrilasciofin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Dtrilascio.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Dtrilascioini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Incarass.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Matricfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Matricini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edRl_Codart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_Estensioni.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ckRl_SelCodart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SolnonexTabPage2.SuspendLayout()
+        CType(Me.pnFiltri2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnFiltri2.SuspendLayout()
+        CType(Me.grFiltri1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grvFiltri1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pnTop, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.pnTop.SuspendLayout()
+        CType(Me.edData.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.edTitolo.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cbFiltro.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cbAp_confermato.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'frmPopup
+        '
+        Me.frmPopup.Appearance.BackColor = System.Drawing.SystemColors.Info
+        Me.frmPopup.Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
+        Me.frmPopup.Appearance.Options.UseBackColor = True
+        Me.frmPopup.Appearance.Options.UseImage = True
+        '
+        'frmAuto
+        '
+        Me.frmAuto.Appearance.BackColor = System.Drawing.SystemColors.GradientActiveCaption
+        Me.frmAuto.Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
+        Me.frmAuto.Appearance.Options.UseBackColor = True
+        Me.frmAuto.Appearance.Options.UseImage = True
+        '
+        'SolnonexBarManager1
+        '
+        Me.SolnonexBarManager1.AllowCustomization = False
+        Me.SolnonexBarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.tlbMain})
+        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlTop)
+        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlBottom)
+        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlLeft)
+        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlRight)
+        Me.SolnonexBarManager1.Form = Me
+        Me.SolnonexBarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.tlbStampa, Me.tlbStampaVideo, Me.tlbGuida, Me.tlbEsci, Me.tlbZoom, Me.tlbStrumenti, Me.tlbImpostaStampante, Me.tlbStampaGriglia})
+        Me.SolnonexBarManager1.MaxItemId = 21
+        '
+        'tlbMain
+        '
+        Me.tlbMain.BarName = "tlbMain"
+        Me.tlbMain.DockCol = 0
+        Me.tlbMain.DockRow = 0
+        Me.tlbMain.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.tlbMain.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tlbZoom, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbStrumenti, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbStampa, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbStampaVideo), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbStampaGriglia), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbGuida, True), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbEsci)})
+        Me.tlbMain.OptionsBar.AllowQuickCustomization = False
+        Me.tlbMain.OptionsBar.DisableClose = True
+        Me.tlbMain.OptionsBar.DrawDragBorder = False
+        Me.tlbMain.OptionsBar.UseWholeRow = True
+        Me.tlbMain.Text = "tlbMain"
+        '
+        'tlbZoom
+        '
+        Me.tlbZoom.Caption = "Zoom"
+        Me.tlbZoom.Glyph = CType(resources.GetObject("tlbZoom.Glyph"), System.Drawing.Image)
+        Me.tlbZoom.Id = 13
+        Me.tlbZoom.ItemShortcut = New DevExpress.XtraBars.BarShortcut(System.Windows.Forms.Keys.F5)
+        InitializeComponentPart2()
+        Me.InitializeComponentPart3()
+        Me.InitializeComponentPart4()
+        Me.InitializeComponentPart5()
+        Me.InitializeComponentPart6()
+        Me.InitializeComponentPart7()
+        Me.InitializeComponentPart8()
+        Me.InitializeComponentPart9()
+        Me.InitializeComponentPart10()
+        Me.InitializeComponentPart11()
+
+    End Sub
+#End Region
+End Class

@@ -1,0 +1,66 @@
+Partial Class FRMORGSOR
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents xxo_lottox As NTSGridColumn
+    Public WithEvents ec_codcena As NTSGridColumn
+    Public WithEvents xxo_codcena As NTSGridColumn
+    Public WithEvents ec_note As NTSGridColumn
+    Public WithEvents ec_magaz2 As NTSGridColumn
+    Public WithEvents xxo_magaz2 As NTSGridColumn
+    Public WithEvents ec_valore As NTSGridColumn
+    Public WithEvents ec_contocontr As NTSGridColumn
+    Public WithEvents xxo_contocon As NTSGridColumn
+    Public WithEvents ec_datconsor As NTSGridColumn
+    Public WithEvents ec_codclie As NTSGridColumn
+    Public WithEvents xxo_codclie As NTSGridColumn
+    Public WithEvents ec_misura1 As NTSGridColumn
+    Public WithEvents ec_misura2 As NTSGridColumn
+    Public WithEvents ec_misura3 As NTSGridColumn
+    Public WithEvents xxo_codarfo As NTSGridColumn
+    Public WithEvents ec_perqta As NTSGridColumn
+    Public WithEvents ec_valoremm As NTSGridColumn
+    Public WithEvents ec_flkit As NTSGridColumn
+    Public WithEvents ec_ktriga As NTSGridColumn
+    Public WithEvents ec_oatipo As NTSGridColumn
+    Public WithEvents ec_oaanno As NTSGridColumn
+    Public WithEvents ec_oaserie As NTSGridColumn
+    Public WithEvents ec_oanum As NTSGridColumn
+    Public WithEvents ec_oariga As NTSGridColumn
+    Public WithEvents ec_oaqtadis As NTSGridColumn
+    Public WithEvents ec_oacoldis As NTSGridColumn
+    Public WithEvents ec_oavaldis As NTSGridColumn
+    Public WithEvents ec_oasalcon As NTSGridColumn
+    Public WithEvents ec_umprz As NTSGridColumn
+    Public WithEvents ec_fase As NTSGridColumn
+    Public WithEvents xxo_fase As NTSGridColumn
+    Public WithEvents ec_codlavo As NTSGridColumn
+    Public WithEvents xxo_codlavo As NTSGridColumn
+    Public WithEvents ec_pmtaskid As NTSGridColumn
+    Public WithEvents xxo_pmtaskid As NTSGridColumn
+    Public WithEvents xxo_pmqtares As NTSGridColumn
+    Public WithEvents xxo_pmqtarim As NTSGridColumn
+    Public WithEvents xxo_pmvalres As NTSGridColumn
+    Public WithEvents xxo_pmvalrim As NTSGridColumn
+    Public WithEvents ec_pmsalcon As NTSGridColumn
+    Public WithEvents xxo_pmqtadisda As NTSGridColumn
+    Public WithEvents xxo_pmvaldisda As NTSGridColumn
+    Public WithEvents xxo_darave As NTSGridColumn
+    Public WithEvents ec_ubicaz As NTSGridColumn
+    Public WithEvents xxo_codtagl As NTSGridColumn
+    Public WithEvents lbEt_acuradi As SytaVan.NTSLabel
+    Public WithEvents tlbSelezLottoUbicaz As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbDettaglioTCO As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSelOFA As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSelOfferta As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbApriConfiguratore As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbModifNumOrd As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbApriChiamata As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbOggettiAssociati As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbNavigazMrp As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbRicalcolaColliQta As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbImpostaFileTerm As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbRicaricaGreg As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbPersVend As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbPersAcq As SytaVan.NTSBarMenuItem
+
+End Class

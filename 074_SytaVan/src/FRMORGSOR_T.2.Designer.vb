@@ -1,0 +1,67 @@
+Partial Class FRMORGSOR_T
+    Inherits FRM__CHIL
+
+    Public WithEvents lbEt_datapag As SytaVan.NTSLabel
+    Public WithEvents lbEt_scopag As SytaVan.NTSLabel
+    Public WithEvents lbEt_codpaga As SytaVan.NTSLabel
+    Public WithEvents lbEt_listino As SytaVan.NTSLabel
+    Public WithEvents pnTestataSx As SytaVan.NTSPanel
+    Public WithEvents lbXx_vettor As SytaVan.NTSLabel
+    Public WithEvents edEt_vettor As SytaVan.NTSTextBoxNum
+    Public WithEvents lbEt_datcons As SytaVan.NTSLabel
+    Public WithEvents lbXx_magimp As SytaVan.NTSLabel
+    Public WithEvents lbXx_magaz2 As SytaVan.NTSLabel
+    Public WithEvents edEt_magimp As SytaVan.NTSTextBoxNum
+    Public WithEvents edEt_magaz2 As SytaVan.NTSTextBoxNum
+    Public WithEvents lbEt_magimp As SytaVan.NTSLabel
+    Public WithEvents lbEt_magaz2 As SytaVan.NTSLabel
+    Public WithEvents ckEt_sospeso As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_aperto As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_rilasciato As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_flevas As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_confermato As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_soloasa As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_flboll As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_flspinc As SytaVan.NTSCheckBox
+    Public WithEvents ckEt_scorpo As SytaVan.NTSCheckBox
+    Public WithEvents edEt_riferim As SytaVan.NTSTextBoxStr
+    Public WithEvents edEt_datcons As SytaVan.NTSTextBoxData
+    Public WithEvents lbEt_vettor As SytaVan.NTSLabel
+    Public WithEvents lbXx_codese As SytaVan.NTSLabel
+    Public WithEvents lbXx_magaz As SytaVan.NTSLabel
+    Public WithEvents edEt_codese As SytaVan.NTSTextBoxNum
+    Public WithEvents edEt_magaz As SytaVan.NTSTextBoxNum
+    Public WithEvents lbXx_codagen As SytaVan.NTSLabel
+    Public WithEvents lbXx_tipobf As SytaVan.NTSLabel
+    Public WithEvents edEt_codagen As SytaVan.NTSTextBoxNum
+    Public WithEvents edEt_tipobf As SytaVan.NTSTextBoxNum
+    Public WithEvents lbEt_riferim As SytaVan.NTSLabel
+    Public WithEvents lbEt_codese As SytaVan.NTSLabel
+    Public WithEvents lbEt_magaz As SytaVan.NTSLabel
+    Public WithEvents lbEt_codagen As SytaVan.NTSLabel
+    Public WithEvents lbEt_tipobf As SytaVan.NTSLabel
+    Public WithEvents tsGsor As SytaVan.NTSTabControl
+    Public WithEvents pnPage4 As SytaVan.NTSPanel
+    Public WithEvents edEt_note As SytaVan.NTSMemoBox
+    Public WithEvents NtsBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Public WithEvents tlbMain As SytaVan.NTSBar
+    Public WithEvents tlbNuovo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbApri As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSalva As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbCancella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRipristina As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRecordCancella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRecordRipristina As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbMnuRecord As SytaVan.NTSBarSubItem
+    Public WithEvents tlbStampa As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStampaVideo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStampaWord As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStampaPdf As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbGuida As SytaVan.NTSBarButtonItem
+
+End Class

@@ -1,0 +1,80 @@
+Partial Class FRMVEBANC
+    Inherits FRM__CHIL
+
+#Region " Windows Form Designer generated code "
+    Public WithEvents tlbPrecedente As NTSBarButtonItem
+    Public WithEvents tlbSuccessivo As NTSBarButtonItem
+    Public WithEvents edTb_csbf As SytaVan.NTSTextBoxStr
+    Public WithEvents edTb_rifriba As SytaVan.NTSTextBoxStr
+    Public WithEvents lbTb_csbf As SytaVan.NTSLabel
+    Public WithEvents lbTb_rifriba As SytaVan.NTSLabel
+    Public WithEvents edTb_fido As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_tiprap As SytaVan.NTSLabel
+    Public WithEvents cbTb_tiprap As SytaVan.NTSComboBox
+    Public WithEvents lbTb_iban As SytaVan.NTSLabel
+    Public WithEvents lbTb_desbanc3 As SytaVan.NTSLabel
+    Public WithEvents lbTb_desbanc2 As SytaVan.NTSLabel
+    Public WithEvents edTb_iban As SytaVan.NTSTextBoxStr
+    Public WithEvents edTb_desbanc3 As SytaVan.NTSTextBoxStr
+    Public WithEvents edTb_desbanc2 As SytaVan.NTSTextBoxStr
+    Public WithEvents lbTb_ritfisc As SytaVan.NTSLabel
+    Public WithEvents lbTb_fido As SytaVan.NTSLabel
+    Public WithEvents edTb_ritfisc As SytaVan.NTSTextBoxNum
+    Public WithEvents tsBanc As SytaVan.NTSTabControl
+    Public WithEvents tsBancPage1 As SytaVan.NTSTabPage
+    Public WithEvents tsBancPage2 As SytaVan.NTSTabPage
+    Public WithEvents tsBancPage3 As SytaVan.NTSTabPage
+    Public WithEvents pnBancPage1 As SytaVan.NTSPanel
+    Public WithEvents pnBancPage0 As SytaVan.NTSPanel
+    Public WithEvents edTb_tenutcc As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_tenutcc As SytaVan.NTSLabel
+    Public WithEvents lbTb_opcompr As SytaVan.NTSLabel
+    Public WithEvents edTb_opcompr As SytaVan.NTSTextBoxNum
+    Public WithEvents edTb_impboll As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_impboll As SytaVan.NTSLabel
+    Public WithEvents edTb_speseop As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_speseop As SytaVan.NTSLabel
+    Public WithEvents edTb_spechiusann As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_spechiusann As SytaVan.NTSLabel
+    Public WithEvents lbTb_maxscop2 As SytaVan.NTSLabel
+    Public WithEvents edTb_maxscop2 As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_maxscop As SytaVan.NTSLabel
+    Public WithEvents edTb_maxscop As SytaVan.NTSTextBoxNum
+    Public WithEvents pnBancPage2 As SytaVan.NTSPanel
+    Public WithEvents edTb_scaglconsm2 As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_scaglconsm2 As SytaVan.NTSLabel
+    Public WithEvents edTb_scaglconsm1 As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_scaglconsm1 As SytaVan.NTSLabel
+    Public WithEvents lbTb_scaglcms As SytaVan.NTSLabel
+    Public WithEvents edTb_scaglcms As SytaVan.NTSTextBoxNum
+    Public WithEvents pnBancPage3 As SytaVan.NTSPanel
+    Public WithEvents lbTb_saldovalulad As SytaVan.NTSLabel
+    Public WithEvents edTb_saldovalulad As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_saldovalulac As SytaVan.NTSLabel
+    Public WithEvents edTb_saldovalulac As SytaVan.NTSTextBoxNum
+    Public WithEvents edTb_saldovalulch As SytaVan.NTSTextBoxNum
+    Public WithEvents edTb_saldoulchiu As SytaVan.NTSTextBoxNum
+    Public WithEvents cbTb_addimpa As SytaVan.NTSComboBox
+    Public WithEvents lbTb_addimpa As SytaVan.NTSLabel
+    Public WithEvents lbTb_accinat As SytaVan.NTSLabel
+    Public WithEvents cbTb_accinat As SytaVan.NTSComboBox
+    Public WithEvents lbTb_dtulchiu As SytaVan.NTSLabel
+    Public WithEvents lbTb_dtulacint As SytaVan.NTSLabel
+    Public WithEvents lbTb_dtuladint As SytaVan.NTSLabel
+    Public WithEvents lbTb_saldovalulch As SytaVan.NTSLabel
+    Public WithEvents lbTb_saldoulchiu As SytaVan.NTSLabel
+    Public WithEvents lbTb_numaulchiu As SytaVan.NTSLabel
+    Public WithEvents edTb_numdulchiu As SytaVan.NTSTextBoxNum
+    Public WithEvents lbTb_numdulchiu As SytaVan.NTSLabel
+    Public WithEvents edTb_numaulchiu As SytaVan.NTSTextBoxNum
+    Public WithEvents edTb_dtulchiu As SytaVan.NTSTextBoxData
+    Public WithEvents edTb_dtuladint As SytaVan.NTSTextBoxData
+    Public WithEvents edTb_dtulacint As SytaVan.NTSTextBoxData
+    Public WithEvents tlbStrumenti As NTSBarSubItem
+    Public WithEvents tlbImpostaStampante As NTSBarButtonItem
+    Public WithEvents tlbStampa As NTSBarButtonItem
+    Public WithEvents tlbStampaVideo As NTSBarButtonItem
+    Public WithEvents tlbGuida As NTSBarButtonItem
+#End Region
+
+End Class

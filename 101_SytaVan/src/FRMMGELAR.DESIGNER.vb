@@ -1,0 +1,69 @@
+Partial Class FRMMGELAR
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents lbAppMis As SytaVan.NTSLabel
+    Public WithEvents cbAppMis As SytaVan.NTSComboBox
+    Public WithEvents edValore As SytaVan.NTSTextBoxNum
+    Public WithEvents lbValore As SytaVan.NTSLabel
+    Public WithEvents edRicar1 As SytaVan.NTSTextBoxNum
+    Public WithEvents lbRicar1 As SytaVan.NTSLabel
+    Public WithEvents edArrotond As SytaVan.NTSTextBoxNum
+    Public WithEvents lbArrotond As SytaVan.NTSLabel
+    Public WithEvents lbRicar2 As SytaVan.NTSLabel
+    Public WithEvents edRicar2 As SytaVan.NTSTextBoxNum
+    Public WithEvents fmElaborazione As SytaVan.NTSGroupBox
+    Public WithEvents ckElaborazione As SytaVan.NTSCheckBox
+    Public WithEvents ckAggiungiIVA As SytaVan.NTSCheckBox
+    Public WithEvents edFase As SytaVan.NTSTextBoxNum
+    Public WithEvents edCodlavo As SytaVan.NTSTextBoxNum
+    Public WithEvents lbCodlavo As SytaVan.NTSLabel
+    Public WithEvents lbXx_Codlavo As SytaVan.NTSLabel
+    Public WithEvents edCambiopar As SytaVan.NTSTextBoxNum
+    Public WithEvents lbCambiopar As SytaVan.NTSLabel
+    Public WithEvents edValpar As SytaVan.NTSTextBoxNum
+    Public WithEvents lbValpar As SytaVan.NTSLabel
+    Public WithEvents opUltimaFase As SytaVan.NTSRadioButton
+    Public WithEvents lbListpar3 As SytaVan.NTSLabel
+    Public WithEvents lbListpar2 As SytaVan.NTSLabel
+    Public WithEvents lbListpar1 As SytaVan.NTSLabel
+
+    Public WithEvents opQualsiasiFase As SytaVan.NTSRadioButton
+    Public WithEvents opSoloFase As SytaVan.NTSRadioButton
+    Public WithEvents edCambioelab As SytaVan.NTSTextBoxNum
+    Public WithEvents lbCambioelab As SytaVan.NTSLabel
+    Public WithEvents edValelab As SytaVan.NTSTextBoxNum
+    Public WithEvents lbValelab As SytaVan.NTSLabel
+    Public WithEvents lbXx_Valelab As SytaVan.NTSLabel
+    Public WithEvents edListelab As SytaVan.NTSTextBoxNum
+    Public WithEvents lbListelab As SytaVan.NTSLabel
+    Public WithEvents edCodlavOut As SytaVan.NTSTextBoxNum
+    Public WithEvents lbCodlavOut As SytaVan.NTSLabel
+    Public WithEvents lbXx_CodlavOut As SytaVan.NTSLabel
+    Public WithEvents lbScadprom As SytaVan.NTSLabel
+    Public WithEvents edCodtpro As SytaVan.NTSTextBoxNum
+    Public WithEvents lbCodtpro As SytaVan.NTSLabel
+    Public WithEvents lbXx_Codtpro As SytaVan.NTSLabel
+    Public WithEvents ckAggiornalistini As SytaVan.NTSCheckBox
+    Public WithEvents lbStatus As SytaVan.NTSLabel
+    Public WithEvents edScadprom As SytaVan.NTSTextBoxData
+    Public WithEvents pnRight As SytaVan.NTSPanel
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
+    Public WithEvents ckVisRisultati As SytaVan.NTSCheckBox
+    Public WithEvents ckNetto As SytaVan.NTSCheckBox
+    Public WithEvents fmPromo As SytaVan.NTSGroupBox
+    Public WithEvents opPromoSpecifica As SytaVan.NTSRadioButton
+    Public WithEvents opTuttePromo As SytaVan.NTSRadioButton
+Public WithEvents opNoPromo As SytaVan.NTSRadioButton
+Public WithEvents lbDesPromo As SytaVan.NTSLabel
+Public WithEvents edPromo As SytaVan.NTSTextBoxNum
+Public WithEvents cbTipoElaborazione As SytaVan.NTSComboBox
+Public WithEvents edCodlsar As SytaVan.NTSTextBoxNum
+Public WithEvents lbDescodlsar As SytaVan.NTSLabel
+Public WithEvents lbCodlsar As SytaVan.NTSLabel
+Public WithEvents lbCoddest As SytaVan.NTSLabel
+Public WithEvents lbDescoddest As SytaVan.NTSLabel
+Public WithEvents edCoddest As SytaVan.NTSTextBoxNum
+Public WithEvents lbDataListinoRiferim As SytaVan.NTSLabel
+Public WithEvents edDataListinoRiferim As SytaVan.NTSTextBoxData
+Public WithEvents ckScontiDaCondComm As SytaVan.NTSCheckBox
+End Class

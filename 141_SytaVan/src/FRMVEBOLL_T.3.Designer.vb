@@ -1,0 +1,43 @@
+Partial Public Class FRMVEBOLL_T
+    Inherits SytaVan.FRM__CHIL
+    Public WithEvents xxo_pmqtarim As NTSGridColumn
+    Public WithEvents xxo_pmvalres As NTSGridColumn
+    Public WithEvents xxo_pmvalrim As NTSGridColumn
+    Public WithEvents ec_pmsalcon As NTSGridColumn
+    Public WithEvents xxo_pmqtadisda As NTSGridColumn
+    Public WithEvents xxo_pmvaldisda As NTSGridColumn
+    Public WithEvents xxo_darave As NTSGridColumn
+    Public WithEvents ec_ubicaz As NTSGridColumn
+    Public WithEvents xxo_codtagl As NTSGridColumn
+    Public WithEvents lbEt_acuradi As NTSLabel
+    Public WithEvents tlbSelezLottoUbicaz As NTSBarMenuItem
+    Public WithEvents tlbDettaglioTCO As NTSBarButtonItem
+    Public WithEvents tlbSelRigheOrdini As NTSBarButtonItem
+    Public WithEvents tlbSelOrdini As NTSBarButtonItem
+    Public WithEvents tlbModifNumDoc As NTSBarMenuItem
+    Public WithEvents tlbOggettiAssociati As NTSBarMenuItem
+    Public WithEvents tlbRicalcolaColliQta As NTSBarMenuItem
+    Public WithEvents tlbImpostaFileTerm As NTSBarMenuItem
+    Public WithEvents tlbRicaricaGreg As NTSBarMenuItem
+    Public WithEvents tlbPersVend As NTSBarMenuItem
+    Public WithEvents tlbPersAcq As NTSBarMenuItem
+    Public WithEvents tlbNumerazioni As NTSBarMenuItem
+    Public WithEvents tlbTabBolli As NTSBarMenuItem
+    Public WithEvents tlbZoomBanche As NTSBarMenuItem
+    Public WithEvents tlbCopiaRiga As NTSBarMenuItem
+    Public WithEvents tlbIncollaRiga As NTSBarMenuItem
+    Public WithEvents tlbSeleziona As NTSBarSubItem
+    Public WithEvents tlbSelezDaTerm As NTSBarMenuItem
+    Public WithEvents tlbSelezArtAcc As NTSBarMenuItem
+    Public WithEvents tlbSelezArtSucc As NTSBarMenuItem
+    Public WithEvents tlbScarCollegati As NTSBarMenuItem
+    Public WithEvents tlbLavCollegate As NTSBarMenuItem
+    Public WithEvents tlbApriDB As NTSBarMenuItem
+    Public WithEvents tlbPrecMov As NTSBarMenuItem
+    Public WithEvents tlbVisDispComm As NTSBarMenuItem
+    Public WithEvents tlbVisDispVariante As NTSBarMenuItem
+    Public WithEvents tlbGenNumComm As NTSBarMenuItem
+    Public WithEvents tlbRicalcolaListini As NTSBarMenuItem
+    Public WithEvents tlbSalvaCondPart As NTSBarMenuItem
+    Public WithEvents tlbVisDettTCO As NTSBarMenuItem
+End Class

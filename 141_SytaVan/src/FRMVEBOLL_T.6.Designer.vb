@@ -1,0 +1,52 @@
+Partial Class FRMVEBOLL_T
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents ec_nprflevas As NTSGridColumn
+    Public WithEvents ec_nprvalore As NTSGridColumn
+    Public WithEvents xxo_vallordo As NTSGridColumn
+    Public WithEvents ec_actipo As NTSGridColumn
+    Public WithEvents ec_acanno As NTSGridColumn
+    Public WithEvents ec_acserie As NTSGridColumn
+    Public WithEvents ec_acnum As NTSGridColumn
+    Public WithEvents ec_cctipo As NTSGridColumn
+    Public WithEvents ec_ccanno As NTSGridColumn
+    Public WithEvents ec_ccserie As NTSGridColumn
+    Public WithEvents ec_ccnum As NTSGridColumn
+    Public WithEvents ec_ccriga As NTSGridColumn
+    Public WithEvents xxo_valrigaic As NTSGridColumn
+    Public WithEvents ec_flcom As NTSGridColumn
+    Public WithEvents ec_flelab As NTSGridColumn
+    Public WithEvents ec_valorev As NTSGridColumn
+    Public WithEvents tlbStampaEtichetteSovrac As NTSBarMenuItem
+    Public WithEvents edEt_codport As NTSTextBoxStr
+    Public WithEvents tlbDatiPrivato As NTSBarMenuItem
+    Public WithEvents cmdCastelletti As NTSButton
+    Public WithEvents tlbSelezAcconti As NTSBarMenuItem
+    Public WithEvents tlbDetMatricole As NTSBarMenuItem
+    Public WithEvents tlbBolleCtoLav As NTSBarMenuItem
+    Public WithEvents tlbCarichiProdAperti As NTSBarMenuItem
+    Public WithEvents tlbRicFiscDaRiem As NTSBarMenuItem
+    Public WithEvents tlbDaDettConai As NTSBarMenuItem
+    Public WithEvents tlbScaricaMagaz As NTSBarMenuItem
+    Public WithEvents tlbIntegraRighe As NTSBarMenuItem
+    Public WithEvents tlbRegCassa As NTSBarMenuItem
+    Public WithEvents tlbImportaPVR As NTSBarMenuItem
+    Public WithEvents tlbRettificaTotdoc As NTSBarMenuItem
+    Public WithEvents tlbDettConai As NTSBarMenuItem
+    Public WithEvents tlbRigheOrdBarcode As NTSBarMenuItem
+    Public WithEvents lbOrdinImpegn As NTSLabel
+    Public WithEvents edOrdinato As NTSTextBoxNum
+    Public WithEvents edImpegnato As NTSTextBoxNum
+    Public WithEvents tlbApriDocCollegati As NTSBarSubItem
+    Public WithEvents tlbApriOrdineCollegato As NTSBarMenuItem
+    Public WithEvents tlbApriCarProdCollegato As NTSBarMenuItem
+    Public WithEvents tlbApriNotaCollegata As NTSBarMenuItem
+    Public WithEvents tlbApriBollaCtoLavcollegata As NTSBarMenuItem
+    Public WithEvents tlbVisualDettaglioEvasione As NTSBarMenuItem
+    Public WithEvents tlbApriConfiguratore As NTSBarMenuItem
+    Public WithEvents pnPage3 As NTSPanel
+    Public WithEvents tlbSiub As NTSBarButtonItem
+    Public WithEvents tlbGiub As NTSBarButtonItem
+    Public WithEvents tlbSchedatrasporto As NTSBarMenuItem
+    Public WithEvents tlbOrdinaRighe As NTSBarSubItem
+End Class

@@ -1,0 +1,72 @@
+Partial Class FRMVELAVC
+    Inherits FRM__CHIL
+#Region " Component Designer generated code "
+
+    Public WithEvents grRighe As NTSGrid
+    Public WithEvents grvRighe As NTSGridView
+    Public WithEvents lce_rigaa As NTSGridColumn
+    Public WithEvents lce_codart As NTSGridColumn
+    Public WithEvents xx_codart As NTSGridColumn
+    Public WithEvents lce_codlavo As NTSGridColumn
+    Public WithEvents xx_codlavo As NTSGridColumn
+    Public WithEvents lce_oranno As NTSGridColumn
+    Public WithEvents lce_orserie As NTSGridColumn
+    Public WithEvents lce_ornum As NTSGridColumn
+    Public WithEvents lce_orriga As NTSGridColumn
+    Public WithEvents lce_orfase As NTSGridColumn
+    Public WithEvents lce_qtaes As NTSGridColumn
+    Public WithEvents lce_qtascart As NTSGridColumn
+    Public WithEvents lce_flevas As NTSGridColumn
+    Public WithEvents xx_tempatte As NTSGridColumn
+    Public WithEvents xx_tempese As NTSGridColumn
+    Public WithEvents lce_codcent As NTSGridColumn
+    Public WithEvents xx_codcent As NTSGridColumn
+    Public WithEvents lce_start As NTSGridColumn
+    Public WithEvents lce_stop As NTSGridColumn
+    Public WithEvents lce_cmacora As NTSGridColumn
+    Public WithEvents lce_pagaora As NTSGridColumn
+    Public WithEvents lce_cmacoratt As NTSGridColumn
+    Public WithEvents lce_pagaoratt As NTSGridColumn
+    Public WithEvents lce_valore As NTSGridColumn
+    Public WithEvents lce_valmo As NTSGridColumn
+    Public WithEvents lce_commeca As NTSGridColumn
+    Public WithEvents xx_commeca As NTSGridColumn
+    Public WithEvents lce_subcommeca As NTSGridColumn
+    Public WithEvents lce_controp As NTSGridColumn
+    Public WithEvents xx_controp As NTSGridColumn
+    Public WithEvents lce_contocontr As NTSGridColumn
+    Public WithEvents lce_codcena As NTSGridColumn
+    Public WithEvents xx_codcena As NTSGridColumn
+    Public WithEvents lce_codcfam As NTSGridColumn
+    Public WithEvents xx_codcfam As NTSGridColumn
+    Public WithEvents lce_ganno As NTSGridColumn
+    Public WithEvents lce_gserie As NTSGridColumn
+    Public WithEvents lce_gnumdoc As NTSGridColumn
+    Public WithEvents lce_grigaa As NTSGridColumn
+    Public WithEvents lce_note As NTSGridColumn
+    Public WithEvents lce_valorev As NTSGridColumn
+    Public WithEvents lce_codcope As NTSGridColumn
+    Public WithEvents xx_codcope As NTSGridColumn
+    Public WithEvents xx_tempattem As NTSGridColumn
+    Public WithEvents xx_tempesem As NTSGridColumn
+    Public WithEvents ec_ciclo As NTSGridColumn
+    Public WithEvents ec_cicloriga As NTSGridColumn
+    Public WithEvents lce_ciclo As NTSGridColumn
+    Public WithEvents lce_cicloriga As NTSGridColumn
+    Public WithEvents xx_predomcent As NTSGridColumn
+    Public WithEvents xx_tempatteu As NTSGridColumn
+    Public WithEvents lce_operatte As NTSGridColumn
+    Public WithEvents xx_tempeseu As NTSGridColumn
+    Public WithEvents lce_operese As NTSGridColumn
+    Public WithEvents xx_tempatteum As NTSGridColumn
+    Public WithEvents xx_tempeseum As NTSGridColumn
+    Public WithEvents xx_magterz As NTSGridColumn
+    Public WithEvents lce_flrip As NTSGridColumn
+    Public WithEvents tlbStrumenti As NTSBarSubItem
+    Public WithEvents tlbDettaglioLav As NTSBarButtonItem
+    Public WithEvents lce_codmacc As NTSGridColumn
+    Public WithEvents xx_codmacc As NTSGridColumn
+    Public WithEvents tlbMaccineAlt As NTSBarButtonItem
+    Public WithEvents tlbEsci As NTSBarButtonItem
+#End Region
+End Class

@@ -1,0 +1,57 @@
+Partial Class FRMRMINVE
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents pnInformazioni As SytaVan.NTSPanel
+    Public WithEvents cmdDxInfo As SytaVan.NTSButton
+    Public WithEvents cmdSxInfo As SytaVan.NTSButton
+    Public WithEvents cmdSuInfo As SytaVan.NTSButton
+    Public WithEvents grInfo As SytaVan.NTSGrid
+    Public WithEvents grvInfo As SytaVan.NTSGridView
+    Public WithEvents xx_maga As SytaVan.NTSGridColumn
+    Public WithEvents xx_ubicaz As SytaVan.NTSGridColumn
+    Public WithEvents xx_barcode As SytaVan.NTSGridColumn
+    Public WithEvents xx_quant As SytaVan.NTSGridColumn
+    Public WithEvents cmdGiuInfo As SytaVan.NTSButton
+    Public WithEvents cmdAnnullaInfo As SytaVan.NTSButton
+    Public WithEvents pnStrum As SytaVan.NTSPanel
+    Public WithEvents cmdIndstrum As SytaVan.NTSButton
+    Public WithEvents cmdSpezza As SytaVan.NTSButton
+    Public WithEvents cmdCancTutto As SytaVan.NTSButton
+    Public WithEvents cmdCancRiga As SytaVan.NTSButton
+    Public WithEvents ckBestfit As SytaVan.NTSCheckBox
+    Public WithEvents cmdCompleta As SytaVan.NTSButton
+    Public WithEvents pnOpz As SytaVan.NTSPanel
+    Public WithEvents lbNoColloca As SytaVan.NTSLabel
+    Public WithEvents edBarcode As SytaVan.NTSButton
+    Public WithEvents cmdDettArtico As SytaVan.NTSButton
+    Public WithEvents cmdEticArti As SytaVan.NTSButton
+    Public WithEvents lbTitolo As SytaVan.NTSLabel
+    Public WithEvents pnNuovo As SytaVan.NTSPanel
+    Public WithEvents pnMenuNuovo As SytaVan.NTSPanel
+    Public WithEvents cmdConfermaNuovo As SytaVan.NTSButton
+    Public WithEvents cmdAnnullaNuovo As SytaVan.NTSButton
+    Public WithEvents NtsGridColumn1 As SytaVan.NTSGridColumn
+    Public WithEvents NtsGridColumn2 As SytaVan.NTSGridColumn
+    Public WithEvents lbTitoloLista As SytaVan.NTSLabel
+    Public WithEvents edTitoloLista As SytaVan.NTSTextBoxStr
+    Public WithEvents cbMaga As SytaVan.NTSComboBox
+    Public WithEvents ckMaga As SytaVan.NTSCheckBox
+    Public WithEvents lbMaga As SytaVan.NTSLabel
+    Public WithEvents edMaga As SytaVan.NTSTextBoxNum
+    Public WithEvents lbMagaz As SytaVan.NTSLabel
+    Public WithEvents cmdOpz As SytaVan.NTSButton
+    Public WithEvents ckAggiungi As SytaVan.NTSCheckBox
+    Public WithEvents cmdInfoArticolo As SytaVan.NTSButton
+    Public WithEvents cmdCancTitolo As SytaVan.NTSButton
+    Public WithEvents cmdCancella As SytaVan.NTSButton
+    Public WithEvents cmdSospendi As SytaVan.NTSButton
+    Public WithEvents cmdIndOpz As SytaVan.NTSButton
+    Public WithEvents ckChiediQta As SytaVan.NTSCheckBox
+    Public WithEvents ckAltriOp As SytaVan.NTSCheckBox
+    Public WithEvents cmdDxApri As SytaVan.NTSButton
+    Public WithEvents cmdSxApri As SytaVan.NTSButton
+    Public WithEvents pnGrigliaDett As SytaVan.NTSPanel
+    Public WithEvents edArtiDett As SytaVan.NTSTextBoxStr
+    Public WithEvents pnDettArt As SytaVan.NTSPanel
+    Public WithEvents lbDispoNetta As SytaVan.NTSLabel
+End Class

@@ -1,0 +1,38 @@
+Namespace My.Resources
+
+<Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
+Friend Module MyResources
+    
+    Private resourceMan As Global.System.Resources.ResourceManager
+    
+    Private resourceCulture As Global.System.Globalization.CultureInfo
+    
+    '<summary>
+    '  Returns the cached ResourceManager instance used by this class.
+    '</summary>
+    <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+        Get
+            If Object.ReferenceEquals(resourceMan, Nothing) Then
+                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("SytaVan.MyResources", GetType(MyResources).Assembly)
+                resourceMan = temp
+            End If
+            Return resourceMan
+        End Get
+    End Property
+    
+    '<summary>
+    '  Overrides the current thread's CurrentUICulture property for all
+    '  resource lookups using this strongly typed resource class.
+    '</summary>
+    <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+    Public Property Culture() As Global.System.Globalization.CultureInfo
+        Get
+            Return resourceCulture
+        End Get
+        Set
+            resourceCulture = value
+        End Set
+    End Property
+End Module
+End Namespace

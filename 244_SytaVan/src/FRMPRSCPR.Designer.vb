@@ -1,0 +1,4 @@
+Partial Class FRMPRSCPR
+    Inherits SytaVan.FRM__CHIL
+
+End Class
