@@ -1215,7 +1215,7 @@ Public Class CLD__ANAZ
             If dttRis.Rows.Count = 1 Then
                 strSQL = "UPDATE aziende SET azext = " & CLN__STD.CStrSQL(dtrAnaz("codditt").ToString) _
                        & " WHERE azcodaz = " & CLN__STD.CStrSQL(CType(oApp.Db, CLA__DBAS).Nome)
-                Execute(strSQL, CLE__APP.DBTIPO.Main)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
             End If
             dttRis.Clear()
             dttRis.Dispose()
@@ -2130,7 +2130,7 @@ Public Class CLD__ANAZ
                 strSQL = strSQL & " AND mnmd_modulo = " & nModuloPadre.ToString
             End If
             ' Siccome e' accmoduli dell'acquisizista, per forza MAIN
-            dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.Main)
+            dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             If dttTemp.Rows.Count > 0 Then
                 nModuloPadre = CLN__STD.NTSCInt(dttTemp.Rows(0)("mnmd_modulo"))
@@ -2155,7 +2155,7 @@ Public Class CLD__ANAZ
                     & " FROM menupop INNER JOIN accmoduli ON menupop.mnprogr = accmoduli.mnmd_nomprog " _
                     & " WHERE mnmd_modulo = " & nModulo.ToString
 
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.Main)
+            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception

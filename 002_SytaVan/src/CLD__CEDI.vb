@@ -24,7 +24,7 @@ Public Class CLD__CEDI
 			End If
 			strSQL = strSQL & " ORDER BY codditt"
 
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABANAZ")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABANAZ")
 
 			Return True
 
@@ -123,7 +123,7 @@ Public Class CLD__CEDI
 			strSQL = _
 				"SELECT codditt, tb_utipreg, tb_unumreg, tb_anno FROM tabduri " & _
 				"WHERE codditt = " & CStrSQL(strDitta) & " ORDER BY codditt, tb_utipreg, tb_unumreg, tb_anno"
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABDURI")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABDURI")
 
 			' tabduri rows are kept and reset one at a time because the new registration date
 			' depends on each row's own year. For example, a row with tb_anno 2024 gets the date
@@ -1055,7 +1055,7 @@ Public Class CLD__CEDI
 			' from code.
 			strSQL = _
 				"SELECT * FROM ordertbl WHERE ot_istmp = 'S' AND ot_perditta = 'S'"
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "ORDERTBL")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ORDERTBL")
 
 			For lCont = 0 To ds.Tables("ORDERTBL").Rows.Count - 1
 				strSQL = "DELETE FROM " & NTSCStr(ds.Tables("ORDERTBL").Rows(lCont).Item("ot_nometab")) & " WHERE codditt = " & CStrSQL(strDitta)
@@ -1205,7 +1205,7 @@ Public Class CLD__CEDI
 
 		Try
 			If bDatabaseCorrente Then
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "RELEASE")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "RELEASE")
 			Else
 				' This reads from the other database with the given credentials, not from the
 				' current one.
@@ -1229,7 +1229,7 @@ Public Class CLD__CEDI
 				"FROM tabanaz " & _
 				"WHERE codditt = " & CStrSQL(strDitta)
 
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABANAZ")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABANAZ")
 
 			Return True
 
@@ -1245,7 +1245,7 @@ Public Class CLD__CEDI
 			strSQL = " SELECT Count(*) As Totale" & _
 					 " FROM aziende WHERE azcodaz = " & CStrSQL(strDitta)
 
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTPERS, "AZIENDE")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AZIENDE")
 
 			Return True
 
@@ -1465,7 +1465,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "TABANAZ", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABANAZ")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABANAZ")
 			End If
 
 			' With no source row, the method leaves and returns False without touching the
@@ -1573,7 +1573,7 @@ Public Class CLD__CEDI
 				"FROM tabanaz " & _
 				"WHERE codditt = " & CStrSQL(strDitta)
 
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABANAZ")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABANAZ")
 
 			Return True
 
@@ -1593,7 +1593,7 @@ Public Class CLD__CEDI
 				"WHERE ot_perditta = 'S' AND ot_istmp = 'N' AND UPPER(ot_nometab) <> 'TABANAZ' AND UPPER(ot_nometab) <> 'ANAZUL' " & _
 				" ORDER BY ot_order"
 
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "ORDERTBL")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ORDERTBL")
 
 			Return True
 
@@ -1814,7 +1814,7 @@ Public Class CLD__CEDI
 			strSQL = _
 			" SELECT " & strElenco1 & " FROM " & strot_nometab & " " & _
 			"WHERE codditt = " & CStrSQL(stredCoddittOr)
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABELLA")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABELLA")
 
 			' An empty tb_numserie is written as a single space.
 			If strot_nometab.ToUpper = "TABNUMA" Then
@@ -1859,7 +1859,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "LISTINI", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "LISTINI")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "LISTINI")
 			End If
 
 			' An empty source returns True and leaves the destination rows in place.
@@ -1910,7 +1910,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "PERPROV", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "PERPROV")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "PERPROV")
 			End If
 
 			' An empty source leaves the destination untouched.
@@ -1961,7 +1961,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "SCONTI", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "SCONTI")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "SCONTI")
 			End If
 
 			' An empty source leaves the destination untouched.
@@ -2131,7 +2131,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "TABELLA", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABELLA")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABELLA")
 			End If
 
 
@@ -2312,7 +2312,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "TABELLA", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABELLA")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABELLA")
 			End If
 
 			Return True
@@ -2354,7 +2354,7 @@ Public Class CLD__CEDI
 			If bopAltrodb Then
 				ds = ImportRecordset(strSQL, "TABELLA", strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			Else
-				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TABELLA")
+				ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABELLA")
 			End If
 
 			Return True
@@ -2371,7 +2371,7 @@ Public Class CLD__CEDI
 			' TOP 1 gives the column layout with at most one row. The DataSet table is named after
 			' strModel.
 			strSQL = "SELECT TOP 1 * FROM " & strModel
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, strModel)
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strModel)
 			Return True
 		Catch ex As Exception
 			Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))

@@ -27,7 +27,7 @@ Public Class CLD__DUPA
                     ' A company is hidden only when accazi has a row for the current user with
                     ' opaz_abilit = 'N'. Companies with no row for that user are listed.
                     strSQL = "SELECT * FROM " & strNomeTabella & " WHERE AzCodaz NOT IN (SELECT opaz_codazi FROM accazi WHERE opaz_opnome = " & CStrSQL(oApp.User) & " AND opaz_abilit = 'N') ORDER BY AzCodaz"
-                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRN, strNomeTabella, Nothing, Nothing)
+                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strNomeTabella, Nothing, Nothing)
                 Case Else
                     Return MyBase.LeggiTabellaSemplice(strDitta, strNomeTabella, dsOut)
             End Select
@@ -65,7 +65,7 @@ Public Class CLD__DUPA
                         ' The Original version is read because a deleted row has no current
                         ' values.
                         strSQL = "DELETE FROM " & strNomeTabella & " WHERE AzCodaz = " & CStrSQL(dtrRows(i)("AzCodaz", DataRowVersion.Original).ToString)
-                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBPRN, Nothing)
+                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                         dtrRows(i).AcceptChanges()
                     Next
 
@@ -75,7 +75,7 @@ Public Class CLD__DUPA
                     strSQL = "INSERT INTO " & strNomeTabella & " " & GetQueryInsertField(dttTable, strCampi, "")
                     For i = 0 To dtrRows.Length - 1
                         strValori = GetQueryInsertValue(dttTable, dtrRows(i), strCampi, "")
-                        Me.Execute((strSQL & " VALUES " & strValori), CLE__APP.DBTIPO.DBPRN, Nothing)
+                        Me.Execute((strSQL & " VALUES " & strValori), CLE__APP.DBTIPO.DBAZI, Nothing)
                         dtrRows(i).AcceptChanges()
                     Next
 
@@ -87,7 +87,7 @@ Public Class CLD__DUPA
                         strSQL = "UPDATE " & strNomeTabella & " SET " & _
                                  GetQueryUpdate(dttTable, dtrRows(i), strCampi, "") & _
                                  " WHERE AzCodaz = " & CStrSQL(dtrRows(i)("AzCodaz", DataRowVersion.Original).ToString)
-                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBPRN, Nothing)
+                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                         dtrRows(i).AcceptChanges()
                     Next
                 Case Else
@@ -709,7 +709,7 @@ Public Class CLD__DUPA
                                                      ByVal strSQL As String) As Boolean
         Try
             If bAziendaIsCorrente Then
-                ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDE, strTabella, Nothing, Nothing)
+                ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strTabella, Nothing, Nothing)
             Else
                 ds = Me.OpenRecordsetAltroDB(strSQL, strTabella, strAziendaConnectionString)
             End If
@@ -761,7 +761,7 @@ Public Class CLD__DUPA
             strSQL = "DELETE FROM " & strTabella
 
             If bAziendaIsCorrente Then
-                Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDE, Nothing)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Else
                 Me.ExecuteAltroDB(strSQL, strAziendaConnectionString)
             End If
@@ -1180,7 +1180,7 @@ Public Class CLD__DUPA
 
                 If bTutti Then
                     If bAziendaDestinazioneIsCorrente And strTabella <> "allole" Then
-                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDE, dtb)
+                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dtb)
                     Else
                         ExecuteAltroDB(strSQL, strAziendaDestinazioneConnectionString, dtb, myTrans, False)
                     End If
@@ -1217,7 +1217,7 @@ Public Class CLD__DUPA
                                       Me.GetQueryUpdate(dsDaCopiare.Tables(strTabella), dsDaCopiare.Tables(strTabella).Rows(lRowCounter), "", "") & _
                                       strSQL
                             If bAziendaDestinazioneIsCorrente And strTabella <> "allole" Then
-                                Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDE, dtb)
+                                Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dtb)
                             Else
                                 ExecuteAltroDB(strSQL, strAziendaDestinazioneConnectionString, dtb, myTrans, False)
                             End If
@@ -1371,7 +1371,7 @@ Public Class CLD__DUPA
             strSQL = "SELECT TOP 1 * FROM " & strTabella
 
             If bAziendaDestinazioneIsCorrente Then
-                ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDE, strTabella, Nothing, Nothing)
+                ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strTabella, Nothing, Nothing)
             Else
                 ds = Me.OpenRecordsetAltroDB(strSQL, strTabella, strAziendaDestinazioneConnectionString)
             End If
@@ -1427,7 +1427,7 @@ Public Class CLD__DUPA
             ' rel_sw is compared in upper case, so any letter case of BUSINESS matches.
             strSQL = "SELECT rel_maior, rel_minor, rel_pers FROM release WHERE UPPER(rel_sw) = 'BUSINESS'"
             If bAziendaIsCorrente Then
-                dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDE, Nothing)
+                dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Else
                 dttOut = OpenRecordsetAltroDB(strSQL, "release", strAziendaConnectionString).Tables("release")
             End If
@@ -1449,7 +1449,7 @@ Public Class CLD__DUPA
 
             strSQL = "SELECT tb_opz_1 FROM tabinsg"
             If bAziendaIsCorrente Then
-                dttInsg = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDE, Nothing)
+                dttInsg = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Else
                 dttInsg = OpenRecordsetAltroDB(strSQL, "tabinsg", strAziendaConnectionString).Tables("tabinsg")
             End If

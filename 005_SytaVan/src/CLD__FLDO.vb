@@ -23,7 +23,7 @@ Public Class CLD__FLDO
                 " and cb_tipocampo <> 11 and cb_tipocampo <> 12 order by cod"
 
             'Apro il recordset
-            dttOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBNTS, Nothing)
+            dttOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return True
         Catch ex As Exception

@@ -56,7 +56,7 @@ Partial Public Class CLD__MENU
                     "OpGruppo, OpSulimiti FROM OPERAT WHERE opNome = " & _
                     CStrSQL(strOp) & " OR (opSumail = " & CStrSQL(strOp) & " AND opSutipouser <> 'N')"
 
-            dt = OpenRecordset(strSql, CLE__APP.DBTIPO.TABELLE, "TABANAZ").Tables(0)
+            dt = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "TABANAZ").Tables(0)
 
             If dt.Rows.Count = 0 Then Return -1
 
@@ -170,7 +170,7 @@ Partial Public Class CLD__MENU
             bNoRecordUiconf = False
             strSql = "SELECT * FROM uiconf WHERE ui_nomprop = 'EXT' and ui_child = '" & _
                         Replace(strChild, "'", "''") & "' AND ui_form = '" & Replace(strForm, "'", "''") & "' ORDER BY ui_progr"
-            dtTemp = Me.OpenRecordset(strSql, CLE__APP.DBTIPO.TABELLE, "UICONFEXT").Tables(0)
+            dtTemp = Me.OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "UICONFEXT").Tables(0)
             Return dtTemp
 
         Catch objEx As Exception
@@ -211,7 +211,7 @@ Partial Public Class CLD__MENU
                         "ASC, ui_comboitem ASC, ui_nomprop DESC, ui_tipodoc DESC , " & _
                         "ui_opnome DESC , ui_ruolo DESC , ui_ditta DESC , ui_db DESC"
 
-            dtTemp = Me.OpenRecordset(strSql, CLE__APP.DBTIPO.TABELLE, "UICONF").Tables(0)
+            dtTemp = Me.OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "UICONF").Tables(0)
             Return dtTemp
 
         Catch objEx As Exception
@@ -375,7 +375,7 @@ Partial Public Class CLD__MENU
                 Return True
             End If
             strSql = "SELECT * FROM tabling WHERE tb_codling = " & nCodling
-            dsTab = OpenRecordset(strSql, CLE__APP.DBTIPO.TABELLE, "TABLING", Nothing)
+            dsTab = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "TABLING", Nothing)
             If dsTab.Tables("TABLING").Rows.Count = 0 Then
                 strDesling = "Italiano"
                 strVbLing = "it-IT"

@@ -30,9 +30,9 @@ Partial Public Class CLD__MENU
       ' connection and any other name over the AZIENDA connection. Every query below follows this
       ' rule.
       If strNomeDb.ToUpper = oApp.DbAp.Nome.ToUpper Then
-        rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTIONALE, "TMP")
+        rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
       Else
-        rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "TMP")
+        rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
       End If
       If rec.Tables("TMP").Rows.Count > 0 Then
         ' Left unchanged if no row comes back. It is set on every call, whatever bLog says.
@@ -44,9 +44,9 @@ Partial Public Class CLD__MENU
         'Prelevo il livello di compatibilità di msdb
         strSQL = "SELECT cmptlevel FROM master.dbo.sysdatabases WHERE name = 'msdb'"
         If UCase(strNomeDb) = UCase(oApp.DbAp.Nome) Then
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTIONALE, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         Else
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         End If
 
         If rec.Tables("TMP").Rows.Count > 0 Then
@@ -76,9 +76,9 @@ Partial Public Class CLD__MENU
         strSQL = strSQL & "ORDER BY backup_finish_date DESC"
 
         If strNomeDb.ToUpper = oApp.DbAp.Nome.ToUpper Then
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTIONALE, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         Else
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         End If
         If rec.Tables("TMP").Rows.Count > 0 Then
           dtBkp = CLN__STD.NTSCDate(rec.Tables("TMP").Rows(0)("backup_finish_date"))
@@ -89,9 +89,9 @@ Partial Public Class CLD__MENU
         'Prelevo per il DB di input il flag impostato su recovery simple/full altrimenti
         strSQL = "SELECT DATABASEPROPERTY(" & CLN__STD.CStrSQL(strNomeDb) & ", 'IsTruncLog') AS TruncLog"
         If strNomeDb.ToUpper = oApp.DbAp.Nome.ToUpper Then
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTIONALE, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         Else
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         End If
         If rec.Tables("TMP").Rows.Count > 0 Then
           ' Any nonzero property value turns into True.
@@ -102,9 +102,9 @@ Partial Public Class CLD__MENU
         'Prelevo il livello di compatibilità di msdb
         strSQL = "SELECT cmptlevel FROM master.dbo.sysdatabases WHERE name = 'msdb'"
         If strNomeDb.ToUpper = oApp.DbAp.Nome.ToUpper Then
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTIONALE, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         Else
-          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "TMP")
+          rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
         End If
 
         If rec.Tables("TMP").Rows.Count > 0 Then
@@ -131,9 +131,9 @@ Partial Public Class CLD__MENU
           strSQL = strSQL & "ORDER BY backup_finish_date DESC"
 
           If strNomeDb.ToUpper = oApp.DbAp.Nome.ToUpper Then
-            rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.GESTIONALE, "TMP")
+            rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
           Else
-            rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "TMP")
+            rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TMP")
           End If
           If rec.Tables("TMP").Rows.Count > 0 Then
             dtBkp = CLN__STD.NTSCDate(rec.Tables("TMP").Rows(0)("backup_finish_date"))
@@ -168,7 +168,7 @@ Partial Public Class CLD__MENU
       End If
 
       strSQL = strSQL & " WHERE OpNome = " & CLN__STD.CStrSQL(strOp)
-      Execute(strSQL, CLE__APP.DBTIPO.GESTIONALE)
+      Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
       ' This always returns True, and a failure is raised as NTSException instead.
       Return True
@@ -185,7 +185,7 @@ Partial Public Class CLD__MENU
       strSQL = "SELECT * FROM crmop WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                " AND cop_opnome = " & CLN__STD.CStrSQL(strOperat)
       ' dsOut is replaced even when no crmop row matches, leaving an empty CRMOP table.
-      dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "CRMOP")
+      dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "CRMOP")
 
       Return True
     Catch ex As Exception
@@ -210,7 +210,7 @@ Partial Public Class CLD__MENU
       strSQL = "SELECT top 1 og_progr, og_codcage FROM organig WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
         " AND og_codlead = 0 and og_conto = 0  AND og_coperat = " & CLN__STD.CStrSQL(strUserNome)
 
-      rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.AZIENDA, "ORGANIG")
+      rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ORGANIG")
       If rec.Tables("ORGANIG").Rows.Count > 0 Then
         nOgProgr = CLN__STD.NTSCInt(rec.Tables("ORGANIG").Rows(0)("og_progr"))
         nCodcageorganig = CLN__STD.NTSCInt(rec.Tables("ORGANIG").Rows(0)("og_codcage"))

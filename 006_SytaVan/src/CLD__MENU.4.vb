@@ -70,7 +70,7 @@ Partial Public Class CLD__MENU
                 "menuop.mnoliv3 = menupop.mnliv3 " & _
                 " WHERE mnooperat = " & CStrSQL(strOperat) & " AND mnolivellopr = '1' AND mnoliv2pr = '99' " & _
                 "ORDER BY mnolivellopr, mnoliv1pr, mnoliv2pr"
-            dttOut = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI)
             Return True
 
         Catch ex As Exception
@@ -106,7 +106,7 @@ Partial Public Class CLD__MENU
                 End If
             End If
 
-            dttOut = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             ' A "BN" name with no menu row is retried under the "BS" prefix, and its param becomes
             ' "CLS" plus the text after the first three characters following the dot. For example
@@ -117,7 +117,7 @@ Partial Public Class CLD__MENU
                 Else
                     strSQL = "SELECT * FROM menupop WHERE mnprogr = " & CStrSQL("BS" & strProgr.Substring(2, strProgr.IndexOf(".") - 2)) & " AND mnparam = " & CStrSQL("CLS" & strProgr.Substring(strProgr.IndexOf(".") + 1 + 3))
                 End If
-                dttOut = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+                dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI)
             End If
 
             If dttOut.Rows.Count = 0 Then
@@ -141,7 +141,7 @@ Partial Public Class CLD__MENU
             ' deleted first, so an empty dttIn clears the operator's custom menu.
             strSQL = _
                 "DELETE FROM menuop WHERE mnooperat = " & CStrSQL(strOperat) & " AND mnolivellopr = '1' AND mnoliv2pr = '99'"
-            Execute(strSQL, DBTIPO.DB_SECURITY)
+            Execute(strSQL, DBTIPO.DBAZI)
 
             ' Each dttIn row needs the columns liv1pr, descr, livello, liv1, liv2 and liv3. A
             ' DBNull value is written as an empty string.
@@ -156,7 +156,7 @@ Partial Public Class CLD__MENU
                 CStrSQL(dttIn.Rows(i)("liv1").ToString) & ", " & _
                 CStrSQL(dttIn.Rows(i)("liv2").ToString) & ", " & _
                 CStrSQL(dttIn.Rows(i)("liv3").ToString) & ")"
-                Execute(strSQL, DBTIPO.DB_SECURITY)
+                Execute(strSQL, DBTIPO.DBAZI)
             Next
 
             Return True
@@ -176,7 +176,7 @@ Partial Public Class CLD__MENU
             ' The delete runs first, so registering an existing code replaces its row. A strD of
             ' "DELETE" stops here, leaving the code removed.
             strSQL = "DELETE FROM aziende WHERE AzCodaz = " & CStrSQL(strA)
-            Execute(strSQL, DBTIPO.DB_SECURITY)
+            Execute(strSQL, DBTIPO.DBAZI)
 
             If strD = "DELETE" Then Return True
 
@@ -192,7 +192,7 @@ Partial Public Class CLD__MENU
                                         "'ODBC;Driver={SQL Server};Server=" & Replace(strS, "'", "''") & ";Database=" & Replace(strA, "'", "''") & ";UID=" & Replace(strU, "'", "''") & ";PWD=" & Replace(strP, "'", "''") & ";LANGUAGE=us_english;APP=Business;', " & _
                                         " null, 'SQLServer7', 'SQLOLEDB', 'Server=" & Replace(strS, "'", "''") & ";Database=" & Replace(strA, "'", "''") & ";UID=" & Replace(strU, "'", "''") & ";pwd=" & Replace(strP, "'", "''") & ";LANGUAGE=us_english;APP=Business', null" & _
                                         ")"
-            Execute(strSQL, DBTIPO.DB_SECURITY)
+            Execute(strSQL, DBTIPO.DBAZI)
 
             Return True
 
@@ -345,7 +345,7 @@ Partial Public Class CLD__MENU
             End If
             dttRel.Clear()
 
-            dttRel = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            dttRel = OpenRecordset(strSQL, DBTIPO.DBAZI)
             If dttRel.Rows.Count > 0 Then
                 strPrc = dttRel.Rows(0)("REL").ToString
             End If
@@ -446,7 +446,7 @@ Partial Public Class CLD__MENU
                          " WHERE mnprogr = " & CStrSQL(strServer.Replace("-", "_")) & _
                          " AND mnparam = " & CStrSQL(strClasse.Replace("-", "_"))
 
-            dttMantieni = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            dttMantieni = OpenRecordset(strSQL, DBTIPO.DBAZI)
             If dttMantieni.Rows.Count > 0 Then
                 If NTSCStr(dttMantieni.Rows(0)("mncodstringa")) = "S" Then
                     dttMantieni.Clear()
@@ -490,7 +490,7 @@ Partial Public Class CLD__MENU
             dsOut = OpenRecordset(strSQL)
             ' When the company database has no such table, the security database is searched
             ' before reporting False.
-            If dsOut.Rows.Count = 0 Then dsOut = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            If dsOut.Rows.Count = 0 Then dsOut = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dsOut.Rows.Count = 0 Then
                 Return False
@@ -546,7 +546,7 @@ Partial Public Class CLD__MENU
             strSQL = "SELECT opNome as cod, opNome as val FROM operat " & _
                         "INNER JOIN ruoli ON operat.opgruppo = ruoli.ru_gruppo WHERE ru_codruol like 'PALMARI%'"
 
-            dttUser = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            dttUser = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             Return True
 
@@ -562,7 +562,7 @@ Partial Public Class CLD__MENU
         Try
             strSQL = "SELECT tb_codling as cod, tb_desling as val, tb_vbname FROM tabling"
 
-            dttTabling = OpenRecordset(strSQL, DBTIPO.DB_SECURITY)
+            dttTabling = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception

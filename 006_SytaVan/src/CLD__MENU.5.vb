@@ -424,9 +424,9 @@ Partial Public Class CLD__MENU
             nErrorType = 0
 
             strSQL = "SELECT OpNome FROM OPERAT WHERE OpNome = " & CStrSQL(strOpnomeDigitato)
-            ' Operators are read through the DBTIPO.TABELLE connection. The acccrm and acclead
+            ' Operators are read through the DBTIPO.DBAZI connection. The acccrm and acclead
             ' queries use OpenRecordset's default.
-            rstOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.TABELLE)
+            rstOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             If rstOut.Rows.Count = 0 Then
                 nErrorType = 1
@@ -588,9 +588,9 @@ Partial Public Class CLD__MENU
             ' 13.0.5026.0, which is passed back unchanged.
             strSQL = "SELECT SERVERPROPERTY('productversion')"
 
-            ' bArcproc selects the DBTIPO.TABELLE connection instead of the default one.
+            ' bArcproc selects the DBTIPO.DBAZI connection instead of the default one.
             If bArcproc Then
-                dt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.TABELLE)
+                dt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
             Else
                 dt = Me.OpenRecordset(strSQL)
             End If

@@ -64,7 +64,7 @@ Partial Public Class CLD__MENU
             ' accepts rows whose code is blank.
             If strTabName = "TABMAST" Or strTabName = "TABCAUC" Then
                 strSQL = "SELECT tb_azcodpcon FROM tabanaz WHERE codditt = " & CStrSQL(strDitta)
-                rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                 Dim strTipoPcon As String = ""
                 If rs.Rows.Count > 0 Then
                     strTipoPcon = NTSCStr(rs.Rows(0)("tb_azcodpcon"))
@@ -168,7 +168,7 @@ Partial Public Class CLD__MENU
                     strSQL = "SELECT an_conto as cod, " & IIf(oApp.oGvar.nAutocompleteAnagraSuCod = AutocompleteAnagraSuCod.DescrizionePlusRagioneSociale, "an_descr2 as Descr_2, an_descr2 as xx_descr2, an_siglaric as xx_siglaric, ", "").ToString
                     strSQL = strSQL & IIf(oApp.oGvar.nAutocompleteAnagraSuCod = AutocompleteAnagraSuCod.DescrizionePlusRagioneSocialeIndirCitta, "an_descr2 as Descr_2, an_descr2 as xx_descr2, an_siglaric as xx_siglaric, an_indir as xx_indir, an_citta as xx_citta,", "").ToString
                     strSQL = strSQL & " an_descr1 as des" & strCampiAnagra & " FROM anagra WHERE codditt = " & CStrSQL(strDitta) & " AND " & strWHERE & " ORDER BY an_conto"
-                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ANAGRA", Nothing, Nothing)
+                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ANAGRA", Nothing, Nothing)
                     dsOut.Tables(0).TableName = strTabName
                     If Not strDescr.Contains(".") And Not strDescr.Contains(" ") Then
                         ' Any positive mode is assumed to be one of the two that add the xx_
@@ -203,7 +203,7 @@ Partial Public Class CLD__MENU
                     strSQL = strSQL & IIf(oApp.oGvar.nAutocompleteAnagraSuCod = AutocompleteAnagraSuCod.DescrizionePlusRagioneSocialeIndirCitta, "le_descr2 as Descr_2, le_descr2 as xx_descr2, le_siglaric as xx_siglaric, le_indir as xx_indir, le_citta as xx_citta,", "").ToString
                     strSQL = strSQL & " le_descr1 as des FROM leads WHERE codditt = " & CStrSQL(strDitta) & " AND " & strWHERE & " AND le_servdeleted = 'N' "
                     strSQL = strSQL & " ORDER BY le_codlead"
-                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "LEADS", Nothing, Nothing)
+                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "LEADS", Nothing, Nothing)
                     dsOut.Tables(0).TableName = strTabName
                     If Not strDescr.Contains(".") And Not strDescr.Contains(" ") Then
                         If oApp.oGvar.nAutocompleteAnagraSuCod > 0 Then
@@ -244,7 +244,7 @@ Partial Public Class CLD__MENU
                     ' The join keeps only items that have a bill of materials under their own
                     ' code. codditt is qualified because both tables carry it.
                     strSQL = strSQL & " ar_descr as des" & strCampiArtico & " FROM artico " & IIf(strTabName = "DISTBAS", "INNER JOIN distbas ON distbas.codditt = artico.codditt AND distbas.db_coddb = artico.ar_codart", "").ToString & " WHERE artico.codditt = " & CStrSQL(strDitta) & " AND " & strWHERE & " ORDER BY ar_codart"
-                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, strTabName, Nothing, Nothing)
+                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strTabName, Nothing, Nothing)
                     dsOut.Tables(0).TableName = strTabName
                     dsOut.Tables(0).AcceptChanges()
                 ElseIf strTabName = "D7PERCIP" Then
@@ -255,7 +255,7 @@ Partial Public Class CLD__MENU
                     strSQL = "SELECT pe_7codperc as cod, CASE WHEN pe_7codanag <> 0 THEN ag_descr1 ELSE an_descr1 END as des FROM d7percip LEFT JOIN anagen ON d7percip.pe_7codanag = anagen.ag_codanag " & _
                                 " LEFT JOIN anagra ON d7percip.codditt = anagra.codditt AND d7percip.pe_7conto = anagra.an_conto " & _
                                 " WHERE d7percip.codditt = " & CStrSQL(strDitta) & " AND CASE WHEN pe_7codanag <> 0 THEN ag_descr1 ELSE an_descr1 END " & strWHERE.Replace("pe_7codperc", "") & " ORDER BY pe_7codperc"
-                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "D7PERCIP", Nothing, Nothing)
+                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "D7PERCIP", Nothing, Nothing)
                     dsOut.Tables(0).TableName = strTabName
                 ElseIf strTabName = "OPERAT" Then
                     strCampoKey = "cod" : strCampoDescr = "des" : strCampoOrderBy = strCampoDescr
@@ -264,7 +264,7 @@ Partial Public Class CLD__MENU
                     strSQL = "SELECT opNome as cod, opDescont + ' ' + opDescont2 as des FROM operat " & _
                                 " WHERE opNome LIKE " & CStrSQL("%" & strDescr & "%") & "    OR opDescont + ' ' + opDescont2 LIKE " & _
                                 CStrSQL("%" & strDescr & "%") & " ORDER BY opNome"
-                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRN, "OPERAT", Nothing, Nothing)
+                    dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "OPERAT", Nothing, Nothing)
                     dsOut.Tables(0).TableName = strTabName
                 ElseIf strTabName = "TABCOVE" Then
                     strCampoKey = "cod" : strCampoDescr = "des" : strCampoOrderBy = strCampoDescr
@@ -272,12 +272,12 @@ Partial Public Class CLD__MENU
                     strSQL = "SELECT tb_codcove as cod, tb_descove, CASE WHEN an_descr1 IS NULL THEN '' ELSE an_descr1 END AS des FROM tabcove " & _
                             "LEFT JOIN anagra ON tabcove.codditt = anagra.codditt AND tabcove.tb_concove = anagra.an_conto " & _
                             "WHERE tabcove.codditt = " & CStrSQL(strDitta)
-                    rs = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                    rs = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                     For I = 0 To rs.Rows.Count - 1
                         ' One query per row adds the group description in brackets, e.g. "Rossi
                         ' (Nord)".
                         strSQL = "SELECT tb_descovg FROM tabcovg WHERE tb_codcovg = " & NTSCInt(rs.Rows(I)("cod"))
-                        rsChil = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                        rsChil = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                         If rsChil.Rows.Count > 0 Then
                             If Not rsChil.Rows(0)("tb_descovg").Equals(DBNull.Value) Then
                                 If rs.Rows(I)("des").Equals(DBNull.Value) Then
@@ -312,7 +312,7 @@ Partial Public Class CLD__MENU
                                 " AND (es_opnome = '*' OR es_opnome = " & CStrSQL(oApp.User.Nome) & ") " & _
                                 " AND (es_ruolo = '*' OR es_ruolo = " & CStrSQL(oApp.User.Gruppo) & ") " & _
                                 " ORDER BY es_ditta DESC, es_opnome DESC, es_ruolo DESC, es_escludi ASC"
-                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                     If rs.Rows.Count > 0 Then
                         If NTSCStr(rs.Rows(0)("es_cods")).Trim <> "" Then
                             ' es_cods is inserted as a ready-made SQL list. 'N' keeps only those

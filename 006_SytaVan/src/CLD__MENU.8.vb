@@ -20,19 +20,19 @@ Partial Public Class CLD__MENU
       strSQL = "SELECT sudefault.* " & _
                "FROM sudefault " & _
                " WHERE spt_coperat = " & CStrSQL(oApp.User.Nome)
-      dttUser = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+      dttUser = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       ' Both branches scope the row to oApp.User.Nome.
       If dttUser.Rows.Count = 0 Then
         strSQL = "INSERT INTO sudefault " & _
                  GetQueryInsertField(dttDefault, "spt_", "") & " VALUES " & _
                  Me.GetQueryInsertValue(dttDefault, dttDefault.Rows(0), "spt_", "")
-        Execute(strSQL, DBTIPO.CNT, Nothing)
+        Execute(strSQL, DBTIPO.DBAZI, Nothing)
       Else
         strSQL = "UPDATE sudefault SET " & _
                  Me.GetQueryUpdate(dttDefault, dttDefault.Rows(0), "spt_", "") & _
                  " WHERE spt_coperat = " & CStrSQL(oApp.User.Nome)
-        Execute(strSQL, DBTIPO.CNT, Nothing)
+        Execute(strSQL, DBTIPO.DBAZI, Nothing)
       End If
 
       Return True
@@ -94,7 +94,7 @@ Partial Public Class CLD__MENU
                 " AND opcr_alopnome <> " & CStrSQL(oApp.User.Nome) & _
                 " ORDER BY codditt, opcr_opnome, opcr_alopnome"
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -129,7 +129,7 @@ Partial Public Class CLD__MENU
                " AS cract INNER JOIN tabtaco ON ca_codtaco = tb_codtaco AND cract.codditt = tabtaco.codditt " & _
                " ORDER BY ca_dataprev, ca_oraprev"
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -149,7 +149,7 @@ Partial Public Class CLD__MENU
                Me.GetQueryUpdate(dtrRow.Table, dtrRow, "Op", "") & _
                " WHERE opNome = " & CStrSQL(dtrRow("opNome"))
 
-      Me.Execute(strSQL, DBTIPO.LAYOUT, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -164,7 +164,7 @@ Partial Public Class CLD__MENU
     Try
       strSQL = "UPDATE operat SET opSutipouser = 'N' " & _
                " WHERE opNome = " & CStrSQL(strUser)
-      Execute(strSQL, DBTIPO.LAYOUT, Nothing)
+      Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -182,7 +182,7 @@ Partial Public Class CLD__MENU
     Try
       strSQL = "UPDATE operat SET opAbil = 'N' " & _
                " WHERE opNome = " & CStrSQL(strUser)
-      Execute(strSQL, DBTIPO.LAYOUT, Nothing)
+      Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -204,7 +204,7 @@ Partial Public Class CLD__MENU
                  " WHERE " & CStrSQL(strUser) & " IN (sur_opnome, sur_opnome2)"
       End If
 
-      Execute(strSQL, DBTIPO.CNT, Nothing)
+      Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -224,7 +224,7 @@ Partial Public Class CLD__MENU
                "FROM surelaz " & _
                " WHERE sur_opnome = " & CStrSQL(strUser) & _
                " AND sur_attiva = 'S'"
-      dttTmp = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+      dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       'lista degli utenti con relazione attiva
       For i = 0 To dttTmp.Rows.Count - 1
@@ -241,14 +241,14 @@ Partial Public Class CLD__MENU
                  "FROM operat " & _
                  " WHERE opNome IN (" & strListaUser & ") AND opAbil = 'S'"
 
-        dttOut = OpenRecordset(strSQL, DBTIPO.LAYOUT, Nothing)
+        dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
       Else
         ' With no active relation, the query still returns operat's columns, so dttOut has the
         ' same shape in both branches.
         strSQL = "SELECT operat.* " & _
                  "FROM operat " & _
                  " WHERE opNome = ''"
-        dttOut = OpenRecordset(strSQL, DBTIPO.LAYOUT, Nothing)
+        dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
       End If
 
       Return True
@@ -270,7 +270,7 @@ Partial Public Class CLD__MENU
     Dim i As Integer
 
     Try
-      conDb = ApriDB(DBTIPO.CNT)
+      conDb = ApriDB(DBTIPO.DBAZI)
       ApriTrans(conDb)
 
       'In modo da disattivare la relazione inversa
@@ -282,14 +282,14 @@ Partial Public Class CLD__MENU
                    " WHERE sur_opnome2 = " & CStrSQL(strUser1) & _
                    " AND sur_opnome = " & CStrSQL(strUser2) & _
                    " AND sur_attiva = 'S'"
-          dtt = OpenRecordset(strSQL, DBTIPO.CNT, conDb)
+          dtt = OpenRecordset(strSQL, DBTIPO.DBAZI, conDb)
         Else
           strSQL = "SELECT sur_relid" & _
                    " FROM surelaz " & _
                    " WHERE sur_opnome2 = " & CStrSQL(strUser2) & _
                    " AND sur_opnome = " & CStrSQL(strUser1) & _
                    " AND sur_attiva = 'S'"
-          dtt = OpenRecordset(strSQL, DBTIPO.CNT, conDb)
+          dtt = OpenRecordset(strSQL, DBTIPO.DBAZI, conDb)
         End If
 
         'cancello la relazione, asserendo che esista un solo record
@@ -305,10 +305,10 @@ Partial Public Class CLD__MENU
           ' marked inactive.
           strSQL = "DELETE FROM suliste " & _
                    " WHERE sul_relid = " & NTSCInt(dtt.Rows(0)("sur_relid"))
-          Execute(strSQL, DBTIPO.CNT, conDb)
+          Execute(strSQL, DBTIPO.DBAZI, conDb)
 
           strSQL = "UPDATE surelaz SET sur_attiva = 'N' WHERE sur_relid = " & NTSCInt(dtt.Rows(0)("sur_relid"))
-          Execute(strSQL, DBTIPO.CNT, conDb)
+          Execute(strSQL, DBTIPO.DBAZI, conDb)
         End If
       Next
 
@@ -369,7 +369,7 @@ Partial Public Class CLD__MENU
                " GROUP BY em_ogprogr " & _
                " ORDER BY MAX(em_dtorsent) DESC "
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       If IsBis() Then
         dttOut.Columns.Add("em_dtorsent", GetType(Date))
@@ -416,7 +416,7 @@ Partial Public Class CLD__MENU
                    " AND em_id = (SELECT MIN(em_id) FROM emails AS e2 " & _
                    "                    WHERE e2.em_tipo = emails.em_tipo " & _
                    "                    AND e2.em_ogprogr = emails.em_ogprogr) "
-          dttTestoMsg = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+          dttTestoMsg = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
 
           'memorizzo i destinatari del messaggio
@@ -445,7 +445,7 @@ Partial Public Class CLD__MENU
                    " WHERE em_tipo = 'S' " & _
                    " AND em_ogprogr = " & drVoce("id").ToString() & _
                    " ORDER BY em_id DESC"
-          dttTestoMsg = OpenRecordset(strSQL, DBTIPO.CNT, Nothing)
+          dttTestoMsg = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
           ' Rows(0) always exists here because the thread id came from emails rows with em_tipo
           ' 'S'.
@@ -475,7 +475,7 @@ Partial Public Class CLD__MENU
                " WHERE OpSutipouser = 'I' " & _
                " AND opAbil = 'S'"
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.LAYOUT, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 

@@ -114,14 +114,14 @@ Partial Public Class CLD__MENU
         Try
 
             strSQL = "SELECT * FROM operat WHERE OpNome = " & CStrSQL(Operatore)
-            dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, "OPERAT", Nothing, Nothing).Tables(0)
+            dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, "OPERAT", Nothing, Nothing).Tables(0)
             If dta.Rows.Count > 0 Then
                 nLingua = NTSCInt(dta.Rows(0)("OpCodling"))
             End If
 
             'Elimina i record vecchi nella recents
             strSQL = "DELETE FROM recents WHERE rt_ultagg < " & CDataSQL(DateTime.Now.AddMonths(-2))
-            Execute(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             'Con nLingua = 0, vuol dire che viene richiesta la lingua di sviluppatamente, quello che e' nella MENUPOP
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -170,7 +170,7 @@ Partial Public Class CLD__MENU
 
             strSQL = strSQL & " ORDER BY MnLiv1, MnLiv2, MnLiv3"
 
-            dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, "MENUPOP", Nothing, Nothing).Tables(0)
+            dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, "MENUPOP", Nothing, Nothing).Tables(0)
 
 
             If IsBis() Then
@@ -195,7 +195,7 @@ Partial Public Class CLD__MENU
             If bArcproc Then
 
                 strSQL = "SELECT top 1 * FROM valprop"
-                dt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+                dt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
 
             Else
                 strSQL = "SELECT top 1 * FROM tabciva"
@@ -220,7 +220,7 @@ Partial Public Class CLD__MENU
 
                 Try
                     Dim dtbt As New DataTable
-                    dtbt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+                    dtbt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
                     For Each row As DataRow In dtbt.Rows
                         oApp.DTTNvarchar.ImportRow(row)
                     Next
@@ -286,7 +286,7 @@ Partial Public Class CLD__MENU
 
             lMinor = 0
             strSQL = "SELECT rel_maior, rel_minor FROM release WHERE rel_sw = 'Business'"
-            dta = OpenRecordset(strSQL, IIf(bArcproc, CLE__APP.DBTIPO.DBAP, CLE__APP.DBTIPO.DBAZI), Nothing)
+            dta = OpenRecordset(strSQL, IIf(bArcproc, CLE__APP.DBTIPO.DBPRC, CLE__APP.DBTIPO.DBAZI), Nothing)
             If dta.Rows.Count > 0 Then
                 lMajor = NTSCInt(dta.Rows(0)("rel_maior"))
                 lMinor = NTSCInt(dta.Rows(0)("rel_minor"))
@@ -299,7 +299,7 @@ Partial Public Class CLD__MENU
                 If bArcproc Then
                     oApp.DbAp.SQLUnicode = False
                     strSQL = "SELECT syscolumns.* FROM (sysobjects INNER JOIN syscolumns ON sysobjects.id = syscolumns.id) LEFT JOIN syscomments ON syscolumns.cdefault = syscomments.id WHERE sysobjects.name = 'release' AND syscolumns.name = 'rel_pers'"
-                    dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+                    dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
                     If dta.Rows.Count > 0 Then
                         If NTSCInt(dta.Rows(0)("length")) = 60 Then
                             oApp.DbAp.SQLUnicode = True
@@ -322,7 +322,7 @@ Partial Public Class CLD__MENU
         Try
 
             strSQL = "SELECT rel_dbpers FROM release WHERE rel_sw = 'Business'"
-            Dim dta As DataTable = OpenRecordset(strSQL, IIf(bArcproc, CLE__APP.DBTIPO.DBAP, CLE__APP.DBTIPO.DBAZI), Nothing)
+            Dim dta As DataTable = OpenRecordset(strSQL, IIf(bArcproc, CLE__APP.DBTIPO.DBPRC, CLE__APP.DBTIPO.DBAZI), Nothing)
             If dta.Rows.Count > 0 Then
                 Return NTSCStr(dta.Rows(0)("rel_dbpers")) = "S"
             End If
@@ -341,7 +341,7 @@ Partial Public Class CLD__MENU
             strSQL = "SELECT dl_nome, dl_nometab, dl_perditta, dl_prefisso, " _
                    & "dl_campichiave, dl_tipocampichiave, dl_descampo, dl_db FROM dalconf"
 
-            dttIn = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+            dttIn = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
 
             Return True
 
@@ -369,7 +369,7 @@ Partial Public Class CLD__MENU
                    & "AzCodaz NOT IN (SELECT opaz_codazi FROM accazi WHERE opaz_opnome = " _
                    & CStrSQL(strOperat) & " AND opaz_abilit = 'N')"
 
-            dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, "AZIENDE", Nothing, Nothing).Tables(0)
+            dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, "AZIENDE", Nothing, Nothing).Tables(0)
 
             Return dta
 
@@ -392,7 +392,7 @@ Partial Public Class CLD__MENU
                 strSQL = strSQL & " AND (OpPasswd IS NULL or OpPasswd = '')"
             End If
 
-            dts = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, "AZIENDE", Nothing, Nothing)
+            dts = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, "AZIENDE", Nothing, Nothing)
 
             If dts.Tables(0).Rows.Count = 0 Then
                 dts.Tables(0).Clear()
@@ -403,7 +403,7 @@ Partial Public Class CLD__MENU
                 strSQL = "SELECT aziende.*, '' as AzDefault FROM aziende WHERE AzSubdatatype <> '(Nessuno)' AND " _
                        & "AzCodaz NOT IN (SELECT opaz_codazi FROM accazi WHERE opaz_opnome = " _
                        & CStrSQL(strOperatore) & " AND opaz_abilit = 'N')"
-                dts = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, "AZIENDE", Nothing, Nothing)
+                dts = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, "AZIENDE", Nothing, Nothing)
 
                 For i As Integer = 0 To dts.Tables("AZIENDE").Rows.Count - 1
                     dts.Tables("AZIENDE").Rows(i)("AzDefault") = strDittaDef
@@ -466,7 +466,7 @@ Partial Public Class CLD__MENU
                         strSQL = strSQL & " AND mnparam = " & CStrSQL(strCalsse)
                     End If
                 End If
-                dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+                dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
 
                 If dta.Rows.Count > 0 Then
                     strRet = dta.Rows(0)("mndescr").ToString
@@ -478,7 +478,7 @@ Partial Public Class CLD__MENU
                                & " AND mnlliv3 = " & dta.Rows(0)("mnliv3").ToString _
                                & " AND mnlcodling = " & oApp.User.Lingua.ToString
 
-                        dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAP, Nothing)
+                        dta = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC, Nothing)
                         If dta.Rows.Count > 0 Then
                             strRet = dta.Rows(0)("mnldescr").ToString
                         End If

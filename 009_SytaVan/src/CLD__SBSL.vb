@@ -41,7 +41,7 @@ Public Class CLD__SBSL
                 strSQL &= " AND sb_user = " & CStrSQL(strUser)
             End If
 
-            dsOut = OpenRecordset(strSQL, DBTIPO.DBAZIENDA, "SBSLOG")
+            dsOut = OpenRecordset(strSQL, DBTIPO.DBAZI, "SBSLOG")
             ' Returns True or throws; it never returns False.
             Return True
         Catch ex As Exception
@@ -78,7 +78,7 @@ Public Class CLD__SBSL
                 If Not strUser.Trim = "" Then
                     strSQL &= " AND sb_user = " & CStrSQL(strUser)
                 End If
-                oDST = OpenRecordset(strSQL, DBTIPO.DBAZIENDA)
+                oDST = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
                 If oDST.Rows.Count > 0 Then
                     Return NTSCInt(oDST.Rows(0)("NREC"))
@@ -122,7 +122,7 @@ Public Class CLD__SBSL
                 strSQL &= " AND sb_user = " & CStrSQL(strUser)
             End If
 
-            Execute(strSQL, DBTIPO.DBAZIENDA)
+            Execute(strSQL, DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))

@@ -26,7 +26,7 @@ Public Class CLD__SOTC
            & " WHERE an_tipo = 'S'" _
            & " AND codditt = " & CStrSQL(strDitta) _
            & " ORDER BY an_conto"
-      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.MASTER, "ANAGRA")
+      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANAGRA")
 
       ' AcceptChanges leaves every row Unchanged, so only later edits count as changes.
       dsOut.AcceptChanges()
@@ -115,14 +115,14 @@ Public Class CLD__SOTC
         ' UPDATE changes nothing.
         ssql = "INSERT INTO anagra " & GetQueryInsertField(dtrIn.Table, "an_") & " VALUES " _
              & GetQueryInsertValue(dtrIn.Table, dtrIn, "an_")
-        Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
         'Update
       Else
         ssql = "UPDATE anagra SET " _
              & GetQueryUpdate(dtrIn.Table, dtrIn, "an_") _
              & " WHERE codditt = " & CStrSQL(dtrIn("codditt").ToString) _
              & " AND an_conto = " & NTSCInt(dtrIn("an_conto")).ToString
-        Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
       End If
 
       'CLIENTI/FORNITORI/BANCHE/ALTRO
@@ -132,12 +132,12 @@ Public Class CLD__SOTC
         ' With a blank an_flci the account keeps no linked companies or cost centres, so any left
         ' from an earlier value are removed in the same transaction.
         ssql = ssql & " AND anl_anconto = " & NTSCInt(dtrIn("an_conto")).ToString
-        Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
         'Elimino centri collegati
         ssql = "DELETE FROM anacent WHERE codditt = " & CStrSQL(dtrIn("codditt").ToString)
         ssql = ssql & " AND anc_conto = " & NTSCInt(dtrIn("an_conto")).ToString
-        Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
       End If
 
       'Chiudo la transazione
@@ -185,7 +185,7 @@ Public Class CLD__SOTC
              & " WHERE tb_codcovp = " & lCovpOld _
              & " AND tb_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
              & " AND tb_concove = " & dtrIn("an_pcconto").ToString
-        nControllo = Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        nControllo = Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
       End If
 
       ' The current code's row for this account is deleted too, so the UPDATE-then-INSERT below
@@ -195,7 +195,7 @@ Public Class CLD__SOTC
              & " WHERE tb_codcovp = " & NTSCInt(dtrIn("xx_codcovp").ToString).ToString _
              & " AND tb_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
              & " AND tb_concove = " & dtrIn("an_pcconto").ToString
-        nControllo = Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        nControllo = Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
       End If
 
       If bCreaCovp Then
@@ -206,7 +206,7 @@ Public Class CLD__SOTC
         If NTSCInt(dtrIn("xx_codcovp").ToString) = 0 Then
           nCodcovp = 5001
           ssql = "SELECT max(tb_codcovg) as PROG FROM tabcovg"
-          dtTMP = OpenRecordset(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          dtTMP = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
           If dtTMP.Rows.Count = 0 Then
             nCodcovp = 5001
           Else
@@ -226,7 +226,7 @@ Public Class CLD__SOTC
             ssql = "INSERT INTO tabcovg (tb_codcovg, tb_descovg)" _
                  & " VALUES (" & nCodcovp & "," _
                  & " " & CStrSQL(dtrIn("an_descr1").ToString) & ")"
-            Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+            Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
           Else
             'se non ho reperito il progressivo alla chiusura della connesione l'annullo. 
             nCodcovp = 0
@@ -246,14 +246,14 @@ Public Class CLD__SOTC
         'Aggiorno la tabella tabcovg
         ssql = "UPDATE tabcovg SET tb_descovg = " & CStrSQL(dtrIn("an_descr1").ToString) _
              & " WHERE tb_codcovg = " & nCodcovp.ToString
-        nControllo = Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        nControllo = Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
         'Aggiorno la tabella tabcovp
         ssql = "UPDATE tabcovp SET tb_descovp = " & CStrSQL(dtrIn("an_descr1").ToString) _
              & ", tb_concove = " & dtrIn("an_pcconto").ToString _
              & " WHERE tb_codcovp = " & nCodcovp.ToString _
              & " AND tb_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString)
-        nControllo = Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+        nControllo = Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
         ' When the UPDATE reports no rows, no tabcovp row exists for this code and chart, so it is
         ' inserted with tb_concova fixed to 0.
@@ -261,7 +261,7 @@ Public Class CLD__SOTC
           'inserisco il record di tabcovp
           ssql = "INSERT INTO tabcovp (tb_codpcon, tb_codcovp, tb_descovp, tb_concove, tb_concova) VALUES (" _
                & CStrSQL(dtrIn("an_codpcon").ToString) & ", " & nCodcovp.ToString & ", " & CStrSQL(dtrIn("an_descr1").ToString) & ", " & NTSCInt(dtrIn("an_pcconto")).ToString & ", 0)"
-          nControllo = Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          nControllo = Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
         End If
       End If
 
@@ -286,7 +286,7 @@ Public Class CLD__SOTC
           'INSERT 
           ssql = "INSERT INTO anagpc " & GetQueryInsertField(dt, "pc_") & " VALUES " _
           & GetQueryInsertValue(dt, dt.Rows(0), "pc_")
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
           'Insert dell'anagrafica
 
@@ -339,7 +339,7 @@ Public Class CLD__SOTC
           & " WHERE pc_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
           & " AND pc_conto = " & NTSCInt(dtrIn("an_pcconto")).ToString _
           & " AND an_conto is null"
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
         Else 'if added
 
@@ -353,7 +353,7 @@ Public Class CLD__SOTC
           ssql = "UPDATE anagpc SET " & GetQueryUpdate(dt, dt.Rows(0), "pc_") _
           & " WHERE pc_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
           & " AND pc_conto = " & NTSCInt(dtrIn("an_pcconto")).ToString
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
           'Update dell'anagrafica
 
@@ -376,7 +376,7 @@ Public Class CLD__SOTC
           ' Copies the chart fields into every company's linked anagra row, and resets an_azcom,
           ' an_libstr1 and an_libint1 on each save. "pc_conto <> 0" keeps accounts with an_pcconto
           ' 0, which are not linked, out of reach.
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
           'descrizioni 1 e 2
           ssql = "UPDATE anagra SET an_descr1 = pc_descr1, an_descr2 = pc_descr2" _
@@ -387,7 +387,7 @@ Public Class CLD__SOTC
                & " AND an_fldespdc = 'S'"
           ' Descriptions are copied only into anagra rows whose own an_fldespdc is "S", so those
           ' without it keep their own wording.
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
         End If
 
@@ -451,21 +451,21 @@ Public Class CLD__SOTC
       'aziende associate
       ssql = "DELETE FROM analink WHERE codditt = " & CStrSQL(strDitta)
       ssql = ssql & " AND anl_anconto = " & NTSCInt(dtrIn("an_conto")).ToString
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       'centri di costo collegati
       ssql = "DELETE FROM anacent WHERE codditt = " & CStrSQL(strDitta)
       ssql = ssql & " AND anc_conto = " & NTSCInt(dtrIn("an_conto")).ToString
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       ssql = "DELETE FROM anatric WHERE codditt = " & CStrSQL(strDitta)
       ssql = ssql & " AND ant_conto = " & NTSCInt(dtrIn("an_conto")).ToString
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       'elimino l'anagrafica
       ssql = "DELETE FROM anagra WHERE codditt = " & CStrSQL(strDitta)
       ssql = ssql & " AND an_conto = " & NTSCInt(dtrIn("an_conto")).ToString
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       'chiudo la transazione
       ChiudiTrans()
@@ -508,13 +508,13 @@ Public Class CLD__SOTC
         ' Otherwise the anagra rows are kept and unlinked by setting an_pcconto to 0.
         If bHasChilds Then
           ssql = "DELETE anatric FROM anatric INNER JOIN anagra ON anatric.codditt = anagra.codditt AND anatric.ant_conto = anagra.an_conto WHERE anagra.codditt = " & CStrSQL(rr("codditt").ToString) & " AND an_pcconto = " & NTSCInt(dtrIn("an_pcconto")).ToString
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
           ssql = "DELETE FROM anagra WHERE codditt = " & CStrSQL(rr("codditt").ToString) & " AND an_pcconto = " & NTSCInt(dtrIn("an_pcconto")).ToString
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
         Else
           ssql = "UPDATE anagra SET an_pcconto = 0, an_ultagg = GETDATE() WHERE codditt = " & CStrSQL(rr("codditt").ToString) & " AND an_pcconto = " & NTSCInt(dtrIn("an_pcconto")).ToString
-          Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+          Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
         End If
 
       Next
@@ -525,17 +525,17 @@ Public Class CLD__SOTC
       ssql = "DELETE FROM tabcovp" _
                & " WHERE tb_concove = " & lCovpOld.ToString _
                & " AND tb_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString)
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       'centri di ricavo e costo collegati
       ssql = "DELETE FROM anptric WHERE pct_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
           & " AND pct_conto = " & NTSCInt(dtrIn("an_pcconto")).ToString
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       'elimino l'anagpc
       ssql = "DELETE FROM anagpc WHERE pc_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
           & " AND pc_conto = " & NTSCInt(dtrIn("an_pcconto")).ToString
-      Execute(ssql, CLE__APP.DBTIPO.MASTER, dbConn)
+      Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
       'chiudo la transazione
       ChiudiTrans()
@@ -564,7 +564,7 @@ Public Class CLD__SOTC
            & " AND analink.anl_acconto = anagca.ac_conto " _
            & " WHERE analink.codditt = " & CStrSQL(strDitta) _
            & " AND anl_anconto = " & lConto.ToString
-      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.MASTER, "ANALINK")
+      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANALINK")
 
       dsOut.AcceptChanges()
       Return True
@@ -580,7 +580,7 @@ Public Class CLD__SOTC
       ' Returns a count, not accounts: the table holds one row with Records, which is 0 when the
       ' company has none.
       ssql = "SELECT Count(*) As Records FROM anagca WHERE codditt = " & CStrSQL(strDitta)
-      ds = OpenRecordset(ssql, CLE__APP.DBTIPO.MASTER, "ANAGCA")
+      ds = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANAGCA")
       Return True
     Catch ex As Exception
       Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
@@ -599,7 +599,7 @@ Public Class CLD__SOTC
            & " WHERE anacent.codditt = " & CStrSQL(strDitta) _
            & " AND anc_conto = " & lConto _
            & " ORDER BY anacent.codditt, anc_conto, anc_contoca, anc_codcena, anc_codcfam"
-      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.MASTER, "ANACENT")
+      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANACENT")
       Return True
     Catch ex As Exception
       Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
@@ -813,7 +813,7 @@ Public Class CLD__SOTC
              " AND anacent2.anc2_conto = " & lConto & _
              " ORDER BY anacent2.codditt, anacent2.anc2_codpcon, anacent2.anc2_conto" & _
              ", anacent2.anc2_codcena, anacent2.anc2_codcfam, anacent2.anc2_coddivi, anacent2.anc2_codstab"
-      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.MASTER, "ANACENT2")
+      dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANACENT2")
       Return True
     Catch ex As Exception
       Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))

@@ -194,7 +194,7 @@ Partial Public Class CLD__SPAF
                     ' text. The rows come back in pfc_riga order.
                     dtbCampi = "SELECT * FROM PARSTCA WHERE pfc_codform = " & NTSCInt(dtrParstaf("pf_codform")) & " " & _
                                "ORDER BY pfc_codform, pfc_riga"
-                    dtMyDatar2 = OpenRecordset(dtbCampi, CLE__APP.DBTIPO.DBAZIEND, Nothing)
+                    dtMyDatar2 = OpenRecordset(dtbCampi, CLE__APP.DBTIPO.DBAZI, Nothing)
                     ' Each appended join refers only to artico or listini, both already in the
                     ' base clause, so the order of the form rows does not matter. A field listed
                     ' twice would append its join twice under the same alias.

@@ -322,7 +322,7 @@ Public Class CLDCGDIST
       ' This order fixes the row order in SCADEN that SaveReg later walks.
       strSQLKEY = strSQLKEY + " ORDER BY sc_codvalu, sc_datsca, sc_conto, sc_controp "
 
-      dsOut = OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, "SCADEN", Nothing, Nothing)
+      dsOut = OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, "SCADEN", Nothing, Nothing)
 
       If Not bTestDist Then
 
@@ -330,7 +330,7 @@ Public Class CLDCGDIST
                     " AND py_datreg = " + CLN__STD.CDataSQL(strDatreg) +
                     " AND py_numreg = " & lNumreg
 
-        OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, "PNNOTE", dsOut, Nothing)
+        OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, "PNNOTE", dsOut, Nothing)
 
         'Imposto il documento iniziale della distinta
         strSQLKEY = "SELECT priana.*, anagca.ac_descr1 as xx_conto, tb_descena as xx_codcena, tb_descfam as xx_codcfam, " +
@@ -352,7 +352,7 @@ Public Class CLDCGDIST
                 " AND prinot.pn_causale <> 9999 " +
                 " ORDER BY pa_riga, pa_progr "
 
-        OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, "PRIANA", dsOut, Nothing)
+        OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, "PRIANA", dsOut, Nothing)
 
         ' Project-progress columns are filled only when a work-table instance is given and bModPM
         ' is True.
@@ -371,7 +371,7 @@ Public Class CLDCGDIST
           + " AND pn_riga < 3 " _
           + " AND pn_scadenz = 'N' ORDER BY pn_riga "
 
-          OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, "PRINOT", dsOut, Nothing)
+          OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, "PRINOT", dsOut, Nothing)
 
           ' SaveReg writes journal row 1 (counter-account) and row 2 (expenses) with pn_scadenz
           ' 'N' and pn_numdoc = lNumdoc. Reading the first such row gives back the batch's
@@ -409,7 +409,7 @@ Public Class CLDCGDIST
                       " AND prinot.pn_causale <> 9999 " + _
                       " AND pa2_origine = 'C' ORDER BY pa2_riga, pa2_progr "
 
-          OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, "PRIANA2", dsOut, Nothing)
+          OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, "PRIANA2", dsOut, Nothing)
         End If
 
       End If
@@ -830,7 +830,7 @@ Public Class CLDCGDIST
                 End If
             End If
 
-            dbConn = ApriDB(CLE__APP.DBTIPO.DB_APP)
+            dbConn = ApriDB(CLE__APP.DBTIPO.DBPRC)
 
             ' Everything from here to ChiudiTrans is one transaction on dbConn. Every Execute and
             ' every DeleteReg must pass dbConn so they run inside it.
@@ -899,7 +899,7 @@ Public Class CLDCGDIST
                                     " AND sc_numpar = " + CLN__STD.NTSCStr(strScaden(i).Item("sc_numpar")) + _
                                     " AND sc_numrata = " + CLN__STD.NTSCStr(strScaden(i).Item("sc_numrata"))
 
-                Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
             Next
 
             'Inserimento righe scadenze sospese
@@ -921,7 +921,7 @@ Public Class CLDCGDIST
                 End If
                 strSelCont = GetQueryInsertValue(dsDist.Tables("SCADEN"), strScaden(i), "sc_", "")
 
-                Execute(strSQLKEY + " VALUES " + strSelCont, CLE__APP.DBTIPO.DB_APP, dbConn)
+                Execute(strSQLKEY + " VALUES " + strSelCont, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 strScaden(i).Item("xx_spezza") = "N"
                 strScaden(i).AcceptChanges()
@@ -935,7 +935,7 @@ Public Class CLDCGDIST
                     " AND sc_numrata = " + CLN__STD.NTSCStr(strScaden(i).Item("xx_rataold"))
 
                 dttConto2 = New DataTable
-                dttConto2 = OpenRecordset(strSelCont, CLE__APP.DBTIPO.DB_APP, dbConn)
+                dttConto2 = OpenRecordset(strSelCont, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 ' Rows(0) assumes the original instalment still exists under sc_controp and
                 ' xx_rataold. If it is missing, this throws and the catch rolls back the whole
@@ -952,7 +952,7 @@ Public Class CLDCGDIST
                 Dim RowInsert As DataRow = dttConto2.Rows(0)
                 strInsertValue = GetQueryInsertValue(dttConto2, RowInsert, "sc_", "")
 
-                Execute(strSelCont + " VALUES " + strInsertValue, CLE__APP.DBTIPO.DB_APP, dbConn)
+                Execute(strSelCont + " VALUES " + strInsertValue, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 dttConto2.Clear()
 
@@ -1013,7 +1013,7 @@ Public Class CLDCGDIST
                     " AND sc_numrata = " + strScaden(i).Item("sc_numrata").ToString + _
                     " AND sc_integr = " + CLN__STD.CStrSQL(strPnint)
 
-                Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 If strScaden(i).Item("sc_flsaldato").ToString = "S" Then
                     'Aggiornamento scadenza partita chiusa a conto patrimoniale è per il caso della distinta effetti dove si debbono aggiornare 
@@ -1061,7 +1061,7 @@ Public Class CLDCGDIST
                                 " AND sc_flsaldato = 'S' AND sc_integr = " & CLN__STD.CStrSQL(strPnint)
                     End If
 
-                    Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                    Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
 
                     'In questo caso (File Lite attivo) l'aggiornamento in cg della distinta effetti viene fatto per riferimento e non per data di saldaccio
@@ -1087,7 +1087,7 @@ Public Class CLDCGDIST
                                       CLN__STD.CStrSQL(strEscludiAlfparx) & _
                                       " AND sc_integr = " & CLN__STD.CStrSQL(strPnint)
 
-                        dttConto2 = OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                        dttConto2 = OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                         For Each varContoSpese As DataRow In dttConto2.Rows
 
@@ -1106,7 +1106,7 @@ Public Class CLDCGDIST
                             " AND sc_numrata = " + varContoSpese("sc_numrata").ToString + _
                             " AND sc_integr = " + CLN__STD.CStrSQL(strPnint)
 
-                            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                         Next
 
@@ -1134,7 +1134,7 @@ Public Class CLDCGDIST
                                     " AND sc_flsaldato = 'S' AND sc_integr = " & CLN__STD.CStrSQL(strPnint) & _
                                     " AND tabcauc.tb_tipmov = 'X'"
 
-                        dttConto2 = OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                        dttConto2 = OpenRecordset(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                         If dttConto2.Rows.Count > 0 Then
 
@@ -1151,7 +1151,7 @@ Public Class CLDCGDIST
                                 strScaden(i).Item("sc_controp").ToString & _
                                 " AND sc_integr = " & CLN__STD.CStrSQL(strPnint)
 
-                            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                         End If
 
@@ -1228,7 +1228,7 @@ Public Class CLDCGDIST
                             & ", " & CLN__STD.CStrSQL(strSpuntaCon) & ", " & CLN__STD.CStrSQL(strChiusecbCon) & ", " _
                             & CLN__STD.CStrSQL(dttTabcauc.Rows(0).Item("tb_descauc").ToString) & ", ' ')"
 
-                Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 ''SPESE ACCONTO
                 If Not dttContoSpese.Rows.Count = 0 And Not dTotContoSpese = 0 Then
@@ -1317,7 +1317,7 @@ Public Class CLDCGDIST
                             & ", " & CLN__STD.CStrSQL(strSpuntaAcc) & ", " & CLN__STD.CStrSQL(strChiusecbAcc) & ", " _
                             & CLN__STD.CStrSQL(dttTabcauc.Rows(0).Item("tb_descauc").ToString) & ", ' ')"
 
-                    Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                    Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 End If
 
@@ -1408,7 +1408,7 @@ Public Class CLDCGDIST
                             & ", 'N', 'N', " _
                             & CLN__STD.CStrSQL(dttTabcauc.Rows(0).Item("tb_descauc").ToString) & ", " & CLN__STD.CStrSQL(strScaden(ii).Item("sc_alfpro").ToString) & " )"
 
-                    Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                    Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 Next
 
@@ -1422,7 +1422,7 @@ Public Class CLDCGDIST
                                 CLN__STD.CDataSQL(strDatreg) & ", " & _
                                 lNumreg.ToString & ", " & _
                                 TrovaNdec(0)
-                    Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                    Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
                 End If
 
                 ' Only the first PNNOTE row is written back.
@@ -1432,7 +1432,7 @@ Public Class CLDCGDIST
                                 GetQueryInsertField(dsDist.Tables("PNNOTE"), "py_", "") + _
                                 " VALUES " + _
                                 GetQueryInsertValue(dsDist.Tables("PNNOTE"), dsDist.Tables("PNNOTE").Rows(0), "py_", "")
-                    Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+                    Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 End If
 
@@ -1449,7 +1449,7 @@ Public Class CLDCGDIST
 
                     strSelCont = GetQueryInsertValue(dsDist.Tables("PRIANA"), strScaden(i), "pa_", "")
 
-                    Execute(strSQLKEY + " VALUES " + strSelCont, CLE__APP.DBTIPO.DB_APP, dbConn)
+                    Execute(strSQLKEY + " VALUES " + strSelCont, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 Next
 
@@ -1504,7 +1504,7 @@ Public Class CLDCGDIST
             For i = 0 To rowsScaden.Length - 1
                 strSelCont = GetQueryInsertValue(ds.Tables("PRIANA2"), rowsScaden(i), "pa2_", "")
                 strExeQuery = strSQLKEY + " VALUES " + strSelCont
-                nExecute = Execute(strExeQuery, CLE__APP.DBTIPO.DB_APP, dbConn)
+                nExecute = Execute(strExeQuery, CLE__APP.DBTIPO.DBPRC, dbConn)
 
                 ' An Execute result of -1 is treated as a failed write and thrown. The catch below
                 ' rewraps it with the statement text.
@@ -1525,7 +1525,7 @@ Public Class CLDCGDIST
                              CLN__STD.NTSCInt(rowsScaden(i).Item("pa2_progr")).ToString & ", " & _
                              CLN__STD.NTSCInt(rowsScaden(i).Item("pa2_progr")).ToString & ", " & _
                              TrovaNdec(0)
-                Execute(strExeQuery, CLE__APP.DBTIPO.DB_APP, dbConn)
+                Execute(strExeQuery, CLE__APP.DBTIPO.DBPRC, dbConn)
             Next
             Return True
         Catch ex As Exception
@@ -1599,7 +1599,7 @@ Public Class CLDCGDIST
                     Return False
                 End If
 
-                dbConn = ApriDB(CLE__APP.DBTIPO.DB_APP)
+                dbConn = ApriDB(CLE__APP.DBTIPO.DBPRC)
                 ApriTrans(dbConn)
             End If
 
@@ -1620,7 +1620,7 @@ Public Class CLDCGDIST
             ' and sc_rgsaldato, which the reopen clears. Each closed row gets back the bank of the
             ' instalment it points to: its sc_controp is matched to that instalment's sc_conto,
             ' with the same partita and rata.
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
 
             'riapre la riga della partita saldata 
@@ -1641,7 +1641,7 @@ Public Class CLDCGDIST
             ' Reopens every instalment closed by this registration and clears all batch stamps.
             ' The link fields are now null or 0, so later steps can no longer find these rows
             ' through the saldo key.
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             strSQLKEY = "DELETE FROM scaden " & " WHERE " & _
                         "codditt = " & _
@@ -1654,13 +1654,13 @@ Public Class CLDCGDIST
             ' This deletes only rows the registration itself created and that are still open, such
             ' as split parts. Instalments reopened above are also open now, so they are removed if
             ' they carry this registration's sc_datreg and sc_numreg.
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             strSQLKEY = "DELETE pnnote WHERE codditt = " & CLN__STD.CStrSQL(strDitta) + _
                         " and py_datreg=" + CLN__STD.CDataSQL(strDatreg) & _
                          " And py_numreg = " & lNumreg.ToString
 
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             ' The project-progress reversal (mode "D") runs before priana and priana2 are deleted.
             If bModPM Then
@@ -1695,7 +1695,7 @@ Public Class CLDCGDIST
             strSQLKEY = "DELETE priana WHERE codditt = " & CLN__STD.CStrSQL(strDitta) + _
                         " and pa_datreg=" + CLN__STD.CDataSQL(strDatreg) & _
                          " And pa_numreg = " & lNumreg.ToString
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             ' Of the deletes keyed on registration date and number, only prinot is also filtered
             ' by strPnint.
@@ -1703,12 +1703,12 @@ Public Class CLDCGDIST
                         " and pn_datreg =" + CLN__STD.CDataSQL(strDatreg) & _
                         " And pn_numreg = " & lNumreg.ToString + _
                         " and pn_integr = " + CLN__STD.CStrSQL(strPnint) + " "
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             strSQLKEY = "DELETE princomp WHERE codditt = " & CLN__STD.CStrSQL(strDitta) + _
                         " and pnc_datreg =" + CLN__STD.CDataSQL(strDatreg) & _
                         " And pnc_numreg = " & lNumreg.ToString
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
             'aggiunta 08022010
             strSQLKEY = "DELETE pria2comp WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                         " AND pac_progr IN (SELECT pa2_progr FROM  priana2 " & _
@@ -1718,13 +1718,13 @@ Public Class CLDCGDIST
 
             ' This must run before the priana2 delete, because the subquery finds the pria2comp
             ' rows through pa2_progr in priana2.
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             strSQLKEY = "DELETE priana2 WHERE codditt = " & CLN__STD.CStrSQL(strDitta) +
                          " and pa2_datreg = " + CLN__STD.CDataSQL(strDatreg) & _
                          " And pa2_numreg = " & lNumreg.ToString
 
-            Execute(strSQLKEY, CLE__APP.DBTIPO.DB_APP, dbConn)
+            Execute(strSQLKEY, CLE__APP.DBTIPO.DBPRC, dbConn)
 
             '*** 22/07/10 Aggiunta if per compilare la distinta senza aprire le transazioni ***
             If Not bPerModif Then
@@ -1799,7 +1799,7 @@ Public Class CLDCGDIST
                        " and sc_integr = " + CLN__STD.CStrSQL(strPnint)
 
             ' Runs on a connection of its own, outside any batch transaction.
-            Execute(sttExec, CLE__APP.DBTIPO.DB_APP, Nothing)
+            Execute(sttExec, CLE__APP.DBTIPO.DBPRC, Nothing)
             '* il Controp deve sostituire il conto.
             Return True
         Catch ex As Exception
@@ -1891,7 +1891,7 @@ Public Class CLDCGDIST
 
                 End If
 
-                nExecute = Execute(sttExec, CLE__APP.DBTIPO.DB_APP, Nothing)
+                nExecute = Execute(sttExec, CLE__APP.DBTIPO.DBPRC, Nothing)
             Next
 
             '* il Controp deve sostituire il conto.

@@ -523,7 +523,7 @@ Partial Public Class CLDCGLIQI
             ' ABI data lives in the PCON database, not the company database. strAbiBanc stays
             ' empty when the code is not found.
             strSQL = "SELECT AbiBanc FROM ABI WHERE AbiAbi = " & lAbiAbi
-            dtrAbi = Me.OpenRecordset(strSQL, DBTIPO.PCON)
+            dtrAbi = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dtrAbi.Rows.Count = 0 Then
                 Return False
@@ -552,7 +552,7 @@ Partial Public Class CLDCGLIQI
 
             ' dttTmp is assigned even when empty, so callers get a table in both cases.
             strSQL = "SELECT * FROM ABICAB WHERE AbcAbi = " & AbcAbi & " AND AbcCab = " & AbcCab
-            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.PCON)
+            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttTmp.Rows.Count = 0 Then
                 Return False

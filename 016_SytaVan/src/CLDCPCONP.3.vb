@@ -21,29 +21,29 @@ Partial Public Class CLDCPCONP
             ' Every statement below runs on this one connection inside a single transaction. A
             ' failure at any step rolls back all earlier deletes and updates, so the item is
             ' removed completely or not at all.
-            m_Connection = ApriDB(DBTIPO.DITTA)
+            m_Connection = ApriDB(DBTIPO.DBAZI)
             ApriTrans(m_Connection)
 
             strSQL = " DELETE FROM compcax" _
                    & " WHERE codditt = " & CStrSQL(strDitta) _
                    & " AND cca_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM composix" _
                            & " WHERE codditt = " & CStrSQL(strDitta) _
                            & " AND co_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM movdis" _
                   & " WHERE codditt = " & CStrSQL(strDitta) _
                   & " AND md_coddb = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM cicli" _
                   & " WHERE codditt = " & CStrSQL(strDitta) _
                   & " AND dd_coddb = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM distbas" _
                    & " WHERE codditt = " & CStrSQL(strDitta) _
                    & " AND db_coddb = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             ' The accounts must be read before the DELETE below, which removes the rows they
             ' come from. Each account gets an_ultagg set to the current time because its price
             ' list is changing.
@@ -53,7 +53,7 @@ Partial Public Class CLDCPCONP
                    & " AND lc_codart = " & CStrSQL(strCodart) _
                    & " AND lc_codcas = ' ' AND lc_conto > 0 " _
                    & " ORDER BY lc_conto"
-            dtb = OpenRecordset(strSQL, DBTIPO.DITTA, "LISTINI", Nothing, m_Connection)
+            dtb = OpenRecordset(strSQL, DBTIPO.DBAZI, "LISTINI", Nothing, m_Connection)
             ' nKey and dtb are reused by each account loop, so the counter is reset before
             ' every pass.
             nKey = 0
@@ -65,7 +65,7 @@ Partial Public Class CLDCPCONP
                          " SET an_ultagg = GETDATE()" & _
                          " WHERE codditt = " & CStrSQL(strDitta) & _
                          " AND an_conto = " & NTSCInt(dtb.Tables("LISTINI").Rows(nKey).Item("lc_conto"))
-                Execute(strSQL, DBTIPO.DITTA, m_Connection)
+                Execute(strSQL, DBTIPO.DBAZI, m_Connection)
                 nKey = nKey + 1
             End While
 
@@ -75,7 +75,7 @@ Partial Public Class CLDCPCONP
                    & " WHERE codditt = " & CStrSQL(strDitta) _
                    & " AND lc_codart = " & CStrSQL(strCodart) _
                    & " AND lc_codcas = ' '"
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' Accounts are collected before the delete for the same reason as with listini.
             ' Only rows with so_clscar = 0 and a positive account are taken.
@@ -86,7 +86,7 @@ Partial Public Class CLDCPCONP
                    & " AND so_clscar = 0 " _
                    & " AND so_conto > 0 " _
                    & " ORDER BY so_conto"
-            dtb = OpenRecordset(strSQL, DBTIPO.DITTA, "SCONTI", Nothing, m_Connection)
+            dtb = OpenRecordset(strSQL, DBTIPO.DBAZI, "SCONTI", Nothing, m_Connection)
             nKey = 0
             nMax = dtb.Tables("SCONTI").Rows.Count - 1
             While nKey <= nMax
@@ -94,7 +94,7 @@ Partial Public Class CLDCPCONP
                          " SET an_ultagg = GETDATE()" & _
                          " WHERE codditt = " & CStrSQL(strDitta) & _
                          " AND an_conto = " & NTSCInt(dtb.Tables("SCONTI").Rows(nKey).Item("so_conto"))
-                Execute(strSQL, DBTIPO.DITTA, m_Connection)
+                Execute(strSQL, DBTIPO.DBAZI, m_Connection)
                 nKey = nKey + 1
             End While
 
@@ -105,7 +105,7 @@ Partial Public Class CLDCPCONP
                    & " AND so_codart = " & CStrSQL(strCodart) _
                    & " AND so_codart <> ' '" _
                    & " AND so_clscar = 0"
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' Unlike the delete below, this select has no per_clprar filter. An account can
             ' get a new an_ultagg even when none of its perprov rows are removed.
@@ -115,7 +115,7 @@ Partial Public Class CLDCPCONP
                   & " AND per_codart = " & CStrSQL(strCodart) _
                   & " AND per_conto > 0 " _
                   & " ORDER BY per_conto"
-            dtb = OpenRecordset(strSQL, DBTIPO.DITTA, "PERPROV", Nothing, m_Connection)
+            dtb = OpenRecordset(strSQL, DBTIPO.DBAZI, "PERPROV", Nothing, m_Connection)
             nKey = 0
             nMax = dtb.Tables("PERPROV").Rows.Count - 1
             While nKey <= nMax
@@ -123,7 +123,7 @@ Partial Public Class CLDCPCONP
                          " SET an_ultagg = GETDATE()" & _
                          " WHERE codditt = " & CStrSQL(strDitta) & _
                          " AND an_conto = " & NTSCInt(dtb.Tables("PERPROV").Rows(nKey).Item("per_conto"))
-                Execute(strSQL, DBTIPO.DITTA, m_Connection)
+                Execute(strSQL, DBTIPO.DBAZI, m_Connection)
                 nKey = nKey + 1
             End While
 
@@ -133,7 +133,7 @@ Partial Public Class CLDCPCONP
                   & " AND per_codart = " & CStrSQL(strCodart) _
                   & " AND per_codart <> ' '" _
                   & " AND per_clprar = 0"
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' The supplier accounts are read before their codarfo rows are deleted.
             strSQL = " SELECT DISTINCT caf_conto " _
@@ -142,7 +142,7 @@ Partial Public Class CLDCPCONP
                  & " AND caf_codart = " & CStrSQL(strCodart) _
                  & " AND caf_conto > 0 " _
                  & " ORDER BY caf_conto"
-            dtb = OpenRecordset(strSQL, DBTIPO.DITTA, "CODARFO", Nothing, m_Connection)
+            dtb = OpenRecordset(strSQL, DBTIPO.DBAZI, "CODARFO", Nothing, m_Connection)
             nKey = 0
             nMax = dtb.Tables("CODARFO").Rows.Count - 1
             While nKey <= nMax
@@ -150,36 +150,36 @@ Partial Public Class CLDCPCONP
                          " SET an_ultagg = GETDATE()" & _
                          " WHERE codditt = " & CStrSQL(strDitta) & _
                          " AND an_conto = " & NTSCInt(dtb.Tables("CODARFO").Rows(nKey).Item("caf_conto"))
-                Execute(strSQL, DBTIPO.DITTA, m_Connection)
+                Execute(strSQL, DBTIPO.DBAZI, m_Connection)
                 nKey = nKey + 1
             End While
 
             strSQL = " DELETE FROM codarfo" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND caf_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM barcode" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND bc_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM artmaga" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND am_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM artkit" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND ak_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             strSQL = " DELETE FROM artcona" _
                    & " WHERE codditt = " & CStrSQL(strDitta) _
                    & " AND ak_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             strSQL = " DELETE FROM artfasi" _
                    & " WHERE codditt = " & CStrSQL(strDitta) _
                    & " AND af_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' Each row for item type nCodtipa may name an extra table holding item data. Null
             ' or blank names are skipped, so a type without one deletes nothing here.
@@ -188,7 +188,7 @@ Partial Public Class CLDCPCONP
                     " WHERE codditt = " & CStrSQL(strDitta) & _
                     " AND tb_codtipa = " & nCodtipa & _
                     " ORDER BY codditt, tb_codtipa"
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, "TABTIPA", Nothing, m_Connection)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, "TABTIPA", Nothing, m_Connection)
             nKey = 0
             nMax = dttTmp.Tables("TABTIPA").Rows.Count - 1
             While nKey <= nMax
@@ -211,7 +211,7 @@ Partial Public Class CLDCPCONP
                                 strSQL = strSQL & " AND codditt = " & CStrSQL(strDitta)
                             End If
                         End If
-                        Execute(strSQL, DBTIPO.DITTA, m_Connection)
+                        Execute(strSQL, DBTIPO.DBAZI, m_Connection)
                     End If
                 End If
                 myRow = Nothing
@@ -222,33 +222,33 @@ Partial Public Class CLDCPCONP
             strSQL = " DELETE FROM valarti" _
                 & " WHERE codditt = " & CStrSQL(strDitta) _
                 & " AND alv_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             strSQL = " DELETE FROM lotcpro" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND lp_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             strSQL = " DELETE FROM lotcdef" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND ld_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             strSQL = " DELETE FROM artacce" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND apa_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
             ' This second pass removes rows where this item is the accessory of another item.
             ' The <> condition leaves out rows already deleted by the first pass.
             strSQL = " DELETE FROM artacce" _
                  & " WHERE codditt = " & CStrSQL(strDitta) _
                  & " AND apa_codart <> " & CStrSQL(strCodart) & _
                  " AND apa_codartas = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             strSQL = " DELETE FROM artprom" _
                   & " WHERE codditt = " & CStrSQL(strDitta) _
                   & " AND apr_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' artest rows are kept and only unlinked from the item by setting ae_codart to
             ' NULL.
@@ -256,14 +256,14 @@ Partial Public Class CLDCPCONP
                           " SET ae_codart = NULL " & _
                           " WHERE codditt = " & CStrSQL(strDitta) & _
                           " AND ae_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' The item record is deleted last, after every table that refers to it has been
             ' cleared or unlinked.
             strSQL = " DELETE FROM artico" _
                       & " WHERE codditt = " & CStrSQL(strDitta) _
                       & " AND ar_codart = " & CStrSQL(strCodart)
-            Execute(strSQL, DBTIPO.DITTA, m_Connection)
+            Execute(strSQL, DBTIPO.DBAZI, m_Connection)
 
             ' Commit comes before closing the connection. True is the only value returned;
             ' every failure ends in an exception, never False.
@@ -296,7 +296,7 @@ Partial Public Class CLDCPCONP
                      " FROM artico" & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND ar_codart = " & CStrSQL(strCodart)
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -311,7 +311,7 @@ Partial Public Class CLDCPCONP
                      " FROM artconf" & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND ac_codart = " & CStrSQL(strCodconf)
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -326,7 +326,7 @@ Partial Public Class CLDCPCONP
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND ax_codart = " & CStrSQL(strCodconf) & _
                      " AND ax_codvalu = " & nCodling
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -344,7 +344,7 @@ Partial Public Class CLDCPCONP
                      " FROM confproc " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND pr_codice = " & lFprezzo
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -364,7 +364,7 @@ Partial Public Class CLDCPCONP
                      " AND cal_codconf = " & CStrSQL(strCodconf) & _
                      " AND cal_casid = " & nCasid & _
                      " AND cal_codling = " & nLingua
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -384,7 +384,7 @@ Partial Public Class CLDCPCONP
                      " WHERE instid = " & lInstidTTCompcax & _
                      " AND codditt = " & CStrSQL(strDitta) & _
                      " And cca_selez = 'S'"
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -400,7 +400,7 @@ Partial Public Class CLDCPCONP
                      " WHERE instid = " & lInstidTTCompcax & _
                      " AND codditt = " & CStrSQL(strDitta) & _
                      " And cca_codcas = " & CStrSQL(strCodcas)
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -424,7 +424,7 @@ Partial Public Class CLDCPCONP
                 strSQL = strSQL & strOrderBy
             End If
 
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -441,7 +441,7 @@ Partial Public Class CLDCPCONP
                      " AND codditt = " & CStrSQL(strDitta) & _
                      " And cca_uidpadre = " & nUidPadre & _
                     " ORDER BY cca_livello, cca_posiz, cca_casid"
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DITTA, dbConn)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))

@@ -71,7 +71,7 @@ Partial Public Class CLDCPCONP
             If strCodart <> "" Then
                 '...Leggo il record dell'articolo
                 strSQLReader = "SELECT ar_unmis, ar_confez2, ar_qtacon2, ar_unmis2, ar_conver, ar_formula, ar_um4 FROM artico WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codart = " & CStrSQL(strCodart)
-                rsDescr = OpenRecordset(strSQLReader, DBTIPO.PRIMARIO, "ARTICO", Nothing, dbConn)
+                rsDescr = OpenRecordset(strSQLReader, DBTIPO.DBAZI, "ARTICO", Nothing, dbConn)
                 If rsDescr.Tables("ARTICO").Rows.Count = 0 Then
                     strError = oApp.Tr(Me, 127792185334531250, "Funzione ConvQuantUMP: Articolo '|" & strCodart & "|' inesistente.")
                     Return False

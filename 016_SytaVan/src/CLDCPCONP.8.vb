@@ -109,7 +109,7 @@ Partial Public Class CLDCPCONP
         Else
           mysql = " SELECT * FROM confproc  WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND pr_scriptnet = 'S'"
         End If
-        dttFields = OpenRecordset(mysql, CLE__APP.DBTIPO.DBSTD, dbConn)
+        dttFields = OpenRecordset(mysql, CLE__APP.DBTIPO.DBAZI, dbConn)
         If dttFields.Rows.Count > 0 Then
           For i As Integer = 0 To dttFields.Rows.Count - 1
             ' The procedures are joined in the order the rows come back. A name clash between any
@@ -403,7 +403,7 @@ Partial Public Class CLDCPCONP
     Dim mySQL As String = ""
     Try
       mySQL = " SELECT pr_testo FROM proced WHERE pr_preload = 'S' AND pr_scriptnet = 'N'"
-      dttOut = OpenRecordset(mySQL, CLE__APP.DBTIPO.MAIN)
+      dttOut = OpenRecordset(mySQL, CLE__APP.DBTIPO.DBAZI)
       Return True
     Catch ex As Exception
       Throw New SytaVan.NTSException(CLN__STD.GestError(ex, Me, mySQL, oApp.InfoError))
@@ -419,7 +419,7 @@ Partial Public Class CLDCPCONP
     Dim mySQL As String = ""
     Try
       mySQL = " SELECT pr_testo FROM confproc WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND pr_context = 'F' AND pr_scriptnet = 'N'"
-      dttOut = OpenRecordset(mySQL, CLE__APP.DBTIPO.DBSTD)
+      dttOut = OpenRecordset(mySQL, CLE__APP.DBTIPO.DBAZI)
       Return True
     Catch ex As Exception
       Throw New SytaVan.NTSException(CLN__STD.GestError(ex, Me, mySQL, oApp.InfoError))

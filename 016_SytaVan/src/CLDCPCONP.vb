@@ -83,7 +83,7 @@ Partial Public Class CLDCPCONP
         Try
             strSQL = " SELECT ar_tipoopz, ar_descr, ar_gruppo, ar_sotgru, ar_unmis, ar_ultfase FROM artico" & _
                      " WHERE codditt = " & CStrSQL(strCodditt) & " AND ar_codart = " & CStrSQL(strCodice)
-            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.define_db, Nothing)
+            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dttTmp.Rows.Count = 0 Then
                 strError = "ATTENZIONE" & vbCrLf & "Il codice articolo indicato è inesistente."
                 ValCodiceConfiguratore = False
@@ -96,7 +96,7 @@ Partial Public Class CLDCPCONP
 
             strSQL = " SELECT * FROM artconf" & _
                      " WHERE codditt = " & CStrSQL(strCodditt) & " AND ac_codart = " & CStrSQL(strCodice)
-            dttTmp2 = OpenRecordset(strSQL, CLE__APP.DBTIPO.define_db, Nothing)
+            dttTmp2 = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dttTmp2.Rows.Count = 0 Then
                 strError = "ATTENZIONE" & vbCrLf & "Il codice articolo indicato non ha alcun configuratore agganciato."
                 ValCodiceConfiguratore = False
@@ -124,7 +124,7 @@ Partial Public Class CLDCPCONP
         Try
             strSQL = " SELECT ar_gesvar, ar_descr, ar_gruppo, ar_sotgru, ar_unmis, ar_ultfase FROM artico" & _
                      " WHERE codditt = " & CStrSQL(strCodditt) & " AND ar_codart = " & CStrSQL(strCodice)
-            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.define_db, Nothing)
+            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dttTmp.Rows.Count = 0 Then
                 strError = "ATTENZIONE" & vbCrLf & "Il codice articolo indicato è inesistente."
                 ValCodiceArticolo = False
@@ -145,7 +145,7 @@ Partial Public Class CLDCPCONP
                      " LEFT JOIN anagra ON composix.codditt = anagra.codditt AND composix.co_conto = anagra.an_conto)" & _
                      " LEFT JOIN tabvalu ON composix.co_codvalu = tabvalu.tb_codvalu" & _
                      " WHERE composix.codditt = " & CStrSQL(strCodditt) & " AND co_codart = " & CStrSQL(strCodice)
-            dttTmp2 = OpenRecordset(strSQL, CLE__APP.DBTIPO.define_db, Nothing)
+            dttTmp2 = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dttTmp2.Rows.Count = 0 Then
                 strError = "ATTENZIONE" & vbCrLf & "Il codice articolo indicato non ha alcuna configurazione associata."
                 ValCodiceArticolo = False
@@ -177,7 +177,7 @@ Partial Public Class CLDCPCONP
 
             ' Nothing here clears existing rows for this instid, so a second call adds the same
             ' rows again.
-            Execute(strInsert, CLE__APP.DBTIPO.define_db, Nothing)
+            Execute(strInsert, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             RiempiTTCompcaxFromCompcax = True
 
@@ -220,7 +220,7 @@ Partial Public Class CLDCPCONP
 
             ' Level 0 has no parent filter and must be inserted before the loop, because level 1
             ' looks up its parents among these rows.
-            Execute(strInsert, CLE__APP.DBTIPO.define_db, Nothing)
+            Execute(strInsert, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             ' Levels 1 to 5 are copied one pass at a time, in ascending order. Each pass takes
             ' only the cells whose ca_uidpadre is a casid already in ttcompcax for this instid. If
@@ -246,7 +246,7 @@ Partial Public Class CLDCPCONP
                             " SELECT cca_casid FROM ttcompcax " & _
                             " WHERE instid = " & lInstidTTCompcax & ")"
 
-                Execute(strInsert, CLE__APP.DBTIPO.define_db, Nothing)
+                Execute(strInsert, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Next lLivello
 
@@ -314,7 +314,7 @@ Partial Public Class CLDCPCONP
                      " AND codditt = " & CStrSQL(strDitta) & _
                      " ORDER BY cca_livello, cca_posiz, cca_casid"
 
-            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.define_db, Nothing)
+            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             LeggiTTCompcaxForTreeview = True
 
@@ -342,7 +342,7 @@ Partial Public Class CLDCPCONP
                      " AND codditt = " & CStrSQL(strDitta) & _
                      " And cca_casid = " & nCasid
 
-            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.define_db, Nothing)
+            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             LeggiTTCompcaxCasid = True
 

@@ -82,7 +82,7 @@ Partial Public Class CLDCSGCHI
                 End If
             End If
 
-            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN, "FILTRI")
+            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "FILTRI")
             For i = 0 To ds.Tables("FILTRI").Rows.Count - 1
                 dtr = ds.Tables("FILTRI").Rows(i)
                 '-- Oper. Inc.
@@ -146,7 +146,7 @@ Partial Public Class CLDCSGCHI
         Try
             strSQL = "SELECT * FROM organig WHERE codditt = " & CStrSQL(strDitta) & " AND og_progr = " & lProgr
 
-            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN)
+            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttTmp.Rows.Count = 0 Then
                 dttTmp.Clear()
@@ -175,7 +175,7 @@ Partial Public Class CLDCSGCHI
                      " WHERE nnmodrich.codditt = " & CStrSQL(strDitta) & " AND (nnm_codartp = " & CStrSQL(strCodart) & " OR nnm_codartp = '') " & _
                      " AND (nnm_codtaco = " & nCodtaco & " OR nnm_codtaco = 0) ORDER BY nnm_codrich, nnm_codtaco, nnm_codartp, nnm_codart"
 
-            dsOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN, "NNMODRICH")
+            dsOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "NNMODRICH")
 
             Return True
 
@@ -242,7 +242,7 @@ Partial Public Class CLDCSGCHI
                        " AND mc_matric = " & CStrSQL(strMatric) & _
                        " AND mc_dataril = " & CDataSQL(strDtRil)
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             Return True
 
@@ -264,7 +264,7 @@ Partial Public Class CLDCSGCHI
                         " AND op_codlead = " & lCodlead & " AND op_status NOT IN ('C', 'Z') AND op_codtchi = " & nCodtchi & _
                         IIf(strCodart.Trim <> "", " AND op_codart = " & CStrSQL(strCodart), " AND op_codart IS NULL").ToString & _
                         IIf(strMatric1.Trim <> "", " AND op_matric1 = " & CStrSQL(strMatric1), " AND op_matric1 IS NULL").ToString
-            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN)
+            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
             ' On True, dttTmp holds the open call for the caller to show. On False it has been
             ' cleared.
             If dttTmp.Rows.Count > 0 Then
@@ -289,7 +289,7 @@ Partial Public Class CLDCSGCHI
                      "WHERE codditt = " & CStrSQL(strDitta) & " AND tb_codcal = " & CStr(nCodcal) & " AND tb_anno = " & CStr(nAnno) & " " & _
                      "ORDER BY codditt, tb_codcal, tb_anno"
 
-            dttCalop = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN)
+            dttCalop = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             ' This returns False when no calop header exists for that code and year, and dttCalend
             ' is then left unassigned. On True, calend may still have no rows.
@@ -303,7 +303,7 @@ Partial Public Class CLDCSGCHI
                      "FROM calend " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & " AND ca_codcal = " & CStr(nCodcal) & " AND ca_anno = " & CStr(nAnno)
 
-            dttCalend = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN)
+            dttCalend = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             Return True
 
@@ -326,7 +326,7 @@ Partial Public Class CLDCSGCHI
                      "WHERE organig.codditt = " & CStrSQL(strDitta) & " AND og_progr = " & CStr(lOpinc) & _
                         " AND og_codcope > 0 AND tb_opcodcale > 0"
 
-            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN)
+            dttTmp = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttTmp.Rows.Count = 0 Then
                 Return False
@@ -347,7 +347,7 @@ Partial Public Class CLDCSGCHI
                      "FROM calop " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & " AND tb_codcal = " & CStr(nCodcal) & " AND tb_anno = " & CStr(nAnno)
 
-            If Me.OpenRecordset(strSQL, DBTIPO.DBAZIEN).Rows.Count = 0 Then
+            If Me.OpenRecordset(strSQL, DBTIPO.DBAZI).Rows.Count = 0 Then
                 Return False
             End If
 

@@ -50,7 +50,7 @@ Partial Public Class CLDCSGCHI
                   " LEFT JOIN anagra as anagra_2 ON nnchiam.codditt = anagra_2.codditt AND nnchiam.op_contofatf = anagra_2.an_conto" & _
                   " WHERE nnchiam.codditt = " & CStrSQL(strDitta) & " AND op_codchia = " & lCodchia
             '
-            ds = OpenRecordset(strSql, DBTIPO.DBMemo, "NNCHIAM", Nothing, Nothing)
+            ds = OpenRecordset(strSql, DBTIPO.DBAZI, "NNCHIAM", Nothing, Nothing)
             '
             If ds.Tables("NNCHIAM").Rows.Count > 0 Then
                 rowChiamate = ds.Tables("NNCHIAM").Rows(0)
@@ -124,7 +124,7 @@ Partial Public Class CLDCSGCHI
                 ' This block runs only when the call header was found. It picks logged activities
                 ' of this call that have no planned activity (ac_codattp = 0), and each one gets
                 ' its own planned copy.
-                dataTableAttcons = OpenRecordset(strSql, DBTIPO.DBMemo, Nothing)
+                dataTableAttcons = OpenRecordset(strSql, DBTIPO.DBAZI, Nothing)
                 For Each rowAttcons In dataTableAttcons.Rows
                     ' Each logged activity takes its own "C4" number, and that number is used for
                     ' both the new attprevc row and its attprevcd lines.
@@ -147,7 +147,7 @@ Partial Public Class CLDCSGCHI
                                       " 'S', ac_libstr1, ac_luogo, ac_oggetto, ac_opnome, ac_persona, ac_tipoadde, " & _
                                   " ac_tiporiga, ac_unmis, ac_unmisfa, codditt, ac_note FROM attconsc WHERE codditt = " & CStrSQL(strDitta) & " AND ac_codchia = " & lCodchia & _
                                       " AND ac_codattc = " & rowAttcons("ac_codattc").ToString
-                    Execute(strSql, DBTIPO.DBMemo, Nothing)
+                    Execute(strSql, DBTIPO.DBAZI, Nothing)
                     strSql = "UPDATE attconsc" & _
                               " SET ac_codattp = " & lCodAttp.ToString & ", ac_salcon = 'S' " & _
                               " WHERE codditt = " & CStrSQL(strDitta) & _
@@ -156,7 +156,7 @@ Partial Public Class CLDCSGCHI
                     ' This update must follow the insert above. Once ac_codattp holds the new
                     ' number, the row no longer matches the ac_codattp = 0 filter, so opening the
                     ' call again does not create a second planned activity from it.
-                    Execute(strSql, DBTIPO.DBMemo, Nothing)
+                    Execute(strSql, DBTIPO.DBAZI, Nothing)
                     ' The detail lines are copied with their apd_riga unchanged, so planned and
                     ' logged lines keep matching line numbers.
                     strSql = "INSERT INTO attprevcd" & _
@@ -167,14 +167,14 @@ Partial Public Class CLDCSGCHI
                                   " acd_prezzo, acd_valore, acd_quantfa, acd_prezzofa, acd_valorefa, acd_codart, " & _
                                   " acd_codcfam, acd_tipoadde, acd_tiporiga, codditt FROM attconscd WHERE codditt = " & CStrSQL(strDitta) & _
                                       " AND acd_codattc = " & rowAttcons("ac_codattc").ToString
-                    Execute(strSql, DBTIPO.DBMemo, Nothing)
+                    Execute(strSql, DBTIPO.DBAZI, Nothing)
                     strSql = "UPDATE attconscd" & _
                               " SET acd_codattp = " & lCodAttp.ToString & ", acd_rigap = acd_riga " & _
                               " WHERE codditt = " & CStrSQL(strDitta) & _
                                   " AND acd_codattc = " & rowAttcons("ac_codattc").ToString
                     ' acd_rigap is set equal to acd_riga. This ties each logged detail line to the
                     ' planned detail line just copied with the same apd_riga number.
-                    Execute(strSql, DBTIPO.DBMemo, Nothing)
+                    Execute(strSql, DBTIPO.DBAZI, Nothing)
                 Next
                 dataTableAttcons.Clear()
             End If
@@ -197,7 +197,7 @@ Partial Public Class CLDCSGCHI
                         "WHERE ATTPREVC.codditt = " & CStrSQL(strDitta) & _
                         " AND ap_codchia = " & lCodchia & _
                         " ORDER BY ATTPREVC.codditt, ap_dataprev DESC, ap_codattp"
-            OpenRecordset(strSql, DBTIPO.DBMemo, "ATTPREVC", ds, Nothing)
+            OpenRecordset(strSql, DBTIPO.DBAZI, "ATTPREVC", ds, Nothing)
             ' lCodAttp now serves as a row index, because its earlier value as an activity number
             ' is no longer needed.
             For lCodAttp = 0 To ds.Tables("ATTPREVC").Rows.Count - 1
@@ -224,7 +224,7 @@ Partial Public Class CLDCSGCHI
                   " WHERE attprevc.codditt = " & CStrSQL(strDitta) & _
                       " AND attprevc.ap_codchia = " & lCodchia & _
                   " ORDER BY attprevcd.codditt, apd_codattp, apd_riga"
-            OpenRecordset(strSql, DBTIPO.DBMemo, "ATTPREVCD", ds, Nothing)
+            OpenRecordset(strSql, DBTIPO.DBAZI, "ATTPREVCD", ds, Nothing)
 
             For Each rowAttprevc In ds.Tables("ATTPREVCD").Rows
                 ' strErrore here only holds the row type. For type "O" rows, both quantities go
@@ -258,7 +258,7 @@ Partial Public Class CLDCSGCHI
                 " WHERE attconsc.codditt = " & CStrSQL(strDitta) & _
                 " AND ac_codchia = " & lCodchia & _
                 " ORDER BY attconsc.codditt, ac_dataesec DESC, ac_codattc"
-            OpenRecordset(strSql, DBTIPO.DBMemo, "ATTCONSC", ds, Nothing)
+            OpenRecordset(strSql, DBTIPO.DBAZI, "ATTCONSC", ds, Nothing)
             For lCodAttp = 0 To ds.Tables("ATTCONSC").Rows.Count - 1
                 rowAttcons = ds.Tables("ATTCONSC").Rows(lCodAttp)
                 If LeggiOrganig(strDitta, NTSCInt(rowAttcons("ac_opinc")), "I", strDescrizione) = True Then
@@ -282,7 +282,7 @@ Partial Public Class CLDCSGCHI
                   " WHERE attconsc.codditt = " & CStrSQL(strDitta) & _
                   " AND attconsc.ac_codchia = " & lCodchia & _
                   " ORDER BY attconscd.codditt, acd_codattc, acd_riga"
-            OpenRecordset(strSql, DBTIPO.DBMemo, "ATTCONSCD", ds, Nothing)
+            OpenRecordset(strSql, DBTIPO.DBAZI, "ATTCONSCD", ds, Nothing)
 
             ' This uses the same type "O" rule as the planned detail lines above.
             For Each rowAttcons In ds.Tables("ATTCONSCD").Rows
@@ -323,7 +323,7 @@ Partial Public Class CLDCSGCHI
                      " LEFT JOIN tabcove as tabcove2 ON nnricambi.codditt = tabcove2.codditt AND nnricambi.ri_contropco = tabcove2.tb_codcove" & _
                      " WHERE nnricambi.codditt = " & CStrSQL(strDitta) & _
                       " AND nnricambi.ri_codchia = " & lCodchia
-            OpenRecordset(strSql, DBTIPO.DBMemo, "NNRICAMBI", ds, Nothing)
+            OpenRecordset(strSql, DBTIPO.DBAZI, "NNRICAMBI", ds, Nothing)
             ' rowChiamate is reused here for the spare-part rows. Each type column is shown only
             ' when its matching document number is non-zero, and otherwise it stays ''.
             For Each rowChiamate In ds.Tables("NNRICAMBI").Rows
@@ -340,7 +340,7 @@ Partial Public Class CLDCSGCHI
                         " WHERE nnchimat.codditt = " & CStrSQL(strDitta) & _
                       " AND cm_codchia = " & lCodchia & _
                         " ORDER BY nnchimat.codditt, cm_codchia, cm_matric"
-            OpenRecordset(strSql, DBTIPO.DBMemo, "NNCHIMAT", ds, Nothing)
+            OpenRecordset(strSql, DBTIPO.DBAZI, "NNCHIMAT", ds, Nothing)
             'prima di iniziare a modificare le righe le accetto facendo tornare i flag d modificazione della riga a false
             ds.AcceptChanges()
             ' The function either returns True or throws. It also returns True when no call row

@@ -460,7 +460,7 @@ Partial Public Class CLDDWGEND
             ' This ORDER BY is what lets ElaboraImport clear each external scenario only once.
             strSQLSelect = "SELECT * FROM dwimpsce WHERE codditt = " & CStrSQL(LeggidttPar(dttPar, "strDitta")) & " ORDER BY sce_codscen, sce_progr"
 
-            dsDwimpsce = OpenRecordset(strSQLSelect, DBTIPO.DB_TYPECOMP, "DWIMPSCE", Nothing, Nothing)
+            dsDwimpsce = OpenRecordset(strSQLSelect, DBTIPO.DBAZI, "DWIMPSCE", Nothing, Nothing)
 
             Return True
         Catch Err As Exception
@@ -479,7 +479,7 @@ Partial Public Class CLDDWGEND
             ' import progressive.
             strSQLSelect = "SELECT * FROM dwimpdime WHERE codditt = " & CStrSQL(LeggidttPar(dttPar, "strDitta")) & " AND scd_codscen = " & NTSCStr(dtrDwimpsce("sce_codscen")) & " AND scd_progr = " & NTSCStr(dtrDwimpsce("sce_progr")) & " ORDER BY scd_coddimd, scd_riga, scd_order"
 
-            dsDwimpdime = OpenRecordset(strSQLSelect, DBTIPO.DB_TYPECOMP, "DWIMPDIME", Nothing, Nothing)
+            dsDwimpdime = OpenRecordset(strSQLSelect, DBTIPO.DBAZI, "DWIMPDIME", Nothing, Nothing)
 
             Return True
         Catch Err As Exception
@@ -498,7 +498,7 @@ Partial Public Class CLDDWGEND
             ' default values.
             strSQLSelect = "SELECT * FROM tabdime"
 
-            dsTabdime = OpenRecordset(strSQLSelect, DBTIPO.DB_TYPECOMP, "TABDIME", Nothing, Nothing)
+            dsTabdime = OpenRecordset(strSQLSelect, DBTIPO.DBAZI, "TABDIME", Nothing, Nothing)
 
             Return True
         Catch Err As Exception
@@ -554,7 +554,7 @@ Partial Public Class CLDDWGEND
             & NTSCStr(dtrDwimpsce("sce_codscen")) & " AND dw_sceprogr = " & NTSCStr(dtrDwimpsce("sce_progr")) _
             & " AND " & strCampoData & " BETWEEN " & CDataSQL(LeggidttPar(dttPar, "strDadata")) _
             & " AND " & CDataSQL(LeggidttPar(dttPar, "strAdata"))
-            Execute(strErr, DBTIPO.DB_TYPECOMP, Nothing)
+            Execute(strErr, DBTIPO.DBAZI, Nothing)
 
             Return True
         Catch Err As Exception

@@ -296,7 +296,7 @@ Fine:
                 End If
             End If
 
-            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.PROD, strTable:="BUD")
+            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.DBAZI, strTable:="BUD")
 
             ElaboraBudgetGetBudget = True
         Catch ex As Exception
@@ -317,7 +317,7 @@ Fine:
             strSQL = "SELECT ar_codart, ar_descr, ar_unmis, ar_controp, ar_perqta " & _
                     "FROM artico WHERE codditt = " & CStrSQL(LeggidttPar(dttPar, "strDitta")) & _
                     " AND ar_codart = " & CStrSQL(LeggidttPar(dttPar, "strBvd_codart"))
-            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.PROD, strTable:="ARTICO")
+            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.DBAZI, strTable:="ARTICO")
 
             ElaboraBudgetGetArtico = True
         Catch ex As Exception
@@ -356,7 +356,7 @@ Fine:
         Try
             ' One row per company is expected. Only tb_dtulap is read.
             strSQL = "SELECT tb_dtulap FROM tabanaz WHERE codditt = " & CStrSQL(LeggidttPar(dttPar, "strDitta"))
-            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.PROD, strTable:="TABANAZ")
+            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.DBAZI, strTable:="TABANAZ")
 
             RiempiTemporaneoGetTabAnaz = True
         Catch ex As Exception
@@ -381,7 +381,7 @@ Fine:
                     " AND dw_codart <> ' '  AND dw_scenario = 1 AND dw_tipo IN ('VEN', 'SCP', 'ASC')" & _
                     " GROUP BY dw_codart, dw_fase, dw_datmov, dw_perqta " & _
                     " ORDER BY dw_codart, dw_fase, dw_datmov, dw_perqta"
-            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.PROD, strTable:="DWAREHE")
+            ds = OpenRecordset(strSQL, dbTipo:=DBTIPO.DBAZI, strTable:="DWAREHE")
 
             RiempiTemporaneoGetDwarehe = True
         Catch ex As Exception

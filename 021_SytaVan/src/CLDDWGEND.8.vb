@@ -37,7 +37,7 @@ Partial Public Class CLDDWGEND
             '------------------------------------------------------------------------------
 
 
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "MOVMAG")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG")
             Return True
         Catch ex As Exception
             ' Failures are never reported through the return value. Any error is wrapped, together
@@ -76,7 +76,7 @@ Partial Public Class CLDDWGEND
             " ORDER BY km_aammgg DESC, km_tipork, km_anno, km_serie DESC, km_numdoc DESC, km_riga DESC"
 
 
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "MOVMAG")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -100,7 +100,7 @@ Partial Public Class CLDDWGEND
             " AND adx_fase = " & nFase & _
             " AND adx_lgiaini <> 0"
             '------------------------------------------------------------------------------
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "ARTDEFX")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTDEFX")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -134,7 +134,7 @@ Partial Public Class CLDDWGEND
              " AND km_aammgg BETWEEN " & CDataSQL(DateAdd("d", 1, LeggidttPar(dttPar, "strUlap"))) & _
              " AND " & CDataSQL(dtDatMov)
             '------------------------------------------------------------------------------
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "MOVMAG")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -166,7 +166,7 @@ Partial Public Class CLDDWGEND
              " AND tb_flclavo <> 'C' AND tb_flclavo <> 'X'" & _
              " AND km_aammgg > " & CDataSQL(LeggidttPar(dttPar, "strUlap"))
 
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "MOVMAG")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -200,7 +200,7 @@ Partial Public Class CLDDWGEND
             " AND adx_fase = " & nFase & _
             " AND adx_lgiaini <> 0"
 
-            dsRetVal = OpenRecordset(strSQL, DBTIPO.ERP, "artdefx")
+            dsRetVal = OpenRecordset(strSQL, DBTIPO.DBAZI, "artdefx")
             If Not dsRetVal Is Nothing Then
                 If Not dsRetVal.Tables("artdefx") Is Nothing Then
                     If dsRetVal.Tables("artdefx").Rows.Count > 0 Then
@@ -226,7 +226,7 @@ Partial Public Class CLDDWGEND
              " AND " & CDataSQL(dtAData)
 
 
-            dsRetVal = OpenRecordset(strSQL, DBTIPO.ERP, "movmag")
+            dsRetVal = OpenRecordset(strSQL, DBTIPO.DBAZI, "movmag")
             If Not dsRetVal Is Nothing Then
                 If Not dsRetVal.Tables("movmag") Is Nothing Then
                     If dsRetVal.Tables("movmag").Rows.Count > 0 Then
@@ -265,7 +265,7 @@ Partial Public Class CLDDWGEND
             " AND adx_fase = " & nFase & _
             " AND adx_lgiaini <> 0"
             '------------------------------------------------------------------------------
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "ARTDEFX")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTDEFX")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -301,7 +301,7 @@ Partial Public Class CLDDWGEND
                 strSQL = strSQL + " and artpro.ap_magaz = " & nCodmaga & ""
             End If
 
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "ARTPRO")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTPRO")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -343,7 +343,7 @@ Partial Public Class CLDDWGEND
                 strSQL = strSQL + " AND keymag.km_magaz = " & nCodmaga & ""
             End If
 
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "MOVMAG")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -380,7 +380,7 @@ Partial Public Class CLDDWGEND
             ' series or type have no defined order between them.
             strSQL = strSQL + " ORDER BY keymag.km_aammgg DESC, keymag.km_numdoc DESC "
 
-            ds = OpenRecordset(strSQL, DBTIPO.ERP, "KEYMAG")
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "KEYMAG")
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))

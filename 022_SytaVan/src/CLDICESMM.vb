@@ -113,7 +113,7 @@ Public Class CLDICESMM
 
             'Apertura Recordset
             strSQL = "SELECT TOP 1 * FROM intrac where codditt = '-.;'"
-            dsIntrac = OpenRecordset(strSQL, DBTIPO.Main, "INTRAC")
+            dsIntrac = OpenRecordset(strSQL, DBTIPO.DBAZI, "INTRAC")
 
             ' INTRAC default values come from the database; the run stops with False if they
             ' cannot be read.

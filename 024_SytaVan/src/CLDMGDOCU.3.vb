@@ -56,7 +56,7 @@ Partial Public Class CLDMGDOCU
                     ' so a single column whose processed quantity exceeds its quantity yields a
                     ' negative Quapre. That value is added as it is. Lines with mm_ornum = 0 have
                     ' no order to update and are skipped.
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' One UPDATE per document line. It sets all 24 columns at once, so a
@@ -86,7 +86,7 @@ Partial Public Class CLDMGDOCU
                         ' is simply not recorded. When several document lines point to the same
                         ' order line, their amounts add up, because each SET adds to the current
                         ' value instead of overwriting it.
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     dtaDatiSaldo.Clear()
@@ -111,7 +111,7 @@ Partial Public Class CLDMGDOCU
                                 " AND movmag.mm_numdoc = " & lNumdoc & _
                                 " AND movmag.mm_salcon = 'C' AND movmag.mm_ornum > 0"
                     '
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Other document types, first pass: rows with mm_salcon = 'C' that are
@@ -131,7 +131,7 @@ Partial Public Class CLDMGDOCU
                           " AND mo_riga = " & dtaDatiSaldo.Rows(x).Item("mm_orriga").ToString
                         ' Same accumulation rule as the production branch. Repeated hits on one
                         ' order line add up, and a missing order line is silently skipped.
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     '
@@ -153,7 +153,7 @@ Partial Public Class CLDMGDOCU
                                           " AND movmag.mm_numdoc = " & lNumdoc & _
                                           " AND movmag.mm_salcon = 'S' AND movmag.mm_ornum > 0"
                     'riprendiamo gli scarichi
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' The 'S' pass makes exactly the same change as the 'C' pass. A row has
@@ -172,7 +172,7 @@ Partial Public Class CLDMGDOCU
                           " AND mo_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_orserie")) & _
                           " AND mo_numord = " & dtaDatiSaldo.Rows(x).Item("mm_ornum").ToString & _
                           " AND mo_riga = " & dtaDatiSaldo.Rows(x).Item("mm_orriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     '
@@ -194,7 +194,7 @@ Partial Public Class CLDMGDOCU
                                 " AND movmag.mm_numdoc = " & lNumdoc & _
                                 "  AND movmag.mm_npsalcon = 'C' AND movmag.mm_npnum > 0"
                     '
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Rows linked to a preceding document (mm_npnum > 0) with mm_npsalcon =
@@ -216,7 +216,7 @@ Partial Public Class CLDMGDOCU
                           " AND mm_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_npserie")) & _
                           " AND mm_numdoc = " & dtaDatiSaldo.Rows(x).Item("mm_npnum").ToString & _
                           " AND mm_riga = " & dtaDatiSaldo.Rows(x).Item("mm_npriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     ' The 'S' pass for the preceding-document link mirrors the 'C' pass above.
@@ -240,7 +240,7 @@ Partial Public Class CLDMGDOCU
                             " AND movmag.mm_numdoc = " & lNumdoc & _
                             " AND movmag.mm_npsalcon = 'S' AND movmag.mm_npnum > 0"
                     '
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Same additive update on the preceding line's processed columns. Several
@@ -257,7 +257,7 @@ Partial Public Class CLDMGDOCU
                           " AND mm_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_npserie")) & _
                           " AND mm_numdoc = " & dtaDatiSaldo.Rows(x).Item("mm_npnum").ToString & _
                           " AND mm_riga = " & dtaDatiSaldo.Rows(x).Item("mm_npriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     'ora devo scalare le quantità precaricate con le quantità mm_quant ripreso da movmag!!
@@ -279,7 +279,7 @@ Partial Public Class CLDMGDOCU
                          " AND movmag.mm_numdoc = " & lNumdoc & _
                                 " AND movmag.mm_ornum > 0 AND movmag.mm_npnum > 0"
                     '
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Last step, for rows linked both to an order and to a preceding document.
@@ -300,7 +300,7 @@ Partial Public Class CLDMGDOCU
                           " AND mo_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_orserie")) & _
                           " AND mo_numord = " & dtaDatiSaldo.Rows(x).Item("mm_ornum").ToString & _
                           " AND mo_riga = " & dtaDatiSaldo.Rows(x).Item("mm_orriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                 End If
@@ -333,7 +333,7 @@ Partial Public Class CLDMGDOCU
                               " AND movprb.mm_serie = " & CLN__STD.CStrSQL(strSerie) & _
                               " AND movprb.mm_numdoc = " & lNumdoc & _
                               " AND movprb.mm_quant >= mm_nprquaeva AND movprb.mm_ornum > 0"
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Rows are selected with the same total-only filter as loading. A line
@@ -351,7 +351,7 @@ Partial Public Class CLDMGDOCU
                           " AND mo_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_orserie")) & _
                           " AND mo_numord = " & dtaDatiSaldo.Rows(x).Item("mm_ornum").ToString & _
                           " AND mo_riga = " & dtaDatiSaldo.Rows(x).Item("mm_orriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     '
@@ -376,7 +376,7 @@ Partial Public Class CLDMGDOCU
                           " AND movmag.mm_numdoc = " & lNumdoc & _
                           " AND movmag.mm_ornum > 0"
                     '
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Cancelling other types: the fulfilled quantities are removed from the
@@ -395,7 +395,7 @@ Partial Public Class CLDMGDOCU
                           " AND mo_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_orserie")) & _
                           " AND mo_numord = " & dtaDatiSaldo.Rows(x).Item("mm_ornum").ToString & _
                           " AND mo_riga = " & dtaDatiSaldo.Rows(x).Item("mm_orriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     '
@@ -417,7 +417,7 @@ Partial Public Class CLDMGDOCU
                                       " AND movmag.mm_numdoc = " & lNumdoc & _
                                       " AND movmag.mm_npnum > 0"
                     'riprendiamo gli scarichi
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Removes this document's quantities from the processed columns of the
@@ -435,7 +435,7 @@ Partial Public Class CLDMGDOCU
                           " AND mm_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_npserie")) & _
                           " AND mm_numdoc = " & dtaDatiSaldo.Rows(x).Item("mm_npnum").ToString & _
                           " AND mm_riga = " & dtaDatiSaldo.Rows(x).Item("mm_npriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     'ora devo scalare le quantità precaricate con le quantità mm_quant ripreso da movmag!!
@@ -457,7 +457,7 @@ Partial Public Class CLDMGDOCU
                                 " AND movmag.mm_numdoc = " & lNumdoc & _
                                 " AND movmag.mm_ornum > 0 AND movmag.mm_npnum > 0"
                     '
-                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                    dtaDatiSaldo = MyBase.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                     '
                     For x = 0 To dtaDatiSaldo.Rows.Count - 1
                         ' Gives back to the order line the pre-loaded quantity that loading
@@ -475,7 +475,7 @@ Partial Public Class CLDMGDOCU
                           " AND mo_serie = " & CLN__STD.CStrSQL(dtaDatiSaldo.Rows(x).Item("mm_orserie")) & _
                           " AND mo_numord = " & dtaDatiSaldo.Rows(x).Item("mm_ornum").ToString & _
                           " AND mo_riga = " & dtaDatiSaldo.Rows(x).Item("mm_orriga").ToString
-                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, dbConn)
+                        MyBase.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
                         '
                     Next x
                     '

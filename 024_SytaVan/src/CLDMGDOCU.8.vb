@@ -103,7 +103,7 @@ Partial Public Class CLDMGDOCU
             StrSql = "SELECT * " & _
                      "FROM TTTABCENT " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lSeceIITTTabcent
-            ds = Me.OpenRecordset(StrSql, DBTIPO.STD, "TTTABCENT")
+            ds = Me.OpenRecordset(StrSql, DBTIPO.DBAZI, "TTTABCENT")
             GetDataSece = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
@@ -116,7 +116,7 @@ Partial Public Class CLDMGDOCU
                      "FROM TTARTICO LEFT JOIN analotti " & _
                      "ON TTARTICO.codditt = analotti.codditt AND TTARTICO.ar_codart = analotti.alo_codart AND TTARTICO.ar_maxlotto = analotti.alo_lotto " & _
                      "WHERE TTARTICO.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTartico
-            ds = Me.OpenRecordset(StrSql, DBTIPO.STD, "TTARTICO")
+            ds = Me.OpenRecordset(StrSql, DBTIPO.DBAZI, "TTARTICO")
             GetDataLoma = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
@@ -148,7 +148,7 @@ Partial Public Class CLDMGDOCU
                      "FROM lotcpro LEFT JOIN analotti ON lotcpro.codditt = analotti.codditt AND lotcpro.lp_codart = analotti.alo_codart AND lotcpro.lp_lotto = analotti.alo_lotto " & _
                      "WHERE lotcpro.codditt = " & CStrSQL(strDitta) & " AND lp_codart = " & CStrSQL(strHlloCodart) & " AND lp_magaz = " & nHlloMagaz & " AND lp_fase = " & nHlloFase & _
                                " GROUP BY lp_lotto, lp_ubicaz HAVING Abs(Sum(lp_esist)) > 0.001 ORDER BY lp_lotto, lp_ubicaz"
-            ds = Me.OpenRecordset(StrSql, DBTIPO.STD, "LOTCPRO")
+            ds = Me.OpenRecordset(StrSql, DBTIPO.DBAZI, "LOTCPRO")
             GetDataHllo = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
@@ -166,7 +166,7 @@ Partial Public Class CLDMGDOCU
             If Trim(stredDescr) <> "" Then
                 StrSql = StrSql & " AND ar_descr like " & CStrSQL(Trim(stredDescr) & "%")
             End If
-            ds = Me.OpenRecordset(StrSql, DBTIPO.STD, "ARTICO")
+            ds = Me.OpenRecordset(StrSql, DBTIPO.DBAZI, "ARTICO")
             GetDataHla2 = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
@@ -181,7 +181,7 @@ Partial Public Class CLDMGDOCU
                      "FROM organig " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & _
                        " AND og_coperat = " & CStrSQL(strOperat)
-            ds = Me.OpenRecordset(strSQL, DBTIPO.STD, "OPERAT")
+            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "OPERAT")
 
             GetOperat = True
 
@@ -197,7 +197,7 @@ Partial Public Class CLDMGDOCU
                      "WHERE UPPER(rp_liv1) = " & CStrSQL(strLiv1.ToUpper) & _
                         " AND rp_liv2 LIKE 'Terminale%' AND LOWER(rp_liv2) <> 'terminale' " & _
                      "GROUP BY rp_liv1, rp_liv2"
-            dttOut = Me.OpenRecordset(StrSql, DBTIPO.REGPROP)
+            dttOut = Me.OpenRecordset(StrSql, DBTIPO.DBAZI)
             GetImpostazioniFile = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
@@ -211,7 +211,7 @@ Partial Public Class CLDMGDOCU
             ' against the upper-cased value as it is stored.
             strSql = "SELECT TOP 1 rp_liv2 FROM REGPROP WHERE rp_liv1 = " & CStrSQL(strLiv1.ToUpper) & " AND LOWER(rp_liv2) = " _
                     & CStrSQL(strNome.ToLower) & " GROUP BY rp_liv1, rp_liv2"
-            dtt = Me.OpenRecordset(strSql, DBTIPO.REGPROP)
+            dtt = Me.OpenRecordset(strSql, DBTIPO.DBAZI)
             ' This is the only method here that returns False on success, meaning no setting with
             ' that name exists.
             If dtt.Rows.Count > 0 Then
@@ -234,9 +234,9 @@ Partial Public Class CLDMGDOCU
             ' first deletion has already run. The error then reports the second statement, because
             ' StrSql has been reassigned.
             StrSql = "DELETE FROM REGPROP WHERE UPPER(rp_liv1) = " & CStrSQL(strLiv1.ToUpper) & " AND LOWER(rp_liv2) = " & CStrSQL(strTmp.ToLower)
-            Execute(StrSql, DBTIPO.REGPROP)
+            Execute(StrSql, DBTIPO.DBAZI)
             StrSql = "DELETE FROM REGDIR WHERE UPPER(rd_liv1) = " & CStrSQL(strLiv1.ToUpper) & " AND LOWER(rd_liv2) = " & CStrSQL(strTmp.ToLower)
-            Execute(StrSql, DBTIPO.REGPROP)
+            Execute(StrSql, DBTIPO.DBAZI)
             DeleteImpostazioniFile = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
@@ -255,7 +255,7 @@ Partial Public Class CLDMGDOCU
                        " AND ae_codartf = " & CStrSQL(strCodartf) & _
                        " AND ae_codart IS NULL " & _
                      "ORDER BY artest.codditt, ae_codartf, ae_forn, ae_codmarc"
-            dsOut = Me.OpenRecordset(strSQL, DBTIPO.STD, "ARTEST")
+            dsOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTEST")
             GetDataCacl = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, ""))

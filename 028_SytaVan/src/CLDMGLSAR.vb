@@ -7,7 +7,7 @@ Public Class CLDMGLSAR
             strSQL = "SELECT tablsar.*, tabmaga.tb_desmaga as xx_codmagap FROM (tablsar LEFT JOIN tabmaga ON tablsar.codditt = tabmaga.codditt AND tablsar.tb_codmagap = tabmaga.tb_codmaga) WHERE tablsar.codditt = " + CLN__STD.CStrSQL(strDitta) + _
                    " ORDER BY tablsar.codditt, tb_codlsar"
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "TABLSAR")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABLSAR")
 
             Return True
         Catch ex As Exception
@@ -20,7 +20,7 @@ Public Class CLDMGLSAR
         Try
             strSQL = "DELETE FROM listsar WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodLsar))
 
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -76,7 +76,7 @@ Public Class CLDMGLSAR
                 End Select
             End If
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "LISTSAR")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "LISTSAR")
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -91,7 +91,7 @@ Public Class CLDMGLSAR
             strSQL = "UPDATE listsar SET lsa_trattato = " + CLN__STD.CStrSQL(strTrattato) + _
                      " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + _
                      " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar))
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception
@@ -108,7 +108,7 @@ Public Class CLDMGLSAR
             strSQL = "SELECT Max(lsa_riga) As Riga FROM listsar WHERE codditt = " + _
                      CLN__STD.CStrSQL(strDitta) + " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar))
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "LISTSAR")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "LISTSAR")
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -287,7 +287,7 @@ Public Class CLDMGLSAR
                 End If
             End If
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "ARTICO")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO")
 
             For nLoop = 0 To ds.Tables("ARTICO").Rows.Count - 1
                 dMaxRiga = dMaxRiga + 1
@@ -303,7 +303,7 @@ Public Class CLDMGLSAR
                              ", " + CLN__STD.CStrSQL(.Item("lsa_ubicaz")) + _
                              ", NULL, 0, " + CLN__STD.CStrSQL(IIf(btlbImpostaStato, "S", "N")) + _
                              ", 0)"
-                    Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+                    Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
                 End With
             Next
 
@@ -317,7 +317,7 @@ Public Class CLDMGLSAR
                      " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar)) + _
                      ") ORDER BY " + strOrdin
 
-                ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "ARTICO")
+                ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO")
 
                 For nLoop = 0 To ds.Tables("ARTICO").Rows.Count - 1
                     dMaxRiga = dMaxRiga + 1
@@ -330,7 +330,7 @@ Public Class CLDMGLSAR
                                  ", 'N', " + CLN__STD.NTSCStr(.Item("af_fase")) + _
                                  ", 0, 0, ' ', NULL, 0, " + CLN__STD.CStrSQL(IIf(btlbImpostaStato, "S", "N")) + _
                                  ", 0)"
-                        Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+                        Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
                     End With
                 Next
             End If
@@ -349,7 +349,7 @@ Public Class CLDMGLSAR
                      " ON (artico.ar_codart=lsa_codart) AND (artico.codditt = listsar.codditt)" + _
                      " WHERE listsar.codditt = " + CLN__STD.CStrSQL(strDitta) + _
                      " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar))
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception
@@ -366,7 +366,7 @@ Public Class CLDMGLSAR
                      " ON (artico.ar_codart=lsa_codart) AND (artico.codditt = listsar.codditt)" + _
                      " WHERE listsar.codditt = " + CLN__STD.CStrSQL(strDitta) + _
                      " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar))
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception
@@ -383,7 +383,7 @@ Public Class CLDMGLSAR
                      "WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + _
                      " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar))
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "LISTSAR")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "LISTSAR")
 
             Return True
         Catch ex As Exception
@@ -404,7 +404,7 @@ Public Class CLDMGLSAR
                      " GROUP BY lsa_codart, lsa_fase, ar_descr, af_descr, ar_geslotti, ar_gescomm, ar_gestmatr, ar_gesubic, ar_gesfasi, lsa_codlsar, ar_unmis, " & _
                      "ar_confez2, ar_qtacon2, ar_unmis2, ar_conver"
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "ARTICO")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO")
 
             Return True
         Catch ex As Exception
@@ -422,7 +422,7 @@ Public Class CLDMGLSAR
                      " AND ap_magaz = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strTb_codmagap)) + _
                      " AND ap_fase = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strLsa_fase))
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "ARTPRO")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTPRO")
 
             Return True
         Catch ex As Exception
@@ -441,7 +441,7 @@ Public Class CLDMGLSAR
                      " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlsar)) + _
                      ")"
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "ARTICO")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO")
 
             Return True
         Catch ex As Exception
@@ -455,7 +455,7 @@ Public Class CLDMGLSAR
             strSQL = "UPDATE tablsar SET tb_nomfileinv = " + CLN__STD.CStrSQL(strnomfileinv) + _
                      " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + _
                      " AND tb_codlsar = " + CStr(nCodlsarTmp)
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -476,7 +476,7 @@ Public Class CLDMGLSAR
                             ", " + CStr(CLng(strLineFile(22))) + ", " + CStr(CLng(strLineFile(20))) + ", " + CLN__STD.CStrSQL(IIf(strLineFile(23) = "", " ", strLineFile(23))) + _
                             ", " + CLN__STD.CStrSQL(strLineFile(21)) + ", " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strLineFile(19))) + _
                             ", " + CLN__STD.CStrSQL(strLineFile(24)) + ", 0)"
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception
@@ -572,7 +572,7 @@ Public Class CLDMGLSAR
                 End If
             End If
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR, "LISTSAR")
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "LISTSAR")
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -588,7 +588,7 @@ Public Class CLDMGLSAR
                         " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + _
                         " AND (tb_codlsar = " & lCod & _
                         "   OR tb_lsaromg = " & lCod & ")"
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -612,7 +612,7 @@ Public Class CLDMGLSAR
             strSQL = strSQL + "WHERE codditt = " + CLN__STD.CStrSQL(strDitta)
             strSQL = strSQL + " AND tb_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlistsel))
 
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             strSQL = "INSERT INTO listsar (" & strFieldlistsar & ") "
             strSQL = strSQL + "SELECT " & strFieldlistsar.Replace("lsa_codlsar", CLN__STD.CDblSQL(CLN__STD.NTSCDec(strNewCodlistsel))) + " FROM listsar "
@@ -620,7 +620,7 @@ Public Class CLDMGLSAR
             strSQL = strSQL + " AND lsa_codlsar = " + CLN__STD.CDblSQL(CLN__STD.NTSCDec(strCodlistsel))
 
 
-            Me.Execute(strSQL, CLE__APP.DBTIPO.MGLSAR)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -634,7 +634,7 @@ Public Class CLDMGLSAR
         Try
 
             strSQL = "SELECT rp_liv2 FROM REGPROP WHERE rp_liv1 = 'BSMGLSAR' AND rp_liv2 LIKE 'Terminale%' AND LOWER(rp_liv2) <> 'terminale' GROUP BY rp_liv1, rp_liv2"
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.CONFIG)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception
@@ -649,7 +649,7 @@ Public Class CLDMGLSAR
         Try
 
             strSQL = "SELECT TOP 1 rp_liv2 FROM REGPROP WHERE rp_liv1 = 'BSMGLSAR' AND LOWER(rp_liv2) = " + CLN__STD.CStrSQL(strNome.ToLower) + " GROUP BY rp_liv1, rp_liv2"
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.CONFIG)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             If dttOut.Rows.Count > 0 Then
                 Return True
@@ -671,10 +671,10 @@ Public Class CLDMGLSAR
         Try
 
             strSQL = "DELETE FROM REGPROP WHERE UPPER(rp_liv1) = 'BSMGLSAR' AND LOWER(rp_liv2) = " + CLN__STD.CStrSQL(strTmp.ToLower)
-            Me.Execute(strSQL, CLE__APP.DBTIPO.CONFIG)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             strSQL = "DELETE FROM REGDIR WHERE UPPER(rd_liv1) = 'BSMGLSAR' AND LOWER(rd_liv2) = " + CLN__STD.CStrSQL(strTmp.ToLower)
-            Me.Execute(strSQL, CLE__APP.DBTIPO.CONFIG)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception

@@ -33,7 +33,7 @@ Public Class CLDMGRCPR
             strSQL = "SELECT apx_ultcos FROM artprox WHERE codditt = " & CStrSQL(strDitta) & _
                 "   AND apx_codart = " & CStrSQL(strCodart) & _
                 "   AND apx_fase = " & nFase
-            dtTemp = OpenRecordset(strSQL, DBTIPO.DBDATI, Nothing)
+            dtTemp = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
             ' Without an artprox row for the phase, dUltcos stays 0; only the first row returned
             ' is read.
             If dtTemp.Rows.Count > 0 Then dUltcos = NTSCDec(dtTemp.Rows(0)("apx_ultcos").ToString())
@@ -56,7 +56,7 @@ Public Class CLDMGRCPR
                         " AND lc_unmis = " & CStrSQL(strUnmis) & " AND lc_fase = " & nFase & _
                         " ORDER BY lc_conto , lc_listino, lc_datagg DESC, lc_daquant, lc_fase"
 
-            dtTemp = OpenRecordset(strSQLList, DBTIPO.DBDATI, Nothing)
+            dtTemp = OpenRecordset(strSQLList, DBTIPO.DBAZI, Nothing)
             If dtTemp.Rows.Count > 0 Then
                 ' A row spanning 0 to 9999999999 leaves the defaults in place.
                 If Not (NTSCDec(dtTemp.Rows(0)("lc_daquant").ToString()) = 0 And NTSCDec(dtTemp.Rows(0)("lc_aquant").ToString()) = 9999999999D) Then
@@ -92,7 +92,7 @@ Public Class CLDMGRCPR
                         " AND lc_unmis = " & CStrSQL(strUnmis) & " AND lc_fase = " & nFase & _
                         " ORDER BY lc_conto , lc_listino, lc_datagg DESC, lc_daquant, lc_fase"
 
-            dtTemp = OpenRecordset(strSQLList, DBTIPO.DBDATI, Nothing)
+            dtTemp = OpenRecordset(strSQLList, DBTIPO.DBAZI, Nothing)
             If dtTemp.Rows.Count > 0 Then
                 dPrezzo = NTSCDec(dtTemp.Rows(0)("lc_prezzo").ToString())
                 dtDatagg = NTSCDate(dtTemp.Rows(0)("lc_datagg").ToString())

@@ -41,7 +41,7 @@ Public Class CLDXXFILT
 
             strSQLTab = strSQLTab & " ORDER BY campi.cb_nomtab, cb_ordinalposition "
 
-            dttOut = OpenRecordset(strSQLTab, CLE__APP.DBTIPO.DM_ERP)
+            dttOut = OpenRecordset(strSQLTab, CLE__APP.DBTIPO.DBAZI)
 
             ' Cerca il numero massimo di codice roga per l'Artico
             If InStr(strTmp.ToLower, "artico") > 0 Then
@@ -50,7 +50,7 @@ Public Class CLDXXFILT
                 ' in it.
                 strSQLTab = "SELECT MAX(cb_ordinalposition) AS Num FROM campi WHERE LOWER(cb_nomtab) = 'artico'"
 
-                dtb = OpenRecordset(strSQLTab, CLE__APP.DBTIPO.DM_ERP)
+                dtb = OpenRecordset(strSQLTab, CLE__APP.DBTIPO.DBAZI)
 
                 ' Extra fields are numbered after the last real artico field, and AggiungiRighe
                 ' advances this counter on each call. For example, with a maximum of 120, the
@@ -62,7 +62,7 @@ Public Class CLDXXFILT
                 ' Only the first tabaext row for the company is read. Each label that is not blank
                 ' adds one extra field, and blank labels are skipped.
                 strSQLTab = "SELECT * FROM tabaext WHERE codditt = " & CStrSQL(strDitta) & " AND tb_tipork = 'A'"
-                dtb = OpenRecordset(strSQLTab, CLE__APP.DBTIPO.CFG__STD)
+                dtb = OpenRecordset(strSQLTab, CLE__APP.DBTIPO.DBAZI)
                 If dtb.Rows.Count > 0 Then
 
                     strDescrTabella = "Anagrafica Articoli"

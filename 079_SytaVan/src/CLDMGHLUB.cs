@@ -169,7 +169,7 @@ namespace SytaVan
                                       
 				DataSet dsTmp = null;
 				// The DataSet table is named "UBICAZ", and callers read the rows from it.
-				dsHlub = OpenRecordset(sqlString, CLE__APP.DBTIPO.DBAZIEND, "UBICAZ", ref dsTmp);
+				dsHlub = OpenRecordset(sqlString, CLE__APP.DBTIPO.DBAZI, "UBICAZ", ref dsTmp);
 				//*************INIZIO RETURN **********************
 				return true;
 				//*************FINE RETURN **********************

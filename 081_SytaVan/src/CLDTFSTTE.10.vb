@@ -46,7 +46,7 @@ Partial Public Class CLDTFSTTE
                               " ORDER BY tt_tipork ASC, tt_codvfgr ASC, tt_tiposaldo ASC, tt_codvfde ASC"
             End If
             ' The table name must match the name used by both labelling loops below.
-            dsOut = Me.OpenRecordset(sSQL, DBTIPO.DBNTS, "TTSTTFTE", Nothing, Nothing)
+            dsOut = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "TTSTTFTE", Nothing, Nothing)
 
             ' Only print types 1 and 4 get labels. Other types except 5 return the placeholder
             ' columns empty.

@@ -77,7 +77,7 @@ Partial Public Class CLDEFSPES
                 strAppoggioQuery = Mid(strQueryEstrazione, 1, InStr(1, strQueryEstrazione, " UNION ", CompareMethod.Binary) - 1) & strSelect & " UNION " & Mid(strQueryEstrazione, InStr(1, strQueryEstrazione, " UNION ", CompareMethod.Binary) + 7) & strSelect
             End If
             strAppoggioQuery &= strOrderBy
-            dtE = OpenRecordset(strAppoggioQuery, CLE__APP.DBTIPO.DB_TESTO, Nothing)
+            dtE = OpenRecordset(strAppoggioQuery, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             i = 0
             For i = 0 To dtE.Rows.Count - 1
@@ -93,7 +93,7 @@ Partial Public Class CLDEFSPES
                                         " AND tb_tipincecr IN ('B', 'V')"
                 rdTemp = Nothing
 
-                dtScaden = OpenRecordset(strAppoggioQuery, CLE__APP.DBTIPO.DB_TESTO, Nothing)
+                dtScaden = OpenRecordset(strAppoggioQuery, CLE__APP.DBTIPO.DBAZI, Nothing)
 
                 ' SE LA REGISTRAZIONE ERA SU UNA PARTITA COMMERCIALE NON DEVO FARE NULLA
                 If dtScaden.Rows.Count > 0 Then

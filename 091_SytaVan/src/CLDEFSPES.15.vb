@@ -68,7 +68,7 @@ Partial Public Class CLDEFSPES
 
             strQuery = strQuery & strOrderBy
 
-            adoIVA = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            adoIVA = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             For i = 0 To adoIVA.Rows.Count - 1
 

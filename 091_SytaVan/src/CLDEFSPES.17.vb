@@ -81,7 +81,7 @@ Partial Public Class CLDEFSPES
 
             strSQL &= strTmp & ")"
 
-            ds = OpenRecordset(strSQL, DBTIPO.DB_NTSCOMUNE, "SPTESTATE", Nothing, Nothing)
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "SPTESTATE", Nothing, Nothing)
 
             Return True
 
@@ -149,7 +149,7 @@ Partial Public Class CLDEFSPES
             ' Grouping returns one row per section, identifier and account, however many staged
             ' rows share them.
             sSQL &= " GROUP BY sp_quadro, sp_idenCF, sp_conto"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             ' True means nothing to report. In that case the table is cleared and disposed, so the
             ' caller should read dttTmp only when False is returned.
@@ -201,7 +201,7 @@ Partial Public Class CLDEFSPES
                         " OR (sp_cittest IS NULL OR LTRIM(RTRIM(sp_cittest)) = '')" & _
                         " OR (sp_statest = 0))" & _
                     " GROUP BY sp_quadro, sp_idenCF, sp_conto"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             ' Same convention: True when nothing is found, and dttTmp is disposed in that case.
             If dttTmp.Rows.Count = 0 Then
@@ -246,7 +246,7 @@ Partial Public Class CLDEFSPES
                     " AND sp_quadro IN ('BL', 'FN', 'SE')" & _
                     " AND " & IIf(bPersonaFisica, "sp_statestnasc", "sp_statest").ToString & " = 0" & _
                     " GROUP BY sp_quadro, sp_idenCF, sp_conto"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             If dttTmp.Rows.Count = 0 Then
                 dttTmp.Clear()
@@ -294,7 +294,7 @@ Partial Public Class CLDEFSPES
                     " AND sp_tipopbl = 'A'" & _
                     " AND " & strCampo & " = 0" & _
                     " GROUP BY sp_quadro, sp_idenCF, sp_conto"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             If dttTmp.Rows.Count = 0 Then
                 dttTmp.Clear()
@@ -339,7 +339,7 @@ Partial Public Class CLDEFSPES
                     IIf(bDatdoc, " AND (sp_datdoc IS NULL OR sp_datdoc = '')", "").ToString & _
                     IIf(bDatreg, " AND (sp_datreg IS NULL OR sp_datreg = '')", "").ToString & _
                 " ORDER BY codditt, sp_progr"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             ' This is the opposite convention to the checks above: True means an offending row was
             ' found. dttTmp is not disposed in either case.
@@ -402,7 +402,7 @@ Partial Public Class CLDEFSPES
                     " WHERE codditt = " & CStrSQL(strDitta) & _
                     " AND spt_idelab = " & lIdelab & _
                     " AND spt_formato = 'A'"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             If dttTmp.Rows.Count = 0 Then
                 dttTmp.Clear()
                 dttTmp.Dispose()
@@ -448,7 +448,7 @@ Partial Public Class CLDEFSPES
                     " GROUP BY sp_quadro, sp_idenCF"
             ' Opattive and Oppassive come back as constant 0 columns so that the loop below can
             ' fill them in place. This grouping is by section and identifier only, not by account.
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             ' dblConteggio is an Integer row index.
             For dblConteggio = 0 To dttTmp.Rows.Count - 1
@@ -473,7 +473,7 @@ Partial Public Class CLDEFSPES
                     ' 0.4 with FLOOR is kept.
                     sSQL &= " HAVING SUM(sp_imponibatt + sp_impostaatt + sp_ivanonespatt + sp_impserv + sp_imponibvaratt + sp_impvaratt) <> 0"
                 End If
-                dttConteggio = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+                dttConteggio = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
                 ' No row back means no qualifying operations, and the column keeps its initial 0.
                 If dttConteggio.Rows.Count > 0 Then
@@ -497,7 +497,7 @@ Partial Public Class CLDEFSPES
                 If bConsRigheAZero = False Then
                     sSQL &= " HAVING SUM(sp_imponibpass + sp_impostapass + sp_ivanonesppass + sp_imponibvarpass + sp_impvarpass) <> 0"
                 End If
-                dttConteggio = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+                dttConteggio = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
                 If dttConteggio.Rows.Count > 0 Then
                     dttTmp.Rows(dblConteggio).Item("Oppassive") = NTSCInt(dttConteggio.Rows(0).Item("Oppassive"))
@@ -572,7 +572,7 @@ Partial Public Class CLDEFSPES
                         " OR (sp_riepilogativo = 'N' AND sp_pariva <> ''" & _
                         " AND (sp_datreg IS NULL OR sp_datreg = '')))" & _
                 " ORDER BY codditt, sp_progr"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             If dttTmp.Rows.Count > 0 Then
                 Return True
@@ -613,7 +613,7 @@ Partial Public Class CLDEFSPES
                           " AND (sp_statestnasc = 37 OR sp_statest = 37)" & _
                           " AND (sp_idiva IS NULL OR LTRIM(RTRIM(sp_idiva)) = '')" & _
                   " ORDER BY codditt, sp_progr"
-            dttTmp = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttTmp = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             If dttTmp.Rows.Count > 0 Then
                 Return True
@@ -656,7 +656,7 @@ Partial Public Class CLDEFSPES
                   " AND sp_tipopbl = 'A'" & _
                   " AND sp_idiva IS NULL" & _
                   " ORDER BY codditt, sp_progr"
-            dttAll = OpenRecordset(sSQL, DBTIPO.DB_NTSCOMUNE, Nothing)
+            dttAll = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             ' The ByRef outputs are set only when a row is found. On False they keep the caller's
             ' values.

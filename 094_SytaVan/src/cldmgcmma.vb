@@ -23,7 +23,7 @@ Public Class CLDMGCMMA
             sSQL = sSQL & " FROM TABANAZ"
             sSQL = sSQL & " WHERE codditt = " & CStrSQL(strDitta)
 
-            dsOut = OpenRecordset(sSQL, DBTIPO.STD, "TABANAZ")
+            dsOut = OpenRecordset(sSQL, DBTIPO.DBAZI, "TABANAZ")
 
             LeggiDate = True
 
@@ -46,7 +46,7 @@ Public Class CLDMGCMMA
             & " AND testmag.tm_datdoc <= " & CDataSQL(strData) _
             & " AND " & strWhere _
             & " ORDER BY testmag.tm_tipork"
-            ds = OpenRecordset(sSQL, DBTIPO.STD, "TESTMAG")
+            ds = OpenRecordset(sSQL, DBTIPO.DBAZI, "TESTMAG")
             SelezionaTestmag = True
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, sSQL, oApp.InfoError, "", False))
@@ -76,7 +76,7 @@ Public Class CLDMGCMMA
 
             End With
 
-            ds = OpenRecordset(sSql, DBTIPO.STD, "TESTMAG")
+            ds = OpenRecordset(sSql, DBTIPO.DBAZI, "TESTMAG")
 
             SelezionaTestmagJArtMovm = True
         Catch Err As Exception
@@ -103,7 +103,7 @@ Public Class CLDMGCMMA
                 & " AND tm_numdoc = " & NTSCInt(.Item("tm_numdoc"))
             End With
 
-            ds = OpenRecordset(sSql, DBTIPO.STD, "TESTMAG")
+            ds = OpenRecordset(sSql, DBTIPO.DBAZI, "TESTMAG")
 
             SelezionaTestmag2 = True
         Catch Err As Exception
@@ -134,7 +134,7 @@ Public Class CLDMGCMMA
             If lDanumord <> 0 Or lAnumord <> 999999999 Then _
             sSQL = sSQL & " AND tm_numdoc BETWEEN " & CStr(lDanumord) & " AND " & CStr(lAnumord)
             If lAnno <> 0 Then sSQL = sSQL & " AND tm_anno = " & CStr(lAnno)
-            ds = OpenRecordset(sSQL, DBTIPO.STD, "TESTPRB")
+            ds = OpenRecordset(sSQL, DBTIPO.DBAZI, "TESTPRB")
 
             SelezionaDati = True
 
@@ -431,7 +431,7 @@ Public Class CLDMGCMMA
                         & " AND tm_annfat = " & NTSCInt(.Item("tm_anno")) _
                         & " AND tm_alffat = " & CStrSQL(.Item("tm_serie")) _
                         & " AND tm_numfat = " & NTSCInt(.Item("tm_numdoc"))
-                        tb = OpenRecordset(sSQL, DBTIPO.STD, cn)
+                        tb = OpenRecordset(sSQL, DBTIPO.DBAZI, cn)
 
                         For Each oRowDM As DataRow In tb.Rows
                             If Not ScriviPriana2DaTestmag(NTSCStr(strDitta), NTSCStr(oRowDM.Item("tm_tipork").ToString), _
@@ -608,7 +608,7 @@ Public Class CLDMGCMMA
             sSQL = "SELECT tabanaz.tb_codanaz" _
             & " FROM tabanaz" _
             & " WHERE codditt = " & CStrSQL(strDitta)
-            dsMngAnaz = OpenRecordset(sSQL, DBTIPO.STD, "TABANAZ")
+            dsMngAnaz = OpenRecordset(sSQL, DBTIPO.DBAZI, "TABANAZ")
 
             If dsMngAnaz.Tables("TABANAZ").Rows.Count = 0 Then Return False
 

@@ -64,13 +64,13 @@ namespace SytaVan
 		/// <summary>
 		/// "SQLServer" maps to the System.Data.SqlClient invariant name; any other Tipo is passed
 		/// straight to DbProviderFactories as the invariant name, so it must match a registered
-		/// provider or GetFactory throws. An enum value other than DB or DBIN returns null.
+		/// provider or GetFactory throws. An enum value other than DBAZI or DBPRC returns null.
 		/// </summary>
 		public virtual DbProviderFactory GetFactory(CLE__APP.DBTIPO tipoDb)
 		{
 			switch (tipoDb)
 			{
-				case CLE__APP.DBTIPO.DB:
+				case CLE__APP.DBTIPO.DBAZI:
 				{
 					if (String.Equals(((CLA__DBAS) this.oApp_P.Db).Tipo, "SQLServer", StringComparison.Ordinal))
 					{
@@ -81,7 +81,7 @@ namespace SytaVan
 						return DbProviderFactories.GetFactory(((CLA__DBAS) this.oApp_P.Db).Tipo);
 					}
 				}
-				case CLE__APP.DBTIPO.DBIN:
+				case CLE__APP.DBTIPO.DBPRC:
 				{
 					if (String.Equals(((CLA__DBAS) this.oApp_P.DbAp).Tipo, "SQLServer", StringComparison.Ordinal))
 					{

@@ -117,7 +117,7 @@ Public Class CLD__UICF
 
 			End If
 
-			dttOut = OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttOut = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -175,7 +175,7 @@ Public Class CLD__UICF
 
 			End If
 
-			dsOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN, "UICONF", Nothing)
+			dsOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "UICONF", Nothing)
 
 			Return True
 
@@ -224,7 +224,7 @@ Public Class CLD__UICF
 					 " AND ui_opnome = " & CLN__STD.CStrSQL(arrRows(nIndice).Item("ui_opnome", DataRowVersion.Original).ToString)
 
 				'eseguo
-				Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+				Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 				' Each row is accepted right after its own statement, so if a later statement
 				' throws, the rows already written are no longer pending and a retry will not send
@@ -242,7 +242,7 @@ Public Class CLD__UICF
 			End If
 			For nIndice = 0 To arrRows.Length - 1
 				strK = GetQueryInsertValue(dsUiconf.Tables("UICONF"), arrRows(nIndice), "ui_")
-				Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.GEN)
+				Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.DBAZI)
 				arrRows(nIndice).AcceptChanges()
 			Next
 
@@ -266,7 +266,7 @@ Public Class CLD__UICF
 					 " AND ui_ruolo = " & CLN__STD.CStrSQL(arrRows(nIndice).Item("ui_ruolo", DataRowVersion.Original).ToString) & _
 					 " AND ui_opnome = " & CLN__STD.CStrSQL(arrRows(nIndice).Item("ui_opnome", DataRowVersion.Original).ToString)
 				'eseguo
-				Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+				Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 				arrRows(nIndice).AcceptChanges()
 
 			Next
@@ -309,7 +309,7 @@ Public Class CLD__UICF
 			If strGridCol <> "" Then strQuery = strQuery & " AND ui_gridcol = " & CLN__STD.CStrSQL(strGridCol)
 			If strCmbItem <> "" Then strQuery = strQuery & " AND ui_comboitem = " & CLN__STD.CStrSQL(strCmbItem)
 			'lancio l'istruzione
-			Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+			Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 			Return True
 
 		Catch Exception As System.Exception
@@ -349,7 +349,7 @@ Public Class CLD__UICF
 			If strCmbItem <> "" Then strQuery = strQuery & " AND ui_comboitem = " & CLN__STD.CStrSQL(strCmbItem)
 			strQuery = strQuery & " ORDER BY ui_ctrlname, ui_gridcol, ui_nomprop"
 
-			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -388,7 +388,7 @@ Public Class CLD__UICF
 			If strCmbItem <> "" Then strQuery = strQuery & " AND ui_comboitem = " & CLN__STD.CStrSQL(strCmbItem)
 			strQuery = strQuery & " ORDER BY ui_ctrlname, ui_gridcol, ui_nomprop"
 
-			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -424,7 +424,7 @@ Public Class CLD__UICF
 			'prelevo le righe della tavola in input
 			arrRows = dttIn.Select("")
 			'apro il database e la transazione
-			DBPers = Me.ApriDB(CLE__APP.DBTIPO.GEN)
+			DBPers = Me.ApriDB(CLE__APP.DBTIPO.DBAZI)
 			Me.ApriTrans(DBPers)
 
 			'mi preparo il datatable dei controlli distinti
@@ -445,7 +445,7 @@ Public Class CLD__UICF
 						 " AND ui_nomprop NOT LIKE 'F2%'"
 				'eseguo
 				RowGrid = Nothing
-				Me.Execute(strQuery, CLE__APP.DBTIPO.GEN, DBPers)
+				Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI, DBPers)
 
 			Next Rtnttime
 
@@ -469,7 +469,7 @@ Public Class CLD__UICF
 
 				strInsert = Me.GetQueryInsertValue(dttIn, arrRows(Rtnttime), "ui_")
 				'eseguo la query di insert
-				Me.Execute(strQuery & " VALUES " & strInsert, CLE__APP.DBTIPO.GEN, DBPers)
+				Me.Execute(strQuery & " VALUES " & strInsert, CLE__APP.DBTIPO.DBAZI, DBPers)
 			Next
 			'chiudo la transazione
 			Me.ChiudiTrans()
@@ -500,7 +500,7 @@ Public Class CLD__UICF
 
 			'Estraggo i menu
 			strQuery = "SELECT mnProgr FROM menupop WHERE mnLiv1 = 17"
-			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -529,7 +529,7 @@ Public Class CLD__UICF
 			strQuery = "SELECT rp_nomprop, rp_valprop FROM regprop" & _
 							 " WHERE rp_liv1 = 'OPZIONI'" & _
 							 " AND (rp_nomprop LIKE 'CHILD_%' OR rp_nomprop LIKE 'ZOOM%')"
-			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttOut = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -558,7 +558,7 @@ Public Class CLD__UICF
 			strQuery = "DELETE FROM regprop" & _
 							 " WHERE rp_liv1 = 'OPZIONI'" & _
 							 " AND (rp_nomprop LIKE 'CHILD_%' OR rp_nomprop LIKE 'ZOOM%')"
-			Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+			Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 
 			'Cancello le cartelle dalla tabella UICONF
@@ -566,13 +566,13 @@ Public Class CLD__UICF
 			'tutte le informazioni collegate ai controlli che creerei orfani.
 			strQuery = "SELECT * FROM uiconf WHERE ui_nomprop = 'EXT'" & _
 				" AND ui_ctrltype = 'SytaVan.NTSGridColumn'"
-			dttControls = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttControls = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 			' Grid column rows are removed by control name alone, across every child and property,
 			' including F2 and GROUPBOX rows, before the wider delete below.
 			For Each rowControl In dttControls.Rows
 				strQuery = "DELETE FROM uiconf WHERE ui_ctrlname = " & _
 					CLN__STD.CStrSQL(rowControl("ui_ctrlname"))
-				Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+				Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 			Next
 
 			'Ora cancello tutte le informazioni relative alle cartelle
@@ -580,11 +580,11 @@ Public Class CLD__UICF
 			strQuery = "DELETE FROM uiconf" & _
 			" WHERE substring(ui_nomprop, 1, 2) <> 'F2'" & _
 			" AND ui_nomprop NOT LIKE 'GROUPBOX%'"
-			Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+			Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			strQuery = "DELETE FROM menupop" & _
 					 " WHERE mnLiv1 = 17"
-			Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+			Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -616,16 +616,16 @@ Public Class CLD__UICF
 			strQuery = "SELECT * FROM regprop" & _
 							 " WHERE rp_liv1 = 'OPZIONI'" & _
 							 " AND (rp_nomprop LIKE 'CHILD_%' OR rp_nomprop LIKE 'ZOOM%')"
-			dttGreg = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttGreg = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			'Ricavo le cartelle (reinserisco tutto); vedere se togliere gli adattamenti.
 			strQuery = "SELECT * FROM uiconf WHERE substring(ui_nomprop, 1, 2) <> 'F2'" & _
 			" AND ui_nomprop NOT LIKE 'GROUPBOX%'"
-			dttUicf = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttUicf = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			'Estraggo tutte le informazioni relative ai menu personalizzati.
 			strQuery = "SELECT * FROM menupop WHERE mnLiv1 = 17"
-			dttMenu = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.GEN)
+			dttMenu = Me.OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 			Return True
 
@@ -657,7 +657,7 @@ Public Class CLD__UICF
 				Try
 
 					strQuery = "INSERT INTO regdir (rd_liv1, rd_liv2, rd_liv3, rd_diput, rd_dipaz, rd_diptdoc) VALUES ('OPZIONI', '.', '.', 'N', 'N', 'N')"
-					Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+					Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 
 				Catch
 
@@ -666,7 +666,7 @@ Public Class CLD__UICF
 				strQuery = "INSERT INTO REGPROP " & GetQueryInsertField(dttGreg, "rp_", "")
 				For i = 0 To dttGreg.Rows.Count - 1
 					strK = Me.GetQueryInsertValue(dttGreg, dttGreg.Rows(i), "rp_", "")
-					Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.GEN)
+					Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.DBAZI)
 				Next
 
 			End If
@@ -679,7 +679,7 @@ Public Class CLD__UICF
 				strQuery = "INSERT INTO UICONF " & GetQueryInsertField(dttUicf, "ui_", "ui_progr")
 				For i = 0 To dttUicf.Rows.Count - 1
 					strK = Me.GetQueryInsertValue(dttUicf, dttUicf.Rows(i), "ui_", "ui_progr")
-					Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.GEN)
+					Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.DBAZI)
 				Next
 
 			End If
@@ -689,7 +689,7 @@ Public Class CLD__UICF
 				strQuery = "INSERT INTO MENUPOP " & GetQueryInsertField(dttMenu, "mn", "")
 				For i = 0 To dttMenu.Rows.Count - 1
 					strK = Me.GetQueryInsertValue(dttMenu, dttMenu.Rows(i), "mn", "")
-					Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.GEN)
+					Me.Execute(strQuery & " VALUES " & strK, CLE__APP.DBTIPO.DBAZI)
 				Next
 
 			End If
@@ -742,7 +742,7 @@ Public Class CLD__UICF
 								"		        		 UICONF2.ui_comboitem = UICONF.ui_comboitem AND " & _
 								"		        		 UICONF2.ui_nomprop = UICONF.ui_nomprop) "
 
-			Me.Execute(strQuery, CLE__APP.DBTIPO.GEN)
+			Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI)
 			Return True
 		Catch Exception As System.Exception
 

@@ -25,7 +25,7 @@ Public Class CLD__SPAR
                 strSQL += " ORDER BY Pz_Codform"
             End If
 
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.TAB, "PARSTAG")
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "PARSTAG")
 
             GetCodici = True
 
@@ -38,10 +38,10 @@ Public Class CLD__SPAR
         Dim CurrDBCmd As DbConnection = Nothing
 
         Try
-            CurrDBCmd = ApriDB(CLE__APP.DBTIPO.BASE)
+            CurrDBCmd = ApriDB(CLE__APP.DBTIPO.DBAZI)
             ApriTrans(CurrDBCmd)
 
-            nRec = Execute(strSQL, CLE__APP.DBTIPO.BASE, CurrDBCmd)
+            nRec = Execute(strSQL, CLE__APP.DBTIPO.DBAZI, CurrDBCmd)
 
             ChiudiTrans()
             CurrDBCmd.Close()
@@ -59,7 +59,7 @@ Public Class CLD__SPAR
         Try
             strSQL = "SELECT * FROM PARSTAG WHERE Pz_Codform = " & CLN__STD.CStrSQL(strPz_Codform)
 
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.TAB, "PARSTAG")
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "PARSTAG")
 
             Return True
         Catch ex As Exception
@@ -73,7 +73,7 @@ Public Class CLD__SPAR
         Try
             strSQL = "SELECT DISTINCT " & strCampo & " AS xx_valori FROM " & strHlvlTabella
 
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TAB")
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TAB")
 
             Return True
         Catch ex As Exception
@@ -83,7 +83,7 @@ Public Class CLD__SPAR
 
     Public Overridable Function GetGrspData(ByVal strSQL As String, ByRef ds As DataSet, ByRef strErr As String) As Boolean
         Try
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASE, "TAB")
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TAB")
             Return True
         Catch ex As Exception
             strErr = ex.Message
@@ -103,14 +103,14 @@ Public Class CLD__SPAR
             strSql = "SELECT rp_idut, rp_valprop FROM regprop " & _
             "WHERE rp_liv1 = 'BS--SPAR' AND rp_liv2 = 'OPZIONIUT' " & _
             "AND rp_nomprop = 'CanExecute'"
-            dtt = OpenRecordset(strSql, CLE__APP.DBTIPO.TAB)
+            dtt = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI)
             For Each row In dtt.Rows
                 For Each strTmp In CLN__STD.NTSCStr(row("rp_valprop")).Split(";", ",")
                     If strTmp.Trim <> "" Then
                         strSql = "INSERT INTO parstagacc (pza_codform, pza_nome, pza_ruolo) " & _
                             " VALUES (" & CLN__STD.CStrSQL(strTmp.Trim) & ", " & CLN__STD.CStrSQL(row("rp_idut")) & ", ' ')"
                         Try
-                            Execute(strSql, CLE__APP.DBTIPO.TAB)
+                            Execute(strSql, CLE__APP.DBTIPO.DBAZI)
                         Catch ex As Exception
                         End Try
                     End If
@@ -119,7 +119,7 @@ Public Class CLD__SPAR
             If dtt.Rows.Count > 0 Then
                 strSql = "DELETE regprop WHERE rp_liv1 = 'BS--SPAR' AND rp_liv2 = 'OPZIONIUT' " & _
                 "AND rp_nomprop = 'CanExecute'"
-                Execute(strSql, CLE__APP.DBTIPO.TAB)
+                Execute(strSql, CLE__APP.DBTIPO.DBAZI)
             End If
 
             Return True
@@ -137,7 +137,7 @@ Public Class CLD__SPAR
                 " WHERE pza_nome = " & CLN__STD.CStrSQL(oApp.User.Nome) & _
                 " OR pza_ruolo = " & CLN__STD.CStrSQL(oApp.User.Gruppo)
 
-            dttOut = OpenRecordset(strsql, CLE__APP.DBTIPO.TAB)
+            dttOut = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 

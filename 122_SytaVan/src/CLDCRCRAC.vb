@@ -27,7 +27,7 @@ Public Class CLDCRCRAC
             strSQL = "SELECT cractopp.*, 0.0 as xxo_oraes, 0.0 as xxo_tempes, '' AS xxo_nomeoperatore " & _
                 " FROM cractopp " & _
                 " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND cap_codcrac = " & lCodcract.ToString
-            dsOut = OpenRecordset(strSQL, DBTIPO._DATABASE__APP, "CRACTOPP")
+            dsOut = OpenRecordset(strSQL, DBTIPO.DBPRC, "CRACTOPP")
 
             ' If the current user is recorded as cap_opcrmincpr on any operator row of this
             ' activity, the visibility check on cract below is lifted.
@@ -65,7 +65,7 @@ Public Class CLDCRCRAC
             strSQL = strSQL & ")"
 
             ' Adds CRACT to the same dataset that already holds CRACTOPP.
-            OpenRecordset(strSQL, DBTIPO._DATABASE__APP, "CRACT", dsOut)
+            OpenRecordset(strSQL, DBTIPO.DBPRC, "CRACT", dsOut)
 
             GetData = True
 
@@ -94,13 +94,13 @@ Public Class CLDCRCRAC
         Dim dbConn As DbConnection = Nothing
         Dim bInTrans As Boolean = False
         Try
-            dbConn = ApriDB(DBTIPO._DATABASE__APP)
+            dbConn = ApriDB(DBTIPO.DBPRC)
             ApriTrans(dbConn)
 
             '--- Preparo i comandi SQL e li elimino
             strSQL = "DELETE FROM cractopp" & _
                 " WHERE codditt = " & CStrSQL(strDitta) & " AND cap_codcrac = " & lCodcract.ToString
-            Execute(strSQL, DBTIPO._DATABASE__APP, dbConn)
+            Execute(strSQL, DBTIPO.DBPRC, dbConn)
 
             ' On delete only the first CRACT row is marked; its operator rows are already gone and
             ' are not rewritten.
@@ -158,7 +158,7 @@ Public Class CLDCRCRAC
             If strDitta <> "" Then
                 strSQL = strSQL & " AND codditt = " & CStrSQL(strDitta)
             End If
-            dttOut = OpenRecordset(strSQL, DBTIPO._DATABASE__APP)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBPRC)
 
             TrovaEmailDaOperat = True
 
@@ -180,7 +180,7 @@ Public Class CLDCRCRAC
             strSQL = "SELECT tb_codtaco FROM tabtaco " & _
                 " WHERE codditt = " & CStrSQL(strDitta) & _
                 " AND tb_defE = " & CStrSQL("S")
-            dttOut = OpenRecordset(strSQL, DBTIPO._DATABASE__APP)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBPRC)
 
             TrovaDefaultEmail = True
 
@@ -202,7 +202,7 @@ Public Class CLDCRCRAC
                        " FROM testoff " & _
                        " WHERE " & ntsOfferta.GeneraWhere
 
-            RitornaOfferta = OpenRecordset(strSQL, DBTIPO._DATABASE__APP)
+            RitornaOfferta = OpenRecordset(strSQL, DBTIPO.DBPRC)
 
 
         Catch ex As Exception
@@ -225,7 +225,7 @@ Public Class CLDCRCRAC
                        "   AND tb_tipolc = 'N' " & _
                        "   AND tb_defN = 'S'"
 
-            dttOut = OpenRecordset(strSQL, DBTIPO._DATABASE__APP)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBPRC)
 
             ' 0 means no default note activity; with several defaults the first row wins.
             If dttOut.Rows.Count > 0 Then
@@ -254,7 +254,7 @@ Public Class CLDCRCRAC
             ' op_codcamp <> 0 makes "no row" and "no campaign" both return 0.
             strSQL = "SELECT op_codcamp FROM opportun WHERE codditt = " & CStrSQL(strDitta) & _
                 " AND op_codoppo = " & lCodoppo & " AND op_codcamp <> 0"
-            dttOut = OpenRecordset(strSQL, DBTIPO._DATABASE__APP)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBPRC)
             If dttOut.Rows.Count > 0 Then
                 Return (NTSCInt(dttOut.Rows(0).Item("op_codcamp")))
             Else

@@ -113,7 +113,7 @@ Public Class CLDVEFDIN
             strSQL = "SELECT top 1 tm_numdoc FROM testmag " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & " AND " & strSerieCheck & " AND tm_anno = " & nAnno & " AND tm_serie = " & CStrSQL(strSerie) & " AND tm_numdoc = " & lNumdoc.ToString
 
-            oDataset = Me.OpenRecordset(strSQL, DBTIPO.datareader, "TEST")
+            oDataset = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "TEST")
 
             If oDataset.Tables("TEST").Rows.Count > 0 Then
                 EsisteDoc = True
@@ -159,7 +159,7 @@ Public Class CLDVEFDIN
 
 
 
-            ds = Me.OpenRecordset(strSQL, DBTIPO.datareader, "TESTMAG")
+            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "TESTMAG")
 
             If ds.Tables("TESTMAG").Rows.Count > 0 Then
 
@@ -269,7 +269,7 @@ Public Class CLDVEFDIN
             End If
 
 
-            ds = Me.OpenRecordset(strSQL, DBTIPO.datareader, "TESTMAGC", ds)
+            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "TESTMAGC", ds)
 
             ' Delivery notes are found by their back-reference to this invoice (type, year,
             ' series, number in the tm_*fat columns). They are ordered by series and number.
@@ -287,7 +287,7 @@ Public Class CLDVEFDIN
                     " AND tm_numfat = " & lNumdoc & _
                     " ORDER BY tm_serie, tm_numdoc"
 
-            ds = Me.OpenRecordset(strSQL, DBTIPO.datareader, "ELENCODDT", ds)
+            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "ELENCODDT", ds)
 
             Return True
 
@@ -955,7 +955,7 @@ Public Class CLDVEFDIN
                     " AND tb_numtipo = 'L'" & _
                     " AND tb_numserie = " & CStrSQL(strSerie) & _
                     " AND tb_numcodl = " & nAnno
-            dttTest = OpenRecordset(strSQL, DBTIPO.datareader)
+            dttTest = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttTest.Rows.Count > 0 Then
                 strAlfpro = NTSCStr(dttTest.Rows(0).Item("tb_alfpro"))

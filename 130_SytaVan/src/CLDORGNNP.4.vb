@@ -50,7 +50,7 @@ Partial Public Class CLDORGNNP
         "HAVING Count(*) > 1"
         ' Finds order lines that are split across more than one row of the non-size temp table
         ' (mn_tcindtagl = 0).
-        dstMovOrd = OpenRecordset(strSQL, CLE__APP.DBTIPO.DB_SQL, "TTMOPERNP")
+        dstMovOrd = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTMOPERNP")
         For nCont = 0 To dstMovOrd.Tables("TTMOPERNP").Rows.Count - 1
           With dstMovOrd.Tables("TTMOPERNP")
             With .Rows(nCont)
@@ -171,7 +171,7 @@ Partial Public Class CLDORGNNP
         "FROM TTMOPERNP INNER JOIN ARTICO ON TTMOPERNP.codditt = ARTICO.codditt AND TTMOPERNP.mn_codart = ARTICO.ar_codart " & _
         "WHERE TTMOPERNP.codditt = " & CStrSQL(strDitta) & _
         " AND instid = " & lIITTMoPernp
-        dstMovOrd = OpenRecordset(strSQL, DBTIPO.DB_SQL, "TTMOPERNP")
+        dstMovOrd = OpenRecordset(strSQL, DBTIPO.DBAZI, "TTMOPERNP")
         For nCont = 0 To dstMovOrd.Tables("TTMOPERNP").Rows.Count - 1
           With dstMovOrd.Tables("TTMOPERNP")
             With .Rows(nCont)
@@ -183,7 +183,7 @@ Partial Public Class CLDORGNNP
               " AND dn_fase = " & NTSCStr(.Item("mn_fase")) & _
               " AND dn_lotto = " & NTSCStr(.Item("mn_lotto")) & _
               " AND dn_tcindtagl = " & NTSCStr(.Item("mn_tcindtagl"))
-              dstDispnet = OpenRecordset(strSQL, DBTIPO.DB_SQL, "TTDISPNET")
+              dstDispnet = OpenRecordset(strSQL, DBTIPO.DBAZI, "TTDISPNET")
               If dstDispnet.Tables("TTDISPNET").Rows.Count > 0 Then
                 'non inserisco dati:anche se la qt? del pnet <> 0 devo rilanciare la procedura
                 'le qt? assegnate vengono sottratte alla disponibilit? dell'articolo 
@@ -309,7 +309,7 @@ Partial Public Class CLDORGNNP
         strSQL = strSQL & " ORDER BY dn_codart, dn_fase, dn_commeca, dn_lotto, dn_tcindtagl"
       End If
 
-      ds = OpenRecordset(strSQL, DBTIPO.DB_SQL, "TTDISPNET")
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "TTDISPNET")
 
       AssegnaMovordGetTTDispnet = True
 
@@ -361,7 +361,7 @@ Partial Public Class CLDORGNNP
       ' line order and the same data always gives the same assignment order.
       strSQL = strSQL & ", mn_tipork, mn_anno, mn_serie, mn_numord, mn_riga, mn_rigaa, mn_tcindtagl"
 
-      ds = OpenRecordset(strSQL, DBTIPO.DB_SQL, "TTMOPERNP")
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "TTMOPERNP")
 
       AssegnaMovordGetTTMopernp = True
 

@@ -64,7 +64,7 @@ Partial Public Class CLDORGNNP
 
             End With
 
-            Execute(strSQLTTMOPERNP, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQLTTMOPERNP, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
 
         Catch ex As Exception
@@ -91,7 +91,7 @@ Partial Public Class CLDORGNNP
             ' one produces more than one header with the same anno, serie and numdoc.
             strSQL = "INSERT INTO TTGEGNNP (codditt, instid, fd_anno, fd_serie, fd_numdoc, fd_datdoc, fd_conto, fd_descr, fd_totdoc, fd_flsel, fd_soloasa, fd_tdflevas, fd_codpaga, fd_despaga, fd_codtpbf, fd_destpbf, fd_datcons) SELECT " & CLN__STD.CStrSQL(strDitta) & ", " & lIITTGeGnnp & ", mn_anno, mn_serie, mn_numord, mn_datord, mn_conto, mn_descr1, Sum(mn_mmvalore), 'S', MIN(mn_soloasa), 'N', MIN(mn_codpaga), MIN(mn_despaga), MIN(mn_tipobf), MIN(mn_destpbf), MIN(mn_tddatcons) FROM TTMOPERNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND TTMOPERNP.instid = " & lIITTMoPernp & " GROUP BY mn_conto, mn_anno, mn_serie, mn_numord , mn_datord, mn_descr1 ORDER BY mn_conto, mn_datord"
 
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -117,12 +117,12 @@ Partial Public Class CLDORGNNP
             ' Every header is reset to 'N' first, so a header flagged 'S' on an earlier pass loses
             ' the flag once its lines no longer qualify.
             strSQL = "UPDATE TTGEGNNP SET fd_tdflevas = 'N' WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTGeGnnp
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             ' GESTIONE UPDATE
             strSQL = "SELECT * FROM TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTGeGnnp & " ORDER BY fd_anno, fd_serie, fd_numdoc"
 
-            dtsTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTGEGNNP", Nothing, Nothing)
+            dtsTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTGEGNNP", Nothing, Nothing)
             For R = 0 To dtsTmp.Tables("TTGEGNNP").Rows.Count - 1
                 dtrTmp = dtsTmp.Tables("TTGEGNNP").Rows(R)
                 ' A header gets 'S' when no line group of type strGndtTipork has 'C' as its
@@ -143,7 +143,7 @@ Partial Public Class CLDORGNNP
                                                 & " AND instid = " & lIITTMoPernp & " " _
                                             & " GROUP BY mn_tipork, mn_anno, mn_serie, mn_numord, mn_riga, mn_tcindtagl " _
                                             & " HAVING Max(mn_mmflevas) ='C')"
-                Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Next R
 
             Return True
@@ -166,7 +166,7 @@ Partial Public Class CLDORGNNP
         Try
             strSQL = "SELECT Sum(fd_totdoc) As Valore FROM TTGEGNNP WHERE instid = " & lIITTGeGnnp
 
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTGEGNNP", Nothing, Nothing)
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTGEGNNP", Nothing, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -199,13 +199,13 @@ Partial Public Class CLDORGNNP
             If Not bCancellaNonASaldoNew Then
                 strSQL = strSQL & " AND fd_soloasa = 'S'"
             End If
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             strSQL = "DELETE FROM TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND fd_tdflevas = 'N' AND TTGEGNNP.instid = " & lIITTGeGnnp
             If Not bCancellaNonASaldoNew Then
                 strSQL = strSQL & " AND fd_soloasa = 'S'"
             End If
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -250,7 +250,7 @@ Partial Public Class CLDORGNNP
                                         & " AND TTMOPERNP.mn_numord = " & CLN__STD.NTSCDec(dtrTmp("fd_numdoc")) _
                                         & " AND instid = " & lIITTMoPernp
 
-                        Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
                         strSQL = "DELETE from TTGEGNNP" _
                                         & " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) _
@@ -259,7 +259,7 @@ Partial Public Class CLDORGNNP
                                         & " AND TTGEGNNP.fd_numdoc = " & CLN__STD.NTSCDec(dtrTmp("fd_numdoc")) _
                                         & " AND instid = " & lIITTGeGnnp
 
-                        Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
                     End If
                 End If
@@ -289,11 +289,11 @@ Partial Public Class CLDORGNNP
                 & " AND TTMOPERNP.mn_numord = TTGEGNNP.fd_numdoc" _
                 & " WHERE TTGEGNNP.codditt = " & CLN__STD.CStrSQL(strDitta) _
                 & " AND fd_totdoc = 0 AND TTMOPERNP.instid = " & lIITTMoPernp & " AND TTGEGNNP.instid = " & lIITTGeGnnp
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             strSQL = "DELETE from TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) _
                                          & " AND fd_totdoc = 0 AND instid = " & lIITTGeGnnp
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -314,12 +314,12 @@ Partial Public Class CLDORGNNP
 
         Try
             strSQL = "DELETE FROM TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTGeGnnp
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             strSQL = "INSERT INTO TTGEGNNP (codditt, instid, fd_anno, fd_serie, fd_numdoc, fd_datdoc, fd_conto, fd_descr, fd_totdoc, fd_flsel, fd_soloasa, fd_tdflevas, fd_codpaga, fd_despaga, fd_codtpbf, fd_destpbf, fd_datcons ) "
 
             strSQL = strSQL & " SELECT " & CLN__STD.CStrSQL(strDitta) & ", " & lIITTGeGnnp & ", mn_anno, mn_serie, mn_numord, mn_datord, mn_conto, mn_descr1, sum(mn_mmvalore), 'S', MIN(mn_soloasa), 'N', MIN(mn_codpaga), MIN(mn_despaga), MIN(mn_tipobf), MIN(mn_destpbf), MIN(mn_tddatcons) FROM TTMOPERNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTMoPernp & " GROUP BY mn_conto, mn_anno, mn_serie, mn_numord , mn_datord, mn_descr1 ORDER BY mn_conto, mn_datord "
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -338,10 +338,10 @@ Partial Public Class CLDORGNNP
 
         Try
             strSQL = "DELETE FROM TTMOPERNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTMoPernp
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             strSQL = "DELETE FROM TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTGeGnnp
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return True
 
@@ -369,13 +369,13 @@ Partial Public Class CLDORGNNP
                     & " AND mn_anno = " & CLN__STD.NTSCStr(!fd_anno) _
                     & " AND mn_serie = " & CLN__STD.CStrSQL(!fd_serie) _
                     & " AND mn_numord = " & CLN__STD.NTSCStr(!fd_numdoc)
-                Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
                 strSQL = "DELETE FROM TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTGeGnnp _
                     & " AND fd_anno = " & CLN__STD.NTSCStr(!fd_anno) _
                     & " AND fd_serie = " & CLN__STD.CStrSQL(!fd_serie) _
                     & " AND fd_numdoc = " & CLN__STD.NTSCStr(!fd_numdoc)
-                Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             End With
 
@@ -406,13 +406,13 @@ Partial Public Class CLDORGNNP
                 & " AND mn_anno = " & CLN__STD.NTSCStr(dtrTmp("fd_anno", DataRowVersion.Original)) _
                 & " AND mn_serie = " & CLN__STD.CStrSQL(dtrTmp("fd_serie", DataRowVersion.Original)) _
                 & " AND mn_numord = " & CLN__STD.NTSCStr(dtrTmp("fd_numdoc", DataRowVersion.Original))
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             strSQL = "DELETE FROM TTGEGNNP WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITTGeGnnp _
                 & " AND fd_anno = " & CLN__STD.NTSCStr(dtrTmp("fd_anno", DataRowVersion.Original)) _
                 & " AND fd_serie = " & CLN__STD.CStrSQL(dtrTmp("fd_serie", DataRowVersion.Original)) _
                 & " AND fd_numdoc = " & CLN__STD.NTSCStr(dtrTmp("fd_numdoc", DataRowVersion.Original))
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return True
 

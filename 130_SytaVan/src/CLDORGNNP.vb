@@ -29,7 +29,7 @@ Partial Public Class CLDORGNNP
             ' query never fills them.
             strSQL = "SELECT TTGEGNNP.*, '' as xx_seleziona, " & " '' as xx_commess, '' as xx_descommess, " & " '' as xx_righe, '' as xx_righemanc, " & " '' as xx_dest, '' as xx_desdest " & " FROM TTGEGNNP WHERE " & "codditt = " & CStrSQL(strDitta) & " AND " & "instid = " & lIITTGeGnnp & " ORDER BY fd_descr, fd_conto, fd_datdoc"
 
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTGEGNNP", Nothing, Nothing)
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTGEGNNP", Nothing, Nothing)
 
             Return True
 
@@ -263,7 +263,7 @@ Partial Public Class CLDORGNNP
                     "codditt = " & CStrSQL(strDitta) & " AND " & _
                     "instid = " & lIITTOltomo
 
-                dstSERIE = OpenRecordset(strSQLTggt, CLE__APP.DBTIPO.DBAZIENDA, "TTOLTOMO", Nothing, Nothing)
+                dstSERIE = OpenRecordset(strSQLTggt, CLE__APP.DBTIPO.DBAZI, "TTOLTOMO", Nothing, Nothing)
 
                 'Poi qualifico la query con il seriale+la pk di ordine
 
@@ -375,7 +375,7 @@ Partial Public Class CLDORGNNP
             ' order by order.
             strSQL &= ", mn_tipork, mn_anno, mn_serie, mn_numord"
 
-            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, Nothing)
+            dttTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return True
 

@@ -60,7 +60,7 @@ Public Class CLDVEBOTR
         Try
             ' True only if at least one OPZIONI entry is flagged 'S'.
             strSQL = "SELECT rd_dipaz FROM REGDIR WHERE UPPER(rd_liv1) = 'OPZIONI' AND rd_dipaz = 'S'"
-            If OpenRecordset(strSQL, DBTIPO.DBAPP).Rows.Count = 0 Then
+            If OpenRecordset(strSQL, DBTIPO.DBPRC).Rows.Count = 0 Then
                 Return False
             End If
             Return True
@@ -93,7 +93,7 @@ Public Class CLDVEBOTR
             ' A blank or whitespace name falls back to DeterminaBolliSuOperazEsenti, and only
             ' entries with rp_liv2 and rp_liv3 equal to '.' are counted.
             strSQL = "SELECT COUNT(*) AS Records FROM regprop WHERE rp_nomprop = " & CStrSQL(IIf(strNomprop.Trim = "", "DeterminaBolliSuOperazEsenti", strNomprop).ToString) & " AND rp_liv2 = '.' AND rp_liv3 = '.'"
-            dttOut = OpenRecordset(strSQL, DBTIPO.DBAPP)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBPRC)
             If dttOut.Rows.Count > 0 Then
                 Return NTSCInt(dttOut.Rows(0).Item("Records"))
             End If
@@ -125,7 +125,7 @@ Public Class CLDVEBOTR
                      " AND UPPER(vp_liv3) = " & CStrSQL(strLiv3.ToUpper) & _
                      " AND UPPER(vp_nomprop) = " & CStrSQL(strNomprop.ToUpper)
 
-            dttOut = OpenRecordset(strSQL, DBTIPO.DBAPP)
+            dttOut = OpenRecordset(strSQL, DBTIPO.DBPRC)
             ' With no rows the table is cleared and disposed before returning False, so callers
             ' must not read dttOut then.
             If dttOut.Rows.Count = 0 Then

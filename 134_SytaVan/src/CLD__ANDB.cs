@@ -268,7 +268,7 @@ namespace SytaVan
             {
                 // The connection targets the primary database (DBPRI). Every statement below runs
                 // against that same database.
-                cn = this.ApriDB(CLE__APP.DBTIPO.DBPRI);
+                cn = this.ApriDB(CLE__APP.DBTIPO.DBAZI);
                 // Every Execute below passes cn, which ties each statement to this transaction. A
                 // statement run outside it would not be undone by AnnullaTrans.
                 this.ApriTrans(cn);
@@ -295,7 +295,7 @@ namespace SytaVan
                         " tb_azrifriba = NULL, " +
                         " tb_azcodcc = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //ANAZUL
                 strSQL = "UPDATE anazul " +
@@ -309,7 +309,7 @@ namespace SytaVan
                         " ul_email = NULL, " +
                         " ul_codfisest = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //ANAGEN
                 strSQL = "UPDATE anagen " +
@@ -334,7 +334,7 @@ namespace SytaVan
                         " ag_estpariva = NULL";
                 // This statement has no codditt filter, so it rewrites every row of anagen,
                 // whatever company strDitta names.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //ANASTO
                 strSQL = "UPDATE anasto " +
@@ -359,7 +359,7 @@ namespace SytaVan
                         " as_estpariva = NULL";
                 // This statement has no codditt filter either, so it applies to every row of
                 // anasto.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //DESTGEN
                 strSQL = "UPDATE destgen " +
@@ -373,7 +373,7 @@ namespace SytaVan
                         " dd_email = NULL, " +
                         " dd_codfisest = NULL";
                 // This statement applies to all rows of destgen, not just those of strDitta.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //DESTSTO
                 strSQL = "UPDATE deststo " +
@@ -387,7 +387,7 @@ namespace SytaVan
                         " dd_email = NULL, " +
                         " dd_codfisest = NULL";
                 // This statement applies to all rows of deststo, not just those of strDitta.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //ANAGRA
                 strSQL = "UPDATE anagra " +
@@ -419,7 +419,7 @@ namespace SytaVan
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND an_tipo IN ('C', 'F')";
                 // Only customer ('C') and supplier ('F') rows are renamed, e.g. 'Cliente n° 1001'
                 // or 'Fornitore n° 2005'. Rows with any other an_tipo keep all their data.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //DESTDIV
                 strSQL = "UPDATE destdiv " +
@@ -434,7 +434,7 @@ namespace SytaVan
                         " dd_note = NULL, " +
                         " dd_codfisest = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // LEADS
                 strSQL = "UPDATE leads " +
@@ -454,7 +454,7 @@ namespace SytaVan
                         " le_webpwd = NULL, " +
                         " le_cell = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ORGANIG
                 strSQL = "UPDATE organig " +
@@ -475,7 +475,7 @@ namespace SytaVan
                         "    og_emailpers = NULL,  " +
                         "    og_cellpers = NULL  " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // CONTATTI
                 strSQL = "UPDATE contatti " +
@@ -491,7 +491,7 @@ namespace SytaVan
                         "    co_cellpers = NULL ";
                 // This statement has no WHERE clause, so every row of contatti is changed. Names
                 // that are blank keep their blank value, as in organig.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // REPRATRESI 
                 strSQL = "UPDATE repratresi " +
@@ -508,7 +508,7 @@ namespace SytaVan
                         "    pr_fax = NULL,  " +
                         "    pr_email = NULL  " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ANACESP
                 strSQL = "UPDATE anacesp " +
@@ -516,7 +516,7 @@ namespace SytaVan
                         " ae_descr2 = NULL, " +
                         " ae_descr3 = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ARTICO 
                 strSQL = "UPDATE artico " +
@@ -524,20 +524,20 @@ namespace SytaVan
                         " ar_desint = NULL, " +
                         " ar_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ARTROOT 
                 strSQL = "UPDATE artroot " +
                         "SET arr_descr = 'Articolo ' + SUBSTRING(arr_codroot, 0, 30)  " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ARTVAL 
                 strSQL = "UPDATE artval " +
                         "SET ax_descr = 'Articolo ' + SUBSTRING(ax_codart, 0, 30), " +
                         " ax_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // COMMESS 
                 strSQL = "UPDATE commess " +
@@ -548,7 +548,7 @@ namespace SytaVan
                         " co_notegest = NULL, " +
                         " co_notecomm = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // SUBCOMM 
                 strSQL = "UPDATE subcomm " +
@@ -556,19 +556,19 @@ namespace SytaVan
                         " ' subc. ' + CONVERT(varchar, sco_subcommeca), " +
                         " sco_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABCAGE 
                 strSQL = "UPDATE tabcage " +
                         "SET tb_descage = 'Agente n° ' + CONVERT(varchar, tb_codcage) " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABCOPE 
                 strSQL = "UPDATE tabcope " +
                         "SET tb_descope = 'Operaio n° ' + CONVERT(varchar, tb_codcope) " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABCONT 
                 strSQL = "UPDATE tabcont " +
@@ -580,14 +580,14 @@ namespace SytaVan
                         " tb_indir = NULL, " +
                         " tb_cell = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABAPPR 
                 strSQL = "UPDATE tabappr " +
                         "SET tb_desappr = 'Approvv. n° ' + CONVERT(varchar, tb_codappr), " +
                         " tb_appremail = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABVETT 
                 strSQL = "UPDATE tabvett " +
@@ -597,28 +597,28 @@ namespace SytaVan
                         " tb_nfax = NULL, " +
                         " tb_vettemail = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ORDLIST
                 strSQL = "UPDATE ordlist " +
                         "SET ol_descr = 'Articolo ' + SUBSTRING(ol_codart, 0, 30), " +
                         " ol_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TESTOFF
                 strSQL = "UPDATE testoff " +
                         "SET td_note = NULL, " +
                         " td_riferim = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // MOVOFF
                 strSQL = "UPDATE movoff " +
                         "SET mo_descr = 'Articolo ' + SUBSTRING(mo_codart, 0, 30), " +
                         " mo_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TESTORD
                 strSQL = "UPDATE testord " +
@@ -626,7 +626,7 @@ namespace SytaVan
                         " td_riferim = NULL, " +
                         " td_aspetto = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // MOVORD
                 strSQL = "UPDATE movord " +
@@ -634,7 +634,7 @@ namespace SytaVan
                         " mo_desint = NULL, " +
                         " mo_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //TESTMAG
                 strSQL = "UPDATE testmag " +
@@ -646,7 +646,7 @@ namespace SytaVan
                         " tm_anindir = NULL, " +
                         " tm_ancodfis = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // MOVMAG 
                 strSQL = "UPDATE movmag " +
@@ -654,7 +654,7 @@ namespace SytaVan
                         " mm_desint = NULL, " +
                         " mm_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 //TESTPRB
                 strSQL = "UPDATE testprb " +
@@ -666,7 +666,7 @@ namespace SytaVan
                         " tm_anindir = NULL, " +
                         " tm_ancodfis = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // MOVPRB 
                 strSQL = "UPDATE movprb " +
@@ -674,39 +674,39 @@ namespace SytaVan
                         " mm_desint = NULL, " +
                         " mm_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TESTRDA
                 strSQL = "UPDATE testrda " +
                         "SET td_note = NULL, " +
                         " td_riferim = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TESTRDO
                 strSQL = "UPDATE testrdo " +
                         "SET to_note = NULL, " +
                         " to_riferim = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // MOVRDO 
                 strSQL = "UPDATE movrdo " +
                         "SET rdo_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // PRINOT 
                 strSQL = "UPDATE prinot " +
                         "SET pn_descr = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // SCADEN 
                 strSQL = "UPDATE scaden " +
                         "SET sc_descr = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // PNNOTE
                 strSQL = "UPDATE pnnote " +
@@ -719,56 +719,56 @@ namespace SytaVan
                         " py_note_7 = NULL, " +
                         " py_note_8 = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABNOTE 
                 strSQL = "UPDATE tabnote " +
                         "SET tb_desnote = ' ', " +
                         " tb_testonot = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // PRIANA 
                 strSQL = "UPDATE priana " +
                         "SET pa_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // PRIANA2 
                 strSQL = "UPDATE priana2 " +
                         "SET pa2_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // LAVMANO 
                 strSQL = "UPDATE lavmano " +
                         "SET lcm_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // MOVDIS 
                 strSQL = "UPDATE movdis " +
                         "SET md_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // CICLI 
                 strSQL = "UPDATE cicli " +
                         "SET dd_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // ATTIVIT 
                 strSQL = "UPDATE attivit " +
                         "SET at_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // LAVCENT 
                 strSQL = "UPDATE lavcent " +
                         "SET lce_note = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // CURIGHE 
                 strSQL = "UPDATE curighe " +
@@ -799,7 +799,7 @@ namespace SytaVan
                         "    cu_dcitest = NULL,  " +
                         "    cu_dindirest = NULL  " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // SPTESTATE
                 strSQL = "UPDATE sptestate " +
@@ -816,62 +816,62 @@ namespace SytaVan
                         "    spt_ragsocrappr = NULL,  " +
                         "    spt_codfisccaf = NULL " +
                         "WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // SUPOSTT 
                 strSQL = "UPDATE supostt " +
                         "SET spt_testo = 'Messaggio'";
                 // This statement has no WHERE clause, so every message in supostt becomes
                 // 'Messaggio'.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // SUPOSTD 
                 strSQL = "UPDATE supostd " +
                         "SET spd_path = NULL";
                 // This statement has no WHERE clause, so spd_path is cleared on every row of
                 // supostd.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // TABSULI 
                 strSQL = "UPDATE tabsuli " +
                         "SET tb_dessuli = 'Lista ' + CONVERT(varchar, tb_codsuli)";
                 // This statement has no WHERE clause, so every list in tabsuli gets a name such as
                 // 'Lista 7'.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // SUPOSTCO
                 strSQL = "UPDATE supostco " +
                         "SET spc_testo = 'Messaggio'";
                 // This statement has no WHERE clause, so every row of supostco gets the
                 // placeholder text.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // EMAILS
                 strSQL = "TRUNCATE TABLE emails";
                 // TRUNCATE takes no WHERE clause, so this and the following five statements empty
                 // the e-mail tables for every company. In SQL Server a TRUNCATE inside the open
                 // transaction is still undone by a rollback.
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // EMAILALL
                 strSQL = "TRUNCATE TABLE emailall";
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // EMAILDES
                 strSQL = "TRUNCATE TABLE emaildes";
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // EMAILDIR
                 strSQL = "TRUNCATE TABLE emaildir";
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // EMAILDAC
                 strSQL = "TRUNCATE TABLE emaildac";
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // EMAILCONF
                 strSQL = "TRUNCATE TABLE emailconf";
-                this.Execute(strSQL, CLE__APP.DBTIPO.DBPRI, cn);
+                this.Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn);
 
                 // The commit comes only after every statement has succeeded, so a company is
                 // either fully anonymised or left untouched.

@@ -36,7 +36,7 @@ Partial Public Class CLDVEBOLL
                          " WHERE codditt = " & CStrSQL(strDitta) & _
                          "   AND ivm_id IN( " & String.Join(",", lstIdRicavo) & ")"
 
-                dtDocsProg = OpenRecordset(strSql, CLE__APP.DBTIPO.DPR, Nothing)
+                dtDocsProg = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, Nothing)
             End If
 
             ' On delete, the first fetched revenue row is the one later deleted or reset.
@@ -66,7 +66,7 @@ Partial Public Class CLDVEBOLL
                      "FROM tabtpbf " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND tb_codtpbf = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_tipobf"))
-            dt = OpenRecordset(strSql, CLE__APP.DBTIPO.DPR, Nothing)
+            dt = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, Nothing)
             ' The job is touched only when the document type exists and tb_prestserv is exactly
             ' 'S' or 'N'. Otherwise it returns True before any connection is opened.
             If dt.Rows.Count = 0 OrElse (NTSCStr(dt.Rows(0).Item("tb_prestserv")) <> "S" AndAlso NTSCStr(dt.Rows(0).Item("tb_prestserv")) <> "N") Then Return True
@@ -79,7 +79,7 @@ Partial Public Class CLDVEBOLL
 
             If dtFatturaProgrammata.Rows.Count = 0 Then Return True
 
-            oDb = ApriDB(DBTIPO.DPR)
+            oDb = ApriDB(DBTIPO.DBAZI)
 
             ' Every statement below runs on oDb inside this transaction. If anything throws,
             ' Finally rolls it back while IsInTrans is still set, so no job is left half updated.
@@ -127,7 +127,7 @@ Partial Public Class CLDVEBOLL
                                  " AND ivm_idproj = " & nIDProj & _
                                  " AND ivm_vers = " & nIDVers & _
                                  " AND ivm_id = " & nIDRic
-                        Call Execute(strSql, DBTIPO.DPR, oDb)
+                        Call Execute(strSql, DBTIPO.DBAZI, oDb)
                     Else
                         strSql = " UPDATE IMPREVMOV SET " & _
                                  "    ivm_vocefatt = " & CStrSQL(IIf(Not bDelete, "S", "N").ToString()) & ", " & _
@@ -141,7 +141,7 @@ Partial Public Class CLDVEBOLL
                                  " AND ivm_idproj = " & nIDProj & _
                                  " AND ivm_vers = " & nIDVers & _
                                  " AND ivm_id = " & nIDRic
-                        Call Execute(strSql, DBTIPO.DPR, oDb)
+                        Call Execute(strSql, DBTIPO.DBAZI, oDb)
                     End If
 
                 Next
@@ -156,7 +156,7 @@ Partial Public Class CLDVEBOLL
                              " AND ipr_serie = " & CStrSQL(strIDSerie) & _
                              " AND ipr_idproj = " & nIDProj & _
                              " AND ipr_vers = " & nIDVers
-                Call Execute(strSql, DBTIPO.DPR, oDb)
+                Call Execute(strSql, DBTIPO.DBAZI, oDb)
 
                 Dim strTipoDocKit As String = "", nAnnoKit As Integer = 0, strSerieKit As String = "", nNumKit As Integer = 0, strDataKit As String = "", strDescrKit As String = ""
 
@@ -201,7 +201,7 @@ cerco:
                                       " AND ivm_tiporiga = 'R')," & _
                                  "'R'," & CStrSQL(strDescrKit) & ",'S'," & strSegno & CDblSQL(decTestata) & "," & _
                                  CDataSQL(strDataKit) & "," & CStrSQL(strTipoDocKit) & "," & nAnnoKit & "," & CStrSQL(strSerieKit) & "," & nNumKit & ",'S'," & CStrSQL(strFlkit) & "," & NTSCInt(drFatturaProgrammata("ec_commeca")) & ")"
-                        Call Execute(strSql, DBTIPO.DPR, oDb)
+                        Call Execute(strSql, DBTIPO.DBAZI, oDb)
                     Else
                         For Each drDoc As DataRow In dtDocsProg.Rows
 
@@ -224,7 +224,7 @@ cerco:
                                      "   AND ivm_idproj = " & nIDProj & vbCrLf & _
                                      "   AND ivm_vers = " & nIDVers & vbCrLf & _
                                      "   AND ivm_id = " & NTSCInt(drDoc.Item("ivm_id"))
-                            Call Execute(strSql, DBTIPO.DPR, oDb)
+                            Call Execute(strSql, DBTIPO.DBAZI, oDb)
 
                             ' The last 'S' or 'D' row id seen is the one later written into
                             ' ivm_idric on the billed lines.
@@ -252,7 +252,7 @@ cerco:
                                  "   AND ivm_idproj = " & nIDProj & vbCrLf & _
                                  "   AND ivm_vers = " & nIDVers & vbCrLf & _
                                  "   AND ivm_id = " & nIDRigaProgetto
-                        Call Execute(strSql, DBTIPO.DPR, oDb)
+                        Call Execute(strSql, DBTIPO.DBAZI, oDb)
                     Else
                         strSql = " UPDATE IMPREVMOV SET " & vbCrLf & _
                                  "    ivm_mmtipork = ' ', ivm_mmanno = 0, ivm_mmserie = ' ', ivm_mmnumdoc = 0, " & vbCrLf & _
@@ -265,7 +265,7 @@ cerco:
                                  "   AND ivm_idproj = " & nIDProj & vbCrLf & _
                                  "   AND ivm_vers = " & nIDVers & vbCrLf & _
                                  "   AND ivm_id = " & nIDRigaProgetto
-                        Call Execute(strSql, DBTIPO.DPR, oDb)
+                        Call Execute(strSql, DBTIPO.DBAZI, oDb)
 
                     End If
                 End If
@@ -295,7 +295,7 @@ cerco:
                           AND ivm_mmnumdoc = {10} ", CStrSQL(IIf(Not bDelete, "S", "N").ToString()), CDataOraSQL(dtNow), CStrSQL(strDitta), nIDAnno, CStrSQL(strIDSerie), nIDProj, _
                              nIDVers, CStrSQL(dr.Item("ec_actipo")), NTSCInt(dr.Item("ec_acanno")), CStrSQL(dr.Item("ec_acserie")), NTSCInt(dr.Item("ec_acnum")))
 
-                        Call Execute(strSql, DBTIPO.DPR, oDb)
+                        Call Execute(strSql, DBTIPO.DBAZI, oDb)
                     End If
 
                     If NTSCInt(dr.Item("ec_ivmid")) = 0 Then Continue For
@@ -333,7 +333,7 @@ cerco:
                              "   AND ivm_idproj = " & nIDProj & vbCrLf & _
                              "   AND ivm_vers = " & nIDVers & vbCrLf & _
                              "   AND ivm_id = " & NTSCInt(nIDRic)
-                    Call Execute(strSql, DBTIPO.DPR, oDb)
+                    Call Execute(strSql, DBTIPO.DBAZI, oDb)
 
                 Next
 
@@ -344,7 +344,7 @@ cerco:
                         "     AND ipr_serie = " & CStrSQL(strIDSerie) & _
                         "     AND ipr_idproj = " & nIDProj & _
                         "     AND ipr_vers = " & nIDVers
-                Call Execute(strSql, DBTIPO.DPR, oDb)
+                Call Execute(strSql, DBTIPO.DBAZI, oDb)
             Next
 
             ' Reached only after every job is processed. From here on Finally no longer rolls

@@ -152,7 +152,7 @@ Partial Public Class CLDVEBOLL
             ' The global bulk-insert setting chooses between the bulk path and the row-by-row
             ' insert.
             If oApp.oGvar.nUsaBulkInsert = True Then
-                If (Me.Execute_BulkInsert("movcona", ds.Tables("MOVCONA"), DBTIPO.APP, "", "", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
+                If (Me.Execute_BulkInsert("movcona", ds.Tables("MOVCONA"), DBTIPO.DBPRC, "", "", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
                     Me.NTSAnnullaTrans(dbConn)
 
                     Throw New NTSException(oApp.Tr(Me, 133510099063820164, "Si è verificato un errore in fase di scrittura riga CONAI: Documento non salvato"))
@@ -184,7 +184,7 @@ Partial Public Class CLDVEBOLL
 
         Try
             If oApp.oGvar.nUsaBulkInsert = True Then
-                If (Me.Execute_BulkInsert("movmag", ds.Tables("CORPOIMP"), DBTIPO.APP, "ec_", "mm_", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
+                If (Me.Execute_BulkInsert("movmag", ds.Tables("CORPOIMP"), DBTIPO.DBPRC, "ec_", "mm_", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
                     Me.NTSAnnullaTrans(dbConn)
 
                     Throw New NTSException(oApp.Tr(Me, 133509951423565919, "Si è verificato un errore in fase di scrittura riga Documento impegno di produzione: Documento non salvato"))
@@ -244,7 +244,7 @@ Partial Public Class CLDVEBOLL
 
         Try
             If oApp.oGvar.nUsaBulkInsert = True Then
-                If (Me.Execute_BulkInsert("movmagtc", ds.Tables("CORPOTC"), DBTIPO.APP, "ec_", "mm_", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
+                If (Me.Execute_BulkInsert("movmagtc", ds.Tables("CORPOTC"), DBTIPO.DBPRC, "ec_", "mm_", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
                     Me.NTSAnnullaTrans(dbConn)
                     Throw New NTSException(oApp.Tr(Me, 133509959559661023, "Si è verificato un errore in fase di scrittura riga documento TC: Documento non salvato"))
                 End If
@@ -284,7 +284,7 @@ Partial Public Class CLDVEBOLL
             If oApp.oGvar.nUsaBulkInsert = True Then
                 ' Unlike the sibling methods, a bulk failure here returns False without an
                 ' exception. The caller must check the return value.
-                If (Me.Execute_BulkInsert("movmagtc", ds.Tables("CORPOIMPTC"), DBTIPO.APP, "ec_", "mm_", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
+                If (Me.Execute_BulkInsert("movmagtc", ds.Tables("CORPOIMPTC"), DBTIPO.DBPRC, "ec_", "mm_", Me.Execute_BulkInsert_ConvertiDttAliasInDizionario(dttFieldAlias), dbConn) <> -1) Then
                     Me.NTSAnnullaTrans(dbConn)
 
                     Return False

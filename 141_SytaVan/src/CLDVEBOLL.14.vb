@@ -69,7 +69,7 @@ Partial Public Class CLDVEBOLL
                                         "cm_riga   = " & CStrSQL(objFields.Item("ec_riga").ToString)
                     ' The query result replaces RsCaratt. Any rows in it mean this document line
                     ' already has an inspection link.
-                    RsCaratt = OpenRecordset(strSQL, DBTIPO.DBApp, dbConn)
+                    RsCaratt = OpenRecordset(strSQL, DBTIPO.DBPRC, dbConn)
 
                     'Se per il riferimento in oggetto gia' effettuata registrazione di collaudo, salto la riga
                     If RsCaratt.Rows.Count > 0 Then
@@ -148,7 +148,7 @@ Partial Public Class CLDVEBOLL
                 ' reaches the line quantity. With brackets up to 100, 500 and 1000 and a quantity
                 ' of 320, the 500 bracket is used. If no bracket reaches the quantity, the whole
                 ' line quantity stays as the quantity to check.
-                RsCaratt = OpenRecordset(strSQL, DBTIPO.DBApp, dbConn)
+                RsCaratt = OpenRecordset(strSQL, DBTIPO.DBPRC, dbConn)
 
                 If RsCaratt.Rows.Count > 0 Then
                     If Not trattaQtaContr Then
@@ -190,7 +190,7 @@ Partial Public Class CLDVEBOLL
                                    "null, 0, 0)"
                 ' The new record starts with no control date, a checked quantity of 0 and result
                 ' 'C'. Its number is the year plus lNumA from the "CL" numbering.
-                Call Execute(strSQL, DBTIPO.DBApp, dbConn)
+                Call Execute(strSQL, DBTIPO.DBPRC, dbConn)
                 'Valorizzo la tabella che gestisce la presenza dei sottolotti che utilizzero' in fase di caricamento documenti da modello
                 strSQL = "INSERT INTO COLLSOTL (codditt, csl_annocoll, csl_progrcoll, csl_sottolotto, csl_result, " &
                 "csl_qtacontr, csl_codtdif)" &
@@ -199,7 +199,7 @@ Partial Public Class CLDVEBOLL
                         lNumA & ", 0, 'C', 0, 0)"
                 ' Exactly one sub-lot row, number 0, is written for each record. This matches the
                 ' alv_sottolotto of 0 on the field rows.
-                Call Execute(strSQL, DBTIPO.DBApp, dbConn)
+                Call Execute(strSQL, DBTIPO.DBPRC, dbConn)
                 'Leggo le caratteristiche delle tabelle di conformita' in oggetto
                 strSQL = "SELECT DISTINCT ct_codtcon, ct_ncampo, ct_tipcamp, ct_descamp " &
                          "FROM camtcon " &
@@ -220,7 +220,7 @@ Partial Public Class CLDVEBOLL
                 ' The UNION returns every field of conformity table wCodtConf once, whether or not
                 ' it has values in comtcon. Results are ordered by field number, so VALCOLL rows
                 ' are inserted in field order.
-                RsParzLott = OpenRecordset(strSQL, DBTIPO.DBApp, dbConn)
+                RsParzLott = OpenRecordset(strSQL, DBTIPO.DBPRC, dbConn)
 
                 'Ciclo sulla struttura della tabella di conformita'
                 For iCont = 0 To RsParzLott.Rows.Count - 1
@@ -247,7 +247,7 @@ Partial Public Class CLDVEBOLL
                                        "ct_ncampo = " & RsParzLott.Rows(iCont).Item("ct_ncampo").ToString & " AND " &
                                        "ct_tipcamp = " & RsParzLott.Rows(iCont).Item("ct_tipcamp").ToString &
                                  " ORDER BY vt_codtcon, vt_ncampo, vt_item"
-                        RsCaratt = OpenRecordset(strSQL, DBTIPO.DBApp, dbConn)
+                        RsCaratt = OpenRecordset(strSQL, DBTIPO.DBPRC, dbConn)
 
                         'Se ho trovato lo scaglione memorizzo i valori per eseguire la insert
                         If RsCaratt.Rows.Count > 0 Then
@@ -290,7 +290,7 @@ Partial Public Class CLDVEBOLL
                                          "0)"
                     ' Each field starts with a numeric value of 0, no date and no text, and
                     ' belongs to sub-lot 0.
-                    Call Execute(strSQL, DBTIPO.DBApp, dbConn)
+                    Call Execute(strSQL, DBTIPO.DBPRC, dbConn)
                 Next
                 'Svuoto la tabella
                 RsParzLott.Clear()
@@ -312,7 +312,7 @@ Partial Public Class CLDVEBOLL
                 ' The KEYCOLL row is written last, after the record, its sub-lot row and its
                 ' fields. The update check reads this row, so a line counts as already inspected
                 ' only once this insert has run.
-                Call Execute(strSQL, DBTIPO.DBApp, dbConn)
+                Call Execute(strSQL, DBTIPO.DBPRC, dbConn)
 
 ProxRiga:
             Next

@@ -78,7 +78,7 @@ Partial Public Class CLDVEBOLL
 
             ' The rows come back in table "SALDI". On failure dsOut is not assigned and False is
             ' returned.
-            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, "SALDI", Nothing, Nothing)
+            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "SALDI", Nothing, Nothing)
             Return True
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -111,7 +111,7 @@ Partial Public Class CLDVEBOLL
                         "   AND movmag.mm_numdoc = " & lNum & _
                         "   AND movmag.mm_ktriga = " & lRiga
 
-            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return dtt
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -168,7 +168,7 @@ Partial Public Class CLDVEBOLL
                       " ORDER BY movord.mo_datcons, movord.mo_codart, movord.mo_fase, movord.mo_tipork, movord.mo_anno, movord.mo_serie, movord.mo_numord"
 
             ' On error the function returns its default False and dttOut is not assigned.
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -191,7 +191,7 @@ Partial Public Class CLDVEBOLL
                      " AND cm_serie = " & CLN__STD.CStrSQL(strSerie) & _
                      " AND cm_numdoc = " & lNumdoc & _
                      " AND cm_riga = " & lRiga
-            dttCollMerc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dttCollMerc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dttCollMerc.Rows.Count = 0 Then
                 Return False
             Else
@@ -233,7 +233,7 @@ Partial Public Class CLDVEBOLL
             If lRiga <> 0 Then
                 strSQL = strSQL & " AND lce_riga = " & lRiga & " AND lce_rigaa = " & lRigaa
             End If
-            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, dbConn)
+            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
 
             If dtt.Rows.Count > 0 Then
                 Return True
@@ -291,7 +291,7 @@ Partial Public Class CLDVEBOLL
                     Return False
             End Select
 
-            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count > 0 Then
                 ' A row with a blank status falls through and returns the default False, as an
                 ' error does.
@@ -323,7 +323,7 @@ Partial Public Class CLDVEBOLL
                  AND lce_stato = 'V'
                  AND lce_flevas = 'S'", CLN__STD.CStrSQL(strDitta), CLN__STD.CStrSQL(strTipork), nAnno, CLN__STD.CStrSQL(strSerie), nNumdoc, nRiga)
 
-            Dim dttSaldoTrasf As DataTable = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            Dim dttSaldoTrasf As DataTable = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             If dttSaldoTrasf.Rows.Count = 0 Then
                 Return False
@@ -368,7 +368,7 @@ Partial Public Class CLDVEBOLL
             ' With bTestEsist only lines whose stock is below zero are kept.
             If bTestEsist Then strSQL &= " AND ap_esist < 0"
 
-            dttMMOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dttMMOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             ' When no line qualifies, True is returned and dttMatrOut and dttTCOut are left
             ' unassigned.
             If dttMMOut.Rows.Count = 0 Then
@@ -398,7 +398,7 @@ Partial Public Class CLDVEBOLL
 
             If bTestEsist Then strSQL &= " AND ap_esist < 0"
 
-            dttMatrOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dttMatrOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             strSQL = "SELECT movmagtc.* " & _
                         " FROM movmag  " & _
@@ -418,7 +418,7 @@ Partial Public Class CLDVEBOLL
 
             If bTestEsist Then strSQL &= " AND ap_esist < 0"
 
-            dttTCOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dttTCOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return True
         Catch ex As Exception
@@ -442,7 +442,7 @@ Partial Public Class CLDVEBOLL
                       " AND tabmaga.tb_flclavo = ' ' " & _
                       " AND tabtpbf.tb_tmagimp <> 0 " & _
                       "ORDER BY tb_codtpbf ASC"
-            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            dtt = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             If dtt.Rows.Count > 0 Then
                 GetTipoBfProdInterna = CLN__STD.NTSCInt(dtt.Rows(0).Item("tb_codtpbf"))
@@ -468,7 +468,7 @@ Partial Public Class CLDVEBOLL
                      " AND mg_anno = " & CLN__STD.NTSCInt(lAnno) & _
                      " AND mg_serie = " & CLN__STD.CStrSQL(strSerie) & _
                      " AND mg_numdoc = " & lNum
-            Dim dtt As DataTable = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            Dim dtt As DataTable = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count = 0 Then
                 Return True
             Else
@@ -489,7 +489,7 @@ Partial Public Class CLDVEBOLL
                      " AND mp_anno = " & CLN__STD.NTSCInt(lAnno) & _
                      " AND mp_serie = " & CLN__STD.CStrSQL(strSerie) & _
                      " AND mp_numdoc = " & lNum
-            Dim dtt As DataTable = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBODBC, Nothing)
+            Dim dtt As DataTable = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count = 0 Then
                 Return True
             Else

@@ -35,7 +35,7 @@ Partial Public Class CLDVEBOLL
                    & " And fedatiddt.dd_numdoc = " & CStr(NTSCInt(dtr("tm_numdoc")))
             ' dsOut is replaced by the result of OpenRecordset. Callers holding the old reference
             ' should read it again.
-            dsOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO, "FEDATIDDT", dsOut)
+            dsOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "FEDATIDDT", dsOut)
             Nufe_ApriDatiddtFattElettr = True
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -82,7 +82,7 @@ Partial Public Class CLDVEBOLL
                 strSQL += " and testord.td_sospeso = 'N' "
             End If
 
-            dsOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO, "MOVORD", dsOut)
+            dsOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVORD", dsOut)
             Nufe_ApriDatiOrdine = True
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -154,7 +154,7 @@ Partial Public Class CLDVEBOLL
                                          , " FROM TABTAGL" _
                                          , " WHERE tabtagl.codditt = ", CStrSQL(strDitta), " And tabtagl.tb_codtagl = ", CStr(nCodTagl))
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             Return True
         Catch ex As Exception
@@ -175,7 +175,7 @@ Partial Public Class CLDVEBOLL
                                    " FROM tabpaga" &
                                    " WHERE tb_modpagafe = ", CStrSQL(strModpagaFE), _
                                    " ORDER BY tb_codpaga")
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
             If dttOut.Rows.Count > 0 Then
                 Return NTSCInt(dttOut.Rows(0)("tb_codpaga"))
             End If
@@ -199,7 +199,7 @@ Partial Public Class CLDVEBOLL
                      & " WHERE codditt = " & CStrSQL(strDitta) _
                      & " AND UPPER(bc_code) = " & CStrSQL(CStr(strCodart.ToUpper))
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttOut.Rows.Count = 0 Then
                 Return False
@@ -237,7 +237,7 @@ Partial Public Class CLDVEBOLL
              & " AND tb_codappa = " & nCodappa
 
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttOut.Rows.Count > 0 Then
                 Return True
@@ -265,7 +265,7 @@ Partial Public Class CLDVEBOLL
                      " AND td_serie = " & CStrSQL(strSerie) & _
                      " AND td_numord = " & lNumord
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -288,7 +288,7 @@ Partial Public Class CLDVEBOLL
                      " AND tm_numdoc = " & lNumord & _
                      " ORDER BY codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc"
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
             Return True
         Catch ex As Exception
             GestErr(ex, Me, "")
@@ -314,7 +314,7 @@ Partial Public Class CLDVEBOLL
                     "   AND mo_serie = " & CStrSQL(strSerie) & _
                     "   AND mo_numord = " & lNum & _
                     "   AND mo_riga = " & lRiga
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttOut.Rows.Count > 0 Then
                 dtrOut = dttOut.Rows(0)
@@ -344,7 +344,7 @@ Partial Public Class CLDVEBOLL
                     "   AND mm_serie = " & CStrSQL(strSerie) & _
                     "   AND mm_numdoc = " & lNum & _
                     "   AND mm_riga = " & lRiga
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttOut.Rows.Count > 0 Then
                 dtrOut = dttOut.Rows(0)
@@ -372,7 +372,7 @@ Partial Public Class CLDVEBOLL
                                    "WHERE tabcove.codditt = ", CStrSQL(strDitta), " ", _
                                    "AND tb_codcove = ", CStr(nControp), " AND tb_concove > 0 AND an_accperi = 'S'")
 
-            Dim dttOut As DataTable = OpenRecordset(strSQL, DBTIPO.TEMPO)
+            Dim dttOut As DataTable = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttOut.Rows.Count > 0 Then Return True
 
@@ -404,7 +404,7 @@ Partial Public Class CLDVEBOLL
                  & " AND mm_acserie = " & CStrSQL(NTSCStr(.Item("et_serie"))) _
                  & " AND mm_acnum = " & NTSCInt(.Item("et_numdoc")) _
                  & " ORDER BY codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga"
-                Dim dttOut As DataTable = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+                Dim dttOut As DataTable = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
                 If dttOut.Rows.Count > 0 Then
                     DocumentoDiAccontoEvaso = True
                 Else
@@ -443,7 +443,7 @@ Partial Public Class CLDVEBOLL
                     "  INNER JOIN tabmaga ON mgautoconf.codditt = tabmaga.codditt " &
                     "AND mc_mgauto = tb_codmaga" &
                     " WHERE mgautoconf.codditt = " & CStrSQL(strDitta)
-            Dim dttMgAuto As DataTable = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            Dim dttMgAuto As DataTable = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
             ' Only the first mgautoconf row is read. If that row's tb_magass is the requested
             ' warehouse and the option is on, its mc_mgauto joins the IN list. For example,
             ' nCodmaga 1 and mc_mgauto 7 give "1, 7".
@@ -479,7 +479,7 @@ Partial Public Class CLDVEBOLL
             If strUbicaz <> " " Then
                 strSQL = String.Concat(strSQL, " AND apt_ubicaz = ", CStrSQL(strUbicaz))
             End If
-            ds = Me.OpenRecordset(strSQL, DBTIPO.TEMPO, "LOTCPROTC", Nothing)
+            ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "LOTCPROTC", Nothing)
             If ds.Tables("LOTCPROTC").Rows.Count > 0 Then
                 With ds.Tables("LOTCPROTC").Rows(0)
                     dEsist = NTSCDec(.Item("Esist"))
@@ -509,7 +509,7 @@ Partial Public Class CLDVEBOLL
                                    CStrSQL(strDitta),
                                    nCodtagl)
 
-            dttOut = Me.OpenRecordset(strSQL, DBTIPO.TEMPO)
+            dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             ' Returns "" when the size table has no row for this code, and also on error.
             If dttOut.Rows.Count > 0 Then

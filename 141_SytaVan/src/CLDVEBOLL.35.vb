@@ -146,7 +146,7 @@ Partial Public Class CLDVEBOLL
                             "ac_tmanno = " & NTSCInt(.Item("et_anno")) & " AND " &
                             "ac_tmserie = " & CStrSQL(NTSCStr(.Item("et_serie"))) & " AND " &
                             "ac_tmnumdoc = " & NTSCInt(.Item("et_numdoc"))
-                        Execute(strSQL, DBTIPO.DBAPPL, dbConn)
+                        Execute(strSQL, DBTIPO.DBPRC, dbConn)
                     End With
                 Else
                     ' Rows with ac_progr -1 are not stored yet. The rows kept here carry a real
@@ -172,7 +172,7 @@ Partial Public Class CLDVEBOLL
                                 strSQL &= NTSCStr(.Item("ac_progr")) & IIf(intInd < dtrAcconti.Length - 1, ", ", ")").ToString
                             End With
                         Next
-                        Execute(strSQL, DBTIPO.DBAPPL, dbConn)
+                        Execute(strSQL, DBTIPO.DBPRC, dbConn)
                     End If
                 End If
             End If
@@ -203,7 +203,7 @@ Partial Public Class CLDVEBOLL
                     strSQL = "INSERT INTO acconti " & GetQueryInsertField(dttDEL, "ac_", "ac_progr", "ac_")
                     For intInd = 0 To dttDEL.Rows.Count - 1
                         strCmdInsValue = GetQueryInsertValue(dttDEL, dttDEL.Rows(intInd), "ac_", "ac_progr", "ac_")
-                        Execute(strSQL & " VALUES " & strCmdInsValue, DBTIPO.DBAPPL, dbConn)
+                        Execute(strSQL & " VALUES " & strCmdInsValue, DBTIPO.DBPRC, dbConn)
                     Next
                 End If
 
@@ -239,7 +239,7 @@ Partial Public Class CLDVEBOLL
                                    " ac_cambio = " & CDblSQL(NTSCDec(.Item("ac_cambio"))) & " " &
                                    "WHERE codditt = " & CStrSQL(NTSCStr(.Item("codditt"))) & " AND " &
                                    "ac_progr = " & NTSCInt(.Item("ac_progr"))
-                            Execute(strSQL, DBTIPO.DBAPPL, dbConn)
+                            Execute(strSQL, DBTIPO.DBPRC, dbConn)
                         End With
                     Next
                 End If

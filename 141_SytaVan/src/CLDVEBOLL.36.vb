@@ -90,7 +90,7 @@ Partial Public Class CLDVEBOLL
 
       strSQL &= " ORDER BY tm_tipork, tm_anno, tm_serie, tm_numdoc, mm_codiva"
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.STANDARD, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       ' Removes a group when its VAT code matches an advance slot that is flagged settled ('S') or
       ' has no residual left. All four slots are checked, in order.
@@ -180,7 +180,7 @@ Partial Public Class CLDVEBOLL
 
       strSQL &= ")"
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.STANDARD, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       ' An empty result is disposed and reported as False, so callers must not use dttOut then.
       If dttOut.Rows.Count = 0 Then
@@ -220,7 +220,7 @@ Partial Public Class CLDVEBOLL
               " AND ac_tmnumdoc = " & NTSCInt(.Item("et_numdoc")) &
               " AND ac_tdtipork = ' ' AND ac_tmtiporkfatt = ' '"
 
-        Execute(strSQL, DBTIPO.STANDARD, dbConn)
+        Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
         '***nella modalità EB restano i campi ac_tdtipork<>" " e ac_tmtiporkfatt<>" " e devono essere sempre riportati
 
@@ -239,7 +239,7 @@ Partial Public Class CLDVEBOLL
 
         ' Advance rows also linked to an order or an invoice are kept. Only their note keys are
         ' reset to blank and 0, so the other link stays usable.
-        Execute(strSQL, DBTIPO.STANDARD, dbConn)
+        Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
       End With
 
@@ -272,7 +272,7 @@ Partial Public Class CLDVEBOLL
                  " AND ac_tdanno > 0" &
                  " AND ac_tdnumord > 0"
 
-        dttOut = OpenRecordset(strSQL, DBTIPO.STANDARD, Nothing)
+        dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
         If dttOut.Rows.Count = 0 Then
           dttOut.Clear()
@@ -319,7 +319,7 @@ Partial Public Class CLDVEBOLL
                  " AND ac_tdnumord = " & NTSCInt(.Item("ac_tdnumord"))
 
         '---devo cercare di fattura collegata all'ordine
-        tblAcconto = OpenRecordset(strSQL, DBTIPO.STANDARD, Nothing)
+        tblAcconto = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
       End With
 
       ' With no linked invoice, dValore stays 0 and the result is False.
@@ -379,7 +379,7 @@ Partial Public Class CLDVEBOLL
         " and ta_serie = " & CStrSQL(dtrEt("et_serie")) &
         " and ta_numdoc = " & NTSCInt(dtrEt("et_numdoc"))
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.STANDARD, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       bln = True
 
@@ -424,7 +424,7 @@ Partial Public Class CLDVEBOLL
               " and ms_annoord = mm_oranno  and ms_serieord = mm_orserie and ms_numord = mm_ornum and ms_rigaord = mm_orriga " & _
               " WHERE movsped.codditt = " & CStrSQL(strDitta) & " and ms_tiporkord = 'O' " & strWHERE
 
-      dttOut = OpenRecordset(strSQL, DBTIPO.STANDARD, Nothing)
+      dttOut = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
       bln = True
 
     Catch ex As Exception

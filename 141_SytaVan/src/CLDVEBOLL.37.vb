@@ -34,7 +34,7 @@ Partial Public Class CLDVEBOLL
 			End With
 
 			' True does not mean a row was found; the caller must check dttOut.
-			dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIEND, Nothing)
+			dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
 			Return True
 
@@ -74,7 +74,7 @@ Partial Public Class CLDVEBOLL
 					   & " and mo_numord = " & CLN__STD.NTSCInt(.Item("ec_ornum")) & " and mo_riga = " & CLN__STD.NTSCInt(.Item("ec_orriga"))
 			End With
 
-			dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIEND, Nothing)
+			dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
 			Return True
 
@@ -112,7 +112,7 @@ Partial Public Class CLDVEBOLL
                 strSQL = strSQL.Replace("testmag", "testprb")
             End If
 
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIEND, Nothing)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             If dttOut.Rows.Count > 0 Then
                 bRitorno = True
@@ -150,7 +150,7 @@ Partial Public Class CLDVEBOLL
                 strSQL = strSQL.Replace("testmag", "testprb")
             End If
 
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIEND, Nothing)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             If dttOut.Rows.Count > 0 Then
                 ' Only the first row is read.
@@ -187,7 +187,7 @@ Partial Public Class CLDVEBOLL
             ' This drops the trailing comma. For example, 'A','B', becomes 'A','B').
             strSQL = strSQL.Substring(0, strSQL.Length - 1) & ")"
 
-            Return Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIEND, Nothing).Rows.Count > 0
+            Return Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing).Rows.Count > 0
 
         Catch ex As Exception
 
@@ -207,7 +207,7 @@ Partial Public Class CLDVEBOLL
                  "                 and tm_serie = {2} and tm_tipodoc IN ('TD16', 'TD17', 'TD18', 'TD19', 'TD20','TD28', 'TD29') " & vbCrLf &
                  "                 and tm_numdoc < {3} and tm_datadoc > {4} order by tm_datadoc DESC, tm_numerodoc DESC ", CLN__STD.CStrSQL(strDitta), CLN__STD.NTSCInt(dtrTesta("et_anno")), CLN__STD.CStrSQL(CLN__STD.NTSCStr(dtrTesta("et_serie"))), CLN__STD.NTSCInt(dtrTesta("et_numdoc")), CLN__STD.CDataSQL(dtrTesta("et_datdoc")))
 
-            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIEND, Nothing)
+            dttOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
 
         Catch ex As Exception

@@ -29,7 +29,7 @@ Partial Public Class CLDVEBOLL
             '****ESTRAGGO MOVIMENTI
             strSQL = "bussp_bsveboll_aprimovmag 0 , " & CStrSQL(strDitta) & ", " & CStrSQL(IIf(strTipoDoc = "T", "U", ".")) & ", " & CStr(nAnno) & ", " & CStrSQL(strSerie) & ", " & IIf(bNew Or strTipoDoc <> "T", -1, lNumdoc).ToString + ", 0"
             '
-            ds = OpenRecordset(strSQL, DBTIPO.DBNONE, "MOVMAGIMP", ds, Nothing)
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAGIMP", ds, Nothing)
             ' This column is added without the Contains check used below. If the recordset already
             ' returns it, Add throws and the method ends through the catch.
             ds.Tables("MOVMAGIMP").Columns.Add("xxo_conaicodimb", GetType(String))
@@ -79,7 +79,7 @@ Partial Public Class CLDVEBOLL
             End If
             strSQL = strSQL & " ORDER BY lce_riga ASC, lce_rigaa ASC "
             '
-            ds = OpenRecordset(strSQL, DBTIPO.DBNONE, "LAVCENT", ds, Nothing)
+            ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "LAVCENT", ds, Nothing)
 
             '  converte i tempi in hh:mi
             For Each row As DataRow In ds.Tables("LAVCENT").Rows
@@ -108,7 +108,7 @@ Partial Public Class CLDVEBOLL
             ' found only update operations already present in LAVCENT; the rest are ignored.
             strSQL = strSQL & " AND lce_numdoc = " & CStr(lNumdoc)
             '
-            dt = OpenRecordset(strSQL, DBTIPO.DBNONE, Nothing)
+            dt = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
             '
             For Each r1 As DataRow In dt.Rows
                 ' Every LAVCENT row with the same line and sub-line receives the flag from the
@@ -178,7 +178,7 @@ Partial Public Class CLDVEBOLL
             '********************************************************************
             If ds.Tables("MOVMAG").Rows.Count > 0 Then
                 strSQL = "SELECT top 1 km_riga FROM " & strCodiceProrif & " WHERE codditt = " & CStrSQL(strDitta) & " AND km_tipork = " & CStrSQL(strTipoDoc) & " AND km_anno = " & CStr(nAnno) & " AND km_serie = " & CStrSQL(strSerie) & " AND km_numdoc = " & CStr(lNumdoc)
-                dt = OpenRecordset(strSQL, DBTIPO.DBNONE, Nothing)
+                dt = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
                 If dt.Rows.Count = 0 Then
                     Return True
                 End If
@@ -205,7 +205,7 @@ Partial Public Class CLDVEBOLL
                 ' For "M", "L" and "T" the pro-forma evasion comes from mm_inarflevas, otherwise
                 ' from mm_nprflevas. Both are aliased as mm_nprflevas, so the copy below reads one
                 ' name.
-                dt = OpenRecordset(strSQL, DBTIPO.DBNONE, Nothing)
+                dt = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
                 For Each rd In dt.Rows
                     ' Lines are matched on mm_riga alone, and every row with that number is
                     ' updated. Rows with no linked pro-forma line keep their loaded values. The
@@ -234,7 +234,7 @@ Partial Public Class CLDVEBOLL
                      " AND " & strMovmag & ".mm_anno = " & CStr(nAnno) & " AND " & strMovmag & ".mm_serie = " & CStrSQL(strSerie) & _
                      " AND " & strMovmag & ".mm_numdoc = " & CStr(lNumdoc)
             ' The order number column depends on the pro-forma check above.
-            dt = OpenRecordset(strSQL, DBTIPO.DBNONE, Nothing)
+            dt = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
             For Each rd In dt.Rows
                 rMov = ds.Tables(strTabMov).Select("mm_riga = " & rd("mm_riga").ToString)
                 For i = 0 To rMov.Length - 1
@@ -273,7 +273,7 @@ Partial Public Class CLDVEBOLL
                          " AND " & strMovmag & ".mm_tipork = " & CStrSQL(strTipoDoc) & _
                          " AND " & strMovmag & ".mm_anno = " & CStr(nAnno) & " AND " & strMovmag & ".mm_serie = " & CStrSQL(strSerie) & _
                          " AND " & strMovmag & ".mm_numdoc = " & CStr(lNumdoc)
-                dt = OpenRecordset(strSQL, DBTIPO.DBNONE, Nothing)
+                dt = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
                 For Each rd In dt.Rows
                     ' Only "I" reaches here, and "I" never switches to MOVMAGIMP, so MOVMAG is
                     ' always the target.
@@ -331,7 +331,7 @@ Partial Public Class CLDVEBOLL
                 Else
                     strSQL = strSQL & " AND mm_numdoc = " & CStr(lNumdoc)
                 End If
-                ds = OpenRecordset(strSQL, DBTIPO.DBNONE, "MOVMAGTC", ds, Nothing)
+                ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAGTC", ds, Nothing)
                 '
                 strSQL = "SELECT * FROM " & strMovMag & "tc"
                 ' For "T" this reads the linked "U" lines. Any other type asks for "." with number
@@ -342,7 +342,7 @@ Partial Public Class CLDVEBOLL
                 Else
                     strSQL = strSQL & " AND mm_numdoc = " & CStr(lNumdoc)
                 End If
-                ds = OpenRecordset(strSQL, DBTIPO.DBNONE, "MOVMAGIMPTC", ds, Nothing)
+                ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAGIMPTC", ds, Nothing)
                 '
                 '   Copiamo i campi personalizzabili dei tg di accompagnamento  "ACCTAGA"
                 '

@@ -29,7 +29,7 @@ Partial Public Class CLDVEBOLL
                         & "inner join pnnote on pnnote.codditt = prinot.codditt and pnnote.py_numreg = prinot.pn_numreg and pnnote.py_datreg = prinot.pn_datreg " _
                         & String.Format("where prinot.codditt = {0} and prinot.pn_contocf = {1} ", CStrSQL(strDitta), NTSCInt(dtrNufeFt("tm_conto"))) _
                         & String.Format("and prinot.pn_datdoc = {0} and pnnote.py_numdocex = {1}", CDataSQL(dtrNufeFt("tm_datadoc")), CStrSQL(dtrNufeFt("tm_numerodoc")))
-                    dtbPn = OpenRecordset(strSql, DBTIPO.OTHER, dbConn)
+                    dtbPn = OpenRecordset(strSql, DBTIPO.DBAZI, dbConn)
                 Case "-"
                     strSql = "select prinot.pn_datreg, prinot.pn_numreg, prinot.pn_causale, prinot.pn_tregiva, prinot.pn_nregiva, prinot.pn_alfpro, prinot.pn_numpro, prinot.pn_numdoc," _
                         & " prinot_2.pn_tregiva as pn_tregiva_2, prinot_2.pn_nregiva as pn_nregiva_2, prinot_2.pn_alfpro as pn_alfpro_2, prinot_2.pn_numpro as pn_numpro_2, prinot_2.pn_numdoc as pn_numdoc_2," _
@@ -41,14 +41,14 @@ Partial Public Class CLDVEBOLL
                         & String.Format("where prinot.codditt = {0} and prinot.pn_contocf = {1} ", CStrSQL(strDitta), NTSCInt(dtrNufeFt("tm_conto"))) _
                         & String.Format("and prinot.pn_datdoc = {0} and pnnote.py_numdocex = {1} ", CDataSQL(dtrNufeFt("tm_datadoc")), CStrSQL(dtrNufeFt("tm_numerodoc"))) _
                         & "and prinot.pn_tregiva = tabcauc.tb_tipreg "
-                    dtbPn = OpenRecordset(strSql, DBTIPO.OTHER, dbConn)
+                    dtbPn = OpenRecordset(strSql, DBTIPO.DBAZI, dbConn)
                     ' The extra filter runs only when fetestmag holds another document with the
                     ' same account, date and number but a different tm_tipodoc.
                     If dtbPn.Rows.Count > 0 Then
                         'se la NuFe è simile ad un documento di vendita senza IVA, tolgo dal DataTable la riga della causale che sottende i costi merce acquistata
                         If OpenRecordset(String.Format("select tm_tipork from fetestmag where codditt = {0} ", CStrSQL(strDitta)) _
                                          & String.Format("And tm_conto = {0} And tm_datadoc = {1} ", NTSCInt(dtrNufeFt("tm_conto")), CDataSQL(NTSCDate(dtrNufeFt("tm_datadoc")))) _
-                                         & String.Format("And tm_numerodoc = {0} And tm_tipodoc <> {1}", CStrSQL(dtrNufeFt("tm_numerodoc")), CStrSQL(dtrNufeFt("tm_tipodoc"))), DBTIPO.OTHER, dbConn).Rows.Count > 0 Then
+                                         & String.Format("And tm_numerodoc = {0} And tm_tipodoc <> {1}", CStrSQL(dtrNufeFt("tm_numerodoc")), CStrSQL(dtrNufeFt("tm_tipodoc"))), DBTIPO.DBAZI, dbConn).Rows.Count > 0 Then
                             Select Case NTSCStr(dtrNufeFt("tm_tipodoc"))
                                 Case "TD04" 'Nota di credito
                                     ' For TD04 only lines with tb_tdociva '2', or '0' with
@@ -105,7 +105,7 @@ Partial Public Class CLDVEBOLL
                 End If
                 strSql &= String.Format("WHERE codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET("et_tipork")), NTSCInt(dtrET("et_anno"))) _
                     & String.Format("And tm_serie = {0} And tm_numdoc = {1}", CStrSQL(dtrET("et_serie")), NTSCInt(dtrET("et_numdoc")))
-                Execute(strSql, DBTIPO.OTHER, dbConn)
+                Execute(strSql, DBTIPO.DBAZI, dbConn)
 
                 ' Every line of the registration is tagged, not only the matched one.
                 strSql = String.Format("UPDATE PRINOT SET pn_tmtipork = {0}, pn_tmanno = {1}, ", CStrSQL(dtrET("et_tipork")), NTSCInt(dtrET("et_anno"))) _
@@ -113,12 +113,12 @@ Partial Public Class CLDVEBOLL
                     & String.Format("pn_ultagg = {0}, pn_opnome = {1} ", CDataSQL(Now.ToShortDateString), CStrSQL(oApp.User.Nome)) _
                     & String.Format("WHERE prinot.codditt = {0} And pn_datreg = {1} ", CStrSQL(strDitta), CDataSQL(NTSCDate(dtbPn.Rows(0)("pn_datreg")))) _
                     & String.Format("And pn_numreg = {0}", NTSCInt(dtbPn.Rows(0)("pn_numreg")))
-                Execute(strSql, DBTIPO.OTHER, dbConn)
+                Execute(strSql, DBTIPO.DBAZI, dbConn)
                 If bIntrastat Then
                     strSql = String.Format("UPDATE TESTMAGINTRA SET tmi_numregef = {0}, tmi_datregef = {1} ", NTSCInt(dtbPn.Rows(0)("pn_numreg")), CDataSQL(NTSCDate(dtbPn.Rows(0)("pn_datreg")))) _
                         & String.Format("WHERE codditt = {0} And tmi_tipork = {1} And tmi_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET("et_tipork")), NTSCInt(dtrET("et_anno"))) _
                         & String.Format("and tmi_serie = {0} And tmi_numdoc = {1}", CStrSQL(dtrET("et_serie")), NTSCInt(dtrET("et_numdoc")))
-                    Execute(strSql, DBTIPO.OTHER, dbConn)
+                    Execute(strSql, DBTIPO.DBAZI, dbConn)
                 End If
             End If
             Return True

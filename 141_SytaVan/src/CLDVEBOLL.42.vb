@@ -34,7 +34,7 @@ Partial Public Class CLDVEBOLL
 
          ' All statements run on the caller's dbConn, so whether the updates commit or roll back
          ' together is decided by the caller.
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATICASSA SET cp_tipork = tm_tiporkorig, " & _
                   "cp_anno = tm_annoorig, cp_serie = tm_serieorig, cp_numdoc = tm_numdocorig " & _
@@ -45,7 +45,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATIDDT SET dd_tipork = tm_tiporkorig, " & _
                   "dd_anno = tm_annoorig, dd_serie = tm_serieorig, dd_numdoc = tm_numdocorig " & _
@@ -56,7 +56,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATIIVA SET ri_tipork = tm_tiporkorig, " & _
                   "ri_anno = tm_annoorig, ri_serie = tm_serieorig, ri_numdoc = tm_numdocorig " & _
@@ -67,7 +67,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATIMONOF SET rf_tipork = tm_tiporkorig, " & _
                   "rf_anno = tm_annoorig, rf_serie = tm_serieorig, rf_numdoc = tm_numdocorig " & _
@@ -78,7 +78,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATIORD SET do_tipork = tm_tiporkorig, " & _
                   "do_anno = tm_annoorig, do_serie = tm_serieorig, do_numdoc = tm_numdocorig " & _
@@ -89,7 +89,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATIPAG SET pg_tipork = tm_tiporkorig, " & _
                   "pg_anno = tm_annoorig, pg_serie = tm_serieorig, pg_numdoc = tm_numdocorig " & _
@@ -100,7 +100,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEDATIRIT SET rt_tipork = tm_tiporkorig, " & _
                   "rt_anno = tm_annoorig, rt_serie = tm_serieorig, rt_numdoc = tm_numdocorig " & _
@@ -111,7 +111,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEMOVMAG SET mm_tipork = tm_tiporkorig, " & _
                   "mm_anno = tm_annoorig, mm_serie = tm_serieorig, mm_numdoc = tm_numdocorig " & _
@@ -122,7 +122,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEMOVMAGART SET mma_tipork = tm_tiporkorig, " & _
                   "mma_anno = tm_annoorig, mma_serie = tm_serieorig, mma_numdoc = tm_numdocorig " & _
@@ -133,7 +133,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEMOVMAGEX SET mme_tipork = tm_tiporkorig, " & _
                   "mme_anno = tm_annoorig, mme_serie = tm_serieorig, mme_numdoc = tm_numdocorig " & _
@@ -144,7 +144,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FEMOVMAGSCON SET mms_tipork = tm_tiporkorig, " & _
                   "mms_anno = tm_annoorig, mms_serie = tm_serieorig, mms_numdoc = tm_numdocorig " & _
@@ -155,7 +155,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          strSQL = "UPDATE FESCOMAGG SET sm_tipork = tm_tiporkorig, " & _
                   "sm_anno = tm_annoorig, sm_serie = tm_serieorig, sm_numdoc = tm_numdocorig " & _
@@ -166,7 +166,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("WHERE fetestmag.codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} And tm_numdoc = {1} And tm_annoorig <> 0 And tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          ' This must remain the last statement. Every earlier UPDATE finds its rows by joining on
          ' FETESTMAG's current key and the still-filled tm_*orig columns. Once the header is
@@ -179,7 +179,7 @@ Partial Public Class CLDVEBOLL
                   "where " & String.Format("codditt = {0} And tm_tipork = {1} And tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(dtrET.Item("et_tipork")), NTSCInt(dtrET.Item("et_anno"))) & _
                   String.Format("And tm_serie = {0} and tm_numdoc = {1} and tm_annoorig <> 0 and tm_tiporkorig = '+'", CStrSQL(dtrET.Item("et_serie")), NTSCInt(dtrET.Item("et_numdoc")))
 
-         Execute(strSQL, DBTIPO.PRINCIPALE, dbConn)
+         Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
          ' Returns True even when no header matched and no row changed.
          Return True
@@ -211,7 +211,7 @@ Partial Public Class CLDVEBOLL
                   String.Format("where prinot.codditt = {0} and prinot.pn_contocf = {1} ", CStrSQL(strDitta), NTSCInt(dtrNufe.Item("tm_conto"))) &
                   String.Format("and prinot.pn_datdoc = {0} and ISNULL(pnnote.py_numdocex, '') = {1}", CDataSQL(NTSCDate(dtrNufe.Item("tm_datadoc"))), CStrSQL(dtrNufe.Item("tm_numerodoc")))
          ' The table may be empty and True is still returned, so callers have to check Rows.Count.
-         dttPrinot = OpenRecordset(strSQL, DBTIPO.PRINCIPALE, Nothing)
+         dttPrinot = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
          Return True
       Catch Err As Exception
          ' On error dttPrinot keeps whatever the caller passed in, and the function yields False
@@ -239,7 +239,7 @@ Partial Public Class CLDVEBOLL
                   " WHERE tabumis.codditt = " & CStrSQL(strDitta) & _
                   " AND artico.ar_codart = " & CStrSQL(strCodart)
 
-         dttTabumis = OpenRecordset(strSQL, DBTIPO.PRINCIPALE, Nothing)
+         dttTabumis = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
          ' When no row is found, nDec keeps the caller's value and True is still returned. Callers
          ' must preset nDec to the default they want.
@@ -297,7 +297,7 @@ Partial Public Class CLDVEBOLL
                              CStrSQL(strDitta), CStrSQL(strTipork), lAnno, CStrSQL(strSerie), lNumdoc)
 
          '...Recupero i dati per costruire il where
-         dttIpApertiSuOpChiusi = OpenRecordset(strSQL, DBTIPO.PRINCIPALE, Nothing)
+         dttIpApertiSuOpChiusi = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
          ' An empty result returns False, but dttIpApertiSuOpChiusi is still assigned the empty
          ' table. False therefore means either "nothing found" or an error.
@@ -336,7 +336,7 @@ Partial Public Class CLDVEBOLL
                  AND mm_orriga = {4}", CStrSQL(strDitta), lAnno, CStrSQL(strSerie), lNumord, lRiga)
 
          '...Recupero i dati per costruire il where
-         dttNpSuIp = OpenRecordset(strSQL, DBTIPO.PRINCIPALE, Nothing)
+         dttNpSuIp = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
          ' No rows gives an empty table, not Nothing.
          Return dttNpSuIp

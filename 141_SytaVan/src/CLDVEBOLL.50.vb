@@ -50,11 +50,11 @@ Partial Public Class CLDVEBOLL
                 ' header.
                 strSql = String.Format("DELETE FROM MOVMAGINTRA WHERE codditt = {0} and mmi_tipork = {1} ", CStrSQL(dtrTestaOld("codditt")), CStrSQL(dtrTestaOld("et_tipork")))
                 strSql = strSql & String.Format("and mmi_anno = {0} and mmi_serie = {1} and mmi_numdoc = {2}", NTSCInt(dtrTestaOld("et_anno")), CStrSQL(dtrTestaOld("et_serie")), NTSCInt(dtrTestaOld("et_numdoc")))
-                Execute(strSql, DBTIPO.DATADICT, dbConn)
+                Execute(strSql, DBTIPO.DBAZI, dbConn)
 
                 strSql = String.Format("DELETE FROM TESTMAGINTRA WHERE codditt = {0} and tmi_tipork = {1} ", CStrSQL(dtrTestaOld("codditt")), CStrSQL(dtrTestaOld("et_tipork")))
                 strSql = strSql & String.Format("and tmi_anno = {0} and tmi_serie = {1} and tmi_numdoc = {2}", NTSCInt(dtrTestaOld("et_anno")), CStrSQL(dtrTestaOld("et_serie")), NTSCInt(dtrTestaOld("et_numdoc")))
-                Execute(strSql, DBTIPO.DATADICT, dbConn)
+                Execute(strSql, DBTIPO.DBAZI, dbConn)
                 dtrTestaOld = Nothing
             End If
 
@@ -80,7 +80,7 @@ Partial Public Class CLDVEBOLL
 
                 ' TOP 0 fetches only the schema. The defaults loaded next cover every column the
                 ' mapping below does not fill.
-                dttIntrastatTesta = OpenRecordset("SELECT TOP 0 * FROM TESTMAGINTRA", DBTIPO.DATADICT, "TESTMAGINTRA", dttIntrastatTesta, dbConn)
+                dttIntrastatTesta = OpenRecordset("SELECT TOP 0 * FROM TESTMAGINTRA", DBTIPO.DBAZI, "TESTMAGINTRA", dttIntrastatTesta, dbConn)
                 SetTableDefaultValueFromDB("TESTMAGINTRA", dttIntrastatTesta)
 
                 Dim strSQLInsert As String
@@ -100,10 +100,10 @@ Partial Public Class CLDVEBOLL
                 dttIntrastatTesta.Tables("TESTMAGINTRA").AcceptChanges()
 
                 strSQLInsert = "INSERT INTO TESTMAGINTRA " & GetQueryInsertField(dttIntrastatTesta.Tables("TESTMAGINTRA"), "tmi_", "") & " " & "VALUES " & GetQueryInsertValue(dttIntrastatTesta.Tables("TESTMAGINTRA"), dttIntrastatTesta.Tables("TESTMAGINTRA").Rows(0), "tmi_", "")
-                Execute(strSQLInsert, DBTIPO.DATADICT, dbConn)
+                Execute(strSQLInsert, DBTIPO.DBAZI, dbConn)
 
                 Dim dttIntrastatMovimenti As DataTable
-                dttIntrastatMovimenti = OpenRecordset("SELECT TOP 0 * FROM MOVMAGINTRA", DBTIPO.DATADICT, dbConn)
+                dttIntrastatMovimenti = OpenRecordset("SELECT TOP 0 * FROM MOVMAGINTRA", DBTIPO.DBAZI, dbConn)
 
                 For Each dtrDocMoviIntrastat As DataRow In dttIntrastatRighe.Rows
                     Dim dtrIntrastatMovimenti As DataRow
@@ -122,7 +122,7 @@ Partial Public Class CLDVEBOLL
                 For Each dtrIntrastatMovimenti As DataRow In dttIntrastatMovimenti.Rows
                     strSQLInsert = "INSERT INTO MOVMAGINTRA " & GetQueryInsertField(dttIntrastatMovimenti, "mmi_", "") & " " & _
                         "VALUES " & GetQueryInsertValue(dttIntrastatMovimenti, dtrIntrastatMovimenti, "mmi_", "")
-                    Execute(strSQLInsert, DBTIPO.DATADICT, dbConn)
+                    Execute(strSQLInsert, DBTIPO.DBAZI, dbConn)
                 Next
             End If
 
@@ -264,7 +264,7 @@ Partial Public Class CLDVEBOLL
         Try
             strSQL = "SELECT tabvalu.tb_codvalu FROM ANAGRA LEFT JOIN TABSTAT ON tabstat.tb_codstat = anagra.an_stato LEFT JOIN TABVALU ON tabvalu.tb_codvalu = tabstat.tb_codvstat "
             strSQL = strSQL & String.Format("WHERE anagra.codditt = {0} and an_conto = {1} and tabvalu.tb_ue = 'S'", CStrSQL(strDitta), nConto)
-            Dim dttTemp As DataTable = OpenRecordset(strSQL, DBTIPO.DATADICT, dbConn)
+            Dim dttTemp As DataTable = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             If dttTemp.Rows.Count > 0 Then GetValutaDaStatoConto = NTSCInt(dttTemp.Rows(0)("tb_codvalu"))
             dttTemp.Clear()
             dttTemp.Dispose()
@@ -284,7 +284,7 @@ Partial Public Class CLDVEBOLL
         Try
             strSQL = "SELECT wx_cambio FROM CAMBI "
             strSQL = strSQL & String.Format("where wx_codvalu = {0} and wx_dtvalid = {1}", nCodvalu, CDataSQL(strDataValidita))
-            Dim dttTemp As DataTable = OpenRecordset(strSQL, DBTIPO.DATADICT, dbConn)
+            Dim dttTemp As DataTable = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             If dttTemp.Rows.Count > 0 Then GetCambio = NTSCDec(dttTemp.Rows(0)("wx_cambio"))
             dttTemp.Clear()
             dttTemp.Dispose()
@@ -303,7 +303,7 @@ Partial Public Class CLDVEBOLL
             strSQL = "SELECT ISNULL(testmag.tm_datpar, testmag.tm_datdoc) as xx_data FROM TESTMAG "
             strSQL = strSQL & String.Format(" WHERE codditt = {0} and tm_tipork = {1} and tm_anno = {2} ", CStrSQL(strDitta), CStrSQL(strTipork), nAnno)
             strSQL = strSQL & String.Format("and tm_serie = {0} and tm_numdoc = {1}", CStrSQL(strSerie), lNumdoc)
-            Dim dttTemp As DataTable = OpenRecordset(strSQL, DBTIPO.DATADICT, dbConn)
+            Dim dttTemp As DataTable = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             If dttTemp.Rows.Count > 0 Then GetDatparODatDocDaTestmag = NTSCStr(dttTemp.Rows(0)("xx_data"))
             Return GetDatparODatDocDaTestmag
         Catch ex As Exception
@@ -364,7 +364,7 @@ Partial Public Class CLDVEBOLL
             " OR mov2.mm_serie <> mov1.mm_serie OR mov2.mm_numdoc <> mov1.mm_numdoc)) " &
             String.Format(" AND mov1.codditt = {0} AND mov1.mm_tipork = {1} AND", CStrSQL(strDitta), CStrSQL(strTipo)) &
             String.Format(" mov1.mm_anno = {0} AND mov1.mm_serie = {1} AND mov1.mm_numdoc = {2}", nAnno, CStrSQL(strSerie), nDoc)
-            dttImpegniCheck = OpenRecordset(strSQL, DBTIPO.DATADICT, Nothing)
+            dttImpegniCheck = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
             If dttImpegniCheck.Rows.Count = 0 Then Return False
 
             For Each dtrOC As DataRow In dttImpegniCheck.Rows
@@ -385,7 +385,7 @@ Partial Public Class CLDVEBOLL
             " AND td_valuta = 0 AND mo_flevas = 'C'"
             ' True only if some 'W' line with the same year, series and number points to an order
             ' with td_valuta 0 and mo_flevas 'C'.
-            dttImpegniCheck = OpenRecordset(strSQL, DBTIPO.DATADICT, Nothing)
+            dttImpegniCheck = OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
             If dttImpegniCheck.Rows.Count = 0 Then Return False
 
             Return True
@@ -413,7 +413,7 @@ Partial Public Class CLDVEBOLL
                              " AND nnr_rinnid = " & NTSCInt(.Item("et_rinnid")) &
                              " ORDER BY codditt, nnr_numcontr, nnr_rinnid"
 
-                    If OpenRecordset(strSQL, DBTIPO.DATADICT, Nothing).Rows.Count > 0 Then
+                    If OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing).Rows.Count > 0 Then
                         'Allora è una nota di rinnovo, che si riferisce ad un contratto già esistente.(Collegata)
                         Return True
                     End If

@@ -21,14 +21,14 @@ Partial Public Class CLDVEBOLL
                    & "WHERE codditt = " & CStrSQL(dtrRigaOLE("codditt")) _
                    & " AND ta_codtipt = " & CStrSQL(dtrRigaOLE("ao_tipo")) _
                    & " AND ta_proposto = 'S'"
-            dtTag = OpenRecordset(strSql, DBTIPO.AZIENDA, dbConn)
+            dtTag = OpenRecordset(strSql, DBTIPO.DBAZI, dbConn)
 
             'cerco l'indice che verrà usato come chiave primaria per allolet e al_progress
             strSql = "SELECT ISNULL(MAX(al_progress), 0) AS Indice " _
             & " FROM allolet " _
             & " WHERE codditt = " & CStrSQL(dtrRigaOLE("codditt")) _
             & " AND al_codole = " & NTSCInt(dtrRigaOLE("ao_progress"))
-            dtMaxProgress = OpenRecordset(strSql, DBTIPO.AZIENDA, dbConn)
+            dtMaxProgress = OpenRecordset(strSql, DBTIPO.DBAZI, dbConn)
             nInd = NTSCInt(dtMaxProgress.Rows(0).Item("Indice"))
 
             'creo i tag con i relativi valori di default
@@ -66,7 +66,7 @@ Partial Public Class CLDVEBOLL
                         & " And vt_codtipt = " & CStrSQL(dtrRigaOLE("ao_tipo")) _
                         & " AND vt_ncampo = " & NTSCInt(row("ta_ncampo")) _
                         & " AND vt_desval = " & CStrSQL(row("ta_default"))
-                        dtMaxProgress = OpenRecordset(strSel, DBTIPO.AZIENDA, dbConn)
+                        dtMaxProgress = OpenRecordset(strSel, DBTIPO.DBAZI, dbConn)
                         If dtMaxProgress.Rows.Count > 0 Then
                             strSql = strSql & ", 0, NULL, NULL," & CStrSQL(dtMaxProgress.Rows(0).Item("vt_valore"))
                         Else
@@ -76,7 +76,7 @@ Partial Public Class CLDVEBOLL
                 End Select
                 strSql = strSql & ", " & NTSCInt(row("ta_tipcamp")) & ", 'N', 0)"
 
-                Execute(strSql, DBTIPO.AZIENDA, dbConn)
+                Execute(strSql, DBTIPO.DBAZI, dbConn)
 
             Next
             SalvaTagOle = True
@@ -248,7 +248,7 @@ Partial Public Class CLDVEBOLL
             & " WHERE codditt = " & CStrSQL(strDitta) _
             & " AND dd_conto = " & nConto _
             & " AND dd_coddest = " & nCodDest
-            dtRows = OpenRecordset(strSql, DBTIPO.AZIENDA, Nothing)
+            dtRows = OpenRecordset(strSql, DBTIPO.DBAZI, Nothing)
 
             If dtRows.Rows.Count = 0 Then
                 strOut = ""

@@ -34,7 +34,7 @@ Partial Public Class CLDVEBOLL
                 segno = "+"
             End If
 
-            cn = Me.ApriDB(CLE__APP.DBTIPO.ANAG)
+            cn = Me.ApriDB(CLE__APP.DBTIPO.DBAZI)
 
             ApriTrans(cn)
 
@@ -42,7 +42,7 @@ Partial Public Class CLDVEBOLL
             ' per body row, then commits and returns before any consumption is touched. The flag
             ' "D" subtracts the document from consumption, and any other non-blank value adds it.
             strSQL = "SELECT tb_flimpiant FROM tabcaum WHERE tb_codcaum = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_causale"))
-            rsdoc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+            rsdoc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
             If rsdoc.Rows.Count <> 0 Then
                 strFlImpiant = rsdoc.Rows(0).Item("tb_flimpiant").ToString().Trim()
             End If
@@ -59,7 +59,7 @@ Partial Public Class CLDVEBOLL
                          " AND ivm_mmanno = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_anno")) & _
                          " AND ivm_mmserie = " & CStrSQL(ds.Tables("TESTA").Rows(0).Item("et_serie")) & _
                          " AND ivm_mmnumdoc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc"))
-                rsdoc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, Nothing)
+                rsdoc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                 If rsdoc.Rows.Count > 0 Then
                     ' This must run before ivm_costocons is zeroed below, because the subquery
                     ' sums that column. After the reset the sum would be 0 and ipr_totfatt would
@@ -81,7 +81,7 @@ Partial Public Class CLDVEBOLL
                              " AND ipr_serie = " & CStrSQL(rsdoc.Rows(0).Item("ipr_serie")) & _
                              " AND ipr_idproj = " & NTSCInt(rsdoc.Rows(0).Item("ipr_idproj")) & _
                              " AND ipr_vers = " & NTSCInt(rsdoc.Rows(0).Item("ipr_vers"))
-                    Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                    Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                 End If
                 ' Clears cost and the consumed flag on the document's 'R' lines after their cost
                 ' has been taken off ipr_totfatt. This happens before the lines are deleted or
@@ -94,7 +94,7 @@ Partial Public Class CLDVEBOLL
                          " AND ivm_mmserie = " & CStrSQL(ds.Tables("TESTA").Rows(0).Item("et_serie")) & _
                          " AND ivm_mmnumdoc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc")) & _
                          " AND ivm_tiporiga = 'R'"
-                Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                 ' When CancellaRigaDocImp is set (default "0"), the 'R' lines created for the
                 ' document are deleted. Otherwise they are kept, unlinked from the document and
@@ -118,7 +118,7 @@ Partial Public Class CLDVEBOLL
                              " AND ivm_mmnumdoc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc")) & _
                              " AND ivm_tiporiga = 'R'"
                 End If
-                Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                 If strFlImpiant = "" Then
                     For Each rigaM In ds.Tables("CORPO").Rows
@@ -173,7 +173,7 @@ Partial Public Class CLDVEBOLL
                                          " AND ivm_vers = " & NTSCInt(rsdoc.Rows(0).Item("ipr_vers")) & _
                                          " AND ivm_id = " & NTSCInt(rigaM("ec_ivmid"))
                             End If
-                            Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                             ' This must run after the subtraction so it sees the reduced
                             ' ivm_valorefatt. A line whose invoiced value reaches 0 loses its
@@ -194,7 +194,7 @@ Partial Public Class CLDVEBOLL
                                      " AND ivm_idproj = " & NTSCInt(rsdoc.Rows(0).Item("ipr_idproj")) & _
                                      " AND ivm_vers = " & NTSCInt(rsdoc.Rows(0).Item("ipr_vers")) & _
                                      " AND ivm_id = " & NTSCInt(rigaM("ec_ivmid"))
-                            Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                             ' This statement is executed after the End If. It unlinks every
                             ' project line that still points at the document, with no filter on
@@ -223,7 +223,7 @@ Partial Public Class CLDVEBOLL
                                      " AND ivm_mmnumdoc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc")) & _
                                      " AND ivm_mmriga = " & NTSCInt(rigaM("ec_riga"))
                         End If
-                        Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     Next
                 End If
 
@@ -239,7 +239,7 @@ Partial Public Class CLDVEBOLL
                          " AND ivm_mmannoc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_anno")) & _
                          " AND ivm_mmseriec = " & CStrSQL(ds.Tables("TESTA").Rows(0).Item("et_serie")) & _
                          " AND ivm_mmnumdocc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc"))
-                Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                 ' Movement rows with mm_acanno <> 0 point at another document. Project lines
                 ' linked to that document get ivm_accevaso reset to 'N'. An empty result leaves
@@ -250,7 +250,7 @@ Partial Public Class CLDVEBOLL
                                       " AND mm_anno = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_anno")) & _
                                       " AND mm_serie = " & CStrSQL(ds.Tables("TESTA").Rows(0).Item("et_serie")) & _
                                       " AND mm_numdoc = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc")) & _
-                                      " AND mm_acanno <> 0", CLE__APP.DBTIPO.ANAG, Nothing)
+                                      " AND mm_acanno <> 0", CLE__APP.DBTIPO.DBAZI, Nothing)
 
                 If rs.Rows.Count > 0 Then
                     For Each rows As DataRow In rs.Rows
@@ -261,7 +261,7 @@ Partial Public Class CLDVEBOLL
                                  " AND ivm_mmanno = " & NTSCInt(rows("mm_acanno")) & _
                                  " AND ivm_mmserie = " & CStrSQL(rows("mm_acserie")) & _
                                  " AND ivm_mmnumdoc = " & NTSCInt(rows("mm_acnum"))
-                        Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     Next
                 End If
             End If
@@ -277,7 +277,7 @@ Partial Public Class CLDVEBOLL
                          " WHERE ipr_status = 'A'" & _
                          " AND ivm_commeca = " & NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_commeca")) & _
                          " AND ivm_tiporiga = 'K'"
-                rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                 If rs.Rows.Count > 0 Then
 
                     nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
@@ -307,7 +307,7 @@ Partial Public Class CLDVEBOLL
                              " WHERE ipr_status = 'A'" & _
                              " AND ivm_commeca = " & NTSCInt(rigaM("ec_commeca")) & _
                              " AND ivm_tiporiga = 'K'"
-                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     If rs.Rows.Count > 0 Then
                         nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
                         cSerieProj = rs.Rows(0).Item("ipr_serie").ToString()
@@ -336,7 +336,7 @@ Partial Public Class CLDVEBOLL
                                  " AND idc_mmnumdoc = " & NTSCInt(rigaM("ec_numdoc")) & " " & _
                                  " AND idc_mmriga = " & NTSCInt(rigaM("ec_riga"))
 
-                        rsdoc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        rsdoc = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                         ' Only a distribution marked as consumed (idc_cons 'S') that has a
                         ' matching execution row is found. Its ies_ivmid then becomes the row's
                         ' line id.
@@ -352,7 +352,7 @@ Partial Public Class CLDVEBOLL
                                      " AND idc_mmserie = " & CStrSQL(rigaM("ec_serie")) & _
                                      " AND idc_mmnumdoc = " & NTSCInt(rigaM("ec_numdoc")) & " " & _
                                      " AND idc_mmriga = " & NTSCInt(rigaM("ec_riga"))
-                            Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                             ' This is set before the next check so that the row goes through the
                             ' ivm_id branch, which deletes the execution rows for the line just
                             ' found.
@@ -368,7 +368,7 @@ Partial Public Class CLDVEBOLL
                              " INNER JOIN imprevmov ON (impreven.codditt = imprevmov.codditt AND ipr_anno = ivm_anno AND ipr_serie = ivm_serie AND ipr_idproj = ivm_idproj AND ipr_vers = ivm_vers) " & _
                              " WHERE ipr_status = 'A'" & _
                              " AND ivm_id = " & NTSCInt(rigaM("ec_ivmid"))
-                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                     If rs.Rows.Count > 0 Then
                         nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
@@ -395,7 +395,7 @@ Partial Public Class CLDVEBOLL
                                  " AND idc_mmserie = " & CStrSQL(rigaM("ec_serie")) & _
                                  " AND idc_mmnumdoc = " & NTSCInt(rigaM("ec_numdoc")) & " " & _
                                  " AND idc_mmriga = " & NTSCInt(rigaM("ec_riga"))
-                        Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                         strSQL = " DELETE FROM IMESEC WHERE codditt = " & CStrSQL(strDitta) & _
                                  " AND ies_anno = " & nAnnoProj.ToString() & _
@@ -408,7 +408,7 @@ Partial Public Class CLDVEBOLL
                                  " AND ies_mmserie = " & CStrSQL(rigaM("ec_serie")) & _
                                  " AND ies_mmnumdoc = " & NTSCInt(rigaM("ec_numdoc")) & " " & _
                                  " AND ies_mmriga = " & NTSCInt(rigaM("ec_riga"))
-                        Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     End If
                 Else
                     ' When there is no line id, this falls back to the project's 'K' line for the
@@ -420,7 +420,7 @@ Partial Public Class CLDVEBOLL
                              " WHERE ipr_status = 'A'" & _
                              " AND ivm_commeca = " & NTSCInt(rigaM("ec_commeca")) & _
                              " AND ivm_tiporiga = 'K'"
-                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                    rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     If rs.Rows.Count > 0 Then
                         nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
                         cSerieProj = rs.Rows(0).Item("ipr_serie").ToString()
@@ -447,7 +447,7 @@ Partial Public Class CLDVEBOLL
                                  " AND idc_mmserie = " & CStrSQL(rigaM("ec_serie")) & _
                                  " AND idc_mmnumdoc = " & NTSCInt(rigaM("ec_numdoc")) & " " & _
                                  " AND idc_mmriga = " & NTSCInt(rigaM("ec_riga"))
-                        Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                         strSQL = " DELETE FROM IMESEC WHERE codditt = " & CStrSQL(strDitta) & _
                                  " AND ies_idcanno = " & nAnnoProj.ToString() & _
@@ -460,7 +460,7 @@ Partial Public Class CLDVEBOLL
                                  " AND ies_mmserie = " & CStrSQL(rigaM("ec_serie")) & _
                                  " AND ies_mmnumdoc = " & NTSCInt(rigaM("ec_numdoc")) & " " & _
                                  " AND ies_mmriga = " & NTSCInt(rigaM("ec_riga"))
-                        Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                        Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     End If
                 End If
 
@@ -477,7 +477,7 @@ Partial Public Class CLDVEBOLL
                          " AND ivm_idproj = " & nIdProj.ToString() & _
                          " AND ivm_vers = " & nVersProj.ToString() & _
                          " AND ivm_id = " & nIdIvmid.ToString()
-                rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                 If rs.Rows.Count > 0 Then
                     If strFlImpiant = "D" Then
@@ -560,7 +560,7 @@ Partial Public Class CLDVEBOLL
                          "   AND ivm_idproj = " & nIdProj & _
                          "   AND ivm_vers = " & nVersProj & _
                          "   AND ivm_id = " & nIdIvmid & ""
-                Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                 '****************************************************************************
                 ' CONTROLLO DEL KIT IMPIANTISTA
@@ -586,7 +586,7 @@ Partial Public Class CLDVEBOLL
                      "   AND ipr_serie = " & CStrSQL(cSerieProj) & _
                      "   AND ipr_idproj = " & nIdProj & _
                      "   AND ipr_vers = " & nVersProj
-            Execute(strSQL, CLE__APP.DBTIPO.ANAG, cn)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
             ' Commits every delete and update above in a single step.
             ChiudiTrans()

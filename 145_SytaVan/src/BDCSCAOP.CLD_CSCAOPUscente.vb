@@ -15,7 +15,7 @@ Partial Public Class CLDCSCAOP
 					"WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
 					" AND tb_codpecs = 1"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TABPECS")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABPECS")
 			
 			Return True
 		Catch Err As Exception
@@ -100,7 +100,7 @@ Partial Public Class CLDCSCAOP
 					" GROUP BY ap_dataprev " & _
 					" ORDER BY ap_dataprev"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTCAOP")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTCAOP")
 			
 			Return True
 		Catch Err As Exception
@@ -146,7 +146,7 @@ Partial Public Class CLDCSCAOP
 			' Ordering by ap_opinc keeps each main technician's activities together.
 			strSQL = strSQL & " ORDER BY ap_opinc"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ATTPREVC")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ATTPREVC")
 			
 			Return True
 		Catch Err As Exception
@@ -171,7 +171,7 @@ Partial Public Class CLDCSCAOP
 					") AS tmp " & _
 					" INNER JOIN cract ON tmp.codditt = cract.codditt AND tmp.ca_codcrac = cract.ca_codcrac "
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "CRACT")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "CRACT")
 			
 			Return True
 		Catch Err As Exception
@@ -192,7 +192,7 @@ Partial Public Class CLDCSCAOP
 					" AND apd_codattp = " & strap_codattp & _
 					" AND apd_tiporiga = 'O'"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ATTPREVCD")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ATTPREVCD")
 			
 			If ds.Tables("ATTPREVCD").Rows.Count > 0 Then
 				With ds.Tables("ATTPREVCD").Rows(0)
@@ -252,7 +252,7 @@ Partial Public Class CLDCSCAOP
 					" AND instid = " & lIITtcaop & _
 					" AND tt_codorga = " & strap_opinc
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTCAOP")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTCAOP")
 			
 			Return True
 		Catch Err As Exception
@@ -293,7 +293,7 @@ Partial Public Class CLDCSCAOP
 					" WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
 					" AND instid = " & lIITtcaop
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTCAOP")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTCAOP")
 			
 			Return True
 		Catch Err As Exception
@@ -311,7 +311,7 @@ Partial Public Class CLDCSCAOP
 					" WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
 					" AND og_progr = " & lHleaCodorga
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ORGANIG")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ORGANIG")
 			
 			Return True
 		Catch Err As Exception
@@ -405,7 +405,7 @@ Partial Public Class CLDCSCAOP
 					"   INNER JOIN tabtaco ON TMP.codditt = tabtaco.codditt AND TMP.ap_codtaco = tabtaco.tb_codtaco" & _
 					" ORDER BY TMP.ap_oraprev"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ATTPREVC")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ATTPREVC")
 			
 			Return True
 		Catch Err As Exception
@@ -424,7 +424,7 @@ Partial Public Class CLDCSCAOP
 					" AND instid = " & lIITthlea & _
 					" AND tt_riga = " & lRiga
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTHLEA")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
 			
 			Return True
 		Catch Err As Exception
@@ -480,7 +480,7 @@ Partial Public Class CLDCSCAOP
 					" AND instid = " & lIITthlea & _
 					" AND tt_riga = " & lRiga
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTHLEA")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
 			
 			Return True
 		Catch Err As Exception
@@ -523,7 +523,7 @@ Partial Public Class CLDCSCAOP
 					" AND instid = " & lIITthlea & _
 					" ORDER BY codditt, instid, tt_riga"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTHLEA")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
 			
 			Return True
 		Catch Err As Exception
@@ -544,7 +544,7 @@ Partial Public Class CLDCSCAOP
 					" AND ap_codattp IN (" & strDaatElenco & ")" & _
 					" ORDER BY attprevc.codditt, attprevc.ap_codattp"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "NNCHIAM")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNCHIAM")
 			
 			Return True
 		Catch Err As Exception
@@ -564,7 +564,7 @@ Partial Public Class CLDCSCAOP
 					" AND apd_codattp = " & strap_codattp & _
 					" AND apd_tiporiga = 'O'"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ATTPREVCD")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ATTPREVCD")
 			
 			Return True
 		Catch Err As Exception

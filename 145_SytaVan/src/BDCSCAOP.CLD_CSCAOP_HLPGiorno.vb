@@ -112,7 +112,7 @@ Partial Public Class CLDCSCAOP
 						bPrimoTesto = True
 						
 						strSQL = "SELECT " & strNomeCampoTesto & " As Testo" & " FROM TTHLEA" & " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITthlea & " AND tt_riga = " & lRiga
-						dsTthlea = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTHLEA")
+						dsTthlea = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
 						
 						If dsTthlea.Tables("TTHLEA").Rows.Count > 0 Then
 							' A non-empty cell means another activity already sits in this slot,
@@ -147,7 +147,7 @@ Partial Public Class CLDCSCAOP
 						Execute(strSQL)
 						
 						strSQL = "SELECT " & strNomeCampoColore & " As Colore" & " FROM TTHLEA" & " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITthlea & " AND tt_riga = " & lRiga
-						dsTthlea = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTHLEA")
+						dsTthlea = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
 						
 						lColore = CLN__STD.NTSCInt(dsTthlea.Tables("TTHLEA").Rows(0)("Colore"))
 						
@@ -262,7 +262,7 @@ Partial Public Class CLDCSCAOP
 					" AND instid = " & lIITthlea & _
 					" ORDER BY codditt, instid, tt_riga"
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "TTHLEA")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
 			
 			Return True
 		Catch Err As Exception
@@ -369,7 +369,7 @@ Partial Public Class CLDCSCAOP
 					" FROM organig INNER JOIN tabcope ON tabcope.codditt = organig.codditt AND tabcope.tb_codcope = organig.og_codcope" & _
 					" WHERE tb_flcs = 'S' AND organig.codditt = " & CLN__STD.CStrSQL(strDitta)
 			
-			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZIENDA, "ORGANIG")
+			ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ORGANIG")
 			
 			Return True
 		Catch Err As Exception

@@ -2305,9 +2305,9 @@ Public Class CLDXXCMAI
             strMySQL = "SELECT OpNome FROM operat" & _
                 " WHERE OpNome = " & CLN__STD.CStrSQL(strUser)
 
-            ' Read through DBTIPO.MOD_XX, not the default connection used by the other queries of
+            ' Read through DBTIPO.DBAZI, not the default connection used by the other queries of
             ' this class.
-            dttOut = OpenRecordset(strMySQL, CLE__APP.DBTIPO.MOD_XX)
+            dttOut = OpenRecordset(strMySQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
         Catch Err As Exception
@@ -2322,7 +2322,7 @@ Public Class CLDXXCMAI
             strMySQL = "SELECT OpNome FROM OPERAT" & _
             " WHERE OpNome = " & CLN__STD.CStrSQL(strOpnome)
 
-            dttTemp = OpenRecordset(strMySQL, CLE__APP.DBTIPO.MOD_XX)
+            dttTemp = OpenRecordset(strMySQL, CLE__APP.DBTIPO.DBAZI)
 
             If dttTemp.Rows.Count = 0 Then Return False
 

@@ -24,7 +24,7 @@ Public Class CLDVEBANC
 
       ' The DataSet table is named "CONDBAN", and callers that read ds by table name depend on
       ' that name.
-      ds = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION, "CONDBAN")
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "CONDBAN")
 
       Return True
 
@@ -50,7 +50,7 @@ Public Class CLDVEBANC
                 " FROM condban" & _
                 " WHERE codditt = " + CStrSQL(strDitta) + " AND cb_codbanc = " + CStr(lCodBanc) + " AND cb_causale = " + CStr(lCodCauc) + " ORDER BY cb_codbanc, cb_causale"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION, "CONDBAN")
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "CONDBAN")
 
       Return True
 
@@ -76,7 +76,7 @@ Public Class CLDVEBANC
                 " FROM tassi" & _
                 " WHERE codditt = " + CStrSQL(strDitta) + " AND tx_codbanc = " + CStr(lCodbanc) + " AND tx_dtvalid = " + CDataSQL(strDtvalid) + " ORDER BY tx_codbanc, tx_dtvalid"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION, "TASSI")
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "TASSI")
       Return True
 
     Catch EX As Exception
@@ -99,7 +99,7 @@ Public Class CLDVEBANC
                 " FROM tassi" & _
                 " WHERE codditt = " + CStrSQL(strDitta) + " AND tx_codbanc = " + CStr(lCodbanc) + " ORDER BY tx_codbanc, tx_dtvalid"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION, "TASSI")
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "TASSI")
       Return True
 
     Catch EX As Exception
@@ -163,7 +163,7 @@ Public Class CLDVEBANC
                " WHERE codditt = " & CStrSQL(strDitta) & " AND an_codbanc = " & CStr(nCodBanc) & _
                " AND an_tipo IN ('C', 'F')"
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -191,7 +191,7 @@ Public Class CLDVEBANC
                " FROM testmag" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND tm_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -271,7 +271,7 @@ Public Class CLDVEBANC
                " FROM testord" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND td_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -323,7 +323,7 @@ Public Class CLDVEBANC
                " FROM scaden" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND sc_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -339,7 +339,7 @@ Public Class CLDVEBANC
                " FROM scaden" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND sc_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -356,7 +356,7 @@ Public Class CLDVEBANC
                " FROM imppn" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND pn_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -375,7 +375,7 @@ Public Class CLDVEBANC
                " FROM testpar" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND tm_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -392,7 +392,7 @@ Public Class CLDVEBANC
                " FROM testf24" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND tf_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 
@@ -426,7 +426,7 @@ Public Class CLDVEBANC
                " FROM testcom" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND tc_codbanc = " & CStr(nCodBanc)
 
-      dt = Me.OpenRecordset(strSQL, DBTIPO.CONNECTION)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
       If dt.Rows.Count > 0 Then
         Dim dr As DataRow = dt.Rows(0)
 

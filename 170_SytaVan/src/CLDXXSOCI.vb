@@ -3,7 +3,7 @@ Imports System.Data.Common
 ''' <summary>
 ''' Data access for the social module: relations between operators and contact lists, posts with
 ''' attachments, comments, reactions and notification settings, internal messages, and order and
-''' offer lookups. Queries run against the company database unless CLE__APP.DBTIPO.CNO is passed,
+''' offer lookups. Queries run against the company database unless CLE__APP.DBTIPO.DBAZI is passed,
 ''' which is used for operator and connection data.
 ''' </summary>
 Public Class CLDXXSOCI
@@ -232,7 +232,7 @@ Public Class CLDXXSOCI
             'Operat
             strSQL = "SELECT operat.* FROM operat " & _
                      " WHERE opNome = " & CStrSQL(strUser)
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO, "OPERAT", dsOut)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "OPERAT", dsOut)
             If dsOut.Tables("OPERAT").Rows.Count = 0 Then Return False
 
             'Tabanaz (Regione azienda)
@@ -1193,7 +1193,7 @@ Public Class CLDXXSOCI
 
             strSQL = "SELECT opSuTipoUser FROM operat " & _
                         " WHERE opNome = " & CStrSQL(strUser)
-            dttTipoUser = OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO)
+            dttTipoUser = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             ' An unknown operator is treated as type "N", not social.
             If dttTipoUser.Rows.Count = 0 Then Return "N"
@@ -1908,7 +1908,7 @@ Public Class CLDXXSOCI
         Try
             strSQL = "SELECT * FROM operat " & _
                      " WHERE opNome = " & CStrSQL(strUser)
-            dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO)
+            dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             If dttOperat.Rows.Count = 0 Then Return False
 
@@ -1976,23 +1976,23 @@ Public Class CLDXXSOCI
         Try
             strSQL = "UPDATE operat SET opSuTipoUser = " & CStrSQL(strTipo) & _
                      " WHERE opNome = " & CStrSQL(strUser)
-            Execute(strSQL, CLE__APP.DBTIPO.CNO)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             'Dati anagrafici solo se non ancora impostati
             strSQL = "UPDATE operat SET opDescont = " & CStrSQL(strCognome) & _
                      " WHERE opNome = " & CStrSQL(strUser) & _
                      " AND ISNULL(opDescont, '') = ''"
-            Execute(strSQL, CLE__APP.DBTIPO.CNO)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             strSQL = "UPDATE operat SET opDescont2 = " & CStrSQL(strNome) & _
                      " WHERE opNome = " & CStrSQL(strUser) & _
                      " AND ISNULL(opDescont2, '') = ''"
-            Execute(strSQL, CLE__APP.DBTIPO.CNO)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             strSQL = "UPDATE operat SET opSumail = " & CStrSQL(strEmail) & _
                      " WHERE opNome = " & CStrSQL(strUser) & _
                      " AND ISNULL(opSumail, '') = ''"
-            Execute(strSQL, CLE__APP.DBTIPO.CNO)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -2029,7 +2029,7 @@ Public Class CLDXXSOCI
 
                     strSQL = "SELECT OpNome FROM operat " & _
                              " WHERE OpNome = " & CStrSQL(strUtente)
-                    dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO)
+                    dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
                     If dttOperat.Rows.Count = 0 Then Exit Do
 
                     nCont += 1
@@ -2037,7 +2037,7 @@ Public Class CLDXXSOCI
 
                 'Ruolo
                 strSQL = "SELECT * FROM RUOLI WHERE ru_gruppo = 1"
-                dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO)
+                dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
                 If dttOperat.Rows.Count > 0 Then
                     strRuolo = NTSCStr(dttOperat.Rows(0).Item("ru_codruol"))
                 Else
@@ -2051,7 +2051,7 @@ Public Class CLDXXSOCI
                          ", " & CStrSQL(.Item("og_descont2")) & _
                          ", 'S', " & CStrSQL(.Item("og_email")) & _
                          ", " & CStrSQL(strTipo) & ")"
-                Execute(strSQL, CLE__APP.DBTIPO.CNO)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
                 ' The org-chart row is linked to the new operator so that GetUserData can find the
                 ' user from the company.
@@ -2289,7 +2289,7 @@ Public Class CLDXXSOCI
 
             strSQL = "SELECT operat.* FROM operat " & _
                      " WHERE opNome = " & CStrSQL(oApp.User.Nome)
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO, "OPERAT", dsOut)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "OPERAT", dsOut)
 
             Return True
 
@@ -2315,7 +2315,7 @@ Public Class CLDXXSOCI
             ' the comment author and OPERAT_2 holds the post author.
             strSQL = "SELECT operat.* FROM operat " & _
                      " WHERE opNome = " & CStrSQL(dsOut.Tables("SUPOSTCO").Rows(0).Item("spc_opnome"))
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO, "OPERAT", dsOut)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "OPERAT", dsOut)
 
             strSQL = "SELECT supostt.* FROM supostt " & _
                     " WHERE spt_postid = " & lIdPost
@@ -2323,7 +2323,7 @@ Public Class CLDXXSOCI
 
             strSQL = "SELECT operat.* FROM operat " & _
                      " WHERE opNome = " & CStrSQL(dsOut.Tables("SUPOSTT").Rows(0).Item("spt_opnome"))
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO, "OPERAT_2", dsOut)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "OPERAT_2", dsOut)
 
             Return True
 
@@ -2346,7 +2346,7 @@ Public Class CLDXXSOCI
             ' The message with id lMessaggio must exist, because its sender is read from row 0.
             strSQL = "SELECT operat.* FROM operat " & _
                      " WHERE opNome = " & CStrSQL(dsOut.Tables("EMAILS").Rows(0).Item("em_opmitt"))
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO, "OPERAT", dsOut)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "OPERAT", dsOut)
 
             Return True
 
@@ -2436,7 +2436,7 @@ Public Class CLDXXSOCI
         Try
             strSQL = "SELECT opSumail FROM operat " & _
                     " WHERE opNome = " & CStrSQL(strUser)
-            dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO)
+            dttOperat = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             If dttOperat.Rows.Count = 0 Then Return ""
 
@@ -2458,7 +2458,7 @@ Public Class CLDXXSOCI
             strSQL = "SELECT * FROM conness " & _
                     " WHERE cn_opnome = " & CStrSQL(strOperat)
             ' Any connection row for the operator counts as online.
-            If OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO).Rows.Count > 0 Then Return True
+            If OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI).Rows.Count > 0 Then Return True
 
             Return False
 
@@ -2582,7 +2582,7 @@ Public Class CLDXXSOCI
                      " FROM Operat " & _
                      " WHERE OpSutipouser <> 'N'"
 
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.CNO)
+            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 

@@ -90,7 +90,7 @@ Partial Public Class CLDVEPNFA
             " AND di_anno = " & nAnno & _
             " AND di_numero = " & nNumero & _
             " AND di_tipodich = '1'"
-			dttTemp = OpenRecordset(strSQL, DBTIPO.PDEFAULT, dbConn)
+			dttTemp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
 			
 			' Only received intent declarations (di_tipodich = '1') are changed. Any other
 			' document, or a missing one, returns True untouched.
@@ -104,7 +104,7 @@ Partial Public Class CLDVEPNFA
 				" AND di_tipo = " & CStrSQL(strTipo) & _
 				" AND di_anno = " & nAnno & _
 				" AND di_numero = " & nNumero
-				nExecute = Execute(strSQL, DBTIPO.PDEFAULT, dbConn)
+				nExecute = Execute(strSQL, DBTIPO.DBAZI, dbConn)
 				' No affected rows is reported as False, not as an exception.
 				If nExecute = 0 Then Return False
 			Else
@@ -113,7 +113,7 @@ Partial Public Class CLDVEPNFA
 				" AND di_tipo = " & CStrSQL(strTipo) & _
 				" AND di_anno = " & nAnno & _
 				" AND di_numero = " & nNumero
-				nExecute = Execute(strSQL, DBTIPO.PDEFAULT, dbConn)
+				nExecute = Execute(strSQL, DBTIPO.DBAZI, dbConn)
 				If nExecute = 0 Then Return False
 			End If
 			
@@ -220,7 +220,7 @@ Partial Public Class CLDVEPNFA
 			
 			'---Se nNumreg <> 0 allora è un campo valorizzato e devo cancellare
 			'---e sovrascrivere la registrazione precedentemente creata.
-			conn1 = ApriDB(DBTIPO.PDEFAULT)
+			conn1 = ApriDB(DBTIPO.DBAZI)
 			ApriTrans(conn1)
 			
 			' The earlier registration is deleted only when both its number and date were read
@@ -230,7 +230,7 @@ Partial Public Class CLDVEPNFA
 				"WHERE codditt = " & CStrSQL(strDitta) & _
 				" AND mi_datreg = " & CDataSQL(strDataCanc) & _
 				" AND mi_numreg = " & nNumreg
-				Execute(strSQL, DBTIPO.PDEFAULT, conn1)
+				Execute(strSQL, DBTIPO.DBAZI, conn1)
 			End If
 			
 			' The next number is MAX + 1 for the registration date, read on conn1 inside the
@@ -239,7 +239,7 @@ Partial Public Class CLDVEPNFA
 			strSQL = "SELECT MAX(mi_numreg) AS Numero FROM movivafig " & _
             "WHERE codditt = " & CStrSQL(strDitta) & _
             " AND mi_datreg = " & CDataSQL(strDatreg)
-			dttTemp = OpenRecordset(strSQL, DBTIPO.PDEFAULT, conn1)
+			dttTemp = OpenRecordset(strSQL, DBTIPO.DBAZI, conn1)
 			If dttTemp.Rows.Count > 0 Then
 				If Not (dttTemp.Rows(0).Item("Numero").Equals(System.DBNull.Value)) Then
 					nInd = NTSCInt(dttTemp.Rows(0).Item("Numero")) + 1
@@ -267,7 +267,7 @@ Partial Public Class CLDVEPNFA
 					strSQL = "SELECT tb_aliq, tb_tipacq FROM tabciva WHERE tb_codciva = " & _
 					NTSCInt(dtrTm("tm_codiva_" & nDati.ToString))
 					
-					dttTemp = OpenRecordset(strSQL, DBTIPO.PDEFAULT, conn1)
+					dttTemp = OpenRecordset(strSQL, DBTIPO.DBAZI, conn1)
 					
 					If dttTemp.Rows.Count > 0 Then
 						nPerind = NTSCDec(dttTemp.Rows(0).Item("tb_aliq"))
@@ -300,7 +300,7 @@ Partial Public Class CLDVEPNFA
 					CStrSQL(IIf(dtrTm("tb_prestserv").ToString = "N", "M", dtrTm("tb_prestserv").ToString).ToString) & _
 					", 'O', 'N')"
 					
-					Execute(strSQL, DBTIPO.PDEFAULT, conn1)
+					Execute(strSQL, DBTIPO.DBAZI, conn1)
 					
 					
 					' This runs once per written slot with the same values. It points testmag at
@@ -318,7 +318,7 @@ Partial Public Class CLDVEPNFA
 						" AND tm_serie = " & CStrSQL(NTSCStr(.Item("tm_serie"))) & _
 						" AND tm_numdoc = " & NTSCInt(.Item("tm_numdoc"))
 						
-						Execute(strSQL, DBTIPO.PDEFAULT, conn1)
+						Execute(strSQL, DBTIPO.DBAZI, conn1)
 						
 					End With
 					
@@ -366,7 +366,7 @@ Partial Public Class CLDVEPNFA
             "ORDER BY pn_datreg ASC"
 			' This takes the earliest non-integrative entry of the open item whose causale has
 			' tb_tipmov = 'O'.
-			dsOut = OpenRecordset(strSQL, DBTIPO.PDEFAULT, "PRINOT", Nothing)
+			dsOut = OpenRecordset(strSQL, DBTIPO.DBAZI, "PRINOT", Nothing)
 			
 			' With no such entry, dsOut holds only an empty PRINOT table. MOVIVA and SALDO are not
 			' added.
@@ -377,7 +377,7 @@ Partial Public Class CLDVEPNFA
             " AND mi_datreg = " & CDataSQL(NTSCDate(dsOut.Tables("PRINOT").Rows(0).Item("pn_datreg"))) & _
             " AND mi_numreg = " & NTSCInt(dsOut.Tables("PRINOT").Rows(0).Item("pn_numreg"))
 			
-			OpenRecordset(strSQL, DBTIPO.PDEFAULT, "MOVIVA", dsOut)
+			OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVIVA", dsOut)
 			
 			' The balance sums every non-integrative entry of the open item, whatever its causale.
 			strSQL = "SELECT sum(pn_importo) as xx_saldo  FROM prinot " & _
@@ -387,7 +387,7 @@ Partial Public Class CLDVEPNFA
             " AND pn_alfpar = " & CStrSQL(strAlfpar) & _
             " AND pn_numpar = " & lNumpar & _
             " AND pn_integr = 'N'"
-			OpenRecordset(strSQL, DBTIPO.PDEFAULT, "SALDO", dsOut)
+			OpenRecordset(strSQL, DBTIPO.DBAZI, "SALDO", dsOut)
 			
 			Return True
 			

@@ -37,20 +37,20 @@ Partial Public Class CLDMGARTV
 
 			strMsg = ""
 			
-			dbConn = ApriDB(DBTIPO.DBODBC)
+			dbConn = ApriDB(DBTIPO.DBAZI)
 			ApriTrans(dbConn)
 			
 			'controllo esistenza articolo root
 			
 			strSQL = "SELECT artico.ar_codart" & " FROM artico" & " WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codart = " & CStrSQL(strArtvCodroot)
 			
-			dsArticoTmp = OpenRecordset(strSQL, DBTIPO.DBODBC, "ARTICO", Nothing, dbConn)
+			dsArticoTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTICO", Nothing, dbConn)
 			
 			' The root item is inserted from the first row of ds ARTICO when it is missing, so
 			' that table must hold a row.
 			If dsArticoTmp.Tables("ARTICO").Rows.Count() = 0 Then
 				strSQL = "INSERT INTO artico " & GetQueryInsertField(ds.Tables("ARTICO"), "ar_", "") & " VALUES " & GetQueryInsertValue(ds.Tables("ARTICO"), ds.Tables("ARTICO").Rows(0), "ar_", "")
-				Me.Execute(strSQL, DBTIPO.DBODBC, dbConn)
+				Me.Execute(strSQL, DBTIPO.DBAZI, dbConn)
 			End If
 			
 			' The three aliases are cross joined, so the result has one row per combination of
@@ -87,7 +87,7 @@ Partial Public Class CLDMGARTV
 			
 			strSQL = Mid(strSQL, 1, Len(strSQL) - 1) & ")"
 			
-			dsMtr = OpenRecordset(strSQL, DBTIPO.DBODBC, "ARTVAR", Nothing, dbConn)
+			dsMtr = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTVAR", Nothing, dbConn)
 			
 			For i = 0 To dsMtr.Tables("ARTVAR").Rows.Count - 1
 				Dim dtrMtr As DataRow = dsMtr.Tables("ARTVAR").Rows(i)
@@ -96,7 +96,7 @@ Partial Public Class CLDMGARTV
 				' codes. For example, root "MAG" with "R", "L" and "01" gives "MAGRL01".
 				strSQL = "SELECT artico.ar_codart" & " FROM artico" & " WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codart = " & CStrSQL(Trim(strArtvCodroot) & Trim(NTSCStr(dtrMtr.Item("codvar1"))) & Trim(NTSCStr(dtrMtr.Item("codvar2"))) & Trim(NTSCStr(dtrMtr.Item("codvar3"))))
 				
-				dsArticoTmp = OpenRecordset(strSQL, DBTIPO.DBODBC, "ARTICO", Nothing, dbConn)
+				dsArticoTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTICO", Nothing, dbConn)
 				
 				If dsArticoTmp.Tables("ARTICO").Rows.Count() = 0 Then
 					' The composed description is the root description and the three variant
@@ -112,7 +112,7 @@ Partial Public Class CLDMGARTV
 					
 					strSQL = strSQL & "," & CDblSQL(NTSCDec(dtrTmp.Item("ar_scomin"))) & ", " & CDblSQL(NTSCDec(dtrTmp.Item("ar_scomax"))) & ", " & CDblSQL(NTSCDec(dtrTmp.Item("ar_minord"))) & ", " & CStrSQL(NTSCStr(dtrTmp.Item("ar_inesaur"))) & ", " & CStrSQL(NTSCStr(dtrTmp.Item("ar_note"))) & ", " & CStrSQL(Trim(strArtvCodroot) & Trim(NTSCStr(dtrMtr.Item("codvar1"))) & Trim(NTSCStr(dtrMtr.Item("codvar2"))) & Trim(NTSCStr(dtrMtr.Item("codvar3")))) & "," & CStrSQL(dtrTmp.Item("ar_formula")) & "," & CStrSQL(Trim(strArtvCodroot)) & ")"
 					
-					lngRows = Execute(strSQL, DBTIPO.DBODBC, dbConn)
+					lngRows = Execute(strSQL, DBTIPO.DBAZI, dbConn)
 					
 					' A barcode is requested only when the insert reported an affected row.
 					If bCreaBarcodeE13 And lngRows > 0 Then
@@ -159,7 +159,7 @@ Partial Public Class CLDMGARTV
             If LegNuma(strDitta, "BC", " ", 0, True, dbConn) <= 99999 Then
                 strSQL = "SELECT bc_codart FROM barcode" & " WHERE codditt = " & CStrSQL(strDitta) & " AND bc_codart = " & CStrSQL(strCodart) & _
                         " ORDER BY codditt, bc_code"
-                dsBarcodeTmp = OpenRecordset(strSQL, DBTIPO.DBODBC, "BARCODE", Nothing, dbConn)
+                dsBarcodeTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, "BARCODE", Nothing, dbConn)
                 
                 ' An item that already has a barcode is left unchanged, and the call still returns
                 ' True.
@@ -180,7 +180,7 @@ Partial Public Class CLDMGARTV
                     
                     strSQL = "INSERT INTO barcode (codditt, bc_codart, bc_datins, bc_code, bc_unmis, bc_quant, bc_orins, bc_datagg, bc_oragg, bc_tipo) " & "VALUES (" & CStrSQL(strDitta) & ", " & CStrSQL(strCodart) & ", " & CDataSQL(Now.ToShortDateString()) & ", " & CStrSQL(strBCCode) & ", " & CStrSQL(strUnmis) & ", " & "1, " & lngBCCode & ", " & CDataSQL(Now.ToShortDateString()) & ", " & lngBCCode & ", 'E'" & ")"
                     
-                    Execute(strSQL, DBTIPO.DBODBC, dbConn)
+                    Execute(strSQL, DBTIPO.DBAZI, dbConn)
                 End If
             End If
             Return True

@@ -36,7 +36,7 @@ Partial Public Class CLDMGARTV
                                 "AND lc_codcas = ' ' AND lc_conto > 0 " &
                          "ORDER BY lc_conto"
                     ' loggo l'update fatto con il risultato della query
-                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "LISTINI", Nothing, dbConn)
+                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "LISTINI", Nothing, dbConn)
                     ' Timestamps are updated before the delete. The accounts are found through the
                     ' very rows about to be removed, so after the delete this query would return
                     ' nothing.
@@ -48,7 +48,7 @@ Partial Public Class CLDMGARTV
                        " AND listini.lc_codart = " & CStrSQL(strArtvCodroot)
 
                     'LANCIO COMANDO PER DELETE
-                    Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
 
                     'Cancellazione condizioni di fornitura
                     sSQL = "SELECT DISTINCT per_conto FROM perprov " & _
@@ -57,7 +57,7 @@ Partial Public Class CLDMGARTV
                                 "AND per_conto > 0 " & _
                             "ORDER BY per_conto"
                     ' loggo l'update fatto con il risultato della query
-                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "PERPROV", Nothing, dbConn)
+                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "PERPROV", Nothing, dbConn)
                     For Counter = 0 To rsData.Tables("PERPROV").Rows.Count - 1
                         UpdateTimeStampConto(strDitta, NTSCInt(rsData.Tables("PERPROV").Rows(Counter)!per_conto), dbConn)
                     Next Counter
@@ -66,7 +66,7 @@ Partial Public Class CLDMGARTV
                        " AND perprov.per_codart = " & CStrSQL(strArtvCodroot)
 
                     'LANCIO COMANDO PER DELETE
-                    Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
 
                     'Cancellazione sconti
                     sSQL = "SELECT DISTINCT so_conto FROM sconti " & _
@@ -75,7 +75,7 @@ Partial Public Class CLDMGARTV
                                 "AND so_clscar = 0 AND so_conto > 0 " & _
                             "ORDER BY so_conto"
                     ' loggo l'update fatto con il risultato della query
-                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "SCONTI", Nothing, dbConn)
+                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "SCONTI", Nothing, dbConn)
                     For Counter = 0 To rsData.Tables("SCONTI").Rows.Count - 1
                         UpdateTimeStampConto(strDitta, NTSCInt(rsData.Tables("SCONTI").Rows(Counter)!so_conto), dbConn)
                     Next Counter
@@ -84,7 +84,7 @@ Partial Public Class CLDMGARTV
                        " AND sconti.so_codart = " & CStrSQL(strArtvCodroot)
 
                     'LANCIO COMANDO PER DELETE
-                    Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
 
                 Case Else
                     ' The shared filter is built first, the article condition for strPrevar is
@@ -108,7 +108,7 @@ Partial Public Class CLDMGARTV
                     End Select
                     sSQL &= " ORDER BY lc_conto"
                     ' loggo l'update fatto con il risultato della query
-                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "LISTINI", Nothing, dbConn)
+                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "LISTINI", Nothing, dbConn)
                     For Counter = 0 To rsData.Tables("LISTINI").Rows.Count - 1
                         UpdateTimeStampConto(strDitta, NTSCInt(rsData.Tables("LISTINI").Rows(Counter)!lc_conto), dbConn)
                     Next Counter
@@ -130,7 +130,7 @@ Partial Public Class CLDMGARTV
                                                          " AND ar_codroot = " & CStrSQL(strArtvCodroot) & ")"
                     End Select
                     'LANCIO COMANDO PER DELETE
-                    Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
 
                     'Cancellazione condizioni di fornitura
                     sSQL = "SELECT DISTINCT per_conto FROM perprov " &
@@ -152,7 +152,7 @@ Partial Public Class CLDMGARTV
                     End Select
                     sSQL &= " ORDER BY per_conto"
                     ' loggo l'update fatto con il risultato della query
-                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "PERPROV", Nothing, dbConn)
+                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "PERPROV", Nothing, dbConn)
                     For Counter = 0 To rsData.Tables("PERPROV").Rows.Count - 1
                         UpdateTimeStampConto(strDitta, NTSCInt(rsData.Tables("PERPROV").Rows(Counter)!per_conto), dbConn)
                     Next Counter
@@ -174,7 +174,7 @@ Partial Public Class CLDMGARTV
                                                          " AND ar_codroot = " & CStrSQL(strArtvCodroot) & ")"
                     End Select
                     'LANCIO COMANDO PER DELETE
-                    Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
 
                     'Cancellazione sconti
                     sSQL = "SELECT DISTINCT so_conto FROM sconti " &
@@ -196,7 +196,7 @@ Partial Public Class CLDMGARTV
                     End Select
                     sSQL &= " ORDER BY so_conto"
                     ' loggo l'update fatto con il risultato della query
-                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "SCONTI", Nothing, dbConn)
+                    rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "SCONTI", Nothing, dbConn)
                     For Counter = 0 To rsData.Tables("SCONTI").Rows.Count - 1
                         UpdateTimeStampConto(strDitta, NTSCInt(rsData.Tables("SCONTI").Rows(Counter)!so_conto), dbConn)
                     Next Counter
@@ -218,7 +218,7 @@ Partial Public Class CLDMGARTV
                                                           " AND ar_codroot = " & CStrSQL(strArtvCodroot) & ")"
                     End Select
                     'LANCIO COMANDO PER DELETE
-                    Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
             End Select
 
             ' True is returned for any strPrevar once the statements ran. strError is never set by
@@ -254,7 +254,7 @@ Partial Public Class CLDMGARTV
                     "AND ar_codroot = " & CStrSQL(strArtvCodroot) & " " &
                     "ORDER BY codditt, ar_codart"
             ' loggo l'update fatto con il risultato della query
-            rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "ARTICO", Nothing, dbConn)
+            rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "ARTICO", Nothing, dbConn)
             ' With no rows under this root the loop is skipped, and only the root row delete below
             ' runs.
             For Counter = 0 To rsData.Tables("ARTICO").Rows.Count - 1
@@ -263,28 +263,28 @@ Partial Public Class CLDMGARTV
                 '''''''''''''''''''''''''' ''''''''''''''''''''''''''''''''
                 ' PULIZIA LOTTI PROPRIETA'
                 sSQL = "DELETE FROM lotcpro WHERE codditt = " & CStrSQL(strDitta) & " AND lp_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' PULIZIA LOTTI DEFINITORI
                 sSQL = "DELETE FROM lotcdef WHERE codditt = " & CStrSQL(strDitta) & " AND ld_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' PULIZIA FILE DI APPOGGIO STORICI
                 ' PER DATE CESSATE
                 sSQL = "DELETE artpro WHERE codditt = " & CStrSQL(strDitta) & " AND ap_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' PULIZIA FILE DI APPOGGIO ARTICOLI MODIFICATI
                 sSQL = "DELETE artprox WHERE codditt = " & CStrSQL(strDitta) & " AND apx_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' PULIZIA FILE DI APPOGGIO BAR CODE
                 sSQL = "DELETE barcode WHERE codditt = " & CStrSQL(strDitta) & " AND bc_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' PULIZIA FILE DI APPOGGIO COLLEGAMENTO CODICONTO/ARTICOLO
                 sSQL = "DELETE codarfo WHERE codditt = " & CStrSQL(strDitta) & " AND caf_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
                 ' Supplier code links are also removed per variant here. CancellaAllCodarfo
                 ' handles their account timestamps.
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' PULIZIA FILE DI APPOGGIO ARTICOLI DI VALORE
                 sSQL = "DELETE artval WHERE codditt = " & CStrSQL(strDitta) & " AND ax_codart = " & CStrSQL(rsData.Tables("ARTICO").Rows(Counter)!ar_codart)
-                Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 ' CANCELLAZIONE DELL'ARTICOLO => SOLO DELLA VARIANTE PERCHE' SE MOVIMENTATA NO!!!
                 Try
                     ' The variant is matched on root plus its three variant codes, not on
@@ -297,7 +297,7 @@ Partial Public Class CLDMGARTV
                             " AND ar_codvar3 = " & CStrSQL(NTSCStr(rsData.Tables("ARTICO").Rows(Counter)!ar_codvar3))
                     ' Any error raised by the delete, such as a reference from stock movements, is
                     ' reported to the user as a variant that has movements.
-                    intExecute = Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+                    intExecute = Execute(sSQL, DBTIPO.DBAZI, dbConn)
                 Catch ex As Exception
                     strError = "L'articolo: '|" & NTSCStr(rsData.Tables("ARTICO").Rows(Counter)!ar_codart) & "|' è movimentato,"
                     strError &= vbNewLine & "pertanto non può essere cancellato."
@@ -315,7 +315,7 @@ Partial Public Class CLDMGARTV
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             'CREO L'ISTRUZIONE SQL
             sSQL = "DELETE artico WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codart = " & CStrSQL(strArtvCodroot)
-            Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+            Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
             Return True
 
         Catch ex As Exception
@@ -337,7 +337,7 @@ Partial Public Class CLDMGARTV
             'PULIZIA DEI DATI STORICI => ARTVAR
             '''''''''''''''''''''''''''''''''''''
             sSQL = "DELETE artvar WHERE codditt = " & CStrSQL(strDitta) & " AND arv_codroot = " & CStrSQL(strArtvCodroot)
-            Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+            Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
             Return True
 
         Catch ex As Exception
@@ -358,7 +358,7 @@ Partial Public Class CLDMGARTV
             'PULIZIA DEI DATI STORICI => ARTROOT
             '''''''''''''''''''''''''''''''''''''
             sSQL = "DELETE artroot WHERE codditt = " & CStrSQL(strDitta) & " AND arr_codroot = " & CStrSQL(strArtvCodroot)
-            Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+            Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
             Return True
 
         Catch ex As Exception
@@ -385,7 +385,7 @@ Partial Public Class CLDMGARTV
                     "AND caf_conto > 0 " &
                     "ORDER BY caf_conto"
             ' loggo l'update fatto con il risultato della query
-            rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "CODARFO", Nothing, dbConn)
+            rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "CODARFO", Nothing, dbConn)
             ' This runs before the delete below, because the accounts are read from the rows being
             ' removed.
             For Counter = 0 To rsData.Tables("CODARFO").Rows.Count - 1
@@ -398,7 +398,7 @@ Partial Public Class CLDMGARTV
                     " WHERE codditt = " & CStrSQL(strDitta) &
                     " AND caf_codart IN (SELECT ar_codart FROM artico" &
                     " WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codroot = " & CStrSQL(strArtvCodroot) & ")"
-            Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+            Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
             Return True
 
         Catch ex As Exception
@@ -419,7 +419,7 @@ Partial Public Class CLDMGARTV
                     " WHERE codditt = " & CStrSQL(strDitta) &
                     " AND am_codart IN (SELECT ar_codart FROM artico" &
                     " WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codroot = " & CStrSQL(strArtvCodroot) & ")"
-            Call Execute(sSql, DBTIPO.DBAZIENDA, dbConn)
+            Call Execute(sSql, DBTIPO.DBAZI, dbConn)
 
             Return True
 
@@ -438,7 +438,7 @@ Partial Public Class CLDMGARTV
                     " WHERE codditt = " & CStrSQL(strDitta) &
                     " AND ak_codart IN (SELECT ar_codart FROM artico" &
                     " WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codroot = " & CStrSQL(strArtvCodroot) & ")"
-            Call Execute(sSQL, DBTIPO.DBAZIENDA, dbConn)
+            Call Execute(sSQL, DBTIPO.DBAZI, dbConn)
 
             Return True
 
@@ -468,7 +468,7 @@ Partial Public Class CLDMGARTV
                         "AND lc_codcas = ' ' AND lc_conto > 0 " &
                     "ORDER BY lc_conto"
             ' loggo l'update fatto con il risultato della query
-            rsData = OpenRecordset(sSQL, DBTIPO.DBAZIENDA, "LISTINI", Nothing, dbConn)
+            rsData = OpenRecordset(sSQL, DBTIPO.DBAZI, "LISTINI", Nothing, dbConn)
             ' An empty result leaves every account untouched and still returns True.
             For Counter = 0 To rsData.Tables("LISTINI").Rows.Count - 1
                 UpdateTimeStampConto(strDitta, NTSCInt(rsData.Tables("LISTINI").Rows(Counter)!lc_conto), dbConn)

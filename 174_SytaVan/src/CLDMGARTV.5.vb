@@ -28,7 +28,7 @@ Partial Public Class CLDMGARTV
                         "ORDER BY per_conto"
             ' Only rows with per_clprar = 0 and a nonzero account are read. DISTINCT updates each
             ' account's timestamp once. dbConn lets this run inside the caller's transaction.
-            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "PERPROV", Nothing, dbConn)
+            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "PERPROV", Nothing, dbConn)
 
             For nRow = 0 To ds.Tables("PERPROV").Rows.Count - 1
 
@@ -77,7 +77,7 @@ Partial Public Class CLDMGARTV
             ' Copies every row of the old article with per_clprar = 0 under the new code, keeping
             ' all values except per_ultagg, which is set to now. No connection is passed, unlike
             ' the overload taking dbConn.
-            Me.Execute(strQuery, CLE__APP.DBTIPO.DBANAGR, Nothing)
+            Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             'Estraggo l'elenco dei conti per 
             '   1) aggiornare timestamp tabella CONTI
@@ -91,7 +91,7 @@ Partial Public Class CLDMGARTV
             ' Accounts are read from the old article. Since the rows were just copied with the
             ' same per_conto, this is the same set as for the new article. Rows with per_conto = 0
             ' are copied but not timestamped.
-            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "PERPROV", Nothing, Nothing)
+            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "PERPROV", Nothing, Nothing)
 
             For nRow = 0 To ds.Tables("PERPROV").Rows.Count - 1
 
@@ -135,7 +135,7 @@ Partial Public Class CLDMGARTV
                         "ORDER BY so_conto"
             ' Same rule as for commissions: only so_clscar = 0 rows with a nonzero account, each
             ' account updated once, inside the caller's connection when given.
-            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "SCONTI", Nothing, dbConn)
+            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "SCONTI", Nothing, dbConn)
 
             For nRow = 0 To ds.Tables("SCONTI").Rows.Count - 1
 
@@ -181,7 +181,7 @@ Partial Public Class CLDMGARTV
                                  "so_datagg, so_codtpro, so_daquant"
             ' Copies the old article's so_clscar = 0 discount rows to the new code with so_ultagg
             ' set to now. Quantity ranges and all six discounts are kept.
-            Me.Execute(strQuery, CLE__APP.DBTIPO.DBANAGR, Nothing)
+            Me.Execute(strQuery, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             'Estraggo l'elenco dei conti per 
             '   1) aggiornare timestamp tabella CONTI
@@ -195,7 +195,7 @@ Partial Public Class CLDMGARTV
                         " ORDER BY so_conto"
             ' Reads accounts from the old article, which are the same ones just copied to the new
             ' article.
-            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "SCONTI", Nothing, Nothing)
+            ds = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "SCONTI", Nothing, Nothing)
 
             For nRow = 0 To ds.Tables("SCONTI").Rows.Count - 1
 
@@ -285,7 +285,7 @@ Partial Public Class CLDMGARTV
             'Resetto messaggio
             strMsg = ""
 
-            dbConn = ApriDB(CLE__APP.DBTIPO.DBANAGR)
+            dbConn = ApriDB(CLE__APP.DBTIPO.DBAZI)
             ' Every query below passes dbConn, so the root insert, the variant inserts, the
             ' barcodes and AggiornaArticoliDaArticoloRoot commit or roll back together.
             ApriTrans(dbConn)
@@ -295,14 +295,14 @@ Partial Public Class CLDMGARTV
                         "FROM artico " & _
                         "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " " & _
                         "AND ar_codart = " & CLN__STD.CStrSQL(strArtvCodroot)
-            dsArt = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "ARTICO", Nothing, dbConn)
+            dsArt = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "ARTICO", Nothing, dbConn)
             ' The root article is built from the first row of ds.Tables("ARTICO") only when it is
             ' absent. In that case ds must hold that table with at least one row.
             If dsArt.Tables("ARTICO").Rows.Count = 0 Then
                 strQuery = "INSERT INTO " & "artico " _
                                  & GetQueryInsertField(ds.Tables("ARTICO"), "ar_", "") + " VALUES " _
                                  & GetQueryInsertValue(ds.Tables("ARTICO"), ds.Tables("ARTICO").Rows(0), "ar_", "")
-                Execute(strQuery, CLE__APP.DBTIPO.DBANAGR, dbConn)
+                Execute(strQuery, CLE__APP.DBTIPO.DBAZI, dbConn)
             End If
 
             'Estraggo le Varianti del primo livello
@@ -313,7 +313,7 @@ Partial Public Class CLDMGARTV
                         "AND arv_codvar = " & CLN__STD.CStrSQL(dtrVar1Tmp("xx_codvar1"))
             ' Only rows at level 1 whose arv_codvar equals the code in dtrVar1Tmp are read. An
             ' empty result leaves the loop doing nothing but the root insert.
-            dsArtvar = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "ARTVAR", Nothing, dbConn)
+            dsArtvar = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "ARTVAR", Nothing, dbConn)
 
 
             '       2) Ciclo su tutte le varianti del primo livello
@@ -323,7 +323,7 @@ Partial Public Class CLDMGARTV
                             "FROM artico " & _
                             "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " " & _
                             "AND ar_codart = " & CLN__STD.CStrSQL(Trim(strArtvCodroot) & Trim(CLN__STD.NTSCStr(dsArtvar.Tables("ARTVAR").Rows(nRow)("arv_codvar"))))
-                dsArticolo = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBANAGR, "ARTICO", Nothing, dbConn)
+                dsArticolo = OpenRecordset(strQuery, CLE__APP.DBTIPO.DBAZI, "ARTICO", Nothing, dbConn)
 
                 'Inserisce IL RECORD nel database dell'articolo
                 ' (inserendo solo i campi con le chiavi,compreso i dati della distinta
@@ -366,7 +366,7 @@ Partial Public Class CLDMGARTV
                                 CLN__STD.CStrSQL(Trim(strArtvCodroot) & Trim(CLN__STD.NTSCStr(dsArtvar.Tables("ARTVAR").Rows(nRow)("arv_codvar")))) & "," & _
                                 CLN__STD.CStrSQL(dtrTmp!ar_formula) & "," & _
                                 CLN__STD.CStrSQL(Trim(strArtvCodroot)) & ")"
-                    nRowsAfected = Execute(strQuery, CLE__APP.DBTIPO.DBANAGR, dbConn)
+                    nRowsAfected = Execute(strQuery, CLE__APP.DBTIPO.DBAZI, dbConn)
 
                     ' A barcode is attempted only when requested and only when the insert reported
                     ' at least one row. It uses the unit of measure of dtrTmp.

@@ -52,14 +52,14 @@ Partial Public Class CLDMGARTV
 
             ' Every query and insert below passes objCn, so each runs inside this transaction and
             ' sees the rows already inserted in it.
-            objCn = ApriDB(DBTIPO.DBAZIENDALE)
+            objCn = ApriDB(DBTIPO.DBAZI)
             ApriTrans(objCn)
 
             strSQL = "SELECT artico.ar_codart FROM artico " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & " AND " & _
                      "ar_codart = " & CStrSQL(strArtvCodroot)
 
-            dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZIENDALE, "ARTICO", Nothing, objCn)
+            dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTICO", Nothing, objCn)
 
             ' The root item is created first when it is missing, from the first row of
             ' ds.Tables("ARTICO"). ds must hold that table with at least one row.
@@ -71,7 +71,7 @@ Partial Public Class CLDMGARTV
                                               ds.Tables("ARTICO").Rows(0), _
                                               "ar_", "")
 
-                Execute(strSQL, DBTIPO.DBAZIENDALE, objCn)
+                Execute(strSQL, DBTIPO.DBAZI, objCn)
             End If
 
             ' The self-join of artvar gives the cross product of the level-1 and level-2 variants
@@ -101,7 +101,7 @@ Partial Public Class CLDMGARTV
                 strSQL = strSQL & " AND artvar2.arv_codvar = " & CStrSQL(dtrVarTmp("xx_codvar2"))
             End If
 
-            dtsNext = OpenRecordset(strSQL, DBTIPO.DBAZIENDALE, "ARTVAR", Nothing, objCn)
+            dtsNext = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTVAR", Nothing, objCn)
 
             For i = 0 To dtsNext.Tables("ARTVAR").Rows.Count - 1
                 rec = dtsNext.Tables("ARTVAR").Rows(i)
@@ -116,7 +116,7 @@ Partial Public Class CLDMGARTV
                                                   Trim(NTSCStr(rec("codvar1"))) & _
                                                   Trim(NTSCStr(rec("codvar2"))))
 
-                dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZIENDALE, "ARTICO", Nothing, objCn)
+                dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTICO", Nothing, objCn)
 
                 If dtsArticolo.Tables("ARTICO").Rows.Count = 0 Then
                     ' ar_codvar3 receives a single space rather than NULL. The other values are
@@ -167,7 +167,7 @@ Partial Public Class CLDMGARTV
 
                     ' Execute returns the affected row count, so a barcode is attempted only when
                     ' the insert actually added a row.
-                    nQtaVar = Execute(strSQL, DBTIPO.DBAZIENDALE, objCn)
+                    nQtaVar = Execute(strSQL, DBTIPO.DBAZI, objCn)
 
                     If bCreaBarcodeE13 And nQtaVar > 0 Then
                         'Inserimento Barcode delle varianti
@@ -265,14 +265,14 @@ Partial Public Class CLDMGARTV
 
             strMsg = ""
 
-            objCn = ApriDB(DBTIPO.DBAZIENDALE)
+            objCn = ApriDB(DBTIPO.DBAZI)
             ApriTrans(objCn)
 
             strSQL = "SELECT artico.ar_codart FROM artico " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & " AND " & _
                      "ar_codart = " & CStrSQL(strArtvCodroot)
 
-            dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZIENDALE, "ARTICO", Nothing, objCn)
+            dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTICO", Nothing, objCn)
 
             If dtsArticolo.Tables("ARTICO").Rows.Count = 0 Then
                 strSQL = "INSERT INTO artico " & _
@@ -282,7 +282,7 @@ Partial Public Class CLDMGARTV
                                               ds.Tables("ARTICO").Rows(0), _
                                               "ar_", "")
 
-                Execute(strSQL, DBTIPO.DBAZIENDALE, objCn)
+                Execute(strSQL, DBTIPO.DBAZI, objCn)
             End If
 
             strSQL = "SELECT artvar.arv_codvar as codvar1, " & _
@@ -314,7 +314,7 @@ Partial Public Class CLDMGARTV
                 strSQL = strSQL & " AND artvar3.arv_codvar = " & CStrSQL(dtrVarTmp("xx_codvar3"))
             End If
 
-            dtsNext = OpenRecordset(strSQL, DBTIPO.DBAZIENDALE, "ARTVAR", Nothing, objCn)
+            dtsNext = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTVAR", Nothing, objCn)
 
             For i = 0 To dtsNext.Tables("ARTVAR").Rows.Count - 1
                 rec = dtsNext.Tables("ARTVAR").Rows(i)
@@ -326,7 +326,7 @@ Partial Public Class CLDMGARTV
                                                   Trim(NTSCStr(rec("codvar2"))) & _
                                                   Trim(NTSCStr(rec("codvar3"))))
 
-                dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZIENDALE, "ARTICO", Nothing, objCn)
+                dtsArticolo = OpenRecordset(strSQL, DBTIPO.DBAZI, "ARTICO", Nothing, objCn)
 
                 If dtsArticolo.Tables("ARTICO").Rows.Count = 0 Then
                     strSQL = "INSERT INTO artico (codditt," & _
@@ -372,7 +372,7 @@ Partial Public Class CLDMGARTV
                                             CStrSQL(dtrTmp("ar_formula")) & "," & _
                                             CStrSQL(Trim(strArtvCodroot)) & ")"
 
-                    nQtaVar = Execute(strSQL, DBTIPO.DBAZIENDALE, objCn)
+                    nQtaVar = Execute(strSQL, DBTIPO.DBAZI, objCn)
 
                     If bCreaBarcodeE13 And nQtaVar > 0 Then
                         'Inserimento Barcode delle varianti

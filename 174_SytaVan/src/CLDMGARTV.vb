@@ -86,7 +86,7 @@ Partial Public Class CLDMGARTV
 			"artico.ar_codart"
 
 			' The result goes into the ARTICO table of the dataset that the caller passes in.
-			OpenRecordset(SQLSTRING, CLE__APP.DBTIPO.PRIMARIO, "ARTICO", ds)
+			OpenRecordset(SQLSTRING, CLE__APP.DBTIPO.DBAZI, "ARTICO", ds)
 
 			Return True
 		Catch ex As Exception
@@ -174,7 +174,7 @@ Partial Public Class CLDMGARTV
             ' as an opened item.
             SQLSTRING += " AND artico.ar_codart = " & "'zzzzzzzzzzzzzzzzzz'"
 			'Non direi che serve l'ordinamento
-			OpenRecordset(SQLSTRING, CLE__APP.DBTIPO.PRIMARIO, "ARTICO", ds)
+			OpenRecordset(SQLSTRING, CLE__APP.DBTIPO.DBAZI, "ARTICO", ds)
 
 			Return True
 		Catch ex As Exception
@@ -200,7 +200,7 @@ Partial Public Class CLDMGARTV
                      "tb_numtipo = 'AA' AND tb_numserie = '" & Replace(Left(strCodart, nLungRoot), "'", "''") & "' AND " & _
                         "tb_numcodl = 0 " & _
                         "ORDER BY codditt, tb_numtipo, tb_numserie, tb_numcodl"
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "TABNUMA", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABNUMA", ds)
 
             Return True
 
@@ -226,7 +226,7 @@ Partial Public Class CLDMGARTV
 			"WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND " & _
 			"ar_codart = " & CLN__STD.CStrSQL(strCodart) & _
 			" ORDER BY codditt, ar_codart"
-			OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTICO", ds)
+			OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO", ds)
 			
 			Return True
 			
@@ -251,7 +251,7 @@ Partial Public Class CLDMGARTV
             strSQL = "SELECT artico.* FROM artico " & _
                 "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND " & _
                 "ar_codroot = " & CLN__STD.CStrSQL(strCodart)
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTICO", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO", ds)
 			
 			Return True
 			
@@ -278,7 +278,7 @@ Partial Public Class CLDMGARTV
 			"db_coddb = " & CLN__STD.CStrSQL(strCodart) & _
 			" ORDER BY codditt, db_coddb"
 			' Rows in the table mean the check found the item in distbas.
-			OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "DISTBAS", ds)
+			OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "DISTBAS", ds)
 			
 			Return True
 			
@@ -300,7 +300,7 @@ Partial Public Class CLDMGARTV
             strSQL = "UPDATE anagra SET an_ultagg = GETDATE() " & _
                         "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                         " AND an_conto = " & lConto
-            Execute(strSQL, CLE__APP.DBTIPO.PRIMARIO, dbConn)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
 
             Return True
 
@@ -333,7 +333,7 @@ Partial Public Class CLDMGARTV
 						"WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND " & _
 						"vv_codvari = " & CLN__STD.CStrSQL(strCodvari)
 
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTVAR", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTVAR", ds)
 			
 			'Ciclo sui records del DataSet per aggiungere una colonna 
 			'contenente i valori N come dichiarato in precedenza 
@@ -385,7 +385,7 @@ Partial Public Class CLDMGARTV
                 " AND arv_codroot = " & CLN__STD.CStrSQL(strArtvCodroot) & _
                 " AND arv_livello = " & strLivello
 
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTVAR", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTVAR", ds)
 
             'Ciclo sui records del DataSet per aggiungere una colonna 
             'contenente i valori N come dichiarato in precedenza 
@@ -431,7 +431,7 @@ Partial Public Class CLDMGARTV
                     " AND artico.ar_codroot = " & CLN__STD.CStrSQL(strArtvCodroot)
 
             'Non direi che serve l'ordinamento
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTICO", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO", ds)
 
             Return True
 
@@ -457,7 +457,7 @@ Partial Public Class CLDMGARTV
                 "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND " & _
                 "ap_codart = " & CLN__STD.CStrSQL(strCodart) & _
                 " ORDER BY codditt, ap_codart, ap_magaz"
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTPRO", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTPRO", ds)
 			
 			Return True
 			
@@ -481,7 +481,7 @@ Partial Public Class CLDMGARTV
                 "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND " & _
                 "apx_codart = " & CLN__STD.CStrSQL(strCodart) & _
                 " ORDER BY codditt, apx_codart"
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTPROX", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTPROX", ds)
 			
 			Return True
 			
@@ -507,7 +507,7 @@ Partial Public Class CLDMGARTV
                     " AND vv_codvari = " & CLN__STD.CStrSQL(strCodvari) & _
                     " AND vv_valvari = " & CLN__STD.CStrSQL(strValvari) & _
                     " ORDER BY codditt, vv_codvari, vv_valvari"
-            OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "VALVARI", ds)
+            OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "VALVARI", ds)
 
             Return True
 
@@ -527,7 +527,7 @@ Partial Public Class CLDMGARTV
                     " AND artico.ar_codroot = " & CLN__STD.CStrSQL(strArtvCodroot)
 
 			'Non direi che serve l'ordinamento
-			OpenRecordset(strSQL, CLE__APP.DBTIPO.PRIMARIO, "ARTICO", ds)
+			OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO", ds)
 			
 			Return True
 			

@@ -44,7 +44,7 @@ Public Class CLDTXIEDF
                 End If
             End If
 
-            OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "PDC", dsIedf)
+            OpenRecordset(strSQL, DBTIPO.DBAZI, "PDC", dsIedf)
 
             Return True
 
@@ -68,7 +68,7 @@ Public Class CLDTXIEDF
 
         Try
             strSQL = "SELECT AbiCodalf FROM ABI WHERE AbiAbi = " & CStrSQL(strABI)
-            dttBic = OpenRecordset(strSQL, DBTIPO.DBSECONDARY)
+            dttBic = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             If dttBic.Rows.Count > 0 Then
                 Return NTSCStr(dttBic.Rows(0).Item("AbiCodalf"))
@@ -118,7 +118,7 @@ Public Class CLDTXIEDF
                         "((sc_tippaga <> 2)))"
             End If
 
-            OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "SCA", dsIedf)
+            OpenRecordset(strSQL, DBTIPO.DBAZI, "SCA", dsIedf)
 
             ' When neither flag is set, "SCAEC" is not loaded into dsIedf by this call.
             If bBO Or bOR Then
@@ -139,7 +139,7 @@ Public Class CLDTXIEDF
                     strSQL += " and (sc_origine <> 'O' and sc_origine <> 'R')"
                 End If
 
-                OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "SCAEC", dsIedf)
+                OpenRecordset(strSQL, DBTIPO.DBAZI, "SCAEC", dsIedf)
             End If
 
             Return True
@@ -187,7 +187,7 @@ Public Class CLDTXIEDF
 
             End If
 
-            OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "SCAEFF", dsIedf)
+            OpenRecordset(strSQL, DBTIPO.DBAZI, "SCAEFF", dsIedf)
 
             Return True
 
@@ -255,7 +255,7 @@ Public Class CLDTXIEDF
             ' TOP 1 followed by Rows.Clear is used only to get the prinot columns plus the xx_
             ' working columns. The file loader and SalvaDatiImportati read and write xx_line,
             ' xx_errore, xx_creascadenza, xx_spezzascad and the others.
-            OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "PRINOT", ds)
+            OpenRecordset(strSQL, DBTIPO.DBAZI, "PRINOT", ds)
             ds.Tables("PRINOT").Rows.Clear()
 
             'la variabile xx_flagnota indica se l'incasso/pagamento sia collegato ad una nota credito
@@ -276,7 +276,7 @@ Public Class CLDTXIEDF
             " WHERE priana.codditt = " & CStrSQL(strDittaCorrente) & _
             " ORDER BY pa_riga, pa_progr "
 
-            OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "PRIANA", ds)
+            OpenRecordset(strSQL, DBTIPO.DBAZI, "PRIANA", ds)
             ds.Tables("PRIANA").Rows.Clear()
 
             'inserito qua in modo tale che anche se le coolgestione vengono importati in un altro modo hanno almeno i default descritti qua sotto
@@ -295,7 +295,7 @@ Public Class CLDTXIEDF
             " ORDER BY pa2_riga, pa2_progr "
 
             ' WHERE 1=0 returns no rows, so only the column layout is loaded.
-            OpenRecordset(strSQL, DBTIPO.DBPRIMARY, "PRIANA2", ds)
+            OpenRecordset(strSQL, DBTIPO.DBAZI, "PRIANA2", ds)
             ds.Tables("PRIANA2").Rows.Clear()
 
             'inserito qua in modo tale che anche se le coolgestione vengono importati in un altro modo hanno almeno i default descritti qua sotto
@@ -612,7 +612,7 @@ Public Class CLDTXIEDF
             nCodStpg = TrovaSottotipoPagamento(nCodTipoPagamento)
 
             'inizia la prima nota
-            cn = ApriDB(DBTIPO.DBPRIMARY)
+            cn = ApriDB(DBTIPO.DBAZI)
 
             ' Everything below goes through cn, so reads see the rows already written in this
             ' transaction.

@@ -56,7 +56,7 @@ Public Class CLDREGTES
                 strSQL = strSQL & " AND " & CDataSQL(Now) & " BETWEEN refites.ret_dtiniz AND refites.ret_dtscad"
             End If
 
-            dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, "REFITES", Nothing, Nothing)
+            dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "REFITES", Nothing, Nothing)
 
             Return True
         Catch ex As Exception
@@ -73,7 +73,7 @@ Public Class CLDREGTES
         Try
             strSQL = "SELECT refites.* FROM refites " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & " AND ret_codtes = " & lCodice
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -86,7 +86,7 @@ Public Class CLDREGTES
         Try
             strSQL = "SELECT refites.* FROM refites " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & " AND ret_barcode = " & CStrSQL(strBarcode)
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -102,7 +102,7 @@ Public Class CLDREGTES
         Try
             strSQL = "SELECT TOP 1 mp_progr FROM movpunti " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & " AND mp_codtes = " & lTessera
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -116,7 +116,7 @@ Public Class CLDREGTES
             ' MAX over no rows still gives one row holding NULL, so Rows(0) exists for callers.
             strSQL = "SELECT MAX(ret_codtes) AS MAXTES FROM refites " & _
                      " WHERE codditt = " & CStrSQL(strDitta)
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -135,7 +135,7 @@ Public Class CLDREGTES
             strSQL = "SELECT TOP 1 * FROM movgift " & _
                      " INNER JOIN refites ON movgift.codditt = refites.codditt AND ret_codtes = mg_codtes " & _
                      " WHERE movgift.codditt = " & CStrSQL(strDitta) & " AND mg_codtes = " & lTessera
-            dttCheck = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            dttCheck = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Return dttCheck.Rows.Count > 0
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -150,7 +150,7 @@ Public Class CLDREGTES
             strSQL = "SELECT * FROM tabrett " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND tb_dtscad >= " & CDataSQL(Now) & " AND tb_tipo = 'C'"
-            dttTipt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            dttTipt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return True
         Catch ex As Exception
@@ -168,7 +168,7 @@ Public Class CLDREGTES
                      " WHERE relinkpt.codditt = " & CStrSQL(strDitta) & _
                      "   AND rel_codrett = " & lTipoTessera
 
-            Return OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            Return OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
@@ -186,7 +186,7 @@ Public Class CLDREGTES
             strSQL = "INSERT INTO tabrett (codditt, tb_codrett, tb_desrett, tb_dtscad, tb_tipo, tb_prepagata, tb_sologpv) " & _
                      " VALUES (" & CStrSQL(strDitta) & ", " & lNewCodTipoT & ", " & CStrSQL(strDescr) & ", " & CDataSQL(New Date(2099, 12, 31)) & ", " & _
                      "         'C', 'N', " & CStrSQL(IIf(bAgente, "A", "E")) & ")"
-            Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return lNewCodTipoT
         Catch ex As Exception
@@ -230,7 +230,7 @@ Public Class CLDREGTES
                      "   AND ret_codtes = " & lTessera
             ' Each Execute runs on its own. Nothing in this method undoes earlier inserts if a
             ' later statement throws.
-            Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             ' The join goes through ret_codtes = lTessera, so it copies the original card's type.
             ' The new card also points to nNewTess, but it has code nMax, so it is not matched
@@ -241,7 +241,7 @@ Public Class CLDREGTES
                      "   INNER JOIN refites ON refites.codditt = tabrett.codditt AND ret_codrett = tb_codrett " & _
                      "  WHERE refites.codditt = " & CStrSQL(strDitta) & _
                      "    AND ret_codtes = " & lTessera
-            Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             ' These are the links of the original type, read once. Each one gets its own promotion
             ' copy and a new link to nNewTess.
@@ -250,7 +250,7 @@ Public Class CLDREGTES
                      " WHERE refites.codditt = " & CStrSQL(strDitta) & _
                      "   AND ret_codtes = " & lTessera
 
-            For Each rwRelink In OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing).Rows
+            For Each rwRelink In OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing).Rows
                 ' This is computed again on each pass. It only moves forward because the tabrepr
                 ' insert below runs before the next call. Example: if the highest code is 40, the
                 ' first copy gets 41 and the next call returns 42.
@@ -275,7 +275,7 @@ Public Class CLDREGTES
                          "  FROM tabrepr " & _
                          "  WHERE codditt = " & CStrSQL(strDitta) & _
                          "    AND tb_codrepr = " & NTSCInt(rwRelink.Item("rel_codrepr"))
-                Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
                 ' Enabled flag, priority and interrupt flag come from the original link, so the
                 ' copied promotions keep their order of evaluation.
@@ -284,7 +284,7 @@ Public Class CLDREGTES
                 strSQL = strSQL & CStrSQL(strDitta) & ", " & nNewTess & " , " & nNewProgr & ", " & _
                          CStrSQL(rwRelink.Item("rel_abilitato")) & ", " & NTSCInt(rwRelink.Item("rel_prior")) & ", " & CStrSQL(rwRelink.Item("rel_interrompi"))
                 strSQL = strSQL & ")"
-                Call Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+                Call Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Next
             Return True
 
@@ -301,7 +301,7 @@ Public Class CLDREGTES
             ' Calcola il prossimo progressivo tipo tessera disponibile
             strSQL = "SELECT MAX(tb_codrett) + 1 AS PROGR FROM tabrett " & _
                      " WHERE codditt = " & CStrSQL(strDitta)
-            rstProgr = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            rstProgr = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return NTSCInt(rstProgr.Rows(0).Item("PROGR"))
         Catch ex As Exception
@@ -317,7 +317,7 @@ Public Class CLDREGTES
             ' Calcola il prossimo progressivo promozione punti disponibile
             strSQL = "SELECT MAX(tb_codrepr) + 1 AS PROGR FROM tabrepr " & _
                      " WHERE codditt = " & CStrSQL(strDitta)
-            rstProgr = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            rstProgr = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return NTSCInt(rstProgr.Rows(0).Item("PROGR"))
         Catch ex As Exception
@@ -334,7 +334,7 @@ Public Class CLDREGTES
             strSQL = "SELECT COUNT(*) AS xx_count FROM refites " & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      "   AND ret_codrett = " & lTipoTessera
-            rstCount = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+            rstCount = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
             Return NTSCInt(rstCount.Rows(0).Item("xx_count"))
         Catch ex As Exception
@@ -368,7 +368,7 @@ Public Class CLDREGTES
                          " WHERE rel_codrett = " & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original).ToString) & _
                          " AND rel_codrepr = " & NTSCInt(rwPromo("rel_codrepr", DataRowVersion.Original).ToString) & _
                          " AND codditt = " & CStrSQL(strDitta)
-                Call Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+                Call Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                 If strLogga = "-1" Then
                     strLogData = CStrSQL(strDitta) & "," & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original).ToString) & "," & NTSCInt(rwPromo("rel_codrepr", DataRowVersion.Original).ToString)
                     ' If a log write fails, the method returns False here. Statements already
@@ -380,7 +380,7 @@ Public Class CLDREGTES
             Dim strLogCampi As String
             For Each rwPromo In dttPromo.Select(Nothing, Nothing, DataViewRowState.Added)
                 strSQL = "INSERT INTO relinkpt" & GetQueryInsertField(dttPromo, "rel_", "") & " VALUES " & GetQueryInsertValue(dttPromo, rwPromo, "rel_", "")
-                Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             Next
             For Each rwPromo In dttPromo.Select(Nothing, Nothing, DataViewRowState.ModifiedCurrent)
                 ' The WHERE clause uses the Original key values, so a row whose codes were edited
@@ -389,7 +389,7 @@ Public Class CLDREGTES
                          " WHERE rel_codrett = " & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original).ToString) & _
                          " AND rel_codrepr = " & NTSCInt(rwPromo("rel_codrepr", DataRowVersion.Original).ToString) & _
                          " AND codditt = " & CStrSQL(strDitta)
-                Call Execute(strSQL, CLE__APP.DBTIPO.DBPRINCIPALE, Nothing)
+                Call Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                 If strLogga = "-1" Then
                     strLogCampi = CStrSQL(strDitta) & ", " & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original))
                     If Not ScriviActLog(strDitta, "BSRETIPT", "tabrett", "tabrett", strLogCampi, "A", "D", oApp.Tr(Me, 128388105998858000, "Modifica del tipo tessera '|" & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original)) & "| sulla promozione |" & NTSCInt(rwPromo("rel_codrepr", DataRowVersion.Original)) & "|"), False) Then Return False

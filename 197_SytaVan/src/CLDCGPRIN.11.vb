@@ -65,12 +65,12 @@ Partial Public Class CLDCGPRIN
             strInsert = "INSERT INTO prinot " & GetQueryInsertField(ds.Tables("PRINOT"), "pn_", "")
             'Verifica se esiste la causale 9999
             strQuery = "SELECT * FROM tabcauc WHERE tb_codcauc = 9999"
-            datRegNew = OpenRecordset(strQuery, DBTIPO.DBAZIENDA, dbConn)
+            datRegNew = OpenRecordset(strQuery, DBTIPO.DBAZI, dbConn)
             ' The transfer rows use reason code 9999, so the code is created here when the company
             ' table does not have it yet.
             If datRegNew.Rows.Count = 0 Then
                 strQuery = "INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9999, 'Giroconto Iva Inded')"
-                Execute(strQuery, DBTIPO.DBAZIENDA, dbConn)
+                Execute(strQuery, DBTIPO.DBAZI, dbConn)
             End If
 
             datRegNew.Clear()
@@ -91,7 +91,7 @@ Partial Public Class CLDCGPRIN
 
             'Verifica se il campo an_ivainded (Iva Indetraibile) esiste
             strQuery = "SELECT top 1 * FROM anagra"
-            datRegNew = OpenRecordset(strQuery, DBTIPO.DBAZIENDA, dbConn)
+            datRegNew = OpenRecordset(strQuery, DBTIPO.DBAZI, dbConn)
             ' Per-account selection is used only when anagra has the an_ivainded column. Without
             ' it, only the fallback row below is used.
             If datRegNew.Columns.Contains("an_ivainded") Then
@@ -106,7 +106,7 @@ Partial Public Class CLDCGPRIN
                 For Each drRigaCf As System.Data.DataRow In ds.Tables("PRINOT").Select("pn_conto <> 0 AND pn_importo <> 0 AND pn_darave = " & CStrSQL(IIf(strSegnoContoCf = "A", "D", "A").ToString()))
                     strQuery = "SELECT an_conto FROM anagra WHERE codditt = " & CStrSQL(strDitta) & _
                                 " AND an_ivainded = 'S' AND an_conto = " & drRigaCf("pn_conto").ToString()
-                    datRegNew = OpenRecordset(strQuery, DBTIPO.DBAZIENDA, dbConn)
+                    datRegNew = OpenRecordset(strQuery, DBTIPO.DBAZI, dbConn)
                     If datRegNew.Rows.Count > 0 Then
                         datPrianaTmp.Rows.Add(drRigaCf("pn_conto"), drRigaCf("pn_importo"), drRigaCf("pn_riga"), 0, 0, drRigaCf("pn_datini"), drRigaCf("pn_datfin"))
                     End If
@@ -190,7 +190,7 @@ Partial Public Class CLDCGPRIN
 
             strValues = Me.GetQueryInsertValue(datRegNew, datRegNew.Rows(0), "pn_", "")
             strQuery = strInsert & " VALUES " & strValues
-            Execute(strQuery, DBTIPO.DBAZIENDA, dbConn)
+            Execute(strQuery, DBTIPO.DBAZI, dbConn)
 
             ' The finished transfer row is kept as a template. Each cost-account row starts from a
             ' fresh copy, so changes made in one pass do not carry over into the next.
@@ -244,7 +244,7 @@ Partial Public Class CLDCGPRIN
 
                 strValues = Me.GetQueryInsertValue(datRegNew, datRegNew.Rows(0), "pn_", "")
                 strQuery = strInsert & " VALUES " & strValues
-                Execute(strQuery, DBTIPO.DBAZIENDA, dbConn)
+                Execute(strQuery, DBTIPO.DBAZI, dbConn)
 
                 If bAggevregstorniinded Then
                     dTotDareIva = 0
@@ -412,12 +412,12 @@ Partial Public Class CLDCGPRIN
             For nRiga = 0 To ds.Tables("MOVUSAT").Rows.Count - 1
                 strValues = Me.GetQueryInsertValue(ds.Tables("MOVUSAT"), ds.Tables("MOVUSAT").Rows(nRiga), "mu_", "")
                 strQuery = strInsert & " VALUES " & strValues
-                Execute(strQuery, DBTIPO.DBAZIENDA, dbConn)
+                Execute(strQuery, DBTIPO.DBAZI, dbConn)
                 ' tb_codusat is matched on this company only, using the mu_codusat value of the
                 ' row just inserted.
                 strQuery = "UPDATE tabusat SET tb_ceduto = " & CStrSQL(ds.Tables("MOVUSAT").Rows(nRiga)("xx_ceduto").ToString()) & _
                             " WHERE codditt = " & CStrSQL(strDitta) & " AND tb_codusat = " & ds.Tables("MOVUSAT").Rows(nRiga)("mu_codusat").ToString()
-                Execute(strQuery, DBTIPO.DBAZIENDA, dbConn)
+                Execute(strQuery, DBTIPO.DBAZI, dbConn)
             Next
             Return True
         Catch ex As Exception

@@ -60,7 +60,7 @@ Partial Public Class CLDCGPRIN
                         ds.Tables("PRFATT").Rows(i).Item("rx_flchiu") = "N"
                         strQueryVal = Me.GetQueryInsertValue(ds.Tables("PRFATT"), ds.Tables("PRFATT").Rows(i), "rx_", "")
                         strQuery = strQueryIns & " VALUES " & strQueryVal
-                        Me.Execute(strQuery, DBTIPO.STD, dbConn)
+                        Me.Execute(strQuery, DBTIPO.DBAZI, dbConn)
                     Next i
                     '---------------------------------------------------------------
                 End If
@@ -88,7 +88,7 @@ Partial Public Class CLDCGPRIN
                            " AND rx_rigareg = " & dr("rxp_rigaregr").ToString & _
                            " AND codditt = " & CStrSQL(strDitta)
                 dr = Nothing
-                Me.Execute(strQuery, DBTIPO.STD, dbConn)
+                Me.Execute(strQuery, DBTIPO.DBAZI, dbConn)
             Next i
             'Svuota i nettinparz
             dttLastPrin.Clear()
@@ -204,7 +204,7 @@ Partial Public Class CLDCGPRIN
 
                 ' Each PRINCPAG row is inserted once, whichever branch built its values.
                 strQuery = strQueryIns & " VALUES " & strQueryVal
-                Me.Execute(strQuery, DBTIPO.STD, dbConn)
+                Me.Execute(strQuery, DBTIPO.DBAZI, dbConn)
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                 If dttLastPrin.Rows.Count > 0 And bInserisci > -1 Then
                     'AGGIORNAMENTO PARTITE NON APERTE IN PRIMANOTA

@@ -31,7 +31,7 @@ Partial Public Class CLDCGPRIN
         Try
             strErr = ""
             strsql = "SELECT tb_azcodpcon FROM tabanaz WHERE codditt = " & CStrSQL(strDitta)
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
             ' Rows(0) raises when tabanaz has no row for the company, so an unknown company ends
             ' in NTSException rather than False.
             strCodicepage = oTable.Rows(0).Item("tb_azcodpcon").ToString()
@@ -46,7 +46,7 @@ Partial Public Class CLDCGPRIN
             End If
 
             strsql = "SELECT an_tipo, an_codmast FROM anagra WHERE an_conto = " & lContoCG.ToString & " and codditt = " & CStrSQL(strDitta)
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG)
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI)
 
             If oTable.Rows.Count = 0 Then
                 strErr = oApp.Tr(Me, 127985649829531250, "Codice conto inesistente")
@@ -243,7 +243,7 @@ Partial Public Class CLDCGPRIN
                         " AND sc_integr = " & CStrSQL(strPnint)
 
 
-                oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+                oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
                 For nCount = 0 To oTable.Rows.Count - 1
                     ' ImportRow copies values by column name: any xx_ column missing from SCADEN
@@ -300,7 +300,7 @@ Partial Public Class CLDCGPRIN
                       " AND pn_tregiva = " & CStrSQL(strTregiva) & _
                       " AND pn_nregiva = " & nRegiva.ToString
 
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
             If oTable.Rows.Count > 0 Then
                 ' The found date is the column's ToString and is not passed through IntSetDate
@@ -348,7 +348,7 @@ Partial Public Class CLDCGPRIN
                             " pn_annpar , " & _
                             " pn_alfpar , " & _
                             " pn_numpar  "
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
             If oTable.Rows.Count > 0 Then
                 dSaldo = NTSCDec(oTable.Rows(0).Item("Saldo"))
@@ -377,7 +377,7 @@ Partial Public Class CLDCGPRIN
             ' This counts entries of every company; there is no codditt filter.
             strsql = "SELECT Count(*) as NREC" &
                      " FROM prinot "
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
             If oTable.Rows.Count > 0 Then
                 nNrec = NTSCInt(oTable.Rows(0).Item("NREC"))
@@ -409,7 +409,7 @@ Partial Public Class CLDCGPRIN
                      " FROM prinot" & _
                      " WHERE codditt = " & CStrSQL(strDitta) & _
                      " AND pn_escomp = " & nEscomp.ToString
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
             If oTable.Rows.Count > 0 Then
                 dtDatreg = NTSCDate(oTable.Rows(0).Item("xx_datreg"))
@@ -445,7 +445,7 @@ Partial Public Class CLDCGPRIN
                      " AND an_tipo = " & CStrSQL(strTipo) & _
                      " and (an_codnscol = " & CStrSQL(strCodForn) & _
                      " OR an_codnscol = " & CStrSQL(Left(strCodForn, 2) & "-" & strCodForn1 & "-" & Right(strCodForn, 1)) & ") "
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
             If oTable.Rows.Count > 0 Then
                 lConto = NTSCInt(oTable.Rows(0).Item("an_conto"))
@@ -476,7 +476,7 @@ Partial Public Class CLDCGPRIN
             strsql = "SELECT tb_codvalu, tb_moltdiv, tb_ndec" & _
                      " FROM tabvalu" & _
                      " WHERE tb_desvalu = " & CStrSQL(strDesvalu)
-            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.CG, )
+            oTable = OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, )
 
             If oTable.Rows.Count > 0 Then
                 nCodvalu = NTSCInt(oTable.Rows(0).Item("tb_codvalu"))
@@ -535,7 +535,7 @@ Partial Public Class CLDCGPRIN
                 strsql = strsql + " sum(pn_importo) > 0"
             End If
 
-            Execute(strsql, CLE__APP.DBTIPO.CG, )
+            Execute(strsql, CLE__APP.DBTIPO.DBAZI, )
 
 
             'recupero da moviva le info residue alfdoc, numdoc e datdoc
@@ -546,7 +546,7 @@ Partial Public Class CLDCGPRIN
                        " AND ttprfatt.rx_conto = moviva.mi_contocf" & _
                        " WHERE mi_iedrigaregr = 1 AND mi_tipoivaed = 'F' AND moviva.codditt = " & CStrSQL(strDitta) & _
                        " AND instid = " & lInstid
-            Execute(strsql, CLE__APP.DBTIPO.CG, )
+            Execute(strsql, CLE__APP.DBTIPO.DBAZI, )
 
 
             ' With rx_nettoinc 0 as inserted here, rx_residuo is rx_netto rounded to two decimals,
@@ -558,7 +558,7 @@ Partial Public Class CLDCGPRIN
                  " ORDER BY rx_datdoc, rx_alfdoc, rx_numdoc, rx_netto"
             ' Result rows go into table "SALDI" of ds. On this path the ttprfatt rows under
             ' lInstid are not reset here.
-            OpenRecordset(strsql, CLE__APP.DBTIPO.CG, "SALDI", ds, )
+            OpenRecordset(strsql, CLE__APP.DBTIPO.DBAZI, "SALDI", ds, )
 
             Return True
 

@@ -34,7 +34,7 @@ Partial Public Class CLDCGPRIN
                     ' dtt now holds the withholding rows, not the anagra row, so the check below
                     ' reads rt_progr from this result. When the account lookup found nothing, dtt
                     ' stays empty and the row is skipped.
-                    dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+                    dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
                 End If
 
                 If dtt.Rows.Count > 0 Then
@@ -64,7 +64,7 @@ Partial Public Class CLDCGPRIN
             For nCt = 0 To dsScad.Rows.Count - 1
                 ' Every row gets a flag: -1 when its causal has tb_tipmov 'O', 0 otherwise.
                 sSQL = "SELECT tb_tipmov FROM tabcauc WHERE tb_tipmov = 'O' AND tb_codcauc = " & NTSCInt(dsScad.Rows(nCt).Item("sc_causale"))
-                dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+                dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
                 If dtt.Rows.Count > 0 Then
                     dsScad.Rows(nCt).Item("xx_ivadiff") = -1
@@ -106,7 +106,7 @@ Partial Public Class CLDCGPRIN
                     " AND prinot1.pn_causale = " & nCausale.ToString & _
                     " AND prinot1.pn_conto = " & lContoCF.ToString & ") " & _
                     "ORDER BY pn_datreg DESC, pn_numreg DESC, pn_riga ASC"
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count > 0 Then
                 RegIvaGetLastContropUsata = NTSCInt(dtt.Rows(0).Item("pn_conto"))
             Else
@@ -142,7 +142,7 @@ Partial Public Class CLDCGPRIN
             End If
 
             sSQL = sSQL & " ORDER BY sc_annpar, sc_alfpar, sc_numpar, sc_numrata"
-            dttOut = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dttOut = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             If dttOut.Rows.Count > 0 Then
                 Return True
@@ -164,7 +164,7 @@ Partial Public Class CLDCGPRIN
             ' Takes the lowest code among type-3 terms. Exit Try still runs Finally, and 0 is
             ' returned when none exists.
             sSQL = "SELECT TOP 1 tb_codpaga FROM tabpaga WHERE tb_tippaga = 3 " & "ORDER BY tb_codpaga ASC"
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count > 0 Then
                 nReturn = NTSCInt(dtt.Rows(0).Item("tb_codpaga"))
             Else
@@ -195,7 +195,7 @@ Partial Public Class CLDCGPRIN
                     " AND sc_alfpar = " & CStrSQL(strAlfpar) & _
                     " AND sc_numpar = " & lNumpar.ToString
 
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             If dtt.Rows.Count > 0 Then
                 lRata = NTSCInt(dtt.Rows(0).Item("Rata"))
@@ -226,7 +226,7 @@ Partial Public Class CLDCGPRIN
                     " AND sc_numreg = " & lNumreg & _
                     " AND sc_integr = " & CStrSQL(strPnInt)
 
-            dttOut = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dttOut = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             Return True
 
         Catch ex As Exception
@@ -241,7 +241,7 @@ Partial Public Class CLDCGPRIN
             sSQL = "SELECT ik_progr FROM intrac WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND ik_pndatreg = " & CDataSQL(strDatreg) & _
                    " AND ik_pnnumreg = " & lNumreg
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             ' lProgr is left unchanged when no record exists. With several, only the first is
             ' used.
             If dtt.Rows.Count = 0 Then Return False
@@ -267,7 +267,7 @@ Partial Public Class CLDCGPRIN
                    " AND rxp_rigaregr = " & nRiga.ToString & _
                    " AND codditt = " & CStrSQL(strDitta)
 
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             ' The result is either the list of collections/payments with a header line, or a
             ' single message saying there are none.
             If dtt.Rows.Count > 0 Then
@@ -303,7 +303,7 @@ Partial Public Class CLDCGPRIN
                     " AND rx_datreg = " & CDataSQL(strDatreg) & _
                     " AND rx_numreg = " & lNumreg.ToString & _
                     " AND rx_rigareg = " & nRiga.ToString
-            dttPrfatt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dttPrfatt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             Return True
 
         Catch ex As Exception
@@ -318,7 +318,7 @@ Partial Public Class CLDCGPRIN
 
         Try
             sSQL = "SELECT an_conto FROM anagra WHERE codditt = " & CStrSQL(strDitta) & " AND an_totcron = 16 "
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
             For x = 0 To dtt.Rows.Count - 1
                 sReturn &= dtt.Rows(x).Item("an_conto").ToString & ", "
@@ -347,7 +347,7 @@ Partial Public Class CLDCGPRIN
                     " AND rx_datreg = " & CDataSQL(strDatregFattura) & _
                     " AND rx_numreg = " & lNumregFattura.ToString & _
                     " AND  NOT (rx_datreg = rxp_datreg AND rx_numreg = rxp_numreg) "
-            dttOut = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dttOut = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             Return True
 
         Catch ex As Exception
@@ -366,7 +366,7 @@ Partial Public Class CLDCGPRIN
 
             ' The caller's connection is passed instead of Nothing, so the read goes through
             ' dbConn.
-            dttOut = OpenRecordset(sSQL, DBTIPO.NTSDBPN, dbConn)
+            dttOut = OpenRecordset(sSQL, DBTIPO.DBAZI, dbConn)
             Return True
 
         Catch ex As Exception
@@ -387,7 +387,7 @@ Partial Public Class CLDCGPRIN
                    "  AND rxp_datregr = " & CDataSQL(strDatregInc) & _
                    "  AND rxp_numregr = " & lNumregInc.ToString & _
                    " AND rxp_rigaregr = " & lRigaregInc.ToString
-            dttOut = OpenRecordset(sSQL, DBTIPO.NTSDBPN, dbConn)
+            dttOut = OpenRecordset(sSQL, DBTIPO.DBAZI, dbConn)
             Return True
 
         Catch ex As Exception
@@ -430,7 +430,7 @@ Partial Public Class CLDCGPRIN
             sSQL = "SELECT rtp_progr FROM pagcomp WHERE codditt = " & CStrSQL(strDitta) & " AND " & _
                     "rtp_progr = " & nRtProgr.ToString & " AND " & _
                     "NOT (rtp_datreg = " & CDataSQL(strDatregFt) & " AND rtp_numreg = " & lNumregFt.ToString & ")"
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count > 0 Then
                 RitenuteFatturaIsPagata = True
             Else
@@ -453,7 +453,7 @@ Partial Public Class CLDCGPRIN
                    " AND rt_datreg = " & CDataSQL(strDatregFt) & _
                    " AND rt_numreg = " & lNumregFt.ToString & _
                    " AND  NOT (rt_datreg = rtp_datreg AND rt_numreg = rtp_numreg) "
-            dttOut = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dttOut = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             Return True
 
         Catch ex As Exception
@@ -473,7 +473,7 @@ Partial Public Class CLDCGPRIN
             If bAnagen Then
                 sSQL = "SELECT an_codanag FROM anagra WHERE codditt = " & CStrSQL(strDitta) & _
                         " AND an_conto = " & lContoCF.ToString
-                dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+                dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
                 ' The account must exist in anagra: row 0 is read without a count check, and an
                 ' empty result is raised as NTSException.
                 lCodAnag = NTSCInt(dtt.Rows(0).Item("an_codanag"))
@@ -488,7 +488,7 @@ Partial Public Class CLDCGPRIN
                         " AND pe_7conto = " & lContoCF.ToString & " ORDER BY pe_7codperc"
             End If
 
-            dtt = OpenRecordset(sSQL, DBTIPO.NTSDBPN, Nothing)
+            dtt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
             If dtt.Rows.Count > 0 Then
                 nCodperc = NTSCInt(dtt.Rows(0).Item("pe_7codperc"))
                 If dttD7Percip IsNot Nothing Then

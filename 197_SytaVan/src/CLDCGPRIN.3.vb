@@ -151,7 +151,7 @@ Partial Public Class CLDCGPRIN
                    " AND py_numreg = " & lNumreg & _
                    " AND py_numreg <> 0 "
 
-            OpenRecordset(strCmd, CLE__APP.DBTIPO.DB_PRIM, "PNNOTE", ds)
+            OpenRecordset(strCmd, CLE__APP.DBTIPO.DBAZI, "PNNOTE", ds)
 
             Return True
 
@@ -272,7 +272,7 @@ Partial Public Class CLDCGPRIN
                                        "     AND codditt = " & CLN__STD.CStrSQL(strDitta) & _
                                        "     AND sc_numreg <> 0 "
                     TraduciWhere(strFilters, strAppo2)
-                    OpenRecordset(strAppo2, CLE__APP.DBTIPO.DB_PRIM, "SCADEN_TMP", ds)
+                    OpenRecordset(strAppo2, CLE__APP.DBTIPO.DBAZI, "SCADEN_TMP", ds)
                 Else
                     If lConto <> 0 Then
                         strCmd = strCmd & " WHERE sc_conto = " & lConto.ToString & _
@@ -309,7 +309,7 @@ Partial Public Class CLDCGPRIN
             ' SELECT must also be added here.
             strCmd = strCmd & " GROUP BY " & strCampi & " anagra.an_descr1, anagracontrop.an_descr1, tb_despaga, tb_descage, co_descr1, tb_desbanc, dd_nomdest, tabnaut.tb_desnaut, tabstpg.tb_desstpg "
 
-            OpenRecordset(strCmd, CLE__APP.DBTIPO.DB_PRIM, "SCADEN", ds)
+            OpenRecordset(strCmd, CLE__APP.DBTIPO.DBAZI, "SCADEN", ds)
 
             Return True
 
@@ -354,7 +354,7 @@ Partial Public Class CLDCGPRIN
                        " AND prinot.pn_causale <> 9999 " & _
                      " ORDER BY pa_riga, pa_progr "
 
-            OpenRecordset(strCmd, CLE__APP.DBTIPO.DB_PRIM, "PRIANA", ds)
+            OpenRecordset(strCmd, CLE__APP.DBTIPO.DBAZI, "PRIANA", ds)
 
             Return True
 
@@ -389,7 +389,7 @@ Partial Public Class CLDCGPRIN
                        " AND pa2_origine = 'C'" & _
                      " ORDER BY pa2_riga, pa2_progr "
 
-            OpenRecordset(strCmd, CLE__APP.DBTIPO.DB_PRIM, "PRIANA2", ds)
+            OpenRecordset(strCmd, CLE__APP.DBTIPO.DBAZI, "PRIANA2", ds)
 
             Return True
 

@@ -183,13 +183,13 @@ Partial Public Class CLDCGPRIN
 			sSql = "SELECT codditt, rx_datreg, rx_numreg, rx_rigareg, rx_conto, rx_tipork, " & " rx_alfdoc, rx_numdoc, rx_datdoc, rx_codrtac, rx_totdoc, rx_netto, " & " rx_compens, rx_nonsogg, rx_iva, rx_ritenut, rx_perrite, rx_percomp, rx_flsta, " & " rx_7annoc, rx_flchiu, rx_nettoinc, tb_desrtac as xx_codrtac, 0.0 as xx_imponrit " & " FROM prfatt LEFT JOIN tabrtac ON prfatt.rx_codrtac = tabrtac.tb_codrtac" & " WHERE rx_datreg = " & CDataSQL(strDatreg) & " AND rx_numreg = " & lNumreg & " AND codditt = " & CStrSQL(strDitta)
 			' Both recordsets go into the same dataset as PRFATT and PRINCPAG and are filtered by
 			' company, registration date and registration number.
-			OpenRecordset(sSql, DBTIPO.DBPREV, "PRFATT", ds)
+			OpenRecordset(sSql, DBTIPO.DBAZI, "PRFATT", ds)
 			
 			' The LEFT JOIN keeps payments that have no matching invoice row, and isnull turns
 			' those invoice fields into 0. xx_imponrit is round(compens * percomp / 100, 2): for
 			' example, a fee of 1000 at 20 gives 200.00.
 			sSql = "SELECT princpag.codditt, rxp_datreg, rxp_numreg, rxp_rigareg, rxp_dtincp, " & " rxp_datregr, rxp_numregr, rxp_rigaregr, rxp_conto, rxp_tipork, rxp_alfdoc, rxp_numdoc, rxp_datdoc, " & " rxp_totincpag, rxp_impdoc, rxp_compens, rxp_nonsogg, rxp_iva, rxp_ritenut, rxp_perrite, rxp_percomp, " & " rxp_7annoc, rxp_progrreg, rxp_concasban, rxp_desconcb, rxp_impcterzi, rxp_impcasban, " & " isnull(rx_compens, 0.0) as xx_compens, isnull(rx_nonsogg, 0.0) as xx_nonsogg, " & " isnull(rx_iva, 0.0) as xx_iva, isnull(rx_ritenut, 0.0) as xx_ritenut, " & " tb_desrtac as xx_codrtac, isnull(round((rx_compens * rx_percomp) / 100, 2), 0.0) as xx_imponrit, " & " isnull(rx_totdoc, 0.0) as xx_totdoc, isnull(rx_netto, 0.0) as xx_netto, " & " isnull(rx_codrtac, 0) as xxx_codrtac" & " FROM (princpag LEFT JOIN prfatt ON princpag.codditt = prfatt.codditt AND princpag.rxp_datregr = prfatt.rx_datreg " & " AND princpag.rxp_numregr = prfatt.rx_numreg AND princpag.rxp_rigaregr = prfatt.rx_rigareg)" & " LEFT JOIN tabrtac ON prfatt.rx_codrtac = tabrtac.tb_codrtac" & " WHERE rxp_datreg = " & CDataSQL(strDatreg) & " AND rxp_numreg = " & lNumreg & " AND princpag.codditt = " & CStrSQL(strDitta)
-			OpenRecordset(sSql, DBTIPO.DBPREV, "PRINCPAG", ds)
+			OpenRecordset(sSql, DBTIPO.DBAZI, "PRINCPAG", ds)
 			
 			Apri_Carica_Professionisti = True
 		Catch ex As Exception
@@ -203,10 +203,10 @@ Partial Public Class CLDCGPRIN
 			' The filter is added after the text from RitenutQueryLoadRitenut, so that text must
 			' not already end in a WHERE clause.
 			sSql = RitenutQueryLoadRitenut() & " WHERE rt_datreg = " & CDataSQL(strDatreg) & " AND rt_numreg = " & lNumreg & " AND ritenut.codditt = " & CStrSQL(strDitta)
-			OpenRecordset(sSql, DBTIPO.DBPREV, "RITENUT", ds)
+			OpenRecordset(sSql, DBTIPO.DBAZI, "RITENUT", ds)
 			
 			sSql = "SELECT codditt, rtp_progr, rtp_numrata, rtp_imppag, rtp_datpag, rtp_impritenut, rtp_prritendit, rtp_prritenper, rtp_datscad, rtp_prdatscad, rtp_flcont, rtp_datreg, rtp_numreg, rtp_rigareg, rtp_7tipo, rtp_7prost, rtp_7procb, rtp_7seqfil, rtp_7annoc, rtp_7indep, rtp_7annop, rtp_7verra, rtp_7cdcau, rtp_7cdtri, rtp_7alicom, rtp_7totfat, rtp_iva, rtp_nonsogg, rtp_nonsoggiva, rtp_compens, rtp_altriprev, rtp_7noncon, rtp_7quopro, rtp_7ritsos, rtp_7impenp, rtp_7altsom, rtp_7regtra, rtp_7regsos, rtp_7impopr, rtp_7ritpre, rtp_7imppre, rtp_7alipre, rtp_7codage, rtp_7impage, rtp_7cdstra, rtp_7contra, rtp_7cdstpr, rtp_7contpr, rtp_tipomov, rtp_perrite, rtp_percomp, rtp_prperritedit, rtp_prperriteper, rtp_prpercomp, rtp_conto FROM pagcomp" & " WHERE rtp_datreg = " & CDataSQL(strDatreg) & " AND rtp_numreg = " & lNumreg & " AND codditt = " & CStrSQL(strDitta)
-			OpenRecordset(sSql, DBTIPO.DBPREV, "PAGCOMP", ds)
+			OpenRecordset(sSql, DBTIPO.DBAZI, "PAGCOMP", ds)
 			Apri_Carica_Ritenute = True
 		Catch ex As Exception
 			Throw New NTSException(GestError(ex, Me, sSql, oApp.InfoError))
@@ -220,7 +220,7 @@ Partial Public Class CLDCGPRIN
 			' Movements with me_rigaregpn = 0 are left out. Missing category and account
 			' descriptions become a single space, while xx_codcesp has no such default.
 			sSql = "SELECT movcesp.*, " & " isnull(tb_descamc, ' ') as xx_codcamc, isnull(an_descr1, ' ') as xx_conto, ae_descr1 as xx_codcesp " & " FROM ((movcesp INNER JOIN anacesp ON movcesp.codditt = anacesp.codditt AND movcesp.me_codcesp = anacesp.ae_codcesp) " & " LEFT JOIN tabcamc ON movcesp.me_codcamc = tabcamc.tb_codcamc) " & " LEFT JOIN anagra ON movcesp.codditt = anagra.codditt AND movcesp.me_conto = anagra.an_conto" & " WHERE movcesp.codditt = " & CStrSQL(strDitta) & " AND me_datregpn = " & CDataSQL(strDatreg) & " AND me_numregpn = " & lNumreg & " AND me_rigaregpn <> 0 "
-			OpenRecordset(sSql, DBTIPO.DBPREV, "MOVCESP", ds)
+			OpenRecordset(sSql, DBTIPO.DBAZI, "MOVCESP", ds)
 			Apri_Carica_Cespiti = True
 		Catch ex As Exception
 			Throw New NTSException(GestError(ex, Me, sSql, oApp.InfoError))
@@ -234,7 +234,7 @@ Partial Public Class CLDCGPRIN
 			' entry. The company filter is applied on tabusat.codditt, which the join keeps equal
 			' to movusat.codditt.
 			sSql = "SELECT movusat.*, tb_desusat as xx_codusat, tb_ceduto as xx_ceduto" & " FROM movusat INNER JOIN tabusat ON movusat.codditt = tabusat.codditt AND movusat.mu_codusat = tabusat.tb_codusat" & " WHERE tabusat.codditt = " & CStrSQL(strDitta) & " AND mu_datregr = " & CDataSQL(strDatreg) & " AND mu_numregr = " & lNumreg
-			OpenRecordset(sSql, DBTIPO.DBPREV, "MOVUSAT", ds)
+			OpenRecordset(sSql, DBTIPO.DBAZI, "MOVUSAT", ds)
 			Apri_Carica_BeniUsati = True
 		Catch ex As Exception
 			Throw New NTSException(GestError(ex, Me, sSql, oApp.InfoError))

@@ -59,7 +59,7 @@ Public Class CLDMGCLAS
 			If nLivello > 4 Then sSQL = sSQL & " AND acl_codcla4 = " & CStrSQL(strCodcla4)
 			sSQL = sSQL & " ORDER BY acl_ordin" & nLivello
 
-			dsOut = OpenRecordset(sSQL, DBTIPO.DB__SCR, "ARTCLAS" & nLivello.ToString)
+			dsOut = OpenRecordset(sSQL, DBTIPO.DBAZI, "ARTCLAS" & nLivello.ToString)
 			Return True
 
 		Catch Err As Exception
@@ -76,7 +76,7 @@ Public Class CLDMGCLAS
 			sSQL = "SELECT *  FROM artclas" & nLivello.ToString & " WHERE codditt = " & CStrSQL(strDitta) _
 			& " ORDER BY acl_ordin" & nLivello
 
-			dsOut = OpenRecordset(sSQL, DBTIPO.DB__SCR, "ARTCLAS" & nLivello.ToString)
+			dsOut = OpenRecordset(sSQL, DBTIPO.DBAZI, "ARTCLAS" & nLivello.ToString)
 			Return True
 
 		Catch Err As Exception
@@ -98,7 +98,7 @@ Public Class CLDMGCLAS
 					"ar_codcla4 = " & CStrSQL(IIf(strCodcla4.Trim <> "", strCodcla4, " ").ToString) & " AND " & _
 					"ar_codcla5 = " & CStrSQL(IIf(strCodcla5.Trim <> "", strCodcla5, " ").ToString)
 
-			dsOut = OpenRecordset(sSQL, DBTIPO.DB__SCR, "ARTICO")
+			dsOut = OpenRecordset(sSQL, DBTIPO.DBAZI, "ARTICO")
 			Return True
 
 		Catch Err As Exception
@@ -405,7 +405,7 @@ Public Class CLDMGCLAS
 				strSQL &= " AND ar_codcla" & (i + 1).ToString & " = " & CStrSQL(strCodclas(i))
 			Next
 
-			Execute(strSQL, DBTIPO.DB__SCR, cn)
+			Execute(strSQL, DBTIPO.DBAZI, cn)
 
 			' Runs from 5 down to the node's own depth. For "A|B" it deletes from artclas5, 4, 3
 			' and 2 and from each matching lin table, always filtered by acl_codcla1 = A and
@@ -415,13 +415,13 @@ Public Class CLDMGCLAS
 				For j = 0 To strCodclas.Length - 1
 					strSQL &= " AND acl_codcla" & (j + 1).ToString & " = " & CStrSQL(strCodclas(j))
 				Next
-				Execute(strSQL, DBTIPO.DB__SCR, cn)
+				Execute(strSQL, DBTIPO.DBAZI, cn)
 
 				strSQL = "DELETE FROM artclas" & i.ToString & "lin WHERE codditt = " & CStrSQL(strDitta)
 				For j = 0 To strCodclas.Length - 1
 					strSQL = strSQL & " AND acx_codcla" & (j + 1).ToString & " = " & CStrSQL(strCodclas(j))
 				Next
-				Execute(strSQL, DBTIPO.DB__SCR, cn)
+				Execute(strSQL, DBTIPO.DBAZI, cn)
 			Next
 
 			ChiudiTrans()

@@ -42,7 +42,7 @@ Partial Public Class CLDDBAVST
 
             End If
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "ARTICO", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTICO", Nothing)
             Return True
 
 
@@ -83,7 +83,7 @@ Partial Public Class CLDDBAVST
                 ' This check uses the SQL Server catalogue view sys.columns. The ubicaz column and
                 ' value are added together or not at all, so the INSERT fits a TTARTICO with or
                 ' without ar_ubicaz.
-                If Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA).Rows.Count > 0 Then
+                If Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI).Rows.Count > 0 Then
                     strValUbicaz = ", " & CLN__STD.CStrSQL(.Item("mo_ubicaz"))
                     strCampoUbicaz = ", ar_ubicaz"
                 End If
@@ -111,7 +111,7 @@ Partial Public Class CLDDBAVST
                          strValUbicaz & ")"
             End With
 
-            Me.Execute(strSQL, CLE__APP.DBTIPO.DBDIBA)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -133,7 +133,7 @@ Partial Public Class CLDDBAVST
             ' row per tabanaz row of the company, or none if the join finds nothing.
             strSQL = "SELECT tb_dtineser FROM tabesco INNER JOIN tabanaz ON tabesco.codditt = tabanaz.codditt AND tabesco.tb_codesco = tabanaz.tb_escomp" & _
                     " WHERE tabanaz.codditt = " & CLN__STD.CStrSQL(strDitta)
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "TABESCO", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABESCO", Nothing)
 
             Return True
         Catch ex As Exception
@@ -165,7 +165,7 @@ Partial Public Class CLDDBAVST
             'Faccio un ciclo sui lotti del ttartico e se trovo ar_inesaur='S' li inserisco anche nella tabella
             strSQL = "SELECT * FROM ttartico WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                      " AND instid = " & lIITTartico
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "TTARTICO", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTARTICO", Nothing)
 
             'ottengo una struttura identica ma senza record
             'copio quindi da ds le sole righe di mio interesse per il prossimo trattamento
@@ -202,7 +202,7 @@ Partial Public Class CLDDBAVST
                              CLN__STD.NTSCStr(dtrLotto.Item("ar_codvar2")) & ", " & _
                              CLN__STD.CDblSQL(CLN__STD.NTSCDec(dtrLotto.Item("ar_scomin"))) & ", " & _
                              CLN__STD.CStrSQL(CLN__STD.NTSCStr(dtrLotto.Item("ar_desint"))) & ")"
-                    Me.Execute(strSQL, CLE__APP.DBTIPO.DBDIBA)
+                    Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
                 End If
 
@@ -251,7 +251,7 @@ Partial Public Class CLDDBAVST
                         ", " & nRiga & ", " & nRigaa & ", 1, " & _
                         CLN__STD.CStrSQL(strMatric) & ", Null)"
 
-            Me.Execute(strSQL, CLE__APP.DBTIPO.DBDIBA)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -274,7 +274,7 @@ Partial Public Class CLDDBAVST
             'Apro una query con la tabella Tabling
             strSQL = "SELECT * FROM tabling ORDER BY tabling.tb_codling"
             ' Ordered by language code; the TTNNMATR rows read later are ordered by the same code.
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "TABLING", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABLING", Nothing)
 
 
             Return True
@@ -296,7 +296,7 @@ Partial Public Class CLDDBAVST
             strSQL = "SELECT * FROM artval WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND ax_codart = " & CLN__STD.CStrSQL(strCodart) & _
                     " AND ax_codvalu = " & strTb_codling
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "ARTVAL", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ARTVAL", Nothing)
 
             Return True
 
@@ -320,7 +320,7 @@ Partial Public Class CLDDBAVST
                  CLN__STD.NTSCStr(lIITTnnmatr) & ", " & CLN__STD.CStrSQL(strTb_codling) & ", " & _
                  CLN__STD.NTSCStr(IIf(strValProp <> "", CLN__STD.CStrSQL(strTb_desling), "''")) & ", " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(strValProp)) & ", " & _
                  "' ') "
-            Me.Execute(strSQL, CLE__APP.DBTIPO.DBDIBA)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -340,7 +340,7 @@ Partial Public Class CLDDBAVST
             strSQL = "SELECT * FROM TTNNMATR WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & CLN__STD.NTSCStr(lIITTnnmatr) & _
                     " ORDER BY rl_codart"
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "TTNNMATR", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTNNMATR", Nothing)
 
             Return True
 
@@ -394,7 +394,7 @@ Partial Public Class CLDDBAVST
 
             dtrMovord = Nothing
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "AVLAVP", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP", Nothing)
 
 
             Return True
@@ -450,7 +450,7 @@ Partial Public Class CLDDBAVST
 
             dtrMovord = Nothing
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "AVLAVP", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP", Nothing)
 
 
             Return True
@@ -481,7 +481,7 @@ Partial Public Class CLDDBAVST
                     " AND lce_codcope = " & nCodope & _
                     " AND lce_stato = 'C' GROUP BY lce_codcope"
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "AVLAVP", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP", Nothing)
 
             Return True
 
@@ -510,7 +510,7 @@ Partial Public Class CLDDBAVST
                     " AND lce_codcope <> " & nCodope & _
                     " AND lce_stato = 'C' GROUP BY lce_codcope"
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "AVLAVP", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP", Nothing)
 
             Return True
 
@@ -545,7 +545,7 @@ Partial Public Class CLDDBAVST
             strSQL = "SELECT avlavp.lce_progr " & _
                     " FROM avlavp " & strWhere
 
-            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBDIBA, "AVLAVP", Nothing)
+            ds = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP", Nothing)
 
             Dim j As Integer
             Dim dtrAvlavp As DataRow
@@ -566,7 +566,7 @@ Partial Public Class CLDDBAVST
 
             ' Only lce_codcopesup changes, and it is not part of the filter, so the same rows
             ' still match after the update.
-            Me.Execute(strSQL, CLE__APP.DBTIPO.DBDIBA)
+            Me.Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 

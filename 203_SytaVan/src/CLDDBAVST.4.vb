@@ -57,7 +57,7 @@ Partial Public Class CLDDBAVST
             dtrTemp = Nothing
 
             'leggo il record
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPROD, "AVLAVP")
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP")
 
             Return True
 
@@ -99,7 +99,7 @@ Partial Public Class CLDDBAVST
                                         " AND lce_progr = " & CLN__STD.NTSCStr(dtrFasi("lce_progr"))
 
             'aggiorno record
-            Execute(strSQL, CLE__APP.DBTIPO.DBPROD)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -252,7 +252,7 @@ Partial Public Class CLDDBAVST
 
 
             'eseguo la query
-            Execute(strSQL, CLE__APP.DBTIPO.DBPROD)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -287,7 +287,7 @@ Partial Public Class CLDDBAVST
                     " ORDER BY lce_orfase ASC, lce_rigaa ASC"
 
             'leggo il recordset
-            dtbTmpLce = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPROD)
+            dtbTmpLce = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             'rendo negativi i valori di lce_rigaa
             strSQL = "UPDATE mmlavce" & _
@@ -297,7 +297,7 @@ Partial Public Class CLDDBAVST
                     " AND lce_riga = " & CStr(lMmriga)
 
             'aggiorno
-            Execute(strSQL, CLE__APP.DBTIPO.DBPROD)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             'aggiorno l'ordinamento
             For i = 0 To dtbTmpLce.Rows.Count - 1
@@ -311,7 +311,7 @@ Partial Public Class CLDDBAVST
                     " AND lce_rigaa = " & (CLN__STD.NTSCInt((dtbTmpLce.Rows(i)).Item("lce_rigaa")) * -1).ToString
 
                 'aggiorno
-                Execute(strSQL, CLE__APP.DBTIPO.DBPROD)
+                Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Next i
 
@@ -341,7 +341,7 @@ Partial Public Class CLDDBAVST
             strSQL = strSQL & " AND lce_stop <= " & CLN__STD.CDataOraSQL(strDtstop)
 
             'leggo il record
-            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPROD, "AVLAVP")
+            ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "AVLAVP")
 
             Return True
 
@@ -377,7 +377,7 @@ Partial Public Class CLDDBAVST
                                         " AND lce_progr = " & CLN__STD.NTSCStr(dtrTmp("lce_progr"))
 
             'aggiorno record
-            Execute(strSQL, CLE__APP.DBTIPO.DBPROD)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 
@@ -449,7 +449,7 @@ Partial Public Class CLDDBAVST
                                         " AND lce_progr = " & CStr(lAvlavpProgr)
 
             'aggiorno il record
-            Execute(strSQL, CLE__APP.DBTIPO.DBPROD)
+            Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
 
             Return True
 

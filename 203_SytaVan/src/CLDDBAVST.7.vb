@@ -199,7 +199,7 @@ Partial Public Class CLDDBAVST
                                          "0, " &
                                          CStrSQL(CLN__STD.NTSCStr(dtrMovordY("mo_ubicaz"))) & ")"
             'esegue la insert
-            Me.Execute(SQL, DBTIPO.DBMOVMAG, Nothing)
+            Me.Execute(SQL, DBTIPO.DBAZI, Nothing)
 
             ' Reaching this line means the INSERT ran. A failure never returns False; it is always
             ' rethrown from the Catch.
@@ -224,9 +224,9 @@ Partial Public Class CLDDBAVST
             strSQL = "SELECT * FROM mmtrans WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIIMmtransT
             ' strSQL is overwritten before each query, so if the second query fails the error
             ' report shows its own text, not the first one's.
-            dsT = Me.OpenRecordset(strSQL, DBTIPO.DBMOVMAG, "MOVMAG", Nothing, Nothing)
+            dsT = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG", Nothing, Nothing)
             strSQL = "SELECT * FROM mmtrans WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIIMmtransU
-            dsU = Me.OpenRecordset(strSQL, DBTIPO.DBMOVMAG, "MOVMAG", Nothing, Nothing)
+            dsU = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMAG", Nothing, Nothing)
 
             ' Errors never produce False; they are rethrown from the Catch.
             Return True
@@ -246,10 +246,10 @@ Partial Public Class CLDDBAVST
         Try
             'RECORD
             strSQL = "SELECT * FROM ttmovmatr WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTMovmatrT
-            dsT = Me.OpenRecordset(strSQL, DBTIPO.DBMOVMAG, "MOVMATR", Nothing, Nothing)
+            dsT = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMATR", Nothing, Nothing)
             ' The query text is reassigned so that a failure here is logged with this statement.
             strSQL = "SELECT * FROM ttmovmatr WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTMovmatrU
-            dsU = Me.OpenRecordset(strSQL, DBTIPO.DBMOVMAG, "MOVMATR", Nothing, Nothing)
+            dsU = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVMATR", Nothing, Nothing)
 
             Return True
 
@@ -269,10 +269,10 @@ Partial Public Class CLDDBAVST
         Try
             'RECORD
             strSQL = "SELECT * FROM mmlavce WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTMmlavceT
-            dsT = Me.OpenRecordset(strSQL, DBTIPO.DBMOVMAG, "LAVCENT", Nothing, Nothing)
+            dsT = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "LAVCENT", Nothing, Nothing)
             ' The query text is reassigned so that a failure here is logged with this statement.
             strSQL = "SELECT * FROM mmlavce WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTMmlavceU
-            dsU = Me.OpenRecordset(strSQL, DBTIPO.DBMOVMAG, "LAVCENT", Nothing, Nothing)
+            dsU = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "LAVCENT", Nothing, Nothing)
 
             ' Only reached when both queries ran. Failures are rethrown as NTSException instead of
             ' returning False.

@@ -28,7 +28,7 @@ Partial Public Class CLDDBAVST
                 strSQL = strSQL & " AND lce_codcent IN (" & ElencoCentriSQL(strElencoCentri) & ")"
             End If
             strSQL = strSQL & " GROUP BY lce_codcent, tb_descent ORDER BY lce_codcent"
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "AVLAVP")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "AVLAVP")
 
             Return True
         Catch ex As Exception
@@ -86,7 +86,7 @@ Partial Public Class CLDDBAVST
                            IIf(nCodcent <> 0, " AND lce_codcent = " & CStr(nCodcent), "").ToString & _
                            IIf(strElencoCentri <> "", " AND lce_codcent IN (" & ElencoCentriSQL(strElencoCentri) & ")", "").ToString & _
                            " ORDER BY lce_ortipo, lce_oranno, lce_orserie, lce_ornum, lce_orriga, lce_orfase"
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "AVLAVP")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "AVLAVP")
 
             Return True
         Catch ex As Exception
@@ -122,7 +122,7 @@ Partial Public Class CLDDBAVST
                    & " AND attivit.at_riga = " & NTSCInt(strlce_orriga) _
                    & " AND avlavp.lce_ortipo IS NULL"
 
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "ATTIVIT")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "ATTIVIT")
 
             Return True
         Catch ex As Exception
@@ -153,7 +153,7 @@ Partial Public Class CLDDBAVST
                    & " AND lce_orfase <> " & NTSCInt(strlce_orfase) _
                        & " AND (lce_stato <> 'C' AND lce_stato <> 'S' AND lce_stato <> 'V')"
 
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "AVLAVP")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "AVLAVP")
 
             Return True
         Catch ex As Exception
@@ -178,7 +178,7 @@ Partial Public Class CLDDBAVST
                    & " AND td_anno = " & NTSCInt(strlce_oranno) _
                    & " AND td_serie = " & CStrSQL(strlce_orserie) _
                    & " AND td_numord = " & NTSCInt(strlce_ornum)
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "TESTORD")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "TESTORD")
 
             Return True
         Catch ex As Exception
@@ -234,7 +234,7 @@ Partial Public Class CLDDBAVST
             strSQL = "SELECT tt_desliv1 As lce_codcent, tt_desliv2 As lce_progr, tt_desliv3 as lce_flevas, " & _
                      " tt_unmis As lce_orserie, tt_qtaric As lce_oranno, tt_qtacontr As lce_ornum, tt_qtaconf As lce_orriga, tt_qtanonc As lce_orfase" & _
                      " FROM TTSTQ WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTStq
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "TTSTQ")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "TTSTQ")
 
             Return True
         Catch ex As Exception
@@ -301,7 +301,7 @@ Partial Public Class CLDDBAVST
                    & " AND lce_ornum = " & NTSCInt(strlce_ornum) _
                    & " AND lce_orriga = " & NTSCInt(strlce_orriga) _
                    & " GROUP BY lce_orfase ORDER BY lce_orfase DESC"
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "AVLAVP")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "AVLAVP")
 
             Return True
         Catch ex As Exception
@@ -347,7 +347,7 @@ Partial Public Class CLDDBAVST
                    & " WHERE codditt = " & CStrSQL(strDitta) _
                    & " AND instid = " & lIITTStq
 
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "TTSTQ")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "TTSTQ")
 
             Return True
         Catch ex As Exception
@@ -370,7 +370,7 @@ Partial Public Class CLDDBAVST
                                  " WHERE codditt = " & CStrSQL(strDitta) & _
                                      " AND instid = " & lIITTStq & _
                                  " ORDER BY tt_desliv2 "
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "TTSTQ")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "TTSTQ")
 
             Return True
         Catch ex As Exception
@@ -389,7 +389,7 @@ Partial Public Class CLDDBAVST
 
             ' Filters by company and progr only; every avlavp row with that progr is returned.
             strSQL = "SELECT lce_modmat FROM avlavp WHERE codditt = " & CStrSQL(strDitta) & " AND lce_progr = " & lProgr
-            ds = OpenRecordset(strSQL, DBTIPO.DBAPPL, "AVLAVP")
+            ds = OpenRecordset(strSQL, DBTIPO.DBPRC, "AVLAVP")
 
             Return True
         Catch ex As Exception

@@ -444,7 +444,7 @@ Public Class CLDSQCOLL
 
             ' There is no ORDER BY, so rows of the two halves come back in whatever order the
             ' database returns. The table is named COLLAUDI, the name SalvaCollaudi reads.
-            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.SELECT__DEFAULT, "COLLAUDI")
+            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "COLLAUDI")
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -465,7 +465,7 @@ Public Class CLDSQCOLL
                 " AND csl_annocoll = " & nAnnocoll & _
                 " AND csl_progrcoll = " & lProgrcoll & _
                 " ORDER BY collsotl.codditt, csl_annocoll, csl_progrcoll, csl_sottolotto"
-            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.SELECT__DEFAULT, "COLLSOTL")
+            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "COLLSOTL")
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -487,7 +487,7 @@ Public Class CLDSQCOLL
                 " AND alv_annocoll = " & nAnnocoll & _
                 " AND alv_progrcoll = " & lProgrcoll & _
                 " ORDER BY codditt, alv_annocoll, alv_progrcoll, alv_ncampo, avl_sottolotto"
-            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.SELECT__DEFAULT, "VALCOLL")
+            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "VALCOLL")
             For nI = 0 To dsOut.Tables("VALCOLL").Rows.Count - 1
                 Select Case CLN__STD.NTSCInt(dsOut.Tables("VALCOLL").Rows(nI).Item("alv_tipcamp"))
                     ' First pass: copy the stored value into xx_valore as text according to the
@@ -554,7 +554,7 @@ Public Class CLDSQCOLL
                 " AND vt_valore <> ' '" & _
                 " AND vt_desval <> ' '" & _
                 " ORDER BY vt_codtcon, vt_ncampo, vt_item"
-            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.SELECT__DEFAULT, "VALCOMBO")
+            dsOut = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "VALCOMBO")
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))

@@ -19,7 +19,7 @@ namespace SytaVan
 				// Returns true if any proposal of this type that is not in state 'T' carries a
 				// non-zero currency code.
 				strSQL = "SELECT top 1 ol_stato FROM ordlist WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND ol_stato <> 'T' AND ol_codvalu <> 0 AND ol_tipork = " + CLN__STD.CStrSQL(strTipork);
-				dttRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 				if (dttRecordset.Rows.Count > 0)
 					return true;
 				return false;
@@ -131,7 +131,7 @@ namespace SytaVan
 				} 
 
 				OLTMPSQL = (OLTMPSQL) + " FROM " + strWhere;
-				dttOut = OpenRecordset(OLTMPSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttOut = OpenRecordset(OLTMPSQL, CLE__APP.DBTIPO.DBAZI);
 				dttOut.TableName = "ORDLIST";
 				return true;
 			}
@@ -256,7 +256,7 @@ namespace SytaVan
 				// within the company.
 				strSQL = "SELECT top 1 testord.td_numord FROM testord WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND td_tipork = " + CLN__STD.CStrSQL(strTipoDoc) + " AND td_anno = " + Convert.ToString(nAnno) + " AND td_serie = " + CLN__STD.CStrSQL(strSerie) + " AND td_numord = " + lNumdoc.ToString();
 				System.Data.DataSet dsTmp = null;
-				objRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI, "TEST", ref dsTmp);
+				objRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TEST", ref dsTmp);
 				if (objRecordset.Tables["TEST"].Rows.Count > 0)
 					functionReturnValue = true;
 				objRecordset.Dispose();
@@ -448,7 +448,7 @@ namespace SytaVan
 				if (! (Operators.CompareString(strOrdlistProgressiviDaElab, "", false) == 0))
 					strSQL += " AND ol_progr IN (" + ListaProgressiviSQL(strOrdlistProgressiviDaElab) + ")";
 				strSQL += strOrderBy;
-				dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 				return true;
 			}
 			catch (Exception Err)
@@ -472,12 +472,12 @@ namespace SytaVan
 				// placeholder columns that the loop below fills with the effective size index and
 				// its description.
 				strSQL = " SELECT ordlist.*, ar_codtagl as xxo_codtagl, 0 as xxo_tcindtaglf, ' ' as xxo_tctagliaf  FROM ordlist INNER JOIN artico ON ordlist.codditt = artico.codditt AND ordlist.ol_codart = artico.ar_codart  WHERE ordlist.codditt  =" + CLN__STD.CStrSQL(strDitta) + " AND ol_olprogr = " + lOlProgr.ToString();
-				dttOutY = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttOutY = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 
 				foreach (System.Data.DataRow xttmpY in dttOutY.Rows)
 				{
 					strSQL = " SELECT * FROM ordlisttc WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND ol_progr = " + Convert.ToString(CLN__STD.NTSCInt(xttmpY["ol_progr"]));
-					dttRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+					dttRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 					if (dttRecordset.Rows.Count > 0)
 					{
 						System.Data.DataRow dr;
@@ -559,9 +559,9 @@ namespace SytaVan
 				// Activities and resource assignments are loaded by the proposal number itself,
 				// not by the child lines.
 				strSQL = "SELECT * FROM zzattivit WHERE codditt  =" + CLN__STD.CStrSQL(strDitta) + " AND at_progr = " + lOlProgr.ToString();
-				dttOutAtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttOutAtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 				strSQL = "SELECT * FROM zzassris WHERE codditt  =" + CLN__STD.CStrSQL(strDitta) + " AND as_progr = " + lOlProgr.ToString();
-				dttOutAss = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttOutAss = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 
 				return true;
 			}
@@ -595,7 +595,7 @@ namespace SytaVan
 			try
 			{
 				strSQL = "SELECT * FROM ordlisttc WHERE codditt  =" + CLN__STD.CStrSQL(strDitta) + " AND ol_progr = " + lOlProgr.ToString();
-				dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI);
 
 				return true;
 			}
@@ -623,19 +623,19 @@ namespace SytaVan
 				foreach (System.Data.DataRow xttmpTTOLTOMO in dttTTOLTOMO.Rows)
 				{
 					strSQL = "INSERT INTO TTOLTOMO (codditt, instid, tt_olprogr, tt_motipork, tt_moanno, tt_moserie, tt_monumord, tt_moriga) VALUES (" + CLN__STD.CStrSQL(strDitta) + ", " + Convert.ToString(nInstId) + ", " + Convert.ToString(CLN__STD.NTSCInt(xttmpTTOLTOMO["ol_progr"])) + ", " + CLN__STD.CStrSQL(CLN__STD.NTSCStr(xttmpTTOLTOMO["ol_ortipork"])) + ", " + Convert.ToString(CLN__STD.NTSCInt(xttmpTTOLTOMO["ol_oranno"])) + ", " + CLN__STD.CStrSQL(CLN__STD.NTSCStr(xttmpTTOLTOMO["ol_orserie"])) + ", " + Convert.ToString(CLN__STD.NTSCInt(xttmpTTOLTOMO["ol_ornum"])) + ", " + Convert.ToString(CLN__STD.NTSCInt(xttmpTTOLTOMO["ol_orriga"])) + ")";
-					Execute(strSQL, CLE__APP.DBTIPO.BASEDATI);
+					Execute(strSQL, CLE__APP.DBTIPO.DBAZI);
 				}
 
 				// Activities still pointing at a proposal through at_suolprogr are moved onto the
 				// generated order row, and at_suolprogr is zeroed so the same activity is not
 				// linked again.
 				strSQL = "UPDATE attivit " + " SET at_sunumord = tt_monumord, at_suriga = tt_moriga, at_sutipork = tt_motipork, at_suserie = tt_moserie, at_suanno = tt_moanno, at_suolprogr = 0 " + "FROM attivit INNER JOIN TTOLTOMO ON attivit.codditt = TTOLTOMO.codditt AND attivit.at_suolprogr = TTOLTOMO.tt_olprogr " + " WHERE TTOLTOMO.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + Convert.ToString(nInstId);
-				Execute(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				Execute(strSQL, CLE__APP.DBTIPO.DBAZI);
 
 				// The same relinking is applied to zzattivit, so both activity tables stay
 				// consistent with the generated orders.
 				strSQL = "UPDATE zzattivit " + " SET at_sunumord = tt_monumord, at_suriga = tt_moriga, at_sutipork = tt_motipork, at_suserie = tt_moserie, at_suanno = tt_moanno, at_suolprogr = 0 " + "FROM zzattivit INNER JOIN TTOLTOMO ON zzattivit.codditt = TTOLTOMO.codditt AND zzattivit.at_suolprogr = TTOLTOMO.tt_olprogr " + " WHERE TTOLTOMO.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + Convert.ToString(nInstId);
-				Execute(strSQL, CLE__APP.DBTIPO.BASEDATI);
+				Execute(strSQL, CLE__APP.DBTIPO.DBAZI);
 
 				// Resetting again after the updates leaves no rows behind for this instance id.
 				this.ResetTblInstId("TTOLTOMO", false, nInstId);

@@ -168,7 +168,7 @@ Partial Public Class CLDRMPICK
 
         Try
             'nuova connessione
-            cnn = ApriDB(CLE__APP.DBTIPO.GENERIC)
+            cnn = ApriDB(CLE__APP.DBTIPO.DBAZI)
             ' All deletes and inserts share this connection and transaction, so a failure rolls
             ' back the whole replacement.
             ApriTrans(cnn)

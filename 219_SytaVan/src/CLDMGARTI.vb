@@ -1290,7 +1290,7 @@ Public Class CLDMGARTI
                         & " WHERE tb_codling = " _
                         & NTSCStr(ds.Tables("VALARTI").Rows(cat).Item("alv_codling"))
 
-                dsTabling = OpenRecordset(strSQL, DBTIPO.PROVVIGIONI, "TABLING")
+                dsTabling = OpenRecordset(strSQL, DBTIPO.DBAZI, "TABLING")
 
                 If dsTabling.Tables("TABLING").Rows.Count = 0 Then
                     strError = "Attenzione! Nessun dato trovato nella tabella tabling di ARCPROC. Inserire almeno una riga con descrizione in lingua."
@@ -1892,7 +1892,7 @@ Public Class CLDMGARTI
                      "    AND rp_nomprop = 'SpezzaDocArt62Deterior'" & _
                      "    AND rp_valprop <> '0' "
 
-            dttTmp = OpenRecordset(strSQL, DBTIPO.PROVVIGIONI)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI)
 
             Return (dttTmp.Rows.Count > 0)
 

@@ -344,7 +344,7 @@ Partial Public Class CLDCSGSER
 			strSQL = "SELECT AbcComune FROM ABICAB WHERE AbcAbi = " & lAbcAbi & " AND AbcCab = " & lAbcCab
 			' ABICAB is read through the DB_GEN connection, not the default one used by the other
 			' queries here.
-			dtb = OpenRecordset(strSQL, CLE__APP.DBTIPO.DB_GEN)
+			dtb = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
 
 			If dtb.Rows.Count = 0 Then
 				DecodificaABICAB = False

@@ -41,7 +41,7 @@ Partial Public Class CLDCSGSER
                "AND opcr_alopnome <> " & CLN__STD.CStrSQL(oApp.User.Nome) & " " & _
                "ORDER BY codditt, opcr_opnome, opcr_alopnome"
 
-      dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -66,7 +66,7 @@ Partial Public Class CLDCSGSER
                " AND og_coperat <> " & CLN__STD.CStrSQL(oApp.User.Nome) & " " & _
                "ORDER BY og_coperat"
 
-      dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -97,7 +97,7 @@ Partial Public Class CLDCSGSER
                nCodattp & " AND apd_tiporiga = 'O'"
 
 
-      dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       ' An aggregate without GROUP BY returns a single row even when no line matches, and its
       ' Quant is then NULL.
@@ -131,7 +131,7 @@ Partial Public Class CLDCSGSER
                   "  AND apd_tiporiga = 'O' " & _
                   " GROUP BY apd_codattp"
 
-      Return OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      Return OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
     Catch ex As Exception
       Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -147,10 +147,10 @@ Partial Public Class CLDCSGSER
     Try
 
       strSQL = "SELECT * FROM attprevc WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND ap_codattp = " & nCodattp
-      dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, "ATTPREVC", Nothing, Nothing)
+      dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ATTPREVC", Nothing, Nothing)
 
       strSQL = "SELECT * FROM attprevcd WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND apd_codattp = " & nCodattp & " AND apd_tiporiga = 'O'"
-      OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, "ATTPREVCD", dsOut, Nothing)
+      OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "ATTPREVCD", dsOut, Nothing)
 
       ' Converto l'ora decimale in ore e minuti.
       If dsOut.Tables("ATTPREVC").Rows.Count > 0 Then
@@ -210,14 +210,14 @@ Partial Public Class CLDCSGSER
                " ap_note = " & CLN__STD.CStrSQL(strNote) & _
                " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND ap_codattp = " & nCodattp
 
-      Execute(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       ' Every 'O' row of the activity gets the same duration. Load shows only the first.
       strSQL = "UPDATE attprevcd SET apd_quant = " & CLN__STD.CDblSQL(CLN__STD.ConvOra60Ora100(dDurata, 2)) & _
                " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                " AND apd_codattp = " & nCodattp & " AND apd_tiporiga = 'O'"
 
-      Execute(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -241,7 +241,7 @@ Partial Public Class CLDCSGSER
                " AND apd_codattp = " & lCodattp & _
                " AND apd_tiporiga = 'O'"
 
-      dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       If dttTemp.Rows.Count > 0 Then
         ' Only the first 'O' row is read.
@@ -275,7 +275,7 @@ Partial Public Class CLDCSGSER
                " AND og_coperat IN (" & ListaUtentiSQL(strUsers) & ")"
 
 
-      dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.BIZ, Nothing)
+      dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       Return True
 

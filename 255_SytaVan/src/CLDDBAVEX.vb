@@ -30,7 +30,7 @@ Inherits CLDDBAVST
                " AND at_numord = " & lNumord & " AND at_riga = " & lRiga & " AND at_fase = " & nFase
 
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
       Return True
 
@@ -68,7 +68,7 @@ Inherits CLDDBAVST
              " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & " AND lce_orfase = " & nFase & _
              " AND lce_stato <> 'A'"
 
-      ds = OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       ' The lavcent part always uses order type 'H', whatever strTipork is.
       sSQL = "SELECT sum(lce_qtaes) as qta" & _
@@ -76,7 +76,7 @@ Inherits CLDDBAVST
              " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_ortipo = 'H' AND lce_oranno = " & nAnno & _
              " AND lce_orserie = " & CStrSQL(strSerie) & " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & _
              " AND lce_orfase = " & nFase & " AND lce_start is null"
-      dt = OpenRecordset(sSQL, DBTIPO.SQL, Nothing)
+      dt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
       If dt.Rows.Count > 0 Then
         dQtaUguali = NTSCDec(dt.Rows(0).Item("qta"))
       End If
@@ -113,7 +113,7 @@ Inherits CLDDBAVST
                " AND at_numord = " & lNumord & " AND at_riga = " & lRiga & " AND at_fase < " & nFase & _
                " ORDER BY at_fase DESC"
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
       Return True
 
@@ -147,14 +147,14 @@ Inherits CLDDBAVST
              " AND lce_orserie = " & CStrSQL(strSerie) & " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & _
              " AND lce_orfase = " & nFase & " AND lce_stato <> 'A'"
 
-      ds = OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       sSQL = "SELECT sum(lce_qtaes) as qta" & _
              " FROM lavcent " & _
              " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_ortipo = 'H' AND lce_oranno = " & nAnno & _
              " AND lce_orserie = " & CStrSQL(strSerie) & " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & _
              " AND lce_orfase = " & nFase & " AND lce_start is null"
-      dt = OpenRecordset(sSQL, DBTIPO.SQL, Nothing)
+      dt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
       If dt.Rows.Count > 0 Then
         dQtaUguali = NTSCDec(dt.Rows(0).Item("qta"))
       End If
@@ -196,14 +196,14 @@ Inherits CLDDBAVST
              " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & " AND lce_orfase = " & nFase & _
              " AND lce_stato <> 'A' "
 
-      ds = OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       sSQL = "SELECT sum(lce_qtaes) as qta" & _
              " FROM lavcent " & _
              " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_ortipo = 'H' AND lce_oranno = " & nAnno & _
              " AND lce_orserie = " & CStrSQL(strSerie) & " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & _
              " AND lce_orfase = " & nFase & " AND lce_start is null"
-      dt = OpenRecordset(sSQL, DBTIPO.SQL, Nothing)
+      dt = OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
       If dt.Rows.Count > 0 Then
         dQtaUguali = NTSCDec(dt.Rows(0).Item("qta"))
       End If
@@ -234,7 +234,7 @@ Inherits CLDDBAVST
                " AND at_numord = " & lNumord & " AND at_riga = " & lRiga & " AND at_fase = " & nFase
 
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
       Return True
 
@@ -264,7 +264,7 @@ Inherits CLDDBAVST
                " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & " AND lce_orfase = " & nFase & _
                " AND lce_flevas = 'S'"
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -291,7 +291,7 @@ Inherits CLDDBAVST
                " AND lce_oranno = " & nAnno & " AND lce_orserie = " & CStrSQL(strSerie) & _
                " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & " AND lce_orfase = " & nFase
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -317,7 +317,7 @@ Inherits CLDDBAVST
                " AND lce_barcode = " & CStrSQL(stredIdRiga) & " AND lce_stato = 'A'" & _
                " AND lce_codcopesup = " & NTSCInt(stredCodcope) & " AND lce_codcope <> " & NTSCInt(stredCodcope)
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
       Return True
 
     Catch objEx As Exception
@@ -344,7 +344,7 @@ Inherits CLDDBAVST
              " AND lce_ornum = " & lNumord & " AND lce_orriga = " & lRiga & _
              " AND lce_orfase = " & nFase & " AND lce_codcope = " & NTSCInt(stredCodcope)
 
-      ds = OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -382,7 +382,7 @@ Inherits CLDDBAVST
                " WHERE codditt = " & CStrSQL(strDitta) & _
                " AND lce_progr = " & lProgr
 
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -447,7 +447,7 @@ Inherits CLDDBAVST
       strSQL = strSQL & CDblSQL(NTSCDec(dtrTmp("at_qtapr")) - NTSCDec(dtrTmp("at_qtaes"))) & ")"
 
 
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -584,7 +584,7 @@ Inherits CLDDBAVST
       If lMainProgr = 0 Then lMainProgr = lNum
       ' lMainProgr was switched to lNum only after the insert text was built. The row being
       ' written is therefore the head, and the caller's next call groups under it.
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       'ADDED PER FIX #3278
       'verifica esistenza "capo"
@@ -600,14 +600,14 @@ Inherits CLDDBAVST
       ' Looks for an earlier head on the same order line, phase and operator, meaning a row whose
       ' lce_progr other rows use as lce_progrgrup. The order type here is always 'H', whatever
       ' strTipork is.
-      dsTmp = OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      dsTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       'SE ESISTE ALTRO RECORD GIÀ INSERITO CON LCE_PROGRGRUP = ALLORA GLI CAMBIO TUTTI I PROGRGRUP CON QUELLO MAIN.
       If dsTmp.Tables("AVLAVP").Rows.Count <> 0 Then
         ' If such a head exists, its grouped rows are moved under lNum. Only the first head
         ' returned is handled, and that head row itself keeps its own lce_progrgrup.
         strSQL = "UPDATE avlavp SET lce_progrgrup = " & lNum & " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_progrgrup = " & NTSCStr(dsTmp.Tables("AVLAVP").Rows(0).Item("lce_progr"))
-        Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+        Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
       End If
 
       Return True
@@ -657,7 +657,7 @@ Inherits CLDDBAVST
 
       ' Reads only phases still open (at_flevas 'C'), together with the order row, resource and
       ' description lookups. The left joins keep the row when a description is missing.
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "MOVORD", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVORD", Nothing, Nothing)
 
 
       ' Only order type 'H' reads real data. strFlfinale is set only when a row was found and
@@ -671,7 +671,7 @@ Inherits CLDDBAVST
                   " AND at_anno = " & nAnno & " AND at_serie = " & CStrSQL(strSerie) & _
                   " AND at_numord = " & lNumord & " AND at_riga = " & lRiga
 
-          dsTmp = OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+          dsTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
           ' The phase is final when it is the highest at_fase on the order line, so with phases
           ' 10, 20 and 30 only 30 is final. The two values are compared as text.
@@ -741,7 +741,7 @@ Inherits CLDDBAVST
       strSQL = "SELECT lce_stato, lce_start, lce_stop FROM avlavp" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_progr = " & lLastProgr
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
 
       Return True
@@ -784,7 +784,7 @@ Inherits CLDDBAVST
          " AND attivit.at_fase = avlavp.lce_orfase " & _
          " WHERE attivit.codditt = " & CStrSQL(strDitta) & " AND lce_progr = " & lLastProgr
 
-        ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+        ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
 
         dQtaTemp = NTSCDec(ds.Tables("ATTIVIT").Rows(0).Item("at_qtapr")) - NTSCDec(ds.Tables("ATTIVIT").Rows(0).Item("at_qtaes"))
@@ -799,7 +799,7 @@ Inherits CLDDBAVST
 
       End If
 
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
 
       Return True
@@ -863,7 +863,7 @@ ByRef ds As DataSet) As Boolean
                         " AND at_numord between " & NTSCInt(stredNumordini) & " AND " & NTSCInt(stredNumordfin) & _
                         " AND at_anno > 1900 AND at_flevas <> 'S'"
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "TTATTZOOM", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "TTATTZOOM", Nothing, Nothing)
 
       Return True
 
@@ -933,7 +933,7 @@ ByRef ds As DataSet) As Boolean
 
       strSQL = strSQL & " ORDER BY at_tipork, at_anno, at_serie, at_numord, at_riga"
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
       Return True
 
@@ -959,7 +959,7 @@ ByRef ds As DataSet) As Boolean
              " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_stato = 'C'"
 
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -988,7 +988,7 @@ ByRef ds As DataSet) As Boolean
              & " AND lce_progrgrup = 0"
 
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1027,7 +1027,7 @@ ByRef ds As DataSet) As Boolean
              & " AND at_flevas = 'C'"
 
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
       Return True
 
@@ -1048,7 +1048,7 @@ ByRef ds As DataSet) As Boolean
              & " WHERE codditt = " & CStrSQL(strDitta) _
              & " AND lce_stato = 'A' AND lce_barcode = " & CStrSQL(strBarcode)
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1083,9 +1083,9 @@ ByRef ds As DataSet) As Boolean
            " AND at_fase = " & nFase
 
       If dbConn Is Nothing Then
-        ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+        ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
       Else
-        ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "ATTIVIT", Nothing, dbConn)
+        ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, dbConn)
       End If
 
       Return True
@@ -1126,9 +1126,9 @@ ByRef ds As DataSet) As Boolean
         " AND lce_progr <> " & lProgr
 
       If dbConn Is Nothing Then
-        ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+        ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
       Else
-        ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, dbConn)
+        ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, dbConn)
       End If
 
       Return True
@@ -1151,7 +1151,7 @@ ByRef ds As DataSet) As Boolean
       strSQL = "SELECT top 1 * FROM avlavp WHERE codditt = " & CStrSQL(strDitta) _
                & " AND lce_progrgrup <> 0 AND lce_progrgrup = " & lProgr
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1206,7 +1206,7 @@ ByRef ds As DataSet) As Boolean
                " AND lce_codcopesup = lce_codcope " & strSelSosp
 
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
       Return True
 
     Catch objEx As Exception
@@ -1252,7 +1252,7 @@ ByRef ds As DataSet) As Boolean
                IIf(Not bNoPiuAttivitaSuStessoIdRiga, " AND lce_codcope = " & NTSCInt(stredCodcope), "").ToString & _
                " GROUP BY lce_barcode"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
       Return True
 
     Catch objEx As Exception
@@ -1272,7 +1272,7 @@ ByRef ds As DataSet) As Boolean
              " FROM avlavp" & _
              " WHERE lce_barcode = " & CStrSQL(strBarcode) & " AND lce_stato = 'A' AND  lce_progrgrup = 0 AND codditt = " & CStrSQL(strDitta)
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1296,7 +1296,7 @@ ByRef ds As DataSet) As Boolean
                & " WHERE codditt = " & CStrSQL(strDitta) & " AND lce_barcode = " & CStrSQL(stredIdRiga) _
                & " AND lce_stato = 'A' AND lce_codcope <> " & NTSCInt(stredCodcope)
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1322,7 +1322,7 @@ ByRef ds As DataSet) As Boolean
                & "   AND lce_stato IN ('A', 'S') " _
                & "   AND lce_codcope <> " & NTSCInt(stredCodcope)
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1349,7 +1349,7 @@ ByRef ds As DataSet) As Boolean
                & "   AND lce_stato IN ('A', 'S') " _
                & "   AND lce_codcope = " & NTSCInt(stredCodcope)
 
-      Return Me.OpenRecordset(strSQL, DBTIPO.SQL, Nothing).Rows.Count > 0
+      Return Me.OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing).Rows.Count > 0
 
     Catch objEx As Exception
       Throw New NTSException(GestError(objEx, Me, strSQL, oApp.InfoError, "", False))
@@ -1408,7 +1408,7 @@ ByRef ds As DataSet) As Boolean
       ' The connection is opened and the transaction begun before the first update.
       ' CompletaRigaMultipla receives the same connection so its reads and writes join this
       ' transaction.
-      dbConn = Me.ApriDB(DBTIPO.SQL)
+      dbConn = Me.ApriDB(DBTIPO.DBAZI)
       Me.ApriTrans(dbConn)
 
       'SOLO SE MI TROVO NELLE LAVORAZIONI DI DIBA
@@ -1431,7 +1431,7 @@ ByRef ds As DataSet) As Boolean
       ' lce_stato written above is 'V' whenever strSerie is "Z", and bopAzione1 is then ignored.
       ' Otherwise it is 'S' with bopAzione1 and 'C' without. lce_stop is Now, while lce_qtaresi,
       ' lce_modmat and lce_causosp come straight from the caller.
-      Me.Execute(strSQL, DBTIPO.SQL, dbConn)
+      Me.Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
       If bopAzione2 Then
 
@@ -1491,10 +1491,10 @@ ByRef ds As DataSet) As Boolean
                & " AND lce_progrgrup = " & lProgr
 
       If dbConn Is Nothing Then
-        ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+        ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Else
-        ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, dbConn)
+        ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, dbConn)
       End If
 
 
@@ -1528,7 +1528,7 @@ ByRef ds As DataSet) As Boolean
                & " AND  lce_orriga = " & lRiga1 _
                & " AND  lce_progr <> " & lProgr
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1552,7 +1552,7 @@ ByRef ds As DataSet) As Boolean
                & " AND lce_progrgrup = " & NTSCInt(strProgr) _
                & " AND lce_stato <> 'C' AND lce_stato <> 'V'"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1575,7 +1575,7 @@ ByRef ds As DataSet) As Boolean
              " AND lce_progr = " & CDblSQL(strProgr) & _
              " AND lce_stato <> 'V' AND lce_stato <> 'S'"
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -1599,7 +1599,7 @@ ByRef ds As DataSet) As Boolean
                " AND lce_progr = " & NTSCInt(strProgr)
 
 
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -1728,7 +1728,7 @@ ByRef ds As DataSet) As Boolean
 
         'per la prima ho messo il tempo reale dell'avanzamento quindi non ho bisogno di riempire il campo lce_start 
 
-        Me.Execute(strSQL, DBTIPO.SQL, dbConn)
+        Me.Execute(strSQL, DBTIPO.DBAZI, dbConn)
       End If
 
 
@@ -1778,7 +1778,7 @@ ByRef ds As DataSet) As Boolean
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND lce_progr = " & NTSCStr(.Item("lce_progr"))
 
-          Me.Execute(strSQL, DBTIPO.SQL, dbConn)
+          Me.Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
           ' The next grouped row starts at this row's stop, so the rows sit back to back with no
           ' gap or overlap. Shares of 60, 30 and 90 minutes from 08:00 give 08:00–09:00,
@@ -1804,7 +1804,7 @@ ByRef ds As DataSet) As Boolean
       ' These are suspended rows of the same order phase that are neither grouped nor the main
       ' row. Each one's own stored time is split with the same weights. The suspended row keeps
       ' the main row's share, and a new suspended row is added for each grouped row with the rest.
-      dt = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, dbConn)
+      dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, dbConn)
 
       j = 0
       For k = 0 To dt.Tables("AVLAVP").Rows.Count - 1
@@ -1836,7 +1836,7 @@ ByRef ds As DataSet) As Boolean
                  ",  lce_qtaes = 0 " & _
                  " WHERE codditt = " & CStrSQL(strDitta) & _
                  " AND lce_progr = " & NTSCStr(dt.Tables("AVLAVP").Rows(k).Item("lce_progr"))
-        Me.Execute(strSQL, DBTIPO.SQL, dbConn)
+        Me.Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
         'Inserisco ulteriori avanzamenti
         For i = 0 To ds.Tables("AVLAVP").Rows.Count - 1
@@ -1886,7 +1886,7 @@ ByRef ds As DataSet) As Boolean
 
           End With
 
-          Me.Execute(strSQL, DBTIPO.SQL, dbConn)
+          Me.Execute(strSQL, DBTIPO.DBAZI, dbConn)
 
           ' Same chaining as above: each added row starts where the previous one stopped,
           ' beginning at the suspended row's new stop.
@@ -1951,9 +1951,9 @@ ByRef ds As DataSet) As Boolean
 
       ' With dbConn the read runs on the connection that holds the caller's transaction.
       If dbConn Is Nothing Then
-        ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+        ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
       Else
-        ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, dbConn)
+        ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, dbConn)
       End If
 
       If ds.Tables("ATTIVIT").Rows.Count = 0 Then
@@ -2188,7 +2188,7 @@ ByRef ds As DataSet) As Boolean
              & " AND (lce_stato = 'C' OR lce_stato = 'V')" _
              & " ORDER BY lce_stop DESC"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2217,7 +2217,7 @@ ByRef ds As DataSet) As Boolean
       ' The two updates touch disjoint rows, with lce_codcope equal to or different from the
       ' operator, so their order does not matter. Together they make this operator the support of
       ' every suspended row on the barcode that stopped strictly after strLastStop.
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       strSQL = "UPDATE avlavp SET " & _
                "lce_codcopesup = " & NTSCInt(stredCodcope) & _
@@ -2226,7 +2226,7 @@ ByRef ds As DataSet) As Boolean
                " AND lce_stato = 'S' AND lce_codcope <> " & NTSCInt(stredCodcope) & _
                " AND lce_stop > " & CDataOraSQL(strLastStop)
 
-      Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+      Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -2278,7 +2278,7 @@ ByRef ds As DataSet) As Boolean
 
       strSQL = strSQL & " ORDER BY attivit.codditt, at_tipork, at_anno, at_serie, at_numord, at_riga, at_fase"
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "MOVORD", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVORD", Nothing, Nothing)
 
       Return True
 
@@ -2307,7 +2307,7 @@ ByRef ds As DataSet) As Boolean
       'fix premuto pulsante conferma righe selezionate resettando var tempo, impedendo lo start della prima riga selezionata
       'non deve cercare le lavorazioni già versate, stato <> "V"
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2338,7 +2338,7 @@ ByRef ds As DataSet) As Boolean
                  "   AND lce_progr = " & NTSCInt(strProgr)
 
 
-        Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+        Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
       Else
 
         strSQL = "SELECT at_qtapr, at_qtaes FROM attivit WHERE codditt = " & CStrSQL(strDitta) & _
@@ -2349,7 +2349,7 @@ ByRef ds As DataSet) As Boolean
                  " AND at_riga = " & NTSCInt(strOrriga) & _
                  " AND at_fase = " & NTSCInt(strOrfase)
 
-        ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+        ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
         dQtaTemp = NTSCDec(ds.Tables("ATTIVIT").Rows(0).Item("at_qtapr")) - NTSCDec(ds.Tables("ATTIVIT").Rows(0).Item("at_qtaes"))
 
@@ -2364,7 +2364,7 @@ ByRef ds As DataSet) As Boolean
                  " WHERE lce_progr = " & NTSCInt(strProgr) & _
                  "   AND codditt = " & CStrSQL(strDitta)
 
-        Me.Execute(strSQL, DBTIPO.SQL, Nothing)
+        Me.Execute(strSQL, DBTIPO.DBAZI, Nothing)
 
       End If
 
@@ -2390,7 +2390,7 @@ ByRef ds As DataSet) As Boolean
                " AND at_numord = " & lNumord & " AND at_riga = " & lRiga & " AND at_fase = " & nFase
 
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "ATTIVIT", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "ATTIVIT", Nothing, Nothing)
 
       Return True
 
@@ -2421,7 +2421,7 @@ ByRef ds As DataSet) As Boolean
                & " AND mo_serie = " & CStrSQL(strSerie) & " AND mo_numord = " & lNumord _
                & " AND mo_rigaor = " & lRiga
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "MOVORD", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVORD", Nothing, Nothing)
 
       Return True
 
@@ -2451,7 +2451,7 @@ ByRef ds As DataSet) As Boolean
       & " AND lce_orfase < " & nFase _
       & "))"
 
-      ds = OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2474,7 +2474,7 @@ ByRef ds As DataSet) As Boolean
                & " WHERE lce_progr = " & lProgr
 
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "MOVORD", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVORD", Nothing, Nothing)
 
       Return True
 
@@ -2499,7 +2499,7 @@ ByRef ds As DataSet) As Boolean
                " AND mo_numord = " & lNumord & _
                " AND mo_riga = " & lRiga
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "MOVORD", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "MOVORD", Nothing, Nothing)
 
       Return True
 
@@ -2520,7 +2520,7 @@ ByRef ds As DataSet) As Boolean
                " WHERE lce_stato = 'A' AND lce_codcope = " & NTSCInt(stredCodcope) & _
                " AND lce_barcode = " & CStrSQL(stredIdRiga)
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2542,7 +2542,7 @@ ByRef ds As DataSet) As Boolean
              " WHERE lce_stato = 'A' AND lce_codcope = " & NTSCInt(stredCodcope) & _
              " AND lce_progrgrup = 0"
 
-      ds = Me.OpenRecordset(sSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2564,7 +2564,7 @@ ByRef ds As DataSet) As Boolean
                       & " AND lce_progrgrup <> 0 AND lce_progrgrup = " & lProgr
 
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2678,7 +2678,7 @@ ByRef ds As DataSet) As Boolean
                " WHERE codditt = " & CStrSQL(strDitta) & _
                " AND lce_progr = " & lProgr
 
-      dttOut = Me.OpenRecordset(strSQL, DBTIPO.SQL, Nothing)
+      dttOut = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing)
 
       Return True
 
@@ -2729,7 +2729,7 @@ ByRef ds As DataSet) As Boolean
              " AND lce_codcope = lce_codcopesup " & _
              " AND lce_stato IN ('A', 'S')"
 
-      dtAvanz = Me.OpenRecordset(sSQL, DBTIPO.SQL, Nothing)
+      dtAvanz = Me.OpenRecordset(sSQL, DBTIPO.DBAZI, Nothing)
 
       If dtAvanz.Rows.Count > 0 Then
         ' bIncorso is only ever set to True here, never cleared, so the caller must start it at
@@ -2757,7 +2757,7 @@ ByRef ds As DataSet) As Boolean
                " AND lce_stato = 'A' AND lce_codcope = " & NTSCInt(stredCodcope) & _
                " AND lce_barcode = " & CStrSQL(stredIdRiga)
 
-      ds = Me.OpenRecordset(strSQL, DBTIPO.SQL, "AVLAVP", Nothing, Nothing)
+      ds = Me.OpenRecordset(strSQL, DBTIPO.DBAZI, "AVLAVP", Nothing, Nothing)
 
       Return True
 
@@ -2787,7 +2787,7 @@ ByRef ds As DataSet) As Boolean
           strSQL = strSQL.Replace("testmag", "testord").Replace("tm_", "td_").Replace("numdoc", "numord")
       End Select
 
-      Return Me.OpenRecordset(strSQL, DBTIPO.SQL, Nothing).Rows.Count > 0
+      Return Me.OpenRecordset(strSQL, DBTIPO.DBAZI, Nothing).Rows.Count > 0
 
     Catch objEx As Exception
       Throw New NTSException(GestError(objEx, Me, strSQL, oApp.InfoError, "", False))

@@ -1,0 +1,261 @@
+Option Strict Off
+Option Explicit On
+Imports System.IO
+Imports System.Reflection
+Imports System.Globalization
+
+''' <summary>
+''' Shared helpers of the framework: conversions that treat Nothing and DBNull as empty, SQL
+''' literals, error reporting, loading of parts by name. Partial: one file per area.
+''' </summary>
+Public Class CLN__STD
+  Public Shared strSep As Char = "\"c
+  Public Shared FRIENDLY As Boolean = False
+  Public Shared IOS As Boolean = False
+  Public Shared ANDROID As Boolean = False
+  Public Shared LogDir As String = ""
+  Public Shared SerieMaxLen As Integer = 3
+  Public Shared CodartMaxLen As Integer = 50
+  Public Shared DesartMaxLen As Integer = 40
+  Public Shared dMoltiplicatoreInterfaccia As Decimal = 1
+
+  Private Shared ReadOnly itCulture As CultureInfo = CultureInfo.GetCultureInfo("it-IT")
+
+#Region " Conversioni "
+  Private Shared Function IsEmpty(ByVal o As Object) As Boolean
+    Return o Is Nothing OrElse TypeOf o Is DBNull
+  End Function
+
+  Public Shared Function NTSCStr(ByVal o As Object) As String
+    If IsEmpty(o) Then Return ""
+    Return o.ToString
+  End Function
+
+  Public Shared Function NTSCDec(ByVal o As Object) As Decimal
+    If IsEmpty(o) Then Return 0
+    If TypeOf o Is Boolean Then Return If(CBool(o), -1D, 0D)
+    If TypeOf o Is String Then
+      Dim s As String = CStr(o).Trim
+      If s = "" Then Return 0
+      Dim d As Decimal
+      If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.CurrentCulture, d) Then Return d
+      If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.InvariantCulture, d) Then Return d
+      Return CDec(Val(s))
+    End If
+    Return Convert.ToDecimal(o)
+  End Function
+
+  Public Shared Function NTSCInt(ByVal o As Object) As Integer
+    Return CInt(Math.Round(NTSCDec(o), MidpointRounding.AwayFromZero))
+  End Function
+
+  Public Shared Function NTSCLng(ByVal o As Object) As Long
+    Return CLng(Math.Round(NTSCDec(o), MidpointRounding.AwayFromZero))
+  End Function
+
+  Public Shared Function NTSCDate(ByVal o As Object) As Date
+    If IsEmpty(o) Then Return IntSetDate("01/01/1900")
+    If TypeOf o Is Date Then Return CDate(o)
+    Dim s As String = o.ToString.Trim
+    If s = "" Then Return IntSetDate("01/01/1900")
+    Dim d As Date
+    If Date.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then Return d
+    If Date.TryParse(s, itCulture, DateTimeStyles.None, d) Then Return d
+    Return Date.Parse(s, CultureInfo.InvariantCulture)
+  End Function
+
+  ''' <summary>A date written dd/MM/yyyy, whatever the machine's culture.</summary>
+  Public Shared Function IntSetDate(ByVal strData As String) As Date
+    Return Date.ParseExact(strData.Trim, New String() {"dd/MM/yyyy", "d/M/yyyy", "dd/MM/yyyy HH:mm:ss"}, CultureInfo.InvariantCulture, DateTimeStyles.None)
+  End Function
+
+  Public Shared Function ArrDbl(ByVal dValore As Double, ByVal nDec As Integer) As Double
+    Return Math.Round(dValore, nDec, MidpointRounding.AwayFromZero)
+  End Function
+
+  ''' <summary>Rounds half away from zero, as ArrDbl, for amounts.</summary>
+  Public Shared Function ArrDblEcc(ByVal dValore As Double, ByVal nDec As Integer) As Double
+    Return ArrDbl(dValore, nDec)
+  End Function
+
+  Public Shared Function ValoriUguali(ByVal strVal1 As String, ByVal strVal2 As String) As Boolean
+    Return NTSCStr(strVal1) = NTSCStr(strVal2)
+  End Function
+
+  Public Shared Function FineMese(ByVal strData As String) As Date
+    Dim d As Date = NTSCDate(strData)
+    Return New Date(d.Year, d.Month, Date.DaysInMonth(d.Year, d.Month))
+  End Function
+
+  ''' <summary>Hours and hundredths (1.50) to hours and minutes (1.30).</summary>
+  Public Shared Function ConvOra100Ora60(ByVal dOre As Double, Optional ByVal nDec As Integer = 4) As Double
+    Dim nOre As Double = Math.Truncate(dOre)
+    Return ArrDbl(nOre + (dOre - nOre) * 60 / 100, nDec)
+  End Function
+
+  ''' <summary>Hours and minutes (1.30) to hours and hundredths (1.50).</summary>
+  Public Shared Function ConvOra60Ora100(ByVal dOre As Double, Optional ByVal nDec As Integer = 4) As Double
+    Dim nOre As Double = Math.Truncate(dOre)
+    Return ArrDbl(nOre + (dOre - nOre) * 100 / 60, nDec)
+  End Function
+
+  Public Shared Function ConvOra60Minuti(ByVal dOre As Double, Optional ByVal nDec As Integer = 4) As Double
+    Dim nOre As Double = Math.Truncate(dOre)
+    Return ArrDbl(nOre * 60 + (dOre - nOre) * 100, nDec)
+  End Function
+
+  Public Shared Function TestSerieMaxLen(ByVal strSerie As String, ByVal bMsg As Boolean) As String
+    strSerie = NTSCStr(strSerie)
+    If strSerie.Length > SerieMaxLen Then Return strSerie.Substring(0, SerieMaxLen)
+    Return strSerie
+  End Function
+
+  Public Shared Function AddDirSep(ByVal strDir As String) As String
+    If strDir.EndsWith(strSep) Then Return strDir
+    Return strDir & strSep
+  End Function
+#End Region
+
+#Region " SQL "
+  Public Shared Function CStrSQL(ByVal o As Object) As String
+    Return "'" & NTSCStr(o).Replace("'", "''") & "'"
+  End Function
+  Public Shared Function CstrSQL(ByVal o As Object, ByVal bDummy As Boolean) As String
+    Return CStrSQL(o)
+  End Function
+
+  Public Shared Function CDblSQL(ByVal o As Object) As String
+    Return NTSCDec(o).ToString(CultureInfo.InvariantCulture)
+  End Function
+
+  Public Shared Function CDataSQL(ByVal o As Object) As String
+    Return "'" & NTSCDate(o).ToString("yyyyMMdd", CultureInfo.InvariantCulture) & "'"
+  End Function
+
+  Public Shared Function CDataOraSQL(ByVal o As Object) As String
+    Return "'" & NTSCDate(o).ToString("yyyyMMdd HH:mm:ss", CultureInfo.InvariantCulture) & "'"
+  End Function
+
+  ''' <summary>Strings for report formulas: quoted, with quotes doubled.</summary>
+  Public Shared Function ConvStrRpt(ByVal o As Object) As String
+    Return """" & NTSCStr(o).Replace("""", """""") & """"
+  End Function
+
+  Public Shared Function ConvDataRpt(ByVal o As Object) As String
+    Return "Date(" & NTSCDate(o).ToString("yyyy,MM,dd", CultureInfo.InvariantCulture) & ")"
+  End Function
+#End Region
+
+#Region " Ambiente "
+  Public Shared Function IsWebApp() As Boolean
+    Return False
+  End Function
+
+  Public Shared Function IsBis() As Boolean
+    Return False
+  End Function
+#End Region
+
+#Region " Errori "
+  ''' <summary>
+  ''' Builds the error text (message, origin, SQL, context), appends it to strLogFile when one is
+  ''' named and returns it, for the caller to wrap in NTSException or show.
+  ''' </summary>
+  Public Shared Function GestError(ByVal ex As Exception, ByRef obj As Object, Optional ByVal strAdd As String = "", Optional ByVal strInfo As String = "", _
+                                   Optional ByVal strLogFile As String = "", Optional ByVal bShow As Boolean = False) As String
+    Dim strMsg As String = ex.Message
+    Dim strLog As String = Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & If(obj Is Nothing, "", obj.GetType.FullName & ": ") & strMsg & _
+        If(strAdd = "", "", vbCrLf & strAdd) & If(strInfo = "", "", vbCrLf & strInfo) & vbCrLf & ex.StackTrace
+    If strLogFile <> "" Then
+      Try
+        File.AppendAllText(strLogFile, strLog & vbCrLf)
+      Catch
+      End Try
+    End If
+    If bShow Then WriteMsgBoxToLog(strLog)
+    Return strMsg
+  End Function
+
+  ''' <summary>Entities rethrow what they catch, so forms report it.</summary>
+  Public Shared Function GestErrorCallThrow() As Boolean
+    Return True
+  End Function
+
+  Public Shared Sub GestErr(ByVal ex As Exception, ByRef obj As Object, Optional ByVal strAdd As String = "")
+    If TypeOf ex Is NTSException Then Throw ex
+    Throw New NTSException(GestError(ex, obj, strAdd, ""), ex)
+  End Sub
+
+  Public Shared Sub WriteMsgBoxToLog(ByVal strMsg As String)
+    Try
+      Dim strDir As String = If(LogDir = "", Path.GetTempPath, LogDir)
+      File.AppendAllText(Path.Combine(strDir, "BusNet_msgbox.log"), Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & strMsg & vbCrLf)
+    Catch
+    End Try
+  End Sub
+
+  Public Shared Function TraduciMessaggio(ByVal strProgram As String, ByVal strDir As String, ByVal strLingua As String, ByVal lMsgId As Long, ByVal strMsg As String) As String
+    Try
+      Return LocalizationManager.LoadMessage(strDir & strProgram & "_" & strLingua & ".int", lMsgId.ToString, strMsg)
+    Catch
+      Return strMsg.Replace("|", "")
+    End Try
+  End Function
+#End Region
+
+#Region " Classi personalizzate e DLL "
+  ''' <summary>
+  ''' A class marked CustomClass answers a method through its own "Custom" + name method, which
+  ''' takes the argument list and returns the result; anything else runs the standard code.
+  ''' </summary>
+  Public Shared Function CheckInvokeCustomFunction(ByVal bCustomClass As Boolean, ByVal obj As Object, ByVal mi As MethodBase, _
+                                                   ByRef ris As ArrayList, ByRef oOut As Object) As Boolean
+    If Not bCustomClass OrElse obj Is Nothing Then Return False
+    Dim m As MethodInfo = obj.GetType.GetMethod("Custom" & mi.Name, New Type() {GetType(ArrayList)})
+    If m Is Nothing Then Return False
+    oOut = m.Invoke(obj, New Object() {ris})
+    Return True
+  End Function
+
+  ''' <summary>Folder that holds the parts: NetDir when it has them, else the running program's.</summary>
+  Public Shared Function DirParti(ByVal strNetDir As String, ByVal strDll As String) As String
+    If strNetDir <> "" AndAlso File.Exists(Path.Combine(strNetDir.Replace("\"c, Path.DirectorySeparatorChar), strDll & ".dll")) Then
+      Return strNetDir.Replace("\"c, Path.DirectorySeparatorChar)
+    End If
+    Return AppDomain.CurrentDomain.BaseDirectory
+  End Function
+
+  ''' <summary>
+  ''' Creates the entity of a program: the class CL + strEntity without its first letter
+  ''' (BEPRCAGE gives SytaVan.CLEPRCAGE) from the part strEntity.dll.
+  ''' </summary>
+  Public Shared Function NTSIstanziaDll(ByVal strServerDir As String, ByVal strNetDir As String, ByVal strChild As String, _
+                                        ByVal strEntity As String, ByRef oEntity As Object, ByRef strErr As String, _
+                                        Optional ByVal bCustom As Boolean = False, Optional ByVal strPar1 As String = "", _
+                                        Optional ByVal strPar2 As String = "") As Boolean
+    Try
+      strErr = ""
+      Dim strFile As String = Path.Combine(DirParti(strNetDir, strEntity), strEntity & ".dll")
+      Dim asm As Assembly = Assembly.LoadFrom(strFile)
+      Dim strClass As String = "SytaVan.CL" & strEntity.Substring(1)
+      Dim t As Type = asm.GetType(strClass, False, True)
+      If t Is Nothing Then
+        strErr = "Class '" & strClass & "' not found in '" & strFile & "'"
+        Return False
+      End If
+      oEntity = Activator.CreateInstance(t)
+      Return True
+    Catch ex As Exception
+      strErr = ex.Message
+      Return False
+    End Try
+  End Function
+
+  Public Shared Function SOLNONEXIstanziaDll(ByVal strServerDir As String, ByVal strNetDir As String, ByVal strChild As String, _
+                                        ByVal strEntity As String, ByRef oEntity As Object, ByRef strErr As String, _
+                                        Optional ByVal bCustom As Boolean = False, Optional ByVal strPar1 As String = "", _
+                                        Optional ByVal strPar2 As String = "") As Boolean
+    Return NTSIstanziaDll(strServerDir, strNetDir, strChild, strEntity, oEntity, strErr, bCustom, strPar1, strPar2)
+  End Function
+#End Region
+End Class

@@ -1,0 +1,330 @@
+// The data access of CLD__BASE that the data parts call: connections from the factory that
+// GetFactory returns, queries into DataTables or DataSets, commands, and the simple table
+// read/write of the table programs.
+using System;
+using System.Data;
+using System.Data.Common;
+using System.Globalization;
+using System.Runtime.InteropServices;
+using System.Text;
+namespace SytaVan
+{
+	public partial class CLD__BASE
+	{
+		public virtual void Init(CLE__APP Applic)
+		{
+			this.oApp_P = Applic;
+		}
+
+		public virtual DbConnection ApriDB(CLE__APP.DBTIPO tipoDb = CLE__APP.DBTIPO.DBAZI)
+		{
+			DbConnection dbConn = GetFactory(tipoDb).CreateConnection();
+			dbConn.ConnectionString = tipoDb == CLE__APP.DBTIPO.DBPRC ? this.oApp_P.DbAp.Connect : this.oApp_P.Db.Connect;
+			dbConn.Open();
+			return dbConn;
+		}
+
+		public virtual void ChiudiDB(DbConnection dbConn)
+		{
+			if (dbConn != null) dbConn.Close();
+		}
+
+		/// <summary>A command on dbConn, in the open transaction when the connection is the one that holds it.</summary>
+		private DbCommand NuovoComando(string strSQL, DbConnection dbConn)
+		{
+			DbCommand cmd = dbConn.CreateCommand();
+			cmd.CommandText = strSQL;
+			if (this.oApp_P.Db.QueryTimeOut > 0) cmd.CommandTimeout = this.oApp_P.Db.QueryTimeOut;
+			if (this.bInTrans && this.traDb != null && this.traDb.Connection == dbConn) cmd.Transaction = this.traDb;
+			return cmd;
+		}
+
+		/// <summary>Runs strSQL on dbConn, or on a connection of its own that it closes after.</summary>
+		private T SuConnessione<T>(CLE__APP.DBTIPO tipoDb, DbConnection dbConn, Func<DbConnection, T> azione)
+		{
+			bool bPropria = dbConn == null;
+			if (bPropria) dbConn = ApriDB(tipoDb);
+			try
+			{
+				return azione(dbConn);
+			}
+			finally
+			{
+				if (bPropria) dbConn.Close();
+			}
+		}
+
+		private void Riempi(string strSQL, CLE__APP.DBTIPO tipoDb, DbConnection dbConn, DataTable dtt)
+		{
+			SuConnessione(tipoDb, dbConn, conn =>
+			{
+				DbDataAdapter da = GetFactory(tipoDb).CreateDataAdapter();
+				da.SelectCommand = NuovoComando(strSQL, conn);
+				return da.Fill(dtt);
+			});
+		}
+
+		public virtual DataTable OpenRecordset(string strSQL, CLE__APP.DBTIPO tipoDb = CLE__APP.DBTIPO.DBAZI, DbConnection dbConn = null)
+		{
+			DataTable dtt = new DataTable();
+			Riempi(strSQL, tipoDb, dbConn, dtt);
+			return dtt;
+		}
+
+		/// <summary>
+		/// Fills the table strTabella of dsIn (a new DataSet when none is given) and returns the
+		/// DataSet. strTabella is typed Object so that a third argument of Nothing picks the
+		/// DataTable form above.
+		/// </summary>
+		public virtual DataSet OpenRecordset(string strSQL, [Optional, DefaultParameterValue(CLE__APP.DBTIPO.DBAZI)] CLE__APP.DBTIPO tipoDb, object oTabella, DataSet dsIn = null, DbConnection dbConn = null)
+		{
+			string strTabella = Convert.ToString(oTabella);
+			DataSet ds = dsIn ?? new DataSet();
+			DataTable dtt = ds.Tables.Contains(strTabella) ? ds.Tables[strTabella] : ds.Tables.Add(strTabella);
+			Riempi(strSQL, tipoDb, dbConn, dtt);
+			return ds;
+		}
+
+		public virtual int Execute(string strSQL, CLE__APP.DBTIPO tipoDb = CLE__APP.DBTIPO.DBAZI, DbConnection dbConn = null)
+		{
+			return SuConnessione(tipoDb, dbConn, conn => NuovoComando(strSQL, conn).ExecuteNonQuery());
+		}
+
+		/// <summary>Reads a whole table, of the company when it has the codditt column, into dsOut.</summary>
+		public virtual bool LeggiTabellaSemplice(string strDitta, string strNomeTabella, ref DataSet dsOut)
+		{
+			string strSQL = "SELECT * FROM " + strNomeTabella;
+			if (OpenRecordset(strSQL + " WHERE 1 = 0").Columns.Contains("codditt"))
+				strSQL += " WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
+			dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strNomeTabella.ToUpper(), dsOut);
+			return true;
+		}
+
+		/// <summary>Writes the added, changed and deleted rows of dttTable back to strNomeTabella (a table with a primary key).</summary>
+		public virtual bool ScriviTabellaSemplice(string strDitta, string strNomeTabella, ref DataTable dttTable, string strActLogProg, string strActLogNomOggLog, string strActLogDesLog)
+		{
+			DataTable dtt = dttTable;
+			SuConnessione(CLE__APP.DBTIPO.DBAZI, null, conn =>
+			{
+				DbProviderFactory f = GetFactory(CLE__APP.DBTIPO.DBAZI);
+				DbDataAdapter da = f.CreateDataAdapter();
+				da.SelectCommand = NuovoComando("SELECT * FROM " + strNomeTabella, conn);
+				DbCommandBuilder cb = f.CreateCommandBuilder();
+				cb.DataAdapter = da;
+				return da.Update(dtt);
+			});
+			dttTable.AcceptChanges();
+			return true;
+		}
+	
+		public virtual int TrovaNdec(int nValuta)
+		{
+			return nValuta == 0 ? this.oApp_P.NDecImporti : this.oApp_P.NDecImpVal;
+		}
+
+		public virtual int TrovaNdecSuPrzUn(int nValuta)
+		{
+			return nValuta == 0 ? this.oApp_P.NDecPrzUn : this.oApp_P.NDecPrzUnVal;
+		}
+
+		public virtual DateTime DataGMT()
+		{
+			return DateTime.UtcNow;
+		}
+
+		/// <summary>The value of a column as an SQL literal of its type.</summary>
+		public virtual string ValoreSQL(object oVal, Type tipo)
+		{
+			if (oVal == null || oVal is DBNull) return "NULL";
+			if (tipo == typeof(string) || tipo == typeof(char)) return CLN__STD.CStrSQL(oVal);
+			if (tipo == typeof(DateTime)) return CLN__STD.CDataOraSQL(oVal);
+			if (tipo == typeof(bool)) return (bool)oVal ? "1" : "0";
+			return CLN__STD.CDblSQL(oVal);
+		}
+
+		/// <summary>The columns that are written: codditt and those with the prefix, less the excluded ones ("col1|col2").</summary>
+		private System.Collections.Generic.List<DataColumn> ColonneScrivibili(DataTable dtt, string strPrefix, string strEscludi)
+		{
+			var lst = new System.Collections.Generic.List<DataColumn>();
+			string strEscl = "|" + (strEscludi ?? "").ToLower().Replace(",", "|").Replace(" ", "") + "|";
+			foreach (DataColumn dc in dtt.Columns)
+			{
+				string strNome = dc.ColumnName.ToLower();
+				if (strEscl.Contains("|" + strNome + "|") || dc.Expression != "") continue;
+				if (strNome == "codditt" || strNome == "instid" || strNome.StartsWith(strPrefix.ToLower())) lst.Add(dc);
+			}
+			return lst;
+		}
+
+		public virtual string GetQueryInsertField(DataTable dtt, string strPrefix, string strEscludi = "")
+		{
+			var sb = new StringBuilder();
+			foreach (DataColumn dc in ColonneScrivibili(dtt, strPrefix, strEscludi)) sb.Append(sb.Length == 0 ? "(" : ", ").Append(dc.ColumnName);
+			return sb.Append(")").ToString();
+		}
+
+		public virtual string GetQueryInsertValue(DataTable dtt, DataRow dtr, string strPrefix, string strEscludi = "")
+		{
+			var sb = new StringBuilder();
+			foreach (DataColumn dc in ColonneScrivibili(dtt, strPrefix, strEscludi)) sb.Append(sb.Length == 0 ? "(" : ", ").Append(ValoreSQL(dtr[dc], dc.DataType));
+			return sb.Append(")").ToString();
+		}
+
+		public virtual string GetQueryUpdate(DataTable dtt, DataRow dtr, string strPrefix, string strEscludi = "")
+		{
+			var sb = new StringBuilder();
+			foreach (DataColumn dc in ColonneScrivibili(dtt, strPrefix, strEscludi))
+				if (dc.ColumnName.ToLower() != "codditt") sb.Append(sb.Length == 0 ? "" : ", ").Append(dc.ColumnName).Append(" = ").Append(ValoreSQL(dtr[dc], dc.DataType));
+			return sb.ToString();
+		}
+
+		/// <summary>Adds a filter to a query: after its WHERE with AND, or as its WHERE.</summary>
+		public virtual string TraduciWhere(string strWhere, string strSQL)
+		{
+			if ((strWhere ?? "").Trim() == "") return strSQL;
+			string strCond = System.Text.RegularExpressions.Regex.Replace(strWhere.Trim(), "^(WHERE|AND)\\s+", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+			return strSQL + (strSQL.ToUpper().Contains(" WHERE ") ? " AND " : " WHERE ") + strCond;
+		}
+
+		/// <summary>
+		/// Checks that strCodice is in strTabella (its key is the table's first tb_cod column, of
+		/// the company when the table has codditt) and returns its row; strTipo "N" for a numeric
+		/// code. A code of 0 or blank is valid with no row.
+		/// </summary>
+		public virtual bool ValCodiceDb(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, string strPar1 = "", string strPar2 = "", string strPar3 = "")
+		{
+			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0");
+			DataColumn dcKey = null, dcDes = null;
+			foreach (DataColumn dc in dttStru.Columns)
+			{
+				string n = dc.ColumnName.ToLower();
+				if (dcKey == null && n.StartsWith("tb_cod")) dcKey = dc;
+				else if (dcDes == null && n.StartsWith("tb_des")) dcDes = dc;
+			}
+			if (dcKey == null) dcKey = dttStru.Columns[dttStru.Columns.Contains("codditt") && dttStru.Columns.Count > 1 ? 1 : 0];
+			string strVal = strTipo == "N" ? CLN__STD.NTSCDec(strCodice).ToString(CultureInfo.InvariantCulture) : CLN__STD.CStrSQL(strCodice);
+			string strSQL = "SELECT * FROM " + strTabella + " WHERE " + dcKey.ColumnName + " = " + strVal;
+			if (dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = " + CLN__STD.CStrSQL(strDitta);
+			dttOut = OpenRecordset(strSQL);
+			strDescr = dttOut.Rows.Count > 0 && dcDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][dcDes.ColumnName]) : "";
+			return dttOut.Rows.Count > 0;
+		}
+
+		/// <summary>
+		/// A program option from regprop: the row of the operator strIdut, else the common row
+		/// (" "), else strDefault.
+		/// </summary>
+		public virtual string GetSettingBus(string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
+		{
+			string strSQL = "SELECT rp_idut, rp_valprop FROM regprop WHERE rp_liv1 = " + CLN__STD.CStrSQL(strLiv1) + " AND rp_liv2 = " + CLN__STD.CStrSQL(strLiv2) +
+				" AND rp_liv3 = " + CLN__STD.CStrSQL(strLiv3) + " AND rp_nomprop = " + CLN__STD.CStrSQL(strNomprop) +
+				" AND rp_idut IN (" + CLN__STD.CStrSQL(strIdut) + ", ' ') ORDER BY rp_idut DESC";
+			DataTable dtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC);
+			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
+		}
+
+		/// <summary>A company option from regdir, else strDefault.</summary>
+		public virtual string GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
+		{
+			string strSQL = "SELECT rd_idut, rd_valprop FROM regdir WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND rd_liv1 = " + CLN__STD.CStrSQL(strLiv1) +
+				" AND rd_liv2 = " + CLN__STD.CStrSQL(strLiv2) + " AND rd_liv3 = " + CLN__STD.CStrSQL(strLiv3) + " AND rd_nomprop = " + CLN__STD.CStrSQL(strNomprop) +
+				" AND rd_idut IN (" + CLN__STD.CStrSQL(strIdut) + ", ' ') ORDER BY rd_idut DESC";
+			DataTable dtt = OpenRecordset(strSQL);
+			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rd_valprop"]) : strDefault;
+		}
+
+		/// <summary>Writes one line of the activity log (actlog).</summary>
+		public virtual bool ScriviActLog(string strDitta, string strProg, string strNomOgg, string strTabella, string strChiave, string strTipo, string strOper, string strDescr, bool bPar = false, DbConnection dbConn = null)
+		{
+			Execute("INSERT INTO actlog (codditt, al_data, al_opnome, al_prog, al_nomogg, al_tabella, al_chiave, al_tipo, al_oper, al_descr) VALUES (" +
+				CLN__STD.CStrSQL(strDitta) + ", " + CLN__STD.CDataOraSQL(DateTime.Now) + ", " + CLN__STD.CStrSQL(this.oApp_P.User.Nome) + ", " + CLN__STD.CStrSQL(strProg) + ", " +
+				CLN__STD.CStrSQL(strNomOgg) + ", " + CLN__STD.CStrSQL(strTabella) + ", " + CLN__STD.CStrSQL(strChiave) + ", " + CLN__STD.CStrSQL(strTipo) + ", " +
+				CLN__STD.CStrSQL(strOper) + ", " + CLN__STD.CStrSQL(strDescr) + ")", CLE__APP.DBTIPO.DBAZI, dbConn);
+			return true;
+		}
+
+		/// <summary>A new instance id for the work table strTabella: one past the highest in use.</summary>
+		public virtual int GetTblInstId(string strTabella, bool bPar = false, DbConnection dbConn = null)
+		{
+			return CLN__STD.NTSCInt(OpenRecordset("SELECT MAX(instid) FROM " + strTabella, CLE__APP.DBTIPO.DBAZI, dbConn).Rows[0][0]) + 1;
+		}
+
+		/// <summary>Empties the rows of instance lInstId of the work table strTabella.</summary>
+		public virtual bool ResetTblInstId(string strTabella, bool bPar = false, int lInstId = 0, DbConnection dbConn = null)
+		{
+			Execute("DELETE FROM " + strTabella + " WHERE instid = " + lInstId, CLE__APP.DBTIPO.DBAZI, dbConn);
+			return true;
+		}
+
+		private string WhereNuma(string strDitta, string strTipo, string strSerie, int nAnno)
+		{
+			return " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tb_numtipo = " + CLN__STD.CStrSQL(strTipo) +
+				" AND tb_numserie = " + CLN__STD.CStrSQL(strSerie) + " AND tb_numcodl = " + nAnno;
+		}
+
+		/// <summary>The counter of tabnuma: the last number given, or the next one when bProssimo.</summary>
+		public virtual int LegNuma(string strDitta, string strTipo, string strSerie, int nAnno, bool bProssimo = true, DbConnection dbConn = null)
+		{
+			DataTable dtt = OpenRecordset("SELECT tb_numprog FROM tabnuma" + WhereNuma(strDitta, strTipo, strSerie, nAnno), CLE__APP.DBTIPO.DBAZI, dbConn);
+			int nUltimo = dtt.Rows.Count > 0 ? CLN__STD.NTSCInt(dtt.Rows[0][0]) : 0;
+			return bProssimo ? nUltimo + 1 : nUltimo;
+		}
+
+		/// <summary>
+		/// Records lNumero as the last number of the counter (creating it), unless bSoloSeMaggiore
+		/// and the counter is already past it. Returns the number recorded.
+		/// </summary>
+		public virtual int AggNuma(string strDitta, string strTipo, string strSerie, int nAnno, int lNumero, bool bSoloSeMaggiore, bool bCrea, ref string strErr, DbConnection dbConn = null)
+		{
+			strErr = "";
+			int nUltimo = LegNuma(strDitta, strTipo, strSerie, nAnno, false, dbConn);
+			bool bEsiste = OpenRecordset("SELECT tb_numprog FROM tabnuma" + WhereNuma(strDitta, strTipo, strSerie, nAnno), CLE__APP.DBTIPO.DBAZI, dbConn).Rows.Count > 0;
+			if (bSoloSeMaggiore && lNumero <= nUltimo) return nUltimo;
+			if (bEsiste)
+				Execute("UPDATE tabnuma SET tb_numprog = " + lNumero + WhereNuma(strDitta, strTipo, strSerie, nAnno), CLE__APP.DBTIPO.DBAZI, dbConn);
+			else if (bCrea)
+				Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES (" + CLN__STD.CStrSQL(strDitta) + ", " +
+					CLN__STD.CStrSQL(strTipo) + ", " + CLN__STD.CStrSQL(strSerie) + ", " + nAnno + ", " + lNumero + ")", CLE__APP.DBTIPO.DBAZI, dbConn);
+			else
+			{
+				strErr = "tabnuma: " + strTipo + "/" + strSerie + "/" + nAnno;
+				return 0;
+			}
+			return lNumero;
+		}
+
+		/// <summary>Gives back number lNumero when it is the last one given.</summary>
+		public virtual bool DelNuma(string strDitta, string strTipo, string strSerie, int nAnno, int lNumero, DbConnection dbConn = null)
+		{
+			Execute("UPDATE tabnuma SET tb_numprog = tb_numprog - 1" + WhereNuma(strDitta, strTipo, strSerie, nAnno) + " AND tb_numprog = " + lNumero, CLE__APP.DBTIPO.DBAZI, dbConn);
+			return true;
+		}
+
+		/// <summary>The empty structure of a table, with the database's column types.</summary>
+		public virtual bool GetTableStructure(string strTabella, bool bPar, ref DataTable dttOut, DbConnection dbConn = null)
+		{
+			dttOut = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
+			dttOut.TableName = strTabella.ToUpper();
+			return true;
+		}
+
+		/// <summary>
+		/// Gives the columns of the table strTabella of ds a default value of their type, so that a
+		/// new row holds no DBNull where the database wants a value.
+		/// </summary>
+		public virtual bool SetTableDefaultValueFromDB(string strTabella, DataSet ds)
+		{
+			DataTable dtt = ds.Tables[strTabella];
+			if (dtt == null) return false;
+			foreach (DataColumn dc in dtt.Columns)
+			{
+				if (dc.DefaultValue != DBNull.Value || dc.AutoIncrement) continue;
+				if (dc.DataType == typeof(string)) dc.DefaultValue = dc.ColumnName.ToLower() == "codditt" ? this.oApp_P.Ditta : "";
+				else if (dc.DataType == typeof(DateTime)) continue;
+				else if (dc.DataType == typeof(bool)) dc.DefaultValue = false;
+				else if (dc.DataType.IsPrimitive || dc.DataType == typeof(decimal)) dc.DefaultValue = Convert.ChangeType(0, dc.DataType);
+			}
+			return true;
+		}
+	}
+}
