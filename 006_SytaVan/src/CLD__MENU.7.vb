@@ -16,7 +16,7 @@ Partial Public Class CLD__MENU
 
       ' Leggo la connection della prima azienda per leggere su tabanaz della pi
       sSQL = "SELECT az_adoconnect from aziende WHERE azcodaz like '%azienda1'"
-      dttConn = OpenRecordset(sSQL, DBTipo.PRC)
+      dttConn = OpenRecordset(sSQL, DBTipo.DBPRC)
       If dttConn.Rows.Count = 0 Then
         Return ""
 
@@ -56,7 +56,7 @@ Partial Public Class CLD__MENU
       End If
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 
@@ -93,7 +93,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
 
     End Try
   End Function
@@ -117,7 +117,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 
@@ -135,21 +135,21 @@ Partial Public Class CLD__MENU
       sSQL = "SELECT * FROM operat WHERE opNome = " & CStrSQL(oApp.User.Nome)
       ' dsOut is replaced by a new set holding OPERAT. The next two calls add ORGANIG and TABANAZ
       ' into it, so this call must come first.
-      dsOut = OpenRecordset(sSQL, DBTipo.PRC, "OPERAT", Nothing)
+      dsOut = OpenRecordset(sSQL, DBTipo.DBPRC, "OPERAT", Nothing)
 
       sSQL = "SELECT * FROM organig" & _
              " WHERE codditt = " & CStrSQL(oApp.Ditta) & _
              " AND og_coperat = " & CStrSQL(oApp.User.Nome)
-      OpenRecordset(sSQL, DBTipo.GEN, "ORGANIG", dsOut)
+      OpenRecordset(sSQL, DBTipo.DBAZI, "ORGANIG", dsOut)
 
       sSQL = "SELECT * FROM tabanaz" & _
              " WHERE codditt = " & CStrSQL(oApp.Ditta)
-      OpenRecordset(sSQL, DBTipo.GEN, "TABANAZ", dsOut)
+      OpenRecordset(sSQL, DBTipo.DBAZI, "TABANAZ", dsOut)
 
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 
@@ -303,12 +303,12 @@ Partial Public Class CLD__MENU
               " AND opSutipouser <> 'N' " & _
               " AND opAbil = 'S'"
 
-      dttUtenti = OpenRecordset(sSQL, DBTipo.PRC)
+      dttUtenti = OpenRecordset(sSQL, DBTipo.DBPRC)
 
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 
@@ -329,7 +329,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 
@@ -343,13 +343,13 @@ Partial Public Class CLD__MENU
     Dim sSQL As String = ""
 
     Try
-      cn = ApriDB(DBTipo.GEN)
+      cn = ApriDB(DBTipo.DBAZI)
       ApriTrans(cn)
 
       ' The new code is the highest existing code plus one, read on the same connection and
       ' transaction as the insert. For example, a maximum of 7 gives 8.
       sSQL = "SELECT MAX(tb_codsuli) AS tb_codsuli FROM tabsuli"
-      dttReclu = OpenRecordset(sSQL, DBTipo.GEN, cn)
+      dttReclu = OpenRecordset(sSQL, DBTipo.DBAZI, cn)
       If dttReclu.Rows.Count = 0 Then
         lCodsuli = 1
       Else
@@ -362,7 +362,7 @@ Partial Public Class CLD__MENU
              " VALUES (" & lCodsuli & ", " & CStrSQL(oApp.Tr(Me, 129811105923256941, "Nuova Lista")) & _
              ", 'S', " & CStrSQL(oApp.User.Nome) & ")"
 
-      Execute(sSQL, DBTipo.GEN, cn)
+      Execute(sSQL, DBTipo.DBAZI, cn)
 
       ' Commit before closing. On error, roll back only if a transaction is still open.
       ChiudiTrans()
@@ -373,7 +373,7 @@ Partial Public Class CLD__MENU
 
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 
@@ -388,12 +388,12 @@ Partial Public Class CLD__MENU
              " SET opSuImage = " & CStrSQL(strImage) & _
              " WHERE opNome = " & CStrSQL(strUser)
       ' Returns True even when no operat row matches strUser.
-      Execute(sSQL, DBTipo.PRC)
+      Execute(sSQL, DBTipo.DBPRC)
 
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, sSQL, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
 

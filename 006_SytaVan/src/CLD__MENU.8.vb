@@ -38,7 +38,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -50,7 +50,7 @@ Partial Public Class CLD__MENU
       Return SocialGetDataAgenda(strDitta, strDataStart, strDataEnd, strBusUser, bDaeseguire, bEseguito, _
                                  bAnnullato, dttOut, True)
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -77,7 +77,7 @@ Partial Public Class CLD__MENU
       Return GetDataAgendaSTD(strDitta, strDataStart, strDataEnd, strBusUser, bAgenda, bDaeseguire, bEseguito, bAnnullato, dttOut)
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -99,7 +99,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -134,7 +134,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -154,7 +154,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -169,7 +169,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -187,7 +187,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -209,7 +209,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -254,7 +254,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -320,7 +320,7 @@ Partial Public Class CLD__MENU
     Catch ex As Exception
       ' Rolls back the work on both directions if either step fails.
       If IsInTrans Then AnnullaTrans()
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -328,7 +328,7 @@ Partial Public Class CLD__MENU
     Try
       Return SocialGetMessaggi(dttOut, 0, Nothing, Nothing)
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
     End Try
   End Function
 
@@ -458,7 +458,7 @@ Partial Public Class CLD__MENU
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     Finally
       ' Both working tables are cleared whether the load succeeds or fails.
       dttTmp.Clear()

@@ -32,7 +32,7 @@ Public Class CLD__SOTC
       dsOut.AcceptChanges()
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -56,7 +56,7 @@ Public Class CLD__SOTC
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -82,7 +82,7 @@ Public Class CLD__SOTC
       Return True
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -151,7 +151,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -425,7 +425,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dt.Clear()
       dtTMP.Clear()
@@ -476,7 +476,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -546,7 +546,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dt.Clear()
       dt.Dispose()
@@ -569,7 +569,7 @@ Public Class CLD__SOTC
       dsOut.AcceptChanges()
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -583,7 +583,7 @@ Public Class CLD__SOTC
       ds = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANAGCA")
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -602,7 +602,7 @@ Public Class CLD__SOTC
       dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANACENT")
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -619,7 +619,7 @@ Public Class CLD__SOTC
       End If
       Return False
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dt.Clear()
       dt.Dispose()
@@ -780,7 +780,7 @@ Public Class CLD__SOTC
 
       Return DuplicaDitta
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dt.Clear()
       dt.Dispose()
@@ -816,7 +816,7 @@ Public Class CLD__SOTC
       dsOut = OpenRecordset(ssql, CLE__APP.DBTIPO.DBAZI, "ANACENT2")
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -834,7 +834,7 @@ Public Class CLD__SOTC
       If dttTmp.Rows.Count = 0 Then Return False
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
 
@@ -845,7 +845,7 @@ Public Class CLD__SOTC
     Try
       Return RitornaProgressivo(strDitta, nCodmast, bGenerico, "")
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
     End Try
   End Function
 
@@ -903,7 +903,7 @@ Public Class CLD__SOTC
       End If
 
     Catch ex As Exception
-      Throw New SOLNONEXException(GestError(ex, Me, ssql, oApp.InfoError))
+      Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dtTmp.Clear()
       dtTmp.Dispose()

@@ -634,7 +634,7 @@ Partial Public Class CLD__SPAF
 			Return True
 			
 		Catch ex As Exception
-			Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+			Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 		Finally
 			rstPrinot.Clear() : rstPrinot.Dispose()
 		End Try

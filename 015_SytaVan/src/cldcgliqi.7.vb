@@ -32,13 +32,13 @@ Partial Public Class CLDCGLIQI
             cSQL = String.Concat(strSQLTips)
             Execute(cSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
-            ' Failures never return False; they surface as SOLNONEXException, which carries the SQL
+            ' Failures never return False; they surface as NTSException, which carries the SQL
             ' text passed to GestError.
             Return True
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -74,7 +74,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -106,7 +106,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -140,7 +140,7 @@ Partial Public Class CLDCGLIQI
             Return True
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -168,7 +168,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -196,7 +196,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -241,7 +241,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         Finally
             ' The table is local. Only stredDtuliqi leaves this method, so the table is released
             ' on every path.
@@ -279,7 +279,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -312,7 +312,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         Finally
             dttTmp.Clear()
             dttTmp.Dispose()
@@ -344,7 +344,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -377,7 +377,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -410,7 +410,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -441,7 +441,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -474,7 +474,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -504,7 +504,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -536,7 +536,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -588,7 +588,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -618,7 +618,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -648,7 +648,7 @@ Partial Public Class CLDCGLIQI
 
         Catch ex As Exception
             Dim objTmp As Object = Me
-            Throw New SOLNONEXException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, objTmp, cSQL, oApp.InfoError, "", False))
         End Try
     End Function
 End Class

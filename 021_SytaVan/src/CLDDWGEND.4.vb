@@ -36,7 +36,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
 
     End Function
@@ -59,7 +59,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
 
     End Function
@@ -88,7 +88,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
     End Function
 
@@ -109,7 +109,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
     End Function
     Overridable Function CheckLancioSc_13(ByVal strTb_alias As String, ByRef dttPar As DataTable) As Boolean
@@ -129,7 +129,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
     End Function
     Overridable Function CheckLancioSc_14(ByVal strTb_alias As String, ByRef dttPar As DataTable) As Boolean
@@ -149,7 +149,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
     End Function
 
@@ -430,7 +430,7 @@ Partial Public Class CLDDWGEND
             Return True
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
 
         Finally
 
@@ -464,7 +464,7 @@ Partial Public Class CLDDWGEND
 
             Return True
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strSQLSelect, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strSQLSelect, oApp.InfoError, "", False)))
 
         End Try
 
@@ -483,7 +483,7 @@ Partial Public Class CLDDWGEND
 
             Return True
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strSQLSelect, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strSQLSelect, oApp.InfoError, "", False)))
 
         End Try
 
@@ -502,7 +502,7 @@ Partial Public Class CLDDWGEND
 
             Return True
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strSQLSelect, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strSQLSelect, oApp.InfoError, "", False)))
 
         End Try
 
@@ -529,7 +529,7 @@ Partial Public Class CLDDWGEND
 
 
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
 
     End Function
@@ -558,7 +558,7 @@ Partial Public Class CLDDWGEND
 
             Return True
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strErr, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strErr, oApp.InfoError, "", False)))
         End Try
 
     End Function
@@ -595,7 +595,7 @@ Partial Public Class CLDDWGEND
 
             Return True
         Catch Err As Exception
-            Throw (New SOLNONEXException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
+            Throw (New NTSException(GestError(Err, Me, strNomeFunz, oApp.InfoError, "", False)))
         End Try
     End Function
 #End Region

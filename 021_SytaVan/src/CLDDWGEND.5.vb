@@ -42,7 +42,7 @@ Partial Public Class CLDDWGEND
           Select Case NTSCStr(.Item("scd_tipocell"))
             Case "K"
               ' A second K or F row with the same scd_coddimd makes Columns.Add throw; the Catch
-              ' below rethrows it as SOLNONEXException.
+              ' below rethrows it as NTSException.
               dsK.Tables("K").Columns.Add(NTSCStr(.Item("scd_coddimd")))
               ' This writes into the single row made by CreaK, so CreaK must run before this
               ' method (CreaF likewise for dsF).
@@ -94,7 +94,7 @@ Partial Public Class CLDDWGEND
       Next i
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
   End Function
 
@@ -179,7 +179,7 @@ Partial Public Class CLDDWGEND
       Next i
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
   End Function
 
@@ -258,7 +258,7 @@ Partial Public Class CLDDWGEND
       Next i
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
   End Function
 
@@ -278,7 +278,7 @@ Partial Public Class CLDDWGEND
 
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
 
   End Function
@@ -299,7 +299,7 @@ Partial Public Class CLDDWGEND
 
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
 
   End Function
@@ -316,7 +316,7 @@ Partial Public Class CLDDWGEND
 
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
 
   End Function
@@ -333,7 +333,7 @@ Partial Public Class CLDDWGEND
 
       Return True
     Catch ex As Exception
-      Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
+      Throw New NTSException(CLN__STD.GestError(ex, Me, NomeSub, oApp.InfoError))
     End Try
 
   End Function

@@ -121,7 +121,7 @@ Public Class CLDPMHLOG
         Catch ex As Exception
             Dim objErr As Exception = ex
             ' The exception is rethrown with the SQL text attached for the log.
-            Throw New SOLNONEXException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -138,7 +138,7 @@ Public Class CLDPMHLOG
                         "       le_codlead, le_descr1, dd_coddest, dd_nomdest "
         Catch ex As Exception
             Dim objErr As Exception = ex
-            Throw New SOLNONEXException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
         End Try
         Return strSQL
     End Function
@@ -168,7 +168,7 @@ Public Class CLDPMHLOG
 
         Catch ex As Exception
             Dim objErr As Exception = ex
-            Throw New SOLNONEXException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
         End Try
         Return strSQL
     End Function
@@ -203,7 +203,7 @@ Public Class CLDPMHLOG
             End If
         Catch ex As Exception
             Dim objErr As Exception = ex
-            Throw New SOLNONEXException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
         End Try
         Return strSQL
     End Function
@@ -223,7 +223,7 @@ Public Class CLDPMHLOG
             End If
         Catch ex As Exception
             Dim objErr As Exception = ex
-            Throw New SOLNONEXException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
         End Try
         Return strSQL
     End Function
@@ -304,7 +304,7 @@ Public Class CLDPMHLOG
 
         Catch ex As Exception
             Dim objErr As Exception = ex
-            Throw New SOLNONEXException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objErr, Me, strSQL, oApp.InfoError, "", False))
         End Try
         Return strSQL
     End Function

@@ -2,7 +2,7 @@ Imports System.Data.Common
 
 ''' <summary>
 ''' Data access for the picking monitor. Every query is scoped to the company code passed in, and
-''' every failure is rethrown as an SOLNONEXException carrying the SQL text that was built.
+''' every failure is rethrown as an NTSException carrying the SQL text that was built.
 ''' </summary>
 Public Class CLDRMMONP
 	Inherits CLD__BASE
@@ -22,7 +22,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -125,7 +125,7 @@ Public Class CLDRMMONP
 			 Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -153,7 +153,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -250,7 +250,7 @@ Public Class CLDRMMONP
 			 Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -334,7 +334,7 @@ Public Class CLDRMMONP
 			' Rollback is attempted only while a transaction is open, so a failure in ApriDB
 			' before ApriTrans does not try to roll back.
 			If IsInTrans Then AnnullaTrans()
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -380,7 +380,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -400,7 +400,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -421,7 +421,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -441,7 +441,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -462,7 +462,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 
@@ -506,7 +506,7 @@ Public Class CLDRMMONP
             Return True
 
         Catch Err As Exception
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -547,7 +547,7 @@ Public Class CLDRMMONP
             Return True
 
         Catch Err As Exception
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
         End Try
     End Function
 
@@ -581,7 +581,7 @@ Public Class CLDRMMONP
 			Return True
 
 		Catch Err As Exception
-			Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
 

@@ -8,6 +8,7 @@ Option Explicit On
   Public Connect As String = ""
   Public SQLUnicode As Boolean = False
   Public QueryTimeOut As Integer = 30
+  Public Release As Integer = 0
 End Class
 
 ''' <summary>The company database.</summary>
@@ -19,7 +20,6 @@ End Class
   Public IntegrSec As Boolean = False
   Public Ditta As String = ""
   Public SQLServerVersion As String = ""
-  Public Release As Integer = 0
   Public dttOrderTbl As DataTable = Nothing
 End Class
 

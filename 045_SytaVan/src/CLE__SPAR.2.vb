@@ -613,7 +613,7 @@ Partial Public Class CLE__SPAR
             CreateQuerySql = strSQL_NO_MAINTAB
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If

@@ -25,7 +25,7 @@ Partial Public Class CLE__SPAR
             ' When GestErrorCallThrow is False, the error is only raised as a remote event and the
             ' function carries on. It then returns 0, because the result was never assigned.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
@@ -53,7 +53,7 @@ Partial Public Class CLE__SPAR
             ' When the error is only raised as a remote event, the caller gets 0 rather than a
             ' partial count.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
@@ -87,7 +87,7 @@ Partial Public Class CLE__SPAR
             ' When the error is only raised as a remote event, the function returns Nothing,
             ' because the result is assigned only after the loop completes.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
@@ -122,7 +122,7 @@ Partial Public Class CLE__SPAR
             ' When the error is only raised as a remote event, the function returns Nothing,
             ' because the result is assigned only after the loop completes.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
@@ -182,7 +182,7 @@ Partial Public Class CLE__SPAR
             ' When the error is only raised as a remote event, the function returns Nothing, not a
             ' partly trimmed string.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
@@ -230,7 +230,7 @@ Partial Public Class CLE__SPAR
         Catch errCat As Exception
             ' When the error is only raised as a remote event, the empty default is returned.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -257,7 +257,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -306,7 +306,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -332,7 +332,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -378,7 +378,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -405,7 +405,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -452,7 +452,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -479,7 +479,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -527,7 +527,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -554,7 +554,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
@@ -601,7 +601,7 @@ Partial Public Class CLE__SPAR
             End Select
         Catch errCat As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(errCat, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If

@@ -92,7 +92,7 @@ Partial Public Class CLERMPICK
       ' When the error is raised as a remote event instead of thrown, the function returns
       ' False.
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -127,7 +127,7 @@ Partial Public Class CLERMPICK
     Catch ex As Exception
       ' When the error is raised as a remote event, Nothing is returned.
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -145,7 +145,7 @@ Partial Public Class CLERMPICK
       Cancella = True
     Catch ex As Exception
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -157,7 +157,7 @@ Partial Public Class CLERMPICK
       BloccaUdC = oCldPick.BloccaUdC(strDittaCorrente, strUdc)
     Catch ex As Exception
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -187,7 +187,7 @@ Partial Public Class CLERMPICK
       Return True
     Catch ex As Exception
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -200,7 +200,7 @@ Partial Public Class CLERMPICK
       oCldPick.RunQueryBeforePrint(strDittaCorrente, strChild)
     Catch ex As Exception
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -213,7 +213,7 @@ Partial Public Class CLERMPICK
       EliminaPacco = oCldPick.EliminaPaccoPicking(strDittaCorrente, NTSCInt(strPacco))
     Catch ex As Exception
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
@@ -226,7 +226,7 @@ Partial Public Class CLERMPICK
       GeneraPercorso = GeneraPercorso("", "")
     Catch ex As Exception
       If GestErrorCallThrow() Then
-        Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+        Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
         ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If

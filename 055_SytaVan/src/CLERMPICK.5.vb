@@ -27,11 +27,11 @@ Partial Public Class CLERMPICK
 
         Catch Err As Exception
 
-            ' Each method either throws an SOLNONEXException or raises the error as an event. In the
+            ' Each method either throws an NTSException or raises the error as an event. In the
             ' event case Exit Function returns the default False, so callers must check the
             ' result.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -60,7 +60,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -77,7 +77,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -129,7 +129,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -177,7 +177,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -206,7 +206,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -240,7 +240,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -268,7 +268,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -297,7 +297,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -316,7 +316,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -335,7 +335,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function
@@ -353,7 +353,7 @@ Partial Public Class CLERMPICK
         Catch Err As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me))
+                Throw New NTSException(GestError(Err, Me))
             Else
                 ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
                 Exit Function

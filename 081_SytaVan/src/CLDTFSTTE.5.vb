@@ -286,7 +286,7 @@ Partial Public Class CLDTFSTTE
     End Function
 
     ''' <summary>
-    ''' Forwards with due-item type "T". Any error is logged and rethrown as SOLNONEXException rather
+    ''' Forwards with due-item type "T". Any error is logged and rethrown as NTSException rather
     ''' than returned as False.
     ''' </summary>
     Public Overridable Function RiempiTTSTTFTE_GetImportiScadenNoVeicolati(ByVal strDitta As String, _
@@ -313,7 +313,7 @@ Try
                                                        bPerDrillDown, dttDrilld, strTiposaldo, "T", Nothing)
         Catch ex As Exception
             Dim strError As String = GestError(ex, Me, "", oApp.InfoError, "", False)
-            Throw New SOLNONEXException(strError)
+            Throw New NTSException(strError)
         End Try
     End Function
     ''' <summary>
@@ -358,7 +358,7 @@ Try
                                                        bPerDrillDown, dttDrilld, strTiposaldo, strTipoScad, Nothing)
         Catch ex As Exception
             Dim strError As String = GestError(ex, Me, "", oApp.InfoError, "", False)
-            Throw New SOLNONEXException(strError)
+            Throw New NTSException(strError)
         End Try
     End Function
 

@@ -310,7 +310,7 @@ Partial Public Class CLDEFSPES
         Catch objEx As Exception
             ' The failing query text is added to the error so the statement that failed can be
             ' seen.
-            Throw New SOLNONEXException(GestError(objEx, Me, "EstraiDatiDF" & vbCrLf & strAppoggioQuery, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objEx, Me, "EstraiDatiDF" & vbCrLf & strAppoggioQuery, oApp.InfoError, "", False))
         Finally
             ' The tables are released on both success and failure. dtScaden may already have been
             ' disposed inside the loop.
@@ -337,7 +337,7 @@ Partial Public Class CLDEFSPES
         Try
             Return EstraiDatiFN(strDitta, lIdelab, strQueryEstrazione, bConsentiPIeCFNulli, nUsa, dSogliaMinima, lProgr, ds, True)
         Catch objEx As Exception
-            Throw New SOLNONEXException(GestError(objEx, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(objEx, Me, "", oApp.InfoError, "", False))
         End Try
     End Function
 

@@ -286,7 +286,7 @@ Partial Public Class CLDEFSPES
         Catch ex As Exception
 
             ' The SQL text is attached to the error so the failing statement can be seen.
-            Throw New SOLNONEXException(GestError(ex, Me, "EstraiDatiBL_3" & vbCrLf & strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "EstraiDatiBL_3" & vbCrLf & strSQL, oApp.InfoError, "", False))
 
         Finally
             rsBL.Clear()

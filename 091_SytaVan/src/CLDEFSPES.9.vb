@@ -3,7 +3,7 @@ Partial Public Class CLDEFSPES
 
     ''' <summary>
     ''' Appends one SPRIGHE row per registration of the period to ds and returns True. Any failure
-    ''' is rethrown as SOLNONEXException carrying the SQL text.
+    ''' is rethrown as NTSException carrying the SQL text.
     ''' </summary>
     Public Overridable Function EstraiDatiFR(ByVal strDitta As String, ByVal lIdelab As Integer, _
                                       ByVal strQueryEstrazione As String, _
@@ -226,7 +226,7 @@ Partial Public Class CLDEFSPES
 
         Catch objExcp As Exception
             ' The SQL text goes into the error so the failing statement can be seen.
-            Throw New SOLNONEXException(CLN__STD.GestError(objExcp, Me, "EstraiDatiFR" & vbCrLf & strCommand, oApp.InfoError, "", False))
+            Throw New NTSException(CLN__STD.GestError(objExcp, Me, "EstraiDatiFR" & vbCrLf & strCommand, oApp.InfoError, "", False))
         Finally
             dtb1.Clear()
             dtb1.Dispose()

@@ -36,7 +36,7 @@ Partial Public Class CLDEFSPES
 
         Catch ex As Exception
 
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 
         End Try
 
@@ -58,7 +58,7 @@ Partial Public Class CLDEFSPES
 
         Catch ex As Exception
 
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 
         End Try
 
@@ -308,7 +308,7 @@ Partial Public Class CLDEFSPES
 
             ' strSQL holds the last header or layout query here, never strSQLIva, so the error
             ' context does not show the VAT query.
-            Throw New SOLNONEXException(CLN__STD.GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(CLN__STD.GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 

@@ -264,7 +264,7 @@ Partial Public Class CLEXXCMAI
             ' When the error is not rethrown, the function ends without setting a value and
             ' returns False.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(e, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, "", oApp.InfoError, "", False)))
             End If
@@ -290,7 +290,7 @@ Partial Public Class CLEXXCMAI
 
         Catch e As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(e, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, "", oApp.InfoError, "", False)))
             End If
@@ -308,7 +308,7 @@ Partial Public Class CLEXXCMAI
             CancellaCondivisa = oCldCmai.CancellaCondivisa(strDitta, strOrgUser, oApp.User.Nome, strDir)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -320,7 +320,7 @@ Partial Public Class CLEXXCMAI
             LeadInOrganig = oCldCmai.LeadInOrganig(strDitta, lLead, dttOut)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -332,7 +332,7 @@ Partial Public Class CLEXXCMAI
             ContoInOrganig = oCldCmai.ContoInOrganig(strDitta, lConto, dttOut)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -344,7 +344,7 @@ Partial Public Class CLEXXCMAI
             CercaDitte = oCldCmai.CercaDitte(strUser, dttDitta)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -359,7 +359,7 @@ Partial Public Class CLEXXCMAI
             ComponiFiltroMultiploLead = oCldCmai.ComponiFiltroMultiploLead(dttLead, dttEmail, strFiltroEmail)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -372,7 +372,7 @@ Partial Public Class CLEXXCMAI
             ComponiFiltroMultiploConto = oCldCmai.ComponiFiltroMultiploConto(dttConto, dttEmail, strFiltroEmail)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -385,7 +385,7 @@ Partial Public Class CLEXXCMAI
             ComponiFiltroSingolo = oCldCmai.ComponiFiltroSingolo(strFiltroSingolo, strFiltroEmail)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -496,7 +496,7 @@ Partial Public Class CLEXXCMAI
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -533,7 +533,7 @@ Partial Public Class CLEXXCMAI
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -557,7 +557,7 @@ Partial Public Class CLEXXCMAI
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -585,7 +585,7 @@ Partial Public Class CLEXXCMAI
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If

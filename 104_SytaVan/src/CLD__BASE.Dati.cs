@@ -64,10 +64,10 @@ namespace SytaVan
 			});
 		}
 
-		public virtual DataTable OpenRecordset(string strSQL, CLE__APP.DBTIPO tipoDb = CLE__APP.DBTIPO.DBAZI, DbConnection dbConn = null)
+		public virtual DataTable OpenRecordset(string strSQL, CLE__APP.DBTIPO dbTipo = CLE__APP.DBTIPO.DBAZI, DbConnection dbConn = null)
 		{
 			DataTable dtt = new DataTable();
-			Riempi(strSQL, tipoDb, dbConn, dtt);
+			Riempi(strSQL, dbTipo, dbConn, dtt);
 			return dtt;
 		}
 
@@ -76,12 +76,12 @@ namespace SytaVan
 		/// DataSet. strTabella is typed Object so that a third argument of Nothing picks the
 		/// DataTable form above.
 		/// </summary>
-		public virtual DataSet OpenRecordset(string strSQL, [Optional, DefaultParameterValue(CLE__APP.DBTIPO.DBAZI)] CLE__APP.DBTIPO tipoDb, object oTabella, DataSet dsIn = null, DbConnection dbConn = null)
+		public virtual DataSet OpenRecordset(string strSQL, [Optional, DefaultParameterValue(CLE__APP.DBTIPO.DBAZI)] CLE__APP.DBTIPO dbTipo, object strTable, DataSet dsIn = null, DbConnection dbConn = null)
 		{
-			string strTabella = Convert.ToString(oTabella);
+			string strTabella = Convert.ToString(strTable);
 			DataSet ds = dsIn ?? new DataSet();
 			DataTable dtt = ds.Tables.Contains(strTabella) ? ds.Tables[strTabella] : ds.Tables.Add(strTabella);
-			Riempi(strSQL, tipoDb, dbConn, dtt);
+			Riempi(strSQL, dbTipo, dbConn, dtt);
 			return ds;
 		}
 
@@ -103,8 +103,14 @@ namespace SytaVan
 		/// <summary>Writes the added, changed and deleted rows of dttTable back to strNomeTabella (a table with a primary key).</summary>
 		public virtual bool ScriviTabellaSemplice(string strDitta, string strNomeTabella, ref DataTable dttTable, string strActLogProg, string strActLogNomOggLog, string strActLogDesLog)
 		{
+			return ScriviTabellaSemplice(strDitta, strNomeTabella, ref dttTable, strActLogProg, strActLogNomOggLog, strActLogDesLog, null);
+		}
+
+		public virtual bool ScriviTabellaSemplice(string strDitta, string strNomeTabella, ref DataTable dttTable, [Optional, DefaultParameterValue("")] string strActLogProg,
+			[Optional, DefaultParameterValue("")] string strActLogNomOggLog, [Optional, DefaultParameterValue("")] string strActLogDesLog, DbConnection dbConn)
+		{
 			DataTable dtt = dttTable;
-			SuConnessione(CLE__APP.DBTIPO.DBAZI, null, conn =>
+			SuConnessione(CLE__APP.DBTIPO.DBAZI, dbConn, conn =>
 			{
 				DbProviderFactory f = GetFactory(CLE__APP.DBTIPO.DBAZI);
 				DbDataAdapter da = f.CreateDataAdapter();
@@ -117,12 +123,12 @@ namespace SytaVan
 			return true;
 		}
 	
-		public virtual int TrovaNdec(int nValuta)
+		public virtual int TrovaNdec(int nValuta = 0)
 		{
 			return nValuta == 0 ? this.oApp_P.NDecImporti : this.oApp_P.NDecImpVal;
 		}
 
-		public virtual int TrovaNdecSuPrzUn(int nValuta)
+		public virtual int TrovaNdecSuPrzUn(int nValuta = 0)
 		{
 			return nValuta == 0 ? this.oApp_P.NDecPrzUn : this.oApp_P.NDecPrzUnVal;
 		}
@@ -142,39 +148,48 @@ namespace SytaVan
 			return CLN__STD.CDblSQL(oVal);
 		}
 
-		/// <summary>The columns that are written: codditt and those with the prefix, less the excluded ones ("col1|col2").</summary>
-		private System.Collections.Generic.List<DataColumn> ColonneScrivibili(DataTable dtt, string strPrefix, string strEscludi)
+		/// <summary>
+		/// The columns that are written, each with the name it has in the table: codditt, instid
+		/// and those with strPrefix, less the excluded ones ("col1|col2"). With strPrefixOrig the
+		/// columns of dtt carry that prefix instead (ec_descr written as ol_descr); with dttDest
+		/// only the columns that the destination table has are written.
+		/// </summary>
+		private System.Collections.Generic.List<System.Collections.Generic.KeyValuePair<string, DataColumn>> ColonneScrivibili(DataTable dtt, string strPrefix, string strEscludi, string strPrefixOrig, DataTable dttDest)
 		{
-			var lst = new System.Collections.Generic.List<DataColumn>();
+			var lst = new System.Collections.Generic.List<System.Collections.Generic.KeyValuePair<string, DataColumn>>();
 			string strEscl = "|" + (strEscludi ?? "").ToLower().Replace(",", "|").Replace(" ", "") + "|";
+			string strOrig = string.IsNullOrEmpty(strPrefixOrig) ? strPrefix.ToLower() : strPrefixOrig.ToLower();
 			foreach (DataColumn dc in dtt.Columns)
 			{
 				string strNome = dc.ColumnName.ToLower();
-				if (strEscl.Contains("|" + strNome + "|") || dc.Expression != "") continue;
-				if (strNome == "codditt" || strNome == "instid" || strNome.StartsWith(strPrefix.ToLower())) lst.Add(dc);
+				if (dc.Expression != "") continue;
+				if (strNome.StartsWith(strOrig)) strNome = strPrefix.ToLower() + strNome.Substring(strOrig.Length);
+				else if (strNome != "codditt" && strNome != "instid") continue;
+				if (strEscl.Contains("|" + strNome + "|") || (dttDest != null && !dttDest.Columns.Contains(strNome))) continue;
+				lst.Add(new System.Collections.Generic.KeyValuePair<string, DataColumn>(strNome, dc));
 			}
 			return lst;
 		}
 
-		public virtual string GetQueryInsertField(DataTable dtt, string strPrefix, string strEscludi = "")
+		public virtual string GetQueryInsertField(DataTable dtt, string strPrefix, string strEscludi = "", string strPrefixOrig = "", DataTable dttDest = null)
 		{
 			var sb = new StringBuilder();
-			foreach (DataColumn dc in ColonneScrivibili(dtt, strPrefix, strEscludi)) sb.Append(sb.Length == 0 ? "(" : ", ").Append(dc.ColumnName);
+			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, strPrefixOrig, dttDest)) sb.Append(sb.Length == 0 ? "(" : ", ").Append(c.Key);
 			return sb.Append(")").ToString();
 		}
 
-		public virtual string GetQueryInsertValue(DataTable dtt, DataRow dtr, string strPrefix, string strEscludi = "")
+		public virtual string GetQueryInsertValue(DataTable dtt, DataRow dtr, string strPrefix, string strEscludi = "", string strPrefixOrig = "", DataTable dttDest = null)
 		{
 			var sb = new StringBuilder();
-			foreach (DataColumn dc in ColonneScrivibili(dtt, strPrefix, strEscludi)) sb.Append(sb.Length == 0 ? "(" : ", ").Append(ValoreSQL(dtr[dc], dc.DataType));
+			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, strPrefixOrig, dttDest)) sb.Append(sb.Length == 0 ? "(" : ", ").Append(ValoreSQL(dtr[c.Value], c.Value.DataType));
 			return sb.Append(")").ToString();
 		}
 
-		public virtual string GetQueryUpdate(DataTable dtt, DataRow dtr, string strPrefix, string strEscludi = "")
+		public virtual string GetQueryUpdate(DataTable dtt, DataRow dtr, string strPrefix, string strEscludi = "", string strPrefixOrig = "", DataTable dttDest = null)
 		{
 			var sb = new StringBuilder();
-			foreach (DataColumn dc in ColonneScrivibili(dtt, strPrefix, strEscludi))
-				if (dc.ColumnName.ToLower() != "codditt") sb.Append(sb.Length == 0 ? "" : ", ").Append(dc.ColumnName).Append(" = ").Append(ValoreSQL(dtr[dc], dc.DataType));
+			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, strPrefixOrig, dttDest))
+				if (c.Key != "codditt" && c.Key != "instid") sb.Append(sb.Length == 0 ? "" : ", ").Append(c.Key).Append(" = ").Append(ValoreSQL(dtr[c.Value], c.Value.DataType));
 			return sb.ToString();
 		}
 
@@ -191,9 +206,9 @@ namespace SytaVan
 		/// the company when the table has codditt) and returns its row; strTipo "N" for a numeric
 		/// code. A code of 0 or blank is valid with no row.
 		/// </summary>
-		public virtual bool ValCodiceDb(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, string strPar1 = "", string strPar2 = "", string strPar3 = "")
+		public virtual bool ValCodiceDb(string strCodice, string strDitta, string strTabella, string strTipo, [Optional, DefaultParameterValue("")] ref string strDescr, [Optional, DefaultParameterValue(null)] ref DataTable dttOut, string strPar1 = "", string strPar2 = "", string strPar3 = "", DbConnection dbConn = null)
 		{
-			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0");
+			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			DataColumn dcKey = null, dcDes = null;
 			foreach (DataColumn dc in dttStru.Columns)
 			{
@@ -205,7 +220,7 @@ namespace SytaVan
 			string strVal = strTipo == "N" ? CLN__STD.NTSCDec(strCodice).ToString(CultureInfo.InvariantCulture) : CLN__STD.CStrSQL(strCodice);
 			string strSQL = "SELECT * FROM " + strTabella + " WHERE " + dcKey.ColumnName + " = " + strVal;
 			if (dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = " + CLN__STD.CStrSQL(strDitta);
-			dttOut = OpenRecordset(strSQL);
+			dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
 			strDescr = dttOut.Rows.Count > 0 && dcDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][dcDes.ColumnName]) : "";
 			return dttOut.Rows.Count > 0;
 		}

@@ -24,7 +24,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -104,7 +104,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -143,7 +143,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -184,7 +184,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -220,7 +220,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -246,7 +246,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 
@@ -318,7 +318,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -355,7 +355,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -401,7 +401,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -442,7 +442,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -482,7 +482,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -528,7 +528,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 
@@ -556,7 +556,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -585,7 +585,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -653,7 +653,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 
@@ -690,7 +690,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 
@@ -727,7 +727,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 
@@ -766,7 +766,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 
@@ -800,7 +800,7 @@ Partial Public Class CLDPEM770
 
         Catch Err As Exception
 
-            Throw New SOLNONEXException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 
         Finally
 

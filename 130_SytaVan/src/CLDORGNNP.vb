@@ -37,7 +37,7 @@ Partial Public Class CLDORGNNP
 
             ' The SQL text goes to GestError so the raised error includes the statement that
             ' failed.
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 
@@ -78,7 +78,7 @@ Partial Public Class CLDORGNNP
                                     bDaSelezioneArticoli, strWhereFiar, strSeicQuery, False)
         Catch ex As Exception
 
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
         End Try
 
@@ -86,7 +86,7 @@ Partial Public Class CLDORGNNP
 
     ''' <summary>
     ''' Builds only a WHERE condition without the WHERE keyword. It returns True, or throws
-    ''' SOLNONEXException on any error.
+    ''' NTSException on any error.
     ''' </summary>
     Public Overridable Function ComponiQuerySeic(ByVal strTipo As String, ByVal stredADataCons As String, _
                                                 ByVal stredCodmaga As String, ByVal stredSerie As String, _
@@ -309,7 +309,7 @@ Partial Public Class CLDORGNNP
         Catch ex As Exception
 
             ' strSQLTggt is still empty if the failure happened before TTOLTOMO was read.
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLTggt, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, strSQLTggt, oApp.InfoError, "", False))
 
         End Try
 
@@ -381,7 +381,7 @@ Partial Public Class CLDORGNNP
 
         Catch ex As Exception
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
 
         End Try
 

@@ -70,7 +70,7 @@ Partial Public Class CLEDWQVDA
 			' When errors are not rethrown the function falls through and returns False. A caller
 			' cannot tell that False from a blocked scenario.
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -89,7 +89,7 @@ Partial Public Class CLEDWQVDA
             Return Me.GetMaxTabdwim(ds, 0)
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me))
+                Throw New NTSException(GestError(ex, Me))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
                 ' azioni nel caso di gestione errore.
@@ -138,7 +138,7 @@ Partial Public Class CLEDWQVDA
 			Return True
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -156,7 +156,7 @@ Partial Public Class CLEDWQVDA
 			Return True
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -239,7 +239,7 @@ Partial Public Class CLEDWQVDA
 			Return True
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -263,7 +263,7 @@ Partial Public Class CLEDWQVDA
             Return True
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -286,7 +286,7 @@ Partial Public Class CLEDWQVDA
 			Return AggioFiltri(strNot, strNull, strTipo, stredValore1, stredValore2, strAppo, strAlias, bckData1, bckData2, strcbData1, strcbData2, True)
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -384,7 +384,7 @@ Partial Public Class CLEDWQVDA
             Return True
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me))
+                Throw New NTSException(GestError(ex, Me))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
                 ' azioni nel caso di gestione errore.
@@ -423,7 +423,7 @@ Partial Public Class CLEDWQVDA
 			Return strTipo
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -462,7 +462,7 @@ Partial Public Class CLEDWQVDA
 			Return strTipo
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -479,7 +479,7 @@ Partial Public Class CLEDWQVDA
 			oCldQvda.LeggiTabellaSemplice(strDittaCorrente, "TABANAZ", ds)
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -511,7 +511,7 @@ Partial Public Class CLEDWQVDA
 			End If
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
@@ -533,7 +533,7 @@ Partial Public Class CLEDWQVDA
 
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
-				Throw New SOLNONEXException(GestError(ex, Me))
+				Throw New NTSException(GestError(ex, Me))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.

@@ -31,7 +31,7 @@ Partial Public Class CLEDWQVDA
             ' The error is either rethrown wrapped or raised as an event, in which case the method
             ' returns False.
             If CLN__STD.GestErrorCallThrow Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
                 Return False
@@ -48,7 +48,7 @@ Partial Public Class CLEDWQVDA
         Try
             ' A failed cell check is raised here, so it goes through the same error routing as any
             ' other failure below.
-            If Not CLN__STD.CheckCellaShort(e, MsgErrore) Then Throw New SOLNONEXException(MsgErrore)
+            If Not CLN__STD.CheckCellaShort(e, MsgErrore) Then Throw New NTSException(MsgErrore)
             Dim sNomeMtd As String
             ' Per-column hook: a public method named EsclBeforeColUpdate_ plus the lowercased
             ' column name, such as EsclBeforeColUpdate_dw_ruolo, is found by reflection and called
@@ -61,7 +61,7 @@ Partial Public Class CLEDWQVDA
             End If
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -99,7 +99,7 @@ Partial Public Class CLEDWQVDA
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -135,7 +135,7 @@ Partial Public Class CLEDWQVDA
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
                 Return False
@@ -165,7 +165,7 @@ Partial Public Class CLEDWQVDA
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ' Nothing is assigned on this path, so the function returns False.
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
@@ -191,7 +191,7 @@ Partial Public Class CLEDWQVDA
             AggiungiRuoliMancanti = True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If

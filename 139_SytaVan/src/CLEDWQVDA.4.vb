@@ -211,62 +211,62 @@ Partial Public Class CLEDWQVDA
                     bGestAnaextC = True
 
                     'tipi 
-                    AggiornaTabdimeAnaExtDescrAlias("51", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo1")))
-                    AggiornaTabdimeAnaExtDescrAlias("52", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo2")))
-                    AggiornaTabdimeAnaExtDescrAlias("53", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo3")))
+                    AggiornaTabdimeAnaExtDescrAlias("51", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo1")))
+                    AggiornaTabdimeAnaExtDescrAlias("52", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo2")))
+                    AggiornaTabdimeAnaExtDescrAlias("53", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo3")))
 
                     'descrizioni ext
-                    AggiornaTabdimeAnaExtDescrAlias("54", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext1")))
-                    AggiornaTabdimeAnaExtDescrAlias("55", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext2")))
-                    AggiornaTabdimeAnaExtDescrAlias("56", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext3")))
+                    AggiornaTabdimeAnaExtDescrAlias("54", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext1")))
+                    AggiornaTabdimeAnaExtDescrAlias("55", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext2")))
+                    AggiornaTabdimeAnaExtDescrAlias("56", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext3")))
 
                     'descrizioni 
-                    AggiornaTabdimeAnaExtDescrAlias("57", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr1")))
-                    AggiornaTabdimeAnaExtDescrAlias("58", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr2")))
-                    AggiornaTabdimeAnaExtDescrAlias("59", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr3")))
-                    AggiornaTabdimeAnaExtDescrAlias("60", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr4")))
-                    AggiornaTabdimeAnaExtDescrAlias("61", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr5")))
-                    AggiornaTabdimeAnaExtDescrAlias("62", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr6")))
-                    AggiornaTabdimeAnaExtDescrAlias("63", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr7")))
-                    AggiornaTabdimeAnaExtDescrAlias("64", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr8")))
-                    AggiornaTabdimeAnaExtDescrAlias("65", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr9")))
-                    AggiornaTabdimeAnaExtDescrAlias("66", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr10")))
+                    AggiornaTabdimeAnaExtDescrAlias("57", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr1")))
+                    AggiornaTabdimeAnaExtDescrAlias("58", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr2")))
+                    AggiornaTabdimeAnaExtDescrAlias("59", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr3")))
+                    AggiornaTabdimeAnaExtDescrAlias("60", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr4")))
+                    AggiornaTabdimeAnaExtDescrAlias("61", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr5")))
+                    AggiornaTabdimeAnaExtDescrAlias("62", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr6")))
+                    AggiornaTabdimeAnaExtDescrAlias("63", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr7")))
+                    AggiornaTabdimeAnaExtDescrAlias("64", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr8")))
+                    AggiornaTabdimeAnaExtDescrAlias("65", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr9")))
+                    AggiornaTabdimeAnaExtDescrAlias("66", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr10")))
 
                     'data
-                    AggiornaTabdimeAnaExtDescrAlias("69", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data1")))
-                    AggiornaTabdimeAnaExtDescrAlias("70", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data2")))
-                    AggiornaTabdimeAnaExtDescrAlias("71", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data3")))
-                    AggiornaTabdimeAnaExtDescrAlias("72", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data4")))
-                    AggiornaTabdimeAnaExtDescrAlias("73", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data5")))
+                    AggiornaTabdimeAnaExtDescrAlias("69", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data1")))
+                    AggiornaTabdimeAnaExtDescrAlias("70", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data2")))
+                    AggiornaTabdimeAnaExtDescrAlias("71", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data3")))
+                    AggiornaTabdimeAnaExtDescrAlias("72", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data4")))
+                    AggiornaTabdimeAnaExtDescrAlias("73", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data5")))
 
                     'numeriche
-                    AggiornaTabdimeAnaExtDescrAlias("74", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num1")))
-                    AggiornaTabdimeAnaExtDescrAlias("75", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num2")))
-                    AggiornaTabdimeAnaExtDescrAlias("76", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num3")))
-                    AggiornaTabdimeAnaExtDescrAlias("77", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num4")))
-                    AggiornaTabdimeAnaExtDescrAlias("78", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num5")))
-                    AggiornaTabdimeAnaExtDescrAlias("79", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num6")))
-                    AggiornaTabdimeAnaExtDescrAlias("80", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num7")))
-                    AggiornaTabdimeAnaExtDescrAlias("81", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num8")))
-                    AggiornaTabdimeAnaExtDescrAlias("82", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num9")))
-                    AggiornaTabdimeAnaExtDescrAlias("83", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num10")))
+                    AggiornaTabdimeAnaExtDescrAlias("74", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num1")))
+                    AggiornaTabdimeAnaExtDescrAlias("75", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num2")))
+                    AggiornaTabdimeAnaExtDescrAlias("76", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num3")))
+                    AggiornaTabdimeAnaExtDescrAlias("77", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num4")))
+                    AggiornaTabdimeAnaExtDescrAlias("78", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num5")))
+                    AggiornaTabdimeAnaExtDescrAlias("79", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num6")))
+                    AggiornaTabdimeAnaExtDescrAlias("80", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num7")))
+                    AggiornaTabdimeAnaExtDescrAlias("81", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num8")))
+                    AggiornaTabdimeAnaExtDescrAlias("82", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num9")))
+                    AggiornaTabdimeAnaExtDescrAlias("83", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num10")))
 
                     'check
-                    AggiornaTabdimeAnaExtDescrAlias("84", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check1")))
-                    AggiornaTabdimeAnaExtDescrAlias("85", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check2")))
-                    AggiornaTabdimeAnaExtDescrAlias("86", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check3")))
-                    AggiornaTabdimeAnaExtDescrAlias("87", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check4")))
-                    AggiornaTabdimeAnaExtDescrAlias("88", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check5")))
-                    AggiornaTabdimeAnaExtDescrAlias("89", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check6")))
-                    AggiornaTabdimeAnaExtDescrAlias("90", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check7")))
-                    AggiornaTabdimeAnaExtDescrAlias("91", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check8")))
-                    AggiornaTabdimeAnaExtDescrAlias("92", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check9")))
-                    AggiornaTabdimeAnaExtDescrAlias("93", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check10")))
+                    AggiornaTabdimeAnaExtDescrAlias("84", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check1")))
+                    AggiornaTabdimeAnaExtDescrAlias("85", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check2")))
+                    AggiornaTabdimeAnaExtDescrAlias("86", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check3")))
+                    AggiornaTabdimeAnaExtDescrAlias("87", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check4")))
+                    AggiornaTabdimeAnaExtDescrAlias("88", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check5")))
+                    AggiornaTabdimeAnaExtDescrAlias("89", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check6")))
+                    AggiornaTabdimeAnaExtDescrAlias("90", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check7")))
+                    AggiornaTabdimeAnaExtDescrAlias("91", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check8")))
+                    AggiornaTabdimeAnaExtDescrAlias("92", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check9")))
+                    AggiornaTabdimeAnaExtDescrAlias("93", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check10")))
 
                     'combo
-                    AggiornaTabdimeAnaExtDescrAlias("94", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo1")))
-                    AggiornaTabdimeAnaExtDescrAlias("95", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo2")))
-                    AggiornaTabdimeAnaExtDescrAlias("96", CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo3")))
+                    AggiornaTabdimeAnaExtDescrAlias("94", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo1")))
+                    AggiornaTabdimeAnaExtDescrAlias("95", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo2")))
+                    AggiornaTabdimeAnaExtDescrAlias("96", NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo3")))
 
                 Else
                     'se non esiste tabaext, tolgo tutto
@@ -357,50 +357,50 @@ Partial Public Class CLEDWQVDA
                     ' so on up to the combos at 170..172. Inserting or reordering a group shifts
                     ' every code after it.
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_tipo" & i.ToString)))
                 Next
 
                 'descrizioni 
                 For i = 1 To 10
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_descr" & i.ToString)))
                 Next
 
                 'descrizioni ext
                 For i = 1 To 3
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_desext" & i.ToString)))
                 Next
 
                 'memo
                 For i = 1 To 2
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_memo" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_memo" & i.ToString)))
                 Next
 
                 'data
                 For i = 1 To 5
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_data" & i.ToString)))
                 Next
 
                 'numeriche
                 For i = 1 To 10
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_num" & i.ToString)))
                 Next
 
                 'check
                 For i = 1 To 10
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_check" & i.ToString)))
                 Next
 
                 'combo
 
                 For i = 1 To 3
                     nNumDime = nNumDime + 1
-                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), CNTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo" & i.ToString)))
+                    AggiornaTabdimeArtExtDescrAlias(nNumDime.ToString(), NTSCStr(dsTmp.Tables("TABAEXT").Rows(0).Item("tb_combo" & i.ToString)))
                 Next
 
 

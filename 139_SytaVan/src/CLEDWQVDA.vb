@@ -322,7 +322,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
@@ -379,7 +379,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
@@ -430,7 +430,7 @@ Partial Public Class CLEDWQVDA
         Catch ex As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
                 Return False
@@ -459,7 +459,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
@@ -502,7 +502,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
@@ -529,7 +529,7 @@ Partial Public Class CLEDWQVDA
             ' handler returns normally. In that case the rejected value is still written to the
             ' row.
             If Not CheckCellaShort(e, strErrore) Then
-                Throw New SOLNONEXException(strErrore)
+                Throw New NTSException(strErrore)
             Else
 
                 '-- Setta l'evento su GESTDWIQ la trovo con il nome oneColUpdate_"nomecampo" --'
@@ -545,7 +545,7 @@ Partial Public Class CLEDWQVDA
         Catch ex As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
@@ -586,7 +586,7 @@ Partial Public Class CLEDWQVDA
         Catch ex As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
@@ -644,7 +644,7 @@ Partial Public Class CLEDWQVDA
         Catch ex As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
@@ -668,7 +668,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
@@ -723,7 +723,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
@@ -782,7 +782,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
@@ -829,7 +829,7 @@ Partial Public Class CLEDWQVDA
         Catch e As Exception
 
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(e, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False

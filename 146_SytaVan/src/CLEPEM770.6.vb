@@ -56,7 +56,7 @@ Partial Public Class CLEPEM770
 			End With
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -132,7 +132,7 @@ Partial Public Class CLEPEM770
 			' When the error is raised as an event instead of thrown, the function ends
 			' without a Return and gives back its default value, False.
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -296,7 +296,7 @@ Partial Public Class CLEPEM770
 			End With
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -353,7 +353,7 @@ Partial Public Class CLEPEM770
 		Catch ex As Exception
 
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -377,7 +377,7 @@ Partial Public Class CLEPEM770
 			PercCancella = True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -397,7 +397,7 @@ Partial Public Class CLEPEM770
 			RighCancella = True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If

@@ -45,7 +45,7 @@ Partial Public Class CLEDBDIBA
             ' GestErrorCallThrow decides whether errors are rethrown to the caller or reported as
             ' a remote event.
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             ChciTestPreSalva = False
@@ -63,7 +63,7 @@ Partial Public Class CLEDBDIBA
             Me.bChciHasChanges = True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
@@ -110,7 +110,7 @@ Partial Public Class CLEDBDIBA
             End If
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
@@ -145,7 +145,7 @@ Partial Public Class CLEDBDIBA
             End If
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
@@ -184,7 +184,7 @@ Partial Public Class CLEDBDIBA
             End If
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
@@ -222,7 +222,7 @@ Partial Public Class CLEDBDIBA
             End If
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
@@ -275,7 +275,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
@@ -300,7 +300,7 @@ Partial Public Class CLEDBDIBA
             obj = Nothing
             If Not CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BEDBDIBA", "BE__CKDB", obj, strError, False, _
             "", "") Then
-                Throw New SOLNONEXException(oApp.Tr(Me, 128607611686875000, "ERRORE in fase di creazione Entity:" & Chr(13) & Chr(10) & "|" _
+                Throw New NTSException(oApp.Tr(Me, 128607611686875000, "ERRORE in fase di creazione Entity:" & Chr(13) & Chr(10) & "|" _
                 & strError & "|"))
             End If
             oCleCkdb = obj
@@ -313,7 +313,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
@@ -331,7 +331,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then
-                Throw (New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try

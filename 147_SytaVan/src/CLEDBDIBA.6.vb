@@ -51,10 +51,10 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            ' GestErrorCallThrow decides whether the error is rethrown as an SOLNONEXException
+            ' GestErrorCallThrow decides whether the error is rethrown as an NTSException
             ' or only reported to the user. In the second case the handler returns normally
             ' and the proposed value stands.
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -115,7 +115,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -138,7 +138,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -159,7 +159,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -209,7 +209,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -250,7 +250,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -290,7 +290,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -330,7 +330,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -375,7 +375,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
@@ -418,7 +418,7 @@ Partial Public Class CLEDBDIBA
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 

@@ -56,7 +56,7 @@ Partial Public Class CLEDBDIBA
             ' When the caller asks for exceptions, the error is wrapped and rethrown. Otherwise it
             ' is raised as a remote event and the edit goes on.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -82,7 +82,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_ddcoclie") = strValCliFor
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -108,7 +108,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_ddcommeca") = strValCliFor
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -135,7 +135,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_magcent") = strValCliFor
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -161,7 +161,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_magtran") = strValCliFor
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -197,7 +197,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_ddfvallegame") = strValFoAn
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -230,7 +230,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_fdesnote") = strValFoAn
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -263,7 +263,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_ftempatt") = strValFoAn
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -297,7 +297,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_ftempese") = strValFoAn
         Catch Err As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
@@ -312,7 +312,7 @@ Partial Public Class CLEDBDIBA
             e.Row("dd_temptra") = ConvOra60Ora100(ConvOraStrDbl(e.ProposedValue.ToString), oApp.NDecSuTempiDiba)
 
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
@@ -329,7 +329,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_tattrezmin") = ConvOra100MinStr(NTSCDec(e.ProposedValue.ToString))
             bAttrez = False
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
@@ -343,7 +343,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_tesecmin") = ConvOra100MinStr(NTSCDec(e.ProposedValue.ToString))
             bEsec = False
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
@@ -355,7 +355,7 @@ Partial Public Class CLEDBDIBA
         Try
             e.Row("dd_tempattmo") = ConvOra60Ora100(ConvOraStrDbl(e.ProposedValue.ToString), oApp.NDecSuTempiDiba)
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
@@ -364,7 +364,7 @@ Partial Public Class CLEDBDIBA
         Try
             e.Row("dd_tempesemo") = ConvOra60Ora100(ConvOraStrDbl(e.ProposedValue.ToString), oApp.NDecSuTempiDiba)
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
@@ -382,7 +382,7 @@ Partial Public Class CLEDBDIBA
             ' Minutes become hours.minutes form, so 90 gives 1.30.
             e.Row("xx_tattrez") = ConvMinOra60(NTSCDec(e.ProposedValue))
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, , oApp.InfoError))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub

@@ -24,10 +24,10 @@ Partial Public Class CLEF4GEST
             LeggiDatiDitta = oCldGest.LeggiDatiDitta(strDittaCorrente, bPersonaGiuridica, strSia)
         Catch Err As Exception
             ' Shared error rule for every method in this class. When GestErrorCallThrow() is true,
-            ' the error is wrapped in an SOLNONEXException and thrown. Otherwise it is raised as a
+            ' the error is wrapped in an NTSException and thrown. Otherwise it is raised as a
             ' remote event, and execution falls through to return the default value (False, 0 or
             ' Nothing).
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
         End Try
     End Function
@@ -40,7 +40,7 @@ Partial Public Class CLEF4GEST
         Try
             oCldGest.LeggiTablipe(strDittaCorrente, nAnno, nMese, strMentri, dttTabanaz)
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
         End Try
     End Sub
@@ -51,7 +51,7 @@ Partial Public Class CLEF4GEST
             ' error makes the function return 0.
             LegNuma = CType(oCldGest, CLD__BASE).LegNuma(strDittaCorrente, strTipo, strSerie, nAnno, True)
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
         End Try
     End Function
@@ -86,7 +86,7 @@ Partial Public Class CLEF4GEST
             strResult = strNumber
             PdfFromatDateDAA = strResult
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
         End Try
 
@@ -119,7 +119,7 @@ Partial Public Class CLEF4GEST
             End If
             PdfFromatNumber = strResult
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
         End Try
 
@@ -330,7 +330,7 @@ Partial Public Class CLEF4GEST
 
 
         Catch Err As Exception
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
         End Try
         ' Unlike the other formatters, this one returns "" rather than Nothing when an error is

@@ -158,7 +158,7 @@ Partial Public Class CLDVEPNFA
         Catch ex As Exception
             ' The exception is wrapped together with the SQL text that was being built when the
             ' error occurred.
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         End Try
     End Function
 
@@ -170,7 +170,7 @@ Partial Public Class CLDVEPNFA
             dttPecx = OpenRecordset(sSQL)
 
             ' Only the first tabpecx row is used. If the company has none, Rows(0) throws and the
-            ' error comes back as SOLNONEXException.
+            ' error comes back as NTSException.
             Dim drPecx As DataRow = dttPecx.Rows(0)
             ' This loads the six link accounts named in the tabpecx row, covering both the d and
             ' the a variants.
@@ -182,7 +182,7 @@ Partial Public Class CLDVEPNFA
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -208,7 +208,7 @@ Partial Public Class CLDVEPNFA
             End If
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         Finally
             dttTmp.Clear()
         End Try
@@ -226,7 +226,7 @@ Partial Public Class CLDVEPNFA
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -262,7 +262,7 @@ Partial Public Class CLDVEPNFA
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         End Try
     End Function
 
@@ -288,7 +288,7 @@ Partial Public Class CLDVEPNFA
             End If
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         Finally
             dttTmp.Clear()
         End Try
@@ -318,7 +318,7 @@ Partial Public Class CLDVEPNFA
             End If
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         Finally
             dttTmp.Clear()
         End Try
@@ -342,7 +342,7 @@ Partial Public Class CLDVEPNFA
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -412,7 +412,7 @@ Partial Public Class CLDVEPNFA
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
+            Throw New NTSException(CLN__STD.GestError(ex, Me, sSQL, oApp.InfoError))
         End Try
 
     End Function

@@ -23,7 +23,7 @@ Partial Public Class CLDMGARTV
             ' A custom override can replace this method. Slot 8 of oParame carries strMsg, so the
             ' custom text is returned through the ByRef argument.
             If CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod(), oParame, oVariant) Then
-                strMsg = CNTSCStr(oParame(8))
+                strMsg = NTSCStr(oParame(8))
 
                 Return CBool(oVariant)
             End If
@@ -69,7 +69,7 @@ Partial Public Class CLDMGARTV
                 ' with no separator ("ABC" + "01" gives "ABC01"). Items that already exist are
                 ' skipped, so running this again only adds the missing ones.
                 sSQL = "SELECT artico.ar_codart FROM artico WHERE codditt = " & CStrSQL(strDitta) & _
-                    " AND ar_codart = " & CStrSQL(Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar1("arv_codvar"))))
+                    " AND ar_codart = " & CStrSQL(Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar1("arv_codvar"))))
                 oDs2 = Me.OpenRecordset(sSQL, , "ARTICO", , oDB)
 
                 'Inserimento articolo -formattato- se non presente:
@@ -79,36 +79,36 @@ Partial Public Class CLDMGARTV
                                     CStrSQL(strDitta) & ", " & _
                                     CStrSQL(oRowVar1("arv_codvar")) & _
                                     ", ' ', ' ',"
-                    sSQL = sSQL & CStrSQL(Trim(Microsoft.VisualBasic.Left(CNTSCStr(dtrTmp("ar_descr")) & " " & CNTSCStr(oRowVar1("arv_descr")), 40))) & ","
+                    sSQL = sSQL & CStrSQL(Trim(Microsoft.VisualBasic.Left(NTSCStr(dtrTmp("ar_descr")) & " " & NTSCStr(oRowVar1("arv_descr")), 40))) & ","
                     ' If the combined text fits in 40 characters, chars 41 onward are empty and
                     ' ar_desint is stored as NULL. Example: "SHIRT" + " " + "RED" is 9 characters,
                     ' so ar_descr gets "SHIRT RED" and ar_desint is NULL. Anything past 80
                     ' characters is dropped.
-                    If Mid(CNTSCStr(dtrTmp("ar_descr")) & " " & CNTSCStr(oRowVar1("arv_descr")), 41, 40) = "" Then 'Campo vuoto
+                    If Mid(NTSCStr(dtrTmp("ar_descr")) & " " & NTSCStr(oRowVar1("arv_descr")), 41, 40) = "" Then 'Campo vuoto
                         sSQL = sSQL & "NULL"
                     Else
-                        sSQL = sSQL & CStrSQL(Trim(Mid(CNTSCStr(dtrTmp("ar_descr")) & " " & CNTSCStr(oRowVar1("arv_descr")), 41, 40)))
+                        sSQL = sSQL & CStrSQL(Trim(Mid(NTSCStr(dtrTmp("ar_descr")) & " " & NTSCStr(oRowVar1("arv_descr")), 41, 40)))
                     End If
                     sSQL = sSQL & "," & _
-                        CDblSQL(CNTSCDec(dtrTmp("ar_scomin"))) & ", " & _
-                        CDblSQL(CNTSCDec(dtrTmp("ar_scomax"))) & ", " & _
-                        CDblSQL(CNTSCDec(dtrTmp("ar_minord"))) & ", " & _
-                        CStrSQL(CNTSCStr(dtrTmp("ar_inesaur"))) & ", " & _
-                        CStrSQL(CNTSCStr(dtrTmp("ar_note"))) & ", " & _
-                        CStrSQL(Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar1("arv_codvar")))) & ", " & _
+                        CDblSQL(NTSCDec(dtrTmp("ar_scomin"))) & ", " & _
+                        CDblSQL(NTSCDec(dtrTmp("ar_scomax"))) & ", " & _
+                        CDblSQL(NTSCDec(dtrTmp("ar_minord"))) & ", " & _
+                        CStrSQL(NTSCStr(dtrTmp("ar_inesaur"))) & ", " & _
+                        CStrSQL(NTSCStr(dtrTmp("ar_note"))) & ", " & _
+                        CStrSQL(Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar1("arv_codvar")))) & ", " & _
                         CStrSQL(dtrTmp("ar_formula")) & ", " & _
                         CStrSQL(Trim(strArtvCodroot)) & ")"
                     Inserimenti = Me.Execute(sSQL, , oDB)
 
                     'Creo il barcode se richiesto:
                     If bCreaBarcodeE13 And Inserimenti > 0 Then
-                        If Not Me.GeneraBarcode(strDitta, Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar1("arv_codvar"))), CNTSCStr(dtrTmp("ar_unmis")), strPrefixEAN13, bIndicod, oDB) Then
-                            strMsg += " --> " & Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar1("arv_codvar"))) & ControlChars.NewLine
+                        If Not Me.GeneraBarcode(strDitta, Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar1("arv_codvar"))), NTSCStr(dtrTmp("ar_unmis")), strPrefixEAN13, bIndicod, oDB) Then
+                            strMsg += " --> " & Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar1("arv_codvar"))) & ControlChars.NewLine
                         End If
                     End If
 
                     'Aggiorno gli altri articoli della stessa ROOT
-                    Me.AggiornaArticoliDaArticoloRoot(Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar1("arv_codvar"))), ds, oDB)
+                    Me.AggiornaArticoliDaArticoloRoot(Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar1("arv_codvar"))), ds, oDB)
                 End If
 
                 oRowVar1 = Nothing
@@ -167,7 +167,7 @@ Partial Public Class CLDMGARTV
               bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, _
               dtrVarTmp, ds, strMsg})
             If CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod(), oParame, oVariant) Then
-                strMsg = CNTSCStr(oParame(8))
+                strMsg = NTSCStr(oParame(8))
 
                 Return CBool(oVariant)
             End If
@@ -208,7 +208,7 @@ Partial Public Class CLDMGARTV
                 ' The code is root + codvar1 + codvar2, trimmed and joined with no separator, and
                 ' it must match the value written to ar_codart below.
                 sSQL = "SELECT artico.ar_codart FROM artico WHERE codditt = " & CStrSQL(strDitta) & _
-                    " AND ar_codart = " & CStrSQL(Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar("codvar1"))) & Trim(CNTSCStr(oRowVar("codvar2"))))
+                    " AND ar_codart = " & CStrSQL(Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar("codvar1"))) & Trim(NTSCStr(oRowVar("codvar2"))))
                 oDs2 = Me.OpenRecordset(sSQL, , "ARTICO", , oDB)
 
                 'Inserimento articolo -formattato- se non presente:
@@ -218,34 +218,34 @@ Partial Public Class CLDMGARTV
                                     CStrSQL(strDitta) & ", " & _
                                     CStrSQL(oRowVar("codvar1")) & ", " & _
                                     CStrSQL(oRowVar("codvar2")) & ", ' ',"
-                    sSQL = sSQL & CStrSQL(Trim(Microsoft.VisualBasic.Left(CNTSCStr(dtrTmp("ar_descr")) & " " & CNTSCStr(oRowVar("descr1")) & " " & CNTSCStr(oRowVar("descr2")), 40))) & ", "
+                    sSQL = sSQL & CStrSQL(Trim(Microsoft.VisualBasic.Left(NTSCStr(dtrTmp("ar_descr")) & " " & NTSCStr(oRowVar("descr1")) & " " & NTSCStr(oRowVar("descr2")), 40))) & ", "
                     ' Same 40 + 40 split as the one-level case, but the text is root description,
                     ' level 1 description and level 2 description joined with spaces.
-                    If Mid(CNTSCStr(dtrTmp("ar_descr")) & " " & CNTSCStr(oRowVar("descr1")) & " " & CNTSCStr(oRowVar("descr2")), 41, 40) = "" Then
+                    If Mid(NTSCStr(dtrTmp("ar_descr")) & " " & NTSCStr(oRowVar("descr1")) & " " & NTSCStr(oRowVar("descr2")), 41, 40) = "" Then
                         sSQL = sSQL & "NULL"
                     Else
-                        sSQL = sSQL & CStrSQL(Trim(Mid(CNTSCStr(dtrTmp("ar_descr")) & " " & CNTSCStr(oRowVar("descr1")) & " " & CNTSCStr(oRowVar("descr2")), 41, 40)))
+                        sSQL = sSQL & CStrSQL(Trim(Mid(NTSCStr(dtrTmp("ar_descr")) & " " & NTSCStr(oRowVar("descr1")) & " " & NTSCStr(oRowVar("descr2")), 41, 40)))
                     End If
                     sSQL = sSQL & "," & _
-                        CDblSQL(CNTSCDec(dtrTmp("ar_scomin"))) & ", " & _
-                        CDblSQL(CNTSCDec(dtrTmp("ar_scomax"))) & ", " & _
-                        CDblSQL(CNTSCDec(dtrTmp("ar_minord"))) & ", " & _
-                        CStrSQL(CNTSCStr(dtrTmp("ar_inesaur"))) & ", " & _
-                        CStrSQL(CNTSCStr(dtrTmp("ar_note"))) & ", " & _
-                        CStrSQL(Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar("codvar1"))) & Trim(CNTSCStr(oRowVar("codvar2")))) & ", " & _
+                        CDblSQL(NTSCDec(dtrTmp("ar_scomin"))) & ", " & _
+                        CDblSQL(NTSCDec(dtrTmp("ar_scomax"))) & ", " & _
+                        CDblSQL(NTSCDec(dtrTmp("ar_minord"))) & ", " & _
+                        CStrSQL(NTSCStr(dtrTmp("ar_inesaur"))) & ", " & _
+                        CStrSQL(NTSCStr(dtrTmp("ar_note"))) & ", " & _
+                        CStrSQL(Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar("codvar1"))) & Trim(NTSCStr(oRowVar("codvar2")))) & ", " & _
                         CStrSQL(dtrTmp("ar_formula")) & ", " & _
                         CStrSQL(Trim(strArtvCodroot)) & ")"
                     Inserimenti = Me.Execute(sSQL, , oDB)
 
                     'Creo il barcode se richiesto:
                     If bCreaBarcodeE13 And Inserimenti > 0 Then
-                        If Not Me.GeneraBarcode(strDitta, Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar("codvar1"))) & Trim(CNTSCStr(oRowVar("codvar2"))), CNTSCStr(dtrTmp("ar_unmis")), strPrefixEAN13, bIndicod, oDB) Then
-                            strMsg += " --> " & Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar("codvar1"))) & Trim(CNTSCStr(oRowVar("codvar2"))) & ControlChars.NewLine
+                        If Not Me.GeneraBarcode(strDitta, Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar("codvar1"))) & Trim(NTSCStr(oRowVar("codvar2"))), NTSCStr(dtrTmp("ar_unmis")), strPrefixEAN13, bIndicod, oDB) Then
+                            strMsg += " --> " & Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar("codvar1"))) & Trim(NTSCStr(oRowVar("codvar2"))) & ControlChars.NewLine
                         End If
                     End If
 
                     'Aggiorno gli altri articoli della stessa ROOT
-                    Me.AggiornaArticoliDaArticoloRoot(Trim(strArtvCodroot) & Trim(CNTSCStr(oRowVar("codvar1"))) & Trim(CNTSCStr(oRowVar("codvar2"))), ds, oDB)
+                    Me.AggiornaArticoliDaArticoloRoot(Trim(strArtvCodroot) & Trim(NTSCStr(oRowVar("codvar1"))) & Trim(NTSCStr(oRowVar("codvar2"))), ds, oDB)
                 End If
 
                 oRowVar = Nothing

@@ -58,7 +58,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
 
         End Try
 
@@ -72,7 +72,7 @@ Public Class CLDVEFADI
             Return CaricaDoc(strDitta, strWhereTestmag, strWhereAnagra, nWhereLista, lWhereNumdocDa, lWhereNumdocA, strWhereSerieDa, _
                              strWhereSerieA, dsOut, bProva, "T")
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
         End Try
 
     End Function
@@ -120,7 +120,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -157,7 +157,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -208,7 +208,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
 
         End Try
 
@@ -259,7 +259,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
 
         End Try
 
@@ -278,7 +278,7 @@ Public Class CLDVEFADI
                                                  nWhereLista, lWhereNumdocDa, lWhereNumdocA, _
                                                  strWhereSerieDa, strWhereSerieA, dttOut, False, "")
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
         End Try
 
     End Function
@@ -424,7 +424,7 @@ Public Class CLDVEFADI
             End If
 
         Catch ex
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQLUnion, oApp.InfoError))
         End Try
 
     End Function
@@ -574,7 +574,7 @@ Public Class CLDVEFADI
             Return True
 
         Catch ex
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -630,7 +630,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLGroup, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQLGroup, oApp.InfoError))
 
         End Try
 
@@ -704,7 +704,7 @@ Public Class CLDVEFADI
 
         Catch exMsg
 
-            Throw New SOLNONEXException(GestError(exMsg, Me, strSQLQuery, oApp.InfoError))
+            Throw New NTSException(GestError(exMsg, Me, strSQLQuery, oApp.InfoError))
 
         End Try
 
@@ -729,7 +729,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLWhere, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQLWhere, oApp.InfoError))
 
         End Try
 
@@ -763,7 +763,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         Finally
             dttIsIn.Clear()
@@ -809,7 +809,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         Finally
             dttIsIn.Clear()
@@ -823,7 +823,7 @@ Public Class CLDVEFADI
         Try
             Return CancellaFattura(strDitta, strTipork, nAnno, strSerie, lNumdoc, False, 0)
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
         End Try
 
     End Function
@@ -956,7 +956,7 @@ Public Class CLDVEFADI
 
             If IsInTrans Then AnnullaTrans()
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         Finally
             dttFadi.Clear()
@@ -997,7 +997,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -1032,7 +1032,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -1081,7 +1081,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         Finally
             If IsInTrans Then AnnullaTrans()
@@ -1114,7 +1114,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -1146,7 +1146,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -1175,7 +1175,7 @@ Public Class CLDVEFADI
 
         Catch ex
 
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 

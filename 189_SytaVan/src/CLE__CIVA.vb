@@ -86,7 +86,7 @@ Public Class CLE__CIVA
          nMaxCodiva = NTSCInt(oCldCiva.GetSettingBus("Bs--civa", "Opzioni", ".", "MaxCodiva", "5000", " ", "5000"))
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -119,7 +119,7 @@ Public Class CLE__CIVA
          bRet = True
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -137,7 +137,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -157,7 +157,7 @@ Public Class CLE__CIVA
             Exit Sub
          End If
 
-         If Not CheckCellaShort(e, strErr) Then Throw New SOLNONEXException(strErr)
+         If Not CheckCellaShort(e, strErr) Then Throw New NTSException(strErr)
 
          'richiama l'eventuale before update specifica sulla colonna modificata
          Dim strMetodo As String = "BeforeColUpdate_" & e.Column.ColumnName.ToLower
@@ -166,7 +166,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -204,7 +204,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -238,7 +238,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -257,7 +257,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -285,7 +285,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -315,7 +315,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -340,7 +340,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -366,7 +366,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -391,7 +391,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -416,7 +416,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -438,7 +438,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -471,7 +471,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -517,7 +517,7 @@ Public Class CLE__CIVA
          Return True
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
@@ -554,7 +554,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
@@ -587,7 +587,7 @@ Public Class CLE__CIVA
 
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
@@ -618,7 +618,7 @@ Public Class CLE__CIVA
          End If
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
@@ -673,7 +673,7 @@ Public Class CLE__CIVA
          Return True
       Catch ex As Exception
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
             Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If

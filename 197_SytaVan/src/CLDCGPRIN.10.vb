@@ -25,7 +25,7 @@ Partial Public Class CLDCGPRIN
         Try
             Return AggScaden(dbConn, strDitta, dtrPnIN, strPnint, ds, 0)
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me))
+            Throw New NTSException(GestError(ex, Me))
         End Try
     End Function
 
@@ -117,7 +117,7 @@ Partial Public Class CLDCGPRIN
         Catch ex As Exception
             ' At this point M_SQL holds the DELETE text or the INSERT column list. It never holds
             ' the VALUES part or the UPDATE text.
-            Throw New SOLNONEXException(GestError(ex, Me, M_SQL))
+            Throw New NTSException(GestError(ex, Me, M_SQL))
         End Try
     End Function
 
@@ -145,14 +145,14 @@ Partial Public Class CLDCGPRIN
                 ' A result of -1 is treated as a failed write and aborts the whole line with a
                 ' translated message.
                 If lRec = -1 Then
-                    Throw New SOLNONEXException(oApp.Tr(Me, 128002674798136128, "Attenzione non aggiornata la tabella dei mov. di C.A."))
+                    Throw New NTSException(oApp.Tr(Me, 128002674798136128, "Attenzione non aggiornata la tabella dei mov. di C.A."))
                 End If
             Next
 
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLAgg))
+            Throw New NTSException(GestError(ex, Me, strSQLAgg))
         End Try
     End Function
 
@@ -180,7 +180,7 @@ Partial Public Class CLDCGPRIN
                 strSQLAgg = strSQLBase & " VALUES " & strValoreSQL
                 lRec = Execute(strSQLAgg, , dbConn)
                 If lRec = -1 Then
-                    Throw New SOLNONEXException(oApp.Tr(Me, 129230791789277344, "Si è verificato un errore in fase di scrittura nella tabella della contabilità analitica duplice contabile."))
+                    Throw New NTSException(oApp.Tr(Me, 129230791789277344, "Si è verificato un errore in fase di scrittura nella tabella della contabilità analitica duplice contabile."))
                 End If
             Next
             ' This runs only after all rows of the line are inserted, so the procedure sees them.
@@ -202,7 +202,7 @@ Partial Public Class CLDCGPRIN
         Catch ex As Exception
             ' strSQLAgg holds the last statement attempted, either an INSERT or the procedure
             ' call.
-            Throw New SOLNONEXException(GestError(ex, Me, strSQLAgg))
+            Throw New NTSException(GestError(ex, Me, strSQLAgg))
         End Try
     End Function
 
@@ -220,7 +220,7 @@ Partial Public Class CLDCGPRIN
         Try
             Return RegStornoInded(dbConn, strDitta, ds, dImporto, dImpval, dPerc, nCodvalu, bAggevregstorniinded, lRigaevregstorn, dImportorigaevstorn, strSegnoContoCf)
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me))
+            Throw New NTSException(GestError(ex, Me))
         End Try
     End Function
 

@@ -245,7 +245,7 @@ Partial Public Class CLDCGPRIN
         Catch ex As Exception
             ' The last query built is passed on so the error carries the statement that was being
             ' run.
-            Throw New SOLNONEXException(GestError(ex, Me, strQuery, oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, strQuery, oApp.InfoError, "", False))
         End Try
     End Function
 

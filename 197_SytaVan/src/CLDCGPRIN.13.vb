@@ -70,7 +70,7 @@ Partial Public Class CLDCGPRIN
                     ' A row managed with due dates stops the whole run. Rows inserted in earlier
                     ' iterations are not removed by this method.
                     If dtrRow("pn_scadenz").ToString = "S" Then
-                        Throw New SOLNONEXException(oApp.Tr(Me, 128133539301912928, "Gestione professionisti: " & _
+                        Throw New NTSException(oApp.Tr(Me, 128133539301912928, "Gestione professionisti: " & _
                                                "Errore in fase di generazione righe di storno costi/ricavi sospesi. " & _
                                                "Impossibile generare la riga di storno in quanto nella fattura saldata " & _
                                                "(registrazione del |" & NTSCDate(dtrRow("pn_datreg")).ToShortDateString & _
@@ -98,7 +98,7 @@ Partial Public Class CLDCGPRIN
                     ' Share of the invoice that has been paid, applied to every suspended row. For
                     ' example, rxp_totincpag 600 over xx_netto 1000 gives 0.6, so a row of 250 is
                     ' reversed for 150. A zero xx_netto makes the Decimal division throw, and the
-                    ' catch below rethrows it as SOLNONEXException.
+                    ' catch below rethrows it as NTSException.
                     dblPercStorno = NTSCDec(dtrIncFat("rxp_totincpag")) / NTSCDec(dtrIncFat("xx_netto"))
 
                     ' Row numbers come from gnCrighe, and this method never resets it. The caller
@@ -172,7 +172,7 @@ Partial Public Class CLDCGPRIN
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
         End Try
 
 
@@ -267,7 +267,7 @@ Partial Public Class CLDCGPRIN
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
         End Try
 
 
@@ -300,7 +300,7 @@ Partial Public Class CLDCGPRIN
 
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
         End Try
 
 
@@ -352,7 +352,7 @@ Partial Public Class CLDCGPRIN
             Return bRet
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
         End Try
 
     End Function
@@ -394,7 +394,7 @@ Partial Public Class CLDCGPRIN
             Return bRet
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
         End Try
 
     End Function
@@ -436,7 +436,7 @@ Partial Public Class CLDCGPRIN
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
         End Try
 
     End Function

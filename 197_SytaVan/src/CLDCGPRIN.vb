@@ -34,9 +34,9 @@ Partial Public Class CLDCGPRIN
         Catch ex As Exception
 
 
-            ' Any failure is rethrown wrapped in SOLNONEXException, so callers see a False return
+            ' Any failure is rethrown wrapped in NTSException, so callers see a False return
             ' only for handled conditions.
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
 
         End Try
 
@@ -103,7 +103,7 @@ Partial Public Class CLDCGPRIN
         Catch ex As Exception
 
 
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
 
         End Try
 
@@ -370,7 +370,7 @@ Partial Public Class CLDCGPRIN
 
             ' strSQL holds the last query built, either prinot or tabesco, so the error reports
             ' it.
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
         End Try
 
@@ -464,7 +464,7 @@ Partial Public Class CLDCGPRIN
 
 
             ' strFunzione is always empty here, so the error carries no query text.
-            Throw New SOLNONEXException(GestError(ex, Me, strFunzione, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strFunzione, oApp.InfoError))
 
         End Try
 
@@ -484,7 +484,7 @@ Partial Public Class CLDCGPRIN
         Catch ex As Exception
 
 
-            Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
 
         End Try
 

@@ -129,7 +129,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -164,7 +164,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -194,7 +194,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
                 Return False
@@ -230,7 +230,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -284,7 +284,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -315,7 +315,7 @@ Public Class CLE__INSG
 
             'A seconda del tipo di dato fa i vari controlli
             If Not CheckCellaShort(e, strErrore) Then
-                Throw New SOLNONEXException(strErrore)
+                Throw New NTSException(strErrore)
             End If
 
             ' Per-column handlers are found by reflection, and GetMethod with only a name is
@@ -332,7 +332,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -384,7 +384,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -591,7 +591,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -652,7 +652,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -695,7 +695,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -721,7 +721,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -936,7 +936,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -965,7 +965,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1047,7 +1047,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1119,7 +1119,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1155,7 +1155,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1187,7 +1187,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1208,7 +1208,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1294,7 +1294,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1380,7 +1380,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1421,7 +1421,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1449,7 +1449,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1480,7 +1480,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1498,7 +1498,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1512,7 +1512,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1526,7 +1526,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
@@ -1540,7 +1540,7 @@ Public Class CLE__INSG
             Dim bRethrow As Boolean
             bRethrow = GestErrorCallThrow()
             If bRethrow Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, ""))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If

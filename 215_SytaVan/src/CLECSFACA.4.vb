@@ -39,7 +39,7 @@ Partial Public Class CLECSFACA
 			' False, so callers see the failure only through the return value and the remote
 			' event.
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -55,7 +55,7 @@ Partial Public Class CLECSFACA
 			Return True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -78,7 +78,7 @@ Partial Public Class CLECSFACA
 			End If
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -110,7 +110,7 @@ Partial Public Class CLECSFACA
 			Return True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -124,7 +124,7 @@ Partial Public Class CLECSFACA
 			Return True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -138,7 +138,7 @@ Partial Public Class CLECSFACA
 			Return True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -163,7 +163,7 @@ Partial Public Class CLECSFACA
 			Return bRetValue
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -249,7 +249,7 @@ Partial Public Class CLECSFACA
 			Return True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -327,7 +327,7 @@ Partial Public Class CLECSFACA
 			Return True
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
@@ -340,7 +340,7 @@ Partial Public Class CLECSFACA
 			Return DeterminaDescrizione(bPrimaRiga, bRigaContatori, dtrRinnovi, dtrRighe, dttArtico, 0)
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
-				Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
 				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If

@@ -34,7 +34,7 @@ Partial Public Class CLECSFACA
             ' with its default result, False. This pattern repeats in every method of the class,
             ' so callers must check the returned value rather than rely on an exception.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -87,7 +87,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -137,7 +137,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -197,7 +197,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -220,7 +220,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -243,7 +243,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -264,7 +264,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
                 ' Unlike the Boolean methods this one must return explicitly; an empty query
@@ -290,7 +290,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -325,7 +325,7 @@ Partial Public Class CLECSFACA
                                             bopTipocanone1, bopTipocanone2, False, "", False)
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -380,7 +380,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -431,7 +431,7 @@ Partial Public Class CLECSFACA
                                                      bckListSel, stredListSel, bckPeriodfcX)
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
@@ -455,7 +455,7 @@ Partial Public Class CLECSFACA
 
         Catch Exc As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Exc, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If

@@ -29,7 +29,7 @@ Partial Public Class CLDRMPICK
 		Catch ex As Exception
 			' k is set before the try block, so the error handler always receives the statement
 			' being built when the failure happened.
-			Throw New SytaVan.SOLNONEXException(GestError(ex, Me, k, oApp.InfoError))
+			Throw New SytaVan.NTSException(GestError(ex, Me, k, oApp.InfoError))
 		End Try
 	End Function
 
@@ -47,7 +47,7 @@ Partial Public Class CLDRMPICK
             ' surfaces there as an exception.
             dttOut = OpenRecordset(strSQL)
         Catch ex As Exception
-            Throw New SytaVan.SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New SytaVan.NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
         Return True
     End Function
@@ -106,7 +106,7 @@ Partial Public Class CLDRMPICK
 			dtrCliDest = Nothing
 			Return True
 		Catch ex As Exception
-			Throw New SytaVan.SOLNONEXException(GestError(ex, Me, k, oApp.InfoError))
+			Throw New SytaVan.NTSException(GestError(ex, Me, k, oApp.InfoError))
 		End Try
 	End Function
 
@@ -192,7 +192,7 @@ Partial Public Class CLDRMPICK
             Next
             Return True
         Catch ex As Exception
-            Throw New SytaVan.SOLNONEXException(GestError(ex, Me, k, oApp.InfoError))
+            Throw New SytaVan.NTSException(GestError(ex, Me, k, oApp.InfoError))
         End Try
 	End Function
 
@@ -254,7 +254,7 @@ Partial Public Class CLDRMPICK
 			End While
 			Return True
 		Catch ex As Exception
-			Throw New SytaVan.SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+			Throw New SytaVan.NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 		End Try
 	End Function
 
@@ -314,7 +314,7 @@ Partial Public Class CLDRMPICK
 			End While
 			Return True
 		Catch ex As Exception
-			Throw New SytaVan.SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+			Throw New SytaVan.NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 		End Try
 	End Function
 

@@ -421,7 +421,7 @@ Partial Public Class CLECGLIQI
         Catch ex As Exception
             ' On error bRet stays False, so the method returns False unless the error is thrown.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If

@@ -35,7 +35,7 @@ Public Class CLDRGCONF
 
             Return True
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -267,7 +267,7 @@ Public Class CLDRGCONF
             Return True
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -359,7 +359,7 @@ Public Class CLDRGCONF
             If IsInTrans() Then
                 AnnullaTrans()
             End If
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
 
     End Function
@@ -390,7 +390,7 @@ Public Class CLDRGCONF
             Return False
 
         Catch ex As Exception
-            Throw New SOLNONEXException(GestError(ex, Me, strSQL, oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
 
     End Function

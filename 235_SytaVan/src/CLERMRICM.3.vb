@@ -43,7 +43,7 @@ Partial Public Class CLERMRICM
 			Return True
 		Catch Err As Exception
 			' When the error is not rethrown, the function falls through and returns False.
-			If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
@@ -53,7 +53,7 @@ Partial Public Class CLERMRICM
 		Try
 			Return oCldRicm.TrovaBC(strDittaCorrente, strCodart, dttTmp)
 		Catch Err As Exception
-			If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
@@ -87,7 +87,7 @@ Partial Public Class CLERMRICM
 
 			Return True
 		Catch Err As Exception
-			If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
@@ -117,7 +117,7 @@ Partial Public Class CLERMRICM
 
 			Return True
 		Catch Err As Exception
-			If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
@@ -363,7 +363,7 @@ Partial Public Class CLERMRICM
 			strUdC = NTSCStr(ArRowTemp(0).Item("mp_idpall"))
 			Return True
 		Catch Err As Exception
-			If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		Finally
 			BInValida = False
@@ -400,7 +400,7 @@ Partial Public Class CLERMRICM
 			End If
 			Return True
 		Catch Err As Exception
-			If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function

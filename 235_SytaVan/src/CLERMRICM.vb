@@ -129,7 +129,7 @@ Partial Public Class CLERMRICM
             strErr = ""
             oTrovato = Nothing
             If CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BERMRICM", "BEVEBOLL", oTrovato, strErr) = False Then
-                Throw New SOLNONEXException(oApp.Tr(Me, 128607611686875000, _
+                Throw New NTSException(oApp.Tr(Me, 128607611686875000, _
                 "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
             End If
             oCleBoll = CType(oTrovato, CLEVEBOLL)
@@ -151,7 +151,7 @@ Partial Public Class CLERMRICM
             strErr = ""
             oTrovato = Nothing
             If CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BERMRICM", "BERMSTUC", oTrovato, strErr) = False Then
-                Throw New SOLNONEXException(oApp.Tr(Me, 130126479848339582, _
+                Throw New NTSException(oApp.Tr(Me, 130126479848339582, _
                 "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
             End If
             oCleStuc = CType(oTrovato, CLERMSTUC)
@@ -169,7 +169,7 @@ Partial Public Class CLERMRICM
             ' GestErrorCallThrow picks the error path. Either the error is rethrown, or it is sent
             ' as an event and the function falls through and returns False.
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -191,7 +191,7 @@ Partial Public Class CLERMRICM
         Catch ex As Exception
 
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -210,7 +210,7 @@ Partial Public Class CLERMRICM
         Catch ex As Exception
 
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -228,7 +228,7 @@ Partial Public Class CLERMRICM
         Catch ex As Exception
 
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -251,7 +251,7 @@ Partial Public Class CLERMRICM
 
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -266,7 +266,7 @@ Partial Public Class CLERMRICM
             TrovaDocu(strConto, dttOut)
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -303,7 +303,7 @@ Partial Public Class CLERMRICM
             Return True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -358,7 +358,7 @@ Partial Public Class CLERMRICM
             '
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -381,7 +381,7 @@ Partial Public Class CLERMRICM
             '
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
@@ -454,7 +454,7 @@ Partial Public Class CLERMRICM
             '
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
-                Throw New SOLNONEXException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try

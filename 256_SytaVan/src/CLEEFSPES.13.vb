@@ -70,7 +70,7 @@ Partial Public Class CLEEFSPES
       Catch ex As Exception
          ' On the event path no Return runs, so the function yields False.
          If GestErrorCallThrow() Then
-            Throw New SOLNONEXException(GestError(ex, Me, , oApp.InfoError))
+            Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
          Else
             ThrowRemoteEvent(New SOLNONEXEvent.SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
          End If

@@ -95,7 +95,7 @@ Partial Public Class CLEEFSPES
 
         Catch ex As Exception
 
-            If GestErrorCallThrow() Then Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try

@@ -191,7 +191,7 @@ Partial Public Class CLEEFSPES
             ' event case the function returns normally, usually with the empty string set at the
             ' top.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
             End If
@@ -211,7 +211,7 @@ Partial Public Class CLEEFSPES
         Catch Err As Exception
             ' Failures are rethrown or raised as a remote event, never swallowed silently.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(Err, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
             End If

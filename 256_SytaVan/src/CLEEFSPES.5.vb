@@ -652,7 +652,7 @@ Partial Public Class CLEEFSPES
             ' GestErrorCallThrow decides whether the error goes to the caller as an exception or
             ' is reported as an event.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If

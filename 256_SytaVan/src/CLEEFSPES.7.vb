@@ -265,7 +265,7 @@ Partial Public Class CLEEFSPES
                 ' GestErrorCallThrow chooses between raising the wrapped error to the caller and
                 ' reporting it through a remote event. In the second case execution continues to
                 ' the Return.
-                Throw New SOLNONEXException(GestError(ex, Me, , oApp.InfoError))
+                Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
                 Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If

@@ -295,7 +295,7 @@ Partial Public Class CLEEFSPES
             ' If the error is not rethrown, it is raised as a remote event, and the function goes
             ' on to return whatever strRet held when the failure happened.
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
@@ -384,7 +384,7 @@ Partial Public Class CLEEFSPES
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
-                Throw New SOLNONEXException(GestError(ex, Me, "", oApp.InfoError, "", False))
+                Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
