@@ -289,7 +289,7 @@ namespace SytaVan
 		/// Records lNumero as the last number of the counter (creating it), unless bSoloSeMaggiore
 		/// and the counter is already past it. Returns the number recorded.
 		/// </summary>
-		public virtual int AggNuma(string strDitta, string strTipo, string strSerie, int nAnno, int lNumero, bool bSoloSeMaggiore, bool bCrea, ref string strErr, DbConnection dbConn = null)
+		public virtual int AggNuma(string strDitta, string strTipo, string strSerie, int nAnno, int lNumero, bool bSoloSeMaggiore, bool bCrea, [Optional, DefaultParameterValue("")] ref string strErr, [Optional, DefaultParameterValue(null)] DbConnection dbConn)
 		{
 			strErr = "";
 			int nUltimo = LegNuma(strDitta, strTipo, strSerie, nAnno, false, dbConn);
