@@ -9,7 +9,7 @@ psql_su "-tc \"SELECT 1 FROM pg_roles WHERE rolname = '$DB_USER'\"" | grep -q 1 
 psql_su "-c \"DROP DATABASE IF EXISTS $DB_NAME\""
 psql_su "-c \"CREATE DATABASE $DB_NAME OWNER $DB_USER\""
 export PGPASSWORD="$DB_PASSWORD"
-for f in ../stubs/SqlServer/setup.sql schema.sql rows.sql; do
+for f in ../stubs/SqlServer/setup.sql schema/*.sql rows.sql; do
   [ -f "$f" ] && psql -v ON_ERROR_STOP=1 -q -h "$DB_HOST" -U "$DB_USER" -d "$DB_NAME" -f "$f"
 done
 echo "database $DB_NAME ready"

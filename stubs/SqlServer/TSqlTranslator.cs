@@ -1,0 +1,705 @@
+// Stand-in for SQL Server's ADO.NET provider that hands on to PostgreSQL through Npgsql:
+// TSqlTranslator rewrites the T-SQL an application writes into PostgreSQL, rule by rule,
+// on a token list (string literals, comments and quoted names are never touched by the rules).
+// Functions that PostgreSQL lacks (getdate, len, dateadd, ...) come from setup.sql.
+using System;
+using System.Collections.Concurrent;
+using System.Collections.Generic;
+using System.Linq;
+using System.Text;
+using System.Text.RegularExpressions;
+
+namespace SqlServerStandIn
+{
+    public static class TSqlTranslator
+    {
+        enum Kind { Ws, Comment, Str, Quoted, Bracket, Word, Var, Num, Op }
+
+        sealed class Tok
+        {
+            public Kind Kind; public string Text;
+            public Tok(Kind kind, string text) { Kind = kind; Text = text; }
+            public string Lower => Text.ToLowerInvariant();
+            public bool Sig => Kind != Kind.Ws && Kind != Kind.Comment;
+            public bool Is(string word) => Kind == Kind.Word && string.Equals(Text, word, StringComparison.OrdinalIgnoreCase);
+            public bool IsAny(ICollection<string> words) => Kind == Kind.Word && words.Contains(Lower);
+            public bool Op(string op) => Kind == Kind.Op && Text == op;
+            public bool Ident => Kind == Kind.Word || Kind == Kind.Quoted;
+            public string Name => Kind == Kind.Quoted ? Text.Substring(1, Text.Length - 2) : Lower;
+            public override string ToString() => Text;
+        }
+
+        // PostgreSQL reserved words that T-SQL code may use as plain names: they get quoted.
+        static readonly HashSet<string> PgOnlyReserved = Set(
+            "analyse analyze array asymmetric both concurrently do freeze ilike lateral leading limit " +
+            "localtime localtimestamp notnull placing returning similar symmetric trailing variadic verbose window");
+        static readonly HashSet<string> Hints = Set(
+            "nolock readuncommitted readcommitted readcommittedlock updlock rowlock holdlock readpast tablock tablockx " +
+            "paglock xlock nowait serializable repeatableread forceseek forcescan noexpand index");
+        static readonly HashSet<string> OnOffOptions = Set(
+            "nocount ansi_nulls ansi_warnings ansi_padding ansi_null_dflt_on quoted_identifier arithabort arithignore " +
+            "xact_abort concat_null_yields_null numeric_roundabort implicit_transactions fmtonly statistics " +
+            "lock_timeout deadlock_priority rowcount language textsize nocount datefirst");
+        static readonly HashSet<string> JoinWords = Set("join inner left right full cross outer apply");
+        static readonly HashSet<string> NotAlias = Set(
+            "on join inner left right full cross outer apply where with group order having union set from as " +
+            "using except intersect limit option");
+        static readonly HashSet<string> SelectListEnd = Set(
+            "from into where group order having union except intersect limit for option");
+        static readonly HashSet<string> TsqlOnlyTypes = Set(
+            "nvarchar nchar ntext datetime datetime2 smalldatetime datetimeoffset tinyint money smallmoney " +
+            "uniqueidentifier image varbinary binary bit sysname sql_variant");
+        static readonly HashSet<string> PlainTypes = Set(
+            "int integer bigint smallint varchar char decimal numeric float real text date time xml");
+        static readonly Dictionary<string, string> Renames = new Dictionary<string, string>
+        {
+            ["isnull"] = "coalesce", ["count_big"] = "count", ["stdev"] = "stddev_samp", ["stdevp"] = "stddev_pop",
+            ["var"] = "var_samp", ["varp"] = "var_pop",
+        };
+
+        static HashSet<string> Set(string words) =>
+            new HashSet<string>(words.Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries));
+
+        static readonly ConcurrentDictionary<string, string> Cache = new ConcurrentDictionary<string, string>();
+
+        /// <summary>Rewrites T-SQL into PostgreSQL. Returns "" when nothing is left to run (SET NOCOUNT ON, ...).</summary>
+        public static string Translate(string sql)
+        {
+            if (string.IsNullOrWhiteSpace(sql)) return "";
+            if (Cache.Count > 20000) Cache.Clear();          // SQL built with literals would grow it without end
+            return Cache.GetOrAdd(sql, s =>
+            {
+                var toks = Tokenize(s);
+                Normalize(toks);
+                var parts = new List<string>();
+                foreach (var stmt in SplitStatements(toks))
+                {
+                    var text = TranslateStatement(stmt);
+                    if (!string.IsNullOrWhiteSpace(text)) parts.Add(text.Trim());
+                }
+                return string.Join(";\n", parts);
+            });
+        }
+
+        // ---------------------------------------------------------------- tokens
+
+        static List<Tok> Tokenize(string s)
+        {
+            var r = new List<Tok>();
+            int i = 0, n = s.Length;
+            while (i < n)
+            {
+                char c = s[i]; int st = i;
+                if (char.IsWhiteSpace(c)) { while (i < n && char.IsWhiteSpace(s[i])) i++; r.Add(new Tok(Kind.Ws, s.Substring(st, i - st))); }
+                else if (c == '-' && At(s, i + 1) == '-') { while (i < n && s[i] != '\n') i++; r.Add(new Tok(Kind.Comment, s.Substring(st, i - st))); }
+                else if (c == '/' && At(s, i + 1) == '*')
+                {
+                    int e = s.IndexOf("*/", i + 2, StringComparison.Ordinal);
+                    i = e < 0 ? n : e + 2; r.Add(new Tok(Kind.Comment, s.Substring(st, i - st)));
+                }
+                else if ((c == 'N' || c == 'n') && At(s, i + 1) == '\'') { i++; r.Add(new Tok(Kind.Str, ReadQuoted(s, ref i, '\''))); }
+                else if (c == '\'') r.Add(new Tok(Kind.Str, ReadQuoted(s, ref i, '\'')));
+                else if (c == '"') r.Add(new Tok(Kind.Quoted, ReadQuoted(s, ref i, '"')));
+                else if (c == '[')
+                {
+                    var sb = new StringBuilder(); i++;
+                    while (i < n)
+                    {
+                        if (s[i] == ']') { if (At(s, i + 1) == ']') { sb.Append(']'); i += 2; continue; } i++; break; }
+                        sb.Append(s[i++]);
+                    }
+                    r.Add(new Tok(Kind.Bracket, sb.ToString()));
+                }
+                else if (c == '@') { i++; while (i < n && (s[i] == '@' || IsWordChar(s[i]))) i++; r.Add(new Tok(Kind.Var, s.Substring(st, i - st))); }
+                else if (char.IsLetter(c) || c == '_' || c == '#') { while (i < n && IsWordChar(s[i])) i++; r.Add(new Tok(Kind.Word, s.Substring(st, i - st))); }
+                else if (char.IsDigit(c) || (c == '.' && char.IsDigit(At(s, i + 1))))
+                {
+                    while (i < n && (char.IsLetterOrDigit(s[i]) || s[i] == '.')) i++;
+                    r.Add(new Tok(Kind.Num, s.Substring(st, i - st)));
+                }
+                else
+                {
+                    string two = i + 1 < n ? s.Substring(i, 2) : "";
+                    var len = two == "<>" || two == "!=" || two == "<=" || two == ">=" || two == "::" || two == "||" ? 2 : 1;
+                    r.Add(new Tok(Kind.Op, s.Substring(i, len))); i += len;
+                }
+            }
+            return r;
+        }
+
+        static char At(string s, int i) => i < s.Length ? s[i] : '\0';
+        static bool IsWordChar(char c) => char.IsLetterOrDigit(c) || c == '_' || c == '$' || c == '#';
+
+        static string ReadQuoted(string s, ref int i, char q)
+        {
+            int st = i; i++;
+            while (i < s.Length)
+            {
+                if (s[i] == q) { if (At(s, i + 1) == q) { i += 2; continue; } i++; break; }
+                i++;
+            }
+            return s.Substring(st, i - st);
+        }
+
+        static Tok QuotedName(string name) => new Tok(Kind.Quoted, "\"" + name.ToLowerInvariant().Replace("\"", "\"\"") + "\"");
+        static string Emit(IEnumerable<Tok> toks) => string.Concat(toks.Select(t => t.Text));
+        static string Emit(List<Tok> t, int from, int to) => Emit(t.Skip(from).Take(Math.Max(0, to - from)));
+
+        static int Next(List<Tok> t, int i) { for (i++; i < t.Count; i++) if (t[i].Sig) return i; return -1; }
+        static int Prev(List<Tok> t, int i) { for (i--; i >= 0; i--) if (t[i].Sig) return i; return -1; }
+        static Tok NextTok(List<Tok> t, int i) { var j = Next(t, i); return j < 0 ? Empty : t[j]; }
+        static Tok PrevTok(List<Tok> t, int i) { var j = Prev(t, i); return j < 0 ? Empty : t[j]; }
+        static readonly Tok Empty = new Tok(Kind.Ws, "");
+
+        static int Close(List<Tok> t, int open)
+        {
+            int depth = 0;
+            for (int i = open; i < t.Count; i++)
+            {
+                if (t[i].Op("(")) depth++;
+                else if (t[i].Op(")") && --depth == 0) return i;
+            }
+            return t.Count - 1;
+        }
+
+        /// <summary>First Word among <paramref name="words"/> at the nesting level of <paramref name="from"/>.</summary>
+        static int FindTop(List<Tok> t, int from, int to, params string[] words)
+        {
+            int depth = 0;
+            for (int i = Math.Max(from, 0); i < to && i < t.Count; i++)
+            {
+                if (t[i].Op("(")) depth++;
+                else if (t[i].Op(")")) { if (--depth < 0) return -1; }
+                else if (depth == 0 && t[i].Kind == Kind.Word && words.Contains(t[i].Lower)) return i;
+            }
+            return -1;
+        }
+
+        /// <summary>Splits [from, to) on commas of its own nesting level.</summary>
+        static List<(int from, int to)> SplitTop(List<Tok> t, int from, int to)
+        {
+            var r = new List<(int, int)>(); int depth = 0, st = from;
+            for (int i = from; i < to; i++)
+            {
+                if (t[i].Op("(")) depth++;
+                else if (t[i].Op(")")) depth--;
+                else if (depth == 0 && t[i].Op(",")) { r.Add((st, i)); st = i + 1; }
+            }
+            r.Add((st, to));
+            return r;
+        }
+
+        static void Splice(List<Tok> t, int from, int toInclusive, string text)
+        {
+            t.RemoveRange(from, toInclusive - from + 1);
+            t.InsertRange(from, Tokenize(text));
+        }
+
+        static List<List<Tok>> SplitStatements(List<Tok> t)
+        {
+            var r = new List<List<Tok>> { new List<Tok>() }; int depth = 0;
+            foreach (var k in t)
+            {
+                if (k.Op("(")) depth++; else if (k.Op(")")) depth--;
+                if (depth == 0 && k.Op(";")) r.Add(new List<Tok>()); else r[r.Count - 1].Add(k);
+            }
+            return r;
+        }
+
+        /// <summary>INSERT ... VALUES (...) SELECT SCOPE_IDENTITY() without a semicolon: two statements.</summary>
+        static IEnumerable<List<Tok>> SplitAfterValues(List<Tok> t)
+        {
+            int first = Next(t, -1);
+            int values = first >= 0 && t[first].Is("insert") ? FindTop(t, first, t.Count, "values") : -1;
+            if (values < 0) { yield return t; yield break; }
+            int i = Next(t, values);
+            while (i > 0 && t[i].Op("("))
+            {
+                int after = Next(t, Close(t, i));
+                if (after > 0 && t[after].Op(",")) { i = Next(t, after); continue; }
+                if (after > 0 && t[after].Kind == Kind.Word)
+                {
+                    yield return t.Take(after).ToList();
+                    foreach (var rest in SplitAfterValues(t.Skip(after).ToList())) yield return rest;
+                    yield break;
+                }
+                break;
+            }
+            yield return t;
+        }
+
+        // ---------------------------------------------------------------- whole-text rules
+
+        static void Normalize(List<Tok> t)
+        {
+            for (int i = 0; i < t.Count; i++)
+            {
+                var k = t[i];
+                if (k.Kind == Kind.Bracket) t[i] = QuotedName(k.Text);                                  // [Name] -> "name"
+                else if (k.Kind == Kind.Quoted) t[i] = QuotedName(k.Text.Substring(1, k.Text.Length - 2).Replace("\"\"", "\""));
+                else if (k.Kind == Kind.Word && PgOnlyReserved.Contains(k.Lower)) t[i] = QuotedName(k.Text);
+                else if (k.Kind == Kind.Str && PrevTok(t, i).Is("as"))                                  // AS 'Alias'
+                    t[i] = QuotedName(k.Text.Substring(1, k.Text.Length - 2).Replace("''", "'"));
+            }
+            for (int i = 0; i < t.Count; i++)
+            {
+                // dbo.x, db.dbo.x, db..x -> x
+                if (t[i].Ident && t[i].Name == "dbo" && NextTok(t, i).Op("."))
+                {
+                    int dot = Next(t, i), p = Prev(t, i);
+                    if (p >= 0 && t[p].Op(".") && Prev(t, p) >= 0 && t[Prev(t, p)].Ident) i = Prev(t, p);
+                    t.RemoveRange(i, dot - i + 1); i--;
+                }
+                else if (t[i].Ident && i + 2 < t.Count && t[i + 1].Op(".") && t[i + 2].Op(".")) { t.RemoveRange(i, 3); i--; }
+                // table hints: WITH (NOLOCK), (NOLOCK), WITH (ROWLOCK, UPDLOCK), WITH (INDEX(ix))
+                else if (t[i].Op("(") && IsHintList(t, i))
+                {
+                    int end = Close(t, i), st = i, p = Prev(t, i);
+                    if (p >= 0 && t[p].Is("with")) st = p;
+                    else if (p < 0 || !(t[p].Ident || t[p].Op(")"))) continue;
+                    t.RemoveRange(st, end - st + 1); i = st - 1;
+                }
+            }
+        }
+
+        static bool IsHintList(List<Tok> t, int open)
+        {
+            int end = Close(t, open); bool any = false;
+            for (int i = open + 1; i < end; i++)
+            {
+                var k = t[i];
+                if (!k.Sig || k.Op(",")) continue;
+                if (k.IsAny(Hints)) { any = true; if (k.Is("index")) { int j = Next(t, i); if (j > 0 && t[j].Op("(")) i = Close(t, j); else if (j > 0 && t[j].Op("=")) i = Next(t, j); } continue; }
+                return false;
+            }
+            return any;
+        }
+
+        // ---------------------------------------------------------------- statement rules
+
+        static string TranslateStatement(List<Tok> t)
+        {
+            var prefix = SetOptions(t);
+            if (!t.Any(k => k.Sig)) return prefix.TrimEnd().TrimEnd(';');
+            var split = SplitAfterValues(t).ToList();
+            if (split.Count > 1) return prefix + string.Join(";\n", split.Select(TranslateStatement));
+            var first = t.First(k => k.Sig);
+            for (int i = 0; i < t.Count; i++)    // BEGIN/COMMIT/ROLLBACK TRAN
+                if (t[i].Is("tran") && PrevTok(t, i).IsAny(Set("begin commit rollback"))) t[i] = new Tok(Kind.Word, "TRANSACTION");
+            if (first.Is("create") || first.Is("alter")) Ddl(t);
+            TempTables(t, first);
+            if (first.Is("update")) t = Update(t);
+            else if (first.Is("delete")) t = Delete(t);
+            else if (first.Is("insert") && !NextTok(t, t.IndexOf(first)).Is("into")) t.Insert(t.IndexOf(first) + 1, new Tok(Kind.Word, " INTO"));
+            Functions(t);
+            Selects(t);
+            OrderBy(t);
+            for (int i = 0; i < t.Count; i++)
+                if (t[i].Is("like")) t[i] = new Tok(Kind.Word, "ILIKE");                              // SQL Server's default collation ignores case
+            return prefix + Emit(t);
+        }
+
+        /// <summary>Drops SET NOCOUNT ON and its kind; SET DATEFORMAT becomes DateStyle.</summary>
+        static string SetOptions(List<Tok> t)
+        {
+            var prefix = "";
+            while (true)
+            {
+                int a = Next(t, -1);
+                if (a < 0 || !t[a].Is("set")) return prefix;
+                int b = Next(t, a); if (b < 0) return prefix;
+                var opt = t[b].Lower; int end;
+                if (OnOffOptions.Contains(opt)) end = Next(t, b);
+                else if (opt == "identity_insert") end = Next(t, Next(t, b));
+                else if (opt == "dateformat")
+                {
+                    end = Next(t, b);
+                    var f = end < 0 ? "mdy" : t[end].Name.Trim('\'').ToLowerInvariant();
+                    prefix += "SET DateStyle TO 'ISO, " + (f.StartsWith("d") ? "DMY" : f.StartsWith("y") ? "YMD" : "MDY") + "';\n";
+                }
+                else if (opt == "transaction")
+                {
+                    end = Next(t, Next(t, Next(t, b)));                 // TRANSACTION ISOLATION LEVEL x
+                    if (end > 0 && (t[end].Is("read") || t[end].Is("repeatable"))) end = Next(t, end);
+                }
+                else return prefix;
+                if (end < 0) end = t.Count - 1;
+                t.RemoveRange(0, end + 1);
+            }
+        }
+
+        /// <summary>CREATE/ALTER TABLE: T-SQL types, IDENTITY, CLUSTERED, ON [PRIMARY], index options.</summary>
+        static void Ddl(List<Tok> t)
+        {
+            for (int i = t.Count - 1; i >= 0; i--)
+            {
+                var k = t[i];
+                if (k.Ident && (TsqlOnlyTypes.Contains(k.Name) || PlainTypes.Contains(k.Name)) && PrevTok(t, i).Ident && !PrevTok(t, i).Is("constraint"))
+                {
+                    t[i] = new Tok(Kind.Word, k.Name);                                                 // [int] -> int
+                    int end = i, p = Next(t, i);
+                    if (p > 0 && t[p].Op("(")) end = Close(t, p);
+                    Splice(t, i, end, MapType(Emit(t, i, end + 1)));
+                }
+                else if (k.Is("identity"))
+                {
+                    int end = i, p = Next(t, i);
+                    if (p > 0 && t[p].Op("(")) end = Close(t, p);
+                    Splice(t, i, end, "GENERATED BY DEFAULT AS IDENTITY");
+                }
+                else if (k.Is("clustered") || k.Is("nonclustered")) t.RemoveAt(i);
+                else if ((k.Is("on") || k.Is("textimage_on")) && NextTok(t, i).Ident && NextTok(t, i).Name == "primary")
+                    t.RemoveRange(i, Next(t, i) - i + 1);
+                else if (k.Is("with") && NextTok(t, i).Op("(") && Emit(t, i, Close(t, Next(t, i))).ToLowerInvariant().Contains("pad_index"))
+                    t.RemoveRange(i, Close(t, Next(t, i)) - i + 1);
+                else if ((k.Is("asc") || k.Is("desc")) && t.Take(i).Any(x => x.Is("key") || x.Is("unique")) && !t.Any(x => x.Is("index")))
+                    t.RemoveAt(i);                                                                     // PRIMARY KEY (id ASC)
+            }
+        }
+
+        static string MapType(string type)
+        {
+            var m = Regex.Match(type.Trim(), @"^(\w+)\s*(\(.*\))?$", RegexOptions.Singleline);
+            if (!m.Success) return type;
+            string name = m.Groups[1].Value.ToLowerInvariant(), args = Regex.Replace(m.Groups[2].Value, @"\s", "");
+            bool max = args.Equals("(max)", StringComparison.OrdinalIgnoreCase);
+            switch (name)
+            {
+                case "nvarchar": case "varchar": return max ? "text" : "varchar" + args;
+                case "nchar": case "char": return "char" + args;
+                case "ntext": return "text";
+                case "datetime": case "datetime2": case "smalldatetime": return "timestamp";
+                case "datetimeoffset": return "timestamptz";
+                case "tinyint": return "smallint";
+                case "money": case "smallmoney": return "numeric(19,4)";
+                case "uniqueidentifier": return "uuid";
+                case "image": case "varbinary": case "binary": return "bytea";
+                case "bit": return "boolean";
+                case "sysname": return "varchar(128)";
+                case "sql_variant": return "text";
+                default: return type.Trim();
+            }
+        }
+
+        /// <summary>#tmp -> tmp; SELECT ... INTO #tmp -> INTO TEMP tmp; CREATE TABLE #tmp -> CREATE TEMP TABLE tmp.</summary>
+        static void TempTables(List<Tok> t, Tok first)
+        {
+            for (int i = t.Count - 1; i >= 0; i--)
+            {
+                if (t[i].Kind != Kind.Word || !t[i].Text.StartsWith("#")) continue;
+                t[i] = new Tok(Kind.Word, t[i].Text.TrimStart('#'));
+                int p = Prev(t, i);
+                if (p < 0) continue;
+                if (t[p].Is("into") && (first.Is("select") || first.Is("with"))) t.Insert(i, new Tok(Kind.Word, "TEMP "));
+                else if (t[p].Is("table") && PrevTok(t, p).Is("create")) t.Insert(p, new Tok(Kind.Word, "TEMP "));
+            }
+        }
+
+        // ---------------------------------------------------------------- UPDATE / DELETE with joins
+
+        sealed class Source
+        {
+            public int Start, End, JoinStart, OnStart = -1, OnEnd = -1;   // JoinStart: the "," or INNER/LEFT.. JOIN before it
+            public string Name, Alias, NameText, Kind;                     // Kind: first, comma, inner, outer, cross
+        }
+
+        /// <summary>The table sources of a FROM clause [from, to): names, aliases, joins and ON ranges.</summary>
+        static List<Source> ParseSources(List<Tok> t, int from, int to)
+        {
+            var r = new List<Source>(); int i = from, joinStart = from; string kind = "first";
+            while (i < to)
+            {
+                int a = Next(t, i - 1); if (a < 0 || a >= to) break;
+                var s = new Source { Start = a, Kind = kind, JoinStart = joinStart }; int j;
+                if (t[a].Op("(")) { j = Close(t, a) + 1; }
+                else
+                {
+                    j = a + 1;
+                    while (j + 1 < to && t[j].Op(".") && t[j + 1].Ident) j += 2;
+                    s.Name = string.Join(".", t.Skip(a).Take(j - a).Where(x => x.Ident).Select(x => x.Name));
+                    s.NameText = Emit(t, a, j);
+                }
+                s.End = j;
+                int n = Next(t, j - 1);
+                if (n >= 0 && n < to && t[n].Is("as")) n = Next(t, n);
+                if (n >= 0 && n < to && t[n].Ident && !t[n].IsAny(NotAlias)) { s.Alias = t[n].Name; s.End = n + 1; }
+                r.Add(s);
+                n = Next(t, s.End - 1);
+                if (n >= 0 && n < to && t[n].Is("on")) s.OnStart = n + 1;
+                // find where the next source begins: a comma or [INNER|LEFT [OUTER]|..] JOIN / APPLY
+                int depth = 0, b = -1;
+                for (int k = s.End; k < to && b < 0; k++)
+                {
+                    if (t[k].Op("(")) depth++; else if (t[k].Op(")")) depth--;
+                    else if (depth == 0 && (t[k].Op(",") || (t[k].IsAny(JoinWords) && !NextTok(t, k).Op("(")))) b = k;
+                }
+                if (s.OnStart >= 0) s.OnEnd = b < 0 ? to : b;
+                if (b < 0) break;
+                joinStart = b;
+                if (t[b].Op(",")) { kind = "comma"; i = b + 1; continue; }
+                int w = b; var words = new List<string>();
+                while (w < to && t[w].Kind != Kind.Op && !t[w].Is("join") && !t[w].Is("apply")) { if (t[w].Sig) words.Add(t[w].Lower); w++; }
+                kind = words.Contains("cross") ? "cross" : words.Any(x => x == "left" || x == "right" || x == "full" || x == "outer") ? "outer" : "inner";
+                i = w + 1;
+            }
+            return r;
+        }
+
+        static bool Matches(Source s, string target) =>
+            s.Alias != null ? s.Alias == target : s.Name != null && (s.Name == target || s.Name.EndsWith("." + target));
+
+        static string Target(List<Tok> t, int from, int to) =>
+            string.Join(".", t.Skip(from).Take(to - from).Where(x => x.Ident).Select(x => x.Name));
+
+        static bool References(List<Tok> t, int from, int to, string reference)
+        {
+            for (int i = from; i < to; i++)
+                if (t[i].Ident && t[i].Name == reference && NextTok(t, i).Op(".") && !PrevTok(t, i).Op(".")) return true;
+            return false;
+        }
+
+        /// <summary>
+        /// The FROM clause [from, to) of UPDATE/DELETE rewritten for PostgreSQL, where the target may not be in it again.
+        /// An inner-joined target leaves the list and its ON condition goes to WHERE; otherwise (outer joins) the
+        /// target's entry is kept as __t and joined back to the target by ctid. Returns false if the target is not in the list.
+        /// </summary>
+        static bool RewriteJoin(List<Tok> t, int from, int to, string target, out string pgTarget, out string region, out string extraWhere)
+        {
+            var srcs = ParseSources(t, from, to);
+            var m = srcs.FirstOrDefault(s => s.Alias == target) ?? srcs.FirstOrDefault(s => Matches(s, target) || (s.Name != null && s.Name == target));
+            pgTarget = region = extraWhere = null;
+            if (m == null || m.Name == null) return false;
+            pgTarget = m.NameText.Trim() + (m.Alias != null ? " AS " + m.Alias : "");
+            var reference = m.Alias ?? m.Name.Split('.').Last();
+            int k = srcs.IndexOf(m);
+            if (srcs.Count == 1) { region = ""; return true; }
+            // inner join: drop the target from the list
+            var joined = k == 0 ? srcs[1] : m;
+            if (joined.Kind == "inner" || joined.Kind == "comma")
+            {
+                string rest, on = joined.OnStart >= 0 ? Emit(t, joined.OnStart, joined.OnEnd).Trim() : null;
+                int onFrom = joined.OnStart >= 0 ? Prev(t, joined.OnStart) : -1;           // the ON word
+                if (k == 0)
+                    rest = Emit(t, joined.Start, onFrom >= 0 ? onFrom : joined.End) + (onFrom >= 0 ? Emit(t, joined.OnEnd, to) : Emit(t, joined.End, to));
+                else
+                    rest = Emit(t, from, m.JoinStart) + " " + Emit(t, onFrom >= 0 ? joined.OnEnd : m.End, to);
+                var restToks = Tokenize(rest);
+                if (!References(restToks, 0, restToks.Count, reference))
+                {
+                    region = rest.Trim(); extraWhere = on;
+                    return true;
+                }
+            }
+            extraWhere = reference + ".ctid = __t.ctid";
+            var sb = new StringBuilder();
+            for (int i = from; i < to; i++)
+            {
+                if (i == m.Start) { sb.Append(m.NameText.Trim()).Append(" AS __t"); i = m.End - 1; continue; }
+                if (t[i].Ident && t[i].Name == reference && NextTok(t, i).Op(".") && !PrevTok(t, i).Op(".")) sb.Append("__t");
+                else sb.Append(t[i].Text);
+            }
+            region = sb.ToString().Trim();
+            return true;
+        }
+
+        static string WhereClause(List<Tok> t, int where, string extra)
+        {
+            var w = where < 0 ? "" : Emit(t, where + 1, t.Count).Trim();
+            if (extra == null) return w.Length == 0 ? "" : " WHERE " + w;
+            return " WHERE " + (w.Length == 0 ? extra : "(" + extra + ") AND (" + w + "\n)");
+        }
+
+        /// <summary>UPDATE a SET a.x = b.y FROM t a INNER JOIN u b ON ... WHERE ... -> PostgreSQL UPDATE ... FROM.</summary>
+        static List<Tok> Update(List<Tok> t)
+        {
+            int u = Next(t, -1), set = FindTop(t, u + 1, t.Count, "set");
+            if (set < 0) return t;
+            int from = FindTop(t, set + 1, t.Count, "from");
+            int where = FindTop(t, (from >= 0 ? from : set) + 1, t.Count, "where");
+            int setEnd = from >= 0 ? from : where >= 0 ? where : t.Count;
+            // SET a.col = ... -> SET col = ...
+            var items = SplitTop(t, set + 1, setEnd).Select(r =>
+            {
+                int a = Next(t, r.from - 1), b = Next(t, a), c = Next(t, b);
+                if (a >= 0 && a < r.to && t[a].Ident && b > 0 && t[b].Op(".") && c > 0 && t[c].Ident && NextTok(t, c).Op("="))
+                    return " " + Emit(t, c, r.to).Trim();
+                return Emit(t, r.from, r.to);
+            });
+            var setText = string.Join(",", items).TrimEnd();
+            var target = Target(t, u + 1, set);
+            string sql;
+            if (from < 0) sql = "UPDATE " + Emit(t, u + 1, set).Trim() + " SET " + setText.Trim() + WhereClause(t, where, null);
+            else
+            {
+                int fromEnd = where >= 0 ? where : t.Count;
+                if (!RewriteJoin(t, from + 1, fromEnd, target, out var pgTarget, out var region, out var extra))
+                    sql = "UPDATE " + Emit(t, u + 1, set).Trim() + " SET " + setText.Trim() + " FROM " + Emit(t, from + 1, fromEnd).Trim() + WhereClause(t, where, null);
+                else
+                    sql = "UPDATE " + pgTarget + " SET " + setText.Trim() + (region.Length > 0 ? " FROM " + region : "") + WhereClause(t, where, extra);
+            }
+            return Tokenize(Emit(t, 0, u) + sql);
+        }
+
+        /// <summary>DELETE t FROM t INNER JOIN u ... / DELETE FROM t FROM t JOIN ... -> DELETE FROM t USING ...; DELETE t WHERE -> DELETE FROM t WHERE.</summary>
+        static List<Tok> Delete(List<Tok> t)
+        {
+            int d = Next(t, -1), a = Next(t, d);
+            if (a < 0) return t;
+            if (t[a].Is("from")) a = Next(t, a);
+            if (a < 0 || t[a].Is("top")) return t;
+            int from = FindTop(t, a, t.Count, "from");
+            int where = FindTop(t, a, t.Count, "where");
+            if (from >= 0 && where >= 0 && where < from) from = -1;
+            int targetEnd = from >= 0 ? from : where >= 0 ? where : t.Count;
+            string sql;
+            if (from < 0) sql = "DELETE FROM " + Emit(t, a, t.Count).Trim();
+            else
+            {
+                var target = Target(t, a, targetEnd);
+                int fromEnd = where >= 0 ? where : t.Count;
+                if (!RewriteJoin(t, from + 1, fromEnd, target, out var pgTarget, out var region, out var extra))
+                    sql = "DELETE FROM " + Emit(t, a, targetEnd).Trim() + " USING " + Emit(t, from + 1, fromEnd).Trim() + WhereClause(t, where, null);
+                else
+                    sql = "DELETE FROM " + pgTarget + (region.Length > 0 ? " USING " + region : "") + WhereClause(t, where, extra);
+            }
+            return Tokenize(Emit(t, 0, d) + sql);
+        }
+
+        // ---------------------------------------------------------------- functions
+
+        static void Functions(List<Tok> t)
+        {
+            bool ddl = NextTok(t, -1).Is("create") || NextTok(t, -1).Is("alter");
+            for (int i = t.Count - 1; i >= 0; i--)
+            {
+                var k = t[i];
+                if (k.Kind == Kind.Var && (k.Lower == "@@identity")) { t[i] = new Tok(Kind.Word, "lastval()"); continue; }
+                if (k.Kind != Kind.Word) continue;
+                int p = Next(t, i);
+                if (p < 0 || !t[p].Op("(")) continue;
+                int c = Close(t, p);
+                var name = k.Lower;
+                if (Renames.TryGetValue(name, out var pg)) { t[i] = new Tok(Kind.Word, pg); continue; }
+                switch (name)
+                {
+                    case "newid": Splice(t, i, c, "gen_random_uuid()"); break;
+                    case "scope_identity": case "ident_current": Splice(t, i, c, "lastval()"); break;
+                    case "dateadd": case "datediff": case "datepart": case "datename":
+                        int a = Next(t, p);
+                        if (a > 0 && t[a].Kind == Kind.Word) t[a] = new Tok(Kind.Str, "'" + t[a].Lower + "'");
+                        break;
+                    case "convert":
+                    {
+                        var args = SplitTop(t, p + 1, c).Select(r => Emit(t, r.from, r.to).Trim()).ToList();
+                        if (args.Count < 2) break;
+                        var type = MapType(args[0]); var low = type.ToLowerInvariant();
+                        string expr = args[1];
+                        if (args.Count > 2 && Regex.IsMatch(low, @"^(var)?char|^text"))
+                            expr = "mssql_format(" + expr + ", " + args[2] + ")";
+                        else if (args.Count > 2 && Regex.IsMatch(low, @"^(timestamp|date)"))
+                            expr = "mssql_todate(" + expr + ", " + args[2] + ")";
+                        Splice(t, i, c, "CAST(" + expr + " AS " + type + ")");
+                        break;
+                    }
+                    case "cast":
+                    {
+                        int @as = FindTop(t, p + 1, c, "as");
+                        if (@as > 0) Splice(t, @as + 1, c - 1, " " + MapType(Emit(t, @as + 1, c)));
+                        break;
+                    }
+                    case "iif":
+                    {
+                        var args = SplitTop(t, p + 1, c).Select(r => Emit(t, r.from, r.to).Trim()).ToList();
+                        if (args.Count == 3) Splice(t, i, c, "CASE WHEN " + args[0] + " THEN " + args[1] + " ELSE " + args[2] + " END");
+                        break;
+                    }
+                    case "char": case "nchar":
+                        var before = PrevTok(t, i);
+                        bool typePos = ddl || before.Is("as") || (before.Op("(") && PrevTok(t, Prev(t, i)).Is("convert"));
+                        if (!typePos) t[i] = new Tok(Kind.Word, "chr");
+                        break;
+                }
+            }
+        }
+
+        // ---------------------------------------------------------------- SELECT: TOP and "alias = expr"
+
+        static void Selects(List<Tok> t)
+        {
+            var selects = Enumerable.Range(0, t.Count).Where(i => t[i].Is("select")).Reverse().ToList();
+            foreach (var s in selects)
+            {
+                int j = Next(t, s);
+                if (j < 0) continue;
+                if (t[j].Is("distinct") || t[j].Is("all")) j = Next(t, j);
+                if (j > 0 && t[j].Is("top"))
+                {
+                    int k = Next(t, j), end; string n;
+                    if (k < 0) continue;
+                    if (t[k].Op("(")) { end = Close(t, k); n = Emit(t, k + 1, end).Trim(); }
+                    else { end = k; n = t[k].Text; }
+                    bool percent = NextTok(t, end).Is("percent");
+                    if (percent) end = Next(t, end);
+                    if (NextTok(t, end).Is("with") && NextTok(t, Next(t, end)).Is("ties")) end = Next(t, Next(t, end));
+                    if (percent && n != "100") continue;                           // TOP n PERCENT: not translated
+                    t.RemoveRange(j, end - j + 1);
+                    if (!percent)
+                    {
+                        int scopeEnd = ScopeEnd(t, s), last = Prev(t, scopeEnd);
+                        t.InsertRange(last + 1, Tokenize(" LIMIT " + n));
+                    }
+                }
+                Aliases(t, s);
+            }
+        }
+
+        /// <summary>ORDER BY x -> x NULLS FIRST, ORDER BY x DESC -> x DESC NULLS LAST: SQL Server sorts NULL lowest.</summary>
+        static void OrderBy(List<Tok> t)
+        {
+            var orders = Enumerable.Range(0, t.Count).Where(i => t[i].Is("order") && NextTok(t, i).Is("by")).Reverse().ToList();
+            foreach (var o in orders)
+            {
+                int start = Next(t, o) + 1, end = ScopeEnd(t, o);
+                int stop = FindTop(t, start, end, "limit", "offset", "for", "option", "union", "except", "intersect");
+                if (stop >= 0) end = stop;
+                var items = SplitTop(t, start, end); items.Reverse();
+                foreach (var (from, to) in items)
+                {
+                    int last = Prev(t, to);
+                    if (last < from || t.Skip(from).Take(to - from).Any(k => k.Is("nulls"))) continue;
+                    t.InsertRange(last + 1, Tokenize(t[last].Is("desc") ? " NULLS LAST" : " NULLS FIRST"));
+                }
+            }
+        }
+
+        static int ScopeEnd(List<Tok> t, int s)
+        {
+            int depth = 0;
+            for (int i = s + 1; i < t.Count; i++)
+            {
+                if (t[i].Op("(")) depth++;
+                else if (t[i].Op(")") && depth-- == 0) return i;
+            }
+            return t.Count;
+        }
+
+        /// <summary>SELECT Total = SUM(x) -> SELECT SUM(x) AS Total.</summary>
+        static void Aliases(List<Tok> t, int s)
+        {
+            int start = s + 1, end = ScopeEnd(t, s);
+            int stop = FindTop(t, start, end, SelectListEnd.ToArray());
+            if (stop >= 0) end = stop;
+            var items = SplitTop(t, start, end); items.Reverse();
+            foreach (var (from, to) in items)
+            {
+                int a = Next(t, from - 1), b = a < 0 ? -1 : Next(t, a);
+                if (a < 0 || b < 0 || b >= to || !t[b].Op("=") || NextTok(t, b).Op("=")) continue;
+                if (!(t[a].Ident || t[a].Kind == Kind.Str) || t[a].IsAny(Set("distinct all top case"))) continue;
+                var alias = t[a].Kind == Kind.Str ? QuotedName(t[a].Text.Substring(1, t[a].Text.Length - 2)).Text : t[a].Text;
+                int last = Prev(t, to);
+                t.Insert(last + 1, new Tok(Kind.Word, " AS " + alias));
+                t.RemoveRange(a, Next(t, b) - a);
+            }
+        }
+    }
+}
