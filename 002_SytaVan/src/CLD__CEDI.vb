@@ -1376,9 +1376,9 @@ Public Class CLD__CEDI
 			GetTabellaOrigine(strSQL, strTabella, stredCoddittOr, strTipo, bopAltrodb, strImportServer, _
 							  strImportDatabase, strImportUtente, strImportPassword, ds)
 			'Carica info OR 
-			strInsert = GetQueryInsertField(ds.Tables("TABELLA"))
+			strInsert = GetQueryInsertField(ds.Tables("TABELLA"), "")
 			For i = 0 To ds.Tables("TABELLA").Rows.Count - 1
-				strValue = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i))
+				strValue = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i), "")
 
 				strCmp = "INSERT INTO " & strTabella & strInsert & " VALUES " & strValue
 
@@ -1419,7 +1419,7 @@ Public Class CLD__CEDI
 							strWhere = Mid(strWhere, 6)
 						End If
 
-						strSet = GetQueryUpdate(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i))
+						strSet = GetQueryUpdate(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i), "")
 						strCmp = "UPDATE " & strTabella & " SET " & strSet & " WHERE " & strWhere
 						' The UPDATE gets the same substitution. Its SET values and its key values
 						' both come from the source row, so without it the WHERE would look for
@@ -1828,7 +1828,7 @@ Public Class CLD__CEDI
 			' Rows are inserted one at a time. The first failing row stops the copy, and its SQL
 			' goes into the exception.
 			For i = 0 To ds.Tables("TABELLA").Rows.Count - 1
-				strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i))
+				strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i), "")
 
 				strSQL = _
 				"INSERT INTO " & strot_nometab & " (" & strElenco & ") VALUES " & strInsert
@@ -2205,7 +2205,7 @@ Public Class CLD__CEDI
 					Dim ole() As Byte = Nothing
 
 					For i = 0 To ds.Tables("TABELLA").Rows.Count - 1
-						strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i))
+						strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i), "")
 
 						strSQL = _
 							  "INSERT INTO " & strTabella & " (" & strElenco & ") VALUES " & strInsert
@@ -2254,7 +2254,7 @@ Public Class CLD__CEDI
 			End If
 
 			For i = 0 To ds.Tables("TABELLA").Rows.Count - 1
-				strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i))
+				strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i), "")
 
 				strSQL = _
 					  "INSERT INTO " & strTabella & " (" & strElenco & ") VALUES " & strInsert

@@ -81,8 +81,8 @@ Partial Public Class CLD__MENU
             If dt.Rows(0)("OpAbil").ToString.ToUpper <> "S" Then Return -2
             'data scadenza password è minore di oggi?
             If datScad < Date.Now Then Return 1
-            'quasi scaduta
-            If datScad < Date.Now.AddDays(-15) Then Return 2
+            'quasi scaduta: scade entro i 15 giorni di preavviso
+            If datScad < Date.Now.AddDays(15) Then Return 2
 
             strDb = dt.Rows(0)("OpAzienda").ToString
             nLingua = NTSCInt(dt.Rows(0)("OpCodling").ToString)

@@ -73,9 +73,9 @@ Partial Public Class CLD__MENU
 
     Try
       'verifico che sia installata l'ultima versione aggiornata, altrimenti niente
-      If PrcConn.ToUpper.IndexOf("SERVER=") = -1 Then Return False
+      If oApp.DbAp.Connect.ToUpper.IndexOf("SERVER=") = -1 Then Return False
 
-      cn = New SqlClient.SqlConnection(PrcConn)
+      cn = New SqlClient.SqlConnection(oApp.DbAp.Connect)
       cmd = New SqlClient.SqlCommand
 
       cn.Open()

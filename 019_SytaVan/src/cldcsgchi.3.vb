@@ -21,7 +21,7 @@ Partial Public Class CLDCSGCHI
             strSQL = "DELETE FROM nnchiam WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & " AND op_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString
             ' The delete text built here is the statement later handed to ScriviActLog, so the log
             ' call must stay before strSQL is reused for the next table.
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
             ' A blank (" ") setting means no explicit value. The flag read when the toolbar loaded
             ' is used instead. CBool turns "-1" into True and "0" into False. Any other
@@ -48,7 +48,7 @@ Partial Public Class CLDCSGCHI
 
             ' uso la query DELETE perchè eventuali passi di trai-scripting cancella a mano passo passo le 2 tabelle
             strSQL = "DELETE FROM nnricambi WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & " AND ri_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
             ' The priana, priana2 and labour rows are removed only for state "D". Like the priana
             ' query, both calls run before the activity tables are cleared.
@@ -60,7 +60,7 @@ Partial Public Class CLDCSGCHI
                          "SELECT DISTINCT acd_paprogr FROM attconscd INNER JOIN attconsc ON attconscd.codditt = attconsc.codditt " & _
                          "AND attconscd.acd_codattc = attconsc.ac_codattc WHERE attconsc.codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & _
                          " AND attconsc.ac_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString & " AND attconscd.acd_paprogr <> 0)"
-                lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+                lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
                 ' cancello priana2
                 CancellaPriana2(ds, dbConn)
@@ -76,11 +76,11 @@ Partial Public Class CLDCSGCHI
                      " AND acd_codattc IN (" & _
                      "SELECT ac_codattc FROM attconsc WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & _
                      " AND ac_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString & ")"
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
             strSQL = "DELETE FROM attconsc WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & _
                      " AND ac_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
             ' The detail rows are found through attprevc, so they must go before the attprevc
             ' delete that follows.
@@ -88,15 +88,15 @@ Partial Public Class CLDCSGCHI
                      " AND apd_codattp IN " & _
                      " (SELECT ap_codattp FROM attprevc WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & _
                      " AND ap_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString & ")"
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
             strSQL = "DELETE FROM attprevc WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & _
                      " AND ap_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
 
             ' cancellazione materiale
             strSQL = "DELETE FROM nnchimat WHERE codditt = " & CLN__STD.CStrSQL(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString) & " AND cm_codchia = " & ds.Tables("NNCHIAM").Rows(0).Item("op_codchia").ToString
-            lRetVal = Me.Execute(sSQL:=strSQL, dbConn:=dbConn)
+            lRetVal = Me.Execute(strSQL:=strSQL, dbConn:=dbConn)
 
 
             ' 16/02/2012 - Cancellando la chiamata non può più ripartire l'aggiornamento
@@ -399,7 +399,7 @@ Partial Public Class CLDCSGCHI
             ' zero.
             strSQL = "SELECT * FROM anaext WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND ax_conto = 0" & _
                      " AND ax_coddest = 0 AND ax_codlead = " & CLN__STD.NTSCInt(strLead).ToString & " AND ax_tipork = 'L'"
-            ds = Me.OpenRecordset(strSQL, sTable:="ANAEXT", dstResult:=Nothing)
+            ds = Me.OpenRecordset(strSQL, strTable:="ANAEXT", dsIn:=Nothing)
 
             Return True
         Catch exc As Exception
@@ -420,7 +420,7 @@ Partial Public Class CLDCSGCHI
                      " AND nnmatrics.rl_codart = " & CLN__STD.CStrSQL(strVdmgCodart) & _
                      " AND nnmatrics.rl_matric = " & CLN__STD.CStrSQL(strVdmgMatric)
 
-            ds = Me.OpenRecordset(strSQL, sTable:="NNMATRICS", dstResult:=Nothing)
+            ds = Me.OpenRecordset(strSQL, strTable:="NNMATRICS", dsIn:=Nothing)
 
             Return True
         Catch exc As Exception
@@ -447,7 +447,7 @@ Partial Public Class CLDCSGCHI
                      " AND nnmovctra.nnr_matric = " & CLN__STD.CStrSQL(strVdmgMatric) & _
                      " ORDER BY nncontras.nnc_numcontr, nnmovctra.nnr_codart, nnmovctra.nnr_matric"
 
-            ds = Me.OpenRecordset(strSQL, sTable:="NNCONTRAS", dstResult:=Nothing)
+            ds = Me.OpenRecordset(strSQL, strTable:="NNCONTRAS", dsIn:=Nothing)
 
             Return True
         Catch exc As Exception
@@ -466,7 +466,7 @@ Partial Public Class CLDCSGCHI
             strSQL = "SELECT * FROM anaext WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND ax_conto = 0" & _
                      " AND ax_coddest = 0 AND ax_codlead = 0 AND ax_tipork = 'M'" & _
                      " AND ax_codart = " & CLN__STD.CStrSQL(strVdmgCodart) & " AND ax_matric = " & CLN__STD.CStrSQL(strVdmgMatric)
-            ds = Me.OpenRecordset(strSQL, sTable:="ANAEXT", dstResult:=Nothing)
+            ds = Me.OpenRecordset(strSQL, strTable:="ANAEXT", dsIn:=Nothing)
 
             Return True
         Catch exc As Exception
@@ -490,7 +490,7 @@ Partial Public Class CLDCSGCHI
             ' group.
             strSQL += " ORDER BY codditt, td_tipork, td_anno, td_serie, td_numord DESC, td_vers DESC"
 
-            ds = Me.OpenRecordset(strSQL, sTable:="TESTOFF", dstResult:=Nothing)
+            ds = Me.OpenRecordset(strSQL, strTable:="TESTOFF", dsIn:=Nothing)
 
             Return True
         Catch exc As Exception

@@ -387,7 +387,7 @@ Partial Public Class CLDMGDOCU
             Next
 
             ' All copies are written in one call after every number has been taken.
-            ScriviTabellaSemplice(strDitta, "ALLOLE", dttAllole)
+            ScriviTabellaSemplice(strDitta, "ALLOLE", dttAllole, "", "", "")
             Return True
 
         Catch ex As Exception

@@ -70,7 +70,7 @@ namespace SytaVan
                 // what it inserted into the shared temporary table.
                 strSelect = "SELECT * FROM " + strTTStrcl + " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + lIITTStrcl.ToString() + " ORDER BY kk_kmmagaz, kk_kmaammgg, kk_tipork, kk_anno, kk_serie, kk_numdoc, kk_riga";
 
-                this.OpenRecordset(strSelect, CLE__APP.DBTIPO.DBAZI, strTabella, ref ds);
+                ds = this.OpenRecordset(strSelect, CLE__APP.DBTIPO.DBAZI, strTabella, ds);
 
                 // SE era tutto alimentato correttamente ORA mi assicuro che le righe di reso siano alimentate correttamente...
                 if (ds.Tables[strTabella].Rows.Count == 0) return false;
@@ -157,7 +157,7 @@ namespace SytaVan
                 strSelect = "SELECT TOP 1 tb_codmaga FROM " + strNomeTabella + " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tb_flclavo <> ' ' ORDER BY tb_codmaga";
 
                 // dsOut is replaced by the returned dataset, and dsTemp starts out null.
-                dsOut = this.OpenRecordset(strSelect, CLE__APP.DBTIPO.DBAZI, strNomeTabella, ref dsTemp);
+                dsOut = this.OpenRecordset(strSelect, CLE__APP.DBTIPO.DBAZI, strNomeTabella, dsTemp);
                 return true;
             }
             catch(Exception ex) 

@@ -82,6 +82,16 @@ Public Class CLN__STD
     Return NTSCStr(strVal1) = NTSCStr(strVal2)
   End Function
 
+  ''' <summary>A value proposed for a short (Int16) column that doesn't fit in it.</summary>
+  Public Shared Function CheckCellaShort(ByVal e As DataColumnChangeEventArgs, ByRef strErr As String) As Boolean
+    strErr = ""
+    If e.Column.DataType IsNot GetType(Short) OrElse IsEmpty(e.ProposedValue) Then Return True
+    Dim d As Decimal = NTSCDec(e.ProposedValue)
+    If d >= Short.MinValue AndAlso d <= Short.MaxValue Then Return True
+    strErr = "Valore fuori dai limiti consentiti (" & Short.MinValue & " / " & Short.MaxValue & ")"
+    Return False
+  End Function
+
   Public Shared Function FineMese(ByVal strData As String) As Date
     Dim d As Date = NTSCDate(strData)
     Return New Date(d.Year, d.Month, Date.DaysInMonth(d.Year, d.Month))

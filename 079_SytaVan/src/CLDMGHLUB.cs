@@ -53,7 +53,7 @@ namespace SytaVan
 				object tempRefThis = this;
 				// When a custom function handles the call, its result and the DataSet it puts in
 				// args[5] are returned, and the standard calculation is skipped.
-				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, ref tempRefThis, System.Reflection.MethodBase.GetCurrentMethod(), ref args, ref ret))
+				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, tempRefThis, System.Reflection.MethodBase.GetCurrentMethod(), ref args, ref ret))
 				{
 					dsHlub = (DataSet) args[5];
 					return Conversions.ToBoolean(ret);
@@ -169,7 +169,7 @@ namespace SytaVan
                                       
 				DataSet dsTmp = null;
 				// The DataSet table is named "UBICAZ", and callers read the rows from it.
-				dsHlub = OpenRecordset(sqlString, CLE__APP.DBTIPO.DBAZI, "UBICAZ", ref dsTmp);
+				dsHlub = OpenRecordset(sqlString, CLE__APP.DBTIPO.DBAZI, "UBICAZ", dsTmp);
 				//*************INIZIO RETURN **********************
 				return true;
 				//*************FINE RETURN **********************

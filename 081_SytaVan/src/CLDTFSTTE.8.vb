@@ -268,7 +268,7 @@ Partial Public Class CLDTFSTTE
                 ' strDatReg is the period expression built over pn_datreg. The same text is reused
                 ' in SELECT, GROUP BY and ORDER BY, and SQL Server accepts the grouped query only
                 ' while those copies match.
-                strDatReg = QueryDate(arPeriodi, "pn_datreg", dSWcalc, , nGGragg)
+                strDatReg = QueryDate(arPeriodi, "pn_datreg", dSWcalc, "", nGGragg)
 
                 ' Without drill-down IIf gives "SUM(pn_importo)" and the query returns one total
                 ' per flow item and period. With drill-down it gives "(pn_importo)", a plain
@@ -347,7 +347,7 @@ Partial Public Class CLDTFSTTE
                 ' starts from the same date.
                 dSWcalc = NTSCDate(strDataDa)
 
-                strDatReg = QueryDate(arPeriodi, "isnull(sc_dtprevip, sc_datsca)", dSWcalc, , nGGragg)
+                strDatReg = QueryDate(arPeriodi, "isnull(sc_dtprevip, sc_datsca)", dSWcalc, "", nGGragg)
 
                 strWhere = "SELECT an_codvfde,0 as tb_abi, 0 as tb_cab, '' as tb_tiprap, " & IIf(bPerDrillDown = False, "SUM", "").ToString & "(sc_importo) as xx_importo, " & strDatReg & " AS xx_datreg"
 				If bPerDrillDown = True Then
@@ -422,7 +422,7 @@ Partial Public Class CLDTFSTTE
 
                 dSWcalc = NTSCDate(strDataDa)
 
-                strDatReg = QueryDate(arPeriodi, "isnull(sc_dtprevip, sc_datsca)", dSWcalc, , nGGragg)
+                strDatReg = QueryDate(arPeriodi, "isnull(sc_dtprevip, sc_datsca)", dSWcalc, "", nGGragg)
 
                 strWhere = "SELECT an_codvfde, '' as an_codvfdeCC, tb_abi, tb_cab, " & IIf(bPerDrillDown = False, "SUM", "").ToString & "(sc_importo) as xx_importo, " & strDatReg & " AS xx_datreg"
                 If bPerDrillDown = True Then

@@ -75,7 +75,7 @@ Public Class CLDPRELMP
 		dtbProvvigRata = New DataTable()
 
 		' Impostazioni da risorse
-		bEscludiAccontiInElab = CBool(GetSettingBus("BSPRELMP", "OPZIONI", ".", "EscludiAccontiInElab", "0"))
+		bEscludiAccontiInElab = CBool(GetSettingBus("BSPRELMP", "OPZIONI", ".", "EscludiAccontiInElab", "0", " ", "0"))
 
 		Try
                Dim Myret As Object = Nothing
@@ -684,7 +684,7 @@ ProssimoRigo:
        ''' </summary>
        Overridable Function TestPreElabora_1(ByVal strDitta As String, ByVal strData As String, ByVal bMaturaSoloRDTotInc As Boolean, ByVal bProvvig2 As Boolean, ByRef dttOut As DataTable) As Boolean
 
-           Dim bEscludiAccontiInElab As Boolean = CBool(GetSettingBus("BSPRELMP", "OPZIONI", ".", "EscludiAccontiInElab", "0"))
+           Dim bEscludiAccontiInElab As Boolean = CBool(GetSettingBus("BSPRELMP", "OPZIONI", ".", "EscludiAccontiInElab", "0", " ", "0"))
            Dim nCage As Integer = 0
            Dim nProvig As Integer = 0
            Dim dblImpPro3 As Decimal = 0

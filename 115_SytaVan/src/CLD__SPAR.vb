@@ -105,7 +105,7 @@ Public Class CLD__SPAR
             "AND rp_nomprop = 'CanExecute'"
             dtt = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI)
             For Each row In dtt.Rows
-                For Each strTmp In CLN__STD.NTSCStr(row("rp_valprop")).Split(";", ",")
+                For Each strTmp In CLN__STD.NTSCStr(row("rp_valprop")).Split(";"c, ","c)
                     If strTmp.Trim <> "" Then
                         strSql = "INSERT INTO parstagacc (pza_codform, pza_nome, pza_ruolo) " & _
                             " VALUES (" & CLN__STD.CStrSQL(strTmp.Trim) & ", " & CLN__STD.CStrSQL(row("rp_idut")) & ", ' ')"

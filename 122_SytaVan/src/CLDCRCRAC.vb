@@ -194,7 +194,7 @@ Public Class CLDCRCRAC
     ''' <param name="ntsOfferta">Oggetto offerta contenente i filtri</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Overridable Function RitornaOfferta(ByVal ntsOfferta As NTS_BUSINESS_OBJECTS.NTSOff) As DataTable
+    Overridable Function RitornaOfferta(ByVal ntsOfferta As NTSOff) As DataTable
         Dim strSQL As String = ""
         Try
             ' The whole condition comes from GeneraWhere and must be a complete WHERE expression.

@@ -413,7 +413,7 @@ Partial Public Class CLDVEPNFA
 
     End Function
 
-    Public Overridable Function TestrielabAndRielab(ByVal strDitta As String, ByRef dtrTm As DataRow, _
+    Public Overridable Overloads Function TestrielabAndRielab(ByVal strDitta As String, ByRef dtrTm As DataRow, _
                                                 ByVal lConto As Integer, ByVal strAnscaden As String, _
                                                 ByVal nAnnpar As Integer, ByVal strAlfpar As String, _
                                                 ByVal lNumpar As Integer, ByVal bInt As Boolean, _

@@ -125,7 +125,7 @@ Partial Public Class CLDMGARTV
         Catch ex As Exception
             If IsInTrans Then AnnullaTrans()
             If conn.State = ConnectionState.Open Then conn.Close()
-            Throw New NTSException(GestError(ex, Me, strSQL, SytaVan.oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
 
     End Function
@@ -141,7 +141,7 @@ Partial Public Class CLDMGARTV
             Dim strMsg As String = ""
             Return Me.Var3EspSel(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVarTmp, dttVar1, dttVar2, dttVar3, ds, strMsg)
         Catch ex As Exception
-            Throw New NTSException(GestError(ex, Me, "", SytaVan.oApp.InfoError, "", False))
+            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
         End Try
 
     End Function

@@ -328,7 +328,7 @@ Public Class CLDVEPACK
                   " AND mp_numdoc = " & CLN__STD.NTSCInt(rowsDelete(ntc)("mp_numdoc", System.Data.DataRowVersion.Original)) & _
                   " AND mp_riga = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rowsDelete(ntc)("mp_riga", System.Data.DataRowVersion.Original)))
           strMessErr &= Query
-          Execute(strMessErr, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strMessErr, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
         Next
       End If
 
@@ -351,11 +351,11 @@ Public Class CLDVEPACK
                        "   AND mp_serie = " & CLN__STD.CStrSQL(rowsInsert(ntc)("mp_serie")) & _
                        " AND mp_numdoc = " & CLN__STD.NTSCInt(rowsInsert(ntc)("mp_numdoc")) & _
                        "   AND mp_riga = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rowsInsert(ntc)("mp_riga")))
-          Execute(strMessErr, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strMessErr, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
           strMessErr = "INSERT INTO MOVPAC " & _
                        GetQueryInsertField(dttMovPac, "mp_", "") & " VALUES " & _
                        GetQueryInsertValue(dttMovPac, rowsInsert(ntc), "mp_", "")
-          Execute(strMessErr, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strMessErr, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
         Next
       End If
 
@@ -375,7 +375,7 @@ Public Class CLDVEPACK
                   " AND mp_numdoc = " & CLN__STD.NTSCInt(rowsUpdate(ntc)("mp_numdoc")) & _
                   " AND mp_riga = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rowsUpdate(ntc)("mp_riga")))
           strMessErr &= Query
-          Execute(strMessErr, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strMessErr, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
         Next
       End If
 
@@ -418,7 +418,7 @@ Public Class CLDVEPACK
 			Select Case strOp
 				Case "A"
           strQuery = "INSERT INTO TESTPAC " & GetQueryInsertField(dttTestPac, "tp_") & " VALUES " & GetQueryInsertValue(dttTestPac, dttTestPac.Rows(0), "tp_")
-          Execute(strQuery, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strQuery, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
 				Case "M"
 					strQuery = "UPDATE TESTPAC SET " & GetQueryUpdate(dttTestPac, dttTestPac.Rows(0), "tp_")
           strMessErr = " WHERE codditt = " & CLN__STD.CStrSQL(dttTestPac.Rows(0).Item("codditt")) & _
@@ -426,7 +426,7 @@ Public Class CLDVEPACK
                        " AND tp_serie = " & CLN__STD.CStrSQL(dttTestPac.Rows(0).Item("tp_serie")) & _
                        " AND tp_numdoc = " & CLN__STD.NTSCInt(dttTestPac.Rows(0).Item("tp_numdoc"))
           strQuery &= strMessErr
-          Execute(strQuery, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strQuery, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
 				' Deleting a header also deletes every MOVPAC row with the same company, year,
 				' series and number, in the same transaction.
 				Case "D"
@@ -436,7 +436,7 @@ Public Class CLDVEPACK
                        " AND tp_serie = " & CLN__STD.CStrSQL(dttTestPac.Rows(0).Item("tp_serie")) & _
                        " AND tp_numdoc = " & CLN__STD.NTSCInt(dttTestPac.Rows(0).Item("tp_numdoc"))
           strQuery &= strMessErr
-          Execute(strQuery, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strQuery, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
 
           strQuery = "DELETE FROM MOVPAC "
           strMessErr = "WHERE codditt = " & CLN__STD.CStrSQL(dttTestPac.Rows(0).Item("codditt")) & _
@@ -444,7 +444,7 @@ Public Class CLDVEPACK
                        " AND mp_serie = " & CLN__STD.CStrSQL(dttTestPac.Rows(0).Item("tp_serie")) & _
                        " AND mp_numdoc = " & CLN__STD.NTSCInt(dttTestPac.Rows(0).Item("tp_numdoc"))
           strQuery &= strMessErr
-          Execute(strQuery, pTipoDB:=CLE__APP.DBTIPO.DBPRC, pSqlCnOpened:=cnOpened)
+          Execute(strQuery, tipoDb:=CLE__APP.DBTIPO.DBPRC, dbConn:=cnOpened)
 				' Any other strOp writes nothing and the function returns False.
 				Case Else
           Exit Function

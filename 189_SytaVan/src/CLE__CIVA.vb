@@ -88,7 +88,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -121,7 +121,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
       Return bRet
@@ -139,7 +139,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -168,7 +168,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -185,7 +185,7 @@ Public Class CLE__CIVA
             ' Rejection restores the current value instead of throwing, so the edit completes with
             ' the old value and the message goes out as a remote event.
             e.ProposedValue = e.Row(e.Column.ColumnName)
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182575911250000, "Codice IVA non valido: è consentito l'inserimento solo di codici" & vbNewLine & _
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182575911250000, "Codice IVA non valido: è consentito l'inserimento solo di codici" & vbNewLine & _
                                            "NON compresi fra |" & nMinCodiva & "| e |" & nMaxCodiva & "|.")))
             Exit Sub
          End If
@@ -197,7 +197,7 @@ Public Class CLE__CIVA
             rec = dsShared.Tables("TABCIVA").Select("tb_codciva = " & e.ProposedValue.ToString)
             If rec.Length > 0 Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182575973437500, "Codice IVA già esistente: inserire un nuovo Codice IVA.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182575973437500, "Codice IVA già esistente: inserire un nuovo Codice IVA.")))
                Exit Sub
             End If
          End If
@@ -206,7 +206,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
 
@@ -229,7 +229,7 @@ Public Class CLE__CIVA
          bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABTACQ", "S", strErr, Nothing, "", "", "")
          If Not bRet Then
             e.ProposedValue = e.Row(e.Column.ColumnName)
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576594687500, "Tipo operazione IVA inesistente.")))
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576594687500, "Tipo operazione IVA inesistente.")))
             Exit Sub
          End If
 
@@ -240,7 +240,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -259,7 +259,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -278,7 +278,7 @@ Public Class CLE__CIVA
             bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABSMEL", "N", strErr, Nothing, e.Row("tb_tipel").ToString, "", "")
             If Not bRet Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576654218750, "N° elenco inesistente.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576654218750, "N° elenco inesistente.")))
                Exit Sub
             End If
             e.Row("xx_codtpel") = strErr
@@ -287,7 +287,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -308,7 +308,7 @@ Public Class CLE__CIVA
             bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CIVA", "N", strErr, Nothing, "", "", "")
             If Not bRet Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576702500000, "Cod. IVA per saldo aliquota inesistente.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576702500000, "Cod. IVA per saldo aliquota inesistente.")))
                Exit Sub
             End If
             e.Row("xx_mvcodiva") = strErr
@@ -317,7 +317,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -333,7 +333,7 @@ Public Class CLE__CIVA
             bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CIVA", "N", strErr, Nothing, "", "", "")
             If Not bRet Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576758593750, "Cod. IVA indetraibile corrispondente inesistente.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576758593750, "Cod. IVA indetraibile corrispondente inesistente.")))
                Exit Sub
             End If
             e.Row("xx_codindetr") = strErr
@@ -342,7 +342,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -359,7 +359,7 @@ Public Class CLE__CIVA
             bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CIVA", "N", strErr, Nothing, "", "", "")
             If Not bRet Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576805156250, "Cod. IVA detraibile corrispondente inesistente.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576805156250, "Cod. IVA detraibile corrispondente inesistente.")))
                Exit Sub
             End If
             e.Row("xx_coddetr") = strErr
@@ -368,7 +368,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -384,7 +384,7 @@ Public Class CLE__CIVA
             bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CIVA", "N", strErr, Nothing, "", "", "")
             If Not bRet Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576845156250, "Cod. IVA agricola corrispondente inesistente.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576845156250, "Cod. IVA agricola corrispondente inesistente.")))
                Exit Sub
             End If
             e.Row("xx_codagr") = strErr
@@ -393,7 +393,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -409,7 +409,7 @@ Public Class CLE__CIVA
             bRet = oCldCiva.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CIVA", "N", strErr, Nothing, "", "", "")
             If Not bRet Then
                e.ProposedValue = e.Row(e.Column.ColumnName)
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182576905625000, "Cod. IVA per calcolo teorico inesistente.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182576905625000, "Cod. IVA per calcolo teorico inesistente.")))
                Exit Sub
             End If
             e.Row("xx_codteor") = strErr
@@ -418,7 +418,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -440,7 +440,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -460,7 +460,7 @@ Public Class CLE__CIVA
 
          ' Tells the interface which cell to refresh, as "table§column", e.g.
          ' "TABCIVA§tb_desciva".
-         ThrowRemoteEvent(New SOLNONEXEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
+         ThrowRemoteEvent(New NTSEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
          e.Row.EndEdit()
          e.Row.EndEdit()
 
@@ -473,7 +473,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Sub
@@ -488,7 +488,7 @@ Public Class CLE__CIVA
 
          For c = 0 To rec.Length - 1
             If NTSCInt(rec(c)("tb_codciva")) = 0 Then
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182577065937500, "Il Codice IVA deve essere un valore compreso tra 1 e 9999.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182577065937500, "Il Codice IVA deve essere un valore compreso tra 1 e 9999.")))
                Return False
             ElseIf Not bAllowOperation And NTSCInt(rec(c)("tb_codciva")) >= nMinCodiva And NTSCInt(rec(c)("tb_codciva")) <= nMaxCodiva Then
                For Each col As Data.DataColumn In dsShared.Tables("TABCIVA").Columns
@@ -501,7 +501,7 @@ Public Class CLE__CIVA
                   End If
                Next
                If bParzDiv Then
-                  ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128981061616657168, "Codice IVA non inseribile/modificabile: l'operazione è consentita solo per codici" & vbNewLine & _
+                  ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128981061616657168, "Codice IVA non inseribile/modificabile: l'operazione è consentita solo per codici" & vbNewLine & _
                                                   "NON compresi fra |" & nMinCodiva & "| e |" & nMaxCodiva & "| (nei codici di range riservato è possibile cambiare solo la colonna 'Tipo Operazione', 'Elenchi IVA', 'Sigla per estrazione dati (1)', 'Sigla per estrazione dati (2)', 'Reparto scontrino').")))
                   Return False
                End If
@@ -509,7 +509,7 @@ Public Class CLE__CIVA
             ' The default description is a single space, so a new row fails here until a
             ' description is typed.
             If CLN__STD.NTSCStr(rec(c)("tb_desciva")).Trim = "" Then
-               ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128182577117500000, "Descrizione IVA obbligatoria.")))
+               ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128182577117500000, "Descrizione IVA obbligatoria.")))
                Return False
             End If
          Next
@@ -519,7 +519,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
          End If
       End Try
@@ -556,7 +556,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Function
@@ -571,13 +571,13 @@ Public Class CLE__CIVA
       Try
 
          If Not bAllowOperation And NTSCInt(dtrOld("tb_codciva")) >= nMinCodiva And NTSCInt(dtrOld("tb_codciva")) <= nMaxCodiva Then
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128981065345811035, "Attenzione!" & vbNewLine & _
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128981065345811035, "Attenzione!" & vbNewLine & _
                                                        "Il Codice IVA non cancellabile!" & vbNewLine & _
                                                        "E' consentita la cancellazione solo di codici" & vbNewLine & _
                                                        "NON compresi fra |" & nMinCodiva & "| e |" & nMaxCodiva & "|.")))
             Return False
          ElseIf Not oCldCiva.TestPreCancella(strDittaCorrente, NTSCInt(dtrOld("tb_codciva")), strMsg) Then
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130931098895495651, "Attenzione!" & vbNewLine & _
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130931098895495651, "Attenzione!" & vbNewLine & _
                                                        "Il Codice IVA non cancellabile, perché presente in:" & vbNewLine & oApp.Tr(Me, 130931099332850036, strMsg))))
 
             Return False
@@ -589,7 +589,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
          End If
       End Try
@@ -604,13 +604,13 @@ Public Class CLE__CIVA
       Try
 
          If strCod = "0" Then
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130722814774277525, "Codice iva obbligatorio.")))
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130722814774277525, "Codice iva obbligatorio.")))
             Return False
          ElseIf oCldCiva.ValCodiceDb(strCod, strDittaCorrente, "TABCIVA", "N", "", Nothing, "", "", "") Then
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130722814796309339, "Codice iva '|" & strCod & "|' già esistente.")))
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130722814796309339, "Codice iva '|" & strCod & "|' già esistente.")))
             Return False
          ElseIf Not bAllowOperation And NTSCInt(strCod) >= nMinCodiva And NTSCInt(strCod) <= nMaxCodiva Then
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130723689905004733, "Codice IVA non inseribile: l'operazione è consentita solo per codici" & vbNewLine & _
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130723689905004733, "Codice IVA non inseribile: l'operazione è consentita solo per codici" & vbNewLine & _
                                                        "NON compresi fra |" & nMinCodiva & "| e |" & nMaxCodiva & "|.")))
             Return False
          Else
@@ -620,7 +620,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
          End If
       End Try
@@ -675,7 +675,7 @@ Public Class CLE__CIVA
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
          Else
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
          End If
       End Try
    End Function

@@ -68,7 +68,7 @@ Partial Public Class CLDCGPRIN
 
             'Aggiorna i raggruppamenti dei pagamenti
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            clegroup.SOLNONEXGroupBy(ds.Tables("PRINCPAG"), dttLastPrin, _
+            clegroup.NTSGroupBy(ds.Tables("PRINCPAG"), dttLastPrin, _
                                 "rxp_datregr, rxp_numregr, rxp_rigaregr, sum(rxp_totincpag) as TOT", "", _
                                 "rxp_datregr, rxp_numregr, rxp_rigaregr")
 

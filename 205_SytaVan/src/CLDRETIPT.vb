@@ -23,7 +23,7 @@ Public Class CLDRETIPT
 
       Try
 
-         strScriviActlog = GetSettingBus("BSRETIPT", "OPZIONI", ".", "ScriviActlog", "0")
+         strScriviActlog = GetSettingBus("BSRETIPT", "OPZIONI", ".", "ScriviActlog", "0", " ", "0")
          ' A single space means the option is unset for this program, and the application default
          ' decides. Any value other than "-1" keeps the audit log off.
          If strScriviActlog = " " Then
@@ -154,7 +154,7 @@ Public Class CLDRETIPT
 
       Try
 
-         strScriviActlog = GetSettingBus("BSRETIPT", "OPZIONI", ".", "ScriviActlog", "0")
+         strScriviActlog = GetSettingBus("BSRETIPT", "OPZIONI", ".", "ScriviActlog", "0", " ", "0")
          If strScriviActlog = " " Then
             If oApp.ScriviActlogD = True Then strScriviActlog = "-1"
          End If

@@ -66,7 +66,7 @@ namespace SytaVan
 				// A customisation class may replace this method entirely; its returned table is
 				// read back from position 21 of the argument list, which matches dttOut in
 				// tmpArgs.
-				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, ref oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
+				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
 				{
 					// Index 21 must stay aligned with dttOut's position in tmpArgs if parameters
 					// are added or reordered.
@@ -190,7 +190,7 @@ namespace SytaVan
 				// The article filter is translated only after the WHERE clause exists, so it is
 				// appended with the artico join already in place.
 				if (! String.IsNullOrEmpty(strWhereOutArtico))
-                    TraduciWhere(strWhereOutArtico, ref strWhereOut);
+                    strWhereOut = TraduciWhere(strWhereOutArtico, strWhereOut);
 
 				if (bModRA)
 				{
@@ -256,7 +256,7 @@ namespace SytaVan
 				// within the company.
 				strSQL = "SELECT top 1 testord.td_numord FROM testord WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND td_tipork = " + CLN__STD.CStrSQL(strTipoDoc) + " AND td_anno = " + Convert.ToString(nAnno) + " AND td_serie = " + CLN__STD.CStrSQL(strSerie) + " AND td_numord = " + lNumdoc.ToString();
 				System.Data.DataSet dsTmp = null;
-				objRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TEST", ref dsTmp);
+				objRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TEST", dsTmp);
 				if (objRecordset.Tables["TEST"].Rows.Count > 0)
 					functionReturnValue = true;
 				objRecordset.Dispose();
@@ -301,7 +301,7 @@ namespace SytaVan
 				object oThis = this;
 				// Positions 20 and 22 in tmpParams correspond to dtrOl and dttOut; keep them in
 				// step with tmpArgs.
-				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, ref oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
+				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
 				{
 					dtrOl = (System.Data.DataRow) tmpParams[20];
 					dttOut = (System.Data.DataTable) tmpParams[22];
@@ -421,7 +421,7 @@ namespace SytaVan
 						strSQLBase = "SELECT * FROM ordlist INNER JOIN artico ON ordlist.codditt = artico.codditt AND ordlist.ol_codart = artico.ar_codart";
 					} 
                     if (!String.IsNullOrEmpty(strWhereOutArtico))
-                        TraduciWhere(strWhereOutArtico, ref strFiltro3);
+                        strFiltro3 = TraduciWhere(strWhereOutArtico, strFiltro3);
 				} 
 
 				// Ordering by proposal first keeps each request's lines together when the caller

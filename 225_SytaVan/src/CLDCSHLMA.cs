@@ -49,7 +49,7 @@ namespace SytaVan
             try
             {
                 object oThis = this;
-                if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, ref oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref Args, ref oResult))
+                if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref Args, ref oResult))
                 {
                     dsHlma = (DataSet)Args[12];
                     return Convert.ToBoolean(oResult);
@@ -84,10 +84,10 @@ namespace SytaVan
                 if (lHlmaConto != 0)
                     strSQL = strSQL + " AND rl_conto = " + CLN__STD.CStrSQL(lHlmaConto);
                 if (!string.IsNullOrEmpty(strFxaxWhere))
-                    TraduciWhere(strFxaxWhere, ref strSQL);
+                    strSQL = TraduciWhere(strFxaxWhere, strSQL);
 
                 DataSet dsTmp = null;
-                dsHlma = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", ref dsTmp, null);
+                dsHlma = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", dsTmp, null);
                 for (int n = 0; n <= dsHlma.Tables["NNMATRICS"].Rows.Count - 1; n++)
                 {
                     DataRow rowHlma = dsHlma.Tables["NNMATRICS"].Rows[n];
@@ -154,7 +154,7 @@ namespace SytaVan
             {
                 strSQL = "SELECT * FROM tabaext WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tb_tipork = " + CLN__STD.CStrSQL(strTipoConto);
                 DataSet dsTmp = null;
-                dsTabaext = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABAEXT", ref dsTmp, null);
+                dsTabaext = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABAEXT", dsTmp, null);
                 if (dsTabaext.Tables["TABAEXT"].Rows.Count > 0)
                     bolRetVal = true;
                 return bolRetVal;
@@ -184,7 +184,7 @@ namespace SytaVan
                 strSQL = strSQL + " ORDER BY codditt, rlc_codart, rlc_matric, rlc_riga";
 
                 DataSet dsTmp = null;
-                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRCOM", ref dsTmp, null);
+                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRCOM", dsTmp, null);
                 return true;
             }
             catch (Exception e)
@@ -212,7 +212,7 @@ namespace SytaVan
                 strSQL = strSQL + " ORDER BY codditt, rlc_codart, rlc_matric, rlc_riga";
 
                 DataSet dsTmp = null;
-                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", ref dsTmp, null);
+                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", dsTmp, null);
                 return true;
             }
             catch (Exception e)

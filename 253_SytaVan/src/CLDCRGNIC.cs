@@ -14,7 +14,7 @@ namespace SytaVan
 	using Microsoft.VisualBasic.CompilerServices;
 	
 	
-	public class CLDCRGNIC
+	public partial class CLDCRGNIC
 		: CLD__BASE
 	{
 		[DebuggerNonUserCode()]
@@ -160,7 +160,7 @@ namespace SytaVan
 				pars = new ArrayList(new object[] {strDitta, lCodlead, nCodmast, nCodpaga, nListino, bGestAnaext, lContoOut, bCreaAnagen});
 				objThis = this;
 				// codice che verifica se esiste un custom della funzione, se esiste la esegue
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, ref objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
 				{
 					// vedo se la funzione del figlio restituisce un codice conto
 					lContoOut = CLN__STD.NTSCInt(pars[6]);
@@ -488,7 +488,7 @@ namespace SytaVan
 				pars = new ArrayList(new object[] {strDitta, nAnno, strSerie, lNumord, lVers, dttOut, strSoloConfermate});
 				objThis = this;
 				// codice che verifica se esiste un custom della funzione, se esiste la esegue
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, ref objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
 				{
 					// passo i parametri al ritorno
 					dttOut = (DataTable)pars[5];
@@ -728,7 +728,7 @@ namespace SytaVan
 				p = null;
 				pars = new ArrayList(new object[] {strDitta, bSerie, strSerie, strDatordini, strDatordfin, strDatrilaini, strDatrilafin, nCodlead, nCodagen, dttOut, nAnno, lNumoff, nRevis});
 				objThis = this;
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, ref objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
 				{
 					dttOut = (DataTable)pars[9];
 					return Conversions.ToBoolean(p);

@@ -1,0 +1,49 @@
+// Members of CLD__BASE that CLE__MENU (258) and the data parts (CLDDBSTDB, CLDCGBICE, CLDVEBOLL)
+// call as base members: the writing of the options that GetSettingBus and GetSettingBusDitt read.
+using System;
+using System.Data;
+using System.Data.Common;
+namespace SytaVan
+{
+	public partial class CLD__BASE
+	{
+		/// <summary>
+		/// Writes a program option into regprop (procedure database), where GetSettingBus reads it:
+		/// the row of strIdut (" " the common one) replaces the one there. The three folder
+		/// attributes that callers pass after strIdut ("NS.", "...", or True/False) describe the
+		/// folder of regdir, not the value, and are not stored here.
+		/// </summary>
+		public virtual bool SaveSettingBus(string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strValprop,
+			string strIdut = " ", object oAttr1 = null, object oAttr2 = null, object oAttr3 = null)
+		{
+			string strIdutDb = CLN__STD.NTSCStr(strIdut) == "" ? " " : strIdut;
+			string strWhere = " WHERE rp_liv1 = " + CLN__STD.CStrSQL(strLiv1) + " AND rp_liv2 = " + CLN__STD.CStrSQL(strLiv2) +
+				" AND rp_liv3 = " + CLN__STD.CStrSQL(strLiv3) + " AND rp_idut = " + CLN__STD.CStrSQL(strIdutDb) +
+				" AND rp_nomprop = " + CLN__STD.CStrSQL(strNomprop);
+			Execute("DELETE FROM regprop" + strWhere, CLE__APP.DBTIPO.DBPRC);
+			Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (" +
+				CLN__STD.CStrSQL(strLiv1) + ", " + CLN__STD.CStrSQL(strLiv2) + ", " + CLN__STD.CStrSQL(strLiv3) + ", " +
+				CLN__STD.CStrSQL(strIdutDb) + ", " + CLN__STD.CStrSQL(strNomprop) + ", " + CLN__STD.CStrSQL(strValprop) + ")", CLE__APP.DBTIPO.DBPRC);
+			return true;
+		}
+
+		/// <summary>
+		/// Writes a company option of strDitta into regdir (company database), where
+		/// GetSettingBusDitt reads it; as SaveSettingBus otherwise.
+		/// </summary>
+		public virtual bool SaveSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strValprop,
+			string strIdut = " ", object oAttr1 = null, object oAttr2 = null, object oAttr3 = null)
+		{
+			string strIdutDb = CLN__STD.NTSCStr(strIdut) == "" ? " " : strIdut;
+			string strWhere = " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND rd_liv1 = " + CLN__STD.CStrSQL(strLiv1) +
+				" AND rd_liv2 = " + CLN__STD.CStrSQL(strLiv2) + " AND rd_liv3 = " + CLN__STD.CStrSQL(strLiv3) +
+				" AND rd_idut = " + CLN__STD.CStrSQL(strIdutDb) + " AND rd_nomprop = " + CLN__STD.CStrSQL(strNomprop);
+			Execute("DELETE FROM regdir" + strWhere, CLE__APP.DBTIPO.DBAZI);
+			Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES (" +
+				CLN__STD.CStrSQL(strDitta) + ", " + CLN__STD.CStrSQL(strLiv1) + ", " + CLN__STD.CStrSQL(strLiv2) + ", " +
+				CLN__STD.CStrSQL(strLiv3) + ", " + CLN__STD.CStrSQL(strIdutDb) + ", " + CLN__STD.CStrSQL(strNomprop) + ", " +
+				CLN__STD.CStrSQL(strValprop) + ")", CLE__APP.DBTIPO.DBAZI);
+			return true;
+		}
+	}
+}

@@ -1,0 +1,100 @@
+Option Strict Off
+Option Explicit On
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The base of the table entities: it creates the data class of the program (strNomeDal, BD__BASE
+''' unless the entity names its own), holds the DataSet that the form binds (dsShared) and the
+''' table it edits, and sends messages to the form through RemoteEvent.
+''' </summary>
+Public Class CLE__BASE
+  Public Event RemoteEvent As NTSEventHandler
+
+  Public oApp As CLE__APP
+  Public oScript As INT__SCRIPT
+  Public oCleLbmenu As Object
+  Public ocldBase As CLD__BASE
+  Public strNomeDal As String = "BD__BASE"
+  Public strNomeTabella As String = ""
+  Public strDittaCorrente As String = ""
+  Public dsShared As DataSet
+  Public bHasChanges As Boolean = False
+  Public strPrevCelValue As String = ""
+  Public strActLog As String = ""
+  Public strActLogProg As String = ""
+  Public strActLogNomOggLog As String = ""
+  Public strActLogDesLog As String = ""
+  Private nDbVersionMajor As Integer = 0
+  Private nDbVersionMinor As Integer = 0
+
+  ''' <summary>Keeps the highest database version that the entity needs, for its data class.</summary>
+  Public Sub SetDbVersionNeeded(ByVal nMajor As Integer, ByVal nMinor As Integer)
+    If nDbVersionMajor > nMajor OrElse (nDbVersionMajor = nMajor AndAlso nDbVersionMinor > nMinor) Then Exit Sub
+    nDbVersionMajor = nMajor
+    nDbVersionMinor = nMinor
+  End Sub
+
+  Public Overridable Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, _
+                                   ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
+    oApp = App
+    oScript = oScriptEngine
+    Me.oCleLbmenu = oCleLbmenu
+    strNomeTabella = strTabella
+    ' The data class is SytaVan.CLD + the assembly name without its "BD" (BD__CIVA gives CLD__CIVA).
+    Dim asm As Assembly = Assembly.LoadFrom(Path.Combine(CLN__STD.DirParti(App.NetDir, strNomeDal), strNomeDal & ".dll"))
+    ocldBase = CType(Activator.CreateInstance(asm.GetType("SytaVan.CLD" & strNomeDal.Substring(2), True, True)), CLD__BASE)
+    ocldBase.Init(App)
+    ocldBase.SetDbVersionNeeded(nDbVersionMajor, nDbVersionMinor)
+    Return True
+  End Function
+
+  Public Sub ThrowRemoteEvent(ByVal e As NTSEventArgs)
+    RaiseEvent RemoteEvent(Me, e)
+  End Sub
+
+  Public Overridable Function Apri(ByVal strDitta As String, ByRef ds As DataSet) As Boolean
+    strDittaCorrente = strDitta
+    If Not ocldBase.LeggiTabellaSemplice(strDitta, strNomeTabella, ds) Then Return False
+    ocldBase.SetTableDefaultValueFromDB(strNomeTabella, ds)
+    SetDefaultValue(ds)
+    dsShared = ds
+    AddHandler dsShared.Tables(strNomeTabella).ColumnChanging, AddressOf Me.BeforeColUpdate
+    AddHandler dsShared.Tables(strNomeTabella).ColumnChanged, AddressOf Me.AfterColUpdate
+    bHasChanges = False
+    Return True
+  End Function
+
+  Public Overridable Sub SetDefaultValue(ByRef ds As DataSet)
+  End Sub
+
+  Public Overridable Sub BeforeColUpdate(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+  End Sub
+
+  Public Overridable Sub AfterColUpdate(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+    bHasChanges = True
+  End Sub
+
+  Public Overridable Function TestPreSalva() As Boolean
+    Return True
+  End Function
+
+  Public Overridable Function Salva(ByVal bDelete As Boolean) As Boolean
+    If Not bDelete AndAlso Not TestPreSalva() Then Return False
+    If ocldBase.ScriviTabellaSemplice(strDittaCorrente, strNomeTabella, dsShared.Tables(strNomeTabella), strActLogProg, strActLogNomOggLog, strActLogDesLog) Then bHasChanges = False
+    Return Not bHasChanges
+  End Function
+
+  ''' <summary>Drops the edits not yet saved.</summary>
+  Public Overridable Function Ripristina() As Boolean
+    dsShared.Tables(strNomeTabella).RejectChanges()
+    bHasChanges = False
+    Return True
+  End Function
+
+  Public Overridable ReadOnly Property RecordIsChanged() As Boolean
+    Get
+      Return bHasChanges
+    End Get
+  End Property
+End Class

@@ -1,0 +1,39 @@
+-- The rows the start needs: one operator, one company and its database entry, the menu rows of
+-- a few programs. The values follow db/settings (database sytavan on 127.0.0.1, user sytavan).
+-- Idempotent: each row is written again over itself.
+
+-- The operator admin / admin: enabled, password without expiry, of the administrators group
+-- (OpGruppo 0), Italian (OpCodling 0), working on the database sytavan.
+DELETE FROM operat WHERE opnome = 'admin';
+INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opruolo, opcodling, oploginsql, oppasssql,
+                    opgruppo, opsulimiti, opsumail, opsutipouser, opdescont, opdescont2)
+VALUES ('admin', 'admin', 'S', '2099-12-31', 'sytavan', ' ', 0, ' ', ' ',
+        0, 'N', ' ', 'N', 'Amministratore', ' ');
+
+-- The database of the company, as CLD__MENU.AddNewDitt registers one (the connection in the
+-- SQL Server form that the SQL Server stand-in reads).
+DELETE FROM aziende WHERE azcodaz = 'sytavan';
+INSERT INTO aziende (azcodaz, azdescr, azopgrup, azext, azdatatype, azconnect, azprefix, azsubdatatype,
+                     az_adoprovider, az_adoconnect, az_rdsservername)
+VALUES ('sytavan', 'SytaVan', 0, 'sytavan', 'Access',
+        'ODBC;Driver={SQL Server};Server=127.0.0.1;Database=sytavan;UID=sytavan;PWD=sytavan;', NULL, 'SQLServer7',
+        'SQLOLEDB', 'Data Source=127.0.0.1;Initial Catalog=sytavan;User ID=sytavan;Password=sytavan', NULL);
+
+-- The company.
+DELETE FROM tabanaz WHERE codditt = 'DEMO';
+INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon, tb_azpiva, tb_escomp, tb_azcap, tb_codattx)
+VALUES ('DEMO', 'SytaVan demo', ' ', ' ', '01234567897', 2024, ' ', ' ');
+
+-- The general settings row that CLD__MENU.LegModuli reads.
+DELETE FROM tabinsg WHERE tb_codinsg = 1;
+INSERT INTO tabinsg (tb_codinsg) VALUES (1);
+
+-- The menu: Tabelle > Tabelle generali > three programs (MnProgr the assembly, MnParam the class;
+-- MnLungdescr 2 a Windows program, 0 a menu heading; headings have MnProgr '.').
+DELETE FROM menupop WHERE mnliv1 = 1;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (0, 1, 0, 0, 'Tabelle', '.', NULL, ' ', 'Tabelle', ' ', 0),
+       (1, 1, 1, 0, 'Tabelle generali', '.', NULL, ' ', 'Tabelle generali', ' ', 0),
+       (2, 1, 1, 1, 'Codici IVA', 'BN__CIVA', 'FRM__CIVA', ' ', 'Codici IVA', 'TABCIVA', 2),
+       (2, 1, 1, 2, 'Condizioni di pagamento', 'BN__PAGA', 'FRM__PAGA', ' ', 'Condizioni di pagamento', 'TABPAGA', 2),
+       (2, 1, 1, 3, 'Numeratori', 'BN__NUME', 'FRM__NUME', ' ', 'Numeratori', 'TABNUMA', 2);

@@ -1,0 +1,163 @@
+-- Part 003 (CLD__CIVA): the tables and columns that its SQL reads and writes. Types from the code;
+-- shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anaziva (ai_aanno varchar(50));
+ALTER TABLE anaziva ADD COLUMN IF NOT EXISTS ai_aanno varchar(50);
+ALTER TABLE anaziva ADD COLUMN IF NOT EXISTS ai_codivapr numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artest (ae_codartf varchar(50));
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codartf varchar(50);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codiva numeric(18,6);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codmarc varchar(50);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_forn varchar(50);
+
+CREATE TABLE IF NOT EXISTS artico (ar_codart varchar(50));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(50);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS movcom (mc_codiva numeric(18,6));
+ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_codiva numeric(18,6);
+ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_numcom varchar(50);
+ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_riga varchar(50);
+
+CREATE TABLE IF NOT EXISTS moviva (mi_codiva numeric(18,6));
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_codiva numeric(18,6);
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_datreg timestamp;
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_numreg varchar(50);
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_riga varchar(50);
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_rigareg numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS movmag (mm_anno varchar(50));
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_anno varchar(50);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numdoc varchar(50);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga varchar(50);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(50);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_tipork varchar(50);
+
+CREATE TABLE IF NOT EXISTS movoff (mo_anno varchar(50));
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_anno varchar(50);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_codiva numeric(18,6);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_numord varchar(50);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_riga varchar(50);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_serie varchar(50);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_tipork varchar(50);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_vers varchar(50);
+
+CREATE TABLE IF NOT EXISTS movord (mo_anno varchar(50));
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_anno varchar(50);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codiva numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_numord varchar(50);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_riga varchar(50);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_serie varchar(50);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tipork varchar(50);
+
+CREATE TABLE IF NOT EXISTS movpar (mm_anno varchar(50));
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_anno varchar(50);
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_numdoc varchar(50);
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_riga varchar(50);
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_serie varchar(50);
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_tipork varchar(50);
+
+CREATE TABLE IF NOT EXISTS movprb (mm_anno varchar(50));
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_anno varchar(50);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_numdoc varchar(50);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_riga varchar(50);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_serie varchar(50);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_tipork varchar(50);
+
+CREATE TABLE IF NOT EXISTS movusat (mu_codiva numeric(18,6));
+ALTER TABLE movusat ADD COLUMN IF NOT EXISTS mu_codiva numeric(18,6);
+ALTER TABLE movusat ADD COLUMN IF NOT EXISTS mu_codusat varchar(50);
+ALTER TABLE movusat ADD COLUMN IF NOT EXISTS mu_progr varchar(50);
+
+CREATE TABLE IF NOT EXISTS ordlist (ol_codiva numeric(18,6));
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_progr varchar(50);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(50);
+
+CREATE TABLE IF NOT EXISTS prinot (pn_codiva numeric(18,6));
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_codiva numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg varchar(50);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_riga varchar(50);
+
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva varchar(50), PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codagr numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codciva varchar(50);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_coddetr numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codindetr numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codteor numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codtpel numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_mvcodiva numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipacq numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipel numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabpece (tb_codpece numeric(18,6), PRIMARY KEY (tb_codpece));
+ALTER TABLE tabpece ADD COLUMN IF NOT EXISTS tb_codivafc numeric(18,6);
+ALTER TABLE tabpece ADD COLUMN IF NOT EXISTS tb_codpece numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabpecg (tb_codpecg numeric(18,6), PRIMARY KEY (tb_codpecg));
+ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_codivafc numeric(18,6);
+ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_codpecg numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabpriv (tb_anno varchar(50));
+ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_anno varchar(50);
+ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_numereg varchar(50);
+ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_pcodiva numeric(18,6);
+ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_tiporeg varchar(50);
+
+CREATE TABLE IF NOT EXISTS tabrear (codditt varchar(12));
+ALTER TABLE tabrear ADD COLUMN IF NOT EXISTS codditt varchar(12);
+
+CREATE TABLE IF NOT EXISTS tabriel (tb_annoes varchar(50));
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_annoes varchar(50);
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_pcodiva numeric(18,6);
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_tipork varchar(50);
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_unumreg varchar(50);
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_utipreg varchar(50);
+
+CREATE TABLE IF NOT EXISTS tabsmel (codditt varchar(12), tb_codsmel numeric(18,6), PRIMARY KEY (codditt, tb_codsmel));
+ALTER TABLE tabsmel ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE tabsmel ADD COLUMN IF NOT EXISTS tb_codsmel numeric(18,6);
+ALTER TABLE tabsmel ADD COLUMN IF NOT EXISTS tb_numsmel numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabtacq (tb_codtacq numeric(18,6), PRIMARY KEY (tb_codtacq));
+ALTER TABLE tabtacq ADD COLUMN IF NOT EXISTS tb_codtacq numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabtpco (tb_codtpco numeric(18,6), PRIMARY KEY (tb_codtpco));
+ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codivaai numeric(18,6);
+ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codivac numeric(18,6);
+ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codtpco numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabvpar (tb_codvpar varchar(50), PRIMARY KEY (tb_codvpar));
+ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_codvpar varchar(50);
+ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_pcodiva numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testcom (tc_codiva_1 integer);
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_1 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_2 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_3 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_4 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_5 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_6 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_7 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_8 integer;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_numcom varchar(50);
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_tipork varchar(50);
+
+CREATE TABLE IF NOT EXISTS testmag (tm_anno varchar(50));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno varchar(50);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_1 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_2 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_3 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_4 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_5 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_6 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_7 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva_8 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc varchar(50);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_serie varchar(50);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(50);

@@ -1,0 +1,165 @@
+-- Part 020 (CLDCSGSCO): the tables and columns that its SQL reads and writes, in their
+-- plainest form. Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anagca (codditt varchar(12));
+ALTER TABLE anagca ADD COLUMN IF NOT EXISTS ac_conto numeric(18,6);
+ALTER TABLE anagca ADD COLUMN IF NOT EXISTS ac_descr1 varchar(255);
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_cap numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_citta numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codfis varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_contatt numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr2 varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_email numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_faxtlx numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_indir varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_pariva numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_prov varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_stato numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_telef numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_usaem numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_website numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codalt numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_desint varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_flmod varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gif1 numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gif2 numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_note varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_numecr numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sostit numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicaz numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 varchar(255);
+
+CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12));
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_capdest numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_inddest varchar(255);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_locdest varchar(255);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_nomdest varchar(255);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_prodest numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_stato numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_telef numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS nncontras (codditt varchar(12));
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_cartcanas numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_clifor numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_codcena numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_coddest numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_codiva numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_codnntc numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_commeca numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_conto numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_contocontr numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_controp numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_datadec1 numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_datastip timestamp;
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_newcontr numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_numcontr timestamp;
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_opabit numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_status varchar(1);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_tipocon varchar(1);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_ultagg timestamp;
+
+CREATE TABLE IF NOT EXISTS nnmatrics (codditt varchar(12));
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_codart varchar(255);
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_conto numeric(18,6);
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_matric varchar(255);
+
+CREATE TABLE IF NOT EXISTS nnmovctra (codditt varchar(12));
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_canone numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_canonean numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_canonef numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_canonefat numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_cartcanas numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codart varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codiva numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_contocontr numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_controp numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_datdisd timestamp;
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_datiniz timestamp;
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_descanf varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_fatturato numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_matric varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_note varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_opnome numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_provv varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_provv2 varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont1_1 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont1_2 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont1_3 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont1_4 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont2_1 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont2_2 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont2_3 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont2_4 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_quant numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_riga numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rigapadre numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_tiporiga varchar(255);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_ultagg timestamp;
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_vprovv numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_vprovv2 numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS nnrinnovi (codditt varchar(12));
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_canonefat numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_codcage numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_codcage2 numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_codpaga numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_fatturato varchar(1);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_numcontr numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_pathfile varchar(255);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_statusp varchar(1);
+
+CREATE TABLE IF NOT EXISTS organig (codditt varchar(12));
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codlead numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont varchar(255);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 varchar(255);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_tipork varchar(1);
+
+CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage numeric(18,6), PRIMARY KEY (codditt, tb_codcage));
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_codforn numeric(18,6);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
+ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
+ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_concova numeric(18,6);
+ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabnntc (codditt varchar(12), tb_codnntc numeric(18,6), PRIMARY KEY (codditt, tb_codnntc));
+ALTER TABLE tabnntc ADD COLUMN IF NOT EXISTS tb_cartcanas numeric(18,6);
+ALTER TABLE tabnntc ADD COLUMN IF NOT EXISTS tb_desnntc varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga numeric(18,6), PRIMARY KEY (tb_codpaga));
+ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabpecs (codditt varchar(12), tb_codpecs numeric(18,6), PRIMARY KEY (codditt, tb_codpecs));
+ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_gestprzucan numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numcontr numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_rinnid numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
+

@@ -1,0 +1,138 @@
+-- Part 021 (CLDDWGEND): the tables and columns that its SQL reads and writes, in their
+-- plainest form. Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anazmod (codditt varchar(12));
+ALTER TABLE anazmod ADD COLUMN IF NOT EXISTS am_abilit numeric(18,6);
+ALTER TABLE anazmod ADD COLUMN IF NOT EXISTS am_modulo numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artdefx (codditt varchar(12));
+ALTER TABLE artdefx ADD COLUMN IF NOT EXISTS adx_lgiaini numeric(18,6);
+ALTER TABLE artdefx ADD COLUMN IF NOT EXISTS adx_lvgiaini numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_perqta numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12));
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_esist numeric(18,6);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_fase numeric(18,6);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS dwarehe (codditt varchar(12));
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_anno numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_anno2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_annotco numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_asccostorel numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_ascquant numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_codart varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_codcage numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_coddest2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_codlavo numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_codpaga numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_colli numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_commeca varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_conto numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_costorel numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_costorelf numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_darave numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_datfin timestamp;
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_datini timestamp;
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_datmov varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_datmov2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_datord timestamp;
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_escomp numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_fase varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_giorno numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_giorno2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_giosett numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_giosett2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_integr numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_magaz numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_mese numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_mese2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_numdoc numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_origca numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_perqta numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_progr varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_quad numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_quad2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_quant numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_quantfatt numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_quantordi numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_riga numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_scenario numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_scpcostorel numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_scpquant numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_sem numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_sem2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_serie varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_settim numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_settim2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_tipo varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_tipore varchar(255);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_trim numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_trim2 numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_unmis numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valfatt numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valfattval numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valordi numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valordival numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valore numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valoreval numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_valprelist numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_vprovv numeric(18,6);
+ALTER TABLE dwarehe ADD COLUMN IF NOT EXISTS dw_vprovv2 numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS dwimpdime (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS dwimpsce (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS keymag (codditt varchar(12));
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_aammgg timestamp;
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_anno numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_carscar numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_causale numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_magaz numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_numdoc numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_riga numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_serie varchar(255);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_tipork varchar(255);
+
+CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12));
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_anno numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numdoc numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numpac numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numpex numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_valore numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ordertbl (ot_nometab varchar(255));
+ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_perditta numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtulap timestamp;
+
+CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum numeric(18,6), PRIMARY KEY (tb_codcaum));
+
+CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco numeric(18,6), PRIMARY KEY (codditt, tb_codesco));
+
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
+
+CREATE TABLE IF NOT EXISTS tabpeve (tb_codpeve numeric(18,6), PRIMARY KEY (tb_codpeve));
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_conclpriv numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ttdwcost (codditt varchar(12));
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_anno numeric(18,6);
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_codart varchar(255);
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_costoun numeric(18,6);
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_fase numeric(18,6);
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_giorno numeric(18,6);
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_mese numeric(18,6);
+

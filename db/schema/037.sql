@@ -1,0 +1,157 @@
+-- Part 037 (CLDXXFLDO): the tables and columns that its SQL reads and writes. Types from the code;
+-- shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS instid integer;
+
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead varchar(50), PRIMARY KEY (codditt, le_codlead));
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 varchar(255);
+
+CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(3), mm_anno integer, mm_serie varchar(3), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npanno numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npnum numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npriga numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npserie varchar(3);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_nptipo numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ortipo numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(3), mo_anno integer, mo_serie varchar(3), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oaanno numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oanum numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oaserie varchar(3);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oatipo numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqanno numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqnum numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqserie varchar(3);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqtipo numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqvers numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(3), mm_anno integer, mm_serie varchar(3), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ortipo numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numpar integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_riga integer;
+
+CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_codpaga integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datreg timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datsca timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_dtsaldato timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numpar integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numrata integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabcauc (codditt varchar(12), tb_codcauc integer, PRIMARY KEY (codditt, tb_codcauc));
+ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_descauc varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabpaga (codditt varchar(12), tb_codpaga integer, PRIMARY KEY (codditt, tb_codpaga));
+ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_destpbf varchar(255);
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_przbol numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(3), tm_anno integer, tm_serie varchar(3), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alffat numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpar numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annfat numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annpar numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_conto integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_magaz integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numfat integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numpar integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_scorpo numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf varchar(3);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tiporkfat varchar(3);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_valuta numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12));
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno integer;
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead varchar(50);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_conto integer;
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_datord timestamp;
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_numord integer;
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_scorpo numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_serie varchar(3);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipobf varchar(3);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(3);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_valuta numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers integer;
+
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(3), td_anno integer, td_serie varchar(3), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codlead varchar(50);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_conto integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_datord timestamp;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_magaz integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_scorpo numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipobf varchar(3);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_valuta numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_vers integer;
+
+CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(3), tm_anno integer, tm_serie varchar(3), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_conto integer;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_magaz integer;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipobf varchar(3);
+
+CREATE TABLE IF NOT EXISTS ttfldolin (codditt varchar(12));
+ALTER TABLE ttfldolin ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE ttfldolin ADD COLUMN IF NOT EXISTS ttl_attrib numeric(18,6);
+ALTER TABLE ttfldolin ADD COLUMN IF NOT EXISTS ttl_nodoidl numeric(18,6);
+ALTER TABLE ttfldolin ADD COLUMN IF NOT EXISTS ttl_nodoidr numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ttfldonod (codditt varchar(12));
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_alfpar numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_anno integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_annpar numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_attrib numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_conto integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_datreg timestamp;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_desconto varchar(255);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_livello numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_nodoid numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_note varchar(255);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_numero integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_numpar integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_numrata integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_numreg integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_order integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_rigareg integer;
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_serie varchar(3);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_tipoogg numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_tipork varchar(3);

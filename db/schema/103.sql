@@ -1,0 +1,62 @@
+-- Part 103 (CLDPRELMP): the tables and columns that its SQL reads and writes, in their plainest form.
+-- Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS provvig (pv_impvpag numeric(18,6));
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_alfpart numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_anno numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_annpart numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_codage numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_conto numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_datmatu timestamp;
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_datscad timestamp;
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_datscadeff timestamp;
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_dtsaldato timestamp;
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_flag varchar(1);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_impscad numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_impvmat numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_impvpag numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_numdoc numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_numpart numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_numrat numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_origine varchar(255);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_progr integer;
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_provv numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_scflsaldato varchar(1);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_segno numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_serie varchar(255);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tipdoc varchar(255);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tippaga numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_totfatt numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_totomag numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datreg timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datsca timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_dtsaldato timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_flsaldato varchar(1);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_importo numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_insolu varchar(255);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numrata numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_tippaga numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage numeric(18,6), PRIMARY KEY (codditt, tb_codcage));
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_cauraggef varchar(255);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_codcage numeric(18,6);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage varchar(50);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_giorni varchar(255);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_tippro varchar(255);

@@ -1,0 +1,296 @@
+-- Part 144 (CLDORGSOL): the tables and columns that its SQL reads and writes, in their
+-- plainest form. Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 varchar(255);
+
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12));
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12));
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr varchar(255);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase numeric(18,6);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_livmindb numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_coddb numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtagl numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gescomm numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_geslotti numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gestmatr numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesubic numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_livmindb numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipoopz varchar(255);
+
+CREATE TABLE IF NOT EXISTS cicli (codditt varchar(12));
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_codcent numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_coddb varchar(255);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_dtfival timestamp;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_dtinval timestamp;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_fase numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_magcent numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_magtran numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 varchar(255);
+
+CREATE TABLE IF NOT EXISTS ordlist (codditt varchar(12));
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codcena numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codcfam numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codclie numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codlavo numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codvalu numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_commeca numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_conto numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_contocontr numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_controp numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_fase numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_lotto numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz2 numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magimp numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_olprogr numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_pmtaskid numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_progr numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
+
+CREATE TABLE IF NOT EXISTS ordlisttc (codditt varchar(12));
+ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_progr numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
+ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabcent (codditt varchar(12), tb_codcent numeric(18,6), PRIMARY KEY (codditt, tb_codcent));
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_descent varchar(255);
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_magterz numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam numeric(18,6), PRIMARY KEY (codditt, tb_codcfam));
+ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
+ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove varchar(255);
+
+CREATE TABLE IF NOT EXISTS tablavo (codditt varchar(12), tb_codlavo numeric(18,6), PRIMARY KEY (codditt, tb_codlavo));
+ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga varchar(255);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_flclavo varchar(1);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_magconto numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabvalu (tb_codvalu numeric(18,6), PRIMARY KEY (tb_codvalu));
+ALTER TABLE tabvalu ADD COLUMN IF NOT EXISTS tb_desvalu varchar(255);
+
+CREATE TABLE IF NOT EXISTS tasks (codditt varchar(12));
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_commeca numeric(18,6);
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_descr varchar(255);
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_taskid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS ttassris (codditt varchar(12));
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_cmacora numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_cmacoratt numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_codcena numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_codcent numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_contocontr numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_controp numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_fase numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_pagaora numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_pagaoratt numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_percent numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_progr numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_valmo numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_valore numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS instid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ttattivit (codditt varchar(12));
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_coddb numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_codlavo numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_datcons timestamp;
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_dtminima timestamp;
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_fase numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_flevas varchar(255);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_idproj numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_note varchar(255);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_progr numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_qtaes numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_qtapr numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_relazsuc numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suanno numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sufase numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sunumord numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suolprogr numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suriga numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suserie numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sutipork numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempattees numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempattpr numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempesees numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempesepr numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_terzista numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS instid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ttordl (codditt varchar(12));
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS instid numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codcena numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codcfam numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codclie numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codvalu numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codvuo numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_colli numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_commeca numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_commen numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_conto numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_contocontr numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_controp numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_datcons timestamp;
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_datfin timestamp;
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_datini timestamp;
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_datord timestamp;
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_descr varchar(255);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_desint varchar(255);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_fase numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_lotto numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_magaz numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_magaz2 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_magimp numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_misura1 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_misura2 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_misura3 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_note varchar(255);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_olprogr numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_perqta numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_prelist numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_prezvalc numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_prezzo numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_progr integer;
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_quant numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_ricimp numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont1 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont2 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont3 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont4 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont5 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont6 numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_stasino numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_stato numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_subcommeca numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_tcindtagl numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_tctaglia numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_ump numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_unmis numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_valore numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_valorev numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ttorlist (codditt varchar(12));
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS instid numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codcena numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codcfam numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codclie numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codvalu numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codvuo numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_colli numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_commeca numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_commen numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_conto numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_contocontr numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_controp numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_datcons timestamp;
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_datfin timestamp;
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_datini timestamp;
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_datord timestamp;
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_descr varchar(255);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_desint varchar(255);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_fase numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_lotto numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_magaz numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_magaz2 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_magimp numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_misura1 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_misura2 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_misura3 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_note varchar(255);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_olprogr numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_perqta numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_prelist numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_prezvalc numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_prezzo numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_progr integer;
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_quant numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_ricimp numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont1 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont2 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont3 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont4 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont5 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont6 numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_stasino numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_stato numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_subcommeca numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_tcindtagl numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_tctaglia numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_ump numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_unmis numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_valore numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_valorev numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ttorlisttc (codditt varchar(12));
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS instid numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_progr integer;
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant01 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant02 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant03 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant04 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant05 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant06 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant07 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant08 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant09 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant10 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant11 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant12 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant13 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant14 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant15 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant16 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant17 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant18 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant19 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant20 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant21 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant22 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant23 numeric(18,6);
+ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant24 numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS zzassris (codditt varchar(12));
+ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_codcent numeric(18,6);
+ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_controp numeric(18,6);
+ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_progr numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS zzattivit (codditt varchar(12));
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_coddb numeric(18,6);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_codlavo numeric(18,6);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_progr numeric(18,6);
+
