@@ -37,41 +37,12 @@ Public Module TestDb
     Return "Data Source=" & s("DB_HOST") & ";Initial Catalog=" & s("DB_NAME") & ";User ID=" & s("DB_USER") & ";Password=" & s("DB_PASSWORD")
   End Function
 
-  ''' <summary>
-  ''' Mono puts its own System.Data.SqlClient first among the providers and drops the entry of
-  ''' app.config for the same invariant name (DbProviderFactories.IncludeFrameworkFactoryClasses):
-  ''' where that happened, the provider table takes the type that app.config names.
-  ''' </summary>
-  Public Sub ProviderDaConfig()
-    Const strInv As String = "System.Data.SqlClient"
-    Dim ds As DataSet = TryCast(System.Configuration.ConfigurationManager.GetSection("system.data"), DataSet)
-    If ds Is Nothing OrElse Not ds.Tables.Contains("DbProviderFactories") Then Exit Sub
-    Dim strTipo As String = ""
-    For Each r As DataRow In ds.Tables("DbProviderFactories").Rows
-      If r("InvariantName").ToString = strInv Then strTipo = r("AssemblyQualifiedName").ToString
-    Next
-    If strTipo = "" Then Exit Sub
-    Dim t As Type = Type.GetType(strTipo, True)
-    If System.Data.Common.DbProviderFactories.GetFactory(strInv).GetType Is t Then Exit Sub
-    Dim fi As System.Reflection.FieldInfo = GetType(System.Data.Common.DbProviderFactories).GetField("_providerTable",
-        System.Reflection.BindingFlags.Static Or System.Reflection.BindingFlags.NonPublic)
-    If fi Is Nothing Then Exit Sub
-    Dim dtt As DataTable = CType(fi.GetValue(Nothing), DataTable)
-    SyncLock dtt
-      dtt.Columns("AssemblyQualifiedName").ReadOnly = False
-      For Each r As DataRow In dtt.Rows
-        If r("InvariantName").ToString = strInv Then r("AssemblyQualifiedName") = t.AssemblyQualifiedName
-      Next
-      dtt.Columns("AssemblyQualifiedName").ReadOnly = True
-    End SyncLock
-  End Sub
-
   ''' <summary>A CLE__APP set up as the start sets it, logged in as strOperatore on company DEMO.</summary>
   Public Function NuovaApp(Optional ByVal strOperatore As String = Operatore, Optional ByVal strPassword As String = Password) As CLE__APP
     Dim s As Dictionary(Of String, String) = Settings()
     Dim strConn As String = Connessione()
     Dim strTmp As String = Path.Combine(Path.GetTempPath, "sytavan")
-    ProviderDaConfig()
+    SqlServerStandIn.SqlServerFactory.Register()
     Dim oApp As New CLE__APP
     oApp.InitParametri(strOperatore, strPassword, s("DB_NAME"), "", "", False, "", True)
     oApp.InitVarGlobali(strTmp, "", s("DB_HOST"), Path.Combine(strTmp, "Rpt"), strTmp,

@@ -51,7 +51,7 @@ Partial Public Class CLD__MENU
       'la condizione resta tra parentesi, cosi' un suo OR non esce dal filtro della ditta
       strCond = System.Text.RegularExpressions.Regex.Replace(NTSCStr(strWhere).Trim, "^(WHERE|AND)\s+", "", _
                                                              System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-      If strCond <> "" Then strSQL = TraduciWhere("(" & strCond & ")", strSQL)
+      If strCond <> "" Then TraduciWhere("(" & strCond & ")", strSQL)
 
       If bOrdina Then
         For Each dtc As DataColumn In dttStru.Columns

@@ -69,7 +69,7 @@ Public Class CLDMGVQTA
 
             strLog = ""
             'prepara condizione where per codditta e codart
-            strWhere = TraduciWhere(strQuery, strWhere)
+            TraduciWhere(strQuery, strWhere)
 
             'apro il db
             dbTrans = ApriDB()
@@ -344,7 +344,7 @@ Public Class CLDMGVQTA
             strSQL = "SELECT Count(ar_codart) As Records FROM artico WHERE codditt = " & CStrSQL(strDitta)
 
             'traduce wstrCondizione in valori fisici e lo appende a wstrSql
-            strSQL = TraduciWhere(strQuery, strSQL)
+            TraduciWhere(strQuery, strSQL)
 
             'Apro il recordset.
             ds = openRecordset(strSQL, , "ARTICO")

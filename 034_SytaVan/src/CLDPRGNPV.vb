@@ -419,7 +419,7 @@ Public Class CLDPRGNPV
 
             ' The caller's extra filter is applied through TraduciWhere only when strWhere is not
             ' blank.
-            If strWhere.Trim <> "" Then strSQL = TraduciWhere(strWhere, strSQL)
+            If strWhere.Trim <> "" Then TraduciWhere(strWhere, strSQL)
 
             ' The tm_flprov reset runs only in these two modes. bRielabora wins: with both flags
             ' true, the whole filtered set is reset and the bProvvig2 subquery is not added. With
@@ -487,7 +487,7 @@ Public Class CLDPRGNPV
 
             ' The same caller filter as the reset above, so both statements act on the same
             ' documents.
-            If strWhere.Trim <> "" Then strSQL = TraduciWhere(strWhere, strSQL)
+            If strWhere.Trim <> "" Then TraduciWhere(strWhere, strSQL)
 
             ' This restricts the DELETE to the same mismatched documents whose tm_flprov was just
             ' reset. Only those get fresh rows; everything else keeps its 'T' rows.
@@ -1230,7 +1230,7 @@ Public Class CLDPRGNPV
 
             ' The caller's extra filter is applied last, through TraduciWhere, only when not
             ' blank.
-            If strWhere.Trim <> "" Then strSQL = TraduciWhere(strWhere, strSQL)
+            If strWhere.Trim <> "" Then TraduciWhere(strWhere, strSQL)
 
             dttTestmag = OpenRecordset(strSQL)
 

@@ -193,12 +193,16 @@ namespace SytaVan
 			return sb.ToString();
 		}
 
-		/// <summary>Adds a filter to a query: after its WHERE with AND, or as its WHERE.</summary>
-		public virtual string TraduciWhere(string strWhere, string strSQL)
+		/// <summary>
+		/// Adds the filter strWhere to strSQL: after its WHERE with AND, or as its WHERE; a piece of
+		/// a WHERE clause (no SELECT in it) gets AND.
+		/// </summary>
+		public virtual void TraduciWhere(string strWhere, ref string strSQL)
 		{
-			if ((strWhere ?? "").Trim() == "") return strSQL;
+			if ((strWhere ?? "").Trim() == "") return;
 			string strCond = System.Text.RegularExpressions.Regex.Replace(strWhere.Trim(), "^(WHERE|AND)\\s+", "", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
-			return strSQL + (strSQL.ToUpper().Contains(" WHERE ") ? " AND " : " WHERE ") + strCond;
+			string strUp = (strSQL ?? "").ToUpper();
+			strSQL += (strUp.Contains(" WHERE ") || !strUp.Contains("SELECT ") ? " AND " : " WHERE ") + strCond;
 		}
 
 		/// <summary>

@@ -190,7 +190,7 @@ namespace SytaVan
 				// The article filter is translated only after the WHERE clause exists, so it is
 				// appended with the artico join already in place.
 				if (! String.IsNullOrEmpty(strWhereOutArtico))
-                    strWhereOut = TraduciWhere(strWhereOutArtico, strWhereOut);
+                    TraduciWhere(strWhereOutArtico, ref strWhereOut);
 
 				if (bModRA)
 				{
@@ -421,7 +421,7 @@ namespace SytaVan
 						strSQLBase = "SELECT * FROM ordlist INNER JOIN artico ON ordlist.codditt = artico.codditt AND ordlist.ol_codart = artico.ar_codart";
 					} 
                     if (!String.IsNullOrEmpty(strWhereOutArtico))
-                        strFiltro3 = TraduciWhere(strWhereOutArtico, strFiltro3);
+                        TraduciWhere(strWhereOutArtico, ref strFiltro3);
 				} 
 
 				// Ordering by proposal first keeps each request's lines together when the caller

@@ -84,7 +84,7 @@ namespace SytaVan
                 if (lHlmaConto != 0)
                     strSQL = strSQL + " AND rl_conto = " + CLN__STD.CStrSQL(lHlmaConto);
                 if (!string.IsNullOrEmpty(strFxaxWhere))
-                    strSQL = TraduciWhere(strFxaxWhere, strSQL);
+                    TraduciWhere(strFxaxWhere, ref strSQL);
 
                 DataSet dsTmp = null;
                 dsHlma = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", dsTmp, null);

@@ -21,7 +21,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prserie varchar(3);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prtipo numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabcaum (codditt varchar(12), tb_codcaum integer, PRIMARY KEY (codditt, tb_codcaum));
+CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum integer, PRIMARY KEY (tb_codcaum));
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 

@@ -1,0 +1,157 @@
+-- Part 170 (CLDXXSOCI): the tables and columns that its SQL reads and writes, in their plainest
+-- form. Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS accdito (codditt varchar(12));
+ALTER TABLE accdito ADD COLUMN IF NOT EXISTS opdi_codcage numeric(18,6);
+ALTER TABLE accdito ADD COLUMN IF NOT EXISTS opdi_opnome varchar(255);
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS og_conto numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 text;
+
+CREATE TABLE IF NOT EXISTS conness (cn_opnome varchar(255));
+
+CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12));
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_nomdest varchar(255);
+
+CREATE TABLE IF NOT EXISTS emaildes (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS emails (codditt varchar(12));
+ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_dtorsent timestamp;
+ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_id numeric(18,6);
+ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_ogprogr numeric(18,6);
+ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_opmitt varchar(255);
+ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_testomsg numeric(18,6);
+ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_tipo varchar(255);
+
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12));
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_coddest numeric(18,6);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead numeric(18,6);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_conto numeric(18,6);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 text;
+
+CREATE TABLE IF NOT EXISTS operat (em_opmitt varchar(255));
+ALTER TABLE operat ADD COLUMN IF NOT EXISTS og_descont text;
+ALTER TABLE operat ADD COLUMN IF NOT EXISTS og_descont2 text;
+ALTER TABLE operat ADD COLUMN IF NOT EXISTS og_email varchar(255);
+ALTER TABLE operat ADD COLUMN IF NOT EXISTS spc_opnome varchar(255);
+ALTER TABLE operat ADD COLUMN IF NOT EXISTS spt_opnome varchar(255);
+
+CREATE TABLE IF NOT EXISTS organig (codditt varchar(12));
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codruaz varchar(255);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coperat varchar(255);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS ruoli (ru_gruppo numeric(18,6));
+
+CREATE TABLE IF NOT EXISTS ssques (codditt varchar(12));
+ALTER TABLE ssques ADD COLUMN IF NOT EXISTS qs_progr numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS sudefault (spt_coperat varchar(255));
+
+CREATE TABLE IF NOT EXISTS suliste (sul_codsuli numeric(18,6));
+ALTER TABLE suliste ADD COLUMN IF NOT EXISTS sul_relid numeric(18,6);
+ALTER TABLE suliste ADD COLUMN IF NOT EXISTS sur_relid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostal (spa_codsuli numeric(18,6));
+ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spa_postid numeric(18,6);
+ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostar (spar_postid numeric(18,6));
+ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spar_relid numeric(18,6);
+ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostc (spd_postid numeric(18,6));
+ALTER TABLE supostc ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostco (spc_opnome varchar(255));
+ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_postid numeric(18,6);
+ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_riga numeric(18,6);
+ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostd (spd_idfile varchar(255));
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_path varchar(255);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_postid numeric(18,6);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_riga numeric(18,6);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipo varchar(255);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostlk (spk_dtorlikeit timestamp);
+ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_opnome varchar(255);
+ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_postid numeric(18,6);
+ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_riga numeric(18,6);
+ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_valore numeric(18,6);
+ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostn (sn_coperat varchar(255));
+ALTER TABLE supostn ADD COLUMN IF NOT EXISTS sn_postid numeric(18,6);
+ALTER TABLE supostn ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS supostt (codditt varchar(12));
+ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spc_postid numeric(18,6);
+ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_opnome varchar(255);
+ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_ultagg timestamp;
+
+CREATE TABLE IF NOT EXISTS surelaz (sur_attiva varchar(255));
+ALTER TABLE surelaz ADD COLUMN IF NOT EXISTS sur_opnome varchar(255);
+ALTER TABLE surelaz ADD COLUMN IF NOT EXISTS sur_opnome2 varchar(255);
+ALTER TABLE surelaz ADD COLUMN IF NOT EXISTS sur_relid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS surelaznoditta (codditt varchar(12));
+ALTER TABLE surelaznoditta ADD COLUMN IF NOT EXISTS sur_relid numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
+
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
+
+CREATE TABLE IF NOT EXISTS tabruaz (tb_codruaz numeric(18,6), PRIMARY KEY (tb_codruaz));
+ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_desruaz text;
+
+CREATE TABLE IF NOT EXISTS tabsuli (tb_codsuli numeric(18,6), PRIMARY KEY (tb_codsuli));
+ALTER TABLE tabsuli ADD COLUMN IF NOT EXISTS tb_coperat varchar(255);
+ALTER TABLE tabsuli ADD COLUMN IF NOT EXISTS tb_dessuli text;
+ALTER TABLE tabsuli ADD COLUMN IF NOT EXISTS tb_listapriv varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf numeric(18,6), PRIMARY KEY (codditt, tb_codtpbf));
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_destpbf text;
+
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
+
+CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12));
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_numord numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_serie varchar(255);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipobf varchar(255);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12));
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_anno numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_coddest numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_commeca numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_conto numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_numord numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_serie varchar(255);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
+
+CREATE TABLE IF NOT EXISTS ttsubqcrm (codditt varchar(12));
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_codlead numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);

@@ -1,0 +1,261 @@
+-- Part 174 (CLDMGARTV): the tables and columns that its SQL reads and writes, in their plainest
+-- form. Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_ultagg timestamp;
+
+CREATE TABLE IF NOT EXISTS artacce (codditt varchar(12));
+ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_codart varchar(255);
+ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_codartas varchar(255);
+ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_note text;
+ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_opnome varchar(255);
+ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_tipo varchar(255);
+ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_ultagg timestamp;
+
+CREATE TABLE IF NOT EXISTS artdefx (codditt varchar(12));
+ALTER TABLE artdefx ADD COLUMN IF NOT EXISTS adx_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartcanas numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartric numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_claprov numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_clascon numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codappr numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_coddica varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_coddicv varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codimba numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codmarc numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codpdon numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codroot varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codseat numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtcdc numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtlox numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvar varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvar1 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvar2 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvar3 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvuo numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controa numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_contros numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_desint text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_flmod varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_formula numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn2 numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_inesaur varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_magprod numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_magstock numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_minord numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_note text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_numecr numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_reparto numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_scomax numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_scomin numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipoopz varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS arv_codvar varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS arv_descr text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS per_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS so_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artkit (codditt varchar(12));
+ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
+ALTER TABLE artmaga ADD COLUMN IF NOT EXISTS am_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12));
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artprox (codditt varchar(12));
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artroot (codditt varchar(12));
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS ar_descr text;
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_codroot varchar(255);
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_descr text;
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_lungroot numeric(18,6);
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_lungvar1 numeric(18,6);
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_lungvar2 numeric(18,6);
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_lungvar3 numeric(18,6);
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_numliv numeric(18,6);
+ALTER TABLE artroot ADD COLUMN IF NOT EXISTS arr_prevar1 numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artval (codditt varchar(12));
+ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artvar (codditt varchar(12));
+ALTER TABLE artvar ADD COLUMN IF NOT EXISTS arv_codroot varchar(255);
+ALTER TABLE artvar ADD COLUMN IF NOT EXISTS arv_codvar varchar(255);
+ALTER TABLE artvar ADD COLUMN IF NOT EXISTS arv_descr text;
+ALTER TABLE artvar ADD COLUMN IF NOT EXISTS arv_livello numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12));
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_code numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datagg timestamp;
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datins timestamp;
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_oragg numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_orins numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_quant numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_tipo varchar(255);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_unmis varchar(255);
+
+CREATE TABLE IF NOT EXISTS codarfo (codditt varchar(12));
+ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_codart varchar(255);
+ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_conto numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS distbas (codditt varchar(12));
+ALTER TABLE distbas ADD COLUMN IF NOT EXISTS db_coddb varchar(255);
+
+CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_aquant numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codcas varchar(255);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_daquant numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datagg timestamp;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datscad timestamp;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_note text;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_perqta numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_prezzo numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_tipo varchar(255);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_ultagg timestamp;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_unmis varchar(255);
+
+CREATE TABLE IF NOT EXISTS lotcdef (codditt varchar(12));
+ALTER TABLE lotcdef ADD COLUMN IF NOT EXISTS ld_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS lotcpro (codditt varchar(12));
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS perprov (codditt varchar(12));
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_clpran numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_clprar numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codart varchar(255);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codcage numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_coddest numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codtpro numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_conto numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datagg timestamp;
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datscad timestamp;
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv varchar(255);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_ultagg timestamp;
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_unmis varchar(255);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_vprovv numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS sconti (codditt varchar(12));
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_aquant numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_clscan numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_clscar numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_codart varchar(255);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_coddest numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_codtpro numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_conto numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_daquant numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_datagg timestamp;
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_datscad timestamp;
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_fase numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont1 numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont2 numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont3 numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont4 numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont5 numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont6 numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_ultagg timestamp;
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_unmis varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabaext (codditt varchar(12));
+ALTER TABLE tabaext ADD COLUMN IF NOT EXISTS tb_tipork varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabappr (codditt varchar(12), tb_codappr numeric(18,6), PRIMARY KEY (codditt, tb_codappr));
+ALTER TABLE tabappr ADD COLUMN IF NOT EXISTS tb_desappr text;
+
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
+ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena text;
+
+CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
+ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam text;
+
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
+
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
+ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;
+
+CREATE TABLE IF NOT EXISTS tabcpar (codditt varchar(12), tb_codcpar numeric(18,6), PRIMARY KEY (codditt, tb_codcpar));
+ALTER TABLE tabcpar ADD COLUMN IF NOT EXISTS tb_descpar text;
+
+CREATE TABLE IF NOT EXISTS tabcsar (codditt varchar(12), tb_codcsar numeric(18,6), PRIMARY KEY (codditt, tb_codcsar));
+ALTER TABLE tabcsar ADD COLUMN IF NOT EXISTS tb_descsar text;
+
+CREATE TABLE IF NOT EXISTS tabcvuo (codditt varchar(12), tb_codcvuo numeric(18,6), PRIMARY KEY (codditt, tb_codcvuo));
+ALTER TABLE tabcvuo ADD COLUMN IF NOT EXISTS tb_descvuo text;
+
+CREATE TABLE IF NOT EXISTS tabdica (tb_coddica varchar(255), PRIMARY KEY (tb_coddica));
+ALTER TABLE tabdica ADD COLUMN IF NOT EXISTS tb_desdica text;
+
+CREATE TABLE IF NOT EXISTS tabdicv (codditt varchar(12), tb_coddicv varchar(255), PRIMARY KEY (codditt, tb_coddicv));
+ALTER TABLE tabdicv ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
+ALTER TABLE tabdicv ADD COLUMN IF NOT EXISTS tb_desdicv text;
+
+CREATE TABLE IF NOT EXISTS tabgmer (codditt varchar(12), tb_codgmer numeric(18,6), PRIMARY KEY (codditt, tb_codgmer));
+ALTER TABLE tabgmer ADD COLUMN IF NOT EXISTS tb_desgmer text;
+
+CREATE TABLE IF NOT EXISTS tabimba (codditt varchar(12), tb_codimba numeric(18,6), PRIMARY KEY (codditt, tb_codimba));
+ALTER TABLE tabimba ADD COLUMN IF NOT EXISTS tb_desimba text;
+
+CREATE TABLE IF NOT EXISTS tablotx (codditt varchar(12), tb_codlotx numeric(18,6), PRIMARY KEY (codditt, tb_codlotx));
+ALTER TABLE tablotx ADD COLUMN IF NOT EXISTS tb_deslotx text;
+
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
+
+CREATE TABLE IF NOT EXISTS tabmarc (codditt varchar(12), tb_codmarc numeric(18,6), PRIMARY KEY (codditt, tb_codmarc));
+ALTER TABLE tabmarc ADD COLUMN IF NOT EXISTS tb_desmarc text;
+
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12));
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl numeric(18,6);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog numeric(18,6);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabpdon (codditt varchar(12), tb_codpdon numeric(18,6), PRIMARY KEY (codditt, tb_codpdon));
+ALTER TABLE tabpdon ADD COLUMN IF NOT EXISTS tb_despdon text;
+
+CREATE TABLE IF NOT EXISTS tabrear (codditt varchar(12), tb_codrear numeric(18,6), PRIMARY KEY (codditt, tb_codrear));
+ALTER TABLE tabrear ADD COLUMN IF NOT EXISTS tb_desrear text;
+
+CREATE TABLE IF NOT EXISTS tabseat (codditt varchar(12), tb_codseat numeric(18,6), PRIMARY KEY (codditt, tb_codseat));
+ALTER TABLE tabseat ADD COLUMN IF NOT EXISTS tb_desseat text;
+
+CREATE TABLE IF NOT EXISTS tabsgme (codditt varchar(12), tb_codsgme numeric(18,6), PRIMARY KEY (codditt, tb_codsgme));
+ALTER TABLE tabsgme ADD COLUMN IF NOT EXISTS tb_dessgme text;
+
+CREATE TABLE IF NOT EXISTS tabtcdc (tb_codtcdc numeric(18,6), PRIMARY KEY (tb_codtcdc));
+ALTER TABLE tabtcdc ADD COLUMN IF NOT EXISTS tb_destcdc text;
+
+CREATE TABLE IF NOT EXISTS tabvari (codditt varchar(12), tb_codvari varchar(255), PRIMARY KEY (codditt, tb_codvari));
+ALTER TABLE tabvari ADD COLUMN IF NOT EXISTS tb_desvari text;
+
+CREATE TABLE IF NOT EXISTS valvari (codditt varchar(12));
+ALTER TABLE valvari ADD COLUMN IF NOT EXISTS vv_codvari varchar(255);
+ALTER TABLE valvari ADD COLUMN IF NOT EXISTS vv_desvvar text;
+ALTER TABLE valvari ADD COLUMN IF NOT EXISTS vv_valvari varchar(255);

@@ -1,0 +1,255 @@
+-- Part 216 (CLDRMPICK): the tables and columns that its SQL reads and writes, in their plainest
+-- form. Types from the code; shared tables merge with the other parts' files.
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12));
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codalf varchar(255);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto varchar(255);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
+
+CREATE TABLE IF NOT EXISTS anaubic (codditt varchar(12));
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_bloccata varchar(255);
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_indrot numeric(18,6);
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_magaz numeric(18,6);
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_percorso numeric(18,6);
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_tipo varchar(255);
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_ubicaz numeric(18,6);
+ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
+
+CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12));
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtagl numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicaz numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicst numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12));
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_code numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datagg timestamp;
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datins timestamp;
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_fase numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_oragg numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_orins numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_quant numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_tagl numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_tipo varchar(255);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_unmis varchar(255);
+
+CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS keymag (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS lotcpro (codditt varchar(12));
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_codart varchar(255);
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_commeca numeric(18,6);
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_esist numeric(18,6);
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_fase numeric(18,6);
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_lotto numeric(18,6);
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_magaz numeric(18,6);
+ALTER TABLE lotcpro ADD COLUMN IF NOT EXISTS lp_ubicaz varchar(255);
+
+CREATE TABLE IF NOT EXISTS lotcprotc (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS movord (codditt varchar(12));
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_oranno numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_ornum numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_orriga numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_orserie numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_ortipo numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_anno numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_numord numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_quaeva numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_quant numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_quapre numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_riga numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_serie varchar(255);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tipork varchar(255);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_ultagg timestamp;
+
+CREATE TABLE IF NOT EXISTS movpic (codditt varchar(12));
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_codalflot varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_colli numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_colliriscr numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_commeca numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_fase varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_idpall varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_idpick varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_lotto numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_matric varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxriga numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_quant numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_quantriscr numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_riga varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_rigapall numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_rigapick varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ubicaz varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ump numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_unmis varchar(255);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS tp_idpall varchar(255);
+
+CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS mpallet (codditt varchar(12));
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_barcode varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_barcoder varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_codalflot varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_coddest numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_colli numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_colliriscr numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_commeca numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_conto numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_datins timestamp;
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_datscadlot timestamp;
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_fase varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_idpall varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_idpick varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_lotto numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_matric varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxriga numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_quant numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_quantriscr numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_riga varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_rigapall numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_rigapick varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_tcindtagl varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_unmis varchar(255);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_coddest numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tabpick (codditt varchar(12), tb_codpick numeric(18,6), PRIMARY KEY (codditt, tb_codpick));
+ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_chiuso varchar(255);
+ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_despick text;
+ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_opnomest varchar(255);
+
+CREATE TABLE IF NOT EXISTS tabport (codditt varchar(12), tb_codport numeric(18,6), PRIMARY KEY (codditt, tb_codport));
+ALTER TABLE tabport ADD COLUMN IF NOT EXISTS tb_desport text;
+
+CREATE TABLE IF NOT EXISTS tabtagl (codditt varchar(12), tb_codtagl numeric(18,6), PRIMARY KEY (codditt, tb_codtagl));
+
+CREATE TABLE IF NOT EXISTS tabvett (codditt varchar(12), tb_codvett numeric(18,6), PRIMARY KEY (codditt, tb_codvett));
+ALTER TABLE tabvett ADD COLUMN IF NOT EXISTS tb_desvett text;
+
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
+
+CREATE TABLE IF NOT EXISTS testpic (codditt varchar(12));
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_aspetto varchar(255);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_conto numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_datdoc timestamp;
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_flchiusa varchar(255);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_idpick varchar(255);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxanno numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxnumdoc numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxserie numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxtipork numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_note text;
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_peso numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_pesonetto numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_rigapick numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_tiporkp varchar(255);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_totcoll numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12));
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_fase varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_coddest numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_flevas varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_idpick numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_magaz numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_porto numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_ultagg timestamp;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_vettor numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_vistato varchar(255);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxanno numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxnumdoc numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxserie numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxtipork numeric(18,6);
+
+CREATE TABLE IF NOT EXISTS tpallet (codditt varchar(12));
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS mp_idpall varchar(255);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_blocc varchar(255);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_codcvuo numeric(18,6);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_datins timestamp;
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_despall text;
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_generico varchar(255);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_idpall varchar(255);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_ricsped varchar(255);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_sscc numeric(18,6);
+ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_tipo varchar(255);
+
+CREATE TABLE IF NOT EXISTS ttmovpac (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS ttstco (codditt varchar(12));
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS mp_fase varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS mp_riga varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_anno numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_cap varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_citta varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_conto numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_datdoc timestamp;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_descr1 text;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_descr2 text;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_desporto text;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_desvet1 text;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_desvet2 text;
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_indir varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_numcollo numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_numdoc numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_peso numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_prov varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_serie varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_stpeso numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_tipork varchar(255);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_tippaga numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_totcolli numeric(18,6);
+ALTER TABLE ttstco ADD COLUMN IF NOT EXISTS tmt_totdoc numeric(18,6);
