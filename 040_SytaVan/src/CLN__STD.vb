@@ -261,7 +261,7 @@ Public Class CLN__STD
     End Try
   End Function
 
-  Public Shared Function SOLNONEXIstanziaDll(ByVal strServerDir As String, ByVal strNetDir As String, ByVal strChild As String, _
+  Public Shared Function NTSIstanziaDll(ByVal strServerDir As String, ByVal strNetDir As String, ByVal strChild As String, _
                                         ByVal strEntity As String, ByRef oEntity As Object, ByRef strErr As String, _
                                         Optional ByVal bCustom As Boolean = False, Optional ByVal strPar1 As String = "", _
                                         Optional ByVal strPar2 As String = "") As Boolean

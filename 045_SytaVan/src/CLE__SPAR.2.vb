@@ -9,7 +9,7 @@ Imports SytaVan.CLN__STR
 Imports SOLNONEX.FrontEnd
 Imports System.threading
 Imports System.Data.SqlClient
-Imports SytaVan.SOLNONEXSrv
+Imports SytaVan.NTSSrv
 Imports System.ServiceModel
 Imports System.Security.Cryptography
 Imports System.Data.OleDb
@@ -615,7 +615,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
             Exit Function
         End Try

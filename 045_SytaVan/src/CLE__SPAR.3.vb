@@ -27,7 +27,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -55,7 +55,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -89,7 +89,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -124,7 +124,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -184,7 +184,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCatch, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCatch, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -232,7 +232,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
         Return cbPz_Op
@@ -259,7 +259,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
         Return cbPz_Ops
@@ -308,7 +308,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -334,7 +334,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -380,7 +380,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -407,7 +407,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -454,7 +454,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
         Return strPz_Descam
@@ -481,7 +481,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
         Return strPz_Descams
@@ -529,7 +529,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
         Return strPz_Val
@@ -556,7 +556,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
         Return strPz_Vals
@@ -603,7 +603,7 @@ Partial Public Class CLE__SPAR
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(errCat, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(errCat, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function

@@ -94,7 +94,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function
@@ -129,7 +129,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function
@@ -147,7 +147,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function
@@ -159,7 +159,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function
@@ -189,7 +189,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function
@@ -202,7 +202,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
 
@@ -215,7 +215,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function
@@ -228,7 +228,7 @@ Partial Public Class CLERMPICK
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       Else
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+        ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
       End If
     End Try
   End Function

@@ -33,7 +33,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
 
@@ -62,7 +62,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -79,7 +79,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -131,7 +131,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -179,7 +179,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -208,7 +208,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
 
@@ -226,12 +226,12 @@ Partial Public Class CLERMPICK
             ' A False result gives a fixed message. A True result that still carries error text is
             ' also treated as failure and shows that text.
             If Not oCldPick.CreaUdC(strDittaCorrente, lIdPick, bImpa, strErrore) Then
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", oApp.Tr(Me, 128873733410784064, "Si è verificato un errore durante la generazione del pacco. Impossibile continuare.")))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", oApp.Tr(Me, 128873733410784064, "Si è verificato un errore durante la generazione del pacco. Impossibile continuare.")))
                 Return False
             End If
 
             If strErrore.Trim <> "" Then
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", strErrore))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", strErrore))
                 Return False
             End If
 
@@ -242,7 +242,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -259,7 +259,7 @@ Partial Public Class CLERMPICK
             ' only when the call succeeds but reports one.
             If Not oCldPick.CreaNuovoPacco(strDittaCorrente, lUdC, strErrore) Then Return False
             If strErrore.Trim <> "" Then
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", strErrore))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", strErrore))
                 Return False
             End If
 
@@ -270,7 +270,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -288,7 +288,7 @@ Partial Public Class CLERMPICK
 
             If Not oCldPick.CreaNuovoPacco(strDittaCorrente, strUdC, strErrore) Then Return False
             If strErrore.Trim <> "" Then
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", strErrore))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", strErrore))
                 Return False
             End If
 
@@ -299,7 +299,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -318,7 +318,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -337,7 +337,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try
@@ -355,7 +355,7 @@ Partial Public Class CLERMPICK
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me))
             Else
-                ThrowRemoteEvent(New SytaVan.SOLNONEXEventArgs("", GestError(Err, Me)))
+                ThrowRemoteEvent(New SytaVan.NTSEventArgs("", GestError(Err, Me)))
                 Exit Function
             End If
         End Try

@@ -26,8 +26,8 @@ Partial Public Class FRM__NUME
     ''' WithEvents lets Handles clauses in this partial class bind to these columns; assigning a
     ''' different column object moves those handlers onto it.
     ''' </summary>
-    Public WithEvents xx_numserie3 As SOLNONEXGridColumn
-    Public WithEvents tb_numflag As SOLNONEXGridColumn
+    Public WithEvents xx_numserie3 As NTSGridColumn
+    Public WithEvents tb_numflag As NTSGridColumn
 #End Region
 
 End Class

@@ -20,7 +20,7 @@ Partial Public Class FRM__NUME
 #End Region
 
 #Region "Form Events"
-    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As BaseEntity.Global.SOLNONEXEventArgs)
+    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As BaseEntity.Global.NTSEventArgs)
         ' Only events raised by this form's own remote call are handled; all others are ignored
         ' before the base handler runs.
         If Not Me.IsMyThrowRemoteEvent() Then Exit Sub
@@ -120,9 +120,9 @@ Partial Public Class FRM__NUME
             ' For types where IsInCodiceVarie is true, at most one row may exist: a new row is
             ' added only while TABNUMA is empty.
             If oCleNume.IsInCodiceVarie(strTipoSelected) Then
-                If dsNume.Tables("TABNUMA").Rows.Count < 1 Then grvDati.SOLNONEXNuovo("")
+                If dsNume.Tables("TABNUMA").Rows.Count < 1 Then grvDati.NTSNuovo("")
             Else
-                grvDati.SOLNONEXNuovo("")
+                grvDati.NTSNuovo("")
             End If
         Catch ex As Exception
             Dim strRetVal As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -142,7 +142,7 @@ Partial Public Class FRM__NUME
             ' Deletion is allowed only for types where IsInCodice is true. For other types the
             ' button does nothing.
             If oCleNume.IsInCodice(strTipoSelected) Then
-                If grvDati.SOLNONEXDeleteRigaCorrente(dcNume, True) = False Then Exit Sub
+                If grvDati.NTSDeleteRigaCorrente(dcNume, True) = False Then Exit Sub
                 ' A deleted row is saved at once, so the removal does not wait for the next row
                 ' change or for closing.
                 oCleNume.Salva(True)
@@ -158,11 +158,11 @@ Partial Public Class FRM__NUME
             ' The order matters. The Before call can refuse, so nothing is restored. The entity
             ' then restores the row at the binding position under the current filter. Only after
             ' that does the After call refresh the grid.
-            If grvDati.SOLNONEXRipristinaRigaCorrenteBefore(dcNume, True) = False Then Exit Sub
+            If grvDati.NTSRipristinaRigaCorrenteBefore(dcNume, True) = False Then Exit Sub
 
             oCleNume.Ripristina(dcNume.Position, dcNume.Filter)
 
-            grvDati.SOLNONEXRipristinaRigaCorrenteAfter()
+            grvDati.NTSRipristinaRigaCorrenteAfter()
 
         Catch ex As Exception
             Dim strRetVal As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -178,7 +178,7 @@ Partial Public Class FRM__NUME
             ' Lookups are routed by the lowercased column Name, so renaming a grid column silently
             ' sends it to the standard zoom instead.
             If Me.grDati.ContainsFocus And grvDati.FocusedColumn.Name.ToLower = "xx_mastro" Then
-                Dim strTip As String = CLN__STD.NTSCStr(CType(liTipo, SOLNONEXListBox).SelectedValue)
+                Dim strTip As String = CLN__STD.NTSCStr(CType(liTipo, NTSListBox).SelectedValue)
                 ' The ledger lookup depends on the selected type. "SS" uses ZOOMTABMAST limited to
                 ' oCleNume.strCodpcon, and "SA" uses ZOOMTABMACA. Any other type opens no lookup
                 ' at all for xx_mastro.
@@ -221,7 +221,7 @@ Partial Public Class FRM__NUME
             Else  'SE NON C'E' IL FOCUS SU PDC
                 ' With focus outside these three columns, the standard zoom for the focused
                 ' control is used.
-                SOLNONEXCallStandardZoom()
+                NTSCallStandardZoom()
             End If
         Catch ex As Exception
             strRetZoom = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -268,7 +268,7 @@ Partial Public Class FRM__NUME
 
 #Region "GridView Events"
 
-    Public Overridable Sub grvDati_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvDati.SOLNONEXBeforeRowUpdate
+    Public Overridable Sub grvDati_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvDati.NTSBeforeRowUpdate
         Try
             ' Every row update triggers a full Salva. If it fails, the grid keeps the user on the
             ' row.
@@ -282,12 +282,12 @@ Partial Public Class FRM__NUME
     ''' get Enabled = False, so saved counters cannot be rekeyed. New (Added) rows and an empty grid
     ''' go through GctlSetVisEnab instead. Types not listed here leave the column states untouched.
     ''' </summary>
-    Public Overridable Sub grvDati_SOLNONEXFocusedRowChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvDati.SOLNONEXFocusedRowChanged
+    Public Overridable Sub grvDati_SOLNONEXFocusedRowChanged(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvDati.NTSFocusedRowChanged
         Dim rowCurr As DataRow
         Dim strRetVal As String
 
         Try
-            rowCurr = grvDati.SOLNONEXGetCurrentDataRow
+            rowCurr = grvDati.NTSGetCurrentDataRow
             Select Case strTipoSelected
                 ' For these types the key is the ledger column xx_mastro.
                 Case "CC", "FF", "SS", "SA"

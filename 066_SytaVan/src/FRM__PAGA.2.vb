@@ -72,7 +72,7 @@ Partial Public Class FRM__PAGA
 
         ' The handler is attached before oClePaga.Init runs, so events raised during Init already
         ' reach GestisciEventiEntity.
-        AddHandler oClePaga.RemoteEvent, New CLE__BASN.NTSEventHandler(AddressOf GestisciEventiEntity)
+        AddHandler oClePaga.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntity)
 
         ' A False result from the entity setup for TABPAGA makes the whole form setup fail.
         If Not oClePaga.Init(oApp, NTSScript, oMenu.oCleComm, "TABPAGA", bRemoting, strRemoteServer, strRemotePort) Then Return False

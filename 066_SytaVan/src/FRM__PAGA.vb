@@ -39,39 +39,39 @@ Partial Public Class FRM__PAGA
     'Richiesto da Progettazione Windows Form
     Private components As System.ComponentModel.IContainer
 
-    Public WithEvents edTb_codpaga As SOLNONEXTextBoxNum
-    Public WithEvents lbTb_codpaga As SOLNONEXLabel
-    Public WithEvents lbTb_despaga As SOLNONEXLabel
-    Public WithEvents edTb_numrate As SOLNONEXTextBoxNum
-    Public WithEvents lbTb_numrate As SOLNONEXLabel
-    Public WithEvents edTb_gioiniz As SOLNONEXTextBoxNum
-    Public WithEvents edTb_gioperi As SOLNONEXTextBoxNum
-    Public WithEvents edTb_gioiniz2 As SOLNONEXTextBoxNum
-    Public WithEvents lbTb_gioiniz As SOLNONEXLabel
-    Public WithEvents lbTb_gioiniz2 As SOLNONEXLabel
-    Public WithEvents lbTb_gioperi As SOLNONEXLabel
-    Public WithEvents lbTb_scopaga As SOLNONEXLabel
-    Public WithEvents lbTb_speinca As SOLNONEXLabel
-    Public WithEvents edTb_scopaga As SOLNONEXTextBoxNum
-    Public WithEvents edTb_speinca As SOLNONEXTextBoxNum
-    Public WithEvents lbTb_concassp As SOLNONEXLabel
-    Public WithEvents edTb_concassp As SOLNONEXTextBoxNum
-    Public WithEvents lbXx_concassp As SOLNONEXLabel
-    Public WithEvents lbTb_datafdec As SOLNONEXLabel
-    Public WithEvents cbTb_tippaga As SOLNONEXComboBox
-    Public WithEvents cbTb_decpaga As SOLNONEXComboBox
-    Public WithEvents edTb_datafdec As SOLNONEXTextBoxData
-    Public WithEvents edTb_despaga As SOLNONEXTextBoxStr
-    Public WithEvents ckTb_shiftm As SOLNONEXCheckBox
-    Public WithEvents lbTb_mesees As SOLNONEXLabel
-    Public WithEvents edTb_mesees1 As SOLNONEXTextBoxNum
-    Public WithEvents edTb_mesees2 As SOLNONEXTextBoxNum
-    Public WithEvents cbTb_prirata As SOLNONEXComboBox
-    Public WithEvents lbTb_giofiss As SOLNONEXLabel
-    Public WithEvents edTb_giofiss As SOLNONEXTextBoxNum
-    Public WithEvents cbTb_tipincecr As SOLNONEXComboBox
-    Public WithEvents fmCondPart As SOLNONEXGroupBox
-    Public WithEvents ckTb_flcondp As SOLNONEXCheckBox
+    Public WithEvents edTb_codpaga As NTSTextBoxNum
+    Public WithEvents lbTb_codpaga As NTSLabel
+    Public WithEvents lbTb_despaga As NTSLabel
+    Public WithEvents edTb_numrate As NTSTextBoxNum
+    Public WithEvents lbTb_numrate As NTSLabel
+    Public WithEvents edTb_gioiniz As NTSTextBoxNum
+    Public WithEvents edTb_gioperi As NTSTextBoxNum
+    Public WithEvents edTb_gioiniz2 As NTSTextBoxNum
+    Public WithEvents lbTb_gioiniz As NTSLabel
+    Public WithEvents lbTb_gioiniz2 As NTSLabel
+    Public WithEvents lbTb_gioperi As NTSLabel
+    Public WithEvents lbTb_scopaga As NTSLabel
+    Public WithEvents lbTb_speinca As NTSLabel
+    Public WithEvents edTb_scopaga As NTSTextBoxNum
+    Public WithEvents edTb_speinca As NTSTextBoxNum
+    Public WithEvents lbTb_concassp As NTSLabel
+    Public WithEvents edTb_concassp As NTSTextBoxNum
+    Public WithEvents lbXx_concassp As NTSLabel
+    Public WithEvents lbTb_datafdec As NTSLabel
+    Public WithEvents cbTb_tippaga As NTSComboBox
+    Public WithEvents cbTb_decpaga As NTSComboBox
+    Public WithEvents edTb_datafdec As NTSTextBoxData
+    Public WithEvents edTb_despaga As NTSTextBoxStr
+    Public WithEvents ckTb_shiftm As NTSCheckBox
+    Public WithEvents lbTb_mesees As NTSLabel
+    Public WithEvents edTb_mesees1 As NTSTextBoxNum
+    Public WithEvents edTb_mesees2 As NTSTextBoxNum
+    Public WithEvents cbTb_prirata As NTSComboBox
+    Public WithEvents lbTb_giofiss As NTSLabel
+    Public WithEvents edTb_giofiss As NTSTextBoxNum
+    Public WithEvents cbTb_tipincecr As NTSComboBox
+    Public WithEvents fmCondPart As NTSGroupBox
+    Public WithEvents ckTb_flcondp As NTSCheckBox
 
     Public Sub New()
     End Sub

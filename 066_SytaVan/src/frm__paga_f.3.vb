@@ -26,7 +26,7 @@ Partial Public Class FRM__PAGA_F
 
         ' On failure the error is shown and False returned, so the caller must not open the
         ' window.
-        If Not (SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BN__PAGA", "BE__PAGA", oBEnt, strBEntError)) Then
+        If Not (NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BN__PAGA", "BE__PAGA", oBEnt, strBEntError)) Then
             oApp.MsgBoxErr(oApp.Tr(Me, 127791222149375000, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strBEntError & "|"))
             Return False
         End If
@@ -38,7 +38,7 @@ Partial Public Class FRM__PAGA_F
         ' Attached before Init so any RemoteEvent raised during initialization already reaches
         ' GestisciEventiEntity.
         AddHandler DirectCast(oClePaga, CLE__BASN).RemoteEvent, AddressOf GestisciEventiEntity
-        If Not oClePaga.Init(oApp, SOLNONEXScript, oMenu.oCleComm, "TABPAGA", bRemoting, strRemoteServer, strRemotePort) Then
+        If Not oClePaga.Init(oApp, NTSScript, oMenu.oCleComm, "TABPAGA", bRemoting, strRemoteServer, strRemotePort) Then
             Return False
         End If
 

@@ -50,7 +50,7 @@ Partial Public Class FRMCSHLMA
 
     Public Overridable Sub cmdRicerca_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRicerca.Click
         Try
-            Dim x As SOLNONEXTextBoxStr
+            Dim x As NTSTextBoxStr
             If Not ckPrincipale.Checked And Not ckAccessorio.Checked Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 129688540097174426, "Selezionare almeno un tipo matricola."))
                 Exit Sub
@@ -120,7 +120,7 @@ Partial Public Class FRMCSHLMA
         Try
             Dim oParam As New CLE__CLDP
             oParam.strPar1 = "M"
-            oEstensioni = SOLNONEXNewFormModal("FRM__HLE3")
+            oEstensioni = NTSNewFormModal("FRM__HLE3")
             oEstensioni.Init(oMenu, oParam, DittaCorrente)
             oEstensioni.InitEntity(oCleHlma)
             oEstensioni.ShowDialog()
@@ -151,17 +151,17 @@ Partial Public Class FRMCSHLMA
             If dsHlma.Tables("NNMATRICS").Rows.Count <= 0 Then Exit Sub
             ' Components are looked up by the article and serial number of the grid's current row,
             ' not by the rows flagged "S".
-            oCleHlma.GetComponenti(dsComponenti, DittaCorrente, NTSCStr(grvZoom.SOLNONEXGetCurrentDataRow("rl_codart")), NTSCStr(grvZoom.SOLNONEXGetCurrentDataRow("rl_matric")))
+            oCleHlma.GetComponenti(dsComponenti, DittaCorrente, NTSCStr(grvZoom.NTSGetCurrentDataRow("rl_codart")), NTSCStr(grvZoom.NTSGetCurrentDataRow("rl_matric")))
             If dsComponenti.Tables("NNMATRICS").Rows.Count = 0 Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 129439660336996362, "Nessun componente presente."))
                 Exit Sub
             End If
 
             ' These keys identify the chosen unit for FRMCSHLCO, which receives the same oCleHlma.
-            oCleHlma.lHlcoConto = NTSCInt(grvZoom.SOLNONEXGetCurrentDataRow("rl_conto"))
-            oCleHlma.strHlcoCodart = NTSCStr(grvZoom.SOLNONEXGetCurrentDataRow("rl_codart"))
-            oCleHlma.strHlcoMatric = NTSCStr(grvZoom.SOLNONEXGetCurrentDataRow("rl_matric"))
-            oFrmDati = SOLNONEXNewFormModal("FRMCSHLCO")
+            oCleHlma.lHlcoConto = NTSCInt(grvZoom.NTSGetCurrentDataRow("rl_conto"))
+            oCleHlma.strHlcoCodart = NTSCStr(grvZoom.NTSGetCurrentDataRow("rl_codart"))
+            oCleHlma.strHlcoMatric = NTSCStr(grvZoom.NTSGetCurrentDataRow("rl_matric"))
+            oFrmDati = NTSNewFormModal("FRMCSHLCO")
             oFrmDati.Init(oMenu, oParam, DittaCorrente)
             oFrmDati.InitEntity(oCleHlma)
             oFrmDati.ShowDialog()
@@ -288,7 +288,7 @@ Partial Public Class FRMCSHLMA
                 End If
                 If edDescr.Focused Then
                     cmdRicerca_Click(Me, Nothing)
-                    SOLNONEXKeyDownEnterNotEmulateTabNow()
+                    NTSKeyDownEnterNotEmulateTabNow()
                 End If
                 Exit Sub
             End If
@@ -332,7 +332,7 @@ Partial Public Class FRMCSHLMA
                 ' The box is only written when the lookup returned a different code.
                 If NTSZOOM.strIn <> edCoddest.Text Then edCoddest.Text = NTSZOOM.strIn
             Else
-                SOLNONEXCallStandardZoom()
+                NTSCallStandardZoom()
             End If
         Catch ex As System.Exception
             GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)

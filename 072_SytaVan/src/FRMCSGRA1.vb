@@ -25,53 +25,53 @@ Partial Public Class FRMCSGRA1
   ''' such a field moves those handlers from the old instance to the new one, so replacing a control
   ''' at run time keeps its handlers.
   ''' </summary>
-  Public WithEvents SolnonexBarManager1 As SytaVan.SOLNONEXBarManager
+  Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
   Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
   Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
   Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
   Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
-  Public WithEvents tlbMain As SytaVan.SOLNONEXBar
-  Public WithEvents tlbZoom As SytaVan.SOLNONEXBarButtonItem
-  Public WithEvents tlbGuida As SytaVan.SOLNONEXBarButtonItem
-  Public WithEvents tlbEsci As SytaVan.SOLNONEXBarButtonItem
-  Public WithEvents grGraa As SytaVan.SOLNONEXGrid
-  Public WithEvents grvGraa As SytaVan.SOLNONEXGridView
-  Public WithEvents pnTop As SytaVan.SOLNONEXPanel
-  Public WithEvents fmLead As SytaVan.SOLNONEXGroupBox
-  Public WithEvents lbIndir As SytaVan.SOLNONEXLabel
-  Public WithEvents lbCodlead As SytaVan.SOLNONEXLabel
-  Public WithEvents edIndir As SytaVan.SOLNONEXTextBoxStr
-  Public WithEvents edDescr1 As SytaVan.SOLNONEXTextBoxStr
-  Public WithEvents edCodlead As SytaVan.SOLNONEXTextBoxNum
-  Public WithEvents lbData As SytaVan.SOLNONEXLabel
-  Public WithEvents edData As SytaVan.SOLNONEXTextBoxData
-  Public WithEvents lbTtitolo As SytaVan.SOLNONEXLabel
-  Public WithEvents edTitolo As SytaVan.SOLNONEXTextBoxStr
-  Public WithEvents edProv As SytaVan.SOLNONEXTextBoxStr
-  Public WithEvents edCitta As SytaVan.SOLNONEXTextBoxStr
-  Public WithEvents lbCap As SytaVan.SOLNONEXLabel
-  Public WithEvents edCap As SytaVan.SOLNONEXTextBoxStr
-  Public WithEvents cmdLead As SytaVan.SOLNONEXButton
-  Public WithEvents cmdVisualizza As SytaVan.SOLNONEXButton
-  Public WithEvents lbCitta As SytaVan.SOLNONEXLabel
-  Public WithEvents lbDescr1 As SytaVan.SOLNONEXLabel
-  Public WithEvents lbProv As SytaVan.SOLNONEXLabel
-  Public WithEvents codditt As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_codlead As SytaVan.SOLNONEXGridColumn
-  Public WithEvents le_descr1 As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_codchia As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_datchia As SytaVan.SOLNONEXGridColumn
-  Public WithEvents xx_ora As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_orachia As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_oggetto As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_opricc As SytaVan.SOLNONEXGridColumn
-  Public WithEvents xx_opricc As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_codtchi As SytaVan.SOLNONEXGridColumn
-  Public WithEvents tb_destchi As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_codperv As SytaVan.SOLNONEXGridColumn
-  Public WithEvents tb_desperv As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_codart As SytaVan.SOLNONEXGridColumn
-  Public WithEvents ar_descr As SytaVan.SOLNONEXGridColumn
-  Public WithEvents op_matric1 As SytaVan.SOLNONEXGridColumn
+  Public WithEvents tlbMain As SytaVan.NTSBar
+  Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
+  Public WithEvents tlbGuida As SytaVan.NTSBarButtonItem
+  Public WithEvents tlbEsci As SytaVan.NTSBarButtonItem
+  Public WithEvents grGraa As SytaVan.NTSGrid
+  Public WithEvents grvGraa As SytaVan.NTSGridView
+  Public WithEvents pnTop As SytaVan.NTSPanel
+  Public WithEvents fmLead As SytaVan.NTSGroupBox
+  Public WithEvents lbIndir As SytaVan.NTSLabel
+  Public WithEvents lbCodlead As SytaVan.NTSLabel
+  Public WithEvents edIndir As SytaVan.NTSTextBoxStr
+  Public WithEvents edDescr1 As SytaVan.NTSTextBoxStr
+  Public WithEvents edCodlead As SytaVan.NTSTextBoxNum
+  Public WithEvents lbData As SytaVan.NTSLabel
+  Public WithEvents edData As SytaVan.NTSTextBoxData
+  Public WithEvents lbTtitolo As SytaVan.NTSLabel
+  Public WithEvents edTitolo As SytaVan.NTSTextBoxStr
+  Public WithEvents edProv As SytaVan.NTSTextBoxStr
+  Public WithEvents edCitta As SytaVan.NTSTextBoxStr
+  Public WithEvents lbCap As SytaVan.NTSLabel
+  Public WithEvents edCap As SytaVan.NTSTextBoxStr
+  Public WithEvents cmdLead As SytaVan.NTSButton
+  Public WithEvents cmdVisualizza As SytaVan.NTSButton
+  Public WithEvents lbCitta As SytaVan.NTSLabel
+  Public WithEvents lbDescr1 As SytaVan.NTSLabel
+  Public WithEvents lbProv As SytaVan.NTSLabel
+  Public WithEvents codditt As SytaVan.NTSGridColumn
+  Public WithEvents op_codlead As SytaVan.NTSGridColumn
+  Public WithEvents le_descr1 As SytaVan.NTSGridColumn
+  Public WithEvents op_codchia As SytaVan.NTSGridColumn
+  Public WithEvents op_datchia As SytaVan.NTSGridColumn
+  Public WithEvents xx_ora As SytaVan.NTSGridColumn
+  Public WithEvents op_orachia As SytaVan.NTSGridColumn
+  Public WithEvents op_oggetto As SytaVan.NTSGridColumn
+  Public WithEvents op_opricc As SytaVan.NTSGridColumn
+  Public WithEvents xx_opricc As SytaVan.NTSGridColumn
+  Public WithEvents op_codtchi As SytaVan.NTSGridColumn
+  Public WithEvents tb_destchi As SytaVan.NTSGridColumn
+  Public WithEvents op_codperv As SytaVan.NTSGridColumn
+  Public WithEvents tb_desperv As SytaVan.NTSGridColumn
+  Public WithEvents op_codart As SytaVan.NTSGridColumn
+  Public WithEvents ar_descr As SytaVan.NTSGridColumn
+  Public WithEvents op_matric1 As SytaVan.NTSGridColumn
 
 End Class

@@ -113,10 +113,10 @@ Partial Public Class FRMCSGRA3
         Dim ctlFocused As Control = Nothing
         Dim oCliePath As New CLE__PATB
         Try
-            ctlFocused = SOLNONEXFindControlForZoom()
+            ctlFocused = NTSFindControlForZoom()
             ' Zoom runs only when a control can take it.
             If ctlFocused Is Nothing Then Exit Sub
-            Call SOLNONEXCallStandardZoom()
+            Call NTSCallStandardZoom()
 
         Catch ex As Exception
             Dim Response As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -138,13 +138,13 @@ Partial Public Class FRMCSGRA3
 #End Region
 
 #Region " AGGIORNA DATI RELATIVI A CAMPO TESTATA STAMPA "
-    Public Overridable Sub grvGraa_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvGraa.SOLNONEXFocusedRowChanged
+    Public Overridable Sub grvGraa_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvGraa.NTSFocusedRowChanged
         Dim dttTmp As New DataTable
         Try
             ' When there is no current row, such as with an empty grid, the prospect fields are
             ' cleared.
-            If grvGraa.SOLNONEXGetCurrentDataRow Is Nothing = False Then
-                With grvGraa.SOLNONEXGetCurrentDataRow
+            If grvGraa.NTSGetCurrentDataRow Is Nothing = False Then
+                With grvGraa.NTSGetCurrentDataRow
                     If NTSCInt(.Item("op_codlead")) <> 0 And oMenu.ValCodiceDb(NTSCStr(.Item("op_codlead")), DittaCorrente, "LEADS", "N", "", dttTmp, "", "", "") Then
                         edCodlead.Text = NTSCStr(dttTmp.Rows(0).Item("le_codlead"))
                         edDescr1.Text = NTSCStr(dttTmp.Rows(0).Item("le_descr1"))
@@ -183,24 +183,24 @@ Partial Public Class FRMCSGRA3
         Dim obj3 As FRMCSDET3 = Nothing
         Dim oPar As New CLE__CLDP
         Try
-            If grvGraa.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
+            If grvGraa.NTSGetCurrentDataRow Is Nothing Then Exit Sub
             ' When Visualizza returns False for the row, no window is opened.
-            If oCleStaa.Visualizza(grvGraa.SOLNONEXGetCurrentDataRow) = False Then Exit Sub
+            If oCleStaa.Visualizza(grvGraa.NTSGetCurrentDataRow) = False Then Exit Sub
             ' Type 2 maps to FRMCSDET1, types 3 and 9 to FRMCSDET2, and types 4 and 12 to
             ' FRMCSDET3. All three receive the same oCleStaa entity.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
-                    obj1 = SOLNONEXNewFormModal("FRMCSDET1")
+                    obj1 = NTSNewFormModal("FRMCSDET1")
                     obj1.Init(oMenu, oPar, DittaCorrente, Nothing)
                     obj1.InitEntity(oCleStaa)
                     obj1.ShowDialog()
                 Case 3, 9
-                    obj2 = SOLNONEXNewFormModal("FRMCSDET2")
+                    obj2 = NTSNewFormModal("FRMCSDET2")
                     obj2.Init(oMenu, oPar, DittaCorrente, Nothing)
                     obj2.InitEntity(oCleStaa)
                     obj2.ShowDialog()
                 Case 4, 12
-                    obj3 = SOLNONEXNewFormModal("FRMCSDET3")
+                    obj3 = NTSNewFormModal("FRMCSDET3")
                     obj3.Init(oMenu, oPar, DittaCorrente, Nothing)
                     obj3.InitEntity(oCleStaa)
                     obj3.ShowDialog()
@@ -229,7 +229,7 @@ Partial Public Class FRMCSGRA3
             ' The code is stored on the shared entity before the window receives it through
             ' InitEntity.
             oCleStaa.lDaleCodlead = NTSCInt(edCodlead.Text)
-            obj1 = SOLNONEXNewFormModal("FRMCSDALE")
+            obj1 = NTSNewFormModal("FRMCSDALE")
             obj1.Init(oMenu, oPar, DittaCorrente, Nothing)
             obj1.InitEntity(oCleStaa)
             obj1.ShowDialog()

@@ -117,7 +117,7 @@ Partial Public Class FRMCSSTAA
             'Metto i parametri che mi servono per l'ingresso
             oPar.strPar1 = "M"
 
-            oMST = SOLNONEXNewFormModal("FRM__HLE4")
+            oMST = NTSNewFormModal("FRM__HLE4")
             oMST.Init(oMenu, oPar, DittaCorrente, Nothing)
             oMST.InitEntity(oCleStaa)
 

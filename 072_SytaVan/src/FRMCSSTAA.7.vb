@@ -17,7 +17,7 @@ Partial Public Class FRMCSSTAA
 
 #Region "Dichiarazioni"
 
-    Public WithEvents SolnonexTabPage2 As SytaVan.SOLNONEXTabPage
+    Public WithEvents SolnonexTabPage2 As SytaVan.NTSTabPage
 
     Public Overridable Sub CaricaCombo()
 

@@ -84,7 +84,7 @@ Partial Public Class FRMCSSTAA
         Me.lbStatus.BackColor = System.Drawing.Color.Transparent
         Me.lbStatus.Location = New System.Drawing.Point(9, 488)
         Me.lbStatus.Name = "lbStatus"
-        Me.lbStatus.SOLNONEXDbField = ""
+        Me.lbStatus.NTSDbField = ""
         Me.lbStatus.Size = New System.Drawing.Size(43, 13)
         Me.lbStatus.TabIndex = 34
         Me.lbStatus.Text = "Pronto."
@@ -155,7 +155,7 @@ Partial Public Class FRMCSSTAA
         Me.pnPag7.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnPag7.Location = New System.Drawing.Point(0, 0)
         Me.pnPag7.Name = "pnPag7"
-        Me.pnPag7.SOLNONEXActiveTrasparency = True
+        Me.pnPag7.NTSActiveTrasparency = True
         Me.pnPag7.Size = New System.Drawing.Size(764, 456)
         Me.pnPag7.TabIndex = 0
         Me.pnPag7.Text = "SolnonexPanel1"
@@ -180,8 +180,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Assnol1.EditValue = True
         Me.ckNnc_Assnol1.Location = New System.Drawing.Point(86, 21)
         Me.ckNnc_Assnol1.Name = "ckNnc_Assnol1"
-        Me.ckNnc_Assnol1.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Assnol1.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Assnol1.NTSCheckValue = "S"
+        Me.ckNnc_Assnol1.NTSUnCheckValue = "N"
         Me.ckNnc_Assnol1.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Assnol1.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Assnol1.Properties.AutoHeight = False
@@ -195,8 +195,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Assnol0.EditValue = True
         Me.ckNnc_Assnol0.Location = New System.Drawing.Point(5, 21)
         Me.ckNnc_Assnol0.Name = "ckNnc_Assnol0"
-        Me.ckNnc_Assnol0.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Assnol0.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Assnol0.NTSCheckValue = "S"
+        Me.ckNnc_Assnol0.NTSUnCheckValue = "N"
         Me.ckNnc_Assnol0.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Assnol0.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Assnol0.Properties.AutoHeight = False
@@ -224,8 +224,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Clifor1.EditValue = True
         Me.ckNnc_Clifor1.Location = New System.Drawing.Point(86, 21)
         Me.ckNnc_Clifor1.Name = "ckNnc_Clifor1"
-        Me.ckNnc_Clifor1.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Clifor1.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Clifor1.NTSCheckValue = "S"
+        Me.ckNnc_Clifor1.NTSUnCheckValue = "N"
         Me.ckNnc_Clifor1.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Clifor1.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Clifor1.Properties.AutoHeight = False
@@ -239,8 +239,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Clifor0.EditValue = True
         Me.ckNnc_Clifor0.Location = New System.Drawing.Point(5, 21)
         Me.ckNnc_Clifor0.Name = "ckNnc_Clifor0"
-        Me.ckNnc_Clifor0.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Clifor0.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Clifor0.NTSCheckValue = "S"
+        Me.ckNnc_Clifor0.NTSUnCheckValue = "N"
         Me.ckNnc_Clifor0.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Clifor0.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Clifor0.Properties.AutoHeight = False
@@ -268,8 +268,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Flag21.EditValue = True
         Me.ckNnc_Flag21.Location = New System.Drawing.Point(86, 21)
         Me.ckNnc_Flag21.Name = "ckNnc_Flag21"
-        Me.ckNnc_Flag21.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Flag21.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Flag21.NTSCheckValue = "S"
+        Me.ckNnc_Flag21.NTSUnCheckValue = "N"
         Me.ckNnc_Flag21.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Flag21.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Flag21.Properties.AutoHeight = False
@@ -283,8 +283,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Flag20.EditValue = True
         Me.ckNnc_Flag20.Location = New System.Drawing.Point(5, 21)
         Me.ckNnc_Flag20.Name = "ckNnc_Flag20"
-        Me.ckNnc_Flag20.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Flag20.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Flag20.NTSCheckValue = "S"
+        Me.ckNnc_Flag20.NTSUnCheckValue = "N"
         Me.ckNnc_Flag20.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Flag20.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Flag20.Properties.AutoHeight = False
@@ -312,8 +312,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Flag11.EditValue = True
         Me.ckNnc_Flag11.Location = New System.Drawing.Point(86, 21)
         Me.ckNnc_Flag11.Name = "ckNnc_Flag11"
-        Me.ckNnc_Flag11.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Flag11.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Flag11.NTSCheckValue = "S"
+        Me.ckNnc_Flag11.NTSUnCheckValue = "N"
         Me.ckNnc_Flag11.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Flag11.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Flag11.Properties.AutoHeight = False
@@ -327,8 +327,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Flag10.EditValue = True
         Me.ckNnc_Flag10.Location = New System.Drawing.Point(5, 21)
         Me.ckNnc_Flag10.Name = "ckNnc_Flag10"
-        Me.ckNnc_Flag10.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Flag10.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Flag10.NTSCheckValue = "S"
+        Me.ckNnc_Flag10.NTSUnCheckValue = "N"
         Me.ckNnc_Flag10.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Flag10.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Flag10.Properties.AutoHeight = False
@@ -341,7 +341,7 @@ Partial Public Class FRMCSSTAA
         Me.cmdReset7.ImageText = ""
         Me.cmdReset7.Location = New System.Drawing.Point(646, 427)
         Me.cmdReset7.Name = "cmdReset7"
-        Me.cmdReset7.SOLNONEXContextMenu = Nothing
+        Me.cmdReset7.NTSContextMenu = Nothing
         Me.cmdReset7.Size = New System.Drawing.Size(113, 23)
         Me.cmdReset7.TabIndex = 118
         Me.cmdReset7.Text = "Reimposta filtri"
@@ -366,8 +366,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Assbloc1.EditValue = True
         Me.ckNnc_Assbloc1.Location = New System.Drawing.Point(86, 21)
         Me.ckNnc_Assbloc1.Name = "ckNnc_Assbloc1"
-        Me.ckNnc_Assbloc1.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Assbloc1.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Assbloc1.NTSCheckValue = "S"
+        Me.ckNnc_Assbloc1.NTSUnCheckValue = "N"
         Me.ckNnc_Assbloc1.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Assbloc1.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Assbloc1.Properties.AutoHeight = False
@@ -381,8 +381,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnc_Assbloc0.EditValue = True
         Me.ckNnc_Assbloc0.Location = New System.Drawing.Point(5, 21)
         Me.ckNnc_Assbloc0.Name = "ckNnc_Assbloc0"
-        Me.ckNnc_Assbloc0.SOLNONEXCheckValue = "S"
-        Me.ckNnc_Assbloc0.SOLNONEXUnCheckValue = "N"
+        Me.ckNnc_Assbloc0.NTSCheckValue = "S"
+        Me.ckNnc_Assbloc0.NTSUnCheckValue = "N"
         Me.ckNnc_Assbloc0.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnc_Assbloc0.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnc_Assbloc0.Properties.AutoHeight = False
@@ -434,9 +434,9 @@ Partial Public Class FRMCSSTAA
         Me.edNnr_Datascadfin.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnr_Datascadfin.Location = New System.Drawing.Point(146, 23)
         Me.edNnr_Datascadfin.Name = "edNnr_Datascadfin"
-        Me.edNnr_Datascadfin.SOLNONEXDbField = ""
-        Me.edNnr_Datascadfin.SOLNONEXForzaVisZoom = False
-        Me.edNnr_Datascadfin.SOLNONEXOldValue = ""
+        Me.edNnr_Datascadfin.NTSDbField = ""
+        Me.edNnr_Datascadfin.NTSForzaVisZoom = False
+        Me.edNnr_Datascadfin.NTSOldValue = ""
         Me.edNnr_Datascadfin.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
         Me.edNnr_Datascadfin.Properties.AppearanceDisabled.Options.UseForeColor = True
         Me.edNnr_Datascadfin.Properties.AutoHeight = False
@@ -452,8 +452,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnr_Datascad.Cursor = System.Windows.Forms.Cursors.Hand
         Me.ckNnr_Datascad.Location = New System.Drawing.Point(5, 0)
         Me.ckNnr_Datascad.Name = "ckNnr_Datascad"
-        Me.ckNnr_Datascad.SOLNONEXCheckValue = "S"
-        Me.ckNnr_Datascad.SOLNONEXUnCheckValue = "N"
+        Me.ckNnr_Datascad.NTSCheckValue = "S"
+        Me.ckNnr_Datascad.NTSUnCheckValue = "N"
         Me.ckNnr_Datascad.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnr_Datascad.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnr_Datascad.Properties.AutoHeight = False
@@ -467,7 +467,7 @@ Partial Public Class FRMCSSTAA
         Me.lbNnr_Datascadfin.BackColor = System.Drawing.Color.Transparent
         Me.lbNnr_Datascadfin.Location = New System.Drawing.Point(127, 26)
         Me.lbNnr_Datascadfin.Name = "lbNnr_Datascadfin"
-        Me.lbNnr_Datascadfin.SOLNONEXDbField = ""
+        Me.lbNnr_Datascadfin.NTSDbField = ""
         Me.lbNnr_Datascadfin.Size = New System.Drawing.Size(13, 13)
         Me.lbNnr_Datascadfin.TabIndex = 71
         Me.lbNnr_Datascadfin.Text = "a"
@@ -480,7 +480,7 @@ Partial Public Class FRMCSSTAA
         Me.lbNnr_Datascadini.BackColor = System.Drawing.Color.Transparent
         Me.lbNnr_Datascadini.Location = New System.Drawing.Point(8, 28)
         Me.lbNnr_Datascadini.Name = "lbNnr_Datascadini"
-        Me.lbNnr_Datascadini.SOLNONEXDbField = ""
+        Me.lbNnr_Datascadini.NTSDbField = ""
         Me.lbNnr_Datascadini.Size = New System.Drawing.Size(20, 13)
         Me.lbNnr_Datascadini.TabIndex = 70
         Me.lbNnr_Datascadini.Text = "Da"
@@ -492,9 +492,9 @@ Partial Public Class FRMCSSTAA
         Me.edNnr_Datascadini.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnr_Datascadini.Location = New System.Drawing.Point(34, 25)
         Me.edNnr_Datascadini.Name = "edNnr_Datascadini"
-        Me.edNnr_Datascadini.SOLNONEXDbField = ""
-        Me.edNnr_Datascadini.SOLNONEXForzaVisZoom = False
-        Me.edNnr_Datascadini.SOLNONEXOldValue = ""
+        Me.edNnr_Datascadini.NTSDbField = ""
+        Me.edNnr_Datascadini.NTSForzaVisZoom = False
+        Me.edNnr_Datascadini.NTSOldValue = ""
         Me.edNnr_Datascadini.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
         Me.edNnr_Datascadini.Properties.AppearanceDisabled.Options.UseForeColor = True
         Me.edNnr_Datascadini.Properties.AutoHeight = False
@@ -526,9 +526,9 @@ Partial Public Class FRMCSSTAA
         Me.edNnr_Datadecfin.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnr_Datadecfin.Location = New System.Drawing.Point(146, 23)
         Me.edNnr_Datadecfin.Name = "edNnr_Datadecfin"
-        Me.edNnr_Datadecfin.SOLNONEXDbField = ""
-        Me.edNnr_Datadecfin.SOLNONEXForzaVisZoom = False
-        Me.edNnr_Datadecfin.SOLNONEXOldValue = ""
+        Me.edNnr_Datadecfin.NTSDbField = ""
+        Me.edNnr_Datadecfin.NTSForzaVisZoom = False
+        Me.edNnr_Datadecfin.NTSOldValue = ""
         Me.edNnr_Datadecfin.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
         Me.edNnr_Datadecfin.Properties.AppearanceDisabled.Options.UseForeColor = True
         Me.edNnr_Datadecfin.Properties.AutoHeight = False
@@ -544,8 +544,8 @@ Partial Public Class FRMCSSTAA
         Me.ckNnr_Datadec.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckNnr_Datadec.Location = New System.Drawing.Point(5, 0)
         Me.ckNnr_Datadec.Name = "ckNnr_Datadec"
-        Me.ckNnr_Datadec.SOLNONEXCheckValue = "S"
-        Me.ckNnr_Datadec.SOLNONEXUnCheckValue = "N"
+        Me.ckNnr_Datadec.NTSCheckValue = "S"
+        Me.ckNnr_Datadec.NTSUnCheckValue = "N"
         Me.ckNnr_Datadec.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckNnr_Datadec.Properties.Appearance.Options.UseBackColor = True
         Me.ckNnr_Datadec.Properties.AutoHeight = False
@@ -559,7 +559,7 @@ Partial Public Class FRMCSSTAA
         Me.lbNnr_Datadecfin.BackColor = System.Drawing.Color.Transparent
         Me.lbNnr_Datadecfin.Location = New System.Drawing.Point(127, 26)
         Me.lbNnr_Datadecfin.Name = "lbNnr_Datadecfin"
-        Me.lbNnr_Datadecfin.SOLNONEXDbField = ""
+        Me.lbNnr_Datadecfin.NTSDbField = ""
         Me.lbNnr_Datadecfin.Size = New System.Drawing.Size(13, 13)
         Me.lbNnr_Datadecfin.TabIndex = 71
         Me.lbNnr_Datadecfin.Text = "a"
@@ -572,7 +572,7 @@ Partial Public Class FRMCSSTAA
         Me.lbNnr_Datadecini.BackColor = System.Drawing.Color.Transparent
         Me.lbNnr_Datadecini.Location = New System.Drawing.Point(8, 28)
         Me.lbNnr_Datadecini.Name = "lbNnr_Datadecini"
-        Me.lbNnr_Datadecini.SOLNONEXDbField = ""
+        Me.lbNnr_Datadecini.NTSDbField = ""
         Me.lbNnr_Datadecini.Size = New System.Drawing.Size(20, 13)
         Me.lbNnr_Datadecini.TabIndex = 70
         Me.lbNnr_Datadecini.Text = "Da"
@@ -584,9 +584,9 @@ Partial Public Class FRMCSSTAA
         Me.edNnr_Datadecini.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnr_Datadecini.Location = New System.Drawing.Point(34, 25)
         Me.edNnr_Datadecini.Name = "edNnr_Datadecini"
-        Me.edNnr_Datadecini.SOLNONEXDbField = ""
-        Me.edNnr_Datadecini.SOLNONEXForzaVisZoom = False
-        Me.edNnr_Datadecini.SOLNONEXOldValue = ""
+        Me.edNnr_Datadecini.NTSDbField = ""
+        Me.edNnr_Datadecini.NTSForzaVisZoom = False
+        Me.edNnr_Datadecini.NTSOldValue = ""
         Me.edNnr_Datadecini.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
         Me.edNnr_Datadecini.Properties.AppearanceDisabled.Options.UseForeColor = True
         Me.edNnr_Datadecini.Properties.AutoHeight = False
@@ -603,7 +603,7 @@ Partial Public Class FRMCSSTAA
         Me.lbXx_codcage2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_codcage2.Location = New System.Drawing.Point(197, 144)
         Me.lbXx_codcage2.Name = "lbXx_codcage2"
-        Me.lbXx_codcage2.SOLNONEXDbField = ""
+        Me.lbXx_codcage2.NTSDbField = ""
         Me.lbXx_codcage2.Size = New System.Drawing.Size(359, 20)
         Me.lbXx_codcage2.TabIndex = 119
         Me.lbXx_codcage2.Tooltip = ""
@@ -615,7 +615,7 @@ Partial Public Class FRMCSSTAA
         Me.lbXx_codcage.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_codcage.Location = New System.Drawing.Point(197, 118)
         Me.lbXx_codcage.Name = "lbXx_codcage"
-        Me.lbXx_codcage.SOLNONEXDbField = ""
+        Me.lbXx_codcage.NTSDbField = ""
         Me.lbXx_codcage.Size = New System.Drawing.Size(359, 20)
         Me.lbXx_codcage.TabIndex = 118
         Me.lbXx_codcage.Tooltip = ""
@@ -627,7 +627,7 @@ Partial Public Class FRMCSSTAA
         Me.lbNnr_Codcage2.BackColor = System.Drawing.Color.Transparent
         Me.lbNnr_Codcage2.Location = New System.Drawing.Point(8, 147)
         Me.lbNnr_Codcage2.Name = "lbNnr_Codcage2"
-        Me.lbNnr_Codcage2.SOLNONEXDbField = ""
+        Me.lbNnr_Codcage2.NTSDbField = ""
         Me.lbNnr_Codcage2.Size = New System.Drawing.Size(102, 13)
         Me.lbNnr_Codcage2.TabIndex = 117
         Me.lbNnr_Codcage2.Text = "Agente 2 (0 = tutti)"
@@ -640,7 +640,7 @@ Partial Public Class FRMCSSTAA
         Me.lbNnr_Codcage.BackColor = System.Drawing.Color.Transparent
         Me.lbNnr_Codcage.Location = New System.Drawing.Point(8, 121)
         Me.lbNnr_Codcage.Name = "lbNnr_Codcage"
-        Me.lbNnr_Codcage.SOLNONEXDbField = ""
+        Me.lbNnr_Codcage.NTSDbField = ""
         Me.lbNnr_Codcage.Size = New System.Drawing.Size(102, 13)
         Me.lbNnr_Codcage.TabIndex = 116
         Me.lbNnr_Codcage.Text = "Agente 1 (0 = tutti)"
@@ -652,10 +652,10 @@ Partial Public Class FRMCSSTAA
         Me.edNnr_Codcage2.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnr_Codcage2.Location = New System.Drawing.Point(116, 144)
         Me.edNnr_Codcage2.Name = "edNnr_Codcage2"
-        Me.edNnr_Codcage2.SOLNONEXDbField = ""
-        Me.edNnr_Codcage2.SOLNONEXFormat = "0"
-        Me.edNnr_Codcage2.SOLNONEXForzaVisZoom = False
-        Me.edNnr_Codcage2.SOLNONEXOldValue = ""
+        Me.edNnr_Codcage2.NTSDbField = ""
+        Me.edNnr_Codcage2.NTSFormat = "0"
+        Me.edNnr_Codcage2.NTSForzaVisZoom = False
+        Me.edNnr_Codcage2.NTSOldValue = ""
         Me.edNnr_Codcage2.Properties.Appearance.Options.UseTextOptions = True
         Me.edNnr_Codcage2.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edNnr_Codcage2.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -674,10 +674,10 @@ Partial Public Class FRMCSSTAA
         Me.edNnr_Codcage.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnr_Codcage.Location = New System.Drawing.Point(116, 118)
         Me.edNnr_Codcage.Name = "edNnr_Codcage"
-        Me.edNnr_Codcage.SOLNONEXDbField = ""
-        Me.edNnr_Codcage.SOLNONEXFormat = "0"
-        Me.edNnr_Codcage.SOLNONEXForzaVisZoom = False
-        Me.edNnr_Codcage.SOLNONEXOldValue = ""
+        Me.edNnr_Codcage.NTSDbField = ""
+        Me.edNnr_Codcage.NTSFormat = "0"
+        Me.edNnr_Codcage.NTSForzaVisZoom = False
+        Me.edNnr_Codcage.NTSOldValue = ""
         Me.edNnr_Codcage.Properties.Appearance.Options.UseTextOptions = True
         Me.edNnr_Codcage.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edNnr_Codcage.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black

@@ -19,7 +19,7 @@ Partial Public Class FRMCSSTAA
 
 		Try
 			' If no control qualifies for a lookup, the click does nothing.
-			ctlFocus = SOLNONEXFindControlForZoom()
+			ctlFocus = NTSFindControlForZoom()
 			If ctlFocus Is Nothing Then Return
 			oParPdc = New CLE__PATB
 
@@ -224,21 +224,21 @@ Partial Public Class FRMCSSTAA
 			ElseIf grFiltri1.ContainsFocus Then
 
 				' Rows named "." have no lookup.
-				If NTSCStr(grvFiltri1.SOLNONEXGetCurrentDataRow("xx_nome")) = "." Then
+				If NTSCStr(grvFiltri1.NTSGetCurrentDataRow("xx_nome")) = "." Then
 					Return
 				End If
 				' The xx_valoreda column opens the lookup on the from-value, and any other focused
 				' column uses the to-value.
 				If grvFiltri1.FocusedColumn.Name = "xx_valoreda" Then
-					strCod = NTSCStr(grvFiltri1.SOLNONEXGetCurrentDataRow("xx_valoreda"))
-					ApriZoomTabella(strCod, NTSCStr(grvFiltri1.SOLNONEXGetCurrentDataRow("xx_nome")))
+					strCod = NTSCStr(grvFiltri1.NTSGetCurrentDataRow("xx_valoreda"))
+					ApriZoomTabella(strCod, NTSCStr(grvFiltri1.NTSGetCurrentDataRow("xx_nome")))
 				Else
-					strCod = NTSCStr(grvFiltri1.SOLNONEXGetCurrentDataRow("xx_valorea"))
-					ApriZoomTabella(strCod, NTSCStr(grvFiltri1.SOLNONEXGetCurrentDataRow("xx_nome")))
+					strCod = NTSCStr(grvFiltri1.NTSGetCurrentDataRow("xx_valorea"))
+					ApriZoomTabella(strCod, NTSCStr(grvFiltri1.NTSGetCurrentDataRow("xx_nome")))
 				End If
 			Else
 				' Controls not listed above fall back to the standard lookup.
-				SOLNONEXCallStandardZoom()
+				NTSCallStandardZoom()
 			End If
 
 		Catch ex As Exception

@@ -83,36 +83,36 @@ Partial Public Class FRMMGETTE_F
     ''' </summary>
     Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
-    Public WithEvents tlbMain As SOLNONEXBar
-    Public WithEvents tlbStampa As SOLNONEXBarButtonItem
-    Public WithEvents tlbStampaVideo As SOLNONEXBarButtonItem
-    Public WithEvents tlbGuida As SOLNONEXBarButtonItem
-    Public WithEvents tlbEsci As SOLNONEXBarButtonItem
+    Public WithEvents tlbMain As NTSBar
+    Public WithEvents tlbStampa As NTSBarButtonItem
+    Public WithEvents tlbStampaVideo As NTSBarButtonItem
+    Public WithEvents tlbGuida As NTSBarButtonItem
+    Public WithEvents tlbEsci As NTSBarButtonItem
     Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
-    Public WithEvents tlbStrumenti As SOLNONEXBarSubItem
-    Public WithEvents tlbImpostaStampante As SOLNONEXBarButtonItem
-    Public WithEvents tlbZoom As SOLNONEXBarButtonItem
-    Public WithEvents fmOrigine As SOLNONEXGroupBox
-    Public WithEvents cbOrigine As SOLNONEXComboBox
-    Public WithEvents pnDoc As SOLNONEXPanel
-    Public WithEvents edAanno As SOLNONEXTextBoxNum
-    Public WithEvents edDaanno As SOLNONEXTextBoxNum
-    Public WithEvents edAdata As SOLNONEXTextBoxData
-    Public WithEvents edDadata As SOLNONEXTextBoxData
-    Public WithEvents edAclie As SOLNONEXTextBoxNum
-    Public WithEvents edDaclie As SOLNONEXTextBoxNum
-    Public WithEvents cbTipodoc As SOLNONEXComboBox
-    Public WithEvents lbAriga As SOLNONEXLabel
-    Public WithEvents lbDariga As SOLNONEXLabel
-    Public WithEvents lbAnumero As SOLNONEXLabel
-    Public WithEvents lbAserie As SOLNONEXLabel
-    Public WithEvents lbDanumero As SOLNONEXLabel
-    Public WithEvents lbDaserie As SOLNONEXLabel
-    Public WithEvents lbAdata As SOLNONEXLabel
-    Public WithEvents lbAclie As SOLNONEXLabel
-    Public WithEvents lbAanno As SOLNONEXLabel
-    Public WithEvents lbDaanno As SOLNONEXLabel
+    Public WithEvents tlbStrumenti As NTSBarSubItem
+    Public WithEvents tlbImpostaStampante As NTSBarButtonItem
+    Public WithEvents tlbZoom As NTSBarButtonItem
+    Public WithEvents fmOrigine As NTSGroupBox
+    Public WithEvents cbOrigine As NTSComboBox
+    Public WithEvents pnDoc As NTSPanel
+    Public WithEvents edAanno As NTSTextBoxNum
+    Public WithEvents edDaanno As NTSTextBoxNum
+    Public WithEvents edAdata As NTSTextBoxData
+    Public WithEvents edDadata As NTSTextBoxData
+    Public WithEvents edAclie As NTSTextBoxNum
+    Public WithEvents edDaclie As NTSTextBoxNum
+    Public WithEvents cbTipodoc As NTSComboBox
+    Public WithEvents lbAriga As NTSLabel
+    Public WithEvents lbDariga As NTSLabel
+    Public WithEvents lbAnumero As NTSLabel
+    Public WithEvents lbAserie As NTSLabel
+    Public WithEvents lbDanumero As NTSLabel
+    Public WithEvents lbDaserie As NTSLabel
+    Public WithEvents lbAdata As NTSLabel
+    Public WithEvents lbAclie As NTSLabel
+    Public WithEvents lbAanno As NTSLabel
+    Public WithEvents lbDaanno As NTSLabel
 
     ''' <summary>
     ''' Field initializers such as dcEtte and the -1 defaults run after the implicit base

@@ -55,11 +55,11 @@ Partial Public Class FRMORGSOR
         oApp.MsgBoxErr(oApp.Tr(Me, 128776134541124000, "Posizionarsi prima su una riga di griglia contenente il 'codice articolo'"))
         Return False
       End If
-      If grvRighe.SOLNONEXGetCurrentDataRow Is Nothing Then
+      If grvRighe.NTSGetCurrentDataRow Is Nothing Then
         oApp.MsgBoxErr(oApp.Tr(Me, 128776134554228000, "Posizionarsi prima su una riga di griglia contenente il 'codice articolo'"))
         Return False
       End If
-      If NTSCStr(grvRighe.SOLNONEXGetCurrentDataRow("ec_codart")) = "" Then
+      If NTSCStr(grvRighe.NTSGetCurrentDataRow("ec_codart")) = "" Then
         oApp.MsgBoxErr(oApp.Tr(Me, 128689606437812500, "Posizionarsi prima su una riga di griglia con 'codice articolo' impostato"))
         Return False
       End If
@@ -136,7 +136,7 @@ Partial Public Class FRMORGSOR
         drCurrOfTesta = Nothing
 
         cldp.ctlPar1 = dt
-        ceColl.SOLNONEXSetParam(oMenu, "", "BNORGSOR", cldp)
+        ceColl.NTSSetParam(oMenu, "", "BNORGSOR", cldp)
 
       End If
 
@@ -332,7 +332,7 @@ Partial Public Class FRMORGSOR
       End If
       Me.Cursor = Cursors.Default
       ' apro finestra di zoom
-      frmORDTSC = CType(SOLNONEXNewFormModal("FRMORDTSC"), FRMORDTSC)
+      frmORDTSC = CType(NTSNewFormModal("FRMORDTSC"), FRMORDTSC)
 
       frmORDTSC.Init(oMenu, Nothing, DittaCorrente, Nothing)
       frmORDTSC.ocleDocu = oCleGsor
@@ -414,7 +414,7 @@ Partial Public Class FRMORGSOR
       dttIva.AcceptChanges()
       dttContro.AcceptChanges()
 
-      frmCast = CType(SOLNONEXNewFormModal("FRMORCAST"), FRMORCAST)
+      frmCast = CType(NTSNewFormModal("FRMORCAST"), FRMORCAST)
       frmCast.Init(oMenu, Nothing, "", Nothing)
       frmCast.InitEntity(Me.oCleGsor)
 

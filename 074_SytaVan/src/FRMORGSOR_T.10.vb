@@ -24,7 +24,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbDispon.BackColor = System.Drawing.Color.Transparent
         Me.lbDispon.Location = New System.Drawing.Point(391, 3)
         Me.lbDispon.Name = "lbDispon"
-        Me.lbDispon.SOLNONEXDbField = ""
+        Me.lbDispon.NTSDbField = ""
         Me.lbDispon.Size = New System.Drawing.Size(110, 13)
         Me.lbDispon.TabIndex = 5
         Me.lbDispon.Text = "Disponib./ disp. netta"
@@ -38,7 +38,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbPreList.BackColor = System.Drawing.Color.Transparent
         Me.lbPreList.Location = New System.Drawing.Point(-7, 14)
         Me.lbPreList.Name = "lbPreList"
-        Me.lbPreList.SOLNONEXDbField = ""
+        Me.lbPreList.NTSDbField = ""
         Me.lbPreList.Size = New System.Drawing.Size(92, 13)
         Me.lbPreList.TabIndex = 3
         Me.lbPreList.Text = "Listino / ult. costo"
@@ -71,7 +71,7 @@ Partial Public Class FRMORGSOR_T
         Me.pnTestataDx.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.pnTestataDx.LookAndFeel.UseDefaultLookAndFeel = False
         Me.pnTestataDx.Name = "pnTestataDx"
-        Me.pnTestataDx.SOLNONEXActiveTrasparency = True
+        Me.pnTestataDx.NTSActiveTrasparency = True
         Me.pnTestataDx.Size = New System.Drawing.Size(569, 384)
         Me.pnTestataDx.TabIndex = 1
         '
@@ -115,7 +115,7 @@ Partial Public Class FRMORGSOR_T
         Me.pnDatiTesta2.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.pnDatiTesta2.LookAndFeel.UseDefaultLookAndFeel = False
         Me.pnDatiTesta2.Name = "pnDatiTesta2"
-        Me.pnDatiTesta2.SOLNONEXActiveTrasparency = True
+        Me.pnDatiTesta2.NTSActiveTrasparency = True
         Me.pnDatiTesta2.Size = New System.Drawing.Size(569, 178)
         Me.pnDatiTesta2.TabIndex = 69
         '
@@ -124,8 +124,8 @@ Partial Public Class FRMORGSOR_T
         Me.ckEt_rilasciato.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_rilasciato.Location = New System.Drawing.Point(459, 131)
         Me.ckEt_rilasciato.Name = "ckEt_rilasciato"
-        Me.ckEt_rilasciato.SOLNONEXCheckValue = "S"
-        Me.ckEt_rilasciato.SOLNONEXUnCheckValue = "N"
+        Me.ckEt_rilasciato.NTSCheckValue = "S"
+        Me.ckEt_rilasciato.NTSUnCheckValue = "N"
         Me.ckEt_rilasciato.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEt_rilasciato.Properties.Appearance.Options.UseBackColor = True
         Me.ckEt_rilasciato.Properties.AutoHeight = False
@@ -138,8 +138,8 @@ Partial Public Class FRMORGSOR_T
         Me.ckEt_aperto.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_aperto.Location = New System.Drawing.Point(459, 109)
         Me.ckEt_aperto.Name = "ckEt_aperto"
-        Me.ckEt_aperto.SOLNONEXCheckValue = "S"
-        Me.ckEt_aperto.SOLNONEXUnCheckValue = "N"
+        Me.ckEt_aperto.NTSCheckValue = "S"
+        Me.ckEt_aperto.NTSUnCheckValue = "N"
         Me.ckEt_aperto.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEt_aperto.Properties.Appearance.Options.UseBackColor = True
         Me.ckEt_aperto.Properties.AutoHeight = False
@@ -152,8 +152,8 @@ Partial Public Class FRMORGSOR_T
         Me.ckEt_scorpo.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_scorpo.Location = New System.Drawing.Point(459, 9)
         Me.ckEt_scorpo.Name = "ckEt_scorpo"
-        Me.ckEt_scorpo.SOLNONEXCheckValue = "S"
-        Me.ckEt_scorpo.SOLNONEXUnCheckValue = "N"
+        Me.ckEt_scorpo.NTSCheckValue = "S"
+        Me.ckEt_scorpo.NTSUnCheckValue = "N"
         Me.ckEt_scorpo.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEt_scorpo.Properties.Appearance.Options.UseBackColor = True
         Me.ckEt_scorpo.Properties.AutoHeight = False
@@ -166,8 +166,8 @@ Partial Public Class FRMORGSOR_T
         Me.ckEt_flspinc.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_flspinc.Location = New System.Drawing.Point(459, 30)
         Me.ckEt_flspinc.Name = "ckEt_flspinc"
-        Me.ckEt_flspinc.SOLNONEXCheckValue = "S"
-        Me.ckEt_flspinc.SOLNONEXUnCheckValue = "N"
+        Me.ckEt_flspinc.NTSCheckValue = "S"
+        Me.ckEt_flspinc.NTSUnCheckValue = "N"
         Me.ckEt_flspinc.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEt_flspinc.Properties.Appearance.Options.UseBackColor = True
         Me.ckEt_flspinc.Properties.AutoHeight = False
@@ -180,8 +180,8 @@ Partial Public Class FRMORGSOR_T
         Me.ckEt_flboll.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_flboll.Location = New System.Drawing.Point(459, 52)
         Me.ckEt_flboll.Name = "ckEt_flboll"
-        Me.ckEt_flboll.SOLNONEXCheckValue = "S"
-        Me.ckEt_flboll.SOLNONEXUnCheckValue = "N"
+        Me.ckEt_flboll.NTSCheckValue = "S"
+        Me.ckEt_flboll.NTSUnCheckValue = "N"
         Me.ckEt_flboll.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEt_flboll.Properties.Appearance.Options.UseBackColor = True
         Me.ckEt_flboll.Properties.AutoHeight = False
@@ -194,8 +194,8 @@ Partial Public Class FRMORGSOR_T
         Me.ckEt_soloasa.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_soloasa.Location = New System.Drawing.Point(459, 86)
         Me.ckEt_soloasa.Name = "ckEt_soloasa"
-        Me.ckEt_soloasa.SOLNONEXCheckValue = "S"
-        Me.ckEt_soloasa.SOLNONEXUnCheckValue = "N"
+        Me.ckEt_soloasa.NTSCheckValue = "S"
+        Me.ckEt_soloasa.NTSUnCheckValue = "N"
         Me.ckEt_soloasa.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEt_soloasa.Properties.Appearance.Options.UseBackColor = True
         Me.ckEt_soloasa.Properties.AutoHeight = False
@@ -209,9 +209,9 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_datcons.EditValue = "01/01/1900"
         Me.edEt_datcons.Location = New System.Drawing.Point(96, 6)
         Me.edEt_datcons.Name = "edEt_datcons"
-        Me.edEt_datcons.SOLNONEXDbField = ""
-        Me.edEt_datcons.SOLNONEXForzaVisZoom = False
-        Me.edEt_datcons.SOLNONEXOldValue = ""
+        Me.edEt_datcons.NTSDbField = ""
+        Me.edEt_datcons.NTSForzaVisZoom = False
+        Me.edEt_datcons.NTSOldValue = ""
         Me.edEt_datcons.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_datcons.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_datcons.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -230,7 +230,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_datcons.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbEt_datcons.Location = New System.Drawing.Point(5, 9)
         Me.lbEt_datcons.Name = "lbEt_datcons"
-        Me.lbEt_datcons.SOLNONEXDbField = ""
+        Me.lbEt_datcons.NTSDbField = ""
         Me.lbEt_datcons.Size = New System.Drawing.Size(92, 13)
         Me.lbEt_datcons.TabIndex = 65
         Me.lbEt_datcons.Text = "Data Consegna"
@@ -243,10 +243,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_magaz.EditValue = "0"
         Me.edEt_magaz.Location = New System.Drawing.Point(96, 108)
         Me.edEt_magaz.Name = "edEt_magaz"
-        Me.edEt_magaz.SOLNONEXDbField = ""
-        Me.edEt_magaz.SOLNONEXFormat = "0"
-        Me.edEt_magaz.SOLNONEXForzaVisZoom = False
-        Me.edEt_magaz.SOLNONEXOldValue = ""
+        Me.edEt_magaz.NTSDbField = ""
+        Me.edEt_magaz.NTSFormat = "0"
+        Me.edEt_magaz.NTSForzaVisZoom = False
+        Me.edEt_magaz.NTSOldValue = ""
         Me.edEt_magaz.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_magaz.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_magaz.Properties.Appearance.Options.UseTextOptions = True
@@ -267,7 +267,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_magaz.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbEt_magaz.Location = New System.Drawing.Point(5, 111)
         Me.lbEt_magaz.Name = "lbEt_magaz"
-        Me.lbEt_magaz.SOLNONEXDbField = ""
+        Me.lbEt_magaz.NTSDbField = ""
         Me.lbEt_magaz.Size = New System.Drawing.Size(77, 13)
         Me.lbEt_magaz.TabIndex = 2
         Me.lbEt_magaz.Text = "Magazzino 1"
@@ -280,7 +280,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbXx_magaz.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_magaz.Location = New System.Drawing.Point(149, 108)
         Me.lbXx_magaz.Name = "lbXx_magaz"
-        Me.lbXx_magaz.SOLNONEXDbField = ""
+        Me.lbXx_magaz.NTSDbField = ""
         Me.lbXx_magaz.Size = New System.Drawing.Size(208, 20)
         Me.lbXx_magaz.TabIndex = 53
         Me.lbXx_magaz.Tooltip = ""
@@ -292,7 +292,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_magaz2.BackColor = System.Drawing.Color.Transparent
         Me.lbEt_magaz2.Location = New System.Drawing.Point(5, 133)
         Me.lbEt_magaz2.Name = "lbEt_magaz2"
-        Me.lbEt_magaz2.SOLNONEXDbField = ""
+        Me.lbEt_magaz2.NTSDbField = ""
         Me.lbEt_magaz2.Size = New System.Drawing.Size(66, 13)
         Me.lbEt_magaz2.TabIndex = 59
         Me.lbEt_magaz2.Text = "Magazzino 2"
@@ -305,7 +305,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_magimp.BackColor = System.Drawing.Color.Transparent
         Me.lbEt_magimp.Location = New System.Drawing.Point(5, 155)
         Me.lbEt_magimp.Name = "lbEt_magimp"
-        Me.lbEt_magimp.SOLNONEXDbField = ""
+        Me.lbEt_magimp.NTSDbField = ""
         Me.lbEt_magimp.Size = New System.Drawing.Size(80, 13)
         Me.lbEt_magimp.TabIndex = 60
         Me.lbEt_magimp.Text = "Magazzino imp."
@@ -318,7 +318,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbXx_codpaga.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_codpaga.Location = New System.Drawing.Point(152, 55)
         Me.lbXx_codpaga.Name = "lbXx_codpaga"
-        Me.lbXx_codpaga.SOLNONEXDbField = ""
+        Me.lbXx_codpaga.NTSDbField = ""
         Me.lbXx_codpaga.Size = New System.Drawing.Size(210, 20)
         Me.lbXx_codpaga.TabIndex = 52
         Me.lbXx_codpaga.Tooltip = ""
@@ -330,10 +330,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_magaz2.EditValue = "0"
         Me.edEt_magaz2.Location = New System.Drawing.Point(96, 130)
         Me.edEt_magaz2.Name = "edEt_magaz2"
-        Me.edEt_magaz2.SOLNONEXDbField = ""
-        Me.edEt_magaz2.SOLNONEXFormat = "0"
-        Me.edEt_magaz2.SOLNONEXForzaVisZoom = False
-        Me.edEt_magaz2.SOLNONEXOldValue = ""
+        Me.edEt_magaz2.NTSDbField = ""
+        Me.edEt_magaz2.NTSFormat = "0"
+        Me.edEt_magaz2.NTSForzaVisZoom = False
+        Me.edEt_magaz2.NTSOldValue = ""
         Me.edEt_magaz2.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_magaz2.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_magaz2.Properties.Appearance.Options.UseTextOptions = True
@@ -353,10 +353,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_scont2.EditValue = "0"
         Me.edEt_scont2.Location = New System.Drawing.Point(318, 32)
         Me.edEt_scont2.Name = "edEt_scont2"
-        Me.edEt_scont2.SOLNONEXDbField = ""
-        Me.edEt_scont2.SOLNONEXFormat = "0"
-        Me.edEt_scont2.SOLNONEXForzaVisZoom = False
-        Me.edEt_scont2.SOLNONEXOldValue = ""
+        Me.edEt_scont2.NTSDbField = ""
+        Me.edEt_scont2.NTSFormat = "0"
+        Me.edEt_scont2.NTSForzaVisZoom = False
+        Me.edEt_scont2.NTSOldValue = ""
         Me.edEt_scont2.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_scont2.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_scont2.Properties.Appearance.Options.UseTextOptions = True
@@ -376,10 +376,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_magimp.EditValue = "0"
         Me.edEt_magimp.Location = New System.Drawing.Point(96, 152)
         Me.edEt_magimp.Name = "edEt_magimp"
-        Me.edEt_magimp.SOLNONEXDbField = ""
-        Me.edEt_magimp.SOLNONEXFormat = "0"
-        Me.edEt_magimp.SOLNONEXForzaVisZoom = False
-        Me.edEt_magimp.SOLNONEXOldValue = ""
+        Me.edEt_magimp.NTSDbField = ""
+        Me.edEt_magimp.NTSFormat = "0"
+        Me.edEt_magimp.NTSForzaVisZoom = False
+        Me.edEt_magimp.NTSOldValue = ""
         Me.edEt_magimp.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_magimp.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_magimp.Properties.Appearance.Options.UseTextOptions = True
@@ -399,10 +399,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_scont1.EditValue = "0"
         Me.edEt_scont1.Location = New System.Drawing.Point(268, 32)
         Me.edEt_scont1.Name = "edEt_scont1"
-        Me.edEt_scont1.SOLNONEXDbField = ""
-        Me.edEt_scont1.SOLNONEXFormat = "0"
-        Me.edEt_scont1.SOLNONEXForzaVisZoom = False
-        Me.edEt_scont1.SOLNONEXOldValue = ""
+        Me.edEt_scont1.NTSDbField = ""
+        Me.edEt_scont1.NTSFormat = "0"
+        Me.edEt_scont1.NTSForzaVisZoom = False
+        Me.edEt_scont1.NTSOldValue = ""
         Me.edEt_scont1.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_scont1.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_scont1.Properties.Appearance.Options.UseTextOptions = True
@@ -422,7 +422,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbXx_magaz2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_magaz2.Location = New System.Drawing.Point(149, 130)
         Me.lbXx_magaz2.Name = "lbXx_magaz2"
-        Me.lbXx_magaz2.SOLNONEXDbField = ""
+        Me.lbXx_magaz2.NTSDbField = ""
         Me.lbXx_magaz2.Size = New System.Drawing.Size(208, 20)
         Me.lbXx_magaz2.TabIndex = 63
         Me.lbXx_magaz2.Tooltip = ""
@@ -434,9 +434,9 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_datapag.EditValue = "01/01/1900"
         Me.edEt_datapag.Location = New System.Drawing.Point(268, 79)
         Me.edEt_datapag.Name = "edEt_datapag"
-        Me.edEt_datapag.SOLNONEXDbField = ""
-        Me.edEt_datapag.SOLNONEXForzaVisZoom = False
-        Me.edEt_datapag.SOLNONEXOldValue = ""
+        Me.edEt_datapag.NTSDbField = ""
+        Me.edEt_datapag.NTSForzaVisZoom = False
+        Me.edEt_datapag.NTSOldValue = ""
         Me.edEt_datapag.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_datapag.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_datapag.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -454,7 +454,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbXx_magimp.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_magimp.Location = New System.Drawing.Point(149, 152)
         Me.lbXx_magimp.Name = "lbXx_magimp"
-        Me.lbXx_magimp.SOLNONEXDbField = ""
+        Me.lbXx_magimp.NTSDbField = ""
         Me.lbXx_magimp.Size = New System.Drawing.Size(208, 20)
         Me.lbXx_magimp.TabIndex = 64
         Me.lbXx_magimp.Tooltip = ""
@@ -466,10 +466,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_scopag.EditValue = "0"
         Me.edEt_scopag.Location = New System.Drawing.Point(96, 79)
         Me.edEt_scopag.Name = "edEt_scopag"
-        Me.edEt_scopag.SOLNONEXDbField = ""
-        Me.edEt_scopag.SOLNONEXFormat = "0"
-        Me.edEt_scopag.SOLNONEXForzaVisZoom = False
-        Me.edEt_scopag.SOLNONEXOldValue = ""
+        Me.edEt_scopag.NTSDbField = ""
+        Me.edEt_scopag.NTSFormat = "0"
+        Me.edEt_scopag.NTSForzaVisZoom = False
+        Me.edEt_scopag.NTSOldValue = ""
         Me.edEt_scopag.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_scopag.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_scopag.Properties.Appearance.Options.UseTextOptions = True
@@ -489,10 +489,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_listino.EditValue = "0"
         Me.edEt_listino.Location = New System.Drawing.Point(96, 32)
         Me.edEt_listino.Name = "edEt_listino"
-        Me.edEt_listino.SOLNONEXDbField = ""
-        Me.edEt_listino.SOLNONEXFormat = "0"
-        Me.edEt_listino.SOLNONEXForzaVisZoom = False
-        Me.edEt_listino.SOLNONEXOldValue = ""
+        Me.edEt_listino.NTSDbField = ""
+        Me.edEt_listino.NTSFormat = "0"
+        Me.edEt_listino.NTSForzaVisZoom = False
+        Me.edEt_listino.NTSOldValue = ""
         Me.edEt_listino.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_listino.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_listino.Properties.Appearance.Options.UseTextOptions = True
@@ -512,10 +512,10 @@ Partial Public Class FRMORGSOR_T
         Me.edEt_codpaga.EditValue = "0"
         Me.edEt_codpaga.Location = New System.Drawing.Point(96, 55)
         Me.edEt_codpaga.Name = "edEt_codpaga"
-        Me.edEt_codpaga.SOLNONEXDbField = ""
-        Me.edEt_codpaga.SOLNONEXFormat = "0"
-        Me.edEt_codpaga.SOLNONEXForzaVisZoom = False
-        Me.edEt_codpaga.SOLNONEXOldValue = ""
+        Me.edEt_codpaga.NTSDbField = ""
+        Me.edEt_codpaga.NTSFormat = "0"
+        Me.edEt_codpaga.NTSForzaVisZoom = False
+        Me.edEt_codpaga.NTSOldValue = ""
         Me.edEt_codpaga.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edEt_codpaga.Properties.Appearance.Options.UseBackColor = True
         Me.edEt_codpaga.Properties.Appearance.Options.UseTextOptions = True
@@ -535,7 +535,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_listino.BackColor = System.Drawing.Color.Transparent
         Me.lbEt_listino.Location = New System.Drawing.Point(5, 35)
         Me.lbEt_listino.Name = "lbEt_listino"
-        Me.lbEt_listino.SOLNONEXDbField = ""
+        Me.lbEt_listino.NTSDbField = ""
         Me.lbEt_listino.Size = New System.Drawing.Size(37, 13)
         Me.lbEt_listino.TabIndex = 1
         Me.lbEt_listino.Text = "Listino"
@@ -548,7 +548,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_codpaga.BackColor = System.Drawing.Color.Transparent
         Me.lbEt_codpaga.Location = New System.Drawing.Point(5, 58)
         Me.lbEt_codpaga.Name = "lbEt_codpaga"
-        Me.lbEt_codpaga.SOLNONEXDbField = ""
+        Me.lbEt_codpaga.NTSDbField = ""
         Me.lbEt_codpaga.Size = New System.Drawing.Size(87, 13)
         Me.lbEt_codpaga.TabIndex = 2
         Me.lbEt_codpaga.Text = "Cod. Pagamento"
@@ -561,7 +561,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_scopag.BackColor = System.Drawing.Color.Transparent
         Me.lbEt_scopag.Location = New System.Drawing.Point(5, 82)
         Me.lbEt_scopag.Name = "lbEt_scopag"
-        Me.lbEt_scopag.SOLNONEXDbField = ""
+        Me.lbEt_scopag.NTSDbField = ""
         Me.lbEt_scopag.Size = New System.Drawing.Size(79, 13)
         Me.lbEt_scopag.TabIndex = 3
         Me.lbEt_scopag.Text = "Sconto Pagam."
@@ -574,7 +574,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbEt_datapag.BackColor = System.Drawing.Color.Transparent
         Me.lbEt_datapag.Location = New System.Drawing.Point(186, 82)
         Me.lbEt_datapag.Name = "lbEt_datapag"
-        Me.lbEt_datapag.SOLNONEXDbField = ""
+        Me.lbEt_datapag.NTSDbField = ""
         Me.lbEt_datapag.Size = New System.Drawing.Size(64, 13)
         Me.lbEt_datapag.TabIndex = 4
         Me.lbEt_datapag.Text = "Data 1 pag."
@@ -587,7 +587,7 @@ Partial Public Class FRMORGSOR_T
         Me.lbScontiTesta.BackColor = System.Drawing.Color.Transparent
         Me.lbScontiTesta.Location = New System.Drawing.Point(186, 35)
         Me.lbScontiTesta.Name = "lbScontiTesta"
-        Me.lbScontiTesta.SOLNONEXDbField = ""
+        Me.lbScontiTesta.NTSDbField = ""
         Me.lbScontiTesta.Size = New System.Drawing.Size(77, 13)
         Me.lbScontiTesta.TabIndex = 7
         Me.lbScontiTesta.Text = "Sconti generali"
@@ -622,7 +622,7 @@ Partial Public Class FRMORGSOR_T
         Me.pnDatiTesta4.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.pnDatiTesta4.LookAndFeel.UseDefaultLookAndFeel = False
         Me.pnDatiTesta4.Name = "pnDatiTesta4"
-        Me.pnDatiTesta4.SOLNONEXActiveTrasparency = True
+        Me.pnDatiTesta4.NTSActiveTrasparency = True
         Me.pnDatiTesta4.Size = New System.Drawing.Size(566, 190)
         Me.pnDatiTesta4.TabIndex = 71
         '

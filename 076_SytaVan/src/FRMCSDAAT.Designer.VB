@@ -15,50 +15,50 @@ Partial Class FRMCSDAAT
     Private components As System.ComponentModel.IContainer
 
 	Public Overridable Sub InitializeComponent()
-		Me.cmdOk = New SytaVan.SOLNONEXButton
-		Me.pnDaat = New SytaVan.SOLNONEXPanel
-		Me.lbRecord = New SytaVan.SOLNONEXLabel
-		Me.cmdUltimo = New SytaVan.SOLNONEXButton
-		Me.cmdSuccessivo = New SytaVan.SOLNONEXButton
-		Me.cmdPrecedente = New SytaVan.SOLNONEXButton
-		Me.cmdPrimo = New SytaVan.SOLNONEXButton
-		Me.fmAttività = New SytaVan.SOLNONEXGroupBox
-		Me.lbApd_Quant = New SytaVan.SOLNONEXLabel
-		Me.edApd_Quant = New SytaVan.SOLNONEXTextBoxNum
-		Me.lbAp_Note = New SytaVan.SOLNONEXLabel
-		Me.edAp_Note = New SytaVan.SOLNONEXMemoBox
-		Me.lbAp_Persona = New SytaVan.SOLNONEXLabel
-		Me.edAp_Persona = New SytaVan.SOLNONEXTextBoxStr
-		Me.lbAp_Luogo = New SytaVan.SOLNONEXLabel
-		Me.edAp_Luogo = New SytaVan.SOLNONEXTextBoxStr
-		Me.fmDatiChiamata = New SytaVan.SOLNONEXGroupBox
-		Me.cbOp_Prior = New SytaVan.SOLNONEXComboBox
-		Me.cbOp_Status = New SytaVan.SOLNONEXComboBox
-		Me.lbOp_Note = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Codart = New SytaVan.SOLNONEXLabel
-		Me.edOp_Note = New SytaVan.SOLNONEXMemoBox
-		Me.lbXx_Commeca = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Commeca = New SytaVan.SOLNONEXLabel
-		Me.edOp_Commeca = New SytaVan.SOLNONEXTextBoxNum
-		Me.edOp_Matric = New SytaVan.SOLNONEXTextBoxStr
-		Me.lbOp_Matric = New SytaVan.SOLNONEXLabel
-		Me.lbXx_Codart = New SytaVan.SOLNONEXLabel
-		Me.edOp_Codart = New SytaVan.SOLNONEXTextBoxStr
-		Me.lbXx_Codtchi = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Codtchi = New SytaVan.SOLNONEXLabel
-		Me.edOp_Codtchi = New SytaVan.SOLNONEXTextBoxNum
-		Me.lbXx_Codmsos = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Codmsos = New SytaVan.SOLNONEXLabel
-		Me.edOp_Codmsos = New SytaVan.SOLNONEXTextBoxNum
-		Me.lbOp_Status = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Datscad = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Prior = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Oggetto = New SytaVan.SOLNONEXLabel
-		Me.lbOp_Orascad = New SytaVan.SOLNONEXLabel
-		Me.edOp_Orascad = New SytaVan.SOLNONEXTextBoxNum
-		Me.edOp_Datscad = New SytaVan.SOLNONEXTextBoxData
-		Me.edOp_Oggetto = New SytaVan.SOLNONEXTextBoxStr
-		Me.lbDescr = New SytaVan.SOLNONEXLabel
+		Me.cmdOk = New SytaVan.NTSButton
+		Me.pnDaat = New SytaVan.NTSPanel
+		Me.lbRecord = New SytaVan.NTSLabel
+		Me.cmdUltimo = New SytaVan.NTSButton
+		Me.cmdSuccessivo = New SytaVan.NTSButton
+		Me.cmdPrecedente = New SytaVan.NTSButton
+		Me.cmdPrimo = New SytaVan.NTSButton
+		Me.fmAttività = New SytaVan.NTSGroupBox
+		Me.lbApd_Quant = New SytaVan.NTSLabel
+		Me.edApd_Quant = New SytaVan.NTSTextBoxNum
+		Me.lbAp_Note = New SytaVan.NTSLabel
+		Me.edAp_Note = New SytaVan.NTSMemoBox
+		Me.lbAp_Persona = New SytaVan.NTSLabel
+		Me.edAp_Persona = New SytaVan.NTSTextBoxStr
+		Me.lbAp_Luogo = New SytaVan.NTSLabel
+		Me.edAp_Luogo = New SytaVan.NTSTextBoxStr
+		Me.fmDatiChiamata = New SytaVan.NTSGroupBox
+		Me.cbOp_Prior = New SytaVan.NTSComboBox
+		Me.cbOp_Status = New SytaVan.NTSComboBox
+		Me.lbOp_Note = New SytaVan.NTSLabel
+		Me.lbOp_Codart = New SytaVan.NTSLabel
+		Me.edOp_Note = New SytaVan.NTSMemoBox
+		Me.lbXx_Commeca = New SytaVan.NTSLabel
+		Me.lbOp_Commeca = New SytaVan.NTSLabel
+		Me.edOp_Commeca = New SytaVan.NTSTextBoxNum
+		Me.edOp_Matric = New SytaVan.NTSTextBoxStr
+		Me.lbOp_Matric = New SytaVan.NTSLabel
+		Me.lbXx_Codart = New SytaVan.NTSLabel
+		Me.edOp_Codart = New SytaVan.NTSTextBoxStr
+		Me.lbXx_Codtchi = New SytaVan.NTSLabel
+		Me.lbOp_Codtchi = New SytaVan.NTSLabel
+		Me.edOp_Codtchi = New SytaVan.NTSTextBoxNum
+		Me.lbXx_Codmsos = New SytaVan.NTSLabel
+		Me.lbOp_Codmsos = New SytaVan.NTSLabel
+		Me.edOp_Codmsos = New SytaVan.NTSTextBoxNum
+		Me.lbOp_Status = New SytaVan.NTSLabel
+		Me.lbOp_Datscad = New SytaVan.NTSLabel
+		Me.lbOp_Prior = New SytaVan.NTSLabel
+		Me.lbOp_Oggetto = New SytaVan.NTSLabel
+		Me.lbOp_Orascad = New SytaVan.NTSLabel
+		Me.edOp_Orascad = New SytaVan.NTSTextBoxNum
+		Me.edOp_Datscad = New SytaVan.NTSTextBoxData
+		Me.edOp_Oggetto = New SytaVan.NTSTextBoxStr
+		Me.lbDescr = New SytaVan.NTSLabel
 		CType(Me.pnDaat, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.pnDaat.SuspendLayout()
 		CType(Me.fmAttività, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -133,7 +133,7 @@ Partial Class FRMCSDAAT
 		Me.lbRecord.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
 		Me.lbRecord.Location = New System.Drawing.Point(212, 463)
 		Me.lbRecord.Name = "lbRecord"
-		Me.lbRecord.SOLNONEXDbField = ""
+		Me.lbRecord.NTSDbField = ""
 		Me.lbRecord.Size = New System.Drawing.Size(180, 20)
 		Me.lbRecord.TabIndex = 38
 		Me.lbRecord.Tooltip = ""
@@ -201,7 +201,7 @@ Partial Class FRMCSDAAT
 		Me.lbApd_Quant.BackColor = System.Drawing.Color.Transparent
 		Me.lbApd_Quant.Location = New System.Drawing.Point(12, 102)
 		Me.lbApd_Quant.Name = "lbApd_Quant"
-		Me.lbApd_Quant.SOLNONEXDbField = ""
+		Me.lbApd_Quant.NTSDbField = ""
 		Me.lbApd_Quant.Size = New System.Drawing.Size(81, 13)
 		Me.lbApd_Quant.TabIndex = 49
 		Me.lbApd_Quant.Text = "Tempo previsto"
@@ -213,10 +213,10 @@ Partial Class FRMCSDAAT
 		Me.edApd_Quant.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edApd_Quant.Location = New System.Drawing.Point(124, 99)
 		Me.edApd_Quant.Name = "edApd_Quant"
-		Me.edApd_Quant.SOLNONEXDbField = ""
-		Me.edApd_Quant.SOLNONEXFormat = "0"
-		Me.edApd_Quant.SOLNONEXForzaVisZoom = False
-		Me.edApd_Quant.SOLNONEXOldValue = ""
+		Me.edApd_Quant.NTSDbField = ""
+		Me.edApd_Quant.NTSFormat = "0"
+		Me.edApd_Quant.NTSForzaVisZoom = False
+		Me.edApd_Quant.NTSOldValue = ""
 		Me.edApd_Quant.Properties.Appearance.Options.UseTextOptions = True
 		Me.edApd_Quant.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
 		Me.edApd_Quant.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -233,7 +233,7 @@ Partial Class FRMCSDAAT
 		Me.lbAp_Note.BackColor = System.Drawing.Color.Transparent
 		Me.lbAp_Note.Location = New System.Drawing.Point(12, 77)
 		Me.lbAp_Note.Name = "lbAp_Note"
-		Me.lbAp_Note.SOLNONEXDbField = ""
+		Me.lbAp_Note.NTSDbField = ""
 		Me.lbAp_Note.Size = New System.Drawing.Size(30, 13)
 		Me.lbAp_Note.TabIndex = 47
 		Me.lbAp_Note.Text = "Note"
@@ -245,7 +245,7 @@ Partial Class FRMCSDAAT
 		Me.edAp_Note.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edAp_Note.Location = New System.Drawing.Point(124, 75)
 		Me.edAp_Note.Name = "edAp_Note"
-		Me.edAp_Note.SOLNONEXDbField = ""
+		Me.edAp_Note.NTSDbField = ""
 		Me.edAp_Note.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.edAp_Note.Size = New System.Drawing.Size(503, 18)
 		Me.edAp_Note.TabIndex = 46
@@ -256,7 +256,7 @@ Partial Class FRMCSDAAT
 		Me.lbAp_Persona.BackColor = System.Drawing.Color.Transparent
 		Me.lbAp_Persona.Location = New System.Drawing.Point(12, 52)
 		Me.lbAp_Persona.Name = "lbAp_Persona"
-		Me.lbAp_Persona.SOLNONEXDbField = ""
+		Me.lbAp_Persona.NTSDbField = ""
 		Me.lbAp_Persona.Size = New System.Drawing.Size(46, 13)
 		Me.lbAp_Persona.TabIndex = 33
 		Me.lbAp_Persona.Text = "Persona"
@@ -268,9 +268,9 @@ Partial Class FRMCSDAAT
 		Me.edAp_Persona.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edAp_Persona.Location = New System.Drawing.Point(124, 49)
 		Me.edAp_Persona.Name = "edAp_Persona"
-		Me.edAp_Persona.SOLNONEXDbField = ""
-		Me.edAp_Persona.SOLNONEXForzaVisZoom = False
-		Me.edAp_Persona.SOLNONEXOldValue = ""
+		Me.edAp_Persona.NTSDbField = ""
+		Me.edAp_Persona.NTSForzaVisZoom = False
+		Me.edAp_Persona.NTSOldValue = ""
 		Me.edAp_Persona.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
 		Me.edAp_Persona.Properties.AppearanceDisabled.Options.UseForeColor = True
 		Me.edAp_Persona.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -285,7 +285,7 @@ Partial Class FRMCSDAAT
 		Me.lbAp_Luogo.BackColor = System.Drawing.Color.Transparent
 		Me.lbAp_Luogo.Location = New System.Drawing.Point(12, 26)
 		Me.lbAp_Luogo.Name = "lbAp_Luogo"
-		Me.lbAp_Luogo.SOLNONEXDbField = ""
+		Me.lbAp_Luogo.NTSDbField = ""
 		Me.lbAp_Luogo.Size = New System.Drawing.Size(36, 13)
 		Me.lbAp_Luogo.TabIndex = 31
 		Me.lbAp_Luogo.Text = "Luogo"
@@ -297,9 +297,9 @@ Partial Class FRMCSDAAT
 		Me.edAp_Luogo.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edAp_Luogo.Location = New System.Drawing.Point(124, 23)
 		Me.edAp_Luogo.Name = "edAp_Luogo"
-		Me.edAp_Luogo.SOLNONEXDbField = ""
-		Me.edAp_Luogo.SOLNONEXForzaVisZoom = False
-		Me.edAp_Luogo.SOLNONEXOldValue = ""
+		Me.edAp_Luogo.NTSDbField = ""
+		Me.edAp_Luogo.NTSForzaVisZoom = False
+		Me.edAp_Luogo.NTSOldValue = ""
 		Me.edAp_Luogo.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
 		Me.edAp_Luogo.Properties.AppearanceDisabled.Options.UseForeColor = True
 		Me.edAp_Luogo.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -354,7 +354,7 @@ Partial Class FRMCSDAAT
 		Me.cbOp_Prior.DisplayMember = ""
 		Me.cbOp_Prior.Location = New System.Drawing.Point(124, 69)
 		Me.cbOp_Prior.Name = "cbOp_Prior"
-		Me.cbOp_Prior.SOLNONEXDbField = ""
+		Me.cbOp_Prior.NTSDbField = ""
 		Me.cbOp_Prior.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
 		Me.cbOp_Prior.Properties.DropDownRows = 30
 		Me.cbOp_Prior.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
@@ -370,7 +370,7 @@ Partial Class FRMCSDAAT
 		Me.cbOp_Status.DisplayMember = ""
 		Me.cbOp_Status.Location = New System.Drawing.Point(124, 121)
 		Me.cbOp_Status.Name = "cbOp_Status"
-		Me.cbOp_Status.SOLNONEXDbField = ""
+		Me.cbOp_Status.NTSDbField = ""
 		Me.cbOp_Status.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
 		Me.cbOp_Status.Properties.DropDownRows = 30
 		Me.cbOp_Status.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
@@ -385,7 +385,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Note.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Note.Location = New System.Drawing.Point(12, 253)
 		Me.lbOp_Note.Name = "lbOp_Note"
-		Me.lbOp_Note.SOLNONEXDbField = ""
+		Me.lbOp_Note.NTSDbField = ""
 		Me.lbOp_Note.Size = New System.Drawing.Size(30, 13)
 		Me.lbOp_Note.TabIndex = 45
 		Me.lbOp_Note.Text = "Note"
@@ -398,7 +398,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Codart.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Codart.Location = New System.Drawing.Point(12, 202)
 		Me.lbOp_Codart.Name = "lbOp_Codart"
-		Me.lbOp_Codart.SOLNONEXDbField = ""
+		Me.lbOp_Codart.NTSDbField = ""
 		Me.lbOp_Codart.Size = New System.Drawing.Size(90, 13)
 		Me.lbOp_Codart.TabIndex = 44
 		Me.lbOp_Codart.Text = "Articolo/matricola"
@@ -410,7 +410,7 @@ Partial Class FRMCSDAAT
 		Me.edOp_Note.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Note.Location = New System.Drawing.Point(124, 251)
 		Me.edOp_Note.Name = "edOp_Note"
-		Me.edOp_Note.SOLNONEXDbField = ""
+		Me.edOp_Note.NTSDbField = ""
 		Me.edOp_Note.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.edOp_Note.Size = New System.Drawing.Size(503, 18)
 		Me.edOp_Note.TabIndex = 43
@@ -421,7 +421,7 @@ Partial Class FRMCSDAAT
 		Me.lbXx_Commeca.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
 		Me.lbXx_Commeca.Location = New System.Drawing.Point(216, 225)
 		Me.lbXx_Commeca.Name = "lbXx_Commeca"
-		Me.lbXx_Commeca.SOLNONEXDbField = ""
+		Me.lbXx_Commeca.NTSDbField = ""
 		Me.lbXx_Commeca.Size = New System.Drawing.Size(253, 20)
 		Me.lbXx_Commeca.TabIndex = 42
 		Me.lbXx_Commeca.Tooltip = ""
@@ -433,7 +433,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Commeca.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Commeca.Location = New System.Drawing.Point(12, 228)
 		Me.lbOp_Commeca.Name = "lbOp_Commeca"
-		Me.lbOp_Commeca.SOLNONEXDbField = ""
+		Me.lbOp_Commeca.NTSDbField = ""
 		Me.lbOp_Commeca.Size = New System.Drawing.Size(58, 13)
 		Me.lbOp_Commeca.TabIndex = 41
 		Me.lbOp_Commeca.Text = "Commessa"
@@ -445,10 +445,10 @@ Partial Class FRMCSDAAT
 		Me.edOp_Commeca.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Commeca.Location = New System.Drawing.Point(124, 225)
 		Me.edOp_Commeca.Name = "edOp_Commeca"
-		Me.edOp_Commeca.SOLNONEXDbField = ""
-		Me.edOp_Commeca.SOLNONEXFormat = "0"
-		Me.edOp_Commeca.SOLNONEXForzaVisZoom = False
-		Me.edOp_Commeca.SOLNONEXOldValue = ""
+		Me.edOp_Commeca.NTSDbField = ""
+		Me.edOp_Commeca.NTSFormat = "0"
+		Me.edOp_Commeca.NTSForzaVisZoom = False
+		Me.edOp_Commeca.NTSOldValue = ""
 		Me.edOp_Commeca.Properties.Appearance.Options.UseTextOptions = True
 		Me.edOp_Commeca.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
 		Me.edOp_Commeca.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -464,9 +464,9 @@ Partial Class FRMCSDAAT
 		Me.edOp_Matric.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Matric.Location = New System.Drawing.Point(492, 199)
 		Me.edOp_Matric.Name = "edOp_Matric"
-		Me.edOp_Matric.SOLNONEXDbField = ""
-		Me.edOp_Matric.SOLNONEXForzaVisZoom = False
-		Me.edOp_Matric.SOLNONEXOldValue = ""
+		Me.edOp_Matric.NTSDbField = ""
+		Me.edOp_Matric.NTSForzaVisZoom = False
+		Me.edOp_Matric.NTSOldValue = ""
 		Me.edOp_Matric.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
 		Me.edOp_Matric.Properties.AppearanceDisabled.Options.UseForeColor = True
 		Me.edOp_Matric.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -481,7 +481,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Matric.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Matric.Location = New System.Drawing.Point(475, 202)
 		Me.lbOp_Matric.Name = "lbOp_Matric"
-		Me.lbOp_Matric.SOLNONEXDbField = ""
+		Me.lbOp_Matric.NTSDbField = ""
 		Me.lbOp_Matric.Size = New System.Drawing.Size(11, 13)
 		Me.lbOp_Matric.TabIndex = 38
 		Me.lbOp_Matric.Text = "/"
@@ -494,7 +494,7 @@ Partial Class FRMCSDAAT
 		Me.lbXx_Codart.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
 		Me.lbXx_Codart.Location = New System.Drawing.Point(269, 199)
 		Me.lbXx_Codart.Name = "lbXx_Codart"
-		Me.lbXx_Codart.SOLNONEXDbField = ""
+		Me.lbXx_Codart.NTSDbField = ""
 		Me.lbXx_Codart.Size = New System.Drawing.Size(200, 20)
 		Me.lbXx_Codart.TabIndex = 37
 		Me.lbXx_Codart.Tooltip = ""
@@ -505,9 +505,9 @@ Partial Class FRMCSDAAT
 		Me.edOp_Codart.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Codart.Location = New System.Drawing.Point(124, 199)
 		Me.edOp_Codart.Name = "edOp_Codart"
-		Me.edOp_Codart.SOLNONEXDbField = ""
-		Me.edOp_Codart.SOLNONEXForzaVisZoom = False
-		Me.edOp_Codart.SOLNONEXOldValue = ""
+		Me.edOp_Codart.NTSDbField = ""
+		Me.edOp_Codart.NTSForzaVisZoom = False
+		Me.edOp_Codart.NTSOldValue = ""
 		Me.edOp_Codart.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
 		Me.edOp_Codart.Properties.AppearanceDisabled.Options.UseForeColor = True
 		Me.edOp_Codart.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -522,7 +522,7 @@ Partial Class FRMCSDAAT
 		Me.lbXx_Codtchi.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
 		Me.lbXx_Codtchi.Location = New System.Drawing.Point(193, 173)
 		Me.lbXx_Codtchi.Name = "lbXx_Codtchi"
-		Me.lbXx_Codtchi.SOLNONEXDbField = ""
+		Me.lbXx_Codtchi.NTSDbField = ""
 		Me.lbXx_Codtchi.Size = New System.Drawing.Size(276, 20)
 		Me.lbXx_Codtchi.TabIndex = 35
 		Me.lbXx_Codtchi.Tooltip = ""
@@ -534,7 +534,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Codtchi.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Codtchi.Location = New System.Drawing.Point(12, 176)
 		Me.lbOp_Codtchi.Name = "lbOp_Codtchi"
-		Me.lbOp_Codtchi.SOLNONEXDbField = ""
+		Me.lbOp_Codtchi.NTSDbField = ""
 		Me.lbOp_Codtchi.Size = New System.Drawing.Size(27, 13)
 		Me.lbOp_Codtchi.TabIndex = 34
 		Me.lbOp_Codtchi.Text = "Tipo"
@@ -546,10 +546,10 @@ Partial Class FRMCSDAAT
 		Me.edOp_Codtchi.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Codtchi.Location = New System.Drawing.Point(124, 173)
 		Me.edOp_Codtchi.Name = "edOp_Codtchi"
-		Me.edOp_Codtchi.SOLNONEXDbField = ""
-		Me.edOp_Codtchi.SOLNONEXFormat = "0"
-		Me.edOp_Codtchi.SOLNONEXForzaVisZoom = False
-		Me.edOp_Codtchi.SOLNONEXOldValue = ""
+		Me.edOp_Codtchi.NTSDbField = ""
+		Me.edOp_Codtchi.NTSFormat = "0"
+		Me.edOp_Codtchi.NTSForzaVisZoom = False
+		Me.edOp_Codtchi.NTSOldValue = ""
 		Me.edOp_Codtchi.Properties.Appearance.Options.UseTextOptions = True
 		Me.edOp_Codtchi.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
 		Me.edOp_Codtchi.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -566,7 +566,7 @@ Partial Class FRMCSDAAT
 		Me.lbXx_Codmsos.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
 		Me.lbXx_Codmsos.Location = New System.Drawing.Point(193, 147)
 		Me.lbXx_Codmsos.Name = "lbXx_Codmsos"
-		Me.lbXx_Codmsos.SOLNONEXDbField = ""
+		Me.lbXx_Codmsos.NTSDbField = ""
 		Me.lbXx_Codmsos.Size = New System.Drawing.Size(276, 20)
 		Me.lbXx_Codmsos.TabIndex = 32
 		Me.lbXx_Codmsos.Tooltip = ""
@@ -578,7 +578,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Codmsos.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Codmsos.Location = New System.Drawing.Point(12, 150)
 		Me.lbOp_Codmsos.Name = "lbOp_Codmsos"
-		Me.lbOp_Codmsos.SOLNONEXDbField = ""
+		Me.lbOp_Codmsos.NTSDbField = ""
 		Me.lbOp_Codmsos.Size = New System.Drawing.Size(108, 13)
 		Me.lbOp_Codmsos.TabIndex = 31
 		Me.lbOp_Codmsos.Text = "Caus. chiusura/sosp."
@@ -590,10 +590,10 @@ Partial Class FRMCSDAAT
 		Me.edOp_Codmsos.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Codmsos.Location = New System.Drawing.Point(124, 147)
 		Me.edOp_Codmsos.Name = "edOp_Codmsos"
-		Me.edOp_Codmsos.SOLNONEXDbField = ""
-		Me.edOp_Codmsos.SOLNONEXFormat = "0"
-		Me.edOp_Codmsos.SOLNONEXForzaVisZoom = False
-		Me.edOp_Codmsos.SOLNONEXOldValue = ""
+		Me.edOp_Codmsos.NTSDbField = ""
+		Me.edOp_Codmsos.NTSFormat = "0"
+		Me.edOp_Codmsos.NTSForzaVisZoom = False
+		Me.edOp_Codmsos.NTSOldValue = ""
 		Me.edOp_Codmsos.Properties.Appearance.Options.UseTextOptions = True
 		Me.edOp_Codmsos.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
 		Me.edOp_Codmsos.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -610,7 +610,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Status.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Status.Location = New System.Drawing.Point(12, 124)
 		Me.lbOp_Status.Name = "lbOp_Status"
-		Me.lbOp_Status.SOLNONEXDbField = ""
+		Me.lbOp_Status.NTSDbField = ""
 		Me.lbOp_Status.Size = New System.Drawing.Size(38, 13)
 		Me.lbOp_Status.TabIndex = 29
 		Me.lbOp_Status.Text = "Status"
@@ -623,7 +623,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Datscad.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Datscad.Location = New System.Drawing.Point(12, 98)
 		Me.lbOp_Datscad.Name = "lbOp_Datscad"
-		Me.lbOp_Datscad.SOLNONEXDbField = ""
+		Me.lbOp_Datscad.NTSDbField = ""
 		Me.lbOp_Datscad.Size = New System.Drawing.Size(98, 13)
 		Me.lbOp_Datscad.TabIndex = 28
 		Me.lbOp_Datscad.Text = "Data/ora scadenza"
@@ -636,7 +636,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Prior.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Prior.Location = New System.Drawing.Point(12, 72)
 		Me.lbOp_Prior.Name = "lbOp_Prior"
-		Me.lbOp_Prior.SOLNONEXDbField = ""
+		Me.lbOp_Prior.NTSDbField = ""
 		Me.lbOp_Prior.Size = New System.Drawing.Size(41, 13)
 		Me.lbOp_Prior.TabIndex = 27
 		Me.lbOp_Prior.Text = "Priorità"
@@ -649,7 +649,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Oggetto.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Oggetto.Location = New System.Drawing.Point(12, 46)
 		Me.lbOp_Oggetto.Name = "lbOp_Oggetto"
-		Me.lbOp_Oggetto.SOLNONEXDbField = ""
+		Me.lbOp_Oggetto.NTSDbField = ""
 		Me.lbOp_Oggetto.Size = New System.Drawing.Size(47, 13)
 		Me.lbOp_Oggetto.TabIndex = 26
 		Me.lbOp_Oggetto.Text = "Oggetto"
@@ -662,7 +662,7 @@ Partial Class FRMCSDAAT
 		Me.lbOp_Orascad.BackColor = System.Drawing.Color.Transparent
 		Me.lbOp_Orascad.Location = New System.Drawing.Point(230, 98)
 		Me.lbOp_Orascad.Name = "lbOp_Orascad"
-		Me.lbOp_Orascad.SOLNONEXDbField = ""
+		Me.lbOp_Orascad.NTSDbField = ""
 		Me.lbOp_Orascad.Size = New System.Drawing.Size(11, 13)
 		Me.lbOp_Orascad.TabIndex = 25
 		Me.lbOp_Orascad.Text = "/"
@@ -674,10 +674,10 @@ Partial Class FRMCSDAAT
 		Me.edOp_Orascad.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Orascad.Location = New System.Drawing.Point(258, 95)
 		Me.edOp_Orascad.Name = "edOp_Orascad"
-		Me.edOp_Orascad.SOLNONEXDbField = ""
-		Me.edOp_Orascad.SOLNONEXFormat = "0"
-		Me.edOp_Orascad.SOLNONEXForzaVisZoom = False
-		Me.edOp_Orascad.SOLNONEXOldValue = ""
+		Me.edOp_Orascad.NTSDbField = ""
+		Me.edOp_Orascad.NTSFormat = "0"
+		Me.edOp_Orascad.NTSForzaVisZoom = False
+		Me.edOp_Orascad.NTSOldValue = ""
 		Me.edOp_Orascad.Properties.Appearance.Options.UseTextOptions = True
 		Me.edOp_Orascad.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
 		Me.edOp_Orascad.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -693,9 +693,9 @@ Partial Class FRMCSDAAT
 		Me.edOp_Datscad.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Datscad.Location = New System.Drawing.Point(124, 95)
 		Me.edOp_Datscad.Name = "edOp_Datscad"
-		Me.edOp_Datscad.SOLNONEXDbField = ""
-		Me.edOp_Datscad.SOLNONEXForzaVisZoom = False
-		Me.edOp_Datscad.SOLNONEXOldValue = ""
+		Me.edOp_Datscad.NTSDbField = ""
+		Me.edOp_Datscad.NTSForzaVisZoom = False
+		Me.edOp_Datscad.NTSOldValue = ""
 		Me.edOp_Datscad.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
 		Me.edOp_Datscad.Properties.AppearanceDisabled.Options.UseForeColor = True
 		Me.edOp_Datscad.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -709,9 +709,9 @@ Partial Class FRMCSDAAT
 		Me.edOp_Oggetto.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edOp_Oggetto.Location = New System.Drawing.Point(124, 43)
 		Me.edOp_Oggetto.Name = "edOp_Oggetto"
-		Me.edOp_Oggetto.SOLNONEXDbField = ""
-		Me.edOp_Oggetto.SOLNONEXForzaVisZoom = False
-		Me.edOp_Oggetto.SOLNONEXOldValue = ""
+		Me.edOp_Oggetto.NTSDbField = ""
+		Me.edOp_Oggetto.NTSForzaVisZoom = False
+		Me.edOp_Oggetto.NTSOldValue = ""
 		Me.edOp_Oggetto.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
 		Me.edOp_Oggetto.Properties.AppearanceDisabled.Options.UseForeColor = True
 		Me.edOp_Oggetto.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -726,7 +726,7 @@ Partial Class FRMCSDAAT
 		Me.lbDescr.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
 		Me.lbDescr.Location = New System.Drawing.Point(15, 20)
 		Me.lbDescr.Name = "lbDescr"
-		Me.lbDescr.SOLNONEXDbField = ""
+		Me.lbDescr.NTSDbField = ""
 		Me.lbDescr.Size = New System.Drawing.Size(612, 20)
 		Me.lbDescr.TabIndex = 19
 		Me.lbDescr.Tooltip = ""
@@ -767,49 +767,49 @@ Partial Class FRMCSDAAT
 
     End Sub
 
-    Public WithEvents cmdOk As SytaVan.SOLNONEXButton
-    Public WithEvents fmAttività As SytaVan.SOLNONEXGroupBox
-    Public WithEvents fmDatiChiamata As SytaVan.SOLNONEXGroupBox
-    Public WithEvents lbDescr As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Status As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Datscad As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Prior As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Oggetto As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Orascad As SytaVan.SOLNONEXLabel
-    Public WithEvents edOp_Orascad As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edOp_Datscad As SytaVan.SOLNONEXTextBoxData
-    Public WithEvents edOp_Oggetto As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents lbOp_Note As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Codart As SytaVan.SOLNONEXLabel
-    Public WithEvents edOp_Note As SytaVan.SOLNONEXMemoBox
-    Public WithEvents lbXx_Commeca As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Commeca As SytaVan.SOLNONEXLabel
-    Public WithEvents edOp_Commeca As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edOp_Matric As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents lbOp_Matric As SytaVan.SOLNONEXLabel
-    Public WithEvents lbXx_Codart As SytaVan.SOLNONEXLabel
-    Public WithEvents edOp_Codart As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents lbXx_Codtchi As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Codtchi As SytaVan.SOLNONEXLabel
-    Public WithEvents edOp_Codtchi As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbXx_Codmsos As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOp_Codmsos As SytaVan.SOLNONEXLabel
-    Public WithEvents edOp_Codmsos As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbAp_Luogo As SytaVan.SOLNONEXLabel
-    Public WithEvents edAp_Luogo As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents lbApd_Quant As SytaVan.SOLNONEXLabel
-    Public WithEvents edApd_Quant As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbAp_Note As SytaVan.SOLNONEXLabel
-    Public WithEvents edAp_Note As SytaVan.SOLNONEXMemoBox
-    Public WithEvents lbAp_Persona As SytaVan.SOLNONEXLabel
-    Public WithEvents edAp_Persona As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents cmdUltimo As SytaVan.SOLNONEXButton
-    Public WithEvents cmdSuccessivo As SytaVan.SOLNONEXButton
-    Public WithEvents cmdPrecedente As SytaVan.SOLNONEXButton
-    Public WithEvents cmdPrimo As SytaVan.SOLNONEXButton
-    Public WithEvents cbOp_Prior As SytaVan.SOLNONEXComboBox
-    Public WithEvents cbOp_Status As SytaVan.SOLNONEXComboBox
-    Public WithEvents lbRecord As SytaVan.SOLNONEXLabel
-    Public WithEvents pnDaat As SytaVan.SOLNONEXPanel
+    Public WithEvents cmdOk As SytaVan.NTSButton
+    Public WithEvents fmAttività As SytaVan.NTSGroupBox
+    Public WithEvents fmDatiChiamata As SytaVan.NTSGroupBox
+    Public WithEvents lbDescr As SytaVan.NTSLabel
+    Public WithEvents lbOp_Status As SytaVan.NTSLabel
+    Public WithEvents lbOp_Datscad As SytaVan.NTSLabel
+    Public WithEvents lbOp_Prior As SytaVan.NTSLabel
+    Public WithEvents lbOp_Oggetto As SytaVan.NTSLabel
+    Public WithEvents lbOp_Orascad As SytaVan.NTSLabel
+    Public WithEvents edOp_Orascad As SytaVan.NTSTextBoxNum
+    Public WithEvents edOp_Datscad As SytaVan.NTSTextBoxData
+    Public WithEvents edOp_Oggetto As SytaVan.NTSTextBoxStr
+    Public WithEvents lbOp_Note As SytaVan.NTSLabel
+    Public WithEvents lbOp_Codart As SytaVan.NTSLabel
+    Public WithEvents edOp_Note As SytaVan.NTSMemoBox
+    Public WithEvents lbXx_Commeca As SytaVan.NTSLabel
+    Public WithEvents lbOp_Commeca As SytaVan.NTSLabel
+    Public WithEvents edOp_Commeca As SytaVan.NTSTextBoxNum
+    Public WithEvents edOp_Matric As SytaVan.NTSTextBoxStr
+    Public WithEvents lbOp_Matric As SytaVan.NTSLabel
+    Public WithEvents lbXx_Codart As SytaVan.NTSLabel
+    Public WithEvents edOp_Codart As SytaVan.NTSTextBoxStr
+    Public WithEvents lbXx_Codtchi As SytaVan.NTSLabel
+    Public WithEvents lbOp_Codtchi As SytaVan.NTSLabel
+    Public WithEvents edOp_Codtchi As SytaVan.NTSTextBoxNum
+    Public WithEvents lbXx_Codmsos As SytaVan.NTSLabel
+    Public WithEvents lbOp_Codmsos As SytaVan.NTSLabel
+    Public WithEvents edOp_Codmsos As SytaVan.NTSTextBoxNum
+    Public WithEvents lbAp_Luogo As SytaVan.NTSLabel
+    Public WithEvents edAp_Luogo As SytaVan.NTSTextBoxStr
+    Public WithEvents lbApd_Quant As SytaVan.NTSLabel
+    Public WithEvents edApd_Quant As SytaVan.NTSTextBoxNum
+    Public WithEvents lbAp_Note As SytaVan.NTSLabel
+    Public WithEvents edAp_Note As SytaVan.NTSMemoBox
+    Public WithEvents lbAp_Persona As SytaVan.NTSLabel
+    Public WithEvents edAp_Persona As SytaVan.NTSTextBoxStr
+    Public WithEvents cmdUltimo As SytaVan.NTSButton
+    Public WithEvents cmdSuccessivo As SytaVan.NTSButton
+    Public WithEvents cmdPrecedente As SytaVan.NTSButton
+    Public WithEvents cmdPrimo As SytaVan.NTSButton
+    Public WithEvents cbOp_Prior As SytaVan.NTSComboBox
+    Public WithEvents cbOp_Status As SytaVan.NTSComboBox
+    Public WithEvents lbRecord As SytaVan.NTSLabel
+    Public WithEvents pnDaat As SytaVan.NTSPanel
 
 End Class

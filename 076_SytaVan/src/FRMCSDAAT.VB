@@ -22,21 +22,21 @@ Partial Public Class FRMCSDAAT
         Try
 
             'setto i formati dei campi numerici e non numerici del passaggio dati
-            edApd_Quant.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892748876309, "Quantità"), oApp.FormatImporti)
-            edAp_Note.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892749188809, "Note"), 0)
-            edAp_Persona.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892749813809, "Persona"), 0)
-            edAp_Luogo.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892750126309, "Luogo"), 0)
-            edOp_Note.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892750438809, "Note"), 0)
-            edOp_Commeca.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892751220059, "Commessa"), "0")
-            edOp_Matric.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892751376309, "Matricola"), 0)
-            edOp_Codart.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892751845059, "Articolo"), CodartMaxLen)
-            edOp_Codtchi.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892752313809, "Tipo"), "0")
-            edOp_Codmsos.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892752782559, "Cod chiusura"), "0")
-            cbOp_Status.SOLNONEXSetParam(oApp.Tr(Me, 129621892753720059, "Status"))
-            edOp_Orascad.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892753876309, "Ora"), oApp.FormatImporti)
-            edOp_Datscad.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892754032559, "Data scadenza"), True)
-            cbOp_Prior.SOLNONEXSetParam(oApp.Tr(Me, 129621892754188809, "Priorità"))
-            edOp_Oggetto.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129621892754345059, "Oggetto"), 0)
+            edApd_Quant.NTSSetParam(oMenu, oApp.Tr(Me, 129621892748876309, "Quantità"), oApp.FormatImporti)
+            edAp_Note.NTSSetParam(oMenu, oApp.Tr(Me, 129621892749188809, "Note"), 0)
+            edAp_Persona.NTSSetParam(oMenu, oApp.Tr(Me, 129621892749813809, "Persona"), 0)
+            edAp_Luogo.NTSSetParam(oMenu, oApp.Tr(Me, 129621892750126309, "Luogo"), 0)
+            edOp_Note.NTSSetParam(oMenu, oApp.Tr(Me, 129621892750438809, "Note"), 0)
+            edOp_Commeca.NTSSetParam(oMenu, oApp.Tr(Me, 129621892751220059, "Commessa"), "0")
+            edOp_Matric.NTSSetParam(oMenu, oApp.Tr(Me, 129621892751376309, "Matricola"), 0)
+            edOp_Codart.NTSSetParam(oMenu, oApp.Tr(Me, 129621892751845059, "Articolo"), CodartMaxLen)
+            edOp_Codtchi.NTSSetParam(oMenu, oApp.Tr(Me, 129621892752313809, "Tipo"), "0")
+            edOp_Codmsos.NTSSetParam(oMenu, oApp.Tr(Me, 129621892752782559, "Cod chiusura"), "0")
+            cbOp_Status.NTSSetParam(oApp.Tr(Me, 129621892753720059, "Status"))
+            edOp_Orascad.NTSSetParam(oMenu, oApp.Tr(Me, 129621892753876309, "Ora"), oApp.FormatImporti)
+            edOp_Datscad.NTSSetParam(oMenu, oApp.Tr(Me, 129621892754032559, "Data scadenza"), True)
+            cbOp_Prior.NTSSetParam(oApp.Tr(Me, 129621892754188809, "Priorità"))
+            edOp_Oggetto.NTSSetParam(oMenu, oApp.Tr(Me, 129621892754345059, "Oggetto"), 0)
 
             dtStatus.Columns.Add("cod", GetType(String))
             dtStatus.Columns.Add("val", GetType(String))
@@ -88,7 +88,7 @@ Partial Public Class FRMCSDAAT
 
             edOp_Oggetto.Enabled = False
 
-            SOLNONEXScriptExec("InitControls", Me, Nothing)
+            NTSScriptExec("InitControls", Me, Nothing)
 
         Catch ex As Exception
 
@@ -200,12 +200,12 @@ Partial Public Class FRMCSDAAT
 
         Try
 
-            ctlTmp = SOLNONEXFindControlForZoom()
+            ctlTmp = NTSFindControlForZoom()
             If IsNothing(ctlTmp) Then Exit Sub
 
             ZoomReturn = New CLE__PATB
 
-            SOLNONEXCallStandardZoom()
+            NTSCallStandardZoom()
 
         Catch ex As Exception
 
@@ -280,36 +280,36 @@ Partial Public Class FRMCSDAAT
 
         Try
 
-            SOLNONEXFormClearDataBinding(Me)
+            NTSFormClearDataBinding(Me)
 
             '---------------------------------------------------------------
             '                        Attività
             '---------------------------------------------------------------
-            edApd_Quant.SOLNONEXDbField = "nnchiam.apd_quant"
-            edAp_Note.SOLNONEXDbField = "nnchiam.ap_note"
-            edAp_Persona.SOLNONEXDbField = "nnchiam.ap_persona"
-            edAp_Luogo.SOLNONEXDbField = "nnchiam.ap_luogo"
+            edApd_Quant.NTSDbField = "nnchiam.apd_quant"
+            edAp_Note.NTSDbField = "nnchiam.ap_note"
+            edAp_Persona.NTSDbField = "nnchiam.ap_persona"
+            edAp_Luogo.NTSDbField = "nnchiam.ap_luogo"
 
             '---------------------------------------------------------------
             '                        Dati chiamata
             '---------------------------------------------------------------
-            edOp_Note.SOLNONEXDbField = "nnchiam.op_note"
-            lbXx_Commeca.SOLNONEXDbField = "nnchiam.xx_commeca"
-            edOp_Commeca.SOLNONEXDbField = "nnchiam.op_commeca"
-            edOp_Matric.SOLNONEXDbField = "nnchiam.op_matric"
-            lbXx_Codart.SOLNONEXDbField = "nnchiam.xx_codart"
-            edOp_Codart.SOLNONEXDbField = "nnchiam.op_codart"
-            lbXx_Codtchi.SOLNONEXDbField = "nnchiam.xx_codtchi"
-            edOp_Codtchi.SOLNONEXDbField = "nnchiam.op_codtchi"
-            lbXx_Codmsos.SOLNONEXDbField = "nnchiam.xx_codmsos"
-            edOp_Codmsos.SOLNONEXDbField = "nnchiam.op_codmsos"
-            cbOp_Status.SOLNONEXDbField = "nnchiam.op_status"
-            edOp_Orascad.SOLNONEXDbField = "nnchiam.op_orascad"
-            edOp_Datscad.SOLNONEXDbField = "nnchiam.op_datscad"
-            cbOp_Prior.SOLNONEXDbField = "nnchiam.op_prior"
-            edOp_Oggetto.SOLNONEXDbField = "nnchiam.op_oggetto"
+            edOp_Note.NTSDbField = "nnchiam.op_note"
+            lbXx_Commeca.NTSDbField = "nnchiam.xx_commeca"
+            edOp_Commeca.NTSDbField = "nnchiam.op_commeca"
+            edOp_Matric.NTSDbField = "nnchiam.op_matric"
+            lbXx_Codart.NTSDbField = "nnchiam.xx_codart"
+            edOp_Codart.NTSDbField = "nnchiam.op_codart"
+            lbXx_Codtchi.NTSDbField = "nnchiam.xx_codtchi"
+            edOp_Codtchi.NTSDbField = "nnchiam.op_codtchi"
+            lbXx_Codmsos.NTSDbField = "nnchiam.xx_codmsos"
+            edOp_Codmsos.NTSDbField = "nnchiam.op_codmsos"
+            cbOp_Status.NTSDbField = "nnchiam.op_status"
+            edOp_Orascad.NTSDbField = "nnchiam.op_orascad"
+            edOp_Datscad.NTSDbField = "nnchiam.op_datscad"
+            cbOp_Prior.NTSDbField = "nnchiam.op_prior"
+            edOp_Oggetto.NTSDbField = "nnchiam.op_oggetto"
 
-            SOLNONEXFormAddDataBinding(dcDaat, Me)
+            NTSFormAddDataBinding(dcDaat, Me)
 
             Return True
 

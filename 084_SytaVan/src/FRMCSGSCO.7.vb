@@ -15,92 +15,92 @@ Partial Public Class FRMCSGSCO
         Try
 
             ' Pulisce il DataBinding dalla form
-            SOLNONEXFormClearDataBinding(Me)
+            NTSFormClearDataBinding(Me)
 
 
-            lbXx_descr.SOLNONEXDbField = "nncontras.xx_descr"
-            lbXx_desconto2.SOLNONEXDbField = "nncontras.xx_desconto2"
-            lbXx_desconto1.SOLNONEXDbField = "nncontras.xx_desconto1"
-            edNnc_dtinibl.SOLNONEXDbField = "nncontras.nnc_dtinibl"
-            edNnc_datdisd.SOLNONEXDbField = "nncontras.nnc_datdisd"
-            edNnc_dtmaxd.SOLNONEXDbField = "nncontras.nnc_dtmaxd"
-            edNnc_datascan.SOLNONEXDbField = "nncontras.nnc_datascan"
-            edNnc_datadec1.SOLNONEXDbField = "nncontras.nnc_datadec1"
-            edNnc_datastip.SOLNONEXDbField = "nncontras.nnc_datastip"
-            lbXx_codnntc.SOLNONEXDbField = "nncontras.xx_codnntc"
-            lbXx_coddest.SOLNONEXDbField = "nncontras.xx_coddest"
-            ckNnc_fatratei.SOLNONEXText.SOLNONEXDbField = "nncontras.nnc_fatratei"
-            ckNnc_assbloc.SOLNONEXText.SOLNONEXDbField = "nncontras.nnc_assbloc"
-            edNnc_duranni.SOLNONEXDbField = "nncontras.nnc_duranni"
-            lbXx_opabit.SOLNONEXDbField = "nncontras.xx_opabit"
-            lbXx_contocontr.SOLNONEXDbField = "nncontras.xx_contocontr"
-            lbXx_controp.SOLNONEXDbField = "nncontras.xx_controp"
-            lbXx_codiva.SOLNONEXDbField = "nncontras.xx_codiva"
-            lbXx_codcena.SOLNONEXDbField = "nncontras.xx_codcena"
-            lbXx_commeca.SOLNONEXDbField = "nncontras.xx_commeca"
-            lbXx_cartcanas.SOLNONEXDbField = "nncontras.xx_cartcanas"
-            edNnc_opabit.SOLNONEXDbField = "nncontras.nnc_opabit"
-            edNnc_contocontr.SOLNONEXDbField = "nncontras.nnc_contocontr"
-            edNnc_controp.SOLNONEXDbField = "nncontras.nnc_controp"
-            edNnc_codiva.SOLNONEXDbField = "nncontras.nnc_codiva"
-            edNnc_codcena.SOLNONEXDbField = "nncontras.nnc_codcena"
-            edNnc_commeca.SOLNONEXDbField = "nncontras.nnc_commeca"
-            edNnc_cartcanas.SOLNONEXDbField = "nncontras.nnc_cartcanas"
-            edNnc_newcontr.SOLNONEXDbField = "nncontras.nnc_newcontr"
-            edNnc_ncontrpr.SOLNONEXDbField = "nncontras.nnc_ncontrpr"
-            ckNnc_tipocon.SOLNONEXText.SOLNONEXDbField = "nncontras.nnc_tipocon"
-            cbNnc_status.SOLNONEXDbField = "nncontras.nnc_status"
-            cbNnc_durata.SOLNONEXDbField = "nncontras.nnc_durata"
-            cbNnc_tpdetcan.SOLNONEXDbField = "nncontras.nnc_tpdetcan"
-            edNnc_codnntc.SOLNONEXDbField = "nncontras.nnc_codnntc"
-            edNnc_coddest.SOLNONEXDbField = "nncontras.nnc_coddest"
+            lbXx_descr.NTSDbField = "nncontras.xx_descr"
+            lbXx_desconto2.NTSDbField = "nncontras.xx_desconto2"
+            lbXx_desconto1.NTSDbField = "nncontras.xx_desconto1"
+            edNnc_dtinibl.NTSDbField = "nncontras.nnc_dtinibl"
+            edNnc_datdisd.NTSDbField = "nncontras.nnc_datdisd"
+            edNnc_dtmaxd.NTSDbField = "nncontras.nnc_dtmaxd"
+            edNnc_datascan.NTSDbField = "nncontras.nnc_datascan"
+            edNnc_datadec1.NTSDbField = "nncontras.nnc_datadec1"
+            edNnc_datastip.NTSDbField = "nncontras.nnc_datastip"
+            lbXx_codnntc.NTSDbField = "nncontras.xx_codnntc"
+            lbXx_coddest.NTSDbField = "nncontras.xx_coddest"
+            ckNnc_fatratei.NTSText.NTSDbField = "nncontras.nnc_fatratei"
+            ckNnc_assbloc.NTSText.NTSDbField = "nncontras.nnc_assbloc"
+            edNnc_duranni.NTSDbField = "nncontras.nnc_duranni"
+            lbXx_opabit.NTSDbField = "nncontras.xx_opabit"
+            lbXx_contocontr.NTSDbField = "nncontras.xx_contocontr"
+            lbXx_controp.NTSDbField = "nncontras.xx_controp"
+            lbXx_codiva.NTSDbField = "nncontras.xx_codiva"
+            lbXx_codcena.NTSDbField = "nncontras.xx_codcena"
+            lbXx_commeca.NTSDbField = "nncontras.xx_commeca"
+            lbXx_cartcanas.NTSDbField = "nncontras.xx_cartcanas"
+            edNnc_opabit.NTSDbField = "nncontras.nnc_opabit"
+            edNnc_contocontr.NTSDbField = "nncontras.nnc_contocontr"
+            edNnc_controp.NTSDbField = "nncontras.nnc_controp"
+            edNnc_codiva.NTSDbField = "nncontras.nnc_codiva"
+            edNnc_codcena.NTSDbField = "nncontras.nnc_codcena"
+            edNnc_commeca.NTSDbField = "nncontras.nnc_commeca"
+            edNnc_cartcanas.NTSDbField = "nncontras.nnc_cartcanas"
+            edNnc_newcontr.NTSDbField = "nncontras.nnc_newcontr"
+            edNnc_ncontrpr.NTSDbField = "nncontras.nnc_ncontrpr"
+            ckNnc_tipocon.NTSText.NTSDbField = "nncontras.nnc_tipocon"
+            cbNnc_status.NTSDbField = "nncontras.nnc_status"
+            cbNnc_durata.NTSDbField = "nncontras.nnc_durata"
+            cbNnc_tpdetcan.NTSDbField = "nncontras.nnc_tpdetcan"
+            edNnc_codnntc.NTSDbField = "nncontras.nnc_codnntc"
+            edNnc_coddest.NTSDbField = "nncontras.nnc_coddest"
 
 
-            edNnc_conto.SOLNONEXDbField = "nncontras.nnc_conto"
+            edNnc_conto.NTSDbField = "nncontras.nnc_conto"
 
             'Apertura dettaglio: Rinnovi
-            edNnr_note.SOLNONEXDbField = "nnrinnovi.nnr_note"
-            edNnr_pathfile.SOLNONEXDbField = "nnrinnovi.nnr_pathfile"
-            lbXx_codpaga.SOLNONEXDbField = "nnrinnovi.xx_codpaga"
-            edNnr_codpaga.SOLNONEXDbField = "nnrinnovi.nnr_codpaga"
-            edNnr_descanf.SOLNONEXDbField = "nnrinnovi.nnr_descanf"
-            cbNnr_periodfc.SOLNONEXDbField = "nnrinnovi.nnr_periodfc"
-            edNnr_dtfcultf.SOLNONEXDbField = "nnrinnovi.nnr_dtfcultf"
-            edNnr_canonefat.SOLNONEXDbField = "nnrinnovi.nnr_canonefat"
-            ckNnr_fatturato.SOLNONEXText.SOLNONEXDbField = "nnrinnovi.nnr_fatturato"
-            edNnr_canoneac.SOLNONEXDbField = "nnrinnovi.nnr_canoneac"
-            edNnr_canonean.SOLNONEXDbField = "nnrinnovi.nnr_canonean"
-            edNnr_datascad.SOLNONEXDbField = "nnrinnovi.nnr_datascad"
-            edNnr_datadec.SOLNONEXDbField = "nnrinnovi.nnr_datadec"
-            edNnr_vprovv2.SOLNONEXDbField = "nnrinnovi.nnr_vprovv2"
-            edNnr_vprovv.SOLNONEXDbField = "nnrinnovi.nnr_vprovv"
-            edNnr_provv2.SOLNONEXDbField = "nnrinnovi.nnr_provv2"
-            edNnr_provv.SOLNONEXDbField = "nnrinnovi.nnr_provv"
-            lbXx_codcage2.SOLNONEXDbField = "nnrinnovi.xx_codcage2"
-            lbXx_codcage.SOLNONEXDbField = "nnrinnovi.xx_codcage"
-            cbNnr_tpdetcan.SOLNONEXDbField = "nnrinnovi.nnr_tpdetcan"
-            cbNnr_statusp.SOLNONEXDbField = "nnrinnovi.nnr_statusp"
-            edNnr_codcage2.SOLNONEXDbField = "nnrinnovi.nnr_codcage2"
-            edNnr_codcage.SOLNONEXDbField = "nnrinnovi.nnr_codcage"
+            edNnr_note.NTSDbField = "nnrinnovi.nnr_note"
+            edNnr_pathfile.NTSDbField = "nnrinnovi.nnr_pathfile"
+            lbXx_codpaga.NTSDbField = "nnrinnovi.xx_codpaga"
+            edNnr_codpaga.NTSDbField = "nnrinnovi.nnr_codpaga"
+            edNnr_descanf.NTSDbField = "nnrinnovi.nnr_descanf"
+            cbNnr_periodfc.NTSDbField = "nnrinnovi.nnr_periodfc"
+            edNnr_dtfcultf.NTSDbField = "nnrinnovi.nnr_dtfcultf"
+            edNnr_canonefat.NTSDbField = "nnrinnovi.nnr_canonefat"
+            ckNnr_fatturato.NTSText.NTSDbField = "nnrinnovi.nnr_fatturato"
+            edNnr_canoneac.NTSDbField = "nnrinnovi.nnr_canoneac"
+            edNnr_canonean.NTSDbField = "nnrinnovi.nnr_canonean"
+            edNnr_datascad.NTSDbField = "nnrinnovi.nnr_datascad"
+            edNnr_datadec.NTSDbField = "nnrinnovi.nnr_datadec"
+            edNnr_vprovv2.NTSDbField = "nnrinnovi.nnr_vprovv2"
+            edNnr_vprovv.NTSDbField = "nnrinnovi.nnr_vprovv"
+            edNnr_provv2.NTSDbField = "nnrinnovi.nnr_provv2"
+            edNnr_provv.NTSDbField = "nnrinnovi.nnr_provv"
+            lbXx_codcage2.NTSDbField = "nnrinnovi.xx_codcage2"
+            lbXx_codcage.NTSDbField = "nnrinnovi.xx_codcage"
+            cbNnr_tpdetcan.NTSDbField = "nnrinnovi.nnr_tpdetcan"
+            cbNnr_statusp.NTSDbField = "nnrinnovi.nnr_statusp"
+            edNnr_codcage2.NTSDbField = "nnrinnovi.nnr_codcage2"
+            edNnr_codcage.NTSDbField = "nnrinnovi.nnr_codcage"
 
             ' These fields belong to the contract table even though they follow the renewal block,
             ' so they bind through dcGsco.
-            edXx_cab.SOLNONEXDbField = "nncontras.xx_cab"
-            edXx_abi.SOLNONEXDbField = "nncontras.xx_abi"
-            edNnc_note.SOLNONEXDbField = "nncontras.nnc_note"
-            edNnc_vprovv2.SOLNONEXDbField = "nncontras.nnc_vprovv2"
-            edNnc_vprovv.SOLNONEXDbField = "nncontras.nnc_vprovv"
-            edNnc_cup.SOLNONEXDbField = "nncontras.nnc_cup"
-            edNnc_cig.SOLNONEXDbField = "nncontras.nnc_cig"
-            edNnc_riferimpa.SOLNONEXDbField = "nncontras.nnc_riferimpa"
+            edXx_cab.NTSDbField = "nncontras.xx_cab"
+            edXx_abi.NTSDbField = "nncontras.xx_abi"
+            edNnc_note.NTSDbField = "nncontras.nnc_note"
+            edNnc_vprovv2.NTSDbField = "nncontras.nnc_vprovv2"
+            edNnc_vprovv.NTSDbField = "nncontras.nnc_vprovv"
+            edNnc_cup.NTSDbField = "nncontras.nnc_cup"
+            edNnc_cig.NTSDbField = "nncontras.nnc_cig"
+            edNnc_riferimpa.NTSDbField = "nncontras.nnc_riferimpa"
 
             ' Setta le proprietà DataBinding dei controlli
-            SOLNONEXFormAddDataBinding(dcGsco, Me)
+            NTSFormAddDataBinding(dcGsco, Me)
 
             ' The renewal bindings are added only once a renewal source exists. Until then the
             ' renewal controls have field names but no binding.
             If dcRinnovi.DataSource IsNot Nothing Then
-                SOLNONEXFormAddDataBinding(dcRinnovi, Me)
+                NTSFormAddDataBinding(dcRinnovi, Me)
             End If
 
         Catch ex As Exception
@@ -379,7 +379,7 @@ Partial Public Class FRMCSGSCO
 
         Catch ex As Exception
             If bWasWorking Then
-                SOLNONEXFormAddDataBinding(dcGsco, Me)
+                NTSFormAddDataBinding(dcGsco, Me)
             End If
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
@@ -408,13 +408,13 @@ Partial Public Class FRMCSGSCO
                 ' undone and the contract stays open on the first tab.
                 If dsRinnovi.Tables("NNRINNOVI").Rows.Count = 1 And dsRinnovi.Tables("NNRINNOVI").Rows(0).RowState = DataRowState.Added Then
                     bWasWorking = True
-                    SOLNONEXFormClearDataBinding(Me)
+                    NTSFormClearDataBinding(Me)
                 End If
                 ' Otherwise pending renewal edits are undone and execution continues to the
                 ' contract restore.
                 oCleGsco.RinnoviRipristina(dcRinnovi.Position, dcRinnovi.Filter)
                 If bWasWorking Then
-                    SOLNONEXFormAddDataBinding(dcRinnovi, Me)
+                    NTSFormAddDataBinding(dcRinnovi, Me)
                     bWasWorking = False
                     tsGsco.SelectedTabPageIndex = 0
                     Exit Sub
@@ -439,7 +439,7 @@ Partial Public Class FRMCSGSCO
                     If dsGsco.Tables("NNCONTRAS").Rows.Count = 1 Then
                         If dsGsco.Tables("NNCONTRAS").Rows(0).RowState = DataRowState.Added Then
                             bWasWorking = True
-                            SOLNONEXFormClearDataBinding(Me)
+                            NTSFormClearDataBinding(Me)
                         End If
                     End If
 
@@ -455,7 +455,7 @@ Partial Public Class FRMCSGSCO
             ' This attaches again only the bindings detached above, so the form is not left
             ' unbound after a failure.
             If bWasWorking Then
-                SOLNONEXFormAddDataBinding(dcGsco, Me)
+                NTSFormAddDataBinding(dcGsco, Me)
             End If
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
@@ -478,7 +478,7 @@ Partial Public Class FRMCSGSCO
                     ' With focus in the grid, the command adds a detail line instead of a renewal.
                     If grRighe.ContainsFocus Then
                         'inserimento in griglia
-                        grvRighe.SOLNONEXNuovo("")
+                        grvRighe.NTSNuovo("")
                         Exit Sub
                     Else
                         ' The current renewal and then its detail lines must save before a new
@@ -538,7 +538,7 @@ Partial Public Class FRMCSGSCO
                     If grRighe.ContainsFocus Then
                         ' The grid row is deleted and the detail lines are saved at once. There is
                         ' no separate save step.
-                        If Not grvRighe.SOLNONEXDeleteRigaCorrente(dcCorpo, True, oRowDel) Then Exit Sub
+                        If Not grvRighe.NTSDeleteRigaCorrente(dcCorpo, True, oRowDel) Then Exit Sub
                         oCleGsco.CorpoSalva(True)
                     Else
                         Select Case oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 127791952085312500, "Cancellare il rinnovo?"))
@@ -553,12 +553,12 @@ Partial Public Class FRMCSGSCO
                                 ' detached first and attached again after the save.
                                 If dsRinnovi.Tables("NNRINNOVI").Rows.Count = 1 Then
                                     bWasWorking = True
-                                    SOLNONEXFormClearDataBinding(Me)
+                                    NTSFormClearDataBinding(Me)
                                 End If
                                 dcRinnovi.RemoveAt(dcRinnovi.Position)
                                 oCleGsco.RinnoviSalva(True)
                                 If bWasWorking Then
-                                    SOLNONEXFormAddDataBinding(dcRinnovi, Me)
+                                    NTSFormAddDataBinding(dcRinnovi, Me)
                                     bWasWorking = False
                                 End If
                                 ' After the renewal is deleted and saved, its detail lines are
@@ -591,9 +591,9 @@ Partial Public Class FRMCSGSCO
                     If grRighe.ContainsFocus Then
                         ' A grid row restore is enclosed by the Before and After calls. If Before
                         ' returns False, nothing is restored.
-                        If Not grvRighe.SOLNONEXRipristinaRigaCorrenteBefore(dcCorpo, True) Then Exit Sub
+                        If Not grvRighe.NTSRipristinaRigaCorrenteBefore(dcCorpo, True) Then Exit Sub
                         oCleGsco.CorpoRipristina(dcCorpo.Position, dcCorpo.Filter)
-                        grvRighe.SOLNONEXRipristinaRigaCorrenteAfter()
+                        grvRighe.NTSRipristinaRigaCorrenteAfter()
                     Else
                         ValidaLastControl()
 
@@ -612,11 +612,11 @@ Partial Public Class FRMCSGSCO
                                 ' first tab.
                                 If dsRinnovi.Tables("NNRINNOVI").Rows.Count = 1 And dsRinnovi.Tables("NNRINNOVI").Rows(0).RowState = DataRowState.Added Then
                                     bWasWorking = True
-                                    SOLNONEXFormClearDataBinding(Me)
+                                    NTSFormClearDataBinding(Me)
                                 End If
                                 oCleGsco.RinnoviRipristina(dcRinnovi.Position, dcRinnovi.Filter)
                                 If bWasWorking Then
-                                    SOLNONEXFormAddDataBinding(dcRinnovi, Me)
+                                    NTSFormAddDataBinding(dcRinnovi, Me)
                                     bWasWorking = False
                                     tsGsco.SelectedTabPageIndex = 0
                                     Exit Sub

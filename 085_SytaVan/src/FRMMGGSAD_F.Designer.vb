@@ -22,8 +22,8 @@ Partial Class FRMMGGSAD_F
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Public WithEvents pbIndex2Right As SOLNONEXPanel
-    Public WithEvents pbIndex1Right As SOLNONEXPanel
+    Public WithEvents pbIndex2Right As NTSPanel
+    Public WithEvents pbIndex1Right As NTSPanel
 
     'Richiesto da Progettazione Windows Form
     Private components As System.ComponentModel.IContainer
@@ -31,138 +31,138 @@ Partial Class FRMMGGSAD_F
     ' NOTA: la procedura che segue è richiesta da Progettazione Windows Form
     ' Può essere modificata in Progettazione Windows Form.  
     ' Non modificarla mediante l'editor del codice.
-    Public WithEvents SolnonexBarManager1 As SytaVan.SOLNONEXBarManager
-    Public WithEvents tlbMain As SytaVan.SOLNONEXBar
-    Public WithEvents tlbNuovo As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbApri As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbSalva As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbRipristina As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbCancella As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbZoom As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbPrimo As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbPrecedente As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbSuccessivo As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbUltimo As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbGuida As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbEsci As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents tlbMain As SytaVan.NTSBar
+    Public WithEvents tlbNuovo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbApri As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSalva As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRipristina As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbCancella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPrimo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPrecedente As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSuccessivo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbUltimo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbGuida As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbEsci As SytaVan.NTSBarButtonItem
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
-    Public WithEvents lbXx_codart As SytaVan.SOLNONEXLabel
-    Public WithEvents edAd_codart As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents lbAd_codart As SytaVan.SOLNONEXLabel
-    Public WithEvents lbXx_magaz As SytaVan.SOLNONEXLabel
-    Public WithEvents edAd_magaz As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbAd_magaz As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_sommat As SytaVan.SOLNONEXLabel
-    Public WithEvents edAd_sommat As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents tsGsad As SytaVan.SOLNONEXTabControl
-    Public WithEvents SolnonexTabPage1 As SytaVan.SOLNONEXTabPage
-    Public WithEvents SolnonexTabPage2 As SytaVan.SOLNONEXTabPage
-    Public WithEvents pbIndex1Left As SytaVan.SOLNONEXPanel
-    Public WithEvents edAd_rescli As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_carvar As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_carfor As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_esist As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbAd_rescli As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_carvar As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_carfor As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_esist As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_giaini As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_resfor As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_scavar As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_scacli As SytaVan.SOLNONEXLabel
-    Public WithEvents edAd_giaini As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_resfor As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_scavar As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_scacli As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents pbIndex2Left As SytaVan.SOLNONEXPanel
-    Public WithEvents edAd_vgiaini As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_vresfor As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_vscavar As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_vscacli As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbAd_vgiaini As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_vresfor As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_vscavar As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_vscacli As SytaVan.SOLNONEXLabel
-    Public WithEvents edAd_vrescli As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_vcarvar As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_vcarfor As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edAd_valesi As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbAd_vrescli As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_vcarvar As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_vcarfor As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAd_valesi As SytaVan.SOLNONEXLabel
+    Public WithEvents lbXx_codart As SytaVan.NTSLabel
+    Public WithEvents edAd_codart As SytaVan.NTSTextBoxStr
+    Public WithEvents lbAd_codart As SytaVan.NTSLabel
+    Public WithEvents lbXx_magaz As SytaVan.NTSLabel
+    Public WithEvents edAd_magaz As SytaVan.NTSTextBoxNum
+    Public WithEvents lbAd_magaz As SytaVan.NTSLabel
+    Public WithEvents lbAd_sommat As SytaVan.NTSLabel
+    Public WithEvents edAd_sommat As SytaVan.NTSTextBoxNum
+    Public WithEvents tsGsad As SytaVan.NTSTabControl
+    Public WithEvents SolnonexTabPage1 As SytaVan.NTSTabPage
+    Public WithEvents SolnonexTabPage2 As SytaVan.NTSTabPage
+    Public WithEvents pbIndex1Left As SytaVan.NTSPanel
+    Public WithEvents edAd_rescli As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_carvar As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_carfor As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_esist As SytaVan.NTSTextBoxNum
+    Public WithEvents lbAd_rescli As SytaVan.NTSLabel
+    Public WithEvents lbAd_carvar As SytaVan.NTSLabel
+    Public WithEvents lbAd_carfor As SytaVan.NTSLabel
+    Public WithEvents lbAd_esist As SytaVan.NTSLabel
+    Public WithEvents lbAd_giaini As SytaVan.NTSLabel
+    Public WithEvents lbAd_resfor As SytaVan.NTSLabel
+    Public WithEvents lbAd_scavar As SytaVan.NTSLabel
+    Public WithEvents lbAd_scacli As SytaVan.NTSLabel
+    Public WithEvents edAd_giaini As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_resfor As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_scavar As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_scacli As SytaVan.NTSTextBoxNum
+    Public WithEvents pbIndex2Left As SytaVan.NTSPanel
+    Public WithEvents edAd_vgiaini As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_vresfor As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_vscavar As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_vscacli As SytaVan.NTSTextBoxNum
+    Public WithEvents lbAd_vgiaini As SytaVan.NTSLabel
+    Public WithEvents lbAd_vresfor As SytaVan.NTSLabel
+    Public WithEvents lbAd_vscavar As SytaVan.NTSLabel
+    Public WithEvents lbAd_vscacli As SytaVan.NTSLabel
+    Public WithEvents edAd_vrescli As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_vcarvar As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_vcarfor As SytaVan.NTSTextBoxNum
+    Public WithEvents edAd_valesi As SytaVan.NTSTextBoxNum
+    Public WithEvents lbAd_vrescli As SytaVan.NTSLabel
+    Public WithEvents lbAd_vcarvar As SytaVan.NTSLabel
+    Public WithEvents lbAd_vcarfor As SytaVan.NTSLabel
+    Public WithEvents lbAd_valesi As SytaVan.NTSLabel
     Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMMGGSAD_F))
-        Me.SolnonexBarManager1 = New SytaVan.SOLNONEXBarManager
-        Me.tlbMain = New SytaVan.SOLNONEXBar
-        Me.tlbNuovo = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbApri = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbSalva = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbRipristina = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbCancella = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbZoom = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbPrimo = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbPrecedente = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbSuccessivo = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbUltimo = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbGuida = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbEsci = New SytaVan.SOLNONEXBarButtonItem
+        Me.SolnonexBarManager1 = New SytaVan.NTSBarManager
+        Me.tlbMain = New SytaVan.NTSBar
+        Me.tlbNuovo = New SytaVan.NTSBarButtonItem
+        Me.tlbApri = New SytaVan.NTSBarButtonItem
+        Me.tlbSalva = New SytaVan.NTSBarButtonItem
+        Me.tlbRipristina = New SytaVan.NTSBarButtonItem
+        Me.tlbCancella = New SytaVan.NTSBarButtonItem
+        Me.tlbZoom = New SytaVan.NTSBarButtonItem
+        Me.tlbPrimo = New SytaVan.NTSBarButtonItem
+        Me.tlbPrecedente = New SytaVan.NTSBarButtonItem
+        Me.tlbSuccessivo = New SytaVan.NTSBarButtonItem
+        Me.tlbUltimo = New SytaVan.NTSBarButtonItem
+        Me.tlbGuida = New SytaVan.NTSBarButtonItem
+        Me.tlbEsci = New SytaVan.NTSBarButtonItem
         Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl
-        Me.lbXx_codart = New SytaVan.SOLNONEXLabel
-        Me.edAd_codart = New SytaVan.SOLNONEXTextBoxStr
-        Me.lbAd_codart = New SytaVan.SOLNONEXLabel
-        Me.lbXx_magaz = New SytaVan.SOLNONEXLabel
-        Me.edAd_magaz = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbAd_magaz = New SytaVan.SOLNONEXLabel
-        Me.edAd_sommat = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbAd_sommat = New SytaVan.SOLNONEXLabel
-        Me.tsGsad = New SytaVan.SOLNONEXTabControl
-        Me.SolnonexTabPage1 = New SytaVan.SOLNONEXTabPage
-        Me.pbIndex1Left = New SytaVan.SOLNONEXPanel
-        Me.edAd_giaini = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_resfor = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_scavar = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_scacli = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbAd_giaini = New SytaVan.SOLNONEXLabel
-        Me.lbAd_resfor = New SytaVan.SOLNONEXLabel
-        Me.lbAd_scavar = New SytaVan.SOLNONEXLabel
-        Me.lbAd_scacli = New SytaVan.SOLNONEXLabel
-        Me.edAd_rescli = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_carvar = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_carfor = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_esist = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbAd_rescli = New SytaVan.SOLNONEXLabel
-        Me.lbAd_carvar = New SytaVan.SOLNONEXLabel
-        Me.lbAd_carfor = New SytaVan.SOLNONEXLabel
-        Me.lbAd_esist = New SytaVan.SOLNONEXLabel
-        Me.SolnonexTabPage2 = New SytaVan.SOLNONEXTabPage
-        Me.pbIndex2Left = New SytaVan.SOLNONEXPanel
-        Me.edAd_vgiaini = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_vresfor = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_vscavar = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_vscacli = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbAd_vgiaini = New SytaVan.SOLNONEXLabel
-        Me.lbAd_vresfor = New SytaVan.SOLNONEXLabel
-        Me.lbAd_vscavar = New SytaVan.SOLNONEXLabel
-        Me.lbAd_vscacli = New SytaVan.SOLNONEXLabel
-        Me.edAd_vrescli = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_vcarvar = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_vcarfor = New SytaVan.SOLNONEXTextBoxNum
-        Me.edAd_valesi = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbAd_vrescli = New SytaVan.SOLNONEXLabel
-        Me.lbAd_vcarvar = New SytaVan.SOLNONEXLabel
-        Me.lbAd_vcarfor = New SytaVan.SOLNONEXLabel
-        Me.lbAd_valesi = New SytaVan.SOLNONEXLabel
-        Me.pbIndex1Right = New SytaVan.SOLNONEXPanel
-        Me.pbIndex2Right = New SytaVan.SOLNONEXPanel
+        Me.lbXx_codart = New SytaVan.NTSLabel
+        Me.edAd_codart = New SytaVan.NTSTextBoxStr
+        Me.lbAd_codart = New SytaVan.NTSLabel
+        Me.lbXx_magaz = New SytaVan.NTSLabel
+        Me.edAd_magaz = New SytaVan.NTSTextBoxNum
+        Me.lbAd_magaz = New SytaVan.NTSLabel
+        Me.edAd_sommat = New SytaVan.NTSTextBoxNum
+        Me.lbAd_sommat = New SytaVan.NTSLabel
+        Me.tsGsad = New SytaVan.NTSTabControl
+        Me.SolnonexTabPage1 = New SytaVan.NTSTabPage
+        Me.pbIndex1Left = New SytaVan.NTSPanel
+        Me.edAd_giaini = New SytaVan.NTSTextBoxNum
+        Me.edAd_resfor = New SytaVan.NTSTextBoxNum
+        Me.edAd_scavar = New SytaVan.NTSTextBoxNum
+        Me.edAd_scacli = New SytaVan.NTSTextBoxNum
+        Me.lbAd_giaini = New SytaVan.NTSLabel
+        Me.lbAd_resfor = New SytaVan.NTSLabel
+        Me.lbAd_scavar = New SytaVan.NTSLabel
+        Me.lbAd_scacli = New SytaVan.NTSLabel
+        Me.edAd_rescli = New SytaVan.NTSTextBoxNum
+        Me.edAd_carvar = New SytaVan.NTSTextBoxNum
+        Me.edAd_carfor = New SytaVan.NTSTextBoxNum
+        Me.edAd_esist = New SytaVan.NTSTextBoxNum
+        Me.lbAd_rescli = New SytaVan.NTSLabel
+        Me.lbAd_carvar = New SytaVan.NTSLabel
+        Me.lbAd_carfor = New SytaVan.NTSLabel
+        Me.lbAd_esist = New SytaVan.NTSLabel
+        Me.SolnonexTabPage2 = New SytaVan.NTSTabPage
+        Me.pbIndex2Left = New SytaVan.NTSPanel
+        Me.edAd_vgiaini = New SytaVan.NTSTextBoxNum
+        Me.edAd_vresfor = New SytaVan.NTSTextBoxNum
+        Me.edAd_vscavar = New SytaVan.NTSTextBoxNum
+        Me.edAd_vscacli = New SytaVan.NTSTextBoxNum
+        Me.lbAd_vgiaini = New SytaVan.NTSLabel
+        Me.lbAd_vresfor = New SytaVan.NTSLabel
+        Me.lbAd_vscavar = New SytaVan.NTSLabel
+        Me.lbAd_vscacli = New SytaVan.NTSLabel
+        Me.edAd_vrescli = New SytaVan.NTSTextBoxNum
+        Me.edAd_vcarvar = New SytaVan.NTSTextBoxNum
+        Me.edAd_vcarfor = New SytaVan.NTSTextBoxNum
+        Me.edAd_valesi = New SytaVan.NTSTextBoxNum
+        Me.lbAd_vrescli = New SytaVan.NTSLabel
+        Me.lbAd_vcarvar = New SytaVan.NTSLabel
+        Me.lbAd_vcarfor = New SytaVan.NTSLabel
+        Me.lbAd_valesi = New SytaVan.NTSLabel
+        Me.pbIndex1Right = New SytaVan.NTSPanel
+        Me.pbIndex2Right = New SytaVan.NTSPanel
         CType(Me.SolnonexBarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edAd_codart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edAd_magaz.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -348,7 +348,7 @@ Partial Class FRMMGGSAD_F
         Me.lbXx_codart.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_codart.Location = New System.Drawing.Point(318, 36)
         Me.lbXx_codart.Name = "lbXx_codart"
-        Me.lbXx_codart.SOLNONEXDbField = ""
+        Me.lbXx_codart.NTSDbField = ""
         Me.lbXx_codart.Size = New System.Drawing.Size(300, 20)
         Me.lbXx_codart.TabIndex = 14
         Me.lbXx_codart.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -360,9 +360,9 @@ Partial Class FRMMGGSAD_F
         Me.edAd_codart.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_codart.Location = New System.Drawing.Point(126, 36)
         Me.edAd_codart.Name = "edAd_codart"
-        Me.edAd_codart.SOLNONEXDbField = ""
-        Me.edAd_codart.SOLNONEXForzaVisZoom = False
-        Me.edAd_codart.SOLNONEXOldValue = ""
+        Me.edAd_codart.NTSDbField = ""
+        Me.edAd_codart.NTSForzaVisZoom = False
+        Me.edAd_codart.NTSOldValue = ""
         Me.edAd_codart.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
         Me.edAd_codart.Properties.AppearanceDisabled.Options.UseForeColor = True
         Me.edAd_codart.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton})
@@ -377,7 +377,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_codart.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_codart.Location = New System.Drawing.Point(21, 39)
         Me.lbAd_codart.Name = "lbAd_codart"
-        Me.lbAd_codart.SOLNONEXDbField = ""
+        Me.lbAd_codart.NTSDbField = ""
         Me.lbAd_codart.Size = New System.Drawing.Size(43, 13)
         Me.lbAd_codart.TabIndex = 12
         Me.lbAd_codart.Text = "Articolo"
@@ -390,7 +390,7 @@ Partial Class FRMMGGSAD_F
         Me.lbXx_magaz.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lbXx_magaz.Location = New System.Drawing.Point(195, 57)
         Me.lbXx_magaz.Name = "lbXx_magaz"
-        Me.lbXx_magaz.SOLNONEXDbField = ""
+        Me.lbXx_magaz.NTSDbField = ""
         Me.lbXx_magaz.Size = New System.Drawing.Size(423, 20)
         Me.lbXx_magaz.TabIndex = 18
         Me.lbXx_magaz.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -403,10 +403,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_magaz.EditValue = "0"
         Me.edAd_magaz.Location = New System.Drawing.Point(126, 58)
         Me.edAd_magaz.Name = "edAd_magaz"
-        Me.edAd_magaz.SOLNONEXDbField = ""
-        Me.edAd_magaz.SOLNONEXFormat = "0"
-        Me.edAd_magaz.SOLNONEXForzaVisZoom = False
-        Me.edAd_magaz.SOLNONEXOldValue = ""
+        Me.edAd_magaz.NTSDbField = ""
+        Me.edAd_magaz.NTSFormat = "0"
+        Me.edAd_magaz.NTSForzaVisZoom = False
+        Me.edAd_magaz.NTSOldValue = ""
         Me.edAd_magaz.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_magaz.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_magaz.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -423,7 +423,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_magaz.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_magaz.Location = New System.Drawing.Point(21, 61)
         Me.lbAd_magaz.Name = "lbAd_magaz"
-        Me.lbAd_magaz.SOLNONEXDbField = ""
+        Me.lbAd_magaz.NTSDbField = ""
         Me.lbAd_magaz.Size = New System.Drawing.Size(57, 13)
         Me.lbAd_magaz.TabIndex = 17
         Me.lbAd_magaz.Text = "Magazzino"
@@ -436,10 +436,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_sommat.EditValue = "0"
         Me.edAd_sommat.Location = New System.Drawing.Point(126, 79)
         Me.edAd_sommat.Name = "edAd_sommat"
-        Me.edAd_sommat.SOLNONEXDbField = ""
-        Me.edAd_sommat.SOLNONEXFormat = "0"
-        Me.edAd_sommat.SOLNONEXForzaVisZoom = False
-        Me.edAd_sommat.SOLNONEXOldValue = ""
+        Me.edAd_sommat.NTSDbField = ""
+        Me.edAd_sommat.NTSFormat = "0"
+        Me.edAd_sommat.NTSForzaVisZoom = False
+        Me.edAd_sommat.NTSOldValue = ""
         Me.edAd_sommat.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_sommat.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_sommat.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -456,7 +456,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_sommat.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_sommat.Location = New System.Drawing.Point(21, 80)
         Me.lbAd_sommat.Name = "lbAd_sommat"
-        Me.lbAd_sommat.SOLNONEXDbField = ""
+        Me.lbAd_sommat.NTSDbField = ""
         Me.lbAd_sommat.Size = New System.Drawing.Size(63, 13)
         Me.lbAd_sommat.TabIndex = 20
         Me.lbAd_sommat.Text = "Sommatoria"
@@ -503,7 +503,7 @@ Partial Class FRMMGGSAD_F
         Me.pbIndex1Left.Dock = System.Windows.Forms.DockStyle.Left
         Me.pbIndex1Left.Location = New System.Drawing.Point(0, 0)
         Me.pbIndex1Left.Name = "pbIndex1Left"
-        Me.pbIndex1Left.SOLNONEXActiveTrasparency = True
+        Me.pbIndex1Left.NTSActiveTrasparency = True
         Me.pbIndex1Left.Size = New System.Drawing.Size(302, 95)
         Me.pbIndex1Left.TabIndex = 53
         Me.pbIndex1Left.Text = "SolnonexPanel1"
@@ -514,10 +514,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_giaini.EditValue = "0"
         Me.edAd_giaini.Location = New System.Drawing.Point(169, 71)
         Me.edAd_giaini.Name = "edAd_giaini"
-        Me.edAd_giaini.SOLNONEXDbField = ""
-        Me.edAd_giaini.SOLNONEXFormat = "0"
-        Me.edAd_giaini.SOLNONEXForzaVisZoom = False
-        Me.edAd_giaini.SOLNONEXOldValue = ""
+        Me.edAd_giaini.NTSDbField = ""
+        Me.edAd_giaini.NTSFormat = "0"
+        Me.edAd_giaini.NTSForzaVisZoom = False
+        Me.edAd_giaini.NTSOldValue = ""
         Me.edAd_giaini.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_giaini.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_giaini.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -534,10 +534,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_resfor.EditValue = "0"
         Me.edAd_resfor.Location = New System.Drawing.Point(169, 49)
         Me.edAd_resfor.Name = "edAd_resfor"
-        Me.edAd_resfor.SOLNONEXDbField = ""
-        Me.edAd_resfor.SOLNONEXFormat = "0"
-        Me.edAd_resfor.SOLNONEXForzaVisZoom = False
-        Me.edAd_resfor.SOLNONEXOldValue = ""
+        Me.edAd_resfor.NTSDbField = ""
+        Me.edAd_resfor.NTSFormat = "0"
+        Me.edAd_resfor.NTSForzaVisZoom = False
+        Me.edAd_resfor.NTSOldValue = ""
         Me.edAd_resfor.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_resfor.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_resfor.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -554,10 +554,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_scavar.EditValue = "0"
         Me.edAd_scavar.Location = New System.Drawing.Point(169, 27)
         Me.edAd_scavar.Name = "edAd_scavar"
-        Me.edAd_scavar.SOLNONEXDbField = ""
-        Me.edAd_scavar.SOLNONEXFormat = "0"
-        Me.edAd_scavar.SOLNONEXForzaVisZoom = False
-        Me.edAd_scavar.SOLNONEXOldValue = ""
+        Me.edAd_scavar.NTSDbField = ""
+        Me.edAd_scavar.NTSFormat = "0"
+        Me.edAd_scavar.NTSForzaVisZoom = False
+        Me.edAd_scavar.NTSOldValue = ""
         Me.edAd_scavar.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_scavar.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_scavar.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -574,10 +574,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_scacli.EditValue = "0"
         Me.edAd_scacli.Location = New System.Drawing.Point(169, 5)
         Me.edAd_scacli.Name = "edAd_scacli"
-        Me.edAd_scacli.SOLNONEXDbField = ""
-        Me.edAd_scacli.SOLNONEXFormat = "0"
-        Me.edAd_scacli.SOLNONEXForzaVisZoom = False
-        Me.edAd_scacli.SOLNONEXOldValue = ""
+        Me.edAd_scacli.NTSDbField = ""
+        Me.edAd_scacli.NTSFormat = "0"
+        Me.edAd_scacli.NTSForzaVisZoom = False
+        Me.edAd_scacli.NTSOldValue = ""
         Me.edAd_scacli.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_scacli.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_scacli.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -594,7 +594,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_giaini.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_giaini.Location = New System.Drawing.Point(56, 74)
         Me.lbAd_giaini.Name = "lbAd_giaini"
-        Me.lbAd_giaini.SOLNONEXDbField = ""
+        Me.lbAd_giaini.NTSDbField = ""
         Me.lbAd_giaini.Size = New System.Drawing.Size(84, 13)
         Me.lbAd_giaini.TabIndex = 45
         Me.lbAd_giaini.Text = "Giacenza iniziale"
@@ -607,7 +607,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_resfor.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_resfor.Location = New System.Drawing.Point(56, 52)
         Me.lbAd_resfor.Name = "lbAd_resfor"
-        Me.lbAd_resfor.SOLNONEXDbField = ""
+        Me.lbAd_resfor.NTSDbField = ""
         Me.lbAd_resfor.Size = New System.Drawing.Size(81, 13)
         Me.lbAd_resfor.TabIndex = 44
         Me.lbAd_resfor.Text = "Resi a fornitore"
@@ -620,7 +620,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_scavar.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_scavar.Location = New System.Drawing.Point(56, 30)
         Me.lbAd_scavar.Name = "lbAd_scavar"
-        Me.lbAd_scavar.SOLNONEXDbField = ""
+        Me.lbAd_scavar.NTSDbField = ""
         Me.lbAd_scavar.Size = New System.Drawing.Size(70, 13)
         Me.lbAd_scavar.TabIndex = 43
         Me.lbAd_scavar.Text = "Scarichi varie"
@@ -633,7 +633,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_scacli.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_scacli.Location = New System.Drawing.Point(56, 8)
         Me.lbAd_scacli.Name = "lbAd_scacli"
-        Me.lbAd_scacli.SOLNONEXDbField = ""
+        Me.lbAd_scacli.NTSDbField = ""
         Me.lbAd_scacli.Size = New System.Drawing.Size(82, 13)
         Me.lbAd_scacli.TabIndex = 41
         Me.lbAd_scacli.Text = "Scarichi a clienti"
@@ -646,10 +646,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_rescli.EditValue = "0"
         Me.edAd_rescli.Location = New System.Drawing.Point(143, 71)
         Me.edAd_rescli.Name = "edAd_rescli"
-        Me.edAd_rescli.SOLNONEXDbField = ""
-        Me.edAd_rescli.SOLNONEXFormat = "0"
-        Me.edAd_rescli.SOLNONEXForzaVisZoom = False
-        Me.edAd_rescli.SOLNONEXOldValue = ""
+        Me.edAd_rescli.NTSDbField = ""
+        Me.edAd_rescli.NTSFormat = "0"
+        Me.edAd_rescli.NTSForzaVisZoom = False
+        Me.edAd_rescli.NTSOldValue = ""
         Me.edAd_rescli.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_rescli.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_rescli.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -666,10 +666,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_carvar.EditValue = "0"
         Me.edAd_carvar.Location = New System.Drawing.Point(143, 49)
         Me.edAd_carvar.Name = "edAd_carvar"
-        Me.edAd_carvar.SOLNONEXDbField = ""
-        Me.edAd_carvar.SOLNONEXFormat = "0"
-        Me.edAd_carvar.SOLNONEXForzaVisZoom = False
-        Me.edAd_carvar.SOLNONEXOldValue = ""
+        Me.edAd_carvar.NTSDbField = ""
+        Me.edAd_carvar.NTSFormat = "0"
+        Me.edAd_carvar.NTSForzaVisZoom = False
+        Me.edAd_carvar.NTSOldValue = ""
         Me.edAd_carvar.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_carvar.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_carvar.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -686,10 +686,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_carfor.EditValue = "0"
         Me.edAd_carfor.Location = New System.Drawing.Point(143, 27)
         Me.edAd_carfor.Name = "edAd_carfor"
-        Me.edAd_carfor.SOLNONEXDbField = ""
-        Me.edAd_carfor.SOLNONEXFormat = "0"
-        Me.edAd_carfor.SOLNONEXForzaVisZoom = False
-        Me.edAd_carfor.SOLNONEXOldValue = ""
+        Me.edAd_carfor.NTSDbField = ""
+        Me.edAd_carfor.NTSFormat = "0"
+        Me.edAd_carfor.NTSForzaVisZoom = False
+        Me.edAd_carfor.NTSOldValue = ""
         Me.edAd_carfor.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_carfor.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_carfor.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -706,10 +706,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_esist.EditValue = "0"
         Me.edAd_esist.Location = New System.Drawing.Point(143, 5)
         Me.edAd_esist.Name = "edAd_esist"
-        Me.edAd_esist.SOLNONEXDbField = ""
-        Me.edAd_esist.SOLNONEXFormat = "0"
-        Me.edAd_esist.SOLNONEXForzaVisZoom = False
-        Me.edAd_esist.SOLNONEXOldValue = ""
+        Me.edAd_esist.NTSDbField = ""
+        Me.edAd_esist.NTSFormat = "0"
+        Me.edAd_esist.NTSForzaVisZoom = False
+        Me.edAd_esist.NTSOldValue = ""
         Me.edAd_esist.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_esist.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_esist.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -726,7 +726,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_rescli.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_rescli.Location = New System.Drawing.Point(11, 74)
         Me.lbAd_rescli.Name = "lbAd_rescli"
-        Me.lbAd_rescli.SOLNONEXDbField = ""
+        Me.lbAd_rescli.NTSDbField = ""
         Me.lbAd_rescli.Size = New System.Drawing.Size(72, 13)
         Me.lbAd_rescli.TabIndex = 35
         Me.lbAd_rescli.Text = "Resi da clienti"
@@ -739,7 +739,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_carvar.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_carvar.Location = New System.Drawing.Point(11, 52)
         Me.lbAd_carvar.Name = "lbAd_carvar"
-        Me.lbAd_carvar.SOLNONEXDbField = ""
+        Me.lbAd_carvar.NTSDbField = ""
         Me.lbAd_carvar.Size = New System.Drawing.Size(60, 13)
         Me.lbAd_carvar.TabIndex = 34
         Me.lbAd_carvar.Text = "Carichi vari"
@@ -752,7 +752,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_carfor.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_carfor.Location = New System.Drawing.Point(11, 30)
         Me.lbAd_carfor.Name = "lbAd_carfor"
-        Me.lbAd_carfor.SOLNONEXDbField = ""
+        Me.lbAd_carfor.NTSDbField = ""
         Me.lbAd_carfor.Size = New System.Drawing.Size(84, 13)
         Me.lbAd_carfor.TabIndex = 32
         Me.lbAd_carfor.Text = "Carichi fornitore"
@@ -765,7 +765,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_esist.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_esist.Location = New System.Drawing.Point(11, 8)
         Me.lbAd_esist.Name = "lbAd_esist"
-        Me.lbAd_esist.SOLNONEXDbField = ""
+        Me.lbAd_esist.NTSDbField = ""
         Me.lbAd_esist.Size = New System.Drawing.Size(52, 13)
         Me.lbAd_esist.TabIndex = 31
         Me.lbAd_esist.Text = "Esistenza"
@@ -800,7 +800,7 @@ Partial Class FRMMGGSAD_F
         Me.pbIndex2Left.Dock = System.Windows.Forms.DockStyle.Left
         Me.pbIndex2Left.Location = New System.Drawing.Point(0, 0)
         Me.pbIndex2Left.Name = "pbIndex2Left"
-        Me.pbIndex2Left.SOLNONEXActiveTrasparency = True
+        Me.pbIndex2Left.NTSActiveTrasparency = True
         Me.pbIndex2Left.Size = New System.Drawing.Size(302, 95)
         Me.pbIndex2Left.TabIndex = 54
         Me.pbIndex2Left.Text = "SolnonexPanel1"
@@ -811,10 +811,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vgiaini.EditValue = "0"
         Me.edAd_vgiaini.Location = New System.Drawing.Point(169, 71)
         Me.edAd_vgiaini.Name = "edAd_vgiaini"
-        Me.edAd_vgiaini.SOLNONEXDbField = ""
-        Me.edAd_vgiaini.SOLNONEXFormat = "0"
-        Me.edAd_vgiaini.SOLNONEXForzaVisZoom = False
-        Me.edAd_vgiaini.SOLNONEXOldValue = ""
+        Me.edAd_vgiaini.NTSDbField = ""
+        Me.edAd_vgiaini.NTSFormat = "0"
+        Me.edAd_vgiaini.NTSForzaVisZoom = False
+        Me.edAd_vgiaini.NTSOldValue = ""
         Me.edAd_vgiaini.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vgiaini.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vgiaini.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -831,10 +831,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vresfor.EditValue = "0"
         Me.edAd_vresfor.Location = New System.Drawing.Point(169, 49)
         Me.edAd_vresfor.Name = "edAd_vresfor"
-        Me.edAd_vresfor.SOLNONEXDbField = ""
-        Me.edAd_vresfor.SOLNONEXFormat = "0"
-        Me.edAd_vresfor.SOLNONEXForzaVisZoom = False
-        Me.edAd_vresfor.SOLNONEXOldValue = ""
+        Me.edAd_vresfor.NTSDbField = ""
+        Me.edAd_vresfor.NTSFormat = "0"
+        Me.edAd_vresfor.NTSForzaVisZoom = False
+        Me.edAd_vresfor.NTSOldValue = ""
         Me.edAd_vresfor.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vresfor.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vresfor.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -851,10 +851,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vscavar.EditValue = "0"
         Me.edAd_vscavar.Location = New System.Drawing.Point(169, 27)
         Me.edAd_vscavar.Name = "edAd_vscavar"
-        Me.edAd_vscavar.SOLNONEXDbField = ""
-        Me.edAd_vscavar.SOLNONEXFormat = "0"
-        Me.edAd_vscavar.SOLNONEXForzaVisZoom = False
-        Me.edAd_vscavar.SOLNONEXOldValue = ""
+        Me.edAd_vscavar.NTSDbField = ""
+        Me.edAd_vscavar.NTSFormat = "0"
+        Me.edAd_vscavar.NTSForzaVisZoom = False
+        Me.edAd_vscavar.NTSOldValue = ""
         Me.edAd_vscavar.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vscavar.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vscavar.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -871,10 +871,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vscacli.EditValue = "0"
         Me.edAd_vscacli.Location = New System.Drawing.Point(169, 5)
         Me.edAd_vscacli.Name = "edAd_vscacli"
-        Me.edAd_vscacli.SOLNONEXDbField = ""
-        Me.edAd_vscacli.SOLNONEXFormat = "0"
-        Me.edAd_vscacli.SOLNONEXForzaVisZoom = False
-        Me.edAd_vscacli.SOLNONEXOldValue = ""
+        Me.edAd_vscacli.NTSDbField = ""
+        Me.edAd_vscacli.NTSFormat = "0"
+        Me.edAd_vscacli.NTSForzaVisZoom = False
+        Me.edAd_vscacli.NTSOldValue = ""
         Me.edAd_vscacli.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vscacli.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vscacli.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -891,7 +891,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vgiaini.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vgiaini.Location = New System.Drawing.Point(56, 74)
         Me.lbAd_vgiaini.Name = "lbAd_vgiaini"
-        Me.lbAd_vgiaini.SOLNONEXDbField = ""
+        Me.lbAd_vgiaini.NTSDbField = ""
         Me.lbAd_vgiaini.Size = New System.Drawing.Size(84, 13)
         Me.lbAd_vgiaini.TabIndex = 45
         Me.lbAd_vgiaini.Text = "Giacenza iniziale"
@@ -904,7 +904,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vresfor.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vresfor.Location = New System.Drawing.Point(56, 52)
         Me.lbAd_vresfor.Name = "lbAd_vresfor"
-        Me.lbAd_vresfor.SOLNONEXDbField = ""
+        Me.lbAd_vresfor.NTSDbField = ""
         Me.lbAd_vresfor.Size = New System.Drawing.Size(81, 13)
         Me.lbAd_vresfor.TabIndex = 44
         Me.lbAd_vresfor.Text = "Resi a fornitore"
@@ -917,7 +917,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vscavar.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vscavar.Location = New System.Drawing.Point(56, 30)
         Me.lbAd_vscavar.Name = "lbAd_vscavar"
-        Me.lbAd_vscavar.SOLNONEXDbField = ""
+        Me.lbAd_vscavar.NTSDbField = ""
         Me.lbAd_vscavar.Size = New System.Drawing.Size(70, 13)
         Me.lbAd_vscavar.TabIndex = 43
         Me.lbAd_vscavar.Text = "Scarichi varie"
@@ -930,7 +930,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vscacli.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vscacli.Location = New System.Drawing.Point(56, 8)
         Me.lbAd_vscacli.Name = "lbAd_vscacli"
-        Me.lbAd_vscacli.SOLNONEXDbField = ""
+        Me.lbAd_vscacli.NTSDbField = ""
         Me.lbAd_vscacli.Size = New System.Drawing.Size(82, 13)
         Me.lbAd_vscacli.TabIndex = 41
         Me.lbAd_vscacli.Text = "Scarichi a clienti"
@@ -943,10 +943,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vrescli.EditValue = "0"
         Me.edAd_vrescli.Location = New System.Drawing.Point(143, 71)
         Me.edAd_vrescli.Name = "edAd_vrescli"
-        Me.edAd_vrescli.SOLNONEXDbField = ""
-        Me.edAd_vrescli.SOLNONEXFormat = "0"
-        Me.edAd_vrescli.SOLNONEXForzaVisZoom = False
-        Me.edAd_vrescli.SOLNONEXOldValue = ""
+        Me.edAd_vrescli.NTSDbField = ""
+        Me.edAd_vrescli.NTSFormat = "0"
+        Me.edAd_vrescli.NTSForzaVisZoom = False
+        Me.edAd_vrescli.NTSOldValue = ""
         Me.edAd_vrescli.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vrescli.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vrescli.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -963,10 +963,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vcarvar.EditValue = "0"
         Me.edAd_vcarvar.Location = New System.Drawing.Point(143, 49)
         Me.edAd_vcarvar.Name = "edAd_vcarvar"
-        Me.edAd_vcarvar.SOLNONEXDbField = ""
-        Me.edAd_vcarvar.SOLNONEXFormat = "0"
-        Me.edAd_vcarvar.SOLNONEXForzaVisZoom = False
-        Me.edAd_vcarvar.SOLNONEXOldValue = ""
+        Me.edAd_vcarvar.NTSDbField = ""
+        Me.edAd_vcarvar.NTSFormat = "0"
+        Me.edAd_vcarvar.NTSForzaVisZoom = False
+        Me.edAd_vcarvar.NTSOldValue = ""
         Me.edAd_vcarvar.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vcarvar.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vcarvar.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -983,10 +983,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_vcarfor.EditValue = "0"
         Me.edAd_vcarfor.Location = New System.Drawing.Point(143, 27)
         Me.edAd_vcarfor.Name = "edAd_vcarfor"
-        Me.edAd_vcarfor.SOLNONEXDbField = ""
-        Me.edAd_vcarfor.SOLNONEXFormat = "0"
-        Me.edAd_vcarfor.SOLNONEXForzaVisZoom = False
-        Me.edAd_vcarfor.SOLNONEXOldValue = ""
+        Me.edAd_vcarfor.NTSDbField = ""
+        Me.edAd_vcarfor.NTSFormat = "0"
+        Me.edAd_vcarfor.NTSForzaVisZoom = False
+        Me.edAd_vcarfor.NTSOldValue = ""
         Me.edAd_vcarfor.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_vcarfor.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_vcarfor.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -1003,10 +1003,10 @@ Partial Class FRMMGGSAD_F
         Me.edAd_valesi.EditValue = "0"
         Me.edAd_valesi.Location = New System.Drawing.Point(143, 5)
         Me.edAd_valesi.Name = "edAd_valesi"
-        Me.edAd_valesi.SOLNONEXDbField = ""
-        Me.edAd_valesi.SOLNONEXFormat = "0"
-        Me.edAd_valesi.SOLNONEXForzaVisZoom = False
-        Me.edAd_valesi.SOLNONEXOldValue = ""
+        Me.edAd_valesi.NTSDbField = ""
+        Me.edAd_valesi.NTSFormat = "0"
+        Me.edAd_valesi.NTSForzaVisZoom = False
+        Me.edAd_valesi.NTSOldValue = ""
         Me.edAd_valesi.Properties.Appearance.Options.UseTextOptions = True
         Me.edAd_valesi.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAd_valesi.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -1023,7 +1023,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vrescli.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vrescli.Location = New System.Drawing.Point(11, 74)
         Me.lbAd_vrescli.Name = "lbAd_vrescli"
-        Me.lbAd_vrescli.SOLNONEXDbField = ""
+        Me.lbAd_vrescli.NTSDbField = ""
         Me.lbAd_vrescli.Size = New System.Drawing.Size(72, 13)
         Me.lbAd_vrescli.TabIndex = 35
         Me.lbAd_vrescli.Text = "Resi da clienti"
@@ -1036,7 +1036,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vcarvar.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vcarvar.Location = New System.Drawing.Point(11, 52)
         Me.lbAd_vcarvar.Name = "lbAd_vcarvar"
-        Me.lbAd_vcarvar.SOLNONEXDbField = ""
+        Me.lbAd_vcarvar.NTSDbField = ""
         Me.lbAd_vcarvar.Size = New System.Drawing.Size(60, 13)
         Me.lbAd_vcarvar.TabIndex = 34
         Me.lbAd_vcarvar.Text = "Carichi vari"
@@ -1049,7 +1049,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_vcarfor.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_vcarfor.Location = New System.Drawing.Point(11, 30)
         Me.lbAd_vcarfor.Name = "lbAd_vcarfor"
-        Me.lbAd_vcarfor.SOLNONEXDbField = ""
+        Me.lbAd_vcarfor.NTSDbField = ""
         Me.lbAd_vcarfor.Size = New System.Drawing.Size(84, 13)
         Me.lbAd_vcarfor.TabIndex = 32
         Me.lbAd_vcarfor.Text = "Carichi fornitore"
@@ -1062,7 +1062,7 @@ Partial Class FRMMGGSAD_F
         Me.lbAd_valesi.BackColor = System.Drawing.Color.Transparent
         Me.lbAd_valesi.Location = New System.Drawing.Point(11, 8)
         Me.lbAd_valesi.Name = "lbAd_valesi"
-        Me.lbAd_valesi.SOLNONEXDbField = ""
+        Me.lbAd_valesi.NTSDbField = ""
         Me.lbAd_valesi.Size = New System.Drawing.Size(52, 13)
         Me.lbAd_valesi.TabIndex = 31
         Me.lbAd_valesi.Text = "Esistenza"
@@ -1087,7 +1087,7 @@ Partial Class FRMMGGSAD_F
         Me.pbIndex1Right.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pbIndex1Right.Location = New System.Drawing.Point(302, 0)
         Me.pbIndex1Right.Name = "pbIndex1Right"
-        Me.pbIndex1Right.SOLNONEXActiveTrasparency = True
+        Me.pbIndex1Right.NTSActiveTrasparency = True
         Me.pbIndex1Right.Size = New System.Drawing.Size(306, 95)
         Me.pbIndex1Right.TabIndex = 54
         Me.pbIndex1Right.Text = "SolnonexPanel1"
@@ -1110,7 +1110,7 @@ Partial Class FRMMGGSAD_F
         Me.pbIndex2Right.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pbIndex2Right.Location = New System.Drawing.Point(302, 0)
         Me.pbIndex2Right.Name = "pbIndex2Right"
-        Me.pbIndex2Right.SOLNONEXActiveTrasparency = True
+        Me.pbIndex2Right.NTSActiveTrasparency = True
         Me.pbIndex2Right.Size = New System.Drawing.Size(306, 95)
         Me.pbIndex2Right.TabIndex = 55
         Me.pbIndex2Right.Text = "SolnonexPanel2"

@@ -72,7 +72,7 @@ Partial Public Class FRMMGGSAD_F
         Dim ogg As Object = Nothing
 
         ' On failure the error is shown and Init returns False, leaving oCleGsad unset.
-        If Not SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGGSAD", "BEMGGSAD", ogg, sErrore) Then
+        If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGGSAD", "BEMGGSAD", ogg, sErrore) Then
             oApp.MsgBoxErr(oApp.Tr(Me, 128548169577077855, "ERRORE in fase di creazione Entity:" & vbNewLine _
                                                    & "|" & sErrore & "|"))
             Return False
@@ -88,7 +88,7 @@ Partial Public Class FRMMGGSAD_F
         ' form.
         AddHandler oCleGsad.RemoteEvent, AddressOf GestisciEventiEntity
 
-        If Not oCleGsad.Init(oApp, SOLNONEXScript, oMenu.oCleComm, "ARTDEF", bRemoting, strRemoteServer, strRemotePort) Then Return False
+        If Not oCleGsad.Init(oApp, NTSScript, oMenu.oCleComm, "ARTDEF", bRemoting, strRemoteServer, strRemotePort) Then Return False
 
         Return True
 
@@ -116,40 +116,40 @@ Partial Public Class FRMMGGSAD_F
                 tlbApri.GlyphPath = oApp.ChildImageDir & "\open.gif"
             Catch ex As Exception
             End Try
-            tlbMain.SOLNONEXSetToolTip()
+            tlbMain.NTSSetToolTip()
 
             'SETTAGGIO DEI PARAMETRI SUI CONTROLLI 
 
-            edAd_codart.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 128548212960857134, "Articolo"), 1, False)
-            edAd_magaz.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 128548213084159789, "Magazzino"), 200)
+            edAd_codart.NTSSetParamTabe(oMenu, oApp.Tr(Me, 128548212960857134, "Articolo"), 1, False)
+            edAd_magaz.NTSSetParamTabe(oMenu, oApp.Tr(Me, 128548213084159789, "Magazzino"), 200)
 
             ' Every quantity and value field accepts the range -999999999999 to 999999999999, at
             ' width 20. Quantities use the application quantity format and values use the amount
             ' format.
-            edAd_sommat.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548213412205199, "Sommatoria"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_esist.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548213640061709, "Esistenza (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_carfor.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548213989687769, "Carichi fornitore (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_carvar.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548214374282294, "Carichi varie (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_rescli.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548214601338074, "Resi da clienti (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_scacli.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548214943728269, "Scarichi a clienti (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_scavar.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548215256471924, "Scarichi varie (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_resfor.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548215426871174, "Resi a fornitore (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
-            edAd_giaini.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548215627893464, "Giacenza iniziale (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_sommat.NTSSetParam(oMenu, oApp.Tr(Me, 128548213412205199, "Sommatoria"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_esist.NTSSetParam(oMenu, oApp.Tr(Me, 128548213640061709, "Esistenza (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_carfor.NTSSetParam(oMenu, oApp.Tr(Me, 128548213989687769, "Carichi fornitore (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_carvar.NTSSetParam(oMenu, oApp.Tr(Me, 128548214374282294, "Carichi varie (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_rescli.NTSSetParam(oMenu, oApp.Tr(Me, 128548214601338074, "Resi da clienti (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_scacli.NTSSetParam(oMenu, oApp.Tr(Me, 128548214943728269, "Scarichi a clienti (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_scavar.NTSSetParam(oMenu, oApp.Tr(Me, 128548215256471924, "Scarichi varie (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_resfor.NTSSetParam(oMenu, oApp.Tr(Me, 128548215426871174, "Resi a fornitore (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
+            edAd_giaini.NTSSetParam(oMenu, oApp.Tr(Me, 128548215627893464, "Giacenza iniziale (quantità)"), oApp.FormatQta, 20, -999999999999, 999999999999)
 
-            edAd_valesi.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548216079417299, "Esistenza (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vcarfor.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548216291923229, "Carichi fornitore (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vcarvar.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548217711881174, "Carichi varie (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vrescli.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548217888891329, "Resi da clienti (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vscacli.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548218109619389, "Scarichi a clienti (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vscavar.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548218569785249, "Scarichi varie (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vresfor.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548218809701534, "Resi a fornitori (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
-            edAd_vgiaini.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128548219009835209, "Giacenza iniziale (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_valesi.NTSSetParam(oMenu, oApp.Tr(Me, 128548216079417299, "Esistenza (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vcarfor.NTSSetParam(oMenu, oApp.Tr(Me, 128548216291923229, "Carichi fornitore (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vcarvar.NTSSetParam(oMenu, oApp.Tr(Me, 128548217711881174, "Carichi varie (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vrescli.NTSSetParam(oMenu, oApp.Tr(Me, 128548217888891329, "Resi da clienti (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vscacli.NTSSetParam(oMenu, oApp.Tr(Me, 128548218109619389, "Scarichi a clienti (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vscavar.NTSSetParam(oMenu, oApp.Tr(Me, 128548218569785249, "Scarichi varie (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vresfor.NTSSetParam(oMenu, oApp.Tr(Me, 128548218809701534, "Resi a fornitori (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
+            edAd_vgiaini.NTSSetParam(oMenu, oApp.Tr(Me, 128548219009835209, "Giacenza iniziale (valore)"), oApp.FormatImporti, 20, -999999999999, 999999999999)
 
             ' Article and warehouse must be filled before a record can be saved.
-            edAd_codart.SOLNONEXSetRichiesto()
-            edAd_magaz.SOLNONEXSetRichiesto()
+            edAd_codart.NTSSetRichiesto()
+            edAd_magaz.NTSSetRichiesto()
 
-            SOLNONEXScriptExec("InitControls", Me, Nothing)
+            NTSScriptExec("InitControls", Me, Nothing)
 
         Catch ex As Exception
             Dim sGestErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -165,35 +165,35 @@ Partial Public Class FRMMGGSAD_F
 
             ' Old bindings are removed before the fields are remapped; everything is bound again
             ' to dcGsad at the end.
-            SOLNONEXFormClearDataBinding(Me)
+            NTSFormClearDataBinding(Me)
 
-            edAd_codart.SOLNONEXDbField = "artdef.ad_codart"
-            lbXx_codart.SOLNONEXDbField = "artdef.xx_codart"
-            edAd_magaz.SOLNONEXDbField = "artdef.ad_magaz"
-            lbXx_magaz.SOLNONEXDbField = "artdef.xx_magaz"
+            edAd_codart.NTSDbField = "artdef.ad_codart"
+            lbXx_codart.NTSDbField = "artdef.xx_codart"
+            edAd_magaz.NTSDbField = "artdef.ad_magaz"
+            lbXx_magaz.NTSDbField = "artdef.xx_magaz"
 
             'TESTATA
-            edAd_sommat.SOLNONEXDbField = "artdef.ad_sommat"
+            edAd_sommat.NTSDbField = "artdef.ad_sommat"
 
-            edAd_esist.SOLNONEXDbField = "artdef.ad_esist"
-            edAd_carfor.SOLNONEXDbField = "artdef.ad_carfor"
-            edAd_carvar.SOLNONEXDbField = "artdef.ad_carvar"
-            edAd_rescli.SOLNONEXDbField = "artdef.ad_rescli"
-            edAd_scacli.SOLNONEXDbField = "artdef.ad_scacli"
-            edAd_scavar.SOLNONEXDbField = "artdef.ad_scavar"
-            edAd_resfor.SOLNONEXDbField = "artdef.ad_resfor"
-            edAd_giaini.SOLNONEXDbField = "artdef.ad_giaini"
+            edAd_esist.NTSDbField = "artdef.ad_esist"
+            edAd_carfor.NTSDbField = "artdef.ad_carfor"
+            edAd_carvar.NTSDbField = "artdef.ad_carvar"
+            edAd_rescli.NTSDbField = "artdef.ad_rescli"
+            edAd_scacli.NTSDbField = "artdef.ad_scacli"
+            edAd_scavar.NTSDbField = "artdef.ad_scavar"
+            edAd_resfor.NTSDbField = "artdef.ad_resfor"
+            edAd_giaini.NTSDbField = "artdef.ad_giaini"
 
-            edAd_valesi.SOLNONEXDbField = "artdef.ad_valesi"
-            edAd_vcarfor.SOLNONEXDbField = "artdef.ad_vcarfor"
-            edAd_vcarvar.SOLNONEXDbField = "artdef.ad_vcarvar"
-            edAd_vrescli.SOLNONEXDbField = "artdef.ad_vrescli"
-            edAd_vscacli.SOLNONEXDbField = "artdef.ad_vscacli"
-            edAd_vscavar.SOLNONEXDbField = "artdef.ad_vscavar"
-            edAd_vresfor.SOLNONEXDbField = "artdef.ad_vresfor"
-            edAd_vgiaini.SOLNONEXDbField = "artdef.ad_vgiaini"
+            edAd_valesi.NTSDbField = "artdef.ad_valesi"
+            edAd_vcarfor.NTSDbField = "artdef.ad_vcarfor"
+            edAd_vcarvar.NTSDbField = "artdef.ad_vcarvar"
+            edAd_vrescli.NTSDbField = "artdef.ad_vrescli"
+            edAd_vscacli.NTSDbField = "artdef.ad_vscacli"
+            edAd_vscavar.NTSDbField = "artdef.ad_vscavar"
+            edAd_vresfor.NTSDbField = "artdef.ad_vresfor"
+            edAd_vgiaini.NTSDbField = "artdef.ad_vgiaini"
 
-            SOLNONEXFormAddDataBinding(dcGsad, Me)
+            NTSFormAddDataBinding(dcGsad, Me)
 
         Catch ex As Exception
             Dim sGestErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -382,14 +382,14 @@ Partial Public Class FRMMGGSAD_F
                     ' added back.
                     If dsGsad.Tables("ARTDEF").Rows.Count = 1 Then
                         bAgg = True
-                        SOLNONEXFormClearDataBinding(Me)
+                        NTSFormClearDataBinding(Me)
                     End If
                     dcGsad.RemoveAt(dcGsad.Position)
                     ' True persists the removal just made in the binding source.
                     oCleGsad.Salva(True)
                     If bAgg Then
                         tlbNuovo_ItemClick(tlbNuovo, Nothing)
-                        SOLNONEXFormAddDataBinding(dcGsad, Me)
+                        NTSFormAddDataBinding(dcGsad, Me)
                         bAgg = False
                         edAd_codart.Enabled = True
                         edAd_magaz.Enabled = True
@@ -401,7 +401,7 @@ Partial Public Class FRMMGGSAD_F
         Catch ex As Exception
             ' Bindings were cleared above; restore them so the form is not left unbound after a
             ' failure.
-            If bAgg Then SOLNONEXFormAddDataBinding(dcGsad, Me)
+            If bAgg Then NTSFormAddDataBinding(dcGsad, Me)
             Dim sGestErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
@@ -432,12 +432,12 @@ Partial Public Class FRMMGGSAD_F
                     If dsGsad.Tables("ARTDEF").Rows.Count = 1 And _
                     dsGsad.Tables("ARTDEF").Rows(0).RowState = DataRowState.Added Then
                         bAgg = True
-                        SOLNONEXFormClearDataBinding(Me)
+                        NTSFormClearDataBinding(Me)
                     End If
                     oCleGsad.Ripristina(dcGsad.Position, dcGsad.Filter)
                     If bAgg Then
                         tlbNuovo_ItemClick(tlbNuovo, Nothing)
-                        SOLNONEXFormAddDataBinding(dcGsad, Me)
+                        NTSFormAddDataBinding(dcGsad, Me)
                         bAgg = False
                         edAd_codart.Enabled = True
                         edAd_magaz.Enabled = True
@@ -448,7 +448,7 @@ Partial Public Class FRMMGGSAD_F
                     End If
             End Select
         Catch ex As Exception
-            If bAgg Then SOLNONEXFormAddDataBinding(dcGsad, Me)
+            If bAgg Then NTSFormAddDataBinding(dcGsad, Me)
             Dim sGestErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
 
@@ -458,7 +458,7 @@ Partial Public Class FRMMGGSAD_F
 
         Try
 
-            SOLNONEXCallStandardZoom()
+            NTSCallStandardZoom()
 
         Catch ex As Exception
             Dim sGestErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -598,7 +598,7 @@ Partial Public Class FRMMGGSAD_F
                         dtrLot = Nothing
                     Next
 
-                    SOLNONEXBigBox(sMsg, oApp.Tr(Me, 130681191122899777, "Attenzione"), 0, False, True, False)
+                    NTSBigBox(sMsg, oApp.Tr(Me, 130681191122899777, "Attenzione"), 0, False, True, False)
 
                     dlgRes = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129073289050326855, "Confermare il salvataggio del progressivo definitivo articolo?"))
 

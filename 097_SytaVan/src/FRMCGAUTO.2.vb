@@ -12,83 +12,83 @@ Partial Public Class FRMCGAUTO
   ''' instance to a field moves those handlers onto it. Removing WithEvents makes any Handles clause
   ''' naming the field fail to compile.
   ''' </summary>
-  Public WithEvents tlbIntegr As SOLNONEXBarButtonItem
-  Public WithEvents tlbCambioDitta As SOLNONEXBarMenuItem
-  Public WithEvents tlbDatiDitta As SOLNONEXBarMenuItem
+  Public WithEvents tlbIntegr As NTSBarButtonItem
+  Public WithEvents tlbCambioDitta As NTSBarMenuItem
+  Public WithEvents tlbDatiDitta As NTSBarMenuItem
 
-  Public WithEvents pnBottom As SOLNONEXPanel
-  Public WithEvents pnTop As SOLNONEXPanel
-  Public WithEvents cmdSelectAll As SOLNONEXButton
+  Public WithEvents pnBottom As NTSPanel
+  Public WithEvents pnTop As NTSPanel
+  Public WithEvents cmdSelectAll As NTSButton
   ''' <summary>
   ''' The toolbar items are public fields, so code outside this form can reach and change them, not
   ''' only this class.
   ''' </summary>
-  Public WithEvents tlbStampaEffetti As SOLNONEXBarMenuItem
-  Public WithEvents tlbGenBonif As SOLNONEXBarMenuItem
-  Public WithEvents tlbGenMav As SOLNONEXBarMenuItem
-  Public WithEvents tlbGenRid As SOLNONEXBarMenuItem
-  Public WithEvents cmdGenAbi As SOLNONEXButton
-  Public WithEvents lbTotali As SOLNONEXLabel
-  Public WithEvents edTotale As SOLNONEXTextBoxNum
-  Public WithEvents edTotaleV As SOLNONEXTextBoxNum
-  Public WithEvents lbDtdist As SOLNONEXLabel
-  Public WithEvents edBanca As SOLNONEXTextBoxNum
-  Public WithEvents lbBancalabel As SOLNONEXLabel
-  Public WithEvents edOperat As SOLNONEXTextBoxStr
-  Public WithEvents lbOperat As SOLNONEXLabel
-  Public WithEvents lbBanca As SOLNONEXLabel
-  Public WithEvents lbValuta As SOLNONEXLabel
-  Public WithEvents edValuta As SOLNONEXTextBoxNum
-  Public WithEvents lbValutalabel As SOLNONEXLabel
-  Public WithEvents edDtdist As SOLNONEXTextBoxData
-  Public WithEvents lbAnnodist As SOLNONEXLabel
-  Public WithEvents lbDistinta As SOLNONEXLabel
-  Public WithEvents grRighe As SOLNONEXGrid
-  Public WithEvents grvRighe As SOLNONEXGridView
+  Public WithEvents tlbStampaEffetti As NTSBarMenuItem
+  Public WithEvents tlbGenBonif As NTSBarMenuItem
+  Public WithEvents tlbGenMav As NTSBarMenuItem
+  Public WithEvents tlbGenRid As NTSBarMenuItem
+  Public WithEvents cmdGenAbi As NTSButton
+  Public WithEvents lbTotali As NTSLabel
+  Public WithEvents edTotale As NTSTextBoxNum
+  Public WithEvents edTotaleV As NTSTextBoxNum
+  Public WithEvents lbDtdist As NTSLabel
+  Public WithEvents edBanca As NTSTextBoxNum
+  Public WithEvents lbBancalabel As NTSLabel
+  Public WithEvents edOperat As NTSTextBoxStr
+  Public WithEvents lbOperat As NTSLabel
+  Public WithEvents lbBanca As NTSLabel
+  Public WithEvents lbValuta As NTSLabel
+  Public WithEvents edValuta As NTSTextBoxNum
+  Public WithEvents lbValutalabel As NTSLabel
+  Public WithEvents edDtdist As NTSTextBoxData
+  Public WithEvents lbAnnodist As NTSLabel
+  Public WithEvents lbDistinta As NTSLabel
+  Public WithEvents grRighe As NTSGrid
+  Public WithEvents grvRighe As NTSGridView
   ''' <summary>
   ''' The grid columns are also declared WithEvents, so the same Handles rule applies to them as to
   ''' the controls above.
   ''' </summary>
-  Public WithEvents sc_conto As SOLNONEXGridColumn
-  Public WithEvents xx_conto As SOLNONEXGridColumn
-  Public WithEvents sc_annpar As SOLNONEXGridColumn
-  Public WithEvents sc_alfpar As SOLNONEXGridColumn
-  Public WithEvents sc_numpar As SOLNONEXGridColumn
-  Public WithEvents sc_datsca As SOLNONEXGridColumn
-  Public WithEvents sc_impvalda As SOLNONEXGridColumn
-  Public WithEvents sc_importoda As SOLNONEXGridColumn
-  Public WithEvents sc_codpaga As SOLNONEXGridColumn
-  Public WithEvents xx_codpaga As SOLNONEXGridColumn
-  Public WithEvents sc_tippaga As SOLNONEXGridColumn
-  Public WithEvents sc_descr As SOLNONEXGridColumn
-  Public WithEvents sc_dtsaldato As SOLNONEXGridColumn
-  Public WithEvents sc_rgsaldato As SOLNONEXGridColumn
-  Public WithEvents sc_insolu As SOLNONEXGridColumn
-  Public WithEvents sc_abi As SOLNONEXGridColumn
-  Public WithEvents sc_cab As SOLNONEXGridColumn
-  Public WithEvents sc_banc1 As SOLNONEXGridColumn
-  Public WithEvents sc_banc2 As SOLNONEXGridColumn
-  Public WithEvents sc_numcc As SOLNONEXGridColumn
-  Public WithEvents sc_controp As SOLNONEXGridColumn
-  Public WithEvents xx_controp As SOLNONEXGridColumn
-  Public WithEvents sc_darave As SOLNONEXGridColumn
-  Public WithEvents sc_datreg As SOLNONEXGridColumn
-  Public WithEvents sc_numreg As SOLNONEXGridColumn
-  Public WithEvents sc_datdoc As SOLNONEXGridColumn
-  Public WithEvents sc_alfdoc As SOLNONEXGridColumn
-  Public WithEvents sc_numdoc As SOLNONEXGridColumn
-  Public WithEvents sc_commeca As SOLNONEXGridColumn
-  Public WithEvents xx_commeca As SOLNONEXGridColumn
-  Public WithEvents sc_subcommeca As SOLNONEXGridColumn
-  Public WithEvents sc_numrata As SOLNONEXGridColumn
-  Public WithEvents sc_fldis As SOLNONEXGridColumn
-  Public WithEvents sc_flsaldato As SOLNONEXGridColumn
-  Public WithEvents sc_codvalu As SOLNONEXGridColumn
-  Public WithEvents xx_codvalu As SOLNONEXGridColumn
-  Public WithEvents sc_cambio As SOLNONEXGridColumn
-  Public WithEvents sc_cauval As SOLNONEXGridColumn
-  Public WithEvents sc_tipcvs As SOLNONEXGridColumn
-  Public WithEvents sc_cin As SOLNONEXGridColumn
+  Public WithEvents sc_conto As NTSGridColumn
+  Public WithEvents xx_conto As NTSGridColumn
+  Public WithEvents sc_annpar As NTSGridColumn
+  Public WithEvents sc_alfpar As NTSGridColumn
+  Public WithEvents sc_numpar As NTSGridColumn
+  Public WithEvents sc_datsca As NTSGridColumn
+  Public WithEvents sc_impvalda As NTSGridColumn
+  Public WithEvents sc_importoda As NTSGridColumn
+  Public WithEvents sc_codpaga As NTSGridColumn
+  Public WithEvents xx_codpaga As NTSGridColumn
+  Public WithEvents sc_tippaga As NTSGridColumn
+  Public WithEvents sc_descr As NTSGridColumn
+  Public WithEvents sc_dtsaldato As NTSGridColumn
+  Public WithEvents sc_rgsaldato As NTSGridColumn
+  Public WithEvents sc_insolu As NTSGridColumn
+  Public WithEvents sc_abi As NTSGridColumn
+  Public WithEvents sc_cab As NTSGridColumn
+  Public WithEvents sc_banc1 As NTSGridColumn
+  Public WithEvents sc_banc2 As NTSGridColumn
+  Public WithEvents sc_numcc As NTSGridColumn
+  Public WithEvents sc_controp As NTSGridColumn
+  Public WithEvents xx_controp As NTSGridColumn
+  Public WithEvents sc_darave As NTSGridColumn
+  Public WithEvents sc_datreg As NTSGridColumn
+  Public WithEvents sc_numreg As NTSGridColumn
+  Public WithEvents sc_datdoc As NTSGridColumn
+  Public WithEvents sc_alfdoc As NTSGridColumn
+  Public WithEvents sc_numdoc As NTSGridColumn
+  Public WithEvents sc_commeca As NTSGridColumn
+  Public WithEvents xx_commeca As NTSGridColumn
+  Public WithEvents sc_subcommeca As NTSGridColumn
+  Public WithEvents sc_numrata As NTSGridColumn
+  Public WithEvents sc_fldis As NTSGridColumn
+  Public WithEvents sc_flsaldato As NTSGridColumn
+  Public WithEvents sc_codvalu As NTSGridColumn
+  Public WithEvents xx_codvalu As NTSGridColumn
+  Public WithEvents sc_cambio As NTSGridColumn
+  Public WithEvents sc_cauval As NTSGridColumn
+  Public WithEvents sc_tipcvs As NTSGridColumn
+  Public WithEvents sc_cin As NTSGridColumn
 
 
 #End Region

@@ -12,28 +12,28 @@ Partial Public Class FRMCGAUTO
     ''' automatically when the field is assigned; assigning a new instance detaches the handlers
     ''' from the old one.
     ''' </summary>
-    Public WithEvents SolnonexBarManager1 As SytaVan.SOLNONEXBarManager
-    Public WithEvents tlbMain As SytaVan.SOLNONEXBar
-    Public WithEvents tlbNuovo As SOLNONEXBarButtonItem
-    Public WithEvents tlbSalva As SOLNONEXBarButtonItem
-    Public WithEvents tlbCancella As SOLNONEXBarButtonItem
-    Public WithEvents tlbRipristina As SOLNONEXBarButtonItem
-    Public WithEvents tlbZoom As SOLNONEXBarButtonItem
-    Public WithEvents tlbStampa As SOLNONEXBarButtonItem
-    Public WithEvents tlbStampaVideo As SOLNONEXBarButtonItem
+    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents tlbMain As SytaVan.NTSBar
+    Public WithEvents tlbNuovo As NTSBarButtonItem
+    Public WithEvents tlbSalva As NTSBarButtonItem
+    Public WithEvents tlbCancella As NTSBarButtonItem
+    Public WithEvents tlbRipristina As NTSBarButtonItem
+    Public WithEvents tlbZoom As NTSBarButtonItem
+    Public WithEvents tlbStampa As NTSBarButtonItem
+    Public WithEvents tlbStampaVideo As NTSBarButtonItem
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
-    Public WithEvents tlbGuida As SOLNONEXBarButtonItem
-    Public WithEvents tlbEsci As SOLNONEXBarButtonItem
-    Public WithEvents tlbStrumenti As SOLNONEXBarSubItem
-    Public WithEvents tlbImpostaStampante As SOLNONEXBarButtonItem
-    Public WithEvents tlbApri As SOLNONEXBarButtonItem
-    Public WithEvents tlbRecordNuovo As SOLNONEXBarButtonItem
-    Public WithEvents tlbRecordSalva As SOLNONEXBarButtonItem
-    Public WithEvents tlbRecordRipristina As SOLNONEXBarButtonItem
-    Public WithEvents tlbRecordDividi As SOLNONEXBarButtonItem
+    Public WithEvents tlbGuida As NTSBarButtonItem
+    Public WithEvents tlbEsci As NTSBarButtonItem
+    Public WithEvents tlbStrumenti As NTSBarSubItem
+    Public WithEvents tlbImpostaStampante As NTSBarButtonItem
+    Public WithEvents tlbApri As NTSBarButtonItem
+    Public WithEvents tlbRecordNuovo As NTSBarButtonItem
+    Public WithEvents tlbRecordSalva As NTSBarButtonItem
+    Public WithEvents tlbRecordRipristina As NTSBarButtonItem
+    Public WithEvents tlbRecordDividi As NTSBarButtonItem
 
     Private Moduli_P As Integer = 1
     Private ModuliExt_P As Integer = 0

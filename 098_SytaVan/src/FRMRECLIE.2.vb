@@ -47,7 +47,7 @@ Partial Public Class FRMRECLIE
     End Get
   End Property
 
-  Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As SOLNONEXEventArgs)
+  Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As NTSEventArgs)
 
     Dim Risultato As String = ""
     Dim IndTmp As Integer = 0

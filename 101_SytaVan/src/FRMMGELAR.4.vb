@@ -46,7 +46,7 @@ Partial Public Class FRMMGELAR
 			' not carried into the new one.
 			oCleElar.strAdocQuery = ""
 			'************** Apertura Form *****************************************
-			frmParRic = SOLNONEXNewFormModal("FRMMGADOC")
+			frmParRic = NTSNewFormModal("FRMMGADOC")
 			frmParRic.Init(oMenu, oAdoc, DittaCorrente, Nothing)
 			'************************ Init entità e visualizzazione form
 			frmParRic.InitEntity(oCleElar)

@@ -33,30 +33,30 @@ Partial Public Class FRMPMAVUT
     ''' </summary>
     Public Overridable Sub tlbEseguito_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbEseguito.ItemClick
         Try
-            If grvAvut.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
-            If NTSCStr(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMSALCON")) <> "S" Then
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_QUANTDA") = grvAvut.SOLNONEXGetCurrentDataRow("pa_PMQTARES")
+            If grvAvut.NTSGetCurrentDataRow Is Nothing Then Exit Sub
+            If NTSCStr(grvAvut.NTSGetCurrentDataRow("pa_PMSALCON")) <> "S" Then
+                grvAvut.NTSGetCurrentDataRow("pa_QUANTDA") = grvAvut.NTSGetCurrentDataRow("pa_PMQTARES")
                 ' xx_quant is derived from pa_QUANTDA, so this line must stay after the one above
                 ' that copies the remaining quantity in.
-                grvAvut.SOLNONEXGetCurrentDataRow("xx_quant") = ConvOra100Ora60(NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_QUANTDA")))
-                grvAvut.SOLNONEXGetCurrentDataRow("xx_dalle") = 0
-                grvAvut.SOLNONEXGetCurrentDataRow("xx_alle") = 0
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_DAORE") = 0
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_AORE") = 0
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPORTODA") = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMVALRES"))
+                grvAvut.NTSGetCurrentDataRow("xx_quant") = ConvOra100Ora60(NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_QUANTDA")))
+                grvAvut.NTSGetCurrentDataRow("xx_dalle") = 0
+                grvAvut.NTSGetCurrentDataRow("xx_alle") = 0
+                grvAvut.NTSGetCurrentDataRow("pa_DAORE") = 0
+                grvAvut.NTSGetCurrentDataRow("pa_AORE") = 0
+                grvAvut.NTSGetCurrentDataRow("pa_IMPORTODA") = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_PMVALRES"))
                 ' Copies the DA fields into the base fields, so it must run after pa_QUANTDA and
                 ' pa_IMPORTODA are set. Moving it earlier would copy the old values.
                 SistemaCampiDaCampiDA()
 
                 ' FORZATURE PER TASK NON PIANIFICATI DA ANALISI RISORSE
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMVALRIM") = 0
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMQTARIM") = 0
-                grvAvut.SOLNONEXGetCurrentDataRow("xx_tempotask") = 0
+                grvAvut.NTSGetCurrentDataRow("pa_PMVALRIM") = 0
+                grvAvut.NTSGetCurrentDataRow("pa_PMQTARIM") = 0
+                grvAvut.NTSGetCurrentDataRow("xx_tempotask") = 0
                 ' Setting this flag is what blocks a repeat through the check at the top of the
                 ' handler.
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMSALCON") = "S"                       ' AGGIORNO CAMPI PM
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMQTADISDA") = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMQTARES")) ' AGGIORNO CAMPI PM
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMVALDISDA") = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMVALRES")) ' AGGIORNO CAMPI PM
+                grvAvut.NTSGetCurrentDataRow("pa_PMSALCON") = "S"                       ' AGGIORNO CAMPI PM
+                grvAvut.NTSGetCurrentDataRow("pa_PMQTADISDA") = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_PMQTARES")) ' AGGIORNO CAMPI PM
+                grvAvut.NTSGetCurrentDataRow("pa_PMVALDISDA") = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_PMVALRES")) ' AGGIORNO CAMPI PM
                 ' Must follow the two PMDA assignments above, because it copies them into
                 ' pa_PMQTADIS and pa_PMVALDIS.
                 SistemaCampiPMdaCampiPMDA()
@@ -74,15 +74,15 @@ Partial Public Class FRMPMAVUT
 
         ' The dialog is created before the row check. An Exit Sub inside Try still runs Finally,
         ' so the dialog is disposed even when no row is selected.
-        frmFRMPMINDT = DirectCast(SOLNONEXNewFormModal("FRMPMINDT"), FRMPMINDT)
+        frmFRMPMINDT = DirectCast(NTSNewFormModal("FRMPMINDT"), FRMPMINDT)
 
         Try
-            If grvAvut.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
+            If grvAvut.NTSGetCurrentDataRow Is Nothing Then Exit Sub
 
             ' The order and task are passed through the shared entity, so they must be set before
             ' InitEntity and ShowDialog.
-            oCleAvut.lIndtCommessa = CLN__STD.NTSCInt(grvAvut.SOLNONEXGetCurrentDataRow("pa_commeca"))
-            oCleAvut.lIndtTaskid = CLN__STD.NTSCInt(grvAvut.SOLNONEXGetCurrentDataRow("pa_pmtaskid"))
+            oCleAvut.lIndtCommessa = CLN__STD.NTSCInt(grvAvut.NTSGetCurrentDataRow("pa_commeca"))
+            oCleAvut.lIndtTaskid = CLN__STD.NTSCInt(grvAvut.NTSGetCurrentDataRow("pa_pmtaskid"))
 
             frmFRMPMINDT.Init(oMenu, Nothing, DittaCorrente, Nothing)
             frmFRMPMINDT.InitEntity(oCleAvut)
@@ -100,14 +100,14 @@ Partial Public Class FRMPMAVUT
 
     Public Overridable Sub tlbSpeciali_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSpeciali.ItemClick
         Dim frmFRMPMAGCS As FRMPMAGCS = Nothing
-        frmFRMPMAGCS = DirectCast(SOLNONEXNewFormModal("FRMPMAGCS"), FRMPMAGCS)
+        frmFRMPMAGCS = DirectCast(NTSNewFormModal("FRMPMAGCS"), FRMPMAGCS)
 
         Try
-            If grvAvut.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
+            If grvAvut.NTSGetCurrentDataRow Is Nothing Then Exit Sub
 
             ' Same hand-off as for the documents window, using the Agcs fields of the entity.
-            oCleAvut.lAgcsCommessa = CLN__STD.NTSCInt(grvAvut.SOLNONEXGetCurrentDataRow("pa_commeca"))
-            oCleAvut.lAgcsTaskid = CLN__STD.NTSCInt(grvAvut.SOLNONEXGetCurrentDataRow("pa_pmtaskid"))
+            oCleAvut.lAgcsCommessa = CLN__STD.NTSCInt(grvAvut.NTSGetCurrentDataRow("pa_commeca"))
+            oCleAvut.lAgcsTaskid = CLN__STD.NTSCInt(grvAvut.NTSGetCurrentDataRow("pa_pmtaskid"))
 
             frmFRMPMAGCS.Init(oMenu, Nothing, DittaCorrente, Nothing)
             frmFRMPMAGCS.InitEntity(oCleAvut)
@@ -166,7 +166,7 @@ Partial Public Class FRMPMAVUT
             Dim nRes As DialogResult
             ValidaLastControl()
             ' Asks about the current row's changes and returns the user's choice.
-            nRes = grvAvut.SOLNONEXSalvaRigaCorrente(dcAvut, oCleAvut.RecordIsChanged, False)
+            nRes = grvAvut.NTSSalvaRigaCorrente(dcAvut, oCleAvut.RecordIsChanged, False)
 
             Select Case nRes
                 Case Windows.Forms.DialogResult.Yes
@@ -242,17 +242,17 @@ Partial Public Class FRMPMAVUT
     Public Overridable Function SistemaCampiDaCampiDA() As Boolean
         Try
             Dim decIMPORTODA As Decimal = 0
-            decIMPORTODA = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPORTODA"))
-            grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPORTO") = decIMPORTODA
+            decIMPORTODA = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_IMPORTODA"))
+            grvAvut.NTSGetCurrentDataRow("pa_IMPORTO") = decIMPORTODA
             Dim decQUANTDA As Decimal = 0
-            decQUANTDA = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_QUANTDA"))
-            grvAvut.SOLNONEXGetCurrentDataRow("pa_QUANT") = decQUANTDA
+            decQUANTDA = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_QUANTDA"))
+            grvAvut.NTSGetCurrentDataRow("pa_QUANT") = decQUANTDA
             Dim decIMPOLISTDA As Decimal = 0
-            decIMPOLISTDA = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPOLISTDA"))
-            grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPOLIST") = decIMPOLISTDA
+            decIMPOLISTDA = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_IMPOLISTDA"))
+            grvAvut.NTSGetCurrentDataRow("pa_IMPOLIST") = decIMPOLISTDA
             Dim decIMPVALDA As Decimal = 0
-            decIMPVALDA = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPVALDA"))
-            grvAvut.SOLNONEXGetCurrentDataRow("pa_IMPVAL") = decIMPVALDA
+            decIMPVALDA = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_IMPVALDA"))
+            grvAvut.NTSGetCurrentDataRow("pa_IMPVAL") = decIMPVALDA
 
             Return True
 
@@ -266,13 +266,13 @@ Partial Public Class FRMPMAVUT
     Public Overridable Function SistemaCampiPMdaCampiPMDA() As Boolean
         Try
             ' Rows with task id 0 keep their PM DIS fields as they are.
-            If NTSCInt(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMTASKID")) <> 0 Then
+            If NTSCInt(grvAvut.NTSGetCurrentDataRow("pa_PMTASKID")) <> 0 Then
                 Dim decPMVALDISDA As Decimal = 0
-                decPMVALDISDA = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMVALDISDA"))
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMVALDIS") = decPMVALDISDA
+                decPMVALDISDA = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_PMVALDISDA"))
+                grvAvut.NTSGetCurrentDataRow("pa_PMVALDIS") = decPMVALDISDA
                 Dim decPMQTADISDA As Decimal = 0
-                decPMQTADISDA = NTSCDec(grvAvut.SOLNONEXGetCurrentDataRow("pa_PMQTADISDA"))
-                grvAvut.SOLNONEXGetCurrentDataRow("pa_PMQTADIS") = decPMQTADISDA
+                decPMQTADISDA = NTSCDec(grvAvut.NTSGetCurrentDataRow("pa_PMQTADISDA"))
+                grvAvut.NTSGetCurrentDataRow("pa_PMQTADIS") = decPMQTADISDA
             End If
 
             Return True

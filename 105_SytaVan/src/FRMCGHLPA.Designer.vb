@@ -1,45 +1,45 @@
 Partial Public Class FRMCGHLPA
     Inherits FRM__CHIL
 
-    Public WithEvents pnRight As SytaVan.SOLNONEXPanel
-    Public WithEvents pnBottom As SytaVan.SOLNONEXPanel
-    Public WithEvents pnGrid As SytaVan.SOLNONEXPanel
-    Public WithEvents cmdStatistiche As SytaVan.SOLNONEXButton
-    Public WithEvents cmdAnnulla As SytaVan.SOLNONEXButton
-    Public WithEvents cmdOk As SytaVan.SOLNONEXButton
-    Public WithEvents edSaldov As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents edSaldo As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbSaldo As SytaVan.SOLNONEXLabel
-    Public WithEvents ckPnint As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckEsprec As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckVisValuta As SytaVan.SOLNONEXCheckBox
-    Public WithEvents fmOrdinamento As SytaVan.SOLNONEXGroupBox
-    Public WithEvents opPartite As SytaVan.SOLNONEXRadioButton
-    Public WithEvents opPartiteaperte As SytaVan.SOLNONEXRadioButton
-    Public WithEvents opCronologico As SytaVan.SOLNONEXRadioButton
-    Public WithEvents xx_select As SytaVan.SOLNONEXGridColumn
+    Public WithEvents pnRight As SytaVan.NTSPanel
+    Public WithEvents pnBottom As SytaVan.NTSPanel
+    Public WithEvents pnGrid As SytaVan.NTSPanel
+    Public WithEvents cmdStatistiche As SytaVan.NTSButton
+    Public WithEvents cmdAnnulla As SytaVan.NTSButton
+    Public WithEvents cmdOk As SytaVan.NTSButton
+    Public WithEvents edSaldov As SytaVan.NTSTextBoxNum
+    Public WithEvents edSaldo As SytaVan.NTSTextBoxNum
+    Public WithEvents lbSaldo As SytaVan.NTSLabel
+    Public WithEvents ckPnint As SytaVan.NTSCheckBox
+    Public WithEvents ckEsprec As SytaVan.NTSCheckBox
+    Public WithEvents ckVisValuta As SytaVan.NTSCheckBox
+    Public WithEvents fmOrdinamento As SytaVan.NTSGroupBox
+    Public WithEvents opPartite As SytaVan.NTSRadioButton
+    Public WithEvents opPartiteaperte As SytaVan.NTSRadioButton
+    Public WithEvents opCronologico As SytaVan.NTSRadioButton
+    Public WithEvents xx_select As SytaVan.NTSGridColumn
 
     Private components As System.ComponentModel.IContainer
 
-    Public WithEvents grHlpa As SytaVan.SOLNONEXGrid
-    Public WithEvents grvHlpa As SytaVan.SOLNONEXGridView
-    Public WithEvents pn_datreg As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_numreg As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_causale As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_descr As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_numpar As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_alfpar As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_annpar As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_impval As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_importo As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_numpro As SytaVan.SOLNONEXGridColumn
-    Public WithEvents xx_causale As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_codvalu As SytaVan.SOLNONEXGridColumn
-    Public WithEvents xx_codvalu As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_cambio As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_conto As SytaVan.SOLNONEXGridColumn
-    Public WithEvents xx_conto As SytaVan.SOLNONEXGridColumn
-    Public WithEvents pn_datdoc As SytaVan.SOLNONEXGridColumn
+    Public WithEvents grHlpa As SytaVan.NTSGrid
+    Public WithEvents grvHlpa As SytaVan.NTSGridView
+    Public WithEvents pn_datreg As SytaVan.NTSGridColumn
+    Public WithEvents pn_numreg As SytaVan.NTSGridColumn
+    Public WithEvents pn_causale As SytaVan.NTSGridColumn
+    Public WithEvents pn_descr As SytaVan.NTSGridColumn
+    Public WithEvents pn_numpar As SytaVan.NTSGridColumn
+    Public WithEvents pn_alfpar As SytaVan.NTSGridColumn
+    Public WithEvents pn_annpar As SytaVan.NTSGridColumn
+    Public WithEvents pn_impval As SytaVan.NTSGridColumn
+    Public WithEvents pn_importo As SytaVan.NTSGridColumn
+    Public WithEvents pn_numpro As SytaVan.NTSGridColumn
+    Public WithEvents xx_causale As SytaVan.NTSGridColumn
+    Public WithEvents pn_codvalu As SytaVan.NTSGridColumn
+    Public WithEvents xx_codvalu As SytaVan.NTSGridColumn
+    Public WithEvents pn_cambio As SytaVan.NTSGridColumn
+    Public WithEvents pn_conto As SytaVan.NTSGridColumn
+    Public WithEvents xx_conto As SytaVan.NTSGridColumn
+    Public WithEvents pn_datdoc As SytaVan.NTSGridColumn
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -52,42 +52,42 @@ Partial Public Class FRMCGHLPA
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()> Public Overridable Sub InitializeComponent()
-        Me.grHlpa = New SytaVan.SOLNONEXGrid
-        Me.grvHlpa = New SytaVan.SOLNONEXGridView
-        Me.pn_datreg = New SytaVan.SOLNONEXGridColumn
-        Me.pn_numreg = New SytaVan.SOLNONEXGridColumn
-        Me.pn_causale = New SytaVan.SOLNONEXGridColumn
-        Me.xx_causale = New SytaVan.SOLNONEXGridColumn
-        Me.pn_numpar = New SytaVan.SOLNONEXGridColumn
-        Me.pn_alfpar = New SytaVan.SOLNONEXGridColumn
-        Me.pn_annpar = New SytaVan.SOLNONEXGridColumn
-        Me.pn_impval = New SytaVan.SOLNONEXGridColumn
-        Me.pn_importo = New SytaVan.SOLNONEXGridColumn
-        Me.pn_numpro = New SytaVan.SOLNONEXGridColumn
-        Me.pn_descr = New SytaVan.SOLNONEXGridColumn
-        Me.pn_codvalu = New SytaVan.SOLNONEXGridColumn
-        Me.xx_codvalu = New SytaVan.SOLNONEXGridColumn
-        Me.pn_cambio = New SytaVan.SOLNONEXGridColumn
-        Me.pn_conto = New SytaVan.SOLNONEXGridColumn
-        Me.xx_conto = New SytaVan.SOLNONEXGridColumn
-        Me.xx_select = New SytaVan.SOLNONEXGridColumn
-        Me.pn_datdoc = New SytaVan.SOLNONEXGridColumn
-        Me.pnRight = New SytaVan.SOLNONEXPanel
-        Me.fmOrdinamento = New SytaVan.SOLNONEXGroupBox
-        Me.opPartite = New SytaVan.SOLNONEXRadioButton
-        Me.opPartiteaperte = New SytaVan.SOLNONEXRadioButton
-        Me.opCronologico = New SytaVan.SOLNONEXRadioButton
-        Me.cmdStatistiche = New SytaVan.SOLNONEXButton
-        Me.cmdAnnulla = New SytaVan.SOLNONEXButton
-        Me.cmdOk = New SytaVan.SOLNONEXButton
-        Me.pnBottom = New SytaVan.SOLNONEXPanel
-        Me.ckPnint = New SytaVan.SOLNONEXCheckBox
-        Me.ckEsprec = New SytaVan.SOLNONEXCheckBox
-        Me.ckVisValuta = New SytaVan.SOLNONEXCheckBox
-        Me.edSaldov = New SytaVan.SOLNONEXTextBoxNum
-        Me.edSaldo = New SytaVan.SOLNONEXTextBoxNum
-        Me.lbSaldo = New SytaVan.SOLNONEXLabel
-        Me.pnGrid = New SytaVan.SOLNONEXPanel
+        Me.grHlpa = New SytaVan.NTSGrid
+        Me.grvHlpa = New SytaVan.NTSGridView
+        Me.pn_datreg = New SytaVan.NTSGridColumn
+        Me.pn_numreg = New SytaVan.NTSGridColumn
+        Me.pn_causale = New SytaVan.NTSGridColumn
+        Me.xx_causale = New SytaVan.NTSGridColumn
+        Me.pn_numpar = New SytaVan.NTSGridColumn
+        Me.pn_alfpar = New SytaVan.NTSGridColumn
+        Me.pn_annpar = New SytaVan.NTSGridColumn
+        Me.pn_impval = New SytaVan.NTSGridColumn
+        Me.pn_importo = New SytaVan.NTSGridColumn
+        Me.pn_numpro = New SytaVan.NTSGridColumn
+        Me.pn_descr = New SytaVan.NTSGridColumn
+        Me.pn_codvalu = New SytaVan.NTSGridColumn
+        Me.xx_codvalu = New SytaVan.NTSGridColumn
+        Me.pn_cambio = New SytaVan.NTSGridColumn
+        Me.pn_conto = New SytaVan.NTSGridColumn
+        Me.xx_conto = New SytaVan.NTSGridColumn
+        Me.xx_select = New SytaVan.NTSGridColumn
+        Me.pn_datdoc = New SytaVan.NTSGridColumn
+        Me.pnRight = New SytaVan.NTSPanel
+        Me.fmOrdinamento = New SytaVan.NTSGroupBox
+        Me.opPartite = New SytaVan.NTSRadioButton
+        Me.opPartiteaperte = New SytaVan.NTSRadioButton
+        Me.opCronologico = New SytaVan.NTSRadioButton
+        Me.cmdStatistiche = New SytaVan.NTSButton
+        Me.cmdAnnulla = New SytaVan.NTSButton
+        Me.cmdOk = New SytaVan.NTSButton
+        Me.pnBottom = New SytaVan.NTSPanel
+        Me.ckPnint = New SytaVan.NTSCheckBox
+        Me.ckEsprec = New SytaVan.NTSCheckBox
+        Me.ckVisValuta = New SytaVan.NTSCheckBox
+        Me.edSaldov = New SytaVan.NTSTextBoxNum
+        Me.edSaldo = New SytaVan.NTSTextBoxNum
+        Me.lbSaldo = New SytaVan.NTSLabel
+        Me.pnGrid = New SytaVan.NTSPanel
         CType(Me.grHlpa, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.grvHlpa, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pnRight, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -143,10 +143,10 @@ Partial Public Class FRMCGHLPA
         Me.grvHlpa.GroupFooterShowMode = DevExpress.XtraGrid.Views.Grid.GroupFooterShowMode.VisibleIfExpanded
         Me.grvHlpa.MinRowHeight = 14
         Me.grvHlpa.Name = "grvHlpa"
-        Me.grvHlpa.SOLNONEXAllowDelete = True
-        Me.grvHlpa.SOLNONEXAllowInsert = True
-        Me.grvHlpa.SOLNONEXAllowUpdate = True
-        Me.grvHlpa.SOLNONEXMenuContext = Nothing
+        Me.grvHlpa.NTSAllowDelete = True
+        Me.grvHlpa.NTSAllowInsert = True
+        Me.grvHlpa.NTSAllowUpdate = True
+        Me.grvHlpa.NTSMenuContext = Nothing
         Me.grvHlpa.OptionsCustomization.AllowRowSizing = True
         Me.grvHlpa.OptionsFilter.AllowFilterEditor = False
         Me.grvHlpa.OptionsNavigation.EnterMoveNextColumn = True
@@ -169,10 +169,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_datreg.FieldName = "pn_datreg"
         Me.pn_datreg.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_datreg.Name = "pn_datreg"
-        Me.pn_datreg.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_datreg.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_datreg.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_datreg.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_datreg.NTSRepositoryComboBox = Nothing
+        Me.pn_datreg.NTSRepositoryItemCheck = Nothing
+        Me.pn_datreg.NTSRepositoryItemMemo = Nothing
+        Me.pn_datreg.NTSRepositoryItemText = Nothing
         Me.pn_datreg.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_datreg.OptionsFilter.AllowFilter = False
         Me.pn_datreg.Visible = True
@@ -189,10 +189,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_numreg.FieldName = "pn_numreg"
         Me.pn_numreg.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_numreg.Name = "pn_numreg"
-        Me.pn_numreg.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_numreg.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_numreg.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_numreg.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_numreg.NTSRepositoryComboBox = Nothing
+        Me.pn_numreg.NTSRepositoryItemCheck = Nothing
+        Me.pn_numreg.NTSRepositoryItemMemo = Nothing
+        Me.pn_numreg.NTSRepositoryItemText = Nothing
         Me.pn_numreg.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_numreg.OptionsFilter.AllowFilter = False
         Me.pn_numreg.Visible = True
@@ -209,10 +209,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_causale.FieldName = "pn_causale"
         Me.pn_causale.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_causale.Name = "pn_causale"
-        Me.pn_causale.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_causale.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_causale.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_causale.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_causale.NTSRepositoryComboBox = Nothing
+        Me.pn_causale.NTSRepositoryItemCheck = Nothing
+        Me.pn_causale.NTSRepositoryItemMemo = Nothing
+        Me.pn_causale.NTSRepositoryItemText = Nothing
         Me.pn_causale.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_causale.OptionsFilter.AllowFilter = False
         Me.pn_causale.Visible = True
@@ -229,10 +229,10 @@ Partial Public Class FRMCGHLPA
         Me.xx_causale.FieldName = "xx_causale"
         Me.xx_causale.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_causale.Name = "xx_causale"
-        Me.xx_causale.SOLNONEXRepositoryComboBox = Nothing
-        Me.xx_causale.SOLNONEXRepositoryItemCheck = Nothing
-        Me.xx_causale.SOLNONEXRepositoryItemMemo = Nothing
-        Me.xx_causale.SOLNONEXRepositoryItemText = Nothing
+        Me.xx_causale.NTSRepositoryComboBox = Nothing
+        Me.xx_causale.NTSRepositoryItemCheck = Nothing
+        Me.xx_causale.NTSRepositoryItemMemo = Nothing
+        Me.xx_causale.NTSRepositoryItemText = Nothing
         Me.xx_causale.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.xx_causale.OptionsFilter.AllowFilter = False
         Me.xx_causale.Visible = True
@@ -249,10 +249,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_numpar.FieldName = "pn_numpar"
         Me.pn_numpar.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_numpar.Name = "pn_numpar"
-        Me.pn_numpar.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_numpar.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_numpar.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_numpar.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_numpar.NTSRepositoryComboBox = Nothing
+        Me.pn_numpar.NTSRepositoryItemCheck = Nothing
+        Me.pn_numpar.NTSRepositoryItemMemo = Nothing
+        Me.pn_numpar.NTSRepositoryItemText = Nothing
         Me.pn_numpar.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_numpar.OptionsFilter.AllowFilter = False
         Me.pn_numpar.Visible = True
@@ -269,10 +269,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_alfpar.FieldName = "pn_alfpar"
         Me.pn_alfpar.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_alfpar.Name = "pn_alfpar"
-        Me.pn_alfpar.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_alfpar.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_alfpar.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_alfpar.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_alfpar.NTSRepositoryComboBox = Nothing
+        Me.pn_alfpar.NTSRepositoryItemCheck = Nothing
+        Me.pn_alfpar.NTSRepositoryItemMemo = Nothing
+        Me.pn_alfpar.NTSRepositoryItemText = Nothing
         Me.pn_alfpar.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_alfpar.OptionsFilter.AllowFilter = False
         Me.pn_alfpar.Visible = True
@@ -289,10 +289,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_annpar.FieldName = "pn_annpar"
         Me.pn_annpar.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_annpar.Name = "pn_annpar"
-        Me.pn_annpar.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_annpar.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_annpar.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_annpar.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_annpar.NTSRepositoryComboBox = Nothing
+        Me.pn_annpar.NTSRepositoryItemCheck = Nothing
+        Me.pn_annpar.NTSRepositoryItemMemo = Nothing
+        Me.pn_annpar.NTSRepositoryItemText = Nothing
         Me.pn_annpar.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_annpar.OptionsFilter.AllowFilter = False
         Me.pn_annpar.Visible = True
@@ -309,10 +309,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_impval.FieldName = "pn_impval"
         Me.pn_impval.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_impval.Name = "pn_impval"
-        Me.pn_impval.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_impval.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_impval.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_impval.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_impval.NTSRepositoryComboBox = Nothing
+        Me.pn_impval.NTSRepositoryItemCheck = Nothing
+        Me.pn_impval.NTSRepositoryItemMemo = Nothing
+        Me.pn_impval.NTSRepositoryItemText = Nothing
         Me.pn_impval.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_impval.OptionsFilter.AllowFilter = False
         Me.pn_impval.Visible = True
@@ -329,10 +329,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_importo.FieldName = "pn_importo"
         Me.pn_importo.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_importo.Name = "pn_importo"
-        Me.pn_importo.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_importo.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_importo.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_importo.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_importo.NTSRepositoryComboBox = Nothing
+        Me.pn_importo.NTSRepositoryItemCheck = Nothing
+        Me.pn_importo.NTSRepositoryItemMemo = Nothing
+        Me.pn_importo.NTSRepositoryItemText = Nothing
         Me.pn_importo.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_importo.OptionsFilter.AllowFilter = False
         Me.pn_importo.Visible = True
@@ -349,10 +349,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_numpro.FieldName = "pn_numpro"
         Me.pn_numpro.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_numpro.Name = "pn_numpro"
-        Me.pn_numpro.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_numpro.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_numpro.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_numpro.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_numpro.NTSRepositoryComboBox = Nothing
+        Me.pn_numpro.NTSRepositoryItemCheck = Nothing
+        Me.pn_numpro.NTSRepositoryItemMemo = Nothing
+        Me.pn_numpro.NTSRepositoryItemText = Nothing
         Me.pn_numpro.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_numpro.OptionsFilter.AllowFilter = False
         Me.pn_numpro.Visible = True
@@ -369,10 +369,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_descr.FieldName = "pn_descr"
         Me.pn_descr.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_descr.Name = "pn_descr"
-        Me.pn_descr.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_descr.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_descr.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_descr.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_descr.NTSRepositoryComboBox = Nothing
+        Me.pn_descr.NTSRepositoryItemCheck = Nothing
+        Me.pn_descr.NTSRepositoryItemMemo = Nothing
+        Me.pn_descr.NTSRepositoryItemText = Nothing
         Me.pn_descr.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_descr.OptionsFilter.AllowFilter = False
         Me.pn_descr.Visible = True
@@ -389,10 +389,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_codvalu.FieldName = "pn_codvalu"
         Me.pn_codvalu.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_codvalu.Name = "pn_codvalu"
-        Me.pn_codvalu.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_codvalu.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_codvalu.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_codvalu.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_codvalu.NTSRepositoryComboBox = Nothing
+        Me.pn_codvalu.NTSRepositoryItemCheck = Nothing
+        Me.pn_codvalu.NTSRepositoryItemMemo = Nothing
+        Me.pn_codvalu.NTSRepositoryItemText = Nothing
         Me.pn_codvalu.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_codvalu.OptionsFilter.AllowFilter = False
         Me.pn_codvalu.Visible = True
@@ -409,10 +409,10 @@ Partial Public Class FRMCGHLPA
         Me.xx_codvalu.FieldName = "xx_codvalu"
         Me.xx_codvalu.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_codvalu.Name = "xx_codvalu"
-        Me.xx_codvalu.SOLNONEXRepositoryComboBox = Nothing
-        Me.xx_codvalu.SOLNONEXRepositoryItemCheck = Nothing
-        Me.xx_codvalu.SOLNONEXRepositoryItemMemo = Nothing
-        Me.xx_codvalu.SOLNONEXRepositoryItemText = Nothing
+        Me.xx_codvalu.NTSRepositoryComboBox = Nothing
+        Me.xx_codvalu.NTSRepositoryItemCheck = Nothing
+        Me.xx_codvalu.NTSRepositoryItemMemo = Nothing
+        Me.xx_codvalu.NTSRepositoryItemText = Nothing
         Me.xx_codvalu.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.xx_codvalu.OptionsFilter.AllowFilter = False
         Me.xx_codvalu.Visible = True
@@ -429,10 +429,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_cambio.FieldName = "pn_cambio"
         Me.pn_cambio.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_cambio.Name = "pn_cambio"
-        Me.pn_cambio.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_cambio.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_cambio.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_cambio.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_cambio.NTSRepositoryComboBox = Nothing
+        Me.pn_cambio.NTSRepositoryItemCheck = Nothing
+        Me.pn_cambio.NTSRepositoryItemMemo = Nothing
+        Me.pn_cambio.NTSRepositoryItemText = Nothing
         Me.pn_cambio.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_cambio.OptionsFilter.AllowFilter = False
         Me.pn_cambio.Visible = True
@@ -449,10 +449,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_conto.FieldName = "pn_conto"
         Me.pn_conto.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_conto.Name = "pn_conto"
-        Me.pn_conto.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_conto.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_conto.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_conto.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_conto.NTSRepositoryComboBox = Nothing
+        Me.pn_conto.NTSRepositoryItemCheck = Nothing
+        Me.pn_conto.NTSRepositoryItemMemo = Nothing
+        Me.pn_conto.NTSRepositoryItemText = Nothing
         Me.pn_conto.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_conto.OptionsFilter.AllowFilter = False
         Me.pn_conto.Visible = True
@@ -469,10 +469,10 @@ Partial Public Class FRMCGHLPA
         Me.xx_conto.FieldName = "xx_conto"
         Me.xx_conto.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_conto.Name = "xx_conto"
-        Me.xx_conto.SOLNONEXRepositoryComboBox = Nothing
-        Me.xx_conto.SOLNONEXRepositoryItemCheck = Nothing
-        Me.xx_conto.SOLNONEXRepositoryItemMemo = Nothing
-        Me.xx_conto.SOLNONEXRepositoryItemText = Nothing
+        Me.xx_conto.NTSRepositoryComboBox = Nothing
+        Me.xx_conto.NTSRepositoryItemCheck = Nothing
+        Me.xx_conto.NTSRepositoryItemMemo = Nothing
+        Me.xx_conto.NTSRepositoryItemText = Nothing
         Me.xx_conto.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.xx_conto.OptionsFilter.AllowFilter = False
         Me.xx_conto.Visible = True
@@ -489,10 +489,10 @@ Partial Public Class FRMCGHLPA
         Me.xx_select.FieldName = "xx_select"
         Me.xx_select.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_select.Name = "xx_select"
-        Me.xx_select.SOLNONEXRepositoryComboBox = Nothing
-        Me.xx_select.SOLNONEXRepositoryItemCheck = Nothing
-        Me.xx_select.SOLNONEXRepositoryItemMemo = Nothing
-        Me.xx_select.SOLNONEXRepositoryItemText = Nothing
+        Me.xx_select.NTSRepositoryComboBox = Nothing
+        Me.xx_select.NTSRepositoryItemCheck = Nothing
+        Me.xx_select.NTSRepositoryItemMemo = Nothing
+        Me.xx_select.NTSRepositoryItemText = Nothing
         Me.xx_select.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.xx_select.OptionsFilter.AllowFilter = False
         '
@@ -506,10 +506,10 @@ Partial Public Class FRMCGHLPA
         Me.pn_datdoc.FieldName = "pn_datdoc"
         Me.pn_datdoc.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.pn_datdoc.Name = "pn_datdoc"
-        Me.pn_datdoc.SOLNONEXRepositoryComboBox = Nothing
-        Me.pn_datdoc.SOLNONEXRepositoryItemCheck = Nothing
-        Me.pn_datdoc.SOLNONEXRepositoryItemMemo = Nothing
-        Me.pn_datdoc.SOLNONEXRepositoryItemText = Nothing
+        Me.pn_datdoc.NTSRepositoryComboBox = Nothing
+        Me.pn_datdoc.NTSRepositoryItemCheck = Nothing
+        Me.pn_datdoc.NTSRepositoryItemMemo = Nothing
+        Me.pn_datdoc.NTSRepositoryItemText = Nothing
         Me.pn_datdoc.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
         Me.pn_datdoc.OptionsFilter.AllowFilter = False
         Me.pn_datdoc.Visible = True
@@ -530,7 +530,7 @@ Partial Public Class FRMCGHLPA
         Me.pnRight.Dock = System.Windows.Forms.DockStyle.Right
         Me.pnRight.Location = New System.Drawing.Point(510, 0)
         Me.pnRight.Name = "pnRight"
-        Me.pnRight.SOLNONEXActiveTrasparency = True
+        Me.pnRight.NTSActiveTrasparency = True
         Me.pnRight.Size = New System.Drawing.Size(147, 282)
         Me.pnRight.TabIndex = 6
         Me.pnRight.Text = "SolnonexPanel1"
@@ -555,7 +555,7 @@ Partial Public Class FRMCGHLPA
         Me.opPartite.Cursor = System.Windows.Forms.Cursors.Default
         Me.opPartite.Location = New System.Drawing.Point(6, 64)
         Me.opPartite.Name = "opPartite"
-        Me.opPartite.SOLNONEXCheckValue = "S"
+        Me.opPartite.NTSCheckValue = "S"
         Me.opPartite.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.opPartite.Properties.Appearance.Options.UseBackColor = True
         Me.opPartite.Properties.AutoHeight = False
@@ -569,7 +569,7 @@ Partial Public Class FRMCGHLPA
         Me.opPartiteaperte.Cursor = System.Windows.Forms.Cursors.Default
         Me.opPartiteaperte.Location = New System.Drawing.Point(6, 23)
         Me.opPartiteaperte.Name = "opPartiteaperte"
-        Me.opPartiteaperte.SOLNONEXCheckValue = "S"
+        Me.opPartiteaperte.NTSCheckValue = "S"
         Me.opPartiteaperte.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.opPartiteaperte.Properties.Appearance.Options.UseBackColor = True
         Me.opPartiteaperte.Properties.AutoHeight = False
@@ -583,7 +583,7 @@ Partial Public Class FRMCGHLPA
         Me.opCronologico.Cursor = System.Windows.Forms.Cursors.Hand
         Me.opCronologico.Location = New System.Drawing.Point(6, 43)
         Me.opCronologico.Name = "opCronologico"
-        Me.opCronologico.SOLNONEXCheckValue = "S"
+        Me.opCronologico.NTSCheckValue = "S"
         Me.opCronologico.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.opCronologico.Properties.Appearance.Options.UseBackColor = True
         Me.opCronologico.Properties.AutoHeight = False
@@ -635,7 +635,7 @@ Partial Public Class FRMCGHLPA
         Me.pnBottom.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.pnBottom.Location = New System.Drawing.Point(0, 220)
         Me.pnBottom.Name = "pnBottom"
-        Me.pnBottom.SOLNONEXActiveTrasparency = True
+        Me.pnBottom.NTSActiveTrasparency = True
         Me.pnBottom.Size = New System.Drawing.Size(510, 62)
         Me.pnBottom.TabIndex = 7
         Me.pnBottom.Text = "SolnonexPanel2"
@@ -645,8 +645,8 @@ Partial Public Class FRMCGHLPA
         Me.ckPnint.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckPnint.Location = New System.Drawing.Point(3, 41)
         Me.ckPnint.Name = "ckPnint"
-        Me.ckPnint.SOLNONEXCheckValue = "S"
-        Me.ckPnint.SOLNONEXUnCheckValue = "N"
+        Me.ckPnint.NTSCheckValue = "S"
+        Me.ckPnint.NTSUnCheckValue = "N"
         Me.ckPnint.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckPnint.Properties.Appearance.Options.UseBackColor = True
         Me.ckPnint.Properties.AutoHeight = False
@@ -659,8 +659,8 @@ Partial Public Class FRMCGHLPA
         Me.ckEsprec.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEsprec.Location = New System.Drawing.Point(3, 22)
         Me.ckEsprec.Name = "ckEsprec"
-        Me.ckEsprec.SOLNONEXCheckValue = "S"
-        Me.ckEsprec.SOLNONEXUnCheckValue = "N"
+        Me.ckEsprec.NTSCheckValue = "S"
+        Me.ckEsprec.NTSUnCheckValue = "N"
         Me.ckEsprec.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckEsprec.Properties.Appearance.Options.UseBackColor = True
         Me.ckEsprec.Properties.AutoHeight = False
@@ -673,8 +673,8 @@ Partial Public Class FRMCGHLPA
         Me.ckVisValuta.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckVisValuta.Location = New System.Drawing.Point(3, 6)
         Me.ckVisValuta.Name = "ckVisValuta"
-        Me.ckVisValuta.SOLNONEXCheckValue = "S"
-        Me.ckVisValuta.SOLNONEXUnCheckValue = "N"
+        Me.ckVisValuta.NTSCheckValue = "S"
+        Me.ckVisValuta.NTSUnCheckValue = "N"
         Me.ckVisValuta.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
         Me.ckVisValuta.Properties.Appearance.Options.UseBackColor = True
         Me.ckVisValuta.Properties.AutoHeight = False
@@ -689,10 +689,10 @@ Partial Public Class FRMCGHLPA
         Me.edSaldov.Enabled = False
         Me.edSaldov.Location = New System.Drawing.Point(372, 32)
         Me.edSaldov.Name = "edSaldov"
-        Me.edSaldov.SOLNONEXDbField = ""
-        Me.edSaldov.SOLNONEXFormat = "0"
-        Me.edSaldov.SOLNONEXForzaVisZoom = False
-        Me.edSaldov.SOLNONEXOldValue = ""
+        Me.edSaldov.NTSDbField = ""
+        Me.edSaldov.NTSFormat = "0"
+        Me.edSaldov.NTSForzaVisZoom = False
+        Me.edSaldov.NTSOldValue = ""
         Me.edSaldov.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edSaldov.Properties.Appearance.Options.UseBackColor = True
         Me.edSaldov.Properties.Appearance.Options.UseTextOptions = True
@@ -713,10 +713,10 @@ Partial Public Class FRMCGHLPA
         Me.edSaldo.Enabled = False
         Me.edSaldo.Location = New System.Drawing.Point(372, 6)
         Me.edSaldo.Name = "edSaldo"
-        Me.edSaldo.SOLNONEXDbField = ""
-        Me.edSaldo.SOLNONEXFormat = "0"
-        Me.edSaldo.SOLNONEXForzaVisZoom = False
-        Me.edSaldo.SOLNONEXOldValue = ""
+        Me.edSaldo.NTSDbField = ""
+        Me.edSaldo.NTSFormat = "0"
+        Me.edSaldo.NTSForzaVisZoom = False
+        Me.edSaldo.NTSOldValue = ""
         Me.edSaldo.Properties.Appearance.BackColor = System.Drawing.Color.White
         Me.edSaldo.Properties.Appearance.Options.UseBackColor = True
         Me.edSaldo.Properties.Appearance.Options.UseTextOptions = True
@@ -737,7 +737,7 @@ Partial Public Class FRMCGHLPA
         Me.lbSaldo.BackColor = System.Drawing.Color.Transparent
         Me.lbSaldo.Location = New System.Drawing.Point(240, 9)
         Me.lbSaldo.Name = "lbSaldo"
-        Me.lbSaldo.SOLNONEXDbField = ""
+        Me.lbSaldo.NTSDbField = ""
         Me.lbSaldo.Size = New System.Drawing.Size(74, 13)
         Me.lbSaldo.TabIndex = 6
         Me.lbSaldo.Text = "Saldo attuale:"
@@ -757,7 +757,7 @@ Partial Public Class FRMCGHLPA
         Me.pnGrid.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.pnGrid.LookAndFeel.UseDefaultLookAndFeel = False
         Me.pnGrid.Name = "pnGrid"
-        Me.pnGrid.SOLNONEXActiveTrasparency = True
+        Me.pnGrid.NTSActiveTrasparency = True
         Me.pnGrid.Size = New System.Drawing.Size(510, 220)
         Me.pnGrid.TabIndex = 8
         Me.pnGrid.Text = "SolnonexPanel1"
@@ -771,7 +771,7 @@ Partial Public Class FRMCGHLPA
         Me.Controls.Add(Me.pnBottom)
         Me.Controls.Add(Me.pnRight)
         Me.Name = "FRMCGHLPA"
-        Me.SOLNONEXLastControlFocussed = Me.grHlpa
+        Me.NTSLastControlFocussed = Me.grHlpa
         Me.Text = "ZOOM PARTITARI"
         CType(Me.grHlpa, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.grvHlpa, System.ComponentModel.ISupportInitialize).EndInit()

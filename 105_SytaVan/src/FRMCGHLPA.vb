@@ -84,7 +84,7 @@ Partial Public Class FRMCGHLPA
         Dim oError As Object = Nothing
         ' On failure the entity is not created and Init returns False, so the caller must not
         ' show the form.
-        If SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNCGHLPA", "BECGHLPA", oError, strError, False, "", "") = False Then
+        If NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNCGHLPA", "BECGHLPA", oError, strError, False, "", "") = False Then
             oApp.MsgBoxErr(oApp.Tr(Me, 127791222144843750, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strError & "|"))
             Return False
         End If
@@ -108,38 +108,38 @@ Partial Public Class FRMCGHLPA
 
         Try
 
-            ckPnint.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022689992831, "Considera registraz. sia normali che integrative"), "S", "N")
-            ckEsprec.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022690149004, "Considera esercizio precedente"), "S", "N")
-            ckVisValuta.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022690461350, "Visualizza importi in valuta"), "S", "N")
-            edSaldov.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022690617523, "Saldo attuale"), oApp.FormatImporti)
-            edSaldo.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022690929869, "Saldo attuale in valuta"), oApp.FormatImpVal)
-            opPartite.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022691086042, "Visualizza partite aperte e chiuse"), "2")
-            opPartiteaperte.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022691242215, "Visualizza solo partite aperte"), "0")
-            opCronologico.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022691398388, "Visualizza cronologico"), "1")
-            grvHlpa.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230022691554561, "ZOOM PARTITARI"))
-            grvHlpa.SOLNONEXAllowDelete = False
-            grvHlpa.SOLNONEXAllowUpdate = True
-            grvHlpa.SOLNONEXAllowInsert = False
+            ckPnint.NTSSetParam(oMenu, oApp.Tr(Me, 128230022689992831, "Considera registraz. sia normali che integrative"), "S", "N")
+            ckEsprec.NTSSetParam(oMenu, oApp.Tr(Me, 128230022690149004, "Considera esercizio precedente"), "S", "N")
+            ckVisValuta.NTSSetParam(oMenu, oApp.Tr(Me, 128230022690461350, "Visualizza importi in valuta"), "S", "N")
+            edSaldov.NTSSetParam(oMenu, oApp.Tr(Me, 128230022690617523, "Saldo attuale"), oApp.FormatImporti)
+            edSaldo.NTSSetParam(oMenu, oApp.Tr(Me, 128230022690929869, "Saldo attuale in valuta"), oApp.FormatImpVal)
+            opPartite.NTSSetParam(oMenu, oApp.Tr(Me, 128230022691086042, "Visualizza partite aperte e chiuse"), "2")
+            opPartiteaperte.NTSSetParam(oMenu, oApp.Tr(Me, 128230022691242215, "Visualizza solo partite aperte"), "0")
+            opCronologico.NTSSetParam(oMenu, oApp.Tr(Me, 128230022691398388, "Visualizza cronologico"), "1")
+            grvHlpa.NTSSetParam(oMenu, oApp.Tr(Me, 128230022691554561, "ZOOM PARTITARI"))
+            grvHlpa.NTSAllowDelete = False
+            grvHlpa.NTSAllowUpdate = True
+            grvHlpa.NTSAllowInsert = False
             grvHlpa.Enabled = False
-            pn_datreg.SOLNONEXSetParamDATA(oMenu, oApp.Tr(Me, 128230022691710734, "Data reg."), True)
-            pn_numreg.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022691866907, "Num. reg."), "0", 9, 0, 999999999)
-            pn_causale.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230022692023080, "Causale"), 86)
-            pn_descr.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128230022692179253, "Descrizione"), 255, True)
-            pn_numpar.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022692335426, "Num. part."), "0", 9, 0, 999999999)
-            pn_alfpar.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128230022692491599, "Serie part."), SerieMaxLen, False)
-            pn_annpar.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022692647772, "Anno part."), "0", 4, 0, 9999)
-            pn_impval.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022692803945, "Importo valuta"), oApp.FormatImporti, 15, -99999999999999D, 999999999999999D)
-            pn_importo.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022692960118, "Importo"), oApp.FormatImporti, 15, -99999999999999D, 999999999999999D)
-            pn_numpro.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022693116291, "Num. prot."), "0", 9, 0, 999999999)
-            xx_causale.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128230022693272464, "Descr. causale"), 30, True)
-            pn_codvalu.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230022693428637, "Cod. valuta"), 301)
-            xx_codvalu.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128230022693584810, "Descr. valuta"), 10, True)
-            pn_cambio.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128230022693740983, "Cambio"), strFormato, 20, 0, 99999999)
-            pn_conto.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230022694053329, "Cod. conto"), 3)
-            xx_conto.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128230022694209502, "Descr. conto"), 50, True)
-            xx_select.SOLNONEXSetParamCHK(oMenu, oApp.Tr(Me, 128330282023438000, "Seleziona"), "S", "N")
-            pn_datdoc.SOLNONEXSetParamDATA(oMenu, oApp.Tr(Me, 128509065080983217, "Data documento"), True)
-            SOLNONEXScriptExec("InitControls", Me, Nothing)
+            pn_datreg.NTSSetParamDATA(oMenu, oApp.Tr(Me, 128230022691710734, "Data reg."), True)
+            pn_numreg.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022691866907, "Num. reg."), "0", 9, 0, 999999999)
+            pn_causale.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230022692023080, "Causale"), 86)
+            pn_descr.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128230022692179253, "Descrizione"), 255, True)
+            pn_numpar.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022692335426, "Num. part."), "0", 9, 0, 999999999)
+            pn_alfpar.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128230022692491599, "Serie part."), SerieMaxLen, False)
+            pn_annpar.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022692647772, "Anno part."), "0", 4, 0, 9999)
+            pn_impval.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022692803945, "Importo valuta"), oApp.FormatImporti, 15, -99999999999999D, 999999999999999D)
+            pn_importo.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022692960118, "Importo"), oApp.FormatImporti, 15, -99999999999999D, 999999999999999D)
+            pn_numpro.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022693116291, "Num. prot."), "0", 9, 0, 999999999)
+            xx_causale.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128230022693272464, "Descr. causale"), 30, True)
+            pn_codvalu.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230022693428637, "Cod. valuta"), 301)
+            xx_codvalu.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128230022693584810, "Descr. valuta"), 10, True)
+            pn_cambio.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128230022693740983, "Cambio"), strFormato, 20, 0, 99999999)
+            pn_conto.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230022694053329, "Cod. conto"), 3)
+            xx_conto.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128230022694209502, "Descr. conto"), 50, True)
+            xx_select.NTSSetParamCHK(oMenu, oApp.Tr(Me, 128330282023438000, "Seleziona"), "S", "N")
+            pn_datdoc.NTSSetParamDATA(oMenu, oApp.Tr(Me, 128509065080983217, "Data documento"), True)
+            NTSScriptExec("InitControls", Me, Nothing)
 
         Catch ex As Exception
             Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -632,13 +632,13 @@ Partial Public Class FRMCGHLPA
                 grvHlpa.Enabled = True
                 For nCt1 = 0 To grvHlpa.Columns.Count - 1
                     If grvHlpa.Columns(nCt1).Name <> "xx_select" Then
-                        CType(grvHlpa.Columns(nCt1), SOLNONEXGridColumn).Enabled = False
+                        CType(grvHlpa.Columns(nCt1), NTSGridColumn).Enabled = False
                     End If
                 Next
             Else
                 xx_select.Visible = False
                 For nCt1 = 0 To grvHlpa.Columns.Count - 1
-                    CType(grvHlpa.Columns(nCt1), SOLNONEXGridColumn).Enabled = True
+                    CType(grvHlpa.Columns(nCt1), NTSGridColumn).Enabled = True
                 Next
             End If
 

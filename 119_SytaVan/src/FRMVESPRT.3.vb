@@ -33,7 +33,7 @@ Partial Public Class FRMVESPRT
 
         Try
 
-            oControl = SOLNONEXFindControlForZoom()
+            oControl = NTSFindControlForZoom()
             ' If there is no control for the zoom, nothing happens.
             If oControl Is Nothing Then Exit Sub
 
@@ -52,11 +52,11 @@ Partial Public Class FRMVESPRT
                 ' The field is written only when the zoom returns a different code, so closing the
                 ' zoom without choosing leaves the field as it was.
                 If NTSZOOM.strIn <> edSt_codport.Text Then
-                    edSt_codport.SOLNONEXTextDB = NTSZOOM.strIn
+                    edSt_codport.NTSTextDB = NTSZOOM.strIn
                 End If
 
             Else
-                SOLNONEXCallStandardZoom()
+                NTSCallStandardZoom()
             End If
 
         Catch ex
@@ -156,7 +156,7 @@ Partial Public Class FRMVESPRT
 
             ' Clears the old bindings first, so opening again does not bind the controls a second
             ' time.
-            SOLNONEXFormClearDataBinding(Me)
+            NTSFormClearDataBinding(Me)
 
             If Not oCleVett.SprtApri(DittaCorrente, dsSprt) Then Me.Close()
 

@@ -12,53 +12,53 @@ Partial Public Class CLEDWQVDA
 			Select Case CLN__STD.NTSCInt(strcbScenario.Split(" "c)(0))
 				Case 3, 4			'CRM
 					If Not Me.bModuloCRM Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129138936640764156, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo crm non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129138936640764156, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo crm non abilitato")))
 						Return False
 					End If
 				Case 2, 5, 10	' CRM e Customer Service
 					' Rejected only when both CRM and customer service are missing; either one is
 					' enough.
 					If Not Me.bModuloCRM And Not Me.bSsceModuloAS Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129138937563022480, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo crm o customer service non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129138937563022480, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo crm o customer service non abilitato")))
 						Return False
 					End If
 				Case 7				'Contabilità analitica
 					If Not Me.bModuloCI Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129138937721472148, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità analitica non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129138937721472148, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità analitica non abilitato")))
 						Return False
 					End If
 				Case 8				'Contabilità
 					' Needs general or easy general accounting and also bTrattaCG. Case 11 applies
 					' the same rule.
 					If (Not Me.bModuloCG And Not Me.bModuloCGE) Or Not Me.bTrattaCG Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129138938142441976, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità generale o contabilità generale easy non abilitato o opzione registro non attivata")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129138938142441976, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità generale o contabilità generale easy non abilitato o opzione registro non attivata")))
 						Return False
 					End If
 				Case 9				'Customer Service
 					If Not Me.bSsceModuloAS Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129138938270264292, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo customer service non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129138938270264292, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo customer service non abilitato")))
 						Return False
 					End If
 				Case 11				'Contabilità generale - CE
 					If (Not Me.bModuloCG And Not Me.bModuloCGE) Or Not Me.bTrattaCG Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129138939139549798, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità generale o contabilità generale easy non abilitato o opzione registro non attivata")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129138939139549798, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità generale o contabilità generale easy non abilitato o opzione registro non attivata")))
 						Return False
 					End If
 				Case 12				'Contabilità analitica DC
 					If Not Me.bModSupCAE Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129418237804122153, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità analitica DC non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129418237804122153, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità analitica DC non abilitato")))
 						Return False
 					End If
 
 				Case 13				'Preconsuntivo DC
 					If Not Me.bModSupCAE Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130051354402551280, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità analitica DC non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130051354402551280, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo contabilità analitica DC non abilitato")))
 						Return False
 					End If
 
 				Case 14			'Tesoreria e Flussi Finanziari
 					If Not Me.bModSupTEN Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130051354570052352, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo tesoreria e flussi finanziari non abilitato")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130051354570052352, "Attenzione scenario non selezionabile" & vbCrLf & "Modulo tesoreria e flussi finanziari non abilitato")))
 						Return False
 					End If
 
@@ -72,7 +72,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -91,7 +91,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
                 ' azioni nel caso di gestione errore.
 
             End If
@@ -140,7 +140,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -158,7 +158,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -183,7 +183,7 @@ Partial Public Class CLEDWQVDA
 			If bopStatistica1 Then
 				' Only the literal "0" is rejected here.
 				If stredNumord = "0" Then
-					ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129150439179786872, "Statistica obbligatoria.")))
+					ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129150439179786872, "Statistica obbligatoria.")))
 					Return False
 				End If
 				' A new statistic, or an existing one whose file has been saved, may take any free
@@ -197,7 +197,7 @@ Partial Public Class CLEDWQVDA
 					If NTSCInt(stredNumord) <> nMaxNumord Then
 						CType(oCleComm, CLELBMENU).GetTabdwim(strDittaCorrente, NTSCInt(stredNumord), 0, False, dsTmp)
 						If dsTmp.Tables("TABDWIM").Rows.Count > 0 Then
-							ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129150437536712972, "Statistica già esistente.")))
+							ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129150437536712972, "Statistica già esistente.")))
 							Return False
 						End If
 					End If
@@ -222,7 +222,7 @@ Partial Public Class CLEDWQVDA
 							Case 7
 								strMsg = strMsg & oApp.Tr(Me, 130427230835007657, " (Contabilità Analitica)")
 						End Select
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsg))
+						ThrowRemoteEvent(New NTSEventArgs("", strMsg))
 						Return False
 					End If
 				End If
@@ -241,7 +241,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -265,7 +265,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -288,7 +288,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -386,7 +386,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
                 ' azioni nel caso di gestione errore.
 
             End If
@@ -425,7 +425,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 				Return ""
 			End If
@@ -464,7 +464,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 				Return ""
 			End If
@@ -481,7 +481,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -513,7 +513,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If
@@ -535,7 +535,7 @@ Partial Public Class CLEDWQVDA
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me)))
+				ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me)))
 				' azioni nel caso di gestione errore.
 
 			End If

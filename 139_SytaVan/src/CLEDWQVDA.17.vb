@@ -33,7 +33,7 @@ Partial Public Class CLEDWQVDA
             If CLN__STD.GestErrorCallThrow Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
                 Return False
             End If
         End Try
@@ -63,7 +63,7 @@ Partial Public Class CLEDWQVDA
             If CLN__STD.GestErrorCallThrow Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Sub
@@ -80,7 +80,7 @@ Partial Public Class CLEDWQVDA
 
             bEsclHasChanges = True
             ' The payload is table and column joined by "§", for example "DWESCL§dw_ruolo".
-            ThrowRemoteEvent(New SOLNONEXEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
+            ThrowRemoteEvent(New NTSEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
 
             ' The row edit is committed before the column hook runs.
             e.Row.EndEdit()
@@ -101,7 +101,7 @@ Partial Public Class CLEDWQVDA
             If CLN__STD.GestErrorCallThrow Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Sub
@@ -119,13 +119,13 @@ Partial Public Class CLEDWQVDA
                 ' A blank or whitespace-only value is rejected. The messages name "*" as the
                 ' wildcard to use instead.
                 If CLN__STD.NTSCStr(drs(i)("dw_opnome")).Trim = "" Then
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129737849612634033, "Il campo 'operatore' deve contenere o un nome operatore o *")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129737849612634033, "Il campo 'operatore' deve contenere o un nome operatore o *")))
 
                     EsclTestPreSalva = False
                     Exit Function
                 End If
                 If CLN__STD.NTSCStr(drs(i)("dw_ruolo")).Trim = "" Then
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129737849630054074, "Il campo 'ruolo' deve contenere o un nome ruolo o *")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129737849630054074, "Il campo 'ruolo' deve contenere o un nome ruolo o *")))
 
                     EsclTestPreSalva = False
                     Exit Function
@@ -137,7 +137,7 @@ Partial Public Class CLEDWQVDA
             If CLN__STD.GestErrorCallThrow Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
                 Return False
             End If
         End Try
@@ -168,7 +168,7 @@ Partial Public Class CLEDWQVDA
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
                 ' Nothing is assigned on this path, so the function returns False.
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function
@@ -193,7 +193,7 @@ Partial Public Class CLEDWQVDA
             If CLN__STD.GestErrorCallThrow Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
     End Function

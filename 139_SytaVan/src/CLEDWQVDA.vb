@@ -324,7 +324,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -381,7 +381,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -432,7 +432,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
                 Return False
             End If
 
@@ -461,7 +461,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -504,7 +504,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -547,7 +547,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -569,7 +569,7 @@ Partial Public Class CLEDWQVDA
             bHasChanges = True
 
             '---------------------------------------------------------------------------
-            ThrowRemoteEvent(New SOLNONEXEventArgs("GRIAGG", e.Column.Table.TableName + "§" + e.Column.ColumnName))
+            ThrowRemoteEvent(New NTSEventArgs("GRIAGG", e.Column.Table.TableName + "§" + e.Column.ColumnName))
 
             e.Row.EndEdit()
 
@@ -588,7 +588,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -646,7 +646,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
 
         End Try
@@ -670,7 +670,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
             End If
 
@@ -725,7 +725,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
             End If
 
@@ -784,7 +784,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
             End If
 
@@ -831,7 +831,7 @@ Partial Public Class CLEDWQVDA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(e, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(e, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(e, Me, , oApp.InfoError)))
                 Return False
             End If
 

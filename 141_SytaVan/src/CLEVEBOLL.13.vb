@@ -36,7 +36,7 @@ Partial Public Class CLEVEBOLL
     Dim outT As CLELBMENU.OutTestata = Nothing
 
     Dim bCambioAnno As Boolean = False
-    Dim evt As SOLNONEXEventArgs = Nothing
+    Dim evt As NTSEventArgs = Nothing
     Dim bProForma As Boolean = False
     Dim nAnnoCompetenzaNewDoc As Integer = 0
     Dim dtSaldature As New DataTable
@@ -108,14 +108,14 @@ Partial Public Class CLEVEBOLL
           End If
 
           'se è una lavorazione terzi (tipork=T) su magazzino senza conto lavoro NON controllo l'articolo
-          If strTipoRk = SOLNONEXTipoRk.Tipi.Car_Prod__T AndAlso dtt_tabmaga.Rows.Count > 0 AndAlso _
+          If strTipoRk = NTSTipoRk.Tipi.Car_Prod__T AndAlso dtt_tabmaga.Rows.Count > 0 AndAlso _
              (NTSCStr(dtt_tabmaga.Rows(0)("tb_flclavo")) = " " OrElse NTSCStr(dtt_tabmaga.Rows(0)("tb_flclavo")) = "C") Then
             ' Type T on a warehouse flagged " " or "C", arrival notes and pick notes are accepted.
             ' Every other case is reported.
             Continue For
-          ElseIf strTipoRk = SOLNONEXTipoRk.Tipi.Nota_Arr__ParentesiChiusa Then
+          ElseIf strTipoRk = NTSTipoRk.Tipi.Nota_Arr__ParentesiChiusa Then
             Continue For
-          ElseIf strTipoRk = SOLNONEXTipoRk.Tipi.Nota_Prel__W Then
+          ElseIf strTipoRk = NTSTipoRk.Tipi.Nota_Prel__W Then
             Continue For
           Else
             'In tutte le altre casistiche: segnalo l'articolo
@@ -127,7 +127,7 @@ Partial Public Class CLEVEBOLL
         ' included.
         If strMsgErrore <> String.Empty Then
           strMsgErrore = "Non è possibile movimentare/canceallare articoli da gestire con il MES, occorre quindi modificare gli articoli: " & strMsgErrore
-          ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 133347701415315333, strMsgErrore)))
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133347701415315333, strMsgErrore)))
           Return False
         End If
 
@@ -135,13 +135,13 @@ Partial Public Class CLEVEBOLL
 
       If Not bNew Then
         If bDocRetail Then
-          ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128832251204278030, _
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128832251204278030, _
                                                                    "Documenti generati con il modulo RETAIL non possono essere " & _
                                                                    "salvati e/o cancellati con questo programma")))
           Return False
         End If
         If bDocumentLockNoSave Then
-          ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129176049337099640, _
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129176049337099640, _
                                                                    "Il documento non può essere modificato/cancellato perchè " & _
                                                                    "(come avvisato in apertura documento) un altro operatore lo aveva già " & _
                                                                    "in consultazione/modifica. E' possibile solo ripristinare")))
@@ -172,7 +172,7 @@ Partial Public Class CLEVEBOLL
 
         If bModMES_WMS Then
 
-          If NTSCStr(dttET.Rows(0).Item("et_tipork")) = SOLNONEXTipoRk.Tipi.Nota_Prel__W Then
+          If NTSCStr(dttET.Rows(0).Item("et_tipork")) = NTSTipoRk.Tipi.Nota_Prel__W Then
             'dare scarico solo se lo stato è "" E "In process"
             For Each Drc As DataRow In dttEC.Rows
 
@@ -213,7 +213,7 @@ Partial Public Class CLEVEBOLL
                     Drc("ec_magorig") = nMagScarico
                     Drc("ec_qtaorig") = Drc("ec_quant")
                   Else
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 133911015839850038, _
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133911015839850038, _
                                        "Si sta cercando di Salvare un documento con articoli Consumed che devono essere comunicati al MES con Causali che non diminuisce la giacenza sul Magazzino 1.")))
                     Return False
                   End If
@@ -233,7 +233,7 @@ Partial Public Class CLEVEBOLL
 
               Drc("ec_magorig") = 0
               ' A T document not made by a subcontractor sends every row with origin warehouse 0.
-              If NTSCStr(dttET.Rows(0).Item("et_tipork")) = SOLNONEXTipoRk.Tipi.Car_Prod__T And bTerzista = False Then
+              If NTSCStr(dttET.Rows(0).Item("et_tipork")) = NTSTipoRk.Tipi.Car_Prod__T And bTerzista = False Then
                 'manda l'RK  T con  ec_magorig = 0  
               Else
                 If NTSCStr(Drc("ec_statusmes")) = CStr(" ") OrElse NTSCStr(Drc("ec_statusmes")) = CStr("SC") Then
@@ -285,7 +285,7 @@ Partial Public Class CLEVEBOLL
                       Drc("ec_magorig") = nMagScarico
                       Drc("ec_qtaorig") = Drc("ec_quant")
                     Else
-                      ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 133911014003320681, _
+                      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133911014003320681, _
                                          "Si sta cercando di Salvare un documento con articoli Consumed che devono essere comunicati al MES con Causali che non aumetano la giacenza sul Magazzino 1 o 2.")))
                       Return False
 
@@ -428,7 +428,7 @@ Partial Public Class CLEVEBOLL
         If CheckAperturaSchetrasp(True, bDocAperturaSchetrasp) Then
           ' True means a transport card must be opened, and the caller is told by event. False
           ' with bDocAperturaSchetrasp set stops the save.
-          ThrowRemoteEvent(New SOLNONEXEventArgs("SCHEDATRAS:", ""))
+          ThrowRemoteEvent(New NTSEventArgs("SCHEDATRAS:", ""))
         Else
           If bDocAperturaSchetrasp = True Then
             Return False
@@ -505,7 +505,7 @@ Partial Public Class CLEVEBOLL
                                           , NTSCDate(dttET.Rows(0).Item("et_datregef")).ToShortDateString _
                                           , NTSCInt(dttET.Rows(0).Item("et_numregom")), "N", False, strMsgErrore _
                                           , dtSaldature) = False Then
-              If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+              If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
               Return False
             End If
           End If
@@ -517,7 +517,7 @@ Partial Public Class CLEVEBOLL
                                           , NTSCDate(dttET.Rows(0).Item("et_datregef")).ToShortDateString _
                                           , NTSCInt(dttET.Rows(0).Item("et_numrgin")), "N", False, strMsgErrore _
                                           , dtSaldature) = False Then
-              If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+              If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
               Return False
             End If
           End If
@@ -567,7 +567,7 @@ Partial Public Class CLEVEBOLL
               ' Any remaining link with a deferred collection code or a payment type above 2
               ' blocks the save.
               If dtSaldature.Select("sc_codincdiff > 0 or sc_tippaga > 2").Length > 0 Then 'solo pagamenti
-                If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+                If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
                 Return False
               End If
 
@@ -579,7 +579,7 @@ Partial Public Class CLEVEBOLL
               End If
               dtt.Clear()
               If nCon = 0 Then
-                If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+                If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
                 Return False
               End If
 
@@ -590,7 +590,7 @@ Partial Public Class CLEVEBOLL
                                                                  , NTSCInt(dr("sc_numpar")) _
                                                                  , NTSCInt(dr("sc_numrata")) _
                                                                  , dtt) = False Then
-                  If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+                  If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
                   Return False
                 End If
 
@@ -600,7 +600,7 @@ Partial Public Class CLEVEBOLL
                 ' instalment's registration.
                 If dtt.Rows.Count = 0 Then
                   If NTSCStr(dr("sc_flsaldato")) = "S" Then
-                    If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+                    If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
                     Return False
                   Else
                     dr("sc_flsaldato") = DBNull.Value
@@ -608,7 +608,7 @@ Partial Public Class CLEVEBOLL
                   End If
                 Else
                   If NTSCStr(dtt.Rows(0).Item("sc_flsaldato")) = "S" Then
-                    If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+                    If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
                     Return False
                   Else
                     dr("sc_dtsaldato") = NTSCDate(dtt.Rows(0).Item("sc_datreg"))
@@ -622,7 +622,7 @@ Partial Public Class CLEVEBOLL
                   If CType(oCleComm, CLELBMENU).TestPreCancellaRegistrazione(strDittaCorrente _
                                                          , NTSCDate(dr("sc_dtsaldato")).ToShortDateString _
                                                          , NTSCInt(dr("sc_rgsaldato")), "N", False) = False Then
-                    If strMsgErrore <> "" Then ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+                    If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
                     Return False
                   End If
                 End If
@@ -698,8 +698,8 @@ Partial Public Class CLEVEBOLL
                 strTesto = oApp.Tr(Me, 132575923930087702, _
                                    "Esistono dei messaggi nel file di log del programma di contabilizzazione stanziamenti. " & _
                                    "Salvataggio non avvenuto")
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", strTesto))
-                ThrowRemoteEvent(New SOLNONEXEventArgs("CALL_PROCESSSTART", oClePnsx.LogFileName))
+                ThrowRemoteEvent(New NTSEventArgs("", strTesto))
+                ThrowRemoteEvent(New NTSEventArgs("CALL_PROCESSSTART", oClePnsx.LogFileName))
                 Return False
               End If
             End If
@@ -721,14 +721,14 @@ Partial Public Class CLEVEBOLL
         ' On delete of a received intercompany document, the originating company's database must
         ' be reachable and its document updated. Otherwise the delete is refused.
         If oCldBoll.ICY_Connetti(dttET.Rows(0), bAllinIcy, strAllinIcyTipoCommand, strAllinIcyQuery, lAllinIcyConnAzi, AllinIcyCn) = False Then
-          ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129176049337099610, _
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129176049337099610, _
                                                                   "Il documento non può essere cancellato perchè non è possibile collegarsi" & vbCrLf & _
                                                                   "al db.azienda/ditta dove risiede il documento originario che lo ha generato (intercompany).")))
           Return False
         End If
 
         If oCldBoll.ICY_ModificaDocOrigine(False, dttET.Rows(0), bAllinIcy, strAllinIcyTipoCommand, strAllinIcyQuery, lAllinIcyConnAzi, AllinIcyCn, ds_Cnt_Rag) = False Then
-          ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129176049337099660, _
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129176049337099660, _
                                                                   "Il documento non può essere cancellato perchè non è possibile aggiornare" & vbCrLf & _
                                                                   "il documento originario che lo ha generato (intercompany).")))
           Return False
@@ -804,11 +804,11 @@ Partial Public Class CLEVEBOLL
         Dim strMsgMes As String = String.Empty
         ' Sales documents (A, B, C, F, S): each distinct pick note referenced by the rows is sent
         ' once with "DE".
-        If (strTipoRk = SOLNONEXTipoRk.Tipi.Fatt_Imm_Em__A _
-                OrElse strTipoRk = SOLNONEXTipoRk.Tipi.DDT_Em__B _
-                 OrElse strTipoRk = SOLNONEXTipoRk.Tipi.Corrispettivo__C _
-                  OrElse strTipoRk = SOLNONEXTipoRk.Tipi.Ric_Fisc_Em__F) _
-                     OrElse strTipoRk = SOLNONEXTipoRk.Tipi.Fatt_Ric_Fisc_Em__S Then
+        If (strTipoRk = NTSTipoRk.Tipi.Fatt_Imm_Em__A _
+                OrElse strTipoRk = NTSTipoRk.Tipi.DDT_Em__B _
+                 OrElse strTipoRk = NTSTipoRk.Tipi.Corrispettivo__C _
+                  OrElse strTipoRk = NTSTipoRk.Tipi.Ric_Fisc_Em__F) _
+                     OrElse strTipoRk = NTSTipoRk.Tipi.Fatt_Ric_Fisc_Em__S Then
 
 
           'INIZIO CHIAMATA INVIO--------------------------------------------------------------------------------------------
@@ -816,7 +816,7 @@ Partial Public Class CLEVEBOLL
           Dim dtt_nota1 As New DataTable
           Dim dtt_nota2 As New DataTable
           For Each dr_check_n As DataRow In dttEC.Select("ec_npnum <> 0")
-            Dim dto As DTOMGDOCU_Documento = SOLNONEXIstanziaDTO(Of DTOMGDOCU_Documento)()
+            Dim dto As DTOMGDOCU_Documento = NTSIstanziaDTO(Of DTOMGDOCU_Documento)()
             dto.strTipork = NTSCStr(dr_check_n("ec_nptipo"))
             dto.nAnno = NTSCInt(dr_check_n("ec_npanno"))
             dto.strSerie = NTSCStr(dr_check_n("ec_npserie"))
@@ -836,18 +836,18 @@ Partial Public Class CLEVEBOLL
 
           ' For W, ")" and T documents, rows of W or ")" type with a MES status are flagged xx_sel
           ' = "S" before sending.
-          If (strTipoRk = SOLNONEXTipoRk.Tipi.Nota_Prel__W OrElse strTipoRk = SOLNONEXTipoRk.Tipi.Nota_Arr__ParentesiChiusa) _
-            OrElse strTipoRk = SOLNONEXTipoRk.Tipi.Car_Prod__T Then
+          If (strTipoRk = NTSTipoRk.Tipi.Nota_Prel__W OrElse strTipoRk = NTSTipoRk.Tipi.Nota_Arr__ParentesiChiusa) _
+            OrElse strTipoRk = NTSTipoRk.Tipi.Car_Prod__T Then
             'CHIAMATA INVIO--------------------------------------------------------------------------------------------
             'Set di sel per impostare il campo xx_sel = "S" nelle righe da inviare
             For Each dr_sel As DataRow In dttEC.Select(String.Format("(ec_tipork IN ({0}, {1}))AND ec_statusmes <> ''", _
-                                                                      CStrSQL(SOLNONEXTipoRk.Tipi.Nota_Prel__W), _
-                                                                      CStrSQL(SOLNONEXTipoRk.Tipi.Nota_Arr__ParentesiChiusa)))
+                                                                      CStrSQL(NTSTipoRk.Tipi.Nota_Prel__W), _
+                                                                      CStrSQL(NTSTipoRk.Tipi.Nota_Arr__ParentesiChiusa)))
               dr_sel.Item("xx_sel") = "S"
             Next
 
             ' Direction "OU" for pick notes, "IN" for everything else.
-            bResInvioAMes = InvioAMes(StrRetCheckTipork, NTSCStr(IIf(NTSCStr(dttET.Rows(0).Item("et_tipork")) = SOLNONEXTipoRk.Tipi.Nota_Prel__W, "OU", "IN")), Nothing, strMsgMes)
+            bResInvioAMes = InvioAMes(StrRetCheckTipork, NTSCStr(IIf(NTSCStr(dttET.Rows(0).Item("et_tipork")) = NTSTipoRk.Tipi.Nota_Prel__W, "OU", "IN")), Nothing, strMsgMes)
 
           End If
         End If
@@ -856,10 +856,10 @@ Partial Public Class CLEVEBOLL
         ' These sends take place before oCldBoll.SalvaDocumento. A type-check message stops the
         ' save, while strMsgMes is only shown.
         If String.IsNullOrEmpty(StrRetCheckTipork) = False Then
-          ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 133052906819456783, StrRetCheckTipork)))
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133052906819456783, StrRetCheckTipork)))
           Return False
         ElseIf String.IsNullOrEmpty(strMsgMes) = False Then
-          ThrowRemoteEvent(New SOLNONEXEventArgs("MSG_INFO_POPUP", oApp.Tr(Me, 133863544938971131, strMsgMes)))
+          ThrowRemoteEvent(New NTSEventArgs("MSG_INFO_POPUP", oApp.Tr(Me, 133863544938971131, strMsgMes)))
         End If
 
       End If
@@ -924,7 +924,7 @@ Partial Public Class CLEVEBOLL
                 If oCldBoll.IPCL_ControllaQtaEvasaAssegnata(strDittaCorrente, NTSCInt(dttET.Rows(0).Item("et_magimp")), Dr_ecimp, dtt) Then
                   If dtt.Rows.Count > 0 Then
                     If NTSCDec(dtt.Rows(0)("xx_qtaass")) < NTSCDec(dtt.Rows(0)("mo_quaeva")) Then
-                      ThrowRemoteEvent(New SOLNONEXEventArgs("MSG_INFO", oApp.Tr(Me, 132434423480807768, _
+                      ThrowRemoteEvent(New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 132434423480807768, _
                       "Attenzione! Per la riga |" & (NTSCInt(Dr_ecimp.Item("ec_orriga"))) & _
                       "| dell'impegno di produzione |" & (NTSCInt(Dr_ecimp.Item("ec_ornum"))) & "/" & (NTSCStr(Dr_ecimp.Item("ec_orserie"))) & "/" & (NTSCInt(Dr_ecimp.Item("ec_anno"))) & _
                       "| la quantità evasa supera la quantità assegnata.")))
@@ -990,8 +990,8 @@ Partial Public Class CLEVEBOLL
                 NTSCInt(dttET.Rows(0).Item("et_numdoc")), String.Empty, 0, False, String.Empty)
           If oApp.Batch Then
             If Not DisabilitaMsgCambioNumDoc() Then
-              ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
-              ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 132672928714156930, _
+              ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
+              ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132672928714156930, _
                                                                        "Salvo il documento con il nuovo numero assegnato.")))
             End If
             ' Batch mode always re-runs the whole save, every check included, with the new number.
@@ -1007,7 +1007,7 @@ Partial Public Class CLEVEBOLL
         End If
         'FINE PATCH E MESSAGGIO
 
-        ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsgErrore))
+        ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
 
       End If
 
@@ -1057,7 +1057,7 @@ Partial Public Class CLEVEBOLL
               Else
                 strTesto = oApp.Tr(Me, 128872239266857867, _
                                    "La nota di prelievo non sembra allineata con il picking. Il picking non verrà cancellato")
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", strTesto))
+                ThrowRemoteEvent(New NTSEventArgs("", strTesto))
               End If
               dtt.Clear()
             End If
@@ -1075,7 +1075,7 @@ Partial Public Class CLEVEBOLL
               Else
                 strTesto = oApp.Tr(Me, 128872841332073036, _
                                    "Il documento non sembra allineato con il ricevimento. Il ricevimento non verrà cancellato.")
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", strTesto))
+                ThrowRemoteEvent(New NTSEventArgs("", strTesto))
               End If
               dtt.Clear()
             End If
@@ -1102,7 +1102,7 @@ Partial Public Class CLEVEBOLL
 
                   Dim bDoit As Boolean = False
                   If strProgChiamante <> "BERMPICK" Then
-                    evt = New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 129658225390282636, "Generare il file di picking?"))
+                    evt = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 129658225390282636, "Generare il file di picking?"))
                     ThrowRemoteEvent(evt)
                     If evt.RetValue = "YES" Then bDoit = True
                   Else
@@ -1120,10 +1120,10 @@ Partial Public Class CLEVEBOLL
                   End If
 
                 ElseIf NTSCInt(dttET.Rows(0).Item("et_idpick")) <> 0 And Not bInCreaDocDaGnor Then
-                  ThrowRemoteEvent(New SOLNONEXEventArgs("MSG_INFO", oApp.Tr(Me, 129967712049375000, _
+                  ThrowRemoteEvent(New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 129967712049375000, _
                                                 "Il picking non può essere generato in quanto risulta già generato precedentemente.")))
                 ElseIf dttET.Rows(0).Item("et_vistato").ToString = "S" And Not bInCreaDocDaGnor Then
-                  ThrowRemoteEvent(New SOLNONEXEventArgs("MSG_INFO", oApp.Tr(Me, 129967711782187500, _
+                  ThrowRemoteEvent(New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 129967711782187500, _
                                                 "Non è possibile generare il picking sulle note di prelievo vistate.")))
                 End If
               End If
@@ -1141,7 +1141,7 @@ Partial Public Class CLEVEBOLL
 
           'gestione articoli su Codice Arfo
           If CreaArticoliSuCodarfo(NTSCInt(dttET.Rows(0).Item("et_conto")), dtCodArfo) Then
-            Dim msg As SOLNONEXEventArgs = New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 132272862194363938, "Procedere con la creazione degli articoli cliente/fornitore inesistenti?"))
+            Dim msg As NTSEventArgs = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 132272862194363938, "Procedere con la creazione degli articoli cliente/fornitore inesistenti?"))
             ThrowRemoteEvent(msg)
             If msg.RetValue = "YES" Then
               For Each Drc As DataRow In dtCodArfo.Rows
@@ -1154,7 +1154,7 @@ Partial Public Class CLEVEBOLL
     "ATTENZIONE" & vbCrLf & "Il 'Cod. Corrispondente': '" & NTSCStr(Drc("ec_codarfo")) & _
     "' NON è stato inserito," & vbCrLf & "in quanto nè è già presente un'altro per il cliente/fornitore: '" & NTSCInt(dttET.Rows(0).Item("et_conto")) & _
     "' e l'articolo: '" & NTSCStr(Drc("ec_codart")) & "'.")
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", strTesto))
+                    ThrowRemoteEvent(New NTSEventArgs("", strTesto))
                   End If
                 End If
               Next
@@ -1204,7 +1204,7 @@ Partial Public Class CLEVEBOLL
           ' A year of 0 means the document date falls outside every fiscal year, so no accounting
           ' takes place.
           If nAnnoCompetenzaNewDoc = 0 Then
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 132545004386263772, _
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132545004386263772, _
                                                                      "Attenzione!" & vbCrLf & _
                                                                      "La data del documento (|" & _
                                                                      NTSCDate(dttET.Rows(0).Item("et_datdoc")).ToShortDateString & "|)" & vbCrLf & _
@@ -1224,10 +1224,10 @@ Partial Public Class CLEVEBOLL
             oCldBoll.ValCodiceDb(NTSCInt(dttET.Rows(0).Item("et_tipobf")).ToString, strDittaCorrente, "TABTPBF", "N", , dtt)
             ' The log prompt is skipped for types with tb_tprofor = "S".
             If oClePnfa.LogError And NTSCStr(dtt.Rows(0).Item("tb_tprofor")) <> "S" Then
-              Dim evt_log As New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 127940796626250000, "Esistono dei messaggi nel file di log del programma di contabilizzazione. Visualizzare il file?"))
+              Dim evt_log As New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 127940796626250000, "Esistono dei messaggi nel file di log del programma di contabilizzazione. Visualizzare il file?"))
               ThrowRemoteEvent(evt_log)
               If evt_log.RetValue = "YES" Then
-                ThrowRemoteEvent(New SOLNONEXEventArgs("CALL_PROCESSSTART", oClePnfa.LogFileName))
+                ThrowRemoteEvent(New NTSEventArgs("CALL_PROCESSSTART", oClePnfa.LogFileName))
               End If
             End If
             '-------------------------------//////////-------------------------------
@@ -1254,10 +1254,10 @@ Partial Public Class CLEVEBOLL
                                                       , NTSCInt(dttET.Rows(0).Item("et_numdoc"))})
               End If
               If oCleFecons.LogError Then
-                Dim evt_log As New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 131680903582473521, "Esistono dei messaggi nel file di log del programma di generazione fattura elettronica. Visualizzare il file?"))
+                Dim evt_log As New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 131680903582473521, "Esistono dei messaggi nel file di log del programma di generazione fattura elettronica. Visualizzare il file?"))
                 ThrowRemoteEvent(evt_log)
                 If evt_log.RetValue = "YES" Then
-                  ThrowRemoteEvent(New SOLNONEXEventArgs("CALL_PROCESSSTART", oCleFecons.LogFileName))
+                  ThrowRemoteEvent(New NTSEventArgs("CALL_PROCESSSTART", oCleFecons.LogFileName))
                 End If
               End If
             Else
@@ -1270,10 +1270,10 @@ Partial Public Class CLEVEBOLL
                                                        , NTSCInt(dttET.Rows(0).Item("et_numdoc"))})
               End If
               If oCleFecons.LogError Then
-                Dim evt_log As New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 131916936643871425, "Esistono dei messaggi nel file di log del programma di generazione fattura elettronica. Visualizzare il file?"))
+                Dim evt_log As New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 131916936643871425, "Esistono dei messaggi nel file di log del programma di generazione fattura elettronica. Visualizzare il file?"))
                 ThrowRemoteEvent(evt_log)
                 If evt_log.RetValue = "YES" Then
-                  ThrowRemoteEvent(New SOLNONEXEventArgs("CALL_PROCESSSTART", oCleFecons.LogFileName))
+                  ThrowRemoteEvent(New NTSEventArgs("CALL_PROCESSSTART", oCleFecons.LogFileName))
                 End If
               End If
             End If
@@ -1293,7 +1293,7 @@ Partial Public Class CLEVEBOLL
 
       If blnret And strState <> "D" Then
 
-        ThrowRemoteEvent(New SOLNONEXEventArgs("DocSalvato", ""))
+        ThrowRemoteEvent(New NTSEventArgs("DocSalvato", ""))
 
         If bGeneraAllole Then
           With dttET.Rows(0)

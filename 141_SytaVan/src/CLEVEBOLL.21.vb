@@ -56,7 +56,7 @@ Partial Public Class CLEVEBOLL
         For k = 0 To drwMovMatr.Length - 1
           ' A placeholder serial blocks the save at once, before any quantity is compared.
           If NTSCStr(drwMovMatr(k).Item("mma_matric")) = "MATR_FITTIZIA" Then
-						Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 133020835697162763, "Attenzione!" & vbCrLf & _
+						Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133020835697162763, "Attenzione!" & vbCrLf & _
 																																				"Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & "|, nella riga |" & drwECMatr(i).Item("ec_riga").ToString & _
 																																				"|, sono state associate matricole con codice 'MATR_FITTIZIA'." & vbCrLf & _
 																																				"Verificare e correggere il dettaglio prima di salvare il documento.")))
@@ -74,7 +74,7 @@ Partial Public Class CLEVEBOLL
 					If Not ((dttET.Rows(0).Item("et_tipork").ToString = "W" OrElse dttET.Rows(0).Item("et_tipork").ToString = ")") AndAlso _
             (dttET.Rows(0).Item("et_tipork").ToString <> "W" OrElse nGestioneMatricSuNoteDiPrel <> 2) AndAlso _
             (dttET.Rows(0).Item("et_tipork").ToString <> ")" OrElse nGestioneMatricSuNoteDiArrivo <> 2)) Then
-						Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667413706718750, "Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & _
+						Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667413706718750, "Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & _
 																																				"|, nella riga |" & drwECMatr(i).Item("ec_riga").ToString & _
 																																				"|, non sono state indicate quantità corrette nel dettaglio matricole (oppure dettaglio matricole non inserito).")))
 						Return False
@@ -85,7 +85,7 @@ Partial Public Class CLEVEBOLL
             ' Outside silent mode only an excess is refused. A line quantity of 5 passes with
             ' serials totalling 3 and is blocked with serials totalling 6.
             If QuantMov > NTSCDec(drwECMatr(i).Item("ec_quant")) Then
-							Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667413694062500, "Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & _
+							Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667413694062500, "Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & _
 																																					"|, nella riga |" & drwECMatr(i).Item("ec_riga").ToString & _
 																																					"|, sono state indicate quantità diverse rispetto al dettaglio matricole (oppure dettaglio matricole non inserito).")))
 							Return False
@@ -106,7 +106,7 @@ Partial Public Class CLEVEBOLL
             QuantMov += NTSCDec(drwMovMatr(k).Item("mma_quant"))
           Next k
           If NTSCDec(drwECMatr(i).Item("ec_quant")) <> QuantMov Then
-						Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667419066406250, "Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & _
+						Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667419066406250, "Per l'articolo |" & drwECMatr(i).Item("ec_codart").ToString & _
 																																				"|, nella riga |" & drwECMatr(i).Item("ec_riga").ToString & _
 																																				"| dello SCARICO DI PRODUZIONE (associata alla riga |" & drwECMatr(i).Item("ec_prriga").ToString & "| del CARICO DI PRODUZIONE), sono state indicate quantità diverse rispetto al dettaglio matricole.")))
             Return False
@@ -175,7 +175,7 @@ Partial Public Class CLEVEBOLL
 										If dtbTabccont.Select("rl_codart = " & CStrSQL(drwECMatr(i).Item("ec_codart")) & _
 											" and rl_coddest = " & NTSCInt(dttET.Rows(0).Item("et_coddest")) & _
 											" and rl_matric = " & CStrSQL(drwMovMatr(k).Item("mma_matric"))).Length = 0 Then
-										Dim oMsgRequest As New SOLNONEXEventArgs("MSG_NOYES", oApp.Tr(Me, 131559912291638120, "Attenzione! Almeno una delle matricole indicate nel" & vbCrLf &
+										Dim oMsgRequest As New NTSEventArgs("MSG_NOYES", oApp.Tr(Me, 131559912291638120, "Attenzione! Almeno una delle matricole indicate nel" & vbCrLf &
 																	"documento di reso non appartiene al parco del cliente/destinazione" & vbCrLf &
 																	"proseguire ugualmente?"))
 										Me.ThrowRemoteEvent(oMsgRequest)
@@ -228,7 +228,7 @@ Partial Public Class CLEVEBOLL
       '***********************************************************************
 			drwLavce = dttLAVCENT.Select("lce_codcent = 0")
 			If drwLavce.Length > 0 Then
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667442464531250, "La riga di LAVORAZIONE |" & drwLavce(0).Item("lce_rigaa").ToString & "|, associata alla riga |" & drwLavce(0).Item("lce_riga").ToString & "| del CARICO DI PRODUZIONE, possiede il Codice centro pari a 0.")))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667442464531250, "La riga di LAVORAZIONE |" & drwLavce(0).Item("lce_rigaa").ToString & "|, associata alla riga |" & drwLavce(0).Item("lce_riga").ToString & "| del CARICO DI PRODUZIONE, possiede il Codice centro pari a 0.")))
 				Return False
 			Else
         For Each xRigaLavora As DataRow In dttLAVCENT.Rows
@@ -239,11 +239,11 @@ Partial Public Class CLEVEBOLL
               ' A centre whose tb_predomin is "U" must carry zero execution and setup time.
               If NTSCStr(dtbXCent.Rows(0).Item("tb_predomin")) = "U" Then
                 If NTSCDec(xRigaLavora.Item("lce_tempese")) <> 0 Then
-									Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 132339141579585345, "La riga di LAVORAZIONE |" & xRigaLavora.Item("lce_rigaa").ToString & "|, associata alla riga |" & xRigaLavora.Item("lce_riga").ToString & "| del CARICO DI PRODUZIONE, il tempo esecuzione deve essere 0")))
+									Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132339141579585345, "La riga di LAVORAZIONE |" & xRigaLavora.Item("lce_rigaa").ToString & "|, associata alla riga |" & xRigaLavora.Item("lce_riga").ToString & "| del CARICO DI PRODUZIONE, il tempo esecuzione deve essere 0")))
 									Return False
 								End If
                 If NTSCDec(xRigaLavora.Item("lce_tempatte")) <> 0 Then
-									Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 132339141616197879, "La riga di LAVORAZIONE |" & xRigaLavora.Item("lce_rigaa").ToString & "|, associata alla riga |" & xRigaLavora.Item("lce_riga").ToString & "| del CARICO DI PRODUZIONE, il tempo attrezzaggio deve essere 0")))
+									Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132339141616197879, "La riga di LAVORAZIONE |" & xRigaLavora.Item("lce_rigaa").ToString & "|, associata alla riga |" & xRigaLavora.Item("lce_riga").ToString & "| del CARICO DI PRODUZIONE, il tempo attrezzaggio deve essere 0")))
 									Return False
 								End If
               End If
@@ -253,14 +253,14 @@ Partial Public Class CLEVEBOLL
 
       If bTerzista Then
         'Per lavorazione c/terzi è obbligatorio dichiarare solo 1 lavoro per riga di carico
-        If Not oGroup.SOLNONEXGroupBy(dttLAVCENT, dtbTmpLav, "First(lce_riga) AS riga, Count(lce_riga) AS NumDuplicati", _
+        If Not oGroup.NTSGroupBy(dttLAVCENT, dtbTmpLav, "First(lce_riga) AS riga, Count(lce_riga) AS NumDuplicati", _
                                                         "", "lce_riga") Then Return False
 
 
 				' Only the first load row with more than one processing row is reported.
 				drwLavce = dtbTmpLav.Select("NumDuplicati > 1")
 				If drwLavce.Length > 0 Then
-					Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667445152500000, "Associata alla riga |" & drwLavce(0).Item("riga").ToString & _
+					Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667445152500000, "Associata alla riga |" & drwLavce(0).Item("riga").ToString & _
 																																					"| del CARICO DI PRODUZIONE esistono |" & drwLavce(0).Item("NumDuplicati").ToString & _
 																																					"| righe di LAVORAZIONE. Per le lavorazioni a terzisti è obbligatorio dichiarare una sola lavorazione per riga di carico.")))
 					Return False
@@ -270,7 +270,7 @@ Partial Public Class CLEVEBOLL
 				' commitment warehouse et_magimp.
 				drwLavce = dttLAVCENT.Select("xx_magterz <> " & NTSCInt(dttET.Rows(0).Item("et_magimp")).ToString)
 				If drwLavce.Length > 0 Then
-					Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667452207500000, "Per la riga |" & drwLavce(0).Item("lce_rigaa").ToString & _
+					Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667452207500000, "Per la riga |" & drwLavce(0).Item("lce_rigaa").ToString & _
 																																					"| delle LAVORAZIONI, associata alla riga |" & drwLavce(0).Item("lce_riga").ToString & _
 																																				"| del CARICO DI PRODUZIONE, il centro indicato non appartiene al terzista che ha eseguito la lavorazione (magazzino impegni di testata diverso dal magazzino indicato nel centro di lavoro collegato alla lavorazione).")))
 					Return False
@@ -280,7 +280,7 @@ Partial Public Class CLEVEBOLL
         dtbTmpLav.Clear()
         ' Grouping by warehouse means each warehouse is looked up once. The message then names the
         ' first processing row using it.
-        If Not oGroup.SOLNONEXGroupBy(dttLAVCENT, dtbTmpLav, "xx_magterz", "", "xx_magterz") Then Return False
+        If Not oGroup.NTSGroupBy(dttLAVCENT, dtbTmpLav, "xx_magterz", "", "xx_magterz") Then Return False
 
         For ii = 0 To dtbTmpLav.Rows.Count - 1
           oCldBoll.ValCodiceDb(NTSCInt(dtbTmpLav.Rows(ii).Item("xx_magterz")).ToString, strDittaCorrente, _
@@ -290,7 +290,7 @@ Partial Public Class CLEVEBOLL
               ' processing may not use.
               If dtbMagaRow.Rows(0).Item("tb_flclavo").ToString <> " " And dtbMagaRow.Rows(0).Item("tb_flclavo").ToString <> "C" Then
                 drwLavce = dttLAVCENT.Select("xx_magterz = " & NTSCInt(dtbTmpLav.Rows(ii).Item("xx_magterz")).ToString)
-								Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128667456535000000, "La riga di LAVORAZIONE |" & drwLavce(0).Item("lce_rigaa").ToString & _
+								Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667456535000000, "La riga di LAVORAZIONE |" & drwLavce(0).Item("lce_rigaa").ToString & _
 																																					"|, associata alla riga |" & drwLavce(0).Item("lce_riga").ToString & _
 																																					"| del CARICO DI PRODUZIONE, indica un Codice centro con magazzino di tipo terzista. Sono consentite solo lavorazioni interne.")))
 								Return False
@@ -324,7 +324,7 @@ Partial Public Class CLEVEBOLL
 		Dim decTotContV As Decimal = 0
 		Dim decTotContValV As Decimal = 0
 		Dim ii As Integer = 0
-		Dim oMsgRequest As SOLNONEXEventArgs = Nothing
+		Dim oMsgRequest As NTSEventArgs = Nothing
 		Dim drwEC() As DataRow = Nothing
 		Dim rowTabcove As DataRow = Nothing
 		Dim dtbAnagra As New DataTable
@@ -348,7 +348,7 @@ Partial Public Class CLEVEBOLL
             If Not oCldBoll.ValCodiceDb(rowTabcove.Item("tb_concove").ToString, strDittaCorrente, "ANAGRA", "N",
                                         "", dtbAnagra, "", "", "") Then Return False
             If NTSCStr(dtbAnagra.Rows(0).Item("an_flci")) <> " " Then
-              oMsgRequest = New SOLNONEXEventArgs("MSG_NOYES", oApp.Tr(Me, 131799126078351728, "ATTENZIONE: con 'Sblocca castelletti' spuntato, nella registrazione in contabilità non verranno rilevati i movimenti di CA. Proseguire?"))
+              oMsgRequest = New NTSEventArgs("MSG_NOYES", oApp.Tr(Me, 131799126078351728, "ATTENZIONE: con 'Sblocca castelletti' spuntato, nella registrazione in contabilità non verranno rilevati i movimenti di CA. Proseguire?"))
               Me.ThrowRemoteEvent(oMsgRequest)
               If oMsgRequest.RetValue = "NO" Then
                 Return False

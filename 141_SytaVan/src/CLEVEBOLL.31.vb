@@ -26,7 +26,7 @@ Partial Public Class CLEVEBOLL
 			' Without control types the user is told and the save goes on. No line is flagged for
 			' inspection.
 			If oCldBoll.CheckRkinTabtcon(strDittaCorrente) = False Then
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129394988289531250, "Gestione collaudi: nella tabella dei tipi di controlli non sono presenti record. Non verranno generate le eventuali schede collaudo.")))
+				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129394988289531250, "Gestione collaudi: nella tabella dei tipi di controlli non sono presenti record. Non verranno generate le eventuali schede collaudo.")))
 				Return True
 			End If
 
@@ -81,7 +81,7 @@ Partial Public Class CLEVEBOLL
 			' that an already-inspected row was found.
 			If cMsg.Length > "Attenzione!".Length Then
 				'Chiedo se proseguire con il salvataggio della scheda
-				Dim nRet As New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 129394988289531250,
+				Dim nRet As New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 129394988289531250,
 					cMsg & vbCrLf & "Proseguire con il salvataggio del documento?"))
 				ThrowRemoteEvent(nRet)
 				If nRet.RetValue = "NO" Then
@@ -127,7 +127,7 @@ Partial Public Class CLEVEBOLL
 		Try
 
 			'Prenotazioni TC
-			If Not oGroup.SOLNONEXGroupBy(dttEC, dttTmpEC, "ec_ortipo, ec_oranno, ec_orserie, ec_ornum, ec_orriga, MAX(ec_salcon) as ec_salcon", "ec_ornum > 0 AND xxo_codtagl <> 0", "ec_ortipo, ec_oranno, ec_orserie, ec_ornum, ec_orriga") Then Return False
+			If Not oGroup.NTSGroupBy(dttEC, dttTmpEC, "ec_ortipo, ec_oranno, ec_orserie, ec_ornum, ec_orriga, MAX(ec_salcon) as ec_salcon", "ec_ornum > 0 AND xxo_codtagl <> 0", "ec_ortipo, ec_oranno, ec_orserie, ec_ornum, ec_orriga") Then Return False
 			If dttTmpEC.Rows.Count = 0 Then Return True
 
 			For nIdx = 1 To 24
@@ -149,7 +149,7 @@ Partial Public Class CLEVEBOLL
 				Next
 				If cRighe.Length > 0 Then cRighe = cRighe.Substring(0, cRighe.Length - 2)
 
-				If Not oGroup.SOLNONEXGroupBy(dttECTC, DttAggregaTmpEC, cCampiSum, "ec_riga IN (" & cRighe & ")", "") Then Return False
+				If Not oGroup.NTSGroupBy(dttECTC, DttAggregaTmpEC, cCampiSum, "ec_riga IN (" & cRighe & ")", "") Then Return False
 				For nIdx = 1 To 24
 					riga("QuaEva" & nIdx.ToString("00")) = DttAggregaTmpEC.Rows(0)("QuaEva" & nIdx.ToString("00"))
 				Next
@@ -173,9 +173,9 @@ Partial Public Class CLEVEBOLL
 						'Righe da bloccare
 						If dttET.Rows(0).Item("et_tipork").ToString = "W" OrElse
 						dttET.Rows(0).Item("et_tipork").ToString = ")" Then
-							ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129560829164482422, "E' obbligatorio prenotare a saldo la riga | " & riga("ec_orriga").ToString & "| del |" & DescrTiporkOr(riga("ec_ortipo").ToString) & "| n° |" & riga("ec_ornum").ToString & "| in quanto la quantità evasa, meno la prenotata, della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente ordinata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
+							ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129560829164482422, "E' obbligatorio prenotare a saldo la riga | " & riga("ec_orriga").ToString & "| del |" & DescrTiporkOr(riga("ec_ortipo").ToString) & "| n° |" & riga("ec_ornum").ToString & "| in quanto la quantità evasa, meno la prenotata, della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente ordinata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
 						Else
-							ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129560826879599609, "E' obbligatorio evadere a saldo la riga | " & riga("ec_orriga").ToString & "| del |" & DescrTiporkOr(riga("ec_ortipo").ToString) & "| n° |" & riga("ec_ornum").ToString & "| in quanto la quantità evasa della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente ordinata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
+							ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129560826879599609, "E' obbligatorio evadere a saldo la riga | " & riga("ec_orriga").ToString & "| del |" & DescrTiporkOr(riga("ec_ortipo").ToString) & "| n° |" & riga("ec_ornum").ToString & "| in quanto la quantità evasa della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente ordinata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
 						End If
 						Return False
 					End If
@@ -191,7 +191,7 @@ Partial Public Class CLEVEBOLL
 			nIdx = 0
 			nDL = 0
 
-			If Not oGroup.SOLNONEXGroupBy(dttEC, dttTmpEC, "ec_nptipo, ec_npanno, ec_npserie, ec_npnum, ec_npriga, MAX(ec_npsalcon) as ec_npsalcon", "ec_npnum > 0 AND xxo_codtagl <> 0", "ec_nptipo, ec_npanno, ec_npserie, ec_npnum, ec_npriga") Then Return False
+			If Not oGroup.NTSGroupBy(dttEC, dttTmpEC, "ec_nptipo, ec_npanno, ec_npserie, ec_npnum, ec_npriga, MAX(ec_npsalcon) as ec_npsalcon", "ec_npnum > 0 AND xxo_codtagl <> 0", "ec_nptipo, ec_npanno, ec_npserie, ec_npnum, ec_npriga") Then Return False
 			If dttTmpEC.Rows.Count = 0 Then Return True
 
 			For nIdx = 1 To 24
@@ -211,7 +211,7 @@ Partial Public Class CLEVEBOLL
 				Next
 				If cRighe.Length > 0 Then cRighe = cRighe.Substring(0, cRighe.Length - 2)
 
-				If Not oGroup.SOLNONEXGroupBy(dttECTC, DttAggregaTmpEC, cCampiSum, "ec_riga IN (" & cRighe & ")", "") Then Return False
+				If Not oGroup.NTSGroupBy(dttECTC, DttAggregaTmpEC, cCampiSum, "ec_riga IN (" & cRighe & ")", "") Then Return False
 				For nIdx = 1 To 24
 					riga("QuaEva" & nIdx.ToString("00")) = DttAggregaTmpEC.Rows(0)("QuaEva" & nIdx.ToString("00"))
 				Next
@@ -228,9 +228,9 @@ Partial Public Class CLEVEBOLL
 					If nDL < 0 And NTSCStr(riga("ec_npsalcon")) = "C" Then
 						'Righe da bloccare
 						If NTSCStr(riga("ec_nptipo")) = "W" Then
-							ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129560836798134766, "E' obbligatorio evadere a saldo la riga | " & riga("ec_npriga").ToString & "| della NOTA DI PRELIEVO n° |" & riga("ec_npnum").ToString & "| in quanto la quantità evasa della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente prenotata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
+							ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129560836798134766, "E' obbligatorio evadere a saldo la riga | " & riga("ec_npriga").ToString & "| della NOTA DI PRELIEVO n° |" & riga("ec_npnum").ToString & "| in quanto la quantità evasa della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente prenotata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
 						Else
-							ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 133159337218880844, "E' obbligatorio evadere a saldo la riga | " & riga("ec_npriga").ToString & "| della NOTA DI ARRIVO n° |" & riga("ec_npnum").ToString & "| in quanto la quantità evasa della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente prenotata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
+							ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133159337218880844, "E' obbligatorio evadere a saldo la riga | " & riga("ec_npriga").ToString & "| della NOTA DI ARRIVO n° |" & riga("ec_npnum").ToString & "| in quanto la quantità evasa della taglia di indice |" & nIdx.ToString & "| supera la quantità originariamente prenotata di tale taglia (differenza |" & (nDL * -1).ToString(oApp.FormatImporti) & "|)")))
 						End If
 						Return False
 					End If
@@ -252,7 +252,7 @@ Partial Public Class CLEVEBOLL
 	Public Overridable Function TestPreSalvaTestmag_CheckRighePrezzoAZero() As Boolean
 		Dim cFiltro As String = ""
 		Dim Righe() As DataRow = Nothing
-		Dim myArg As SOLNONEXEventArgs = Nothing
+		Dim myArg As NTSEventArgs = Nothing
 
 		Try
 #Region "Check prezzo"
@@ -303,7 +303,7 @@ Partial Public Class CLEVEBOLL
 
 					cFiltro &= oApp.Tr(Me, 130108422286671297, vbCrLf & "Confermare ugualmente?")
 
-					myArg = New SOLNONEXEventArgs("MSG_NOYES", cFiltro)
+					myArg = New NTSEventArgs("MSG_NOYES", cFiltro)
 					ThrowRemoteEvent(myArg)
 					' Only a "NO" answer cancels the save.
 					If myArg.RetValue = "NO" Then Return False
@@ -323,7 +323,7 @@ Partial Public Class CLEVEBOLL
 	Public Overridable Function TestPreSalvaTestmag_CheckRigheQuantAZero() As Boolean
 		Dim cFiltro As String = ""
 		Dim Righe() As DataRow = Nothing
-		Dim myArg As SOLNONEXEventArgs = Nothing
+		Dim myArg As NTSEventArgs = Nothing
 
 		Try
 #Region "Check quantità"
@@ -358,7 +358,7 @@ Partial Public Class CLEVEBOLL
 
 			cFiltro &= oApp.Tr(Me, 130108422286671297, vbCrLf & "Confermare ugualmente?")
 
-			myArg = New SOLNONEXEventArgs("MSG_NOYES", cFiltro)
+			myArg = New NTSEventArgs("MSG_NOYES", cFiltro)
 			ThrowRemoteEvent(myArg)
 			If myArg.RetValue = "NO" Then Return False
 #End Region

@@ -25,9 +25,9 @@ Partial Public Class CLEVEBOLL
                               NTSCStr(dttET.Rows(0).Item("et_serie")),
                               NTSCInt(dttET.Rows(0).Item("et_numdoc"))) Then
                     If strState = "D" Then
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128523808025230000, "Il documento che si cerca di eliminare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523808025230000, "Il documento che si cerca di eliminare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
                     Else
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128523810613114000, "Il documento che si cerca di salvare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523810613114000, "Il documento che si cerca di salvare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
                     End If
                     Return False
                 End If
@@ -39,9 +39,9 @@ Partial Public Class CLEVEBOLL
                     ' that document's timestamp.
                     If dtTimeStampDocU <> oCldBoll.GetTimeStampTestmag(strDittaCorrente, "U", NTSCInt(dttET.Rows(0).Item("et_anno")), NTSCStr(dttET.Rows(0).Item("et_serie")), NTSCInt(dttET.Rows(0).Item("et_numdoc"))) Then
                         If strState = "D" Then
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128523811414174000, "Il documento (SCARICO A PRODUZIONE) che si cerca di eliminare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523811414174000, "Il documento (SCARICO A PRODUZIONE) che si cerca di eliminare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
                         Else
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128523811401070000, "Il documento (SCARICO A PRODUZIONE) che si cerca di salvare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523811401070000, "Il documento (SCARICO A PRODUZIONE) che si cerca di salvare è stato modificato da un altro utente o sessione. E' possibile solo ripristinare.")))
                         End If
                         Return False
                     End If
@@ -62,9 +62,9 @@ Partial Public Class CLEVEBOLL
                         If bNew Then
                             ' A series of " " is shown as the number alone. Otherwise the message
                             ' shows number/series, for example "25/A".
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128668279728125000, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128668279728125000, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
                         Else
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129670513651826689, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129670513651826689, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
                         End If
                         Return False
                     End If
@@ -80,9 +80,9 @@ Partial Public Class CLEVEBOLL
                             rowsC = dttECIMP.Select("ec_ortipo = " & CStrSQL(dtCoperd.Rows(0).Item("mo_tipork").ToString) & " AND ec_oranno = " & dtCoperd.Rows(0).Item("mo_anno").ToString &
                                                 " AND ec_orserie = " & CStrSQL(dtCoperd.Rows(0).Item("mo_serie").ToString) & " AND ec_ornum = " & dtCoperd.Rows(0).Item("mo_numord").ToString & " AND ec_orriga = " & dtCoperd.Rows(0).Item("mo_riga").ToString)
                             If Not bNew Then
-                                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128668311053437500, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
+                                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128668311053437500, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
                             Else
-                                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129670531366466489, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
+                                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129670531366466489, "La riga |" & rowsC(0).Item("ec_orriga").ToString & "| dell'|" & DescrTiporkOr(rowsC(0).Item("ec_ortipo").ToString) & "| n° |" & IIf(rowsC(0).Item("ec_orserie").ToString = " ", rowsC(0).Item("ec_ornum").ToString, rowsC(0).Item("ec_ornum").ToString & "/" & rowsC(0).Item("ec_orserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
                             End If
                             Return False
                         End If
@@ -98,9 +98,9 @@ Partial Public Class CLEVEBOLL
                                             " AND ec_npserie = " & CStrSQL(dtCoperd.Rows(0).Item("mm_serie").ToString) & " AND ec_npnum = " & dtCoperd.Rows(0).Item("mm_numdoc").ToString & " AND ec_npriga = " & dtCoperd.Rows(0).Item("mm_riga").ToString)
 
                         If Not bNew Then
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128668311027031250, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128668311027031250, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
                         Else
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129670518290194490, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129670518290194490, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
                         End If
                         Return False
                     End If
@@ -114,9 +114,9 @@ Partial Public Class CLEVEBOLL
                             rowsC = dttECIMP.Select("ec_nptipo = " & CStrSQL(dtCoperd.Rows(0).Item("mm_tipork").ToString) & " AND ec_npanno = " & dtCoperd.Rows(0).Item("mm_anno").ToString &
                                                 " AND ec_npserie = " & CStrSQL(dtCoperd.Rows(0).Item("mm_serie").ToString) & " AND ec_npnum = " & dtCoperd.Rows(0).Item("mm_numdoc").ToString & " AND ec_npriga = " & dtCoperd.Rows(0).Item("mm_riga").ToString)
                             If Not bNew Then
-                                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128668321151562500, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
+                                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128668321151562500, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
                             Else
-                                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129670532535251603, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
+                                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129670532535251603, "La riga |" & rowsC(0).Item("ec_npriga").ToString & "| della Nota di prelievo n° |" & IIf(rowsC(0).Item("ec_npserie").ToString = " ", rowsC(0).Item("ec_npnum").ToString, rowsC(0).Item("ec_npnum").ToString & "/" & rowsC(0).Item("ec_npserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| degli Scarichi a produzione" & vbCrLf & "collegata alla riga n° |" & rowsC(0).Item("ec_prriga").ToString & "| del Carico a produzione)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
                             End If
                             Return False
                         End If
@@ -143,9 +143,9 @@ Partial Public Class CLEVEBOLL
                                     strDescTipo = oApp.Tr(Me, 128668321923593750, "La FATT. RICEVUTA FISCALE")
                             End Select
                             If Not bNew Then
-                                ThrowRemoteEvent(New SOLNONEXEventArgs("", strDescTipo & oApp.Tr(Me, 128668321125937500, " n° |" & IIf(rowsC(0).Item("ec_prserie").ToString = " ", rowsC(0).Item("ec_prnum").ToString, rowsC(0).Item("ec_prnum").ToString & "/" & rowsC(0).Item("ec_prserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
+                                ThrowRemoteEvent(New NTSEventArgs("", strDescTipo & oApp.Tr(Me, 128668321125937500, " n° |" & IIf(rowsC(0).Item("ec_prserie").ToString = " ", rowsC(0).Item("ec_prnum").ToString, rowsC(0).Item("ec_prnum").ToString & "/" & rowsC(0).Item("ec_prserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla.")))
                             Else
-                                ThrowRemoteEvent(New SOLNONEXEventArgs("", strDescTipo & oApp.Tr(Me, 129670533282096687, " n° |" & IIf(rowsC(0).Item("ec_prserie").ToString = " ", rowsC(0).Item("ec_prnum").ToString, rowsC(0).Item("ec_prnum").ToString & "/" & rowsC(0).Item("ec_prserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
+                                ThrowRemoteEvent(New NTSEventArgs("", strDescTipo & oApp.Tr(Me, 129670533282096687, " n° |" & IIf(rowsC(0).Item("ec_prserie").ToString = " ", rowsC(0).Item("ec_prnum").ToString, rowsC(0).Item("ec_prnum").ToString & "/" & rowsC(0).Item("ec_prserie").ToString).ToString & "|" & vbCrLf & "(nella riga n° |" & rowsC(0).Item("ec_riga").ToString & "| del corpo)" & vbCrLf & "è stata modificata da un'altra sessione o utente." & vbCrLf & "Eliminarla e riselezionarla oppure riaprire il documento.")))
                             End If
                             Return False
                         End If
@@ -170,7 +170,7 @@ Partial Public Class CLEVEBOLL
     ''' </summary>
     Public Overridable Function CheckCancelDocRiga(ByVal strTipo As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, Optional ByVal lRiga As Integer = 0) As Boolean
         Dim dtDocRic As New DataTable, dtDocRes As New DataTable, dtDocCons As New DataTable
-        Dim evMsg As SOLNONEXEventArgs = Nothing
+        Dim evMsg As NTSEventArgs = Nothing
         Dim strMsg As String = ""
 
         Try
@@ -185,10 +185,10 @@ Partial Public Class CLEVEBOLL
                 ' the user is asked to confirm.
                 If bRendiBloccantiAlertCLavoro = True Then
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888552827839, "Impossibile procedere alla cancellazione.")
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsg))
+                    ThrowRemoteEvent(New NTSEventArgs("", strMsg))
                 Else
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128661151011718750, "Procedere ugualmente alla cancellazione?")
-                    evMsg = New SOLNONEXEventArgs("MSG_NOYES", strMsg)
+                    evMsg = New NTSEventArgs("MSG_NOYES", strMsg)
                     ThrowRemoteEvent(evMsg)
                     ' Only the answer "NO" stops the deletion. Any other reply moves on to the
                     ' next check.
@@ -200,10 +200,10 @@ Partial Public Class CLEVEBOLL
                 strMsg = oApp.Tr(Me, 128661151991250000, "Attenzione!" & vbCrLf & vbCrLf & "Questo documento/riga di carico in conto/lavoro è già utilizzato in altri documenti di scarico (primo documento rilevato: tipo |" & dtDocRes.Rows(0).Item("mm_tipork").ToString & "|, anno |" & dtDocRes.Rows(0).Item("mm_anno").ToString & "|, serie '|" & dtDocRes.Rows(0).Item("mm_serie").ToString & "|', numero |" & dtDocRes.Rows(0).Item("mm_numdoc").ToString & "|, riga |" & dtDocRes.Rows(0).Item("mm_riga").ToString & "|).")
                 If bRendiBloccantiAlertCLavoro = True Then
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888616631839, "Impossibile procedere alla cancellazione.")
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsg))
+                    ThrowRemoteEvent(New NTSEventArgs("", strMsg))
                 Else
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888694943839, "Procedere ugualmente alla cancellazione?")
-                    evMsg = New SOLNONEXEventArgs("MSG_NOYES", strMsg)
+                    evMsg = New NTSEventArgs("MSG_NOYES", strMsg)
                     ThrowRemoteEvent(evMsg)
                     If evMsg.RetValue = "NO" Then Return False
                 End If
@@ -215,10 +215,10 @@ Partial Public Class CLEVEBOLL
                     strMsg = oApp.Tr(Me, 128661156083906250, "Questo documento/riga di carico (produzione) in conto/lavoro è già utilizzato in altri documenti di scarico (primo documento rilevato: tipo |" & dtDocCons.Rows(0).Item("mm_tipork").ToString & "|, anno |" & dtDocCons.Rows(0).Item("mm_anno").ToString & "|, serie '|" & dtDocCons.Rows(0).Item("mm_serie").ToString & "|', numero |" & dtDocCons.Rows(0).Item("mm_numdoc").ToString & "|, riga |" & dtDocCons.Rows(0).Item("mm_riga").ToString & "|).")
                     If bRendiBloccantiAlertCLavoro = True Then
                         strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128661150871562500, "Impossibile procedere alla cancellazione.")
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", strMsg))
+                        ThrowRemoteEvent(New NTSEventArgs("", strMsg))
                     Else
                         strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888713663839, "Procedere ugualmente alla cancellazione?")
-                        evMsg = New SOLNONEXEventArgs("MSG_NOYES", strMsg)
+                        evMsg = New NTSEventArgs("MSG_NOYES", strMsg)
                         ThrowRemoteEvent(evMsg)
                         If evMsg.RetValue = "NO" Then Return False
                     End If
@@ -237,7 +237,7 @@ Partial Public Class CLEVEBOLL
     End Function
 
     Public Overridable Function InizProtocollo() As Boolean
-        Dim evMsg As SOLNONEXEventArgs
+        Dim evMsg As NTSEventArgs
         Dim strAppoggio As String = ""
 
         Try
@@ -251,7 +251,7 @@ Partial Public Class CLEVEBOLL
                 ' A register of 0 only raises a warning. No protocol number is requested, but the
                 ' header fields are still written below.
                 If nRegiva = 0 Then
-                    evMsg = New SOLNONEXEventArgs("", oApp.Tr(Me, 130631255784459802, "ATTENZIONE: nella tabella delle numerazioni ditta non è stato indicato il numero del reg. IVA da utilizzare per questo tipo di documento"))
+                    evMsg = New NTSEventArgs("", oApp.Tr(Me, 130631255784459802, "ATTENZIONE: nella tabella delle numerazioni ditta non è stato indicato il numero del reg. IVA da utilizzare per questo tipo di documento"))
                     ThrowRemoteEvent(evMsg)
                 End If
                 ' An empty protocol letter is stored as a single space. This matches the " "

@@ -39,8 +39,8 @@ Partial Public Class CLEVEBOLL
 
 				' A "C" document that has rows with xxo_esist 1 (sold) and rows with -1 (returned)
 				' at the same time is rejected.
-				Dim SOLNONEXEvent As New SOLNONEXEventArgs("", oApp.Tr(Me, 132048887420106464, "Un corrispettivo non può contenere sia resi che articoli venduti, creare un documento per la vendita e uno per i resi."))
-				Me.ThrowRemoteEvent(SOLNONEXEvent)
+				Dim NTSEvent As New NTSEventArgs("", oApp.Tr(Me, 132048887420106464, "Un corrispettivo non può contenere sia resi che articoli venduti, creare un documento per la vendita e uno per i resi."))
+				Me.ThrowRemoteEvent(NTSEvent)
 				Return False
 			End If
 
@@ -194,22 +194,22 @@ Partial Public Class CLEVEBOLL
 				' column and the general default are zero. The user is only told to set the type
 				' by hand, the header is left unchanged, and True is returned. Because of OrElse,
 				' Rows(0) is never read after a failed lookup.
-				Dim SOLNONEXEvent As New SOLNONEXEventArgs("MSG_INFO", oApp.Tr(Me, 132090554879575621, "Attenzione!" & vbCrLf &
+				Dim NTSEvent As New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 132090554879575621, "Attenzione!" & vbCrLf &
 																				"Si sta duplicando un documento |" &
 																				IIf(bIsTipoOrdineVal, "emesso", "ricevuto").ToString &
 																				"|" & vbCrLf & "in un documento |" &
 																				IIf(bIsNewTipoOrdineVal, "emesso", "ricevuto").ToString & "|." & vbCrLf & "Ricordarsi di aggiornare il Tipo Bolla/Fattura in testata documento."))
-				Me.ThrowRemoteEvent(SOLNONEXEvent)
+				Me.ThrowRemoteEvent(NTSEvent)
 				Return True
 			Else
-				Dim SOLNONEXEvent As New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, 132090561862567053, "Attenzione!" & vbCrLf &
+				Dim NTSEvent As New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 132090561862567053, "Attenzione!" & vbCrLf &
 																			"Si sta duplicando un documento |" &
 																			IIf(bIsTipoOrdineVal, "emesso", "ricevuto").ToString &
 																			"|" & vbCrLf & "in un documento |" &
 																			IIf(bIsNewTipoOrdineVal, "emesso", "ricevuto").ToString & "|." & vbCrLf & "Impostare il Tipo Bolla/Fattura e la Contropartita, di testata," & vbCrLf & "leggendolo dalla 'Personalizzazione |" & IIf(bIsNewTipoOrdineVal, "Vendite", "Acquisti").ToString & "|?"))
-				Me.ThrowRemoteEvent(SOLNONEXEvent)
+				Me.ThrowRemoteEvent(NTSEvent)
 				' Any answer other than "YES" keeps the current header type and account.
-				If SOLNONEXEvent.RetValue <> "YES" Then Return True
+				If NTSEvent.RetValue <> "YES" Then Return True
 
 				' Precedence for the new type: first the column for the destination order type,
 				' e.g. "tb_tipobfrka" for "A", then the general tb_vtipobf or tb_atipobf when that
@@ -376,7 +376,7 @@ Partial Public Class CLEVEBOLL
 					AndAlso NTSCInt(dttET.Rows(0)("et_tipobf")) <> 0 Then
 				If Me.oCldBoll.ValCodiceDb(NTSCStr(dttET.Rows(0)("et_tipobf")), strDittaCorrente, "TABTPBF", "N", "", dttReturn, "", "", "") _
 						AndAlso Not dttReturn Is Nothing AndAlso dttReturn.Rows.Count <> 0 AndAlso NTSCStr(dttReturn.Rows(0)("tb_fattrevch")) = "S" Then
-					If oGrp.SOLNONEXGroupBy(dttEC, dttGroup, "ec_codiva", "", "ec_codiva") AndAlso Not dttGroup Is Nothing Then
+					If oGrp.NTSGroupBy(dttEC, dttGroup, "ec_codiva", "", "ec_codiva") AndAlso Not dttGroup Is Nothing Then
 						' Any grouped VAT code makes bResult False, which sends the codes to the
 						' test below.
 						bResult = dttGroup.Rows.Count = 0
@@ -389,12 +389,12 @@ Partial Public Class CLEVEBOLL
 			' dttGroup holds one row per distinct ec_codiva. Saving is blocked only when the data
 			' layer finds a code that is not reverse charge.
 			If Me.oCldBoll.EsistonoCodiciIvaNoReverseChargeSuRighe(dttGroup) Then
-				Dim SOLNONEXEvent As New SOLNONEXEventArgs("MSG_INFO", oApp.Tr(Me, 132126690592331777, "Attenzione!" & vbCrLf & "Il Tipo Bolla/Fattura di testata documento" & vbCrLf & "è in 'Reverse Charge'" &
+				Dim NTSEvent As New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 132126690592331777, "Attenzione!" & vbCrLf & "Il Tipo Bolla/Fattura di testata documento" & vbCrLf & "è in 'Reverse Charge'" &
 																													vbCrLf & "mentre, nelle righe del corpo del documento," &
 																													vbCrLf & "sono presenti dei Codici Iva NON di tipo" &
 																													vbCrLf & " . 'Reverse charge acquisti Italia'" &
 																													vbCrLf & "Salvataggio documento non possibile."))
-				Me.ThrowRemoteEvent(SOLNONEXEvent)
+				Me.ThrowRemoteEvent(NTSEvent)
 				Return False
 			End If
 
@@ -427,7 +427,7 @@ Partial Public Class CLEVEBOLL
 
 				' The remainder in the message is totdoc - IVA split - gifts, e.g. 1220 - 220 -
 				' 100 = 900. strIvaSplit is shown exactly as it is stored.
-				Dim SOLNONEXEvent As New SOLNONEXEventArgs("", oApp.Tr(Me, 132134388629239618, "Attenzione!" & vbCrLf &
+				Dim NTSEvent As New NTSEventArgs("", oApp.Tr(Me, 132134388629239618, "Attenzione!" & vbCrLf &
 					"Nel caso di iva split payment con omaggio (imponibile + IVA), la rimanenza è data da: " & vbCrLf &
 					String.Format("Totale documento ({0}) - Iva split ({1}) - Valore omaggi ({2})",
 								  drET("et_totdoc").ToString(),
@@ -435,7 +435,7 @@ Partial Public Class CLEVEBOLL
 								  drET("et_totomag").ToString()) & vbCrLf &
 					"N.B omaggio (imp+iva) vuol dire che non viene fatta rivalsa dell' iva sul cliente." & vbCrLf &
 					"Il versamento dell'iva è comunque sempre a carico del cliente."))
-				Me.ThrowRemoteEvent(SOLNONEXEvent)
+				Me.ThrowRemoteEvent(NTSEvent)
 				drET = Nothing
 			End If
 
@@ -454,7 +454,7 @@ Partial Public Class CLEVEBOLL
 
 			' True only for a "C" document whose account row exists and has an_privato "S". A
 			' missing account row gives False.
-			Return (NTSCStr(dsShared.Tables("TESTA").Rows(0)!et_tipork) = SOLNONEXTipoRk.Tipi.Corrispettivo__C AndAlso
+			Return (NTSCStr(dsShared.Tables("TESTA").Rows(0)!et_tipork) = NTSTipoRk.Tipi.Corrispettivo__C AndAlso
 							Me.dttEt_conto.Rows.Count > 0 AndAlso NTSCStr(Me.dttEt_conto.Rows(0)!an_privato) = "S")
 
 		Catch Err As Exception

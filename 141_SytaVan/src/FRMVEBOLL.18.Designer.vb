@@ -328,7 +328,7 @@ Partial Class FRMVEBOLL
     Me.lbNumDocEsteso.BackColor = System.Drawing.Color.Transparent
     Me.lbNumDocEsteso.Location = New System.Drawing.Point(304, 96)
     Me.lbNumDocEsteso.Name = "lbNumDocEsteso"
-    Me.lbNumDocEsteso.SOLNONEXBordeStyle = SOLNONEXLabel.SOLNONEXBorderStyle.SolText
+    Me.lbNumDocEsteso.NTSBordeStyle = NTSLabel.NTSBorderStyle.SolText
     Me.lbNumDocEsteso.Size = New System.Drawing.Size(92, 20)
     Me.lbNumDocEsteso.Text = "N° doc. esteso"
     Me.lbNumDocEsteso.UseMnemonic = False
@@ -392,7 +392,7 @@ Partial Class FRMVEBOLL
     Me.grRighe.Location = New System.Drawing.Point(0, 33)
     Me.grRighe.MainView = Me.grvRighe
     Me.grRighe.Name = "grRighe"
-    Me.grRighe.SOLNONEXNoRidimensionamentoUltimaColonna = False
+    Me.grRighe.NTSNoRidimensionamentoUltimaColonna = False
     Me.grRighe.Size = New System.Drawing.Size(405, 206)
     Me.grRighe.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.grvRighe})
     ' 

@@ -34,7 +34,7 @@ Partial Public Class FRMVEBOLL
 		Try
 
 			ec_riga.Enabled = False
-			If oCleBoll.AbilitaDisabilitaRigaNum(grvRighe.SOLNONEXGetCurrentDataRow) Then
+			If oCleBoll.AbilitaDisabilitaRigaNum(grvRighe.NTSGetCurrentDataRow) Then
 				Me.GctlSetVisEnab(ec_riga, False)
 			End If
 
@@ -45,15 +45,15 @@ Partial Public Class FRMVEBOLL
 				(NTSCStr(oCleBoll.dttET.Rows(0)("et_tipork")) = "B" OrElse
 				NTSCStr(oCleBoll.dttET.Rows(0)("et_tipork")) = "M") Then
 
-				If NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_magaz")) > 0 _
-				 AndAlso oMenu.ValCodiceDb(NTSCStr(grvRighe.SOLNONEXGetCurrentDataRow("ec_magaz")), DittaCorrente,
+				If NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_magaz")) > 0 _
+				 AndAlso oMenu.ValCodiceDb(NTSCStr(grvRighe.NTSGetCurrentDataRow("ec_magaz")), DittaCorrente,
 										  "TABMAGA", "N", "", dttTabma, "", "", "") Then
 					bColCodBarValored = (NTSCStr(dttTabma.Rows(0)("tb_flclavo")).Trim <> "")
 				End If
 				' The second warehouse is checked only when the first one gave no tb_flclavo
 				' value.
-				If Not bColCodBarValored AndAlso NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_magaz2")) > 0 AndAlso
-					oMenu.ValCodiceDb(NTSCStr(grvRighe.SOLNONEXGetCurrentDataRow("ec_magaz2")), DittaCorrente,
+				If Not bColCodBarValored AndAlso NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_magaz2")) > 0 AndAlso
+					oMenu.ValCodiceDb(NTSCStr(grvRighe.NTSGetCurrentDataRow("ec_magaz2")), DittaCorrente,
 										  "TABMAGA", "N", "", dttTabma, "", "", "") Then
 					bColCodBarValored = (NTSCStr(dttTabma.Rows(0)("tb_flclavo")).Trim <> "")
 				End If
@@ -183,7 +183,7 @@ Partial Public Class FRMVEBOLL
 			bInLoadDoc = True
 			Cursor = Cursors.WaitCursor
 
-			SOLNONEXFormClearDataBinding(Me)
+			NTSFormClearDataBinding(Me)
 
 
 			'Inizio a caricare il dataset dsBoll possibilmente una sola volta
@@ -247,7 +247,7 @@ Partial Public Class FRMVEBOLL
 
 			' The proposed account is applied once and then cleared.
 			If lContoProposto <> 0 Then
-				edEt_conto.SOLNONEXTextDB = NTSCStr(lContoProposto)
+				edEt_conto.NTSTextDB = NTSCStr(lContoProposto)
 				lContoProposto = 0
 			End If
 

@@ -34,7 +34,7 @@ Partial Public Class FRMVEBOLL_T
 
             ' This fills dtParam and the number of decimals for the child. If it returns False,
             ' nothing is shown and the row stays as it is.
-            If Not oCleBoll.CreaSalClPerZoom(grvRighe.SOLNONEXGetCurrentDataRow, dtParam, nNumDecContrib) Then
+            If Not oCleBoll.CreaSalClPerZoom(grvRighe.NTSGetCurrentDataRow, dtParam, nNumDecContrib) Then
                 Exit Sub
             End If
 
@@ -43,8 +43,8 @@ Partial Public Class FRMVEBOLL_T
 
             oCLDP.strNomProg = "BNVEBOLL"
             oCLDP.strPar2 = "SALCL"
-            oCLDP.strPar1 = grvRighe.SOLNONEXGetCurrentDataRow("ec_codart").ToString
-            oCLDP.dPar1 = NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_fase"))
+            oCLDP.strPar1 = grvRighe.NTSGetCurrentDataRow("ec_codart").ToString
+            oCLDP.dPar1 = NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_fase"))
 
             oCLDP.ctlPar1 = dtParam
             oCLDP.dPar2 = nNumDecContrib
@@ -61,7 +61,7 @@ Partial Public Class FRMVEBOLL_T
             ' line, so read it only after bPar1 confirms the selection.
             decQuant = oCLDP.dPar1
 
-            With grvRighe.SOLNONEXGetCurrentDataRow
+            With grvRighe.NTSGetCurrentDataRow
                 ' The child reuses the same fields as outputs. strPar1 held the article code on
                 ' entry and now holds the load's document type. dPar2 to dPar4 and strPar2 give
                 ' the year, number, line and series that link this row to the load.
@@ -82,27 +82,27 @@ Partial Public Class FRMVEBOLL_T
             If oCleBoll.bNonRiportareLottiDaCLav = False Then
                 ' A lot is copied from the load line only when the row has none (0), so a lot
                 ' already entered is kept.
-                If NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_lotto")) = 0 Then
-                    grvRighe.SOLNONEXGetCurrentDataRow("ec_lotto") = oCleBoll.LeggiLottoRiga(grvRighe.SOLNONEXGetCurrentDataRow("ec_cltipo").ToString, NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_clanno")), grvRighe.SOLNONEXGetCurrentDataRow("ec_clserie").ToString, NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_clnum")), NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_clriga")))
+                If NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_lotto")) = 0 Then
+                    grvRighe.NTSGetCurrentDataRow("ec_lotto") = oCleBoll.LeggiLottoRiga(grvRighe.NTSGetCurrentDataRow("ec_cltipo").ToString, NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_clanno")), grvRighe.NTSGetCurrentDataRow("ec_clserie").ToString, NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_clnum")), NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_clriga")))
                 End If
             End If
             'END AGGIORNA EVENTUALE NUMERO DI LOTTO ----------------
 
 
-            If NTSCDec(grvRighe.SOLNONEXGetCurrentDataRow("ec_quant")) = 0 And decQuant > 0 Then
+            If NTSCDec(grvRighe.NTSGetCurrentDataRow("ec_quant")) = 0 And decQuant > 0 Then
 
                 ' This branch is reached only when the row quantity is zero and the returned
                 ' quantity is positive. If ec_umprz is not "S", the unit becomes ec_ump and the
                 ' quantity goes into colli, while ec_quant is left as it is.
-                If grvRighe.SOLNONEXGetCurrentDataRow("ec_umprz").ToString <> "S" Then
+                If grvRighe.NTSGetCurrentDataRow("ec_umprz").ToString <> "S" Then
 
-                    grvRighe.SOLNONEXGetCurrentDataRow("ec_unmis") = grvRighe.SOLNONEXGetCurrentDataRow("ec_ump")
-                    grvRighe.SOLNONEXGetCurrentDataRow("ec_colli") = decQuant
+                    grvRighe.NTSGetCurrentDataRow("ec_unmis") = grvRighe.NTSGetCurrentDataRow("ec_ump")
+                    grvRighe.NTSGetCurrentDataRow("ec_colli") = decQuant
 
                 Else
 
                     'controlla se esiste deroga per il calcolo del numero dei colli
-                    With grvRighe.SOLNONEXGetCurrentDataRow
+                    With grvRighe.NTSGetCurrentDataRow
                         ' If the conversion fails, colli is reset to 0 and any message is shown.
                         ' ec_quant is still set to the returned quantity below.
                         If Not CType(oCleBoll.oCleComm, CLELBMENU).ConvQuantUM(DittaCorrente, .Item("ec_codart").ToString, .Item("ec_ump").ToString, decQuant, NTSCDec(.Item("ec_misura1")), NTSCDec(.Item("ec_misura2")), _
@@ -110,25 +110,25 @@ Partial Public Class FRMVEBOLL_T
                                                            strMsgErr, 3, ".", ".", -1, ".", -1, ".", ".") Then
 
                             If strMsgErr <> "" Then oApp.MsgBoxErr(strMsgErr)
-                            grvRighe.SOLNONEXGetCurrentDataRow("ec_colli") = 0
+                            grvRighe.NTSGetCurrentDataRow("ec_colli") = 0
 
                         Else
 
-                            grvRighe.SOLNONEXGetCurrentDataRow("ec_colli") = decColli
+                            grvRighe.NTSGetCurrentDataRow("ec_colli") = decColli
 
                         End If
 
 
                     End With
 
-                    grvRighe.SOLNONEXGetCurrentDataRow("ec_quant") = decQuant
+                    grvRighe.NTSGetCurrentDataRow("ec_quant") = decQuant
 
                 End If
 
             Else
                 ' A row that already has a quantity is never overwritten. The user is only warned
                 ' when it exceeds the quantity returned, and zero on both sides does nothing.
-                If NTSCDec(grvRighe.SOLNONEXGetCurrentDataRow("ec_quant")) > decQuant Then
+                If NTSCDec(grvRighe.NTSGetCurrentDataRow("ec_quant")) > decQuant Then
                     oApp.MsgBoxErr(oApp.Tr(Me, 129055184876238853, "Attenzione: la quantità indicata in riga documento è superiore a quella disponibile per chiusura riga di conto lavorazione !"))
                 End If
             End If
@@ -273,7 +273,7 @@ Partial Public Class FRMVEBOLL_T
                 Exit Sub
             End If
 
-            If Not oCleBoll.CreaSalCPPerZoom(grvRighe.SOLNONEXGetCurrentDataRow, dtParam, nNumDecContrib) Then
+            If Not oCleBoll.CreaSalCPPerZoom(grvRighe.NTSGetCurrentDataRow, dtParam, nNumDecContrib) Then
                 Exit Sub
             End If
 
@@ -282,8 +282,8 @@ Partial Public Class FRMVEBOLL_T
 
             oCLDP.strNomProg = "BNVEBOLL"
             oCLDP.strPar2 = "SALCP"
-            oCLDP.strPar1 = grvRighe.SOLNONEXGetCurrentDataRow("ec_codart").ToString
-            oCLDP.dPar1 = NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_fase"))
+            oCLDP.strPar1 = grvRighe.NTSGetCurrentDataRow("ec_codart").ToString
+            oCLDP.dPar1 = NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_fase"))
 
             oCLDP.ctlPar1 = dtParam
             oCLDP.dPar2 = nNumDecContrib
@@ -296,7 +296,7 @@ Partial Public Class FRMVEBOLL_T
 
             decQuant = oCLDP.dPar1
 
-            With grvRighe.SOLNONEXGetCurrentDataRow
+            With grvRighe.NTSGetCurrentDataRow
 
                 ' The production-load link is written to the cc fields, so a subcontracting link
                 ' in the cl fields on the same row is left untouched.
@@ -310,22 +310,22 @@ Partial Public Class FRMVEBOLL_T
 
             'AGGIORNA EVENTUALE NUMERO DI LOTTO ----------------
             If oCleBoll.bNonRiportareLottiDaCLav = False Then
-                If NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_lotto")) = 0 Then
-                    grvRighe.SOLNONEXGetCurrentDataRow("ec_lotto") = oCleBoll.LeggiLottoRiga(grvRighe.SOLNONEXGetCurrentDataRow("ec_cctipo").ToString, NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_ccanno")), grvRighe.SOLNONEXGetCurrentDataRow("ec_ccserie").ToString, NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_ccnum")), NTSCInt(grvRighe.SOLNONEXGetCurrentDataRow("ec_ccriga")))
+                If NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_lotto")) = 0 Then
+                    grvRighe.NTSGetCurrentDataRow("ec_lotto") = oCleBoll.LeggiLottoRiga(grvRighe.NTSGetCurrentDataRow("ec_cctipo").ToString, NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_ccanno")), grvRighe.NTSGetCurrentDataRow("ec_ccserie").ToString, NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_ccnum")), NTSCInt(grvRighe.NTSGetCurrentDataRow("ec_ccriga")))
                 End If
             End If
             'END AGGIORNA EVENTUALE NUMERO DI LOTTO ----------------
 
 
-            If NTSCDec(grvRighe.SOLNONEXGetCurrentDataRow("ec_quant")) = 0 And decQuant > 0 Then
+            If NTSCDec(grvRighe.NTSGetCurrentDataRow("ec_quant")) = 0 And decQuant > 0 Then
 
                 ' Unlike the subcontracting action, there is no ec_umprz check here. The unit
                 ' always becomes ec_ump, the quantity goes into colli, and ec_quant is not set.
-                grvRighe.SOLNONEXGetCurrentDataRow("ec_unmis") = grvRighe.SOLNONEXGetCurrentDataRow("ec_ump")
-                grvRighe.SOLNONEXGetCurrentDataRow("ec_colli") = decQuant
+                grvRighe.NTSGetCurrentDataRow("ec_unmis") = grvRighe.NTSGetCurrentDataRow("ec_ump")
+                grvRighe.NTSGetCurrentDataRow("ec_colli") = decQuant
 
             Else
-                If NTSCDec(grvRighe.SOLNONEXGetCurrentDataRow("ec_quant")) > decQuant Then
+                If NTSCDec(grvRighe.NTSGetCurrentDataRow("ec_quant")) > decQuant Then
                     oApp.MsgBoxErr(oApp.Tr(Me, 128699414018281250, "Attenzione: la quantità indicata in riga documento è superiore a quella disponibile per la chiusura della riga di carico di produzione."))
                 End If
             End If

@@ -58,7 +58,7 @@ Partial Public Class CLEPEM770
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Sub
@@ -134,7 +134,7 @@ Partial Public Class CLEPEM770
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 
 		End Try
@@ -298,7 +298,7 @@ Partial Public Class CLEPEM770
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		Finally
 			' dt is released on every path, including after an error.
@@ -355,7 +355,7 @@ Partial Public Class CLEPEM770
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 
 		End Try
@@ -379,7 +379,7 @@ Partial Public Class CLEPEM770
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 
@@ -399,7 +399,7 @@ Partial Public Class CLEPEM770
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 

@@ -19,12 +19,12 @@ Partial Public Class CLEDBDIBA
             End If
             For i = 0 To rowDiff.Length - 1
                 If Trim(CLN__STD.NTSCStr(rowDiff(i).Item("ddc_codchia"))) = "" Then
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129133114088071371, "Codice chiave non corretto.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129133114088071371, "Codice chiave non corretto.")))
                     ChciTestPreSalva = False
                     Exit Function
                 End If
                 If Trim(CLN__STD.NTSCStr(rowDiff(i).Item("ddc_valchia"))) = "" Then
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129133114108853419, "Valore chiave non corretto.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129133114108853419, "Valore chiave non corretto.")))
                     ChciTestPreSalva = False
                     Exit Function
                 End If
@@ -34,7 +34,7 @@ Partial Public Class CLEDBDIBA
             rowKeys = Me.dsChciShared.Tables("CICLICHI").Select("codditt = " & CLN__STD.CStrSQL(rowDiff(0).Item("codditt").ToString) & " AND ddc_coddb = " & CLN__STD.CStrSQL(rowDiff(0).Item("ddc_coddb").ToString) _
                     & " AND ddc_riga = " & CLN__STD.NTSCInt(rowDiff(0).Item("ddc_riga").ToString) & " AND ddc_codchia = " & CLN__STD.CStrSQL(rowDiff(0).Item("ddc_codchia").ToString) & " AND ddc_valchia = " & CLN__STD.CStrSQL(rowDiff(0).Item("ddc_valchia").ToString))
             If rowKeys.Length > 1 Then
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132338180635963, "Esiste gia una riga con le stesse caratteristiche")))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132338180635963, "Esiste gia una riga con le stesse caratteristiche")))
                 ChciTestPreSalva = False
                 Exit Function
             End If
@@ -47,7 +47,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             ChciTestPreSalva = False
         End Try
 
@@ -65,7 +65,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Sub
 
@@ -112,7 +112,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Sub
 
@@ -131,7 +131,7 @@ Partial Public Class CLEDBDIBA
             'Se sono qua veramente è cambiato qualcosa
             Me.bChciHasChanges = True
             ' Asks the client to refresh the grid. The payload is "table§column".
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
+            Me.ThrowRemoteEvent(New NTSEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
             e.Row.EndEdit()
             e.Row.EndEdit()
 
@@ -147,7 +147,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Sub
 
@@ -158,19 +158,19 @@ Partial Public Class CLEDBDIBA
 
         Try
             If Trim(CLN__STD.NTSCStr(e.ProposedValue)) = "" Then
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132878898461640, "Codice chiave non corretto.")))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132878898461640, "Codice chiave non corretto.")))
                 ' Putting back the row's current value cancels the edit.
                 e.ProposedValue = e.Row(e.Column.ColumnName)
                 Exit Sub
             End If
             If InStr(1, CLN__STD.NTSCStr(e.ProposedValue), "'") <> 0 Then
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132879416409118, "Il codice chiave non può contenere apici semplici.")))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132879416409118, "Il codice chiave non può contenere apici semplici.")))
                 e.ProposedValue = e.Row(e.Column.ColumnName)
                 Exit Sub
             End If
 
             If oCldDiba.ValCodiceDb(e.ProposedValue.ToString(), Me.strDittaCorrente, "TABCHIA", "S", strProblem, dttKeys, "", "", "") = False Then
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132880002184038, "Codice chiave inesistente.")))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132880002184038, "Codice chiave inesistente.")))
                 e.ProposedValue = e.Row(e.Column.ColumnName)
             Else
                 ' The code is stored in upper case. Only when it really differs from the current
@@ -186,7 +186,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
 
     End Sub
@@ -198,12 +198,12 @@ Partial Public Class CLEDBDIBA
 
         Try
             If Trim(CLN__STD.NTSCStr(e.ProposedValue)) = "" Then
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132883473063497, "Valore chiave non corretto.")))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132883473063497, "Valore chiave non corretto.")))
                 e.ProposedValue = e.Row(e.Column.ColumnName)
                 Exit Sub
             End If
             If InStr(1, CLN__STD.NTSCStr(e.ProposedValue), "'") <> 0 Then
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132883670143926, "Il valore chiave non può contenere apici semplici.")))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132883670143926, "Il valore chiave non può contenere apici semplici.")))
                 e.ProposedValue = e.Row(e.Column.ColumnName)
                 Exit Sub
             End If
@@ -213,7 +213,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.NTSCStr(e.Row("ddc_codchia")) <> "" Then
                 oCldDiba.GetChipers(Me.strDittaCorrente, CLN__STD.NTSCStr(e.Row("ddc_codchia")), CLN__STD.NTSCStr(e.ProposedValue), dsChiper)
                 If dsChiper.Tables("CHIPERS").Rows.Count = 0 Then
-                    Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129132890243469996, "Codice chiave e/o valore chiave non corretti.")))
+                    Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132890243469996, "Codice chiave e/o valore chiave non corretti.")))
                     e.ProposedValue = e.Row(e.Column.ColumnName)
                     Exit Sub
                 End If
@@ -224,7 +224,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Sub
 #End Region
@@ -277,7 +277,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             Return False
         End Try
     End Function
@@ -298,7 +298,7 @@ Partial Public Class CLEDBDIBA
 
             strError = ""
             obj = Nothing
-            If Not CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BEDBDIBA", "BE__CKDB", obj, strError, False, _
+            If Not CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BEDBDIBA", "BE__CKDB", obj, strError, False, _
             "", "") Then
                 Throw New NTSException(oApp.Tr(Me, 128607611686875000, "ERRORE in fase di creazione Entity:" & Chr(13) & Chr(10) & "|" _
                 & strError & "|"))
@@ -315,11 +315,11 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Function
 
-    Public Overridable Sub GestisciEventiEntityCkdb(ByVal sender As Object, ByRef e As SOLNONEXEventArgs)
+    Public Overridable Sub GestisciEventiEntityCkdb(ByVal sender As Object, ByRef e As NTSEventArgs)
         Try
             ' Yes/no prompts from the check entity are answered YES automatically, so the check
             ' runs without asking. All other events are passed on to this entity's listeners.
@@ -333,7 +333,7 @@ Partial Public Class CLEDBDIBA
             If CLN__STD.GestErrorCallThrow Then
                 Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
-            Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Sub
 

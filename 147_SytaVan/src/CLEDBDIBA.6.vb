@@ -23,7 +23,7 @@ Partial Public Class CLEDBDIBA
                 ' This refuses the edit without raising an exception, and every handler in
                 ' this class rejects input this way.
                 e.ProposedValue = e.Row(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786490667608645, "Indicare il Codice Articolo prima di inserire Misura 3.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786490667608645, "Indicare il Codice Articolo prima di inserire Misura 3.")))
                 Return
             End If
 
@@ -56,7 +56,7 @@ Partial Public Class CLEDBDIBA
             ' and the proposed value stands.
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -76,7 +76,7 @@ Partial Public Class CLEDBDIBA
         Try
             If Trim(NTSCStr(e.Row("md_codfigli"))) = "" Then
                 e.ProposedValue = e.Row(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786650258313092, "Inserire il codice articolo componente prima di selezionare la fase.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786650258313092, "Inserire il codice articolo componente prima di selezionare la fase.")))
                 Return
             End If
             If oCldDiba.ValCodiceDb(NTSCStr(e.Row("md_codfigli")), _
@@ -117,7 +117,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -132,7 +132,7 @@ Partial Public Class CLEDBDIBA
             ' string has length 0 and is refused too.
             If Len(e.ProposedValue) <> CLN__STD.CodartMaxLen Then
                 e.ProposedValue = e.Row(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786509889320721, "Filtri sempre di |" & CodartMaxLen.ToString & "| caratteri !!!")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786509889320721, "Filtri sempre di |" & CodartMaxLen.ToString & "| caratteri !!!")))
                 Return
             End If
 
@@ -140,7 +140,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -153,7 +153,7 @@ Partial Public Class CLEDBDIBA
             ' Same exact-length rule as md_filtart.
             If Len(e.ProposedValue) <> CLN__STD.CodartMaxLen Then
                 e.ProposedValue = e.Row(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786510910069829, "Filtri sempre di |" & CodartMaxLen & "| caratteri !!!")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786510910069829, "Filtri sempre di |" & CodartMaxLen & "| caratteri !!!")))
                 Return
             End If
 
@@ -161,7 +161,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -188,7 +188,7 @@ Partial Public Class CLEDBDIBA
                                             strDittaCorrente, "CONFPROC", _
                                             "N", sTsql, dtbFormProc, "", "", "") Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786519413760002, "Cod. Form./Funz. per coeff. di consumo inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786519413760002, "Cod. Form./Funz. per coeff. di consumo inesistente.")))
                     Return
                 Else
                     ' Existing codes from another context are refused with a different message
@@ -196,7 +196,7 @@ Partial Public Class CLEDBDIBA
                     ' serves.
                     If NTSCStr(dtbFormProc.Rows(0)("pr_context")) <> "5" Then
                         e.ProposedValue = e.Row(e.Column.ColumnName)
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786520697041030, "Cod. Form./Funz. per coeff. di consumo non valido.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786520697041030, "Cod. Form./Funz. per coeff. di consumo non valido.")))
                         Return
                     Else
                         ' The description is copied only after both the existence check and
@@ -211,7 +211,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -235,12 +235,12 @@ Partial Public Class CLEDBDIBA
                                             strDittaCorrente, "CONFPROC", _
                                             "N", sTsql, dtbFormProc, "", "", "") Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786524081827570, "Cod. Form./Funz. per misura 1 inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786524081827570, "Cod. Form./Funz. per misura 1 inesistente.")))
                     Return
                 Else
                     If NTSCStr(dtbFormProc.Rows(0)("pr_context")) <> "6" Then
                         e.ProposedValue = e.Row(e.Column.ColumnName)
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786524109799721, "Cod. Form./Funz. per misura 1 non valido.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786524109799721, "Cod. Form./Funz. per misura 1 non valido.")))
                         Return
                     Else
                         e.Row("xx_formmis1") = NTSCStr(dtbFormProc.Rows(0)("pr_descr"))
@@ -252,7 +252,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -275,12 +275,12 @@ Partial Public Class CLEDBDIBA
                                             strDittaCorrente, "CONFPROC", _
                                             "N", sTsql, dtbFormProc, "", "", "") Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128788162731111087, "Cod. Form./Funz. per misura 2 inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128788162731111087, "Cod. Form./Funz. per misura 2 inesistente.")))
                     Return
                 Else
                     If NTSCStr(dtbFormProc.Rows(0)("pr_context")) <> "7" Then
                         e.ProposedValue = e.Row(e.Column.ColumnName)
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128788162868781383, "Cod. Form./Funz. per misura 2 non valido.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128788162868781383, "Cod. Form./Funz. per misura 2 non valido.")))
                         Return
                     Else
                         e.Row("xx_formmis2") = NTSCStr(dtbFormProc.Rows(0)("pr_descr"))
@@ -292,7 +292,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -315,12 +315,12 @@ Partial Public Class CLEDBDIBA
                                             strDittaCorrente, "CONFPROC", _
                                             "N", sTsql, dtbFormProc, "", "", "") Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128788162767750407, "Cod. Form./Funz. per misura 3 inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128788162767750407, "Cod. Form./Funz. per misura 3 inesistente.")))
                     Return
                 Else
                     If NTSCStr(dtbFormProc.Rows(0)("pr_context")) <> "8" Then
                         e.ProposedValue = e.Row(e.Column.ColumnName)
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786525024129640, "Cod. Form./Funz. per misura 3 non valido.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786525024129640, "Cod. Form./Funz. per misura 3 non valido.")))
                         Return
                     Else
                         e.Row("xx_formmis3") = NTSCStr(dtbFormProc.Rows(0)("pr_descr"))
@@ -332,7 +332,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -357,7 +357,7 @@ Partial Public Class CLEDBDIBA
                                             strDittaCorrente, "CONFPROC", _
                                             "N", sTsql, dtbFormProc, "", "", "") Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786528057467199, "Cod. Funz. prelievo componente inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786528057467199, "Cod. Funz. prelievo componente inesistente.")))
                     Return
                 Else
                     ' A code is accepted only when both conditions pass: context "9" and type
@@ -365,7 +365,7 @@ Partial Public Class CLEDBDIBA
                     If NTSCStr(dtbFormProc.Rows(0)("pr_context")) <> "9" Or _
                        NTSCStr(dtbFormProc.Rows(0)("pr_tipo")) = "E" Then
                         e.ProposedValue = e.Row(e.Column.ColumnName)
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786528079501128, "Cod. Funz. prelievo componente non valido.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786528079501128, "Cod. Funz. prelievo componente non valido.")))
                         Return
                     Else
                         e.Row("xx_fvallegame") = NTSCStr(dtbFormProc.Rows(0)("pr_descr"))
@@ -377,7 +377,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 
@@ -403,12 +403,12 @@ Partial Public Class CLEDBDIBA
                                             strDittaCorrente, "CONFPROC", _
                                             "N", sTsql, dtbFormProc, "", "", "") Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786528869753461, "Cod. Form./Funz. istanza oggetto inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786528869753461, "Cod. Form./Funz. istanza oggetto inesistente.")))
                     Return
                 Else
                     If NTSCStr(dtbFormProc.Rows(0)("pr_context")) <> "B" Then
                         e.ProposedValue = e.Row(e.Column.ColumnName)
-                        ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128786528982110872, "Cod. Form./Funz. istanza oggetto non valido.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128786528982110872, "Cod. Form./Funz. istanza oggetto non valido.")))
                         Return
                     Else
                         e.Row("xx_fistanza") = NTSCStr(dtbFormProc.Rows(0)("pr_descr"))
@@ -420,7 +420,7 @@ Partial Public Class CLEDBDIBA
 
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
         End Try
 

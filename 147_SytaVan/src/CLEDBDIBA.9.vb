@@ -16,7 +16,7 @@ Partial Public Class CLEDBDIBA
             ' The work centre is mandatory, so zero gives an error. The row is still left at 0
             ' with an empty description, while the other codes here accept zero silently.
             If NTSCInt(e.ProposedValue) = 0 Then
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787519164832360, "Cod. centro obbligatorio.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787519164832360, "Cod. centro obbligatorio.")))
                 e.ProposedValue = 0
                 e.Row("xx_codcent") = ""
                 Exit Sub
@@ -34,7 +34,7 @@ Partial Public Class CLEDBDIBA
                 ' Putting back the row's current value cancels the edit without throwing. The old
                 ' code and its description stay as they were.
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128788163096256991, "Cod. centro inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128788163096256991, "Cod. centro inesistente.")))
                 Exit Sub
             End If
             e.Row("xx_codcent") = strValCliFor
@@ -44,7 +44,7 @@ Partial Public Class CLEDBDIBA
                 e.Row("dd_magcent") = dt.Rows(0).Item("tb_magterz")
                 If Not oCldDiba.ValCodiceDb(NTSCStr(dt.Rows(0).Item("tb_magterz")), strDittaCorrente, "TABMAGA", "N", strDescMag) Then
                     e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787543571627434, "Il magazzino terzista associato al centro di lavoro indicato è inesistente.")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787543571627434, "Il magazzino terzista associato al centro di lavoro indicato è inesistente.")))
                     Exit Sub
                 End If
                 ' Stored again as an integer once the warehouse exists, together with its
@@ -58,7 +58,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -76,7 +76,7 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "ANAGRA", "N", strValCliFor) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787521310735320, "Cod. cliente inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787521310735320, "Cod. cliente inesistente.")))
                 Exit Sub
             End If
             e.Row("xx_ddcoclie") = strValCliFor
@@ -84,7 +84,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -102,7 +102,7 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "COMMESS", "N", strValCliFor) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787521438448760, "Cod. commessa inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787521438448760, "Cod. commessa inesistente.")))
                 Exit Sub
             End If
             e.Row("xx_ddcommeca") = strValCliFor
@@ -110,7 +110,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -129,7 +129,7 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABMAGA", "N", strValCliFor) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787522048409400, "Cod. magazzino inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787522048409400, "Cod. magazzino inesistente.")))
                 Exit Sub
             End If
             e.Row("xx_magcent") = strValCliFor
@@ -137,7 +137,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -155,7 +155,7 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABMAGA", "N", strValCliFor) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787523014623320, "Cod. magazzino ulteriore inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787523014623320, "Cod. magazzino ulteriore inesistente.")))
                 Exit Sub
             End If
             e.Row("xx_magtran") = strValCliFor
@@ -163,7 +163,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -183,7 +183,7 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CONFPROC", "N", strValFoAn, dt) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787523504061240, "Cod. Funz. prelievo fase inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787523504061240, "Cod. Funz. prelievo fase inesistente.")))
                 Exit Sub
             End If
 
@@ -191,7 +191,7 @@ Partial Public Class CLEDBDIBA
             ' context keeps the old value, just like an unknown code.
             If NTSCStr(dt.Rows(0).Item("pr_context")) <> "A" Or NTSCStr(dt.Rows(0).Item("pr_tipo")) = "E" Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787550665423696, "Cod. Funz. prelievo fase non valido.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787550665423696, "Cod. Funz. prelievo fase non valido.")))
                 Exit Sub
             End If
             e.Row("xx_ddfvallegame") = strValFoAn
@@ -199,7 +199,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -218,13 +218,13 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CONFPROC", "N", strValFoAn, dt) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787525849024032, "Cod. Form./Funz. determ. note inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787525849024032, "Cod. Form./Funz. determ. note inesistente.")))
                 Exit Sub
             End If
 
             If NTSCStr(dt.Rows(0).Item("pr_context")) <> "C" Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787552096341688, "Cod. Form./Funz. determ. note non valido.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787552096341688, "Cod. Form./Funz. determ. note non valido.")))
                 Exit Sub
             End If
             e.Row("xx_fdesnote") = strValFoAn
@@ -232,7 +232,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -251,13 +251,13 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CONFPROC", "N", strValFoAn, dt) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128788163224416655, "Cod. Form./Funz. tempo attr. inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128788163224416655, "Cod. Form./Funz. tempo attr. inesistente.")))
                 Exit Sub
             End If
 
             If NTSCStr(dt.Rows(0).Item("pr_context")) <> "G" Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787552958236918, "Cod. Form./Funz. tempo attr. non valido.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787552958236918, "Cod. Form./Funz. tempo attr. non valido.")))
                 Exit Sub
             End If
             e.Row("xx_ftempatt") = strValFoAn
@@ -265,7 +265,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -285,13 +285,13 @@ Partial Public Class CLEDBDIBA
             End If
             If Not oCldDiba.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "CONFPROC", "N", strValFoAn, dt) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787527212373520, "Cod. Form./Funz. tempo esec. inesistente.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787527212373520, "Cod. Form./Funz. tempo esec. inesistente.")))
                 Exit Sub
             End If
 
             If NTSCStr(dt.Rows(0).Item("pr_context")) <> "G" Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128787553397701902, "Cod. Form./Funz. tempo esec. non valido.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128787553397701902, "Cod. Form./Funz. tempo esec. non valido.")))
                 Exit Sub
             End If
             e.Row("xx_ftempese") = strValFoAn
@@ -299,7 +299,7 @@ Partial Public Class CLEDBDIBA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
             End If
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -313,7 +313,7 @@ Partial Public Class CLEDBDIBA
 
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -330,7 +330,7 @@ Partial Public Class CLEDBDIBA
             bAttrez = False
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -344,7 +344,7 @@ Partial Public Class CLEDBDIBA
             bEsec = False
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -356,7 +356,7 @@ Partial Public Class CLEDBDIBA
             e.Row("dd_tempattmo") = ConvOra60Ora100(ConvOraStrDbl(e.ProposedValue.ToString), oApp.NDecSuTempiDiba)
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -365,7 +365,7 @@ Partial Public Class CLEDBDIBA
             e.Row("dd_tempesemo") = ConvOra60Ora100(ConvOraStrDbl(e.ProposedValue.ToString), oApp.NDecSuTempiDiba)
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 
@@ -383,7 +383,7 @@ Partial Public Class CLEDBDIBA
             e.Row("xx_tattrez") = ConvMinOra60(NTSCDec(e.ProposedValue))
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, , oApp.InfoError)))
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 Imports SytaVan.CLS__STD
 Imports System.Data.SqlClient
-Imports SytaVan.SOLNONEXDocumento
+Imports SytaVan.NTSDocumento
 
 
 Partial Public Class FRMRECHIC

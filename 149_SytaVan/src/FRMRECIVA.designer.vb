@@ -11,38 +11,38 @@ Partial Class FRMRECIVA
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Public WithEvents pnAll As SytaVan.SOLNONEXPanel
-    Public WithEvents pnBottom As SytaVan.SOLNONEXPanel
-    Public WithEvents grCiva As SytaVan.SOLNONEXGrid
-    Public WithEvents grvCiva As SytaVan.SOLNONEXGridView
-    Public WithEvents ci_codiva As SytaVan.SOLNONEXGridColumn
-    Public WithEvents xx_desiva As SytaVan.SOLNONEXGridColumn
-    Public WithEvents ci_impdoc As SytaVan.SOLNONEXGridColumn
-    Public WithEvents ci_ivadoc As SytaVan.SOLNONEXGridColumn
-    Public WithEvents ci_totsco As SytaVan.SOLNONEXGridColumn
-    Public WithEvents ci_ivasco As SytaVan.SOLNONEXGridColumn
-    Public WithEvents ci_impsco As SytaVan.SOLNONEXGridColumn
-    Public WithEvents cmdEsci As SytaVan.SOLNONEXButton
-    Public WithEvents ci_totdoc As SytaVan.SOLNONEXGridColumn
+    Public WithEvents pnAll As SytaVan.NTSPanel
+    Public WithEvents pnBottom As SytaVan.NTSPanel
+    Public WithEvents grCiva As SytaVan.NTSGrid
+    Public WithEvents grvCiva As SytaVan.NTSGridView
+    Public WithEvents ci_codiva As SytaVan.NTSGridColumn
+    Public WithEvents xx_desiva As SytaVan.NTSGridColumn
+    Public WithEvents ci_impdoc As SytaVan.NTSGridColumn
+    Public WithEvents ci_ivadoc As SytaVan.NTSGridColumn
+    Public WithEvents ci_totsco As SytaVan.NTSGridColumn
+    Public WithEvents ci_ivasco As SytaVan.NTSGridColumn
+    Public WithEvents ci_impsco As SytaVan.NTSGridColumn
+    Public WithEvents cmdEsci As SytaVan.NTSButton
+    Public WithEvents ci_totdoc As SytaVan.NTSGridColumn
 
     'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
     'Può essere modificata in Progettazione Windows Form.  
     'Non modificarla mediante l'editor del codice.
     Public Overridable Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMRECIVA))
-        Me.pnAll = New SytaVan.SOLNONEXPanel
-        Me.grCiva = New SytaVan.SOLNONEXGrid
-        Me.grvCiva = New SytaVan.SOLNONEXGridView
-        Me.ci_codiva = New SytaVan.SOLNONEXGridColumn
-        Me.xx_desiva = New SytaVan.SOLNONEXGridColumn
-        Me.ci_impdoc = New SytaVan.SOLNONEXGridColumn
-        Me.ci_ivadoc = New SytaVan.SOLNONEXGridColumn
-        Me.ci_totdoc = New SytaVan.SOLNONEXGridColumn
-        Me.ci_impsco = New SytaVan.SOLNONEXGridColumn
-        Me.ci_ivasco = New SytaVan.SOLNONEXGridColumn
-        Me.ci_totsco = New SytaVan.SOLNONEXGridColumn
-        Me.pnBottom = New SytaVan.SOLNONEXPanel
-        Me.cmdEsci = New SytaVan.SOLNONEXButton
+        Me.pnAll = New SytaVan.NTSPanel
+        Me.grCiva = New SytaVan.NTSGrid
+        Me.grvCiva = New SytaVan.NTSGridView
+        Me.ci_codiva = New SytaVan.NTSGridColumn
+        Me.xx_desiva = New SytaVan.NTSGridColumn
+        Me.ci_impdoc = New SytaVan.NTSGridColumn
+        Me.ci_ivadoc = New SytaVan.NTSGridColumn
+        Me.ci_totdoc = New SytaVan.NTSGridColumn
+        Me.ci_impsco = New SytaVan.NTSGridColumn
+        Me.ci_ivasco = New SytaVan.NTSGridColumn
+        Me.ci_totsco = New SytaVan.NTSGridColumn
+        Me.pnBottom = New SytaVan.NTSPanel
+        Me.cmdEsci = New SytaVan.NTSButton
         CType(Me.pnAll, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnAll.SuspendLayout()
         CType(Me.grCiva, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -77,7 +77,7 @@ Partial Class FRMRECIVA
         Me.pnAll.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnAll.Location = New System.Drawing.Point(0, 0)
         Me.pnAll.Name = "pnAll"
-        Me.pnAll.SOLNONEXActiveTrasparency = True
+        Me.pnAll.NTSActiveTrasparency = True
         Me.pnAll.Size = New System.Drawing.Size(750, 267)
         Me.pnAll.TabIndex = 0
         Me.pnAll.Text = "SolnonexPanel1"
@@ -102,10 +102,10 @@ Partial Class FRMRECIVA
         Me.grvCiva.GroupFooterShowMode = DevExpress.XtraGrid.Views.Grid.GroupFooterShowMode.Hidden
         Me.grvCiva.MinRowHeight = 14
         Me.grvCiva.Name = "grvCiva"
-        Me.grvCiva.SOLNONEXAllowDelete = True
-        Me.grvCiva.SOLNONEXAllowInsert = True
-        Me.grvCiva.SOLNONEXAllowUpdate = True
-        Me.grvCiva.SOLNONEXMenuContext = Nothing
+        Me.grvCiva.NTSAllowDelete = True
+        Me.grvCiva.NTSAllowInsert = True
+        Me.grvCiva.NTSAllowUpdate = True
+        Me.grvCiva.NTSMenuContext = Nothing
         Me.grvCiva.OptionsBehavior.Editable = False
         Me.grvCiva.OptionsCustomization.AllowRowSizing = True
         Me.grvCiva.OptionsFilter.AllowFilterEditor = False
@@ -128,10 +128,10 @@ Partial Class FRMRECIVA
         Me.ci_codiva.FieldName = "ci_codiva"
         Me.ci_codiva.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_codiva.Name = "ci_codiva"
-        Me.ci_codiva.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_codiva.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_codiva.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_codiva.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_codiva.NTSRepositoryComboBox = Nothing
+        Me.ci_codiva.NTSRepositoryItemCheck = Nothing
+        Me.ci_codiva.NTSRepositoryItemMemo = Nothing
+        Me.ci_codiva.NTSRepositoryItemText = Nothing
         Me.ci_codiva.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_codiva.OptionsFilter.AllowFilter = False
         Me.ci_codiva.Visible = True
@@ -147,10 +147,10 @@ Partial Class FRMRECIVA
         Me.xx_desiva.FieldName = "xx_desiva"
         Me.xx_desiva.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_desiva.Name = "xx_desiva"
-        Me.xx_desiva.SOLNONEXRepositoryComboBox = Nothing
-        Me.xx_desiva.SOLNONEXRepositoryItemCheck = Nothing
-        Me.xx_desiva.SOLNONEXRepositoryItemMemo = Nothing
-        Me.xx_desiva.SOLNONEXRepositoryItemText = Nothing
+        Me.xx_desiva.NTSRepositoryComboBox = Nothing
+        Me.xx_desiva.NTSRepositoryItemCheck = Nothing
+        Me.xx_desiva.NTSRepositoryItemMemo = Nothing
+        Me.xx_desiva.NTSRepositoryItemText = Nothing
         Me.xx_desiva.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.xx_desiva.OptionsFilter.AllowFilter = False
         Me.xx_desiva.Visible = True
@@ -166,10 +166,10 @@ Partial Class FRMRECIVA
         Me.ci_impdoc.FieldName = "ci_impdoc"
         Me.ci_impdoc.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_impdoc.Name = "ci_impdoc"
-        Me.ci_impdoc.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_impdoc.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_impdoc.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_impdoc.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_impdoc.NTSRepositoryComboBox = Nothing
+        Me.ci_impdoc.NTSRepositoryItemCheck = Nothing
+        Me.ci_impdoc.NTSRepositoryItemMemo = Nothing
+        Me.ci_impdoc.NTSRepositoryItemText = Nothing
         Me.ci_impdoc.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_impdoc.OptionsFilter.AllowFilter = False
         Me.ci_impdoc.Visible = True
@@ -185,10 +185,10 @@ Partial Class FRMRECIVA
         Me.ci_ivadoc.FieldName = "ci_ivadoc"
         Me.ci_ivadoc.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_ivadoc.Name = "ci_ivadoc"
-        Me.ci_ivadoc.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_ivadoc.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_ivadoc.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_ivadoc.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_ivadoc.NTSRepositoryComboBox = Nothing
+        Me.ci_ivadoc.NTSRepositoryItemCheck = Nothing
+        Me.ci_ivadoc.NTSRepositoryItemMemo = Nothing
+        Me.ci_ivadoc.NTSRepositoryItemText = Nothing
         Me.ci_ivadoc.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_ivadoc.OptionsFilter.AllowFilter = False
         Me.ci_ivadoc.Visible = True
@@ -204,10 +204,10 @@ Partial Class FRMRECIVA
         Me.ci_totdoc.FieldName = "ci_totdoc"
         Me.ci_totdoc.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_totdoc.Name = "ci_totdoc"
-        Me.ci_totdoc.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_totdoc.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_totdoc.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_totdoc.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_totdoc.NTSRepositoryComboBox = Nothing
+        Me.ci_totdoc.NTSRepositoryItemCheck = Nothing
+        Me.ci_totdoc.NTSRepositoryItemMemo = Nothing
+        Me.ci_totdoc.NTSRepositoryItemText = Nothing
         Me.ci_totdoc.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_totdoc.OptionsFilter.AllowFilter = False
         Me.ci_totdoc.Visible = True
@@ -223,10 +223,10 @@ Partial Class FRMRECIVA
         Me.ci_impsco.FieldName = "ci_impsco"
         Me.ci_impsco.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_impsco.Name = "ci_impsco"
-        Me.ci_impsco.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_impsco.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_impsco.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_impsco.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_impsco.NTSRepositoryComboBox = Nothing
+        Me.ci_impsco.NTSRepositoryItemCheck = Nothing
+        Me.ci_impsco.NTSRepositoryItemMemo = Nothing
+        Me.ci_impsco.NTSRepositoryItemText = Nothing
         Me.ci_impsco.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_impsco.OptionsFilter.AllowFilter = False
         Me.ci_impsco.Visible = True
@@ -242,10 +242,10 @@ Partial Class FRMRECIVA
         Me.ci_ivasco.FieldName = "ci_ivasco"
         Me.ci_ivasco.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_ivasco.Name = "ci_ivasco"
-        Me.ci_ivasco.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_ivasco.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_ivasco.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_ivasco.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_ivasco.NTSRepositoryComboBox = Nothing
+        Me.ci_ivasco.NTSRepositoryItemCheck = Nothing
+        Me.ci_ivasco.NTSRepositoryItemMemo = Nothing
+        Me.ci_ivasco.NTSRepositoryItemText = Nothing
         Me.ci_ivasco.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_ivasco.OptionsFilter.AllowFilter = False
         Me.ci_ivasco.Visible = True
@@ -261,10 +261,10 @@ Partial Class FRMRECIVA
         Me.ci_totsco.FieldName = "ci_totsco"
         Me.ci_totsco.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ci_totsco.Name = "ci_totsco"
-        Me.ci_totsco.SOLNONEXRepositoryComboBox = Nothing
-        Me.ci_totsco.SOLNONEXRepositoryItemCheck = Nothing
-        Me.ci_totsco.SOLNONEXRepositoryItemMemo = Nothing
-        Me.ci_totsco.SOLNONEXRepositoryItemText = Nothing
+        Me.ci_totsco.NTSRepositoryComboBox = Nothing
+        Me.ci_totsco.NTSRepositoryItemCheck = Nothing
+        Me.ci_totsco.NTSRepositoryItemMemo = Nothing
+        Me.ci_totsco.NTSRepositoryItemText = Nothing
         Me.ci_totsco.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.ci_totsco.OptionsFilter.AllowFilter = False
         Me.ci_totsco.Visible = True
@@ -281,7 +281,7 @@ Partial Class FRMRECIVA
         Me.pnBottom.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.pnBottom.Location = New System.Drawing.Point(0, 211)
         Me.pnBottom.Name = "pnBottom"
-        Me.pnBottom.SOLNONEXActiveTrasparency = True
+        Me.pnBottom.NTSActiveTrasparency = True
         Me.pnBottom.Size = New System.Drawing.Size(750, 56)
         Me.pnBottom.TabIndex = 9
         Me.pnBottom.Text = "SolnonexPanel1"

@@ -47,24 +47,24 @@ Partial Public Class FRMRECIVA
             Catch ex As Exception
 
             End Try
-            grvCiva.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129422410035292231, "Griglia"))
-            ci_codiva.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 130269201431290621, "Codice Iva"), 110)
-            xx_desiva.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 130269201431434323, "Descr. Iva"), 0, True)
-            ci_impdoc.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 130269201431578048, "Imponibile documenti"), oApp.FormatImporti, 15)
-            ci_ivadoc.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 130269201431721758, "Iva documenti"), oApp.FormatImporti, 15)
-            ci_totdoc.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 130269201431865453, "Totale documenti"), oApp.FormatImporti, 15)
-            ci_impsco.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 130269201432009155, "Imponibile scontrini"), oApp.FormatImporti, 15)
-            ci_ivasco.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 130269201432152861, "Iva scontrini"), oApp.FormatImporti, 15)
-            ci_totsco.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 130269201432296563, "Totale scontrini"), oApp.FormatImporti, 15)
+            grvCiva.NTSSetParam(oMenu, oApp.Tr(Me, 129422410035292231, "Griglia"))
+            ci_codiva.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 130269201431290621, "Codice Iva"), 110)
+            xx_desiva.NTSSetParamSTR(oMenu, oApp.Tr(Me, 130269201431434323, "Descr. Iva"), 0, True)
+            ci_impdoc.NTSSetParamNUM(oMenu, oApp.Tr(Me, 130269201431578048, "Imponibile documenti"), oApp.FormatImporti, 15)
+            ci_ivadoc.NTSSetParamNUM(oMenu, oApp.Tr(Me, 130269201431721758, "Iva documenti"), oApp.FormatImporti, 15)
+            ci_totdoc.NTSSetParamNUM(oMenu, oApp.Tr(Me, 130269201431865453, "Totale documenti"), oApp.FormatImporti, 15)
+            ci_impsco.NTSSetParamNUM(oMenu, oApp.Tr(Me, 130269201432009155, "Imponibile scontrini"), oApp.FormatImporti, 15)
+            ci_ivasco.NTSSetParamNUM(oMenu, oApp.Tr(Me, 130269201432152861, "Iva scontrini"), oApp.FormatImporti, 15)
+            ci_totsco.NTSSetParamNUM(oMenu, oApp.Tr(Me, 130269201432296563, "Totale scontrini"), oApp.FormatImporti, 15)
             ' Forces the grid to read-only whatever the designer set, since the designer enables
             ' insert, update and delete.
-            grvCiva.SOLNONEXAllowDelete = False
-            grvCiva.SOLNONEXAllowUpdate = False
-            grvCiva.SOLNONEXAllowInsert = False
+            grvCiva.NTSAllowDelete = False
+            grvCiva.NTSAllowUpdate = False
+            grvCiva.NTSAllowInsert = False
             grvCiva.Enabled = False
 
             ' Scripts run after the standard setup, so they can override any of it.
-            SOLNONEXScriptExec("InitControls", Me, )
+            NTSScriptExec("InitControls", Me, )
         Catch ex As Exception
             Dim strRerrore As String = CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
         End Try
@@ -139,8 +139,8 @@ Partial Public Class FRMRECIVA
                oControl.GetType().ToString() = "SytaVan.SOLNONEXMemoBox" Then
                 oControl.Font = New Font(strFontName, nDimFont, newFontStyle)
             ElseIf oControl.GetType().ToString() = "SytaVan.SOLNONEXGrid" Then
-                CType(CType(oControl, SOLNONEXGrid).MainView, SOLNONEXGridView).Appearance.Row.Font = New Font(strFontName, nDimFont, newFontStyle)
-                CType(CType(oControl, SOLNONEXGrid).MainView, SOLNONEXGridView).Appearance.HeaderPanel.Font = New Font(strFontName, nDimFont, newFontStyle)
+                CType(CType(oControl, NTSGrid).MainView, NTSGridView).Appearance.Row.Font = New Font(strFontName, nDimFont, newFontStyle)
+                CType(CType(oControl, NTSGrid).MainView, NTSGridView).Appearance.HeaderPanel.Font = New Font(strFontName, nDimFont, newFontStyle)
             Else
                 ' Other controls, including cmdEsci, change font family and style but keep their
                 ' own size.

@@ -52,7 +52,7 @@ Partial Public Class FRMCPIMCO
 
         Try
 
-            eRet = grvImco.SOLNONEXSalvaRigaCorrente(dcImco, oCleImco.RecordIsChanged, False)
+            eRet = grvImco.NTSSalvaRigaCorrente(dcImco, oCleImco.RecordIsChanged, False)
 
             Select Case eRet
                 Case Windows.Forms.DialogResult.Abort
@@ -295,7 +295,7 @@ Partial Public Class FRMCPIMCO
         End Try
     End Sub
 
-    Public Overridable Sub grvImco_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvImco.SOLNONEXFocusedRowChanged
+    Public Overridable Sub grvImco_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvImco.NTSFocusedRowChanged
         Try
             ' Only a row with ca_casid 0 and ca_livello other than "5" goes through
             ' GctlSetVisEnab. Every other row gets the summary column disabled directly.
@@ -311,7 +311,7 @@ Partial Public Class FRMCPIMCO
         End Try
     End Sub
 
-    Public Overridable Sub grvImco_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvImco.SOLNONEXBeforeRowUpdate
+    Public Overridable Sub grvImco_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvImco.NTSBeforeRowUpdate
         Dim bAllineaConfAttuale As Boolean
         Dim bUpdateTreeview As Boolean = False
         Dim strChiaveCase As String = ""
@@ -373,7 +373,7 @@ Partial Public Class FRMCPIMCO
                             ' 1.
                             oCleImco.nAlliOperaz = 1
                             oCleImco.strAlliTesto = "INDICARE DOVE INSERIRE LA CASELLA:   " + oCleImco.strCodCas + " - " + oCleImco.strDesCase
-                            oFrmCpAlli = CType(SOLNONEXNewFormModal("FRMCPALLI"), FRMCPALLI)
+                            oFrmCpAlli = CType(NTSNewFormModal("FRMCPALLI"), FRMCPALLI)
                             oFrmCpAlli.Init(oMenu, New CLE__CLDP, DittaCorrente, Nothing)
                             oFrmCpAlli.InitEntity(oCleImco)
                             oFrmCpAlli.ShowDialog()
@@ -404,7 +404,7 @@ Partial Public Class FRMCPIMCO
                                 End If
                                 oCleImco.LogStop()
                                 If bOpenAlliAltriConf Then
-                                    SOLNONEXProcessStart("notepad", oCleImco.LogFileName)
+                                    NTSProcessStart("notepad", oCleImco.LogFileName)
                                 End If
                             End If
                         End If
@@ -448,7 +448,7 @@ Partial Public Class FRMCPIMCO
                             ' dialog asking which boxes to update.
                             oCleImco.nAlliOperaz = 2
                             oCleImco.strAlliTesto = "INDICARE LE CASELLE DA AGGIORNARE:"
-                            oFrmCpAlli = CType(SOLNONEXNewFormModal("FRMCPALLI"), FRMCPALLI)
+                            oFrmCpAlli = CType(NTSNewFormModal("FRMCPALLI"), FRMCPALLI)
                             oFrmCpAlli.Init(oMenu, New CLE__CLDP, DittaCorrente, Nothing)
                             oFrmCpAlli.InitEntity(oCleImco)
                             oFrmCpAlli.ShowDialog()
@@ -469,7 +469,7 @@ Partial Public Class FRMCPIMCO
                                 End If
                                 oCleImco.LogStop()
                                 If bOpenAlliAltriConf Then
-                                    SOLNONEXProcessStart("notepad", oCleImco.LogFileName)
+                                    NTSProcessStart("notepad", oCleImco.LogFileName)
                                 End If
                             End If
                         End If
@@ -479,7 +479,7 @@ Partial Public Class FRMCPIMCO
             End If
 
             ' Any Exit Sub above skips this recolouring of the saved row.
-            AssegnaColoriGriglia(grvImco.SOLNONEXGetCurrentDataRow)
+            AssegnaColoriGriglia(grvImco.NTSGetCurrentDataRow)
 
         Catch excp As Exception
             Dim strRet As String = GestError(excp, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)

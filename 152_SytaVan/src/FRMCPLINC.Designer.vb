@@ -1,8 +1,8 @@
 Partial Class FRMCPLINC
     Inherits FRM__CHIL
 
-    Public WithEvents lbCasella As SOLNONEXLabel
-    Public WithEvents SolnonexBarManager1 As SytaVan.SOLNONEXBarManager
+    Public WithEvents lbCasella As NTSLabel
+    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
 
 #Region "Codice generato da Progettazione Windows Form"
 
@@ -16,17 +16,17 @@ Partial Class FRMCPLINC
     Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
-    Public WithEvents tlbMain As SytaVan.SOLNONEXBar
-    Public WithEvents tlbNuovo As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbSalva As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbCancella As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbRipristina As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbZoom As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents tlbEsci As SytaVan.SOLNONEXBarButtonItem
-    Public WithEvents cal_codling As SytaVan.SOLNONEXGridColumn
-    Public WithEvents xx_codling As SytaVan.SOLNONEXGridColumn
-    Public WithEvents cal_descase As SytaVan.SOLNONEXGridColumn
-    Public WithEvents cal_desridot As SytaVan.SOLNONEXGridColumn
+    Public WithEvents tlbMain As SytaVan.NTSBar
+    Public WithEvents tlbNuovo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSalva As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbCancella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRipristina As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbEsci As SytaVan.NTSBarButtonItem
+    Public WithEvents cal_codling As SytaVan.NTSGridColumn
+    Public WithEvents xx_codling As SytaVan.NTSGridColumn
+    Public WithEvents cal_descase As SytaVan.NTSGridColumn
+    Public WithEvents cal_desridot As SytaVan.NTSGridColumn
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         MyBase.New()
@@ -43,10 +43,10 @@ Partial Class FRMCPLINC
         MyBase.Dispose(disposing)
     End Sub
 
-    Public WithEvents pnCorpo As SOLNONEXPanel
-    Public WithEvents pnGriglia As SOLNONEXPanel
-    Public WithEvents grLinc As SOLNONEXGrid
-    Public WithEvents grvLinc As SOLNONEXGridView
+    Public WithEvents pnCorpo As NTSPanel
+    Public WithEvents pnGriglia As NTSPanel
+    Public WithEvents grLinc As NTSGrid
+    Public WithEvents grvLinc As NTSGridView
 
     'Richiesto da Progettazione Windows Form
     'Può essere modificato in Progettazione Windows Form.  
@@ -54,27 +54,27 @@ Partial Class FRMCPLINC
     Public Overridable Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMCPLINC))
-        Me.SolnonexBarManager1 = New SytaVan.SOLNONEXBarManager
-        Me.tlbMain = New SytaVan.SOLNONEXBar
-        Me.tlbNuovo = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbSalva = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbRipristina = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbCancella = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbZoom = New SytaVan.SOLNONEXBarButtonItem
-        Me.tlbEsci = New SytaVan.SOLNONEXBarButtonItem
+        Me.SolnonexBarManager1 = New SytaVan.NTSBarManager
+        Me.tlbMain = New SytaVan.NTSBar
+        Me.tlbNuovo = New SytaVan.NTSBarButtonItem
+        Me.tlbSalva = New SytaVan.NTSBarButtonItem
+        Me.tlbRipristina = New SytaVan.NTSBarButtonItem
+        Me.tlbCancella = New SytaVan.NTSBarButtonItem
+        Me.tlbZoom = New SytaVan.NTSBarButtonItem
+        Me.tlbEsci = New SytaVan.NTSBarButtonItem
         Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl
-        Me.cal_codling = New SytaVan.SOLNONEXGridColumn
-        Me.xx_codling = New SytaVan.SOLNONEXGridColumn
-        Me.cal_descase = New SytaVan.SOLNONEXGridColumn
-        Me.cal_desridot = New SytaVan.SOLNONEXGridColumn
-        Me.pnCorpo = New SytaVan.SOLNONEXPanel
-        Me.lbCasella = New SytaVan.SOLNONEXLabel
-        Me.pnGriglia = New SytaVan.SOLNONEXPanel
-        Me.grLinc = New SytaVan.SOLNONEXGrid
-        Me.grvLinc = New SytaVan.SOLNONEXGridView
+        Me.cal_codling = New SytaVan.NTSGridColumn
+        Me.xx_codling = New SytaVan.NTSGridColumn
+        Me.cal_descase = New SytaVan.NTSGridColumn
+        Me.cal_desridot = New SytaVan.NTSGridColumn
+        Me.pnCorpo = New SytaVan.NTSPanel
+        Me.lbCasella = New SytaVan.NTSLabel
+        Me.pnGriglia = New SytaVan.NTSPanel
+        Me.grLinc = New SytaVan.NTSGrid
+        Me.grvLinc = New SytaVan.NTSGridView
         CType(Me.SolnonexBarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pnCorpo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnCorpo.SuspendLayout()
@@ -198,10 +198,10 @@ Partial Class FRMCPLINC
         Me.cal_codling.FieldName = "cal_codling"
         Me.cal_codling.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.cal_codling.Name = "cal_codling"
-        Me.cal_codling.SOLNONEXRepositoryComboBox = Nothing
-        Me.cal_codling.SOLNONEXRepositoryItemCheck = Nothing
-        Me.cal_codling.SOLNONEXRepositoryItemMemo = Nothing
-        Me.cal_codling.SOLNONEXRepositoryItemText = Nothing
+        Me.cal_codling.NTSRepositoryComboBox = Nothing
+        Me.cal_codling.NTSRepositoryItemCheck = Nothing
+        Me.cal_codling.NTSRepositoryItemMemo = Nothing
+        Me.cal_codling.NTSRepositoryItemText = Nothing
         Me.cal_codling.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.cal_codling.OptionsFilter.AllowFilter = False
         Me.cal_codling.Visible = True
@@ -218,10 +218,10 @@ Partial Class FRMCPLINC
         Me.xx_codling.FieldName = "xx_codling"
         Me.xx_codling.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_codling.Name = "xx_codling"
-        Me.xx_codling.SOLNONEXRepositoryComboBox = Nothing
-        Me.xx_codling.SOLNONEXRepositoryItemCheck = Nothing
-        Me.xx_codling.SOLNONEXRepositoryItemMemo = Nothing
-        Me.xx_codling.SOLNONEXRepositoryItemText = Nothing
+        Me.xx_codling.NTSRepositoryComboBox = Nothing
+        Me.xx_codling.NTSRepositoryItemCheck = Nothing
+        Me.xx_codling.NTSRepositoryItemMemo = Nothing
+        Me.xx_codling.NTSRepositoryItemText = Nothing
         Me.xx_codling.OptionsColumn.AllowEdit = False
         Me.xx_codling.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.xx_codling.OptionsColumn.ReadOnly = True
@@ -240,10 +240,10 @@ Partial Class FRMCPLINC
         Me.cal_descase.FieldName = "cal_descase"
         Me.cal_descase.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.cal_descase.Name = "cal_descase"
-        Me.cal_descase.SOLNONEXRepositoryComboBox = Nothing
-        Me.cal_descase.SOLNONEXRepositoryItemCheck = Nothing
-        Me.cal_descase.SOLNONEXRepositoryItemMemo = Nothing
-        Me.cal_descase.SOLNONEXRepositoryItemText = Nothing
+        Me.cal_descase.NTSRepositoryComboBox = Nothing
+        Me.cal_descase.NTSRepositoryItemCheck = Nothing
+        Me.cal_descase.NTSRepositoryItemMemo = Nothing
+        Me.cal_descase.NTSRepositoryItemText = Nothing
         Me.cal_descase.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.cal_descase.OptionsFilter.AllowFilter = False
         Me.cal_descase.Visible = True
@@ -260,10 +260,10 @@ Partial Class FRMCPLINC
         Me.cal_desridot.FieldName = "cal_desridot"
         Me.cal_desridot.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.cal_desridot.Name = "cal_desridot"
-        Me.cal_desridot.SOLNONEXRepositoryComboBox = Nothing
-        Me.cal_desridot.SOLNONEXRepositoryItemCheck = Nothing
-        Me.cal_desridot.SOLNONEXRepositoryItemMemo = Nothing
-        Me.cal_desridot.SOLNONEXRepositoryItemText = Nothing
+        Me.cal_desridot.NTSRepositoryComboBox = Nothing
+        Me.cal_desridot.NTSRepositoryItemCheck = Nothing
+        Me.cal_desridot.NTSRepositoryItemMemo = Nothing
+        Me.cal_desridot.NTSRepositoryItemText = Nothing
         Me.cal_desridot.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
         Me.cal_desridot.OptionsFilter.AllowFilter = False
         Me.cal_desridot.Visible = True
@@ -291,7 +291,7 @@ Partial Class FRMCPLINC
         Me.lbCasella.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbCasella.Location = New System.Drawing.Point(9, 5)
         Me.lbCasella.Name = "lbCasella"
-        Me.lbCasella.SOLNONEXDbField = ""
+        Me.lbCasella.NTSDbField = ""
         Me.lbCasella.Size = New System.Drawing.Size(0, 13)
         Me.lbCasella.TabIndex = 4
         Me.lbCasella.Tooltip = ""
@@ -331,10 +331,10 @@ Partial Class FRMCPLINC
         Me.grvLinc.GridControl = Me.grLinc
         Me.grvLinc.GroupFooterShowMode = DevExpress.XtraGrid.Views.Grid.GroupFooterShowMode.Hidden
         Me.grvLinc.Name = "grvLinc"
-        Me.grvLinc.SOLNONEXAllowDelete = True
-        Me.grvLinc.SOLNONEXAllowInsert = True
-        Me.grvLinc.SOLNONEXAllowUpdate = True
-        Me.grvLinc.SOLNONEXMenuContext = Nothing
+        Me.grvLinc.NTSAllowDelete = True
+        Me.grvLinc.NTSAllowInsert = True
+        Me.grvLinc.NTSAllowUpdate = True
+        Me.grvLinc.NTSMenuContext = Nothing
         Me.grvLinc.OptionsCustomization.AllowRowSizing = True
         Me.grvLinc.OptionsFilter.AllowFilterEditor = False
         Me.grvLinc.OptionsNavigation.EnterMoveNextColumn = True

@@ -57,15 +57,15 @@ Partial Public Class FRMCPLINC
 
             End Try
             ' SETTAGGIO OPZIONI TOOL 
-            Me.tlbMain.SOLNONEXSetToolTip()
+            Me.tlbMain.NTSSetToolTip()
 
-            Me.grvLinc.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128230023871441576, "DESCRIZIONI IN LINGUA CASELLE"))
-            Me.cal_codling.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230023251278593, "Codice lingua"), 191)
-            Me.xx_codling.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128230023253933534, "Descrizione lingua"), 0, True)
-            Me.cal_descase.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129845869233940159, "Descrizione casella"), 40, False)
-            Me.cal_desridot.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129845869250208856, "Descrizione ridotta"), 20, False)
+            Me.grvLinc.NTSSetParam(oMenu, oApp.Tr(Me, 128230023871441576, "DESCRIZIONI IN LINGUA CASELLE"))
+            Me.cal_codling.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128230023251278593, "Codice lingua"), 191)
+            Me.xx_codling.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128230023253933534, "Descrizione lingua"), 0, True)
+            Me.cal_descase.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129845869233940159, "Descrizione casella"), 40, False)
+            Me.cal_desridot.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129845869250208856, "Descrizione ridotta"), 20, False)
 
-            Me.SOLNONEXScriptExec("InitControls", Me, Nothing)
+            Me.NTSScriptExec("InitControls", Me, Nothing)
 
         Catch ex As Exception
             '*** 
@@ -107,7 +107,7 @@ Partial Public Class FRMCPLINC
 #Region "Eventi Toolbar"
     Public Overridable Sub tlbNuovo_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNuovo.ItemClick
         Try
-            Me.grvLinc.SOLNONEXNuovo()
+            Me.grvLinc.NTSNuovo()
         Catch ex As Exception
             '*** 
             ' Controllare la gestione dell'errore
@@ -129,11 +129,11 @@ Partial Public Class FRMCPLINC
 
     Public Overridable Sub tlbRipristina_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRipristina.ItemClick
         Try
-            If Not grvLinc.SOLNONEXRipristinaRigaCorrenteBefore(dcLinc, True) Then Exit Sub
+            If Not grvLinc.NTSRipristinaRigaCorrenteBefore(dcLinc, True) Then Exit Sub
             ' The row is found through the binding source's position and filter, so both must
             ' still match the row the user sees.
             oCleLinc.LincRipristina(dcLinc.Position, dcLinc.Filter)
-            grvLinc.SOLNONEXRipristinaRigaCorrenteAfter()
+            grvLinc.NTSRipristinaRigaCorrenteAfter()
 
         Catch ex As Exception
             '*** 
@@ -146,21 +146,21 @@ Partial Public Class FRMCPLINC
     Public Overridable Sub tlbCancella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancella.ItemClick
         Dim drRowCancellata As DataRow = Nothing
         Try
-            If grvLinc.SOLNONEXGetCurrentDataRow() Is Nothing Then Exit Sub
+            If grvLinc.NTSGetCurrentDataRow() Is Nothing Then Exit Sub
             'Controllo se la riga è in stato aggiunta
-            If Me.grvLinc.SOLNONEXGetCurrentDataRow.RowState = DataRowState.Added Then
+            If Me.grvLinc.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
                 Exit Sub
             Else    'Altrimenti mi ricarico la riga orignale
-                If Me.grvLinc.SOLNONEXGetCurrentDataRow.RowState = DataRowState.Modified Then
+                If Me.grvLinc.NTSGetCurrentDataRow.RowState = DataRowState.Modified Then
                     ' A modified row is reloaded first, so the copy passed to LincCancella holds
                     ' the stored values rather than the unsaved edits.
                     oCleLinc.LincRipristina(dcLinc.Position, dcLinc.Filter)
                 End If
             End If
-            If oCleLinc.LincTestPreCancella(grvLinc.SOLNONEXGetCurrentDataRow()) Then
+            If oCleLinc.LincTestPreCancella(grvLinc.NTSGetCurrentDataRow()) Then
                 ' The language code is converted to Integer because MyDeleteRigaCorrente looks the
                 ' row up by number.
-                If Me.MyDeleteRigaCorrente(NTSCInt(grvLinc.SOLNONEXGetCurrentDataRow()("cal_codling")), drRowCancellata) Then
+                If Me.MyDeleteRigaCorrente(NTSCInt(grvLinc.NTSGetCurrentDataRow()("cal_codling")), drRowCancellata) Then
                     If Not oCleLinc.LincCancella(drRowCancellata) Then Exit Sub
                 End If
             End If
@@ -177,7 +177,7 @@ Partial Public Class FRMCPLINC
         Dim z As New CLE__PATB
 
         Try
-            Me.SOLNONEXCallStandardZoom()
+            Me.NTSCallStandardZoom()
         Catch ex As Exception
             '*** 
             ' Controllare la gestione dell'errore
@@ -199,7 +199,7 @@ Partial Public Class FRMCPLINC
 #End Region
 
 #Region "Eventi Griglia"
-    Public Overridable Sub grvLinc_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvLinc.SOLNONEXBeforeRowUpdate
+    Public Overridable Sub grvLinc_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvLinc.NTSBeforeRowUpdate
         Try
             ' Leaving an edited row goes through the same save prompt. Refusing it keeps the focus
             ' on the row being edited.
@@ -215,13 +215,13 @@ Partial Public Class FRMCPLINC
             Me.Cursor = Cursors.Default
         End Try
     End Sub
-    Public Overridable Sub grvLinc_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvLinc.SOLNONEXFocusedRowChanged
+    Public Overridable Sub grvLinc_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvLinc.NTSFocusedRowChanged
         Try
-            If Me.grvLinc.SOLNONEXGetCurrentDataRow Is Nothing Then
+            If Me.grvLinc.NTSGetCurrentDataRow Is Nothing Then
                 GctlSetVisEnab(Me.cal_codling, False)
             Else
                 'Controllo se la riga è in stato aggiunta
-                If Me.grvLinc.SOLNONEXGetCurrentDataRow.RowState = DataRowState.Added Then
+                If Me.grvLinc.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
                     GctlSetVisEnab(Me.cal_codling, False)
                 Else
                     Me.cal_codling.Enabled = False
@@ -276,7 +276,7 @@ Partial Public Class FRMCPLINC
 
             ' The current RecordIsChanged value is passed along, and the returned answer decides
             ' the branch below.
-            eResult = grvLinc.SOLNONEXSalvaRigaCorrente(dcLinc, oCleLinc.RecordIsChanged)
+            eResult = grvLinc.NTSSalvaRigaCorrente(dcLinc, oCleLinc.RecordIsChanged)
             Select Case eResult
                 Case Windows.Forms.DialogResult.Cancel
                     Return False

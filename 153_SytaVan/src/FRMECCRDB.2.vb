@@ -17,55 +17,55 @@ Partial Public Class FRMECCRDB
     ''' instance is currently assigned. Assigning a new control to one of these fields detaches the
     ''' handlers from the old control and attaches them to the new one.
     ''' </summary>
-    Public WithEvents tlbCrea As SOLNONEXBarButtonItem
+    Public WithEvents tlbCrea As NTSBarButtonItem
     ''' <summary>
     ''' Each field is Public, so code outside this form can read or replace it. Replacing a control
     ''' has the same handler effect described above.
     ''' </summary>
-    Public WithEvents xx_descr As SOLNONEXGridColumn
-    Public WithEvents pnScriptError As SOLNONEXPanel
-    Public WithEvents edScript As SOLNONEXMemoBox
-    Public WithEvents spSplitterHorizontal As SOLNONEXSplitter
-    Public WithEvents edError As SOLNONEXMemoBox
-    Public WithEvents spSplitterVertical As SOLNONEXSplitter
-    Public WithEvents edBusPassword As SOLNONEXTextBoxStr
-    Public WithEvents edBusLogin As SOLNONEXTextBoxStr
-    Public WithEvents lbBusPassword As SOLNONEXLabel
-    Public WithEvents lbBusLogin As SOLNONEXLabel
-    Public WithEvents pnBusLogin As SOLNONEXPanel
-    Public WithEvents lbNoteUtente As SOLNONEXLabel
-    Public WithEvents tlbElimina As SOLNONEXBarButtonItem
-    Public WithEvents pnConnetti As SOLNONEXPanel
-    Public WithEvents fmDBTransito As SOLNONEXGroupBox
-    Public WithEvents pnDbTransito As SOLNONEXPanel
-    Public WithEvents pnDBBus As SOLNONEXPanel
-    Public WithEvents fmDBBus As SOLNONEXGroupBox
-    Public WithEvents tlbStrumenti As SOLNONEXBarSubItem
-    Public WithEvents tlbAggiornaDBTransito As SOLNONEXBarButtonItem
+    Public WithEvents xx_descr As NTSGridColumn
+    Public WithEvents pnScriptError As NTSPanel
+    Public WithEvents edScript As NTSMemoBox
+    Public WithEvents spSplitterHorizontal As NTSSplitter
+    Public WithEvents edError As NTSMemoBox
+    Public WithEvents spSplitterVertical As NTSSplitter
+    Public WithEvents edBusPassword As NTSTextBoxStr
+    Public WithEvents edBusLogin As NTSTextBoxStr
+    Public WithEvents lbBusPassword As NTSLabel
+    Public WithEvents lbBusLogin As NTSLabel
+    Public WithEvents pnBusLogin As NTSPanel
+    Public WithEvents lbNoteUtente As NTSLabel
+    Public WithEvents tlbElimina As NTSBarButtonItem
+    Public WithEvents pnConnetti As NTSPanel
+    Public WithEvents fmDBTransito As NTSGroupBox
+    Public WithEvents pnDbTransito As NTSPanel
+    Public WithEvents pnDBBus As NTSPanel
+    Public WithEvents fmDBBus As NTSGroupBox
+    Public WithEvents tlbStrumenti As NTSBarSubItem
+    Public WithEvents tlbAggiornaDBTransito As NTSBarButtonItem
     ''' <summary>
     ''' The Color and Descr labels below come in pairs, one pair for each legend entry.
     ''' </summary>
-    Public WithEvents fmLegendaColori As SOLNONEXGroupBox
-    Public WithEvents lbQtaNonZeroDescr As SOLNONEXLabel
-    Public WithEvents lbQtaNonZeroColor As SOLNONEXLabel
-    Public WithEvents lbCreateDescr As SOLNONEXLabel
-    Public WithEvents lbCreateColor As SOLNONEXLabel
-    Public WithEvents lbAttenzioneDescr As SOLNONEXLabel
-    Public WithEvents lbAttenzioneColor As SOLNONEXLabel
-    Public WithEvents lbNoCreateDescr As SOLNONEXLabel
-    Public WithEvents lbNoCreateColor As SOLNONEXLabel
-    Public WithEvents cmdDisconetti As SOLNONEXButton
-    Public WithEvents pnConnetiDisconnetti As SOLNONEXPanel
-    Public WithEvents pnPlaceHolder As SOLNONEXPanel
-    Public WithEvents pnCrea As SOLNONEXPanel
-    Public WithEvents tlbSelezionaViste As SOLNONEXBarButtonItem
-    Public WithEvents tlbDeselViste As SOLNONEXBarButtonItem
-    Public WithEvents ckSoloArticoliVisibiliDaECommerce As SOLNONEXCheckBox
-    Public WithEvents lbSoloDittaDescr As SOLNONEXLabel
-    Public WithEvents edSoloDitta As SOLNONEXTextBoxStr
-    Public WithEvents lbSoloDitta As SOLNONEXLabel
-    Public WithEvents pnParamsCreaViewsTabels As SOLNONEXPanel
-    Public WithEvents pnEstremiConnessione As SOLNONEXPanel
+    Public WithEvents fmLegendaColori As NTSGroupBox
+    Public WithEvents lbQtaNonZeroDescr As NTSLabel
+    Public WithEvents lbQtaNonZeroColor As NTSLabel
+    Public WithEvents lbCreateDescr As NTSLabel
+    Public WithEvents lbCreateColor As NTSLabel
+    Public WithEvents lbAttenzioneDescr As NTSLabel
+    Public WithEvents lbAttenzioneColor As NTSLabel
+    Public WithEvents lbNoCreateDescr As NTSLabel
+    Public WithEvents lbNoCreateColor As NTSLabel
+    Public WithEvents cmdDisconetti As NTSButton
+    Public WithEvents pnConnetiDisconnetti As NTSPanel
+    Public WithEvents pnPlaceHolder As NTSPanel
+    Public WithEvents pnCrea As NTSPanel
+    Public WithEvents tlbSelezionaViste As NTSBarButtonItem
+    Public WithEvents tlbDeselViste As NTSBarButtonItem
+    Public WithEvents ckSoloArticoliVisibiliDaECommerce As NTSCheckBox
+    Public WithEvents lbSoloDittaDescr As NTSLabel
+    Public WithEvents edSoloDitta As NTSTextBoxStr
+    Public WithEvents lbSoloDitta As NTSLabel
+    Public WithEvents pnParamsCreaViewsTabels As NTSPanel
+    Public WithEvents pnEstremiConnessione As NTSPanel
 #End Region
 
 

@@ -344,9 +344,9 @@ Partial Public Class FRMORHLMO
         Try
             ' The restore runs only if the grid agrees to it. The row is identified by its binding
             ' position and the current filter.
-            If Not grvHlmo.SOLNONEXRipristinaRigaCorrenteBefore(dcHlmo, True) Then Exit Sub
+            If Not grvHlmo.NTSRipristinaRigaCorrenteBefore(dcHlmo, True) Then Exit Sub
             oCleHlmo.Ripristina(dcHlmo.Position, dcHlmo.Filter)
-            grvHlmo.SOLNONEXRipristinaRigaCorrenteAfter()
+            grvHlmo.NTSRipristinaRigaCorrenteAfter()
         Catch ex As Exception
             Dim strMsg As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -359,8 +359,8 @@ Partial Public Class FRMORHLMO
         Dim strDescrizione As String
 
         Try
-            If grvHlmo.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
-            dvrCurr = grvHlmo.SOLNONEXGetCurrentDataRow
+            If grvHlmo.NTSGetCurrentDataRow Is Nothing Then Exit Sub
+            dvrCurr = grvHlmo.NTSGetCurrentDataRow
 
             ' Planning navigation is offered only for order types $, O, H, X, R and V.
             If dvrCurr("mo_tipork").ToString <> "$" And dvrCurr("mo_tipork").ToString <> "O" And dvrCurr("mo_tipork").ToString <> "H" And _
@@ -405,17 +405,17 @@ Partial Public Class FRMORHLMO
         Dim strIdnomeRun As String
 
         Try
-            If grvHlmo.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
-            strOrder = NTSCStr(grvHlmo.SOLNONEXGetCurrentDataRow("mo_tipork"))
+            If grvHlmo.NTSGetCurrentDataRow Is Nothing Then Exit Sub
+            strOrder = NTSCStr(grvHlmo.NTSGetCurrentDataRow("mo_tipork"))
             ' Rows of type Y are opened as type H orders.
             If strOrder = "Y" Then
                 strOrder = "H"
             End If
             'Serie e numord sono il riferimento alla datarow dalla quale riprendiamo alcune informazioni
-            nAnno = NTSCInt(grvHlmo.SOLNONEXGetCurrentDataRow("mo_anno"))
-            strSerie = NTSCStr(grvHlmo.SOLNONEXGetCurrentDataRow("mo_serie"))
-            nNumord = NTSCInt(grvHlmo.SOLNONEXGetCurrentDataRow("mo_numord"))
-            nRiga = NTSCInt(grvHlmo.SOLNONEXGetCurrentDataRow("mo_riga"))
+            nAnno = NTSCInt(grvHlmo.NTSGetCurrentDataRow("mo_anno"))
+            strSerie = NTSCStr(grvHlmo.NTSGetCurrentDataRow("mo_serie"))
+            nNumord = NTSCInt(grvHlmo.NTSGetCurrentDataRow("mo_numord"))
+            nRiga = NTSCInt(grvHlmo.NTSGetCurrentDataRow("mo_riga"))
             'Se di tipo B richiamo funz retail    invio il tipo, l'anno, la serie e il numord
             If oCleHlmo.IsDocRetail(DittaCorrente, strOrder, nAnno, strSerie, nNumord) Then
                 ' For example, type O, year 7, series "A", number 15 gives
@@ -521,7 +521,7 @@ Partial Public Class FRMORHLMO
     ''' <summary>
     ''' The focused row cannot be left while Salva reports failure.
     ''' </summary>
-    Public Overridable Sub grvHlmo_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvHlmo.SOLNONEXBeforeRowUpdate
+    Public Overridable Sub grvHlmo_SOLNONEXBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvHlmo.NTSBeforeRowUpdate
         Try
             '--> Se la riga è stata cambiata, chiedo se salvarla
             If Not Salva() Then e.Allow = False

@@ -28,7 +28,7 @@ Partial Public Class CLEF4GEST
             ' remote event, and execution falls through to return the default value (False, 0 or
             ' Nothing).
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me)))
         End Try
     End Function
     ''' <summary>
@@ -41,7 +41,7 @@ Partial Public Class CLEF4GEST
             oCldGest.LeggiTablipe(strDittaCorrente, nAnno, nMese, strMentri, dttTabanaz)
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me)))
         End Try
     End Sub
     Public Overridable Function LegNuma(ByVal strTipo As String, ByVal strSerie As String, ByVal nAnno As Integer) As Integer
@@ -52,7 +52,7 @@ Partial Public Class CLEF4GEST
             LegNuma = CType(oCldGest, CLD__BASE).LegNuma(strDittaCorrente, strTipo, strSerie, nAnno, True)
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me)))
         End Try
     End Function
 
@@ -87,7 +87,7 @@ Partial Public Class CLEF4GEST
             PdfFromatDateDAA = strResult
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me)))
         End Try
 
     End Function
@@ -120,7 +120,7 @@ Partial Public Class CLEF4GEST
             PdfFromatNumber = strResult
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me)))
         End Try
 
     End Function
@@ -331,7 +331,7 @@ Partial Public Class CLEF4GEST
 
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me))
-            ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me)))
         End Try
         ' Unlike the other formatters, this one returns "" rather than Nothing when an error is
         ' reported, because strResult starts as "".

@@ -21,10 +21,10 @@ Partial Public Class FRMRMINVE
       '
       Me.tb_opnomest.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
       Me.tb_opnomest.Name = "tb_opnomest"
-      Me.tb_opnomest.SOLNONEXRepositoryComboBox = Nothing
-      Me.tb_opnomest.SOLNONEXRepositoryItemCheck = Nothing
-      Me.tb_opnomest.SOLNONEXRepositoryItemMemo = Nothing
-      Me.tb_opnomest.SOLNONEXRepositoryItemText = Nothing
+      Me.tb_opnomest.NTSRepositoryComboBox = Nothing
+      Me.tb_opnomest.NTSRepositoryItemCheck = Nothing
+      Me.tb_opnomest.NTSRepositoryItemMemo = Nothing
+      Me.tb_opnomest.NTSRepositoryItemText = Nothing
       Me.tb_opnomest.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
       Me.tb_opnomest.OptionsFilter.AllowFilter = False
       Me.tb_opnomest.Visible = True
@@ -45,7 +45,7 @@ Partial Public Class FRMRMINVE
       Me.pnInve.Cursor = System.Windows.Forms.Cursors.Default
       Me.pnInve.Location = New System.Drawing.Point(246, 576)
       Me.pnInve.Name = "pnInve"
-      Me.pnInve.SOLNONEXActiveTrasparency = True
+      Me.pnInve.NTSActiveTrasparency = True
       Me.pnInve.Size = New System.Drawing.Size(240, 46)
       Me.pnInve.TabIndex = 23
       Me.pnInve.Text = "Menu"
@@ -58,7 +58,7 @@ Partial Public Class FRMRMINVE
       Me.cmdDxInve.ImageText = ""
       Me.cmdDxInve.Location = New System.Drawing.Point(197, 3)
       Me.cmdDxInve.Name = "cmdDxInve"
-      Me.cmdDxInve.SOLNONEXContextMenu = Nothing
+      Me.cmdDxInve.NTSContextMenu = Nothing
       Me.cmdDxInve.Size = New System.Drawing.Size(40, 40)
       Me.cmdDxInve.TabIndex = 4
       '
@@ -70,7 +70,7 @@ Partial Public Class FRMRMINVE
       Me.cmdSxInve.ImageText = ""
       Me.cmdSxInve.Location = New System.Drawing.Point(155, 3)
       Me.cmdSxInve.Name = "cmdSxInve"
-      Me.cmdSxInve.SOLNONEXContextMenu = Nothing
+      Me.cmdSxInve.NTSContextMenu = Nothing
       Me.cmdSxInve.Size = New System.Drawing.Size(40, 40)
       Me.cmdSxInve.TabIndex = 1
       '
@@ -84,7 +84,7 @@ Partial Public Class FRMRMINVE
       Me.cmdIndinve.ImageText = ""
       Me.cmdIndinve.Location = New System.Drawing.Point(3, 3)
       Me.cmdIndinve.Name = "cmdIndinve"
-      Me.cmdIndinve.SOLNONEXContextMenu = Nothing
+      Me.cmdIndinve.NTSContextMenu = Nothing
       Me.cmdIndinve.Size = New System.Drawing.Size(60, 40)
       Me.cmdIndinve.TabIndex = 0
       '
@@ -96,7 +96,7 @@ Partial Public Class FRMRMINVE
       Me.cmdGiuInve.ImageText = ""
       Me.cmdGiuInve.Location = New System.Drawing.Point(110, 3)
       Me.cmdGiuInve.Name = "cmdGiuInve"
-      Me.cmdGiuInve.SOLNONEXContextMenu = Nothing
+      Me.cmdGiuInve.NTSContextMenu = Nothing
       Me.cmdGiuInve.Size = New System.Drawing.Size(40, 40)
       Me.cmdGiuInve.TabIndex = 3
       '
@@ -108,7 +108,7 @@ Partial Public Class FRMRMINVE
       Me.cmdSuInve.ImageText = ""
       Me.cmdSuInve.Location = New System.Drawing.Point(68, 3)
       Me.cmdSuInve.Name = "cmdSuInve"
-      Me.cmdSuInve.SOLNONEXContextMenu = Nothing
+      Me.cmdSuInve.NTSContextMenu = Nothing
       Me.cmdSuInve.Size = New System.Drawing.Size(40, 40)
       Me.cmdSuInve.TabIndex = 2
       '
@@ -121,7 +121,7 @@ Partial Public Class FRMRMINVE
       Me.cmdFullScreen.ImageText = ""
       Me.cmdFullScreen.Location = New System.Drawing.Point(111, 168)
       Me.cmdFullScreen.Name = "cmdFullScreen"
-      Me.cmdFullScreen.SOLNONEXContextMenu = Nothing
+      Me.cmdFullScreen.NTSContextMenu = Nothing
       Me.cmdFullScreen.Size = New System.Drawing.Size(60, 40)
       Me.cmdFullScreen.TabIndex = 16
       Me.cmdFullScreen.Text = "Immagine grande"
@@ -135,7 +135,7 @@ Partial Public Class FRMRMINVE
       Me.cmdEticArti.ImageText = ""
       Me.cmdEticArti.Location = New System.Drawing.Point(177, 168)
       Me.cmdEticArti.Name = "cmdEticArti"
-      Me.cmdEticArti.SOLNONEXContextMenu = Nothing
+      Me.cmdEticArti.NTSContextMenu = Nothing
       Me.cmdEticArti.Size = New System.Drawing.Size(60, 40)
       Me.cmdEticArti.TabIndex = 15
       Me.cmdEticArti.Text = "Etichetta articolo"
@@ -150,7 +150,7 @@ Partial Public Class FRMRMINVE
       Me.cmdIndinfo.ImageText = ""
       Me.cmdIndinfo.Location = New System.Drawing.Point(3, 168)
       Me.cmdIndinfo.Name = "cmdIndinfo"
-      Me.cmdIndinfo.SOLNONEXContextMenu = Nothing
+      Me.cmdIndinfo.NTSContextMenu = Nothing
       Me.cmdIndinfo.Size = New System.Drawing.Size(60, 40)
       Me.cmdIndinfo.TabIndex = 10
       '
@@ -163,7 +163,7 @@ Partial Public Class FRMRMINVE
       Me.cmdEsistenza.ImageText = ""
       Me.cmdEsistenza.Location = New System.Drawing.Point(63, 2)
       Me.cmdEsistenza.Name = "cmdEsistenza"
-      Me.cmdEsistenza.SOLNONEXContextMenu = Nothing
+      Me.cmdEsistenza.NTSContextMenu = Nothing
       Me.cmdEsistenza.Size = New System.Drawing.Size(55, 34)
       Me.cmdEsistenza.TabIndex = 12
       Me.cmdEsistenza.Text = "Esistenza articolo"
@@ -177,7 +177,7 @@ Partial Public Class FRMRMINVE
       Me.cmdBarcode.ImageText = ""
       Me.cmdBarcode.Location = New System.Drawing.Point(182, 2)
       Me.cmdBarcode.Name = "cmdBarcode"
-      Me.cmdBarcode.SOLNONEXContextMenu = Nothing
+      Me.cmdBarcode.NTSContextMenu = Nothing
       Me.cmdBarcode.Size = New System.Drawing.Size(55, 34)
       Me.cmdBarcode.TabIndex = 13
       Me.cmdBarcode.Text = "Visualiz. Barcode"
@@ -191,7 +191,7 @@ Partial Public Class FRMRMINVE
       Me.cmdEsisubic.ImageText = ""
       Me.cmdEsisubic.Location = New System.Drawing.Point(122, 2)
       Me.cmdEsisubic.Name = "cmdEsisubic"
-      Me.cmdEsisubic.SOLNONEXContextMenu = Nothing
+      Me.cmdEsisubic.NTSContextMenu = Nothing
       Me.cmdEsisubic.Size = New System.Drawing.Size(55, 34)
       Me.cmdEsisubic.TabIndex = 11
       Me.cmdEsisubic.Text = "Esistenza x ubicaz."
@@ -218,7 +218,7 @@ Partial Public Class FRMRMINVE
       Me.pnInformazioni.Enabled = False
       Me.pnInformazioni.Location = New System.Drawing.Point(492, 272)
       Me.pnInformazioni.Name = "pnInformazioni"
-      Me.pnInformazioni.SOLNONEXActiveTrasparency = True
+      Me.pnInformazioni.NTSActiveTrasparency = True
       Me.pnInformazioni.Size = New System.Drawing.Size(240, 270)
       Me.pnInformazioni.TabIndex = 28
       Me.pnInformazioni.Text = "Informazioni"
@@ -231,7 +231,7 @@ Partial Public Class FRMRMINVE
       Me.lbDettaglioArtico.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.lbDettaglioArtico.Location = New System.Drawing.Point(139, 40)
       Me.lbDettaglioArtico.Name = "lbDettaglioArtico"
-      Me.lbDettaglioArtico.SOLNONEXDbField = ""
+      Me.lbDettaglioArtico.NTSDbField = ""
       Me.lbDettaglioArtico.Size = New System.Drawing.Size(51, 16)
       Me.lbDettaglioArtico.TabIndex = 40
       Me.lbDettaglioArtico.Text = "Articolo"
@@ -244,7 +244,7 @@ Partial Public Class FRMRMINVE
       Me.lbBarcode.BackColor = System.Drawing.Color.Transparent
       Me.lbBarcode.Location = New System.Drawing.Point(181, 1)
       Me.lbBarcode.Name = "lbBarcode"
-      Me.lbBarcode.SOLNONEXDbField = ""
+      Me.lbBarcode.NTSDbField = ""
       Me.lbBarcode.Size = New System.Drawing.Size(57, 36)
       Me.lbBarcode.TabIndex = 39
       Me.lbBarcode.Tooltip = ""
@@ -256,7 +256,7 @@ Partial Public Class FRMRMINVE
       Me.lbUbicart.BackColor = System.Drawing.Color.Transparent
       Me.lbUbicart.Location = New System.Drawing.Point(121, 1)
       Me.lbUbicart.Name = "lbUbicart"
-      Me.lbUbicart.SOLNONEXDbField = ""
+      Me.lbUbicart.NTSDbField = ""
       Me.lbUbicart.Size = New System.Drawing.Size(57, 36)
       Me.lbUbicart.TabIndex = 38
       Me.lbUbicart.Tooltip = ""
@@ -268,7 +268,7 @@ Partial Public Class FRMRMINVE
       Me.lbEsistArt.BackColor = System.Drawing.Color.Transparent
       Me.lbEsistArt.Location = New System.Drawing.Point(62, 1)
       Me.lbEsistArt.Name = "lbEsistArt"
-      Me.lbEsistArt.SOLNONEXDbField = ""
+      Me.lbEsistArt.NTSDbField = ""
       Me.lbEsistArt.Size = New System.Drawing.Size(57, 36)
       Me.lbEsistArt.TabIndex = 37
       Me.lbEsistArt.Tooltip = ""
@@ -286,7 +286,7 @@ Partial Public Class FRMRMINVE
       Me.cmdInfoArticolo.ImageText = ""
       Me.cmdInfoArticolo.Location = New System.Drawing.Point(3, 2)
       Me.cmdInfoArticolo.Name = "cmdInfoArticolo"
-      Me.cmdInfoArticolo.SOLNONEXContextMenu = Nothing
+      Me.cmdInfoArticolo.NTSContextMenu = Nothing
       Me.cmdInfoArticolo.Size = New System.Drawing.Size(55, 34)
       Me.cmdInfoArticolo.TabIndex = 19
       Me.cmdInfoArticolo.Text = "Scheda articolo"
@@ -296,7 +296,7 @@ Partial Public Class FRMRMINVE
       Me.lbInfo.BackColor = System.Drawing.Color.Transparent
       Me.lbInfo.Location = New System.Drawing.Point(2, 1)
       Me.lbInfo.Name = "lbInfo"
-      Me.lbInfo.SOLNONEXDbField = ""
+      Me.lbInfo.NTSDbField = ""
       Me.lbInfo.Size = New System.Drawing.Size(57, 36)
       Me.lbInfo.TabIndex = 36
       Me.lbInfo.Tooltip = ""
@@ -309,7 +309,7 @@ Partial Public Class FRMRMINVE
       Me.lbInfoArt.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.lbInfoArt.Location = New System.Drawing.Point(82, 40)
       Me.lbInfoArt.Name = "lbInfoArt"
-      Me.lbInfoArt.SOLNONEXDbField = ""
+      Me.lbInfoArt.NTSDbField = ""
       Me.lbInfoArt.Size = New System.Drawing.Size(51, 16)
       Me.lbInfoArt.TabIndex = 35
       Me.lbInfoArt.Text = "Articolo"
@@ -336,7 +336,7 @@ Partial Public Class FRMRMINVE
       Me.pnDettArt.Cursor = System.Windows.Forms.Cursors.Default
       Me.pnDettArt.Location = New System.Drawing.Point(0, 60)
       Me.pnDettArt.Name = "pnDettArt"
-      Me.pnDettArt.SOLNONEXActiveTrasparency = True
+      Me.pnDettArt.NTSActiveTrasparency = True
       Me.pnDettArt.Size = New System.Drawing.Size(240, 210)
       Me.pnDettArt.TabIndex = 30
       Me.pnDettArt.Text = "SolnonexPanel1"
@@ -354,7 +354,7 @@ Partial Public Class FRMRMINVE
       Me.pnImgArti.Cursor = System.Windows.Forms.Cursors.Default
       Me.pnImgArti.Location = New System.Drawing.Point(0, 46)
       Me.pnImgArti.Name = "pnImgArti"
-      Me.pnImgArti.SOLNONEXActiveTrasparency = True
+      Me.pnImgArti.NTSActiveTrasparency = True
       Me.pnImgArti.Size = New System.Drawing.Size(240, 119)
       Me.pnImgArti.TabIndex = 34
       Me.pnImgArti.Text = "SolnonexPanel2"
@@ -365,7 +365,7 @@ Partial Public Class FRMRMINVE
       Me.imArtico.Cursor = System.Windows.Forms.Cursors.Default
       Me.imArtico.Location = New System.Drawing.Point(0, 0)
       Me.imArtico.Name = "imArtico"
-      Me.imArtico.SOLNONEXContextMenu = Nothing
+      Me.imArtico.NTSContextMenu = Nothing
       Me.imArtico.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
       Me.imArtico.Properties.Appearance.Options.UseBackColor = True
       Me.imArtico.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.Simple
@@ -381,7 +381,7 @@ Partial Public Class FRMRMINVE
       Me.lbDesart.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.lbDesart.Location = New System.Drawing.Point(3, 1)
       Me.lbDesart.Name = "lbDesart"
-      Me.lbDesart.SOLNONEXDbField = ""
+      Me.lbDesart.NTSDbField = ""
       Me.lbDesart.Size = New System.Drawing.Size(112, 14)
       Me.lbDesart.TabIndex = 31
       Me.lbDesart.Text = "Descrizione Articolo"
@@ -395,7 +395,7 @@ Partial Public Class FRMRMINVE
       Me.lbDispoNetta.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.lbDispoNetta.Location = New System.Drawing.Point(116, 30)
       Me.lbDispoNetta.Name = "lbDispoNetta"
-      Me.lbDispoNetta.SOLNONEXDbField = ""
+      Me.lbDispoNetta.NTSDbField = ""
       Me.lbDispoNetta.Size = New System.Drawing.Size(38, 14)
       Me.lbDispoNetta.TabIndex = 33
       Me.lbDispoNetta.Text = "Netta"
@@ -409,7 +409,7 @@ Partial Public Class FRMRMINVE
       Me.lbDispo.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.lbDispo.Location = New System.Drawing.Point(3, 29)
       Me.lbDispo.Name = "lbDispo"
-      Me.lbDispo.SOLNONEXDbField = ""
+      Me.lbDispo.NTSDbField = ""
       Me.lbDispo.Size = New System.Drawing.Size(43, 16)
       Me.lbDispo.TabIndex = 32
       Me.lbDispo.Text = "Dispo."
@@ -423,7 +423,7 @@ Partial Public Class FRMRMINVE
       Me.lbEsist.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.lbEsist.Location = New System.Drawing.Point(3, 16)
       Me.lbEsist.Name = "lbEsist"
-      Me.lbEsist.SOLNONEXDbField = ""
+      Me.lbEsist.NTSDbField = ""
       Me.lbEsist.Size = New System.Drawing.Size(56, 14)
       Me.lbEsist.TabIndex = 31
       Me.lbEsist.Text = "Esistenza"
@@ -435,9 +435,9 @@ Partial Public Class FRMRMINVE
       Me.edArtiDett.Cursor = System.Windows.Forms.Cursors.SizeNWSE
       Me.edArtiDett.Location = New System.Drawing.Point(4, 37)
       Me.edArtiDett.Name = "edArtiDett"
-      Me.edArtiDett.SOLNONEXDbField = ""
-      Me.edArtiDett.SOLNONEXForzaVisZoom = False
-      Me.edArtiDett.SOLNONEXOldValue = ""
+      Me.edArtiDett.NTSDbField = ""
+      Me.edArtiDett.NTSForzaVisZoom = False
+      Me.edArtiDett.NTSOldValue = ""
       Me.edArtiDett.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.edArtiDett.Properties.Appearance.Options.UseFont = True
       Me.edArtiDett.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -457,7 +457,7 @@ Partial Public Class FRMRMINVE
       Me.cmdDxInfo.ImageText = ""
       Me.cmdDxInfo.Location = New System.Drawing.Point(197, 168)
       Me.cmdDxInfo.Name = "cmdDxInfo"
-      Me.cmdDxInfo.SOLNONEXContextMenu = Nothing
+      Me.cmdDxInfo.NTSContextMenu = Nothing
       Me.cmdDxInfo.Size = New System.Drawing.Size(40, 40)
       Me.cmdDxInfo.TabIndex = 15
       '
@@ -469,7 +469,7 @@ Partial Public Class FRMRMINVE
       Me.cmdSxInfo.ImageText = ""
       Me.cmdSxInfo.Location = New System.Drawing.Point(155, 168)
       Me.cmdSxInfo.Name = "cmdSxInfo"
-      Me.cmdSxInfo.SOLNONEXContextMenu = Nothing
+      Me.cmdSxInfo.NTSContextMenu = Nothing
       Me.cmdSxInfo.Size = New System.Drawing.Size(40, 40)
       Me.cmdSxInfo.TabIndex = 15
       '
@@ -481,7 +481,7 @@ Partial Public Class FRMRMINVE
       Me.cmdSuInfo.ImageText = ""
       Me.cmdSuInfo.Location = New System.Drawing.Point(68, 168)
       Me.cmdSuInfo.Name = "cmdSuInfo"
-      Me.cmdSuInfo.SOLNONEXContextMenu = Nothing
+      Me.cmdSuInfo.NTSContextMenu = Nothing
       Me.cmdSuInfo.Size = New System.Drawing.Size(40, 40)
       Me.cmdSuInfo.TabIndex = 8
       '
@@ -508,10 +508,10 @@ Partial Public Class FRMRMINVE
       Me.grvInfo.GroupFooterShowMode = DevExpress.XtraGrid.Views.Grid.GroupFooterShowMode.Hidden
       Me.grvInfo.MinRowHeight = 14
       Me.grvInfo.Name = "grvInfo"
-      Me.grvInfo.SOLNONEXAllowDelete = True
-      Me.grvInfo.SOLNONEXAllowInsert = True
-      Me.grvInfo.SOLNONEXAllowUpdate = True
-      Me.grvInfo.SOLNONEXMenuContext = Nothing
+      Me.grvInfo.NTSAllowDelete = True
+      Me.grvInfo.NTSAllowInsert = True
+      Me.grvInfo.NTSAllowUpdate = True
+      Me.grvInfo.NTSMenuContext = Nothing
       Me.grvInfo.OptionsBehavior.Editable = False
       Me.grvInfo.OptionsCustomization.AllowRowSizing = True
       Me.grvInfo.OptionsFilter.AllowFilterEditor = False
@@ -535,10 +535,10 @@ Partial Public Class FRMRMINVE
       Me.xx_maga.FieldName = "xx_maga"
       Me.xx_maga.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
       Me.xx_maga.Name = "xx_maga"
-      Me.xx_maga.SOLNONEXRepositoryComboBox = Nothing
-      Me.xx_maga.SOLNONEXRepositoryItemCheck = Nothing
-      Me.xx_maga.SOLNONEXRepositoryItemMemo = Nothing
-      Me.xx_maga.SOLNONEXRepositoryItemText = Nothing
+      Me.xx_maga.NTSRepositoryComboBox = Nothing
+      Me.xx_maga.NTSRepositoryItemCheck = Nothing
+      Me.xx_maga.NTSRepositoryItemMemo = Nothing
+      Me.xx_maga.NTSRepositoryItemText = Nothing
       Me.xx_maga.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
       Me.xx_maga.OptionsFilter.AllowFilter = False
       Me.xx_maga.Visible = True
@@ -555,10 +555,10 @@ Partial Public Class FRMRMINVE
       Me.xx_ubicaz.FieldName = "xx_ubicaz"
       Me.xx_ubicaz.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
       Me.xx_ubicaz.Name = "xx_ubicaz"
-      Me.xx_ubicaz.SOLNONEXRepositoryComboBox = Nothing
-      Me.xx_ubicaz.SOLNONEXRepositoryItemCheck = Nothing
-      Me.xx_ubicaz.SOLNONEXRepositoryItemMemo = Nothing
-      Me.xx_ubicaz.SOLNONEXRepositoryItemText = Nothing
+      Me.xx_ubicaz.NTSRepositoryComboBox = Nothing
+      Me.xx_ubicaz.NTSRepositoryItemCheck = Nothing
+      Me.xx_ubicaz.NTSRepositoryItemMemo = Nothing
+      Me.xx_ubicaz.NTSRepositoryItemText = Nothing
       Me.xx_ubicaz.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
       Me.xx_ubicaz.OptionsFilter.AllowFilter = False
       Me.xx_ubicaz.Visible = True
@@ -575,10 +575,10 @@ Partial Public Class FRMRMINVE
       Me.xx_barcode.FieldName = "xx_barcode"
       Me.xx_barcode.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
       Me.xx_barcode.Name = "xx_barcode"
-      Me.xx_barcode.SOLNONEXRepositoryComboBox = Nothing
-      Me.xx_barcode.SOLNONEXRepositoryItemCheck = Nothing
-      Me.xx_barcode.SOLNONEXRepositoryItemMemo = Nothing
-      Me.xx_barcode.SOLNONEXRepositoryItemText = Nothing
+      Me.xx_barcode.NTSRepositoryComboBox = Nothing
+      Me.xx_barcode.NTSRepositoryItemCheck = Nothing
+      Me.xx_barcode.NTSRepositoryItemMemo = Nothing
+      Me.xx_barcode.NTSRepositoryItemText = Nothing
       Me.xx_barcode.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
       Me.xx_barcode.OptionsFilter.AllowFilter = False
       Me.xx_barcode.Visible = True
@@ -595,10 +595,10 @@ Partial Public Class FRMRMINVE
       Me.xx_quant.FieldName = "xx_quant"
       Me.xx_quant.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
       Me.xx_quant.Name = "xx_quant"
-      Me.xx_quant.SOLNONEXRepositoryComboBox = Nothing
-      Me.xx_quant.SOLNONEXRepositoryItemCheck = Nothing
-      Me.xx_quant.SOLNONEXRepositoryItemMemo = Nothing
-      Me.xx_quant.SOLNONEXRepositoryItemText = Nothing
+      Me.xx_quant.NTSRepositoryComboBox = Nothing
+      Me.xx_quant.NTSRepositoryItemCheck = Nothing
+      Me.xx_quant.NTSRepositoryItemMemo = Nothing
+      Me.xx_quant.NTSRepositoryItemText = Nothing
       Me.xx_quant.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
       Me.xx_quant.OptionsFilter.AllowFilter = False
       Me.xx_quant.Visible = True
@@ -613,7 +613,7 @@ Partial Public Class FRMRMINVE
       Me.cmdGiuInfo.ImageText = ""
       Me.cmdGiuInfo.Location = New System.Drawing.Point(110, 168)
       Me.cmdGiuInfo.Name = "cmdGiuInfo"
-      Me.cmdGiuInfo.SOLNONEXContextMenu = Nothing
+      Me.cmdGiuInfo.NTSContextMenu = Nothing
       Me.cmdGiuInfo.Size = New System.Drawing.Size(40, 40)
       Me.cmdGiuInfo.TabIndex = 9
       '
@@ -627,7 +627,7 @@ Partial Public Class FRMRMINVE
       Me.cmdAnnullaInfo.ImageText = ""
       Me.cmdAnnullaInfo.Location = New System.Drawing.Point(3, 168)
       Me.cmdAnnullaInfo.Name = "cmdAnnullaInfo"
-      Me.cmdAnnullaInfo.SOLNONEXContextMenu = Nothing
+      Me.cmdAnnullaInfo.NTSContextMenu = Nothing
       Me.cmdAnnullaInfo.Size = New System.Drawing.Size(60, 40)
       Me.cmdAnnullaInfo.TabIndex = 4
       '
@@ -644,7 +644,7 @@ Partial Public Class FRMRMINVE
       Me.pnStrum.Cursor = System.Windows.Forms.Cursors.Default
       Me.pnStrum.Location = New System.Drawing.Point(246, 628)
       Me.pnStrum.Name = "pnStrum"
-      Me.pnStrum.SOLNONEXActiveTrasparency = True
+      Me.pnStrum.NTSActiveTrasparency = True
       Me.pnStrum.Size = New System.Drawing.Size(240, 47)
       Me.pnStrum.TabIndex = 28
       Me.pnStrum.Text = "Informazioni"
@@ -659,7 +659,7 @@ Partial Public Class FRMRMINVE
       Me.cmdCancRiga.ImageText = ""
       Me.cmdCancRiga.Location = New System.Drawing.Point(125, 4)
       Me.cmdCancRiga.Name = "cmdCancRiga"
-      Me.cmdCancRiga.SOLNONEXContextMenu = Nothing
+      Me.cmdCancRiga.NTSContextMenu = Nothing
       Me.cmdCancRiga.Size = New System.Drawing.Size(55, 40)
       Me.cmdCancRiga.TabIndex = 13
       Me.cmdCancRiga.Text = "Cancella Riga"
@@ -674,7 +674,7 @@ Partial Public Class FRMRMINVE
       Me.cmdIndstrum.ImageText = ""
       Me.cmdIndstrum.Location = New System.Drawing.Point(3, 4)
       Me.cmdIndstrum.Name = "cmdIndstrum"
-      Me.cmdIndstrum.SOLNONEXContextMenu = Nothing
+      Me.cmdIndstrum.NTSContextMenu = Nothing
       Me.cmdIndstrum.Size = New System.Drawing.Size(60, 40)
       Me.cmdIndstrum.TabIndex = 10
       '
@@ -687,7 +687,7 @@ Partial Public Class FRMRMINVE
       Me.cmdSpezza.ImageText = ""
       Me.cmdSpezza.Location = New System.Drawing.Point(68, 4)
       Me.cmdSpezza.Name = "cmdSpezza"
-      Me.cmdSpezza.SOLNONEXContextMenu = Nothing
+      Me.cmdSpezza.NTSContextMenu = Nothing
       Me.cmdSpezza.Size = New System.Drawing.Size(55, 40)
       Me.cmdSpezza.TabIndex = 12
       Me.cmdSpezza.Text = "Spezza Riga"
@@ -701,7 +701,7 @@ Partial Public Class FRMRMINVE
       Me.cmdCancTutto.ImageText = ""
       Me.cmdCancTutto.Location = New System.Drawing.Point(182, 4)
       Me.cmdCancTutto.Name = "cmdCancTutto"
-      Me.cmdCancTutto.SOLNONEXContextMenu = Nothing
+      Me.cmdCancTutto.NTSContextMenu = Nothing
       Me.cmdCancTutto.Size = New System.Drawing.Size(55, 40)
       Me.cmdCancTutto.TabIndex = 11
       Me.cmdCancTutto.Text = "Cancella Tutto"
@@ -713,8 +713,8 @@ Partial Public Class FRMRMINVE
       Me.ckBestfit.EditValue = True
       Me.ckBestfit.Location = New System.Drawing.Point(6, 197)
       Me.ckBestfit.Name = "ckBestfit"
-      Me.ckBestfit.SOLNONEXCheckValue = "S"
-      Me.ckBestfit.SOLNONEXUnCheckValue = "N"
+      Me.ckBestfit.NTSCheckValue = "S"
+      Me.ckBestfit.NTSUnCheckValue = "N"
       Me.ckBestfit.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
       Me.ckBestfit.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.ckBestfit.Properties.Appearance.Options.UseBackColor = True
@@ -733,7 +733,7 @@ Partial Public Class FRMRMINVE
       Me.cmdCompleta.ImageText = ""
       Me.cmdCompleta.Location = New System.Drawing.Point(172, 3)
       Me.cmdCompleta.Name = "cmdCompleta"
-      Me.cmdCompleta.SOLNONEXContextMenu = Nothing
+      Me.cmdCompleta.NTSContextMenu = Nothing
       Me.cmdCompleta.Size = New System.Drawing.Size(65, 40)
       Me.cmdCompleta.TabIndex = 6
       Me.cmdCompleta.Text = "Completa"
@@ -756,7 +756,7 @@ Partial Public Class FRMRMINVE
       Me.pnOpz.Cursor = System.Windows.Forms.Cursors.Default
       Me.pnOpz.Location = New System.Drawing.Point(738, 0)
       Me.pnOpz.Name = "pnOpz"
-      Me.pnOpz.SOLNONEXActiveTrasparency = True
+      Me.pnOpz.NTSActiveTrasparency = True
       Me.pnOpz.Size = New System.Drawing.Size(240, 270)
       Me.pnOpz.TabIndex = 24
       Me.pnOpz.Text = "Piede"
@@ -767,8 +767,8 @@ Partial Public Class FRMRMINVE
       Me.ckGenera.Cursor = System.Windows.Forms.Cursors.Default
       Me.ckGenera.Location = New System.Drawing.Point(6, 135)
       Me.ckGenera.Name = "ckGenera"
-      Me.ckGenera.SOLNONEXCheckValue = "S"
-      Me.ckGenera.SOLNONEXUnCheckValue = "N"
+      Me.ckGenera.NTSCheckValue = "S"
+      Me.ckGenera.NTSUnCheckValue = "N"
       Me.ckGenera.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
       Me.ckGenera.Properties.Appearance.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
       Me.ckGenera.Properties.Appearance.Options.UseBackColor = True
@@ -785,8 +785,8 @@ Partial Public Class FRMRMINVE
       Me.ckChiediQta.EditValue = True
       Me.ckChiediQta.Location = New System.Drawing.Point(6, 79)
       Me.ckChiediQta.Name = "ckChiediQta"
-      Me.ckChiediQta.SOLNONEXCheckValue = "S"
-      Me.ckChiediQta.SOLNONEXUnCheckValue = "N"
+      Me.ckChiediQta.NTSCheckValue = "S"
+      Me.ckChiediQta.NTSUnCheckValue = "N"
       Me.ckChiediQta.Properties.Appearance.BackColor = System.Drawing.Color.Transparent
       End Sub
 

@@ -63,74 +63,74 @@ Partial Public Class FRMRMINVE
             Me.grvInve.OptionsView.ShowIndicator = bShowIndicator
             Me.grvInfo.OptionsView.ShowIndicator = bShowIndicator
 
-            Me.ckMaga.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128814127964349464, "Carica magazzini"), "S", "N")
-            Me.cbUm.SOLNONEXSetParam(oApp.Tr(Me, 128817758982282635, "Unità di misura"))
-            Me.cbTagl.SOLNONEXSetParam(oApp.Tr(Me, 128817758983844955, "Taglia"))
-            Me.cbFase.SOLNONEXSetParam(oApp.Tr(Me, 128817758984313651, "Fase"))
+            Me.ckMaga.NTSSetParam(oMenu, oApp.Tr(Me, 128814127964349464, "Carica magazzini"), "S", "N")
+            Me.cbUm.NTSSetParam(oApp.Tr(Me, 128817758982282635, "Unità di misura"))
+            Me.cbTagl.NTSSetParam(oApp.Tr(Me, 128817758983844955, "Taglia"))
+            Me.cbFase.NTSSetParam(oApp.Tr(Me, 128817758984313651, "Fase"))
 
-            Me.edUbic.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746554244554, "Ubicazione"), 18)
+            Me.edUbic.NTSSetParam(oMenu, oApp.Tr(Me, 128816746554244554, "Ubicazione"), 18)
             ' Quantity takes up to 9 digits, from 0 to 999999999.
-            Me.edQta.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746554400808, "Quantità"), oApp.FormatQta, 9, 0, 999999999)
-            Me.edMatr.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746554869570, "Matricola"), 18)
-            Me.edComm.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746555025824, "Commessa"), "0", 18, 0, 999999999)
-            Me.edLotto.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746555494586, "Lotto"), 50)
-            Me.edArtico.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746557682142, "Articolo"), 0)
-            Me.ckBestfit.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128818488408591178, "Dimensione automatica col."), "S", "N")
+            Me.edQta.NTSSetParam(oMenu, oApp.Tr(Me, 128816746554400808, "Quantità"), oApp.FormatQta, 9, 0, 999999999)
+            Me.edMatr.NTSSetParam(oMenu, oApp.Tr(Me, 128816746554869570, "Matricola"), 18)
+            Me.edComm.NTSSetParam(oMenu, oApp.Tr(Me, 128816746555025824, "Commessa"), "0", 18, 0, 999999999)
+            Me.edLotto.NTSSetParam(oMenu, oApp.Tr(Me, 128816746555494586, "Lotto"), 50)
+            Me.edArtico.NTSSetParam(oMenu, oApp.Tr(Me, 128816746557682142, "Articolo"), 0)
+            Me.ckBestfit.NTSSetParam(oMenu, oApp.Tr(Me, 128818488408591178, "Dimensione automatica col."), "S", "N")
 
-            Me.grvApri.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128816746531743978, "Apri altro operatore"))
-            Me.tb_codlsar.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128816746531900232, "Codice"), 0, True)
-            Me.tb_deslsar.SOLNONEXSetParamDATA(oMenu, oApp.Tr(Me, 128816746532056486, "Descrizione"), True)
-            Me.tb_dtcomp.SOLNONEXSetParamDATA(oMenu, oApp.Tr(Me, 128878809891468703, "Data"), True)
-            Me.tb_opnomest.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128878809891624960, "Operatore"), 0, True)
+            Me.grvApri.NTSSetParam(oMenu, oApp.Tr(Me, 128816746531743978, "Apri altro operatore"))
+            Me.tb_codlsar.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128816746531900232, "Codice"), 0, True)
+            Me.tb_deslsar.NTSSetParamDATA(oMenu, oApp.Tr(Me, 128816746532056486, "Descrizione"), True)
+            Me.tb_dtcomp.NTSSetParamDATA(oMenu, oApp.Tr(Me, 128878809891468703, "Data"), True)
+            Me.tb_opnomest.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128878809891624960, "Operatore"), 0, True)
 
-            Me.grvInve.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128819240093913047, "Preleva/Colloca"))
-            Me.lsa_ubicaz.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128819240094069297, "Ubicaz."), 18, False)
-            Me.lsa_note.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128819240094225547, "Cod. Art."), CLN__STD.CodartMaxLen, False)
-            Me.xx_desart.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128819240094381797, "Descr."), 0, True)
-            Me.lsa_fase.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128819240094538047, "Fase"), "0", 4, 0, 9999)
-            Me.xx_lottox.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128819240094694297, "Lotto"), 50, True)
-            Me.lsa_matric.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128819240095006797, "Matric"), 18, True)
+            Me.grvInve.NTSSetParam(oMenu, oApp.Tr(Me, 128819240093913047, "Preleva/Colloca"))
+            Me.lsa_ubicaz.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128819240094069297, "Ubicaz."), 18, False)
+            Me.lsa_note.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128819240094225547, "Cod. Art."), CLN__STD.CodartMaxLen, False)
+            Me.xx_desart.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128819240094381797, "Descr."), 0, True)
+            Me.lsa_fase.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128819240094538047, "Fase"), "0", 4, 0, 9999)
+            Me.xx_lottox.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128819240094694297, "Lotto"), 50, True)
+            Me.lsa_matric.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128819240095006797, "Matric"), 18, True)
 
-            Me.lsa_esist.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128819240095163047, "Qta"), "#,##0.00", 15)
-            Me.xx_ump.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128819240095319297, "UMP"), 0, True)
-            Me.lsa_codart.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128878809896312540, "Art."), CLN__STD.CodartMaxLen, False)
-            Me.lsa_commeca.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128878809896937548, "Comm"), "0", 9, 0, 999999999)
+            Me.lsa_esist.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128819240095163047, "Qta"), "#,##0.00", 15)
+            Me.xx_ump.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128819240095319297, "UMP"), 0, True)
+            Me.lsa_codart.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128878809896312540, "Art."), CLN__STD.CodartMaxLen, False)
+            Me.lsa_commeca.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128878809896937548, "Comm"), "0", 9, 0, 999999999)
 
             'Nuovo pannello informazioni
-            Me.grvInfo.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128818387281726560, "Informazioni"))
-            Me.xx_barcode.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128818387282195472, "Barcode"), 0, True)
-            Me.xx_maga.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128818388362484230, "Magazzino"), "0", 4, 0, 9999)
-            Me.xx_ubicaz.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128818388362640500, "Ubicazione"), 0, True)
-            Me.xx_quant.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128818388362953040, "Quantità"), "#,##0.00", 15)
+            Me.grvInfo.NTSSetParam(oMenu, oApp.Tr(Me, 128818387281726560, "Informazioni"))
+            Me.xx_barcode.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128818387282195472, "Barcode"), 0, True)
+            Me.xx_maga.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128818388362484230, "Magazzino"), "0", 4, 0, 9999)
+            Me.xx_ubicaz.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128818388362640500, "Ubicazione"), 0, True)
+            Me.xx_quant.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128818388362953040, "Quantità"), "#,##0.00", 15)
 
-            Me.edArtiDett.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809899125076, "Dettaglio articolo"), CLN__STD.CodartMaxLen)
+            Me.edArtiDett.NTSSetParam(oMenu, oApp.Tr(Me, 128878809899125076, "Dettaglio articolo"), CLN__STD.CodartMaxLen)
 
-            Me.edMaga.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809903656384, "Magazzino"), "0", 4, 0, 9999)
-            Me.cbMaga.SOLNONEXSetParam(oApp.Tr(Me, 128878809903812636, "Magazzino"))
+            Me.edMaga.NTSSetParam(oMenu, oApp.Tr(Me, 128878809903656384, "Magazzino"), "0", 4, 0, 9999)
+            Me.cbMaga.NTSSetParam(oApp.Tr(Me, 128878809903812636, "Magazzino"))
 
-            Me.edTitoloLista.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809904281392, "Titolo lista"), 50)
-            Me.ckAltriOp.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809905218904, "Mostra tutti"), "S", "N")
+            Me.edTitoloLista.NTSSetParam(oMenu, oApp.Tr(Me, 128878809904281392, "Titolo lista"), 50)
+            Me.ckAltriOp.NTSSetParam(oMenu, oApp.Tr(Me, 128878809905218904, "Mostra tutti"), "S", "N")
 
-            Me.ckGenera.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809909281456, "Genera File (solo art./qta)"), "S", "N")
-            Me.ckChiediQta.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809909437708, "Chiedi quantità"), "S", "N")
-            Me.ckAggiungi.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 128878809910062716, "Aggiungi a righe esistenti"), "S", "N")
+            Me.ckGenera.NTSSetParam(oMenu, oApp.Tr(Me, 128878809909281456, "Genera File (solo art./qta)"), "S", "N")
+            Me.ckChiediQta.NTSSetParam(oMenu, oApp.Tr(Me, 128878809909437708, "Chiedi quantità"), "S", "N")
+            Me.ckAggiungi.NTSSetParam(oMenu, oApp.Tr(Me, 128878809910062716, "Aggiungi a righe esistenti"), "S", "N")
 
             ' The list of lists to open is read-only: no delete, insert or update.
-            Me.grvApri.SOLNONEXAllowDelete = False
-            Me.grvApri.SOLNONEXAllowInsert = False
-            Me.grvApri.SOLNONEXAllowUpdate = False
+            Me.grvApri.NTSAllowDelete = False
+            Me.grvApri.NTSAllowInsert = False
+            Me.grvApri.NTSAllowUpdate = False
 
-            Me.grvInve.SOLNONEXAllowInsert = False
+            Me.grvInve.NTSAllowInsert = False
 
-            Me.grvInfo.SOLNONEXAllowInsert = False
-            Me.grvInfo.SOLNONEXAllowInsert = False
-            Me.grvInfo.SOLNONEXAllowInsert = False
+            Me.grvInfo.NTSAllowInsert = False
+            Me.grvInfo.NTSAllowInsert = False
+            Me.grvInfo.NTSAllowInsert = False
 
             Me.grvInve.OptionsSelection.EnableAppearanceFocusedRow = True
 
             ' The script runs after every control is configured, so anything it changes is not
             ' reset by the lines above.
-            SOLNONEXScriptExec("InitControls", Me, Nothing)
+            NTSScriptExec("InitControls", Me, Nothing)
 
         Catch ex2 As Exception
             strErr = GestError(ex2, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -141,7 +141,7 @@ Partial Public Class FRMRMINVE
 
     End Sub
 
-    Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As SOLNONEXEventArgs)
+    Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As NTSEventArgs)
 
         Dim i As Integer
         Dim strErrore As String
@@ -219,7 +219,7 @@ Partial Public Class FRMRMINVE
             Me.pnInve.BringToFront()
             Me.pnInformazioni.BringToFront()
 
-            SOLNONEXDisableEnterComeTab()
+            NTSDisableEnterComeTab()
 
             ' bPuoiUscire lets FormClosing accept the Close call.
             If CaricaCombo() = False Then

@@ -39,31 +39,31 @@ Partial Public Class FRMRMINVE
     ''' WithEvents lets Handles clauses bind to these controls. Assigning a new control to one of
     ''' these fields moves the handlers from the old instance to the new one.
     ''' </summary>
-    Public WithEvents pnInizio As SOLNONEXPanel
-    Public WithEvents cmdApri As SOLNONEXButton
-    Public WithEvents cmdEsci As SOLNONEXButton
-    Public WithEvents cmdNuovo As SOLNONEXButton
-    Public WithEvents lsa_ubicaz As SOLNONEXGridColumn
-    Public WithEvents lsa_note As SOLNONEXGridColumn
-    Public WithEvents xx_desart As SOLNONEXGridColumn
-    Public WithEvents xx_lottox As SOLNONEXGridColumn
-    Public WithEvents lsa_fase As SOLNONEXGridColumn
-    Public WithEvents lsa_commeca As SOLNONEXGridColumn
-    Public WithEvents lsa_matric As SOLNONEXGridColumn
-    Public WithEvents lsa_esist As SOLNONEXGridColumn
-    Public WithEvents lsa_codart As SOLNONEXGridColumn
-    Public WithEvents lsa_tctaglia As SOLNONEXGridColumn
-    Public WithEvents lsa_barcode As SOLNONEXGridColumn
-    Public WithEvents xx_ump As SOLNONEXGridColumn
-    Public WithEvents pnLista As SOLNONEXPanel
-    Public WithEvents grInve As SOLNONEXGrid
-    Public WithEvents grvInve As SOLNONEXGridView
-    Public WithEvents pnArtico As SOLNONEXPanel
-    Public WithEvents lbArtico As SOLNONEXLabel
-    Public WithEvents edArtico As SOLNONEXTextBoxStr
-    Public WithEvents pnFunz As SOLNONEXPanel
-    Friend WithEvents SolnonexGridColumn1 As SOLNONEXGridColumn
-    Friend WithEvents SolnonexGridColumn2 As SOLNONEXGridColumn
+    Public WithEvents pnInizio As NTSPanel
+    Public WithEvents cmdApri As NTSButton
+    Public WithEvents cmdEsci As NTSButton
+    Public WithEvents cmdNuovo As NTSButton
+    Public WithEvents lsa_ubicaz As NTSGridColumn
+    Public WithEvents lsa_note As NTSGridColumn
+    Public WithEvents xx_desart As NTSGridColumn
+    Public WithEvents xx_lottox As NTSGridColumn
+    Public WithEvents lsa_fase As NTSGridColumn
+    Public WithEvents lsa_commeca As NTSGridColumn
+    Public WithEvents lsa_matric As NTSGridColumn
+    Public WithEvents lsa_esist As NTSGridColumn
+    Public WithEvents lsa_codart As NTSGridColumn
+    Public WithEvents lsa_tctaglia As NTSGridColumn
+    Public WithEvents lsa_barcode As NTSGridColumn
+    Public WithEvents xx_ump As NTSGridColumn
+    Public WithEvents pnLista As NTSPanel
+    Public WithEvents grInve As NTSGrid
+    Public WithEvents grvInve As NTSGridView
+    Public WithEvents pnArtico As NTSPanel
+    Public WithEvents lbArtico As NTSLabel
+    Public WithEvents edArtico As NTSTextBoxStr
+    Public WithEvents pnFunz As NTSPanel
+    Friend WithEvents SolnonexGridColumn1 As NTSGridColumn
+    Friend WithEvents SolnonexGridColumn2 As NTSGridColumn
     ''' <summary>
     ''' These module counters are Private, so only this class can change them after their initial
     ''' values.

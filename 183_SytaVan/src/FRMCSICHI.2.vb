@@ -24,7 +24,7 @@ Partial Public Class FRMCSICHI
 
          AbilitaControlli()
 
-         wnd = CType(SOLNONEXNewFormModal("FRMCSSELC"), FRMCSSELC)
+         wnd = CType(NTSNewFormModal("FRMCSSELC"), FRMCSSELC)
          wnd.Init(Me.oMenu, oWhere, Me.DittaCorrente, Nothing)
          wnd.InitEntity(Me.oCleIchi)
          wnd.ShowDialog()
@@ -101,7 +101,7 @@ Partial Public Class FRMCSICHI
          End Select
 
       Catch ex As Exception
-         If virtual_bUscitaDaCalled = True Then SOLNONEXFormAddDataBinding(Me.dcIchi, Me)
+         If virtual_bUscitaDaCalled = True Then NTSFormAddDataBinding(Me.dcIchi, Me)
          Dim cMessErr As String = CLN__STD.GestError(ex, Me, , Me.oApp.InfoError, Me.oApp.ErrorLogFile)
 
       End Try
@@ -131,7 +131,7 @@ Partial Public Class FRMCSICHI
          End Select
 
       Catch ex As Exception
-         If virtual_bUscitaDaCalled = True Then SOLNONEXFormAddDataBinding(Me.dcIchi, Me)
+         If virtual_bUscitaDaCalled = True Then NTSFormAddDataBinding(Me.dcIchi, Me)
          Dim cMessErr As String = CLN__STD.GestError(ex, Me, , Me.oApp.InfoError, Me.oApp.ErrorLogFile)
 
       End Try
@@ -139,7 +139,7 @@ Partial Public Class FRMCSICHI
 
    Public Overridable Sub tlbZoom_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbZoom.ItemClick
       Try
-         Dim ctlFocused As Control = SOLNONEXFindControlForZoom()
+         Dim ctlFocused As Control = NTSFindControlForZoom()
          If ctlFocused Is Nothing Then Exit Sub
          Dim oWhere As New CLE__PATB
 
@@ -177,7 +177,7 @@ Partial Public Class FRMCSICHI
          Else
 
             ' Any other focused control falls back to the standard zoom.
-            Me.SOLNONEXCallStandardZoom()
+            Me.NTSCallStandardZoom()
 
          End If
 
@@ -325,12 +325,12 @@ Partial Public Class FRMCSICHI
             If Me.oMenu.ValCodiceDb(cCodArtic, Me.DittaCorrente, "ARTICO", "S", cDescrArt, Nothing, "", "", "") Then
                cDescriz = cDescrArt
             End If
-            Me.edOp_codart.SOLNONEXTextDB = cCodArtic
+            Me.edOp_codart.NTSTextDB = cCodArtic
             Me.lbXx_codart.Text = cDescriz
          End If
 
          ' An empty selection leaves the serial number field unchanged.
-         If Trim(cArtic) <> "" Then Me.edOp_matric1.SOLNONEXTextDB = cArtic
+         If Trim(cArtic) <> "" Then Me.edOp_matric1.NTSTextDB = cArtic
 
       Catch ex As Exception
          Dim cMessErr As String = CLN__STD.GestError(ex, Me, , Me.oApp.InfoError, Me.oApp.ErrorLogFile)

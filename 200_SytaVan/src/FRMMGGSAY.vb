@@ -89,26 +89,26 @@ Partial Public Class FRMMGGSAY
     ''' WithEvents lets Handles clauses bind to these controls. Assigning a new instance to one of
     ''' these fields moves its handlers to that instance.
     ''' </summary>
-    Public WithEvents lbAdx_fase As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_fase As SytaVan.NTSLabel
 
-    Public WithEvents lbAdx_codart As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_codart As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_codart As SytaVan.SOLNONEXTextBoxStr
+    Public WithEvents edAdx_codart As SytaVan.NTSTextBoxStr
 
-    Public WithEvents lbXx_codart As SytaVan.SOLNONEXLabel
+    Public WithEvents lbXx_codart As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_fase As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_fase As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbXx_fase As SytaVan.SOLNONEXLabel
+    Public WithEvents lbXx_fase As SytaVan.NTSLabel
 
-    Public WithEvents tsGsay As SytaVan.SOLNONEXTabControl
+    Public WithEvents tsGsay As SytaVan.NTSTabControl
 
-    Public WithEvents SolnonexTabPage1 As SytaVan.SOLNONEXTabPage
+    Public WithEvents SolnonexTabPage1 As SytaVan.NTSTabPage
 
-    Public WithEvents SolnonexTabPage2 As SytaVan.SOLNONEXTabPage
+    Public WithEvents SolnonexTabPage2 As SytaVan.NTSTabPage
 
 
-    Public WithEvents SolnonexBarManager1 As SytaVan.SOLNONEXBarManager
+    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
 
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
 
@@ -118,126 +118,126 @@ Partial Public Class FRMMGGSAY
 
     Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
 
-    Public WithEvents tlbMain As SytaVan.SOLNONEXBar
+    Public WithEvents tlbMain As SytaVan.NTSBar
 
-    Public WithEvents tlbNuovo As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbNuovo As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbApri As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbApri As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbSalva As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbSalva As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbRipristina As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbRipristina As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbCancella As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbCancella As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbZoom As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbPrimo As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbPrimo As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbPrecedente As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbPrecedente As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbSuccessivo As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbSuccessivo As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbUltimo As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbUltimo As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbGuida As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbGuida As SytaVan.NTSBarButtonItem
 
-    Public WithEvents tlbEsci As SytaVan.SOLNONEXBarButtonItem
+    Public WithEvents tlbEsci As SytaVan.NTSBarButtonItem
 
-    Public WithEvents pbIndex1 As SytaVan.SOLNONEXPanel
+    Public WithEvents pbIndex1 As SytaVan.NTSPanel
 
-    Public WithEvents edAdx_dtulsca As SytaVan.SOLNONEXTextBoxData
+    Public WithEvents edAdx_dtulsca As SytaVan.NTSTextBoxData
 
-    Public WithEvents edAdx_dtulcar As SytaVan.SOLNONEXTextBoxData
+    Public WithEvents edAdx_dtulcar As SytaVan.NTSTextBoxData
 
-    Public WithEvents lbAdx_dtulsca As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_dtulsca As SytaVan.NTSLabel
 
-    Public WithEvents lbAdx_dtulcar As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_dtulcar As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_ultpre As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_ultpre As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_ultpre As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_ultpre As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_peucos As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_peucos As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_peucos As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_peucos As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_ultcos As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_ultcos As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_ultcos As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_ultcos As SytaVan.NTSLabel
 
-    Public WithEvents fmFrame1 As SytaVan.SOLNONEXGroupBox
-    Public WithEvents edAdx_vqtalif As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents fmFrame1 As SytaVan.NTSGroupBox
+    Public WithEvents edAdx_vqtalif As SytaVan.NTSTextBoxNum
 
-    Public WithEvents edAdx_qtalif As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_qtalif As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_qtalif As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_qtalif As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_vgiaini As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_vgiaini As SytaVan.NTSTextBoxNum
 
-    Public WithEvents edAdx_giaini As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_giaini As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_giaini As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_giaini As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_valesi As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_valesi As SytaVan.NTSTextBoxNum
 
-    Public WithEvents edAdx_esist As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_esist As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_esist As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_esist As SytaVan.NTSLabel
 
-    Public WithEvents lbValore1 As SytaVan.SOLNONEXLabel
+    Public WithEvents lbValore1 As SytaVan.NTSLabel
 
-    Public WithEvents lbQuantità1 As SytaVan.SOLNONEXLabel
+    Public WithEvents lbQuantità1 As SytaVan.NTSLabel
 
-    Public WithEvents pbIndex2 As SytaVan.SOLNONEXPanel
+    Public WithEvents pbIndex2 As SytaVan.NTSPanel
 
-    Public WithEvents lbAdx_tipval As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_tipval As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_ldtulsca As SytaVan.SOLNONEXTextBoxData
+    Public WithEvents edAdx_ldtulsca As SytaVan.NTSTextBoxData
 
-    Public WithEvents edAdx_ldtulcar As SytaVan.SOLNONEXTextBoxData
+    Public WithEvents edAdx_ldtulcar As SytaVan.NTSTextBoxData
 
-    Public WithEvents SolnonexLabel1 As SytaVan.SOLNONEXLabel
+    Public WithEvents SolnonexLabel1 As SytaVan.NTSLabel
 
-    Public WithEvents SolnonexLabel2 As SytaVan.SOLNONEXLabel
+    Public WithEvents SolnonexLabel2 As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_lprezzo As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lprezzo As SytaVan.NTSTextBoxNum
 
-    Public WithEvents SolnonexLabel3 As SytaVan.SOLNONEXLabel
+    Public WithEvents SolnonexLabel3 As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_lpeucos As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lpeucos As SytaVan.NTSTextBoxNum
 
-    Public WithEvents SolnonexLabel4 As SytaVan.SOLNONEXLabel
+    Public WithEvents SolnonexLabel4 As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_lultcos As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lultcos As SytaVan.NTSTextBoxNum
 
-    Public WithEvents SolnonexLabel5 As SytaVan.SOLNONEXLabel
+    Public WithEvents SolnonexLabel5 As SytaVan.NTSLabel
 
-    Public WithEvents SolnonexGroupBox1 As SytaVan.SOLNONEXGroupBox
+    Public WithEvents SolnonexGroupBox1 As SytaVan.NTSGroupBox
 
-    Public WithEvents edAdx_lvqtalif As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lvqtalif As SytaVan.NTSTextBoxNum
 
-    Public WithEvents edAdx_lqtalif As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lqtalif As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_lqtalif As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_lqtalif As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_lvgiaini As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lvgiaini As SytaVan.NTSTextBoxNum
 
-    Public WithEvents edAdx_lgiaini As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lgiaini As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_lgiaini As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_lgiaini As SytaVan.NTSLabel
 
-    Public WithEvents edAdx_lvalesi As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lvalesi As SytaVan.NTSTextBoxNum
 
-    Public WithEvents edAdx_lesist As SytaVan.SOLNONEXTextBoxNum
+    Public WithEvents edAdx_lesist As SytaVan.NTSTextBoxNum
 
-    Public WithEvents lbAdx_lesist As SytaVan.SOLNONEXLabel
+    Public WithEvents lbAdx_lesist As SytaVan.NTSLabel
 
-    Public WithEvents SolnonexLabel9 As SytaVan.SOLNONEXLabel
+    Public WithEvents SolnonexLabel9 As SytaVan.NTSLabel
 
-    Public WithEvents SolnonexLabel10 As SytaVan.SOLNONEXLabel
-    Public WithEvents lbXx_tipval As SytaVan.SOLNONEXLabel
-    Public WithEvents edAdx_tipval As SytaVan.SOLNONEXTextBoxStr
+    Public WithEvents SolnonexLabel10 As SytaVan.NTSLabel
+    Public WithEvents lbXx_tipval As SytaVan.NTSLabel
+    Public WithEvents edAdx_tipval As SytaVan.NTSTextBoxStr
     ''' <summary>
     ''' This is created at field initialization, so the binding source exists before the constructor
     ''' body runs.

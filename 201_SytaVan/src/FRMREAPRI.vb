@@ -14,39 +14,39 @@ Partial Public Class FRMREAPRI
     ''' WithEvents lets handlers declared with Handles clauses attach to whatever control this field
     ''' holds. Assigning a new control to the field moves those handlers to it.
     ''' </summary>
-    Public WithEvents pnAll As SytaVan.SOLNONEXPanel
-    Public WithEvents pnTop As SytaVan.SOLNONEXPanel
-    Public WithEvents cmdDeselTutti As SytaVan.SOLNONEXButton
-    Public WithEvents cmdSelTutti As SytaVan.SOLNONEXButton
-    Public WithEvents ckComanda As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckBollaMov As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckFattRicFis As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckRicFisc As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckNotaAcc As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckImpClie As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckPreventivo As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckFattura As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckDDT As SytaVan.SOLNONEXCheckBox
-    Public WithEvents ckCorrispettivo As SytaVan.SOLNONEXCheckBox
-    Public WithEvents pnBottom As SytaVan.SOLNONEXPanel
-    Public WithEvents cmdDx As SytaVan.SOLNONEXButton
-    Public WithEvents cmdGiu As SytaVan.SOLNONEXButton
-    Public WithEvents cmdSu As SytaVan.SOLNONEXButton
-    Public WithEvents cmdSx As SytaVan.SOLNONEXButton
-    Public WithEvents cmdOk As SytaVan.SOLNONEXButton
-    Public WithEvents pnFiltri As SytaVan.SOLNONEXPanel
-    Public WithEvents edCliente As SytaVan.SOLNONEXTextBoxNum
-    Public WithEvents lbDesClie As SytaVan.SOLNONEXLabel
-    Public WithEvents lbDaData As SytaVan.SOLNONEXLabel
-    Public WithEvents lbAData As SytaVan.SOLNONEXLabel
-    Public WithEvents lbNumero As SytaVan.SOLNONEXLabel
-    Public WithEvents lbSerie As SytaVan.SOLNONEXLabel
-    Public WithEvents cmdCerca As SytaVan.SOLNONEXButton
-    Public WithEvents lbAnno As SytaVan.SOLNONEXLabel
-    Public WithEvents lbCliente As SytaVan.SOLNONEXLabel
-    Public WithEvents edSerie As SytaVan.SOLNONEXTextBoxStr
-    Public WithEvents edNum As SytaVan.SOLNONEXTextBoxNum
-    Friend WithEvents SolnonexLabel1 As SytaVan.SOLNONEXLabel
+    Public WithEvents pnAll As SytaVan.NTSPanel
+    Public WithEvents pnTop As SytaVan.NTSPanel
+    Public WithEvents cmdDeselTutti As SytaVan.NTSButton
+    Public WithEvents cmdSelTutti As SytaVan.NTSButton
+    Public WithEvents ckComanda As SytaVan.NTSCheckBox
+    Public WithEvents ckBollaMov As SytaVan.NTSCheckBox
+    Public WithEvents ckFattRicFis As SytaVan.NTSCheckBox
+    Public WithEvents ckRicFisc As SytaVan.NTSCheckBox
+    Public WithEvents ckNotaAcc As SytaVan.NTSCheckBox
+    Public WithEvents ckImpClie As SytaVan.NTSCheckBox
+    Public WithEvents ckPreventivo As SytaVan.NTSCheckBox
+    Public WithEvents ckFattura As SytaVan.NTSCheckBox
+    Public WithEvents ckDDT As SytaVan.NTSCheckBox
+    Public WithEvents ckCorrispettivo As SytaVan.NTSCheckBox
+    Public WithEvents pnBottom As SytaVan.NTSPanel
+    Public WithEvents cmdDx As SytaVan.NTSButton
+    Public WithEvents cmdGiu As SytaVan.NTSButton
+    Public WithEvents cmdSu As SytaVan.NTSButton
+    Public WithEvents cmdSx As SytaVan.NTSButton
+    Public WithEvents cmdOk As SytaVan.NTSButton
+    Public WithEvents pnFiltri As SytaVan.NTSPanel
+    Public WithEvents edCliente As SytaVan.NTSTextBoxNum
+    Public WithEvents lbDesClie As SytaVan.NTSLabel
+    Public WithEvents lbDaData As SytaVan.NTSLabel
+    Public WithEvents lbAData As SytaVan.NTSLabel
+    Public WithEvents lbNumero As SytaVan.NTSLabel
+    Public WithEvents lbSerie As SytaVan.NTSLabel
+    Public WithEvents cmdCerca As SytaVan.NTSButton
+    Public WithEvents lbAnno As SytaVan.NTSLabel
+    Public WithEvents lbCliente As SytaVan.NTSLabel
+    Public WithEvents edSerie As SytaVan.NTSTextBoxStr
+    Public WithEvents edNum As SytaVan.NTSTextBoxNum
+    Friend WithEvents SolnonexLabel1 As SytaVan.NTSLabel
 
 #Region "Dichiarazione Variabili"
 

@@ -154,8 +154,8 @@ Partial Public Class FRMREGSRE
             strCampioDaPassare = lbComandi.Text.Replace("%", "")
             ' The text must go before Enter so the active field holds the whole command when Enter
             ' arrives.
-            SOLNONEXSendKeys.SendWait(0, strCampioDaPassare)
-            SOLNONEXSendKeys.SendWait(0, "{ENTER}")
+            NTSSendKeys.SendWait(0, strCampioDaPassare)
+            NTSSendKeys.SendWait(0, "{ENTER}")
             ' The buffer and label are cleared only after both sends succeed. If a send throws,
             ' they keep the command so it can be confirmed again.
             oCleGsre.strComandiTestierino = ""

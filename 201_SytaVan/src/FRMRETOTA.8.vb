@@ -6,7 +6,7 @@ Partial Public Class FRMRETOTA
     'Uso forms esterni form bis
 
     'GESTIONE EVENTI-------------------------------------------------------------------
-    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As CLE__BASN.NTSEventArgs)
+    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As NTSEventArgs)
         Dim vettMessaggio() As String
         Dim strError As String
         If Not Me.IsMyThrowRemoteEvent Then Exit Sub

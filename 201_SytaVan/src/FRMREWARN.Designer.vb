@@ -13,28 +13,28 @@ Partial Class FRMREWARN
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Public WithEvents pnFill As NTS.NTSPanel
-    Public WithEvents cmdRimanda As NTS.NTSButton
-    Public WithEvents cmdConferma As NTS.NTSButton
-    Public WithEvents cmdModifica As NTS.NTSButton
-    Public WithEvents lbMsgAvviso As NTS.NTSLabel
-    Public WithEvents lbAttenzione As NTS.NTSLabel
-    Public WithEvents lbChiedi As NTS.NTSLabel
-    Public WithEvents cmdStampa As NTS.NTSButton
-    Public WithEvents pnAll As NTS.NTSPanel
+    Public WithEvents pnFill As NTSPanel
+    Public WithEvents cmdRimanda As NTSButton
+    Public WithEvents cmdConferma As NTSButton
+    Public WithEvents cmdModifica As NTSButton
+    Public WithEvents lbMsgAvviso As NTSLabel
+    Public WithEvents lbAttenzione As NTSLabel
+    Public WithEvents lbChiedi As NTSLabel
+    Public WithEvents cmdStampa As NTSButton
+    Public WithEvents pnAll As NTSPanel
 
 #End Region
     Public Overridable Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMREWARN))
-		Me.pnAll = New NTS.NTSPanel
-		Me.pnFill = New NTS.NTSPanel
-		Me.cmdStampa = New NTS.NTSButton
-		Me.lbChiedi = New NTS.NTSLabel
-		Me.lbMsgAvviso = New NTS.NTSLabel
-		Me.lbAttenzione = New NTS.NTSLabel
-		Me.cmdRimanda = New NTS.NTSButton
-		Me.cmdConferma = New NTS.NTSButton
-		Me.cmdModifica = New NTS.NTSButton
+		Me.pnAll = New NTSPanel
+		Me.pnFill = New NTSPanel
+		Me.cmdStampa = New NTSButton
+		Me.lbChiedi = New NTSLabel
+		Me.lbMsgAvviso = New NTSLabel
+		Me.lbAttenzione = New NTSLabel
+		Me.cmdRimanda = New NTSButton
+		Me.cmdConferma = New NTSButton
+		Me.cmdModifica = New NTSButton
 		CType(Me.pnAll, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.pnAll.SuspendLayout()
 		CType(Me.pnFill, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -45,7 +45,7 @@ Partial Public Class FRMICSDAT
         ' the check below.
         oCleGen = Nothing
         ' Creazione Entita
-        If Not CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNICSDAT", "BEICSDAT", oCleGen, ErrMSG, False, "", "") Then
+        If Not CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNICSDAT", "BEICSDAT", oCleGen, ErrMSG, False, "", "") Then
 
             ' Only the instantiation failure is reported here. When oCleSdat.Init fails further
             ' down, False is returned with no message from this method.
@@ -100,7 +100,7 @@ Partial Public Class FRMICSDAT
             End Try
 
             ' Called after the glyphs are assigned, once all toolbar items are configured.
-            Me.tlbMain.SOLNONEXSetToolTip()
+            Me.tlbMain.NTSSetToolTip()
 
             ' Lookup for the adjustment column: N = none, S = adjusts a previous period, X =
             ' adjusts the current period.
@@ -135,87 +135,87 @@ Partial Public Class FRMICSDAT
             dt1.Rows.Add("(", "Nota acc. diff. ricevuta")
             dt1.AcceptChanges()
 
-            grvSdat.SOLNONEXSetParam(oMenu, "ARCHIVIO MOVIMENTI INTRASTAT")
+            grvSdat.NTSSetParam(oMenu, "ARCHIVIO MOVIMENTI INTRASTAT")
 
             ' Numeric columns take a format, a width, a minimum and a maximum. Every column in
             ' this screen admits 0 as a value.
-            ik_progr.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465733256993, "Progr"), "0", 9, 0, 999999999)
-            ik_conto.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465733412993, "Cli/Forn"), 3)
-            ik_annpar.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465733568993, "Anno doc."), "0", 4, 0, 2099)
-            ik_alfpar.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465733724993, "Serie doc"), CLN__STD.SerieMaxLen, False)
-            ik_numpar.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465733880993, "Numero doc"), "0", 9, 0, 999999999)
-            ik_annopres.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465734348993, "Anno presentazione"), "0", 4, 0, 2099)
+            ik_progr.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465733256993, "Progr"), "0", 9, 0, 999999999)
+            ik_conto.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465733412993, "Cli/Forn"), 3)
+            ik_annpar.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465733568993, "Anno doc."), "0", 4, 0, 2099)
+            ik_alfpar.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465733724993, "Serie doc"), CLN__STD.SerieMaxLen, False)
+            ik_numpar.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465733880993, "Numero doc"), "0", 9, 0, 999999999)
+            ik_annopres.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465734348993, "Anno presentazione"), "0", 4, 0, 2099)
             ' Quarter ranges 0 to 4 and month ranges 0 to 12, so 0 is accepted alongside the real
             ' quarters and months.
-            ik_trimpres.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465734504993, "Trim. presentazione"), "0", 4, 0, 4)
-            ik_mesepres.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465734660993, "Mese presentazione"), "0", 4, 0, 12)
-            ik_annorif.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465734816993, "Anno riferim."), "0", 4, 0, 2099)
-            ik_trimrif.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465734972993, "Trim. riferim."), "0", 4, 0, 4)
-            ik_meserif.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465735128993, "Mese riferim."), "0", 4, 0, 12)
-            ik_codntra.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465735284993, "Natura transaz."), 211)
-            ik_codrsta.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465735440993, "Regime stat."), 247)
-            ik_codmpor.SOLNONEXSetParamSTRTabe(oMenu, oApp.Tr(Me, 128330465735596993, "Mod. trasp."), 205, True)
-            ik_codnomc.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465735752993, "Codice nomenclatura combinata"), 10)
+            ik_trimpres.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465734504993, "Trim. presentazione"), "0", 4, 0, 4)
+            ik_mesepres.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465734660993, "Mese presentazione"), "0", 4, 0, 12)
+            ik_annorif.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465734816993, "Anno riferim."), "0", 4, 0, 2099)
+            ik_trimrif.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465734972993, "Trim. riferim."), "0", 4, 0, 4)
+            ik_meserif.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465735128993, "Mese riferim."), "0", 4, 0, 12)
+            ik_codntra.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465735284993, "Natura transaz."), 211)
+            ik_codrsta.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465735440993, "Regime stat."), 247)
+            ik_codmpor.NTSSetParamSTRTabe(oMenu, oApp.Tr(Me, 128330465735596993, "Mod. trasp."), 205, True)
+            ik_codnomc.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465735752993, "Codice nomenclatura combinata"), 10)
             ' Amounts allow ±9999999999999, so negative values can be entered here.
-            ik_importo.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465735908993, "Importo"), oApp.FormatImporti, 20, -9999999999999, 9999999999999)
-            ik_valstat.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465736064993, "Valore stat."), oApp.FormatImporti, 20, -9999999999999, 9999999999999)
-            ik_codvalu.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465736220993, "Valuta"), 301)
+            ik_importo.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465735908993, "Importo"), oApp.FormatImporti, 20, -9999999999999, 9999999999999)
+            ik_valstat.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465736064993, "Valore stat."), oApp.FormatImporti, 20, -9999999999999, 9999999999999)
+            ik_codvalu.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 128330465736220993, "Valuta"), 301)
             ' The exchange rate is shown with 9 decimals and cannot be negative. For example,
             ' 1.085000000 is valid.
-            ik_cambio.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465736376993, "Cambio"), "#,##0.000000000", 20, 0, 99999999)
-            ik_impval.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465736532993, "Imp. valuta"), oApp.FormatImpVal, 20, -9999999999999, 9999999999999)
-            ik_massakg.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465736688993, "Massa Kg"), oApp.FormatQta, 20, -999999999999, 9999999999999)
-            ik_massaum2.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465736844993, "Unita suppl."), oApp.FormatSconti, 20, -999999999999, 9999999999999)
+            ik_cambio.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465736376993, "Cambio"), "#,##0.000000000", 20, 0, 99999999)
+            ik_impval.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465736532993, "Imp. valuta"), oApp.FormatImpVal, 20, -9999999999999, 9999999999999)
+            ik_massakg.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465736688993, "Massa Kg"), oApp.FormatQta, 20, -999999999999, 9999999999999)
+            ik_massaum2.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465736844993, "Unita suppl."), oApp.FormatSconti, 20, -999999999999, 9999999999999)
             ' Country and province codes are fixed at 2 characters.
-            ik_paedest.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465737000993, "Paese destin."), 2, True)
-            ik_proorig.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465737156993, "Prov.orig."), 2, True)
-            ik_paeprov.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465737312993, "Paese proven."), 2, True)
-            ik_paeorig.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465737468993, "Paese origine"), 2, True)
-            ik_prodest.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465737624993, "Prov. destin."), 2, True)
-            ik_annoel.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465737780993, "Anno elenco"), "0", 4, 0, 2099)
-            ik_numel.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 128330465737936993, "Num. elenco"), "0", 9, 0, 999999999)
+            ik_paedest.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465737000993, "Paese destin."), 2, True)
+            ik_proorig.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465737156993, "Prov.orig."), 2, True)
+            ik_paeprov.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465737312993, "Paese proven."), 2, True)
+            ik_paeorig.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465737468993, "Paese origine"), 2, True)
+            ik_prodest.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465737624993, "Prov. destin."), 2, True)
+            ik_annoel.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465737780993, "Anno elenco"), "0", 4, 0, 2099)
+            ik_numel.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128330465737936993, "Num. elenco"), "0", 9, 0, 999999999)
             ' The check column stores "S" when ticked and "N" when not.
-            ik_solovalstat.SOLNONEXSetParamCHK(oMenu, oApp.Tr(Me, 128330465738560993, "Solo val stat."), "S", "N")
-            xx_stato.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465738872993, "Stato"), 2, True)
-            xx_pariva.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465739028993, "Codice IVA"), 12, True)
-            xx_codvalu.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 128330465739340993, "Descr. valuta"), 0, True)
+            ik_solovalstat.NTSSetParamCHK(oMenu, oApp.Tr(Me, 128330465738560993, "Solo val stat."), "S", "N")
+            xx_stato.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465738872993, "Stato"), 2, True)
+            xx_pariva.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465739028993, "Codice IVA"), 12, True)
+            xx_codvalu.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128330465739340993, "Descr. valuta"), 0, True)
 
             ' The customs-section and section-3 fields below mirror the presentation ones, with
             ' narrower 4-digit limits for the progressives (0 to 9999).
-            ik_sezdog.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845117187, "Sez.dog. pres."), "0", 9, 0, 999999999)
-            ik_prog3pres.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845156250, "Prg.sez.3 pres"), "0", 4, 0, 9999)
-            ik_numfat.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845175781, "S: Num. fatt."), "0", 9, 0, 999999999)
-            ik_alffat.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129454400845185547, "S: Serie fatt."), CLN__STD.SerieMaxLen, False)
-            ik_datfat.SOLNONEXSetParamDATA(oMenu, oApp.Tr(Me, 129454400845195312, "S: Data fatt."), True)
-            ik_coderog.SOLNONEXSetParamSTRTabe(oMenu, oApp.Tr(Me, 129454400845205078, "S: Mod. erogaz."), 350, False)
-            ik_codmodi.SOLNONEXSetParamSTRTabe(oMenu, oApp.Tr(Me, 129454400845214844, "S: Mod. incasso"), 351, False)
-            ik_paepag.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129454400845224609, "S: Paese pagam."), 2, False)
-            ik_rettif.SOLNONEXSetParamCMB(oMenu, oApp.Tr(Me, 129454400845234375, "Rettifica"), dt2, "val", "cod")
-            ik_sezdogrif.SOLNONEXSetParamNUMTabe(oMenu, oApp.Tr(Me, 129454400845273437, "S: Sez. doganale riferim."), 358)
-            ik_protrif.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845283203, "S: Num. elenco riferim."), "0", 9, 0, 999999999)
-            ik_sez3rif.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845292969, "S: Prg.sez.3 riferim."), "0", 4, 0, 9999)
-            ik_pndatreg.SOLNONEXSetParamDATA(oMenu, oApp.Tr(Me, 129454400845302734, "Data reg CG"), True)
-            ik_pnnumreg.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845312500, "Num. reg CG"), "0", 9, 0, 999999999)
-            ik_tmtipork.SOLNONEXSetParamCMB(oMenu, oApp.Tr(Me, 129454400845322266, "Tipo doc. magaz."), dt1, "val", "cod")
+            ik_sezdog.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845117187, "Sez.dog. pres."), "0", 9, 0, 999999999)
+            ik_prog3pres.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845156250, "Prg.sez.3 pres"), "0", 4, 0, 9999)
+            ik_numfat.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845175781, "S: Num. fatt."), "0", 9, 0, 999999999)
+            ik_alffat.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129454400845185547, "S: Serie fatt."), CLN__STD.SerieMaxLen, False)
+            ik_datfat.NTSSetParamDATA(oMenu, oApp.Tr(Me, 129454400845195312, "S: Data fatt."), True)
+            ik_coderog.NTSSetParamSTRTabe(oMenu, oApp.Tr(Me, 129454400845205078, "S: Mod. erogaz."), 350, False)
+            ik_codmodi.NTSSetParamSTRTabe(oMenu, oApp.Tr(Me, 129454400845214844, "S: Mod. incasso"), 351, False)
+            ik_paepag.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129454400845224609, "S: Paese pagam."), 2, False)
+            ik_rettif.NTSSetParamCMB(oMenu, oApp.Tr(Me, 129454400845234375, "Rettifica"), dt2, "val", "cod")
+            ik_sezdogrif.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 129454400845273437, "S: Sez. doganale riferim."), 358)
+            ik_protrif.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845283203, "S: Num. elenco riferim."), "0", 9, 0, 999999999)
+            ik_sez3rif.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845292969, "S: Prg.sez.3 riferim."), "0", 4, 0, 9999)
+            ik_pndatreg.NTSSetParamDATA(oMenu, oApp.Tr(Me, 129454400845302734, "Data reg CG"), True)
+            ik_pnnumreg.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845312500, "Num. reg CG"), "0", 9, 0, 999999999)
+            ik_tmtipork.NTSSetParamCMB(oMenu, oApp.Tr(Me, 129454400845322266, "Tipo doc. magaz."), dt1, "val", "cod")
             ' Warehouse-document years allow 0 to 9999, unlike the declaration years above, which
             ' stop at 2099.
-            ik_tmanno.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845332031, "Anno doc. magaz."), "0", 4, 0, 9999)
-            ik_tmserie.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129454400845341797, "Serie doc. magaz."), CLN__STD.SerieMaxLen, False)
-            ik_tmnumdoc.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129454400845351562, "Num. doc. magaz."), "0", 9, 0, 999999999)
+            ik_tmanno.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845332031, "Anno doc. magaz."), "0", 4, 0, 9999)
+            ik_tmserie.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129454400845341797, "Serie doc. magaz."), CLN__STD.SerieMaxLen, False)
+            ik_tmnumdoc.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129454400845351562, "Num. doc. magaz."), "0", 9, 0, 999999999)
 
             ' Reuses dt1, so the deferred-invoice type offers exactly the same codes as the
             ' warehouse document type.
-            tm_tiporkfat.SOLNONEXSetParamCMB(oMenu, oApp.Tr(Me, 129500889886279297, "Fatt. diff. tipo"), dt1, "val", "cod")
-            tm_annfat.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129500889899960938, "Fatt. diff. anno"), "0", 4, 0, 9999)
-            tm_alffat.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129500889912607422, "Fatt. diff. serie"), CLN__STD.SerieMaxLen, False)
-            tm_numfat.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129500889924687500, "Fatt. diff. numero"), "0", 9, 0, 999999999)
+            tm_tiporkfat.NTSSetParamCMB(oMenu, oApp.Tr(Me, 129500889886279297, "Fatt. diff. tipo"), dt1, "val", "cod")
+            tm_annfat.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129500889899960938, "Fatt. diff. anno"), "0", 4, 0, 9999)
+            tm_alffat.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129500889912607422, "Fatt. diff. serie"), CLN__STD.SerieMaxLen, False)
+            tm_numfat.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129500889924687500, "Fatt. diff. numero"), "0", 9, 0, 999999999)
 
             ' Only the nomenclature code gets a zoom lookup. The other coded columns rely on their
             ' table numbers.
-            ik_codnomc.SOLNONEXSetParamZoom("ZOOMTARIC")
+            ik_codnomc.NTSSetParamZoom("ZOOMTARIC")
 
             ' Runs last, so anything the script changes overrides the column settings made above.
-            SOLNONEXScriptExec("InitControls", Me, Nothing)
+            NTSScriptExec("InitControls", Me, Nothing)
         Catch ex As Exception
             ' A failure here is logged and shown, but the Load handler still goes on to
             ' GctlSetRoules.
@@ -228,15 +228,15 @@ Partial Public Class FRMICSDAT
         Try
             ' Existing bindings are cleared first, so calling this again does not bind the labels
             ' twice.
-            SOLNONEXFormClearDataBinding(Me)
+            NTSFormClearDataBinding(Me)
             ' The label fields must be set before SOLNONEXFormAddDataBinding, which binds the
             ' controls to dcSdat.
-            lbXx_conto.SOLNONEXDbField = "intrac.xx_conto"
-            lbXx_codmpor.SOLNONEXDbField = "intrac.xx_codmpor"
-            lbXx_codnomc.SOLNONEXDbField = "intrac.xx_codnomc"
-            lbXx_codntra.SOLNONEXDbField = "intrac.xx_codntra"
-            lbXx_codrsta.SOLNONEXDbField = "intrac.xx_codrsta"
-            SOLNONEXFormAddDataBinding(Me.dcSdat, Me)
+            lbXx_conto.NTSDbField = "intrac.xx_conto"
+            lbXx_codmpor.NTSDbField = "intrac.xx_codmpor"
+            lbXx_codnomc.NTSDbField = "intrac.xx_codnomc"
+            lbXx_codntra.NTSDbField = "intrac.xx_codntra"
+            lbXx_codrsta.NTSDbField = "intrac.xx_codrsta"
+            NTSFormAddDataBinding(Me.dcSdat, Me)
 
         Catch ex As Exception
             Dim ErrRes As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)

@@ -131,7 +131,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -166,7 +166,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -196,7 +196,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
                 Return False
             End If
         End Try
@@ -232,7 +232,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -286,7 +286,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -334,7 +334,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -366,7 +366,7 @@ Public Class CLE__INSG
 
             ' The payload is the table name and column name joined by §, for example
             ' TABINSG§tb_opz_1.
-            ThrowRemoteEvent(New SOLNONEXEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
+            ThrowRemoteEvent(New NTSEventArgs("GRIAGG", e.Column.Table.TableName & "§" & e.Column.ColumnName))
 
             e.Row.EndEdit()
             e.Row.EndEdit()
@@ -386,7 +386,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -593,7 +593,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
         Return strRet
@@ -654,7 +654,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -697,7 +697,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
         Return strRet
@@ -723,7 +723,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -938,7 +938,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -967,7 +967,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -1049,7 +1049,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -1121,7 +1121,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -1135,10 +1135,10 @@ Public Class CLE__INSG
     Public Overridable Function MsgAdd(ByVal nModulo As Integer) As Boolean
         'codice per tr
         Const ln As Long = 128303433659357134
-        Dim le As SOLNONEXEventArgs
+        Dim le As NTSEventArgs
 
         Try
-            le = New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, ln, "ATTENZIONE" & vbCrLf & _
+            le = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, ln, "ATTENZIONE" & vbCrLf & _
                 "Si è scelto di abilitare, a livello di database-azienda," & vbCrLf & _
                 "il modulo " & Chr(39) & "|" & DESMODULO(nModulo) & "|" & Chr(39) & "." _
                 & vbCrLf & _
@@ -1157,7 +1157,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
 
@@ -1169,10 +1169,10 @@ Public Class CLE__INSG
     ''' </summary>
     Public Overridable Function Msg(ByVal nModulo As Integer) As Boolean
         Const ln As Long = 128303433696068364
-        Dim le As SOLNONEXEventArgs
+        Dim le As NTSEventArgs
 
         Try
-            le = New SOLNONEXEventArgs("MSG_YESNO", oApp.Tr(Me, ln, "ATTENZIONE" & vbCrLf & _
+            le = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, ln, "ATTENZIONE" & vbCrLf & _
                 "Si è scelto di disabilitare, a livello di database-azienda," & vbCrLf & _
                 "il modulo " & Chr(39) & "|" & DESMODULO(nModulo) & "|" & Chr(39) & "." _
                 & vbCrLf & _
@@ -1189,7 +1189,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
 
@@ -1210,7 +1210,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -1296,7 +1296,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -1382,7 +1382,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Sub
@@ -1423,7 +1423,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
 
@@ -1451,7 +1451,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -1482,7 +1482,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -1500,7 +1500,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -1514,7 +1514,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -1528,7 +1528,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function
@@ -1542,7 +1542,7 @@ Public Class CLE__INSG
             If bRethrow Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "")))
             End If
         End Try
     End Function

@@ -41,7 +41,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -57,7 +57,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -80,7 +80,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -112,7 +112,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -126,7 +126,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -140,7 +140,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -165,7 +165,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -251,7 +251,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -329,7 +329,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function
@@ -342,7 +342,7 @@ Partial Public Class CLECSFACA
 			If CLN__STD.GestErrorCallThrow() Then
 				Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 			Else
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+				ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
 			End If
 		End Try
 	End Function

@@ -36,7 +36,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -89,7 +89,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -139,7 +139,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -166,7 +166,7 @@ Partial Public Class CLECSFACA
             If dsApp.Tables("TESTMAG").Rows.Count = 0 Then
                 strApp = "Non esistono registrazioni di prova da eliminare." & vbCrLf & _
                          "Operazione annullata."
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129443095336600993, strApp)))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129443095336600993, strApp)))
                 Return False
             End If
 
@@ -199,7 +199,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -222,7 +222,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -245,7 +245,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -266,7 +266,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
                 ' Unlike the Boolean methods this one must return explicitly; an empty query
                 ' string means the error was reported as a remote event.
                 Return ""
@@ -292,7 +292,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -327,7 +327,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -382,7 +382,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -433,7 +433,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -457,7 +457,7 @@ Partial Public Class CLECSFACA
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Exc, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Exc, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 

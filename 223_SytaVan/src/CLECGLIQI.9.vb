@@ -338,7 +338,7 @@ Partial Public Class CLECGLIQI
                         ' Condizione non prevista:  all'interno dell'anno uno o più trimestre sono stati eseguiti mensilmente
                         ' i restanti trimestri restano in forma di compensazione con autotrasportatore.
                         If dt.Rows.Count > 1 Then
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129301624473349785, "ATTENZIONE: non verranno calcolati gli interessi TRIMESTRALI in quanto durante l'anno sono state eseguite sia liquidazioni trimestrali che mensili.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129301624473349785, "ATTENZIONE: non verranno calcolati gli interessi TRIMESTRALI in quanto durante l'anno sono state eseguite sia liquidazioni trimestrali che mensili.")))
                             bTraspAut = False
                         End If
 
@@ -423,7 +423,7 @@ Partial Public Class CLECGLIQI
             If GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
 
         Finally

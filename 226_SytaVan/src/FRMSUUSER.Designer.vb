@@ -3,24 +3,24 @@ Partial Class FRMSUUSER
 
     Private components As System.ComponentModel.IContainer
 
-    Public WithEvents pnAll As SytaVan.SOLNONEXPanel
-    Public WithEvents imgUser As SytaVan.SOLNONEXPictureBox
-    Public WithEvents lbXx_nome As SytaVan.SOLNONEXLabel
-    Public WithEvents lbXx_ruolo As SytaVan.SOLNONEXLabel
-    Public WithEvents lbXx_azienda As SytaVan.SOLNONEXLabel
-    Public WithEvents lbTelefono As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOg_email As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOg_cell As SytaVan.SOLNONEXLabel
-    Public WithEvents lbCell As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOg_fax As SytaVan.SOLNONEXLabel
-    Public WithEvents lbFax As SytaVan.SOLNONEXLabel
-    Public WithEvents lbOg_telef As SytaVan.SOLNONEXLabel
-    Public WithEvents cmdPrevDitta As SytaVan.SOLNONEXButton
-    Public WithEvents cmdNextDitta As SytaVan.SOLNONEXButton
-    Public WithEvents lbXx_desditt As SytaVan.SOLNONEXLabel
-    Public WithEvents lbIndirizzo As SytaVan.SOLNONEXLabel
-    Public WithEvents cmdEsci As SytaVan.SOLNONEXButton
-    Public WithEvents lbBack As SytaVan.SOLNONEXLabel
+    Public WithEvents pnAll As SytaVan.NTSPanel
+    Public WithEvents imgUser As SytaVan.NTSPictureBox
+    Public WithEvents lbXx_nome As SytaVan.NTSLabel
+    Public WithEvents lbXx_ruolo As SytaVan.NTSLabel
+    Public WithEvents lbXx_azienda As SytaVan.NTSLabel
+    Public WithEvents lbTelefono As SytaVan.NTSLabel
+    Public WithEvents lbOg_email As SytaVan.NTSLabel
+    Public WithEvents lbOg_cell As SytaVan.NTSLabel
+    Public WithEvents lbCell As SytaVan.NTSLabel
+    Public WithEvents lbOg_fax As SytaVan.NTSLabel
+    Public WithEvents lbFax As SytaVan.NTSLabel
+    Public WithEvents lbOg_telef As SytaVan.NTSLabel
+    Public WithEvents cmdPrevDitta As SytaVan.NTSButton
+    Public WithEvents cmdNextDitta As SytaVan.NTSButton
+    Public WithEvents lbXx_desditt As SytaVan.NTSLabel
+    Public WithEvents lbIndirizzo As SytaVan.NTSLabel
+    Public WithEvents cmdEsci As SytaVan.NTSButton
+    Public WithEvents lbBack As SytaVan.NTSLabel
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -32,24 +32,24 @@ Partial Class FRMSUUSER
 
     Public Overridable Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMSUUSER))
-        Me.pnAll = New SytaVan.SOLNONEXPanel
-        Me.cmdEsci = New SytaVan.SOLNONEXButton
-        Me.lbIndirizzo = New SytaVan.SOLNONEXLabel
-        Me.cmdPrevDitta = New SytaVan.SOLNONEXButton
-        Me.cmdNextDitta = New SytaVan.SOLNONEXButton
-        Me.lbXx_desditt = New SytaVan.SOLNONEXLabel
-        Me.lbOg_email = New SytaVan.SOLNONEXLabel
-        Me.lbOg_cell = New SytaVan.SOLNONEXLabel
-        Me.lbCell = New SytaVan.SOLNONEXLabel
-        Me.lbOg_fax = New SytaVan.SOLNONEXLabel
-        Me.lbFax = New SytaVan.SOLNONEXLabel
-        Me.lbOg_telef = New SytaVan.SOLNONEXLabel
-        Me.lbTelefono = New SytaVan.SOLNONEXLabel
-        Me.lbXx_ruolo = New SytaVan.SOLNONEXLabel
-        Me.lbXx_azienda = New SytaVan.SOLNONEXLabel
-        Me.lbXx_nome = New SytaVan.SOLNONEXLabel
-        Me.imgUser = New SytaVan.SOLNONEXPictureBox
-        Me.lbBack = New SytaVan.SOLNONEXLabel
+        Me.pnAll = New SytaVan.NTSPanel
+        Me.cmdEsci = New SytaVan.NTSButton
+        Me.lbIndirizzo = New SytaVan.NTSLabel
+        Me.cmdPrevDitta = New SytaVan.NTSButton
+        Me.cmdNextDitta = New SytaVan.NTSButton
+        Me.lbXx_desditt = New SytaVan.NTSLabel
+        Me.lbOg_email = New SytaVan.NTSLabel
+        Me.lbOg_cell = New SytaVan.NTSLabel
+        Me.lbCell = New SytaVan.NTSLabel
+        Me.lbOg_fax = New SytaVan.NTSLabel
+        Me.lbFax = New SytaVan.NTSLabel
+        Me.lbOg_telef = New SytaVan.NTSLabel
+        Me.lbTelefono = New SytaVan.NTSLabel
+        Me.lbXx_ruolo = New SytaVan.NTSLabel
+        Me.lbXx_azienda = New SytaVan.NTSLabel
+        Me.lbXx_nome = New SytaVan.NTSLabel
+        Me.imgUser = New SytaVan.NTSPictureBox
+        Me.lbBack = New SytaVan.NTSLabel
         CType(Me.dttSmartArt, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pnAll, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnAll.SuspendLayout()
@@ -103,7 +103,7 @@ Partial Class FRMSUUSER
         Me.pnAll.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnAll.Location = New System.Drawing.Point(0, 0)
         Me.pnAll.Name = "pnAll"
-        Me.pnAll.SOLNONEXActiveTrasparency = True
+        Me.pnAll.NTSActiveTrasparency = True
         Me.pnAll.Size = New System.Drawing.Size(418, 181)
         Me.pnAll.TabIndex = 4
         Me.pnAll.Text = "SolnonexPanel1"
@@ -121,7 +121,7 @@ Partial Class FRMSUUSER
         Me.cmdEsci.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.cmdEsci.LookAndFeel.UseDefaultLookAndFeel = False
         Me.cmdEsci.Name = "cmdEsci"
-        Me.cmdEsci.SOLNONEXContextMenu = Nothing
+        Me.cmdEsci.NTSContextMenu = Nothing
         Me.cmdEsci.Size = New System.Drawing.Size(32, 32)
         Me.cmdEsci.TabIndex = 16
         Me.cmdEsci.TabStop = False
@@ -134,7 +134,7 @@ Partial Class FRMSUUSER
         Me.lbIndirizzo.ForeColor = System.Drawing.Color.White
         Me.lbIndirizzo.Location = New System.Drawing.Point(201, 75)
         Me.lbIndirizzo.Name = "lbIndirizzo"
-        Me.lbIndirizzo.SOLNONEXDbField = ""
+        Me.lbIndirizzo.NTSDbField = ""
         Me.lbIndirizzo.Size = New System.Drawing.Size(214, 64)
         Me.lbIndirizzo.TabIndex = 15
         Me.lbIndirizzo.Text = "Via Esempio, 1" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "00000 Citta (XX)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Nazi" & _
@@ -156,7 +156,7 @@ Partial Class FRMSUUSER
         Me.cmdPrevDitta.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.cmdPrevDitta.LookAndFeel.UseDefaultLookAndFeel = False
         Me.cmdPrevDitta.Name = "cmdPrevDitta"
-        Me.cmdPrevDitta.SOLNONEXContextMenu = Nothing
+        Me.cmdPrevDitta.NTSContextMenu = Nothing
         Me.cmdPrevDitta.Size = New System.Drawing.Size(32, 32)
         Me.cmdPrevDitta.TabIndex = 14
         '
@@ -173,7 +173,7 @@ Partial Class FRMSUUSER
         Me.cmdNextDitta.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.cmdNextDitta.LookAndFeel.UseDefaultLookAndFeel = False
         Me.cmdNextDitta.Name = "cmdNextDitta"
-        Me.cmdNextDitta.SOLNONEXContextMenu = Nothing
+        Me.cmdNextDitta.NTSContextMenu = Nothing
         Me.cmdNextDitta.Size = New System.Drawing.Size(32, 32)
         Me.cmdNextDitta.TabIndex = 13
         '
@@ -185,7 +185,7 @@ Partial Class FRMSUUSER
         Me.lbXx_desditt.ForeColor = System.Drawing.Color.White
         Me.lbXx_desditt.Location = New System.Drawing.Point(58, 157)
         Me.lbXx_desditt.Name = "lbXx_desditt"
-        Me.lbXx_desditt.SOLNONEXDbField = ""
+        Me.lbXx_desditt.NTSDbField = ""
         Me.lbXx_desditt.Size = New System.Drawing.Size(311, 13)
         Me.lbXx_desditt.TabIndex = 12
         Me.lbXx_desditt.Text = "Ditta"
@@ -202,7 +202,7 @@ Partial Class FRMSUUSER
         Me.lbOg_email.ForeColor = System.Drawing.Color.White
         Me.lbOg_email.Location = New System.Drawing.Point(4, 116)
         Me.lbOg_email.Name = "lbOg_email"
-        Me.lbOg_email.SOLNONEXDbField = ""
+        Me.lbOg_email.NTSDbField = ""
         Me.lbOg_email.Size = New System.Drawing.Size(153, 13)
         Me.lbOg_email.TabIndex = 11
         Me.lbOg_email.Text = "x.xxxxxxxx@azienda.example"
@@ -218,7 +218,7 @@ Partial Class FRMSUUSER
         Me.lbOg_cell.ForeColor = System.Drawing.Color.White
         Me.lbOg_cell.Location = New System.Drawing.Point(32, 102)
         Me.lbOg_cell.Name = "lbOg_cell"
-        Me.lbOg_cell.SOLNONEXDbField = ""
+        Me.lbOg_cell.NTSDbField = ""
         Me.lbOg_cell.Size = New System.Drawing.Size(70, 13)
         Me.lbOg_cell.TabIndex = 9
         Me.lbOg_cell.Text = "333 XXXXXXX"
@@ -234,7 +234,7 @@ Partial Class FRMSUUSER
         Me.lbCell.ForeColor = System.Drawing.Color.White
         Me.lbCell.Location = New System.Drawing.Point(4, 101)
         Me.lbCell.Name = "lbCell"
-        Me.lbCell.SOLNONEXDbField = ""
+        Me.lbCell.NTSDbField = ""
         Me.lbCell.Size = New System.Drawing.Size(28, 13)
         Me.lbCell.TabIndex = 8
         Me.lbCell.Text = "Cell."
@@ -250,7 +250,7 @@ Partial Class FRMSUUSER
         Me.lbOg_fax.ForeColor = System.Drawing.Color.White
         Me.lbOg_fax.Location = New System.Drawing.Point(32, 88)
         Me.lbOg_fax.Name = "lbOg_fax"
-        Me.lbOg_fax.SOLNONEXDbField = ""
+        Me.lbOg_fax.NTSDbField = ""
         Me.lbOg_fax.Size = New System.Drawing.Size(70, 13)
         Me.lbOg_fax.TabIndex = 7
         Me.lbOg_fax.Text = "0000 000010"
@@ -266,7 +266,7 @@ Partial Class FRMSUUSER
         Me.lbFax.ForeColor = System.Drawing.Color.White
         Me.lbFax.Location = New System.Drawing.Point(4, 88)
         Me.lbFax.Name = "lbFax"
-        Me.lbFax.SOLNONEXDbField = ""
+        Me.lbFax.NTSDbField = ""
         Me.lbFax.Size = New System.Drawing.Size(25, 13)
         Me.lbFax.TabIndex = 6
         Me.lbFax.Text = "Fax"
@@ -282,7 +282,7 @@ Partial Class FRMSUUSER
         Me.lbOg_telef.ForeColor = System.Drawing.Color.White
         Me.lbOg_telef.Location = New System.Drawing.Point(32, 75)
         Me.lbOg_telef.Name = "lbOg_telef"
-        Me.lbOg_telef.SOLNONEXDbField = ""
+        Me.lbOg_telef.NTSDbField = ""
         Me.lbOg_telef.Size = New System.Drawing.Size(70, 13)
         Me.lbOg_telef.TabIndex = 5
         Me.lbOg_telef.Text = "0000 000011"
@@ -298,7 +298,7 @@ Partial Class FRMSUUSER
         Me.lbTelefono.ForeColor = System.Drawing.Color.White
         Me.lbTelefono.Location = New System.Drawing.Point(4, 75)
         Me.lbTelefono.Name = "lbTelefono"
-        Me.lbTelefono.SOLNONEXDbField = ""
+        Me.lbTelefono.NTSDbField = ""
         Me.lbTelefono.Size = New System.Drawing.Size(25, 13)
         Me.lbTelefono.TabIndex = 4
         Me.lbTelefono.Text = "Tel."
@@ -314,7 +314,7 @@ Partial Class FRMSUUSER
         Me.lbXx_ruolo.ForeColor = System.Drawing.Color.White
         Me.lbXx_ruolo.Location = New System.Drawing.Point(86, 53)
         Me.lbXx_ruolo.Name = "lbXx_ruolo"
-        Me.lbXx_ruolo.SOLNONEXDbField = ""
+        Me.lbXx_ruolo.NTSDbField = ""
         Me.lbXx_ruolo.Size = New System.Drawing.Size(325, 15)
         Me.lbXx_ruolo.TabIndex = 3
         Me.lbXx_ruolo.Text = "Ruolo"
@@ -330,7 +330,7 @@ Partial Class FRMSUUSER
         Me.lbXx_azienda.ForeColor = System.Drawing.Color.White
         Me.lbXx_azienda.Location = New System.Drawing.Point(86, 34)
         Me.lbXx_azienda.Name = "lbXx_azienda"
-        Me.lbXx_azienda.SOLNONEXDbField = ""
+        Me.lbXx_azienda.NTSDbField = ""
         Me.lbXx_azienda.Size = New System.Drawing.Size(325, 18)
         Me.lbXx_azienda.TabIndex = 2
         Me.lbXx_azienda.Text = "Azienda"
@@ -346,7 +346,7 @@ Partial Class FRMSUUSER
         Me.lbXx_nome.ForeColor = System.Drawing.Color.White
         Me.lbXx_nome.Location = New System.Drawing.Point(84, 5)
         Me.lbXx_nome.Name = "lbXx_nome"
-        Me.lbXx_nome.SOLNONEXDbField = ""
+        Me.lbXx_nome.NTSDbField = ""
         Me.lbXx_nome.Size = New System.Drawing.Size(288, 30)
         Me.lbXx_nome.TabIndex = 1
         Me.lbXx_nome.Text = "Sig. Nome Cognome"
@@ -362,7 +362,7 @@ Partial Class FRMSUUSER
         Me.imgUser.EditValue = resources.GetObject("imgUser.EditValue")
         Me.imgUser.Location = New System.Drawing.Point(4, 5)
         Me.imgUser.Name = "imgUser"
-        Me.imgUser.SOLNONEXContextMenu = Nothing
+        Me.imgUser.NTSContextMenu = Nothing
         Me.imgUser.Properties.Appearance.BackColor = System.Drawing.Color.DarkBlue
         Me.imgUser.Properties.Appearance.Options.UseBackColor = True
         Me.imgUser.Properties.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.Simple
@@ -380,7 +380,7 @@ Partial Class FRMSUUSER
         Me.lbBack.ForeColor = System.Drawing.Color.White
         Me.lbBack.Location = New System.Drawing.Point(0, 0)
         Me.lbBack.Name = "lbBack"
-        Me.lbBack.SOLNONEXDbField = ""
+        Me.lbBack.NTSDbField = ""
         Me.lbBack.Size = New System.Drawing.Size(418, 181)
         Me.lbBack.TabIndex = 17
         Me.lbBack.TextAlign = System.Drawing.ContentAlignment.MiddleCenter

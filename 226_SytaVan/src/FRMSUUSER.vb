@@ -86,7 +86,7 @@ Public Class FRMSUUSER
 
         Dim strError As String = ""
         Dim NewObject As Object = Nothing
-        If CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNSUUSER", "BESUUSER", NewObject, strError, False, "", "") = False Then
+        If CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNSUUSER", "BESUUSER", NewObject, strError, False, "", "") = False Then
             oApp.MsgBoxErr(oApp.Tr(Me, 129845849632687525, "ERRORE in fase di creazione Entity:" & vbCrLf & strError))
             Return False
         End If
@@ -114,18 +114,18 @@ Public Class FRMSUUSER
     Public Overridable Sub Bindcontrols()
         Try
             ' Vado a ripulire eventuali DataBinding sulla maschera
-            SOLNONEXFormClearDataBinding(Me)
+            NTSFormClearDataBinding(Me)
 
-            Me.lbOg_telef.SOLNONEXDbField = "organig.og_telef"
-            Me.lbOg_fax.SOLNONEXDbField = "organig.og_fax"
-            Me.lbOg_email.SOLNONEXDbField = "organig.og_email"
-            Me.lbOg_cell.SOLNONEXDbField = "organig.og_cell"
-            Me.lbXx_ruolo.SOLNONEXDbField = "organig.xx_ruolo"
-            Me.lbXx_azienda.SOLNONEXDbField = "organig.xx_azienda"
-            Me.lbXx_nome.SOLNONEXDbField = "organig.xx_nome"
-            Me.lbXx_desditt.SOLNONEXDbField = "organig.xx_desditt"
+            Me.lbOg_telef.NTSDbField = "organig.og_telef"
+            Me.lbOg_fax.NTSDbField = "organig.og_fax"
+            Me.lbOg_email.NTSDbField = "organig.og_email"
+            Me.lbOg_cell.NTSDbField = "organig.og_cell"
+            Me.lbXx_ruolo.NTSDbField = "organig.xx_ruolo"
+            Me.lbXx_azienda.NTSDbField = "organig.xx_azienda"
+            Me.lbXx_nome.NTSDbField = "organig.xx_nome"
+            Me.lbXx_desditt.NTSDbField = "organig.xx_desditt"
 
-            SOLNONEXFormAddDataBinding(Me.dcUser, Me)
+            NTSFormAddDataBinding(Me.dcUser, Me)
         Catch ex As Exception
             Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -139,7 +139,7 @@ Public Class FRMSUUSER
 
         ' Richiamo specifiche personalizzate
         Try
-            Me.SOLNONEXScriptExec("InitControls", Me, Nothing)
+            Me.NTSScriptExec("InitControls", Me, Nothing)
         Catch ex As Exception
             Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try

@@ -13,7 +13,7 @@ Public Class CLDRGCONF
     ''' <summary>
     ''' Raised with progress text during long exports and imports.
     ''' </summary>
-    Public Event SOLNONEXDalMessage As SOLNONEXEventHandler
+    Public Event NTSDalMessage As NTSEventHandler
 
     ''' <summary>
     ''' Records this installation as a server (ro_tipoinst 'S') with store code 0 and the current
@@ -93,7 +93,7 @@ Public Class CLDRGCONF
 
                 strNomeTabella = NTSCStr(dttLista.Rows(lIndice).Item("table"))
 
-                RaiseEvent SOLNONEXDalMessage(Nothing, New SOLNONEXEventArgs("", _
+                RaiseEvent NTSDalMessage(Nothing, New NTSEventArgs("", _
                     oApp.Tr(Me, 129787971502105825, "Lettura dati |" & strTabelle & "|..." & vbCrLf & _
                     "(|" & lIndice + 1 & "/" & dttLista.Rows.Count & ":" & strNomeTabella & ")")))
 
@@ -302,7 +302,7 @@ Public Class CLDRGCONF
                 ' GeneraPrimaInstallazione puts in front of each table name.
                 strNomeTabella = dttTabella.TableName.Substring(4)
 
-                RaiseEvent SOLNONEXDalMessage(Nothing, New SOLNONEXEventArgs("", oApp.Tr(Me, 129805248820877471, "Svuotamento tabelle in corso... |" & ArrDbl(NTSCDec(lIndice / arImport.Count) * 100, 1) & "%|")))
+                RaiseEvent NTSDalMessage(Nothing, New NTSEventArgs("", oApp.Tr(Me, 129805248820877471, "Svuotamento tabelle in corso... |" & ArrDbl(NTSCDec(lIndice / arImport.Count) * 100, 1) & "%|")))
 
                 '09/07/2009 - RIORGANIZZATO IL SISTEMA DI SPEZZETTAMENTO TABELLE
                 'PER SAPERE SE IL FILE E' SPEZZETTATO CONTROLLO IL NOME DELLA TABELLA
@@ -335,7 +335,7 @@ Public Class CLDRGCONF
                 End If
 
                 ' Progress is the share of datasets already done. For example, 3 of 12 shows 25%.
-                RaiseEvent SOLNONEXDalMessage(Nothing, New SOLNONEXEventArgs("", oApp.Tr(Me, 129787954054360409, "Inserimento dati in corso... |" & ArrDbl(NTSCDec(i / arImport.Count) * 100, 1) & "%|")))
+                RaiseEvent NTSDalMessage(Nothing, New NTSEventArgs("", oApp.Tr(Me, 129787954054360409, "Inserimento dati in corso... |" & ArrDbl(NTSCDec(i / arImport.Count) * 100, 1) & "%|")))
 
                 'INIZIALIZZO LA QUERY PER L'INSERIMENTO DEI DATI*****************************
                 strInsSQL = "INSERT INTO " & strNomeTabella & " (" & GetQueryInsertFieldSync(dttTabella) & ") VALUES ("

@@ -18,33 +18,33 @@ Partial Public Class CLERMRICM
 			If Not oCldRicm.TrovaUDC(strDittaCorrente, strUDC, dttOut) Then Return False
 			' The lookup can succeed and still return no rows.
 			If dttOut.Rows.Count = 0 Then
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128801981770066022, "Barcode Unità di Carico inesistente")))
+				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128801981770066022, "Barcode Unità di Carico inesistente")))
 				Return False
 			End If
 			' se il barcode non è di tipo UDC a Ricevimento merce alzo un errore
 			If NTSCStr(dttOut.Rows(0).Item("tp_tipo")) <> "S" Then ' NON E' UDC a Ricevimento merce
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128802001961141328, "Barcode non assegnato al ricevimento merce")))
+				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128802001961141328, "Barcode non assegnato al ricevimento merce")))
 				Return False
 			End If
 			' tm_vistato values N, T and S are each rejected. Any other value lets the load unit
 			' through.
 			If NTSCStr(dttOut.Rows(0).Item("tm_vistato")) = "N" Then
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128802001976610078, "Il documento risulta caricato in back office ma le etichette non ancora stampate")))
+				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128802001976610078, "Il documento risulta caricato in back office ma le etichette non ancora stampate")))
 				Return False
 			End If
 			If NTSCStr(dttOut.Rows(0).Item("tm_vistato")) = "T" Then
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128802001991297578, "Il documento è in uso da un altro utente")))
+				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128802001991297578, "Il documento è in uso da un altro utente")))
 				Return False
 			End If
 			If NTSCStr(dttOut.Rows(0).Item("tm_vistato")) = "S" Then
-				ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 128802001075828828, "La ricezione del documento è già stata completata")))
+				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128802001075828828, "La ricezione del documento è già stata completata")))
 				Return False
 			End If
 			Return True
 		Catch Err As Exception
 			' When the error is not rethrown, the function falls through and returns False.
 			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
-			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+			ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
 	'-----------------------------------------------------------------------------
@@ -54,7 +54,7 @@ Partial Public Class CLERMRICM
 			Return oCldRicm.TrovaBC(strDittaCorrente, strCodart, dttTmp)
 		Catch Err As Exception
 			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
-			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+			ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
 	'-----------------------------------------------------------------------------
@@ -88,7 +88,7 @@ Partial Public Class CLERMRICM
 			Return True
 		Catch Err As Exception
 			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
-			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+			ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
 	'-----------------------------------------------------------------------------
@@ -118,7 +118,7 @@ Partial Public Class CLERMRICM
 			Return True
 		Catch Err As Exception
 			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
-			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+			ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
 	'-----------------------------------------------------------------------------
@@ -162,7 +162,7 @@ Partial Public Class CLERMRICM
 				If bContinua Then
 					TestLottoMatricola(ArRowTemp(0), bLotto, bMatri, bUbic)
 					If bUbic And Not bExtended Then
-						ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129296989919687500, "Gli articolo gestiti a ubicazioni sono movimentabili solo se è presente il modulo della Logistica Estesa")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129296989919687500, "Gli articolo gestiti a ubicazioni sono movimentabili solo se è presente il modulo della Logistica Estesa")))
 						Return false
 					End If
 					' Once the expected quantity has been reached, every rescan of the same load
@@ -219,7 +219,7 @@ Partial Public Class CLERMRICM
 						' An article with sizes cannot be counted by its own code, because no size
 						' would be known to choose the row.
 						If NTSCInt(dttMaga.Rows(0).Item("ar_codtagl")) <> 0 Then
-                            ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129857807013045200, "Per gli articoli a taglie è possibile riscontrare gli articoli tramite Barcode, Unità di Carico o sbloccando la griglia e modificando manualmente le informazioni.")))
+                            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129857807013045200, "Per gli articoli a taglie è possibile riscontrare gli articoli tramite Barcode, Unità di Carico o sbloccando la griglia e modificando manualmente le informazioni.")))
 							Return False
 						End If
 					Else
@@ -324,7 +324,7 @@ Partial Public Class CLERMRICM
 				TestLottoMatricola(ArRowTemp(0), bLotto, bMatri, bUbic)
 				
 				If bUbic And Not bExtended Then
-					ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 129296992028750000, "Gli articolo gestiti a ubicazioni sono movimentabili solo se è presente il modulo della Logistica Estesa")))
+					ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129296992028750000, "Gli articolo gestiti a ubicazioni sono movimentabili solo se è presente il modulo della Logistica Estesa")))
 					Return false
 				End If
 				
@@ -364,7 +364,7 @@ Partial Public Class CLERMRICM
 			Return True
 		Catch Err As Exception
 			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
-			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+			ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		Finally
 			BInValida = False
 		End Try
@@ -401,7 +401,7 @@ Partial Public Class CLERMRICM
 			Return True
 		Catch Err As Exception
 			If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
-			ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+			ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
 		End Try
 	End Function
 	'-----------------------------------------------------------------------------

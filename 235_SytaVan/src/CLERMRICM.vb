@@ -109,26 +109,26 @@ Partial Public Class CLERMRICM
         Dim strErr As String
         Dim odttOut As System.Data.DataTable
         Dim oTrovatoEx As Object
-        Dim SOLNONEXEvent As SOLNONEXEventArgs
+        Dim NTSEvent As NTSEventArgs
 
 
         Try
             'seleziono 1 preferenze vendite e acquisti
             If oCldRicm.ValCodiceDb("1", strDittaCorrente, "TABPEVE", "N", , Nothing, "", "", "") = False Then
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 127791222101093750, "Tabella 'Personalizzazione Vendite' non compilata. Impostarla prima di proseguire")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127791222101093750, "Tabella 'Personalizzazione Vendite' non compilata. Impostarla prima di proseguire")))
 
                 Return False
             End If
             '
             If oCldRicm.ValCodiceDb("1", strDittaCorrente, "TABPEAC", "N", , Nothing, "", "", "") = False Then
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 127791222101250000, "Tabella 'Personalizzazione Acquisti' non compilata. Impostarla prima di proseguire")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127791222101250000, "Tabella 'Personalizzazione Acquisti' non compilata. Impostarla prima di proseguire")))
 
                 Return False
             End If
 
             strErr = ""
             oTrovato = Nothing
-            If CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BERMRICM", "BEVEBOLL", oTrovato, strErr) = False Then
+            If CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BERMRICM", "BEVEBOLL", oTrovato, strErr) = False Then
                 Throw New NTSException(oApp.Tr(Me, 128607611686875000, _
                 "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
             End If
@@ -150,7 +150,7 @@ Partial Public Class CLERMRICM
             '
             strErr = ""
             oTrovato = Nothing
-            If CLN__STD.SOLNONEXIstanziaDll(oApp.ServerDir, oApp.NetDir, "BERMRICM", "BERMSTUC", oTrovato, strErr) = False Then
+            If CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BERMRICM", "BERMSTUC", oTrovato, strErr) = False Then
                 Throw New NTSException(oApp.Tr(Me, 130126479848339582, _
                 "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
             End If
@@ -171,7 +171,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
 
@@ -181,7 +181,7 @@ Partial Public Class CLERMRICM
     End Function
     '
     Public Overridable Sub GestisciEventiEntityBoll(ByVal sender As Object, _
-                                      ByRef e As SOLNONEXEventArgs)
+                                      ByRef e As NTSEventArgs)
         '
         Try
             ' Events from the child entity are forwarded unchanged to whoever listens to this
@@ -193,7 +193,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
 
@@ -202,7 +202,7 @@ Partial Public Class CLERMRICM
     End Sub
     '
     Public Overridable Sub GestisciEventiEntityStuc(ByVal sender As Object, _
-                                      ByRef e As SOLNONEXEventArgs)
+                                      ByRef e As NTSEventArgs)
         '
         Try
             ThrowRemoteEvent(e)
@@ -212,7 +212,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
 
@@ -230,7 +230,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
 
@@ -253,7 +253,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
         End Try
@@ -268,7 +268,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
         End Try
@@ -305,7 +305,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
         End Try
@@ -360,7 +360,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
         End Try
@@ -383,7 +383,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
         End Try
@@ -456,7 +456,7 @@ Partial Public Class CLERMRICM
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
+                ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
                 Exit Try
             End If
         End Try

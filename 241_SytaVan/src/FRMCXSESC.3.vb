@@ -9,15 +9,15 @@ Partial Public Class FRMCXSESC
         InitControlsBeginEndInit(Me, False)
         Try
             'Inizializzazione Variabili di comodo per le Ricerche e lo Zoom
-            edPbt_codgrua.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 128230023231132276, "Gruppo aziende"), 175)
-            cbPbt_tipork.SOLNONEXSetParam(oApp.Tr(Me, 128759950892728722, "Tipo budget"))
-            edPbt_escompg.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129132921061417635, "Esercizio"), 334)
+            edPbt_codgrua.NTSSetParamTabe(oMenu, oApp.Tr(Me, 128230023231132276, "Gruppo aziende"), 175)
+            cbPbt_tipork.NTSSetParam(oApp.Tr(Me, 128759950892728722, "Tipo budget"))
+            edPbt_escompg.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129132921061417635, "Esercizio"), 334)
             ' Revision filter accepts 0 to 999 with up to 3 digits, while the grid column allows
             ' up to 9999.
-            edPbt_rev.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129132937610700210, "Revisione"), "0", 3, 0, 999)
-            edPbt_codtcdc.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129132942089788530, "Tipologia entità"), 329)
-            edPbt_coddica.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129273767961856378, "Codice aggregazione budget"), 328, True)
-            edPbt_descr.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129284942445353824, "Descrizione"), 0)
+            edPbt_rev.NTSSetParam(oMenu, oApp.Tr(Me, 129132937610700210, "Revisione"), "0", 3, 0, 999)
+            edPbt_codtcdc.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129132942089788530, "Tipologia entità"), 329)
+            edPbt_coddica.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129273767961856378, "Codice aggregazione budget"), 328, True)
+            edPbt_descr.NTSSetParam(oMenu, oApp.Tr(Me, 129284942445353824, "Descrizione"), 0)
             ' This list keeps every type code whatever the module flags, so the grid can display
             ' any row's type even when the filter combo offers fewer.
             Dim Dttb As New DataTable
@@ -37,50 +37,50 @@ Partial Public Class FRMCXSESC
             Dttb.AcceptChanges()
 
             'Inizializzazione colonne  delle Griglie e dei Filtri
-            grvSchb.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129283376152351669, "Schemi budget"))
-            pbt_codgrua.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129283376152507982, "Gruppo aziende"), "0", 4, 0, 9999)
+            grvSchb.NTSSetParam(oMenu, oApp.Tr(Me, 129283376152351669, "Schemi budget"))
+            pbt_codgrua.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129283376152507982, "Gruppo aziende"), "0", 4, 0, 9999)
             ' Grid column shows the text in "val" for the code in "cod" stored on each row.
-            pbt_tipork.SOLNONEXSetParamCMB(oMenu, oApp.Tr(Me, 129283376152664295, "Tipo budget"), Dttb, "val", "cod")
-            pbt_coddica.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283376152820608, "Cod. Aggreg."), 0, True)
-            pbt_codtcdc.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129283376152976921, "Tipologia entità"), "0", 4, 0, 9999)
-            pbt_escompg.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129283376153133234, "Esercizio"), "0", 4, 0, 9999)
-            pbt_rev.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129283376153289547, "Revisione"), "0", 4, 0, 9999)
-            pbt_descr.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283376153445860, "Descrizione"), 0, True)
-            pbt_note.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283376153602173, "Note"), 0, True)
-            xx_codgrua.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283380521756143, "Descr. gruppo aziende"), 0, True)
-            xx_coddica.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283380522224944, "Descr. cod. aggregazione"), 0, True)
-            xx_codtcdc.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283380522537478, "Descr. tipologia entità"), 0, True)
-            xx_escompg.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129283380522850012, "Descr."), 0, True)
+            pbt_tipork.NTSSetParamCMB(oMenu, oApp.Tr(Me, 129283376152664295, "Tipo budget"), Dttb, "val", "cod")
+            pbt_coddica.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283376152820608, "Cod. Aggreg."), 0, True)
+            pbt_codtcdc.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129283376152976921, "Tipologia entità"), "0", 4, 0, 9999)
+            pbt_escompg.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129283376153133234, "Esercizio"), "0", 4, 0, 9999)
+            pbt_rev.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129283376153289547, "Revisione"), "0", 4, 0, 9999)
+            pbt_descr.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283376153445860, "Descrizione"), 0, True)
+            pbt_note.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283376153602173, "Note"), 0, True)
+            xx_codgrua.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283380521756143, "Descr. gruppo aziende"), 0, True)
+            xx_coddica.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283380522224944, "Descr. cod. aggregazione"), 0, True)
+            xx_codtcdc.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283380522537478, "Descr. tipologia entità"), 0, True)
+            xx_escompg.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129283380522850012, "Descr."), 0, True)
             'Budget****************************************************
-            bu_codcena.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129309181218118845, "Centro"), "0", 4, 0, 9999)
-            xx_codcena.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181218275094, "Descr. Centro"), 0, True)
+            bu_codcena.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129309181218118845, "Centro"), "0", 4, 0, 9999)
+            xx_codcena.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181218275094, "Descr. Centro"), 0, True)
             ' Job, site and customer codes allow up to 9 digits, unlike the 4-digit centre,
             ' division and phase codes.
-            bu_commeca.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129309181218431343, "Commessa"), "0", 9, 0, 999999999)
-            xx_commeca.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181218587592, "Descr. Commessa"), 0, True)
-            bu_codcfam.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181218743841, "Linea\Prodotto"), 0, True)
-            xx_codcfam.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181218900090, "Descr. Linea\Prodotto"), 0, True)
-            bu_coddivi.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129309181219056339, "Divisione"), "0", 4, 0, 9999)
-            xx_coddivi.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181219212588, "Descr. Divisione"), 0, True)
-            bu_codstab.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129309181219368837, "Stabilimento"), "0", 9, 0, 999999999)
-            xx_codstab.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181219525086, "Descr. Stabilimento"), 0, True)
-            bu_codcli.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129309181219681335, "Cliente"), "0", 9, 0, 999999999)
-            xx_codcli.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181219837584, "Descr. Cliente"), 0, True)
-            bu_codart.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181219993833, "Articolo"), 0, True)
-            xx_codart.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181220150082, "Descr. Articolo"), 0, True)
-            bu_fase.SOLNONEXSetParamNUM(oMenu, oApp.Tr(Me, 129309181220306331, "Fase"), "0", 4, 0, 9999)
-            xx_fase.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181220462580, "Descr. Fase"), 0, True)
-            bu_coddicv.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181220618829, "Valore Agg. Budget"), 0, True)
-            xx_coddicv.SOLNONEXSetParamSTR(oMenu, oApp.Tr(Me, 129309181220775078, "Descr. Val. Agg. Budget"), 0, True)
-            edNum.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129309181225150050, "Numero"), "0")
-            edStr.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129309181225306299, "Strina"), 0)
-            ckRevisione.SOLNONEXSetParam(oMenu, oApp.Tr(Me, 129283376156415807, "Revisione"), "S", "N")
+            bu_commeca.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129309181218431343, "Commessa"), "0", 9, 0, 999999999)
+            xx_commeca.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181218587592, "Descr. Commessa"), 0, True)
+            bu_codcfam.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181218743841, "Linea\Prodotto"), 0, True)
+            xx_codcfam.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181218900090, "Descr. Linea\Prodotto"), 0, True)
+            bu_coddivi.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129309181219056339, "Divisione"), "0", 4, 0, 9999)
+            xx_coddivi.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181219212588, "Descr. Divisione"), 0, True)
+            bu_codstab.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129309181219368837, "Stabilimento"), "0", 9, 0, 999999999)
+            xx_codstab.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181219525086, "Descr. Stabilimento"), 0, True)
+            bu_codcli.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129309181219681335, "Cliente"), "0", 9, 0, 999999999)
+            xx_codcli.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181219837584, "Descr. Cliente"), 0, True)
+            bu_codart.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181219993833, "Articolo"), 0, True)
+            xx_codart.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181220150082, "Descr. Articolo"), 0, True)
+            bu_fase.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129309181220306331, "Fase"), "0", 4, 0, 9999)
+            xx_fase.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181220462580, "Descr. Fase"), 0, True)
+            bu_coddicv.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181220618829, "Valore Agg. Budget"), 0, True)
+            xx_coddicv.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129309181220775078, "Descr. Val. Agg. Budget"), 0, True)
+            edNum.NTSSetParam(oMenu, oApp.Tr(Me, 129309181225150050, "Numero"), "0")
+            edStr.NTSSetParam(oMenu, oApp.Tr(Me, 129309181225306299, "Strina"), 0)
+            ckRevisione.NTSSetParam(oMenu, oApp.Tr(Me, 129283376156415807, "Revisione"), "S", "N")
             ' The grid only lists schemes for selection; delete, update and insert stay disabled.
-            grvSchb.SOLNONEXAllowDelete = False
-            grvSchb.SOLNONEXAllowUpdate = False
-            grvSchb.SOLNONEXAllowInsert = False
+            grvSchb.NTSAllowDelete = False
+            grvSchb.NTSAllowUpdate = False
+            grvSchb.NTSAllowInsert = False
             ' Runs the form script only after all parameters are set, so it can override them.
-            SOLNONEXScriptExec("InitControls", Me, Nothing)
+            NTSScriptExec("InitControls", Me, Nothing)
         Catch ex As Exception
             Dim strRit As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -210,31 +210,31 @@ Partial Public Class FRMCXSESC
                     pnNum.Left = lLeft
                     pnNum.Width = lWith
                     pnNum.Visible = True
-                    edNum.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183677009358, "Centro di costo"), 97)
+                    edNum.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183677009358, "Centro di costo"), 97)
                 Case "L"
                     pnNum.Visible = False
                     pnStr.Left = lLeft
                     pnStr.Width = lWith
                     pnStr.Visible = True
-                    edStr.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183657478233, "Linea\Prodotto"), 99, True)
+                    edStr.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183657478233, "Linea\Prodotto"), 99, True)
                 Case "C"
                     pnStr.Visible = False
                     pnNum.Left = lLeft
                     pnNum.Width = lWith
                     pnNum.Visible = True
-                    edNum.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183645134562, "Commessa"), 10)
+                    edNum.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183645134562, "Commessa"), 10)
                 Case "D"
                     pnStr.Visible = False
                     pnNum.Left = lLeft
                     pnNum.Width = lWith
                     pnNum.Visible = True
-                    edNum.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183628415919, "Divisioni"), 335)
+                    edNum.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183628415919, "Divisioni"), 335)
                 Case "S"
                     pnStr.Visible = False
                     pnNum.Left = lLeft
                     pnNum.Width = lWith
                     pnNum.Visible = True
-                    edNum.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183618884730, "Stabilimenti/Filiali/Negozi"), 315)
+                    edNum.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183618884730, "Stabilimenti/Filiali/Negozi"), 315)
                 Case "A"
                     pnStr.Left = lLeft
                     ' Article/phase splits the saved width in two: with lWith = 300, pnStr gets
@@ -245,8 +245,8 @@ Partial Public Class FRMCXSESC
                     pnNum.Left = lLeft + NTSCInt(lWith / 2)
                     pnNum.Width = NTSCInt(lWith / 2)
                     pnNum.Visible = True
-                    edStr.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309187333548456, "Articolo"), 1, True)
-                    edNum.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309187321204785, "Fase"), 2)
+                    edStr.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309187333548456, "Articolo"), 1, True)
+                    edNum.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309187321204785, "Fase"), 2)
                     ' Ties the phase lookup to the article field, since phases only exist within
                     ' an article.
                     edNum.ArtiPerFase = edStr
@@ -255,7 +255,7 @@ Partial Public Class FRMCXSESC
                     pnNum.Left = lLeft
                     pnNum.Width = lWith
                     pnNum.Visible = True
-                    edNum.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183609978537, "Cliente"), 4)
+                    edNum.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183609978537, "Cliente"), 4)
                 ' Group and company need no entity code, so both lookup panels are hidden.
                 Case "X"
                     pnStr.Visible = False
@@ -268,7 +268,7 @@ Partial Public Class FRMCXSESC
                     pnStr.Left = lLeft
                     pnStr.Width = lWith
                     pnStr.Visible = True
-                    edStr.SOLNONEXSetParamTabe(oMenu, oApp.Tr(Me, 129309183548260182, "Valori aggregazione Budget"), 336, True)
+                    edStr.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129309183548260182, "Valori aggregazione Budget"), 336, True)
             End Select
             ' Reached only when no exception occurred; otherwise the function returns its default
             ' False.

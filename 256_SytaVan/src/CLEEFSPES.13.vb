@@ -72,7 +72,7 @@ Partial Public Class CLEEFSPES
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
          Else
-            ThrowRemoteEvent(New SOLNONEXEvent.SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEvent.NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
          End If
       End Try
    End Function

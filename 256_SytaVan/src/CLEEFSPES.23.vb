@@ -193,7 +193,7 @@ Partial Public Class CLEEFSPES
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -213,7 +213,7 @@ Partial Public Class CLEEFSPES
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 

@@ -87,7 +87,7 @@ Partial Public Class CLEEFSPES
                 Try
                     Kill(l_NomefilePDF)
                 Catch ex As Exception
-                    ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130269113801235745, "Non è stato possibile cancellare il file '|" & l_NomefilePDF & "|' avente nome uguale a quello che dovrebbe essere creato. Probabilmente il file è in uso. Elaborazione interrotta")))
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130269113801235745, "Non è stato possibile cancellare il file '|" & l_NomefilePDF & "|' avente nome uguale a quello che dovrebbe essere creato. Probabilmente il file è in uso. Elaborazione interrotta")))
                     Return False
                 End Try
             End If
@@ -99,7 +99,7 @@ Partial Public Class CLEEFSPES
 
             'Verifica testata
             If dtTestata.Rows.Count = 0 Then
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", oApp.Tr(Me, 130265854780154365, "Non è stato trovato nessun elenco con identificativo |" & lIdelab.ToString & "|")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130265854780154365, "Non è stato trovato nessun elenco con identificativo |" & lIdelab.ToString & "|")))
                 Return False
             End If
 
@@ -640,9 +640,9 @@ Partial Public Class CLEEFSPES
                 File.Delete(listTmpFileAInserire(l_numfile).ToString)
             Next
 
-            ThrowRemoteEvent(New SOLNONEXEventArgs("MSG_INFO", oApp.Tr(Me, 130265800257173470, "File '|" & l_NomefilePDF & "|' generato correttamente.")))
+            ThrowRemoteEvent(New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 130265800257173470, "File '|" & l_NomefilePDF & "|' generato correttamente.")))
             ' The path is sent separately with the VISFILEPDF code so that it can be shown.
-            ThrowRemoteEvent(New SOLNONEXEventArgs("VISFILEPDF", l_NomefilePDF))
+            ThrowRemoteEvent(New NTSEventArgs("VISFILEPDF", l_NomefilePDF))
 
             ' Set only here, after the save and the clean-up have both succeeded.
             strNamePathFilePDF = l_NomefilePDF
@@ -654,7 +654,7 @@ Partial Public Class CLEEFSPES
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 

@@ -267,7 +267,7 @@ Partial Public Class CLEEFSPES
                 ' the Return.
                 Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
             Else
-                Me.ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+                Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             End If
 
         End Try

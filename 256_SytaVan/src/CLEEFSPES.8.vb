@@ -297,7 +297,7 @@ Partial Public Class CLEEFSPES
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
@@ -386,7 +386,7 @@ Partial Public Class CLEEFSPES
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
-                ThrowRemoteEvent(New SOLNONEXEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         End Try
 
