@@ -260,12 +260,5 @@ Public Class CLN__STD
       Return False
     End Try
   End Function
-
-  Public Shared Function NTSIstanziaDll(ByVal strServerDir As String, ByVal strNetDir As String, ByVal strChild As String, _
-                                        ByVal strEntity As String, ByRef oEntity As Object, ByRef strErr As String, _
-                                        Optional ByVal bCustom As Boolean = False, Optional ByVal strPar1 As String = "", _
-                                        Optional ByVal strPar2 As String = "") As Boolean
-    Return NTSIstanziaDll(strServerDir, strNetDir, strChild, strEntity, oEntity, strErr, bCustom, strPar1, strPar2)
-  End Function
 #End Region
 End Class
