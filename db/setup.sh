@@ -10,7 +10,7 @@ psql_su "-c \"DROP DATABASE IF EXISTS $DB_NAME\""
 psql_su "-c \"CREATE DATABASE $DB_NAME OWNER $DB_USER\""
 # The stand-in's functions and operators are made by the superuser (one of them needs it).
 psql_su "-d $DB_NAME -f $(pwd)/../stubs/SqlServer/setup.sql"
-export PGPASSWORD="$DB_PASSWORD"
+export PGPASSWORD="$DB_PASSWORD" PGOPTIONS="-c client_min_messages=warning"
 for f in schema/*.sql rows.sql; do
   [ -f "$f" ] && psql -v ON_ERROR_STOP=1 -q -h "$DB_HOST" -U "$DB_USER" -d "$DB_NAME" -f "$f"
 done

@@ -1668,8 +1668,8 @@ Public Class CLDCGDIST
                 If dsDist.Tables.Contains("PRIANA2") Then
                     ' Same copy and rename as in SaveReg. pa2_idwbs becomes pa2_pmtaskid before
                     ' the prefix loop, so the loop turns it into pa_pmtaskid. When bModPM is True,
-                    ' dsDist must be a loaded DataSet with PRIANA or PRIANA2, because the reversal
-                    ' reads the in-memory rows, not the database.
+                    ' dsDist must be a DataSet with PRIANA or PRIANA2; the reversal ("D") takes
+                    ' back the proeseb rows that the entry posted.
                     Dim dttScritture As New DataTable
                     dttScritture = dsDist.Tables("PRIANA2").Copy
                     dttScritture.Columns("pa2_idwbs").ColumnName = "pa2_pmtaskid"

@@ -441,9 +441,9 @@ Partial Public Class CLDCPCONP
             '
             If Not bArtModificato Then
                 'recupero l'ultimo numeratore
-                nIndiceNum = CType(oLbBase, CLDLBBASE).LegNuma(strDitta, "AA", UCase(strCodConf), 0, True, dbConn)
+                nIndiceNum = Me.LegNuma(strDitta, "AA", UCase(strCodConf), 0, True, dbConn)
                 'lo aggiorno
-                nIndiceNum = CType(oLbBase, CLDLBBASE).AggNuma(strDitta, "AA", UCase(strCodConf), 0, nIndiceNum, True, False, strStringaSql, dbConn)
+                nIndiceNum = Me.AggNuma(strDitta, "AA", UCase(strCodConf), 0, nIndiceNum, True, False, strStringaSql, dbConn)
                 'con questo numero creo il codice dell'articolo
                 strNumeratore = "".PadLeft(nLenghtCombin, "0"c) & nIndiceNum
                 ' The numerator comes from LegNuma and AggNuma, called with series AA and the

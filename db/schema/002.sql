@@ -7,12 +7,12 @@ ALTER TABLE anaccen ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS anacesp (codditt varchar(12));
 ALTER TABLE anacesp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codanag integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpcon varchar(50);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto varchar(50);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_partite varchar(50);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_scaden varchar(50);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_partite varchar(1);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_scaden varchar(1);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS artdef (codditt varchar(12));
@@ -27,7 +27,7 @@ ALTER TABLE artdeftc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS artdeftco (codditt varchar(12));
 ALTER TABLE artdeftco ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS artdefx (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artdefx (codditt varchar(12), adx_codart varchar(255), PRIMARY KEY (codditt, adx_codart));
 ALTER TABLE artdefx ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS artdefxo (codditt varchar(12));
@@ -42,16 +42,16 @@ ALTER TABLE artdefxtco ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS artlif (codditt varchar(12));
 ALTER TABLE artlif ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12), ap_codart varchar(255), ap_magaz integer, ap_fase integer, PRIMARY KEY (codditt, ap_codart, ap_magaz, ap_fase));
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_carfor integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_carpro integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_carvar integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_daordi integer;
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_esist integer;
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_esist numeric(18,6);
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_giaini integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_impeg numeric(18,6);
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_ordin integer;
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_prenot integer;
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_ordin numeric(18,6);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_prenot numeric(18,6);
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_rescli integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_resfor integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_scacli integer;
@@ -64,8 +64,8 @@ ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vcarvar integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vdaordi integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vgiaini integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vimpeg numeric(18,6);
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vordin integer;
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vprenot integer;
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vordin numeric(18,6);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vprenot numeric(18,6);
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vrescli integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vresfor integer;
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_vscacli integer;
@@ -76,19 +76,19 @@ ALTER TABLE artpro ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS artprotc (codditt varchar(12));
 ALTER TABLE artprotc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS artprox (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artprox (codditt varchar(12), apx_codart varchar(255), apx_fase integer, PRIMARY KEY (codditt, apx_codart, apx_fase));
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_daordi integer;
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_esist integer;
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_giaini integer;
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_esist numeric(18,6);
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_giaini numeric(18,6);
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_impeg numeric(18,6);
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_ordin integer;
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_prenot integer;
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_ordin numeric(18,6);
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_prenot numeric(18,6);
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_qtalif numeric(18,6);
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vdaordi integer;
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vgiaini integer;
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vgiaini numeric(18,6);
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vimpeg numeric(18,6);
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vordin integer;
-ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vprenot integer;
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vordin numeric(18,6);
+ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vprenot numeric(18,6);
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_vqtalif numeric(18,6);
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
@@ -134,7 +134,7 @@ ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS comchiu (codditt varchar(12));
 ALTER TABLE comchiu ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_dataggb timestamp;
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_dataggc timestamp;
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -142,10 +142,10 @@ ALTER TABLE commess ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS comop (codditt varchar(12));
 ALTER TABLE comop ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS cract (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS cract (codditt varchar(12), ca_codcrac integer, PRIMARY KEY (codditt, ca_codcrac));
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS cractopp (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS cractopp (codditt varchar(12), cap_codcrac integer, cap_opcrmincpr varchar(255), PRIMARY KEY (codditt, cap_codcrac, cap_opcrmincpr));
 ALTER TABLE cractopp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS crmults (codditt varchar(12));
@@ -157,9 +157,9 @@ ALTER TABLE cvpreven ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS cvprevmov (codditt varchar(12));
 ALTER TABLE cvprevmov ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12), dd_conto integer, dd_coddest integer, PRIMARY KEY (codditt, dd_conto, dd_coddest));
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto integer;
 
 CREATE TABLE IF NOT EXISTS documtas (codditt varchar(12));
 ALTER TABLE documtas ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -176,13 +176,13 @@ ALTER TABLE emailall ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS emaildac (codditt varchar(12));
 ALTER TABLE emaildac ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS emaildes (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS emaildes (emd_id integer, emd_opdest varchar(255), emd_tipodes varchar(255), codditt varchar(12), PRIMARY KEY (emd_id, emd_opdest, emd_tipodes));
 ALTER TABLE emaildes ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS emaildir (codditt varchar(12));
 ALTER TABLE emaildir ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS emails (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS emails (em_id integer, codditt varchar(12), PRIMARY KEY (em_id));
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS estromis (codditt varchar(12));
@@ -193,8 +193,8 @@ ALTER TABLE flussi ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS information_schema (columns numeric(18,6));
 ALTER TABLE information_schema ADD COLUMN IF NOT EXISTS columns numeric(18,6);
-ALTER TABLE information_schema ADD COLUMN IF NOT EXISTS data_type timestamp;
-ALTER TABLE information_schema ADD COLUMN IF NOT EXISTS rel_dbpers numeric(18,6);
+ALTER TABLE information_schema ADD COLUMN IF NOT EXISTS data_type varchar(255);
+ALTER TABLE information_schema ADD COLUMN IF NOT EXISTS rel_dbpers varchar(1);
 
 CREATE TABLE IF NOT EXISTS intrac (codditt varchar(12));
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -202,41 +202,41 @@ ALTER TABLE intrac ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS keycoll (codditt varchar(12));
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS keymag (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS keymag (codditt varchar(12), km_tipork varchar(255), km_anno integer, km_serie varchar(255), km_numdoc integer, km_riga integer, PRIMARY KEY (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga));
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS keyord (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS keyord (codditt varchar(12), ko_tipork varchar(255), ko_anno integer, ko_serie varchar(255), ko_numord integer, ko_riga integer, PRIMARY KEY (codditt, ko_tipork, ko_anno, ko_serie, ko_numord, ko_riga));
 ALTER TABLE keyord ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS keyprb (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS keyprb (codditt varchar(12), km_tipork varchar(255), km_anno integer, km_serie varchar(255), km_numdoc integer, km_riga integer, PRIMARY KEY (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga));
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS leads (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead numeric(18,6);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead integer;
 
 CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_aquant numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codcas varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto varchar(50);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codcas varchar(255);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_daquant numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datagg timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datscad timestamp;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase varchar(50);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino varchar(50);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto varchar(50);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_note text;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_perqta numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_prezzo numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_tipo varchar(50);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_tipo varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_ultagg timestamp;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_unmis varchar(50);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_unmis varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS tb_numserie varchar(50);
 
 CREATE TABLE IF NOT EXISTS listprod (codditt varchar(12));
@@ -266,7 +266,7 @@ ALTER TABLE movfpr ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS moviva (codditt varchar(12));
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS movmags (codditt varchar(12));
@@ -278,10 +278,10 @@ ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS movmatr (codditt varchar(12));
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS movoff (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS movoff (codditt varchar(12), mo_tipork varchar(50), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_vers integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga));
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS movord (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS movords (codditt varchar(12));
@@ -296,7 +296,7 @@ ALTER TABLE movpac ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS movpic (codditt varchar(12));
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS movrdo (codditt varchar(12));
@@ -311,18 +311,18 @@ ALTER TABLE movusat ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS mpallet (codditt varchar(12));
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS opportun (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS opportun (codditt varchar(12), op_codoppo integer, PRIMARY KEY (codditt, op_codoppo));
 ALTER TABLE opportun ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS ordertbl (ot_istmp varchar(50));
-ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_istmp varchar(50);
-ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_nometab varchar(50);
-ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_order numeric(18,6);
-ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_perditta varchar(50);
+CREATE TABLE IF NOT EXISTS ordertbl (ot_order integer, ot_istmp varchar(1), PRIMARY KEY (ot_order));
+ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_istmp varchar(1);
+ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_nometab varchar(255);
+ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_order integer;
+ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS ot_perditta varchar(1);
 ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE ordertbl ADD COLUMN IF NOT EXISTS tb_numtipo varchar(50);
 
-CREATE TABLE IF NOT EXISTS ordlist (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS ordlist (codditt varchar(12), ol_progr integer, PRIMARY KEY (codditt, ol_progr));
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS ordlisttc (codditt varchar(12));
@@ -331,28 +331,28 @@ ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS oresol (codditt varchar(12));
 ALTER TABLE oresol ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS organig (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS organig (codditt varchar(12), og_progr integer, PRIMARY KEY (codditt, og_progr));
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codlead numeric(18,6);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codlead integer;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto integer;
 
 CREATE TABLE IF NOT EXISTS pagcomp (codditt varchar(12));
 ALTER TABLE pagcomp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS perprov (codditt varchar(12));
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_clpran varchar(50);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_clprar varchar(50);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codart varchar(50);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codcage varchar(50);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_coddest varchar(50);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codtpro varchar(50);
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_conto varchar(50);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_clpran numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_clprar numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codart varchar(255);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codcage numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_coddest numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codtpro numeric(18,6);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_conto numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datagg timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datscad timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_ultagg timestamp;
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_unmis varchar(50);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_unmis varchar(255);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_vprovv numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS pnnote (codditt varchar(12));
@@ -383,12 +383,12 @@ ALTER TABLE princomp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS princpag (codditt varchar(12));
 ALTER TABLE princpag ADD COLUMN IF NOT EXISTS an_codanag integer;
-ALTER TABLE princpag ADD COLUMN IF NOT EXISTS an_partite varchar(50);
-ALTER TABLE princpag ADD COLUMN IF NOT EXISTS an_scaden varchar(50);
+ALTER TABLE princpag ADD COLUMN IF NOT EXISTS an_partite varchar(1);
+ALTER TABLE princpag ADD COLUMN IF NOT EXISTS an_scaden varchar(1);
 ALTER TABLE princpag ADD COLUMN IF NOT EXISTS an_tipo varchar(50);
 ALTER TABLE princpag ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE princpag ADD COLUMN IF NOT EXISTS tb_azgestscad timestamp;
-ALTER TABLE princpag ADD COLUMN IF NOT EXISTS tb_ventil varchar(50);
+ALTER TABLE princpag ADD COLUMN IF NOT EXISTS tb_azgestscad varchar(1);
+ALTER TABLE princpag ADD COLUMN IF NOT EXISTS tb_ventil varchar(1);
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -413,7 +413,7 @@ ALTER TABLE rechicas ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS reincpag (codditt varchar(12));
 ALTER TABLE reincpag ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE reincpag ADD COLUMN IF NOT EXISTS mmp_tipork varchar(50);
+ALTER TABLE reincpag ADD COLUMN IF NOT EXISTS mmp_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS ritenut (codditt varchar(12));
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -433,16 +433,16 @@ ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS sconti (codditt varchar(12));
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_aquant numeric(18,6);
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_clscan varchar(50);
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_clscar varchar(50);
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_codart varchar(50);
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_coddest varchar(50);
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_codtpro varchar(50);
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_conto varchar(50);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_clscan numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_clscar numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_codart varchar(255);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_coddest numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_codtpro numeric(18,6);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_conto numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_daquant numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_datagg timestamp;
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_datscad timestamp;
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_fase varchar(50);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_fase numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont1 numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont2 numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont3 numeric(18,6);
@@ -450,7 +450,7 @@ ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont4 numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont5 numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_scont6 numeric(18,6);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_ultagg timestamp;
-ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_unmis varchar(50);
+ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_unmis varchar(255);
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS us_english numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS statven (codditt varchar(12));
@@ -461,25 +461,25 @@ ALTER TABLE subcomm ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS an_codpcon varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS an_conto varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_ac12iva varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_ac12iva numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcap varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcitta varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodabi varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodcab varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodcaf varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodcaf numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodcc varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcoddpr varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodf numeric(18,6);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodgrua varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodpcca varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodf varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodgrua numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodpcca varchar(255);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodpcon varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodstud varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azdichuni varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azdoppes varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azdoppes varchar(1);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azesconc varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azgestscad timestamp;
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azgestscad varchar(1);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azindir varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_aznranid varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_aznranrf varchar(50);
@@ -499,21 +499,21 @@ ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_aztmacq_6 varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_aztmacq_7 varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_aztmacq_8 varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_aztmacq_9 varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capdelco varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capnumaz varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capdelco numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capnumaz numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capsotco varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capvalaz varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capverco varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_capverco numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_codanaz varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_codatt varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_codattx varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_codstatos varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_codtcdc numeric(18,6);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crediva varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crediva numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crivacomp varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crivacompa varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crivacut varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crivacuta varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crivacut numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_crivacuta numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_datascad timestamp;
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_descatt varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtatsw timestamp;
@@ -542,9 +542,9 @@ ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtulsv timestamp;
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtulvat timestamp;
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtulvcs timestamp;
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtulvng timestamp;
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escomp varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escompp varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_flriccf varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escomp integer;
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escompp integer;
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_flriccf varchar(1);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_intraper varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_intraperacq varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_mascli_1 varchar(50);
@@ -568,41 +568,41 @@ ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_masfor_7 varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_masfor_8 varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_masfor_9 varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_mentri varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_mesech varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_mesech numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_multatt varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_natura varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_numprog integer;
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_numtipo varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_oratsw varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_oravsw varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pgullg varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pgullgp varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pgulregce numeric(18,6);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_plafond varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_plafond2 varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_plafond numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_plafond2 numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_plafond3 varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pravlg varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pravlgp varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pravlg numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_pravlgp numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_prcagm varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_prdalg varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_prdalg numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_prdalgp varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_prscgm varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_recuiva varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_regautotr varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_prscgm numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_recuiva numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_regautotr varchar(1);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_rgulel varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_rgullg varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_rgullgp varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_rgulrci varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_rgulrcv varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_riulgm varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_riullg varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_riullg numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_riullgp varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_siglasoc varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_subcdat varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_uffiva varchar(50);
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_ventil varchar(50);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_ventil varchar(1);
 
-CREATE TABLE IF NOT EXISTS tabcage (tb_cassper integer);
+CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, tb_cassper integer, PRIMARY KEY (codditt, tb_codcage));
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_cassper integer;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_casspro integer;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_datper timestamp;
@@ -624,7 +624,7 @@ ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_carfor integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_carpro integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_carvar integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_daordi integer;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_esist integer;
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_esist numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_giaini integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_impeg numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS ap_ordin integer;
@@ -675,11 +675,11 @@ ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS pre_diffcost integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS pre_remcost numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS pre_totcost numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS pre_totdiffcost numeric(18,6);
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_ac12iva varchar(50);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_ac12iva numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_cassper integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_casspro integer;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_crediva varchar(50);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_crediva numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_datper timestamp;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_datpro timestamp;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_dtulap timestamp;
@@ -697,19 +697,19 @@ ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_incapro integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_minrecu integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_numtipo varchar(50);
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_pravlg varchar(50);
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_prdalg varchar(50);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_pravlg numeric(18,6);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_prdalg numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_proper integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_propro integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_rgullg varchar(50);
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_riullg varchar(50);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_riullg numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_ualfdoc varchar(50);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_udatreg timestamp;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_unumpag integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_unumpro integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_unumreg numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_unureg integer;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_utipreg varchar(50);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tsk_actcost integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tsk_actdur integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tsk_actqta numeric(18,6);
@@ -764,23 +764,23 @@ ALTER TABLE tablpro ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS tabmfpr (codditt varchar(12));
 ALTER TABLE tabmfpr ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(50), tb_numserie varchar(50), tb_numcodl numeric(18,6), PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl numeric(18,6);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(50);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(50);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabpick (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS tabpick (codditt varchar(12), tb_codpick integer, PRIMARY KEY (codditt, tb_codpick));
 ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS tabprcr (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS tabprcr (codditt varchar(12), tb_codprcr numeric(18,6), PRIMARY KEY (codditt, tb_codprcr));
 ALTER TABLE tabprcr ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS tabpriv (codditt varchar(12));
 ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS tabprob (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS tabprob (codditt varchar(12), tb_codprob numeric(18,6), PRIMARY KEY (codditt, tb_codprob));
 ALTER TABLE tabprob ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS tabprog (codditt varchar(12));
@@ -794,7 +794,7 @@ ALTER TABLE tabregb ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS tasks (codditt varchar(12));
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actcost integer;
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actcost numeric(18,6);
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actdur integer;
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actqta numeric(18,6);
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actwork integer;
@@ -838,7 +838,7 @@ ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_work numeric(18,6);
 CREATE TABLE IF NOT EXISTS testf24 (codditt varchar(12));
 ALTER TABLE testf24 ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS testmagc (codditt varchar(12));
@@ -847,10 +847,10 @@ ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS testmags (codditt varchar(12));
 ALTER TABLE testmags ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, td_vers integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers));
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS testord (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS testords (codditt varchar(12));
@@ -862,7 +862,7 @@ ALTER TABLE testpac ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS testpic (codditt varchar(12));
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS testprbc (codditt varchar(12));

@@ -1,57 +1,57 @@
 -- Part 019 (CLDCSGCHI): the tables and columns that its SQL reads and writes, in their
 -- plainest form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS acclead (codditt varchar(12));
-ALTER TABLE acclead ADD COLUMN IF NOT EXISTS opcr_codlead varchar(255);
-ALTER TABLE acclead ADD COLUMN IF NOT EXISTS opcr_crmmod numeric(18,6);
+CREATE TABLE IF NOT EXISTS acclead (codditt varchar(12), opcr_opnome varchar(50), opcr_codlead integer, PRIMARY KEY (codditt, opcr_opnome, opcr_codlead));
+ALTER TABLE acclead ADD COLUMN IF NOT EXISTS opcr_codlead integer;
+ALTER TABLE acclead ADD COLUMN IF NOT EXISTS opcr_crmmod varchar(1);
 
 CREATE TABLE IF NOT EXISTS anaext (codditt varchar(12));
 ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_codart varchar(255);
-ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_coddest numeric(18,6);
-ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_codlead numeric(18,6);
-ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_conto numeric(18,6);
+ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_coddest integer;
+ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_codlead integer;
+ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_conto integer;
 ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_matric varchar(255);
-ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_tipork varchar(1);
+ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS anagca (codditt varchar(12));
-ALTER TABLE anagca ADD COLUMN IF NOT EXISTS ac_conto numeric(18,6);
+ALTER TABLE anagca ADD COLUMN IF NOT EXISTS ac_conto integer;
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_blocco varchar(1);
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_blocco varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpag numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpag integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codtpbf numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_contfatt numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 varchar(255);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(1);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_clascon numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_contros numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipokit varchar(1);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
 ALTER TABLE artmaga ADD COLUMN IF NOT EXISTS am_codart varchar(255);
 ALTER TABLE artmaga ADD COLUMN IF NOT EXISTS am_codmaga numeric(18,6);
 ALTER TABLE artmaga ADD COLUMN IF NOT EXISTS am_ubicaz numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12), ap_codart varchar(255), ap_magaz integer, ap_fase integer, PRIMARY KEY (codditt, ap_codart, ap_magaz, ap_fase));
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz numeric(18,6);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz integer;
 
 CREATE TABLE IF NOT EXISTS artval (codditt varchar(12));
 ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_codart varchar(255);
 ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_codvalu numeric(18,6);
-ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_descr varchar(255);
-ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_desint varchar(255);
-ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_note varchar(255);
+ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_descr text;
+ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_desint text;
+ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_note text;
 
 CREATE TABLE IF NOT EXISTS attconsc (codditt varchar(12));
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codart varchar(255);
@@ -83,7 +83,7 @@ ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_prezzo numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_prezzofa numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_quant numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_quantfa numeric(18,6);
-ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_salcon varchar(1);
+ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_salcon varchar(255);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_tipoadde varchar(255);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_tiporiga varchar(255);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_ultagg timestamp;
@@ -100,12 +100,12 @@ ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codattp numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codcfam numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codlavo numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_contoca numeric(18,6);
-ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_paprogr varchar(255);
+ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_paprogr numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_prezzo numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_prezzofa numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_quant numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_quantfa numeric(18,6);
-ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_riga varchar(255);
+ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_riga numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_rigap numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_tipoadde varchar(255);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_tiporiga varchar(255);
@@ -116,7 +116,7 @@ CREATE TABLE IF NOT EXISTS attprevc (codditt varchar(12));
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcena numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcfam numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcfam varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcrac numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codlavo numeric(18,6);
@@ -128,13 +128,13 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_conferm varchar(1);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_confermato varchar(1);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_contoca numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_dataprev timestamp;
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_flevas varchar(1);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_flevas varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_idprepag numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_libint1 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_libstr1 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_luogo numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_note varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oggetto numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_luogo varchar(255);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_note text;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oggetto varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc1 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc2 numeric(18,6);
@@ -144,7 +144,7 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc5 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc6 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc7 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc8 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opnome numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opnome varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oraprev numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_persona numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_prezzo numeric(18,6);
@@ -155,8 +155,8 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_seqgiro numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_tipoadde varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_tiporiga varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_ultagg timestamp;
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmis numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmisfa numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmis varchar(255);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmisfa varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_valore numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_valorefa numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS apd_codattp numeric(18,6);
@@ -164,7 +164,7 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS apd_codattp numeric(18,6);
 CREATE TABLE IF NOT EXISTS attprevcd (codditt varchar(12));
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codart varchar(255);
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codattp numeric(18,6);
-ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codcfam numeric(18,6);
+ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codcfam varchar(255);
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codlavo numeric(18,6);
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_contoca numeric(18,6);
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_prezzo numeric(18,6);
@@ -190,51 +190,51 @@ ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codpaga numeric(18,6);
 ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codtpbf numeric(18,6);
 ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_conto numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_conto numeric(18,6);
-ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 varchar(255);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 text;
 
-CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12), dd_conto integer, dd_coddest integer, PRIMARY KEY (codditt, dd_conto, dd_coddest));
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_agente numeric(18,6);
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_agente2 numeric(18,6);
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest numeric(18,6);
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest integer;
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto integer;
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_vett numeric(18,6);
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_vett2 numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS lavmano (codditt varchar(12));
 ALTER TABLE lavmano ADD COLUMN IF NOT EXISTS lcm_codattc numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS leads (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_citta varchar(255);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_coddest numeric(18,6);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead numeric(18,6);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_conto numeric(18,6);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 varchar(255);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_email numeric(18,6);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_coddest integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_conto integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 text;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_email varchar(255);
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_indir varchar(255);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_telef numeric(18,6);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_telef varchar(50);
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_zona numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS movoff (codditt varchar(12));
-ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_anno numeric(18,6);
+CREATE TABLE IF NOT EXISTS movoff (codditt varchar(12), mo_tipork varchar(50), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_vers integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga));
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_anno integer;
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_codattp varchar(255);
-ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_numord numeric(18,6);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_numord integer;
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_serie varchar(255);
-ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_vers numeric(18,6);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_vers integer;
 
-CREATE TABLE IF NOT EXISTS movord (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS nnchiam (codditt varchar(12));
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_apcomm numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_arrmat numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_assegnato numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_apcomm varchar(1);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_arrmat varchar(1);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_assegnato varchar(1);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codart varchar(255);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcena numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcfam numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia timestamp;
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcfam varchar(255);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_coddest numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codlead numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codmsos numeric(18,6);
@@ -267,8 +267,8 @@ ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_persona numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_prior numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_quant numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_respcl integer;
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_restmat numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_rma numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_restmat varchar(1);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_rma varchar(1);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_status varchar(255);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_ultagg timestamp;
 
@@ -306,7 +306,7 @@ CREATE TABLE IF NOT EXISTS nnmatrics (codditt varchar(12));
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_codart varchar(255);
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_coddest integer;
-ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_conto numeric(18,6);
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_conto integer;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_datman1 timestamp;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_dtrilascio timestamp;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_incarass numeric(18,6);
@@ -326,7 +326,7 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codart varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_datdisd timestamp;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_datiniz timestamp;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_matric varchar(255);
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS nnprepag (codditt varchar(12));
@@ -335,7 +335,7 @@ ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_chiuso varchar(1);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_conto numeric(18,6);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_datascan timestamp;
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_datastip timestamp;
-ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_fattantic numeric(18,6);
+ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_fattantic varchar(255);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_numprep numeric(18,6);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_qtaore numeric(18,6);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_valtick numeric(18,6);
@@ -344,11 +344,11 @@ CREATE TABLE IF NOT EXISTS nnricambi (codditt varchar(12));
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_causale numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codattc numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codcena numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codcfam numeric(18,6);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codcfam varchar(255);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codchia numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codiva numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codmaga numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codrica varchar(255);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codrica numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_commeca numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_contoca numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_controp numeric(18,6);
@@ -370,18 +370,18 @@ CREATE TABLE IF NOT EXISTS nnrinnovi (codditt varchar(12));
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_datadec timestamp;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_datascad timestamp;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_dtfcultf timestamp;
-ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_numcontr numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
-ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_statusp varchar(1);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_statusp varchar(255);
 
-CREATE TABLE IF NOT EXISTS organig (codditt varchar(12));
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcage numeric(18,6);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcont numeric(18,6);
+CREATE TABLE IF NOT EXISTS organig (codditt varchar(12), og_progr integer, PRIMARY KEY (codditt, og_progr));
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcage integer;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcont integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcope numeric(18,6);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coperat numeric(18,6);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont varchar(255);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 varchar(255);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coperat varchar(255);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont text;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 text;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr integer;
 
 CREATE TABLE IF NOT EXISTS priana (codditt varchar(12));
 ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_codcena numeric(18,6);
@@ -394,52 +394,52 @@ ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_codattc numeric(18,6);
 ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_progr numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
-ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escomp numeric(18,6);
+ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escomp integer;
 
-CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage numeric(18,6), PRIMARY KEY (codditt, tb_codcage));
+CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRIMARY KEY (codditt, tb_codcage));
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_codforn numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum numeric(18,6), PRIMARY KEY (tb_codcaum));
+CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum integer, PRIMARY KEY (tb_codcaum));
 ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_causec numeric(18,6);
-ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_descaum varchar(255);
-ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tcaumag varchar(255);
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_descaum text;
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tcaumag numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
-ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena varchar(255);
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena integer, PRIMARY KEY (codditt, tb_codcena));
+ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena text;
 
-CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam numeric(18,6), PRIMARY KEY (codditt, tb_codcfam));
-ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam varchar(255);
+CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
+ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam text;
 
-CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva varchar(255);
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
-CREATE TABLE IF NOT EXISTS tabcont (codditt varchar(12), tb_codcont numeric(18,6), PRIMARY KEY (codditt, tb_codcont));
+CREATE TABLE IF NOT EXISTS tabcont (codditt varchar(12), tb_codcont integer, PRIMARY KEY (codditt, tb_codcont));
 ALTER TABLE tabcont ADD COLUMN IF NOT EXISTS tb_descont varchar(255);
 ALTER TABLE tabcont ADD COLUMN IF NOT EXISTS tb_descont2 varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabcope (codditt varchar(12), tb_codcope numeric(18,6), PRIMARY KEY (codditt, tb_codcope));
 
-CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
-ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove varchar(255);
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
+ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;
 
 CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco numeric(18,6), PRIMARY KEY (codditt, tb_codesco));
 
 CREATE TABLE IF NOT EXISTS tablavo (codditt varchar(12), tb_codlavo numeric(18,6), PRIMARY KEY (codditt, tb_codlavo));
-ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo varchar(255);
+ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo text;
 
-CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga varchar(255);
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_tmagazz numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabmsos (codditt varchar(12), tb_codmsos numeric(18,6), PRIMARY KEY (codditt, tb_codmsos));
-ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS tb_desmsos varchar(255);
+ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS tb_desmsos text;
 
 CREATE TABLE IF NOT EXISTS tabnntc (codditt varchar(12), tb_codnntc numeric(18,6), PRIMARY KEY (codditt, tb_codnntc));
 ALTER TABLE tabnntc ADD COLUMN IF NOT EXISTS tb_codtsla numeric(18,6);
 ALTER TABLE tabnntc ADD COLUMN IF NOT EXISTS tb_desnntc varchar(255);
 ALTER TABLE tabnntc ADD COLUMN IF NOT EXISTS tb_nntcnote numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabpeca (tb_codpeca numeric(18,6), PRIMARY KEY (tb_codpeca));
+CREATE TABLE IF NOT EXISTS tabpeca (tb_codpeca integer, PRIMARY KEY (tb_codpeca));
 
 CREATE TABLE IF NOT EXISTS tabpecs (codditt varchar(12), tb_codpecs numeric(18,6), PRIMARY KEY (codditt, tb_codpecs));
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codtacoscr numeric(18,6);
@@ -447,30 +447,30 @@ ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_constaddfic numeric(18,6);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_oggettoscr numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabperv (codditt varchar(12), tb_codperv numeric(18,6), PRIMARY KEY (codditt, tb_codperv));
-ALTER TABLE tabperv ADD COLUMN IF NOT EXISTS tb_desperv varchar(255);
+ALTER TABLE tabperv ADD COLUMN IF NOT EXISTS tb_desperv text;
 
 CREATE TABLE IF NOT EXISTS tabpeve (tb_codpeve numeric(18,6), PRIMARY KEY (tb_codpeve));
 ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_conclpriv numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabprob (codditt varchar(12), tb_codprob numeric(18,6), PRIMARY KEY (codditt, tb_codprob));
-ALTER TABLE tabprob ADD COLUMN IF NOT EXISTS tb_desprob varchar(255);
+ALTER TABLE tabprob ADD COLUMN IF NOT EXISTS tb_desprob text;
 
 CREATE TABLE IF NOT EXISTS tabstag (codditt varchar(12), tb_codstag numeric(18,6), PRIMARY KEY (codditt, tb_codstag));
 
-CREATE TABLE IF NOT EXISTS tabtaco (codditt varchar(12), tb_codtaco numeric(18,6), PRIMARY KEY (codditt, tb_codtaco));
-ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_destaco varchar(255);
-ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_prevcons numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabtaco (codditt varchar(12), tb_codtaco integer, PRIMARY KEY (codditt, tb_codtaco));
+ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_destaco text;
+ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_prevcons varchar(1);
 
-CREATE TABLE IF NOT EXISTS tabtchi (codditt varchar(12), tb_codtchi varchar(255), PRIMARY KEY (codditt, tb_codtchi));
-ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_aggman1 numeric(18,6);
-ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_aggman2 numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabtchi (codditt varchar(12), tb_codtchi numeric(18,6), PRIMARY KEY (codditt, tb_codtchi));
+ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_aggman1 varchar(1);
+ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_aggman2 varchar(1);
 ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_codartri varchar(255);
-ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_destchi varchar(255);
+ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_destchi text;
 ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_tipoadderi varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf numeric(18,6), PRIMARY KEY (codditt, tb_codtpbf));
-ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tcaumag numeric(18,6);
-ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tcaumag integer;
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz integer;
 
 CREATE TABLE IF NOT EXISTS tabtsla (codditt varchar(12), tb_codtsla numeric(18,6), PRIMARY KEY (codditt, tb_codtsla));
 ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_destsla varchar(255);
@@ -478,26 +478,26 @@ ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_ngioorealt numeric(18,6);
 ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_ngioorebas numeric(18,6);
 ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_ngiooremed numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codchia numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 
-CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, td_vers integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers));
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_abband varchar(1);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_annull varchar(1);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_chiuso varchar(1);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codattp numeric(18,6);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codchia numeric(18,6);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_datord timestamp;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_flevas varchar(1);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_numord numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_numord integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_serie varchar(255);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(1);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_validgg numeric(18,6);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers integer;
 

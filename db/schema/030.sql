@@ -1,24 +1,24 @@
 -- Part 030 (CLDMGRGCL): the tables and columns that its SQL reads and writes. Types from the code;
 -- shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(50), PRIMARY KEY (codditt, ar_codart));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 
-CREATE TABLE IF NOT EXISTS keymag (codditt varchar(12), km_tipork varchar(3), km_anno integer, km_serie varchar(3), km_numdoc integer, km_riga integer, PRIMARY KEY (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga));
+CREATE TABLE IF NOT EXISTS keymag (codditt varchar(12), km_tipork varchar(255), km_anno integer, km_serie varchar(255), km_numdoc integer, km_riga integer, PRIMARY KEY (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga));
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_carscar numeric(18,6);
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_causale numeric(18,6);
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_magaz integer;
 
-CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(3), mm_anno integer, mm_serie varchar(3), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
+CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clanno numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clnum numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clriga numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clserie varchar(3);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_cltipo numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_cltipo varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_pranno numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prnum numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prriga numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prserie varchar(3);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prtipo numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prserie varchar(50);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_prtipo varchar(50);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum integer, PRIMARY KEY (tb_codcaum));
@@ -27,8 +27,8 @@ CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRI
 
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
 
-CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(3), tm_anno integer, tm_serie varchar(3), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf varchar(3);
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttstrcl (codditt varchar(12));
 ALTER TABLE ttstrcl ADD COLUMN IF NOT EXISTS instid integer;

@@ -2,15 +2,15 @@
 -- shared tables merge with the other parts' files.
 
 CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_stato varchar(1);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_stato varchar(255);
 
-CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(3), mo_anno integer, mo_serie varchar(3), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_flevas varchar(1);
+CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_flevas varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_vprovv numeric(18,6);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_vprovv2 numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS provvig (codditt varchar(12));
-ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_alfpart numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_alfpart varchar(255);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_anno integer;
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_annpart numeric(18,6);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_cambio numeric(18,6);
@@ -32,13 +32,13 @@ ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_impvpag numeric(18,6);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_numdoc integer;
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_numpart integer;
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_numrat integer;
-ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_origine varchar(50);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_origine varchar(255);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_progr integer;
-ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_provv varchar(255);
-ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_scflsaldato numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_provv numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_scflsaldato varchar(1);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_segno numeric(18,6);
-ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_serie varchar(3);
-ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tipdoc numeric(18,6);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_serie varchar(255);
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tipdoc varchar(255);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tipotass numeric(18,6);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tippaga numeric(18,6);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_totfatt numeric(18,6);
@@ -51,7 +51,7 @@ ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_vprovv numeric(18,6);
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_vtotfatt numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datsca timestamp;
@@ -64,15 +64,15 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_tippaga numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRIMARY KEY (codditt, tb_codcage));
-ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage varchar(255);
-ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_tippro varchar(50);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage text;
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_tippro varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabpaga (codditt varchar(12), tb_codpaga integer, PRIMARY KEY (codditt, tb_codpaga));
+CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, codditt varchar(12), PRIMARY KEY (tb_codpaga));
 
-CREATE TABLE IF NOT EXISTS tabstat (codditt varchar(12), tb_codstat integer, PRIMARY KEY (codditt, tb_codstat));
-ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_siglacee numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), codditt varchar(12), PRIMARY KEY (tb_codstat));
+ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_siglacee varchar(255);
 
-CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(3), tm_anno integer, tm_serie varchar(3), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen2 integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codpaga integer;
@@ -81,11 +81,11 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datregom timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flagiva_1 varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flprov varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numregom integer;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proforma numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proforma varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov2 numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(3), td_anno integer, td_serie varchar(3), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codagen integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codagen2 integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_totprov numeric(18,6);

@@ -2,51 +2,51 @@
 -- shared tables merge with the other parts' files.
 
 CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS instid integer;
 
-CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead varchar(50), PRIMARY KEY (codditt, le_codlead));
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 varchar(255);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 text;
 
-CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(3), mm_anno integer, mm_serie varchar(3), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
+CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npanno numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npnum numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npriga numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npserie varchar(3);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_nptipo numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npserie varchar(255);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_nptipo varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ortipo numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 
-CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(3), mo_anno integer, mo_serie varchar(3), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
+CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oaanno numeric(18,6);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oanum numeric(18,6);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oaserie varchar(3);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oatipo numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oatipo varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqanno numeric(18,6);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqnum numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqserie varchar(3);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqtipo numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqserie varchar(255);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqtipo varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqvers numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(3), mm_anno integer, mm_serie varchar(3), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
+CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ortipo numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar numeric(18,6);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numpar integer;
@@ -55,7 +55,7 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_riga integer;
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_codpaga integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;
@@ -67,23 +67,23 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numrata integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabcauc (codditt varchar(12), tb_codcauc integer, PRIMARY KEY (codditt, tb_codcauc));
-ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_descauc varchar(255);
+CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, codditt varchar(12), PRIMARY KEY (tb_codcauc));
+ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_descauc text;
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga varchar(255);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 
-CREATE TABLE IF NOT EXISTS tabpaga (codditt varchar(12), tb_codpaga integer, PRIMARY KEY (codditt, tb_codpaga));
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga varchar(255);
+CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, codditt varchar(12), PRIMARY KEY (tb_codpaga));
+ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga text;
 
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
-ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_destpbf varchar(255);
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_destpbf text;
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_przbol numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(3), tm_anno integer, tm_serie varchar(3), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alffat numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpar numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alffat varchar(255);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpar varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annfat numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annpar numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_conto integer;
@@ -91,42 +91,42 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_magaz integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numfat integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numpar integer;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_scorpo numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf varchar(3);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tiporkfat varchar(3);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_scorpo varchar(1);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tiporkfat varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_valuta numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, td_vers integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers));
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno integer;
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead varchar(50);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_conto integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_datord timestamp;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_numord integer;
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_scorpo numeric(18,6);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_serie varchar(3);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipobf varchar(3);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(3);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_scorpo varchar(1);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_serie varchar(255);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipobf numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_valuta numeric(18,6);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers integer;
 
-CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(3), td_anno integer, td_serie varchar(3), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codlead varchar(50);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codlead integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_conto integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_datord timestamp;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_magaz integer;
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_scorpo numeric(18,6);
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipobf varchar(3);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_scorpo varchar(1);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipobf numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_valuta numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_vers integer;
 
-CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(3), tm_anno integer, tm_serie varchar(3), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_conto integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_magaz integer;
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipobf varchar(3);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipobf numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttfldolin (codditt varchar(12));
 ALTER TABLE ttfldolin ADD COLUMN IF NOT EXISTS instid integer;
@@ -136,7 +136,7 @@ ALTER TABLE ttfldolin ADD COLUMN IF NOT EXISTS ttl_nodoidr numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttfldonod (codditt varchar(12));
 ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_alfpar numeric(18,6);
+ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_alfpar varchar(255);
 ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_anno integer;
 ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_annpar numeric(18,6);
 ALTER TABLE ttfldonod ADD COLUMN IF NOT EXISTS ttn_attrib numeric(18,6);

@@ -10,9 +10,9 @@ ALTER TABLE parstagacc ADD COLUMN IF NOT EXISTS pza_codform varchar(255);
 ALTER TABLE parstagacc ADD COLUMN IF NOT EXISTS pza_nome varchar(255);
 ALTER TABLE parstagacc ADD COLUMN IF NOT EXISTS pza_ruolo varchar(255);
 
-CREATE TABLE IF NOT EXISTS regprop (rp_liv1 varchar(50), rp_liv2 varchar(50), rp_liv3 varchar(50), rp_idut varchar(20), rp_nomprop varchar(100), PRIMARY KEY (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop));
-ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_idut varchar(20);
+CREATE TABLE IF NOT EXISTS regprop (rp_liv1 varchar(255), rp_liv2 varchar(255), rp_liv3 varchar(255), rp_idut varchar(50), rp_nomprop varchar(255), PRIMARY KEY (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop));
+ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_idut varchar(50);
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv1 varchar(255);
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv2 varchar(255);
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_nomprop varchar(255);
-ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_valprop varchar(255);
+ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_valprop text;

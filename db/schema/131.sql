@@ -5,7 +5,7 @@ CREATE TABLE IF NOT EXISTS regdir (codditt varchar(12), rd_liv1 varchar(50), rd_
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_dipaz varchar(1);
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_liv1 varchar(50);
 
-CREATE TABLE IF NOT EXISTS regprop (rp_liv1 varchar(50), rp_liv2 varchar(50), rp_liv3 varchar(50), rp_idut varchar(20), rp_nomprop varchar(100), PRIMARY KEY (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop));
+CREATE TABLE IF NOT EXISTS regprop (rp_liv1 varchar(255), rp_liv2 varchar(255), rp_liv3 varchar(255), rp_idut varchar(50), rp_nomprop varchar(255), PRIMARY KEY (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop));
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv2 varchar(255);
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv3 varchar(255);
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_nomprop varchar(255);

@@ -1,31 +1,31 @@
 -- Part 144 (CLDORGSOL): the tables and columns that its SQL reads and writes, in their
 -- plainest form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 varchar(255);
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 
-CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto numeric(18,6), PRIMARY KEY (codditt, alo_codart, alo_lotto));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
 
-CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
-ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr varchar(255);
-ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase numeric(18,6);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase integer;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_livmindb numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_coddb numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtagl numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gescomm numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_geslotti numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gestmatr numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesubic numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_coddb varchar(50);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtagl integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gescomm varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_geslotti varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gestmatr varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesubic varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_livmindb numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
@@ -40,68 +40,68 @@ ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_fase numeric(18,6);
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_magcent numeric(18,6);
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_magtran numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
-ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 varchar(255);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 text;
 
-CREATE TABLE IF NOT EXISTS ordlist (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS ordlist (codditt varchar(12), ol_progr integer, PRIMARY KEY (codditt, ol_progr));
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codcena numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codcfam numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codcfam varchar(255);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codclie numeric(18,6);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codlavo numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codvalu numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_commeca numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_conto numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codvalu integer;
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_commeca integer;
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_conto integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_contocontr numeric(18,6);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_controp numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_fase numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_fase integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_lotto numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz2 numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz integer;
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz2 integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magimp numeric(18,6);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_olprogr numeric(18,6);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_pmtaskid numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_progr numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_progr integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS ordlisttc (codditt varchar(12));
-ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_progr numeric(18,6);
+ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_progr integer;
 
-CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
-ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena varchar(255);
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena integer, PRIMARY KEY (codditt, tb_codcena));
+ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena text;
 
 CREATE TABLE IF NOT EXISTS tabcent (codditt varchar(12), tb_codcent numeric(18,6), PRIMARY KEY (codditt, tb_codcent));
-ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_descent varchar(255);
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_descent text;
 ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_magterz numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam numeric(18,6), PRIMARY KEY (codditt, tb_codcfam));
-ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam varchar(255);
+CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
+ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam text;
 
-CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva varchar(255);
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
-CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
-ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove varchar(255);
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
+ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;
 
 CREATE TABLE IF NOT EXISTS tablavo (codditt varchar(12), tb_codlavo numeric(18,6), PRIMARY KEY (codditt, tb_codlavo));
-ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo varchar(255);
+ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo text;
 
-CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga varchar(255);
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_flclavo varchar(1);
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_magconto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabvalu (tb_codvalu numeric(18,6), PRIMARY KEY (tb_codvalu));
-ALTER TABLE tabvalu ADD COLUMN IF NOT EXISTS tb_desvalu varchar(255);
+ALTER TABLE tabvalu ADD COLUMN IF NOT EXISTS tb_desvalu text;
 
 CREATE TABLE IF NOT EXISTS tasks (codditt varchar(12));
-ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_commeca numeric(18,6);
-ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_descr varchar(255);
-ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_taskid numeric(18,6);
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_commeca integer;
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_descr text;
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_taskid integer;
 
-CREATE TABLE IF NOT EXISTS testord (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
 
 CREATE TABLE IF NOT EXISTS ttassris (codditt varchar(12));
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_cmacora numeric(18,6);
@@ -120,7 +120,7 @@ ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_valore numeric(18,6);
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS instid numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttattivit (codditt varchar(12));
-ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_coddb numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_coddb varchar(255);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_codlavo numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_datcons timestamp;
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_dtminima timestamp;
@@ -137,20 +137,20 @@ ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sufase numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sunumord numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suolprogr numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suriga numeric(18,6);
-ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suserie numeric(18,6);
-ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sutipork numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_suserie varchar(255);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_sutipork varchar(255);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempattees numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempattpr numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempesees numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_tempesepr numeric(18,6);
-ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_terzista numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_terzista varchar(255);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS instid numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttordl (codditt varchar(12));
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS instid numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codcena numeric(18,6);
-ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codcfam numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codcfam varchar(255);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codclie numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_codvalu numeric(18,6);
@@ -191,8 +191,8 @@ ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont4 numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont5 numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_scont6 numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_stasino numeric(18,6);
-ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_stato numeric(18,6);
-ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_subcommeca numeric(18,6);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_stato varchar(255);
+ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_subcommeca varchar(255);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_tcindtagl numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_tctaglia numeric(18,6);
 ALTER TABLE ttordl ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
@@ -205,7 +205,7 @@ CREATE TABLE IF NOT EXISTS ttorlist (codditt varchar(12));
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS instid numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codcena numeric(18,6);
-ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codcfam numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codcfam varchar(255);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codclie numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codiva numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_codvalu numeric(18,6);
@@ -246,8 +246,8 @@ ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont4 numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont5 numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_scont6 numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_stasino numeric(18,6);
-ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_stato numeric(18,6);
-ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_subcommeca numeric(18,6);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_stato varchar(255);
+ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_subcommeca varchar(255);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_tcindtagl numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_tctaglia numeric(18,6);
 ALTER TABLE ttorlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
@@ -287,10 +287,10 @@ ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant24 numeric(18,6);
 CREATE TABLE IF NOT EXISTS zzassris (codditt varchar(12));
 ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_codcent numeric(18,6);
 ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_controp numeric(18,6);
-ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_progr numeric(18,6);
+ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_progr integer;
 
 CREATE TABLE IF NOT EXISTS zzattivit (codditt varchar(12));
-ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_coddb numeric(18,6);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_coddb varchar(255);
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_codlavo numeric(18,6);
-ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_progr numeric(18,6);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_progr integer;
 

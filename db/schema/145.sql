@@ -1,15 +1,15 @@
 -- Part 145 (CLDCSCAOP): the tables and columns that its SQL reads and writes, in their plainest form.
 -- Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(50);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr varchar(50);
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS attprevc (codditt varchar(12));
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia varchar(255);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codlead numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codtaco numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_confermato varchar(1);
@@ -17,7 +17,7 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_dataprev timestamp;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_flevas varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_luogo varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oggetto varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc1 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc2 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc3 numeric(18,6);
@@ -26,7 +26,7 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc5 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc6 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc7 numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc8 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oraprev varchar(255);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oraprev numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS attprevcd (codditt varchar(12));
@@ -35,12 +35,12 @@ ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_quant numeric(18,6);
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_tiporiga varchar(255);
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
-ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 varchar(255);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 text;
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS cract (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS cract (codditt varchar(12), ca_codcrac integer, PRIMARY KEY (codditt, ca_codcrac));
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codcrac integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codlead integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codtaco integer;
@@ -51,37 +51,37 @@ ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_oraprev numeric(18,6);
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_temppr numeric(18,6);
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS cractopp (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS cractopp (codditt varchar(12), cap_codcrac integer, cap_opcrmincpr varchar(255), PRIMARY KEY (codditt, cap_codcrac, cap_opcrmincpr));
 ALTER TABLE cractopp ADD COLUMN IF NOT EXISTS cap_codcrac integer;
-ALTER TABLE cractopp ADD COLUMN IF NOT EXISTS cap_opcrmincpr varchar(20);
+ALTER TABLE cractopp ADD COLUMN IF NOT EXISTS cap_opcrmincpr varchar(255);
 ALTER TABLE cractopp ADD COLUMN IF NOT EXISTS cap_status varchar(255);
 ALTER TABLE cractopp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS leads (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_citta varchar(255);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead numeric(18,6);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 varchar(255);
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codlead integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 text;
 
 CREATE TABLE IF NOT EXISTS nnchiam (codditt varchar(12));
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codart varchar(255);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia timestamp;
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codmsos numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codtchi numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_commeca numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_datscad varchar(255);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_datscad timestamp;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_oggetto numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_orascad numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS organig (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS organig (codditt varchar(12), og_progr integer, PRIMARY KEY (codditt, og_progr));
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcope numeric(18,6);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto numeric(18,6);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coperat varchar(20);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont varchar(255);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 varchar(255);
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto integer;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coperat varchar(255);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont text;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 text;
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabcope (codditt varchar(12), tb_codcope numeric(18,6), PRIMARY KEY (codditt, tb_codcope));
@@ -90,7 +90,7 @@ ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_codcope numeric(18,6);
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_codmsos numeric(18,6);
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_codpecs numeric(18,6);
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_codtaco integer;
-ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_codtchi varchar(255);
+ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_codtchi numeric(18,6);
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_color varchar(255);
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_desmsos varchar(50);
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_destaco varchar(255);
@@ -104,7 +104,7 @@ ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_orainizp varchar(255);
 CREATE TABLE IF NOT EXISTS tabmsos (codditt varchar(12), tb_codmsos numeric(18,6), PRIMARY KEY (codditt, tb_codmsos));
 ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS tb_codmsos numeric(18,6);
-ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS tb_desmsos varchar(50);
+ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS tb_desmsos text;
 
 CREATE TABLE IF NOT EXISTS tabpecs (codditt varchar(12), tb_codpecs numeric(18,6), PRIMARY KEY (codditt, tb_codpecs));
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -112,7 +112,7 @@ ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codcope numeric(18,6);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codmsos numeric(18,6);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codpecs numeric(18,6);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codtaco integer;
-ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codtchi varchar(255);
+ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codtchi numeric(18,6);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_color varchar(255);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_desmsos varchar(50);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_destaco varchar(255);
@@ -134,14 +134,14 @@ ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_oraprev numeric(18,6);
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_temppr numeric(18,6);
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS tabtchi (codditt varchar(12), tb_codtchi varchar(255), PRIMARY KEY (codditt, tb_codtchi));
+CREATE TABLE IF NOT EXISTS tabtchi (codditt varchar(12), tb_codtchi numeric(18,6), PRIMARY KEY (codditt, tb_codtchi));
 ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_codtchi varchar(255);
-ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_destchi varchar(255);
+ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_codtchi numeric(18,6);
+ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_destchi text;
 
 CREATE TABLE IF NOT EXISTS ttcaop (codditt varchar(12));
 ALTER TABLE ttcaop ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE ttcaop ADD COLUMN IF NOT EXISTS tt_codorga varchar(255);
+ALTER TABLE ttcaop ADD COLUMN IF NOT EXISTS tt_codorga numeric(18,6);
 ALTER TABLE ttcaop ADD COLUMN IF NOT EXISTS tt_desorga varchar(255);
 ALTER TABLE ttcaop ADD COLUMN IF NOT EXISTS tt_nimp numeric(18,6);
 ALTER TABLE ttcaop ADD COLUMN IF NOT EXISTS tt_nimp01m numeric(18,6);

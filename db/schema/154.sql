@@ -1,14 +1,14 @@
 -- Part 154 (CLDCXRIBA): the tables and columns that its SQL reads and writes, in their plainest
 -- form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 
-CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
-ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase numeric(18,6);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase integer;
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS busvw_priana2 (codditt varchar(12));
@@ -64,12 +64,12 @@ ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_escomp numeric(18,6);
 ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_escompg numeric(18,6);
 ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_importo numeric(18,6);
 ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_mese numeric(18,6);
-ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okarti varchar(255);
-ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okcfam varchar(255);
-ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okcli varchar(255);
-ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okcomm varchar(255);
-ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okdivi varchar(255);
-ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okstab varchar(255);
+ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okarti varchar(1);
+ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okcfam varchar(1);
+ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okcli varchar(1);
+ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okcomm varchar(1);
+ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okdivi varchar(1);
+ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_okstab varchar(1);
 ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_progr numeric(18,6);
 ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_qta numeric(18,6);
 ALTER TABLE cacoefcdc ADD COLUMN IF NOT EXISTS coe_rev numeric(18,6);
@@ -144,7 +144,7 @@ ALTER TABLE caschebud ADD COLUMN IF NOT EXISTS pb_tipovoc varchar(255);
 CREATE TABLE IF NOT EXISTS caschebur (pbr_coddica varchar(255));
 ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_coddriv varchar(255);
 ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_codgrua numeric(18,6);
-ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_codtcdc varchar(255);
+ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_codtcdc numeric(18,6);
 ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_escompg numeric(18,6);
 ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_rev numeric(18,6);
 ALTER TABLE caschebur ADD COLUMN IF NOT EXISTS pbr_riga numeric(18,6);
@@ -166,7 +166,7 @@ ALTER TABLE cenamesi ADD COLUMN IF NOT EXISTS cen_nteste numeric(18,6);
 ALTER TABLE cenamesi ADD COLUMN IF NOT EXISTS cen_rev numeric(18,6);
 ALTER TABLE cenamesi ADD COLUMN IF NOT EXISTS cen_tipork varchar(255);
 
-CREATE TABLE IF NOT EXISTS commess (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_coddica varchar(255);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_coddicv varchar(255);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_codtcdc numeric(18,6);
@@ -176,7 +176,7 @@ CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodgrua numeric(18,6);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodpcca varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena integer, PRIMARY KEY (codditt, tb_codcena));
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_coddicv varchar(255);
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_codtcdc numeric(18,6);
@@ -186,7 +186,7 @@ ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
 ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_coddicv varchar(255);
 ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_codtcdc numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabdivi (codditt varchar(12), tb_coddivi numeric(18,6), PRIMARY KEY (codditt, tb_coddivi));
+CREATE TABLE IF NOT EXISTS tabdivi (codditt varchar(12), tb_coddivi integer, PRIMARY KEY (codditt, tb_coddivi));
 ALTER TABLE tabdivi ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
 ALTER TABLE tabdivi ADD COLUMN IF NOT EXISTS tb_coddicv varchar(255);
 ALTER TABLE tabdivi ADD COLUMN IF NOT EXISTS tb_codtcdc numeric(18,6);
@@ -196,7 +196,7 @@ CREATE TABLE IF NOT EXISTS tabdriv (tb_coddriv varchar(255), PRIMARY KEY (tb_cod
 CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco numeric(18,6), PRIMARY KEY (codditt, tb_codesco));
 ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_codescg numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabstab (codditt varchar(12), tb_codstab numeric(18,6), PRIMARY KEY (codditt, tb_codstab));
+CREATE TABLE IF NOT EXISTS tabstab (codditt varchar(12), tb_codstab integer, PRIMARY KEY (codditt, tb_codstab));
 ALTER TABLE tabstab ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
 ALTER TABLE tabstab ADD COLUMN IF NOT EXISTS tb_coddicv varchar(255);
 ALTER TABLE tabstab ADD COLUMN IF NOT EXISTS tb_codtcdc numeric(18,6);

@@ -1,23 +1,23 @@
 -- Part 155 (CLDMGSTLI): the tables and columns that its SQL reads and writes, in their plainest
 -- form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS accdito (codditt varchar(12));
-ALTER TABLE accdito ADD COLUMN IF NOT EXISTS opdi_amm numeric(18,6);
+CREATE TABLE IF NOT EXISTS accdito (codditt varchar(12), opdi_opnome varchar(255), PRIMARY KEY (codditt, opdi_opnome));
+ALTER TABLE accdito ADD COLUMN IF NOT EXISTS opdi_amm varchar(1);
 ALTER TABLE accdito ADD COLUMN IF NOT EXISTS opdi_opnome varchar(255);
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_clascon numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto varchar(255);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_listino numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 
-CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
-ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase numeric(18,6);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase integer;
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_claprov numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_clascon numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codappr numeric(18,6);
@@ -31,18 +31,18 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvar2 varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codvar3 varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_desint text;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod varchar(50);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn2 numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesvar varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_note text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_perqta numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_prevar varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_prevar varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipoopz varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS artval (codditt varchar(12));
@@ -53,14 +53,14 @@ ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_desint text;
 ALTER TABLE artval ADD COLUMN IF NOT EXISTS ls_codart varchar(255);
 ALTER TABLE artval ADD COLUMN IF NOT EXISTS ls_codling numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12));
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest numeric(18,6);
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto numeric(18,6);
+CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12), dd_conto integer, dd_coddest integer, PRIMARY KEY (codditt, dd_conto, dd_coddest));
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest integer;
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto integer;
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_nomdest varchar(255);
 
-CREATE TABLE IF NOT EXISTS leads (codditt varchar(12));
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_coddest numeric(18,6);
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_conto numeric(18,6);
+CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_coddest integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_conto integer;
 
 CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
@@ -71,11 +71,11 @@ ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datscad timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_ultagg timestamp;
 
-CREATE TABLE IF NOT EXISTS listsar (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS listsar (codditt varchar(12), lsa_codlsar integer, lsa_riga integer, PRIMARY KEY (codditt, lsa_codlsar, lsa_riga));
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codart varchar(255);
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codlsar numeric(18,6);
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_fase numeric(18,6);
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_riga numeric(18,6);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codlsar integer;
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_fase integer;
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_riga integer;
 
 CREATE TABLE IF NOT EXISTS listses (codditt varchar(12));
 ALTER TABLE listses ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
@@ -250,7 +250,7 @@ CREATE TABLE IF NOT EXISTS tabappr (codditt varchar(12), tb_codappr numeric(18,6
 
 CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
 
-CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
 
 CREATE TABLE IF NOT EXISTS tabcpar (codditt varchar(12), tb_codcpar numeric(18,6), PRIMARY KEY (codditt, tb_codcpar));
 
@@ -262,10 +262,10 @@ ALTER TABLE tabcscl ADD COLUMN IF NOT EXISTS tb_descscl text;
 
 CREATE TABLE IF NOT EXISTS tabgmer (codditt varchar(12), tb_codgmer numeric(18,6), PRIMARY KEY (codditt, tb_codgmer));
 
-CREATE TABLE IF NOT EXISTS tabifil (tb_codifil numeric(18,6), PRIMARY KEY (tb_codifil));
+CREATE TABLE IF NOT EXISTS tabifil (tb_codifil varchar(255), PRIMARY KEY (tb_codifil));
 ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_child varchar(255);
 ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_desifil text;
-ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_ditte numeric(18,6);
+ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_ditte varchar(255);
 ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_filtriditta varchar(255);
 ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_filtriut varchar(255);
 ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_users varchar(255);

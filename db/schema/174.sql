@@ -1,8 +1,8 @@
 -- Part 174 (CLDMGARTV): the tables and columns that its SQL reads and writes, in their plainest
 -- form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_ultagg timestamp;
 
@@ -14,12 +14,12 @@ ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_opnome varchar(255);
 ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_tipo varchar(255);
 ALTER TABLE artacce ADD COLUMN IF NOT EXISTS apa_ultagg timestamp;
 
-CREATE TABLE IF NOT EXISTS artdefx (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artdefx (codditt varchar(12), adx_codart varchar(255), PRIMARY KEY (codditt, adx_codart));
 ALTER TABLE artdefx ADD COLUMN IF NOT EXISTS adx_codart varchar(255);
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartcanas numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartric numeric(18,6);
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartcanas varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartric varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_claprov numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_clascon numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codappr numeric(18,6);
@@ -44,13 +44,13 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_contros numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_desint text;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod varchar(50);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_flmod varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_formula numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn2 numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_inesaur varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_inesaur varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_magprod numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_magstock numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_minord numeric(18,6);
@@ -73,11 +73,11 @@ ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_codart varchar(255);
 CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
 ALTER TABLE artmaga ADD COLUMN IF NOT EXISTS am_codart varchar(255);
 
-CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12), ap_codart varchar(255), ap_magaz integer, ap_fase integer, PRIMARY KEY (codditt, ap_codart, ap_magaz, ap_fase));
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
-ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz numeric(18,6);
+ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz integer;
 
-CREATE TABLE IF NOT EXISTS artprox (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artprox (codditt varchar(12), apx_codart varchar(255), apx_fase integer, PRIMARY KEY (codditt, apx_codart, apx_fase));
 ALTER TABLE artprox ADD COLUMN IF NOT EXISTS apx_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS artroot (codditt varchar(12));
@@ -102,7 +102,7 @@ ALTER TABLE artvar ADD COLUMN IF NOT EXISTS arv_livello numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12));
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
-ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_code numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_code varchar(255);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datagg timestamp;
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datins timestamp;
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_oragg numeric(18,6);
@@ -115,7 +115,7 @@ CREATE TABLE IF NOT EXISTS codarfo (codditt varchar(12));
 ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_codart varchar(255);
 ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_conto numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS distbas (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS distbas (codditt varchar(12), db_coddb varchar(255), PRIMARY KEY (codditt, db_coddb));
 ALTER TABLE distbas ADD COLUMN IF NOT EXISTS db_coddb varchar(255);
 
 CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
@@ -124,15 +124,15 @@ ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codcas varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_daquant numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datagg timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datscad timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto varchar(50);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_note text;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_perqta numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_prezzo numeric(18,6);
@@ -156,7 +156,7 @@ ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codtpro numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_conto numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datagg timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datscad timestamp;
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv varchar(255);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_ultagg timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_unmis varchar(255);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_vprovv numeric(18,6);
@@ -188,16 +188,16 @@ ALTER TABLE tabaext ADD COLUMN IF NOT EXISTS tb_tipork varchar(255);
 CREATE TABLE IF NOT EXISTS tabappr (codditt varchar(12), tb_codappr numeric(18,6), PRIMARY KEY (codditt, tb_codappr));
 ALTER TABLE tabappr ADD COLUMN IF NOT EXISTS tb_desappr text;
 
-CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena integer, PRIMARY KEY (codditt, tb_codcena));
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena text;
 
 CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
 ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam text;
 
-CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
-CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
 ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;
 
 CREATE TABLE IF NOT EXISTS tabcpar (codditt varchar(12), tb_codcpar numeric(18,6), PRIMARY KEY (codditt, tb_codcpar));
@@ -225,15 +225,15 @@ ALTER TABLE tabimba ADD COLUMN IF NOT EXISTS tb_desimba text;
 CREATE TABLE IF NOT EXISTS tablotx (codditt varchar(12), tb_codlotx numeric(18,6), PRIMARY KEY (codditt, tb_codlotx));
 ALTER TABLE tablotx ADD COLUMN IF NOT EXISTS tb_deslotx text;
 
-CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 
 CREATE TABLE IF NOT EXISTS tabmarc (codditt varchar(12), tb_codmarc numeric(18,6), PRIMARY KEY (codditt, tb_codmarc));
 ALTER TABLE tabmarc ADD COLUMN IF NOT EXISTS tb_desmarc text;
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12));
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl numeric(18,6);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 

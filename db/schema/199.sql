@@ -51,7 +51,7 @@ ALTER TABLE artclas5 ADD COLUMN IF NOT EXISTS ar_codcla3 varchar(255);
 ALTER TABLE artclas5 ADD COLUMN IF NOT EXISTS ar_codcla4 varchar(255);
 ALTER TABLE artclas5 ADD COLUMN IF NOT EXISTS ar_codcla5 varchar(255);
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codcla1 varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codcla2 varchar(255);
@@ -63,5 +63,5 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_desint text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_oragg numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultagg timestamp;
 
-CREATE TABLE IF NOT EXISTS tabling (codditt varchar(12), tb_codling numeric(18,6), PRIMARY KEY (codditt, tb_codling));
+CREATE TABLE IF NOT EXISTS tabling (tb_codling integer, codditt varchar(12), PRIMARY KEY (tb_codling));
 ALTER TABLE tabling ADD COLUMN IF NOT EXISTS tb_desling text;

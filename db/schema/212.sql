@@ -1,7 +1,7 @@
 -- Part 212 (CLDORGNOR): the tables and columns that its SQL reads and writes. Types from the code;
 -- shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(50), PRIMARY KEY (codditt, ar_codart));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtagl integer;
 
 CREATE TABLE IF NOT EXISTS attivit (codditt varchar(12));
@@ -9,8 +9,8 @@ ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_suanno numeric(18,6);
 ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_sunumord numeric(18,6);
 ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_suolprogr numeric(18,6);
 ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_suriga numeric(18,6);
-ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_suserie varchar(3);
-ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_sutipork varchar(3);
+ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_suserie varchar(255);
+ALTER TABLE attivit ADD COLUMN IF NOT EXISTS at_sutipork varchar(255);
 ALTER TABLE attivit ADD COLUMN IF NOT EXISTS instid integer;
 
 CREATE TABLE IF NOT EXISTS movrdo (codditt varchar(12));
@@ -29,18 +29,18 @@ ALTER TABLE movrdo ADD COLUMN IF NOT EXISTS rdo_scont5 numeric(18,6);
 ALTER TABLE movrdo ADD COLUMN IF NOT EXISTS rdo_scont6 numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ordlist (codditt varchar(12), ol_progr integer, PRIMARY KEY (codditt, ol_progr));
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codart varchar(50);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codart varchar(255);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_codvalu integer;
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_commeca numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_commeca integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_conto integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magaz2 integer;
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_magimp numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_netpid numeric(18,6);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_netpid varchar(255);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_olprogr numeric(18,6);
 ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_stato varchar(1);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_subcommeca numeric(18,6);
-ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(3);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_subcommeca varchar(255);
+ALTER TABLE ordlist ADD COLUMN IF NOT EXISTS ol_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS ordlisttc (codditt varchar(12));
 ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_codvalu integer;
@@ -49,13 +49,13 @@ ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_conto integer;
 ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_magaz integer;
 ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_magaz2 integer;
 ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_magimp numeric(18,6);
-ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_netpid numeric(18,6);
+ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_netpid varchar(255);
 ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_progr integer;
-ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_subcommeca numeric(18,6);
+ALTER TABLE ordlisttc ADD COLUMN IF NOT EXISTS ol_subcommeca varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabtagl (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS tabtagl (codditt varchar(12), tb_codtagl numeric(18,6), PRIMARY KEY (codditt, tb_codtagl));
 
-CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(3), td_anno integer, td_serie varchar(3), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
+CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
 
 CREATE TABLE IF NOT EXISTS ttoltomo (codditt varchar(12));
 ALTER TABLE ttoltomo ADD COLUMN IF NOT EXISTS instid integer;
@@ -75,6 +75,6 @@ ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_suanno numeric(18,6);
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_sunumord numeric(18,6);
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_suolprogr numeric(18,6);
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_suriga numeric(18,6);
-ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_suserie varchar(3);
-ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_sutipork varchar(3);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_suserie varchar(255);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_sutipork varchar(255);
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS instid integer;

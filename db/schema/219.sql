@@ -1,8 +1,8 @@
 -- Part 219 (CLDMGARTI): the tables and columns that its SQL reads and writes, in their plainest
 -- form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12));
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_ultagg timestamp;
 
@@ -46,7 +46,7 @@ ALTER TABLE artclas5 ADD COLUMN IF NOT EXISTS acl_descla5 text;
 
 CREATE TABLE IF NOT EXISTS artcona (codditt varchar(12));
 ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codart varchar(255);
-ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codfigli numeric(18,6);
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codfigli varchar(255);
 ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_desfigli text;
 ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_quant numeric(18,6);
 ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_riga numeric(18,6);
@@ -62,11 +62,11 @@ ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codmarc numeric(18,6);
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_forn numeric(18,6);
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_ultagg timestamp;
 
-CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codlavo numeric(18,6);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
-ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase numeric(18,6);
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase integer;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fcorrlt numeric(18,6);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_livmindb numeric(18,6);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_makebuy numeric(18,6);
@@ -74,7 +74,7 @@ ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_opnome varchar(255);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_rrfence numeric(18,6);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_ultagg timestamp;
 
-CREATE TABLE IF NOT EXISTS artico (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartcanas varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_cartcanol varchar(255);
@@ -97,7 +97,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controa numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_contros numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_famprod varchar(50);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_forn2 numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesvar varchar(255);
@@ -110,7 +110,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS artkit (codditt varchar(12));
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_codart varchar(255);
-ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_codfigli numeric(18,6);
+ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_codfigli varchar(255);
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_colli numeric(18,6);
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_desfigli text;
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_quant numeric(18,6);
@@ -174,7 +174,7 @@ ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_flurl varchar(255);
 ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_gestling numeric(18,6);
 ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_linkpr numeric(18,6);
 ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_linkric numeric(18,6);
-ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_multi varchar(255);
+ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_multi varchar(1);
 ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_ncampo numeric(18,6);
 ALTER TABLE camtipa ADD COLUMN IF NOT EXISTS ct_tipcamp numeric(18,6);
 
@@ -208,7 +208,7 @@ ALTER TABLE comtipa ADD COLUMN IF NOT EXISTS vt_desval text;
 ALTER TABLE comtipa ADD COLUMN IF NOT EXISTS vt_ncampo numeric(18,6);
 ALTER TABLE comtipa ADD COLUMN IF NOT EXISTS vt_valore varchar(255);
 
-CREATE TABLE IF NOT EXISTS distbas (codditt varchar(12));
+CREATE TABLE IF NOT EXISTS distbas (codditt varchar(12), db_coddb varchar(255), PRIMARY KEY (codditt, db_coddb));
 ALTER TABLE distbas ADD COLUMN IF NOT EXISTS db_coddb varchar(255);
 
 CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
@@ -217,15 +217,15 @@ ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codcas varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_daquant numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datagg timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datscad timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto varchar(50);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_note text;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_perqta numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_prezzo numeric(18,6);
@@ -252,20 +252,20 @@ ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_codtpro numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_conto numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datagg timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datscad timestamp;
-ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv varchar(255);
+ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_ultagg timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_unmis varchar(255);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_vprovv numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS regprop (rp_idaz numeric(18,6));
+CREATE TABLE IF NOT EXISTS regprop (rp_liv1 varchar(255), rp_liv2 varchar(255), rp_liv3 varchar(255), rp_idut varchar(50), rp_nomprop varchar(255), rp_idaz varchar(50), PRIMARY KEY (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop));
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv1 varchar(255);
-ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv2 numeric(18,6);
+ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_liv2 varchar(255);
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_nomprop varchar(255);
-ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_valprop varchar(255);
+ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_valprop text;
 
-CREATE TABLE IF NOT EXISTS release (rel_maior numeric(18,6));
-ALTER TABLE release ADD COLUMN IF NOT EXISTS rel_pers numeric(18,6);
-ALTER TABLE release ADD COLUMN IF NOT EXISTS rel_sw numeric(18,6);
+CREATE TABLE IF NOT EXISTS release (rel_sw varchar(20), rel_maior integer, PRIMARY KEY (rel_sw));
+ALTER TABLE release ADD COLUMN IF NOT EXISTS rel_pers varchar(30);
+ALTER TABLE release ADD COLUMN IF NOT EXISTS rel_sw varchar(20);
 
 CREATE TABLE IF NOT EXISTS sconti (codditt varchar(12));
 ALTER TABLE sconti ADD COLUMN IF NOT EXISTS so_aquant numeric(18,6);
@@ -294,16 +294,16 @@ ALTER TABLE tabaext ADD COLUMN IF NOT EXISTS tb_tipork varchar(255);
 CREATE TABLE IF NOT EXISTS tabappr (codditt varchar(12), tb_codappr numeric(18,6), PRIMARY KEY (codditt, tb_codappr));
 ALTER TABLE tabappr ADD COLUMN IF NOT EXISTS tb_desappr text;
 
-CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena numeric(18,6), PRIMARY KEY (codditt, tb_codcena));
+CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena integer, PRIMARY KEY (codditt, tb_codcena));
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena text;
 
 CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
 ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam text;
 
-CREATE TABLE IF NOT EXISTS tabciva (tb_codciva numeric(18,6), PRIMARY KEY (tb_codciva));
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
-CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove numeric(18,6), PRIMARY KEY (codditt, tb_codcove));
+CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
 ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;
 
 CREATE TABLE IF NOT EXISTS tabcpar (codditt varchar(12), tb_codcpar numeric(18,6), PRIMARY KEY (codditt, tb_codcpar));
@@ -331,21 +331,21 @@ ALTER TABLE tabgmer ADD COLUMN IF NOT EXISTS tb_desgmer text;
 CREATE TABLE IF NOT EXISTS tabimba (codditt varchar(12), tb_codimba numeric(18,6), PRIMARY KEY (codditt, tb_codimba));
 ALTER TABLE tabimba ADD COLUMN IF NOT EXISTS tb_desimba text;
 
-CREATE TABLE IF NOT EXISTS tabling (tb_codling numeric(18,6), PRIMARY KEY (tb_codling));
+CREATE TABLE IF NOT EXISTS tabling (tb_codling integer, PRIMARY KEY (tb_codling));
 ALTER TABLE tabling ADD COLUMN IF NOT EXISTS alv_codling numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tablotx (codditt varchar(12), tb_codlotx numeric(18,6), PRIMARY KEY (codditt, tb_codlotx));
 ALTER TABLE tablotx ADD COLUMN IF NOT EXISTS tb_deslotx text;
 
-CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga numeric(18,6), PRIMARY KEY (codditt, tb_codmaga));
+CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 
 CREATE TABLE IF NOT EXISTS tabmarc (codditt varchar(12), tb_codmarc numeric(18,6), PRIMARY KEY (codditt, tb_codmarc));
 ALTER TABLE tabmarc ADD COLUMN IF NOT EXISTS tb_desmarc text;
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12));
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl numeric(18,6);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 
@@ -390,10 +390,10 @@ ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_gestling numeric(18,6);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_index numeric(18,6);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_linkpr numeric(18,6);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_linkric numeric(18,6);
-ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_multi varchar(255);
+ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_multi varchar(1);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_ncampo numeric(18,6);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_tipcamp numeric(18,6);
-ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_valcombo numeric(18,6);
+ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_valcombo varchar(255);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_valdata numeric(18,6);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_valdouble numeric(18,6);
 ALTER TABLE valarti ADD COLUMN IF NOT EXISTS alv_valtext numeric(18,6);
