@@ -51,7 +51,7 @@ Partial Public Class FRM__CIVA
                     ' The parameter has a five-character prefix: "NUOV;" starts a new row,
                     ' otherwise the text from position 6 is a code to select, e.g. "APRI;22"
                     ' selects code "22".
-                    If Left(oCallParams.strParam, 5) = "NUOV;" Then
+                    If Microsoft.VisualBasic.Left(oCallParams.strParam, 5) = "NUOV;" Then
                         ' A new row is started only if the grid allows inserts.
                         If Me.grvCiva.NTSAllowInsert Then
                             grvCiva.NTSNuovo("")

@@ -89,7 +89,7 @@ Partial Public Class FRM__CIVA
     ''' Public WithEvents fields: assigning a different instance moves every Handles handler for
     ''' this field onto the new object and detaches it from the old one.
     ''' </summary>
-    Public WithEvents NtsBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl

@@ -1,0 +1,123 @@
+' The data binding of the NTS editors: a control shows the column of the BindingSource's current row
+' and, when the user has changed it, writes the value back into that column (an unchanged value is not
+' written, so the row is not marked modified by merely moving through the fields).
+Imports System.Globalization
+
+Public Class NTSBinder
+  Public ReadOnly Control As Control
+  Public ReadOnly Source As BindingSource
+  Public ReadOnly Column As String
+  Private ReadOnly fnLeggi As Func(Of Object)
+  Private ReadOnly fnMostra As Action(Of Object)
+  Private bMostra As Boolean = False
+
+  ''' <summary>
+  ''' fnLeggiControllo gives the control's value (Nothing for a control that only shows the column);
+  ''' fnMostraValore puts a column value (DBNull included) on the control.
+  ''' </summary>
+  Public Sub New(ByVal ctl As Control, ByVal dc As BindingSource, ByVal strColumn As String, ByVal fnLeggiControllo As Func(Of Object), ByVal fnMostraValore As Action(Of Object))
+    Control = ctl
+    Source = dc
+    Column = strColumn
+    fnLeggi = fnLeggiControllo
+    fnMostra = fnMostraValore
+    AddHandler dc.CurrentItemChanged, AddressOf Source_Changed
+    AddHandler dc.ListChanged, AddressOf Source_ListChanged
+    If fnLeggi IsNot Nothing Then AddHandler ctl.Validated, AddressOf Control_Validated
+    Mostra()
+  End Sub
+
+  Public Sub Detach()
+    RemoveHandler Source.CurrentItemChanged, AddressOf Source_Changed
+    RemoveHandler Source.ListChanged, AddressOf Source_ListChanged
+    RemoveHandler Control.Validated, AddressOf Control_Validated
+  End Sub
+
+  ''' <summary>True while the binder itself is putting a value on the control.</summary>
+  Public ReadOnly Property InMostra As Boolean
+    Get
+      Return bMostra
+    End Get
+  End Property
+
+  Private Function RigaCorrente() As DataRowView
+    If Source.Count = 0 OrElse Source.Position < 0 Then Return Nothing
+    Return TryCast(Source.Current, DataRowView)
+  End Function
+
+  ''' <summary>Shows the current row's value on the control.</summary>
+  Public Sub Mostra()
+    Dim drv As DataRowView = RigaCorrente()
+    bMostra = True
+    Try
+      If drv Is Nothing OrElse Not drv.Row.Table.Columns.Contains(Column) Then
+        fnMostra(DBNull.Value)
+      Else
+        fnMostra(drv(Column))
+      End If
+    Finally
+      bMostra = False
+    End Try
+  End Sub
+
+  ''' <summary>Writes the control's value into the current row, when it differs from the one there.</summary>
+  Public Sub WriteValue()
+    If bMostra OrElse fnLeggi Is Nothing Then Return
+    Dim drv As DataRowView = RigaCorrente()
+    If drv Is Nothing OrElse Not drv.Row.Table.Columns.Contains(Column) Then Return
+    Dim dc As DataColumn = drv.Row.Table.Columns(Column)
+    If dc.ReadOnly Then Return
+    Dim v As Object = Converti(fnLeggi(), dc)
+    If Uguali(drv(Column), v) Then Return
+    drv(Column) = v
+  End Sub
+
+  ''' <summary>A value in the type of column dc (empty becomes DBNull where allowed, else 0 or "").</summary>
+  Public Shared Function Converti(ByVal v As Object, ByVal dc As DataColumn) As Object
+    Dim t As Type = dc.DataType
+    Dim bVuoto As Boolean = v Is Nothing OrElse TypeOf v Is DBNull OrElse (TypeOf v Is String AndAlso CStr(v).Trim = "" AndAlso t IsNot GetType(String))
+    If bVuoto Then
+      If dc.AllowDBNull AndAlso t IsNot GetType(String) Then Return DBNull.Value
+      If t Is GetType(String) Then Return ""
+      If t Is GetType(Date) Then Return DBNull.Value
+      Return Convert.ChangeType(0, t, CultureInfo.InvariantCulture)
+    End If
+    If t.IsInstanceOfType(v) Then Return v
+    Try
+      If t Is GetType(String) Then Return Convert.ToString(v, CultureInfo.InvariantCulture)
+      If TypeOf v Is String Then
+        If t Is GetType(Date) Then
+          Dim dt As Date
+          If NTSTextBoxData.ParseData(CStr(v), dt) Then Return dt
+          Return If(dc.AllowDBNull, CObj(DBNull.Value), Date.MinValue)
+        End If
+        Return Convert.ChangeType(NTSTextBoxNum.ParseNum(CStr(v)), t, CultureInfo.InvariantCulture)
+      End If
+      If t Is GetType(Boolean) AndAlso TypeOf v Is String Then Return CStr(v) = "S" OrElse CStr(v) = "1" OrElse CStr(v).ToLower = "true"
+      Return Convert.ChangeType(v, t, CultureInfo.InvariantCulture)
+    Catch ex As Exception
+      Return v
+    End Try
+  End Function
+
+  Public Shared Function Uguali(ByVal a As Object, ByVal b As Object) As Boolean
+    Dim aVuoto As Boolean = a Is Nothing OrElse TypeOf a Is DBNull
+    Dim bVuoto As Boolean = b Is Nothing OrElse TypeOf b Is DBNull
+    If aVuoto OrElse bVuoto Then Return aVuoto AndAlso bVuoto
+    If a.Equals(b) Then Return True
+    Return String.Equals(Convert.ToString(a, CultureInfo.InvariantCulture), Convert.ToString(b, CultureInfo.InvariantCulture))
+  End Function
+
+  Private Sub Source_Changed(ByVal sender As Object, ByVal e As EventArgs)
+    If Control.IsDisposed Then Return
+    Mostra()
+  End Sub
+
+  Private Sub Source_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+    If e.ListChangedType = System.ComponentModel.ListChangedType.Reset AndAlso Not Control.IsDisposed Then Mostra()
+  End Sub
+
+  Private Sub Control_Validated(ByVal sender As Object, ByVal e As EventArgs)
+    WriteValue()
+  End Sub
+End Class

@@ -1,0 +1,152 @@
+Imports Xunit
+
+''' <summary>
+''' 060: the VAT codes window FRM__CIVA (part BN__CIVA on FRM__CHIL), opened through
+''' CLE__MENU.RunChild as the start opens it: its module masks are &amp;H3FFFFFFF, which
+''' CLE__APP.CanExecute lets through; RunChild then Inits it and shows it, here inside a panel of
+''' a host window (its ctlContenitore), so that the test can reach it. The members of the window
+''' are read late bound, as RunChild reaches them. The application is not in batch mode, since in
+''' batch the questions of CLE__APP give no answer: the message boxes are answered Yes, as the
+''' operator would answer the form's "save the changes?".
+''' </summary>
+Public Class CivaFormTest
+
+  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their titles.</summary>
+  Private Class Operatore
+    Implements IDisposable
+    Private WithEvents tmr As New Timer
+    Public lstRisposte As New List(Of String)
+
+    Public Sub New()
+      tmr.Interval = 100
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim lstForm As New List(Of Form)
+      For Each f As Form In Application.OpenForms
+        lstForm.Add(f)
+      Next
+      For Each f As Form In lstForm
+        If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
+          lstRisposte.Add(f.Text)
+          f.DialogResult = DialogResult.Yes
+        End If
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  ''' <summary>The FRM__CIVA that RunChild put in the panel of host.</summary>
+  Private Function Apri(ByRef host As Form) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    host = New Form
+    Dim pn As New Panel
+    pn.Dock = DockStyle.Fill
+    host.Controls.Add(pn)
+    host.Show()
+    Assert.True(oMenu.RunChild("SytaVan", "FRM__CIVA", "Codici IVA", Ditta, "", "BN__CIVA", Nothing, "", False, True, 0, pn))
+    Application.DoEvents()
+    Assert.Equal(1, pn.Controls.Count)
+    Return pn.Controls(0)
+  End Function
+
+  Private Sub Chiudi(ByVal frm As Object, ByVal host As Form)
+    Try
+      frm.Close()
+    Finally
+      host.Close()
+      host.Dispose()
+    End Try
+  End Sub
+
+  ''' <summary>The codes the grid shows in its tb_codciva column (the new item row left out).</summary>
+  Private Function CodiciMostrati(ByVal grid As DataGridView) As List(Of Integer)
+    Dim col As DataGridViewColumn = Nothing
+    For Each c As DataGridViewColumn In grid.Columns
+      If String.Equals(c.DataPropertyName, "tb_codciva", StringComparison.OrdinalIgnoreCase) Then col = c
+    Next
+    Assert.NotNull(col)
+    Dim lst As New List(Of Integer)
+    For Each r As DataGridViewRow In grid.Rows
+      If Not r.IsNewRow Then lst.Add(NTSCInt(r.Cells(col.Index).Value))
+    Next
+    lst.Sort()
+    Return lst
+  End Function
+
+  Private Function CodiciInTabella(ByVal oCld As CLD__BASE) As List(Of Integer)
+    Dim lst As New List(Of Integer)
+    For Each r As DataRow In oCld.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE codditt = " & CStrSQL(Ditta)).Rows
+      lst.Add(NTSCInt(r!tb_codciva))
+    Next
+    lst.Sort()
+    Return lst
+  End Function
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Return oCld
+  End Function
+
+  <Fact>
+  Public Sub RunChild_FRM__CIVA_MostraNellaGrigliaLeRigheDiTabciva()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7101")
+    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7101, 'Griglia di prova')")
+    Dim host As Form = Nothing
+    Using op As New Operatore
+      Dim frm As Object = Apri(host)
+      Try
+        ' The grid is bound, through dcCiva, to the entity's TABCIVA table.
+        Assert.Same(frm.dcCiva, frm.grCiva.DataSource)
+        Assert.Same(frm.dsCiva.Tables("TABCIVA"), frm.dcCiva.DataSource)
+        Dim lstDb As List(Of Integer) = CodiciInTabella(oCld)
+        Assert.Contains(7101, lstDb)
+        Assert.Equal(lstDb, CodiciMostrati(frm.grCiva))
+      Finally
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7101")
+      End Try
+      Assert.Empty(op.lstRisposte)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_NuovoCodiceScrittoNellaGriglia_EInTabciva()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7103")
+    Dim host As Form = Nothing
+    Using op As New Operatore
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim drv As DataRowView = DirectCast(frm.dcCiva.Current, DataRowView)
+        Assert.True(drv.IsNew)
+        drv("tb_codciva") = 7103
+        drv("tb_desciva") = "Salvata dalla form"
+        frm.tlbSalva.PerformClick()
+
+        ' One question ("save the changes?"), answered Yes.
+        Assert.Equal(1, op.lstRisposte.Count)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desciva FROM tabciva WHERE tb_codciva = 7103 AND codditt = " & CStrSQL(Ditta))
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Salvata dalla form", NTSCStr(dtt.Rows(0)!tb_desciva))
+        Assert.False(CBool(frm.oCleCiva.RecordIsChanged))
+      Finally
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7103")
+      End Try
+      ' Nothing was left pending: the window closed without asking again.
+      Assert.Equal(1, op.lstRisposte.Count)
+    End Using
+  End Sub
+End Class
