@@ -146,6 +146,17 @@ Public Class NTSControlsTest
   End Sub
 
   <Fact>
+  Public Sub TextStillInTheCellEditorIsSaved()
+    Using f As Finestra = Apri(2), op As New Operatore(DialogResult.Yes)
+      f.grvCiva.FocusedColumn = f.tb_desciva
+      f.grvCiva.ShowEditor()
+      f.grCiva.EditingControl.Text = "Scritta nella cella"
+      Assert.Equal(NTSTipoSave.nts_Record, f.grvCiva.NTSSalvaRigaCorrente(f.dc, False))
+      Assert.Equal("Scritta nella cella", f.dtt.Rows(0)("tb_desciva"))
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub ChangedRowAnsweredNoOrCancel()
     Using f As Finestra = Apri(2), op As New Operatore(DialogResult.No)
       f.grvCiva.SetFocusedRowCellValue(f.tb_desciva, "Altra")

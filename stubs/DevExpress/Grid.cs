@@ -1155,11 +1155,18 @@ namespace DevExpress.XtraGrid.Views.Base
         public void HideEditor() { if (grid != null && grid.IsCurrentCellInEditMode) grid.CancelEdit(); grid?.EndEdit(); }
         public void CloseEditor() { PostEditor(); if (grid != null && grid.IsCurrentCellInEditMode) grid.EndEdit(); }
         /// <summary>Writes the open cell editor's value into the row; an editor whose text was not
-        /// changed is just closed (so the row is not marked modified).</summary>
+        /// changed is just closed (so the row is not marked modified). Mono doesn't always mark the
+        /// cell dirty while typing, so the editor's text is compared with the cell's too.</summary>
         public bool PostEditor()
         {
             if (grid == null || !grid.IsCurrentCellInEditMode) return true;
-            if (!grid.IsCurrentCellDirty) { grid.CancelEdit(); return grid.EndEdit(); }
+            if (!grid.IsCurrentCellDirty)
+            {
+                var ed = grid.EditingControl as IDataGridViewEditingControl;
+                string strEditor = ed == null ? null : Convert.ToString(ed.GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Commit));
+                if (ed == null || strEditor == Convert.ToString(grid.CurrentCell.FormattedValue)) { grid.CancelEdit(); return grid.EndEdit(); }
+                grid.NotifyCurrentCellDirty(true);
+            }
             return grid.EndEdit();
         }
         public void RefreshEditor(bool updateEditorValue) { grid?.RefreshEdit(); }
