@@ -130,9 +130,6 @@ Public Class CLN__STD
   Public Shared Function CStrSQL(ByVal o As Object) As String
     Return "'" & NTSCStr(o).Replace("'", "''") & "'"
   End Function
-  Public Shared Function CstrSQL(ByVal o As Object, ByVal bDummy As Boolean) As String
-    Return CStrSQL(o)
-  End Function
 
   Public Shared Function CDblSQL(ByVal o As Object) As String
     Return NTSCDec(o).ToString(CultureInfo.InvariantCulture)
