@@ -20,7 +20,7 @@ Partial Public Class FRM__NUME
 #End Region
 
 #Region "Form Events"
-    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As BaseEntity.Global.NTSEventArgs)
+    Public Overrides Sub GestisciEventiEntity(ByVal sender As Object, ByRef e As NTSEventArgs)
         ' Only events raised by this form's own remote call are handled; all others are ignored
         ' before the base handler runs.
         If Not Me.IsMyThrowRemoteEvent() Then Exit Sub

@@ -38,11 +38,11 @@ Partial Class FRMRMINVE
     Public WithEvents cmdGiuApri As nTSButton
     Public WithEvents cmdSuApri As nTSButton
     Public WithEvents grApri As SytaVan.nTSGrid
-    Public WithEvents grvApri As DevExpress.XtraGrid.Views.Grid.NTSGridView
-    Public WithEvents tb_codlsar As DevExpress.XtraGrid.Columns.NTSGridColumn
-    Public WithEvents tb_deslsar As DevExpress.XtraGrid.Columns.NTSGridColumn
-    Public WithEvents tb_dtcomp As DevExpress.XtraGrid.Columns.NTSGridColumn
-    Public WithEvents tb_opnomest As DevExpress.XtraGrid.Columns.NTSGridColumn
+    Public WithEvents grvApri As NTSGridView
+    Public WithEvents tb_codlsar As NTSGridColumn
+    Public WithEvents tb_deslsar As NTSGridColumn
+    Public WithEvents tb_dtcomp As NTSGridColumn
+    Public WithEvents tb_opnomest As NTSGridColumn
     Public WithEvents cbUm As nTSComboBox
     Public WithEvents cbFase As nTSComboBox
     Public WithEvents cmdFaseok As nTSButton
