@@ -9,7 +9,7 @@ Public Class NTSEventArgs
   Public Message As String = ""
   Public RetValue As String = ""
 
-  Public Sub New(ByVal strTipoEvento As String, ByVal strMessage As String)
+  Public Sub New(Optional ByVal strTipoEvento As String = "", Optional ByVal strMessage As String = "")
     TipoEvento = strTipoEvento
     Message = strMessage
   End Sub
