@@ -11,60 +11,12 @@ Imports Xunit
 ''' </summary>
 Public Class CivaFormTest
 
-  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their titles.</summary>
-  Private Class Operatore
-    Implements IDisposable
-    Private WithEvents tmr As New Timer
-    Public lstRisposte As New List(Of String)
-
-    Public Sub New()
-      tmr.Interval = 100
-      tmr.Start()
-    End Sub
-
-    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
-      Dim lstForm As New List(Of Form)
-      For Each f As Form In Application.OpenForms
-        lstForm.Add(f)
-      Next
-      For Each f As Form In lstForm
-        If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
-          lstRisposte.Add(f.Text)
-          f.DialogResult = DialogResult.Yes
-        End If
-      Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      tmr.Stop()
-      tmr.Dispose()
-    End Sub
-  End Class
-
-  ''' <summary>The FRM__CIVA that RunChild put in the panel of host.</summary>
   Private Function Apri(ByRef host As Form) As Object
-    Dim oApp As CLE__APP = NuovaApp()
-    oApp.Batch = False
-    Dim oMenu As New CLE__MENU
-    oMenu.Init(oApp)
-    host = New Form
-    Dim pn As New Panel
-    pn.Dock = DockStyle.Fill
-    host.Controls.Add(pn)
-    host.Show()
-    Assert.True(oMenu.RunChild("SytaVan", "FRM__CIVA", "Codici IVA", Ditta, "", "BN__CIVA", Nothing, "", False, True, 0, pn))
-    Application.DoEvents()
-    Assert.Equal(1, pn.Controls.Count)
-    Return pn.Controls(0)
+    Return ApriForm("BN__CIVA", "FRM__CIVA", host)
   End Function
 
   Private Sub Chiudi(ByVal frm As Object, ByVal host As Form)
-    Try
-      frm.Close()
-    Finally
-      host.Close()
-      host.Dispose()
-    End Try
+    ChiudiForm(frm, host)
   End Sub
 
   ''' <summary>The codes the grid shows in its tb_codciva column (the new item row left out).</summary>
@@ -103,7 +55,7 @@ Public Class CivaFormTest
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7101")
     oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7101, 'Griglia di prova')")
     Dim host As Form = Nothing
-    Using op As New Operatore
+    Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
       Try
         ' The grid is bound, through dcCiva, to the entity's TABCIVA table.
@@ -125,7 +77,7 @@ Public Class CivaFormTest
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7103")
     Dim host As Form = Nothing
-    Using op As New Operatore
+    Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
       Try
         frm.tlbNuovo.PerformClick()

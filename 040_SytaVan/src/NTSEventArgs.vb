@@ -8,6 +8,8 @@ Public Class NTSEventArgs
   Public TipoEvento As String = ""
   Public Message As String = ""
   Public RetValue As String = ""
+  ''' <summary>The value an INPUTBOX event proposes.</summary>
+  Public InputValue As String = ""
 
   Public Sub New(Optional ByVal strTipoEvento As String = "", Optional ByVal strMessage As String = "")
     TipoEvento = strTipoEvento

@@ -1,6 +1,6 @@
 Option Strict Off
 Public Class CLECICENA
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     Public oCldCena As CLDCICENA
 

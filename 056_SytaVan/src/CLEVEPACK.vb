@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Imports SytaVan.CLN__STD
 
 Public Class CLEVEPACK
-    Inherits CLE__BASE
+    Inherits CLE__BASN
     'Direct access to database
     Public oCldPack As CLDVEPACK
     Public bNoModifQuantSuColli As Boolean

@@ -386,9 +386,9 @@ namespace SytaVan
                 tmptable.TableName = "EMAILDES";
                 dsWmai.Tables.Add(tmptable.Copy());
                 // Imposta i valori di default dal DB
-                oCldWmai.SetTableDefaultValueFromDB("EMAILS", ref dsWmai);
-                oCldWmai.SetTableDefaultValueFromDB("EMAILALL", ref dsWmai);
-                oCldWmai.SetTableDefaultValueFromDB("EMAILDES", ref dsWmai);
+                oCldWmai.SetTableDefaultValueFromDB("EMAILS", dsWmai);
+                oCldWmai.SetTableDefaultValueFromDB("EMAILALL", dsWmai);
+                oCldWmai.SetTableDefaultValueFromDB("EMAILDES", dsWmai);
                 // Aggiunge una riga vuota nella tabella delle email
                 dsWmai.Tables["EMAILS"].Rows.Add();
                 SetDefaultValue(ref dsWmai);
@@ -476,7 +476,7 @@ namespace SytaVan
                 strDitta = "";
                 strEmail = "";
                 // Decodifica il codice ditta e l'indirizzo email dalla stringa
-                RitornaEmailEDittaDaCombo(strEmailDitta, ref strEmail, ref strDitta);
+                RitornaEmailEDittaDaCombo(strEmailDitta, ref strDitta, ref strEmail);
 
                 if (!oCldWmai.LeggiFirma(strEmail, strDitta, ref dttFirma))
                 {

@@ -63,7 +63,7 @@ Partial Public Class FRM__NUME
     ''' WithEvents lets Handles clauses bind to these controls. Assigning a new instance to a field
     ''' moves its handlers to that instance.
     ''' </summary>
-    Public WithEvents NtsBarManager1 As NTSBarManager
+    Public WithEvents SolnonexBarManager1 As NTSBarManager
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
     Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl

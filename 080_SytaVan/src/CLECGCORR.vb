@@ -87,7 +87,7 @@ Public Class CLECGCORR
     ''' The default data-layer name is replaced before the base Init, which creates the data object
     ''' from strNomeDal. Setting it afterwards would leave oCldCorr bound to the base layer.
     ''' </summary>
-    Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, Optional ByVal strTabella As String = "", Optional ByVal bRemoting As Boolean = False, Optional ByVal strRemoteServer As String = "", Optional ByVal strRemotePort As String = "") As Boolean
+    Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
 
         'Personalizza il nome dell'oggetto BehaviorProxy (Es.: BEANACLI.CLEANACLI) a Seconda del Database
         If strNomeDal = "BD__BASE" Then

@@ -206,12 +206,14 @@ namespace SytaVan
 		}
 
 		/// <summary>
-		/// Checks that strCodice is in strTabella (its key is the table's first tb_cod column, of
+		/// Checks that strCodice is in strTabella (its key by name, ValCodiceDbPerNome, else the first tb_cod column, of
 		/// the company when the table has codditt) and returns its row; strTipo "N" for a numeric
 		/// code. A code of 0 or blank is valid with no row.
 		/// </summary>
 		public virtual bool ValCodiceDb(string strCodice, string strDitta, string strTabella, string strTipo, [Optional, DefaultParameterValue("")] ref string strDescr, [Optional, DefaultParameterValue(null)] ref DataTable dttOut, string strPar1 = "", string strPar2 = "", string strPar3 = "", DbConnection dbConn = null)
 		{
+			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn);
+			if (bPerNome.HasValue) return bPerNome.Value;
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			DataColumn dcKey = null, dcDes = null;
 			foreach (DataColumn dc in dttStru.Columns)

@@ -424,7 +424,7 @@ Public Class CLEMGCAUM
 
       ' nRow indexes the rows matching strFilter, not the whole table. Errors, such as an index
       ' out of range, are swallowed and return False.
-      dsShared.Tables(strNomeTabella).Select(strFilter).Item(nRow).RejectChanges()
+      dsShared.Tables(strNomeTabella).Select(strFilter)(nRow).RejectChanges()
 
       'non ci sono modifiche da salvare
       bHasChanges = False

@@ -8,7 +8,7 @@ Imports SytaVan.CLE_INTER
 Imports System.Math
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 
 #Region " Move"

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Data.OleDb
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     ''' <summary>
     ''' Routine richiamata per esportare lo scadenziario

@@ -2,7 +2,7 @@ Imports SytaVan.CLN__STD
 
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 
 #Region " Dichiarazione variabili globali "

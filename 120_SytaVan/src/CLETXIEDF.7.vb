@@ -4,7 +4,7 @@ Imports SytaVan.CLN_SQL
 
 Imports System.Reflection
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region "Dichiarazione Oggetti Database "
 #End Region

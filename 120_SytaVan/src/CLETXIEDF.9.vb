@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     ' *************************************************************************************
     ' Struttura del file CLETXIEDF.VB

@@ -1,5 +1,5 @@
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASE
+    Inherits CLE__BASN
     Public oCldIedf As CLDTXIEDF
     Public nRating1 As Integer = 0
     Public nRating2 As Integer = 0
@@ -182,7 +182,7 @@ Partial Public Class CLETXIEDF
         Try
             ' The value read here is the company code written into the first 10 characters of
             ' every record.
-            strValDitta = oCldIedf.GetSettingBus("BSTXIEDF", "OPZIONI", ".", strDittaCorrente)
+            strValDitta = oCldIedf.GetSettingBus("BSTXIEDF", "OPZIONI", ".", strDittaCorrente, "", " ", "")
             If strValDitta.Trim = "" Then
                 strValDitta = strDittaCorrente
             End If

@@ -3,7 +3,7 @@ Imports SytaVan.CLN_STR
 Imports System.Data.OleDb
 
 Partial Public Class CLETXIEDF
-  Inherits CLE__BASE
+  Inherits CLE__BASN
 
   '********************************************************************************
   '*** COMPILAZIONE PARTI NNANACENT2 Compute Accounts                      ***

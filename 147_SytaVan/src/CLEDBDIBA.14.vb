@@ -241,13 +241,13 @@ Partial Public Class CLEDBDIBA
             End If
 
             'non sia una distinta gestionale
-            If oCldDiba.ValCodiceDb(UCase(stredCodart), strDittaCorrente, "DISTBAS") Then
+            If oCldDiba.ValCodiceDb(UCase(stredCodart), strDittaCorrente, "DISTBAS", "S") Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128795156799736679, "Codice distinta base già esistente.")))
                 Return False
             End If
 
             'Verifico se l'articolo esiste in archivio.
-            If Not oCldDiba.ValCodiceDb(UCase(stredCodart), strDittaCorrente, "ARTICO") Then
+            If Not oCldDiba.ValCodiceDb(UCase(stredCodart), strDittaCorrente, "ARTICO", "S") Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128795156780049935, "Articolo inesistente.")))
                 Return False
             End If

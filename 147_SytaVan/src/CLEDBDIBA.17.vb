@@ -245,7 +245,7 @@ Partial Public Class CLEDBDIBA
 
             ' The log name is "Bs--ckdb_" followed by 14 digits: year(4), month, day, hour, minute
             ' and second (2 each).
-            strName = "Bs--ckdb_" & Format(Year(Now), "0000") & Format(Month(Now), "00") & Format(Day(Now), "00") & Format(Hour(Now), "00") & Format(Minute(Now), "00") & Format(Second(Now), "00")
+            strName = "Bs--ckdb_" & Format(Year(Now), "0000") & Format(Month(Now), "00") & Format(Microsoft.VisualBasic.Day(Now), "00") & Format(Hour(Now), "00") & Format(Minute(Now), "00") & Format(Second(Now), "00")
             oCleCkdb.CaricaDataset(dsCkdb)
             ' The loaded rows are marked unchanged before the selection flag is set.
             dsCkdb.AcceptChanges()

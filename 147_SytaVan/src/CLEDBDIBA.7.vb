@@ -460,11 +460,11 @@ Partial Public Class CLEDBDIBA
             'setto il codice del padre
             strCodartPad = stredFilCodArtPad
 
-            strCoddb = EstraiDaNome(EstraiDaKey(strSelNodekey), 3)
+            strCoddb = EstraiDaNome(EstraiDaKey(strSelNodekey, 0, True), 3)
             ' An empty second key part means the selected node is the head. The article then comes
             ' from the parent filter if one is given, otherwise from the current bill of
             ' materials.
-            If Len(EstraiDaKey(strSelNodekey, 1)) = 0 Then
+            If Len(EstraiDaKey(strSelNodekey, 1, True)) = 0 Then
                 'siamo in testa
                 'sono entrato dalla ricerca a partire da una distinta base
                 'Analogamente alle righe bisogna spostarlo a 21 cifre
@@ -477,7 +477,7 @@ Partial Public Class CLEDBDIBA
                     strCodart = UCase(Left(stredDb_coddb & Space(CodartMaxLen), CodartMaxLen))
                 End If
             Else
-                strCodart = UCase(Left(EstraiDaNome(EstraiDaKey(strSelNodekey), 3) & Space(CodartMaxLen), CodartMaxLen))
+                strCodart = UCase(Left(EstraiDaNome(EstraiDaKey(strSelNodekey, 0, True), 3) & Space(CodartMaxLen), CodartMaxLen))
             End If
 
             'correzione bug 2859  - se il root inizia con ! devo rimuoverlo per fare 

@@ -248,7 +248,7 @@ Partial Public Class CLEDBDIBA
 				Apri = False
 				Exit Function
 			End If
-			SetTableDefaultValueFromDB("DISTBAS", ds)
+			oCldDiba.SetTableDefaultValueFromDB("DISTBAS", ds)
 			SetDefaultValue(ds)
 			dsShared = ds
 			'----- verifica sugli attributi della distinta
@@ -459,7 +459,7 @@ Partial Public Class CLEDBDIBA
 			If bOk = False Then
 				Return False
 			End If
-			SetTableDefaultValueFromDB("DISTBAS", ds)
+			oCldDiba.SetTableDefaultValueFromDB("DISTBAS", ds)
 			SetDefaultValue(ds)
 			dsShared = ds
 			AddHandler dsShared.Tables("DISTBAS").ColumnChanging, AddressOf BeforeColUpdate

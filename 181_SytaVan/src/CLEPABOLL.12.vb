@@ -109,7 +109,7 @@ Partial Public Class CLEPABOLL
                     Next
 
                     If bVisMessageSaldo0 Then
-                        ThrowRemoteEvent(New NTSEventArgs("", tr("La modifica delle rate di scadenza è consentita solo documenti dove la rimanenza a pagare è maggiore di zero.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "La modifica delle rate di scadenza è consentita solo documenti dove la rimanenza a pagare è maggiore di zero.")))
                         Return False
                     End If
 
@@ -163,7 +163,7 @@ Partial Public Class CLEPABOLL
 
                     If bVisMessageSaldo0 Then
 
-                        ThrowRemoteEvent(New NTSEventArgs("", tr("E' possibile modificare pagamenti con al massimo 8 rate.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "E' possibile modificare pagamenti con al massimo 8 rate.")))
 
                         For n = 1 To 5
                             dttET.Rows(0)("et_tippaga_" + n.ToString) = 0
@@ -185,7 +185,7 @@ Partial Public Class CLEPABOLL
                     If decTotdoc <> ArrDbl(NTSCDec(.Item("et_impsca_1")) + NTSCDec(.Item("et_impsca_2")) + NTSCDec(.Item("et_impsca_3")) + NTSCDec(.Item("et_impsca_4")) + NTSCDec(.Item("et_impsca_5")), oCldBoll.TrovaNdec(0)) Then
 
                         'se ho entrato imposto delle rate e poi ho cambiato i totali disabilito lo sblocco delle scadenze per questo documento perche sono sicuramente da ricalcolare            
-                        ThrowRemoteEvent(New NTSEventArgs("", tr("L'importo precedentemente ripartito sulle rate di scadenza è modificato pertanto le rate verranno ricalcolate.")))
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "L'importo precedentemente ripartito sulle rate di scadenza è modificato pertanto le rate verranno ricalcolate.")))
                         bModifCastScad = False
 
                         'azzero i valori delle rate
@@ -263,13 +263,13 @@ Partial Public Class CLEPABOLL
 
             ' A number of zero or less is refused before anything is changed.
             If lNewNumord <= 0 Then
-                ThrowRemoteEvent(New NTSEventArgs("", tr("Il numero per il nuovo documento deve essere maggiore di 0")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "Il numero per il nuovo documento deve essere maggiore di 0")))
                 Return False
             End If
 
             'se esiste già un documento con le stesse caratteristiche restituisco errore
             If oCldBoll.EsisteDoc(strDittaCorrente, strNewTipork, nNewAnno, strNewSerie, lNewNumord, dttTMP) Then
-                ThrowRemoteEvent(New NTSEventArgs("", tr("Esiste già un documento di tipo |'" & DescrTipork(dttTMP.Rows(0).Item("tm_tipork").ToString) & "'| con le stesse caratteristiche di quello che si desidera creare.")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "Esiste già un documento di tipo |'" & DescrTipork(dttTMP.Rows(0).Item("tm_tipork").ToString) & "'| con le stesse caratteristiche di quello che si desidera creare.")))
                 Return False
             End If
 
@@ -401,15 +401,15 @@ Partial Public Class CLEPABOLL
             strDataVers = FineMese(NTSCDate(dttET.Rows(0).Item("et_datdoc")).ToShortDateString)
             strDataVers = DateAdd("d", 16, NTSCDate(strDataVers)).ToShortDateString
 
-            strDenom = tr("Ns. Fattura n. ")
+            strDenom = oApp.Tr(Me, 0, "Ns. Fattura n. ")
             If dttET.Rows(0).Item("et_tipork").ToString = "5" Then
-                strDenom = tr("Ns. Corrispettivo n .")
+                strDenom = oApp.Tr(Me, 0, "Ns. Corrispettivo n .")
             End If
             strDenom = strDenom + dttET.Rows(0).Item("et_numdoc").ToString
             ' A single-space series means the document has no series, so no "/series" suffix is
             ' added.
             If dttET.Rows(0).Item("et_serie").ToString <> " " Then strDenom = strDenom + "/" + dttET.Rows(0).Item("et_serie").ToString
-            strDenom = strDenom + tr(" del ") + NTSCDate(dttET.Rows(0).Item("et_datdoc")).ToShortDateString
+            strDenom = strDenom + oApp.Tr(Me, 0, " del ") + NTSCDate(dttET.Rows(0).Item("et_datdoc")).ToShortDateString
 
             strCodTributo = oCldBoll.GetSettingBus("BSPABOLL", "RECENT", ".", "DittaCodTrib", "1040", "", "1040")
 
@@ -418,13 +418,13 @@ Partial Public Class CLEPABOLL
 checkCodTrib:
             If strCodTributo = "" Then strCodTributo = "1040"
 
-            oEventArgs = New NTSEventArgs("INPUTBOX", tr("Indicare il codice tributo da riportare sull'F24 per il versamento della ritenuta di ") & NTSCDec(dttET.Rows(0).Item("et_ritenut")).ToString(oApp.FormatImporti))
+            oEventArgs = New NTSEventArgs("INPUTBOX", oApp.Tr(Me, 0, "Indicare il codice tributo da riportare sull'F24 per il versamento della ritenuta di ") & NTSCDec(dttET.Rows(0).Item("et_ritenut")).ToString(oApp.FormatImporti))
             oEventArgs.InputValue = strCodTributo
             ThrowRemoteEvent(oEventArgs)
             strCodTributo = Trim(oEventArgs.RetValue)
 
             If strCodTributo = "" Then
-                ThrowRemoteEvent(New NTSEventArgs("", tr("Codice tributo non impostato (oppure elaborazione annullata): l'F24 non verrà generato")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "Codice tributo non impostato (oppure elaborazione annullata): l'F24 non verrà generato")))
                 Return False
             End If
 
@@ -433,7 +433,7 @@ checkCodTrib:
             End If
 
             If dttTrib.Rows.Count = 0 Then
-                ThrowRemoteEvent(New NTSEventArgs("", tr("Codice tributo non corretto o non utilizzabile nella sezione ERARIO dell'F24")))
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 0, "Codice tributo non corretto o non utilizzabile nella sezione ERARIO dell'F24")))
                 dttTrib.Clear()
                 GoTo checkCodTrib
             End If

@@ -358,7 +358,7 @@ Partial Public Class CLEPABOLL
 				AddHandler oCleWord.RemoteEvent, AddressOf GestisciEventiEntityWord
 			End If
 
-			If Not oCleWord.Init(oApp, oScript) Then Return False
+			If Not oCleWord.Init(oApp, oScript, False, "", "") Then Return False
 
 			If Not LeggiRegistro() Then Return False
 

@@ -27,7 +27,7 @@ Partial Public Class CLEPABOLL
         Dim strMsg As String = ""
         Dim strMsgDestRif As String = ""
         Dim strXxconto As String = ""
-        Dim rTmp As CLS__LOG.NTSEventArgs
+        Dim rTmp As NTSEventArgs
         Try
             ' A zero code is accepted. It clears the cached customer data and the description and
             ' type, and leaves every other header field as it is.
@@ -38,7 +38,7 @@ Partial Public Class CLEPABOLL
                 Return True
             End If
             If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "ANAGRAC", "N", strXxconto, dttEt_conto) OrElse dttEt_conto Is Nothing OrElse dttEt_conto.Rows.Count <= 0 Then
-                ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", Me.oApp.Tr(Me, 130735608551375485, "Codice |" & NTSCInt(e.ProposedValue).ToString & "| non è un codice cliente valido.")))
+                ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 130735608551375485, "Codice |" & NTSCInt(e.ProposedValue).ToString & "| non è un codice cliente valido.")))
                 ' Putting the current value back into ProposedValue cancels the change, so the row
                 ' keeps its old customer.
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
@@ -49,7 +49,7 @@ Partial Public Class CLEPABOLL
             ' "5", the type the message calls 'Corrispettivo'.
             If Me.lConclpriv = NTSCInt(e.ProposedValue) And Me.lConclpriv <> 0 Then
                 If e.Row.Item("et_tipork").ToString <> "5" Then
-                    ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", Me.oApp.Tr(Me, 128661966561718750, "Il codice del conto privato generico '|" & lConclpriv & "|' è utilizzabile solo su documenti di tipo 'Corrispettivo'")))
+                    ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 128661966561718750, "Il codice del conto privato generico '|" & lConclpriv & "|' è utilizzabile solo su documenti di tipo 'Corrispettivo'")))
                     e.ProposedValue = e.Row.Item(e.Column.ColumnName)
                     Return False
                 End If
@@ -156,7 +156,7 @@ Partial Public Class CLEPABOLL
             End If
             ' The collected requests are "|"-separated and end with "|". That last separator is
             ' removed, e.g. "ChiediDest|VNoteConto:x|" becomes "ChiediDest|VNoteConto:x".
-            If strMsg <> "" Then ThrowRemoteEvent(New CLS__LOG.NTSEventArgs(strMsg.Substring(0, strMsg.Length - 1), ""))
+            If strMsg <> "" Then ThrowRemoteEvent(New NTSEventArgs(strMsg.Substring(0, strMsg.Length - 1), ""))
 
             e.Row("et_andescr1") = ""
             e.Row("et_andescr2") = ""
@@ -171,7 +171,7 @@ Partial Public Class CLEPABOLL
             ' After an error the function either rethrows or reports it and returns False, which
             ' rejects the change.
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(GestError(ex, Me, , Me.oApp.InfoError))
-            ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
         Finally
             dtt.Clear()
         End Try
@@ -199,7 +199,7 @@ Partial Public Class CLEPABOLL
                 ' is set. Either way the change is rejected.
                 If dtt.Rows.Count = 0 Then
                     e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                    ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", Me.oApp.Tr(Me, 127791222103750000, "Codice destinazione diversa inesistente (oppure codice cliente/fornitore non impostato)")))
+                    ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 127791222103750000, "Codice destinazione diversa inesistente (oppure codice cliente/fornitore non impostato)")))
                     Return False
                 End If
 
@@ -224,7 +224,7 @@ Partial Public Class CLEPABOLL
             Return True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(GestError(ex, Me, , Me.oApp.InfoError))
-            ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
         End Try
     End Function
 
@@ -252,7 +252,7 @@ Partial Public Class CLEPABOLL
             Return True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(GestError(ex, Me, , Me.oApp.InfoError))
-            ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
         Finally
             dttL.Clear()
         End Try
@@ -269,14 +269,14 @@ Partial Public Class CLEPABOLL
             ' A recurring reason is valid only for the year in et_annoc.
             If Not CType(Me.oCldBoll, CLDPABOLL).ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABCAUS", "N", strXx_codcaus, Nothing, NTSCStr(e.Row("et_annoc"))) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", Me.oApp.Tr(Me, 129690168118411196, "Il codice Causale ricorrente inserito non è valido per l'anno |" & NTSCStr(e.Row("et_annoc")) & "|")))
+                ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 129690168118411196, "Il codice Causale ricorrente inserito non è valido per l'anno |" & NTSCStr(e.Row("et_annoc")) & "|")))
                 Return False
             End If
             e.Row("xx_codcaus") = strXx_codcaus
             Return True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(GestError(ex, Me, , Me.oApp.InfoError))
-            ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
         End Try
     End Function
 
@@ -294,7 +294,7 @@ Partial Public Class CLEPABOLL
 
             If Not CType(Me.oCldBoll, CLDPABOLL).ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABRTAC", "N", "", dtt) Then
                 e.ProposedValue = e.Row.Item(e.Column.ColumnName)
-                ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", Me.oApp.Tr(Me, 129690169136852990, "Tipo assoggettamento ritenuta d'acconto")))
+                ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 129690169136852990, "Tipo assoggettamento ritenuta d'acconto")))
                 Return False
             End If
             ' The percentages are always copied from the withholding-tax table row, replacing
@@ -305,7 +305,7 @@ Partial Public Class CLEPABOLL
             Return True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(GestError(ex, Me, , Me.oApp.InfoError))
-            ThrowRemoteEvent(New CLS__LOG.NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , Me.oApp.InfoError)))
         Finally
             dtt.Clear()
         End Try

@@ -167,7 +167,7 @@ Partial Public Class CLEPABOLL
 
     End Function
 
-    Public Overridable Sub CambioDatiTestataInGriglia(ByVal nCodese As Integer, ByVal nControp As Integer, ByVal lCommeca As Integer, ByVal strSubcommeca As String)
+    Public Overridable Sub CambioDatiTestataInGriglia(ByVal nCodese As Integer, Optional ByVal nControp As Integer = 0, Optional ByVal lCommeca As Integer = 0, Optional ByVal strSubcommeca As String = "")
         Dim IndiceGrid As Integer = 0
 
         Try

@@ -397,7 +397,7 @@ Partial Public Class CLECXPRIA
         Try
             ' A date outside the open fiscal year is cleared. A valid one resets both period
             ' dates, and those assignments run BeforeColUpdate again for xx_datini and xx_datfin.
-            If Not TestEscomp(NTSCDate(e.ProposedValue).ToShortDateString) Then
+            If Not TestEscomp(NTSCDate(e.ProposedValue).ToShortDateString, e.Row.RowState = DataRowState.Added OrElse e.Row.RowState = DataRowState.Detached) Then
                 e.ProposedValue = System.DBNull.Value
             Else
                 e.Row("xx_datini") = e.ProposedValue

@@ -62,7 +62,7 @@ namespace SytaVan
 				ArrayList paramArray = new ArrayList(new object[] {strDitta, strCodart, lLotto, strLottox});
 				object objThis = this;
 				// A custom class may take over this check, and its result is returned unchanged.
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, ref objThis, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
 				{
 					functionReturnValue = Conversions.ToBoolean(objResult);
 					return functionReturnValue;
@@ -120,7 +120,7 @@ namespace SytaVan
 				}
 				strSql = strSql + " ORDER BY analotti.codditt, alo_codart, alo_lottox";
 				DataSet dsTmp = null;
-				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "ANALOTTI", ref dsTmp);
+				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "ANALOTTI", dsTmp);
 				return true;
 
 			}
@@ -341,7 +341,7 @@ namespace SytaVan
 				// on field 3 gives "B.3". xx_valore is an empty column that the caller fills.
 				strSql = "SELECT vallotti.*, CAST('' AS Text) AS xx_valore, alv_valcombo + '.' + cast(alv_ncampo as varchar(9)) as xx_combo  FROM vallotti " + " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND alv_codart = " + CLN__STD.CStrSQL(strValoCodart) + " AND alv_lotto = " + Conversions.ToString(lValoLotto) + " ORDER BY alv_codart, alv_lotto, alv_ncampo";
 				DataSet dsTmp = null;
-				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "VALLOTTI", ref dsTmp);
+				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "VALLOTTI", dsTmp);
 				return true;
 
 			}
@@ -372,7 +372,7 @@ namespace SytaVan
 					DataTable dttVallotti = ds.Tables["VALLOTTI"];
 					// Each row is matched by company, article, lot and field number, which
 					// together identify one vallotti row.
-					strSql = "UPDATE vallotti SET " + GetQueryUpdate(ref dttVallotti, ref dtrModifiche[i], "alv_", "") + " WHERE codditt = " + CLN__STD.CStrSQL(dtrModifiche[i]["codditt"]) + " AND alv_codart = " + CLN__STD.CStrSQL(dtrModifiche[i]["alv_codart"]) + " AND alv_lotto = " + Conversions.ToString(CLN__STD.NTSCInt(dtrModifiche[i]["alv_lotto"])) + " AND alv_ncampo = " + Conversions.ToString(CLN__STD.NTSCInt(dtrModifiche[i]["alv_ncampo"]));
+					strSql = "UPDATE vallotti SET " + GetQueryUpdate(dttVallotti, dtrModifiche[i], "alv_", "") + " WHERE codditt = " + CLN__STD.CStrSQL(dtrModifiche[i]["codditt"]) + " AND alv_codart = " + CLN__STD.CStrSQL(dtrModifiche[i]["alv_codart"]) + " AND alv_lotto = " + Conversions.ToString(CLN__STD.NTSCInt(dtrModifiche[i]["alv_lotto"])) + " AND alv_ncampo = " + Conversions.ToString(CLN__STD.NTSCInt(dtrModifiche[i]["alv_ncampo"]));
 					Execute(strSql);
 				}
 
@@ -449,7 +449,7 @@ namespace SytaVan
 				object objResult = default(object);
 				ArrayList paramArray = new ArrayList(new object[] {strDitta, strCodart, lLotto, nRecDeleted});
 				object objThis = this;
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, ref objThis, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
 				{
 					// A custom override reports its delete count back through the fourth parameter
 					// slot, so the count must be read from paramArray and not from the local.

@@ -12,21 +12,13 @@ Partial Public Class CLECRMAIM
     Inherits CLE__WORD
 
 #Region " Dichiarazioni Variabili"
-    ''' <summary>
-    ''' Set by column edits and by Duplica. Cleared after a successful save, duplicate or row
-    ''' restore. Read through RecordIsChanged.
-    ''' </summary>
-    Public bHasChanges As Boolean
+    ' bHasChanges (set by column edits and by Duplica, cleared after a successful save, duplicate
+    ' or row restore, read through RecordIsChanged) and the log fields strActLogProg,
+    ' strActLogNomOggLog, strActLogDesLog (passed to the write by Salva only when strActLog is
+    ' "-1") are declared in CLECRMAIM.vb.
     ' ditta corrente
 
     'Gestione LOG
-    ''' <summary>
-    ''' "-1" makes Salva pass the three log fields below to the write. Any other value writes the
-    ''' table with no log.
-    ''' </summary>
-    Public strActLogProg As String
-    Public strActLogNomOggLog As String
-    Public strActLogDesLog As String
 #End Region
 
 

@@ -14,7 +14,7 @@ Public Class CLE__MENU
 #Region " Variabili "
     Private oApp_P As CLE__APP = Nothing
     Public oCldMenu As CLD__MENU = Nothing
-    ''' <summary>The shared entity (CLELBMENU) that programs pass to their entities' Init; this start has none.</summary>
+    ''' <summary>The shared entity (CLELBMENU, part BELBMENU) that programs pass to their entities' Init; Init creates it.</summary>
     Public oCleComm As Object = Nothing
     ''' <summary>A value that a program leaves here for the one it opens.</summary>
     Public oParam As Object = Nothing
@@ -28,6 +28,13 @@ Public Class CLE__MENU
         oCldMenu = New CLD__MENU
         oCldMenu.Init(App)
         App.oMenu = Me
+        ' The shared entity, late bound (BELBMENU.dll, SytaVan.CLELBMENU), Init on the same CLE__APP.
+        Dim strErr As String = ""
+        If Not NTSIstanziaDll(App.ServerDir, App.NetDir, "BNMENU", "BELBMENU", oCleComm, strErr) Then
+            App.MsgBoxErr("Impossibile creare l'entità comune BELBMENU: " & strErr)
+            Return False
+        End If
+        oCleComm.Init(App, Nothing, Nothing, "", False, "", "")
         Return True
     End Function
 

@@ -12,6 +12,7 @@ Public Class CLE__CLDP
   Public strNomProg As String = ""
   Public Ditta As String = ""
   Public bAddNew As Boolean = False
+  Public strOpen As String = ""
   Public oParam As Object = Nothing
 
   Public strPar1 As String = ""

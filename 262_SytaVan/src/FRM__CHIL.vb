@@ -117,6 +117,12 @@ Partial Public Class FRM__CHIL
     End If
   End Sub
 
+  ''' <summary>A window shown inside a container (RunChild's ctlContenitore) is never activated: its first showing, after Load, stands for that.</summary>
+  Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+    MyBase.OnVisibleChanged(e)
+    If Visible AndAlso Not TopLevel AndAlso Not NTSActiveFirstOccured Then OnActivated(e)
+  End Sub
+
   ''' <summary>
   ''' After the window's KeyDown handlers, Enter in a field moves to the next control as Tab does,
   ''' unless the handlers took it (NTSKeyDownEnterNotEmulateTabNow) or the window switched it off;
@@ -217,7 +223,7 @@ Partial Public Class FRM__CHIL
         Case "MSG_CANCOK"
           e.RetValue = If(oApp.MsgBoxInfoOkCancel_DefOk(e.Message) = DialogResult.OK, "OK", "CANCEL")
         Case "INPUTBOX"
-          e.RetValue = oApp.InputBoxNew(e.Message, e.RetValue)
+          e.RetValue = oApp.InputBoxNew(e.Message, e.InputValue)
         Case "INPUTPWD"
           e.RetValue = oApp.InputBoxNew(e.Message, "", True)
         Case "SETFOCUS"

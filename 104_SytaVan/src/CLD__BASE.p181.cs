@@ -1,0 +1,36 @@
+// Members of CLD__BASE that part 181 (CLEPABOLL, through CLDPABOLL) calls: the defaults of a
+// table of a DataSet named apart from its database table, and parameter queries on the
+// connection that holds the open transaction.
+using System.Data;
+using System.Data.Common;
+namespace SytaVan
+{
+	public partial class CLD__BASE
+	{
+		/// <summary>
+		/// As SetTableDefaultValueFromDB(strTabella, ds), for the table strTabellaDs of ds that
+		/// holds the rows of the database table strTabellaDb.
+		/// </summary>
+		public virtual bool SetTableDefaultValueFromDB(string strTabellaDb, string strTabellaDs, DataSet ds)
+		{
+			// The defaults come from the column types of the DataSet table, as in the two-argument form.
+			return SetTableDefaultValueFromDB(strTabellaDs, ds);
+		}
+
+		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction); the rows it touched.</summary>
+		public virtual int ExecuteParConn(string strSQL, DbConnection dbConn, params object[] valori)
+		{
+			return ComandoPar(strSQL, dbConn, valori).ExecuteNonQuery();
+		}
+
+		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction), into a new DataTable.</summary>
+		public virtual DataTable OpenRecordsetParConn(string strSQL, DbConnection dbConn, params object[] valori)
+		{
+			DataTable dtt = new DataTable();
+			DbDataAdapter da = GetFactory(CLE__APP.DBTIPO.DBAZI).CreateDataAdapter();
+			da.SelectCommand = ComandoPar(strSQL, dbConn, valori);
+			da.Fill(dtt);
+			return dtt;
+		}
+	}
+}

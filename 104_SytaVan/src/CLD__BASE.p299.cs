@@ -1,0 +1,36 @@
+// The key of a code table by its name, for the ValCodiceDb of the data classes of 049/080
+// (CLDCGRIEF, CLDCGCORR in 299/300): TABxxxx is keyed by tb_codxxxx (described by tb_desxxxx),
+// ANAGRA by an_conto, TABANAZ and ANADITAC by the company itself.
+using System.Data;
+using System.Data.Common;
+using System.Globalization;
+namespace SytaVan
+{
+	public partial class CLD__BASE
+	{
+		/// <summary>
+		/// ValCodiceDb by the table's named key: true/false whether strCodice is there (its row in
+		/// dttOut); null when strTabella follows none of these names.
+		/// </summary>
+		public virtual bool? ValCodiceDbPerNome(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, DbConnection dbConn = null)
+		{
+			string strTab = strTabella.ToLower();
+			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTab + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
+			string strKey = null, strDes = null;
+			object oVal = strTipo == "N" ? (object)CLN__STD.NTSCDec(strCodice) : strCodice;
+			if (strTab == "tabanaz" || strTab == "anaditac") { strKey = "codditt"; oVal = strCodice; }
+			else if (strTab == "anagra") { strKey = "an_conto"; strDes = "an_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
+			{
+				strKey = "tb_cod" + strTab.Substring(3);
+				if (dttStru.Columns.Contains("tb_des" + strTab.Substring(3))) strDes = "tb_des" + strTab.Substring(3);
+			}
+			if (strKey == null) return null;
+			string strSQL = "SELECT * FROM " + strTab + " WHERE " + strKey + " = @p0";
+			if (strKey != "codditt" && dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = @p1";
+			dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta);
+			strDescr = dttOut.Rows.Count > 0 && strDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][strDes]) : "";
+			return dttOut.Rows.Count > 0;
+		}
+	}
+}

@@ -1,0 +1,106 @@
+Imports Xunit
+
+''' <summary>186: the analytic journal in double entry (CLECXPRIA on CLE__BASN and CLDCXPRIA, part 316).</summary>
+Public Class CxpriaTest
+  Private lstMsg As New List(Of String)
+  Private oCle As CLECXPRIA
+  Private lstUndo As New List(Of String)
+
+  Private Sub Sql(ByVal strSQL As String)
+    oCle.oCldPria.Execute(strSQL)
+  End Sub
+
+  ''' <summary>Adds a row unless one matches strWhere; what it adds goes again at the end.</summary>
+  Private Sub Riga(ByVal strTabella As String, ByVal strWhere As String, ByVal strInsert As String)
+    If oCle.oCldPria.OpenRecordset("SELECT * FROM " & strTabella & " WHERE " & strWhere).Rows.Count > 0 Then Exit Sub
+    Sql("INSERT INTO " & strTabella & " " & strInsert)
+    lstUndo.Add("DELETE FROM " & strTabella & " WHERE " & strWhere)
+  End Sub
+
+  ''' <summary>The entity as the program drives it: Init, the company's data and its fiscal year 2024 (rows the test makes).</summary>
+  Private Function Entity() As CLECXPRIA
+    oCle = New CLECXPRIA
+    Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    Dim oPcca As Object = oCle.oCldPria.OpenRecordset("SELECT tb_azcodpcca FROM tabanaz WHERE codditt = 'DEMO'").Rows(0)(0)
+    Sql("UPDATE tabanaz SET tb_azcodpcca = 'T186' WHERE codditt = 'DEMO'")
+    lstUndo.Add("UPDATE tabanaz SET tb_azcodpcca = " & If(IsDBNull(oPcca), "NULL", CLN__STD.CStrSQL(oPcca)) & " WHERE codditt = 'DEMO'")
+    Riga("tabpeca", "tb_codpeca = 1", "(tb_codpeca) VALUES (1)")
+    Riga("tabpecx", "codditt = 'DEMO'", "(codditt, tb_dcontocoll, tb_acontocoll) VALUES ('DEMO', 91861, 91862)")
+    Riga("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024", "(codditt, tb_codesco, tb_dtineser, tb_dtfieser, tb_gestcadp) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31', 'S')")
+    Riga("tabcaca", "codditt = 'DEMO' AND tb_codcaca = 9186", "(codditt, tb_codcaca, tb_descaca, tb_pdoppia, tb_codpcca, tb_dval, tb_aval) VALUES ('DEMO', 9186, 'Giroconto prova', 'E', 'T186', 'S', 'S')")
+    Riga("anagca", "codditt = 'DEMO' AND ac_conto = 91861", "(codditt, ac_conto, ac_descr1, ac_accperi) VALUES ('DEMO', 91861, 'Costi prova', 'N')")
+    Riga("anagca", "codditt = 'DEMO' AND ac_conto = 91862", "(codditt, ac_conto, ac_descr1, ac_accperi) VALUES ('DEMO', 91862, 'Ricavi prova', 'N')")
+    Assert.True(oCle.LeggiDatiDitta(Ditta, New DataTable, New DataTable))
+    oCle.oCldPria.ValCodiceDb("2024", Ditta, "TABESCO", "N", "", oCle.dttTabesco)
+    Return oCle
+  End Function
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM priana2 WHERE pa2_codcaca = 9186")
+    For i As Integer = lstUndo.Count - 1 To 0 Step -1
+      Sql(lstUndo(i))
+    Next
+  End Sub
+
+  <Fact>
+  Public Sub Salva_NuovaRegistrazioneScriveDareEAvere()
+    Try
+      Entity()
+      Dim ds As New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      Dim dtt As DataTable = ds.Tables("PRIANA2")
+      ' The form gives new rows the date it shows.
+      oCle.strDatregNewRow = New Date(2024, 6, 15).ToShortDateString
+      Dim dtr As DataRow = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr!pa2_datreg = New Date(2024, 6, 15)
+      dtr!pa2_codcaca = 9186
+      dtr!pa2_conto = 91861
+      dtr!xx2_conto = 91862
+      dtr!pa2_importoda = 120D
+      dtr!xx2_importoda = 120D
+      Assert.True(oCle.Salva(False), String.Join(" | ", lstMsg))
+      Dim dttDb As DataTable = oCle.oCldPria.OpenRecordset("SELECT pa2_rigarg, pa2_conto, pa2_importoda, pa2_progr FROM priana2 WHERE pa2_codcaca = 9186 ORDER BY pa2_rigarg")
+      Assert.Equal(2, dttDb.Rows.Count)
+      Assert.Equal(91861, CLN__STD.NTSCInt(dttDb.Rows(0)!pa2_conto))
+      Assert.Equal(91862, CLN__STD.NTSCInt(dttDb.Rows(1)!pa2_conto))
+      Assert.Equal(120D, CLN__STD.NTSCDec(dttDb.Rows(1)!pa2_importoda))
+      Assert.Equal(CLN__STD.NTSCInt(dttDb.Rows(0)!pa2_progr), CLN__STD.NTSCInt(dttDb.Rows(1)!pa2_progr))
+      ' Read again, the two sides are one row.
+      ds = New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      Assert.Equal(1, ds.Tables("PRIANA2").Rows.Count)
+      Assert.Equal(91862, CLN__STD.NTSCInt(ds.Tables("PRIANA2").Rows(0)!xx2_conto))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+  <Fact>
+  Public Sub Salva_RifiutaRegistrazioneSenzaContoAvere()
+    Try
+      Entity()
+      Dim ds As New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      oCle.strDatregNewRow = New Date(2024, 6, 15).ToShortDateString
+      Dim dtt As DataTable = ds.Tables("PRIANA2")
+      Dim dtr As DataRow = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr!pa2_datreg = New Date(2024, 6, 15)
+      dtr!pa2_codcaca = 9186
+      dtr!pa2_conto = 91861
+      dtr!pa2_importoda = 50D
+      Assert.False(oCle.Salva(False))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Conto AVERE obbligatorio"))
+      Assert.Equal(0, oCle.oCldPria.OpenRecordset("SELECT pa2_progr FROM priana2 WHERE pa2_codcaca = 9186").Rows.Count)
+      ' A reason that doesn't post both sides is refused.
+      lstMsg.Clear()
+      Sql("UPDATE tabcaca SET tb_pdoppia = 'D' WHERE codditt = 'DEMO' AND tb_codcaca = 9186")
+      Dim strDes As String = ""
+      Assert.False(oCle.CheckCausale(9186, strDes))
+      Assert.Contains(lstMsg, Function(s) s.Contains("sia il DARE che l'AVERE"))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class

@@ -1,0 +1,63 @@
+Imports Xunit
+
+''' <summary>064: the numerators window FRM__NUME (BN__NUME) on CLE__NUME (190) and CLD__NUME, opened through RunChild.</summary>
+Public Class NumeFormTest
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+    Return oCld
+  End Function
+
+  ''' <summary>Picks the quotations' numbering (Q) in the list and writes a new row of year nAnno from the toolbar.</summary>
+  Private Sub NuovoNumeratore(ByVal frm As Object, ByVal nAnno As Integer)
+    frm.liTipo.SelectedValue = "Q"
+    Application.DoEvents()
+    Assert.Equal("Q", frm.strTipoSelected)
+    frm.tlbNuovo.PerformClick()
+    Dim drv As DataRowView = DirectCast(frm.dcNume.Current, DataRowView)
+    drv("tb_numserie") = "Z9"
+    drv("tb_numcodl") = nAnno
+    drv("tb_numprog") = 41
+    frm.tlbSalva.PerformClick()
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_NuovoNumeratore_EInTabnuma()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        NuovoNumeratore(frm, 2031)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'Q' AND tb_numserie = 'Z9' AND tb_numcodl = 2031")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(41, NTSCInt(dtt.Rows(0)!tb_numprog))
+        ' The next number of the series follows the saved one.
+        Assert.Equal(42, oCld.LegNuma(Ditta, "Q", "Z9", 2031))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_AnnoFuoriIntervallo_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleNume, CLE__NUME).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        NuovoNumeratore(frm, 1800)
+        Assert.Contains(lstMsg, Function(s) s.Contains("1900"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'").Rows.Count)
+      Finally
+        frm.dsNume.RejectChanges()
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,110 @@
+Imports Xunit
+
+''' <summary>049: grouping open instalments into one (CLECGRIEF on CLE__BASN and CLDCGRIEF, part 299), as its form drives it.</summary>
+Public Class RiefTest
+  Private Const Conto As Integer = 93010001
+  Private lstMsg As New List(Of String)
+  Private oCle As CLECGRIEF
+  Private lstPulizia As New List(Of String)
+
+  Private Function D(ByVal nAnno As Integer, ByVal nMese As Integer, ByVal nGiorno As Integer) As String
+    Return New Date(nAnno, nMese, nGiorno).ToShortDateString
+  End Function
+
+  Private Sub Sql(ByVal strSQL As String)
+    oCle.oCldRief.Execute(strSQL)
+  End Sub
+
+  ''' <summary>Inserts a settings row only where none stands, and removes it after the test.</summary>
+  Private Sub SeManca(ByVal strTab As String, ByVal strWhere As String, ByVal strInsert As String)
+    If oCle.oCldRief.OpenRecordset("SELECT * FROM " & strTab & " WHERE " & strWhere).Rows.Count = 0 Then
+      Sql(strInsert)
+      lstPulizia.Add("DELETE FROM " & strTab & " WHERE " & strWhere)
+    End If
+  End Sub
+
+  Private Sub Prepara()
+    oCle = New CLECGRIEF
+    Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    Pulisci()
+    SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024",
+            "INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31')")
+    SeManca("tabpecg", "codditt = 'DEMO' AND tb_codpecg = 1",
+            "INSERT INTO tabpecg (codditt, tb_codpecg, tb_cauraggef, tb_contreff, tb_coneff) VALUES ('DEMO', 1, 9301, 0, 93019999)")
+    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9301, 'Raggruppamento RB', 'X', ' ')")
+    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9302, 'Giroconto', 'G', ' ')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden, an_codbanc, an_agente, an_abi, an_cab) " &
+        "VALUES ('DEMO', " & Conto & ", 'C', 'Cliente raggruppamento', 'S', 'S', 0, 0, 3069, 1600)")
+    For Each r As Object() In New Object()() {New Object() {93011, 100, 10}, New Object() {93012, 50, 20}}
+      Sql("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+          "sc_tippaga, sc_codpaga, sc_integr, sc_datreg, sc_numreg, sc_codvalu, sc_cambio, sc_flsaldato, sc_abi, sc_cab, sc_controp) VALUES ('DEMO', " & Conto & ", 2024, ' ', " &
+          r(0).ToString & ", 1, '2024-03-" & r(2).ToString & "', 'D', " & r(1).ToString & ", " & r(1).ToString & ", 0, 0, 2, 0, 'N', '2024-01-15', 1, 0, 0, 'N', 0, 0, 0)")
+    Next
+  End Sub
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+    Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
+    Sql("DELETE FROM ttstrief WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    Sql("DELETE FROM tabcauc WHERE codditt = 'DEMO' AND tb_codcauc IN (9301, 9302)")
+    For Each s As String In lstPulizia
+      Sql(s)
+    Next
+    lstPulizia.Clear()
+  End Sub
+
+  Private Function Elabora(ByVal nCausale As Integer, ByVal lContoA As Integer) As Boolean
+    Dim lNumpar As Integer = 93001
+    Return oCle.Elabora(nCausale, D(2024, 3, 31), D(2024, 3, 31), lNumpar, "Z", Conto, lContoA, 0, 999, 0D, False, False, False, "C", "2",
+                        D(2024, 3, 1), D(2024, 3, 31), False, "N", "Raggruppamento RB")
+  End Function
+
+  <Fact>
+  Public Sub Elabora_RaggruppaLeScadenzeInUnaNuova()
+    Prepara()
+    Try
+      Dim nCausale As Integer = 0
+      Assert.True(oCle.LeggiDatiDitta(Ditta, nCausale))
+      Assert.True(Elabora(9301, Conto), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = oCle.oCldRief.OpenRecordset("SELECT sc_numpar, sc_importo, sc_darave, sc_flsaldato, sc_alfpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " ORDER BY sc_numpar")
+      Assert.Equal(3, dtt.Rows.Count)
+      ' The two instalments are closed, the new one (partita 2024/Z/93001) carries their total.
+      Assert.Equal(93001, NTSCInt(dtt.Rows(0)!sc_numpar))
+      Assert.Equal(150D, NTSCDec(dtt.Rows(0)!sc_importo))
+      Assert.Equal("D", dtt.Rows(0)!sc_darave.ToString)
+      Assert.Equal("N", dtt.Rows(0)!sc_flsaldato.ToString)
+      Assert.Equal("S", dtt.Rows(1)!sc_flsaldato.ToString)
+      Assert.Equal("S", dtt.Rows(2)!sc_flsaldato.ToString)
+      ' Its registration: two closing rows on the A side and the total row on D.
+      Dim dttPn As DataTable = oCle.oCldRief.OpenRecordset("SELECT pn_riga, pn_darave, pn_importo FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto & " ORDER BY pn_riga")
+      Assert.Equal(3, dttPn.Rows.Count)
+      Assert.Equal("A", dttPn.Rows(0)!pn_darave.ToString)
+      Assert.Equal(-100D, NTSCDec(dttPn.Rows(0)!pn_importo))
+      Assert.Equal("D", dttPn.Rows(2)!pn_darave.ToString)
+      Assert.Equal(150D, NTSCDec(dttPn.Rows(2)!pn_importo))
+      ' Run again: nothing is left to group.
+      lstMsg.Clear()
+      Assert.False(Elabora(9301, Conto))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Non esistono scadenze da trattare"))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Elabora_RifiutaCausaleEContiFuoriOrdine()
+    Prepara()
+    Try
+      Assert.True(oCle.LeggiDatiDitta(Ditta, 0))
+      Assert.False(Elabora(9302, Conto))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Causale non di tipo Saldo scadenze"))
+      Assert.False(Elabora(9301, Conto - 1))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Il codice conto DA deve essere inferiore al codice conto A"))
+      Assert.Equal(0, oCle.oCldRief.OpenRecordset("SELECT * FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto).Rows.Count)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class

@@ -1,0 +1,74 @@
+Imports Xunit
+
+''' <summary>056: the packing list entity (CLEVEPACK on CLDVEPACK of 184), as its form drives it, with the common entity (CLELBMENU) as oCleComm.</summary>
+Public Class VepackTest
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity(ByRef ds As DataSet) As CLEVEPACK
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oCle As New CLEVEPACK
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "TESTPAC", False, "", ""))
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    oCle.oCldPack.Execute("DELETE FROM testpac WHERE codditt = 'DEMO' AND tp_serie = 'Z' AND tp_numdoc = 7401")
+    oCle.oCldPack.Execute("DELETE FROM movpac WHERE codditt = 'DEMO' AND mp_serie = 'Z' AND mp_numdoc = 7401")
+    ' The rows' table comes first (CreaMovPac), then the header's with the handlers (ApriNuovoPac).
+    Dim dttMovPac As DataTable = Nothing
+    Assert.True(oCle.CreaMovPac(dttMovPac))
+    ds = New DataSet
+    ds.Tables.Add(dttMovPac)
+    Assert.True(oCle.ApriNuovoPac(Ditta, ds))
+    ' The list's keys and the rows' numbering step, as the form sets them on a new list.
+    oCle.lAnnoPack = 2026 : oCle.strSeriePack = "Z" : oCle.lNumPack = 7401 : oCle.lIncremContatoreRiga = 1
+    Dim dtr As DataRow = ds.Tables("TESTPAC").NewRow
+    ds.Tables("TESTPAC").Rows.Add(dtr)
+    dtr!tp_anno = 2026 : dtr!tp_serie = "Z" : dtr!tp_numdoc = 7401 : dtr!tp_datdoc = New Date(2026, 3, 2)
+    Return oCle
+  End Function
+
+  <Fact>
+  Public Sub Salva_NuovaPackingList_ConvertitaEInTabella()
+    Dim ds As DataSet = Nothing
+    Dim oCle As CLEVEPACK = Entity(ds)
+    oCle.oCldPack.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZ056A'")
+    oCle.oCldPack.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_confez2, ar_qtacon2, ar_pesonet, ar_pesolor) VALUES ('DEMO', 'ZZ056A', 'Scatola di prova', 'PZ', 'CF', 12, 0.5, 0.75)")
+    Dim dtr As DataRow = ds.Tables("MOVPAC").NewRow
+    ds.Tables("MOVPAC").Rows.Add(dtr)
+    dtr!mp_codart = "zz056a"
+    dtr!mp_unmis = "CF"
+    ' 3 packages of 12 make 36 pieces, through the common entity's conversion.
+    dtr!mp_colli = 3
+    Assert.Equal(36D, CDec(dtr!mp_quant))
+    Assert.Equal(18D, CDec(dtr!mp_pesonetto))
+    Assert.True(oCle.SalvaTestPac(False, True))
+    Assert.True(oCle.SalvaMovpac(False))
+    Dim dtt As DataTable = oCle.oCldPack.OpenRecordset("SELECT mp_riga, mp_codart, mp_descr, mp_quant FROM movpac WHERE codditt = 'DEMO' AND mp_anno = 2026 AND mp_serie = 'Z' AND mp_numdoc = 7401")
+    Assert.Equal(1, dtt.Rows.Count)
+    Assert.Equal("ZZ056A", dtt.Rows(0)!mp_codart.ToString)
+    Assert.Equal("Scatola di prova", dtt.Rows(0)!mp_descr.ToString)
+    Assert.Equal(36D, CDec(dtt.Rows(0)!mp_quant))
+    ' Deleting the header deletes its rows.
+    Assert.True(oCle.CancellaPac(ds.Tables("TESTPAC")))
+    Assert.Equal(0, oCle.oCldPack.OpenRecordset("SELECT mp_riga FROM movpac WHERE codditt = 'DEMO' AND mp_serie = 'Z' AND mp_numdoc = 7401").Rows.Count)
+    oCle.oCldPack.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZ056A'")
+  End Sub
+
+  <Fact>
+  Public Sub Salva_RifiutaListaVuotaODataFuoriAnno()
+    Dim ds As DataSet = Nothing
+    Dim oCle As CLEVEPACK = Entity(ds)
+    Assert.False(oCle.SalvaTestPac(False, True))
+    Assert.Contains(lstMsg, Function(s) s.Contains("Inserire almeno una riga nel corpo."))
+    ' An unknown article is refused on the row; the header's date out of its year at save.
+    Dim dtr As DataRow = ds.Tables("MOVPAC").NewRow
+    ds.Tables("MOVPAC").Rows.Add(dtr)
+    dtr!mp_codart = "ZZ056NONCE"
+    Assert.Equal("", dtr!mp_codart.ToString)
+    Assert.Contains(lstMsg, Function(s) s.Contains("Codice articolo inesistente."))
+    ds.Tables("TESTPAC").Rows(0)!tp_datdoc = New Date(2025, 12, 31)
+    Assert.False(oCle.SalvaTestPac(False, True))
+    Assert.Contains(lstMsg, Function(s) s.Contains("La data documento non è compresa nell'anno indicato."))
+    Assert.Equal(0, oCle.oCldPack.OpenRecordset("SELECT tp_numdoc FROM testpac WHERE codditt = 'DEMO' AND tp_serie = 'Z' AND tp_numdoc = 7401").Rows.Count)
+  End Sub
+End Class
