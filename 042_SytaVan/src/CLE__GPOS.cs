@@ -72,7 +72,7 @@ namespace SytaVan
                 if (!ocldBase.ValCodiceDb(lCodicePOS.ToString(), strDitta, "TABCPOS", "N", ref strErrore, ref dttPOS))
                 {
                     evArgs = new NTSEventArgs("", oApp.Tr(ref objThis, 130906733978759174, "POS non codificato. Impossibile procedere con l'inizializzazione."));
-                    ThrowRemoteEvent(ref evArgs);
+                    ThrowRemoteEvent(evArgs);
                     // The table is reset to empty, so VerificaPosInizializzato rejects all
                     // commands until a valid POS is loaded.
                     dttPOS = new DataTable();
@@ -87,7 +87,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -127,7 +127,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -162,7 +162,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -187,7 +187,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -212,7 +212,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -237,7 +237,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -268,7 +268,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
 
@@ -293,7 +293,7 @@ namespace SytaVan
                     ((Timer)sender).Dispose();
                     sender = null;
                     evArgs = new NTSEventArgs("POS_ERROR", oApp.Tr(ref objThis, 130906769696985340, "Il POS non ha risposto entro il tempo previsto."));
-                    ThrowRemoteEvent(ref evArgs);
+                    ThrowRemoteEvent(evArgs);
                     return;
                 }
 
@@ -336,7 +336,7 @@ namespace SytaVan
                 if (arrEsitoPos["ESITO_COMANDO"] != "OK" || arrEsitoPos["ESITO_TRANSAZ"] != "00")
                 {
                     evArgs = new NTSEventArgs("POS_ERROR", arrEsitoPos["ERROR_DESCRIZ"]);
-                    ThrowRemoteEvent(ref evArgs);
+                    ThrowRemoteEvent(evArgs);
                     return;
                 }
 
@@ -361,7 +361,7 @@ namespace SytaVan
                 // On success the payload has the form "CodPaga=<n>;", for example "CodPaga=0;"
                 // when no code was chosen.
                 evArgs = new NTSEventArgs("POS_OK", "CodPaga=" + codicePagamentoPOS + ";");
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
             }
             catch (Exception exc)
             {
@@ -369,7 +369,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
         }
@@ -388,7 +388,7 @@ namespace SytaVan
                 if (dttPOS.Rows.Count == 0)
                 {
                     evArgs = new NTSEventArgs("", oApp.Tr(ref objThis, 130906739825587709, "Prima inizializzare il POS."));
-                    ThrowRemoteEvent(ref evArgs);
+                    ThrowRemoteEvent(evArgs);
                     return false;
                 }
 
@@ -400,7 +400,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return false;
@@ -426,7 +426,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
             return TipoPagamentoPOS.GestitoDaPOS;
@@ -456,7 +456,7 @@ namespace SytaVan
                     throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
 
                 NTSEventArgs evArgs = new NTSEventArgs("", CLN__STD.GestError(exc, ref objThis, "", oApp.InfoError));
-                ThrowRemoteEvent(ref evArgs);
+                ThrowRemoteEvent(evArgs);
                 exc = null;
             }
 

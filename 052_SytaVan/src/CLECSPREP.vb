@@ -90,7 +90,7 @@ Public Class CLECSPREP
         ' Events raised by the Word entity are passed on through this class's own RemoteEvent, so
         ' the UI needs to listen to a single source.
         AddHandler oCleWord.RemoteEvent, AddressOf GestisciEventiEntityWord
-        If Not oCleWord.Init(oApp, oScript) Then
+        If Not oCleWord.Init(oApp, oScript, False, "", "") Then
             Return False
         End If
         '=========================================
@@ -214,7 +214,7 @@ Public Class CLECSPREP
         Try
             ' nRow indexes the rows that match strFilter, not the whole table. Only that row's
             ' changes are undone, yet both flags are cleared.
-            dsShared.Tables(strNomeTabella).Select(strFilter).Item(nRow).RejectChanges()
+            dsShared.Tables(strNomeTabella).Select(strFilter)(nRow).RejectChanges()
             bHasChanges = False
             bNew = False
             Ripristina = True
@@ -1455,7 +1455,7 @@ Public Class CLECSPREP
 
     Public Overridable Function LqprRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
-            dsLqprShared.Tables("NNPREQPRO").Select(strFilter).Item(nRow).RejectChanges()
+            dsLqprShared.Tables("NNPREQPRO").Select(strFilter)(nRow).RejectChanges()
             bLqprHasChanges = False
             Return True
         Catch ex As Exception

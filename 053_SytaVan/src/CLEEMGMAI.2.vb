@@ -274,7 +274,7 @@ Partial Public Class CLEEMGMAI
           locSw = New IO.StreamWriter(sslStream)
           locSr = New IO.StreamReader(sslStream, True)
 
-          If Not GestioneErrorePOP3(, locSr) Then
+          If Not GestioneErrorePOP3("", locSr) Then
             Return False
           End If
 
@@ -296,12 +296,12 @@ Partial Public Class CLEEMGMAI
             strEmail = "RECENT:" & strEmail
           End If
           InviaRichiestaPOP3("USER " & strEmail, locSw)
-          If Not GestioneErrorePOP3(, locSr) Then Return False
+          If Not GestioneErrorePOP3("", locSr) Then Return False
           System.Threading.Thread.Sleep(500)
           'password normale
           Decodifica(strPassCript)
           InviaRichiestaPOP3("PASS " & strPassCript, locSw)
-          If Not GestioneErrorePOP3(, locSr) Then Return False
+          If Not GestioneErrorePOP3("", locSr) Then Return False
         Else
 
           lPosIni = strAck.IndexOf("<")
@@ -313,7 +313,7 @@ Partial Public Class CLEEMGMAI
             strIdSeparator = strAck.Substring(lPosIni, (lPosFin - lPosIni) + 1) & strPassCript
             strAckRead = System.Convert.ToBase64String((New System.Security.Cryptography.MD5CryptoServiceProvider).ComputeHash((New System.Text.UnicodeEncoding).GetBytes(strIdSeparator)))
             InviaRichiestaPOP3("APOP " & strEmail & " " & strAckRead, locSw)
-            If Not GestioneErrorePOP3(, locSr) Then Return False
+            If Not GestioneErrorePOP3("", locSr) Then Return False
           Else
             strLastError = oApp.Tr(Me, 129134653705500177, "Password sicura non supportata dal server.")
             Return False

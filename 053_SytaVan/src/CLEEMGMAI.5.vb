@@ -52,7 +52,7 @@ Partial Public Class CLEEMGMAI
             Dim v() As Object = {strMsg, nAllegato, dttInfo1, dttAllegatoTmp1, dttBoundary1, dttEmail1, dttDest1}
             Dim args As New System.Collections.ArrayList(v)
             Dim result As Object = Nothing
-            If CustomClass.CheckInvokeCustomFunction(Me, System.Reflection.MethodInfo.GetCurrentMethod, args, result) Then
+            If CLN__STD.CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodInfo.GetCurrentMethod, args, result) Then
                 nAllegato = NTSCInt(args.Item(1))
                 dttInfo1 = DirectCast(args.Item(2), DataTable)
                 dttAllegatoTmp1 = DirectCast(args.Item(3), DataTable)

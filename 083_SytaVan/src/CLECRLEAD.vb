@@ -10,7 +10,7 @@ Imports SytaVan.CLN__STD
 ''' writes through CLDCRLEAD.
 ''' </summary>
 Public Class CLECRLEAD
-    Inherits CLE__BASE
+    Inherits CLE__BASN
     Public oCldLead As CLDCRLEAD
     Public bNonProporreSiglaRic As Boolean = False
     Public bHasChangesOrga As Boolean = False
@@ -85,8 +85,8 @@ Public Class CLECRLEAD
 
     Public dttOrgaOld As DataTable = Nothing
 
-    Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, Optional ByVal bRemoting As Boolean = False _
-                                   , Optional ByVal strRemoteServer As String = "", Optional ByVal strRemotePort As String = "") As Boolean
+    Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, ByVal bRemoting As Boolean _
+                                   , ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
 
         ' Only the generic default name is replaced, so a name already set by a derived class is
         ' kept.
@@ -127,7 +127,7 @@ Public Class CLECRLEAD
             ' A custom class can take over this method. When CheckInvokeCustomFunction reports
             ' that it ran, its callback value, converted to Integer, is returned and the standard
             ' numbering is skipped.
-            Dim bCustomInvokeResult As Boolean = CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod, arrParameters, mycallbackobj)
+            Dim bCustomInvokeResult As Boolean = CheckInvokeCustomFunction(CBool(CustomClass), Me, System.Reflection.MethodBase.GetCurrentMethod, arrParameters, mycallbackobj)
             If bCustomInvokeResult = True Then
                 Return NTSCInt(mycallbackobj)
             End If
@@ -202,9 +202,9 @@ Public Class CLECRLEAD
 
                 '****n-tuple
                 lCodleadIn = LegNuma("C8", " ", 0)
-                ' The new lead's code is the value returned by AggNuma for type "C8", blank series
-                ' and year 0. The overload then passes 0 as lCod too.
-                lCodleadIn = AggNuma("C8", " ", 0)
+                ' The new lead's code is the next number of type "C8" (blank series, year 0), which
+                ' AggNuma records as the counter's last.
+                lCodleadIn = AggNuma("C8", " ", 0, lCodleadIn)
                 dsShared.Tables("LEADS").Rows(0).Item("le_codlead") = lCodleadIn
                 dsShared.Tables("LEADS").Rows(0).Item("le_agente") = oCldLead.GetAgenteOperatore(strDittaCorrente, oApp.User.Nome)
 

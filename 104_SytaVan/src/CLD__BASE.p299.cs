@@ -1,6 +1,6 @@
-// The key of a code table by its name, for the ValCodiceDb of the data classes of 049/080
-// (CLDCGRIEF, CLDCGCORR in 299/300): TABxxxx is keyed by tb_codxxxx (described by tb_desxxxx),
-// ANAGRA by an_conto, TABANAZ and ANADITAC by the company itself.
+// The key of a code table by its name, for ValCodiceDb: TABxxxx is keyed by tb_codxxxx (described
+// by tb_desxxxx), the masters by their code (ANAGRA an_conto, ARTICO ar_codart, ORGANIG og_progr,
+// COMMESS co_comme, ANAGCA ac_conto), TABANAZ and ANADITAC by the company itself.
 using System.Data;
 using System.Data.Common;
 using System.Globalization;
@@ -20,6 +20,10 @@ namespace SytaVan
 			object oVal = strTipo == "N" ? (object)CLN__STD.NTSCDec(strCodice) : strCodice;
 			if (strTab == "tabanaz" || strTab == "anaditac") { strKey = "codditt"; oVal = strCodice; }
 			else if (strTab == "anagra") { strKey = "an_conto"; strDes = "an_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "artico") { strKey = "ar_codart"; strDes = "ar_descr"; oVal = strCodice; }
+			else if (strTab == "organig") { strKey = "og_progr"; strDes = "og_descont"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "commess") { strKey = "co_comme"; strDes = "co_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "anagca") { strKey = "ac_conto"; strDes = "ac_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
 			{
 				strKey = "tb_cod" + strTab.Substring(3);

@@ -451,7 +451,7 @@ Public Class CLETFSCEC
             'Calcola il numero progressivo
             e.Row("sc_progr") = ocldBase.LegNuma(Me.strDittaCorrente, "SC", " ", 0, True)
             'Incrementa il numero a rollback 
-            oCldScec.AggNuma(Me.strDittaCorrente, "SC", " ", 0, e.Row("sc_progr"))
+            oCldScec.AggNuma(Me.strDittaCorrente, "SC", " ", 0, e.Row("sc_progr"), True, True)
             e.Row("sc_integr") = strPnint
             e.Row("sc_codvalu") = nValuta
 
@@ -685,7 +685,7 @@ Public Class CLETFSCEC
         Dim strAlfa As String = ""
 
         Try
-            strAlfa = TestSerieMaxLen(NTSCStr(e.ProposedValue))
+            strAlfa = TestSerieMaxLen(NTSCStr(e.ProposedValue), False)
 
             If strAlfa <> NTSCStr(e.ProposedValue) Then e.ProposedValue = strAlfa
 
@@ -1048,7 +1048,7 @@ Public Class CLETFSCEC
         Dim strAlfa As String = ""
 
         Try
-            strAlfa = TestSerieMaxLen(NTSCStr(e.ProposedValue))
+            strAlfa = TestSerieMaxLen(NTSCStr(e.ProposedValue), False)
 
             If strAlfa <> NTSCStr(e.ProposedValue) Then e.ProposedValue = strAlfa
 
@@ -1362,7 +1362,7 @@ Public Class CLETFSCEC
     ''' After the base restore, InitVars sets nValuta back to 0 and strPnint to "N", whatever the
     ''' restored rows hold.
     ''' </summary>
-    Public Overrides Function Ripristina(ByVal nRow As Integer, Optional ByVal strFilter As String = "") As Boolean
+    Public Overrides Function Ripristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
 
             MyBase.Ripristina(nRow, strFilter)
@@ -1507,7 +1507,7 @@ Public Class CLETFSCEC
 
             ' VAT, expenses and currency amounts are passed as zero, so the whole dTotdoc is split
             ' as a plain total.
-            nNumscad = CType(oCleComm, CLELBMENU).CalcolaScad(strDittaCorrente, oParamScad.nCodpaga, oParamScad.strDatrif, _
+            nNumscad = CType(oCleLbmenu, CLELBMENU).CalcolaScad(strDittaCorrente, oParamScad.nCodpaga, oParamScad.strDatrif, _
                                                               oParamScad.dTotfat, oParamScad.dTotfatval, _
                                                               oParamScad.dIva, oParamScad.dIvaval, _
                                                               oParamScad.dSpese, oParamScad.dSpeseval, _

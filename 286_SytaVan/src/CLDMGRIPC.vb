@@ -197,8 +197,8 @@ Public Class CLDMGRIPC
     End Function
 
     ''' <summary>
-    ''' The price of the condition the list had before strData (the one the run closes) for the band
-    ''' dDaQuant to dAQuant, in dPrezzo; False when there is none.
+    ''' The price of the condition the list had before strData (the one the run closes) whose band holds
+    ''' dDaQuant, in dPrezzo; False when there is none.
     ''' </summary>
     Public Overridable Function SelezionaListinoNonAggiornato(ByVal strDitta As String, ByVal strCodart As String, ByVal nCodlavo As Integer, ByVal lConto As Integer, ByVal lCoddest As Integer, _
                                                               ByVal nCodvalu As Integer, ByVal strTipo As String, ByVal nListino As Integer, ByVal strData As String, ByVal dtScad As Date, _

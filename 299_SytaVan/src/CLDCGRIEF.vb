@@ -16,16 +16,6 @@ Public Class CLDCGRIEF
     MyBase.Init(Applic)
   End Sub
 
-  ''' <summary>A code is looked up by the key its table is named for (CLD__BASE.ValCodiceDbPerNome), else as the base does.</summary>
-  Public Overrides Function ValCodiceDb(ByVal strCodice As String, ByVal strDitta As String, ByVal strTabella As String, ByVal strTipo As String,
-                                       Optional ByRef strDescr As String = "", Optional ByRef dttOut As DataTable = Nothing,
-                                       Optional ByVal strPar1 As String = "", Optional ByVal strPar2 As String = "", Optional ByVal strPar3 As String = "",
-                                       Optional ByVal dbConn As DbConnection = Nothing) As Boolean
-    Dim bTrovato As Boolean? = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, strDescr, dttOut, dbConn)
-    If bTrovato.HasValue Then Return bTrovato.Value
-    Return MyBase.ValCodiceDb(strCodice, strDitta, strTabella, strTipo, strDescr, dttOut, strPar1, strPar2, strPar3, dbConn)
-  End Function
-
   ''' <summary>True when at least one account of the company (not a general ledger one) is kept by instalments.</summary>
   Public Overridable Function CheckContiScad(ByVal strDitta As String) As Boolean
     Return OpenRecordsetPar("SELECT an_conto FROM anagra WHERE codditt = @p0 AND an_tipo <> 'S' AND an_scaden = 'S'",

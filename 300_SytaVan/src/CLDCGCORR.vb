@@ -15,16 +15,6 @@ Public Class CLDCGCORR
     MyBase.Init(Applic)
   End Sub
 
-  ''' <summary>A code is looked up by the key its table is named for (CLD__BASE.ValCodiceDbPerNome), else as the base does.</summary>
-  Public Overrides Function ValCodiceDb(ByVal strCodice As String, ByVal strDitta As String, ByVal strTabella As String, ByVal strTipo As String,
-                                       Optional ByRef strDescr As String = "", Optional ByRef dttOut As DataTable = Nothing,
-                                       Optional ByVal strPar1 As String = "", Optional ByVal strPar2 As String = "", Optional ByVal strPar3 As String = "",
-                                       Optional ByVal dbConn As DbConnection = Nothing) As Boolean
-    Dim bTrovato As Boolean? = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, strDescr, dttOut, dbConn)
-    If bTrovato.HasValue Then Return bTrovato.Value
-    Return MyBase.ValCodiceDb(strCodice, strDitta, strTabella, strTipo, strDescr, dttOut, strPar1, strPar2, strPar3, dbConn)
-  End Function
-
   ''' <summary>The rate (tb_aliq) of VAT code nCodiva, 0 when there is none.</summary>
   Private Function Aliquota(ByVal nCodiva As Integer) As Decimal
     Dim dtt As DataTable = OpenRecordsetPar("SELECT tb_aliq FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, nCodiva)

@@ -233,7 +233,7 @@ Public Class CLDDBDIBA
   ''' <summary>
   ''' The materials of bill strCoddb (the node strCodLiv) that the filters let through, in table
   ''' MOVDIS, with the descriptions of component and warehouses and, per component, the bill it
-  ''' has in turn (xx_coddb). strOrd orders them (by row when empty).
+  ''' has in turn (xx_coddb). strOrd orders them: "A" by component, "D" by its description, else by row ("R").
   ''' </summary>
   Public Overridable Sub MovdisApri(ByVal strDitta As String, ByVal strCodLiv As String, ByVal strFilCodArtPad As String, ByVal strDataValid As String, ByVal strGesvar As String,
                                     ByVal bUsaFiltroPadre As Boolean, ByVal strTipoOpz As String, ByVal strCodart As String, ByVal strFilLotto As String, ByVal strFilCodClienti As String,
@@ -255,7 +255,11 @@ Public Class CLDDBDIBA
       ' A row whose article filter (md_filtart, "_" for any character) doesn't match the parent is left out.
       strSQL &= " AND " & CStrSQL(NTSCStr(strCodart).Trim) & " LIKE RTRIM(COALESCE(movdis.md_filtart, '%'))"
     End If
-    strSQL &= " ORDER BY " & If(NTSCStr(strOrd).Trim <> "", strOrd, "movdis.md_riga")
+    Select Case NTSCStr(strOrd).Trim.ToUpper
+      Case "A" : strSQL &= " ORDER BY movdis.md_codfigli, movdis.md_riga"
+      Case "D" : strSQL &= " ORDER BY figlio.ar_descr, movdis.md_riga"
+      Case Else : strSQL &= " ORDER BY movdis.md_riga"
+    End Select
     InDs(ds, "MOVDIS", OpenRecordset(strSQL))
   End Sub
 

@@ -192,7 +192,8 @@ Public Class CLDPABOLL
                 Dim dttEsiste As DataTable = Nothing
                 If Not bProgrCambiato Then
                     Dim strErr As String = ""
-                    If AggNuma(strDitta, strTipoNum, strSerie, nAnno, lNumdoc, True, True, strErr, dbConn) <> lNumdoc Then
+                    If LegNuma(strDitta, strTipoNum, strSerie, nAnno, False, dbConn) >= lNumdoc OrElse
+                       AggNuma(strDitta, strTipoNum, strSerie, nAnno, lNumdoc, True, True, strErr, dbConn) <> lNumdoc Then
                         AnnullaTrans()
                         dtrT!et_numdoc = LegNuma(strDitta, strTipoNum, strSerie, nAnno, True, dbConn)
                         strMsg = "*N*Il numero |" & lNumdoc & "| è già stato assegnato: il documento prende il numero |" & NTSCInt(dtrT!et_numdoc) & "|. Salvare di nuovo."

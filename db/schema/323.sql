@@ -186,4 +186,12 @@ ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_codcauc integer;
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipmov varchar(1);
 ALTER TABLE tabtrib ADD COLUMN IF NOT EXISTS tb_destrib text;
 -- The customers and suppliers, as the entity looks an account of a document up (ANAGRACF).
-CREATE OR REPLACE VIEW anagracf AS SELECT * FROM anagra WHERE an_tipo IN ('C', 'F');
+-- Made again on each run from anagra's columns of the time, less the tb_ ones (so that the
+-- look-up keys on an_conto, the first column after codditt).
+DROP VIEW IF EXISTS anagracf;
+DO $$
+BEGIN
+  EXECUTE (SELECT 'CREATE VIEW anagracf AS SELECT ' || string_agg(quote_ident(column_name), ', ' ORDER BY ordinal_position) ||
+                  ' FROM anagra WHERE an_tipo IN (''C'', ''F'')'
+           FROM information_schema.columns WHERE table_schema = current_schema() AND table_name = 'anagra' AND column_name NOT LIKE 'tb\_%');
+END $$;

@@ -1,6 +1,7 @@
 // Stand-in for Microsoft Word automation (Microsoft.Office.Interop.Word), no COM: an Application
 // opens documents (.docx/.dotx and .odt/.ott packages, plain text) into memory as their
-// paragraphs of text, and SaveAs writes them as PDF (the text, page after page), .docx or text.
+// paragraphs of text, and SaveAs writes them as PDF (the text, page after page), .docx or text;
+// PrintOut to a file writes PostScript.
 // It reads and writes the Office Open XML formats of Word 2007, so its Version is "12.0". Only the
 // members that the program calls; layout, fonts and pictures are not kept.
 using System;
@@ -28,6 +29,27 @@ namespace Microsoft.Office.Interop.Word
 		public Documents Documents { get { return new Documents(this); } }
 		public Document ActiveDocument { get { return docs.LastOrDefault() ?? throw Errore("No document is open."); } }
 
+		/// <summary>The printer Word prints to (WordBasic FilePrintSetup sets it).</summary>
+		public string ActivePrinter { get; set; } = "";
+		public object WordBasic { get { return new WordBasic(this); } }
+
+		public void ScreenRefresh() { }
+
+		/// <summary>
+		/// Prints the active document. Printed to a file (PrintToFile, OutputFileName) it is
+		/// written as PostScript, its text page after page; Append adds it to the file.
+		/// </summary>
+		public void PrintOut(object Background = null, object Append = null, object Range = null, object OutputFileName = null, object From = null, object To = null,
+			object Item = null, object Copies = null, object Pages = null, object PageType = null, object PrintToFile = null, object Collate = null, object FileName = null)
+		{
+			Document d = ActiveDocument;
+			if (!(PrintToFile is bool && (bool)PrintToFile) || string.IsNullOrEmpty(Convert.ToString(OutputFileName)))
+				throw Errore("Printing to printer '" + ActivePrinter + "' is not available: print to a file.");
+			string path = Path.GetFullPath(Convert.ToString(OutputFileName));
+			byte[] ps = Pdf.PostScript(d.paragrafi, Copies == null ? 1 : Convert.ToInt32(Copies));
+			using (var fs = new FileStream(path, Append is bool && (bool)Append ? FileMode.Append : FileMode.Create)) fs.Write(ps, 0, ps.Length);
+		}
+
 		public void Quit(object SaveChanges = null, object OriginalFormat = null, object RouteDocument = null)
 		{
 			docs.Clear();
@@ -37,6 +59,17 @@ namespace Microsoft.Office.Interop.Word
 	}
 
 	public class ApplicationClass : Application { }
+
+	/// <summary>The WordBasic commands called: FilePrintSetup chooses the printer.</summary>
+	public class WordBasic
+	{
+		readonly Application app;
+		internal WordBasic(Application a) { app = a; }
+		public void FilePrintSetup(object Printer = null, object DoNotSetAsSysDefault = null)
+		{
+			app.ActivePrinter = Convert.ToString(Printer);
+		}
+	}
 
 	public class Documents
 	{
@@ -107,7 +140,7 @@ namespace Microsoft.Office.Interop.Word
 	public class Document
 	{
 		readonly Application app;
-		readonly List<string> paragrafi;
+		internal readonly List<string> paragrafi;
 
 		internal Document(Application a, string path, List<string> p) { app = a; FullName = path; paragrafi = p; }
 
@@ -154,12 +187,12 @@ namespace Microsoft.Office.Interop.Word
 		}
 	}
 
-	/// <summary>A PDF of text: A4 pages, Helvetica 11 pt, lines wrapped at the page width.</summary>
+	/// <summary>A PDF (or PostScript) of text: A4 pages, Helvetica 11 pt, lines wrapped at the page width.</summary>
 	internal static class Pdf
 	{
 		const double Largh = 595, Alt = 842, Margine = 56, Corpo = 11, Interlinea = 14;
 
-		public static byte[] Scrivi(List<string> paragrafi)
+		static List<List<string>> Pagine(List<string> paragrafi)
 		{
 			int maxCar = (int)((Largh - 2 * Margine) / (Corpo * 0.5));
 			var righe = new List<string>();
@@ -179,7 +212,31 @@ namespace Microsoft.Office.Interop.Word
 			int perPagina = (int)((Alt - 2 * Margine) / Interlinea);
 			var pagine = new List<List<string>>();
 			for (int i = 0; i < righe.Count || pagine.Count == 0; i += perPagina) pagine.Add(righe.Skip(i).Take(perPagina).ToList());
+			return pagine;
+		}
 
+		static string Testo(string riga) { return "(" + riga.Replace("\\", "\\\\").Replace("(", "\\(").Replace(")", "\\)") + ")"; }
+
+		/// <summary>The same pages as PostScript (Latin-1 text), nCopie copies.</summary>
+		public static byte[] PostScript(List<string> paragrafi, int nCopie)
+		{
+			var pagine = Pagine(paragrafi);
+			var sb = new StringBuilder("%!PS-Adobe-3.0\n%%Pages: " + pagine.Count + "\n%%EndComments\n/F /Helvetica findfont dup length dict begin {def} forall /Encoding ISOLatin1Encoding def currentdict end definefont pop\n");
+			int n = 0;
+			foreach (var pagina in pagine)
+			{
+				sb.Append("%%Page: " + (++n) + " " + n + "\n/F findfont " + Corpo + " scalefont setfont\n");
+				double y = Alt - Margine;
+				foreach (string riga in pagina) { sb.Append(Margine + " " + y.ToString(CultureInfo.InvariantCulture) + " moveto " + Testo(riga) + " show\n"); y -= Interlinea; }
+				sb.Append("/#copies " + Math.Max(1, nCopie) + " def showpage\n");
+			}
+			sb.Append("%%EOF\n");
+			return Encoding.GetEncoding(28591).GetBytes(sb.ToString());
+		}
+
+		public static byte[] Scrivi(List<string> paragrafi)
+		{
+			var pagine = Pagine(paragrafi);
 			Encoding ansi = Encoding.GetEncoding(1252);
 			var ms = new MemoryStream();
 			var off = new List<long>();
@@ -193,7 +250,7 @@ namespace Microsoft.Office.Interop.Word
 			for (int i = 0; i < nPag; i++)
 			{
 				var sb = new StringBuilder("BT /F1 " + Corpo + " Tf " + Interlinea + " TL " + Margine + " " + (Alt - Margine).ToString(CultureInfo.InvariantCulture) + " Td\n");
-				foreach (string riga in pagine[i]) sb.Append("(").Append(riga.Replace("\\", "\\\\").Replace("(", "\\(").Replace(")", "\\)")).Append(") Tj T*\n");
+				foreach (string riga in pagine[i]) sb.Append(Testo(riga)).Append(" Tj T*\n");
 				sb.Append("ET");
 				string stream = sb.ToString();
 				oggetto(4 + 2 * i, "<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " + Largh + " " + Alt + "] /Resources << /Font << /F1 3 0 R >> >> /Contents " + (5 + 2 * i) + " 0 R >>");

@@ -1,0 +1,104 @@
+-- Part 082 (CLEPRGNPV on CLDPRGNPV of 034): the columns of the documents and agents that its own code
+-- reads (the commissions table is 034's). Types from the code; shared tables merge with the other parts' files.
+CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(1), tm_anno integer, tm_serie varchar(3), tm_numdoc integer,
+  PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpar varchar(3);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annpar integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numpar integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_bolli numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_cambio numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_ccambiati integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen2 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codiva integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codpaga integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_contfatt integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_conto integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datapag timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datcons timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datregef timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flfatt varchar(1);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flprov varchar(1);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proforma varchar(1);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impprov numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numregef integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numregom integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_pagato numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_speacc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_speaccv numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_speinc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totdoc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totdocv numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totmerce numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totomag numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totomagv numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov2 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_valore numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_valoremm numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_valuta integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_vprovv numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_vprovv2 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_1 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_1 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_1 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_1 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_1 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_1 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_2 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_2 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_2 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_2 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_2 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_2 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_3 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_3 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_3 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_3 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_3 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_3 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_4 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_4 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_4 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_4 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_4 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_4 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_5 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_5 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_5 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_5 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_5 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_5 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_6 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_6 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_6 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_6 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_6 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_6 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_7 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_7 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_7 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_7 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_7 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_7 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datsca_8 timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impsca_8 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impscav_8 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tippaga_8 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_imposta_8 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impostav_8 numeric(18,6);
+
+-- The agents: how each one's commission is earned (tb_tippro: I on collection, M on maturity, F on invoicing, T collected in full).
+CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRIMARY KEY (codditt, tb_codcage));
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage varchar(50);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_tippro varchar(1);
+
+CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpag integer;
+
+-- The association type of a commission (CLDPRGNPV.RitornaTipoAss: I Italy, C EU, E non-EU) is a letter:
+-- 034.sql made the column numeric, which can't hold it.
+ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_tipotass varchar(1);
+ALTER TABLE provvig ALTER COLUMN pv_tipotass TYPE varchar(1) USING NULLIF(pv_tipotass::text, '');

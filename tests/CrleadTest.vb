@@ -1,0 +1,66 @@
+Imports Xunit
+
+''' <summary>083: the CRM leads entity (CLECRLEAD on CLDCRLEAD of 308), as its form drives it, with the common entity (CLELBMENU) as oCleComm.</summary>
+Public Class CrleadTest
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity(ByRef dsLead As DataSet) As CLECRLEAD
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oCle As New CLECRLEAD
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "LEADS", False, "", ""))
+    oCle.strDittaCorrente = Ditta
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    Dim dsOrga As DataSet = Nothing, dsAnaext As DataSet = Nothing
+    Assert.True(oCle.ApriTutto(True, 0, dsLead, dsOrga, dsAnaext))
+    Return oCle
+  End Function
+
+  <Fact>
+  Public Sub SalvaLead_NuovoLead_ConAccessoEAttivitaDelloStatus()
+    Dim dsLead As DataSet = Nothing
+    Dim oCle As CLECRLEAD = Entity(dsLead)
+    Dim oCld As CLDCRLEAD = oCle.oCldLead
+    oCld.Execute("DELETE FROM tabstco WHERE codditt = 'DEMO' AND tb_codstco = 7801")
+    oCld.Execute("INSERT INTO tabstco (codditt, tb_codstco, tb_desstco, tb_usatoper, tb_codtaco) VALUES ('DEMO', 7801, 'Interessato', 'L', 7801)")
+    Dim lCodlead As Integer = oCle.lCodlead
+    Assert.NotEqual(0, lCodlead)
+    Dim dtr As DataRow = dsLead.Tables("LEADS").Rows(0)
+    Assert.Equal(lCodlead, CInt(dtr!le_codlead))
+    dtr!le_descr1 = "Lead di prova 083"
+    dtr!le_privacy = "S"
+    dtr!le_codstco = 7801
+    Assert.Equal("Interessato", dtr!xx_codstco.ToString)
+    Try
+      Assert.True(oCle.SalvaLead(False, Operatore, Nothing))
+      Assert.False(oCle.RecordIsChanged)
+      Assert.Equal("Lead di prova 083", oCld.OpenRecordset("SELECT le_descr1 FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & lCodlead).Rows(0)!le_descr1.ToString)
+      ' The operator who made it may see and change it; entering the status made its activity.
+      Assert.True(oCld.AccleadGiaEsistente(Ditta, Operatore, lCodlead))
+      Dim dttAtt As DataTable = oCld.OpenRecordset("SELECT ca_codtaco, ca_status FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & lCodlead)
+      Assert.Equal(1, dttAtt.Rows.Count)
+      Assert.Equal(7801, CInt(dttAtt.Rows(0)!ca_codtaco))
+      ' The next new lead takes the next number.
+      Dim dsLead2 As DataSet = Nothing
+      Assert.Equal(lCodlead + 1, Entity(dsLead2).lCodlead)
+    Finally
+      oCld.Execute("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & lCodlead)
+      oCld.Execute("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = " & lCodlead)
+      oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & lCodlead)
+      oCld.Execute("DELETE FROM tabstco WHERE codditt = 'DEMO' AND tb_codstco = 7801")
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub SalvaLead_RifiutaSenzaOperatoreORagioneSociale()
+    Dim dsLead As DataSet = Nothing
+    Dim oCle As CLECRLEAD = Entity(dsLead)
+    Assert.False(oCle.SalvaLead(False, " ", Nothing))
+    Assert.Contains(lstMsg, Function(s) s.Contains("Indicare un nome operatore associato valido."))
+    Assert.False(oCle.SalvaLead(False, "ZZ083NESSUNO", Nothing))
+    Assert.False(oCle.SalvaLead(False, Operatore, Nothing))
+    Assert.Contains(lstMsg, Function(s) s.Contains("'Ragione sociale (1a parte)' è obbligatorio"))
+    Assert.Equal(0, oCle.oCldLead.OpenRecordset("SELECT le_codlead FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & oCle.lCodlead).Rows.Count)
+  End Sub
+End Class

@@ -1,0 +1,73 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' 053: the mail receiver (CLEEMGMAI on CLDEMGMAI, 277). No POP3/IMAP server is reachable here:
+''' the message is read from a saved mailbox file (SimulaDaFile), parsed, linked to the sender's
+''' contact and stored with its recipients, as a download stores it.
+''' </summary>
+Public Class GmaiTest
+  Private Const Account As String = "gmai9702@example.test"
+  Private Const Mitt As String = "mittente9702@example.test"
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity() As CLEEMGMAI
+    Dim oCle As New CLEEMGMAI
+    Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    oCle.strDittaCorrente = Ditta
+    oCle.strAllegatiDir = Path.Combine(Path.GetTempPath, "sytavan_gmai")
+    Assert.True(oCle.PreparaTabelle())
+    Return oCle
+  End Function
+
+  Private Shared Sub Pulisci(ByVal oCld As CLDEMGMAI)
+    Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT em_id FROM emails WHERE em_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account)
+    For Each dtr As DataRow In dtt.Rows
+      oCld.ExecutePar("DELETE FROM emaildes WHERE emd_id = @p0", CLE__APP.DBTIPO.DBAZI, dtr!em_id)
+      oCld.ExecutePar("DELETE FROM emailall WHERE ema_id = @p0", CLE__APP.DBTIPO.DBAZI, dtr!em_id)
+    Next
+    oCld.ExecutePar("DELETE FROM emails WHERE em_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account)
+    oCld.ExecutePar("DELETE FROM emailconf WHERE em_email = @p0", CLE__APP.DBTIPO.DBAZI, Account)
+    oCld.ExecutePar("DELETE FROM organig WHERE codditt = @p0 AND og_progr = 9702", CLE__APP.DBTIPO.DBAZI, Ditta)
+  End Sub
+
+  <Fact>
+  Public Sub SimulaDaFile_RiceveESalvaConMittenteCollegato()
+    Dim oGmai As CLEEMGMAI = Entity()
+    Dim oCld As CLDEMGMAI = oGmai.oCldGmai
+    Pulisci(oCld)
+    Try
+      oCld.ExecutePar("INSERT INTO emailconf (em_email, em_user) VALUES (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Account, Operatore)
+      oCld.ExecutePar("INSERT INTO organig (codditt, og_progr, og_coperat, og_email, og_codlead, og_conto, og_coddest) VALUES (@p0, 9702, @p1, @p2, 0, 0, 0)",
+                      CLE__APP.DBTIPO.DBAZI, Ditta, Operatore, Mitt)
+      Dim strFile As String = Path.Combine(Path.GetTempPath, "gmai9702.eml")
+      File.WriteAllText(strFile, "From: Mario Rossi <" & Mitt & ">" & vbCrLf &
+        "To: " & Account & ", Altro <altro9702@example.test>" & vbCrLf &
+        "Subject: Ricevuta 9702" & vbCrLf &
+        "Date: Tue, 01 Dec 2026 10:20:30 +0100" & vbCrLf &
+        "Message-ID: <9702@example.test>" & vbCrLf &
+        "MIME-Version: 1.0" & vbCrLf &
+        "Content-Type: text/plain; charset=""utf-8""" & vbCrLf & vbCrLf &
+        "Testo ricevuto 9702" & vbCrLf)
+      oGmai.bInThread = True
+      oGmai.SimulaDaFile(strFile)
+      If oGmai.oException.Count > 0 Then Throw New Exception(oGmai.oException(0).ToString)
+
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT * FROM emails WHERE em_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account)
+      Assert.True(dtt.Rows.Count = 1, String.Join(" | ", lstMsg) & " | " & oGmai.strLastError)
+      Dim dtr As DataRow = dtt.Rows(0)
+      Assert.Equal("Ricevuta 9702", dtr!em_oggetto.ToString)
+      Assert.Equal(Mitt, dtr!em_mitt.ToString)
+      Assert.Contains("Testo ricevuto 9702", dtr!em_testomsg.ToString)
+      ' The sender is the organization's internal contact of the operator.
+      Assert.Equal("I", dtr!em_tipomitt.ToString)
+      Assert.Equal(Operatore, dtr!em_opmitt.ToString)
+      Assert.Equal(Ditta, dtr!codditt.ToString)
+      Dim dttDest As DataTable = oCld.OpenRecordsetPar("SELECT emd_dest FROM emaildes WHERE emd_id = @p0 ORDER BY emd_riga", CLE__APP.DBTIPO.DBAZI, dtr!em_id)
+      Assert.Equal(2, dttDest.Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+End Class

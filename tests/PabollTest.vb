@@ -1,0 +1,102 @@
+Imports Xunit
+
+''' <summary>181: the professional fee documents entity (CLEPABOLL on CLE__BASN, CLDPABOLL of 323 and the common CLELBMENU).</summary>
+Public Class PabollTest
+  Private lstMsg As New List(Of String)
+  Private Const Chiave As String = " WHERE codditt = 'DEMO' AND tm_anno = 2091 AND tm_serie = 'T'"
+
+  Private Function Entity() As CLEPABOLL
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oLb As New CLELBMENU
+    Assert.True(oLb.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oCle As New CLEPABOLL
+    Assert.True(oCle.Init(oApp, Nothing, oLb, "", False, "", ""))
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    Return oCle
+  End Function
+
+  ''' <summary>An invoice 2091/T/1 of account 91810 with two lines.</summary>
+  Private Sub CreaFattura(ByVal oCle As CLEPABOLL)
+    Pulisci(oCle)
+    With oCle.oCldBoll
+      .Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', 91810, 'C', 'Studio di prova')")
+      .Execute("INSERT INTO testpar (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_ultagg) VALUES ('DEMO', '1', 2091, 'T', 1, 91810, '2091-03-10', 244, '2091-03-10')")
+      .Execute("INSERT INTO movpar (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_descr, mm_valore) VALUES ('DEMO', '1', 2091, 'T', 1, 1, 'Consulenza', 100)")
+      .Execute("INSERT INTO movpar (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_descr, mm_valore) VALUES ('DEMO', '1', 2091, 'T', 1, 2, 'Pratica', 100)")
+    End With
+  End Sub
+
+  Private Sub Pulisci(ByVal oCle As CLEPABOLL)
+    oCle.oCldBoll.Execute("DELETE FROM movpar" & Chiave.Replace("tm_", "mm_"))
+    oCle.oCldBoll.Execute("DELETE FROM testpar" & Chiave)
+    oCle.oCldBoll.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 91810")
+  End Sub
+
+  <Fact>
+  Public Sub ApriDoc_CaricaTestataERighe()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "1", 2091, "T", 1, ds))
+      Dim dtrT As DataRow = ds.Tables("TESTA").Rows(0)
+      Assert.Equal(91810, CLN__STD.NTSCInt(dtrT!et_conto))
+      Assert.StartsWith("Studio di prova", CLN__STD.NTSCStr(dtrT!xx_conto))
+      Assert.Equal(2, ds.Tables("CORPO").Rows.Count)
+      Assert.Equal("Pratica", CLN__STD.NTSCStr(ds.Tables("CORPO").Rows(1)!ec_descr))
+      Assert.Equal(2, oCle.lCrighe)
+    Finally
+      Pulisci(oCle)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub NuovoDocumento_NumeroGiaUsatoDaNotaDiCredito()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", True, "1", 2091, "T", 0, ds))
+      ' Credit notes count their numbers with the invoices: number 1 is taken.
+      Assert.False(oCle.NuovoDocumento("DEMO", "2", 2091, "T", 1))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Esiste già un documento"))
+      ' A free number opens the new document; a date past the licence's expiry can't be saved.
+      Assert.True(oCle.NuovoDocumento("DEMO", "2", 2091, "T", 2))
+      Assert.True(oCle.CheckExpireDate("31/12/9998"))
+      Assert.Contains(lstMsg, Function(s) s.Contains("scadenza della chiave di attivazione"))
+    Finally
+      Pulisci(oCle)
+    End Try
+  End Sub
+  <Fact>
+  Public Sub SalvaDocumento_ScriveDocumentoENonRiusaIlNumero()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    oCle.oCldBoll.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'P1' AND tb_numserie = 'T' AND tb_numcodl = 2091")
+    Try
+      ' A new invoice as the entity hands it to its data class: head TESTA and lines CORPO.
+      Dim ds As New DataSet
+      Assert.True(oCle.oCldBoll.ApriDocumento("DEMO", True, "1", 2091, "T", 0, "N", ds, 0))
+      Assert.True(CLN__STD.CambiaPrefissoCampiDatatable(ds.Tables("TESTPAR"), "TESTPAR", "TESTA", "tm_", "et_"))
+      Assert.True(CLN__STD.CambiaPrefissoCampiDatatable(ds.Tables("MOVPAR"), "MOVPAR", "CORPO", "mm_", "ec_"))
+      ds.Tables("TESTA").Rows.Add(ds.Tables("TESTA").NewRow)
+      With ds.Tables("TESTA").Rows(0)
+        !codditt = "DEMO" : !et_tipork = "1" : !et_anno = 2091 : !et_serie = "T" : !et_numdoc = 2 : !et_conto = 91810 : !et_datdoc = New Date(2091, 3, 11)
+      End With
+      Dim dtr As DataRow = ds.Tables("CORPO").NewRow
+      dtr!ec_riga = 1 : dtr!ec_descr = "Parere" : dtr!ec_valore = 80
+      ds.Tables("CORPO").Rows.Add(dtr)
+      Dim strMsg As String = ""
+      Assert.True(oCle.oCldBoll.SalvaDocumento(ds, "N", False, False, Date.Today, strMsg))
+      Assert.Equal(1, oCle.oCldBoll.OpenRecordset("SELECT mm_riga FROM movpar" & Chiave.Replace("tm_", "mm_") & " AND mm_numdoc = 2 AND mm_descr = 'Parere'").Rows.Count)
+      Assert.Equal(2, oCle.oCldBoll.LegNuma("DEMO", "P1", "T", 2091, False))
+      ' The counter has given number 2: a second new invoice with it takes the next one.
+      Assert.False(oCle.oCldBoll.SalvaDocumento(ds, "N", False, False, Date.Today, strMsg))
+      Assert.StartsWith("*N*", strMsg)
+      Assert.Equal(3, CLN__STD.NTSCInt(ds.Tables("TESTA").Rows(0)!et_numdoc))
+    Finally
+      oCle.oCldBoll.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'P1' AND tb_numserie = 'T' AND tb_numcodl = 2091")
+      Pulisci(oCle)
+    End Try
+  End Sub
+End Class
