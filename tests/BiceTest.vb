@@ -147,4 +147,26 @@ Public Class BiceTest
       File.Delete(Path.Combine(oCle.oApp.OfficeDir, strModel))
     End Try
   End Sub
+  <Fact>
+  Public Sub TestPreElabora_ModelloPdc_PresoDaiModelliDiNotax()
+    ' GetNotaxDir reads gnsd.ini (GetPrivateProfileString of kernel32: stubs/Win32) in the
+    ' Windows folder, WINDIR: the NotaX data folder "...\Archivi" gives the models "...\Modelli".
+    Dim oCle As CLECGBICE = Entity()
+    Dim strWin As String = Path.Combine(Path.GetTempPath, "sytavan-notax-" & Guid.NewGuid.ToString("N"))
+    Dim strModel As String = Path.Combine(oCle.oApp.OfficeDir, "PDC_9048.XLSX")
+    Try
+      Directory.CreateDirectory(Path.Combine(strWin, "NotaX", "Modelli"))
+      File.WriteAllText(Path.Combine(strWin, "gnsd.ini"), "[NotaX]" & vbCrLf & "PercorsoDati=" & Path.Combine(strWin, "NotaX", "Archivi") & vbCrLf)
+      File.WriteAllText(Path.Combine(strWin, "NotaX", "Modelli", "PDC_9048.XLSX"), "modello di NotaX")
+      File.WriteAllText(strModel, "copia locale")
+      Environment.SetEnvironmentVariable("WINDIR", strWin)
+      Assert.True(oCle.TestPreElabora(-1, Anno, False, 0, 0, 0, "bice048.xlsx", strModel, False))
+      Assert.Equal("PDC_9048.XLSX", oCle.strFileModelNotax)
+      Assert.Equal("modello di NotaX", File.ReadAllText(strModel))
+    Finally
+      Environment.SetEnvironmentVariable("WINDIR", Nothing)
+      File.Delete(strModel)
+      If Directory.Exists(strWin) Then Directory.Delete(strWin, True)
+    End Try
+  End Sub
 End Class

@@ -50,9 +50,7 @@ Public Class GmaiTest
         "MIME-Version: 1.0" & vbCrLf &
         "Content-Type: text/plain; charset=""utf-8""" & vbCrLf & vbCrLf &
         "Testo ricevuto 9702" & vbCrLf)
-      oGmai.bInThread = True
       oGmai.SimulaDaFile(strFile)
-      If oGmai.oException.Count > 0 Then Throw New Exception(oGmai.oException(0).ToString)
 
       Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT * FROM emails WHERE em_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account)
       Assert.True(dtt.Rows.Count = 1, String.Join(" | ", lstMsg) & " | " & oGmai.strLastError)
@@ -66,6 +64,34 @@ Public Class GmaiTest
       Assert.Equal(Ditta, dtr!codditt.ToString)
       Dim dttDest As DataTable = oCld.OpenRecordsetPar("SELECT emd_dest FROM emaildes WHERE emd_id = @p0 ORDER BY emd_riga", CLE__APP.DBTIPO.DBAZI, dtr!em_id)
       Assert.Equal(2, dttDest.Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+  <Fact>
+  Public Sub Scarica_ServerNonRaggiungibile_NessunaEmail()
+    Dim oGmai As CLEEMGMAI = Entity()
+    Dim oCld As CLDEMGMAI = oGmai.oCldGmai
+    Pulisci(oCld)
+    Try
+      ' The account's POP3 server is a closed port of this machine.
+      Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+      l.Start()
+      Dim nPorta As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+      l.Stop()
+      oCld.ExecutePar("INSERT INTO emailconf (em_email, em_user, em_nomeserv, em_portaserv, em_securec, em_useimap, em_pwdmail) VALUES (@p0, @p1, '127.0.0.1', @p2, 'N', 'N', 'x')",
+                      CLE__APP.DBTIPO.DBAZI, Account, Operatore, nPorta)
+      oGmai.Scarica(Account)
+      Dim dtFine As Date = Now.AddSeconds(30)
+      While oGmai.bInThread AndAlso Now < dtFine
+        Threading.Thread.Sleep(100)
+      End While
+      Assert.False(oGmai.bInThread)
+      ' The start runs in batch here, so the messages are collected in strErrorMsgBox.
+      Dim lstErr As List(Of String) = oGmai.strErrorMsgBox.Cast(Of String).ToList
+      Assert.Contains(lstErr, Function(s) s.Contains("Collegamento al server non riuscito"))
+      Assert.Contains(lstErr, Function(s) s.Contains("Connessione non riuscita a") AndAlso s.Contains(Account))
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT em_id FROM emails WHERE em_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try

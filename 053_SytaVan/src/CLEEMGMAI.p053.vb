@@ -11,6 +11,12 @@ Imports SytaVan.CLN__STD
 ''' </summary>
 Partial Public Class CLEEMGMAI
 
+  ''' <summary>Init as the mail console (CLEXXCMAI) calls it: the application only, no script, no common entity.</summary>
+  Public Overloads Function Init(ByRef App As CLE__APP) As Boolean
+    Return Init(App, Nothing, Nothing, "", False, "", "")
+  End Function
+
+
   ''' <summary>
   ''' Downloads the account oParameter (all the operator's accounts when blank): for each, its
   ''' company, settings and rules, the connection (POP3 or IMAP), the list of the messages on the

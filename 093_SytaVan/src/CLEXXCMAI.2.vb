@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 
 #Region "Legge/Raffinisce, ecc."

@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 #Region " Costanti "
 #End Region
 

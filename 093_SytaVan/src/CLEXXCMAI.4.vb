@@ -2,7 +2,7 @@ Imports System.Text
 
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     
 #Region " INTEGRAZIONI OUTLOOK "

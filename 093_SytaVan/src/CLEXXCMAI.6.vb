@@ -3,7 +3,7 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 
 Partial Public Class CLEXXCMAI
-	Inherits CLE__BASE
+	Inherits CLE__BASN
 
 	'Dati x classe c/s
 

@@ -3,7 +3,7 @@ Imports System.Drawing
 
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region " Accessorie "
 

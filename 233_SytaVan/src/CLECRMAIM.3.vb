@@ -475,7 +475,7 @@ Partial Public Class CLECRMAIM
             oSend = CType(obj, CLE__SEND)
             AddHandler oSend.RemoteEvent, AddressOf GestisciEventiEntity
 
-            oSend.Init(oApp, Nothing, Nothing, "", False)
+            oSend.Init(oApp, Nothing, Nothing, "", False, "", "")
 
             If True Then
                 strSendTipol = ""

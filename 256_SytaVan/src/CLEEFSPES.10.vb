@@ -9,7 +9,7 @@ Imports PdfSharp.Pdf
 Imports PdfSharp.Drawing
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region " Generazione File FPR"
     ''' <summary>

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.IO
 
 Partial Public Class CLEEFSPES
-   Inherits CLE__BASE
+   Inherits CLE__BASN
 
    Public Overridable Function GeneraPdf_GetFileNE(ByRef dttFiles As DataTable, ByRef dttNE As DataTable) As Boolean
       Dim r As DataRow
@@ -72,7 +72,7 @@ Partial Public Class CLEEFSPES
          If GestErrorCallThrow() Then
             Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
          Else
-            ThrowRemoteEvent(New NTSEvent.NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
          End If
       End Try
    End Function

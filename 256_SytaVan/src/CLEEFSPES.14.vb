@@ -8,7 +8,7 @@ Imports SytaVan.CLN__STD
 
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region "EEFSPES"
 

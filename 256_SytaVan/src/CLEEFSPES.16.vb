@@ -7,7 +7,7 @@ Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region "Utilities specifiche per comunicazione con AgenziaEntrate"
     ''' <summary>

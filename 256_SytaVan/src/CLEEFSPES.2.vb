@@ -7,7 +7,7 @@ Imports PdfSharp.Drawing
 Imports PdfSharp.Fonts
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region "Dichiarazioni"
 

@@ -8,7 +8,7 @@ Imports PdfSharp.Pdf
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     '********************************************************************
     '* proprieta'

@@ -7,7 +7,7 @@ Imports System.Math
 Imports SytaVan.CLN_SQL
 
 Partial Public Class CLEEFSPES
-	Inherits CLE__BASE
+	Inherits CLE__BASN
 	
 	'Variabili di appoggio 
 	'Variabili per la testata di elaborazione

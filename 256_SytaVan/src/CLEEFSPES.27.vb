@@ -11,7 +11,7 @@ Imports SytaVan.CLDBTESTI
 Imports SytaVan.CLDUTIVAR
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     '********************************************************************
     Public Overridable Function ScriviLogPreScritturaFile() As Boolean

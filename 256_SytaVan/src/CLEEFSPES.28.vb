@@ -10,7 +10,7 @@ Imports System.IO
 
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
     'Module dei dati'
 
     ''' <summary>

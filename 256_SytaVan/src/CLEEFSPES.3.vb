@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Globalization.CultureInfo
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
     'Varuabili (ambiente) private della classe
 #Region " Variabili private della classe "
 

@@ -3,7 +3,7 @@ Imports PdfSharp.Pdf
 Imports PdfSharp.Pdf.IO
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region " Dichiarazione variabili "
 

@@ -9,7 +9,7 @@ Imports PdfSharp.Fonts
 Imports System.IO
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 #Region "StampaImpegniClienteSchemaCE_Elaborazione"
 

@@ -18,7 +18,7 @@ Imports System.Data.OleDb
 
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
 
 #Region "Generazione PDF/A-3 Fattura"

@@ -7,7 +7,7 @@ Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
 
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     Public Overridable Function GeneraPdf_GetFileFE(ByRef dttFiles As DataTable, ByRef dttFE As DataTable) As Boolean
 

@@ -9,7 +9,7 @@ Imports PdfSharp.Pdf
 Imports PdfSharp.Pdf.IO
 
 Partial Public Class CLEEFSPES
-	Inherits CLE__BASE
+	Inherits CLE__BASN
 	'------------------------------------------------------------------------------
 	Public oCldSpes As CLDEFSPES
 	Public oCleSend As CLE__SEND

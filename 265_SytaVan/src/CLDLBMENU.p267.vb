@@ -46,4 +46,35 @@ Partial Public Class CLDLBMENU
                             " AND (per_datagg IS NULL OR per_datagg <= @p2) AND (per_datscad IS NULL OR per_datscad >= @p2)",
                             CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, dtData.Date)
   End Function
+  ''' <summary>The VAT rate (tb_aliq, percent) of VAT code nCodiva; 0 when the code isn't there.</summary>
+  Public Overridable Function LeggiAliquotaIva(ByVal nCodiva As Integer) As Decimal
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT tb_aliq FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, nCodiva)
+    If dtt.Rows.Count = 0 Then Return 0
+    Return NTSCDec(dtt.Rows(0)!tb_aliq)
+  End Function
+  ''' <summary>The article, phase and unit of measure of barcode strCode (barcode table).</summary>
+  Public Overridable Function LeggiBarcode(ByVal strDitta As String, ByVal strCode As String) As DataTable
+    Return OpenRecordsetPar("SELECT bc_codart, bc_fase, bc_unmis FROM barcode WHERE codditt = @p0 AND bc_code = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, strCode)
+  End Function
+  ''' <summary>The journal rows of registration lNumreg of strDatreg (internal journal strPnInt): pn_flst.</summary>
+  Public Overridable Function LeggiRegistrazione(ByVal strDitta As String, ByVal dtDatreg As Date, ByVal lNumreg As Integer, ByVal strPnInt As String) As DataTable
+    Return OpenRecordsetPar("SELECT pn_flst FROM prinot WHERE codditt = @p0 AND pn_datreg = @p1 AND pn_numreg = @p2 AND pn_integr = @p3",
+                            CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg, strPnInt)
+  End Function
+
+  ''' <summary>How many due dates of the registration are settled (sc_flsaldato S).</summary>
+  Public Overridable Function ContaScadenzeSaldate(ByVal strDitta As String, ByVal dtDatreg As Date, ByVal lNumreg As Integer, ByVal strPnInt As String) As Integer
+    Return NTSCInt(OpenRecordsetPar("SELECT COUNT(*) FROM scaden WHERE codditt = @p0 AND sc_datreg = @p1 AND sc_numreg = @p2 AND sc_integr = @p3 AND sc_flsaldato = 'S'",
+                                    CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg, strPnInt).Rows(0)(0))
+  End Function
+
+  ''' <summary>Deletes registration lNumreg of strDatreg: its journal, VAT, analytical and note rows and its due dates.</summary>
+  Public Overridable Function CancellaRegistrazione(ByVal strDitta As String, ByVal dtDatreg As Date, ByVal lNumreg As Integer, ByVal strPnInt As String) As Boolean
+    ExecutePar("DELETE FROM scaden WHERE codditt = @p0 AND sc_datreg = @p1 AND sc_numreg = @p2 AND sc_integr = @p3", CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg, strPnInt)
+    ExecutePar("DELETE FROM moviva WHERE codditt = @p0 AND mi_datreg = @p1 AND mi_numreg = @p2 AND mi_integr = @p3", CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg, strPnInt)
+    ExecutePar("DELETE FROM priana WHERE codditt = @p0 AND pa_datreg = @p1 AND pa_numreg = @p2 AND pa_integr = @p3", CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg, strPnInt)
+    ExecutePar("DELETE FROM pnnote WHERE codditt = @p0 AND py_datreg = @p1 AND py_numreg = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg)
+    ExecutePar("DELETE FROM prinot WHERE codditt = @p0 AND pn_datreg = @p1 AND pn_numreg = @p2 AND pn_integr = @p3", CLE__APP.DBTIPO.DBAZI, strDitta, dtDatreg.Date, lNumreg, strPnInt)
+    Return True
+  End Function
 End Class

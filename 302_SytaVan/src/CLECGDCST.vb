@@ -88,6 +88,8 @@ Public Class CLECGDCST
         End If
         dFattureNonContab = oCldDcst.GetFattureNonContab(strDitta, oDcst.lConto, strTipoConto, strData)
         dBolleDaFatturare = oCldDcst.GetBolleDaFatturare(strDitta, oDcst.lConto, strTipoConto, strData)
+        ' -999999999 says that there is no delivery note to invoice.
+        If dBolleDaFatturare = -999999999 Then dBolleDaFatturare = 0
         dOrdiniDaEvadere = oCldDcst.GetOrdiniDaEvadere(strDitta, oDcst.lConto, strTipoConto, strData, False, False, False, False,
                                                        oDcst.strTipork, oDcst.nAnno, oDcst.strSerie, oDcst.lNumdoc)
         ' The document being entered counts at today's amount; a saved one already counts at its

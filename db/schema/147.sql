@@ -58,7 +58,12 @@ ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_temptra numeric(18,6);
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_terzista integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_coclie integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_commeca integer;
-CREATE UNIQUE INDEX IF NOT EXISTS cicli_key ON cicli (codditt, dd_coddb, dd_riga);
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_constraint WHERE conrelid = 'cicli'::regclass AND contype = 'p') THEN
+    ALTER TABLE cicli ADD PRIMARY KEY (codditt, dd_coddb, dd_riga);
+  END IF;
+END $$;
 
 CREATE TABLE IF NOT EXISTS movdistc (codditt varchar(12), mdc_coddb varchar(255), mdc_riga numeric(18,6), mdc_rigaa numeric(18,6),
   mdc_tccodvarp varchar(50), mdc_tccodvarf varchar(50), PRIMARY KEY (codditt, mdc_coddb, mdc_riga, mdc_rigaa));

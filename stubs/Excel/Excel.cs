@@ -56,8 +56,6 @@ namespace Microsoft.Office.Interop.Excel
 		readonly Application app;
 		internal Workbooks(Application a) { app = a; }
 
-		public int Count { get { return app.books.Count; } }
-
 		/// <summary>A new workbook with one sheet, "Foglio1".</summary>
 		public Workbook Add(object Template = null)
 		{
@@ -154,8 +152,6 @@ namespace Microsoft.Office.Interop.Excel
 	{
 		readonly Workbook wb;
 		internal Sheets(Workbook w) { wb = w; }
-
-		public int Count { get { return wb.sheets.Count; } }
 
 		/// <summary>A sheet by name or 1-based number.</summary>
 		public object Item(object Index)
@@ -374,17 +370,17 @@ namespace Microsoft.Office.Interop.Excel
 
 		/// <summary>
 		/// Ctrl+arrow from the first cell: to the edge of the block of filled cells, or to the next
-		/// filled cell, or to the sheet's edge. Direction as XlDirection or 1 to 4 (up, right, down, left).
+		/// filled cell, or to the sheet's edge. Direction as XlDirection or 1 to 4 (left, right, up, down).
 		/// </summary>
 		public Range End(object Direction)
 		{
 			int d = Convert.ToInt32(Direction), dr = 0, dc = 0;
 			switch (d)
 			{
-				case (int)XlDirection.xlUp: case 1: dr = -1; break;
+				case (int)XlDirection.xlToLeft: case 1: dc = -1; break;
 				case (int)XlDirection.xlToRight: case 2: dc = 1; break;
-				case (int)XlDirection.xlDown: case 3: dr = 1; break;
-				case (int)XlDirection.xlToLeft: case 4: dc = -1; break;
+				case (int)XlDirection.xlUp: case 3: dr = -1; break;
+				case (int)XlDirection.xlDown: case 4: dr = 1; break;
 				default: throw Application.Errore("End: bad direction " + d);
 			}
 			int r = r1, c = c1;

@@ -76,8 +76,6 @@ namespace Microsoft.Office.Interop.Word
 		readonly Application app;
 		internal Documents(Application a) { app = a; }
 
-		public int Count { get { return app.docs.Count; } }
-
 		public Document Open(object FileName, object ConfirmConversions = null, object ReadOnly = null, object AddToRecentFiles = null,
 			object PasswordDocument = null, object PasswordTemplate = null, object Revert = null, object WritePasswordDocument = null,
 			object WritePasswordTemplate = null, object Format = null)
@@ -145,7 +143,6 @@ namespace Microsoft.Office.Interop.Word
 		internal Document(Application a, string path, List<string> p) { app = a; FullName = path; paragrafi = p; }
 
 		public string FullName { get; private set; }
-		public string Name { get { return Path.GetFileName(FullName); } }
 
 		public void SaveAs(object FileName, object FileFormat = null)
 		{

@@ -1,0 +1,87 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' 247: scheduled maintenance (CLECSGENC on CLE__BASN and CLDCSGENC), with the entities it
+''' creates: the support calls' CLECSGCHI (part 303) and the credit check CLECGDCST (part 302).
+''' </summary>
+Public Class GencTest
+  Private Const Conto As Integer = 93050001
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity() As CLECSGENC
+    Dim oCle As New CLECSGENC
+    ' Init creates BECSGCHI as the program does, through NTSIstanziaDll.
+    Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
+    Assert.NotNull(oCle.oCleGchi)
+    oCle.strDittaCorrente = Ditta
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    Return oCle
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+  End Sub
+
+  ''' <summary>The credit check (BECGDCST) that CheckFidoInsol runs writes its findings to the run log.</summary>
+  <Fact>
+  Public Sub CheckFidoInsol_ScriveNelLogIlFidoSuperato()
+    Dim oCle As CLECSGENC = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldGenc
+    Pulisci(oCld)
+    Try
+      oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_fido) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente fido', 100)")
+      oCld.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_importo, pn_darave, pn_integr, pn_escomp) " &
+                   "VALUES ('DEMO', '2024-01-10', 930501, 1, " & Conto & ", 150, 'D', 'N', 2024)")
+      Assert.True(oCle.LogStart("BSCSGENC_TEST"))
+      Assert.True(oCle.CheckFidoInsol(Conto), String.Join(" | ", lstMsg))
+      oCle.LogStop()
+      Dim strLog As String = File.ReadAllText(oCle.LogFileName)
+      Assert.Contains("superiore al fido", strLog)
+      File.Delete(oCle.LogFileName)
+      ' Conto 0 is refused.
+      Assert.False(oCle.CheckFidoInsol(0))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  ''' <summary>The credit check as a document entity drives it: Init, oDcst, Esegui.</summary>
+  <Fact>
+  Public Sub CgdcstEsegui_EsposizioneEConto()
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oDcst As New CLECGDCST
+    Assert.True(oDcst.Init(oApp, Nothing, Nothing, ""))
+    AddHandler oDcst.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+    Pulisci(oDcst.oCldDcst)
+    Try
+      oDcst.oCldDcst.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_fido) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente fido', 100)")
+      oDcst.oCldDcst.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_importo, pn_darave, pn_integr, pn_escomp) " &
+                             "VALUES ('DEMO', '2024-01-10', 930501, 1, " & Conto & ", 60, 'D', 'N', 2024)")
+      With oDcst.oDcst
+        .lConto = Conto
+        .nEscomp = 2024
+        .strData = New Date(2024, 6, 30).ToShortDateString
+        .bControllaFido = True
+        .dImpOdierno = 30
+        .bVismess = True
+      End With
+      ' 60 on the ledger and 30 of the new document stay within 100.
+      Assert.True(oDcst.Esegui(Ditta), String.Join(" | ", lstMsg))
+      Assert.Equal(90D, oDcst.dEsposizione)
+      Assert.False(oDcst.bFidoSuperato)
+      ' 60 more take it over the limit.
+      oDcst.oDcst.dImpOdierno = 90
+      Assert.True(oDcst.Esegui(Ditta))
+      Assert.True(oDcst.bFidoSuperato)
+      Assert.Contains(lstMsg, Function(s) s.Contains("superiore al fido"))
+      ' An account that does not exist is refused.
+      oDcst.oDcst.lConto = Conto + 1
+      Assert.False(oDcst.Esegui(Ditta))
+      Assert.Contains(lstMsg, Function(s) s.Contains("inesistente"))
+    Finally
+      Pulisci(oDcst.oCldDcst)
+    End Try
+  End Sub
+End Class
