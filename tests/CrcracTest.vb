@@ -1,6 +1,7 @@
 Imports Xunit
 
 ''' <summary>086: the CRM activity entity (CLECRCRAC on CLDCRCRAC of 122), as its card drives it.</summary>
+<Collection("Attivita CRM")>
 Public Class CrcracTest
   Private lstMsg As New List(Of String)
 

@@ -1,6 +1,10 @@
 Imports Xunit
 
-''' <summary>083: the CRM leads entity (CLECRLEAD on CLDCRLEAD of 308), as its form drives it, with the common entity (CLELBMENU) as oCleComm.</summary>
+''' <summary>
+''' 083: the CRM leads entity (CLECRLEAD on CLDCRLEAD of 308), as its form drives it, with the common
+''' entity (CLELBMENU) as oCleComm. One collection with CrcracTest: both draw activity numbers (C7).
+''' </summary>
+<Collection("Attivita CRM")>
 Public Class CrleadTest
   Private lstMsg As New List(Of String)
 

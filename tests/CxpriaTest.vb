@@ -25,6 +25,10 @@ Public Class CxpriaTest
     Dim oPcca As Object = oCle.oCldPria.OpenRecordset("SELECT tb_azcodpcca FROM tabanaz WHERE codditt = 'DEMO'").Rows(0)(0)
     Sql("UPDATE tabanaz SET tb_azcodpcca = 'T186' WHERE codditt = 'DEMO'")
     lstUndo.Add("UPDATE tabanaz SET tb_azcodpcca = " & If(IsDBNull(oPcca), "NULL", CLN__STD.CStrSQL(oPcca)) & " WHERE codditt = 'DEMO'")
+    ' The entries' counter (PX) goes back as it was.
+    Dim dttPx As DataTable = oCle.oCldPria.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PX' AND tb_numserie = ' ' AND tb_numcodl = 0")
+    lstUndo.Add(If(dttPx.Rows.Count = 0, "DELETE FROM tabnuma", "UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dttPx.Rows(0)(0))) &
+                " WHERE codditt = 'DEMO' AND tb_numtipo = 'PX' AND tb_numserie = ' ' AND tb_numcodl = 0")
     Riga("tabpeca", "tb_codpeca = 1", "(tb_codpeca) VALUES (1)")
     Riga("tabpecx", "codditt = 'DEMO'", "(codditt, tb_dcontocoll, tb_acontocoll) VALUES ('DEMO', 91861, 91862)")
     Riga("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024", "(codditt, tb_codesco, tb_dtineser, tb_dtfieser, tb_gestcadp) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31', 'S')")

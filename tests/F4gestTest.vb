@@ -13,9 +13,19 @@ Public Class F4gestTest
     Return oCle
   End Function
 
+  Private Const NUMA As String = " WHERE codditt = 'DEMO' AND tb_numtipo = 'F4' AND tb_numserie = ' ' AND tb_numcodl = 0"
+  Private strNuma As String
+
+  ''' <summary>Removes the forms of ANNO; the forms' counter (F4) goes back as it was at the first call.</summary>
   Private Sub Pulisci(ByVal oCle As CLEF4GEST)
     oCle.oCldGest.Execute("DELETE FROM movf24 WHERE mf_anno = " & ANNO)
     oCle.oCldGest.Execute("DELETE FROM testf24 WHERE tf_anno = " & ANNO)
+    If strNuma Is Nothing Then
+      Dim dtt As DataTable = oCle.oCldGest.OpenRecordset("SELECT tb_numprog FROM tabnuma" & NUMA)
+      strNuma = If(dtt.Rows.Count = 0, "DELETE FROM tabnuma", "UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dtt.Rows(0)(0))) & NUMA
+    Else
+      oCle.oCldGest.Execute(strNuma)
+    End If
   End Sub
 
   ''' <summary>Saves form ANNO/nMese/lNum with two treasury lines (a debit and a credit) and one INPS line.</summary>

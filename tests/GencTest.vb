@@ -24,6 +24,16 @@ Public Class GencTest
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
   End Sub
 
+  ''' <summary>With no installed items (matricole) matching, there is nothing to generate.</summary>
+  <Fact>
+  Public Sub RitornaElencoMatricole_NessunaMatricola()
+    Dim oCle As CLECSGENC = Entity()
+    Dim d As String = New Date(1991, 1, 1).ToShortDateString
+    Assert.False(oCle.RitornaElencoMatricole("", "", True, d, d, False, "", "", False, "", "", False, "", False, "", False, "", False, d, d, False,
+                                             True, False, False, True, False, False, "0", d, "0", False, "1", "0", False, False, d))
+    Assert.Contains(lstMsg, Function(s) s.Contains("Non sono state trovate matricole"))
+  End Sub
+
   ''' <summary>The credit check (BECGDCST) that CheckFidoInsol runs writes its findings to the run log.</summary>
   <Fact>
   Public Sub CheckFidoInsol_ScriveNelLogIlFidoSuperato()

@@ -363,7 +363,7 @@ Public Class CLE__GREG
     ''' </summary>
     Public Overridable Function Ripristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
-            dsShared.Tables("REGPROP").Select(strFilter).Item(nRow).RejectChanges()
+            dsShared.Tables("REGPROP").Select(strFilter)(nRow).RejectChanges()
             Me.bHasChanges = False
             Ripristina = True
         Catch ex As Exception

@@ -1,6 +1,6 @@
 Option Strict Off
 Public Class CLECICENA
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     Public oCldCena As CLDCICENA
 

@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Imports SytaVan.CLN__STD
 
 Public Class CLEVEPACK
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     'Direct access to database
     Public oCldPack As CLDVEPACK
     Public bNoModifQuantSuColli As Boolean

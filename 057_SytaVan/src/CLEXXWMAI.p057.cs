@@ -122,9 +122,7 @@ namespace SytaVan
 				DataRow dtrEmail = dsShared.Tables["EMAILS"].Rows[0];
 				dtrEmail["em_mitt"] = strEmail;
 				dtrEmail["em_mailserver"] = strEmail;
-				dtrEmail["em_email"] = strEmail;
 				dtrEmail["em_opmitt"] = oApp.User.Nome;
-				dtrEmail["em_user"] = oApp.User.Nome;
 
 				strDestA = DividiIndirizzi(strA);
 				strDestCc = DividiIndirizzi(strCc);

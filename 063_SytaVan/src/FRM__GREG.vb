@@ -35,6 +35,40 @@ Partial Public Class FRM__GREG
     Public WithEvents ckDip1 As NTSCheckBox
     Public WithEvents ckDip0 As NTSCheckBox
     Public WithEvents xx_seleziona As NTSGridColumn
+    Private components As System.ComponentModel.IContainer
+    Public WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Public WithEvents RepositoryItemCheckEdit1 As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Public WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Public WithEvents cmdFiltri As SytaVan.NTSButton
+    Public WithEvents fmFiltri As SytaVan.NTSGroupBox
+    Public WithEvents lbAzienda As SytaVan.NTSLabel
+    Public WithEvents lbDip As SytaVan.NTSLabel
+    Public WithEvents lbDoc As SytaVan.NTSLabel
+    Public WithEvents lbUtente As SytaVan.NTSLabel
+    Public WithEvents pnFill As SytaVan.NTSPanel
+    Public WithEvents pnFiltriLeft As SytaVan.NTSPanel
+    Public WithEvents pnGreg As SytaVan.NTSPanel
+    Public WithEvents pnLeft As SytaVan.NTSPanel
+    Public WithEvents pnTop As SytaVan.NTSPanel
+    Public WithEvents rp_valprop As SytaVan.NTSGridColumn
+    Public WithEvents tlbControlloIntegrità As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbCopiaCartella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbEsci As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbEsportaRamo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbGuida As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbImportaRamo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbIncollaCartella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbMain As SytaVan.NTSBar
+    Public WithEvents tlbModificaRbs As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPropPrinter As SytaVan.NTSBarMenuItem
+    Public WithEvents tlbRinominaCartella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSelezionaCartella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStrumenti As SytaVan.NTSBarSubItem
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
 
     Public Overridable Sub tlbPropPrinter_ItemClick(sender As System.Object, e As ItemClickEventArgs)
         oMenu.ReportImposta(Me)

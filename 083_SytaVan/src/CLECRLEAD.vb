@@ -10,7 +10,7 @@ Imports SytaVan.CLN__STD
 ''' writes through CLDCRLEAD.
 ''' </summary>
 Public Class CLECRLEAD
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     Public oCldLead As CLDCRLEAD
     Public bNonProporreSiglaRic As Boolean = False
     Public bHasChangesOrga As Boolean = False

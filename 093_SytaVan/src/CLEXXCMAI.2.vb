@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 
 #Region "Legge/Raffinisce, ecc."

@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 #Region " Costanti "
 #End Region
 

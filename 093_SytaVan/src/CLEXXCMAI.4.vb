@@ -2,7 +2,7 @@ Imports System.Text
 
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     
 #Region " INTEGRAZIONI OUTLOOK "

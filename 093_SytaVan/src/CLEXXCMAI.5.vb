@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     Public Overridable Function SbloccaEmail(strSblocca As String) As Boolean
         Dim bRet As Boolean

@@ -3,7 +3,7 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 
 Partial Public Class CLEXXCMAI
-	Inherits CLE__BASN
+	Inherits CLE__BASE
 
 	'Dati x classe c/s
 

@@ -3,7 +3,7 @@ Imports System.Drawing
 
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region " Accessorie "
 

@@ -2,7 +2,7 @@ Imports System.Threading
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     Public Overridable Function Scarica(ByVal strEmail As String) As Boolean
 

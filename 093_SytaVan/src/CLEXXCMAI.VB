@@ -1,6 +1,6 @@
 Imports System.IO
 Partial Public Class CLEXXCMAI
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     Public dsSharedAccc As DataSet
     Public strChildParent As String = "" 'serve ad individuare il nodo padre
     Public dttCser As New DataTable

@@ -7,7 +7,7 @@ Imports System.Runtime.InteropServices
 Imports metodi=SytaVan.CLN__STD
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region " Data Class "
 

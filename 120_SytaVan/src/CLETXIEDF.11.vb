@@ -8,7 +8,7 @@ Imports SytaVan.CLE_INTER
 Imports System.Math
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 
 #Region " Move"

@@ -3,7 +3,7 @@ Imports System.Math
 Imports System.Data.Common
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     ''' <summary>
     ''' Returns True when every linked cost-accounting row has the same accrual start and end dates

@@ -5,7 +5,7 @@ Imports SytaVan.CLN__STD
 Imports System
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     Public Overridable Function EsportaScadenziario(ByRef dsIedf As DataSet, ByVal strDittaCorrente As String, ByVal bBO As Boolean, ByVal bOR As Boolean) As Boolean
         Try

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Data.OleDb
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     ''' <summary>
     ''' Routine richiamata per esportare lo scadenziario

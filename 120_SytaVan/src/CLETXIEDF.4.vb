@@ -1,5 +1,5 @@
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     ''' <summary>
     ''' If the error is not rethrown, the function returns False.
     ''' </summary>

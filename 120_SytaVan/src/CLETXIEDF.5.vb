@@ -2,7 +2,7 @@ Imports SytaVan.CLN__STD
 
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 
 #Region " Dichiarazione variabili globali "

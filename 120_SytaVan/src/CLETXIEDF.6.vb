@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLETXIEDF
-	Inherits CLE__BASN
+	Inherits CLE__BASE
 
 	''' <summary>
 	''' Adds the two deferred-VAT reversal lines for a payment row and evens out the rounding once

@@ -4,7 +4,7 @@ Imports SytaVan.CLN_SQL
 
 Imports System.Reflection
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "Dichiarazione Oggetti Database "
 #End Region

@@ -3,7 +3,7 @@ Imports SytaVan.CLN__STD
 Imports SytaVan.CLE__BASE
 
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 
     ''' <summary>

@@ -1,5 +1,5 @@
 Partial Public Class CLETXIEDF
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     Public oCldIedf As CLDTXIEDF
     Public nRating1 As Integer = 0
     Public nRating2 As Integer = 0

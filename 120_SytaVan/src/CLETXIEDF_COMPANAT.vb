@@ -3,7 +3,7 @@ Imports SytaVan.CLN_STR
 Imports System.Data.OleDb
 
 Partial Public Class CLETXIEDF
-  Inherits CLE__BASN
+  Inherits CLE__BASE
 
   '********************************************************************************
   '*** COMPILAZIONE PARTI NNANACENT2 Compute Accounts                      ***

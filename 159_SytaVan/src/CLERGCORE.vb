@@ -4,7 +4,7 @@ Imports SytaVan.CLN__STD
 ''' destination folder. The Copy*ToNeg methods apply such a folder to the local installation.
 ''' </summary>
 Public Class CLERGCORE
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     ''' <summary>
     ''' Typed view of oCldBase, set in Init; Nothing until Init has run.

@@ -6,7 +6,7 @@ Imports System.Data.Common
 ''' dsShared, and Elabora then generates or simulates the calls from that same DataSet.
 ''' </summary>
 Public Class CLECSGENC
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     ' **---------------------------------------------------------------------
     ' Dichiarazione delle variabili e costanti della classe

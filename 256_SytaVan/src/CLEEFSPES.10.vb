@@ -9,7 +9,7 @@ Imports PdfSharp.Pdf
 Imports PdfSharp.Drawing
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region " Generazione File FPR"
     ''' <summary>

@@ -7,7 +7,7 @@ Imports SytaVan.CLDBO__DataBase
 Imports System.Security.Cryptography
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "Import Dati Veltatec rinnovo EVVANIX Feb 2020"
     Public Overridable Function GeneraPdf_GetFileFR(ByRef dttFiles As DataTable, ByRef dttFR As DataTable) As Boolean

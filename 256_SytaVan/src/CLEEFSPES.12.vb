@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     ''' <summary>
     ''' Returns the text for one form field code and sets nAllign for it through the ByRef. An

@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.IO
 
 Partial Public Class CLEEFSPES
-   Inherits CLE__BASN
+   Inherits CLE__BASE
 
    Public Overridable Function GeneraPdf_GetFileNE(ByRef dttFiles As DataTable, ByRef dttNE As DataTable) As Boolean
       Dim r As DataRow

@@ -8,7 +8,7 @@ Imports SytaVan.CLN__STD
 
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "EEFSPES"
 

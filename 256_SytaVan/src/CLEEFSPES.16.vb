@@ -7,7 +7,7 @@ Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "Utilities specifiche per comunicazione con AgenziaEntrate"
     ''' <summary>

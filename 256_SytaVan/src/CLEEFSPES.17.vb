@@ -1,7 +1,7 @@
 Imports System.IO
 
 Partial Public Class CLEEFSPES
-  Inherits CLE__BASN
+  Inherits CLE__BASE
 
   Public Overridable Function GeneraPdf_GetFileDF(ByRef dttFiles As DataTable, ByRef dttDF As DataTable) As Boolean
     Dim lngIdRec As Integer

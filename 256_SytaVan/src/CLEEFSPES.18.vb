@@ -10,7 +10,7 @@ Imports SytaVan.CLN__STD
 Imports SytaVan.CLDOCUMENTALE
 
 Partial Public Class CLEEFSPES
-  Inherits CLE__BASN
+  Inherits CLE__BASE
 
 
   ''' <summary>

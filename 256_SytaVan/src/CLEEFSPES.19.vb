@@ -1,5 +1,5 @@
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     ''' <summary>
     ''' Returns the text for one form field, identified by its bookmark code, and sets nAllign for
     ''' that field. Codes not listed return an empty string with alignment 0.

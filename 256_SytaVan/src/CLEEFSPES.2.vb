@@ -7,7 +7,7 @@ Imports PdfSharp.Drawing
 Imports PdfSharp.Fonts
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "Dichiarazioni"
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 
     ''' <summary>

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     ''' <summary>
     ''' Maps one placeholder code to its printed text. Codes C003–C018 read row 0, C019–C034 read

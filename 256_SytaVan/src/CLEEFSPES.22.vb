@@ -11,7 +11,7 @@ Imports PdfSharp.Drawing
 Imports PdfSharp.Fonts
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 #Region "Generazione PDF assicurazione"
     Public Overridable Function GeneraPdf_GetFileTU(ByRef dttFiles As System.Data.DataTable, ByRef dttTU As System.Data.DataTable) As Boolean
         Dim row As String = ""

@@ -5,7 +5,7 @@ Imports SytaVan.CLN_SQL.CLE__SQL
 Imports solnonex.pds
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     '------------------------------------------------------------------------------------------------------------
     'Stampa su PDF--------------------------------------------------------------------------------

@@ -17,7 +17,7 @@ Imports System.Data.SqlClient
 Imports SB21
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     Public Overridable Function CancellaElaborazione() As Boolean
         Try

@@ -7,7 +7,7 @@ Imports System.Math
 Imports SytaVan.CLN_SQL
 
 Partial Public Class CLEEFSPES
-	Inherits CLE__BASN
+	Inherits CLE__BASE
 	
 	'Variabili di appoggio 
 	'Variabili per la testata di elaborazione

@@ -11,7 +11,7 @@ Imports SytaVan.CLDBTESTI
 Imports SytaVan.CLDUTIVAR
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     '********************************************************************
     Public Overridable Function ScriviLogPreScritturaFile() As Boolean

@@ -10,7 +10,7 @@ Imports System.IO
 
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     'Module dei dati'
 
     ''' <summary>

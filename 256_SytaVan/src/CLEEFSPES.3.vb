@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports System.Globalization.CultureInfo
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
     'Varuabili (ambiente) private della classe
 #Region " Variabili private della classe "
 

@@ -2,7 +2,7 @@ Imports SytaVan.CLN__STD
 Imports System.Data.SqlClient
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region " Spare Parts Righe "
 

@@ -3,7 +3,7 @@ Imports PdfSharp.Pdf
 Imports PdfSharp.Pdf.IO
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region " Dichiarazione variabili "
 

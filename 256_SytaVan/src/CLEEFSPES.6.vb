@@ -9,7 +9,7 @@ Imports PdfSharp.Fonts
 Imports System.IO
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "StampaImpegniClienteSchemaCE_Elaborazione"
 

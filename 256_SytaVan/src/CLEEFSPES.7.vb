@@ -4,7 +4,7 @@ Option Explicit On
 Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 #Region "Metodi Generazione PDF"
 #Region "CU"

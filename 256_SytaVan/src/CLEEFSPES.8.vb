@@ -18,7 +18,7 @@ Imports System.Data.OleDb
 
 
 Partial Public Class CLEEFSPES
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
 
 #Region "Generazione PDF/A-3 Fattura"

@@ -7,7 +7,7 @@ Imports SytaVan.CLN__STD
 
 Partial Public Class CLEEFSPES
 
-    Inherits CLE__BASN
+    Inherits CLE__BASE
 
     Public Overridable Function GeneraPdf_GetFileFE(ByRef dttFiles As DataTable, ByRef dttFE As DataTable) As Boolean
 

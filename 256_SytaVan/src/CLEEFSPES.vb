@@ -9,7 +9,7 @@ Imports PdfSharp.Pdf
 Imports PdfSharp.Pdf.IO
 
 Partial Public Class CLEEFSPES
-	Inherits CLE__BASN
+	Inherits CLE__BASE
 	'------------------------------------------------------------------------------
 	Public oCldSpes As CLDEFSPES
 	Public oCleSend As CLE__SEND

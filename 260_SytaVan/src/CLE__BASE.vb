@@ -6,7 +6,8 @@ Imports System.Reflection
 ''' <summary>
 ''' The base of the table entities: it creates the data class of the program (strNomeDal, BD__BASE
 ''' unless the entity names its own), holds the DataSet that the form binds (dsShared) and the
-''' table it edits, and sends messages to the form through RemoteEvent.
+''' table it edits, sends messages to the form through RemoteEvent, and gives its heirs the common
+''' entity (oCleComm), the company's module masks, the customization hook and the run log.
 ''' </summary>
 Public Class CLE__BASE
   Public Event RemoteEvent As NTSEventHandler
@@ -25,6 +26,14 @@ Public Class CLE__BASE
   Public strActLogProg As String = ""
   Public strActLogNomOggLog As String = ""
   Public strActLogDesLog As String = ""
+  ''' <summary>The common entity (CLELBMENU) given to Init as oCleLbmenu.</summary>
+  Public oCleComm As Object
+  ''' <summary>The customization class that CheckInvokeCustomFunction asks first (none by default).</summary>
+  Public CustomClass As Object = Nothing
+  ''' <summary>Messages written to the log since LogStart (LogWrite with bIncrementaCount).</summary>
+  Public nCountLog As Integer = 0
+  ''' <summary>The file of the run log, set by LogStart.</summary>
+  Public LogFileName As String = ""
   Private nDbVersionMajor As Integer = 0
   Private nDbVersionMinor As Integer = 0
 
@@ -40,6 +49,7 @@ Public Class CLE__BASE
     oApp = App
     oScript = oScriptEngine
     Me.oCleLbmenu = oCleLbmenu
+    oCleComm = oCleLbmenu
     strNomeTabella = strTabella
     ' The data class is SytaVan.CLD + the assembly name without its "BD" (BD__CIVA gives CLD__CIVA).
     Dim asm As Assembly = Assembly.LoadFrom(Path.Combine(CLN__STD.DirParti(App.NetDir, strNomeDal), strNomeDal & ".dll"))
@@ -97,4 +107,67 @@ Public Class CLE__BASE
       Return bHasChanges
     End Get
   End Property
+
+#Region " Moduli della ditta "
+  ''' <summary>The company's module masks, as CLE__APP's activation key holds them.</summary>
+  Public Overridable Function ModuliDittaDitt(ByVal strDitta As String) As Integer
+    Return oApp.ActKey.ModuliAzienda
+  End Function
+
+  Public Overridable Function ModuliExtDittaDitt(ByVal strDitta As String) As Integer
+    Return oApp.ActKey.ModuliExtAzienda
+  End Function
+
+  Public Overridable Function ModuliSupDittaDitt(ByVal strDitta As String) As Integer
+    Return oApp.ActKey.ModuliSupAzienda
+  End Function
+
+  Public Overridable Function ModuliSupExtDittaDitt(ByVal strDitta As String) As Integer
+    Return oApp.ActKey.ModuliSupExtAzienda
+  End Function
+#End Region
+
+#Region " Log "
+  ''' <summary>
+  ''' Starts the run log strName.log in the application's folder with a header: a new file, or the
+  ''' existing one of that name continued when bAppend.
+  ''' </summary>
+  Public Overridable Function LogStart(ByVal strName As String, Optional ByVal strDescr As String = "", Optional ByVal bAppend As Boolean = False) As Boolean
+    Try
+      LogFileName = Path.Combine(oApp.Dir, strName & ".log")
+      nCountLog = 0
+      Using w As New StreamWriter(LogFileName, bAppend)
+        w.WriteLine("--------------------------------------------------------------------")
+        If strDescr <> "" Then w.WriteLine(strDescr)
+        w.WriteLine("Operazione avviata il " & NTSCStr(Now) & " dall'operatore '" & oApp.User.Nome & "'")
+        w.WriteLine("--------------------------------------------------------------------")
+      End Using
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Appends strMsg to the log; bIncrementaCount counts it among the messages (nCountLog).</summary>
+  Public Overridable Function LogWrite(ByVal strMsg As String, ByVal bIncrementaCount As Boolean) As Boolean
+    Try
+      If LogFileName = "" Then Return False
+      File.AppendAllText(LogFileName, strMsg & vbCrLf)
+      If bIncrementaCount Then nCountLog += 1
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Closes the log with a footer.</summary>
+  Public Overridable Sub LogStop()
+    If LogFileName = "" Then Exit Sub
+    LogWrite("--------------------------------------------------------------------" & vbCrLf & "Operazione terminata il " & NTSCStr(Now), False)
+  End Sub
+#End Region
 End Class

@@ -90,3 +90,58 @@ Partial Public Class CLELBMENU
     End Try
   End Function
 End Class
+
+Partial Public Class CLELBMENU
+  ''' <summary>
+  ''' Turns dPrezzo, a price per the main unit of article strCodart, into the price per unit strUM
+  ''' (times the main quantity that one strUM holds, ConvQuantUMP), rounded to the unit price
+  ''' decimals of currency nValuta. False, dPrezzo as it was, when the unit can't be converted.
+  ''' </summary>
+  Public Overridable Function ConvertiPrezzoperUM(ByVal strDitta As String, ByVal strCodart As String, ByVal strUM As String, ByRef dPrezzo As Decimal,
+                                                  ByVal nValuta As Integer) As Boolean
+    Try
+      Dim dQtaUMP As Decimal = 0
+      Dim bDaMisure As Boolean = False
+      Dim strErr As String = ""
+      If Not ConvQuantUMP(strDitta, strCodart, strUM, 1D, 0D, 0D, 0D, dQtaUMP, bDaMisure, strErr, 10) Then
+        If strErr <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strErr))
+        Return False
+      End If
+      dPrezzo = Math.Round(dPrezzo * dQtaUMP, ocldBase.TrovaNdecSuPrzUn(nValuta), MidpointRounding.AwayFromZero)
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+End Class
+
+Partial Public Class CLELBMENU
+  ''' <summary>
+  ''' Whether the price of a row of article strCodart in unit strUM is kept per that unit: with the
+  ''' prices by unit of measure on (bGestionePrezzi), when the article's pricing unit (ar_umpdapr;
+  ''' ar_umpdapra for a subcontractor, bTerzista) is the package ("C", ar_confez2) or the second
+  ''' unit ("S", ar_unmis2) and that is strUM.
+  ''' </summary>
+  Public Overridable Function GestioneUMPrezzo(ByVal bGestionePrezzi As Boolean, ByVal strProg As String, ByVal strTipork As String,
+                                               ByVal bTerzista As Boolean, ByVal strCodart As String, ByVal strUM As String, ByVal strDitta As String) As Boolean
+    Try
+      If Not bGestionePrezzi OrElse NTSCStr(strUM).Trim = "" Then Return False
+      Dim dtt As DataTable = oCldLbme.OpenRecordsetPar("SELECT ar_confez2, ar_unmis2, ar_umpdapr, ar_umpdapra FROM artico WHERE codditt = @p0 AND ar_codart = @p1",
+                                                       CLE__APP.DBTIPO.DBAZI, strDitta, strCodart)
+      If dtt.Rows.Count = 0 Then Return False
+      With dtt.Rows(0)
+        Select Case NTSCStr(If(bTerzista, !ar_umpdapra, !ar_umpdapr)).Trim
+          Case "C" : Return NTSCStr(!ar_confez2).Trim.ToUpper = strUM.Trim.ToUpper
+          Case "S" : Return NTSCStr(!ar_unmis2).Trim.ToUpper = strUM.Trim.ToUpper
+          Case Else : Return False
+        End Select
+      End With
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+End Class

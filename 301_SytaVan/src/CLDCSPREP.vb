@@ -31,31 +31,31 @@ Public Class CLDCSPREP
   Private Function QueryPrepagato(ByVal strWhere As String) As String
     Return "SELECT nnprepag.*, '' AS xx_conto1, '' AS xx_conto2, 0.0 AS xx_valoreresiduo, 0.0 AS xx_valoreutilizzato," &
            " 0.0 AS xx_qtaoreresiduo, 0.0 AS xx_qtaoreultimate," &
-           " COALESCE(dd_nomdest, '') AS xx_coddest, COALESCE(tabqpro.tb_desqpro, '') AS xx_codqpro," &
-           " COALESCE(og_descont, '') AS xx_opabit, COALESCE(ar_descr, '') AS xx_codart, COALESCE(tb_descfam, '') AS xx_codcfam," &
-           " COALESCE(ac_descr1, '') AS xx_contocontr, COALESCE(tb_descena, '') AS xx_codcena, COALESCE(co_descr1, '') AS xx_commeca," &
-           " COALESCE(cage1.tb_descage, '') AS xx_codcage, COALESCE(cage2.tb_descage, '') AS xx_codcage2, COALESCE(tb_despaga, '') AS xx_codpaga," &
-           " COALESCE(tb_descove, '') AS xx_controp, COALESCE(tb_desciva, '') AS xx_codiva" &
+           " COALESCE(destdiv.dd_nomdest, '') AS xx_coddest, COALESCE(tabqpro.tb_desqpro, '') AS xx_codqpro," &
+           " COALESCE(organig.og_descont, '') AS xx_opabit, COALESCE(artico.ar_descr, '') AS xx_codart, COALESCE(tabcfam.tb_descfam, '') AS xx_codcfam," &
+           " COALESCE(anagca.ac_descr1, '') AS xx_contocontr, COALESCE(tabcena.tb_descena, '') AS xx_codcena, COALESCE(commess.co_descr1, '') AS xx_commeca," &
+           " COALESCE(cage1.tb_descage, '') AS xx_codcage, COALESCE(cage2.tb_descage, '') AS xx_codcage2, COALESCE(tabpaga.tb_despaga, '') AS xx_codpaga," &
+           " COALESCE(tabcove.tb_descove, '') AS xx_controp, COALESCE(tabciva.tb_desciva, '') AS xx_codiva" &
            " FROM nnprepag" &
-           " LEFT JOIN destdiv ON destdiv.codditt = nnprepag.codditt AND dd_conto = nnp_conto AND dd_coddest = nnp_coddest" &
-           " LEFT JOIN tabqpro ON tabqpro.codditt = nnprepag.codditt AND tabqpro.tb_codqpro = nnp_codqpro" &
-           " LEFT JOIN organig ON organig.codditt = nnprepag.codditt AND og_progr = nnp_opabit" &
-           " LEFT JOIN artico ON artico.codditt = nnprepag.codditt AND ar_codart = nnp_codart" &
-           " LEFT JOIN tabcfam ON tabcfam.codditt = nnprepag.codditt AND tb_codcfam = nnp_codcfam" &
-           " LEFT JOIN anagca ON anagca.codditt = nnprepag.codditt AND anagca.ac_conto = nnp_contocontr" &
-           " LEFT JOIN tabcena ON tabcena.codditt = nnprepag.codditt AND tb_codcena = nnp_codcena" &
-           " LEFT JOIN commess ON commess.codditt = nnprepag.codditt AND co_comme = nnp_commeca" &
-           " LEFT JOIN tabcage cage1 ON cage1.codditt = nnprepag.codditt AND cage1.tb_codcage = nnp_codcage" &
-           " LEFT JOIN tabcage cage2 ON cage2.codditt = nnprepag.codditt AND cage2.tb_codcage = nnp_codcage2" &
-           " LEFT JOIN tabpaga ON tabpaga.codditt = nnprepag.codditt AND tb_codpaga = nnp_codpaga" &
-           " LEFT JOIN tabcove ON tabcove.codditt = nnprepag.codditt AND tb_codcove = nnp_controp" &
-           " LEFT JOIN tabciva ON tabciva.codditt = nnprepag.codditt AND tb_codciva = nnp_codiva" &
+           " LEFT JOIN destdiv ON destdiv.codditt = nnprepag.codditt AND destdiv.dd_conto = nnprepag.nnp_conto AND destdiv.dd_coddest = nnprepag.nnp_coddest" &
+           " LEFT JOIN tabqpro ON tabqpro.codditt = nnprepag.codditt AND tabqpro.tb_codqpro = nnprepag.nnp_codqpro" &
+           " LEFT JOIN organig ON organig.codditt = nnprepag.codditt AND organig.og_progr = nnprepag.nnp_opabit" &
+           " LEFT JOIN artico ON artico.codditt = nnprepag.codditt AND artico.ar_codart = nnprepag.nnp_codart" &
+           " LEFT JOIN tabcfam ON tabcfam.codditt = nnprepag.codditt AND tabcfam.tb_codcfam = nnprepag.nnp_codcfam" &
+           " LEFT JOIN anagca ON anagca.codditt = nnprepag.codditt AND anagca.ac_conto = nnprepag.nnp_contocontr" &
+           " LEFT JOIN tabcena ON tabcena.codditt = nnprepag.codditt AND tabcena.tb_codcena = nnprepag.nnp_codcena" &
+           " LEFT JOIN commess ON commess.codditt = nnprepag.codditt AND commess.co_comme = nnprepag.nnp_commeca" &
+           " LEFT JOIN tabcage cage1 ON cage1.codditt = nnprepag.codditt AND cage1.tb_codcage = nnprepag.nnp_codcage" &
+           " LEFT JOIN tabcage cage2 ON cage2.codditt = nnprepag.codditt AND cage2.tb_codcage = nnprepag.nnp_codcage2" &
+           " LEFT JOIN tabpaga ON tabpaga.codditt = nnprepag.codditt AND tabpaga.tb_codpaga = nnprepag.nnp_codpaga" &
+           " LEFT JOIN tabcove ON tabcove.codditt = nnprepag.codditt AND tabcove.tb_codcove = nnprepag.nnp_controp" &
+           " LEFT JOIN tabciva ON tabciva.codditt = nnprepag.codditt AND tabciva.tb_codciva = nnprepag.nnp_codiva" &
            " WHERE " & strWhere
   End Function
 
   ''' <summary>Contract lNumprep of the company, as table NNPREPAG of ds (the unbound columns writable).</summary>
   Public Overridable Function GetDataApri(ByVal strDitta As String, ByVal lNumprep As Integer, ByRef ds As DataSet) As Boolean
-    Dim dtt As DataTable = OpenRecordsetPar(QueryPrepagato("nnprepag.codditt = @p0 AND nnp_numprep = @p1"), CLE__APP.DBTIPO.DBAZI, strDitta, lNumprep)
+    Dim dtt As DataTable = OpenRecordsetPar(QueryPrepagato("nnprepag.codditt = @p0 AND nnprepag.nnp_numprep = @p1"), CLE__APP.DBTIPO.DBAZI, strDitta, lNumprep)
     MettiInDs(ds, "NNPREPAG", dtt)
     Return True
   End Function
@@ -120,15 +120,15 @@ Public Class CLDCSPREP
 
   ''' <summary>Contract strNumprep (when it is one), as table NNPREPAG of ds.</summary>
   Public Overridable Function Getprepag(ByVal strDitta As String, ByVal strNumprep As String, ByRef ds As DataSet) As Boolean
-    MettiInDs(ds, "NNPREPAG", OpenRecordsetPar(QueryPrepagato("nnprepag.codditt = @p0 AND nnp_numprep = @p1"), CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(strNumprep)))
+    MettiInDs(ds, "NNPREPAG", OpenRecordsetPar(QueryPrepagato("nnprepag.codditt = @p0 AND nnprepag.nnp_numprep = @p1"), CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(strNumprep)))
     Return True
   End Function
 
   ''' <summary>The price list of contract lNumprep by qualification, as table NNPREQPRO of ds (xx_descr the qualification's description).</summary>
   Public Overridable Function GetDataLqpr(ByVal strDitta As String, ByVal lNumprep As Integer, ByRef ds As DataSet) As Boolean
-    MettiInDs(ds, "NNPREQPRO", OpenRecordsetPar("SELECT nnpreqpro.*, COALESCE(tb_desqpro, '') AS xx_descr FROM nnpreqpro" &
-                                                " LEFT JOIN tabqpro ON tabqpro.codditt = nnpreqpro.codditt AND tb_codqpro = nnd_codqpro" &
-                                                " WHERE nnpreqpro.codditt = @p0 AND nnd_numprep = @p1 ORDER BY nnd_codqpro", CLE__APP.DBTIPO.DBAZI, strDitta, lNumprep))
+    MettiInDs(ds, "NNPREQPRO", OpenRecordsetPar("SELECT nnpreqpro.*, COALESCE(tabqpro.tb_desqpro, '') AS xx_descr FROM nnpreqpro" &
+                                                " LEFT JOIN tabqpro ON tabqpro.codditt = nnpreqpro.codditt AND tabqpro.tb_codqpro = nnpreqpro.nnd_codqpro" &
+                                                " WHERE nnpreqpro.codditt = @p0 AND nnpreqpro.nnd_numprep = @p1 ORDER BY nnpreqpro.nnd_codqpro", CLE__APP.DBTIPO.DBAZI, strDitta, lNumprep))
     Return True
   End Function
 

@@ -13,7 +13,6 @@ ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_codoppo integer;
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_dtorrec timestamp;
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_dtorscad timestamp;
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_dtorsent timestamp;
-ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_email varchar(255);
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_idmsgest varchar(255);
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_idmsgserver varchar(255);
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_indrisp varchar(255);
@@ -36,7 +35,6 @@ ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_testomsg text;
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_tipo varchar(255);
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_tipork varchar(255);
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_tptesto varchar(255);
-ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_user varchar(255);
 ALTER TABLE emails ADD COLUMN IF NOT EXISTS em_vers integer;
 
 CREATE TABLE IF NOT EXISTS emailall (codditt varchar(12));

@@ -124,3 +124,45 @@ ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datagg timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_datscad timestamp;
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_provv numeric(18,6);
 ALTER TABLE perprov ADD COLUMN IF NOT EXISTS per_vprovv numeric(18,6);
+
+-- VAT rates (CalcolaDoc), barcodes (TrascodificaBarcodeEan128), and the registrations that
+-- TestPreCancellaRegistrazione / CancellaRegistrazione read and delete.
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_aliq numeric(18,6);
+CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12), bc_code varchar(255));
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_fase numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_unmis varchar(255);
+CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_integr varchar(1);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flst varchar(1);
+CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datreg timestamp;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg integer;
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_integr varchar(1);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_flsaldato varchar(1);
+CREATE TABLE IF NOT EXISTS moviva (codditt varchar(12));
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_datreg timestamp;
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_numreg integer;
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_integr varchar(1);
+CREATE TABLE IF NOT EXISTS priana (codditt varchar(12));
+ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_datreg timestamp;
+ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_numreg integer;
+ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_integr varchar(1);
+CREATE TABLE IF NOT EXISTS pnnote (codditt varchar(12));
+ALTER TABLE pnnote ADD COLUMN IF NOT EXISTS py_datreg timestamp;
+ALTER TABLE pnnote ADD COLUMN IF NOT EXISTS py_numreg integer;
+
+-- The article's units of measure and pricing units (ConvQuantUM, ConvertiPrezzoperUM, GestioneUMPrezzo).
+CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis2 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_conver numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_confez2 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_qtacon2 numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_formula varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_um4 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_umpdapr varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_umpdapra varchar(1);

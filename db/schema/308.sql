@@ -147,3 +147,8 @@ BEGIN
     END IF;
   END LOOP;
 END $$;
+
+-- The placeholder lead -1 of the demo company, that the contacts detached from every lead point
+-- to (CLECRLEAD.SalvaOrganig) and that can never be deleted.
+INSERT INTO leads (codditt, le_codlead, le_descr1)
+  SELECT 'DEMO', -1, 'Lead fittizio' WHERE NOT EXISTS (SELECT 1 FROM leads WHERE codditt = 'DEMO' AND le_codlead = -1);

@@ -1,0 +1,65 @@
+Imports Xunit
+
+''' <summary>
+''' 093: the mail console entity (CLEXXCMAI on CLDXXCMAI, 151): the messages of a folder listed,
+''' one moved to another folder; a move of an IMAP message to the drafts refused.
+''' </summary>
+Public Class CmaiTest
+  Private Const Account As String = "cmai9703@example.test"
+  Private Const Id As Integer = 970301
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity() As CLEXXCMAI
+    Dim oCle As New CLEXXCMAI
+    Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    oCle.strDittaCorrente = Ditta
+    Return oCle
+  End Function
+
+  Private Shared Sub Pulisci(ByVal oCld As CLDXXCMAI)
+    oCld.ExecutePar("DELETE FROM emails WHERE em_id = @p0", CLE__APP.DBTIPO.DBAZI, Id)
+    oCld.ExecutePar("DELETE FROM emailconf WHERE em_email = @p0", CLE__APP.DBTIPO.DBAZI, Account)
+  End Sub
+
+  Private Shared Sub Messaggio(ByVal oCld As CLDXXCMAI, ByVal strImap As String)
+    Pulisci(oCld)
+    oCld.ExecutePar("INSERT INTO emailconf (em_email, em_user, em_useimap) VALUES (@p0, @p1, @p2)", CLE__APP.DBTIPO.DBAZI, Account, Operatore, strImap)
+    oCld.ExecutePar("INSERT INTO emails (em_id, codditt, em_oggetto, em_mitt, em_mailserver, em_cartella, em_letta, em_dtorsent, em_idmsgserver) VALUES (@p0, @p1, 'Console 9703', 'x9703@example.test', @p2, 'Posta in arrivo', 'N', @p3, '9703')",
+                    CLE__APP.DBTIPO.DBAZI, Id, Ditta, Account, Now)
+  End Sub
+
+  <Fact>
+  Public Sub CaricaEmail_ElencaESpostaInCartella()
+    Dim oCle As CLEXXCMAI = Entity()
+    Messaggio(oCle.oCldCmai, "N")
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.CaricaEmail(Account, Operatore, ds, True, "Posta in arrivo"), String.Join(" | ", lstMsg))
+      Dim dtr() As DataRow = ds.Tables("EMAILS").Select("em_id = " & Id)
+      Assert.Single(dtr)
+      Assert.Equal("Console 9703", dtr(0)!em_oggetto.ToString)
+
+      Assert.True(oCle.SpostaEmailCartella("Archivio 9703", Ditta, Account, Nothing, dtr(0)), String.Join(" | ", lstMsg))
+      Assert.Equal("Archivio 9703", oCle.oCldCmai.OpenRecordsetPar("SELECT em_cartella FROM emails WHERE em_id = @p0", CLE__APP.DBTIPO.DBAZI, Id).Rows(0)!em_cartella.ToString)
+    Finally
+      Pulisci(oCle.oCldCmai)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub SpostaEmailCartella_ImapInBozze_Rifiutato()
+    Dim oCle As CLEXXCMAI = Entity()
+    Messaggio(oCle.oCldCmai, "S")
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.CaricaEmail(Account, Operatore, ds, True, "Posta in arrivo"))
+      Dim dtr As DataRow = ds.Tables("EMAILS").Select("em_id = " & Id)(0)
+      Assert.False(oCle.SpostaEmailCartella("Bozze Business", Ditta, Account, Nothing, dtr))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Bozze Business"))
+      Assert.Equal("Posta in arrivo", oCle.oCldCmai.OpenRecordsetPar("SELECT em_cartella FROM emails WHERE em_id = @p0", CLE__APP.DBTIPO.DBAZI, Id).Rows(0)!em_cartella.ToString)
+    Finally
+      Pulisci(oCle.oCldCmai)
+    End Try
+  End Sub
+End Class
