@@ -7,7 +7,7 @@ Imports System.Data.SqlClient
 Imports Microsoft.Office.Interop.Excel
 Imports Excel = Microsoft.Office.Interop.Excel
 #End Region
-Public Class CLE__EXCE : Inherits CLE__BASN
+Partial Public Class CLE__EXCE : Inherits CLE__BASN
     Public oCldBice As CLDCGBICE
     Public oExcel As Excel.Application = Nothing
     Public oCartella As Excel.Workbook = Nothing

@@ -70,7 +70,7 @@ Partial Public Class FRM__GREG
     Public WithEvents tlbStrumenti As SytaVan.NTSBarSubItem
     Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
 
-    Public Overridable Sub tlbPropPrinter_ItemClick(sender As System.Object, e As ItemClickEventArgs)
+    Public Overridable Sub tlbPropPrinter_ItemClick(sender As System.Object, e As ItemClickEventArgs) Handles tlbPropPrinter.ItemClick
         oMenu.ReportImposta(Me)
         oApp.MsgBoxInfo(oApp.Tr(Me, 128450411360592000, "Proprietà della stampante selezionata:") + ControlChars.CrLf + _
             "ATTENZIONE: per le installazioni TERMINAL SERVER, " + ControlChars.CrLf + _
@@ -78,12 +78,12 @@ Partial Public Class FRM__GREG
             "------------------------------------" + ControlChars.CrLf & oMenu.ShowPrinterProperties)
     End Sub
 
-    Public Overridable Sub tlbGuida_ItemClick(sender As System.Object, e As ItemClickEventArgs)
+    Public Overridable Sub tlbGuida_ItemClick(sender As System.Object, e As ItemClickEventArgs) Handles tlbGuida.ItemClick
         ' SendWait returns only after the F1 keystroke has been processed.
         SendKeys.SendWait("{F1}")
     End Sub
 
-    Public Overridable Sub tlbEsci_ItemClick(sender As System.Object, e As ItemClickEventArgs)
+    Public Overridable Sub tlbEsci_ItemClick(sender As System.Object, e As ItemClickEventArgs) Handles tlbEsci.ItemClick
         Try
             Me.Close()
         Catch ex As Exception
@@ -91,7 +91,7 @@ Partial Public Class FRM__GREG
         End Try
     End Sub
 
-    Public Overridable Sub grvProp_NTSBeforeRowUpdate(sender As Object, e As RowAllowEventArgs)
+    Public Overridable Sub grvProp_NTSBeforeRowUpdate(sender As Object, e As RowAllowEventArgs) Handles grvProp.NTSBeforeRowUpdate
         Try
             ' Salva also returns False after an internal exception, so a failed save keeps the
             ' user on the row.
@@ -103,7 +103,7 @@ Partial Public Class FRM__GREG
         End Try
     End Sub
 
-    Public Overridable Sub grvProp_GotFocus(sender As System.Object, e As System.EventArgs)
+    Public Overridable Sub grvProp_GotFocus(sender As System.Object, e As System.EventArgs) Handles grvProp.GotFocus
         Try
             Stato(1)
         Catch ex As Exception
@@ -111,7 +111,7 @@ Partial Public Class FRM__GREG
         End Try
     End Sub
 
-    Public Overridable Sub grProp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Overridable Sub grProp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grProp.Leave
         Try
             '****************************************************
             ' Modifica del DataView se sono state cambiate

@@ -212,6 +212,12 @@ namespace SytaVan
 		/// </summary>
 		public virtual bool ValCodiceDb(string strCodice, string strDitta, string strTabella, string strTipo, [Optional, DefaultParameterValue("")] ref string strDescr, [Optional, DefaultParameterValue(null)] ref DataTable dttOut, string strPar1 = "", string strPar2 = "", string strPar3 = "", DbConnection dbConn = null)
 		{
+			if ((strTipo == "N" && CLN__STD.NTSCDec(strCodice) == 0) || CLN__STD.NTSCStr(strCodice).Trim() == "")
+			{
+				dttOut = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
+				strDescr = "";
+				return true;
+			}
 			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn);
 			if (bPerNome.HasValue) return bPerNome.Value;
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);

@@ -1,0 +1,91 @@
+Imports Xunit
+
+''' <summary>066: the payment terms window FRM__PAGA (BN__PAGA) on CLE__PAGA (332) and CLD__PAGA (331), opened through RunChild.</summary>
+Public Class PagaFormTest
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+    Return oCld
+  End Function
+
+  ''' <summary>The new row of the window from the toolbar (the window opens on one when the table is empty), with the entity's messages.</summary>
+  Private Function NuovaRiga(ByVal frm As Object, ByVal lstMsg As List(Of String)) As DataRowView
+    AddHandler DirectCast(frm.oClePaga, CLE__PAGA).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    If DirectCast(frm.dsPaga, DataSet).Tables("TABPAGA").Select("", "", DataViewRowState.Added).Length = 0 Then frm.tlbNuovo.PerformClick()
+    Return DirectCast(frm.dcPaga.Current, DataRowView)
+  End Function
+
+  <Fact>
+  Public Sub TlbSalva_PagamentoConRate_EInTabpaga()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        Dim drv As DataRowView = NuovaRiga(frm, New List(Of String))
+        drv("tb_codpaga") = 9871
+        drv("tb_despaga") = "Test 30/60 gg"
+        drv("tb_flcondp") = "S"
+        drv("tb_numrate") = 2
+        drv("tb_quota_1") = 40 : drv("tb_giorni_1") = 30
+        drv("tb_quota_2") = 60 : drv("tb_giorni_2") = 60 : drv("tb_base_2") = "R"
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM tabpaga WHERE tb_codpaga = 9871")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Test 30/60 gg", NTSCStr(dtt.Rows(0)!tb_despaga))
+        Assert.Equal(2, NTSCInt(dtt.Rows(0)!tb_numrate))
+        Assert.Equal(40D, NTSCDec(dtt.Rows(0)!tb_quota_1))
+        Assert.Equal(60, NTSCInt(dtt.Rows(0)!tb_giorni_2))
+        Assert.Equal("R", NTSCStr(dtt.Rows(0)!tb_base_2))
+        Assert.False(DirectCast(frm.oClePaga, CLE__PAGA).RecordIsChanged)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_SenzaDescrizione_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        Dim lstMsg As New List(Of String)
+        Dim drv As DataRowView = NuovaRiga(frm, lstMsg)
+        drv("tb_codpaga") = 9872
+        frm.tlbSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("Descrizione pagamento obbligatoria"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codpaga FROM tabpaga WHERE tb_codpaga = 9872").Rows.Count)
+      Finally
+        frm.dsPaga.RejectChanges()
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub CodiceFuoriIntervalloOGiaUsato_Rifiutato()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9871, 'Test esistente')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        Dim lstMsg As New List(Of String)
+        Dim drv As DataRowView = NuovaRiga(frm, lstMsg)
+        drv("tb_codpaga") = 10000
+        Assert.Contains(lstMsg, Function(s) s.Contains("9999"))
+        drv("tb_codpaga") = 9871
+        Assert.Contains(lstMsg, Function(s) s.Contains("già esistente"))
+        Assert.Equal(0, NTSCInt(drv("tb_codpaga")))
+      Finally
+        frm.dsPaga.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
+End Class
