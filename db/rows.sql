@@ -37,3 +37,28 @@ VALUES (0, 1, 0, 0, 'Tabelle', '.', NULL, ' ', 'Tabelle', ' ', 0),
        (2, 1, 1, 1, 'Codici IVA', 'BN__CIVA', 'FRM__CIVA', ' ', 'Codici IVA', 'TABCIVA', 2),
        (2, 1, 1, 2, 'Condizioni di pagamento', 'BN__PAGA', 'FRM__PAGA', ' ', 'Condizioni di pagamento', 'TABPAGA', 2),
        (2, 1, 1, 3, 'Numeratori', 'BN__NUME', 'FRM__NUME', ' ', 'Numeratori', 'TABNUMA', 2);
+
+-- Tabelle generali > Registro di Business (063 FRM__GREG, the settings registry: folders in regdir, properties in regprop).
+DELETE FROM menupop WHERE mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 63;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 63, 'Registro di Business', 'BN__GREG', 'FRM__GREG', ' ', 'Registro di Business', 'REGPROP', 2);
+
+-- 061 FRM__GACC (menu access) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 61;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 61, 'Accessi al menu', 'BN__GACC', 'FRM__GACC', ' ', 'Accessi al menu', ' ', 2);
+
+-- 065 FRM__NUMG (guided numbering, tabnumg) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 65;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 65, 'Numerazioni guidate', 'BN__NUMG', 'FRM__NUMG', ' ', 'Numerazioni guidate', 'TABNUMG', 2);
+
+-- 114 FRM__CPOS (POS) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 114;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 114, 'POS', 'BN__CPOS', 'FRM__CPOS', ' ', 'POS', 'TABCPOS', 2);
+
+-- 068 FRM__SPAR (report setups: filters, grid and action queries on parstag) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 68;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 68, 'Stampe parametriche', 'BN__SPAR', 'FRM__SPAR', ' ', 'Stampe parametriche', 'PARSTAG', 2);

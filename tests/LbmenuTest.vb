@@ -54,4 +54,34 @@ Public Class LbmenuTest
       Pulisci(o)
     End Try
   End Sub
+
+  <Fact>
+  Public Sub CalcolaDoc_TotaliPerCodiceIva()
+    Dim o As CLELBMENU = Comune()
+    Dim strDel As String = "DELETE FROM tabciva WHERE tb_codciva IN (92671, 92672)"
+    o.oCldLbme.ExecutePar(strDel, CLE__APP.DBTIPO.DBAZI)
+    o.oCldLbme.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (92671, 'Prova 22', 22), (92672, 'Prova esente', 0)", CLE__APP.DBTIPO.DBAZI)
+    Try
+      ' A 10% header discount and 5 of collection expenses; one row at 22% and one exempt.
+      Dim dttET As New DataTable
+      dttET.Columns.Add("et_scont1", GetType(Decimal)) : dttET.Columns.Add("et_speinc", GetType(Decimal))
+      dttET.Rows.Add(10D, 5D)
+      Dim dttEC As New DataTable
+      dttEC.Columns.Add("ec_codiva", GetType(Integer)) : dttEC.Columns.Add("ec_valore", GetType(Decimal))
+      dttEC.Rows.Add(92671, 100D) : dttEC.Rows.Add(92672, 100D)
+      Dim oTes As CLELBMENU.OutTestata = Nothing
+      Dim oCorpo() As CLELBMENU.OutCorpo = Nothing
+      Dim strMsg As String = ""
+      Assert.True(o.CalcolaDoc(Ditta, New CLELBMENU.Parametri With {.bCalcolaBolli = True}, dttET.Rows(0), Nothing, dttEC, oTes, oCorpo, strMsg))
+      Assert.Equal(180D, oTes.dTotMerce)
+      Assert.Equal(95D, oTes.dImponib(0))
+      Assert.Equal(20.9D, oTes.dImposta(0))
+      Assert.Equal(90D, oTes.dImponib(1))
+      ' The exempt part passes the threshold of the stamp duty.
+      Assert.Equal(2D, oTes.dBolli)
+      Assert.Equal(95D + 90D + 20.9D + 2D, oTes.dTotdoc)
+    Finally
+      o.oCldLbme.ExecutePar(strDel, CLE__APP.DBTIPO.DBAZI)
+    End Try
+  End Sub
 End Class

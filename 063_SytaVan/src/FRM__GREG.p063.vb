@@ -25,6 +25,8 @@ Partial Public Class FRM__GREG
     GctlTipoDoc = ""
     InitializeComponent()
     Me.MinimumSize = Size
+    ' The grid's binding (AggiornaGriglia binds it to REGPROP).
+    dcGreg = New BindingSource
 
     Dim strErrore As String = ""
     Dim oCle As Object = Nothing

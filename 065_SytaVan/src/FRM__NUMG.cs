@@ -949,7 +949,8 @@ namespace SytaVan
 
 			bRemoting = Menu.Remoting("BN__NUMG", ref strRemoteServer, ref strRemotePort);
 			oCleNumg.RemoteEvent += GestisciEventiEntity;
-			if (! oCleNumg.Init(ref oApp, ref oScript, ref oMenu.oCleComm, "TABNUMG", bRemoting, strRemoteServer, strRemotePort)) {
+			object oCleComm = oMenu.oCleComm; INT__SCRIPT oScr = oScript; // properties: C# passes only variables ByRef
+			if (! oCleNumg.Init(ref oApp, ref oScr, ref oCleComm, "TABNUMG", bRemoting, strRemoteServer, strRemotePort)) {
 				return false;
 			}
 
@@ -961,7 +962,7 @@ namespace SytaVan
 		{
 			object oThis = this;
 			Control ctrlThis = this;
-			InitControlsBeginEndInit(ref ctrlThis, false);
+			InitControlsBeginEndInit(ctrlThis, false);
 			try {
 				try {
 					tlbNuovo.GlyphPath = oApp.ChildImageDir + @"\new.gif";
@@ -978,15 +979,15 @@ namespace SytaVan
 					ProjectData.ClearProjectError();
 				}
 				tlbMain.NTSSetToolTip();
-				grvDati.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128299096469375000L, "Griglia Numerazioni Sottoconti"));
+				grvDati.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128299096469375000L, "Griglia Numerazioni Sottoconti"));
 
-				tb_numserieg.NTSSetParamSTRTabe(ref oMenu, oApp.Tr(ref oThis, 128299096546250000L, "Codice Piano dei Conti"), 217, false);
-				xx_numserieg.NTSSetParamSTR(ref oMenu, oApp.Tr(ref oThis, 128299096597031250L, "Descrizione Piano dei Conti"), 30, true);
-				tb_numcodlg.NTSSetParamSTRTabe(ref oMenu, oApp.Tr(ref oThis, 128299096627968750L, "Mastro"), 202, false);
-				xx_numcodlg.NTSSetParamSTR(ref oMenu, oApp.Tr(ref oThis, 128299096650781250L, "Descrizione Mastro"), 30, true);
-				tb_numprogg.NTSSetParamNUM(ref oMenu, oApp.Tr(ref oThis, 128299096674531250L, "N° Progressivo"), "0", 9, 0, 999999999);
+				tb_numserieg.NTSSetParamSTRTabe(oMenu, oApp.Tr(ref oThis, 128299096546250000L, "Codice Piano dei Conti"), 217, false);
+				xx_numserieg.NTSSetParamSTR(oMenu, oApp.Tr(ref oThis, 128299096597031250L, "Descrizione Piano dei Conti"), 30, true);
+				tb_numcodlg.NTSSetParamSTRTabe(oMenu, oApp.Tr(ref oThis, 128299096627968750L, "Mastro"), 202, false);
+				xx_numcodlg.NTSSetParamSTR(oMenu, oApp.Tr(ref oThis, 128299096650781250L, "Descrizione Mastro"), 30, true);
+				tb_numprogg.NTSSetParamNUM(oMenu, oApp.Tr(ref oThis, 128299096674531250L, "N° Progressivo"), "0", 9, 0, 999999999);
 
-				tb_note.NTSSetParamSTR(ref oMenu, oApp.Tr(ref oThis, 130511135036040605L, "Note"), 255, true);
+				tb_note.NTSSetParamSTR(oMenu, oApp.Tr(ref oThis, 130511135036040605L, "Note"), 255, true);
 
 				fmTipo.Text = oApp.Tr(ref oThis, 128299933851093750L, "Tipo numerazione");
 				fmNumerazioni.Text = oApp.Tr(ref oThis, 129004313355990621L, "Numeratori");
@@ -1023,7 +1024,7 @@ namespace SytaVan
 				grvDati.NTSAllowUpdate = false;
 
 				object oNull = null;
-				NTSScriptExec("InitControls", ref oThis, ref oNull);
+				NTSScriptExec("InitControls", oThis, oNull);
 
 			} catch (Exception exbad) {
 				ProjectData.SetProjectError(exbad);
@@ -1033,7 +1034,7 @@ namespace SytaVan
 				ProjectData.ClearProjectError();
 			}
 			ctrlThis = this;
-			InitControlsBeginEndInit(ref ctrlThis, true);
+			InitControlsBeginEndInit(ctrlThis, true);
 		}
 
 
@@ -1141,7 +1142,7 @@ namespace SytaVan
 		public virtual void tlbRipristina_ItemClick(System.Object sender, DevExpress.XtraBars.ItemClickEventArgs e)
 		{
 			try {
-				if (! grvDati.NTSRipristinaRigaCorrenteBefore(dcNumg)) {
+				if (! grvDati.NTSRipristinaRigaCorrenteBefore(dcNumg, true)) {
 					return;
 				}
 				oCleNumg.Ripristina(dcNumg.Position, dcNumg.Filter);
@@ -1158,6 +1159,7 @@ namespace SytaVan
 		public virtual void tlbZoom_ItemClick(System.Object sender, DevExpress.XtraBars.ItemClickEventArgs e)
 		{
 			CLE__PATB cPatb = new CLE__PATB();
+			object oPatb = cPatb; // the zoom takes its parameters ByRef As Object
 
 			object oMsg = null;
 			string errore = "";
@@ -1173,9 +1175,9 @@ namespace SytaVan
 						if ((String.Compare(strTipo, "SS", false) == 0)) {
 							cPatb.strCodPdc = grvDati.GetFocusedRowCellValue(tb_numserieg).ToString();
 							strEditing = CLN__STD.NTSCStr(grvDati.EditingValue);
-							SetFastZoom(ref strEditing, ref cPatb);
+							NTSZOOM.SetFastZoom(strEditing, ref oPatb);
 							NTSZOOM.strIn = CLN__STD.NTSCStr(grvDati.EditingValue);
-							NTSZOOM.ZoomStrIn("ZOOMTABMAST", DittaCorrente, ref cPatb);
+							NTSZOOM.ZoomStrIn("ZOOMTABMAST", DittaCorrente, ref oPatb);
 							if ((String.Compare(NTSZOOM.strIn, CLN__STD.NTSCStr(grvDati.EditingValue), false) != 0)) {
 								grvDati.SetFocusedValue(NTSZOOM.strIn);
 							}
@@ -1183,9 +1185,9 @@ namespace SytaVan
 						} else if (String.Compare(strTipo, "SX", false) == 0) {
 							cPatb.strCodPdc = grvDati.GetFocusedRowCellValue(tb_numserieg).ToString();
 							strEditing = CLN__STD.NTSCStr(grvDati.EditingValue);
-							SetFastZoom(ref strEditing, ref cPatb);
+							NTSZOOM.SetFastZoom(strEditing, ref oPatb);
 							NTSZOOM.strIn = CLN__STD.NTSCStr(grvDati.EditingValue);
-							NTSZOOM.ZoomStrIn("ZOOMTABMAC2", DittaCorrente, ref cPatb);
+							NTSZOOM.ZoomStrIn("ZOOMTABMAC2", DittaCorrente, ref oPatb);
 							if ((String.Compare(NTSZOOM.strIn, CLN__STD.NTSCStr(grvDati.EditingValue), false) != 0)) {
 								grvDati.SetFocusedValue(NTSZOOM.strIn);
 							}
@@ -1196,18 +1198,18 @@ namespace SytaVan
 
 						if ((String.Compare(strTipo, "SS", false) == 0)) {
 							strEditing = CLN__STD.NTSCStr(grvDati.EditingValue);
-							SetFastZoom(ref strEditing, ref cPatb);
+							NTSZOOM.SetFastZoom(strEditing, ref oPatb);
 							NTSZOOM.strIn = CLN__STD.NTSCStr(grvDati.EditingValue);
-							NTSZOOM.ZoomStrIn("ZOOMTABPCON", DittaCorrente, ref cPatb);
+							NTSZOOM.ZoomStrIn("ZOOMTABPCON", DittaCorrente, ref oPatb);
 							if ((String.Compare(NTSZOOM.strIn, CLN__STD.NTSCStr(grvDati.EditingValue), false) != 0)) {
 								grvDati.SetFocusedValue(NTSZOOM.strIn);
 							}
 
 						} else if (String.Compare(strTipo, "SX", false) == 0) {
 							strEditing = CLN__STD.NTSCStr(grvDati.EditingValue);
-							SetFastZoom(ref strEditing, ref cPatb);
+							NTSZOOM.SetFastZoom(strEditing, ref oPatb);
 							NTSZOOM.strIn = CLN__STD.NTSCStr(grvDati.EditingValue);
-							NTSZOOM.ZoomStrIn("ZOOMTABPCCA", DittaCorrente, ref cPatb);
+							NTSZOOM.ZoomStrIn("ZOOMTABPCCA", DittaCorrente, ref oPatb);
 							if ((String.Compare(NTSZOOM.strIn, CLN__STD.NTSCStr(grvDati.EditingValue), false) != 0)) {
 								grvDati.SetFocusedValue(NTSZOOM.strIn);
 							}
@@ -1358,7 +1360,7 @@ namespace SytaVan
 
 				if ((String.Compare(strTipoSelected, "SS", false) == 0 || String.Compare(strTipoSelected, "SX", false) == 0)) {
 
-					switch (grvDati.NTSSalvaRigaCorrente(dcNumg, oCleNumg.RecordIsChanged)) {
+					switch ((DialogResult) grvDati.NTSSalvaRigaCorrente(dcNumg, oCleNumg.RecordIsChanged)) { // NTSTipoSave has the DialogResult values
 						case DialogResult.Yes:
 							if (!GctlControllaOutNotEqual()) {
 								return false;

@@ -47,7 +47,7 @@ Partial Public Class FRM__SPAR
                         ' ".TB_COD" at 8-14, and the same four characters at 4-7 and 15-18,
                         ' compared case-insensitively. Shorter values fail the test and go to the
                         ' generic lookup, because Left and Mid return shorter or empty text.
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             ' For "TABXXXX.TB_CODXXXX" this opens the shared lookup "ZOOMTABXXXX"
@@ -67,7 +67,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 2
                     If edPz_Val2.Focused = True And Not edPz_Descam2.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -80,7 +80,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 3
                     If edPz_Val3.Focused = True And Not edPz_Descam3.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -93,7 +93,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 4
                     If edPz_Val4.Focused = True And Not edPz_Descam4.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -106,7 +106,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 5
                     If edPz_Val5.Focused = True And Not edPz_Descam5.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -119,7 +119,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 6
                     If edPz_Val6.Focused = True And Not edPz_Descam6.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -132,7 +132,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 7
                     If edPz_Val7.Focused = True And Not edPz_Descam7.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -145,7 +145,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 8
                     If edPz_Val8.Focused = True And Not edPz_Descam8.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -158,7 +158,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 9
                     If edPz_Val9.Focused = True And Not edPz_Descam9.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -171,7 +171,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 10
                     If edPz_Val10.Focused = True And Not edPz_Descam10.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -184,7 +184,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 11
                     If edPz_Val11.Focused = True And Not edPz_Descam11.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -197,7 +197,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 12
                     If edPz_Val12.Focused = True And Not edPz_Descam12.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -210,7 +210,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 13
                     If edPz_Val13.Focused = True And Not edPz_Descam13.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -223,7 +223,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 14
                     If edPz_Val14.Focused = True And Not edPz_Descam14.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -236,7 +236,7 @@ Partial Public Class FRM__SPAR
                     End If
                 Case 15
                     If edPz_Val15.Focused = True And Not edPz_Descam15.Text = "" Then
-                        If Left(zoomCursore, 3).ToUpper = "TAB" And _
+                        If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                            Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                            Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                             NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)
@@ -294,7 +294,7 @@ Partial Public Class FRM__SPAR
 
             ' Same "TABXXXX.TB_CODXXXX" test as in ApriZoom. Values that are too short fall
             ' through to the generic lookup.
-            If Left(zoomCursore, 3).ToUpper = "TAB" And _
+            If Strings.Left(zoomCursore, 3).ToUpper = "TAB" And _
                Mid(zoomCursore, 8, 7).ToUpper = ".TB_COD" And _
                Mid(zoomCursore, 4, 4).ToUpper = Mid(zoomCursore, 15, 4).ToUpper Then
                 NTSZOOM.ZoomStrIn("ZOOMTAB" & Mid(zoomCursore, 4, 4).ToUpper, DittaCorrente, OBJCPChiave)

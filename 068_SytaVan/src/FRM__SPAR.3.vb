@@ -278,7 +278,7 @@ Partial Public Class FRM__SPAR
 
             ' When the setting is missing, the default "0" converts to False, so ordering by
             ' description starts off.
-            tlbOrderByDescr.Down = CBool(oMenu.GetSettingBus("BS--SPAR", "RECENT", ".", "OrderByDesc", "", "", "0"))
+            tlbOrderByDescr.Down = CBool(oMenu.GetSettingBus("BS--SPAR", "RECENT", ".", "OrderByDesc", "0", "", "0"))
 
             Apri()
 

@@ -530,7 +530,7 @@ Partial Public Class FRM__CPOS
 
     Public Overridable Sub tlbZoom_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbZoom.ItemClick
         Dim intPos As Integer
-        Dim cgfDirectory As New CLE__PATB
+        Dim cgfDirectory As Object = New CLE__PATB
         Dim ctlOpenDialog As NTSOpenFileDialog
 
         Try
@@ -669,7 +669,7 @@ Partial Public Class FRM__CPOS
 
             ' The debit and credit card payment mappings only apply with N. With S, the payment
             ' comes from GPV, so the fields are locked.
-            If cbTb_bloccapaga.SelectedValue = "N" Then
+            If NTSCStr(cbTb_bloccapaga.SelectedValue) = "N" Then
                 edTb_cfgnum1.Enabled = True
                 edTb_cfgnum2.Enabled = True
             Else

@@ -12,7 +12,7 @@ Public Class CLD__SPAR
         GetCodici = False
 
         Try
-            bOrderDesc = GetSettingBus("BS--SPAR", "RECENT", ".", "OrderByDesc", "", "", "0")
+            bOrderDesc = GetSettingBus("BS--SPAR", "RECENT", ".", "OrderByDesc", "0", "", "0")
             strSQL = "SELECT Pz_Codform, Pz_Titstam FROM PARSTAG"
 
             If strElencoCodici <> "" Then

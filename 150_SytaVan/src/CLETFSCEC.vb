@@ -1507,7 +1507,7 @@ Public Class CLETFSCEC
 
             ' VAT, expenses and currency amounts are passed as zero, so the whole dTotdoc is split
             ' as a plain total.
-            nNumscad = CType(oCleLbmenu, CLELBMENU).CalcolaScad(strDittaCorrente, oParamScad.nCodpaga, oParamScad.strDatrif, _
+            nNumscad = CType(oCleComm, CLELBMENU).CalcolaScad(strDittaCorrente, oParamScad.nCodpaga, oParamScad.strDatrif, _
                                                               oParamScad.dTotfat, oParamScad.dTotfatval, _
                                                               oParamScad.dIva, oParamScad.dIvaval, _
                                                               oParamScad.dSpese, oParamScad.dSpeseval, _

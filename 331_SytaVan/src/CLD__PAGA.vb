@@ -22,6 +22,21 @@ Public Class CLD__PAGA
       " ORDER BY tabpaga.tb_codpaga"
     Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta)
     dtt.TableName = "TABPAGA"
+    ' The payment type and the due-date type are numeric in the table but the form's lists hold
+    ' whole numbers: they are read as Integer, so that a stored 2 picks list item 2.
+    For Each strCol As String In New String() {"tb_tippaga", "tb_decpaga"}
+      Dim dcOld As DataColumn = dtt.Columns(strCol)
+      If dcOld Is Nothing OrElse dcOld.DataType Is GetType(Integer) Then Continue For
+      Dim dcNew As DataColumn = dtt.Columns.Add(strCol & "_int", GetType(Integer))
+      For Each dtr As DataRow In dtt.Rows
+        If Not IsDBNull(dtr(dcOld)) Then dtr(dcNew) = NTSCInt(dtr(dcOld))
+      Next
+      Dim nOrd As Integer = dcOld.Ordinal
+      dtt.Columns.Remove(dcOld)
+      dcNew.ColumnName = strCol
+      dcNew.SetOrdinal(nOrd)
+    Next
+    dtt.AcceptChanges()
     dsOut = New DataSet
     dsOut.Tables.Add(dtt)
     Return True
@@ -38,7 +53,7 @@ Public Class CLD__PAGA
       New String() {"testord", "td_codpaga", "Ordini (TESTORD)", "td_numord"},
       New String() {"scaden", "sc_codpaga", "Scadenzario (SCADEN)", "sc_conto"}}
     For Each uso As String() In usi
-      Dim dtt As DataTable = OpenRecordsetPar("SELECT codditt, " & uso(3) & " FROM " & uso(0) & " WHERE " & uso(1) & " = @p0 LIMIT 1", CLE__APP.DBTIPO.DBAZI, nCodpaga)
+      Dim dtt As DataTable = OpenRecordsetPar("SELECT TOP 1 codditt, " & uso(3) & " FROM " & uso(0) & " WHERE " & uso(1) & " = @p0", CLE__APP.DBTIPO.DBAZI, nCodpaga)
       If dtt.Rows.Count > 0 Then
         strMsg = uso(2) & ": " & uso(3) & " " & NTSCStr(dtt.Rows(0)(1)) & " (ditta " & NTSCStr(dtt.Rows(0)("codditt")) & ")"
         Return False

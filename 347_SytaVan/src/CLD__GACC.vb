@@ -11,7 +11,7 @@ Public Class CLD__GACC
   Inherits CLD__BASE
 
   ''' <summary>
-  ''' The menu rows (mnlivello, mnliv1..3, mnprogr, mndescr) with xx_operat, the state for operator
+  ''' The menu rows, headings (mnprogr '.') included as the parents of the tree, (mnlivello, mnliv1..3, mnprogr, mndescr) with xx_operat, the state for operator
   ''' strOperat ('S' when strOperat is ""), and xx_gruppo, the state for group nGruppo (-1: the
   ''' operator's own group; 'S' when there is neither).
   ''' </summary>
@@ -20,7 +20,7 @@ Public Class CLD__GACC
       " COALESCE((SELECT MAX(mnou_abilit) FROM accopeu WHERE mnou_opnome = @p0 AND mnou_nomprog = menupop.mnprogr), 'S') AS xx_operat, " & _
       " COALESCE((SELECT MAX(mnop_abilit) FROM accoper WHERE mnop_nomprog = menupop.mnprogr AND " & _
       "   (mnop_gruppo = @p1 OR (@p1 = -1 AND mnop_gruppo IN (SELECT opgruppo FROM operat WHERE opnome = @p0)))), 'S') AS xx_gruppo " & _
-      " FROM menupop WHERE mnprogr IS NOT NULL AND mnprogr <> '.' AND mnprogr <> '' " & _
+       " FROM menupop WHERE mnprogr IS NOT NULL AND mnprogr <> '' " & _
       " ORDER BY mnlivello, mnliv1, mnliv2, mnliv3"
     dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strOperat, nGruppo)
     Return True

@@ -75,6 +75,8 @@ Public Class CLE__GACC
         Return False
       End If
       If Not Risolvi(strFiltro, bGruppo, nGruppo) Then Return False
+      ' A heading of the menu (mnprogr '.') has no access of its own: its programs have.
+      If strProg = "." Then Return True
       If bGruppo Then
         Return oCldGacc.ScriviAccesso("ACCOPER", strProg, nGruppo.ToString, If(bBlocca, "N", "S"))
       End If

@@ -629,7 +629,7 @@ namespace SqlServerStandIn
             var selects = Enumerable.Range(0, t.Count).Where(i => t[i].Is("select")).Reverse().ToList();
             foreach (var s in selects)
             {
-                int j = Next(t, s);
+                int s2 = s, j = Next(t, s);
                 if (j < 0) continue;
                 if (t[j].Is("distinct") || t[j].Is("all")) j = Next(t, j);
                 if (j > 0 && t[j].Is("top"))
@@ -645,11 +645,16 @@ namespace SqlServerStandIn
                     t.RemoveRange(j, end - j + 1);
                     if (!percent)
                     {
-                        int scopeEnd = ScopeEnd(t, s), last = Prev(t, scopeEnd);
-                        t.InsertRange(last + 1, Tokenize(" LIMIT " + n));
+                        int scopeEnd = ScopeEnd(t, s);
+                        // A branch of a UNION / EXCEPT / INTERSECT: the LIMIT goes inside the branch, in parentheses.
+                        int setOp = FindTop(t, s + 1, scopeEnd, "union", "except", "intersect");
+                        bool branch = setOp >= 0 || PrevTok(t, s).IsAny(Set("union all except intersect"));
+                        int branchEnd = setOp >= 0 ? setOp : scopeEnd, last = Prev(t, branchEnd);
+                        t.InsertRange(last + 1, Tokenize(" LIMIT " + n + (branch ? ")" : "")));
+                        if (branch) { t.Insert(s, new Tok(Kind.Op, "(")); s2 = s + 1; }
                     }
                 }
-                Aliases(t, s);
+                Aliases(t, s2);
             }
         }
 

@@ -1,0 +1,99 @@
+Imports Xunit
+
+''' <summary>061: the menu access window FRM__GACC (BN__GACC) on CLE__GACC (348) and CLD__GACC (347), opened through RunChild.</summary>
+Public Class GaccFormTest
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO operat (opnome, opgruppo) VALUES ('ZZGACC', 9061)")
+    oCld.Execute("INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mnlungdescr) VALUES (2, 1, 1, 9061, 'Prova accessi', 'BN__ZZGACC', 'FRM__ZZGACC', 2)")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM accopeu WHERE mnou_opnome LIKE 'ZZ%'")
+    oCld.Execute("DELETE FROM operat WHERE opnome = 'ZZGACC'")
+    oCld.Execute("DELETE FROM menupop WHERE mnprogr = 'BN__ZZGACC'")
+  End Sub
+
+  ''' <summary>As FormHost.ApriForm, with the operator's group that the start takes from CLD__MENU.CheckOperatore (the screen is for administrators).</summary>
+  Private Function Apri(ByRef host As Form) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim strDb As String = "", strGruppo As String = "", nLingua As Integer, strUserDb As String = "", strPwdDb As String = "", nCodGruppo As Integer
+    NuovoMenu(oApp).CheckOperatore(Operatore, Password, strDb, strGruppo, nLingua, strUserDb, strPwdDb, nCodGruppo)
+    oApp.User.Gruppo = strGruppo
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    Assert.True(oMenu.RunChild("SytaVan", "FRM__GACC", "", Ditta, "", "BN__GACC", Nothing, "", False, True, 0, pn))
+    Application.DoEvents()
+    Assert.Equal(1, pn.Controls.Count)
+    Return pn.Controls(0)
+  End Function
+
+  ''' <summary>Filters operator strOp (the box, left changed, rebuilds the tree; the button "Aggiorna menu" is hidden) and selects the test's program; Nothing when the tree lacks it.</summary>
+  Private Function Seleziona(ByVal frm As Object, ByVal strOp As String) As TreeNode
+    frm.edFiltro.Text = strOp
+    frm.edFiltro_ValidatedAndChanged(frm.edFiltro, EventArgs.Empty)
+    Dim tr As TreeView = frm.trGacc
+    For Each n1 As TreeNode In tr.Nodes
+      For Each n2 As TreeNode In n1.Nodes
+        If NTSCStr(n2.Tag) = "BN__ZZGACC" Then
+          tr.SelectedNode = n2
+          Return n2
+        End If
+      Next
+    Next
+    Return Nothing
+  End Function
+
+  <Fact>
+  Public Sub BloccaSbloccaOperat_ScriveAccopeu()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim nodo As TreeNode = Seleziona(frm, "ZZGACC")
+        Assert.Equal("BN__ZZGACC", nodo.Tag)
+        frm.cmdBloccaSbloccaOperat.PerformClick()
+        Assert.Equal("N", NTSCStr(oCld.OpenRecordset("SELECT mnou_abilit FROM accopeu WHERE mnou_opnome = 'ZZGACC' AND mnou_nomprog = 'BN__ZZGACC'").Rows(0)(0)))
+        ' The tree read again shows the block ("!", red).
+        nodo = Seleziona(frm, "ZZGACC")
+        Assert.StartsWith("!", nodo.Text)
+        frm.cmdBloccaSbloccaOperat.PerformClick()
+        Assert.Equal("S", NTSCStr(oCld.OpenRecordset("SELECT mnou_abilit FROM accopeu WHERE mnou_opnome = 'ZZGACC' AND mnou_nomprog = 'BN__ZZGACC'").Rows(0)(0)))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub OperatoreInesistente_NessunAlberoNeBlocco()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleGacc, CLE__GACC).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Assert.Null(Seleziona(frm, "ZZNESSUNO"))
+        Assert.Contains(lstMsg, Function(s) s.Contains("ZZNESSUNO") AndAlso s.Contains("inesistente"))
+        ' Blocking for all operators ("*") is refused by the screen before the entity is asked.
+        Dim nodo As TreeNode = Seleziona(frm, "*")
+        frm.cmdBloccaSbloccaOperat.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordset("SELECT * FROM accopeu WHERE mnou_nomprog = 'BN__ZZGACC'").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

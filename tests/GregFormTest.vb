@@ -1,0 +1,110 @@
+Imports Xunit
+
+''' <summary>063: the settings registry window FRM__GREG (BN__GREG) on CLE__GREG (043) and CLD__GREG (339), opened through RunChild.</summary>
+Public Class GregFormTest
+  Private Const LIV1 As String = "ZZTGREG"
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    ' The folder BUSINESS\ZZTGREG\Opz, with no dependencies.
+    oCld.Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', '" & LIV1 & "', 'Opz', '.', ' ', ' ', 'N', 'N', 'N')")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = '" & LIV1 & "'")
+    oCld.Execute("DELETE FROM regdir WHERE rd_liv1 = '" & LIV1 & "'")
+  End Sub
+
+  ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar.</summary>
+  Private Sub NuovaProprieta(ByVal frm As Object, ByVal strNome As String, ByVal strValore As String)
+    Dim nodRoot As TreeNode = frm.nodReg
+    frm.ApriRamo(nodRoot)
+    Dim nod1 As TreeNode = nodRoot.Nodes("business|" & LIV1.ToLower)
+    frm.trGreg.SelectedNode = nod1
+    frm.treGreg_NodeClick(nod1)
+    Dim nod2 As TreeNode = nod1.Nodes("business|" & LIV1.ToLower & "|opz")
+    frm.trGreg.SelectedNode = nod2
+    frm.treGreg_NodeClick(nod2)
+    Assert.Equal("BUSINESS\" & LIV1 & "\Opz", CStr(frm.lbPath.Text))
+    ' The grid taking the focus turns on the row tools (Stato(1)).
+    frm.grProp.Focus()
+    Application.DoEvents()
+    Assert.True(CBool(frm.tlbRecordNuovo.Enabled))
+    frm.tlbRecordNuovo.PerformClick()
+    Dim drv As DataRowView = DirectCast(frm.dcGreg.Current, DataRowView)
+    If strNome <> "" Then drv("rp_nomprop") = strNome
+    drv("rp_valprop") = strValore
+    frm.tlbRecordSalva.PerformClick()
+  End Sub
+
+  Private Function Messaggi(ByVal frm As Object) As List(Of String)
+    Dim lstMsg As New List(Of String)
+    AddHandler DirectCast(frm.oCleGreg, CLE__GREG).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    Return lstMsg
+  End Function
+
+  <Fact>
+  Public Sub TlbRecordSalva_NuovaProprieta_EInRegpropELaLeggeGetSettingBus()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
+      Try
+        NuovaProprieta(frm, "ProvaGreg", "42")
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "' AND rp_liv2 = 'Opz' AND rp_nomprop = 'ProvaGreg'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(".", NTSCStr(dtt.Rows(0)!rp_liv3))
+        Assert.Equal(" ", NTSCStr(dtt.Rows(0)!rp_idut))
+        Assert.Equal("42", NTSCStr(dtt.Rows(0)!rp_valprop))
+        Assert.Equal("42", oCld.GetSettingBus(LIV1, "Opz", ".", "ProvaGreg"))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbRecordSalva_ProprietaGiaEsistente_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES ('" & LIV1 & "', 'Opz', '.', ' ', ' ', ' ', 'ProvaGreg', 'vecchio')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm)
+        NuovaProprieta(frm, "ProvaGreg", "nuovo")
+        Assert.Contains(lstMsg, Function(s) s.Contains("già esistente"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("vecchio", NTSCStr(dtt.Rows(0)!rp_valprop))
+      Finally
+        frm.dsGreg.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbRecordSalva_ProprietaSenzaNome_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm)
+        NuovaProprieta(frm, "", "senza nome")
+        Assert.Contains(lstMsg, Function(s) s.Contains("non può essere vuoto"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "'").Rows.Count)
+      Finally
+        frm.dsGreg.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

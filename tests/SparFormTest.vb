@@ -1,0 +1,60 @@
+Imports Xunit
+
+''' <summary>068: the report setups window FRM__SPAR (BN__SPAR) on CLE__SPAR (045), opened through RunChild.</summary>
+Public Class SparFormTest
+  ''' <summary>Setup 9681 running strSql; with bFiltro its filter field 1 is a number (Importo).</summary>
+  Private Function Dati(ByVal strSql As String, ByVal bFiltro As Boolean) As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+    oCld.Execute("INSERT INTO parstag (pz_codform, pz_titstam, pz_nomrpt, pz_sqlsql, pz_descam1, pz_column1, pz_tipo1) VALUES ('9681', 'Prova 9681', ' ', " & CStrSQL(strSql) & ", " & If(bFiltro, "'Importo', 'pz_tipo2', 7", "NULL, NULL, NULL") & ")")
+    Return oCld
+  End Function
+
+  ''' <summary>Opens the window on setup 9681 and runs its action query from the toolbar (Elabora), with value strVal in filter field 1.</summary>
+  Private Function Elabora(ByRef host As Form, ByVal strVal As String, ByVal lstMsg As List(Of String)) As Object
+    Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+    AddHandler DirectCast(frm.oCleSpar, CLE__SPAR).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    frm.cbParstag.SelectedValue = "9681"
+    Application.DoEvents()
+    frm.cbPz_Op1.Text = "="
+    frm.edPz_Val1.Text = strVal
+    frm.tlbElabora.PerformClick()
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  <Fact>
+  Public Sub TlbElabora_EseguelaQueryDelFormato()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", False)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Nothing
+      Try
+        frm = Elabora(host, "", New List(Of String))
+        Assert.Equal("Eseguita", oCld.OpenRecordset("SELECT pz_titstam FROM parstag WHERE pz_codform = '9681'").Rows(0)!pz_titstam.ToString)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbElabora_ValoreNonNumerico_NonEsegue()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Nothing
+      Try
+        Dim lstMsg As New List(Of String)
+        frm = Elabora(host, "abc", lstMsg)
+        Assert.Contains(lstMsg, Function(s) s.ToLower.Contains("'abc'") AndAlso s.Contains("non è numerico"))
+        Assert.Equal("Prova 9681", oCld.OpenRecordset("SELECT pz_titstam FROM parstag WHERE pz_codform = '9681'").Rows(0)!pz_titstam.ToString)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
+End Class
