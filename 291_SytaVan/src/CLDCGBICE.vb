@@ -16,13 +16,13 @@ Public Class CLDCGBICE
     Inherits CLD__BASE
 
     ''' <summary>
-    ''' The records of the export: the company ones (TABANAZ, ANADITAC, ANADITAU) by company code,
+    ''' The records of the export: ANADITAU by company code (TABANAZ and ANADITAC as CLD__BASE reads them),
     ''' accounts (ANAGRA, and ANAGRAS for the general-ledger ones, an_tipo "S") with their
     ''' description an_descr1; the other tables as CLD__BASE reads them.
     ''' </summary>
     Public Overrides Function ValCodiceDb(ByVal strCodice As String, ByVal strDitta As String, ByVal strTabella As String, ByVal strTipo As String, Optional ByRef strDescr As String = "", Optional ByRef dttOut As DataTable = Nothing, Optional ByVal strPar1 As String = "", Optional ByVal strPar2 As String = "", Optional ByVal strPar3 As String = "", Optional ByVal dbConn As DbConnection = Nothing) As Boolean
         Select Case strTabella.ToUpper
-            Case "TABANAZ", "ANADITAC", "ANADITAU"
+            Case "ANADITAU"
                 dttOut = OpenRecordsetPar("SELECT * FROM " & strTabella.ToLower & " WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strCodice)
                 strDescr = ""
             Case "ANAGRA", "ANAGRAS"

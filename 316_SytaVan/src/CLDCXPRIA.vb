@@ -21,7 +21,7 @@ Public Class CLDCXPRIA
 
 #Region " Tables of the company "
   ''' <summary>
-  ''' Tables keyed by the company alone (TABANAZ, ANADITAC) are read by codditt, the accounts by
+  ''' TABANAZ and ANADITAC are read by the base (by company); the accounts here by
   ''' their number (ANAGCA ac_conto, ANAGRA an_conto) and the phases of an article (ARTFASI, the
   ''' article in strPar1) by af_fase; the others as the base reads them.
   ''' </summary>
@@ -31,8 +31,6 @@ Public Class CLDCXPRIA
                                        Optional ByVal dbConn As DbConnection = Nothing) As Boolean
     Dim strCampoDes As String = ""
     Select Case strTabella.ToUpper
-      Case "TABANAZ", "ANADITAC"
-        dttOut = OpenRecordsetPar("SELECT * FROM " & strTabella.ToLower & " WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strCodice)
       Case "ANAGCA"
         dttOut = OpenRecordsetPar("SELECT * FROM anagca WHERE codditt = @p0 AND ac_conto = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(strCodice))
         strCampoDes = "ac_descr1"
