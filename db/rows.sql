@@ -62,3 +62,28 @@ VALUES (2, 1, 1, 114, 'POS', 'BN__CPOS', 'FRM__CPOS', ' ', 'POS', 'TABCPOS', 2);
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 68;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 1, 68, 'Stampe parametriche', 'BN__SPAR', 'FRM__SPAR', ' ', 'Stampe parametriche', 'PARSTAG', 2);
+
+-- 163 FRM__CHGP (the operator changes his password, operat) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 163;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 163, 'Cambia password', 'BN__CHGP', 'FRM__CHGP', ' ', 'Cambia password', 'OPERAT', 2);
+
+-- 059 FRM__CEDI (deleting a company's data, importing data from another company; tabanaz) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 59;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 59, 'Cancellazione/importazione dati ditta', 'BN__CEDI', 'FRM__CEDI', ' ', 'Cancellazione/importazione dati ditta', 'TABANAZ', 2);
+
+-- 067 FRM__SPAF (predefined parametric prints: formats in parstaf/parstca, lines in ttstaf) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 67;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 67, 'Stampe parametriche predefinite', 'BN__SPAF', 'FRM__SPAF', ' ', 'Stampe parametriche predefinite', 'PARSTAF', 2);
+
+-- 062 FRM__GESF (file manager: the folders of the program, CRM operators see their own) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 62;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 62, 'Gestione file', 'BN__GESF', 'FRM__GESF', ' ', 'Gestione file', ' ', 2);
+
+-- 058 FRM__AEXT (extra-field definitions, tabaext) under Tabelle generali.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 58;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 1, 58, 'Definizione estensioni', 'BN__AEXT', 'FRM__AEXT', ' ', 'Definizione estensioni', 'TABAEXT', 2);

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 
 ''' <summary>
@@ -99,6 +100,86 @@ Public Class CivaFormTest
       End Try
       ' Nothing was left pending: the window closed without asking again.
       Assert.Equal(1, op.lstRisposte.Count)
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Stampa: the layout asked in FRM__SRPT (confirmed as the operator would) goes through
+  ''' CLE__MENU.ReportPEInit / ReportPEVai and CRPE_NET to the report engine stand-in, which
+  ''' writes the print, with the rows of tabciva, to the Print folder beside the report.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampa_ScriveLaStampaDelReportConLeRighe()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7105")
+    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7105, 'Stampata')")
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt"), "BS--CIV*.RPT")
+      File.Copy(f, Path.Combine(strRpt, Path.GetFileName(f)), True)
+    Next
+    Dim strPrint As String = Path.Combine(strRpt, "Print")
+    If Directory.Exists(strPrint) Then Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRM__SRPT" Then CallByName(f, "cmdStampa", CallType.Get).PerformClick() : Exit For
+                             Next
+                           End Sub
+      tmr.Interval = 100
+      tmr.Start()
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbStampa.PerformClick()
+        Dim files() As String = Directory.GetFiles(strPrint)
+        Assert.Single(files)
+        Dim strTesto As String = File.ReadAllText(files(0))
+        Assert.Contains("BS--CIV", strTesto)
+        Assert.Contains("Rows of tabciva", strTesto)
+        Assert.Contains("7105 | Stampata", strTesto)
+      Finally
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7105")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Stampa a video: the preview window opens and its viewer shows the print with the rows.</summary>
+  <Fact>
+  Public Sub TlbStampaVideo_MostraLAnteprimaConLeRighe()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7106")
+    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7106, 'A video')")
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt"), "BS--CIV*.RPT")
+      File.Copy(f, Path.Combine(strRpt, Path.GetFileName(f)), True)
+    Next
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRM__SRPT" Then CallByName(f, "cmdStampa", CallType.Get).PerformClick() : Exit For
+                             Next
+                           End Sub
+      tmr.Interval = 100
+      tmr.Start()
+      Dim frm As Object = Apri(host)
+      Dim frmPreview As Form = Nothing
+      Try
+        frm.tlbStampaVideo.PerformClick()
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Dim oView As Object = frmPreview.Controls("oView")
+        Assert.Contains("7106 | A video", CStr(oView.PageText))
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7106")
+      End Try
     End Using
   End Sub
 End Class

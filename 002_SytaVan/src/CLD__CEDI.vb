@@ -1280,7 +1280,7 @@ Public Class CLD__CEDI
 	Public Overridable Function CheckConnectionAltroDB(ByVal strServer As String, _
 			ByVal strDatabase As String, ByVal strUtente As String, ByVal strPassword As String) As Boolean
 		Dim strSQL As String = ""
-		Dim cn As SqlClient.SqlConnection = Nothing
+		Dim cn As Common.DbConnection = Nothing
 
 		Try
 			' Nothing means the connection could not be opened with these values.
@@ -2000,9 +2000,9 @@ Public Class CLD__CEDI
 	End Function
 
 	Public Overridable Function ImportConnettiSql(ByVal strImportServer As String, ByVal strImportDatabase As String, _
-												   ByVal strImportUtente As String, ByVal strImportPassword As String) As Data.SqlClient.SqlConnection
-		Dim myConn As SqlClient.SqlConnection = Nothing
-		Dim cn As SqlClient.SqlConnection
+												   ByVal strImportUtente As String, ByVal strImportPassword As String) As Data.Common.DbConnection
+		Dim myConn As Common.DbConnection = Nothing
+		Dim cn As Common.DbConnection
 		Dim strC As String
 
 		Try
@@ -2014,7 +2014,7 @@ Public Class CLD__CEDI
 			Else
 				strC = "Server=" & strImportServer & ";Database=" & strImportDatabase & ";UID=" & strImportUtente & ";pwd=" & strImportPassword & ";LANGUAGE=us_english;APP=Business"
 			End If
-			myConn = New SqlClient.SqlConnection(strC)
+			myConn = GetFactory(CLE__APP.DBTIPO.DBAZI).CreateConnection() : myConn.ConnectionString = strC
 
 			Try
 				' A failed Open returns Nothing instead of throwing, and CheckConnectionAltroDB
@@ -2038,22 +2038,22 @@ Public Class CLD__CEDI
 			ByVal strImportServer As String, ByVal strImportDatabase As String, ByVal strImportUtente As String, _
 			ByVal strImportPassword As String) As DataSet
 		Dim ds As DataSet = New DataSet()
-		Dim myConn As SqlClient.SqlConnection = Nothing
-		Dim myComm As SqlClient.SqlCommand = Nothing
-		Dim myAdapter As SqlClient.SqlDataAdapter = Nothing
+		Dim myConn As Common.DbConnection = Nothing
+		Dim myComm As Common.DbCommand = Nothing
+		Dim myAdapter As Common.DbDataAdapter = Nothing
 		Dim i As Integer
 
 		Try
 			' myConn is always Nothing at this point, so every call opens a new connection. If
-			' ImportConnettiSql returned Nothing, the command has no connection and Fill throws,
+			' ImportConnettiSql returned Nothing, creating the command throws,
 			' which surfaces as NTSException.
 			If myConn Is Nothing Then
 				myConn = ImportConnettiSql(strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			End If
-			myComm = New SqlClient.SqlCommand(strQuery, myConn)
+			myComm = myConn.CreateCommand() : myComm.CommandText = strQuery
 			myComm.CommandTimeout = oApp.Db.QueryTimeOut
 
-			myAdapter = New SqlClient.SqlDataAdapter(myComm)
+			myAdapter = GetFactory(CLE__APP.DBTIPO.DBAZI).CreateDataAdapter() : myAdapter.SelectCommand = myComm
 			myAdapter.Fill(ds)
 
 			' The filled table is the last one in the DataSet. It is renamed so callers can reach
@@ -2081,18 +2081,18 @@ Public Class CLD__CEDI
 			ByVal strImportUtente As String, ByVal strImportPassword As String, _
 			ByVal lTipoReader As Integer, ByRef dttImport As DataTable) As Boolean
 
-		Dim dr As SqlClient.SqlDataReader
+		Dim dr As Common.DbDataReader
 		Dim strSQL As String = ""
-		Dim myConn As SqlClient.SqlConnection = Nothing
-		Dim myComm As SqlClient.SqlCommand = Nothing
-		Dim myAdapter As SqlClient.SqlDataAdapter = Nothing
+		Dim myConn As Common.DbConnection = Nothing
+		Dim myComm As Common.DbCommand = Nothing
+		Dim myAdapter As Common.DbDataAdapter = Nothing
 
 		Try
 			strSQL = "SELECT * FROM " & strTabella
 			If myConn Is Nothing Then
 				myConn = ImportConnettiSql(strImportServer, strImportDatabase, strImportUtente, strImportPassword)
 			End If
-			myComm = New SqlClient.SqlCommand(strSQL, myConn)
+			myComm = myConn.CreateCommand() : myComm.CommandText = strSQL
 			myComm.CommandTimeout = oApp.Db.QueryTimeOut
 
 			If lTipoReader = 1 Then

@@ -1,9 +1,12 @@
 Option Strict Off
 Option Explicit On
 
-''' <summary>What the three database descriptions share: the provider type and connection.</summary>
+''' <summary>What the three database descriptions share: the provider type, connection, server and login.</summary>
 <Serializable()> Public Class CLA__DBAS
   Public Nome As String = ""
+  Public ServerDB As String = ""
+  Public NomeUt As String = ""
+  Public PwdUt As String = ""
   Public Tipo As String = ""
   Public Connect As String = ""
   Public SQLUnicode As Boolean = False
@@ -14,9 +17,6 @@ End Class
 ''' <summary>The company database.</summary>
 <Serializable()> Public Class CLE__DB
   Inherits CLA__DBAS
-  Public ServerDB As String = ""
-  Public NomeUt As String = ""
-  Public PwdUt As String = ""
   Public IntegrSec As Boolean = False
   Public Ditta As String = ""
   Public SQLServerVersion As String = ""

@@ -29,6 +29,30 @@ Partial Class FRM__AEXT
         End Get
     End Property
 
+    Public ReadOnly Property ModuliSup() As Integer
+        Get
+            Return ModuliSup_P
+        End Get
+    End Property
+
+    Public ReadOnly Property ModuliSupExt() As Integer
+        Get
+            Return ModuliSupExt_P
+        End Get
+    End Property
+
+    Public ReadOnly Property ModuliPtn() As Integer
+        Get
+            Return ModuliPtn_P
+        End Get
+    End Property
+
+    Public ReadOnly Property ModuliPtnExt() As Integer
+        Get
+            Return ModuliPtnExt_P
+        End Get
+    End Property
+
 
     Private Moduli_P As Integer = 1073741823
     Private ModuliExt_P As Integer = 0

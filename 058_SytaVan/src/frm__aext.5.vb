@@ -325,7 +325,7 @@ Partial Public Class FRM__AEXT
     End Function
 
     '---------------------------------------------------------------------------------------
-    Public Overridable Sub tlbNuovo_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlbNuovo_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNuovo.ItemClick
         '-----------------------------------------------------------------------------------
         Try
 
@@ -338,7 +338,7 @@ Partial Public Class FRM__AEXT
     End Sub
 
     '---------------------------------------------------------------------------------------
-    Public Overridable Sub tlbApri_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlbApri_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbApri.ItemClick
         '-----------------------------------------------------------------------------------
         Try
 
@@ -351,7 +351,7 @@ Partial Public Class FRM__AEXT
     End Sub
 
     '---------------------------------------------------------------------------------------
-    Public Overridable Sub tlb_Aggiorna_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlb_Aggiorna_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSalva.ItemClick
         '-----------------------------------------------------------------------------------
         Try
 
@@ -363,7 +363,7 @@ Partial Public Class FRM__AEXT
     End Sub
 
     '---------------------------------------------------------------------------------------
-    Public Overridable Sub tlbRipristina_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlbRipristina_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRipristina.ItemClick
         '-----------------------------------------------------------------------------------
         Dim Result As DialogResult
 
@@ -407,7 +407,7 @@ Partial Public Class FRM__AEXT
     End Sub
 
     '---------------------------------------------------------------------------------------
-    Public Overridable Sub tlbCancella_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlbCancella_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancella.ItemClick
         '-----------------------------------------------------------------------------------
         Dim Result As DialogResult
 
@@ -447,14 +447,14 @@ Partial Public Class FRM__AEXT
     End Sub
 
     '----------------------------------------------------------------------------------------
-    Public Overridable Sub tlbGuida_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlbGuida_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbGuida.ItemClick
         '------------------------------------------------------------------------------------
         System.Windows.Forms.SendKeys.SendWait("{F1}")
 
     End Sub
 
     '---------------------------------------------------------------------------------------
-    Public Overridable Sub tlbEsci_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
+    Public Overridable Sub tlbEsci_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbEsci.ItemClick
         '-----------------------------------------------------------------------------------
 
         Me.Close()

@@ -232,6 +232,7 @@ Partial Public Class FRM__CEDI
 
             ' With a single company, navigation and zoom are disabled and posizionaAfterApri never
             ' moves the position.
+            oCleCedi.strCoddittTmp = DittaCorrente
             If Not oCleCedi.SetIsMultiditta() Then
                 oCleCedi.bMultiditta = False
 

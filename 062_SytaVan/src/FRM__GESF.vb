@@ -151,7 +151,7 @@ Public Class FRM__GESF
 
         Try
 
-            strFiltro = oApp.OfficeDir.ToUpper
+            strFiltro = oApp.OfficeDir
 
             InitControls()
 
@@ -178,7 +178,7 @@ Public Class FRM__GESF
             oCallParamsZoom.strDescr.Trim.ToUpper.StartsWith(oApp.ImgDir.Trim.ToUpper) Then
                             strFiltro = oCallParamsZoom.strDescr.Trim
                         Else
-                            strFiltro = oApp.OfficeDir.ToUpper
+                            strFiltro = oApp.OfficeDir
                         End If
                     End If
                 End If
@@ -291,7 +291,7 @@ Public Class FRM__GESF
                 dsFile.Tables("FILES").Clear()
 
 
-                FN = System.IO.Directory.GetDirectories(strDir & "\")
+                FN = System.IO.Directory.GetDirectories(strDir)
 
                 If ((strDir.ToUpper = oApp.OfficeDir.ToUpper Or strDir.ToUpper = oApp.ImgDir.ToUpper) _
                     And bModCRM And ckAccessoCompleto.Checked = False) Then
@@ -342,7 +342,7 @@ Public Class FRM__GESF
 
                     For k = 0 To FNF.Length - 1
 
-                        FN = System.IO.Directory.GetFiles(strDir & "\", FNF(k))
+                        FN = System.IO.Directory.GetFiles(strDir, FNF(k))
 
                         For j = 0 To FN.Length - 1
 
@@ -695,7 +695,7 @@ Public Class FRM__GESF
                 strCurDir.ToUpper.StartsWith(oApp.ImgDir.Trim.ToUpper) Then
                     CaricaLista(strCurDir, strFilter)
                 Else
-                    CaricaLista(oApp.OfficeDir.Trim.ToUpper, strFilter)
+                    CaricaLista(oApp.OfficeDir.Trim, strFilter)
                 End If
             Else
                 CaricaLista(strCurDir, strFilter)

@@ -456,7 +456,7 @@ Public Class FRM__SPAF : Inherits FRM__CHIL
 
             ' Three guards, none of which shows a message: no combo, a blank value, or code 0,
             ' which is the placeholder row added when no format exists.
-            If cbParstaf.SelectedValue.Trim = "" Then
+            If CLN__STD.NTSCStr(cbParstaf.SelectedValue).Trim = "" Then
                 Return False
             End If
 
@@ -1052,6 +1052,7 @@ Public Class FRM__SPAF : Inherits FRM__CHIL
             oCleSpaf.lCodform = CLN__STD.NTSCInt(cbParstaf.SelectedValue)
             '-- data di stampa
             oCleSpaf.strData = edData.Text
+            oCleSpaf.strDittaCorrente = DittaCorrente
 
             If CheckSelection(bStampaSuGriglia) = False Then
                 Return False

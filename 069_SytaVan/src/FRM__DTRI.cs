@@ -367,14 +367,14 @@ namespace SytaVan
 			((System.ComponentModel.ISupportInitialize)((DevExpress.XtraEditors.CheckEdit)(object)opCopia2).Properties).BeginInit();
 			((System.ComponentModel.ISupportInitialize)((DevExpress.XtraEditors.CheckEdit)(object)opCopia1).Properties).BeginInit();
 			((System.Windows.Forms.Control)this).SuspendLayout();
-			((DevExpress.XtraEditors.XtraForm)frmPopup).Appearance.BackColor = System.Drawing.SystemColors.Info;
-			((DevExpress.XtraEditors.XtraForm)frmPopup).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical;
-			((DevExpress.XtraEditors.XtraForm)frmPopup).Appearance.Options.UseBackColor = true;
-			((DevExpress.XtraEditors.XtraForm)frmPopup).Appearance.Options.UseImage = true;
-			((DevExpress.XtraEditors.XtraForm)frmAuto).Appearance.BackColor = System.Drawing.Color.Black;
-			((DevExpress.XtraEditors.XtraForm)frmAuto).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical;
-			((DevExpress.XtraEditors.XtraForm)frmAuto).Appearance.Options.UseBackColor = true;
-			((DevExpress.XtraEditors.XtraForm)frmAuto).Appearance.Options.UseImage = true;
+			((DevExpress.XtraEditors.PanelControl)frmPopup).Appearance.BackColor = System.Drawing.SystemColors.Info;
+			((DevExpress.XtraEditors.PanelControl)frmPopup).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical;
+			((DevExpress.XtraEditors.PanelControl)frmPopup).Appearance.Options.UseBackColor = true;
+			((DevExpress.XtraEditors.PanelControl)frmPopup).Appearance.Options.UseImage = true;
+			((DevExpress.XtraEditors.PanelControl)frmAuto).Appearance.BackColor = System.Drawing.Color.Black;
+			((DevExpress.XtraEditors.PanelControl)frmAuto).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical;
+			((DevExpress.XtraEditors.PanelControl)frmAuto).Appearance.Options.UseBackColor = true;
+			((DevExpress.XtraEditors.PanelControl)frmAuto).Appearance.Options.UseImage = true;
 			((System.Windows.Forms.Control)(object)pnPulsanti).AllowDrop = true;
 			((DevExpress.XtraEditors.PanelControl)(object)pnPulsanti).Appearance.BackColor = System.Drawing.Color.Transparent;
 			((DevExpress.XtraEditors.PanelControl)(object)pnPulsanti).Appearance.Options.UseBackColor = true;
@@ -412,7 +412,7 @@ namespace SytaVan
 			lbDescr.Tooltip = "";
 			((System.Windows.Forms.Label)(object)lbDescr).UseMnemonic = false;
 			((System.Windows.Forms.Control)(object)edCodtric).Cursor = System.Windows.Forms.Cursors.Default;
-			((DevExpress.XtraEditors.BaseEdit)(object)edCodtric).EditValue = "0";
+			((DevExpress.XtraEditors.TextEdit)(object)edCodtric).EditValue = "0";
 			edCodtric.Location = new System.Drawing.Point(161, 40);
 			((System.Windows.Forms.Control)(object)edCodtric).Name = "edCodtric";
 			((NTSTextBox)(object)edCodtric).NTSDbField = "";
@@ -467,7 +467,7 @@ namespace SytaVan
 			((System.Windows.Forms.Control)(object)pnControlli).TabIndex = 55;
 			((DevExpress.XtraEditors.PanelControl)(object)pnControlli).Text = "NtsPanel1";
 			((System.Windows.Forms.Control)(object)edDestric).Cursor = System.Windows.Forms.Cursors.Default;
-			((DevExpress.XtraEditors.BaseEdit)(object)edDestric).EditValue = " ";
+			((DevExpress.XtraEditors.TextEdit)(object)edDestric).EditValue = " ";
 			edDestric.Location = new System.Drawing.Point(222, 40);
 			((System.Windows.Forms.Control)(object)edDestric).Name = "edDestric";
 			((NTSTextBox)(object)edDestric).NTSDbField = "";
@@ -488,7 +488,7 @@ namespace SytaVan
 			((System.Windows.Forms.Control)(object)edDestric).TabIndex = 55;
 			edDestric.TextStr = " ";
 			((System.Windows.Forms.Control)(object)edPdc).Cursor = System.Windows.Forms.Cursors.Hand;
-			((DevExpress.XtraEditors.BaseEdit)(object)edPdc).EditValue = "";
+			((DevExpress.XtraEditors.TextEdit)(object)edPdc).EditValue = "";
 			edPdc.Location = new System.Drawing.Point(160, 135);
 			((System.Windows.Forms.Control)(object)edPdc).Name = "edPdc";
 			((NTSTextBox)(object)edPdc).NTSDbField = "";
@@ -577,21 +577,21 @@ namespace SytaVan
 			System.Windows.Forms.Control ctrlThis = this;
 			// Initialization of the controls is bracketed by the begin/end calls. Exceptions are
 			// caught inside, so the closing call at the end always runs.
-			InitControlsBeginEndInit(ref ctrlThis, false);
+			InitControlsBeginEndInit(ctrlThis, false);
 			object oThis = this;
 			try
 			{
-				edCodtric.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128230023057311727L, "Nuovo tipo di riclassificazione"), 293);
-				edDestric.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128230023057467900L, "Descrizione"), 60, true);
-				edPdc.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 130553318756744384L, "Codice PDC"), 217, true);
-				opCopia1.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 130553319937551411L, "Copia i riferimenti da quelli contenuti nel riclassificato di partenza"), "1");
-				opCopia2.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 130553320145610018L, "Copia i riferimenti da quelli CEE del PDC sotto specificato"), "2");
-				opCopia3.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 130553320169699816L, "Copia i riferimenti da quelli RICLASSIFICATI del PDC sotto specificato"), "3");
+				edCodtric.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128230023057311727L, "Nuovo tipo di riclassificazione"), 293);
+				edDestric.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128230023057467900L, "Descrizione"), 60, true);
+				edPdc.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 130553318756744384L, "Codice PDC"), 217, true);
+				opCopia1.NTSSetParam(oMenu, oApp.Tr(ref oThis, 130553319937551411L, "Copia i riferimenti da quelli contenuti nel riclassificato di partenza"), "1");
+				opCopia2.NTSSetParam(oMenu, oApp.Tr(ref oThis, 130553320145610018L, "Copia i riferimenti da quelli CEE del PDC sotto specificato"), "2");
+				opCopia3.NTSSetParam(oMenu, oApp.Tr(ref oThis, 130553320169699816L, "Copia i riferimenti da quelli RICLASSIFICATI del PDC sotto specificato"), "3");
 				((NTSTextBox)edCodtric).NTSSetParamZoom("");
 				object oNull = null;
 				// The script hook runs last, after every control has its parameters, so a script
 				// can override them.
-				NTSScriptExec("InitControls", ref oThis, ref oNull);
+				NTSScriptExec("InitControls", oThis, oNull);
 			}
 			catch (System.Exception ex)
 			{
@@ -602,7 +602,7 @@ namespace SytaVan
 				ProjectData.ClearProjectError();
 			}
 			ctrlThis = this;
-			InitControlsBeginEndInit(ref ctrlThis, true);
+			InitControlsBeginEndInit(ctrlThis, true);
 		}
 
 		public virtual void InitEntity(ref CLE__TRIC cleTric)
@@ -622,7 +622,7 @@ namespace SytaVan
 				// load, then leaves it cancelled. Only cmdOk_Click sets it back to false.
 				oCleTric.bAnnullato = true;
 				InitControls();
-				lbDescr.Text = "Duplicazione tipo riclassificazione: '" + oCleTric.strOldDestric.ToString() + " - " + oCleTric.strOldDestric + "'";
+				lbDescr.Text = "Duplicazione tipo riclassificazione: '" + oCleTric.nOldCodtric.ToString() + " - " + oCleTric.strOldDestric + "'";
 				// This runs after InitControls so that edPdc is already configured when its
 				// enabled state is set. It also has to run at load, because CheckedChanged does
 				// not fire for opCopia1's initial checked state.

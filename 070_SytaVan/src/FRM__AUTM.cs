@@ -67,6 +67,7 @@ namespace SytaVan
 			this.lbInfo = new NTSLabel();
 			this.grAutm = new NTSGrid();
 			this.grvAutm = new NTSGridView();
+			this.grvAutm.NTSBeforeRowUpdate += this.grvAutm_NTSBeforeRowUpdate;
 			this.xx_cod = new NTSGridColumn();
 			this.xx_descr = new NTSGridColumn();
 			this.xx_campoold = new NTSGridColumn();
@@ -499,7 +500,7 @@ namespace SytaVan
 			Control ctrlThis = this;
 			// Initialisation is suspended while the controls are reconfigured and resumed at the
 			// end, even if an error was logged in between.
-			InitControlsBeginEndInit(ref ctrlThis, false);
+			InitControlsBeginEndInit(ctrlThis, false);
 
 			try
 			{
@@ -525,7 +526,7 @@ namespace SytaVan
 
 				//setto parametri griglia
 				object objThis = this;
-				this.grvAutm.NTSSetParam(ref oMenu, oApp.Tr(ref objThis, 128788387058196329, "Griglia elaborazione"));
+				this.grvAutm.NTSSetParam(oMenu, oApp.Tr(ref objThis, 128788387058196329, "Griglia elaborazione"));
 
 				//disabilito i campi della griglia
 				this.xx_cod.Enabled = false;
@@ -538,7 +539,7 @@ namespace SytaVan
 
 				objThis = this;
 				object objParams = null;
-				NTSScriptExec("InitControls", ref objThis, ref objParams);
+				NTSScriptExec("InitControls", objThis, objParams);
 
 			}
 			catch (Exception Err)
@@ -548,7 +549,7 @@ namespace SytaVan
 			}
 
 			ctrlThis = this;
-			InitControlsBeginEndInit(ref ctrlThis, true);
+			InitControlsBeginEndInit(ctrlThis, true);
 
 		}
 
@@ -588,7 +589,7 @@ namespace SytaVan
 				// NTSSalvaRigaCorrente decides from AutmRecordIsChanged whether the current row
 				// needs saving, and may ask the user. Yes means save it, No means discard the
 				// edits, and Cancel means stay on the row.
-				Answer = this.grvAutm.NTSSalvaRigaCorrente(this.dcAutm, this.oCleVaan.AutmRecordIsChanged, false);
+				Answer = (DialogResult)this.grvAutm.NTSSalvaRigaCorrente(this.dcAutm, this.oCleVaan.AutmRecordIsChanged, false);
 
 				switch (Answer)
 				{
@@ -855,11 +856,12 @@ namespace SytaVan
 							string strValore = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
 							// The text currently being typed seeds the lookup, so a partial value
 							// can narrow the town search.
-							SetFastZoom(ref strValore, ref dummyPATB);
+							object argoPatb = dummyPATB;
+							NTSZOOM.SetFastZoom(strValore, ref argoPatb);
 							// strIn is cleared first so that an empty result after the zoom means
 							// the user picked nothing.
 							NTSZOOM.strIn = "";
-							NTSZOOM.ZoomStrIn("ZOOMCOMUNI", DittaCorrente, ref dummyPATB);
+							NTSZOOM.ZoomStrIn("ZOOMCOMUNI", DittaCorrente, ref argoPatb);
 							if (Operators.CompareString(NTSZOOM.strIn, "", false) != 0)
 							{
 								string strDescr = "";
@@ -943,74 +945,74 @@ namespace SytaVan
 
 				if (Operators.CompareString(strCampo, "an_prov", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 2);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 2);
 				}
 				else if (Operators.CompareString(strCampo, "an_porto", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 1);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 1);
 				}
 				else if (Operators.CompareString(strCampo, "an_rating", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 1);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 1);
 				}
 				else if (Operators.CompareString(strCampo, "an_codvfde", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 4);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 4);
 				}
 				else if (Operators.CompareString(strCampo, "an_numdic", false) == 0 || Operators.CompareString(strCampo, "an_numdicp", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 7);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 7);
 				}
 				else if (Operators.CompareString(strCampo, "an_kpccee", false) == 0 || Operators.CompareString(strCampo, "an_kpccee2", false) == 0 || Operators.CompareString(strCampo, "an_rifricd", false) == 0 || Operators.CompareString(strCampo, "an_rifrica", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 8);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 8);
 				}
 				else if (Operators.CompareString(strCampo, "an_datdic", false) == 0 || Operators.CompareString(strCampo, "an_datdicp", false) == 0 || Operators.CompareString(strCampo, "an_scaddic", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamDATA(ref oMenu, this.oCleVaan.strDescr, true);
+					this.xx_valorenew.NTSSetParamDATA(oMenu, this.oCleVaan.strDescr, true);
 				}
 				else if (Operators.CompareString(strCampo, "an_cap", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 9);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 9);
 				}
 				else if (Operators.CompareString(strCampo, "an_coddicv", false) == 0 || Operators.CompareString(strCampo, "an_coddica", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 12);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 12);
 				}
 				else if (Operators.CompareString(strCampo, "an_privato", false) == 0)
 				{
 					this.xx_valorenew.AppearanceCell.TextOptions.HAlignment = HorzAlignment.Near;
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 1);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 1);
 				}
 				else if (Operators.CompareString(strCampo, "an_zona", false) == 0 || Operators.CompareString(strCampo, "an_categ", false) == 0 || Operators.CompareString(strCampo, "an_codese", false) == 0 || Operators.CompareString(strCampo, "an_codpag", false) == 0 || Operators.CompareString(strCampo, "an_agente", false) == 0 || Operators.CompareString(strCampo, "an_valuta", false) == 0 || Operators.CompareString(strCampo, "an_claprov", false) == 0 || Operators.CompareString(strCampo, "an_clascon", false) == 0 || Operators.CompareString(strCampo, "an_vett", false) == 0 || Operators.CompareString(strCampo, "an_agente2", false) == 0 || Operators.CompareString(strCampo, "an_codling", false) == 0 || Operators.CompareString(strCampo, "an_codbanc", false) == 0 || Operators.CompareString(strCampo, "an_agcontrop", false) == 0 || Operators.CompareString(strCampo, "an_codntra", false) == 0 || Operators.CompareString(strCampo, "an_codcana", false) == 0 || Operators.CompareString(strCampo, "an_codtpbf", false) == 0 || Operators.CompareString(strCampo, "an_vett2", false) == 0 || Operators.CompareString(strCampo, "an_codtcdc", false) == 0)
 				{
 					// These are table codes, edited as up to 4 digits in the range 0 to 9999.
-					this.xx_valorenew.NTSSetParamNUM(ref oMenu, this.oCleVaan.strDescr, "0", 4, 0, 9999);
+					this.xx_valorenew.NTSSetParamNUM(oMenu, this.oCleVaan.strDescr, "0", 4, 0, 9999);
 				}
 				else if (Operators.CompareString(strCampo, "an_listino", false) == 0)
 				{
 					// Same as the codes above, but the range starts at -2 instead of 0.
-					this.xx_valorenew.NTSSetParamNUM(ref oMenu, this.oCleVaan.strDescr, "0", 4, -2, 9999);
+					this.xx_valorenew.NTSSetParamNUM(oMenu, this.oCleVaan.strDescr, "0", 4, -2, 9999);
 				}
 				else if (Operators.CompareString(strCampo, "an_mesees1", false) == 0 || Operators.CompareString(strCampo, "an_mesees2", false) == 0)
 				{
 					// Months are limited to 0 to 12 and days to 0 to 31. Zero stays allowed in
 					// both.
-					this.xx_valorenew.NTSSetParamNUM(ref oMenu, this.oCleVaan.strDescr, "0", 2, 0, 12);
+					this.xx_valorenew.NTSSetParamNUM(oMenu, this.oCleVaan.strDescr, "0", 2, 0, 12);
 				}
 				else if (Operators.CompareString(strCampo, "an_giofiss", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamNUM(ref oMenu, this.oCleVaan.strDescr, "0", 2, 0, 31);
+					this.xx_valorenew.NTSSetParamNUM(oMenu, this.oCleVaan.strDescr, "0", 2, 0, 31);
 				}
 				else if (Operators.CompareString(strCampo, "an_controp", false) == 0)
 				{
-					this.xx_valorenew.NTSSetParamNUM(ref oMenu, this.oCleVaan.strDescr, "0", 9, 0, 999999999);
+					this.xx_valorenew.NTSSetParamNUM(oMenu, this.oCleVaan.strDescr, "0", 9, 0, 999999999);
 				}
 				else if (Operators.CompareString(strCampo, "an_maxdic", false) == 0)
 				{
 					// The limit uses 12 digits, so the decimal literal 999999999999 is needed. It
 					// does not fit in an int.
-					this.xx_valorenew.NTSSetParamNUM(ref oMenu, this.oCleVaan.strDescr, "0", 12, 0, 999999999999m);
+					this.xx_valorenew.NTSSetParamNUM(oMenu, this.oCleVaan.strDescr, "0", 12, 0, 999999999999m);
 				}
 				else if (Operators.CompareString(strCampo, "an_spinc", false) == 0 || Operators.CompareString(strCampo, "an_bolli", false) == 0)
 				{
@@ -1025,8 +1027,8 @@ namespace SytaVan
 					// AcceptChanges leaves the lookup rows unchanged, so they are not seen as
 					// pending edits.
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_fatt", false) == 0)
 				{
@@ -1038,8 +1040,8 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "D", "Riep. per Destin." });
 					dummyDataTable.Rows.Add(new object[] { "R", "Riepilogativa" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_gcons", false) == 0)
 				{
@@ -1055,8 +1057,8 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "6", "Sabato" });
 					dummyDataTable.Rows.Add(new object[] { "7", "Domenica" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_usaem", false) == 0)
 				{
@@ -1067,8 +1069,8 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "S", "E-mail Internet" });
 					dummyDataTable.Rows.Add(new object[] { "N", "WinFax PRO Symantec" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_status", false) == 0)
 				{
@@ -1079,8 +1081,8 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "I", "Inattivo" });
 					dummyDataTable.Rows.Add(new object[] { "P", "Potenziale" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_perfatt", false) == 0)
 				{
@@ -1095,8 +1097,8 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "Q", "Quattordicinale" });
 					dummyDataTable.Rows.Add(new object[] { "S", "Settimanale" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_tpsogiva", false) == 0)
 				{
@@ -1110,8 +1112,8 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "R", "R.S.M." });
 					dummyDataTable.Rows.Add(new object[] { "D", "Dogana" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else if (Operators.CompareString(strCampo, "an_trating", false) == 0)
 				{
@@ -1124,12 +1126,12 @@ namespace SytaVan
 					dummyDataTable.Rows.Add(new object[] { "4", "Inattendibile" });
 					dummyDataTable.Rows.Add(new object[] { " ", "Non gestito" });
 					dummyDataTable.AcceptChanges();
-					this.xx_valorenew.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
-					this.xx_campoold.NTSSetParamCMB(ref oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_valorenew.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
+					this.xx_campoold.NTSSetParamCMB(oMenu, this.oCleVaan.strDescr, dummyDataTable, "val", "cod");
 				}
 				else
 				{
-					this.xx_valorenew.NTSSetParamSTR(ref oMenu, this.oCleVaan.strDescr, 0);
+					this.xx_valorenew.NTSSetParamSTR(oMenu, this.oCleVaan.strDescr, 0);
 				}
 
 				// The zoom table is chosen after the editor type, because it sets further options

@@ -188,10 +188,10 @@ namespace SytaVan
 			this.lbDescrizione = new NTSLabel();
 			this.lbDesconto = new NTSLabel();
 			this.SuspendLayout();
-			((DevExpress.XtraEditors.XtraForm) this.frmPopup).Appearance.BackColor = System.Drawing.SystemColors.Info;
-			((DevExpress.XtraEditors.XtraForm) this.frmPopup).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical;
-			((DevExpress.XtraEditors.XtraForm) this.frmPopup).Appearance.Options.UseBackColor = true;
-			((DevExpress.XtraEditors.XtraForm) this.frmPopup).Appearance.Options.UseImage = true;
+			((DevExpress.XtraEditors.PanelControl) this.frmPopup).Appearance.BackColor = System.Drawing.SystemColors.Info;
+			((DevExpress.XtraEditors.PanelControl) this.frmPopup).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical;
+			((DevExpress.XtraEditors.PanelControl) this.frmPopup).Appearance.Options.UseBackColor = true;
+			((DevExpress.XtraEditors.PanelControl) this.frmPopup).Appearance.Options.UseImage = true;
 			// 
 			// cmdAnnulla
 			// 
@@ -304,12 +304,12 @@ namespace SytaVan
 		public void  InitControls()
 		{
 			Control ctlThis = this;
-			this.InitControlsBeginEndInit(ref ctlThis, false);
+			this.InitControlsBeginEndInit(ctlThis, false);
 			try
 			{
 				object oSender = this;
 				object oArgs = null;
-				this.NTSScriptExec("InitControls", ref oSender, ref oArgs);
+				this.NTSScriptExec("InitControls", oSender, oArgs);
 			}
 			catch (System.Exception excep)
 			{
@@ -322,7 +322,7 @@ namespace SytaVan
 			// The end-init call runs even when the script fails, because the catch swallows the
 			// exception. Begin and end calls therefore stay paired.
 			ctlThis = this;
-			this.InitControlsBeginEndInit(ref ctlThis, true);
+			this.InitControlsBeginEndInit(ctlThis, true);
 		}
 		
 		public virtual void  InitEntity(ref CLE__VAAN cleVaan)
@@ -338,7 +338,7 @@ namespace SytaVan
 		/// Must run before the form is shown. InitializeComponent is called here and not in the
 		/// constructor. oApp, which every error handler uses, is also set only here.
 		/// </summary>
-		public bool Init(ref CLE__MENU Menu, ref CLE__CLDP Param, string Ditta = "", [Optional, DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
+		public bool Init(ref CLE__MENU Menu, ref CLE__CLDP Param, [Optional, DefaultParameterValue("")] string Ditta, [Optional, DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
 		{
 			oMenu = Menu;
 			oApp = oMenu.App;

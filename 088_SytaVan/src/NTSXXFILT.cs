@@ -533,7 +533,7 @@ namespace SytaVan
             string stErr;
 			object oThis = this;
 			System.Windows.Forms.Control oC = this;
-			oParent.InitControlsBeginEndInit(ref oC, false);
+			oParent.InitControlsBeginEndInit(oC, false);
 			dttTemp = new System.Data.DataTable();
 			try
 			{
@@ -556,12 +556,12 @@ namespace SytaVan
 				dttTemp.AcceptChanges();
 				this.oCleFilt.dttCampiTabelle.AcceptChanges();
 				
-				this.grvFilt.NTSSetParam(ref this.oMenu, this.oApp.Tr(ref oThis, 130415891638643743L, "Filtri Estesi"));
-				this.xx_nome.NTSSetParamSTR(ref this.oMenu, this.oApp.Tr(ref oThis, 130415891638653725L, "Nome Campo"), 0, true);
-				this.xx_descampo.NTSSetParamSTR(ref this.oMenu, this.oApp.Tr(ref oThis, 130420240669364507L, "Campo"), 0, true);
-				this.xx_tipo.NTSSetParamCMB(ref this.oMenu, this.oApp.Tr(ref oThis, 130415891638663702L, "Tipo Filtro"), dttTemp, "val", "cod");
-				this.xx_valore.NTSSetParamSTR(ref this.oMenu, this.oApp.Tr(ref oThis, 130415891638673679L, "Valore (Da)"), 0, true);
-				this.xx_valorea.NTSSetParamSTR(ref this.oMenu, this.oApp.Tr(ref oThis, 130415891638683661L, "A Valore"), 0, true);
+				this.grvFilt.NTSSetParam(this.oMenu, this.oApp.Tr(ref oThis, 130415891638643743L, "Filtri Estesi"));
+				this.xx_nome.NTSSetParamSTR(this.oMenu, this.oApp.Tr(ref oThis, 130415891638653725L, "Nome Campo"), 0, true);
+				this.xx_descampo.NTSSetParamSTR(this.oMenu, this.oApp.Tr(ref oThis, 130420240669364507L, "Campo"), 0, true);
+				this.xx_tipo.NTSSetParamCMB(this.oMenu, this.oApp.Tr(ref oThis, 130415891638663702L, "Tipo Filtro"), dttTemp, "val", "cod");
+				this.xx_valore.NTSSetParamSTR(this.oMenu, this.oApp.Tr(ref oThis, 130415891638673679L, "Valore (Da)"), 0, true);
+				this.xx_valorea.NTSSetParamSTR(this.oMenu, this.oApp.Tr(ref oThis, 130415891638683661L, "A Valore"), 0, true);
 				this.xx_descampo.NTSForzaVisZoom = true;
 				this.xx_valore.NTSForzaVisZoom = true;
 				this.xx_valorea.NTSForzaVisZoom = true;
@@ -579,7 +579,7 @@ namespace SytaVan
 			}
 			
 			oC = this;
-			oParent.InitControlsBeginEndInit(ref oC, true);
+			oParent.InitControlsBeginEndInit(oC, true);
 			return;
 		}
 		
@@ -1103,33 +1103,33 @@ namespace SytaVan
 				{
 					//Setto i seguenti parametri: strTipo, strRowTag , strDescr, strDbInt, strDbExt, stWhere, strExteField, strIntField, strStandAlone
 					stValore = CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue);
-					oParent.SetFastZoom(ref stValore, ref obj);
+					object oPar = obj; NTSZOOM.SetFastZoom(stValore, ref oPar);
 				}
 				
 				if (!((Microsoft.VisualBasic.CompilerServices.Operators.CompareString(CLN__STD.NTSCStr(grvFilt.NTSGetCurrentDataRow()["xx_tipo"]), "IN", false) == 0) || (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(CLN__STD.NTSCStr(grvFilt.NTSGetCurrentDataRow()["xx_tipo"]), "NOT IN", false) == 0)))
 				{
-					oParent.NTSZOOM.strIn = CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue);
+					NTSZOOM.strIn = CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue);
 				}
 				
-				oParent.NTSZOOM.ZoomStrIn(stZoom, oParent.DittaCorrente, ref obj);
+				object oParZoom = obj; NTSZOOM.ZoomStrIn(stZoom, oParent.DittaCorrente, ref oParZoom);
 				
-				if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(oParent.NTSZOOM.strIn, CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue), false) != 0)
+				if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(NTSZOOM.strIn, CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue), false) != 0)
 				{
 					//se vado scegliere qualcosa di diverso da quello selezionato metto il valore del nuovo in lista
 					if ((Microsoft.VisualBasic.CompilerServices.Operators.CompareString(CLN__STD.NTSCStr(grvFilt.NTSGetCurrentDataRow()["xx_tipo"]), "IN", false) == 0) || (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(CLN__STD.NTSCStr(grvFilt.NTSGetCurrentDataRow()["xx_tipo"]), "NOT IN", false) == 0))
 					{
 						if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue).Trim(), "", false) == 0)
 						{
-							grvFilt.SetFocusedValue(oParent.NTSZOOM.strIn);
+							grvFilt.SetFocusedValue(NTSZOOM.strIn);
 						}
 						else
 						{
-							grvFilt.SetFocusedValue(CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue) + ";" + oParent.NTSZOOM.strIn);
+							grvFilt.SetFocusedValue(CLN__STD.NTSCStr(((DevExpress.XtraGrid.Views.Grid.GridView) grvFilt).EditingValue) + ";" + NTSZOOM.strIn);
 						}
 					}
 					else
 					{
-						grvFilt.SetFocusedValue(oParent.NTSZOOM.strIn);
+						grvFilt.SetFocusedValue(NTSZOOM.strIn);
 					}
 				}
 				

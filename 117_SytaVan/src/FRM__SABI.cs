@@ -484,16 +484,16 @@ namespace SytaVan
             object oNull = null;
             // This is paired with the call that passes true after the try block. Both must run for
             // the controls to leave init state.
-            base.InitControlsBeginEndInit(ref ctlThis, false);
+            base.InitControlsBeginEndInit(ctlThis, false);
             try       // ERR
             {
                 // INIZIALIZZO I CONTROLLI
-                edAbcComune.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128867052101421401L, "Comune"), 50);
-                edAbcCab.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128867052125062466L, "Codice Cab"), 49);
-                edAbcabi.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128867052142551581L, "Codice Abi"), 48);
+                edAbcComune.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128867052101421401L, "Comune"), 50);
+                edAbcCab.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128867052125062466L, "Codice Cab"), 49);
+                edAbcabi.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128867052142551581L, "Codice Abi"), 48);
                 edAbcCab.NTSSetRichiesto();
                 edAbcabi.NTSSetRichiesto();
-                NTSScriptExec("InitControls", ref oThis, ref oNull);
+                NTSScriptExec("InitControls", oThis, oNull);
             }
             catch (Exception ex)
             {
@@ -502,7 +502,7 @@ namespace SytaVan
                 string sErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
             }
             ctlThis = this;
-            base.InitControlsBeginEndInit(ref ctlThis, true);
+            base.InitControlsBeginEndInit(ctlThis, true);
         }
 
         public virtual void InitEntity(ref CLE__ABIC cleAbic)
@@ -741,13 +741,14 @@ namespace SytaVan
                         // SetFastZoom may rewrite the text and the zoom parameters, so the result
                         // is copied back into the field before the zoom reads it.
                         string argstrIn = edAbcCab.Text;
-                        SetFastZoom(ref argstrIn, ref oPatx);
+                        object argoPatx = oPatx;
+                        NTSZOOM.SetFastZoom(argstrIn, ref argoPatx);
                         edAbcCab.Text = argstrIn;
                         NTSZOOM.strIn = edAbcCab.Text;
                         // The current Abi goes in strDescr, so the Cab zoom works with the Abi
                         // typed above.
                         oPatx.strDescr = CLN__STD.NTSCStr(edAbcabi.Text);
-                        NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, ref oPatx);
+                        NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, ref argoPatx);
                         // The field is written only when the zoom returned a different value, so
                         // an unchanged or cancelled zoom leaves it as typed.
                         if (NTSZOOM.strIn != edAbcCab.Text)

@@ -148,7 +148,7 @@ Module Module1
 
         ' BN__CHIL.DLL must be in the startup folder. GetVersionInfo throws otherwise, and this
         ' happens before the unhandled-exception handler is registered.
-        Console.WriteLine("SBS.EXE " & IIf(IsWin64Bit(), "x64", "x86").ToString & " - SytaVan S.r.l.              BN__CHIL.DLL Ver. " & System.Diagnostics.FileVersionInfo.GetVersionInfo(Windows.Forms.Application.StartupPath & "\BN__CHIL.DLL").FileVersion)
+        Console.WriteLine("SBS.EXE " & IIf(IsWin64Bit(), "x64", "x86").ToString & " - SytaVan S.r.l.              BN__CHIL.DLL Ver. " & System.Diagnostics.FileVersionInfo.GetVersionInfo(IO.Path.Combine(Windows.Forms.Application.StartupPath, "BN__CHIL.dll")).FileVersion)
 
         Console.WriteLine("-------------------------------------------------------------------------------")
         Console.WriteLine("Reti disponibili:")

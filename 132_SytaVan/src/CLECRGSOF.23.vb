@@ -397,7 +397,7 @@ Partial Public Class CLECRGSOF
             ' oCleComm events are forwarded to this object while the call runs. Finally removes
             ' the handler so that repeated calls do not stack handlers. Removing a handler that
             ' was never added does nothing.
-            AddHandler oCleComm.RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
+            AddHandler CType(oCleComm, CLELBMENU).RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
 
             oCleComm.AnnullaPromozioni(pClePromo)
 
@@ -412,7 +412,7 @@ Partial Public Class CLECRGSOF
             If GestErrorCallThrow() = True Then Throw New NTSException(GestError(objEx, Me, "", oApp.InfoError, "", False))
             ThrowRemoteEvent(New NTSEventArgs("", GestError(objEx, Me, "", oApp.InfoError, "", False)))
         Finally
-            If Not Me.oCleComm Is Nothing Then RemoveHandler oCleComm.RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
+            If Not Me.oCleComm Is Nothing Then RemoveHandler CType(oCleComm, CLELBMENU).RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
         End Try
     End Function
 
@@ -440,7 +440,7 @@ Partial Public Class CLECRGSOF
 
             Dim pClePromo As NTSPromozioni
             pClePromo = PreparaParametriPromozioni()
-            AddHandler oCleComm.RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
+            AddHandler CType(oCleComm, CLELBMENU).RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
 
             ' Existing promotions are cancelled first, so the new calculation starts from lines
             ' without promotions.
@@ -468,7 +468,7 @@ Partial Public Class CLECRGSOF
             If GestErrorCallThrow() = True Then Throw New NTSException(GestError(objEx, Me, "", oApp.InfoError, "", False))
             ThrowRemoteEvent(New NTSEventArgs("", GestError(objEx, Me, "", oApp.InfoError, "", False)))
         Finally
-            If Not Me.oCleComm Is Nothing Then RemoveHandler oCleComm.RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
+            If Not Me.oCleComm Is Nothing Then RemoveHandler CType(oCleComm, CLELBMENU).RemoteEvent, AddressOf Me.Belbmenu_GestisciEventiEntity
             Me.bInCalcoloPromozioni = False
         End Try
     End Function

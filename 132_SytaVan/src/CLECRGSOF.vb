@@ -313,7 +313,7 @@ Partial Public Class CLECRGSOF
     Try
       ' nRow indexes the rows that match strFilter, not dttEC. Any failure, such as an index
       ' outside the filtered set, is swallowed and the function returns False.
-      dsShared.Tables("CORPO").Select(strFilter).Item(nRow).RejectChanges()
+      dsShared.Tables("CORPO").Select(strFilter)(nRow).RejectChanges()
       Return True
     Catch ex As Exception
     End Try
@@ -470,11 +470,11 @@ Partial Public Class CLECRGSOF
       ' Commercial conditions and line values are recalculated only for components outside
       ' standard kits.
       If dtrEC("ec_umprz").ToString = "S" And dtrPadre("ec_flkit").ToString <> "S" Then
-        SettaCondCommerciali(True, , dttEC.Rows(dttEC.Rows.Count - 1))
+        SettaCondCommerciali(True, True, dttEC.Rows(dttEC.Rows.Count - 1), 0, 0)
         SettaValoriRiga(dttEC.Rows(dttEC.Rows.Count - 1))
       End If
       dtrEC = Nothing
-      RecordSalva(dttEC.Rows.Count - 1)
+      RecordSalva(dttEC.Rows.Count - 1, False, Nothing)
       Return True
     Catch ex As Exception
       bInValidazQuant = False

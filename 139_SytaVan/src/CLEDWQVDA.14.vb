@@ -114,7 +114,7 @@ Partial Public Class CLEDWQVDA
 
             ' SOLNONEX users query with zero bounds, all other users with 1000 and the 10000 to
             ' 20000 range.
-            If CheckUtenteSOLNONEX() Then
+            If CheckUtenteNTS() Then
                 oCldQvda.GetMaxTabdwim(strDittaCorrente, 0, ds, 0, 0)
             Else
                 oCldQvda.GetMaxTabdwim(strDittaCorrente, 1000, ds, lSOLNONEXTabdwimRange1Da, lSOLNONEXTabdwimRange1A)
@@ -191,7 +191,7 @@ Partial Public Class CLEDWQVDA
 				If bNew Or (Not bNew And bFileSalva) Then
 					GetMaxTabdwim(dsTmp, nProposta)
 					nMaxNumord = nProposta
-					If Not CheckNumStatisticaStandardSOLNONEX(stredNumord) Then
+					If Not CheckNumStatisticaStandardNTS(stredNumord) Then
 						Return False
 					End If
 					If NTSCInt(stredNumord) <> nMaxNumord Then

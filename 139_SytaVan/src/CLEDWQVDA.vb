@@ -302,7 +302,7 @@ Partial Public Class CLEDWQVDA
             ResetVarQvda()
 
             'Recupero dei valori di default SETTATI nella gestione tabelle
-            oCldQvda.SetTableDefaultValueFromDB(strNomeOggettoBusiness, ds)
+            oCldQvda.SetTableDefaultValueFromDB(strNomeTabella, ds)
 
             ' Setta i valori di default lato client (Recupero di cose che non sono nel db))
             SetDefaultValue(ds)
@@ -354,7 +354,7 @@ Partial Public Class CLEDWQVDA
             ResetVarQvda()
 
             'Recupero dei valori di default SETTATI nella gestione tabelle
-            oCldQvda.SetTableDefaultValueFromDB(strNomeOggettoBusiness, ds)
+            oCldQvda.SetTableDefaultValueFromDB(strNomeTabella, ds)
 
             '--- Setta i valori di default lato client (Recupero di cose che non sono nel db)) ---
             SetDefaultValue(ds)

@@ -29,7 +29,7 @@ namespace SytaVan
         {
             __ENCList.Add(new WeakReference(this));
             this.Load += new EventHandler(this.FRM__CHGP_Load);
-            this.ActivatedFirst += new ActivatedFirstEventHandler(this.FRM__CHGP_ActivatedFirst);
+            this.ActivatedFirst += new EventHandler(this.FRM__CHGP_ActivatedFirst);
 
             this.Moduli_P = 1073741823;
             this.ModuliExt_P = 1073741823;
@@ -101,7 +101,7 @@ namespace SytaVan
             string StrErrore;
             var _with1 = this;
             System.Windows.Forms.Control argoContainer = this;
-            _with1.InitControlsBeginEndInit(ref argoContainer, false);
+            _with1.InitControlsBeginEndInit(argoContainer, false);
             try
             {
                 object _oSender = this;
@@ -124,22 +124,22 @@ namespace SytaVan
                 tlbMain.NTSSetToolTip();
 
                 var _with3 = edConfermaPwd;
-                _with3.NTSSetParam(ref oMenu, oApp.Tr(ref _oSender,
+                _with3.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
                 128305405600342621, "Ripeti nuova Password"), 14, true);
                 _oSender = this;
                 var _with4 = edNuovaPwd;
-                _with4.NTSSetParam(ref oMenu, oApp.Tr(ref _oSender,
+                _with4.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
                 128305405600521625, "Nuova Password"), 14, true);
                 _oSender = this;
                 var _with5 = edOpPasswd;
-                _with5.NTSSetParam(ref oMenu, oApp.Tr(ref _oSender,
+                _with5.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
                 128305405600700629, "Password esistente"), 14, true);
                 ((RepositoryItemTextEdit)edConfermaPwd.Properties).PasswordChar = '*';
                 ((RepositoryItemTextEdit)edNuovaPwd.Properties).PasswordChar = '*';
                 ((RepositoryItemTextEdit)edOpPasswd.Properties).PasswordChar = '*';
                 object argoSender = this;
                 object argoNull = null;
-                NTSScriptExec("InitControls", ref argoSender, ref argoNull);
+                NTSScriptExec("InitControls", argoSender, argoNull);
             }
             catch (Exception eouter)
             {
@@ -150,7 +150,7 @@ namespace SytaVan
             }
             var _with6 = this;
             System.Windows.Forms.Control argoContainer1 = this;
-            _with6.InitControlsBeginEndInit(ref argoContainer1, true);
+            _with6.InitControlsBeginEndInit(argoContainer1, true);
         }
 
         public bool Init(ref CLE__MENU Menu, ref CLE__CLDP Param, [Optional, DefaultParameterValue("")] string Ditta, [Optional, DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
@@ -158,7 +158,7 @@ namespace SytaVan
             oMenu = Menu;
             oApp = oMenu.App;
             oCallParams = Param;
-            if (Strings.Compare(Ditta, "", false) != 0)
+            if (string.Compare(Ditta, "", false) != 0)
             {
                 DittaCorrente = Ditta;
             }
@@ -386,7 +386,7 @@ namespace SytaVan
         {
             try
             {
-                if (!(Strings.Compare(edNuovaPwd.Text, "", false) == 0) & !(Strings.Compare(edConfermaPwd.Text, "", false) == 0))
+                if (!(string.Compare(edNuovaPwd.Text, "", false) == 0) & !(string.Compare(edConfermaPwd.Text, "", false) == 0))
                 {
                     cmdCambia.Enabled = true;
                     tlbSalva.Enabled = true;
@@ -411,7 +411,7 @@ namespace SytaVan
         {
             try
             {
-                if (!(Strings.Compare(edNuovaPwd.Text, "", false) == 0) & !(Strings.Compare(edConfermaPwd.Text, "", false) == 0))
+                if (!(string.Compare(edNuovaPwd.Text, "", false) == 0) & !(string.Compare(edConfermaPwd.Text, "", false) == 0))
                 {
                     cmdCambia.Enabled = true;
                     tlbSalva.Enabled = true;

@@ -162,13 +162,14 @@ Public Class CLDREGTES
         Dim strSQL As String = ""
 
         Try
-            ' With an inner join, links to a promotion that is not in tabrepr are left out.
+            ' With an inner join, links to a promotion that is not in tabrepr are left out. The
+            ' table comes as "Tab1" of a DataSet: the entity renames it and sets its defaults there.
             strSQL = "SELECT relinkpt.*, tabrepr.* FROM relinkpt " & _
                      " INNER JOIN tabrepr ON relinkpt.codditt = tabrepr.codditt AND rel_codrepr = tb_codrepr " & _
                      " WHERE relinkpt.codditt = " & CStrSQL(strDitta) & _
                      "   AND rel_codrett = " & lTipoTessera
 
-            Return OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
+            Return OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "Tab1").Tables("Tab1")
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try

@@ -7,7 +7,7 @@ Option Explicit On
 ''' warehouse, article, year, job ...), whether the grid view is shown and the type is proposed;
 ''' the zoom gives back strOut (and CANCELZOOM when the operator cancelled it).
 ''' </summary>
-Public Class CLE__PATB
+Partial Public Class CLE__PATB
   Public strTipo As String = ""
   Public strDescr As String = ""
   Public strOut As String = ""

@@ -6,7 +6,7 @@ Option Explicit On
 ''' their NTSSetParam keeps here the menu, its application and the name of the field the control
 ''' stands for.
 ''' </summary>
-Public Class NTSUserControl
+Partial Public Class NTSUserControl
   Inherits System.Windows.Forms.UserControl
 
   Public oApp As CLE__APP = Nothing

@@ -1,7 +1,7 @@
 /* Stand-in for the Windows DLL functions that the program calls through Declare/DllImport
  * (user32: SetForegroundWindow, GetForegroundWindow, ShowWindow, GetWindowText; kernel32:
- * GetPrivateProfileStringA), for Mono on X11: the assemblies that call them map user32 and
- * kernel32 here with a dllmap in their .dll.config. Window handles are the X11 windows that
+ * GetPrivateProfileStringA, named mutexes; advapi32: security descriptors), for Mono on X11: the assemblies that call them map the DLLs
+ * here with a dllmap in their .dll.config. Window handles are the X11 windows that
  * Mono's Windows Forms gives as handles; libX11 is loaded when first needed. An INI file named
  * without a folder is looked for in the folder WINDIR names (none: not found). */
 #include <dlfcn.h>
@@ -168,3 +168,47 @@ copy:
 	ret[size - 1] = 0;
 	return (int)strlen(ret);
 }
+
+/* advapi32 (123 SBS): the security descriptor of its named mutexes; on this system any process
+ * may open them, so the descriptor needs nothing and the calls succeed. */
+int InitializeSecurityDescriptor(void *sd, int rev) { (void)sd; (void)rev; return 1; }
+int SetSecurityDescriptorDacl(void *sd, int present, unsigned char dacl, int defaulted) { (void)sd; (void)present; (void)dacl; (void)defaulted; return 1; }
+
+/* kernel32 named mutexes (123 SBS): a mutex is a lock file in the temp folder, held with flock;
+ * its handle is the file descriptor. CreateMutexA reports ERROR_ALREADY_EXISTS (183) as the last
+ * error when another process holds it; OpenMutexA finds it only while one does. */
+#include <errno.h>
+#include <fcntl.h>
+#include <sys/file.h>
+#include <unistd.h>
+static void mutex_path(const char *name, char *path, size_t size)
+{
+	const char *tmp = getenv("TMPDIR");
+	snprintf(path, size, "%s/%s.mutex", tmp && *tmp ? tmp : "/tmp", name ? name : "");
+	for (char *p = path + strlen(tmp && *tmp ? tmp : "/tmp") + 1; *p; p++) if (*p == '\\' || *p == '/') *p = '_';
+}
+int CreateMutexA(int attr, int owner, const char *name)
+{
+	char path[1024];
+	(void)attr;
+	mutex_path(name, path, sizeof path);
+	int fd = open(path, O_RDWR | O_CREAT, 0666);
+	if (fd < 0) return 0;
+	int held = flock(fd, LOCK_EX | LOCK_NB) != 0;
+	if (!held && !owner) flock(fd, LOCK_UN);
+	errno = held ? 183 : 0;
+	return fd;
+}
+int OpenMutexA(int access, int inherit, const char *name)
+{
+	char path[1024];
+	(void)access; (void)inherit;
+	mutex_path(name, path, sizeof path);
+	int fd = open(path, O_RDWR);
+	if (fd < 0) return 0;
+	if (flock(fd, LOCK_EX | LOCK_NB) == 0) { flock(fd, LOCK_UN); close(fd); errno = 2; return 0; }
+	errno = 0;
+	return fd;
+}
+int ReleaseMutex(int h) { return flock(h, LOCK_UN) == 0; }
+int CloseHandle(int h) { return close(h) == 0; }

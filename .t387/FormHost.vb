@@ -1,0 +1,64 @@
+Imports Xunit
+
+''' <summary>
+''' Opens a program window as the start does: CLE__MENU.RunChild (behind CLE__APP.CanExecute), here
+''' inside a panel of a host window (its ctlContenitore) so that a test can reach it. Not batch,
+''' since in batch the questions of CLE__APP give no answer; Operatore answers them.
+''' </summary>
+Public Module FormHost
+  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their texts.</summary>
+  Public Class OperatoreCheRisponde
+    Implements IDisposable
+    Private WithEvents tmr As New Timer
+    Public lstRisposte As New List(Of String)
+
+    Public Sub New()
+      tmr.Interval = 100
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim lstForm As New List(Of Form)
+      For Each f As Form In Application.OpenForms
+        lstForm.Add(f)
+      Next
+      For Each f As Form In lstForm
+        If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
+          lstRisposte.Add(f.Text) : For Each fi As System.Reflection.FieldInfo In f.GetType.GetFields(System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance) : If fi.FieldType Is GetType(String) Then Console.WriteLine("MSG " & fi.Name & ": " & CStr(fi.GetValue(f))) : End If : Next : For Each c As Control In f.Controls : Console.WriteLine("BOX: " & c.Text) : For Each c2 As Control In c.Controls : Console.WriteLine("BOX2: " & c2.Text) : Next : Next
+          f.DialogResult = DialogResult.Yes
+        End If
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  ''' <summary>The window strClasse of part strAssembly that RunChild put in the panel of host (read late bound, as RunChild reaches it).</summary>
+  Public Function ApriForm(ByVal strAssembly As String, ByVal strClasse As String, ByRef host As Form) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    host = New Form
+    Dim pn As New Panel
+    pn.Dock = DockStyle.Fill
+    host.Controls.Add(pn)
+    host.Show()
+    Assert.True(oMenu.RunChild("SytaVan", strClasse, "", Ditta, "", strAssembly, Nothing, "", False, True, 0, pn))
+    Application.DoEvents()
+    Assert.Equal(1, pn.Controls.Count)
+    Return pn.Controls(0)
+  End Function
+
+  Public Sub ChiudiForm(ByVal frm As Object, ByVal host As Form)
+    Try
+      frm.Close()
+    Finally
+      host.Close()
+      host.Dispose()
+    End Try
+  End Sub
+End Module

@@ -1,0 +1,198 @@
+Imports Xunit
+
+''' <summary>
+''' 059: the company data screen FRM__CEDI (BN__CEDI) on CLE__CEDI (038) and CLD__CEDI (002), opened
+''' through RunChild; its dialogs FRM__ELDA (383, the groups of data to delete) and FRM__IMPD (the
+''' import from another company) are worked by a test timer as a user would. Two test companies.
+''' </summary>
+Public Class CediFormTest
+  Private Const Dest As String = "ZZCEDI1"
+  Private Const Orig As String = "ZZCEDI2"
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    For Each t As String In New String() {"anacesp", "movcesp", "statven", "tabzone", "tabanaz"}
+      oCld.Execute("DELETE FROM " & t & " WHERE codditt IN ('" & Dest & "', '" & Orig & "')")
+    Next
+    oCld.Execute("DELETE FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE '%" & Dest & "%'")
+  End Sub
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    For Each d As String In New String() {Dest, Orig}
+      oCld.Execute("INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon) VALUES ('" & d & "', 'Ditta prova " & d & "', ' ', ' ')")
+      oCld.Execute("INSERT INTO anacesp (codditt, ae_codcesp, ae_descr1) VALUES ('" & d & "', 1, 'Cespite prova')")
+      oCld.Execute("INSERT INTO movcesp (codditt, me_codcesp, me_datreg, me_riga) VALUES ('" & d & "', 1, '2024-01-31', 1)")
+      oCld.Execute("INSERT INTO statven (codditt) VALUES ('" & d & "')")
+    Next
+    Return oCld
+  End Function
+
+  Private Function Conta(ByVal oCld As CLD__BASE, ByVal strTab As String, ByVal strDitta As String) As Integer
+    Return NTSCInt(oCld.OpenRecordset("SELECT COUNT(*) FROM " & strTab & " WHERE codditt = '" & strDitta & "'").Rows(0)(0))
+  End Function
+
+  ''' <summary>The screen on the destination company (as after its zoom: posizionaAfterApri).</summary>
+  Private Function Apri(ByRef host As Form) As Object
+    Dim frm As Object = ApriForm("BN__CEDI", "FRM__CEDI", host)
+    frm.posizionaAfterApri(Dest)
+    Application.DoEvents()
+    ' The deletion works on the company shown: never go on with another one.
+    Assert.Equal(Dest, CStr(frm.edCodditt.Text))
+    Return frm
+  End Function
+
+  ''' <summary>Works the dialog strClasse once, when the screen opens it (ShowDialog), and closes it if the action left it open.</summary>
+  Private Class SuDialogo
+    Implements IDisposable
+    Private WithEvents tmr As New Timer
+    Private ReadOnly strClasse As String
+    Private ReadOnly azione As Action(Of Object)
+    Public bAperto As Boolean = False
+    Public exAzione As Exception
+
+    Public Sub New(ByVal strNome As String, ByVal a As Action(Of Object))
+      strClasse = strNome
+      azione = a
+      tmr.Interval = 150
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim frm As Form = Nothing
+      For Each f As Form In Application.OpenForms
+        If f.GetType.Name = strClasse AndAlso f.Visible Then frm = f
+      Next
+      If frm Is Nothing Then Return
+      tmr.Stop()
+      bAperto = True
+      Try
+        azione(frm)
+      Catch ex As Exception
+        exAzione = ex
+      Finally
+        If frm.Visible Then frm.Close()
+      End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+      Assert.True(bAperto, strClasse & " non aperta")
+      If exAzione IsNot Nothing Then Throw New Exception(strClasse & ": " & exAzione.Message, exAzione)
+    End Sub
+  End Class
+
+  <Fact>
+  Public Sub CmdElimina_CespitiEStatistiche_SoloDellaDittaMostrata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        ' Asset records without their movements: the screen asks to delete the movements too (Yes).
+        Using dlg As New SuDialogo("FRM__ELDA", Sub(f)
+                                                   f.ckAnac.Checked = True
+                                                   f.ckStatistiche.Checked = True
+                                                   f.cmdConferma.PerformClick()
+                                                 End Sub)
+          frm.cmdElimina.PerformClick()
+        End Using
+        For Each t As String In New String() {"anacesp", "movcesp", "statven"}
+          Assert.Equal(0, Conta(oCld, t, Dest))
+          Assert.Equal(1, Conta(oCld, t, Orig))
+        Next
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT al_descr FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE '%" & Dest & "%'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Contains("Statistiche di vendita", NTSCStr(dtt.Rows(0)!al_descr))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub CmdElimina_NessunaSceltaPoiAnnulla_NonElimina()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SuDialogo("FRM__ELDA", Sub(f)
+                                                   ' Conferma without a group: refused, the dialog stays open.
+                                                   f.cmdConferma.PerformClick()
+                                                   Assert.True(CBool(f.Visible))
+                                                   f.cmdAnnulla.PerformClick()
+                                                 End Sub)
+          frm.cmdElimina.PerformClick()
+        End Using
+        Assert.True(CBool(frm.oCleCedi.bEldaAnnullato))
+        Assert.Equal(1, Conta(oCld, "anacesp", Dest))
+        Assert.Equal(1, Conta(oCld, "statven", Dest))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The origin company typed in FRM__IMPD, then the field left (its check runs on leaving).</summary>
+  Private Sub Digita(ByVal f As Object, ByVal strCod As String)
+    f.edCoddittOr.Focus()
+    f.edCoddittOr.Text = strCod
+    f.liTabelle.Focus()
+    Application.DoEvents()
+  End Sub
+
+  <Fact>
+  Public Sub CmdImporta_AlcuniDati_ZoneDallaDittaDiOrigine()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES ('" & Orig & "', 901, 'Zona prova')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleCedi, CLE__CEDI).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Using dlg As New SuDialogo("FRM__IMPD", Sub(f)
+                                                   f.opImporta1.Checked = True
+                                                   ' The origin may be neither the destination nor a company that does not exist.
+                                                   For Each strCod As String In New String() {Dest, "ZZNOCEDI"}
+                                                     Digita(f, strCod)
+                                                     Assert.Equal("", CStr(f.edCoddittOr.Text))
+                                                   Next
+                                                   ' The origin picked in the zoom of the companies (F5: FRM__HLDI through CLE__MENU.RunZoomNet).
+                                                   f.edCoddittOr.Focus()
+                                                   Using zoom As New SuDialogo("FRM__HLDI", Sub(z)
+                                                                                              For Each r As DataGridViewRow In z.grDitte.Rows
+                                                                                                If NTSCStr(r.Cells("codditt").Value) = Orig Then z.grDitte.CurrentCell = r.Cells(0)
+                                                                                              Next
+                                                                                              z.cmdOk.PerformClick()
+                                                                                            End Sub)
+                                                     f.Zoom()
+                                                   End Using
+                                                   Assert.Equal(Orig, CStr(f.edCoddittOr.Text))
+                                                   f.edCoddittOr.Focus()
+                                                   f.liTabelle.Focus()
+                                                   Application.DoEvents()
+                                                   Assert.Equal("Ditta prova " & Orig, CStr(f.lbDesdittOr.Text))
+                                                   f.liTabelle.SetSelected(1, True)
+                                                   f.cmdOk.PerformClick()
+                                                   f.cmdAnnulla.PerformClick()
+                                                 End Sub)
+          frm.cmdImporta.PerformClick()
+        End Using
+        Assert.Contains(lstMsg, Function(s) s.Contains("Procedere con l'importazione dei dati dalla ditta '" & Orig & "'"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = '" & Dest & "'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(901, NTSCInt(dtt.Rows(0)!tb_codzone))
+        Assert.Equal("Zona prova", NTSCStr(dtt.Rows(0)!tb_deszone))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,123 @@
+Imports Xunit
+
+''' <summary>
+''' 132: the quotations entity (CLECRGSOF on CLDCRGSOF of 367), made and initialised as its program
+''' does (NTSIstanziaDll of BECRGSOF, Init with the common entity CLELBMENU, InitExt): a new
+''' quotation with a row, saved and opened again; then the checks its save rests on.
+''' </summary>
+Public Class CrgsofTest
+  Private Const Anno As Integer = 2096
+  Private Const Serie As String = "Q"
+  Private Const Codart As String = "ZZ132ART"
+  Private Const Lead As Integer = 91320
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity() As CLECRGSOF
+    Dim oApp As CLE__APP = NuovaApp()
+    ' The folders as the start gives them (RptDir "...\Rpt": the Word entity that InitExt makes finds its images beside it).
+    Dim s As Dictionary(Of String, String) = Settings()
+    Dim strTmp As String = IO.Path.Combine(IO.Path.GetTempPath, "sytavan")
+    oApp.InitVarGlobali(strTmp, "", s("DB_HOST"), strTmp & "\Rpt", strTmp, "", "", "", "", "", "SQLServer7", "", "", "", "", "", "",
+                        "", "", "", "SQLOLEDB", Connessione(), "", False, strTmp, strTmp, strTmp, s("DB_NAME"))
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim obj As Object = Nothing, strErr As String = ""
+    Assert.True(NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNCRGSOF", "BECRGSOF", obj, strErr, False, "", ""), strErr)
+    Dim oCle As CLECRGSOF = CType(obj, CLECRGSOF)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+                                   If e.TipoEvento = "MSG_YESNO" Then e.RetValue = "YES"
+                                 End Sub
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""))
+    oCle.strDittaCorrente = Ditta
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    Return oCle
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLDCRGSOF)
+    oCld.Execute("DELETE FROM movoff WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = '!' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
+    oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & Lead)
+  End Sub
+
+  ''' <summary>A new quotation for the current operator (its number the counter's next one), ready for its header and rows.</summary>
+  Private Function NuovaOfferta(ByVal oCle As CLECRGSOF, ByRef ds As DataSet) As Integer
+    Assert.True(oCle.ApriOfferta(Ditta, True, "!", Anno, Serie, 0, 0, ds), String.Join(" | ", lstMsg))
+    Dim lNumdoc As Integer = oCle.LegNuma("!", Serie, Anno)
+    Assert.True(oCle.NuovoOfferta(Ditta, "!", Anno, Serie, lNumdoc, 0), String.Join(" | ", lstMsg))
+    oCle.dttET.Rows(0)!et_datdoc = New Date(Anno, 3, 10)
+    oCle.dttET.Rows(0)!et_datcons = New Date(Anno, 3, 20)
+    Return lNumdoc
+  End Function
+
+  <Fact>
+  Public Sub SalvaOfferta_NuovaConRiga_RiapertaEModificata()
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
+                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', '" & Codart & "', 'Articolo offerta 132', 'PZ', 0, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')")
+    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', " & Lead & ", 'Lead offerta 132', 0, 0, 0, 0, 0)")
+    Try
+      ' A new quotation with a row, made through the entity's column handlers as the form makes it.
+      Dim ds As DataSet = Nothing
+      Dim lNumdoc As Integer = NuovaOfferta(oCle, ds)
+      oCle.dttET.Rows(0)!et_codlead = Lead
+      oCle.dttET.Rows(0)!et_oggetto = "Offerta di prova 132"
+      Dim dtr As DataRow = oCle.dttEC.NewRow
+      oCle.dttEC.Rows.Add(dtr)
+      dtr!ec_codart = Codart
+      dtr!ec_quant = 3D
+      dtr!ec_prezzo = 10D
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.Equal("Articolo offerta 132", dtr!ec_descr.ToString)
+      Assert.Equal(30D, CDec(dtr!ec_valore))
+      ' The entity's save of a new quotation stands behind the licence's expiry check (see the
+      ' next test): its data class writes it as the entity hands it over after its checks.
+      Assert.True(oCld.SalvaOfferta(oCle.dsShared, "N", False, "", False, False, False, True, False, 0, 0, 0, "", 0, 0))
+      Assert.Equal(lNumdoc + 1, oCle.LegNuma("!", Serie, Anno))
+
+      ' Opened again, changed and saved by the entity: the totals are computed and written.
+      Dim oCle2 As CLECRGSOF = Entity()
+      Dim ds2 As DataSet = Nothing
+      Assert.True(oCle2.ApriOfferta(Ditta, False, "!", Anno, Serie, lNumdoc, 0, ds2), String.Join(" | ", lstMsg))
+      Assert.Equal("Offerta di prova 132", oCle2.dttET.Rows(0)!et_oggetto.ToString)
+      Assert.Equal(1, oCle2.dttEC.Rows.Count)
+      oCle2.dttEC.Rows(0)!ec_quant = 5D
+      Assert.True(oCle2.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.True(oCle2.SalvaOfferta("N"), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_totmerce, mo_quant, mo_valore FROM testoff INNER JOIN movoff ON testoff.codditt = movoff.codditt" &
+                                                " AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord AND td_vers = mo_vers" &
+                                                " WHERE testoff.codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "' AND td_numord = " & lNumdoc)
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal(5D, CDec(dtt.Rows(0)!mo_quant))
+      Assert.Equal(50D, CDec(dtt.Rows(0)!mo_valore))
+      Assert.Equal(50D, CDec(dtt.Rows(0)!td_totmerce))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub SalvaOfferta_RifiutaNumeroEsistenteEDataOltreLaChiave()
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Pulisci(oCld)
+    Try
+      Dim ds As DataSet = Nothing
+      Dim lNumdoc As Integer = NuovaOfferta(oCle, ds)
+      ' A new quotation dated past the licence's expiry is not saved.
+      Assert.False(oCle.SalvaOfferta("N"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+      Assert.Equal(0, oCld.OpenRecordset("SELECT td_numord FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'").Rows.Count)
+      ' A number already taken can't be opened as a new quotation.
+      Assert.True(oCld.SalvaOfferta(oCle.dsShared, "N", False, "", False, False, False, True, False, 0, 0, 0, "", 0, 0))
+      Assert.False(oCle.NuovoOfferta(Ditta, "!", Anno, Serie, lNumdoc, 0))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Esiste già un offerta"))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+End Class
