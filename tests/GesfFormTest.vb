@@ -16,14 +16,14 @@ Public Class GesfFormTest
   Private Sub Posiziona(ByVal frm As Object, ByVal strNome As String)
     Dim n As Integer = frm.dcFile.Find("xx_name", strNome)
     Assert.True(n >= 0, strNome & " non è nella lista")
-    frm.dcFile.Position = n
+    frm.grvFile.FocusedRowHandle = n
   End Sub
 
   ''' <summary>Opens the window, goes into zz062gesf with "Passa a cartella" and deletes the row strNome with "Cancella".</summary>
   Private Function Cancella(ByRef host As Form, ByVal strNome As String) As Object
     Dim frm As Object = ApriForm("BN__GESF", "FRM__GESF", host)
     Posiziona(frm, "zz062gesf")
-    frm.cmdGoSubdir.PerformClick()
+    frm.cmdPassaa.PerformClick()
     Application.DoEvents()
     Assert.EndsWith("zz062gesf", CStr(frm.strCurDir))
     Posiziona(frm, strNome)

@@ -26,7 +26,7 @@ Public Class CLD__DUPA
                 Case "AZIENDE"
                     ' A company is hidden only when accazi has a row for the current user with
                     ' opaz_abilit = 'N'. Companies with no row for that user are listed.
-                    strSQL = "SELECT * FROM " & strNomeTabella & " WHERE AzCodaz NOT IN (SELECT opaz_codazi FROM accazi WHERE opaz_opnome = " & CStrSQL(oApp.User) & " AND opaz_abilit = 'N') ORDER BY AzCodaz"
+                    strSQL = "SELECT * FROM " & strNomeTabella & " WHERE AzCodaz NOT IN (SELECT opaz_codazi FROM accazi WHERE opaz_opnome = " & CStrSQL(oApp.User.Nome) & " AND opaz_abilit = 'N') ORDER BY AzCodaz"
                     dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strNomeTabella, Nothing, Nothing)
                 Case Else
                     Return MyBase.LeggiTabellaSemplice(strDitta, strNomeTabella, dsOut)

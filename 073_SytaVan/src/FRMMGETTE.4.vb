@@ -98,7 +98,7 @@ Partial Public Class FRMMGETTE
             ' opening any report layout.
             If ckTermica.Checked And nDestin = 1 Then
                 If bDometic Then
-                    StampaDirettaDometic()
+                    StampaDirettaPeldatra()
                 Else
                     StampaDiretta()
                 End If

@@ -93,7 +93,7 @@ Partial Public Class FRMMGETTE
             oCleEtte.bDaTc = False
             If Not oCallParams Is Nothing Then
                 ' The prefix match ignores case.
-                If Left(oCallParams.strParam, 3).ToUpper = "ART" Then
+                If Microsoft.VisualBasic.Left(oCallParams.strParam, 3).ToUpper = "ART" Then
                     bDaArticoli = True
                     bDaDocumenti = False
                     bDaOrdini = False
@@ -102,7 +102,7 @@ Partial Public Class FRMMGETTE
                     ' position 5. The 9-character quantity starts one separator after it.
                     strArticoli = Mid(oCallParams.strParam, 5, CodartMaxLen)
                     lQuantita = NTSCInt(Mid(oCallParams.strParam, CodartMaxLen + 6, 9))
-                ElseIf Left(oCallParams.strParam, 3).ToUpper = "DOC" Then
+                ElseIf Microsoft.VisualBasic.Left(oCallParams.strParam, 3).ToUpper = "DOC" Then
                     bDaArticoli = False
                     bDaDocumenti = True
                     bDaOrdini = False
@@ -118,7 +118,7 @@ Partial Public Class FRMMGETTE
                     lNumDocu = NTSCInt(strParamArr(4))
                     lRigaDocu = NTSCInt(strParamArr(5))
 
-                ElseIf Left(oCallParams.strParam, 3).ToUpper = "ORD" Then
+                ElseIf Microsoft.VisualBasic.Left(oCallParams.strParam, 3).ToUpper = "ORD" Then
                     bDaArticoli = False
                     bDaDocumenti = False
                     bDaOrdini = True
@@ -132,7 +132,7 @@ Partial Public Class FRMMGETTE
                     lNumDocu = NTSCInt(strParamArr(4))
                     lRigaDocu = NTSCInt(strParamArr(5))
 
-                ElseIf Left(oCallParams.strParam, 3).ToUpper = "ATC" Then
+                ElseIf Microsoft.VisualBasic.Left(oCallParams.strParam, 3).ToUpper = "ATC" Then
                     bDaArticoli = False
                     bDaDocumenti = False
                     bDaOrdini = False

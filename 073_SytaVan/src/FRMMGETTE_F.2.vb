@@ -70,12 +70,12 @@ Partial Public Class FRMMGETTE_F
   Public WithEvents edNumMolt As NTSTextBoxNum
   Public WithEvents lbPer As NTSLabel
   Public WithEvents cbOperazione As NTSComboBox
-  Public WithEvents SolnonexLabel2 As NTSLabel
+  Public WithEvents NtsLabel2 As NTSLabel
   Public WithEvents lbDescvalu As SytaVan.NTSLabel
   Public WithEvents lbAvviso As SytaVan.NTSLabel
   Public WithEvents lbArtico As SytaVan.NTSLabel
   Public WithEvents edArtico As SytaVan.NTSTextBoxStr
-  Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+  Public WithEvents NtsBarManager1 As SytaVan.NTSBarManager
 
 
 #End Region

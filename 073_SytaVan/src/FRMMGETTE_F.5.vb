@@ -121,7 +121,7 @@ Partial Public Class FRMMGETTE_F
             ' ckTermica is checked.
             If CType(ckTermica, CheckEdit).Checked And nDestin = 1 Then
                 If bDometic Then
-                    StampaDirettaDometic()
+                    StampaDirettaPeldatra()
                 Else
                     StampaDiretta()
                 End If

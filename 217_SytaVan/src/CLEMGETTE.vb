@@ -961,9 +961,9 @@ Esci:
         End Try
     End Function
 
-    Public Overridable Function DatiTermicaDometic(strOrigine As String, bUsaTtstMatr As Boolean, lIIstMatr As Integer, lIIstMats As Integer, ByRef dttOut As DataTable) As Boolean
+    Public Overridable Function DatiTermicaPeldatra(strOrigine As String, bUsaTtstMatr As Boolean, lIIstMatr As Integer, lIIstMats As Integer, ByRef dttOut As DataTable) As Boolean
         Try
-            If Not (oCldEtte.DatiTermicaDometic(strDittaCorrente, strOrigine, bUsaTtstMatr, lIIstMatr, lIIstMats, dttOut)) Then
+            If Not (oCldEtte.DatiTermicaPeldatra(strDittaCorrente, strOrigine, bUsaTtstMatr, lIIstMatr, lIIstMats, dttOut)) Then
                 Return False
             End If
             Return True

@@ -7,7 +7,7 @@ Option Explicit On
 ''' purpose values, five of each kind, that caller and program agree on and that the program may
 ''' fill in for the caller to read back.
 ''' </summary>
-Public Class CLE__CLDP
+Partial Public Class CLE__CLDP
   Public strParam As String = ""
   Public strNomProg As String = ""
   Public Ditta As String = ""

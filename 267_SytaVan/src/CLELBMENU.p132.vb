@@ -286,24 +286,26 @@ Partial Public Class CLELBMENU
         For Each dtr As DataRow In dttEc.Rows
           If dtr.RowState <> DataRowState.Deleted Then lRiga = Math.Max(lRiga, NTSCInt(dtr!ec_riga))
         Next
-        Dim dtrNew As DataRow = dttEc.NewRow
+        ' The row joins the document first, as the grid adds one: the entity's handlers then give
+        ' it its number and key; those still blank come from the header here.
+        dttEc.Rows.Add(dttEc.NewRow)
+        Dim dtrNew As DataRow = dttEc.Rows(dttEc.Rows.Count - 1)
         If oPromo.dttEt IsNot Nothing AndAlso oPromo.dttEt.Rows.Count > 0 Then
           For Each strCol As String In New String() {"codditt", "tipork", "anno", "serie", "numdoc", "vers"}
             Dim strEc As String = If(strCol = "codditt", strCol, "ec_" & strCol)
             Dim strEt As String = If(strCol = "codditt", strCol, "et_" & strCol)
-            If dttEc.Columns.Contains(strEc) AndAlso oPromo.dttEt.Columns.Contains(strEt) Then dtrNew(strEc) = oPromo.dttEt.Rows(0)(strEt)
+            If dttEc.Columns.Contains(strEc) AndAlso oPromo.dttEt.Columns.Contains(strEt) AndAlso NTSCStr(dtrNew(strEc)).Trim = "" Then dtrNew(strEc) = oPromo.dttEt.Rows(0)(strEt)
           Next
         End If
-        dtrNew!ec_riga = lRiga + Math.Max(oPromo.Parametri.nIncremContatoreRiga, 1)
-        dtrNew!ec_codart = NTSCStr(dtrOm!codart)
-        dtrNew!ec_descr = NTSCStr(dtrOm!descr)
-        dtrNew!ec_quant = NTSCDec(dtrOm!quant)
+        If NTSCInt(dtrNew!ec_riga) = 0 Then dtrNew!ec_riga = lRiga + Math.Max(oPromo.Parametri.nIncremContatoreRiga, 1)
         If dttEc.Columns.Contains("ec_tiporiga") Then dtrNew!ec_tiporiga = "O"
         dtrNew!ec_codrepr1 = NTSCInt(dtrOm!codrepr)
+        dtrNew!ec_codart = NTSCStr(dtrOm!codart)
+        If NTSCStr(dtrNew!ec_descr).Trim = "" Then dtrNew!ec_descr = NTSCStr(dtrOm!descr)
+        dtrNew!ec_quant = NTSCDec(dtrOm!quant)
         dtrNew!ec_prezzo = 0
         If oPromo.Parametri.lCodivaOmaggi <> 0 Then dtrNew!ec_codiva = oPromo.Parametri.lCodivaOmaggi
         If oPromo.Parametri.strStampaRigaOmaggi <> "" AndAlso dttEc.Columns.Contains("ec_stasino") Then dtrNew!ec_stasino = oPromo.Parametri.strStampaRigaOmaggi
-        dttEc.Rows.Add(dtrNew)
         ThrowRemoteEvent(New NTSEventArgs("SettaValoriRiga", dttEc.Rows.IndexOf(dtrNew).ToString))
       Next
       oPromo.dttOmaggi.Clear()
