@@ -87,3 +87,8 @@ VALUES (2, 1, 1, 62, 'Gestione file', 'BN__GESF', 'FRM__GESF', ' ', 'Gestione fi
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 1 AND mnliv3 = 58;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 1, 58, 'Definizione estensioni', 'BN__AEXT', 'FRM__AEXT', ' ', 'Definizione estensioni', 'TABAEXT', 2);
+
+-- Tabelle > Magazzino: the heading of the warehouse programs (as Tabelle generali).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 2, 0, 'Magazzino', '.', NULL, ' ', 'Magazzino', ' ', 0);

@@ -22,7 +22,7 @@ Partial Public Class FRMMGETTE_F
       ' the current year just above, so the default range covers the whole current year.
       edAdata.Text = IntSetDate("31/12/" & edDaanno.Text)
       edDadata.Text = IntSetDate("01/01/" & edAanno.Text)
-      edValida.Text = IntSetDate(NTSCStr(Now))
+      edValida.Text = IntSetDate(Now.ToString("dd/MM/yyyy"))
       edDatamod.Text = edValida.Text
       bBD_DaCodarfo = CBool(oMenu.GetSettingBus("Bsmgette", "Opzioni", ".", "BD_DaCodarfo", "0", ".", "0"))
       nBD_Listino = NTSCInt(oMenu.GetSettingBus("Bsmgette", "Opzioni", ".", "BD_Listino", "0", ".", "0"))

@@ -18,7 +18,7 @@ Partial Public Class FRMMGETTE
             ' of the current year.
             edAdata.Text = IntSetDate("31/12/" & edDaanno.Text)
             edDadata.Text = IntSetDate("01/01/" & edAanno.Text)
-            edValida.Text = IntSetDate(NTSCStr(Now))
+            edValida.Text = IntSetDate(Now.ToString("dd/MM/yyyy"))
             ' The modification date starts equal to the validity date, which is today.
             edDatamod.Text = edValida.Text
 

@@ -49,7 +49,7 @@ Partial Public Class FRMMGVRIS
         oCleElar = cleElar
 
         ' InitEntity must run before Load, because InitControls and Load both use oCleElar.
-        AddHandler DirectCast(oCleElar, CLE__BASN).RemoteEvent, AddressOf GestisciEventiEntity
+        AddHandler DirectCast(oCleElar, CLE__BASE).RemoteEvent, AddressOf GestisciEventiEntity
 
     End Sub
 

@@ -434,17 +434,17 @@ namespace SytaVan
 			object oNull = null;
 
 			Control oCtl = this;
-			InitControlsBeginEndInit(ref oCtl, false);
+			InitControlsBeginEndInit(oCtl, false);
 
 			try
 			{
-				edAl_codart.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128559406511664568L, "Articolo"), 1, true);
-				edAl_fase.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128559406652900460L, "Fase"), 2);
+				edAl_codart.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128559406511664568L, "Articolo"), 1, true);
+				edAl_fase.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128559406652900460L, "Fase"), 2);
 				// Links the phase field to the article field it depends on.
 				edAl_fase.ArtiPerFase = edAl_codart;
 
 				//HOOK - INIZIO - NON MODIFICARE RIGHE SEGUENTI
-				NTSScriptExec("InitControls", ref oThis, ref oNull);
+				NTSScriptExec("InitControls", oThis, oNull);
 				//HOOK - FINE
 			}
 			catch (Exception exc)
@@ -457,7 +457,7 @@ namespace SytaVan
 			}
 
 			oCtl = this;
-			InitControlsBeginEndInit(ref oCtl, true);
+			InitControlsBeginEndInit(oCtl, true);
 		}
 
 		public virtual void FRMMGCOAF_Load(System.Object sender, System.EventArgs e)
@@ -627,7 +627,7 @@ namespace SytaVan
 				CLE__EVNT oShared = null;
 				frmSec.Init(ref oMenu, ref oParam, DittaCorrente, ref oShared);
 				IWin32Window oOwner = this;
-				frmSec.ShowDialog(ref oOwner);
+				frmSec.ShowDialog(oOwner);
 
 				// A cancelled selection leaves the article field unchanged.
 				if (frmSec.bAnnullato == true) return;
@@ -731,7 +731,8 @@ namespace SytaVan
 					string sFase = edAl_fase.Text;
 					// SetFastZoom may rewrite the phase text before the zoom, and the rewritten
 					// value becomes the zoom's starting value.
-					SetFastZoom(ref sFase, ref oPathB);
+					object oPatb = oPathB; // the zoom takes its parameters As Object
+					SetFastZoom(sFase, ref oPatb);
 					edAl_fase.Text = sFase;
 
 					NTSZOOM.strIn = CLN__STD.NTSCStr(edAl_fase.Text);//Codice fase in entrata allo zoom
@@ -741,7 +742,7 @@ namespace SytaVan
 					oPathB.strTipo = edAl_codart.Text; //Codice articolo inerente la fase/i
 
 					// Zoom
-					NTSZOOM.ZoomStrIn("ZOOMARTFASI", DittaCorrente, ref oPathB);
+					NTSZOOM.ZoomStrIn("ZOOMARTFASI", DittaCorrente, ref oPatb);
 
 					// The field is written back only when the zoom returns a different phase, and
 					// it goes through NTSTextDB rather than Text.

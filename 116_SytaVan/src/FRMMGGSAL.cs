@@ -814,7 +814,7 @@ namespace SytaVan
 			
 			
 			// An empty Ditta means the application's current company is used.
-			if (Strings.Compare(Ditta, "", false) == 0)
+			if (string.Compare(Ditta, "", false) == 0)
 			{
 				DittaCorrente = oApp.Ditta;
 			}
@@ -855,7 +855,8 @@ namespace SytaVan
 			
 			// The entity is bound to the table name ARTLIF. Nuovo and Apri read back
 			// dsGsal.Tables["ARTLIF"], so the two names must stay equal.
-			if (!oCleGsal.Init(ref oApp, ref this.oScript, ref oMenu.oCleComm, "ARTLIF", bRemoting, strRemoteServer, strRemotePort))
+			INT__SCRIPT oScr = this.oScript; // a property: C# passes only variables ByRef
+			if (!oCleGsal.Init(ref oApp, ref oScr, ref oMenu.oCleComm, "ARTLIF", bRemoting, strRemoteServer, strRemotePort))
 			{
 				return false;
 			}
@@ -870,7 +871,7 @@ namespace SytaVan
 			System.Windows.Forms.Control ctlForm = this;
 			// Control setup is wrapped in begin and end calls. The end call sits outside the try
 			// so it always runs, even when setup fails.
-			this.InitControlsBeginEndInit(ref ctlForm, false);
+			this.InitControlsBeginEndInit(ctlForm, false);
 			try
 			{
 				// Toolbar images are optional. A missing file is ignored so the rest of the setup
@@ -896,20 +897,20 @@ namespace SytaVan
 				tlbMain.NTSSetToolTip();
 				
 				object oMe = this;
-				grvGsal.NTSSetParam(ref this.oMenu, oApp.Tr(ref oMe, 128559189446424977L, "Griglia Storico LIFO"));
+				grvGsal.NTSSetParam(this.oMenu, oApp.Tr(ref oMe, 128559189446424977L, "Griglia Storico LIFO"));
 				
-				al_anno.NTSSetParamNUMTabe(ref this.oMenu, oApp.Tr(ref oMe, 128559189818451465L, "Esercizio"), 170);
-				xx_anno.NTSSetParamSTR(ref this.oMenu, oApp.Tr(ref oMe, 128559192074985081L, "Descrizione esercizio"), 30, true);
+				al_anno.NTSSetParamNUMTabe(this.oMenu, oApp.Tr(ref oMe, 128559189818451465L, "Esercizio"), 170);
+				xx_anno.NTSSetParamSTR(this.oMenu, oApp.Tr(ref oMe, 128559192074985081L, "Descrizione esercizio"), 30, true);
 				// The minimum and maximum bounds use the same magnitude with opposite sign, so
 				// negative values are allowed. The same bounds are used in all four numeric
 				// columns.
-				al_esist.NTSSetParamNUM(ref this.oMenu, oApp.Tr(ref oMe, 128559192096547305L, "Esistenza"), "0.000", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
-				al_valore.NTSSetParamNUM(ref this.oMenu, oApp.Tr(ref oMe, 128559192523104345L, "Valore esistenza"), "0.00", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
-				al_qtadelta.NTSSetParamNUM(ref this.oMenu, oApp.Tr(ref oMe, 128559192879974777L, "Quantità delta"), "0.000", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
-				al_valdelta.NTSSetParamNUM(ref this.oMenu, oApp.Tr(ref oMe, 128559193034191553L, "Valore delta"), "0.00", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
+				al_esist.NTSSetParamNUM(this.oMenu, oApp.Tr(ref oMe, 128559192096547305L, "Esistenza"), "0.000", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
+				al_valore.NTSSetParamNUM(this.oMenu, oApp.Tr(ref oMe, 128559192523104345L, "Valore esistenza"), "0.00", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
+				al_qtadelta.NTSSetParamNUM(this.oMenu, oApp.Tr(ref oMe, 128559192879974777L, "Quantità delta"), "0.000", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
+				al_valdelta.NTSSetParamNUM(this.oMenu, oApp.Tr(ref oMe, 128559193034191553L, "Valore delta"), "0.00", 13, new decimal(1316134911, 2328, 0, true, 0), new decimal(1316134911, 2328, 0, false, 0));
 
-				al_tipval.NTSSetParamSTRTabe(ref this.oMenu, oApp.Tr(ref oMe, 128980846308560025L, "Valorizzazione"), 193, false);
-				xx_tipval.NTSSetParamSTR(ref this.oMenu, oApp.Tr(ref oMe, 128980846551528775L, "Descrizione valorizzazione"), 50, true);
+				al_tipval.NTSSetParamSTRTabe(this.oMenu, oApp.Tr(ref oMe, 128980846308560025L, "Valorizzazione"), 193, false);
+				xx_tipval.NTSSetParamSTR(this.oMenu, oApp.Tr(ref oMe, 128980846551528775L, "Descrizione valorizzazione"), 50, true);
 
 				// The valuation type must be filled in on every row. This is the only required
 				// column set up here.
@@ -918,7 +919,7 @@ namespace SytaVan
 				object oNull = null;
 				// The script hook runs after the standard setup, so a script can adjust the
 				// columns configured above.
-				NTSScriptExec("InitControls", ref oMe, ref oNull);
+				NTSScriptExec("InitControls", oMe, oNull);
 			}
 			catch (Exception ex)
 			{
@@ -929,7 +930,7 @@ namespace SytaVan
 			}
 			
 			ctlForm = this;
-			this.InitControlsBeginEndInit(ref ctlForm, true);
+			this.InitControlsBeginEndInit(ctlForm, true);
 			
 		}
 		
@@ -1450,7 +1451,7 @@ namespace SytaVan
 				oFrmPrep.Text = "Nuovo Storico LIFO";
 				oFrmPrep.InitEntity(ref oCleGsal);
 				System.Windows.Forms.IWin32Window oOwner = this;
-				oFrmPrep.ShowDialog(ref oOwner);
+				oFrmPrep.ShowDialog(oOwner);
 				// Cancelling the dialog returns before strCodart and nFase are touched, so they
 				// keep their last values.
 				if (oFrmPrep.bAnnullato)
@@ -1534,7 +1535,7 @@ namespace SytaVan
 				oFrmPrep.Text = "Apri Storico LIFO";
 				oFrmPrep.InitEntity(ref oCleGsal);
 				System.Windows.Forms.IWin32Window oOwner = this;
-				oFrmPrep.ShowDialog(ref oOwner);
+				oFrmPrep.ShowDialog(oOwner);
 				if (oFrmPrep.bAnnullato)
 				{
 					return ;
@@ -1880,7 +1881,7 @@ namespace SytaVan
 				// The article code sits between the | markers in the translated text. Tr receives
 				// the already-built string, which has the value inside it.
 				Text = oApp.Tr(ref oMe, 129080360281288511L, "Storico LIFO --> Articolo: '|" + strCodart + "|'");
-				if (Strings.Compare(strDesart, "", false) != 0)
+				if (string.Compare(strDesart, "", false) != 0)
 				{
 					Text = Text + " - " + strDesart;
 				}
@@ -1890,7 +1891,7 @@ namespace SytaVan
 				{
 					oMe = this;
 					Text = Text + oApp.Tr(ref oMe, 129080361260551130L, "   Fase: '|" + nFase.ToString() + "|'");
-					if (Strings.Compare(strDesfase, "", false) != 0)
+					if (string.Compare(strDesfase, "", false) != 0)
 					{
 						Text = Text + " - " + strDesfase;
 					}
@@ -1939,7 +1940,7 @@ namespace SytaVan
 
 				// The entity's RecordIsChanged flag decides whether the grid asks the user at all.
 				// Its answer drives the switch below.
-				risp = grvGsal.NTSSalvaRigaCorrente(dcGsal, oCleGsal.RecordIsChanged, false);
+				risp = (System.Windows.Forms.DialogResult)grvGsal.NTSSalvaRigaCorrente(dcGsal, oCleGsal.RecordIsChanged, false);
 
 				switch (risp)
 				{

@@ -197,7 +197,7 @@ namespace SytaVan
             this.ResumeLayout(false);
         }
 
-        public bool Init(ref SytaVan.CLE__MENU Menu, ref SytaVan.CLE__CLDP Param, string Ditta = "", [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
+        public bool Init(ref SytaVan.CLE__MENU Menu, ref SytaVan.CLE__CLDP Param, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] string Ditta, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
         {
             //    'Dati della sessione atttuale
             oMenu = Menu;
@@ -233,17 +233,17 @@ namespace SytaVan
             System.Windows.Forms.Control ctlThis = this;
             // The false/true pair wraps the control setup; the closing call runs even when the
             // setup throws, because the catch swallows the exception.
-            InitControlsBeginEndInit(ref ctlThis, false);
+            InitControlsBeginEndInit(ctlThis, false);
             try
             {
                 object oThis = this;
                 // The last argument is the maximum length the editor accepts, narrower than the
                 // designer's MaxLength.
-                edCodarfo.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128559425120760252L, "Codice Articolo Cliente/Fornitore"), 18);
+                edCodarfo.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128559425120760252L, "Codice Articolo Cliente/Fornitore"), 18);
                 oThis = this;
                 object oNull = null;
                 // Runs after the editor is configured so the script can override those settings.
-                NTSScriptExec("InitControls", ref oThis, ref oNull);
+                NTSScriptExec("InitControls", oThis, oNull);
             }
             catch (Exception ex)
             {
@@ -255,7 +255,7 @@ namespace SytaVan
                 ProjectData.ClearProjectError();
             }
             ctlThis = this;
-            InitControlsBeginEndInit(ref ctlThis, true);
+            InitControlsBeginEndInit(ctlThis, true);
         }
 
         public virtual void FRMMGSECF_Load(object sender, System.EventArgs e)

@@ -664,7 +664,7 @@ namespace SytaVan {
 			System.Windows.Forms.Control ctrlThis = this;
 			// Begin and end init bracket all control setup. The end call is outside the try, so it
 			// runs even when setup throws.
-			this.InitControlsBeginEndInit(ref ctrlThis, false);
+			this.InitControlsBeginEndInit(ctrlThis, false);
 			
 			string strErrore = "";
 			object oThis = this;
@@ -673,22 +673,22 @@ namespace SytaVan {
 				this.LoadImage();
 				this.tlbMain.NTSSetToolTip();
 				// The financial year field accepts at most 4 digits, with a range of 1 to 9999.
-				this.edEscomp.NTSSetParam( ref this.oMenu, this.oApp.Tr(ref oThis, 128551604191718750L, "Esercizio di competenza"), "0", 4, decimal.One, new decimal(9999.0));
+				this.edEscomp.NTSSetParam(this.oMenu, this.oApp.Tr(ref oThis, 128551604191718750L, "Esercizio di competenza"), "0", 4, decimal.One, new decimal(9999.0));
 				// "S" and "N" are the checked and unchecked values, matching NTSCheckValue and
 				// NTSUnCheckValue in the designer.
-				this.ckRicreakeymag.NTSSetParam( ref this.oMenu, this.oApp.Tr(ref oThis, 128499874849753867L, "Ricrea tabelle Keymag, Keyord, Keyprb"), "S", "N");
-				this.edDtulap.NTSSetParam( ref this.oMenu, this.oApp.Tr(ref oThis, 128499874850221447L, "Data ultimo aggiornamento progressivi definitivi"), false);
+				this.ckRicreakeymag.NTSSetParam(this.oMenu, this.oApp.Tr(ref oThis, 128499874849753867L, "Ricrea tabelle Keymag, Keyord, Keyprb"), "S", "N");
+				this.edDtulap.NTSSetParam(this.oMenu, this.oApp.Tr(ref oThis, 128499874850221447L, "Data ultimo aggiornamento progressivi definitivi"), false);
 				
 				this.edEscomp.NTSSetParamZoom("");
 				this.edDtulap.NTSSetParamZoom("");
 				
-				this.NTSScriptExec("InitControls", ref oThis, ref oDummy);
+				this.NTSScriptExec("InitControls", oThis, oDummy);
 			} catch (Exception exc) {
 				oThis = this;
 				strErrore = CLN__STD.GestError(exc, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
             }
             ctrlThis = this;
-            this.InitControlsBeginEndInit(ref ctrlThis, true);
+            this.InitControlsBeginEndInit(ctrlThis, true);
         }
 		#endregion
 		

@@ -17,15 +17,15 @@ Partial Public Class NTSXXLIST
                 ' Account lookup is allowed only for customer (C) or supplier (F) lists.
                 If oCleList.strTipork = "C" Or oCleList.strTipork = "F" Then
                     oParent.SetFastZoom(NTSCStr(grvList.EditingValue), oDescole)
-                    oParent.NTSZOOM.strIn = NTSCStr(grvList.EditingValue)
+                    NTSZOOM.strIn = NTSCStr(grvList.EditingValue)
                     oDescole.bVisGriglia = True
                     oDescole.strTipo = oCleList.strTipork
                     oDescole.bTipoProposto = True
-                    oParent.NTSZOOM.ZoomStrIn("ZOOMANAGRA", oParent.DittaCorrente, oDescole)
+                    NTSZOOM.ZoomStrIn("ZOOMANAGRA", oParent.DittaCorrente, oDescole)
                     ' The zoom result is written back only if it differs from the cell, so a
                     ' cancelled or unchanged lookup doesn't dirty the row.
-                    If oParent.NTSZOOM.strIn <> NTSCStr(grvList.EditingValue) Then
-                        grvList.SetFocusedValue(oParent.NTSZOOM.strIn)
+                    If NTSZOOM.strIn <> NTSCStr(grvList.EditingValue) Then
+                        grvList.SetFocusedValue(NTSZOOM.strIn)
                     End If
                 Else
                     oApp.MsgBoxInfo(oApp.Tr(Me, 128473058636877164, "Lo zoon Clienti/fornitori è abilitato solo per listini specifici Clienti/fornitori"))
@@ -47,15 +47,15 @@ Partial Public Class NTSXXLIST
                         End If
                     End If
                     oParent.SetFastZoom(NTSCStr(grvList.EditingValue), oDescole)
-                    oParent.NTSZOOM.strIn = NTSCStr(grvList.EditingValue)
+                    NTSZOOM.strIn = NTSCStr(grvList.EditingValue)
                     If grvList.NTSGetCurrentDataRow Is Nothing Then
                         oDescole.lContoCF = oCleList.lConto
                     Else
                         oDescole.lContoCF = NTSCInt(grvList.NTSGetCurrentDataRow("lc_conto"))
                     End If
-                    oParent.NTSZOOM.ZoomStrIn("ZOOMDESTDIV", oParent.DittaCorrente, oDescole)
-                    If oParent.NTSZOOM.strIn <> NTSCStr(grvList.EditingValue) Then
-                        grvList.SetFocusedValue(oParent.NTSZOOM.strIn)
+                    NTSZOOM.ZoomStrIn("ZOOMDESTDIV", oParent.DittaCorrente, oDescole)
+                    If NTSZOOM.strIn <> NTSCStr(grvList.EditingValue) Then
+                        grvList.SetFocusedValue(NTSZOOM.strIn)
                     End If
                 Else
                     If grvList.FocusedColumn.Name = "lc_fase" Then
@@ -70,12 +70,12 @@ Partial Public Class NTSXXLIST
                             End If
                         End If
                         oParent.SetFastZoom(NTSCStr(grvList.EditingValue), oDescole)
-                        oParent.NTSZOOM.strIn = NTSCStr(grvList.EditingValue)
+                        NTSZOOM.strIn = NTSCStr(grvList.EditingValue)
                         ' The phase lookup receives the row's trimmed item code through strTipo.
                         oDescole.strTipo = NTSCStr(grvList.NTSGetCurrentDataRow("lc_codart")).Trim
-                        oParent.NTSZOOM.ZoomStrIn("ZOOMARTFASI", oParent.DittaCorrente, oDescole)
-                        If oParent.NTSZOOM.strIn <> NTSCStr(grvList.EditingValue) Then
-                            grvList.SetFocusedValue(oParent.NTSZOOM.strIn)
+                        NTSZOOM.ZoomStrIn("ZOOMARTFASI", oParent.DittaCorrente, oDescole)
+                        If NTSZOOM.strIn <> NTSCStr(grvList.EditingValue) Then
+                            grvList.SetFocusedValue(NTSZOOM.strIn)
                         End If
                     Else
                         ' Columns without a specific lookup use the parent's standard zoom.

@@ -16,11 +16,11 @@ Partial Public Class NTSXXLIST
     Public oCallParams As CLE__CLDP
     Public dsListConfiguratore As DataSet
     Public strCodcas As String
-    Public dsList As DataSet
-    Public dcList As BindingSource
-    Public oParent As FRM__CHIL
+    Public dsList As New DataSet
+    Public dcList As New BindingSource
+    Public oParent As FRM__CHIL = Nothing
 
-    Public dttUm As DataTable
+    Public dttUm As New DataTable
 
     ''' <summary>
     ''' These fields are declared WithEvents, so any Handles clause on them is bound to whatever

@@ -469,6 +469,7 @@ namespace SytaVan
             this.lbInfo = new NTSLabel();
             this.grAutm = new NTSGrid();
             this.grvAutm = new NTSGridView();
+            this.grvAutm.NTSBeforeRowUpdate += this.grvAutm_NTSBeforeRowUpdate;
             this.xx_cod = new NTSGridColumn();
             this.xx_descr = new NTSGridColumn();
             this.xx_campoold = new NTSGridColumn();
@@ -790,7 +791,7 @@ namespace SytaVan
         public virtual void InitControls()
         {
             Control ctlForm = this;
-            InitControlsBeginEndInit(ref ctlForm, false);
+            InitControlsBeginEndInit(ctlForm, false);
             try
             {
                 try
@@ -817,7 +818,7 @@ namespace SytaVan
                 this.tlbMain.NTSSetToolTip();
 
                 object oThis = this;
-                this.grvAutm.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128788387058196329L, "Griglia elaborazione"));
+                this.grvAutm.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128788387058196329L, "Griglia elaborazione"));
 
                 // Only the new-value column is editable. Code, description and old value are shown
                 // for reference.
@@ -833,7 +834,7 @@ namespace SytaVan
                 oThis = this;
                 object oNull = null;
                 // The script hook runs last, so it can change any setting made above.
-                this.NTSScriptExec("InitControls", ref oThis, ref oNull);
+                this.NTSScriptExec("InitControls", oThis, oNull);
             }
             catch (Exception exc)
             {
@@ -847,7 +848,7 @@ namespace SytaVan
             // Closes the begin-init state opened at the top. This runs even after an error, so the
             // form is not left in init mode.
             ctlForm = this;
-            InitControlsBeginEndInit(ref ctlForm, true);
+            InitControlsBeginEndInit(ctlForm, true);
 
         }
 
@@ -870,7 +871,7 @@ namespace SytaVan
 				// Yes means the current row changed and must be saved, No means the changes are
 				// dropped, and Cancel keeps the user on the row. Every caller treats a false
 				// result as "stay here".
-				DialogResult recordIsChanged = this.grvAutm.NTSSalvaRigaCorrente(this.dcAutm, oCleVaar.AutmRecordIsChanged, false);
+				DialogResult recordIsChanged = (DialogResult)this.grvAutm.NTSSalvaRigaCorrente(this.dcAutm, oCleVaar.AutmRecordIsChanged, false);
                 switch (recordIsChanged)
                 {
                     case DialogResult.Yes:
@@ -1106,6 +1107,7 @@ namespace SytaVan
         {
             Control ctlFocus = null;
             CLE__PATB clePatb = new CLE__PATB();
+            object oPatb = clePatb;
 
             try
             {
@@ -1129,14 +1131,14 @@ namespace SytaVan
                             case "ANAGRA":
                                 {
                                     string strValore = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
-                                    this.SetFastZoom(ref strValore, ref clePatb);
+                                    this.SetFastZoom(strValore, ref oPatb);
                                     NTSZOOM.strIn = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
                                     clePatb.bVisGriglia = true;
                                     // The lookup opens showing entries of type "F" in a grid, with
                                     // that type offered as the default.
                                     clePatb.strTipo = "F";
                                     clePatb.bTipoProposto = true;
-                                    NTSZOOM.ZoomStrIn("ZOOMANAGRA", DittaCorrente, ref clePatb);
+                                    NTSZOOM.ZoomStrIn("ZOOMANAGRA", DittaCorrente, ref oPatb);
                                     // The value goes back into the cell only when the zoom
                                     // returned something different, so an unchanged value does not
                                     // mark the row as edited.
@@ -1148,10 +1150,10 @@ namespace SytaVan
                             case "TCDC":
                                 {
                                     string strValore = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
-                                    this.SetFastZoom(ref strValore, ref clePatb);
+                                    this.SetFastZoom(strValore, ref oPatb);
                                     NTSZOOM.strIn = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
                                     clePatb.strTipo = "A";
-                                    NTSZOOM.ZoomStrIn("ZOOMTABTCDC", DittaCorrente, ref clePatb);
+                                    NTSZOOM.ZoomStrIn("ZOOMTABTCDC", DittaCorrente, ref oPatb);
                                     if (NTSZOOM.strIn != CLN__STD.NTSCStr(this.grvAutm.EditingValue))
                                         this.grvAutm.SetFocusedValue(NTSZOOM.strIn);
                                     break;
@@ -1160,10 +1162,10 @@ namespace SytaVan
                             case "DICA":
                                 {
                                     string strValore = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
-                                    this.SetFastZoom(ref strValore, ref clePatb);
+                                    this.SetFastZoom(strValore, ref oPatb);
                                     NTSZOOM.strIn = CLN__STD.NTSCStr(this.grvAutm.EditingValue);
                                     clePatb.strTipo = "A";
-                                    NTSZOOM.ZoomStrIn("ZOOMTABDICA", DittaCorrente, ref clePatb);
+                                    NTSZOOM.ZoomStrIn("ZOOMTABDICA", DittaCorrente, ref oPatb);
                                     if (NTSZOOM.strIn != CLN__STD.NTSCStr(this.grvAutm.EditingValue))
                                         this.grvAutm.SetFocusedValue(NTSZOOM.strIn);
                                     break;
@@ -1258,17 +1260,17 @@ namespace SytaVan
                     case "ar_codcla5":
                         {
                             if (oCleVaar.strCampo.Equals("ar_tipo"))
-                                xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 1);
+                                xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 1);
                             if (oCleVaar.strCampo.Equals("ar_famprod"))
-                                xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 4);
+                                xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 4);
                             if (oCleVaar.strCampo.Equals("ar_codcla1") | oCleVaar.strCampo.Equals("ar_codcla2") | oCleVaar.strCampo.Equals("ar_codcla3") | oCleVaar.strCampo.Equals("ar_codcla4") | oCleVaar.strCampo.Equals("ar_codcla5"))
-                                xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 5, false);
+                                xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 5, false);
                             if (oCleVaar.strCampo.Equals("ar_codnomc"))
-                                xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 10);
+                                xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 10);
                             if (oCleVaar.strCampo.Equals("ar_coddicv") | oCleVaar.strCampo.Equals("ar_coddica"))
-                                xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 12);
+                                xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 12);
                             if (oCleVaar.strCampo.Equals("ar_ubicaz"))
-                                xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 18);
+                                xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 18);
 
                             // "S" marks the field as text for the entity. The numeric cases below
                             // set "N", while the combo cases leave strTipo unchanged.
@@ -1313,13 +1315,13 @@ namespace SytaVan
                             // takes the first. ar_fpfence, for example, gets a maximum of 999 from
                             // the second branch, not from the third.
                             if (oCleVaar.strCampo.Equals("ar_gruppo"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 4, 0, Decimal.Parse("99"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 4, 0, Decimal.Parse("99"));
                             else if (oCleVaar.strCampo.Equals("ar_ggant") | oCleVaar.strCampo.Equals("ar_ggpost") | oCleVaar.strCampo.Equals("ar_ggragg") | oCleVaar.strCampo.Equals("ar_fpfence") | oCleVaar.strCampo.Equals("ar_numecr") | oCleVaar.strCampo.Equals("ar_codvuo") | oCleVaar.strCampo.Equals("ar_garacq") | oCleVaar.strCampo.Equals("ar_garven") | oCleVaar.strCampo.Equals("ar_livmindb") | oCleVaar.strCampo.Equals("ar_codimba"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 3, 0, Decimal.Parse("999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 3, 0, Decimal.Parse("999"));
                             else if (oCleVaar.strCampo.Equals("ar_claprov") | oCleVaar.strCampo.Equals("ar_clascon") | oCleVaar.strCampo.Equals("ar_reparto") | oCleVaar.strCampo.Equals("ar_codpdon") | oCleVaar.strCampo.Equals("ar_fpfence") | oCleVaar.strCampo.Equals("ar_rrfence") | oCleVaar.strCampo.Equals("ar_codappr") | oCleVaar.strCampo.Equals("ar_codmarc") | oCleVaar.strCampo.Equals("ar_ggrior") | oCleVaar.strCampo.Equals("ar_ggant") | oCleVaar.strCampo.Equals("ar_ggpost") | oCleVaar.strCampo.Equals("ar_ggragg"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 4, 0, Decimal.Parse("999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 4, 0, Decimal.Parse("999"));
                             else
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 4, 0, Decimal.Parse("9999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 4, 0, Decimal.Parse("9999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
@@ -1328,9 +1330,9 @@ namespace SytaVan
                     case "ar_forn2":
                         {
                             if (oCleVaar.strCampo.Equals("ar_forn") | oCleVaar.strCampo.Equals("ar_forn2"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 9, 0, Decimal.Parse("999999999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 9, 0, Decimal.Parse("999999999"));
                             else
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 8, 0, Decimal.Parse("99999999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 8, 0, Decimal.Parse("99999999"));
 
                             oCleVaar.strTipo = "N";
                             break;
@@ -1346,15 +1348,15 @@ namespace SytaVan
                     case "ar_volume":
                         {
                             if (oCleVaar.strCampo.Equals("ar_ricar1") | oCleVaar.strCampo.Equals("ar_ricar2"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, oApp.FormatImporti, 8, 0, Decimal.Parse("999999999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, oApp.FormatImporti, 8, 0, Decimal.Parse("999999999"));
                             if (oCleVaar.strCampo.Equals("ar_percvst"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 9, 0, Decimal.Parse("999999999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 9, 0, Decimal.Parse("999999999"));
                             if (oCleVaar.strCampo.Equals("ar_fcorrlt"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.00000", 10, 0, CLN__STD.NTSCDec((object)9999.99999));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.00000", 10, 0, CLN__STD.NTSCDec((object)9999.99999));
                             if (oCleVaar.strCampo.Equals("ar_misura1") | oCleVaar.strCampo.Equals("ar_misura2") | oCleVaar.strCampo.Equals("ar_misura3"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.000000000", 12, 0, Decimal.Parse("999999999999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.000000000", 12, 0, Decimal.Parse("999999999999"));
                             if (oCleVaar.strCampo.Equals("ar_volume"))
-                                xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.0000", 12, 0, Decimal.Parse("999999999999"));
+                                xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.0000", 12, 0, Decimal.Parse("999999999999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
@@ -1364,14 +1366,14 @@ namespace SytaVan
                     case "ar_sublotto":
                     case "ar_maxlotto":
                         {
-                            xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.000", 13, 0, Decimal.Parse("999999999"));
+                            xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.000", 13, 0, Decimal.Parse("999999999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
 
                     case "ar_minord":
                         {
-                            xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.000", 13, 0, Decimal.Parse("9999999999"));
+                            xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.000", 13, 0, Decimal.Parse("9999999999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
@@ -1379,7 +1381,7 @@ namespace SytaVan
                     case "ar_pesolor":
                     case "ar_pesonet":
                         {
-                            xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.000", 12, 0, Decimal.Parse("999999"));
+                            xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.000", 12, 0, Decimal.Parse("999999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
@@ -1388,7 +1390,7 @@ namespace SytaVan
                         {
                             // Unlike the other numeric fields, ar_perqta passes 1 as its minimum
                             // instead of 0.
-                            xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "0", 12, 1, Decimal.Parse("999999999999"));
+                            xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "0", 12, 1, Decimal.Parse("999999999999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
@@ -1398,7 +1400,7 @@ namespace SytaVan
                         {
                             // Conversion quantities take a minimum of 0.001, so they can never be
                             // set to zero.
-                            xx_valorenew.NTSSetParamNUM(ref oMenu, oCleVaar.strDescr, "#,##0.000", 8, CLN__STD.NTSCDec((object)0.001), Decimal.Parse("99999999"));
+                            xx_valorenew.NTSSetParamNUM(oMenu, oCleVaar.strDescr, "#,##0.000", 8, CLN__STD.NTSCDec((object)0.001), Decimal.Parse("99999999"));
                             oCleVaar.strTipo = "N";
                             break;
                         }
@@ -1415,10 +1417,10 @@ namespace SytaVan
                             cmbData.Rows.Add("N", "No");
                             cmbData.AcceptChanges();
 
-                            xx_valorenew.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_valorenew.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             // The old-value column gets the same combo, so both columns show the
                             // same text for the same code.
-                            xx_campoold.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_campoold.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             break;
                         }
 
@@ -1431,8 +1433,8 @@ namespace SytaVan
                             cmbData.Rows.Add("0", "No");
                             cmbData.AcceptChanges();
 
-                            xx_valorenew.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
-                            xx_campoold.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_valorenew.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_campoold.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             break;
                         }
 
@@ -1450,8 +1452,8 @@ namespace SytaVan
                             cmbData.Rows.Add("Q", "Fittizio (Q)");
                             cmbData.AcceptChanges();
 
-                            xx_valorenew.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
-                            xx_campoold.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_valorenew.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_campoold.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             break;
                         }
 
@@ -1467,8 +1469,8 @@ namespace SytaVan
                             cmbData.Rows.Add("O", "Su fabbisogno con lotto min.");
                             cmbData.AcceptChanges();
 
-                            xx_valorenew.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
-                            xx_campoold.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_valorenew.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_campoold.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             break;
                         }
 
@@ -1486,8 +1488,8 @@ namespace SytaVan
                             cmbData.Rows.Add("Q", "Formula");
                             cmbData.AcceptChanges();
 
-                            xx_valorenew.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
-                            xx_campoold.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_valorenew.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_campoold.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             break;
                         }
 
@@ -1508,8 +1510,8 @@ namespace SytaVan
                             cmbData.Rows.Add("A", "Anno");
                             cmbData.AcceptChanges();
 
-                            xx_valorenew.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
-                            xx_campoold.NTSSetParamCMB(ref oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_valorenew.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
+                            xx_campoold.NTSSetParamCMB(oMenu, oCleVaar.strDescr, cmbData, "val", "cod");
                             break;
                         }
 
@@ -1517,7 +1519,7 @@ namespace SytaVan
                         {
                             // A field not listed here gets a plain text editor and keeps its
                             // current strTipo.
-                            xx_valorenew.NTSSetParamSTR(ref oMenu, oCleVaar.strDescr, 0);
+                            xx_valorenew.NTSSetParamSTR(oMenu, oCleVaar.strDescr, 0);
                             break;
                         }
                 }

@@ -7,12 +7,15 @@ Partial Public Class FRM__CHIL
   ''' <summary>
   ''' The selection formula of a report (as the report list of CLE__MENU.ReportPEInit gives it)
   ''' with its variables resolved: each {#NAME} is replaced by ResolveField("#NAME"), which the
-  ''' forms override for their own names. strSql is the SQL condition the caller printed with; it
-  ''' does not enter the formula.
+  ''' forms override for their own names; strSql, the selection the caller prints with (in the
+  ''' report's formula language), is added to it with AND.
   ''' </summary>
   Public Overridable Function CrpeResolveFormula(ByVal oParent As Object, ByVal strFormula As String, ByVal strSql As String) As String
-    If NTSCStr(strFormula) = "" Then Return ""
-    Return Regex.Replace(strFormula, "\{(#[^{}]+)\}", Function(m As Match) ResolveField(m.Groups(1).Value))
+    Dim strRet As String = ""
+    If NTSCStr(strFormula).Trim <> "" Then strRet = Regex.Replace(strFormula, "\{(#[^{}]+)\}", Function(m As Match) ResolveField(m.Groups(1).Value))
+    If NTSCStr(strSql).Trim = "" Then Return strRet
+    If strRet.Trim = "" Then Return strSql
+    Return "(" & strRet & ") AND (" & strSql & ")"
   End Function
 
   ''' <summary>The value of a report variable (#NAME); the base knows none, so the text says which one is unknown.</summary>
