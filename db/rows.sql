@@ -92,3 +92,94 @@ VALUES (2, 1, 1, 58, 'Definizione estensioni', 'BN__AEXT', 'FRM__AEXT', ' ', 'De
 DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 0;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (1, 1, 2, 0, 'Magazzino', '.', NULL, ' ', 'Magazzino', ' ', 0);
+
+-- 085 FRMMGGSAD / FRMMGGSAD_F (definitive article progressives by warehouse and phase / without phases, artdef) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (85, 86);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 85, 'Progressivi definitivi articolo/magazzino/fase', 'BNMGGSAD', 'FRMMGGSAD', ' ', 'Progressivi definitivi articolo/magazzino/fase', 'ARTDEF', 2),
+       (2, 1, 2, 86, 'Progressivi definitivi articolo/magazzino', 'BNMGGSAD', 'FRMMGGSAD_F', ' ', 'Progressivi definitivi articolo/magazzino', 'ARTDEF', 2);
+
+-- 133 FRMMGRCSM (minimum stock recalculation: articles/artmaga from movmag, work table ttartinvf) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 133;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 133, 'Ricalcolo scorta minima', 'BNMGRCSM', 'FRMMGRCSM', ' ', 'Ricalcolo scorta minima', 'TTARTINVF', 2);
+
+-- 116 FRMMGGSAL (the LIFO history of an article and phase by year, artlif) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 116;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 116, 'Storico LIFO', 'BNMGGSAL', 'FRMMGGSAL', ' ', 'Storico LIFO', 'ARTLIF', 2);
+
+-- 101 FRMMGELAR / FRMMGELAR_F (bulk price list run: new list prices from a list or cost, listini) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (101, 102);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 101, 'Elaborazione listini', 'BNMGELAR', 'FRMMGELAR', ' ', 'Elaborazione listini', 'LISTINI', 2),
+       (2, 1, 2, 102, 'Elaborazione listini (tipo elaborazione)', 'BNMGELAR', 'FRMMGELAR_F', ' ', 'Elaborazione listini (tipo elaborazione)', 'LISTINI', 2);
+
+-- 161 FRMMGPEAC / FRMMGPEAC_F (the purchase settings of the company: reasons, VAT codes, document types, accounts; tabpeac) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (161, 425);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 161, 'Personalizzazione acquisti', 'BNMGPEAC', 'FRMMGPEAC', ' ', 'Personalizzazione acquisti', 'TABPEAC', 2),
+       (2, 1, 2, 425, 'Personalizzazione acquisti (ridotta)', 'BNMGPEAC', 'FRMMGPEAC_F', ' ', 'Personalizzazione acquisti (ridotta)', 'TABPEAC', 2);
+
+-- 118 FRMMGRCAP (the rebuild of the warehouse progressives artpro from artdef and movmag, keymag again) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 118;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 118, 'Ricostruzione progressivi di magazzino', 'BNMGRCAP', 'FRMMGRCAP', ' ', 'Ricostruzione progressivi di magazzino', 'ARTPRO', 2);
+
+-- 073 FRMMGETTE / FRMMGETTE_F (label print of articles, lists and documents: work tables ttstmats/ttstmatr, layouts Rpt/BSMGETT*.RPT) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (73, 473);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 73, 'Stampa etichette', 'BNMGETTE', 'FRMMGETTE', ' ', 'Stampa etichette', 'TTSTMATS', 2),
+       (2, 1, 2, 473, 'Stampa etichette (FRMMGETTE_F)', 'BNMGETTE', 'FRMMGETTE_F', ' ', 'Stampa etichette (FRMMGETTE_F)', 'TTSTMATS', 2);
+
+-- Tabelle > Retail: the heading of the retail programs (as Tabelle generali).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 3, 0, 'Retail', '.', NULL, ' ', 'Retail', ' ', 0);
+
+-- 135 FRMRETIPT (card types, tabrett) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 135;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 135, 'Tipi tessera', 'BNRETIPT', 'FRMRETIPT', ' ', 'Tipi tessera', 'TABRETT', 2);
+
+-- 124 FRMMGMAGA (stores: warehouses, depots, subcontractors; tabmaga) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 124;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 124, 'Magazzini/depositi/terzisti', 'BNMGMAGA', 'FRMMGMAGA', ' ', 'Magazzini/depositi/terzisti', 'TABMAGA', 2);
+
+-- 227 FRMMGCMMA / FRMMGCMMA_F (cleanup of warehouse documents and pick notes up to a date; testmag, testprb) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (227, 435);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 227, 'Cancellazione movimenti di magazzino', 'BNMGCMMA', 'FRMMGCMMA', ' ', 'Cancellazione movimenti di magazzino', 'TESTMAG', 2),
+       (2, 1, 2, 435, 'Cancellazione movimenti di magazzino (solo documenti)', 'BNMGCMMA', 'FRMMGCMMA_F', ' ', 'Cancellazione movimenti di magazzino (solo documenti)', 'TESTMAG', 2);
+
+-- 138 FRMMGPROM (article promotions, tabtpro; their articles artprom in the dialog FRMMGARPR) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 138;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 138, 'Promozioni articoli', 'BNMGPROM', 'FRMMGPROM', ' ', 'Promozioni articoli', 'TABTPRO', 2);
+
+-- 196 FRMREMOVG (the movements of a gift card, movgift) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 196;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 196, 'Movimenti gift card', 'BNREMOVG', 'FRMREMOVG', ' ', 'Movimenti gift card', 'MOVGIFT', 2);
+
+-- 240 FRMMGVQTA (bulk change of particular article fields: quantity/price multiplier, commission, lot, serial number and location management; artico) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 240;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 240, 'Variazione campi particolari articoli', 'BNMGVQTA', 'FRMMGVQTA', ' ', 'Variazione campi particolari articoli', 'ARTICO', 2);
+
+-- 121 FRMRESTOR (purchase history of a customer at the shops; movmag, testmag) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 121;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 121, 'Storico acquisti', 'BNRESTOR', 'FRMRESTOR', ' ', 'Storico acquisti', 'TESTMAG', 2);
+
+-- 200 FRMMGGSAY / FRMMGGSAY_F (definitive article progressives over all warehouses by phase / without phases, artdefx) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (200, 436);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 200, 'Progressivi definitivi articolo/fase', 'BNMGGSAY', 'FRMMGGSAY', ' ', 'Progressivi definitivi articolo/fase', 'ARTDEFX', 2),
+       (2, 1, 2, 436, 'Progressivi definitivi articolo', 'BNMGGSAY', 'FRMMGGSAY_F', ' ', 'Progressivi definitivi articolo', 'ARTDEFX', 2);
+
+-- 171 FRMMGANLO (lot register: analotti, quality values in vallotti) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 171;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 171, 'Anagrafica lotti', 'BNMGANLO', 'FRMMGANLO', ' ', 'Anagrafica lotti', 'ANALOTTI', 2);

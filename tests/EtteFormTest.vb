@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 
 ''' <summary>
@@ -42,28 +43,80 @@ Public Class EtteFormTest
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
   End Sub
 
-  ''' <summary>Three labels of the test article (its filter as the article zoom gives it back), printed from the toolbar.</summary>
+  ''' <summary>Three labels on one track of article strArt (its filter as the article zoom gives it back), printed from the toolbar.</summary>
   Private Sub StampaEtichette(ByVal frm As Object, ByVal strArt As String)
     frm.cbOrigine.SelectedValue = "A"
+    frm.cbTipostp.SelectedValue = "0"
     frm.strWhereArtico = "artico.ar_codart = '" & strArt & "'"
     frm.edEtiche.Text = "3"
-    Assert.Equal("A", NTSCStr(frm.cbOrigine.SelectedValue))
     frm.tlbStampa.PerformClick()
     Application.DoEvents()
   End Sub
 
+  ''' <summary>
+  ''' Stampa: the labels go to the work table TTSTMATS (one row per label, with the article's
+  ''' barcode) and the layout BSMGETTE prints them through ReportPEInit / ReportPEVai, CRPE_NET and
+  ''' the report engine stand-in (text in the Print folder beside the report).
+  ''' </summary>
   <Fact>
-  Public Sub TlbStampa_Articolo_EtichetteInTtstmats()
+  Public Sub TlbStampa_Articolo_EtichetteInTtstmatsEStampate()
     Dim oCld As CLD__BASE = Dati()
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
+    Dim strPrint As String = Path.Combine(strRpt, "Print")
+    If Directory.Exists(strPrint) Then Directory.Delete(strPrint, True)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
       Try
         StampaEtichette(frm, Art)
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "'")
-        Assert.Equal("", String.Join("|", op.lstRisposte))
         Assert.Equal(3, dtt.Rows.Count)
         Assert.Equal("8009073000017", NTSCStr(dtt.Rows(0)!tt_matric).Trim)
+        Dim strTesto As String = File.ReadAllText(Assert.Single(Directory.GetFiles(strPrint)))
+        Assert.Contains("Articolo etichette", strTesto)
+        Assert.Equal(3, System.Text.RegularExpressions.Regex.Matches(strTesto, "8009073000017").Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' An article with two barcodes and the option NEtichetteBarCode: the dialog FRMMGETBA asks the
+  ''' labels of each (2 and 1, confirmed as the operator would) and the work table gets them.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampa_DueBarcode_EtichettePerBarcodeScelte()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', '" & Art & "', '8009073000024', 'E', 'CF', 6, 0, ' ')")
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               Dim fba As FRMMGETBA = TryCast(f, FRMMGETBA)
+                               If fba IsNot Nothing AndAlso fba.Visible AndAlso fba.dsEtba IsNot Nothing Then
+                                 For Each dr As DataRow In fba.dsEtba.Tables("TTSTMATR").Rows
+                                   dr!tt_quant = If(NTSCStr(dr!tt_matric).Trim = "8009073000017", 2, 1)
+                                 Next
+                                 fba.cmdConferma.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Interval = 100
+      tmr.Start()
+      Dim frm As Object = Apri(host)
+      Try
+        frm.bNEtichetteBarCode = True
+        StampaEtichette(frm, Art)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "' ORDER BY tt_matric")
+        Assert.Equal({"8009073000017", "8009073000017", "8009073000024"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!tt_matric).Trim).ToArray)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

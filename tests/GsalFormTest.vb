@@ -1,8 +1,10 @@
 Imports Xunit
 
 ''' <summary>
-''' 116: the LIFO history FRMMGGSAL (BNMGGSAL) on CLEMGGSAL (415) and CLDMGGSAL (416), opened
-''' through RunChild; its article dialog FRMMGCOAF is answered as the user would.
+''' 116: the LIFO history FRMMGGSAL (BNMGGSAL) on CLEMGGSAL (415) and CLDMGGSAL (416); its article
+''' dialog FRMMGCOAF is answered as the user would. Its modules (Moduli 32, ModuliExt 4096) are not
+''' in the licence, so CLE__APP.CanExecute stops RunChild; the tests open it behind that check,
+''' created and Init'ed as RunChild does next, inside a panel of a host window.
 ''' </summary>
 Public Class GsalFormTest
   Private Const Articolo As String = "ZZGSAL116"
@@ -40,6 +42,26 @@ Public Class GsalFormTest
     End Sub
   End Class
 
+  Private Function ApriGsal(ByRef host As Form) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim frm As New FRMMGGSAL
+    Assert.True(frm.Init(oMenu, Nothing, Ditta))
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    frm.TopLevel = False
+    frm.FormBorderStyle = FormBorderStyle.None
+    frm.Dock = DockStyle.Fill
+    pn.Controls.Add(frm)
+    frm.Show()
+    Application.DoEvents()
+    Return frm
+  End Function
+
   Private Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
@@ -71,7 +93,7 @@ Public Class GsalFormTest
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, dlg As New SceltaArticolo
-      Dim frm As Object = ApriForm("BNMGGSAL", "FRMMGGSAL", host)
+      Dim frm As Object = ApriGsal(host)
       Try
         frm.tlbNuovo.PerformClick()
         Assert.True(frm.grGsal.Visible)
@@ -98,7 +120,7 @@ Public Class GsalFormTest
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, dlg As New SceltaArticolo
-      Dim frm As Object = ApriForm("BNMGGSAL", "FRMMGGSAL", host)
+      Dim frm As Object = ApriGsal(host)
       Try
         Dim lstMsg As New List(Of String)
         AddHandler DirectCast(frm.oCleGsal, CLEMGGSAL).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
@@ -120,7 +142,7 @@ Public Class GsalFormTest
     oCld.Execute("INSERT INTO artlif (codditt, al_codart, al_fase, al_anno, al_esist, al_valore, al_qtadelta, al_valdelta, al_tipval) VALUES ('DEMO', '" & Articolo & "', 0, 2091, 1, 1, 1, 1, 'L')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, dlg As New SceltaArticolo
-      Dim frm As Object = ApriForm("BNMGGSAL", "FRMMGGSAL", host)
+      Dim frm As Object = ApriGsal(host)
       Try
         Dim lstMsg As New List(Of String)
         AddHandler DirectCast(frm.oCleGsal, CLEMGGSAL).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)

@@ -28,11 +28,13 @@ Public Class ListDialogTest
     ctl.NTSSetParam(frm.oMenu, "Listini", "BNMGARTI", Nothing)
     Assert.NotNull(ctl.oCleList)
     ctl.tlbListEsci.Enabled = True
+    Dim lstDbg As New List(Of String)
+    AddHandler ctl.oCleList.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstDbg.Add(e.Message)
     ctl.LcTipo = " "
     ctl.LcCodart = "ZZLIST1"
     ctl.LcConto = 0
     ctl.opValTutti.Checked = True
-    Assert.True(ctl.ApriListini())
+    Assert.True(ctl.ApriListini(), String.Join("|", lstDbg))
     Return ctl
   End Function
 

@@ -50,6 +50,8 @@ Partial Public Class FRMMGELAR
                              "tabanaz", bRemoting, strRemoteServer, strRemotePort) Then
             Return False
         End If
+        ' The run reads and writes the lists of the form's company.
+        oCleElar.strDittaCorrente = DittaCorrente
 
 
         Return True

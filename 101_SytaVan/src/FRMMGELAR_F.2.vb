@@ -91,6 +91,8 @@ Partial Class FRMMGELAR_F
         ' The RemoteEvent handler is attached before this call, so status messages raised during
         ' entity Init already reach the form.
         If Not oCleElar.Init(oApp, NTSScript, oMenu.oCleComm, "tabanaz", bRemoting, strRemoteServer, strRemotePort) Then Return False
+        ' The run reads and writes the lists of the form's company.
+        oCleElar.strDittaCorrente = DittaCorrente
 
         Return True
 

@@ -156,11 +156,13 @@ namespace SytaVan
 				if (_edAl_fase != null)
 				{
 					_edAl_fase.Validated -= edAl_fase_Validated;
+					_edAl_fase.NTSZoomGest -= edAl_fase_NTSZoomGest;
 				}
 				_edAl_fase = value;
 				if (_edAl_fase != null)
 				{
 					_edAl_fase.Validated += edAl_fase_Validated;
+					_edAl_fase.NTSZoomGest += edAl_fase_NTSZoomGest;
 				}
 			}
 		}

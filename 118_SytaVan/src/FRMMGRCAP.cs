@@ -25,7 +25,7 @@ namespace SytaVan {
 			// Handlers are attached before any designer code runs. The ActivatedFirst handler
 			// performs the batch run.
 			this.Load += new System.EventHandler(this.FRMMGRCAP_Load);
-			this.ActivatedFirst += new SytaVan.FRM__CHIL.ActivatedFirstEventHandler(this.FRMMGRCAP_ActivatedFirst);
+			this.ActivatedFirst += new System.EventHandler(this.FRMMGRCAP_ActivatedFirst);
 			this.KeyDown += new System.Windows.Forms.KeyEventHandler(this.FRMMGRCAP_KeyDown);
 			this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.FRMMGRCAP_FormClosing);
 
@@ -705,7 +705,7 @@ namespace SytaVan {
 				this.lbDesescomp.NTSDbField = "tabanaz.tb_desesco";
 				
 				//Setta i DataField del DataConnector
-				NTSFormAddDataBinding( ref this.dcRcap, this);
+				NTSFormAddDataBinding(this.dcRcap, this);
 			} catch (Exception exc) {
 				object oThis = this;
 				string strErrore = CLN__STD.GestError(exc, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);

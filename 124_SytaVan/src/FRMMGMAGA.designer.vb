@@ -598,6 +598,7 @@ Partial Class FRMMGMAGA
         Me.tb_progr.AppearanceCell.Options.UseBackColor = True
         Me.tb_progr.AppearanceCell.Options.UseTextOptions = True
         Me.tb_progr.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.tb_progr.FieldName = "tb_progr"
         Me.tb_progr.Caption = "Numero progressivo ultimo agg. registro conto lavoro"
         Me.tb_progr.Enabled = True
         Me.tb_progr.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText

@@ -249,7 +249,7 @@ Partial Public Class FRMMGPROM
                     ' the 6th character onward is a code, and the first row whose tb_codtpro
                     ' matches it gets focus. If the text is empty from position 6, focus is not
                     ' moved.
-                    If Left(oCallParams.strParam, 5) = "NUOV;" Then
+                    If Strings.Left(oCallParams.strParam, 5) = "NUOV;" Then
                         If grvProm.NTSAllowInsert Then
                             grvProm.NTSNuovo()
                         End If

@@ -1,5 +1,5 @@
 Imports SytaVan.CLN__STD
-Imports BenericoConst
+Imports SytaVan.BenericoConst
 
 Partial Public Class FRMMGPEAC
     Inherits FRM__CHIL

@@ -93,6 +93,8 @@ Partial Public Class FRMMGANLO
         ' The RemoteEvent handler is attached before Init, so entity events raised during Init
         ' already reach the form.
         If Not oCleAnlo.Init(oApp, oScript, oMenu.oCleComm, "ANALOTTI", bRemoting, strRemoteServer, strRemotePort) Then Return False
+        ' The entity works on the form's company (its Apri/Nuovo take none).
+        oCleAnlo.strDittaCorrente = DittaCorrente
 
         Return True
     End Function

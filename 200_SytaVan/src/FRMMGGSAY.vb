@@ -103,12 +103,12 @@ Partial Public Class FRMMGGSAY
 
     Public WithEvents tsGsay As SytaVan.NTSTabControl
 
-    Public WithEvents SolnonexTabPage1 As SytaVan.NTSTabPage
+    Public WithEvents NtsTabPage1 As SytaVan.NTSTabPage
 
-    Public WithEvents SolnonexTabPage2 As SytaVan.NTSTabPage
+    Public WithEvents NtsTabPage2 As SytaVan.NTSTabPage
 
 
-    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents NtsBarManager1 As SytaVan.NTSBarManager
 
     Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
 

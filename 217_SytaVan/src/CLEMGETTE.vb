@@ -70,6 +70,7 @@ Public Class CLEMGETTE
         MyBase.Init(App, oScriptEngine, oCleLbmenu, strTabella, bRemoting, strRemoteServer, strRemotePort)
         oCldEtte = CType(ocldBase, CLDMGETTE)
         oCldEtte.Init(oApp)
+        strDittaCorrente = oApp.Ditta
         Return True
     End Function
 

@@ -40,11 +40,12 @@ Partial Public Class CLE__MENU
   ''' Opens the print job of the report strNomeRpt (in the report folder) for nDestin (0 screen,
   ''' 1 printer) and gives back the list of jobs: one column per report from column 1 on, row 0
   ''' the job, row 1 the report file, row 2 its selection formula, rows 3 to 12 formula names
-  ''' with their texts ten rows lower; Nothing when the report is not there.
+  ''' with their texts ten rows lower (column 0 holds job 0, which the job calls pass over);
+  ''' Nothing when the report is not there.
   ''' </summary>
   Public Overridable Function ReportPEInit(ByVal strDitta As String, ByVal oForm As Object, ByVal strKey1 As String, ByVal strKey2 As String, _
                                            ByVal strTipoDoc As String, ByVal nRptType As Integer, ByVal nDestin As Integer, _
-                                           ByVal strNomeRpt As String, ByVal bOpenSubReport As Boolean, ByVal strCaption As String, _
+                                           ByVal strNomeRpt As String, Optional ByVal bOpenSubReport As Boolean = False, Optional ByVal strCaption As String = "", _
                                            Optional ByVal bLocale As Boolean = False) As Object
     Dim strFile As String = Path.Combine(oApp_P.RptDir, strNomeRpt.Trim)
     If Not File.Exists(strFile) Then
@@ -63,7 +64,7 @@ Partial Public Class CLE__MENU
     For i As Integer = 0 To 22
       ar(i, 0) = "" : ar(i, 1) = ""
     Next
-    ar(0, 0) = 1
+    ar(0, 0) = 0
     ar(0, 1) = nJob
     ar(1, 1) = strNomeRpt.Trim
     ar(2, 1) = oCrpe.GetRecordSelectionFormula(nJob)
@@ -98,6 +99,7 @@ Partial Public Class CLE__MENU
   ''' </summary>
   Public Overridable Function ReportPEVai(ByVal nJob As Integer) As Integer
     Dim oForm As Object = Nothing
+    If nJob = 0 Then Return 0
     dicFormJob.TryGetValue(nJob, oForm)
     dicFormJob.Remove(nJob)
     If Not oCrpe.SetParametersValue(nJob, Nothing, oForm) Then

@@ -50,7 +50,7 @@ Partial Public Class FRM__CHIL
   ''' bAncheVisibile shows it unless a rule hides it: what the form switched off goes back to
   ''' what the rules allow.
   ''' </summary>
-  Public Overridable Sub GctlSetVisEnab(ByVal oCtrl As Object, ByVal bAncheVisibile As Boolean)
+  Public Overridable Sub GctlSetVisEnab(ByVal oCtrl As Object, Optional ByVal bAncheVisibile As Boolean = True)
     If oCtrl Is Nothing Then Return
     oCtrl.Enabled = GctlConsentito(oCtrl, "ENABLE")
     If bAncheVisibile Then oCtrl.Visible = GctlConsentito(oCtrl, "VISIBLE")

@@ -10,7 +10,7 @@ Partial Public Class FRM__CHIL
   ''' forms override for their own names; strSql, the selection the caller prints with (in the
   ''' report's formula language), is added to it with AND.
   ''' </summary>
-  Public Overridable Function CrpeResolveFormula(ByVal oParent As Object, ByVal strFormula As String, ByVal strSql As String) As String
+  Public Overridable Function CrpeResolveFormula(ByVal oParent As Object, ByVal strFormula As String, Optional ByVal strSql As String = "") As String
     Dim strRet As String = ""
     If NTSCStr(strFormula).Trim <> "" Then strRet = Regex.Replace(strFormula, "\{(#[^{}]+)\}", Function(m As Match) ResolveField(m.Groups(1).Value))
     If NTSCStr(strSql).Trim = "" Then Return strRet

@@ -7,10 +7,11 @@ Imports System.Text
 ''' inherit it. It gives them the cash point that the computer works as (GetPcName), the check
 ''' that the cash register has been opened, the series codes, the messages that a point of sale
 ''' working offline sends to its server, and which promotions a card type may carry. Its data
-''' class is CLDRECORE (263), the base of theirs.
+''' class is CLDRECORE (263), the base of theirs. It stands on the newer entity base CLE__BASN, as
+''' the retail screens take their entity for one (FRMREGTES).
 ''' </summary>
 Public Class CLERECORE
-    Inherits CLE__BASE
+    Inherits CLE__BASN
 
     Public oCldRecore As CLDRECORE
     ''' <summary>The TABREPC row of the cash point that GetPcName or GetPcNameNoImpersonifica last found.</summary>

@@ -43,7 +43,7 @@ Public Class CLDMGELAR
                                           ByVal stredFase As String, ByVal stredListpar As String, ByVal bopUltimaFase As Boolean,
                                           ByVal bopSoloFase As Boolean, ByVal stredListelab As String, ByVal bopQualsiasiFase As Boolean,
                                           ByVal strTipoPromo As String, ByVal lPromo As Integer, ByRef ds As DataSet, ByVal lCoddest As Integer) As Boolean
-    Dim dtRif As Date = If(NTSCStr(strDataRif).Trim = "", Date.Today, NTSCDate(strDataRif))
+    Dim dtRif As Date = DataRif(strDataRif)
     Dim strLc As String = "l.codditt = artico.codditt AND l.lc_codart = artico.ar_codart AND l.lc_codvalu = @p1 AND l.lc_codlavo = @p2" &
       " AND l.lc_datagg <= @p3 AND l.lc_datscad >= @p3"
     If bopSoloFase Then
@@ -65,9 +65,9 @@ Public Class CLDMGELAR
         If NTSCInt(stredConto) <> 0 Then strLc &= " AND l.lc_conto = @p6"
         If lCoddest <> 0 Then strLc &= " AND l.lc_coddest = @p7"
         strSQL = "SELECT " & COLONNE_ARTICO & ", l.lc_codart, l.lc_daquant, l.lc_aquant, l.lc_unmis, l.lc_datagg, l.lc_datscad, l.lc_listino," &
-          " l.lc_conto, COALESCE(l.lc_coddest, 0) AS lc_coddest, COALESCE(l.lc_fase, 0) AS lc_fase, COALESCE(l.lc_netto, ' ') AS lc_netto," &
+          " CAST(l.lc_conto AS INTEGER) AS lc_conto, CAST(COALESCE(l.lc_coddest, 0) AS INTEGER) AS lc_coddest, CAST(COALESCE(l.lc_fase, 0) AS INTEGER) AS lc_fase, COALESCE(l.lc_netto, ' ') AS lc_netto," &
           " COALESCE(l.lc_perqta, 1) AS lc_perqta, COALESCE(l.lc_note, '') AS lc_note, COALESCE(l.lc_tipo, ' ') AS lc_tipo," &
-          " COALESCE(l.lc_codtpro, 0) AS lc_codtpro, l.lc_prezzo, COALESCE(l.lc_codlavo, 0) AS lc_codlavo, COALESCE(l.lc_codvalu, 0) AS lc_codvalu" &
+          " COALESCE(l.lc_codtpro, 0) AS lc_codtpro, l.lc_prezzo, CAST(COALESCE(l.lc_codlavo, 0) AS INTEGER) AS lc_codlavo, COALESCE(l.lc_codvalu, 0) AS lc_codvalu" &
           " FROM listini l INNER JOIN artico ON " & strLc &
           " INNER JOIN anagra ON anagra.codditt = l.codditt AND anagra.an_conto = l.lc_conto" &
           " WHERE l.codditt = @p0"
@@ -76,10 +76,10 @@ Public Class CLDMGELAR
         strLc &= " AND l.lc_conto = 0 AND l.lc_listino = @p8"
         strSQL = "SELECT " & COLONNE_ARTICO & ", artico.ar_codart AS lc_codart, l.lc_daquant, l.lc_aquant," &
           " COALESCE(l.lc_unmis, artico.ar_unmis) AS lc_unmis, l.lc_datagg, l.lc_datscad, COALESCE(l.lc_listino, 0) AS lc_listino," &
-          " COALESCE(l.lc_conto, 0) AS lc_conto, COALESCE(l.lc_coddest, 0) AS lc_coddest, COALESCE(l.lc_fase, 0) AS lc_fase," &
+          " CAST(COALESCE(l.lc_conto, 0) AS INTEGER) AS lc_conto, CAST(COALESCE(l.lc_coddest, 0) AS INTEGER) AS lc_coddest, CAST(COALESCE(l.lc_fase, 0) AS INTEGER) AS lc_fase," &
           " COALESCE(l.lc_netto, ' ') AS lc_netto, COALESCE(l.lc_perqta, 1) AS lc_perqta, COALESCE(l.lc_note, '') AS lc_note," &
           " COALESCE(l.lc_tipo, ' ') AS lc_tipo, COALESCE(l.lc_codtpro, 0) AS lc_codtpro, l.lc_prezzo," &
-          " COALESCE(l.lc_codlavo, 0) AS lc_codlavo, COALESCE(l.lc_codvalu, 0) AS lc_codvalu" &
+          " CAST(COALESCE(l.lc_codlavo, 0) AS INTEGER) AS lc_codlavo, COALESCE(l.lc_codvalu, 0) AS lc_codvalu" &
           " FROM artico LEFT JOIN listini l ON " & strLc &
           " WHERE artico.codditt = @p0"
     End Select
@@ -169,7 +169,7 @@ Public Class CLDMGELAR
     End If
     strSQL &= If(strTipoPromo = "N", " AND lc_codtpro = 0", " AND lc_codtpro = @p11") & " ORDER BY lc_daquant DESC, lc_datagg DESC"
     Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, NTSCInt(stredValpar), NTSCInt(stredCodlavo),
-      NTSCDate(stredDatagg), dDaquant, NTSCInt(dtrTmp("lc_fase")), NTSCStr(dtrTmp("lc_unmis")), NTSCInt(stredListpar), lConto, lCoddest, lPromo)
+      DataRif(stredDatagg), dDaquant, NTSCInt(dtrTmp("lc_fase")), NTSCStr(dtrTmp("lc_unmis")), NTSCInt(stredListpar), lConto, lCoddest, lPromo)
     ds = InDataSet(dtt, "LISTINI")
     Return True
   End Function
@@ -193,7 +193,7 @@ Public Class CLDMGELAR
     End Select
     strSQL &= If(strTipoPromo = "N", " AND lc_codtpro = 0", " AND lc_codtpro = @p11") & " ORDER BY lc_daquant DESC, lc_datagg DESC"
     Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, NTSCInt(stredValelab), NTSCInt(stredCodlavo),
-      NTSCDate(stredDatagg), dDaquant, strUnmis, NTSCInt(strFase), NTSCInt(stredListelab), NTSCInt(stredConto), lCoddest, lPromo)
+      DataRif(stredDatagg), dDaquant, strUnmis, NTSCInt(strFase), NTSCInt(stredListelab), NTSCInt(stredConto), lCoddest, lPromo)
     ds = InDataSet(dtt, "LISTINI")
     Return True
   End Function
@@ -255,6 +255,11 @@ Public Class CLDMGELAR
     ds1 = InDataSet(OpenRecordsetPar("SELECT apx_dtulcar FROM artprox WHERE codditt = @p0 AND apx_codart = @p1 ORDER BY apx_dtulcar DESC",
       CLE__APP.DBTIPO.DBAZI, strDitta, stredCodart), "ARTPROX")
     Return True
+  End Function
+
+  ''' <summary>The date prices are looked up on: the one given, today when blank (the runs that have no reference date).</summary>
+  Private Shared Function DataRif(ByVal strData As String) As Date
+    Return If(NTSCStr(strData).Trim = "", Date.Today, NTSCDate(strData))
   End Function
 
   Private Shared Function InDataSet(ByVal dtt As DataTable, ByVal strNome As String) As DataSet

@@ -135,5 +135,7 @@ Public Class CLEMGPEAC
       Exit Sub
     End If
     bHasChanges = True
+    ' The edit is committed at once (the row would otherwise stay Unchanged until the binding ends it).
+    e.Row.EndEdit()
   End Sub
 End Class

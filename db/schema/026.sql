@@ -12,18 +12,6 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_stainv varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis2 numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mm_anno numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mm_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mm_numdoc numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mm_riga numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12));
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);

@@ -1,6 +1,6 @@
 -- 416 CLDMGGSAL: the LIFO history (FRMMGGSAL), one row per article, phase and year.
 CREATE TABLE IF NOT EXISTS artlif (codditt varchar(12));
-ALTER TABLE artlif ADD COLUMN IF NOT EXISTS al_codart varchar(50);
+ALTER TABLE artlif ADD COLUMN IF NOT EXISTS al_codart varchar(255);
 ALTER TABLE artlif ADD COLUMN IF NOT EXISTS al_fase integer;
 ALTER TABLE artlif ADD COLUMN IF NOT EXISTS al_anno integer;
 ALTER TABLE artlif ADD COLUMN IF NOT EXISTS al_esist numeric(18,6);

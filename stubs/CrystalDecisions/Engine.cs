@@ -1,6 +1,7 @@
 // Stand-in for CrystalDecisions.CrystalReports.Engine (the Crystal Reports .NET report engine), as
 // CRPE_NET (039) drives it. No layout rendering: a report file is read as a plain text definition
-// (lines "TABLE name [field, ...]", "FORMULA name = text", "PARAMETER name | prompt",
+// (lines "TABLE name [field, ...]", "LINK table ON condition" (a table joined to the first),
+// "FORMULA name = text", "PARAMETER name | prompt",
 // "SORT {table.field} [DESC]", "SELECTION formula"; other lines, or a file that is not text, add
 // nothing). The report takes its connection, formulas, parameters, sort and record selection from
 // the caller; printing or exporting writes what it was asked to print — those settings and the rows
@@ -184,6 +185,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 		public const int LinesPerPage = 60;
 		string file = "";
 		bool loaded;
+		readonly List<string> links = new List<string>();
 		public SummaryInfo SummaryInfo { get; } = new SummaryInfo();
 		public Database Database { get; } = new Database();
 		public DataSourceConnections DataSourceConnections { get; } = new DataSourceConnections();
@@ -206,7 +208,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 			if (!File.Exists(filename)) throw new FileNotFoundException("Load report failed: " + filename, filename);
 			file = filename; loaded = true;
 			Name = Path.GetFileNameWithoutExtension(filename);
-			var def = new Regex(@"^\s*(TABLE|FORMULA|PARAMETER|SORT|SELECTION)\s+(.*)$", RegexOptions.IgnoreCase);
+			var def = new Regex(@"^\s*(TABLE|LINK|FORMULA|PARAMETER|SORT|SELECTION)\s+(.*)$", RegexOptions.IgnoreCase);
 			foreach (string line in File.ReadAllLines(filename, Encoding.UTF8))
 			{
 				Match m = def.Match(line);
@@ -219,6 +221,11 @@ namespace CrystalDecisions.CrystalReports.Engine
 						var t = new Table(parts[0]);
 						if (parts.Length > 1) foreach (string f in parts[1].Split(',')) if (f.Trim() != "") _ = t.Fields[f.Trim()];
 						Database.Tables.Add(t);
+						break;
+					case "LINK":
+						var link = arg.Split(new[] { ' ' }, 2);
+						Database.Tables.Add(new Table(link[0]));
+						links.Add("JOIN " + arg);
 						break;
 					case "FORMULA":
 						int eq = arg.IndexOf('=');
@@ -288,7 +295,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 			return sb.ToString();
 		}
 
-		/// <summary>The rows of the first table (its listed fields, else all) that the record selection picks, in the sort order.</summary>
+		/// <summary>The rows of the first table, with the tables linked to it (its listed fields, else all), that the record selection picks, in the sort order.</summary>
 		DataTable ReadRows()
 		{
 			Table t = Database.Tables[0];
@@ -308,7 +315,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 						.Where(s => s.Field is DatabaseFieldDefinition d && string.Equals(d.TableName, t.Name, StringComparison.OrdinalIgnoreCase))
 						.Select(s => s.Field.Name + (s.SortDirection == SortDirection.DescendingOrder ? " DESC" : "")));
 					string cols = t.Fields.Count == 0 ? "*" : string.Join(", ", t.Fields.Select(x => x.Name));
-					cmd.CommandText = "SELECT " + cols + " FROM " + t.Name + (where == "" ? "" : " WHERE " + where) + (order == "" ? "" : " ORDER BY " + order);
+					cmd.CommandText = "SELECT " + cols + " FROM " + t.Name + string.Concat(links.Select(l => " " + l)) + (where == "" ? "" : " WHERE " + where) + (order == "" ? "" : " ORDER BY " + order);
 					using (DbDataReader r = cmd.ExecuteReader()) dt.Load(r);
 				}
 			}

@@ -1,0 +1,108 @@
+Imports Xunit
+
+''' <summary>
+''' 138: the article promotions FRMMGPROM with its detail FRMMGARPR and the detail code dialog
+''' FRMMGSEDE (423), on CLEMGPROM (422) and CLDMGPROM (202), tables tabtpro, artprom, tabdpro. Their
+''' module (Moduli 36, ModuliExt 4096) is not in the licence, so CLE__APP.CanExecute stops RunChild;
+''' the tests open the window behind that check, created and Init'ed as RunChild does next.
+''' </summary>
+Public Class PromFormTest
+  Private Function Apri(ByRef host As Form) As FRMMGPROM
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim frm As New FRMMGPROM
+    Assert.True(frm.Init(oMenu, Nothing, Ditta))
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    frm.TopLevel = False
+    frm.FormBorderStyle = FormBorderStyle.None
+    frm.Dock = DockStyle.Fill
+    pn.Controls.Add(frm)
+    frm.Show()
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', 'ZZPROM1', 'Shampoo 250 ml')")
+    oCld.Execute("INSERT INTO tabdpro (codditt, tb_coddpro, tb_desdpro) VALUES ('DEMO', 985, 'Prendi 3 paghi 2')")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM artprom WHERE codditt = 'DEMO' AND apr_codtpro IN (9871, 9872)")
+    oCld.Execute("DELETE FROM tabtpro WHERE codditt = 'DEMO' AND tb_codtpro IN (9871, 9872)")
+    oCld.Execute("DELETE FROM tabdpro WHERE codditt = 'DEMO' AND tb_coddpro = 985")
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZPROM1'")
+  End Sub
+
+  Private Sub NuovaPromozione(ByVal frm As FRMMGPROM, ByVal nCod As Integer, ByVal dtIni As Date, ByVal dtFin As Date)
+    frm.tlbNuovo.PerformClick()
+    Dim drv As DataRowView = DirectCast(frm.dcProm.Current, DataRowView)
+    drv("tb_codtpro") = nCod
+    drv("tb_destpro") = "Promo primavera"
+    drv("tb_enne") = 3
+    drv("tb_emme") = 2
+    drv("tb_datagg") = dtIni
+    drv("tb_datscad") = dtFin
+    ' As the grid's CellValueChanging does on the first edit of a cell.
+    frm.tlbSalva.Enabled = True
+    frm.tlbSalva.PerformClick()
+  End Sub
+
+  ''' <summary>A promotion whose validity ends before it starts is refused and not written.</summary>
+  <Fact>
+  Public Sub TlbSalva_FineValiditaPrimaDellInizio_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMMGPROM = Apri(host)
+      AddHandler frm.oCleProm.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+      Try
+        NuovaPromozione(frm, 9872, New Date(2026, 5, 10), New Date(2026, 5, 1))
+        Assert.Contains(lstMsg, Function(s) s.Contains("9872") AndAlso s.Contains("fine validità"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codtpro FROM tabtpro WHERE codditt = 'DEMO' AND tb_codtpro = 9872").Rows.Count)
+      Finally
+        frm.dsProm.RejectChanges()
+        frm.Close()
+        host.Close()
+        host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Deleting a promotion that has articles warns, then deletes its articles with it.</summary>
+  <Fact>
+  Public Sub TlbCancella_PromozioneConArticoli_CancellaAncheIDettagli()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabtpro (codditt, tb_codtpro, tb_destpro) VALUES ('DEMO', 9871, 'Da cancellare')")
+    oCld.Execute("INSERT INTO artprom (codditt, apr_codtpro, apr_codart, apr_coddpro) VALUES ('DEMO', 9871, 'ZZPROM1', 0)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMMGPROM = Apri(host)
+      Try
+        Dim nPos As Integer = frm.dcProm.Find("tb_codtpro", 9871D)
+        Assert.True(nPos >= 0)
+        frm.dcProm.Position = nPos
+        Assert.False(frm.oCleProm.TestPreCancella(DirectCast(frm.dcProm.Current, DataRowView).Row))
+        frm.tlbCancella.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codtpro FROM tabtpro WHERE codditt = 'DEMO' AND tb_codtpro = 9871").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordset("SELECT apr_codart FROM artprom WHERE codditt = 'DEMO' AND apr_codtpro = 9871").Rows.Count)
+      Finally
+        frm.Close()
+        host.Close()
+        host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,108 @@
+Imports Xunit
+
+''' <summary>
+''' 118: the rebuild of the warehouse progressives FRMMGRCAP (BNMGRCAP) on CLEMGRCAP (417) and
+''' CLDMGRCAP (418). Its modules (Moduli 38, ModuliExt 6144) are not in the licence, so
+''' CLE__APP.CanExecute stops RunChild; the tests open it behind that check, created and Init'ed as
+''' RunChild does next. They work on a company of their own (the rebuild replaces a company's artpro).
+''' </summary>
+Public Class RcapFormTest
+  Private Const DittaRcap As String = "ZZRCAP"
+
+  Private Function ApriRcap(ByRef host As Form) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim frm As New FRMMGRCAP
+    Assert.True(frm.Init(oMenu, Nothing, DittaRcap))
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    frm.TopLevel = False
+    frm.FormBorderStyle = FormBorderStyle.None
+    frm.Dock = DockStyle.Fill
+    pn.Controls.Add(frm)
+    frm.Show()
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    For Each strTab As String In New String() {"movmag", "testmag", "keymag", "artpro", "artdef", "tabanaz"}
+      oCld.Execute("DELETE FROM " & strTab & " WHERE codditt = '" & DittaRcap & "'")
+    Next
+    oCld.Execute("DELETE FROM tabcaum WHERE tb_codcaum IN (9801, 9802)")
+  End Sub
+
+  ''' <summary>A document of date strData with one line of article ZZRCAP1, warehouse 1: reason, quantity, value.</summary>
+  Private Sub Movimento(ByVal oCld As CLD__BASE, ByVal nDoc As Integer, ByVal strData As String, ByVal nCausale As Integer, ByVal dQuant As Decimal, ByVal dValore As Decimal)
+    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES ('" & DittaRcap & "', 'Z', 2091, ' ', " & nDoc & ", '" & strData & "')")
+    oCld.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_magaz, mm_fase, mm_causale, mm_quant, mm_valore)" & _
+                 " VALUES ('" & DittaRcap & "', 'Z', 2091, ' ', " & nDoc & ", 1, 'ZZRCAP1', 1, 0, " & nCausale & ", " & CDblSQL(dQuant) & ", " & CDblSQL(dValore) & ")")
+  End Sub
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabanaz (codditt, tb_escomp, tb_dtulap) VALUES ('" & DittaRcap & "', 2091, '2091-01-31')")
+    oCld.Execute("INSERT INTO tabcaum (tb_codcaum, tb_descaum, tb_esist, tb_carfor, tb_vcarfor, tb_scacli, tb_vscacli) VALUES (9801, 'Carico da fornitore', 1, 1, 1, 0, 0)")
+    oCld.Execute("INSERT INTO tabcaum (tb_codcaum, tb_descaum, tb_esist, tb_carfor, tb_vcarfor, tb_scacli, tb_vscacli) VALUES (9802, 'Scarico a cliente', -1, 0, 0, 1, 1)")
+    ' The definitive progressives up to 31/01/2091.
+    oCld.Execute("INSERT INTO artdef (codditt, ad_codart, ad_magaz, ad_fase, ad_esist, ad_carfor, ad_vcarfor) VALUES ('" & DittaRcap & "', 'ZZRCAP1', 1, 0, 5, 5, 50)")
+    Movimento(oCld, 1, "2091-02-10", 9801, 10D, 100D)
+    ' Dated before the last definitive update: already in artdef.
+    Movimento(oCld, 2, "2091-01-15", 9801, 7D, 70D)
+    Movimento(oCld, 3, "2091-03-01", 9802, 4D, 48D)
+    Return oCld
+  End Function
+
+  <Fact>
+  Public Sub TlbElabora_ProgressiviRicostruiti()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriRcap(host)
+      Try
+        frm.ckRicreakeymag.Checked = True
+        frm.tlbElabora.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ap_esist, ap_carfor, ap_vcarfor, ap_scacli, ap_vscacli FROM artpro WHERE codditt = '" & DittaRcap & "' AND ap_codart = 'ZZRCAP1' AND ap_magaz = 1 AND ap_fase = 0")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(11D, NTSCDec(dtt.Rows(0)!ap_esist))
+        Assert.Equal(15D, NTSCDec(dtt.Rows(0)!ap_carfor))
+        Assert.Equal(150D, NTSCDec(dtt.Rows(0)!ap_vcarfor))
+        Assert.Equal(4D, NTSCDec(dtt.Rows(0)!ap_scacli))
+        Assert.Equal(48D, NTSCDec(dtt.Rows(0)!ap_vscacli))
+        Assert.Equal(3, oCld.OpenRecordset("SELECT km_numdoc FROM keymag WHERE codditt = '" & DittaRcap & "'").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbElabora_CausaleInesistente_NonScrive()
+    Dim oCld As CLD__BASE = Dati()
+    Movimento(oCld, 4, "2091-03-05", 9899, 1D, 1D)
+    oCld.Execute("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_esist) VALUES ('" & DittaRcap & "', 'ZZRCAP1', 1, 0, 99)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriRcap(host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleRcap, CLEMGRCAP).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        frm.tlbElabora.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("9899"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ap_esist FROM artpro WHERE codditt = '" & DittaRcap & "'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(99D, NTSCDec(dtt.Rows(0)!ap_esist))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,119 @@
+Imports Xunit
+
+''' <summary>
+''' 240: the bulk change of particular article fields FRMMGVQTA (BNMGVQTA) on CLEMGVQTA (402) and
+''' CLDMGVQTA (031). Its modules (Moduli 38, ModuliExt 6144) are not in the licence, so
+''' the tests open it behind CLE__APP.CanExecute, created and Init'ed as RunChild does next.
+''' </summary>
+Public Class VqtaFormTest
+  Private Const Art As String = "ZZVQTA240"
+
+  Private Function Apri(ByRef host As Form) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim frm As New FRMMGVQTA
+    Assert.True(frm.Init(oMenu, Nothing, Ditta))
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    frm.TopLevel = False
+    frm.FormBorderStyle = FormBorderStyle.None
+    frm.Dock = DockStyle.Fill
+    pn.Controls.Add(frm)
+    frm.Show()
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_perqta, ar_gescomm, ar_geslotti, ar_gestmatr, ar_gesubic) VALUES ('DEMO', '" & Art & "', 'Articolo variazioni', 'PZ', 1, 'N', 'N', 'N', 'N')")
+    oCld.Execute("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_prezzo, lc_perqta) VALUES ('DEMO', '" & Art & "', 1, 0, 0, 2.5, 1)")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
+    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_codart = '" & Art & "'")
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
+  End Sub
+
+  ''' <summary>The test article as the article zoom gives it back (cmdSeleziona), then Elabora from the toolbar.</summary>
+  Private Sub Elabora(ByVal frm As Object)
+    frm.oCleVqta.strWhereFiar = "ar_codart = '" & Art & "'"
+    frm.oCleVqta.bSeleziona = True
+    frm.tlbElabora.PerformClick()
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>A new quantity/price multiplier 100: the article takes it and its price list follows (2.5 each becomes 250 per 100).</summary>
+  <Fact>
+  Public Sub TlbElabora_Moltiplicatore_ArticoloEListino()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.opAr_perqta.Checked = True
+        frm.edAr_perqta.Text = "100"
+        Elabora(frm)
+        Assert.Equal(100D, NTSCDec(oCld.OpenRecordset("SELECT ar_perqta FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'").Rows(0)!ar_perqta))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lc_prezzo, lc_perqta FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
+        Assert.Equal(250D, NTSCDec(dtt.Rows(0)!lc_prezzo))
+        Assert.Equal(100D, NTSCDec(dtt.Rows(0)!lc_perqta))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Lot management N to S on an article already in an order: it is left out and listed in the log.</summary>
+  <Fact>
+  Public Sub TlbElabora_GestioneLotti_ArticoloInUsoNonCambia()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart) VALUES ('DEMO', 'O', 2099, 'Z', 240, 1, '" & Art & "')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.opAr_geslotti.Checked = True
+        frm.cbAr_geslottiIni.SelectedValue = "N"
+        frm.cbAr_geslottiFin.SelectedValue = "S"
+        Elabora(frm)
+        Assert.Equal(1, NTSCInt(frm.oCleVqta.nLogCount))
+        Assert.Contains(Art, IO.File.ReadAllText(frm.oCleVqta.LogFileName))
+        Assert.Equal("N", NTSCStr(oCld.OpenRecordset("SELECT ar_geslotti FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'").Rows(0)!ar_geslotti))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbElabora_MoltiplicatoreZero_NonCambia()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleVqta, CLEMGVQTA).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        frm.opAr_perqta.Checked = True
+        frm.edAr_perqta.Text = "0"
+        Elabora(frm)
+        Assert.Contains(lstMsg, Function(s) s.Contains("maggiore di zero"))
+        Assert.Equal(2.5D, NTSCDec(oCld.OpenRecordset("SELECT lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'").Rows(0)!lc_prezzo))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class
