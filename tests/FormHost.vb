@@ -53,6 +53,30 @@ Public Module FormHost
     Return pn.Controls(0)
   End Function
 
+  ''' <summary>
+  ''' A window whose module the licence lacks, opened behind CLE__APP.CanExecute as RunChild does
+  ''' next: frm Init'ed on a new menu (with the call parameters oPar) and shown inside a panel of
+  ''' a host window.
+  ''' </summary>
+  Public Function ApriDietroLicenza(ByVal frm As Object, ByRef host As Form, Optional ByVal oPar As CLE__CLDP = Nothing) As Object
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Assert.True(frm.Init(oMenu, oPar, Ditta))
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    frm.TopLevel = False
+    frm.FormBorderStyle = FormBorderStyle.None
+    frm.Dock = DockStyle.Fill
+    pn.Controls.Add(frm)
+    frm.Show()
+    Application.DoEvents()
+    Return frm
+  End Function
+
   Public Sub ChiudiForm(ByVal frm As Object, ByVal host As Form)
     Try
       frm.Close()

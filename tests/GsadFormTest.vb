@@ -8,22 +8,7 @@ Imports Xunit
 ''' </summary>
 Public Class GsadFormTest
   Private Function Apri(ByVal frm As Object, ByRef host As Form) As Object
-    Dim oApp As CLE__APP = NuovaApp()
-    oApp.Batch = False
-    Dim oMenu As New CLE__MENU
-    oMenu.Init(oApp)
-    Assert.True(frm.Init(oMenu, Nothing, Ditta))
-    host = New Form
-    Dim pn As New Panel With {.Dock = DockStyle.Fill}
-    host.Controls.Add(pn)
-    host.Show()
-    frm.TopLevel = False
-    frm.FormBorderStyle = FormBorderStyle.None
-    frm.Dock = DockStyle.Fill
-    pn.Controls.Add(frm)
-    frm.Show()
-    Application.DoEvents()
-    Return frm
+    Return ApriDietroLicenza(frm, host)
   End Function
 
   ''' <summary>A toolbar button of the form (FRMMGGSAD declares some of them Friend, out of late binding's reach).</summary>

@@ -7,23 +7,7 @@ Imports Xunit
 ''' </summary>
 Public Class RegtesFormTest
   Private Function Apri(ByVal oPar As CLE__CLDP, ByRef host As Form) As Object
-    Dim oApp As CLE__APP = NuovaApp()
-    oApp.Batch = False
-    Dim oMenu As New CLE__MENU
-    oMenu.Init(oApp)
-    Dim frm As New FRMREGTES
-    Assert.True(frm.Init(oMenu, oPar, Ditta))
-    host = New Form
-    Dim pn As New Panel With {.Dock = DockStyle.Fill}
-    host.Controls.Add(pn)
-    host.Show()
-    frm.TopLevel = False
-    frm.FormBorderStyle = FormBorderStyle.None
-    frm.Dock = DockStyle.Fill
-    pn.Controls.Add(frm)
-    frm.Show()
-    Application.DoEvents()
-    Return frm
+    Return ApriDietroLicenza(New FRMREGTES, host, oPar)
   End Function
 
   <Fact>

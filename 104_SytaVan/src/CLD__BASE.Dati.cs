@@ -218,9 +218,7 @@ namespace SytaVan
 				strDescr = "";
 				return true;
 			}
-			bool? bLotto = ValCodiceDbAnalotti(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, strPar1, dbConn);
-			if (bLotto.HasValue) return bLotto.Value;
-			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn);
+			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn, strPar1);
 			if (bPerNome.HasValue) return bPerNome.Value;
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			DataColumn dcKey = null, dcDes = null;

@@ -38,24 +38,3 @@ namespace SytaVan
 		}
 	}
 }
-namespace SytaVan
-{
-	public partial class CLD__BASE
-	{
-		/// <summary>
-		/// ValCodiceDb on the lot register (ANALOTTI), keyed by article and lot: strTipo "N" the lot
-		/// number (alo_lotto), else the lot text (alo_lottox); strPar1 the article, when given. Null
-		/// for any other table.
-		/// </summary>
-		public virtual bool? ValCodiceDbAnalotti(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, string strPar1, DbConnection dbConn = null)
-		{
-			if (!string.Equals(strTabella, "ANALOTTI", System.StringComparison.OrdinalIgnoreCase)) return null;
-			string strSQL = "SELECT * FROM analotti WHERE codditt = @p0 AND " + (strTipo == "N" ? "alo_lotto = @p1" : "alo_lottox = @p1");
-			if ((strPar1 ?? "").Trim() != "") strSQL += " AND alo_codart = @p2";
-			strSQL += " ORDER BY alo_codart, alo_lotto";
-			dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strTipo == "N" ? (object)CLN__STD.NTSCInt(strCodice) : strCodice, strPar1 ?? "");
-			strDescr = dttOut.Rows.Count > 0 ? CLN__STD.NTSCStr(dttOut.Rows[0]["alo_descr"]) : "";
-			return dttOut.Rows.Count > 0;
-		}
-	}
-}

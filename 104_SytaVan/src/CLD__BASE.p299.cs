@@ -1,6 +1,7 @@
 // The key of a code table by its name, for ValCodiceDb: TABxxxx is keyed by tb_codxxxx (described
 // by tb_desxxxx), the masters by their code (ANAGRA an_conto, ARTICO ar_codart, ORGANIG og_progr,
-// COMMESS co_comme, ANAGCA ac_conto), TABANAZ and ANADITAC by the company itself.
+// COMMESS co_comme, ANAGCA ac_conto), TABANAZ and ANADITAC by the company itself, ANALOTTI by the lot
+// (strTipo "N" its number alo_lotto, else its text alo_lottox) of the article strPar1, when given.
 using System.Data;
 using System.Data.Common;
 using System.Globalization;
@@ -12,7 +13,7 @@ namespace SytaVan
 		/// ValCodiceDb by the table's named key: true/false whether strCodice is there (its row in
 		/// dttOut); null when strTabella follows none of these names.
 		/// </summary>
-		public virtual bool? ValCodiceDbPerNome(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, DbConnection dbConn = null)
+		public virtual bool? ValCodiceDbPerNome(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, DbConnection dbConn = null, string strPar1 = "")
 		{
 			string strTab = strTabella.ToLower();
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTab + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
@@ -24,6 +25,7 @@ namespace SytaVan
 			else if (strTab == "organig") { strKey = "og_progr"; strDes = "og_descont"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "commess") { strKey = "co_comme"; strDes = "co_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "anagca") { strKey = "ac_conto"; strDes = "ac_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "analotti") { strKey = strTipo == "N" ? "alo_lotto" : "alo_lottox"; strDes = "alo_descr"; oVal = strTipo == "N" ? (object)CLN__STD.NTSCInt(strCodice) : strCodice; }
 			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
 			{
 				strKey = "tb_cod" + strTab.Substring(3);
@@ -32,7 +34,11 @@ namespace SytaVan
 			if (strKey == null) return null;
 			string strSQL = "SELECT * FROM " + strTab + " WHERE " + strKey + " = @p0";
 			if (strKey != "codditt" && dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = @p1";
-			dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta);
+			bool bArticolo = strTab == "analotti" && (strPar1 ?? "").Trim() != "";
+			if (bArticolo) strSQL += " AND alo_codart = @p2";
+			if (strTab == "analotti") strSQL += " ORDER BY alo_codart, alo_lotto";
+			dttOut = bArticolo ? OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta, strPar1)
+			                   : OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta);
 			strDescr = dttOut.Rows.Count > 0 && strDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][strDes]) : "";
 			return dttOut.Rows.Count > 0;
 		}

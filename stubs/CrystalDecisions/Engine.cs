@@ -175,9 +175,9 @@ namespace CrystalDecisions.CrystalReports.Engine
 	{
 		readonly ReportDocument rpt;
 		internal FormatEngine(ReportDocument rpt) { this.rpt = rpt; }
-		/// <summary>The pages of the printed text, LinesPerPage lines a page.</summary>
+		/// <summary>The pages of the text last printed (printed now if it never was), LinesPerPage lines a page.</summary>
 		public int GetLastPageNumber(ReportPageRequestContext ctx) =>
-			Math.Max(1, (rpt.Render().Split('\n').Length + ReportDocument.LinesPerPage - 1) / ReportDocument.LinesPerPage);
+			Math.Max(1, ((rpt.LastRendered ?? rpt.Render()).Split('\n').Length + ReportDocument.LinesPerPage - 1) / ReportDocument.LinesPerPage);
 	}
 
 	public class ReportDocument : IDisposable
@@ -292,8 +292,12 @@ namespace CrystalDecisions.CrystalReports.Engine
 				foreach (DataRow r in rows.Rows)
 					sb.AppendLine(string.Join(" | ", r.ItemArray.Select(v => Convert.ToString(v, CultureInfo.InvariantCulture).Trim())));
 			}
-			return sb.ToString();
+			LastRendered = sb.ToString();
+			return LastRendered;
 		}
+
+		/// <summary>The text of the last print (Render), which the page count reads instead of printing again.</summary>
+		internal string LastRendered { get; private set; }
 
 		/// <summary>The rows of the first table, with the tables linked to it (its listed fields, else all), that the record selection picks, in the sort order.</summary>
 		DataTable ReadRows()
