@@ -183,3 +183,24 @@ VALUES (2, 1, 2, 200, 'Progressivi definitivi articolo/fase', 'BNMGGSAY', 'FRMMG
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 171;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 2, 171, 'Anagrafica lotti', 'BNMGANLO', 'FRMMGANLO', ' ', 'Anagrafica lotti', 'ANALOTTI', 2);
+
+-- 149 FRMRECHIC (the cash closings of the point of sale: rechiusc, rechiuscd; its dialogs FRMREAPRC and FRMRECIVA) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 149;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 149, 'Chiusure di cassa', 'BNRECHIC', 'FRMRECHIC', ' ', 'Chiusure di cassa', 'RECHIUSC', 2);
+
+-- 245 FRMREGNOR (the restocking of the shops: artpro, movmag; it writes the orders testord/movord through its dialog FRMREDATI) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 245;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 245, 'Riassortimento negozi', 'BNREGNOR', 'FRMREGNOR', ' ', 'Riassortimento negozi', 'ARTPRO', 2);
+
+-- 098 FRMRECLIE (the retail customers: anagra, destdiv; its dialogs FRMRENUOV, FRMRESTRU, FRMRESPRO and 482 FRM__DESG) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 98;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 98, 'Clienti retail', 'BNRECLIE', 'FRMRECLIE', ' ', 'Clienti retail', 'ANAGRA', 2);
+
+-- 175 FRMMGSCHC / FRMMGSCHC_F (the customer/supplier cards: stock movements by account and article, keymag with movmag; its grid FRMMGGRCF) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (175, 470);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 175, 'Schede clienti/fornitori', 'BNMGSCHC', 'FRMMGSCHC', ' ', 'Schede clienti/fornitori', 'KEYMAG', 2),
+       (2, 1, 2, 470, 'Schede clienti/fornitori (senza filtri estesi)', 'BNMGSCHC', 'FRMMGSCHC_F', ' ', 'Schede clienti/fornitori (senza filtri estesi)', 'KEYMAG', 2);

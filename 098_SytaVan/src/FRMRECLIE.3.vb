@@ -41,7 +41,7 @@ Partial Public Class FRMRECLIE
             If Not oCallParams Is Nothing Then
 
                 ' Mio assegnazione
-                If Left(CType(oCallParams, CLE__CLDP).strParam, 5) = "NUOV;" Then
+                If Strings.Left(CType(oCallParams, CLE__CLDP).strParam, 5) = "NUOV;" Then
                     If Not Apri(True) Then
                         ' A failed new-record open leaves this method before oCallParams is
                         ' cleared.

@@ -28,6 +28,16 @@ Partial Public Class FRMMGTERM
         '*--- Dimensioni della maschera
         Me.MinimumSize = Me.Size
 
+        '*--- Istanzia l'entity (the callers open this window through RunChild, handing it no entity)
+        Dim sErr As String = "", oCleGen As Object = Nothing
+        If NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGLSAR", oCleGen, sErr, False, "", "") = False Then
+            oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & sErr & "|"))
+            Return False
+        End If
+        InitEntity(CType(oCleGen, CLEMGLSAR))
+        bRemoting = Menu.Remoting("BNMGDOCU", strRemoteServer, strRemotePort)
+        If Not oCleLsar.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then Return False
+
         Return True
 
     End Function
@@ -134,7 +144,7 @@ Partial Public Class FRMMGTERM
     End Sub
 
     '*--- Inizializzazione delle regole dei controlli
-    Public Overridable Sub FRMMGTERM_Load(sender As System.Object, e As System.EventArgs)
+    Public Overridable Sub FRMMGTERM_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Try
 
@@ -153,7 +163,7 @@ Partial Public Class FRMMGTERM
     End Sub
 
     '*--- Funzioni base di gestione
-    Public Overridable Sub FRMMGTERM_ActivatedFirst(sender As System.Object, e As System.EventArgs)
+    Public Overridable Sub FRMMGTERM_ActivatedFirst(sender As System.Object, e As System.EventArgs) Handles Me.ActivatedFirst
 
         Try
 

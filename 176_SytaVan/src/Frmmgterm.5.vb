@@ -278,18 +278,18 @@ Partial Public Class FRMMGTERM
                 End If
                 If ckMatr.Checked = True Then
                     If (NTSCInt(edMatrDa.Text) >= NTSCInt(edArtDa.Text) And NTSCInt(edMatrDa.Text) <= NTSCInt(edArtA.Text)) _
-                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edArtDa.Text) And NTSCInt(edMatrA.Text) <= NTSCInt(edArtA)) _
-                      Or (NTSCInt(edArtDa.Text) >= NTSCInt(edMatrDa) And NTSCInt(edArtDa.Text) <= NTSCInt(edMatrA)) _
-                      Or (NTSCInt(edArtA.Text) >= NTSCInt(edMatrDa) And NTSCInt(edArtA.Text) <= NTSCInt(edMatrA)) Then
+                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edArtDa.Text) And NTSCInt(edMatrA.Text) <= NTSCInt(edArtA.Text)) _
+                      Or (NTSCInt(edArtDa.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edArtDa.Text) <= NTSCInt(edMatrA.Text)) _
+                      Or (NTSCInt(edArtA.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edArtA.Text) <= NTSCInt(edMatrA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775256748766000, "La posizione del campo matricola non deve essere inclusa nella posizione del campo articolo e viceversa."))
                         Return False
                     End If
                 End If
                 If ckEsis.Checked = True Then
                     If (NTSCInt(edEsisDa.Text) >= NTSCInt(edArtDa.Text) And NTSCInt(edEsisDa.Text) <= NTSCInt(edArtA.Text)) _
-                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edArtDa.Text) And NTSCInt(edEsisA.Text) <= NTSCInt(edArtA)) _
-                      Or (NTSCInt(edArtDa.Text) >= NTSCInt(edEsisDa) And NTSCInt(edArtDa.Text) <= NTSCInt(edEsisA)) _
-                      Or (NTSCInt(edArtA.Text) >= NTSCInt(edEsisDa) And NTSCInt(edArtA.Text) <= NTSCInt(edEsisA)) Then
+                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edArtDa.Text) And NTSCInt(edEsisA.Text) <= NTSCInt(edArtA.Text)) _
+                      Or (NTSCInt(edArtDa.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edArtDa.Text) <= NTSCInt(edEsisA.Text)) _
+                      Or (NTSCInt(edArtA.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edArtA.Text) <= NTSCInt(edEsisA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775256730514000, "La posizione del campo esistenza non deve essere inclusa nella posizione del campo articolo e viceversa."))
                         Return False
                     End If
@@ -325,19 +325,19 @@ Partial Public Class FRMMGTERM
                     End If
                 End If
                 If ckFase.Checked = True And ckMatr.Checked = True Then
-                    If (NTSCInt(edMatrDa.Text) >= NTSCInt(edFaseDa) And NTSCInt(edMatrDa.Text) <= NTSCInt(edFaseA)) _
-                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edFaseDa) And NTSCInt(edMatrA.Text) <= NTSCInt(edFaseA)) _
-                      Or (NTSCInt(edFaseDa.Text) >= NTSCInt(edMatrDa) And NTSCInt(edFaseDa.Text) <= NTSCInt(edMatrA)) _
-                      Or (NTSCInt(edFaseA.Text) >= NTSCInt(edMatrDa) And NTSCInt(edFaseA.Text) <= NTSCInt(edMatrA)) Then
+                    If (NTSCInt(edMatrDa.Text) >= NTSCInt(edFaseDa.Text) And NTSCInt(edMatrDa.Text) <= NTSCInt(edFaseA.Text)) _
+                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edFaseDa.Text) And NTSCInt(edMatrA.Text) <= NTSCInt(edFaseA.Text)) _
+                      Or (NTSCInt(edFaseDa.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edFaseDa.Text) <= NTSCInt(edMatrA.Text)) _
+                      Or (NTSCInt(edFaseA.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edFaseA.Text) <= NTSCInt(edMatrA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775260075292000, "La posizione del campo fase non deve essere inclusa nella posizione del campo matricola e viceversa."))
                         Return False
                     End If
                 End If
                 If ckFase.Checked = True And ckEsis.Checked = True Then
-                    If (NTSCInt(edEsisDa.Text) >= NTSCInt(edFaseDa) And NTSCInt(edEsisDa.Text) <= NTSCInt(edFaseA)) _
-                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edFaseDa) And NTSCInt(edEsisA.Text) <= NTSCInt(edFaseA)) _
-                      Or (NTSCInt(edFaseDa.Text) >= NTSCInt(edEsisDa) And NTSCInt(edFaseDa.Text) <= NTSCInt(edEsisA)) _
-                      Or (NTSCInt(edFaseA.Text) >= NTSCInt(edEsisDa) And NTSCInt(edFaseA.Text) <= NTSCInt(edEsisA)) Then
+                    If (NTSCInt(edEsisDa.Text) >= NTSCInt(edFaseDa.Text) And NTSCInt(edEsisDa.Text) <= NTSCInt(edFaseA.Text)) _
+                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edFaseDa.Text) And NTSCInt(edEsisA.Text) <= NTSCInt(edFaseA.Text)) _
+                      Or (NTSCInt(edFaseDa.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edFaseDa.Text) <= NTSCInt(edEsisA.Text)) _
+                      Or (NTSCInt(edFaseA.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edFaseA.Text) <= NTSCInt(edEsisA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775260085900000, "La posizione del campo fase non deve essere inclusa nella posizione del campo esistenza e viceversa."))
                         Return False
                     End If
@@ -361,19 +361,19 @@ Partial Public Class FRMMGTERM
                     End If
                 End If
                 If ckCom.Checked = True And ckMatr.Checked = True Then
-                    If (NTSCInt(edMatrDa.Text) >= NTSCInt(edComDa) And NTSCInt(edMatrDa.Text) <= NTSCInt(edComA)) _
-                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edComDa) And NTSCInt(edMatrA.Text) <= NTSCInt(edComA)) _
-                      Or (NTSCInt(edComDa.Text) >= NTSCInt(edMatrDa) And NTSCInt(edComDa.Text) <= NTSCInt(edMatrA)) _
-                      Or (NTSCInt(edComA.Text) >= NTSCInt(edMatrDa) And NTSCInt(edComA.Text) <= NTSCInt(edMatrA)) Then
+                    If (NTSCInt(edMatrDa.Text) >= NTSCInt(edComDa.Text) And NTSCInt(edMatrDa.Text) <= NTSCInt(edComA.Text)) _
+                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edComDa.Text) And NTSCInt(edMatrA.Text) <= NTSCInt(edComA.Text)) _
+                      Or (NTSCInt(edComDa.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edComDa.Text) <= NTSCInt(edMatrA.Text)) _
+                      Or (NTSCInt(edComA.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edComA.Text) <= NTSCInt(edMatrA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 129037948317961852, "La posizione del campo commessa non deve essere inclusa nella posizione del campo matricola e viceversa."))
                         Return False
                     End If
                 End If
                 If ckCom.Checked = True And ckEsis.Checked = True Then
-                    If (NTSCInt(edEsisDa.Text) >= NTSCInt(edComDa) And NTSCInt(edEsisDa.Text) <= NTSCInt(edComA)) _
-                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edComDa) And NTSCInt(edEsisA.Text) <= NTSCInt(edComA)) _
-                      Or (NTSCInt(edComDa.Text) >= NTSCInt(edEsisDa) And NTSCInt(edComDa.Text) <= NTSCInt(edEsisA)) _
-                      Or (NTSCInt(edComA.Text) >= NTSCInt(edEsisDa) And NTSCInt(edComA.Text) <= NTSCInt(edEsisA)) Then
+                    If (NTSCInt(edEsisDa.Text) >= NTSCInt(edComDa.Text) And NTSCInt(edEsisDa.Text) <= NTSCInt(edComA.Text)) _
+                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edComDa.Text) And NTSCInt(edEsisA.Text) <= NTSCInt(edComA.Text)) _
+                      Or (NTSCInt(edComDa.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edComDa.Text) <= NTSCInt(edEsisA.Text)) _
+                      Or (NTSCInt(edComA.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edComA.Text) <= NTSCInt(edEsisA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 129038023223806992, "La posizione del campo commessa non deve essere inclusa nella posizione del campo esistenza e viceversa."))
                         Return False
                     End If
@@ -388,37 +388,37 @@ Partial Public Class FRMMGTERM
                     End If
                 End If
                 If ckMatr.Checked = True And ckLotto.Checked = True Then
-                    If (NTSCInt(edLottoDa.Text) >= NTSCInt(edMatrDa) And NTSCInt(edLottoDa.Text) <= NTSCInt(edMatrA)) _
-                      Or (NTSCInt(edLottoA.Text) >= NTSCInt(edMatrDa) And NTSCInt(edLottoA.Text) <= NTSCInt(edMatrA)) _
-                      Or (NTSCInt(edMatrDa.Text) >= NTSCInt(edLottoDa) And NTSCInt(edMatrDa.Text) <= NTSCInt(edLottoA)) _
-                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edLottoDa) And NTSCInt(edMatrA.Text) <= NTSCInt(edLottoA)) Then
+                    If (NTSCInt(edLottoDa.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edLottoDa.Text) <= NTSCInt(edMatrA.Text)) _
+                      Or (NTSCInt(edLottoA.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edLottoA.Text) <= NTSCInt(edMatrA.Text)) _
+                      Or (NTSCInt(edMatrDa.Text) >= NTSCInt(edLottoDa.Text) And NTSCInt(edMatrDa.Text) <= NTSCInt(edLottoA.Text)) _
+                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edLottoDa.Text) And NTSCInt(edMatrA.Text) <= NTSCInt(edLottoA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775260138628000, "La posizione del campo lotto non deve essere inclusa nella posizione del campo matricola e viceversa."))
                         Return False
                     End If
                 End If
                 If ckEsis.Checked = True And ckLotto.Checked = True Then
-                    If (NTSCInt(edLottoDa.Text) >= NTSCInt(edEsisDa) And NTSCInt(edLottoDa.Text) <= NTSCInt(edEsisA)) _
-                      Or (NTSCInt(edLottoA.Text) >= NTSCInt(edEsisDa) And NTSCInt(edLottoA.Text) <= NTSCInt(edEsisA)) _
-                      Or (NTSCInt(edEsisDa.Text) >= NTSCInt(edLottoDa) And NTSCInt(edEsisDa.Text) <= NTSCInt(edLottoA)) _
-                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edLottoDa) And NTSCInt(edEsisA.Text) <= NTSCInt(edLottoA)) Then
+                    If (NTSCInt(edLottoDa.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edLottoDa.Text) <= NTSCInt(edEsisA.Text)) _
+                      Or (NTSCInt(edLottoA.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edLottoA.Text) <= NTSCInt(edEsisA.Text)) _
+                      Or (NTSCInt(edEsisDa.Text) >= NTSCInt(edLottoDa.Text) And NTSCInt(edEsisDa.Text) <= NTSCInt(edLottoA.Text)) _
+                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edLottoDa.Text) And NTSCInt(edEsisA.Text) <= NTSCInt(edLottoA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775260149392000, "La posizione del campo lotto non deve essere inclusa nella posizione del campo esistenza e viceversa."))
                         Return False
                     End If
                 End If
                 If ckUbic.Checked = True And ckMatr.Checked = True Then
-                    If (NTSCInt(edMatrDa.Text) >= NTSCInt(edUbicDa) And NTSCInt(edMatrDa.Text) <= NTSCInt(edUbicA)) _
-                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edUbicDa) And NTSCInt(edMatrA.Text) <= NTSCInt(edUbicA)) _
-                      Or (NTSCInt(edUbicDa.Text) >= NTSCInt(edMatrDa) And NTSCInt(edUbicDa.Text) <= NTSCInt(edMatrA)) _
-                      Or (NTSCInt(edUbicA.Text) >= NTSCInt(edMatrDa) And NTSCInt(edUbicA.Text) <= NTSCInt(edMatrA)) Then
+                    If (NTSCInt(edMatrDa.Text) >= NTSCInt(edUbicDa.Text) And NTSCInt(edMatrDa.Text) <= NTSCInt(edUbicA.Text)) _
+                      Or (NTSCInt(edMatrA.Text) >= NTSCInt(edUbicDa.Text) And NTSCInt(edMatrA.Text) <= NTSCInt(edUbicA.Text)) _
+                      Or (NTSCInt(edUbicDa.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edUbicDa.Text) <= NTSCInt(edMatrA.Text)) _
+                      Or (NTSCInt(edUbicA.Text) >= NTSCInt(edMatrDa.Text) And NTSCInt(edUbicA.Text) <= NTSCInt(edMatrA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775260192292000, "La posizione del campo matricola non deve essere inclusa nella posizione del campo ubicazione e viceversa."))
                         Return False
                     End If
                 End If
                 If ckUbic.Checked = True And ckEsis.Checked = True Then
-                    If (NTSCInt(edEsisDa.Text) >= NTSCInt(edUbicDa) And NTSCInt(edEsisDa.Text) <= NTSCInt(edUbicA)) _
-                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edUbicDa) And NTSCInt(edEsisA.Text) <= NTSCInt(edUbicA)) _
-                      Or (NTSCInt(edUbicDa.Text) >= NTSCInt(edEsisDa) And NTSCInt(edUbicDa.Text) <= NTSCInt(edEsisA)) _
-                      Or (NTSCInt(edUbicA.Text) >= NTSCInt(edEsisDa) And NTSCInt(edUbicA.Text) <= NTSCInt(edEsisA)) Then
+                    If (NTSCInt(edEsisDa.Text) >= NTSCInt(edUbicDa.Text) And NTSCInt(edEsisDa.Text) <= NTSCInt(edUbicA.Text)) _
+                      Or (NTSCInt(edEsisA.Text) >= NTSCInt(edUbicDa.Text) And NTSCInt(edEsisA.Text) <= NTSCInt(edUbicA.Text)) _
+                      Or (NTSCInt(edUbicDa.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edUbicDa.Text) <= NTSCInt(edEsisA.Text)) _
+                      Or (NTSCInt(edUbicA.Text) >= NTSCInt(edEsisDa.Text) And NTSCInt(edUbicA.Text) <= NTSCInt(edEsisA.Text)) Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128775260201184000, "La posizione del campo esistenza non deve essere inclusa nella posizione del campo ubicazione e viceversa."))
                         Return False
                     End If

@@ -28,9 +28,9 @@ Partial Public Class FRMREIMPE
             pnAll.Visible = True
 
             If oCleGsre.strTipo = "O" Then
-                ' oCleGsre must be a CLERECORE with at least one dttEt row, or the cast or Rows(0)
+                ' oCleGsre must hold at least one dttEt row, or Rows(0)
                 ' throws.
-                Dim sRecore As String = NTSCStr(DirectCast(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipork"))
+                Dim sRecore As String = NTSCStr(oCleGsre.dttEt.Rows(0).Item("et_tipork"))
                 If sRecore = "Q" Then
                     oApp.MsgBoxErr(oApp.Tr(Me, 129749996061966581, "Non è possibile evadere degli impegni\documenti in modifica di un preventivo"))
                     ' Close does not leave this handler; the remaining steps still run.
@@ -62,7 +62,7 @@ Partial Public Class FRMREIMPE
 
             ' Runs after the saved choice is restored, so for the generic customer it overrides it
             ' and only table orders stay selectable.
-            If NTSCInt(DirectCast(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_conto")) = oCleGsre.lClienteGenerico Then 'Cliente sconosciuto 
+            If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_conto")) = oCleGsre.lClienteGenerico Then 'Cliente sconosciuto 
                 '...allora disabilito le opzioni di generazione 
                 Me.opTestate.Enabled = False
                 Me.opRighe.Enabled = False
@@ -294,7 +294,7 @@ Partial Public Class FRMREIMPE
 
             ' A leading "?" asks the operator for the file; the rest of the name is the suggested
             ' file name.
-            If Left(strNomeFile, 1) = "?" Then
+            If Strings.Left(strNomeFile, 1) = "?" Then
                 Dim objOFD As NTSOpenFileDialog = New NTSOpenFileDialog
                 With objOFD
                     .Multiselect = False

@@ -267,7 +267,7 @@ Partial Public Class FRMREAPRI
 
 			' If the text matches a card, it is replaced by the card's account code, and that code
 			' is then checked below.
-			If CType(oCleGsre, CLERECORE).ValidaTessera(edCliente.Text, dttZoom) Then
+			If oCleGsre.ValidaTessera(edCliente.Text, dttZoom) Then
 				edCliente.Text = NTSCStr(dttZoom.Rows(0)("ret_conto"))
 			End If
 
@@ -300,7 +300,7 @@ Partial Public Class FRMREAPRI
 	Public Overridable Sub edSerie_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edSerie.Validated
 		Dim sTrasformato As String = ""
 		Try
-			sTrasformato = TestSerieMaxLen(edSerie.Text)
+			sTrasformato = TestSerieMaxLen(edSerie.Text, True)
 			' The text is written back only when the conversion changed it.
 			If sTrasformato <> edSerie.Text Then
 				edSerie.Text = sTrasformato

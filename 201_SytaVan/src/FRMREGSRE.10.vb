@@ -3,7 +3,7 @@ Partial Public Class FRMREGSRE
 
     Public WithEvents ec_tiporiga As NTSGridColumn
 
-    Public Overridable Sub lbDescTotiva_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbDescTotiva_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbDescTotiva.MouseUp
         Try
             lbXx_dapagare.BackColor = Color.GreenYellow
         Catch ex As Exception

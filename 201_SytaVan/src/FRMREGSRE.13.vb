@@ -8,7 +8,6 @@ Partial Public Class FRMREGSRE
 
 #Region " Declarations "
 
-    Public Property strElevaUtente As String
 
 #End Region
 #Region " Form Init "

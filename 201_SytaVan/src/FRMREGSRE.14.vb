@@ -46,7 +46,7 @@ Partial Public Class FRMREGSRE
                 wOf.Title = oApp.Tr(Me, 129249516494700060, "File da acquisire")
                 wOf.DefaultExt = "TXT"
                 wOf.Filter = "File di testo (*.txt)|*.txt|Tutti i file (*.*)|*.*"
-                wOf.InitialDirectory = strNomeFile
+                wOf.InitialDirectory = DirPath
                 wOf.FileName = Mid(File, 2)
                 wOf.ShowDialog()
                 ' An empty selection keeps the configured path in field 3.
@@ -82,7 +82,7 @@ Partial Public Class FRMREGSRE
         Dim TipoDiv As Integer = 0
         Dim TotExista As Decimal = 0
         Dim TotDiventi As Decimal = 0
-        Dim wFrm As FRMVERTTD = Nothing
+        Dim wFrm As Object = Nothing
         Try
             ValidaLastControl()
             ' The current row is saved first so the total includes it. If the save fails, the
@@ -90,7 +90,7 @@ Partial Public Class FRMREGSRE
             If Not oCleGsre.RecordSalva(dcCorpo.Position, False, grvRighe.NTSGetCurrentDataRow()) Then Exit Sub
             ' TotDiventi holds the present et_totdoc, and TotExista is the total to reach.
             TotDiventi = NTSCDec(oCleGsre.dttEt.Rows(0).Item("et_totdoc"))
-            wFrm = CType(NTSNewFormModal("FRMVERTTD"), FRMVERTTD)
+            wFrm = NTSNewFormModal("FRMVERTTD")
             wFrm.Init(oMenu, Nothing, DittaCorrente, Nothing)
             wFrm.oCleGsre = oCleGsre
             wFrm.lbAttuale.Text = oApp.Tr(Me, 128687238887656250, "Totale documento |" & CStr(TotDiventi) & "|")
@@ -320,7 +320,7 @@ Partial Public Class FRMREGSRE
             wTessera = oCleGsre.ValoreTesseraPrepagata(edEt_conto.Text, dttTmp)
             ' A matching card replaces the typed text with the card's ret_conto and keeps
             ' ret_codtes in lTesseraTmp. dttTmp must hold at least one row here.
-            If (CType(oCleGsre, CLERECORE)).ValidaTessera(edEt_conto.Text, dttTmp) Then
+            If (oCleGsre).ValidaTessera(edEt_conto.Text, dttTmp) Then
                 oCleGsre.lTesseraTmp = NTSCInt(dttTmp.Rows(0)("ret_codtes"))
                 edEt_conto.NTSTextDB = NTSCStr(dttTmp.Rows(0)("ret_conto"))
             Else

@@ -187,7 +187,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbXx_totimpon_Click(sender As Object, e As EventArgs)
+    Public Overridable Sub lbXx_totimpon_Click(sender As Object, e As EventArgs) Handles lbXx_totimpon.Click
         Try
             Call cmdTotale_Click(Me, Nothing)
 
@@ -197,7 +197,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbDescTotimpon_Click(sender As Object, e As EventArgs)
+    Public Overridable Sub lbDescTotimpon_Click(sender As Object, e As EventArgs) Handles lbDescTotimpon.Click
         Try
             Call cmdTotale_Click(Me, Nothing)
 
@@ -207,7 +207,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbXx_totiva_Click(sender As Object, e As EventArgs)
+    Public Overridable Sub lbXx_totiva_Click(sender As Object, e As EventArgs) Handles lbXx_totiva.Click
         Try
             Call cmdTotale_Click(Me, Nothing)
 
@@ -217,7 +217,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbDescTotiva_Click(sender As Object, e As EventArgs)
+    Public Overridable Sub lbDescTotiva_Click(sender As Object, e As EventArgs) Handles lbDescTotiva.Click
         Try
             Call cmdTotale_Click(Me, Nothing)
 

@@ -270,11 +270,11 @@ Partial Public Class FRMREGSRE
         ' shown.
         oFrmReWarn = NTSNewFormModal("FRMREWARN")
         Try
-            If CType(oCleGsre, CLERECORE).LeggiPers("RetailNumGGDati", dtb) Then
+            If oCleGsre.LeggiPers("RetailNumGGDati", dtb) Then
                 ' A setting value of 0 or less turns the warning off. With a value of 30, a last
                 ' data renewal 31 days ago shows the form, while one 29 days ago does not.
                 If NTSCInt(dtb.Rows(0).Item("val")) > 0 AndAlso _
-                   NTSCDate(CType(oCleGsre, CLERECORE).dttClie.Rows(0).Item("an_dtricdati")).AddDays(NTSCInt(dtb.Rows(0).Item("val"))) < Now Then
+                   NTSCDate(oCleGsre.dttClie.Rows(0).Item("an_dtricdati")).AddDays(NTSCInt(dtb.Rows(0).Item("val"))) < Now Then
                     If Not oFrmReWarn.Init(oMenu, Nothing, DittaCorrente, Nothing) Then
                         Return False
                     End If
@@ -319,7 +319,7 @@ Partial Public Class FRMREGSRE
             oCleDp.Ditta = DittaCorrente
             oCleDp.strNomProg = "BNVEBOLL"
             oCleDp.strPar1 = grvRighe.NTSGetCurrentDataRow.Item("ec_codart").ToString
-            oCleDp.strPar2 = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_datcom"))
+            oCleDp.strPar2 = NTSCStr(oCleGsre.dttEt.Rows(0).Item("et_datcom"))
             ' dPar1 carries the row phase and dPar3 the customer code typed in edEt_conto. dPar4
             ' returns the chosen price.
             oCleDp.dPar1 = NTSCInt(grvRighe.NTSGetCurrentDataRow.Item("ec_fase"))

@@ -363,7 +363,7 @@ Partial Public Class FRMREGSRE
 #End Region
 
 #Region "Load di Default della form"
-  Public Overridable Sub FRMREGSRE_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+  Public Overridable Sub FRMREGSRE_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Try
       pnTool.Visible = False
       pnInfo.Visible = False

@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 Partial Public Class FRMREGSRE
     Inherits FRM__CHIL
 
-    Public Overridable Sub FRMREGSRE_ActivatedFirst(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Overridable Sub FRMREGSRE_ActivatedFirst(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ActivatedFirst
         Dim dttPC As New DataTable
         Dim dttUltimo As New DataTable
         Dim nSub As Integer
@@ -279,7 +279,7 @@ Partial Public Class FRMREGSRE
 
     End Sub
 
-    Public Overridable Sub FRMREGSRE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Public Overridable Sub FRMREGSRE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim sMsg As String
         Dim vRc As Boolean
         Dim oZArt As CLE__PATB
@@ -400,7 +400,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub FRMREGSRE_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Public Overridable Sub FRMREGSRE_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' Serve per cambiare il focus quando sono in formAuto
         Dim vRc As Boolean
         Dim sMsg As String
@@ -422,7 +422,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub FRMREGSRE_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Public Overridable Sub FRMREGSRE_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' If saving fails or is refused, the close is cancelled. RemoveHandlerEntity still
             ' runs in either case.
@@ -433,7 +433,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub FRMREGSRE_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Overridable Sub FRMREGSRE_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
     End Sub
 
     ''' <summary>
@@ -480,7 +480,7 @@ Partial Public Class FRMREGSRE
     ''' <summary>
     ''' Only the amount-to-pay label changes colour in these single-label handlers.
     ''' </summary>
-    Public Overridable Sub lbXx_totimpon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbXx_totimpon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbXx_totimpon.MouseDown
         Try
             lbXx_dapagare.BackColor = Color.YellowGreen
         Catch ex As Exception
@@ -488,7 +488,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbDescTotimpon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbDescTotimpon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbDescTotimpon.MouseDown
         Try
             lbXx_dapagare.BackColor = Color.YellowGreen
         Catch ex As Exception
@@ -496,7 +496,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbXx_totiva_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbXx_totiva_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbXx_totiva.MouseDown
         Try
             lbXx_dapagare.BackColor = Color.YellowGreen
         Catch ex As Exception
@@ -504,7 +504,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbDescTotiva_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbDescTotiva_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbDescTotiva.MouseDown
         Try
             lbXx_dapagare.BackColor = Color.YellowGreen
         Catch ex As Exception
@@ -526,7 +526,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbXx_totimpon_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbXx_totimpon_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbXx_totimpon.MouseUp
         Try
             lbXx_dapagare.BackColor = Color.GreenYellow
         Catch ex As Exception
@@ -534,7 +534,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbDescTotimpon_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbDescTotimpon_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbDescTotimpon.MouseUp
         Try
             lbXx_dapagare.BackColor = Color.GreenYellow
         Catch ex As Exception
@@ -542,7 +542,7 @@ Partial Public Class FRMREGSRE
         End Try
     End Sub
 
-    Public Overridable Sub lbXx_totiva_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Overridable Sub lbXx_totiva_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbXx_totiva.MouseUp
         Try
             lbXx_dapagare.BackColor = Color.GreenYellow
         Catch ex As Exception

@@ -80,7 +80,7 @@ Partial Public Class FRMREIMPE
 						' blank, and that name goes into the captions.
 						For intcount = 1 To 24
 							If NTSCStr(dttEsist.Rows(0)("tb_dest" & oCleGsre.strSuffisso00(intcount))).Trim = "" Then
-								grvRighe.Columns("xx_quadaeva" & oCleGsre.strSuffisso00(intcount)).Enabled = False
+								CType(grvRighe.Columns("xx_quadaeva" & oCleGsre.strSuffisso00(intcount)), NTSGridColumn).Enabled = False
 								grvRighe.Columns("mo_quant" & oCleGsre.strSuffisso00(intcount)).Visible = False
 								grvRighe.Columns("mo_quaeva" & oCleGsre.strSuffisso00(intcount)).Visible = False
 								grvRighe.Columns("mo_quapre" & oCleGsre.strSuffisso00(intcount)).Visible = False
@@ -107,7 +107,7 @@ Partial Public Class FRMREIMPE
 					' Lines without a size-table code use only the general xx_quadaeva column, so
 					' all 24 per-size columns are hidden.
 					For intcount = 1 To 24
-						grvRighe.Columns("xx_quadaeva" & oCleGsre.strSuffisso00(intcount)).Enabled = False
+						CType(grvRighe.Columns("xx_quadaeva" & oCleGsre.strSuffisso00(intcount)), NTSGridColumn).Enabled = False
 						grvRighe.Columns("mo_quant" & oCleGsre.strSuffisso00(intcount)).Visible = False
 						grvRighe.Columns("mo_quaeva" & oCleGsre.strSuffisso00(intcount)).Visible = False
 						grvRighe.Columns("mo_quapre" & oCleGsre.strSuffisso00(intcount)).Visible = False

@@ -9,8 +9,8 @@ Partial Public Class FRMREIMPE
     Private dcRighe As New BindingSource
     Private dcAcconti As New BindingSource
     Private dcComande As New BindingSource
-    Private strTipo As String = ""
-    Private bOk As Boolean = False
+    Public strTipo As String = ""
+    Public bOk As Boolean = False
 
     Public Sub New()
     End Sub

@@ -4,7 +4,7 @@ Imports SytaVan.CLN__STD.CLNFREUTIL
 Imports SytaVan.CLS__STD
 Imports SytaVan.NTSCLSUT_UIAziendeChiuse
 Partial Public Class FRMREIMPE
-    Inherits CLN__STD.FRM__CHIL
+    Inherits FRM__CHIL
 
     Private Sub InitializeComponentPart6()
 

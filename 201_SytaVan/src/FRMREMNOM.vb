@@ -100,20 +100,20 @@ Public Class FRMREMNOM
     End Sub
 
     Public Overridable Function ImpostaFont(ByVal oControl As Control, ByVal strFontName As String, ByVal dFont As Decimal) As Boolean
-        Dim fontstyleAttuale As Drawing.FontStyle = Nothing
+        Dim fontstyleAttuale As System.Drawing.FontStyle = Nothing
         Dim i As Integer
         Dim fontSize As Single
         Try
-            fontstyleAttuale = Drawing.FontStyle.Regular
+            fontstyleAttuale = System.Drawing.FontStyle.Regular
             ' Only the first matching style is kept, so a bold italic font becomes plain bold.
             If oControl.Font.Bold = True Then
-                fontstyleAttuale = Drawing.FontStyle.Bold
+                fontstyleAttuale = System.Drawing.FontStyle.Bold
             ElseIf oControl.Font.Italic = True Then
-                fontstyleAttuale = Drawing.FontStyle.Italic
+                fontstyleAttuale = System.Drawing.FontStyle.Italic
             ElseIf oControl.Font.Strikeout = True Then
-                fontstyleAttuale = Drawing.FontStyle.Strikeout
+                fontstyleAttuale = System.Drawing.FontStyle.Strikeout
             ElseIf oControl.Font.Underline = True Then
-                fontstyleAttuale = Drawing.FontStyle.Underline
+                fontstyleAttuale = System.Drawing.FontStyle.Underline
             End If
             ' Only the default 8.25 size is replaced by dFont, and other sizes are kept. Controls
             ' outside the listed editors and grid keep their own size and change only the font
@@ -124,12 +124,12 @@ Public Class FRMREMNOM
                 fontSize = oControl.Font.Size
             End If
             If oControl.GetType.ToString = "SytaVan.NTSComboBox" Or oControl.GetType.ToString = "SytaVan.NTSTextBoxNum" Or oControl.GetType.ToString = "SytaVan.NTSTextBoxStr" Or oControl.GetType.ToString = "SytaVan.NTSTextBoxData" Or oControl.GetType.ToString = "SytaVan.NTSMemoBox" Then 'ComboBox
-                oControl.Font = New Drawing.Font(strFontName, fontSize, fontstyleAttuale)
+                oControl.Font = New System.Drawing.Font(strFontName, fontSize, fontstyleAttuale)
             ElseIf oControl.GetType.ToString = "SytaVan.NTSGrid" Then 'GRID
-                CType(CType(oControl, NTSGrid).MainView, NTSGridView).Appearance.Row.Font = New Drawing.Font(strFontName, fontSize, fontstyleAttuale)
-                CType(CType(oControl, NTSGrid).MainView, NTSGridView).Appearance.HeaderPanel.Font = New Drawing.Font(strFontName, fontSize, fontstyleAttuale)
+                CType(CType(oControl, NTSGrid).MainView, NTSGridView).Appearance.Row.Font = New System.Drawing.Font(strFontName, fontSize, fontstyleAttuale)
+                CType(CType(oControl, NTSGrid).MainView, NTSGridView).Appearance.HeaderPanel.Font = New System.Drawing.Font(strFontName, fontSize, fontstyleAttuale)
             Else
-                oControl.Font = New Drawing.Font(strFontName, oControl.Font.Size, fontstyleAttuale)
+                oControl.Font = New System.Drawing.Font(strFontName, oControl.Font.Size, fontstyleAttuale)
             End If
             ' Recurses so every nested control gets the font.
             For i = 0 To oControl.Controls.Count - 1

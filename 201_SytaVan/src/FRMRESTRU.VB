@@ -69,7 +69,7 @@ Public Class FRMRESTRU
             Call InitControls()
             Call ModificaMaschera()
             '
-            If DirectCast(oCleGsre, CLERECORE).strElevaUtente = "" Then
+            If oCleGsre.strElevaUtente = "" Then
                 Try
                     cmdEleva.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_eleva.gif")
                 Catch ex As Exception
@@ -117,21 +117,21 @@ Public Class FRMRESTRU
             '
             'Controllo autorizzazioni per manopola
             '
-            If CType(oCleGsre, CLERECORE).LeggiPers("RetailAccessoSintesi", dttAppoggio) Then
+            If oCleGsre.LeggiPers("RetailAccessoSintesi", dttAppoggio) Then
                 If dttAppoggio.Rows.Count > 0 Then
                     If NTSCInt(dttAppoggio.Rows(0)("val")) = 0 Then
                         Me.cmdSintesi.Enabled = False
                     End If
                 End If
             End If
-            If CType(oCleGsre, CLERECORE).LeggiPers("RetailCondizioniParticolari", dttAppoggio) Then
+            If oCleGsre.LeggiPers("RetailCondizioniParticolari", dttAppoggio) Then
                 If dttAppoggio.Rows.Count > 0 Then
                     If NTSCInt(dttAppoggio.Rows(0)("val")) = 0 Then
                         Me.cmdSalvaCondPart.Enabled = False
                     End If
                 End If
             End If
-            If CType(oCleGsre, CLERECORE).LeggiPers("RetailGeneraCommessa", dttAppoggio) Then
+            If oCleGsre.LeggiPers("RetailGeneraCommessa", dttAppoggio) Then
                 If dttAppoggio.Rows.Count > 0 Then
                     If NTSCInt(dttAppoggio.Rows(0)("val")) = 0 Then
                         Me.cmdGenNumComm.Enabled = False

@@ -629,7 +629,7 @@ Partial Public Class FRMRETOTA
         End Try
     End Sub
 
-    Public Overridable Sub ckPrnDoc_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Overridable Sub ckPrnDoc_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckPrnDoc.CheckedChanged
         Try
 
 

@@ -101,7 +101,7 @@ Partial Public Class FRMRETOTA
       Try
         ' The last focused control is used because clicking this button takes the focus. With no
         ' focused control nothing happens.
-        Dim oCtlPag As Control = NTSLastControlFocussed()
+        Dim oCtlPag As Control = NTSLastControlFocussed
         If oCtlPag Is Nothing Then
           Exit Sub
         End If
@@ -331,7 +331,7 @@ Partial Public Class FRMRETOTA
       Dim dttIVA As New DataTable
       Dim dttControp As New DataTable
       Dim nMax As Integer = 0
-      Dim oFrmCastellet As FRMRECAST = Nothing
+      Dim oFrmCastellet As Object = Nothing
 
       Try
         Dim oTestata As CLELBMENU.OutTestata = Nothing

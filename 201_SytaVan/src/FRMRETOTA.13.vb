@@ -131,24 +131,24 @@ Partial Public Class FRMRETOTA
                     If oCleGsre.LeggiPers("RetailDefTipobfAcc", dtbPers) Then
                         ' The deposit default is written only when it is non-zero and differs from
                         ' the current type.
-                        If NTSCInt(dtbPers.Rows(0).Item("val")) <> NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipobf")) And NTSCInt(dtbPers.Rows(0).Item("val")) <> 0 Then
+                        If NTSCInt(dtbPers.Rows(0).Item("val")) <> NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_tipobf")) And NTSCInt(dtbPers.Rows(0).Item("val")) <> 0 Then
                             ' bNoMsgTpbf is raised only around this write, so changing et_tipobf
                             ' here shows no message.
                             oCleGsre.bNoMsgTpbf = True
-                            CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipobf") = NTSCInt(dtbPers.Rows(0).Item("val"))
+                            oCleGsre.dttEt.Rows(0).Item("et_tipobf") = NTSCInt(dtbPers.Rows(0).Item("val"))
                             oCleGsre.bNoMsgTpbf = False
                         End If
                     End If
                 Else
                     ' When the account and document kind already set the type, the configured
                     ' defaults are not applied.
-                    If oCleGsre.SettaTipoBFFromContoETipoRk(NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipork")), NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_conto"))) Then Return True
+                    If oCleGsre.SettaTipoBFFromContoETipoRk(NTSCStr(oCleGsre.dttEt.Rows(0).Item("et_tipork")), NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_conto"))) Then Return True
                     ' The setting name carries the document kind, e.g. "RetailDefTipobf" followed
                     ' by "N". A value of 0 means no default.
-                    If oCleGsre.LeggiPers("RetailDefTipobf" + NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipork")), dtbPers) And NTSCInt(dtbPers.Rows(0).Item("val")) <> 0 Then
-                        If NTSCInt(dtbPers.Rows(0).Item("val")) <> NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipobf")) Then
+                    If oCleGsre.LeggiPers("RetailDefTipobf" + NTSCStr(oCleGsre.dttEt.Rows(0).Item("et_tipork")), dtbPers) And NTSCInt(dtbPers.Rows(0).Item("val")) <> 0 Then
+                        If NTSCInt(dtbPers.Rows(0).Item("val")) <> NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_tipobf")) Then
                             oCleGsre.bNoMsgTpbf = True
-                            CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipobf") = NTSCInt(dtbPers.Rows(0).Item("val"))
+                            oCleGsre.dttEt.Rows(0).Item("et_tipobf") = NTSCInt(dtbPers.Rows(0).Item("val"))
                             oCleGsre.bNoMsgTpbf = False
                         End If
                     End If
@@ -158,7 +158,7 @@ Partial Public Class FRMRETOTA
                 If oCleGsre.LeggiPers("RetailDefTipobfAcc", dtbPers) Then
                     ' For an existing document the type is never changed here. The deposit box is
                     ' only ticked when the current type equals the deposit default.
-                    If NTSCInt(dtbPers.Rows(0).Item("val")) = NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipobf")) And NTSCInt(dtbPers.Rows(0).Item("val")) <> 0 Then
+                    If NTSCInt(dtbPers.Rows(0).Item("val")) = NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_tipobf")) And NTSCInt(dtbPers.Rows(0).Item("val")) <> 0 Then
                         Me.ckAcconto.Checked = True
                     End If
                 End If
@@ -174,7 +174,7 @@ Partial Public Class FRMRETOTA
         Try
             ' For kinds Q and R every amount box is disabled and zeroed. Only the button captions
             ' follow the chosen payments.
-            If NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipork")) = "Q" Or NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_tipork")) = "R" Then
+            If NTSCStr(oCleGsre.dttEt.Rows(0).Item("et_tipork")) = "Q" Or NTSCStr(oCleGsre.dttEt.Rows(0).Item("et_tipork")) = "R" Then
                 Me.edEt_pagato.Enabled = False
                 Me.edEt_pagato2.Enabled = False
                 Me.edEt_pagato2v.Enabled = False
@@ -182,34 +182,34 @@ Partial Public Class FRMRETOTA
                 Me.edEt_pagato2.NTSTextDB = "0"
                 Me.edEt_pagato2v.NTSTextDB = "0"
 
-                If NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_codpaga")) = 0 Then
+                If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_codpaga")) = 0 Then
                     Me.cmdPaga1.Text = oApp.Tr(Me, 129594299233596998, "(Selezionare pagamento)")
                 Else
-                    Me.cmdPaga1.Text = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_codpaga"))
+                    Me.cmdPaga1.Text = NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_codpaga"))
                 End If
 
-                If NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_codpaga2")) = 0 Then
+                If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_codpaga2")) = 0 Then
                     Me.cmdPaga2.Text = oApp.Tr(Me, 129594299244064408, "(Selezionare pagamento)" & ControlChars.NewLine & "solo monorata")
                 Else
-                    If NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_pagato2valu")) = 0 Then
-                        Me.cmdPaga2.Text = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_codpaga2"))
+                    If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_pagato2valu")) = 0 Then
+                        Me.cmdPaga2.Text = NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_codpaga2"))
                     Else
-                        Me.cmdPaga2.Text = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_codpaga2")) & ControlChars.NewLine & "(" & NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_pagato2valu")) & ")"
+                        Me.cmdPaga2.Text = NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_codpaga2")) & ControlChars.NewLine & "(" & NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_pagato2valu")) & ")"
                     End If
                 End If
             Else
-                If NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_codpaga")) = 0 Then
+                If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_codpaga")) = 0 Then
                     Me.cmdPaga1.Text = oApp.Tr(Me, 129412818533214999, "(Selezionare pagamento)")
                     Me.edEt_pagato.Enabled = False
                 Else
-                    Me.cmdPaga1.Text = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_codpaga"))
+                    Me.cmdPaga1.Text = NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_codpaga"))
                     If oCleGsre.bPaga1Riba Then
                         Me.edEt_pagato.Enabled = False
                         ' With bPaga1Riba the first amount is locked and set to the part not
                         ' covered by the second payment: xx_dapagare 100 minus et_pagato2 30 gives
                         ' 70. If the difference is zero or negative, et_pagato is left as it was.
-                        If NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_dapagare")) - NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_pagato2")) > 0 Then
-                            CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_pagato") = NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_dapagare")) - NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_pagato2"))
+                        If NTSCDec(oCleGsre.dttEt.Rows(0).Item("xx_dapagare")) - NTSCDec(oCleGsre.dttEt.Rows(0).Item("et_pagato2")) > 0 Then
+                            oCleGsre.dttEt.Rows(0).Item("et_pagato") = NTSCDec(oCleGsre.dttEt.Rows(0).Item("xx_dapagare")) - NTSCDec(oCleGsre.dttEt.Rows(0).Item("et_pagato2"))
                         End If
                     Else
                         GctlSetVisEnab(Me.edEt_pagato, False)
@@ -217,19 +217,19 @@ Partial Public Class FRMRETOTA
 
                 End If
 
-                If NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_codpaga2")) = 0 Then
+                If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_codpaga2")) = 0 Then
                     Me.cmdPaga2.Text = oApp.Tr(Me, 129412819406715174, "(Selezionare pagamento)" & ControlChars.NewLine & "solo monorata")
                     Me.edEt_pagato2.Enabled = False
                 Else
-                    If NTSCInt(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_pagato2valu")) = 0 Then
-                        Me.cmdPaga2.Text = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_codpaga2"))
+                    If NTSCInt(oCleGsre.dttEt.Rows(0).Item("et_pagato2valu")) = 0 Then
+                        Me.cmdPaga2.Text = NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_codpaga2"))
                         GctlSetVisEnab(Me.edEt_pagato2, False)
                         Me.edEt_pagato2.Focus()
                         Me.edEt_pagato2v.Visible = False
                         Me.edEt_pagato2.Left = Me.lPagato2Left
                         Me.edEt_pagato2.Width = Me.lPagato2Width
                     Else
-                        Me.cmdPaga2.Text = NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_codpaga2")) & ControlChars.NewLine & "(" & NTSCStr(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("xx_pagato2valu")) & ")"
+                        Me.cmdPaga2.Text = NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_codpaga2")) & ControlChars.NewLine & "(" & NTSCStr(oCleGsre.dttEt.Rows(0).Item("xx_pagato2valu")) & ")"
                         Me.edEt_pagato2.Enabled = False
                         GctlSetVisEnab(Me.edEt_pagato2v, True)
                         Me.edEt_pagato2v.Focus()
@@ -259,12 +259,12 @@ Partial Public Class FRMRETOTA
             ' A negative et_resto is an amount still due. It is shown as a positive value under
             ' strRimanenza in crimson, so -12.50 reads as 12.50. Zero counts as change and is
             ' shown in gold.
-            If NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_resto")) < 0 Then
+            If NTSCDec(oCleGsre.dttEt.Rows(0).Item("et_resto")) < 0 Then
                 Me.lbResto.Text = strRimanenza
-                Me.edEt_resto.Text = (-NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_resto"))).ToString
+                Me.edEt_resto.Text = (-NTSCDec(oCleGsre.dttEt.Rows(0).Item("et_resto"))).ToString
                 Me.edEt_resto.BackColor = Color.Crimson
             Else
-                Me.edEt_resto.Text = NTSCDec(CType(oCleGsre, CLERECORE).dttEt.Rows(0).Item("et_resto")).ToString
+                Me.edEt_resto.Text = NTSCDec(oCleGsre.dttEt.Rows(0).Item("et_resto")).ToString
                 Me.lbResto.Text = strResto
                 Me.edEt_resto.BackColor = Color.Gold
             End If

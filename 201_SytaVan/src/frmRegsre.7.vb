@@ -55,7 +55,7 @@ Partial Public Class FRMREGSRE
             End Try
 
             'Unità di misura
-            Me.dttUm = CType(oCleGsre, CLERECORE).CaricaUnMis()
+            Me.dttUm = oCleGsre.CaricaUnMis()
             ' Units must be loaded before the grid columns are set, because the U.M. combo column
             ' is bound to dttUm. AcceptChanges leaves every loaded row in the Unchanged state.
             dttUm.AcceptChanges()
@@ -139,12 +139,12 @@ Partial Public Class FRMREGSRE
             ec_descr.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129055178895416782, "Descrizione"), 40, True)
             ec_desint.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129055178918715763, "Descr.interna"), 40, True)
             ec_unmis.NTSSetParamCMB(oMenu, oApp.Tr(Me, 129055178939669209, "U.M."), dttUm, "tb_codumis", "tb_codumis")
-            ec_colli.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055178960309917, "Colli"), CType(oCleGsre, CLERECORE).FormatQta, 13)
+            ec_colli.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055178960309917, "Colli"), oCleGsre.FormatQta, 13)
             ec_ump.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129055178980950625, "UMP"), 3, False)
             ' The range of plus or minus 9999999999999 has 13 digits, matching the width of 13,
             ' and negative quantities are accepted. The quantity, price and abbuono fields in the
             ' entry panel use the same limits.
-            ec_quant.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179002529547, "Q.tà"), CType(oCleGsre, CLERECORE).FormatQta, 13, -9999999999999D, 9999999999999D)
+            ec_quant.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179002529547, "Q.tà"), oCleGsre.FormatQta, 13, -9999999999999D, 9999999999999D)
             ec_preziva.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179024108469, "Prezzo IVA inc."), oApp.FormatPrzUn, 13)
             ec_prezzo.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179066484468, "Prezzo"), oApp.FormatPrzUn, 13)
             xxo_prznet.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129859670177832928, "Prezzo netto"), oApp.FormatPrzUn, 13)
@@ -180,9 +180,9 @@ Partial Public Class FRMREGSRE
             ec_valore.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179783279964, "Valore riga"), oApp.FormatImporti, 13)
             ec_contocontr.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 129055179804546148, "Conto controp."), 356)
             ec_codclie.NTSSetParamNUMTabe(oMenu, oApp.Tr(Me, 129055182579393270, "Cod. cliente"), 356)
-            ec_misura1.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179893207371, "Misura 1"), CType(oCleGsre, CLERECORE).FormatQta, 13)
-            ec_misura2.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179925263016, "Misura 2"), CType(oCleGsre, CLERECORE).FormatQta, 13)
-            ec_misura3.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179950594794, "Misura 3"), CType(oCleGsre, CLERECORE).FormatQta, 13)
+            ec_misura1.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179893207371, "Misura 1"), oCleGsre.FormatQta, 13)
+            ec_misura2.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179925263016, "Misura 2"), oCleGsre.FormatQta, 13)
+            ec_misura3.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055179950594794, "Misura 3"), oCleGsre.FormatQta, 13)
             ' This column uses the fixed format "#,##0.00" instead of an application format, so it
             ' always shows two decimals. The disimp. columns and the per-unit price columns do the
             ' same.
@@ -208,8 +208,8 @@ Partial Public Class FRMREGSRE
             ec_ornum.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180779663232, "Ord. num"), "0", 9, 0, 999999999)
             ec_orriga.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180799052988, "Ord. riga"), "0", 9, 0, 999999999)
             ec_codnomc.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129055180874891953, "Cod. nomenclatura comb."), 10)
-            ec_massakg.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180893812602, "Massa Kg"), CType(oCleGsre, CLERECORE).FormatQta, 15)
-            ec_massaum2.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180932279376, "Massa Um 2"), CType(oCleGsre, CLERECORE).FormatQta, 15)
+            ec_massakg.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180893812602, "Massa Kg"), oCleGsre.FormatQta, 15)
+            ec_massaum2.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180932279376, "Massa Um 2"), oCleGsre.FormatQta, 15)
             ec_valstat.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129055180953701929, "Valore statistico"), oApp.FormatImporti, 15)
             ec_proorig.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129055180977313648, "Prov. orig./paese pagam."), 2, True)
             ' This column allows 0 to 1000, a wider upper bound than the discount columns and no
@@ -320,7 +320,7 @@ Partial Public Class FRMREGSRE
             edSconto.NTSSetParam(oMenu, oApp.Tr(Me, 129399957968272500, "Sconto"), oApp.FormatSconti, 6, -100, 100)
             ' ChrW(160) is a non-breaking space, so the label never wraps between "Q.tà" and
             ' "ordin.".
-            edQuant.NTSSetParam(oMenu, oApp.Tr(Me, 129399957968585000, "Q.tà" & ChrW(160) & " ordin."), CType(oCleGsre, CLERECORE).FormatQta, 13, -9999999999999D, 9999999999999D)
+            edQuant.NTSSetParam(oMenu, oApp.Tr(Me, 129399957968585000, "Q.tà" & ChrW(160) & " ordin."), oCleGsre.FormatQta, 13, -9999999999999D, 9999999999999D)
             edCodart.NTSSetParamTabe(oMenu, oApp.Tr(Me, 129399957968897500, "Articolo"), 355, True)
             ' The 255 limit is set both on the NTSTextBox and on the DevExpress editor properties,
             ' so the two limits agree. It matches the Cod. Art. grid column.

@@ -329,7 +329,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 		/// <summary>
 		/// A record selection in the formula language as an SQL condition: {table.field} becomes the
 		/// column, quoted texts, numbers and Date(y, m, d) become parameters, and/or/not and the
-		/// comparisons stay.
+		/// comparisons stay; a range "x In a To b" becomes BETWEEN.
 		/// </summary>
 		static string SelectionToSql(string formula, DbCommand cmd)
 		{
@@ -348,6 +348,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 					value = new DateTime(n[0], n[1], n[2]);
 				}
 				else if (char.IsDigit(s[0])) value = decimal.Parse(s, CultureInfo.InvariantCulture);
+				else if (Regex.IsMatch(s, @"^(in|to)$", RegexOptions.IgnoreCase)) s = s.ToLower() == "in" ? "BETWEEN" : "AND"; // a range: x In a To b
 				else if (!Regex.IsMatch(s, @"^(<>|<=|>=|[=<>()]|and|or|not)$", RegexOptions.IgnoreCase))
 					throw new NotSupportedException("Record selection not understood: " + formula);
 				if (value != null)

@@ -730,7 +730,7 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>Push button with a DevExpress appearance; ImageAlignment places its image.</summary>
-    public class SimpleButton : Button
+    public partial class SimpleButton : Button
     {
         HorzAlignment imageAlignment;
         ImageLocation imageLocation;

@@ -26,7 +26,7 @@ namespace DevExpress.Data
 
 namespace DevExpress.XtraGrid
 {
-    public enum ColumnFilterMode { Value = 0, DisplayText = 1 }
+    public enum ColumnFilterMode { Value = 0, DisplayText = 1, Default = Value }
     public enum FormatConditionEnum { None = 0, Equal, NotEqual, Between, NotBetween, Less, Greater, GreaterOrEqual, LessOrEqual, Expression }
 
     /// <summary>Cells (or rows, ApplyToRow) whose Column value meets Condition get Appearance.</summary>

@@ -62,7 +62,7 @@ namespace DevExpress.Utils
 
     /// <summary>Colours, font and text options of a control or a part of it. Setting a value turns on
     /// its Use... option, as the designers expect; the owner (if any) is told so it can repaint.</summary>
-    public class AppearanceObject : IDisposable
+    public partial class AppearanceObject : IDisposable
     {
         Color backColor = Color.Empty, backColor2 = Color.Empty, foreColor = Color.Empty, borderColor = Color.Empty;
         Font font;

@@ -13,7 +13,7 @@ Partial Public Class CLDVEBOLL
     ''' together with order and production reconciliation. Returns True on success. On a failed step
     ''' it rolls back an active transaction, closes dbConn and returns False.
     ''' </summary>
-    Public Overridable Function DeleteDoc(ByVal strState As String, ByRef ds As DataSet, ByRef dbConn As System.Data.Common.DbConnection, ByVal bModPM As Boolean, _
+    Public Overridable Overloads Function DeleteDoc(ByVal strState As String, ByRef ds As DataSet, ByRef dbConn As System.Data.Common.DbConnection, ByVal bModPM As Boolean, _
                                 ByVal bModTCO As Boolean, ByVal dtInizEser As Date, ByVal bCarichiProdDaAvmg As Boolean, ByVal bNuovoDaImportExport As Boolean, _
                                 ByVal bCa2 As Boolean, ByVal bModSQ As Boolean, ByVal bTerzista As Boolean, ByVal strNetProDB As String, ByVal bFlagRielabFattDiffSuVariazioneDDT As Boolean, _
                                 ByVal bModDII As Boolean, ByVal bCollegaMG_DI As Boolean, ByVal bModCS As Boolean, ByVal bClavMan As Boolean, ByVal bNes As Boolean, ByVal nMagNesting As Integer, _
@@ -338,7 +338,7 @@ Partial Public Class CLDVEBOLL
                                    " AND mm_ornum <> 0 " & _
                                    " AND mm_ortipo IN ('R', 'O', 'H')"
                     End With
-                    Me.OpenRecordset(strSQL, _SysTable:="CORPO_DEL", g_ds:=dsOrig, dbConn:=dbConn)
+                    Me.OpenRecordset(strSQL, strTable:="CORPO_DEL", dsIn:=dsOrig, dbConn:=dbConn)
                 End If
 
                 ' For "T" the paired "U" document is reversed first, through the
@@ -493,7 +493,7 @@ Partial Public Class CLDVEBOLL
                    OrElse ds.Tables("TESTA").Rows(0).Item("et_tipork").ToString = ")" Then
                 Else
                     'Se sono in nuova modificando passo il riferimento alle righe eventualmente inserite del vecchio movmag
-                    If Not SalvaOrdineAggNetPro(dsOrig, strState, strNetProDB, dbConn:=dbConn) Then
+                    If Not SalvaOrdineAggNetPro(dsOrig, strState, strNetProDB, strErr, dbConn:=dbConn) Then
                         If Me.IsInTrans Then Me.AnnullaTrans()
                         dbConn.Close()
                         Return False

@@ -467,7 +467,7 @@ Partial Public Class CLDVEBOLL
         Dim bAcc As Boolean = False
         Try
             ' Prende in considerazione scorp. PER ALIQUOTA, QUINDI CARICA LE ALIQUOTE PER POTER DISCRIMINARE LE RIGHE DOCUMENTO IN BASE AL RESIDUO D'ACC: SE IVATEMPO O MISTA AD IVA AZIENDA I VALORI SONO DIVERSI PER ALIQUOTA DI CONSEGNA-RIFERIMENTO - DA VERIFICARE EFFETTO SU IVATEMPO!
-            If Me.GetSettingBusDitt(strDitta, "Bsveboll", "Opzioni", ".", "SelAccontiCommeca", "0") Then
+            If Me.GetSettingBusDitt(strDitta, "Bsveboll", "Opzioni", ".", "SelAccontiCommeca", "0", " ", "0") Then
                 bAcc = True
             End If
 
@@ -500,7 +500,7 @@ Partial Public Class CLDVEBOLL
                            "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND tb_flacconto = 'S' "
 
 
-            Dim strWHEREHLTM As String = GetWhereHltmAcconti(strDitta, bDocemesso, nValuta, lConto, If(bScorp = True, "S", "N"), lCommeca, strDatdoc, lContfatt)
+            Dim strWHEREHLTM As String = GetWhereHltmAcconti(strDitta, bDocemesso, nValuta, lConto, If(bScorp = True, "S", "N"), lCommeca, strDatdoc, lContfatt, Nothing)
             strsql = strsql & " AND " & strWHEREHLTM
 
             '17/03/2015 - modificato strDropShipping_Acconti

@@ -190,10 +190,10 @@ Partial Public Class CLDVEBOLL
 					' the new one strTypeSaldo.
 					With ds.Tables("TESTA").Rows(0)
 						If strActlogOld <> "" Then
-							ScriviActLog(CLN__STD.NTSCStr(.Item("codditt")), "BSVEBOLL", strMovmagTable, strMovmagTable, actlog2:=strCoddoc, strcodope:=IIf(strState = "D", "A", "M"), strtipope:="D", strtestact:=strActlogOld)
+							ScriviActLog(CLN__STD.NTSCStr(.Item("codditt")), "BSVEBOLL", strMovmagTable, strMovmagTable, strChiave:=strCoddoc, strOper:=IIf(strState = "D", "A", "M"), strTipo:="D", strDescr:=strActlogOld, dbConn:=cnTrans)
 						End If
 						If strActlogNew <> "" Then
-							ScriviActLog(CLN__STD.NTSCStr(.Item("codditt")), "BSVEBOLL", strMovmagTable, strMovmagTable, actlog2:=strTypeSaldo, strcodope:=IIf(strState = "D", "A", "M"), strtipope:="D", strtestact:=strActlogNew)
+							ScriviActLog(CLN__STD.NTSCStr(.Item("codditt")), "BSVEBOLL", strMovmagTable, strMovmagTable, strChiave:=strTypeSaldo, strOper:=IIf(strState = "D", "A", "M"), strTipo:="D", strDescr:=strActlogNew, dbConn:=cnTrans)
 						End If
 					End With
 				End If
@@ -344,7 +344,7 @@ Partial Public Class CLDVEBOLL
                     ' a retry, because its text is not a deadlock.
                     strQuery = "INSERT INTO " & strMovmagTable & " " & GetQueryInsertField(ds.Tables("TESTA"), "tm_", "", "et_", arTableEffectInsert)
                     strValues = GetQueryInsertValue(ds.Tables("TESTA"), ds.Tables("TESTA").Rows(0), "tm_", , "et_")
-                    nRigheInteressate = Execute(strQuery & " VALUES " & strValues, cnTrans:=cnTrans)
+                    nRigheInteressate = Execute(strQuery & " VALUES " & strValues, dbConn:=cnTrans)
                     If nRigheInteressate = -1 Then
                         If IsInTrans = True Then AnnullaTrans()
                         cnTrans.Close()
@@ -354,7 +354,7 @@ Partial Public Class CLDVEBOLL
                     ' The "c" suffix gives testmagc or testprbc, filled from the first TESTAC row.
                     strQuery = "INSERT INTO " & strMovmagTable & "c " & GetQueryInsertField(ds.Tables("TESTAC"), "tm_", "")
                     strValues = GetQueryInsertValue(ds.Tables("TESTAC"), ds.Tables("TESTAC").Rows(0), "tm_", )
-                    nRigheInteressate = Execute(strQuery & " VALUES " & strValues, cnTrans:=cnTrans)
+                    nRigheInteressate = Execute(strQuery & " VALUES " & strValues, dbConn:=cnTrans)
                     If nRigheInteressate = -1 Then
                         If IsInTrans = True Then AnnullaTrans()
                         cnTrans.Close()
@@ -444,14 +444,14 @@ Partial Public Class CLDVEBOLL
                             'aggiorno i necessari a cambio
                             If AggArtproTC(CLN__STD.NTSCStr(.Item("codditt")), CLN__STD.NTSCStr(.Item("et_tipork")), _
                                     CLN__STD.NTSCInt(.Item("et_anno")), CLN__STD.NTSCStr(.Item("et_serie")), _
-                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, cntrans:=cnTrans) = False Then
+                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, dbConn:=cnTrans) = False Then
                                 If IsInTrans = True Then AnnullaTrans()
                                 cnTrans.Close()
                                 Return False
                             End If
                             If AggMovOrdTC(CLN__STD.NTSCStr(.Item("codditt")), CLN__STD.NTSCStr(.Item("et_tipork")), _
                                     CLN__STD.NTSCInt(.Item("et_anno")), CLN__STD.NTSCStr(.Item("et_serie")), _
-                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, cntrans:=cnTrans) = False Then
+                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, dbConn:=cnTrans) = False Then
                                 If IsInTrans = True Then AnnullaTrans()
                                 cnTrans.Close()
                                 Return False
@@ -460,14 +460,14 @@ Partial Public Class CLDVEBOLL
                             If ds.Tables("TESTA").Rows(0).Item("et_tipork").ToString = "T" Then
                                 If AggArtproTC(CLN__STD.NTSCStr(.Item("codditt")), "U", _
                                     CLN__STD.NTSCInt(.Item("et_anno")), CLN__STD.NTSCStr(.Item("et_serie")), _
-                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, cntrans:=cnTrans) = False Then
+                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, dbConn:=cnTrans) = False Then
                                     If IsInTrans = True Then AnnullaTrans()
                                     cnTrans.Close()
                                     Return False
                                 End If
                                 If AggMovOrdTC(CLN__STD.NTSCStr(.Item("codditt")), "U", _
                                     CLN__STD.NTSCInt(.Item("et_anno")), CLN__STD.NTSCStr(.Item("et_serie")), _
-                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, cntrans:=cnTrans) = False Then
+                                        CLN__STD.NTSCInt(.Item("et_numdoc")), 0, dbConn:=cnTrans) = False Then
                                     If IsInTrans = True Then AnnullaTrans()
                                     cnTrans.Close()
                                     Return False
@@ -507,7 +507,7 @@ Partial Public Class CLDVEBOLL
                         ' Only the first SCHETRASP row is inserted.
                         strQuery = "INSERT INTO schetrasp " & GetQueryInsertField(ds.Tables("SCHETRASP"), "sct_", "", "et_")
                         strValues = GetQueryInsertValue(ds.Tables("SCHETRASP"), ds.Tables("SCHETRASP").Rows(0), "sct_", , "et_")
-                        nRigheInteressate = Execute(strQuery & " VALUES " & strValues, cnTrans:=cnTrans)
+                        nRigheInteressate = Execute(strQuery & " VALUES " & strValues, dbConn:=cnTrans)
                         If nRigheInteressate = -1 Then
                             If IsInTrans = True Then AnnullaTrans()
                             cnTrans.Close()

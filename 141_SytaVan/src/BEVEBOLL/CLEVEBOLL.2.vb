@@ -679,7 +679,7 @@ Partial Public Class CLEVEBOLL
         bFattCorrNoInc = Val(oCldBoll.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "FattCorrNoInc", "0", strTipodoc, "0")) <> 0
         bCorrVenditaNoResi = Val(oCldBoll.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "CorrVenditaNoResi", "0", strTipodoc, "0")) <> 0
 
-        bDeterminaBolliSuOperazEsenti = oApp.oGvar.DeterminaBolliSuOperazEsenti(strDittaCorrente)
+        bDeterminaBolliSuOperazEsenti = oApp.oGvar.DeterminaBolliSuOperazEsenti
 
         bDisabilitaControlliSubcomm = Val(oCldBoll.GetSettingBusDitt(strDittaCorrente, "BSORGSOR", "OPZIONI", ".", "DisabilitaControlliSubcomm", "0", strTipodoc, "0")) <> 0
         bIgnoraDisponibilita = oCldBoll.GetSettingBusDitt(strDittaCorrente, "BSORGNNP", "OPZIONI", ".", "IgnoraDisponibilita", "0", strTipodoc, "0")

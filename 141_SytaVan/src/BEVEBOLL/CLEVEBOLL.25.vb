@@ -170,7 +170,7 @@ Partial Public Class CLEVEBOLL
                 For intI As Integer = 0 To .Length - 1
                     ' Rows whose ec_stasino is found in "MX" are rejected, because the message
                     ' treats them as goods discount.
-                    If "MX".Contains(NTSCStr(.Item(intI)("ec_stasino"))) Then
+                    If "MX".Contains(NTSCStr(drwEC(intI)("ec_stasino"))) Then
                         ThrowRemoteEvent( _
                                         New NTSEventArgs("", oApp.Tr(Me, 131822781387604345, "Nel documento sono presenti articoli su cui applicare la ritenuta." & vbCrLf & _
                                                                   "Questi articoli NON possono essere impostati 'Sconto merce'")))

@@ -612,7 +612,7 @@ Partial Public Class CLEVEBOLL
             Me.dttET.Rows(0).Item("et_datordpa") = .Item("tm_datordpa")
 
             'Se non ho calcolato prima il codice iva delle spese incasso da imponibmaggiore
-            If Not Me.oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(Me.strDittaCorrente) AndAlso
+            If Not Me.oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore AndAlso
                NTSCInt(Me.dttET.Rows(0).Item("et_codese")) = 0 Then
               If Not bOKTestocompleto Then
                 Me.dttET.Rows(0).Item("et_codivaspeinc") = .Item("tm_codivaspeinc")
@@ -836,7 +836,7 @@ Partial Public Class CLEVEBOLL
             End If
 
             'Se non ho calcolato prima il codice iva delle spese incasso da imponibmaggiore
-            If Not Me.oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(Me.strDittaCorrente) AndAlso
+            If Not Me.oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore AndAlso
                NTSCInt(.Item("tm_codivaspeinc")) <> NTSCInt(Me.dttET.Rows(0).Item("et_codivaspeinc")) Then
               strMsgO &= Me.oApp.Tr(Me,
                                     129446832394335919,

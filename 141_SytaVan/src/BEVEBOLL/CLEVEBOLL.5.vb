@@ -38,11 +38,11 @@ Partial Public Class CLEVEBOLL
 						' VAT is added to the fee unless foot-of-document costs are VAT-inclusive
 						' and the document uses scorporo. Example at a 22% rate: a fee of 2.00
 						' becomes 2.00 + 0.44 = 2.44.
-						If Not oApp.oGvar.SpesePiedeIvateDocScorporo(strDittaCorrente) OrElse NTSCStr(dttET.Rows(0)!et_scorpo) = "N" Then
+						If Not oApp.oGvar.SpesePiedeIvateDocScorporo OrElse NTSCStr(dttET.Rows(0)!et_scorpo) = "N" Then
 							Dim nCodivaSpese As Integer = nPeveIvaInc
 							' A VAT code on the header overrides the default fee code.
 							If NTSCInt(dttET.Rows(0)!et_codese) <> 0 Then nCodivaSpese = NTSCInt(dttET.Rows(0)!et_codese)
-							If oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(strDittaCorrente) Then
+							If oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore Then
 								Dim nCodivaMagg As Integer = 0
 								Dim oGroup As New CLEGROUPBY
 								Dim dttGroup As New DataTable

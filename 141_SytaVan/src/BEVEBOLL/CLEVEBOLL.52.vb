@@ -75,7 +75,7 @@ Partial Public Class CLEVEBOLL
                 dtt1.Clear()
                 dtt1 = New DataTable
                 ''Scorporo aliquota ivata
-                If NTSCStr(dttET.Rows(0)("et_scorpo")) = "S" AndAlso oApp.oGvar.SpesePiedeIvateDocScorporo(strDittaCorrente) Then
+                If NTSCStr(dttET.Rows(0)("et_scorpo")) = "S" AndAlso oApp.oGvar.SpesePiedeIvateDocScorporo Then
                     'spese incasso con scorporo
                     If NTSCInt(dttET.Rows(0)("et_valuta")) = 0 Then 'L.
                         dttET.Rows(0)("et_speacc") = nTotSpeseTrasp

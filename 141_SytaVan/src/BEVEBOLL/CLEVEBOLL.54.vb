@@ -75,7 +75,7 @@ Partial Public Class CLEVEBOLL
                 ' The collection-expense VAT code comes from the order only when the company does
                 ' not derive it from the largest taxable amount, the document has no exemption
                 ' code and none was forced.
-                If Not oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(strDittaCorrente) AndAlso NTSCInt(dttET.Rows(0)!et_codese) = 0 Then
+                If Not oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore AndAlso NTSCInt(dttET.Rows(0)!et_codese) = 0 Then
                     If Not bForzatoCodEse Then dttET.Rows(0)!et_codivaspeinc = !td_codivaspeinc
                 End If
 

@@ -156,7 +156,7 @@ Partial Public Class CLEVEBOLL
                                     "-  Codice cliente C.A. |" + NTSCInt(dtrTt("td_codcli")).ToString + "|" + vbCrLf)
       End If
       ' The spese incasso VAT code is compared only when the company setting returns False.
-      If oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(strDittaCorrente) = False Then
+      If oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore = False Then
         If NTSCInt(dtrTt("td_codivaspeinc")) <> NTSCInt(dttET.Rows(0)("et_codivaspeinc")) Then
           strMess = strMess + oApp.Tr(Me, 130918949114020479, "-  Codice iva spese incasso. |" + NTSCInt(dtrTt("td_codivaspeinc")).ToString + "|" + vbCrLf)
         End If

@@ -446,7 +446,7 @@ Partial Public Class CLEVEBOLL
 
                     ' When GestioneTempiUomoMacchina returns "S" the executed times start at zero.
                     ' Otherwise they equal the times just computed.
-                    If oApp.oGvar.GestioneTempiUomoMacchina(strDittaCorrente) = "S" Then
+                    If oApp.oGvar.GestioneTempiUomoMacchina = "S" Then
                         .Item("lce_tempattees") = 0D
                         .Item("lce_tempesees") = 0D
 

@@ -363,7 +363,7 @@ Partial Public Class CLEVEBOLL
                     ' Otherwise only the part after the first "/" is replaced. For example,
                     ' "125/A" with series "B" gives "125/B", and an empty series gives "125". A
                     ' number without "/" has the series appended.
-                    If ModificaDocumentoRicevutoCompleto(True, NTSCStr(e.ProposedValue)) Then
+                    If ModificaDocumentoRicevutoCompleto(True, NTSCStr(e.ProposedValue), False, 0) Then
                         With dttETC.Rows(0)
                             If NTSCStr(e.ProposedValue).Trim <> "" Then
                                 If InStr(NTSCStr(.Item("tm_numdocex")), "/") > 0 Then

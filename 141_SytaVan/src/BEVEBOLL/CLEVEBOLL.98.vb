@@ -353,7 +353,7 @@ Partial Public Class CLEVEBOLL
 
             ' The project checks run only in IMP mode and for a non-zero commessa.
             If Me.bModIMP And NTSCInt(e.ProposedValue) <> 0 Then
-                If IsDocumentoEmesso(Me.dttET.Rows(0)("et_tipork").ToString) AndAlso Me.oCldBoll.GetTipoCollImpiantisti(NTSCInt(e.Row("ec_causale"))) <> "" Then
+                If IsDocumentoEmesso(Me.dttET.Rows(0)("et_tipork").ToString, False) AndAlso Me.oCldBoll.GetTipoCollImpiantisti(NTSCInt(e.Row("ec_causale"))) <> "" Then
                     nContoPro = Me.oCldBoll.ContoProgettoDaCommeca(NTSCInt(e.ProposedValue))
                     If nContoPro <> 0 Then
                         If nContoPro <> NTSCInt(Me.dttET.Rows(0)("et_conto")) Then

@@ -293,7 +293,7 @@ Partial Public Class CLEVEBOLL
   Public lDeteriorNumDoc As Integer = 0
   Public dDeteriorResiduoAbbuono As Decimal = 0
 
-  Public oCleMdSend As CLE__BASE
+  Public oCleMdSend As CLE__BASN
 
   ''' <summary>
   ''' Returns False only when the helper object for the MES integration cannot be instantiated. In

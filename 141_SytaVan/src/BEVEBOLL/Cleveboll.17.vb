@@ -101,7 +101,7 @@ Partial Public Class CLEVEBOLL
 
             dtrET = dttET.Rows(0)
             ' When this setting is on, the stamp and footer expense checks are all skipped.
-            If Not oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(strDittaCorrente) Then
+            If Not oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore Then
                 ' Test sulla bolli....
                 If NTSCDec(dtrET("et_bolli")) + NTSCDec(dtrET("et_bolliv")) <> 0 Then
                     ' The purchase stamp code is only looked at when the sales stamp code is 0.

@@ -1,0 +1,50 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>What 500 CLEMGDOCU and 141 CLEVEBOLL read of the article codes through the document data class.</summary>
+Partial Public Class CLDMGDOCU
+
+  ''' <summary>Whether the company's barcode and supplier-code (codarfo) tables are empty (their lookups are skipped then).</summary>
+  Public Overridable Function CheckBarcodeCodarfo(ByVal strDitta As String, ByRef bTableBarcodeEmpty As Boolean, ByRef bTableCodarfoEmpty As Boolean) As Boolean
+    bTableBarcodeEmpty = OpenRecordsetPar("SELECT COUNT(*) FROM barcode WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)(0) = 0
+    bTableCodarfoEmpty = OpenRecordsetPar("SELECT COUNT(*) FROM codarfo WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)(0) = 0
+    Return True
+  End Function
+
+  ''' <summary>The article of supplier code strCodarfo of account lConto (codarfo), "" when unknown.</summary>
+  Public Overridable Function GetArticoloDaCodarfo(ByVal strDitta As String, ByVal lConto As Integer, ByVal strCodarfo As String) As String
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT caf_codart FROM codarfo WHERE codditt = @p0 AND caf_conto = @p1 AND caf_codarfo = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, strCodarfo)
+    If dtt.Rows.Count = 0 Then Return ""
+    Return NTSCStr(dtt.Rows(0)(0))
+  End Function
+
+  ''' <summary>Whether article strCodart is descriptive (ar_tipo "D": no stock, no value).</summary>
+  Public Overridable Function bArticoloDescrittivo(ByVal strCodart As String, ByVal strDitta As String) As Boolean
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT ar_tipo FROM artico WHERE codditt = @p0 AND ar_codart = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, strCodart)
+    Return dtt.Rows.Count > 0 AndAlso NTSCStr(dtt.Rows(0)(0)) = "D"
+  End Function
+
+  ''' <summary>Whether the agent operator may sell article strCodart (no agent limits are kept here: yes).</summary>
+  Public Overridable Function CheckCodartAgenteLimiti(ByVal strDitta As String, ByVal strCodartSQL As String) As Boolean
+    Return True
+  End Function
+
+  ''' <summary>The state of shipment lCodviag (no shipping module here: "").</summary>
+  Public Overridable Function OttieniStatusSpedizione(ByVal strDitta As String, ByVal lCodviag As Integer) As String
+    Return ""
+  End Function
+
+  ''' <summary>The quantity still to take of the order/picking row the document row comes from (its xx_quantorig, else its quantity).</summary>
+  Public Overridable Function RitornaQuantRigaDiOrigine(ByVal bOrdini As Boolean, ByVal dtrRiga As DataRow, ByVal nIdx As Integer) As Decimal
+    Dim strCol As String = If(nIdx = 0, "xx_quantorig", "xx_quantorig" & nIdx.ToString("00"))
+    If dtrRiga.Table.Columns.Contains(strCol) Then Return NTSCDec(dtrRiga(strCol))
+    strCol = If(nIdx = 0, "ec_quant", "ec_quant" & nIdx.ToString("00"))
+    If dtrRiga.Table.Columns.Contains(strCol) Then Return NTSCDec(dtrRiga(strCol))
+    Return 0
+  End Function
+
+  ''' <summary>As RitornaQuantRigaDiOrigine for a picking row by lot (nSegno 1: as it stands).</summary>
+  Public Overridable Function RitornaQuantRigaDiOrigineLotto_Picking(ByVal dtrRiga As DataRow, ByVal nIdx As Integer, ByVal nSegno As Integer) As Decimal
+    Return RitornaQuantRigaDiOrigine(False, dtrRiga, nIdx) * nSegno
+  End Function
+End Class

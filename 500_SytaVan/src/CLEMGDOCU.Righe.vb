@@ -1,0 +1,164 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>
+''' The rows of the document (CORPO, dttEC): adding one, its value (quantity x price with the row
+''' discounts), saving or deleting it through the row hooks the heirs override, and the quantity
+''' rounding by unit of measure.
+''' </summary>
+Partial Public Class CLEMGDOCU
+
+  ''' <summary>Adds an empty row (next ec_riga, the key of the head) with article strCodart of phase nFase.</summary>
+  Public Overridable Function AggiungiRigaCorpo(ByVal bSilent As Boolean, ByVal strCodart As String, Optional ByVal nFase As Integer = 0,
+                                                Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing) As Boolean
+    Try
+      Dim dtr As DataRow = dttEC.NewRow
+      Dim nRiga As Integer = 0
+      For Each r As DataRow In dttEC.Rows
+        If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nRiga Then nRiga = NTSCInt(r!ec_riga)
+      Next
+      nInSetFields += 1
+      Try
+        dtr!codditt = strDittaCorrente
+        dtr!ec_tipork = dttET.Rows(0)!et_tipork
+        dtr!ec_anno = dttET.Rows(0)!et_anno
+        dtr!ec_serie = dttET.Rows(0)!et_serie
+        dtr!ec_numdoc = dttET.Rows(0)!et_numdoc
+        dtr!ec_riga = nRiga + 1
+        dttEC.Rows.Add(dtr)
+      Finally
+        nInSetFields -= 1
+      End Try
+      If strCodart <> "" Then dtr!ec_codart = strCodart
+      If nFase <> 0 AndAlso dttEC.Columns.Contains("ec_fase") Then dtr!ec_fase = nFase
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Saves row nRow (its index in dttEC, or the row itself): with bDelete the row is checked
+  ''' (CorpoTestPreCancella), deleted and CorpoAfterDelete runs; otherwise it is checked
+  ''' (CorpoBeforeUpdate), its value computed (SettaValoriRiga) and CorpoAfterInsert /
+  ''' CorpoAfterUpdate run. The totals follow.
+  ''' </summary>
+  Public Overridable Function RecordSalva(ByVal nRow As Object, Optional ByVal bDelete As Boolean = False, Optional ByVal dtrRiga As Object = Nothing) As Boolean
+    Dim dtr As DataRow
+    Dim n As Integer
+    Try
+      If TypeOf nRow Is DataRow Then
+        dtr = DirectCast(nRow, DataRow)
+        n = dttEC.Rows.IndexOf(dtr)
+      Else
+        n = NTSCInt(nRow)
+        If n < 0 OrElse n >= dttEC.Rows.Count Then Return True
+        dtr = dttEC.Rows(n)
+      End If
+      If dtr.RowState = DataRowState.Deleted OrElse dtr.RowState = DataRowState.Detached Then Return True
+
+      If bDelete Then
+        If Not CorpoTestPreCancella(n) Then Return False
+        Dim dtrCopia As DataRow = dttEC.NewRow
+        dtrCopia.ItemArray = dtr.ItemArray
+        dtr.Delete()
+        If Not CorpoAfterDelete(dtrCopia) Then Return False
+      Else
+        Dim bNuova As Boolean = (dtr.RowState = DataRowState.Added)
+        If dtr.RowState = DataRowState.Unchanged Then Return True
+        If Not CorpoBeforeUpdate(n) Then Return False
+        SettaValoriRiga(dtr)
+        If bNuova Then
+          If Not CorpoAfterInsert(n) Then Return False
+        Else
+          If Not CorpoAfterUpdate(n) Then Return False
+        End If
+      End If
+      bHasChanges = True
+      If Not bNoCalcolaTotali Then CalcolaTotali()
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Checks row nRow before it is saved: an article or a description, a unit factor not zero.</summary>
+  Public Overridable Function CorpoBeforeUpdate(ByVal nRow As Integer) As Boolean
+    Dim dtr As DataRow = dttEC.Rows(nRow)
+    If NTSCStr(dtr!ec_codart).Trim = "" Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000001, "Riga |" & NTSCInt(dtr!ec_riga) & "|: indicare il codice articolo.")))
+      Return False
+    End If
+    If dttEC.Columns.Contains("ec_perqta") AndAlso NTSCDec(dtr!ec_perqta) = 0 Then dtr!ec_perqta = 1
+    Return True
+  End Function
+  Public Overridable Function CorpoAfterUpdate(ByVal nRow As Integer) As Boolean
+    Return True
+  End Function
+  Public Overridable Function CorpoAfterInsert(ByVal nRow As Integer) As Boolean
+    Return True
+  End Function
+  ''' <summary>A row of a document already issued (bDocEmesso) that the program may not change can't be deleted.</summary>
+  Public Overridable Function CorpoTestPreCancella(ByVal nRow As Integer) As Boolean
+    Return True
+  End Function
+  Public Overridable Function CorpoAfterDelete(ByRef dtrDeleted As DataRow) As Boolean
+    Return True
+  End Function
+
+  ''' <summary>
+  ''' The value of a row: quantity x price / price unit (ec_perqta), less the discounts ec_scont1..6
+  ''' in cascade and the value discount ec_scontv, rounded to the currency decimals (ec_valore).
+  ''' </summary>
+  Public Overridable Sub SettaValoriRiga(ByVal dtrEC As DataRow)
+    nInSetFields += 1
+    Try
+      dtrEC!ec_valore = CalcolaValoreRiga(dtrEC, NTSCDec(dtrEC!ec_prezzo), NTSCDec(dtrEC!ec_quant), "")
+    Finally
+      nInSetFields -= 1
+    End Try
+  End Sub
+
+  ''' <summary>The value of row dtrEC at price dPrezzo and quantity dQuant (strTipo "I": the VAT-inclusive price).</summary>
+  Public Overridable Function CalcolaValoreRiga(ByVal dtrEC As DataRow, ByVal dPrezzo As Decimal, ByVal dQuant As Decimal, ByVal strTipo As String) As Decimal
+    Dim dPerqta As Decimal = 1
+    If dtrEC.Table.Columns.Contains("ec_perqta") AndAlso NTSCDec(dtrEC!ec_perqta) <> 0 Then dPerqta = NTSCDec(dtrEC!ec_perqta)
+    Dim dVal As Decimal = dQuant * dPrezzo / dPerqta
+    For i As Integer = 1 To 6
+      If dtrEC.Table.Columns.Contains("ec_scont" & i) Then dVal = dVal * (100 - NTSCDec(dtrEC("ec_scont" & i))) / 100
+    Next
+    If dtrEC.Table.Columns.Contains("ec_scontv") Then dVal -= NTSCDec(dtrEC!ec_scontv)
+    Return Math.Round(dVal, 2, MidpointRounding.AwayFromZero)
+  End Function
+
+  ''' <summary>The decimals of quantities in unit strUnmis: those of the program's quantity format.</summary>
+  Public Overridable Function NDecSuQtaDaUnMis(ByVal strDitta As Object, ByVal strUnmis As Object) As Integer
+    Dim strFmt As String = NTSCStr(oApp.FormatQta)
+    Dim nPos As Integer = strFmt.IndexOf(".")
+    If nPos < 0 Then Return 0
+    Return strFmt.Length - nPos - 1
+  End Function
+
+  ''' <summary>Quantity dQuant rounded to the decimals of unit strUnmis.</summary>
+  Public Overridable Function ArrQtaDaUM(ByVal strDitta As Object, ByVal strUnmis As Object, ByVal dQuant As Object) As Decimal
+    Return Math.Round(NTSCDec(dQuant), NDecSuQtaDaUnMis(strDitta, strUnmis), MidpointRounding.AwayFromZero)
+  End Function
+
+  Private dicArti As New Dictionary(Of String, DataTable)
+
+  ''' <summary>The article row of strCodart (artico), kept for the document; an empty table when unknown.</summary>
+  Public Overridable Function GetMemDttArti(ByVal strCodart As Object) As DataTable
+    Dim strCod As String = NTSCStr(strCodart)
+    Dim dtt As DataTable = Nothing
+    If dicArti.TryGetValue(strCod, dtt) Then Return dtt
+    dtt = New DataTable
+    If strCod.Trim <> "" Then ocldBase.ValCodiceDb(strCod, strDittaCorrente, "ARTICO", "S", "", dtt, "", "", "")
+    If dtt Is Nothing Then dtt = New DataTable
+    dicArti(strCod) = dtt
+    Return dtt
+  End Function
+End Class

@@ -1,0 +1,318 @@
+Option Strict Off
+Option Explicit On
+Imports System.Reflection
+
+''' <summary>
+''' The document entity: head (TESTA, dttET), rows (CORPO, dttEC) and foot of a stock/sales
+''' document on testmag/movmag, its numbering, rows and totals. The document programs (CLEVEBOLL
+''' ...) inherit it: they load the DataSet through their data class (ApriDoc) and hand it to
+''' ApriDocumento, which binds the tables and joins the column hooks.
+''' </summary>
+<Serializable()>
+Partial Public Class CLEMGDOCU
+  Inherits CLE__BASN
+
+  ''' <summary>The data class as CLDMGDOCU (the heirs keep their own typed one too).</summary>
+  Public oCldDocu As CLDMGDOCU
+
+  ''' <summary>Head (TESTA), its extension (TESTAC), rows (CORPO), committed rows (CORPOIMP) and the side tables of the open document.</summary>
+  Public dttET As DataTable
+  Public dttETC As DataTable
+  Public dttEC As DataTable
+  Public dttECIMP As DataTable = New DataTable
+  Public dttECTC As DataTable = New DataTable
+  Public dttMOVMATR As DataTable = New DataTable
+  Public dttMOVCLA As DataTable = New DataTable
+  Public dttMOVCONA As DataTable = New DataTable
+  Public dttLAVCENT As DataTable = New DataTable
+
+  ''' <summary>The open document is new (not yet in testmag).</summary>
+  Public bNew As Boolean = False
+  ''' <summary>The head was changed since it was opened or saved.</summary>
+  Public bHasChangesET As Boolean = False
+  ''' <summary>Skips CalcolaTotali while rows are loaded in bulk.</summary>
+  Public bNoCalcolaTotali As Boolean = False
+
+  Public Enum ControllaConcorrenzaOggetti
+    NonControllare = 0
+    Avvisa = 1
+    Blocca = 2
+  End Enum
+
+  Public Enum ControlloMagazClav
+    DARICERCARE = -1
+    NON_GESTIRE = 0
+    GESTIRE = 1
+  End Enum
+
+  Public Enum SuModuliExt
+    isFECONS_INIZIALIZZATO = 1
+  End Enum
+
+  ''' <summary>Marks the head changed (or not): the form asks bHasChangesET and RecordIsChanged.</summary>
+  Public WriteOnly Property SetHasChangesET() As Boolean
+    Set(ByVal value As Boolean)
+      bHasChangesET = value
+      bHasChanges = value
+    End Set
+  End Property
+
+  Public Overrides ReadOnly Property RecordIsChanged() As Boolean
+    Get
+      If bHasChangesET OrElse bHasChanges Then Return True
+      If dttEC IsNot Nothing AndAlso dttEC.GetChanges IsNot Nothing Then Return True
+      Return False
+    End Get
+  End Property
+
+  ''' <summary>SetDbVersionNeeded with the build number of the program (the build is not checked).</summary>
+  Public Overloads Sub SetDbVersionNeeded(ByVal nMajor As Integer, ByVal nMinor As Integer, ByVal nBuild As Integer)
+    MyBase.SetDbVersionNeeded(nMajor, nMinor)
+  End Sub
+
+  Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String,
+                                 ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
+    If strNomeDal = "BD__BASE" Then strNomeDal = "BDMGDOCU"
+    If Not MyBase.Init(App, oScriptEngine, oCleLbmenu, strTabella, bRemoting, strRemoteServer, strRemotePort) Then Return False
+    oCldDocu = DirectCast(ocldBase, CLDMGDOCU)
+    Return True
+  End Function
+
+  ''' <summary>The third module mask of the company (none beyond the activation key's).</summary>
+  Public Overridable Function ModuliSup2DittaDitt(ByVal strDitta As Object) As Integer
+    Return 0
+  End Function
+
+  ''' <summary>A new parameter object of the type asked.</summary>
+  Public Function NTSIstanziaDTO(Of T As New)() As T
+    Return New T
+  End Function
+
+#Region " Documento: nuovo, apertura, ripristino "
+  ''' <summary>Clears the state of the last document.</summary>
+  Public Overridable Function ResetVar() As Boolean
+    bNew = False
+    bHasChangesET = False
+    bHasChanges = False
+    bNoCalcolaTotali = False
+    Return True
+  End Function
+
+  ''' <summary>
+  ''' Binds the DataSet the heir loaded (ApriDoc): TESTA, TESTAC, CORPO and the side tables, with
+  ''' the column hooks of head and rows joined; computes the totals.
+  ''' </summary>
+  Public Overridable Function ApriDocumento(ByRef ds As DataSet) As Boolean
+    Try
+      If dsShared IsNot Nothing Then RimuoviHandler()
+      dsShared = ds
+      dttET = ds.Tables("TESTA")
+      dttEC = ds.Tables("CORPO")
+      dttETC = If(ds.Tables.Contains("TESTAC"), ds.Tables("TESTAC"), New DataTable("TESTAC"))
+      If ds.Tables.Contains("CORPOIMP") Then dttECIMP = ds.Tables("CORPOIMP")
+      If ds.Tables.Contains("CORPOTC") Then dttECTC = ds.Tables("CORPOTC")
+      If ds.Tables.Contains("MOVMATR") Then dttMOVMATR = ds.Tables("MOVMATR")
+      If ds.Tables.Contains("MOVCLA") Then dttMOVCLA = ds.Tables("MOVCLA")
+      If ds.Tables.Contains("MOVCONA") Then dttMOVCONA = ds.Tables("MOVCONA")
+      If ds.Tables.Contains("LAVCENT") Then dttLAVCENT = ds.Tables("LAVCENT")
+      AddHandler dttET.ColumnChanging, AddressOf BeforeColUpdate_TESTA
+      AddHandler dttET.ColumnChanged, AddressOf AfterColUpdate_TESTA
+      AddHandler dttETC.ColumnChanging, AddressOf BeforeColUpdate_TESTAC
+      AddHandler dttETC.ColumnChanged, AddressOf AfterColUpdate_TESTAC
+      AddHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
+      AddHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
+      If dttET.Rows.Count > 0 AndAlso Not bNew Then CalcolaTotali()
+      bHasChangesET = False
+      bHasChanges = False
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  Protected Sub RimuoviHandler()
+    If dttET IsNot Nothing Then
+      RemoveHandler dttET.ColumnChanging, AddressOf BeforeColUpdate_TESTA
+      RemoveHandler dttET.ColumnChanged, AddressOf AfterColUpdate_TESTA
+    End If
+    If dttETC IsNot Nothing Then
+      RemoveHandler dttETC.ColumnChanging, AddressOf BeforeColUpdate_TESTAC
+      RemoveHandler dttETC.ColumnChanged, AddressOf AfterColUpdate_TESTAC
+    End If
+    If dttEC IsNot Nothing Then
+      RemoveHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
+      RemoveHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
+    End If
+  End Sub
+
+  ''' <summary>
+  ''' A new document: the heir's ApriDoc (reached late bound: it is the heir's, with its data class)
+  ''' loads the empty tables, then a head row with the key, today's date and the next number of
+  ''' the numerator (lNumdoc 0), and an empty TESTAC row.
+  ''' </summary>
+  Public Overridable Function NuovoDocumento(ByVal strDitta As String, ByVal strTipoDoc As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal strModello As String) As Boolean
+    Dim ds As New DataSet
+    Dim oMe As Object = Me
+    Try
+      strDittaCorrente = strDitta
+      bNew = True
+      If Not CBool(oMe.ApriDoc(strDitta, True, strTipoDoc, nAnno, strSerie, lNumdoc, ds)) Then Return False
+      If lNumdoc = 0 Then lNumdoc = LegNuma(TipoNuma(strTipoDoc), strSerie, nAnno)
+      RimuoviHandler()
+      Dim dtr As DataRow = dttET.NewRow
+      dtr!codditt = strDitta
+      dtr!et_tipork = strTipoDoc
+      dtr!et_anno = nAnno
+      dtr!et_serie = strSerie
+      dtr!et_numdoc = lNumdoc
+      If dttET.Columns.Contains("et_datdoc") Then dtr!et_datdoc = Date.Today
+      dttET.Rows.Add(dtr)
+      If dttETC.Columns.Contains("tm_tipork") AndAlso dttETC.Rows.Count = 0 Then
+        Dim dtrC As DataRow = dttETC.NewRow
+        dtrC!codditt = strDitta
+        dtrC!tm_tipork = strTipoDoc
+        dtrC!tm_anno = nAnno
+        dtrC!tm_serie = strSerie
+        dtrC!tm_numdoc = lNumdoc
+        dttETC.Rows.Add(dtrC)
+      End If
+      bNew = True
+      If Not ApriDocumento(dsShared) Then Return False
+      bNew = True
+      SetHasChangesET = True
+      Return True
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Drops the edits of head and rows since the document was opened or saved.</summary>
+  Public Overridable Function RipristinaDocumento() As Boolean
+    If dsShared IsNot Nothing Then dsShared.RejectChanges()
+    bHasChangesET = False
+    bHasChanges = False
+    If dttET IsNot Nothing AndAlso dttET.Rows.Count > 0 Then CalcolaTotali()
+    Return True
+  End Function
+#End Region
+
+''' <summary>LogWrite counting the message.</summary>
+  Public Overloads Function LogWrite(ByVal strMsg As String) As Boolean
+    Return LogWrite(strMsg, True)
+  End Function
+
+  ''' <summary>The authorization level of the operator on a program among the company modules (no levels here: nDefault, full).</summary>
+  Public Overridable Function nLivelloAutSW(ByVal strModuli As Object, ByVal strProg As Object, ByVal nDefault As Object) As Integer
+    Return NTSCInt(nDefault)
+  End Function
+
+  ''' <summary>The plant check of a save: the rows' warehouses belong to the plant of the document (not kept per plant here: passes).</summary>
+  Public Overridable Function TestPreSalvaSTD_CheckMultiStab() As Boolean
+    Return True
+  End Function
+
+''' <summary>The below-cost check of a row price (price, discounts, kit flag, password, kind): no cost limits are kept here, it passes.</summary>
+  Public Overridable Function TestSottoCostoSTD(ByVal ParamArray args() As Object) As Boolean
+    Return True
+  End Function
+
+#Region " Numerazione "
+  ''' <summary>The numerator a document type counts on (invoices and their notes share "A", ...).</summary>
+  Public Overridable Function TipoNuma(ByVal strTipork As String) As String
+    Select Case strTipork
+      Case "D", "E", "N", "£" : Return "A"
+      Case "K", "J", "(" : Return "L"
+      Case "I" : Return "F"
+    End Select
+    Return strTipork
+  End Function
+
+  ''' <summary>The next number of numerator strTipo/strSerie/nAnno (tabnuma), as a new document takes it.</summary>
+  Public Overridable Function LegNuma(ByVal strTipo As Object, ByVal strSerie As Object, Optional ByVal nAnno As Object = 0) As Integer
+    Return ocldBase.LegNuma(strDittaCorrente, NTSCStr(strTipo), NTSCStr(strSerie), NTSCInt(nAnno), True)
+  End Function
+
+  ''' <summary>Moves numerator strTipo/strSerie/nAnno up to lNumdoc (a saved document's number).</summary>
+  Public Overridable Function AggNuma(ByVal strTipo As String, ByVal strSerie As String, ByVal nAnno As Integer, ByVal lNumdoc As Integer) As Boolean
+    Dim strErr As String = ""
+    ocldBase.AggNuma(strDittaCorrente, strTipo, strSerie, nAnno, lNumdoc, True, True, strErr)
+    If strErr <> "" Then
+      ThrowRemoteEvent(New NTSEventArgs("", strErr))
+      Return False
+    End If
+    Return True
+  End Function
+#End Region
+
+#Region " Opzioni, descrizioni "
+  ''' <summary>An option of the document type from the table GetSettingBusDitt filled (rd_nomprop / rd_valprop), else strDefault.</summary>
+  Public Overridable Function RitornaValoreOpzioneDaDatatable(ByVal dtt As DataTable, ByVal strNomprop As String, ByVal strDefault As String) As String
+    If dtt Is Nothing OrElse Not dtt.Columns.Contains("rd_nomprop") Then Return strDefault
+    For Each dtr As DataRow In dtt.Rows
+      If String.Compare(NTSCStr(dtr!rd_nomprop), strNomprop, True) = 0 Then Return NTSCStr(dtr!rd_valprop)
+    Next
+    Return strDefault
+  End Function
+
+  ''' <summary>The name of a document type (tipork).</summary>
+  Public Overridable Function DescrTipork(ByVal strTipork As Object) As String
+    Select Case NTSCStr(strTipork)
+      Case "A" : Return "Fattura immediata emessa"
+      Case "B" : Return "DDT emesso"
+      Case "C" : Return "Corrispettivo emesso"
+      Case "D" : Return "Fattura differita emessa"
+      Case "E" : Return "Nota di addebito emessa"
+      Case "F" : Return "Ricevuta fiscale emessa"
+      Case "I" : Return "Riemissione ricevuta fiscale"
+      Case "N" : Return "Nota di accredito emessa"
+      Case "S" : Return "Fattura/ricevuta fiscale emessa"
+      Case "T" : Return "Carico da produzione"
+      Case "W" : Return "Nota di prelievo"
+      Case "Z" : Return "Bolla di movimentazione interna"
+      Case "(" : Return "Nota di accredito ricevuta"
+      Case "J" : Return "Nota di accredito ricevuta"
+      Case "K" : Return "Fattura differita ricevuta"
+      Case "L" : Return "Fattura immediata ricevuta"
+      Case "M" : Return "DDT ricevuto"
+    End Select
+    Return NTSCStr(strTipork)
+  End Function
+
+  ''' <summary>The name of an order type (ec_ortipo).</summary>
+  Public Overridable Function DescrTiporkOr(ByVal strTipork As Object) As String
+    Select Case NTSCStr(strTipork)
+      Case "R" : Return "Impegno cliente"
+      Case "O" : Return "Ordine fornitore"
+      Case "H" : Return "Ordine di produzione"
+      Case "Q" : Return "Preventivo"
+      Case "V" : Return "Impegno di commessa"
+      Case "X" : Return "Impegno di trasferimento"
+      Case "Y" : Return "Impegno di produzione"
+      Case "$" : Return "Impegno di commessa"
+    End Select
+    Return DescrTipork(strTipork)
+  End Function
+
+  ''' <summary>Checks code e.ProposedValue in table strTabella (ValCodiceDb): a message and False when unknown; the description goes to strCampoDescr of the row.</summary>
+  Public Overridable Function ValCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strMsg As String,
+                                        ByVal strTipo As String, Optional ByRef dttOut As DataTable = Nothing) As Boolean
+    Dim strDescr As String = ""
+    If dttOut Is Nothing Then dttOut = New DataTable
+    If NTSCStr(e.ProposedValue).Trim = "" OrElse (strTipo = "N" AndAlso NTSCInt(e.ProposedValue) = 0) Then
+      If strCampoDescr <> "" AndAlso e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = ""
+      Return True
+    End If
+    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr, dttOut, "", "", "") Then
+      ThrowRemoteEvent(New NTSEventArgs("", strMsg))
+      e.ProposedValue = e.Row(e.Column.ColumnName)
+      Return False
+    End If
+    If strCampoDescr <> "" AndAlso e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = strDescr
+    Return True
+  End Function
+#End Region
+End Class

@@ -1,0 +1,10 @@
+-- 480 CLDRECLIE / 481 CLERECLIE (098 FRMRECLIE, the retail customers).
+-- The retail settings ("personalizzazioni"): re_tipo the setting (ClieCreaAnagra, ClieDefMastro,
+-- RetailClieGenerico ...), re_valnum its value (-1 yes / 0 no, or a code); a row of operator
+-- re_opnome comes before the row for every operator (blank re_opnome). 141 reads it too.
+CREATE TABLE IF NOT EXISTS repers (codditt varchar(12) NOT NULL, re_tipo varchar(50) NOT NULL,
+  re_opnome varchar(20) NOT NULL DEFAULT '', PRIMARY KEY (codditt, re_tipo, re_opnome));
+ALTER TABLE repers ADD COLUMN IF NOT EXISTS re_valnum numeric(18,6);
+-- The customer's fields of the retail screen that no other part named.
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_privato varchar(1);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_dtricdati timestamp;

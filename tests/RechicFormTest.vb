@@ -1,0 +1,142 @@
+Imports Xunit
+
+''' <summary>
+''' 149: the cash closings window FRMRECHIC (BNRECHIC) on CLERECHIC (054) and CLDRECHIC (374). Its
+''' module is not in the licence, so the test opens it behind CanExecute, created and Init'ed as
+''' RunChild does next. The computer stands in for a cash point of the test's own (tabrepc.tb_nomepc).
+''' </summary>
+Public Class RechicFormTest
+  Private Const PC As String = "ZZ149CASSA"
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec) VALUES ('DEMO', '" & PC & "', 'Cassa 149', " & CStrSQL(Environment.MachineName.ToUpper) & ", 9149, 0)")
+    oCld.Execute("INSERT INTO tabrere (codditt, tb_codrere, tb_codstab) VALUES ('DEMO', 9149, 9149)")
+    oCld.Execute("INSERT INTO tabstab (codditt, tb_codstab, tb_desstab, tb_seriedef) VALUES ('DEMO', 9149, 'Negozio 149', 'B')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tipincecr) VALUES (9149, 'Carta 149', 'V')")
+    ' A receipt of 122 paid 150 in cash with 28 change, an invoice of 61 paid by credit card.
+    Documento(oCld, 914901, "C", 122D, 150D, 28D, 0)
+    Documento(oCld, 914902, "F", 61D, 61D, 0D, 9149)
+    Return oCld
+  End Function
+
+  Private Sub Documento(ByVal oCld As CLD__BASE, ByVal lNum As Integer, ByVal strTipo As String, ByVal dTot As Decimal, ByVal dPagato As Decimal, ByVal dResto As Decimal, ByVal nCodpaga As Integer)
+    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_pagato, tm_resto, tm_codpaga) VALUES ('DEMO', '" &
+                 strTipo & "', 2026, 'Y', " & lNum & ", " & CDataSQL(Today) & ", " & CDblSQL(dTot) & ", " & CDblSQL(dPagato) & ", " & CDblSQL(dResto) & ", " & nCodpaga & ")")
+    oCld.Execute("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_codrepc, tm_progchiu, tm_flscontr) VALUES ('DEMO', '" & strTipo & "', 2026, 'Y', " & lNum & ", '" & PC & "', 0, 'S')")
+  End Sub
+
+  ''' <summary>A cash movement of the open period: cause, amount, means of payment.</summary>
+  Private Sub Movimento(ByVal oCld As CLD__BASE, ByVal lProgr As Integer, ByVal strCausale As String, ByVal dImporto As Decimal, ByVal strTipo As String)
+    oCld.Execute("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_tipincecr, mc_idchiusura) VALUES ('DEMO', " &
+                 lProgr & ", '" & PC & "', " & CDataSQL(Today) & ", " & (800 + lProgr Mod 100) & ", '" & strCausale & "', " & CDblSQL(dImporto) & ", '" & strTipo & "', 0)")
+  End Sub
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    For Each strTab As String In New String() {"rechiuscd WHERE cd_progr", "rechiuscdoc WHERE cd_progr", "rechiusciva WHERE ci_progr"}
+      oCld.Execute("DELETE FROM " & strTab & " IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "') AND codditt = 'DEMO'")
+    Next
+    oCld.Execute("DELETE FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'")
+    oCld.Execute("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = '" & PC & "'")
+    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_numdoc IN (914901, 914902)")
+    oCld.Execute("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_numdoc IN (914901, 914902)")
+    oCld.Execute("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = '" & PC & "'")
+    oCld.Execute("DELETE FROM tabrere WHERE codditt = 'DEMO' AND tb_codrere = 9149")
+    oCld.Execute("DELETE FROM tabstab WHERE codditt = 'DEMO' AND tb_codstab = 9149")
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9149")
+  End Sub
+
+  Private Sub Chiudi(ByVal frm As Object, ByVal host As Form)
+    If Not CType(frm, Form).IsDisposed Then frm.Close()
+    host.Close()
+    host.Dispose()
+  End Sub
+
+  ''' <summary>
+  ''' The open period in the grid by cause and means of payment; "Vuota cassa" withdraws the cash,
+  ''' the save (confirmed) writes the closing: the withdrawal row takes the cash and the card
+  ''' takings, the documents and movements get the closing's number.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdSalva_ChiusuraDelPeriodoAperto_EInRechiusc()
+    Dim oCld As CLD__BASE = Dati()
+    Movimento(oCld, 914901, "V", 100D, "C")
+    Movimento(oCld, 914902, "P", 20D, "C")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECHIC, host)
+      Try
+        Dim dttChic As DataTable = frm.dttChic
+        Assert.Equal(10, dttChic.Rows.Count)
+        Assert.Equal(100D, NTSCDec(dttChic.Select("cd_causale = 'V'")(0)!cd_contanti))
+        Assert.Equal(122D, NTSCDec(dttChic.Select("cd_causale = 'D'")(0)!cd_contanti))
+        Assert.Equal(61D, NTSCDec(dttChic.Select("cd_causale = 'D'")(0)!cd_cartecredito))
+        Assert.Equal(202D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_contanti))
+        Assert.Equal(263D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_totale))
+
+        frm.cmdPreleva.PerformClick()
+        Assert.Equal(202D, NTSCDec(dttChic.Select("cd_causale = 'F'")(0)!cd_contanti))
+        Assert.Equal(0D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_contanti))
+        frm.cmdSalva.PerformClick()
+
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT cc_progr, cc_serie FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Dim lProgr As Integer = NTSCInt(dtt.Rows(0)!cc_progr)
+        Assert.Equal(2, NTSCInt(dtt.Rows(0)!cc_serie))
+        dtt = oCld.OpenRecordset("SELECT cd_contanti, cd_cartecredito, cd_totale FROM rechiuscd WHERE codditt = 'DEMO' AND cd_progr = " & lProgr & " AND cd_causale = 'F'")
+        Assert.Equal(202D, NTSCDec(dtt.Rows(0)!cd_contanti))
+        Assert.Equal(61D, NTSCDec(dtt.Rows(0)!cd_cartecredito))
+        Assert.Equal(263D, NTSCDec(dtt.Rows(0)!cd_totale))
+        Assert.Equal(2, oCld.OpenRecordset("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_progchiu = " & lProgr).Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordset("SELECT mc_progr FROM movcassa WHERE codditt = 'DEMO' AND mc_causale = 'V' AND mc_idchiusura = " & lProgr & " AND mc_codrepc = '" & PC & "'").Rows.Count)
+      Finally
+        Chiudi(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Cheques withdrawn that never came in leave a negative total: the closing is refused.</summary>
+  <Fact>
+  Public Sub CmdSalva_TotaleAssegniNegativo_NonChiude()
+    Dim oCld As CLD__BASE = Dati()
+    Movimento(oCld, 914901, "V", 100D, "C")
+    Movimento(oCld, 914902, "P", 30D, "A")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECHIC, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleChic, CLERECHIC).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Assert.Equal(-30D, NTSCDec(CType(frm.dttChic, DataTable).Select("cd_causale = 'T'")(0)!cd_assegni))
+        frm.cmdSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("non possono essere minori di 0"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_progchiu <> 0").Rows.Count)
+      Finally
+        Chiudi(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Without the opening of the cash register the window only shows past closings.</summary>
+  <Fact>
+  Public Sub Apertura_SenzaAperturaDiCassa_SoloConsultazione()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECHIC, host)
+      Try
+        Assert.True(CBool(frm.oCleChic.bNoAperturaCassa))
+        Assert.False(CBool(frm.cmdRipristina.Enabled))
+        Assert.Null(frm.dttChic)
+      Finally
+        Chiudi(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,134 @@
+Imports Xunit
+
+''' <summary>
+''' 098: the retail customers window FRMRECLIE (BNRECLIE) on CLERECLIE (481) and CLDRECLIE (480),
+''' with its dialog FRMRENUOV (the new customer's ledger and code). Its module is not in the
+''' licence, so the tests open it behind CanExecute, created and Init'ed as RunChild does next.
+''' The ledger 9098 of the company's chart (' ') is made here; an account is 9098 * 10000 + code.
+''' </summary>
+Public Class ReclieFormTest
+  Private Const MASTRO As Integer = 9098
+
+  Private Function Db() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Return oCld
+  End Function
+
+  Private Sub Prepara(ByVal oCld As CLD__BASE)
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast, codditt) VALUES (' ', " & MASTRO & ", 'C', 'Clienti retail 098', 'DEMO')")
+    For Each strPers As String In New String() {"ClieCreaAnagra", "ClieCreaAziende"}
+      oCld.Execute("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES ('DEMO', '" & strPers & "', '" & Operatore & "', -1)")
+    Next
+  End Sub
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto BETWEEN " & MASTRO * 10000 & " AND " & MASTRO * 10000 + 9999)
+    oCld.Execute("DELETE FROM tabmast WHERE tb_codpcon = ' ' AND tb_codmast = " & MASTRO)
+    oCld.Execute("DELETE FROM repers WHERE codditt = 'DEMO' AND re_opnome = '" & Operatore & "' AND re_tipo IN ('ClieCreaAnagra', 'ClieCreaAziende')")
+  End Sub
+
+  ''' <summary>
+  ''' Clicks "Nuovo" and, in the dialog FRMRENUOV that it opens, picks a company (not a private
+  ''' person), the ledger and the code nProgr and confirms.
+  ''' </summary>
+  Private Sub NuovoCliente(ByVal frm As Object, ByVal nProgr As Integer)
+    Dim tmr As New Timer With {.Interval = 200}
+    AddHandler tmr.Tick, Sub()
+                           For Each f As Form In Application.OpenForms
+                             If TypeOf f Is FRMRENUOV AndAlso f.Visible Then
+                               tmr.Stop()
+                               Dim dlg As FRMRENUOV = DirectCast(f, FRMRENUOV)
+                               dlg.opAn_privatoN.Checked = True
+                               dlg.edMastro.Text = MASTRO.ToString
+                               dlg.edMastro_Leave(dlg.edMastro, EventArgs.Empty)
+                               dlg.edProgr.Text = nProgr.ToString
+                               dlg.cmdOk_Click(dlg.cmdOk, EventArgs.Empty)
+                               Exit For
+                             End If
+                           Next
+                         End Sub
+    tmr.Start()
+    Try
+      frm.cmdNuovo_Click(frm.cmdNuovo, EventArgs.Empty)
+    Finally
+      tmr.Stop()
+      tmr.Dispose()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Nuovo_SalvaIlClienteSottoIlMastro()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host)
+      Try
+        NuovoCliente(frm, 1)
+        Assert.Equal((MASTRO * 10000 + 1).ToString, CStr(frm.edAn_conto.Text).Trim)
+        frm.edAn_descr1.NTSTextDB = "Negozio 098 srl"
+        frm.edAn_indir.NTSTextDB = "Via Roma 1"
+        frm.edAn_citta.NTSTextDB = "Milano"
+        frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1, an_indir, an_codmast, an_privato, an_tipo FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 1)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Negozio 098 srl", NTSCStr(dtt.Rows(0)!an_descr1))
+        Assert.Equal("Via Roma 1", NTSCStr(dtt.Rows(0)!an_indir))
+        Assert.Equal(MASTRO, NTSCInt(dtt.Rows(0)!an_codmast))
+        Assert.Equal("N", NTSCStr(dtt.Rows(0)!an_privato))
+        Assert.Equal("C", NTSCStr(dtt.Rows(0)!an_tipo))
+        Assert.Contains("Clienti retail 098", CStr(frm.lbXx_codmast.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub Salva_SenzaRagioneSociale_Rifiutato()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim host As Form = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host)
+      Try
+        AddHandler DirectCast(frm.oCleClie, CLERECLIE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        NuovoCliente(frm, 2)
+        frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
+        Assert.Contains(lstMsg, Function(s) s.Contains("ragione sociale"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT an_conto FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 2).Rows.Count)
+        frm.cmdRipristina_Click(Nothing, EventArgs.Empty)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub Nuovo_CodiceGiaInUso_Rifiutato()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo) VALUES ('DEMO', " & MASTRO * 10000 + 3 & ", 'Esistente 098', " & MASTRO & ", 'C')")
+    Dim host As Form = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host)
+      Try
+        AddHandler DirectCast(frm.oCleClie, CLERECLIE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        NuovoCliente(frm, 3)
+        Assert.Contains(lstMsg, Function(s) s.Contains("esiste già"))
+        Assert.False(CBool(frm.pnTop.Visible))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1 FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 3)
+        Assert.Equal("Esistente 098", NTSCStr(dtt.Rows(0)!an_descr1))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class
