@@ -204,3 +204,34 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 2, 175, 'Schede clienti/fornitori', 'BNMGSCHC', 'FRMMGSCHC', ' ', 'Schede clienti/fornitori', 'KEYMAG', 2),
        (2, 1, 2, 470, 'Schede clienti/fornitori (senza filtri estesi)', 'BNMGSCHC', 'FRMMGSCHC_F', ' ', 'Schede clienti/fornitori (senza filtri estesi)', 'KEYMAG', 2);
+
+-- 206 FRMREPUCA (the cash points of the point of sale: tabrepc; its dialog of the payment methods FRMREFILP, repcpaga) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 206;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 206, 'Punti cassa', 'BNREPUCA', 'FRMREPUCA', ' ', 'Punti cassa', 'TABREPC', 2);
+
+-- Tabelle > Produzione: the heading of the production programs (as Magazzino).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 4 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 4, 0, 'Produzione', '.', NULL, ' ', 'Produzione', ' ', 0);
+
+-- 126 FRMDBNMRP (the MRP navigation: how supplies are used and requirements met, ttallmrp; the flow drawn with NTSXXNODO) under Produzione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 4 AND mnliv3 = 126;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 4, 126, 'Navigazione MRP', 'BNDBNMRP', 'FRMDBNMRP', ' ', 'Navigazione MRP', 'TTALLMRP', 2);
+
+-- Tabelle > Vendite: the heading of the sales programs (as Magazzino).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 5, 0, 'Vendite', '.', NULL, ' ', 'Vendite', ' ', 0);
+
+-- 075 FRMVEBANC / FRMVEBANC_F (the banks, tabbanc; their dialogs FRMTECOBA, conditions by causale, condban, and 530 FRMTETASS, rates, tassi) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 IN (75, 475);
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 75, 'Banche', 'BNVEBANC', 'FRMVEBANC', ' ', 'Banche', 'TABBANC', 2),
+       (2, 1, 5, 475, 'Banche (scheda ridotta)', 'BNVEBANC', 'FRMVEBANC_F', ' ', 'Banche (scheda ridotta)', 'TABBANC', 2);
+
+-- 089 FRMVEBOTR (the stamp duty settings, tabbotr, with the registry options of the duty calculation) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 89;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 89, 'Bolli', 'BNVEBOTR', 'FRMVEBOTR', ' ', 'Bolli', 'TABBOTR', 2);

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 
 ''' <summary>
@@ -23,8 +24,8 @@ Public Class RechicFormTest
   End Function
 
   Private Sub Documento(ByVal oCld As CLD__BASE, ByVal lNum As Integer, ByVal strTipo As String, ByVal dTot As Decimal, ByVal dPagato As Decimal, ByVal dResto As Decimal, ByVal nCodpaga As Integer)
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_pagato, tm_resto, tm_codpaga) VALUES ('DEMO', '" &
-                 strTipo & "', 2026, 'Y', " & lNum & ", " & CDataSQL(Today) & ", " & CDblSQL(dTot) & ", " & CDblSQL(dPagato) & ", " & CDblSQL(dResto) & ", " & nCodpaga & ")")
+    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_pagato, tm_resto, tm_codpaga, tm_codiva_1, tm_imponib_1, tm_imposta_1) VALUES ('DEMO', '" &
+                 strTipo & "', 2026, 'Y', " & lNum & ", " & CDataSQL(Today) & ", " & CDblSQL(dTot) & ", " & CDblSQL(dPagato) & ", " & CDblSQL(dResto) & ", " & nCodpaga & ", 9149, " & CDblSQL(dTot / 1.22D) & ", " & CDblSQL(dTot - dTot / 1.22D) & ")")
     oCld.Execute("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_codrepc, tm_progchiu, tm_flscontr) VALUES ('DEMO', '" & strTipo & "', 2026, 'Y', " & lNum & ", '" & PC & "', 0, 'S')")
   End Sub
 
@@ -56,12 +57,20 @@ Public Class RechicFormTest
 
   ''' <summary>
   ''' The open period in the grid by cause and means of payment; "Vuota cassa" withdraws the cash,
-  ''' the save (confirmed) writes the closing: the withdrawal row takes the cash and the card
-  ''' takings, the documents and movements get the closing's number.
+  ''' Stampa saves the closing (confirmed) and prints it: the withdrawal row takes the cash and the
+  ''' card takings, the documents and movements get the closing's number, the receipts' takings
+  ''' go to the print of the data for posting them.
   ''' </summary>
   <Fact>
-  Public Sub CmdSalva_ChiusuraDelPeriodoAperto_EInRechiusc()
+  Public Sub CmdStampa_ChiusuraDelPeriodoAperto_EInRechiusc()
     Dim oCld As CLD__BASE = Dati()
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    For Each strFile As String In New String() {"BSRECHIC.RPT", "BSRECHI1.RPT"}
+      File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", strFile), Path.Combine(strRpt, strFile), True)
+    Next
+    Dim strPrint As String = Path.Combine(strRpt, "Print")
+    If Directory.Exists(strPrint) Then Directory.Delete(strPrint, True)
     Movimento(oCld, 914901, "V", 100D, "C")
     Movimento(oCld, 914902, "P", 20D, "C")
     Dim host As Form = Nothing
@@ -76,10 +85,15 @@ Public Class RechicFormTest
         Assert.Equal(202D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_contanti))
         Assert.Equal(263D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_totale))
 
+        ' The VAT summary of the period's documents, in the dialog FRMRECIVA.
+        Using dlg As New SuDialogo("FRMRECIVA", Sub(f) Assert.Equal(183D, NTSCDec(CType(f.dttIva, DataTable).Select("ci_codiva = 9149")(0)!ci_totdoc)))
+          frm.cmdCastelletti.PerformClick()
+        End Using
+
         frm.cmdPreleva.PerformClick()
         Assert.Equal(202D, NTSCDec(dttChic.Select("cd_causale = 'F'")(0)!cd_contanti))
         Assert.Equal(0D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_contanti))
-        frm.cmdSalva.PerformClick()
+        frm.cmdStampa.PerformClick()
 
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT cc_progr, cc_serie FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'")
         Assert.Equal(1, dtt.Rows.Count)
@@ -91,6 +105,10 @@ Public Class RechicFormTest
         Assert.Equal(263D, NTSCDec(dtt.Rows(0)!cd_totale))
         Assert.Equal(2, oCld.OpenRecordset("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_progchiu = " & lProgr).Rows.Count)
         Assert.Equal(1, oCld.OpenRecordset("SELECT mc_progr FROM movcassa WHERE codditt = 'DEMO' AND mc_causale = 'V' AND mc_idchiusura = " & lProgr & " AND mc_codrepc = '" & PC & "'").Rows.Count)
+        Dim strChiusura As String = File.ReadAllText(Directory.GetFiles(strPrint, "BSRECHIC*").Single)
+        Assert.Contains("Rows of rechiusc: 10", strChiusura)
+        Dim strCorr As String = File.ReadAllText(Directory.GetFiles(strPrint, "BSRECHI1*").Single)
+        Assert.Contains("TOTALECONTANTI = 122", strCorr)
       Finally
         Chiudi(frm, host)
         Pulisci(oCld)
@@ -122,21 +140,82 @@ Public Class RechicFormTest
     End Using
   End Sub
 
-  ''' <summary>Without the opening of the cash register the window only shows past closings.</summary>
+  ''' <summary>A past closing of the cash point (header and its withdrawal and total rows).</summary>
+  Private Sub Chiusura(ByVal oCld As CLD__BASE, ByVal lProgr As Integer, ByVal dContanti As Decimal)
+    oCld.Execute("INSERT INTO rechiusc (codditt, cc_progr, cc_codrepc, cc_dachiu, cc_orachiu, cc_codvaluta1) VALUES ('DEMO', " & lProgr & ", '" & PC & "', " & CDataSQL(Today) & ", " & (lProgr Mod 100) * 100 & ", 0)")
+    oCld.Execute("INSERT INTO rechiuscd (codditt, cd_progr, cd_riga, cd_causale, cd_contanti, cd_totale) VALUES ('DEMO', " & lProgr & ", 1, 'F', 100, 100), ('DEMO', " & lProgr & ", 2, 'T', " & CDblSQL(dContanti) & ", " & CDblSQL(dContanti) & ")")
+  End Sub
+
+  ''' <summary>
+  ''' Without the opening of the cash register the window only shows past closings, the latest first;
+  ''' Apri picks another in its dialog FRMREAPRC.
+  ''' </summary>
   <Fact>
   Public Sub Apertura_SenzaAperturaDiCassa_SoloConsultazione()
     Dim oCld As CLD__BASE = Dati()
+    Chiusura(oCld, 914901, 40D)
+    Chiusura(oCld, 914902, 50D)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMRECHIC, host)
       Try
         Assert.True(CBool(frm.oCleChic.bNoAperturaCassa))
         Assert.False(CBool(frm.cmdRipristina.Enabled))
-        Assert.Null(frm.dttChic)
+        Assert.Equal(50D, NTSCDec(CType(frm.dttChic, DataTable).Select("cd_causale = 'T'")(0)!cd_contanti))
+        Using dlg As New SuDialogo("FRMREAPRC", Sub(f)
+                                                  Assert.Equal(2, CType(f.dttZoom, DataTable).Rows.Count)
+                                                  f.cmdGiu.PerformClick()
+                                                  f.cmdOk.PerformClick()
+                                                End Sub)
+          frm.cmdApri.PerformClick()
+        End Using
+        Assert.Equal(914901, NTSCInt(frm.oCleChic.lChiusura))
+        Assert.Equal(40D, NTSCDec(CType(frm.dttChic, DataTable).Select("cd_causale = 'T'")(0)!cd_contanti))
       Finally
         Chiudi(frm, host)
         Pulisci(oCld)
       End Try
     End Using
   End Sub
+
+  ''' <summary>Runs azione on the dialog strClasse when it opens (modal, from the window under test), then closes it.</summary>
+  Private Class SuDialogo
+    Implements IDisposable
+    Private WithEvents tmr As New Timer
+    Private ReadOnly strClasse As String
+    Private ReadOnly azione As Action(Of Object)
+    Public bAperto As Boolean = False
+    Public exAzione As Exception
+
+    Public Sub New(ByVal strNome As String, ByVal a As Action(Of Object))
+      strClasse = strNome
+      azione = a
+      tmr.Interval = 150
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim frm As Form = Nothing
+      For Each f As Form In Application.OpenForms
+        If f.GetType.Name = strClasse AndAlso f.Visible Then frm = f
+      Next
+      If frm Is Nothing Then Return
+      tmr.Stop()
+      bAperto = True
+      Try
+        azione(frm)
+      Catch ex As Exception
+        exAzione = ex
+      Finally
+        If frm.Visible Then frm.Close()
+      End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+      Assert.True(bAperto, strClasse & " non aperta")
+      If exAzione IsNot Nothing Then Throw New Exception(strClasse & ": " & exAzione.Message, exAzione)
+    End Sub
+  End Class
 End Class

@@ -2,8 +2,9 @@ Imports Xunit
 
 ''' <summary>
 ''' 098: the retail customers window FRMRECLIE (BNRECLIE) on CLERECLIE (481) and CLDRECLIE (480),
-''' with its dialog FRMRENUOV (the new customer's ledger and code). Its module is not in the
-''' licence, so the tests open it behind CanExecute, created and Init'ed as RunChild does next.
+''' with its dialogs FRMRENUOV (the new customer's ledger and code), FRMRESTRU (the tools menu)
+''' and 482 FRM__DESG (the other addresses). Its module is not in the licence, so the tests open
+''' it behind CanExecute, created and Init'ed as RunChild does next.
 ''' The ledger 9098 of the company's chart (' ') is made here; an account is 9098 * 10000 + code.
 ''' </summary>
 Public Class ReclieFormTest
@@ -127,6 +128,93 @@ Public Class ReclieFormTest
         Assert.Equal("Esistente 098", NTSCStr(dtt.Rows(0)!an_descr1))
       Finally
         ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+  <Fact>
+  Public Sub Strumenti_CalcolaCodiceFiscale_ESalva()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim lConto As Integer = MASTRO * 10000 + 4
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_cognome, an_nome, an_sesso, an_datnasc, an_codcomn)" & _
+                 " VALUES ('DEMO', " & lConto & ", 'Rossi Mario', " & MASTRO & ", 'C', 'S', 'Rossi', 'Mario', 'M', '1980-01-01', 'H501')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host, New CLE__CLDP With {.strParam = "APRI;C;" & lConto})
+      Dim tmr As New Timer With {.Interval = 200}
+      Try
+        ' The window's first activation opens the account of the call parameters.
+        frm.FRMRECLIE_ActivatedFirst(frm, EventArgs.Empty)
+        Assert.Equal("Rossi", CStr(frm.edAn_cognome.Text).Trim)
+        ' The tools menu (FRMRESTRU) opens while the pointer stays on its button; its
+        ' "Calcola codice fiscale" runs the screen's cmdCalcolaCodFisc.
+        Cursor.Position = frm.cmdStrumenti.PointToScreen(New Point(5, 5))
+        Application.DoEvents()
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If TypeOf f Is FRMRESTRU AndAlso f.Visible Then
+                                   tmr.Stop()
+                                   Dim dlg As FRMRESTRU = DirectCast(f, FRMRESTRU)
+                                   dlg.BUTTON_Click(dlg.cmdCalcolaCodFisc, EventArgs.Empty)
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        tmr.Start()
+        frm.cmdStrumenti_Click(frm.cmdStrumenti, EventArgs.Empty)
+        Assert.Equal("RSSMRA80A01H501U", CStr(frm.edAn_codfis.Text))
+        frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_codfis FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & lConto)
+        Assert.Equal("RSSMRA80A01H501U", NTSCStr(dtt.Rows(0)!an_codfis))
+      Finally
+        tmr.Stop()
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+  <Fact>
+  Public Sub AltriIndirizzi_NuovaDestinazione_Salvata()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim lConto As Integer = MASTRO * 10000 + 5
+    oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto)
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato) VALUES ('DEMO', " & lConto & ", 'Negozio 098', " & MASTRO & ", 'C', 'N')")
+    oCld.Execute("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES ('DEMO', " & lConto & ", 1, 'Sede')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host, New CLE__CLDP With {.strParam = "APRI;C;" & lConto})
+      Dim tmr As New Timer With {.Interval = 200}
+      Try
+        frm.FRMRECLIE_ActivatedFirst(frm, EventArgs.Empty)
+        ' "Altri indirizzi" of the tools menu: the dialog FRM__DESG adds the next address.
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If TypeOf f Is FRM__DESG AndAlso f.Visible Then
+                                   tmr.Stop()
+                                   Dim dlg As FRM__DESG = DirectCast(f, FRM__DESG)
+                                   dlg.tlbNuovo_Click(dlg.tlbNuovo, EventArgs.Empty)
+                                   DirectCast(dlg.dcDest.Current, DataRowView)("dd_nomdest") = "Magazzino 098"
+                                   dlg.tlbEsci_Click(dlg.tlbEsci, EventArgs.Empty)
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        tmr.Start()
+        frm.cmdDestDiv()
+        frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT dd_coddest, dd_nomdest FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto & " ORDER BY dd_coddest")
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal("Sede", NTSCStr(dtt.Rows(0)!dd_nomdest))
+        Assert.Equal(2, NTSCInt(dtt.Rows(1)!dd_coddest))
+        Assert.Equal("Magazzino 098", NTSCStr(dtt.Rows(1)!dd_nomdest))
+      Finally
+        tmr.Stop()
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto)
         Pulisci(oCld)
       End Try
     End Using

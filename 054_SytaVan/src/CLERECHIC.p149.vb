@@ -47,6 +47,8 @@ Partial Public Class CLERECHIC
             dtrTesta!codditt = strDittaCorrente
             dtrTesta!cc_progr = 0
             dtrTesta!cc_codrepc = strPc
+            dtrTesta!cc_dachiu = Today
+            dtrTesta!cc_opnome = oApp.User.Nome
             For j = 1 To 5
                 dtrTesta("cc_codvaluta" & j) = 0
             Next

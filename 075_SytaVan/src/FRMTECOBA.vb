@@ -11,7 +11,7 @@ Partial Public Class FRMTECOBA
     Public dsCoba As New DataSet
     Public dcCoba As New BindingSource
     '
-    Public Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional ByVal Ditta As String = "", Optional ByRef SharedControls As SytaVan.CLE__EVNT = Nothing) As Boolean
+    Public Function Init(ByRef Menu As CLE__MENU, Optional ByRef Param As CLE__CLDP = Nothing, Optional ByVal Ditta As String = "", Optional ByRef SharedControls As SytaVan.CLE__EVNT = Nothing) As Boolean
         oMenu = Menu
         oApp = oMenu.App
         oCallParams = Param

@@ -197,17 +197,17 @@ Partial Public Class FRMVEBANC
         '
         'frmPopup
         '
-        DirectCast(Me.frmPopup, DevExpress.XtraEditors.XtraForm).Appearance.BackColor = System.Drawing.Color.Red
-        DirectCast(Me.frmPopup, DevExpress.XtraEditors.XtraForm).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
-        DirectCast(Me.frmPopup, DevExpress.XtraEditors.XtraForm).Appearance.Options.UseBackColor = True
-        DirectCast(Me.frmPopup, DevExpress.XtraEditors.XtraForm).Appearance.Options.UseImage = True
+        DirectCast(Me.frmPopup, DevExpress.XtraEditors.PanelControl).Appearance.BackColor = System.Drawing.Color.Red
+        DirectCast(Me.frmPopup, DevExpress.XtraEditors.PanelControl).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
+        DirectCast(Me.frmPopup, DevExpress.XtraEditors.PanelControl).Appearance.Options.UseBackColor = True
+        DirectCast(Me.frmPopup, DevExpress.XtraEditors.PanelControl).Appearance.Options.UseImage = True
         '
         'frmAuto
         '
-        DirectCast(Me.frmAuto, DevExpress.XtraEditors.XtraForm).Appearance.BackColor = System.Drawing.Color.Black
-        DirectCast(Me.frmAuto, DevExpress.XtraEditors.XtraForm).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
-        DirectCast(Me.frmAuto, DevExpress.XtraEditors.XtraForm).Appearance.Options.UseBackColor = True
-        DirectCast(Me.frmAuto, DevExpress.XtraEditors.XtraForm).Appearance.Options.UseImage = True
+        DirectCast(Me.frmAuto, DevExpress.XtraEditors.PanelControl).Appearance.BackColor = System.Drawing.Color.Black
+        DirectCast(Me.frmAuto, DevExpress.XtraEditors.PanelControl).Appearance.GradientMode = System.Drawing.Drawing2D.LinearGradientMode.Vertical
+        DirectCast(Me.frmAuto, DevExpress.XtraEditors.PanelControl).Appearance.Options.UseBackColor = True
+        DirectCast(Me.frmAuto, DevExpress.XtraEditors.PanelControl).Appearance.Options.UseImage = True
         '
         'edTb_codbanc
         '

@@ -198,7 +198,7 @@ Partial Public Class FRMVEBANC
 			dcBanc.MoveLast()
 			edTb_codbanc.Enabled = True
 			edTb_codbanc.Focus()
-			GctlApplicaDefaultValue()
+			GctlApplicaDefaultValue(False)
 			ColoraCampoAbiCab()
 		Catch ex As Exception
 			Dim strMsgErr As String = GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)

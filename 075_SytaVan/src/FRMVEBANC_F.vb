@@ -125,7 +125,7 @@ Partial Public Class FRMVEBANC_F
         ' The handler is attached before oCleBanc.Init, so events raised during the entity's Init
         ' already reach this form.
         AddHandler oCleBanc.RemoteEvent, AddressOf Me.GestisciEventiEntity
-        If Not oCleBanc.Init(oApp, NTSScript, oMenu.oCleComm, , bRemoting, strRemoteServer, strRemotePort) Then
+        If Not oCleBanc.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then
             Init = False
             Exit Function
         End If
@@ -180,7 +180,7 @@ Partial Public Class FRMVEBANC_F
                 ' Only the first five characters are compared. A new record is not added if the
                 ' only row is already a pending Added row, which LeggiDatiDitta creates when the
                 ' table is empty.
-                If Left(oCallParams.strParam, 5) = "NUOV;" Then
+                If Microsoft.VisualBasic.Left(oCallParams.strParam, 5) = "NUOV;" Then
                     If Not (dsBanc.Tables("TABBANC").Rows.Count = 1 And dsBanc.Tables("TABBANC").Rows(0).RowState = DataRowState.Added) Then
                         tlbNuovo_ItemClick(Me, Nothing)
                     End If
@@ -345,7 +345,7 @@ Partial Public Class FRMVEBANC_F
         Dim ModDitCGE As Boolean = False
 
         Try
-            DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BNVEBANC", , Moduli, ModuliExt, ModuliSup, ModuliSupExt, ModuliPtn, ModuliPtnExt, ModDitCG, ModDitCGE)
+            DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BNVEBANC", "", Moduli, ModuliExt, ModuliSup, ModuliSupExt, ModuliPtn, ModuliPtnExt, ModDitCG, ModDitCGE)
 
             If DittaCorrente = "" Then
                 Me.Close()
@@ -409,7 +409,7 @@ Partial Public Class FRMVEBANC_F
                 If r = DialogResult.Cancel Then Salva = False : Exit Function
 
                 If r = DialogResult.Yes Then
-                    If Not oCleBanc.Salva Then Salva = False : Exit Function
+                    If Not oCleBanc.Salva(False) Then Salva = False : Exit Function
                     If dsBanc.Tables("TABBANC").Rows.Count > 0 Then
                         Me.edTb_codbanc.Enabled = False
                     End If

@@ -133,8 +133,8 @@ Partial Public Class FRMRECLIE
     Me.pnTop.Controls.Add(Me.lbXx_codmast)
     Me.lbAn_descr1.Name = "lbAn_descr1"
     Me.lbAn_descr1.Location = New System.Drawing.Point(8, 37)
-    Me.lbAn_descr1.Size = New System.Drawing.Size(60, 17)
-    Me.lbAn_descr1.Text = "Rag. sociale"
+    Me.lbAn_descr1.Size = New System.Drawing.Size(62, 17)
+    Me.lbAn_descr1.Text = "Rag. soc."
     Me.pnTop.Controls.Add(Me.lbAn_descr1)
     Me.edAn_descr1.Name = "edAn_descr1"
     Me.edAn_descr1.Location = New System.Drawing.Point(72, 34)

@@ -236,7 +236,7 @@ Partial Public Class FRMORHLMO
             If grvHlmo.RowCount > 0 Then grHlmo.Focus()
             ' Called with Nothing as event arguments to refresh whatever depends on the focused
             ' row, so that handler must accept a Nothing e.
-            grvHlmo_SOLNONEXFocusedRowChanged(grvHlmo, Nothing)
+            grvHlmo_NTSFocusedRowChanged(grvHlmo, Nothing)
         Catch ex As Exception
             Dim strMsg As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally

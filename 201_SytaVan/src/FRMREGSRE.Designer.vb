@@ -27,8 +27,8 @@ Partial Public Class FRMREGSRE
     Public dttTaglie As DataTable
     Public strRecent As String
     Public bSkipValidation As Boolean
-    Public dcTesta As BindingSource
-    Public dcCorpo As BindingSource
+    Public dcTesta As New BindingSource
+    Public dcCorpo As New BindingSource
     Public ptMouseRichTextBox As System.Drawing.Point
 #End Region
 

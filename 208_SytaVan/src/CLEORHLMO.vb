@@ -643,7 +643,7 @@ Public Class CLEORHLMO
     Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
         ' Errors here are always rethrown, whatever GestErrorCallThrow returns.
         Try
-            Return ocldBase.IsDocRetail(strDitta, strTipork, nAnno, strSerie, lNumdoc)
+            Return oCldHlmo.IsDocRetail(strDitta, strTipork, nAnno, strSerie, lNumdoc)
 
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, , oApp.InfoError))
@@ -653,7 +653,7 @@ Public Class CLEORHLMO
 
     Public Overridable Function IsDocRetailNew(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
         Try
-            Return ocldBase.IsDocRetailNew(strDitta, strTipork, nAnno, strSerie, lNumdoc)
+            Return oCldHlmo.IsDocRetailNew(strDitta, strTipork, nAnno, strSerie, lNumdoc)
 
         Catch Err As Exception
             Throw New NTSException(GestError(Err, Me, , oApp.InfoError))

@@ -232,7 +232,7 @@ Inherits CLE__BASN
 
             ' nRow indexes the rows matching strFilter in Select's order, not the table's order.
             ' Any exception, such as an index out of range, is swallowed and False is returned.
-            dsShared.Tables("TABBANC").Select(strFilter).Item(nRow).RejectChanges()
+            dsShared.Tables("TABBANC").Select(strFilter)(nRow).RejectChanges()
             bHasChanges = False
 
             Return True
@@ -759,7 +759,7 @@ Inherits CLE__BASN
 
         Try
 
-            dsCobaShared.Tables("CONDBAN").Select(strFilter).Item(nRow).RejectChanges()
+            dsCobaShared.Tables("CONDBAN").Select(strFilter)(nRow).RejectChanges()
             bCobaHasChanges = False
 
             Return True
@@ -1130,7 +1130,7 @@ Inherits CLE__BASN
 
         Try
 
-            dsTassShared.Tables("TASSI").Select(strFilter).Item(nRow).RejectChanges()
+            dsTassShared.Tables("TASSI").Select(strFilter)(nRow).RejectChanges()
             bTassHasChanges = False
 
             Return True

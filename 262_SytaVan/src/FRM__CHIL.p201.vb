@@ -17,9 +17,14 @@ Partial Public Class FRM__CHIL
         For Each c As String In {"ui_ctrltype", "ui_ctrlname", "ui_gridcol", "ui_comboitem", "ui_nomprop", "ui_valprop", "ui_usascript", "ui_script", "ui_parent"}
           dtt.Columns.Add(c, GetType(String))
         Next
+        Dim lstCol As New List(Of String)
         For Each col As DevExpress.XtraGrid.Columns.GridColumn In grv.Columns
-          dtt.Rows.Add("GRID", grv.Name, col.Name.ToLower, " ", "F2WIDTH", col.Width.ToString, "N", " ", " ")
+          Dim strCol As String = If(col.Name <> "", col.Name, col.FieldName).ToLower
+          If strCol = "" OrElse lstCol.Contains(strCol) Then Continue For
+          lstCol.Add(strCol)
+          dtt.Rows.Add("GRID", grv.Name, strCol, " ", "F2WIDTH", col.Width.ToString, "N", " ", " ")
         Next
+        If dtt.Rows.Count = 0 Then Continue For
         oMenu.oCldMenu.GctlSaveConfigGrid(dtt, GctlChild, Me.Name, GctlTipoDoc, " ")
       Next
       Return True

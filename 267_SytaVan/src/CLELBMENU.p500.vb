@@ -82,9 +82,11 @@ Partial Public Class CLELBMENU
     Return True
   End Function
 
-  ''' <summary>The document models that model strModello takes up ("" : none).</summary>
-  Public Overridable Function ListaModelliCheSonoEvasiDaModello(ByVal strDitta As String, ByVal strModello As String) As String
-    Return ""
+  ''' <summary>The document models that model strModello takes up (column modello; no model chains here: none).</summary>
+  Public Overridable Function ListaModelliCheSonoEvasiDaModello(ByVal strDitta As String, ByVal strModello As String) As DataTable
+    Dim dtt As New DataTable("MODELLI")
+    dtt.Columns.Add("modello", GetType(String))
+    Return dtt
   End Function
 
   ''' <summary>An empty alert table: codditt, strMsg.</summary>

@@ -340,14 +340,18 @@ Public Class CLDRECHIC
     End Function
 
     ''' <summary>
-    ''' The receipts (tm_tipork 'C') of closing lChiusura of strPc dated from dtDa: their number
-    ''' (xx_numdoc) and total (xx_totale).
+    ''' The takings of the receipts (tm_tipork 'C') of closing lChiusura of strPc dated from dtDa, by
+    ''' means of payment as the closing's print reads them (xx_tipo the ECR type of the payment,
+    ''' tabpaga.tb_tipincecr, blank as cash; xx_importo paid less change, plus the second payment).
     ''' </summary>
     Public Overridable Function GetTotaleCorrispettivi(ByVal strDitta As String, ByVal strPc As String, ByVal dtDa As Date, ByVal lChiusura As Integer, ByRef dttOut As DataTable) As Boolean
         Dim strSQL As String = ""
         Try
-            strSQL = "SELECT COUNT(*) AS xx_numdoc, COALESCE(SUM(testmag.tm_totdoc), 0) AS xx_totale" & FromDocumenti() & _
-                     " AND testmag.tm_tipork = 'C' AND testmag.tm_datdoc >= @p3"
+            strSQL = "SELECT COALESCE(NULLIF(TRIM(tabpaga.tb_tipincecr), ''), 'C') AS xx_tipo, SUM(p.xx_importo) AS xx_importo FROM (" & _
+                     "SELECT testmag.tm_codpaga AS xx_codpaga, COALESCE(testmag.tm_pagato, 0) - COALESCE(testmag.tm_resto, 0) AS xx_importo" & FromDocumenti() & _
+                     " AND testmag.tm_tipork = 'C' AND testmag.tm_datdoc >= @p3 UNION ALL SELECT testmag.tm_codpaga2, COALESCE(testmag.tm_pagato2, 0)" & FromDocumenti() & _
+                     " AND testmag.tm_tipork = 'C' AND testmag.tm_datdoc >= @p3) p LEFT JOIN tabpaga ON tabpaga.tb_codpaga = p.xx_codpaga" & _
+                     " GROUP BY COALESCE(NULLIF(TRIM(tabpaga.tb_tipincecr), ''), 'C')"
             dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, NTSCStr(strPc), lChiusura, dtDa.Date)
             Return True
         Catch ex As Exception

@@ -82,9 +82,9 @@ Partial Public Class CLEREGSRE
     ''' <summary>The promotions in force today for this department (TABREPR) into dttPromo.</summary>
     Public Overridable Sub CaricaPromozioni()
         Try
-            Dim strRep As String = If(dttReparto.Rows.Count > 0, NTSCStr(dttReparto.Rows(0)!tb_codrere), "")
+            Dim nRep As Integer = If(dttReparto.Rows.Count > 0, NTSCInt(dttReparto.Rows(0)!tb_codrere), 0)
             dttPromo = ocldBase.OpenRecordsetPar("SELECT * FROM tabrepr WHERE codditt = @p0 AND (tb_datini IS NULL OR tb_datini <= @p1) AND (tb_datfin IS NULL OR tb_datfin >= @p1)" & _
-                                                 " AND (tb_codrere = @p2 OR tb_codrere IS NULL OR tb_codrere = '') ORDER BY tb_codrepr", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, Date.Today, strRep)
+                                                 " AND (tb_codrere = @p2 OR tb_codrere IS NULL OR tb_codrere = 0) ORDER BY tb_codrepr", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, Date.Today, nRep)
         Catch ex As Exception
             Errore(ex)
         End Try

@@ -19,6 +19,7 @@ Partial Public Class CLEREGSRE
             dttEc.Clear()
             dttEt.Clear()
             dttEc.AcceptChanges()
+            dsShared.Tables("REPRATRESI").Clear()
             Dim dr As DataRow = dttEt.NewRow
             dr!et_numcom = oCldGsre.ProssimoNumCom(strDittaCorrente)
             dr!et_tipork = Opzione("TipoRkComanda", "C")
@@ -177,7 +178,6 @@ Partial Public Class CLEREGSRE
             dr!ec_desint = NTSCStr(drA!ar_desint)
             dr!ec_unmis = NTSCStr(drA!ar_unmis)
             dr!ec_ump = NTSCStr(drA!ar_unmis)
-            dr!ec_umprz = NTSCStr(drA!ar_unmis)
             dr!ec_codiva = NTSCInt(drA!ar_codiva)
             dr!xxo_aliq = NTSCDec(drA!xx_aliq)
             dr!ec_magaz = NTSCInt(drE!et_magaz)
@@ -545,13 +545,25 @@ Partial Public Class CLEREGSRE
             Next
             Dim lNumCom As Integer = If(strTipo = "C" AndAlso Not bNew, NTSCInt(drE!et_numcom), 0)
             If Not oCldGsre.ScriviDocumento(dT, lst, strDittaCorrente, lNumCom, bModifica) Then Return False
-            ' The payment into the cash movements of this cash point.
+            ' The return practice of the order goes with the document's key.
+            Dim dttPr As DataTable = dsShared.Tables("REPRATRESI")
+            If dttPr.Rows.Count > 0 AndAlso dttPr.Rows(0).RowState <> DataRowState.Deleted Then
+                Dim drP As DataRow = dttPr.Rows(0)
+                drP!codditt = strDittaCorrente : drP!pr_tipork = strTipork : drP!pr_anno = nAnno : drP!pr_serie = strSerie : drP!pr_numdoc = lNumdoc
+                Dim dP As New Dictionary(Of String, Object)
+                For Each col As DataColumn In dttPr.Columns
+                    dP(col.ColumnName) = drP(col)
+                Next
+                oCldGsre.Inserisci("repratresi", dP)
+                dttPr.AcceptChanges()
+            End If
+            ' The payment into the cash movements of this cash point (causale A, cash collected).
             Dim dIncasso As Decimal = NTSCDec(drE!et_pagato) + NTSCDec(drE!et_pagato2) - NTSCDec(drE!et_resto)
             If dIncasso <> 0 Then
                 Dim dM As New Dictionary(Of String, Object)
                 dM("codditt") = strDittaCorrente
                 dM("mc_progr") = oCldGsre.ProssimoProgrCassa(strDittaCorrente)
-                dM("mc_causale") = "V"
+                dM("mc_causale") = "A"
                 dM("mc_codrepc") = NTSCStr(drE!et_codrepc)
                 dM("mc_datmov") = Date.Today
                 dM("mc_datreg") = Date.Now

@@ -20,9 +20,9 @@ Public Class CLEREGSRE
     Private Shared ReadOnly TESTAXX_I As String() = {}
     Private Shared ReadOnly TESTAXX_D As String() = {"xx_dapagare", "xx_totimpon", "xx_totiva", "xx_calcqtatot", "xx_calcresitot"}
     Private Shared ReadOnly TESTAXX_T As String() = {}
-    Private Shared ReadOnly CORPO_S As String() = {"ec_codart", "ec_descr", "ec_desint", "ec_unmis", "ec_ump", "ec_umprz", "ec_note", "ec_matric", "ec_lotto", "ec_ubicaz", "ec_tiporiga", "ec_tctaglia", "ec_flprznet", "ec_flevas", "ec_stasino", "ec_ortipo", "ec_orserie", "ec_opnome", "ec_codrepc", "ec_codcfam", "ec_actipo", "ec_flkit", "ec_flstat", "ec_codnomc", "ec_flprzmod", "ec_flprov1mod", "ec_flprov2mod", "ec_nmatric", "ec_codrepr1", "ec_codrepr1out", "ec_flsc1mod", "ec_codrepr2", "ec_codrepr2out", "ec_flsc2mod", "ec_codrepr3", "ec_codrepr3out", "ec_flsc3mod", "ec_codrepr4", "ec_codrepr4out", "ec_flsc4mod", "ec_codrepr5", "ec_codrepr5out", "ec_flsc5mod", "ec_codrepr6", "ec_codrepr6out", "ec_flsc6mod"}
+    Private Shared ReadOnly CORPO_S As String() = {"ec_codart", "ec_salcon", "ec_descr", "ec_desint", "ec_unmis", "ec_ump", "ec_umprz", "ec_note", "ec_matric", "ec_lotto", "ec_ubicaz", "ec_tiporiga", "ec_tctaglia", "ec_flprznet", "ec_flevas", "ec_stasino", "ec_ortipo", "ec_orserie", "ec_opnome", "ec_codrepc", "ec_codcfam", "ec_actipo", "ec_flkit", "ec_flstat", "ec_codnomc", "ec_flprzmod", "ec_flprov1mod", "ec_flprov2mod", "ec_nmatric", "ec_codrepr1", "ec_codrepr1out", "ec_flsc1mod", "ec_codrepr2", "ec_codrepr2out", "ec_flsc2mod", "ec_codrepr3", "ec_codrepr3out", "ec_flsc3mod", "ec_codrepr4", "ec_codrepr4out", "ec_flsc4mod", "ec_codrepr5", "ec_codrepr5out", "ec_flsc5mod", "ec_codrepr6", "ec_codrepr6out", "ec_flsc6mod"}
     Private Shared ReadOnly CORPO_I As String() = {"ec_riga", "ec_magaz", "ec_magaz2", "ec_fase", "ec_commeca", "ec_subcommeca", "ec_codiva", "ec_causale", "ec_causale2", "ec_tcindtagl", "ec_controp", "ec_codtpro", "ec_ornum", "ec_oranno", "ec_orriga", "ec_coddivi", "ec_codclie", "ec_codcena", "ec_ktriga", "ec_contocontr"}
-    Private Shared ReadOnly CORPO_D As String() = {"ec_quant", "ec_prezzo", "ec_preziva", "ec_valore", "ec_prelist", "ec_scontv", "ec_scontp", "ec_provv", "ec_provv2", "ec_vprovv", "ec_vprovv2", "ec_perqta", "ec_colli", "ec_quaeva", "ec_qtap", "ec_przp", "ec_przpiva", "ec_coleva", "ec_valstat", "ec_misura1", "ec_misura2", "ec_misura3", "ec_massakg", "ec_massaum2", "ec_percvst", "ec_qtadisimp", "ec_valdisimp", "ec_coldisimp", "ec_salcon", "ec_proorig", "ec_scont1", "ec_scont2", "ec_scont3", "ec_scont4", "ec_scont5", "ec_scont6"}
+    Private Shared ReadOnly CORPO_D As String() = {"ec_quant", "ec_prezzo", "ec_preziva", "ec_valore", "ec_prelist", "ec_scontv", "ec_scontp", "ec_provv", "ec_provv2", "ec_vprovv", "ec_vprovv2", "ec_perqta", "ec_colli", "ec_quaeva", "ec_qtap", "ec_przp", "ec_przpiva", "ec_coleva", "ec_valstat", "ec_misura1", "ec_misura2", "ec_misura3", "ec_massakg", "ec_massaum2", "ec_percvst", "ec_qtadisimp", "ec_valdisimp", "ec_coldisimp", "ec_proorig", "ec_scont1", "ec_scont2", "ec_scont3", "ec_scont4", "ec_scont5", "ec_scont6"}
     Private Shared ReadOnly CORPO_T As String() = {"ec_datini", "ec_datfin"}
     Private Shared ReadOnly CORPOXX_S As String() = {"xxo_art62", "xxo_causale", "xxo_causale2", "xxo_codcfam", "xxo_coddivi", "xxo_codiva", "xxo_codtpro", "xxo_commeca", "xxo_fase", "xxo_lottox", "xxo_magaz", "xxo_magaz2", "xxo_gift", "xxo_reso", "xxo_gescomm", "xxo_gesfasi", "xxo_geslotti", "xxo_gestmatr", "xxo_gesubic", "xxo_bnew", "xxo_listpromo", "xxo_controp", "xxo_codcena", "xxo_codclie"}
     Private Shared ReadOnly CORPOXX_I As String() = {"xxo_comanda"}
@@ -156,6 +156,11 @@ Public Class CLEREGSRE
         dsGsre = New DataSet("GSRE")
         dsGsre.Tables.Add(dttEt)
         dsGsre.Tables.Add(dttEc)
+        ' The return practice of the order (one row at most), in the shared DataSet as the totals screen binds it.
+        dsShared = New DataSet("SHARED")
+        Dim dttPr As DataTable = oCldGsre.StrutturaTabella("repratresi")
+        dttPr.TableName = "REPRATRESI"
+        dsShared.Tables.Add(dttPr)
         dttOmaggi = New DataTable("OMAGGI")
         AggiungiColonne(dttOmaggi, {"ec_codart", "ec_descr", "ec_unmis", "xx_codrepr"}, {}, {"ec_quant"}, {})
     End Sub

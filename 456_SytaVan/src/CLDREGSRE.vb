@@ -10,19 +10,19 @@ Public Class CLDREGSRE
 #Region " Comande "
     ''' <summary>The next order number of the company (the highest in TESTCOM plus one).</summary>
     Public Overridable Function ProssimoNumCom(ByVal strDitta As String) As Integer
-        Dim dtt As DataTable = OpenRecordsetPar("SELECT MAX(CAST(tc_numcom AS INTEGER)) AS maxnum FROM testcom WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
+        Dim dtt As DataTable = OpenRecordsetPar("SELECT MAX(tc_numcom) AS maxnum FROM testcom WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
         If dtt.Rows.Count = 0 OrElse IsDBNull(dtt.Rows(0)!maxnum) Then Return 1
         Return CInt(dtt.Rows(0)!maxnum) + 1
     End Function
 
     ''' <summary>The header of order lNumCom (no row when there is none).</summary>
     Public Overridable Function LeggiTestCom(ByVal strDitta As String, ByVal lNumCom As Integer) As DataTable
-        Return OpenRecordsetPar("SELECT * FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom.ToString)
+        Return OpenRecordsetPar("SELECT * FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom)
     End Function
 
     ''' <summary>The lines of order lNumCom by line number.</summary>
     Public Overridable Function LeggiMovCom(ByVal strDitta As String, ByVal lNumCom As Integer) As DataTable
-        Return OpenRecordsetPar("SELECT * FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1 ORDER BY CAST(mc_riga AS INTEGER)", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom.ToString)
+        Return OpenRecordsetPar("SELECT * FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1 ORDER BY mc_riga", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom)
     End Function
 
     ''' <summary>An empty row set with the columns of strTabella (to shape the in-memory tables).</summary>
@@ -38,8 +38,8 @@ Public Class CLDREGSRE
         Dim dbConn As System.Data.Common.DbConnection = ApriDB(CLE__APP.DBTIPO.DBAZI)
         Try
             ApriTrans(dbConn)
-            ExecuteParConn("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", dbConn, strDitta, lNumCom.ToString)
-            ExecuteParConn("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", dbConn, strDitta, lNumCom.ToString)
+            ExecuteParConn("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", dbConn, strDitta, lNumCom)
+            ExecuteParConn("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", dbConn, strDitta, lNumCom)
             Inserisci("testcom", drTesta, dbConn)
             For Each drRiga As Dictionary(Of String, Object) In lstRighe
                 Inserisci("movcom", drRiga, dbConn)
@@ -56,8 +56,8 @@ Public Class CLDREGSRE
 
     ''' <summary>Removes order lNumCom (header and lines).</summary>
     Public Overridable Function CancellaComanda(ByVal strDitta As String, ByVal lNumCom As Integer) As Boolean
-        ExecutePar("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom.ToString)
-        ExecutePar("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom.ToString)
+        ExecutePar("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom)
+        ExecutePar("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom)
         Return True
     End Function
 
@@ -143,8 +143,8 @@ Public Class CLDREGSRE
             Next
             ' The order becomes the document: it leaves the open orders.
             If lNumCom <> 0 Then
-                ExecuteParConn("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", dbConn, strDitta, lNumCom.ToString)
-                ExecuteParConn("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", dbConn, strDitta, lNumCom.ToString)
+                ExecuteParConn("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", dbConn, strDitta, lNumCom)
+                ExecuteParConn("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", dbConn, strDitta, lNumCom)
             End If
             ChiudiTrans()
             Return True
@@ -181,9 +181,9 @@ Public Class CLDREGSRE
 #End Region
 
 #Region " Cassa, tessere, anagrafiche "
-    ''' <summary>The latest cash opening (MOVCASSA causale 'A') of cash point strCodrepc.</summary>
+    ''' <summary>The latest cash opening (MOVCASSA causale 'V') of cash point strCodrepc.</summary>
     Public Overridable Function UltimaApertura(ByVal strDitta As String, ByVal strCodrepc As String) As DataTable
-        Return OpenRecordsetPar("SELECT TOP 1 * FROM movcassa WHERE codditt = @p0 AND mc_codrepc = @p1 AND mc_causale = 'A' ORDER BY mc_datmov DESC, mc_progr DESC", _
+        Return OpenRecordsetPar("SELECT TOP 1 * FROM movcassa WHERE codditt = @p0 AND mc_codrepc = @p1 AND mc_causale = 'V' ORDER BY mc_datmov DESC, mc_progr DESC", _
                                 CLE__APP.DBTIPO.DBAZI, strDitta, strCodrepc)
     End Function
 
@@ -231,7 +231,7 @@ Public Class CLDREGSRE
 
     ''' <summary>Sets a column of the order's TESTCOM row (the printed flag and the like).</summary>
     Public Overridable Sub AggiornaTestCom(ByVal strDitta As String, ByVal lNumCom As Integer, ByVal strCampo As String, ByVal oValore As Object)
-        ExecutePar("UPDATE testcom SET " & strCampo & " = @p2 WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom.ToString, oValore)
+        ExecutePar("UPDATE testcom SET " & strCampo & " = @p2 WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lNumCom, oValore)
     End Sub
 
     ''' <summary>Inserts a MOVCASSA row.</summary>

@@ -109,7 +109,19 @@ Public Class CLDRECLIE
             dbConn = ApriDB(CLE__APP.DBTIPO.DBAZI)
             ApriTrans(dbConn)
             strSQL = "anagra"
-            ScriviTabellaSemplice(strDitta, "anagra", dsAnagra.Tables("ANAGRA"), "", "", "", dbConn)
+            Dim dttAnagra As DataTable = dsAnagra.Tables("ANAGRA")
+            For Each dtr As DataRow In dttAnagra.Rows
+                ' An existing account is updated by its key (not on every column's old value, which
+                ' the numeric and date columns don't give back alike).
+                If dtr.RowState = DataRowState.Modified Then
+                    strSQL = "UPDATE anagra SET " & GetQueryUpdate(dttAnagra, dtr, "an_", "an_conto") & _
+                             " WHERE codditt = " & CStrSQL(strDitta) & " AND an_conto = " & NTSCInt(dtr("an_conto"))
+                    Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
+                    dtr.AcceptChanges()
+                End If
+            Next
+            strSQL = "anagra"
+            ScriviTabellaSemplice(strDitta, "anagra", dttAnagra, "", "", "", dbConn)
             If bRiscriviDestdiv Then
                 strSQL = "DELETE FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1"
                 ExecuteParConn(strSQL, dbConn, strDitta, nConto)

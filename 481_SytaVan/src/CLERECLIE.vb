@@ -272,6 +272,13 @@ Public Class CLERECLIE
     ''' <summary>Saves the customer (a new one is inserted) and, when edited, its other addresses.</summary>
     Public Overloads Function Salva() As Boolean
         Try
+            ' The screen's fields write through the row's view, which keeps them as an edit in
+            ' progress: ended here, so the row is changed when it is written.
+            For Each dtt As DataTable In dsShared.Tables
+                For Each dtr As DataRow In dtt.Rows
+                    If dtr.RowState <> DataRowState.Deleted AndAlso dtr.HasVersion(DataRowVersion.Proposed) Then dtr.EndEdit()
+                Next
+            Next
             If Not TestPreSalva() Then Return False
             Dim dttClie As DataTable = dsShared.Tables("ANAGRA")
             Dim dtrClie As DataRow = dttClie.Rows(nCurRow)

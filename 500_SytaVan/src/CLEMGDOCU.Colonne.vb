@@ -113,7 +113,21 @@ Partial Public Class CLEMGDOCU
     If Not IsDate(e.ProposedValue) Then Return False
     Return True
   End Function
+  ''' <summary>The account of the document: it must be a customer/supplier of the company; its row goes to dttEt_conto.</summary>
   Public Overridable Function BeforeColUpdate_TESTA_et_conto(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Dim dtt As New DataTable
+    If NTSCInt(e.ProposedValue) = 0 Then
+      dttEt_conto = New DataTable
+      lContoCF = 0
+      Return True
+    End If
+    If Not ocldBase.ValCodiceDb(NTSCInt(e.ProposedValue).ToString, strDittaCorrente, "ANAGRACF", "N", "", dtt, "", "", "") OrElse dtt.Rows.Count = 0 Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000002, "Codice conto |" & NTSCInt(e.ProposedValue).ToString & "| inesistente o non cliente/fornitore.")))
+      e.ProposedValue = e.Row("et_conto")
+      Return False
+    End If
+    dttEt_conto = dtt
+    lContoCF = NTSCInt(e.ProposedValue)
     Return True
   End Function
 

@@ -39,3 +39,9 @@ Public Enum EreditaPrioritaOrdiniSuNotePrel
   Massima = 1
   Minima = 2
 End Enum
+
+''' <summary>The link of a document program to the shop-floor system (MES): the entity of the MES exchange implements it.</summary>
+Public Interface CLESBLINK
+  ''' <summary>Whether article strCodart is consumed by the shop-floor system (its stock moves come from there).</summary>
+  Function IsArtConsumedMes(ByVal strDitta As String, ByVal strCodart As String, ByVal dbConn As System.Data.Common.DbConnection) As Boolean
+End Interface

@@ -3,9 +3,9 @@
 
 CREATE TABLE IF NOT EXISTS acconti (codditt varchar(12));
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_cambio numeric(18,6);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_codciva1 varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_codciva2 varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_codvalu varchar(255);
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_codciva1 integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_codciva2 integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_codvalu integer;
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_conto integer;
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_datacc timestamp;
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_datreg timestamp;
@@ -14,15 +14,15 @@ ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_impacc1 numeric(18,6);
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_impacc2 numeric(18,6);
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_note text;
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_numreg integer;
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_progr varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tdanno varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tdnumord varchar(255);
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_progr integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tdanno integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tdnumord integer;
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tdserie varchar(255);
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tdtipork varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmanno varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmannofatt varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmnumdoc varchar(255);
-ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmnumdocfatt varchar(255);
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmanno integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmannofatt integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmnumdoc integer;
+ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmnumdocfatt integer;
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmserie varchar(255);
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmseriefatt varchar(255);
 ALTER TABLE acconti ADD COLUMN IF NOT EXISTS ac_tmtipork varchar(255);
@@ -181,9 +181,9 @@ ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_datpar timestamp;
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_dtorains timestamp;
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_ndhcheckinvio varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_numdoc integer;
-ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_numdocex integer;
+ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_numdocorig integer;
-ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_numerodoc integer;
+ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_numerodoc varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_pro varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_serieorig varchar(255);
@@ -383,50 +383,16 @@ ALTER TABLE oletag ADD COLUMN IF NOT EXISTS ta_ncampo integer;
 ALTER TABLE oletag ADD COLUMN IF NOT EXISTS ta_proposto varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabaocl (codditt varchar(12), tb_codaocl varchar(255), PRIMARY KEY (codditt, tb_codaocl));
-ALTER TABLE tabaocl ADD COLUMN IF NOT EXISTS tb_codaocl varchar(255);
-ALTER TABLE tabaocl ADD COLUMN IF NOT EXISTS tb_codcovg varchar(255);
 ALTER TABLE tabaocl ADD COLUMN IF NOT EXISTS tb_desaocl text;
-ALTER TABLE tabaocl ADD COLUMN IF NOT EXISTS tb_descovg text;
 
 CREATE TABLE IF NOT EXISTS tabappa (codditt varchar(12), tb_codappa integer, PRIMARY KEY (codditt, tb_codappa));
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_chiuso varchar(255);
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_codappa integer;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_codrtac varchar(255);
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_conto integer;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_datafinval timestamp;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_datainival timestamp;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_datord timestamp;
 ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_desappa text;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_desrtac text;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_idcig integer;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_idcup integer;
-ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_riford varchar(255);
 
 CREATE TABLE IF NOT EXISTS taberog (tb_coderog varchar(255), PRIMARY KEY (tb_coderog));
-ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_codcove varchar(255);
-ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_coderog varchar(255);
-ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_codmodi varchar(255);
-ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_descove text;
 ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_deserog text;
-ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_desmodi text;
 
 CREATE TABLE IF NOT EXISTS tabmacc (codditt varchar(12), tb_codmacc integer, PRIMARY KEY (codditt, tb_codmacc));
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codcena varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codcent varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codcfam varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codcope varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codcove varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codlavo varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_codmacc integer;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_descena text;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_descent text;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_descfam text;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_descope text;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_descove text;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_deslavo text;
 ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_desmacc text;
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_magterz varchar(255);
-ALTER TABLE tabmacc ADD COLUMN IF NOT EXISTS tb_predomin varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabpepr (codditt varchar(12), PRIMARY KEY (codditt));
 ALTER TABLE tabpepr ADD COLUMN IF NOT EXISTS tb_clavman varchar(255);
@@ -463,3 +429,89 @@ ALTER TABLE valtiba ADD COLUMN IF NOT EXISTS vl_lungbarra varchar(255);
 -- The objects attached to a document (allole, 024): the signature's description and the class of a linked object.
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_descr text;
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_codaocl varchar(255);
+-- The journal lines that the automatic accruals of delivery notes write (CLDVEBOLL.ScriviStanziamentiAutomatici) carry this flag.
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flstanz varchar(1);
+
+-- The procedures that CLDVEBOLL.ApriDocumento runs (the SQL Server stand-in turns "bussp_x a, b" into SELECT * FROM bussp_x(a, b)):
+-- the header / the lines of one document, of testmag/movmag (p_prb 0) or, for the types W and ")", of testprb/movprb (p_prb 1, given
+-- in the shape of testmag/movmag). Number -1 (a new document) gives no rows, with the columns. The lines come in row order.
+CREATE OR REPLACE FUNCTION bussp_bsveboll_apritestmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer)
+RETURNS SETOF testmag LANGUAGE sql STABLE AS $$
+  SELECT * FROM testmag
+   WHERE p_prb = 0 AND codditt = p_ditta AND tm_tipork = p_tipork AND tm_anno = p_anno AND tm_serie = p_serie AND tm_numdoc = p_numdoc
+  UNION ALL
+  SELECT (jsonb_populate_record(NULL::testmag, to_jsonb(t))).* FROM testprb t
+   WHERE p_prb = 1 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc
+$$;
+
+CREATE OR REPLACE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
+RETURNS SETOF movmag LANGUAGE sql STABLE AS $$
+  SELECT r.* FROM (
+    SELECT * FROM movmag
+     WHERE p_prb = 0 AND codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc
+    UNION ALL
+    SELECT (jsonb_populate_record(NULL::movmag, to_jsonb(m))).* FROM movprb m
+     WHERE p_prb = 1 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
+  ) r ORDER BY r.mm_riga
+$$;
+-- Columns of existing tables that CLDVEBOLL.ApriDocumento reads (found running it).
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_controp integer;
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codcena integer;
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codcfam varchar(255);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codmacc integer;
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_predomin varchar(1);
+-- tabcove has only its own description (tb_descove): the descriptions of the other tables that CLDVEBOLL's and CLDVEFDIN's queries
+-- join beside it (unqualified, e.g. tb_descena) were also given to it (128.sql) and make those queries ambiguous: they go.
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desbanc;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_descage;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_descaum;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_descena;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_descfam;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desciva;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desmaga;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desmpor;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desntra;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_despaga;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desport;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desrsta;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desstag;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_destpbf;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desvalu;
+ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desvett;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_carscar varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_conto integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_flevas varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_inanno integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_incodart varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_incodmaga integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_indatdoc timestamp;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_innum integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_inquant numeric(18,6);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_inriga integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_inserie varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_intipo varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_mgauto varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ouanno integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_oucodmaga integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_oudatdoc timestamp;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ounum integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ouriga integer;
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ouserie varchar(255);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_outipo varchar(255);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_fase integer;
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_matric varchar(255);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_quant numeric(18,6);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_riga integer;
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_rigaa integer;
+ALTER TABLE proesec ADD COLUMN IF NOT EXISTS pes_commeca integer;
+ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS sct_anno integer;
+ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS sct_numdoc integer;
+ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS sct_serie varchar(255);
+ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS sct_tipork varchar(255);
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_codice integer;
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_commeca integer;
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_controp integer;
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_codlead integer;
+ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codleaddest integer;
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_codoppo integer;
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_ole bytea;

@@ -1,7 +1,8 @@
 -- 455 CLEREGSRE / 456 CLDREGSRE (201 FRMREGSRE, the point of sale).
 -- The order tickets ("comande"): header TESTCOM (tc_* = the screen's et_* fields), lines MOVCOM
--- (mc_* = ec_*); tc_numcom and mc_numcom/mc_riga stay as 003 made them (text), the code passes
--- them as text. The document an order becomes goes to TESTMAG/MOVMAG, its payment to MOVCASSA.
+-- (mc_* = ec_*). 003 made the keys text (it only reads the VAT codes): the order number, year and
+-- line number are numbers, as the code and the order's print ({MOVCOM.mc_numcom} = n) compare them.
+-- The document an order becomes goes to TESTMAG/MOVMAG, its payment to MOVCASSA.
 CREATE TABLE IF NOT EXISTS testcom (codditt varchar(12));
 CREATE TABLE IF NOT EXISTS movcom (codditt varchar(12));
 ALTER TABLE testcom ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -187,7 +188,7 @@ ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_percvst NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_qtadisimp NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_valdisimp NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_coldisimp NUMERIC(18,6);
-ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_salcon NUMERIC(18,6);
+ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_salcon VARCHAR(1);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_proorig NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_scont1 NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_scont2 NUMERIC(18,6);
@@ -197,6 +198,10 @@ ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_scont5 NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_scont6 NUMERIC(18,6);
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_datini TIMESTAMP;
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_datfin TIMESTAMP;
+ALTER TABLE testcom ALTER COLUMN tc_numcom TYPE integer USING NULLIF(TRIM(tc_numcom::text), '')::integer;
+ALTER TABLE testcom ALTER COLUMN tc_anno TYPE integer USING NULLIF(TRIM(tc_anno::text), '')::integer;
+ALTER TABLE movcom ALTER COLUMN mc_numcom TYPE integer USING NULLIF(TRIM(mc_numcom::text), '')::integer;
+ALTER TABLE movcom ALTER COLUMN mc_riga TYPE integer USING NULLIF(TRIM(mc_riga::text), '')::integer;
 CREATE INDEX IF NOT EXISTS testcom_k455 ON testcom (codditt, tc_numcom);
 CREATE INDEX IF NOT EXISTS movcom_k455 ON movcom (codditt, mc_numcom);
 -- The buttons of the cash points' panels (A functions, B and C bars): rb_bottone the button's

@@ -228,8 +228,11 @@ namespace DevExpress.XtraEditors.Repository
         }
         internal void Attach(Control owner) { OwnerControl = owner; OnAppearanceChanged(); OnReadOnlyChanged(); }
 
-        public virtual void BeginInit() { }
-        public virtual void EndInit() { if (OwnerControl != null) OnAppearanceChanged(); }
+        int initCount;
+        /// <summary>Between BeginInit and EndInit (the designer setting it up): the editor raises no change events.</summary>
+        internal bool IsLoading => initCount > 0;
+        public virtual void BeginInit() { initCount++; }
+        public virtual void EndInit() { if (initCount > 0) initCount--; if (OwnerControl != null) OnAppearanceChanged(); }
         public virtual void BeginUpdate() { }
         public virtual void EndUpdate() { }
         public virtual void Assign(RepositoryItem item)
@@ -689,6 +692,7 @@ namespace DevExpress.XtraEditors
         }
         protected override void OnCheckedChanged(EventArgs e)
         {
+            if (properties.IsLoading) return;
             var before = Checked ? properties.ValueUnchecked : properties.ValueChecked;
             OldEditValue = before;
             base.OnCheckedChanged(e);

@@ -911,12 +911,14 @@ namespace DevExpress.XtraGrid.Views.Base
             if (src.Columns[lk.ValueMember].DataType == target) return src;
             var copy = new DataTable();
             copy.Columns.Add(lk.ValueMember, target);
-            copy.Columns.Add(lk.DisplayMember, typeof(string));
+            // A list whose value is also its text (ValueMember = DisplayMember) keeps one column.
+            bool bDisplay = lk.DisplayMember != lk.ValueMember && src.Columns.Contains(lk.DisplayMember);
+            if (bDisplay) copy.Columns.Add(lk.DisplayMember, typeof(string));
             foreach (DataRow r in src.Rows)
             {
                 object v = r[lk.ValueMember];
                 try { v = v is DBNull ? v : Convert.ChangeType(v, target, System.Globalization.CultureInfo.InvariantCulture); } catch (Exception) { continue; }
-                copy.Rows.Add(v, Convert.ToString(r[lk.DisplayMember]));
+                if (bDisplay) copy.Rows.Add(v, Convert.ToString(r[lk.DisplayMember])); else copy.Rows.Add(v);
             }
             return copy;
         }

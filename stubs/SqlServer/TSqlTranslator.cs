@@ -284,6 +284,8 @@ namespace SqlServerStandIn
             var split = SplitAfterValues(t).ToList();
             if (split.Count > 1) return prefix + string.Join(";\n", split.Select(TranslateStatement));
             var first = t.First(k => k.Sig);
+            var call = ProcedureCall(t, first);
+            if (call != null) return prefix + call;
             for (int i = 0; i < t.Count; i++)    // BEGIN/COMMIT/ROLLBACK TRAN
                 if (t[i].Is("tran") && PrevTok(t, i).IsAny(Set("begin commit rollback"))) t[i] = new Tok(Kind.Word, "TRANSACTION");
             if (first.Is("create") || first.Is("alter")) Ddl(t);
@@ -297,6 +299,27 @@ namespace SqlServerStandIn
             for (int i = 0; i < t.Count; i++)
                 if (t[i].Is("like")) t[i] = new Tok(Kind.Word, "ILIKE");                              // SQL Server's default collation ignores case
             return prefix + Emit(t);
+        }
+
+        static readonly HashSet<string> StatementWords = Set(
+            "select insert update delete with create alter drop set begin commit rollback truncate declare if while " +
+            "grant revoke values print return use merge save end else go");
+
+        /// <summary>
+        /// A stored procedure run with positional values, <c>EXEC name v1, v2</c> or a bare <c>name v1, v2</c> at the
+        /// start of a batch: <c>SELECT * FROM name(v1, v2)</c>, the procedure being a function of the database.
+        /// </summary>
+        static string ProcedureCall(List<Tok> t, Tok first)
+        {
+            int i = t.IndexOf(first);
+            if (first.Is("exec") || first.Is("execute")) i = Next(t, i);
+            else if (first.Kind != Kind.Word || StatementWords.Contains(first.Lower)) return null;
+            if (i < 0 || !t[i].Ident) return null;
+            int after = Next(t, i);
+            if (after >= 0 && !(t[after].Kind == Kind.Str || t[after].Kind == Kind.Num || t[after].Op("-") || t[after].Kind == Kind.Var)) return null;
+            var args = after < 0 ? new List<Tok>() : t.Skip(after).ToList();
+            Functions(args);
+            return "SELECT * FROM " + Emit(new[] { t[i] }) + "(" + Emit(args).Trim() + ")";
         }
 
         /// <summary>Drops SET NOCOUNT ON and its kind; SET DATEFORMAT becomes DateStyle.</summary>

@@ -1,0 +1,89 @@
+Imports Xunit
+
+''' <summary>
+''' 515: the posting of a sales document (CLEVEPNFA on CLDVEPNFA of 172), made as the documents
+''' program makes it (NTSIstanziaDll of BEVEPNFA, Init with the common entity) and called with
+''' ElaboraSingoloDoc after the save: the invoice becomes a balanced journal entry and carries its
+''' number; posted again it replaces it; a type without posting causal is refused to the log.
+''' </summary>
+Public Class PnfaTest
+  Private Const Anno As Integer = 2092
+  Private Const Serie As String = "P"
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity(ByVal oApp As CLE__APP) As CLEVEPNFA
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim obj As Object = Nothing, strErr As String = ""
+    Assert.True(NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BEVEBOLL", "BEVEPNFA", obj, strErr, False, "", ""), strErr)
+    Dim oCle As CLEVEPNFA = CType(obj, CLEVEPNFA)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    Assert.True(oCle.Init(oApp, Nothing, oComm))
+    oCle.strDittaCorrente = Ditta
+    Return oCle
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno)
+    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = " & Anno)
+    oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9515, 9516)")
+    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9515")
+    oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9515")
+  End Sub
+
+  Private Sub Documento(ByVal oCld As CLD__BASE, ByVal lNumdoc As Integer, ByVal nTipobf As Integer)
+    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_tipobf, tm_controp, tm_imponib_1, tm_imposta_1, tm_totdoc)" &
+                 " VALUES ('DEMO', 'A', " & Anno & ", '" & Serie & "', " & lNumdoc & ", '" & Anno & "-05-15', 9515001, " & nTipobf & ", 9515, 100, 22, 122)")
+  End Sub
+
+  <Fact>
+  Public Sub ElaboraSingoloDoc_Fattura_RegistrazioneQuadrataEDocumentoContabilizzato()
+    Dim oCle As CLEVEPNFA = Entity(NuovaApp())
+    Dim oCld As CLD__BASE = oCle.oCldPnfa
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_codcauc) VALUES ('DEMO', 9515, 9515)")
+    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_contiva) VALUES ('DEMO', 9515, 'Fattura di prova', 9515003)")
+    oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove) VALUES ('DEMO', 9515, 9515002)")
+    Documento(oCld, 1, 9515)
+    Try
+      Dim strDatreg As String = New Date(Anno, 5, 15).ToShortDateString
+      Assert.True(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 1, strDatreg, Anno, False), String.Join(" | ", lstMsg))
+      Assert.False(oCle.LogError)
+      Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_conto, pn_darave, pn_importo, pn_numreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " ORDER BY pn_riga")
+      Assert.Equal(3, dtt.Rows.Count)
+      Assert.Equal(9515001, CLN__STD.NTSCInt(dtt.Rows(0)!pn_conto))
+      Assert.Equal("D", dtt.Rows(0)!pn_darave.ToString)
+      Assert.Equal(122D, CLN__STD.NTSCDec(dtt.Rows(0)!pn_importo))
+      Assert.Equal(100D, CLN__STD.NTSCDec(dtt.Rows(1)!pn_importo))
+      Assert.Equal(9515003, CLN__STD.NTSCInt(dtt.Rows(2)!pn_conto))
+      Dim dttTm As DataTable = oCld.OpenRecordset("SELECT tm_flcont, tm_numregef FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc = 1")
+      Assert.Equal("S", dttTm.Rows(0)!tm_flcont.ToString)
+      Assert.Equal(CLN__STD.NTSCInt(dtt.Rows(0)!pn_numreg), CLN__STD.NTSCInt(dttTm.Rows(0)!tm_numregef))
+      ' Posted again after a change: the old entry goes, the new one takes its place.
+      Assert.True(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 1, strDatreg, Anno, True))
+      Assert.Equal(3, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub ElaboraSingoloDoc_SenzaCausaleOInesistente_ErroreNelLog()
+    Dim oCle As CLEVEPNFA = Entity(NuovaApp())
+    Dim oCld As CLD__BASE = oCle.oCldPnfa
+    Pulisci(oCld)
+    Documento(oCld, 2, 9516)
+    Try
+      Dim strDatreg As String = New Date(Anno, 5, 15).ToShortDateString
+      Assert.False(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 2, strDatreg, Anno, False))
+      Assert.True(oCle.LogError)
+      Assert.Contains("non ha una causale contabile", IO.File.ReadAllText(oCle.LogFileName))
+      Assert.False(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 3, strDatreg, Anno, False))
+      Assert.Contains("inesistente", IO.File.ReadAllText(oCle.LogFileName))
+      Assert.Equal(0, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+End Class

@@ -1,0 +1,145 @@
+Imports Xunit
+
+''' <summary>
+''' 075: the banks window FRMVEBANC (BNVEBANC) on CLEVEBANC (218) and CLDVEBANC (157), opened
+''' through RunChild, with its dialog of the conditions by causale FRMTECOBA; and FRMVEBANC_F.
+''' </summary>
+Public Class VebancFormTest
+  Private Const COD As Integer = 9871
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = " & COD)
+    oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND (tb_codbanc = " & COD & " OR tb_desbanc = 'Banca di prova 075')")
+    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = " & COD)
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 98710001")
+  End Sub
+
+  ''' <summary>A new bank of code nCod from the toolbar, saved (the operator answers Yes).</summary>
+  Private Sub NuovaBanca(ByVal frm As Object, ByVal nCod As Integer)
+    frm.tlbNuovo.PerformClick()
+    Dim drv As DataRowView = DirectCast(frm.dcBanc.Current, DataRowView)
+    drv("tb_codbanc") = nCod
+    drv("tb_desbanc") = "Banca di prova 075"
+    drv("tb_fido") = 25000
+    frm.tlbSalva.PerformClick()
+  End Sub
+
+  Private Function Messaggi(ByVal oCle As CLE__BASN) As List(Of String)
+    Dim lstMsg As New List(Of String)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    Return lstMsg
+  End Function
+
+  <Fact>
+  Public Sub TlbSalva_NuovaBancaECondizione_InTabbancECondban()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, codditt, tb_descauc) VALUES (" & COD & ", 'DEMO', 'Causale 075')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        NuovaBanca(frm, COD)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desbanc, tb_fido, tb_accinat FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & COD)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Banca di prova 075", NTSCStr(dtt.Rows(0)!tb_desbanc))
+        Assert.Equal(25000D, NTSCDec(dtt.Rows(0)!tb_fido))
+        Assert.Equal(6, NTSCInt(dtt.Rows(0)!tb_accinat))
+        ' The conditions dialog as tlbCondizioni opens it, shown modeless so that the test drives it.
+        frm.oCleBanc.lCodBanc = COD
+        Dim dlg As Object = frm.NTSNewFormModal("FRMTECOBA")
+        Assert.True(dlg.Init(frm.oMenu, Nothing, Ditta))
+        dlg.InitEntity(frm.oCleBanc)
+        dlg.Show()
+        Application.DoEvents()
+        Try
+          Dim drv As DataRowView = DirectCast(dlg.dcCoba.Current, DataRowView)
+          drv("cb_causale") = COD
+          drv("cb_ggvalu") = 3
+          drv("cb_avaind") = "-"
+          dlg.tlbSalva.PerformClick()
+          Dim dttCb As DataTable = oCld.OpenRecordset("SELECT cb_ggvalu, cb_avaind, cb_valfiss FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = " & COD & " AND cb_causale = " & COD)
+          Assert.Equal(1, dttCb.Rows.Count)
+          Assert.Equal(3, NTSCInt(dttCb.Rows(0)!cb_ggvalu))
+          Assert.Equal("-", NTSCStr(dttCb.Rows(0)!cb_avaind))
+          Assert.Equal("S", NTSCStr(dttCb.Rows(0)!cb_valfiss))
+        Finally
+          dlg.Close()
+          dlg.Dispose()
+        End Try
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_CodiceZero_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm.oCleBanc)
+        NuovaBanca(frm, 0)
+        Assert.Contains(lstMsg, Function(s) s.Contains("tra 1 e 9999"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codbanc FROM tabbanc WHERE codditt = 'DEMO' AND tb_desbanc = 'Banca di prova 075'").Rows.Count)
+      Finally
+        frm.dsBanc.RejectChanges()
+        frm.oCleBanc.bHasChanges = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbCancella_BancaDiUnCliente_NonCancella()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', " & COD & ", 'Banca di prova 075')")
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_codbanc) VALUES ('DEMO', 98710001, 'Cliente 075', 'C', " & COD & ")")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        Dim strMsg As String = ""
+        Assert.False(frm.oCleBanc.TestPreCancella(COD, strMsg))
+        Assert.Contains("Anagrafica Clienti", strMsg)
+        For i As Integer = 0 To frm.dcBanc.Count - 1
+          If NTSCInt(DirectCast(frm.dcBanc(i), DataRowView)("tb_codbanc")) = COD Then frm.dcBanc.Position = i
+        Next
+        Assert.Equal(COD.ToString, NTSCStr(frm.edTb_codbanc.Text))
+        frm.tlbCancella.PerformClick()
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codbanc FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & COD).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub VebancF_TlbSalva_NuovaBanca_InTabbanc()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC_F", host)
+      Try
+        NuovaBanca(frm, COD)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desbanc, tb_fido FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & COD)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(25000D, NTSCDec(dtt.Rows(0)!tb_fido))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class
