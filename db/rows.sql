@@ -199,6 +199,11 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 3, 98, 'Clienti retail', 'BNRECLIE', 'FRMRECLIE', ' ', 'Clienti retail', 'ANAGRA', 2);
 
+-- 201 FRMREGSRE (the point of sale: the order tickets testcom/movcom, the documents testmag/movmag and the cash movements movcassa; its dialogs FRMREAPRI, FRMREARTI, FRMREDETP, FRMREDTSC, FRMREGIFT, FRMREIMPE, FRMREINRE, FRMREMNOM, FRMRESTCO, FRMRESTRU, FRMRETESS, FRMRETOTA, FRMREWARN) under Retail.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 3 AND mnliv3 = 201;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 3, 201, 'Gestione punti vendita', 'BNREGSRE', 'FRMREGSRE', ' ', 'Gestione punti vendita', 'TESTCOM', 2);
+
 -- 175 FRMMGSCHC / FRMMGSCHC_F (the customer/supplier cards: stock movements by account and article, keymag with movmag; its grid FRMMGGRCF) under Magazzino.
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 IN (175, 470);
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
@@ -231,7 +236,22 @@ INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnpara
 VALUES (2, 1, 5, 75, 'Banche', 'BNVEBANC', 'FRMVEBANC', ' ', 'Banche', 'TABBANC', 2),
        (2, 1, 5, 475, 'Banche (scheda ridotta)', 'BNVEBANC', 'FRMVEBANC_F', ' ', 'Banche (scheda ridotta)', 'TABBANC', 2);
 
+-- 193 FRMORCAOR_F (the purge of evaded orders and of quotes, testord and the tables tied to it, on 542 CLEORCAOR / 032 CLDORCAOR) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 193;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 193, 'Cancellazione ordini evasi', 'BNORCAOR', 'FRMORCAOR_F', ' ', 'Cancellazione ordini evasi', 'TESTORD', 2);
+
 -- 089 FRMVEBOTR (the stamp duty settings, tabbotr, with the registry options of the duty calculation) under Vendite.
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 89;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 5, 89, 'Bolli', 'BNVEBOTR', 'FRMVEBOTR', ' ', 'Bolli', 'TABBOTR', 2);
+
+-- 182 FRMVESTCO (the overpack labels print: the work table ttstco of issued delivery notes, immediate invoices or customer orders, report BSVESTCO.RPT) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 182;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 182, 'Stampa etichette sovracollo', 'BNVESTCO', 'FRMVESTCO', ' ', 'Stampa etichette sovracollo', 'TTSTCO', 2);
+
+-- 153 FRMECCRDB (the transit database for the e-commerce: creates it, its views and tables, upgrades its version; on 166 CLEECCRDB / 565 CLDECCRDB) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 153;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 153, 'Database di transito e-commerce', 'BNECCRDB', 'FRMECCRDB', ' ', 'Database di transito e-commerce', ' ', 2);

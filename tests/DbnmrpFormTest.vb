@@ -3,7 +3,9 @@ Imports Xunit
 ''' <summary>
 ''' 126: the MRP navigation window FRMDBNMRP (BNDBNMRP) on CLEDBNMRP (521) and CLDDBNMRP (520), over
 ''' the allocations of the MRP run (ttallmrp): a customer commitment met by a production order,
-''' whose component commitment is met by a supplier order; the flow is drawn with NTSXXNODO.
+''' whose component commitment is met by a supplier order; the flow is drawn with NTSXXNODO. Its
+''' module (Moduli &H2020) is not in the licence, so the start refuses it; the tests open it behind
+''' that check, created and Init'ed as RunChild does next.
 ''' </summary>
 Public Class DbnmrpFormTest
   Private Function Dati() As CLD__BASE

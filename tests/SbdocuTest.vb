@@ -35,7 +35,7 @@ Public Class SbdocuTest
     Dim oCle As CLESBDOCU = Entity(oApp)
     Dim oCld As CLD__BASE = oCle.oCldSbDocu
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_gesmes) VALUES ('DEMO', 'ZZ510MES', 'S'), ('DEMO', 'ZZ510NOMES', 'N')")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_gesmes, ar_consmes) VALUES ('DEMO', 'ZZ510MES', 'S', 'S'), ('DEMO', 'ZZ510NOMES', 'N', 'S')")
     oCld.Execute("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc) VALUES ('DEMO', 'W', " & Anno & ", 'A', " & Numdoc & ")")
     oCld.Execute("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant, mm_lotto) VALUES " &
                  "('DEMO', 'W', " & Anno & ", 'A', " & Numdoc & ", 1, 'ZZ510MES', 4, 0), ('DEMO', 'W', " & Anno & ", 'A', " & Numdoc & ", 2, 'ZZ510NOMES', 3, 0)")
@@ -55,6 +55,9 @@ Public Class SbdocuTest
       Assert.Equal(4D, CLN__STD.NTSCDec(dtt.Rows(1)!mob_quant))
       Assert.True(oCle.IsArtGesMes(Ditta, "ZZ510MES", Nothing))
       Assert.False(oCle.IsArtGesMes(Ditta, "ZZ510NOMES", Nothing))
+      ' As the sales documents ask it through CLESBLINK: only an article the shop floor manages has its consumption posted there.
+      Assert.True(CType(oCle, CLESBLINK).IsArtConsumedMes(Ditta, "ZZ510MES", Nothing))
+      Assert.False(CType(oCle, CLESBLINK).IsArtConsumedMes(Ditta, "ZZ510NOMES", Nothing))
     Finally
       Pulisci(oCld)
     End Try

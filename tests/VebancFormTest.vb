@@ -16,6 +16,7 @@ Public Class VebancFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = " & COD)
+    oCld.Execute("DELETE FROM tassi WHERE codditt = 'DEMO' AND tx_codbanc = " & COD)
     oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND (tb_codbanc = " & COD & " OR tb_desbanc = 'Banca di prova 075')")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = " & COD)
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 98710001")
@@ -70,6 +71,45 @@ Public Class VebancFormTest
           Assert.Equal("-", NTSCStr(dttCb.Rows(0)!cb_avaind))
           Assert.Equal("S", NTSCStr(dttCb.Rows(0)!cb_valfiss))
         Finally
+          dlg.Close()
+          dlg.Dispose()
+        End Try
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The rates dialog FRMTETASS (530) as tlbTassi opens it: a new validity date saved, the same date again refused.</summary>
+  <Fact>
+  Public Sub Tassi_NuovaDataValidita_InTassi_DoppiaRifiutata()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', " & COD & ", 'Banca di prova 075')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm.oCleBanc)
+        frm.oCleBanc.lCodBanc = COD
+        Dim dlg As Object = frm.NTSNewFormModal("FRMTETASS")
+        Assert.True(dlg.Init(frm.oMenu, Nothing, Ditta))
+        dlg.InitEntity(frm.oCleBanc)
+        dlg.Show()
+        Application.DoEvents()
+        Try
+          For i As Integer = 1 To 2
+            dlg.tlbNuovo.PerformClick()
+            DirectCast(dlg.dcTass.Current, DataRowView)("tx_dtvalid") = New Date(2026, 3, 1)
+            dlg.tlbSalva.PerformClick()
+          Next
+          Assert.Contains(lstMsg, Function(s) s.Contains("Data validità già esistente"))
+          Dim dtt As DataTable = oCld.OpenRecordset("SELECT tx_dtvalid FROM tassi WHERE codditt = 'DEMO' AND tx_codbanc = " & COD)
+          Assert.Equal(1, dtt.Rows.Count)
+          Assert.Equal(New Date(2026, 3, 1), NTSCDate(dtt.Rows(0)!tx_dtvalid))
+        Finally
+          dlg.dsTass.RejectChanges()
+          frm.oCleBanc.bTassHasChanges = False
           dlg.Close()
           dlg.Dispose()
         End Try

@@ -36,7 +36,7 @@ Public Class CLDCGHLPA
                 If bStanziamenti Then
                     strSQL += " , max(pn_descr) as pn_descr, " &
                               "max(an_descr1) as xx_conto " &
-                              " FROM INNER JOIN ANAGRA ON PRINOT.CODDITT = ANAGRA.CODDITT AND " &
+                              " FROM (PRINOT INNER JOIN tabcauc ON PRINOT.pn_causale = tabcauc.tb_codcauc) INNER JOIN ANAGRA ON PRINOT.CODDITT = ANAGRA.CODDITT AND " &
                               " PRINOT.PN_CONTO = ANAGRA.AN_CONTO " &
                               " WHERE prinot.codditt = " & CLN__STD.CStrSQL(strDitta) &
                               " AND pn_controp = " & lConto &

@@ -255,9 +255,9 @@ Public Class CLDORCAOR
 
             strSQLMain = "DELETE FROM attivit WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                             " AND at_tipork = " & CLN__STD.CStrSQL(strTipoRk) & _
-                            "AND at_anno = " & CLN__STD.NTSCInt(myRow("td_anno")) & _
-                            "AND at_serie = " & CLN__STD.CStrSQL(myRow("td_serie")) & _
-                            "AND at_numord = " & CLN__STD.NTSCInt(myRow("td_numord"))
+                            " AND at_anno = " & CLN__STD.NTSCInt(myRow("td_anno")) & _
+                            " AND at_serie = " & CLN__STD.CStrSQL(myRow("td_serie")) & _
+                            " AND at_numord = " & CLN__STD.NTSCInt(myRow("td_numord"))
 
             Execute(strSQLMain, , dbc)
 

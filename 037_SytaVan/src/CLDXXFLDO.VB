@@ -47,7 +47,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutte le offerte con un ordine inserito
-            strSQL = "SELECT DISTINCT testoff.td_tipork, testoff.td_anno, testoff.td_serie, testoff.td_numord, testoff.td_vers, testoff.td_codlead, testoff.td_datord, le_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT td_tipork, td_anno, td_serie, td_numord, td_vers, td_codlead, td_datord, le_descr1, ttn_nodoid " & _
                         "FROM ((testoff INNER JOIN movord ON testoff.codditt = movord.codditt  " & _
                         "AND testoff.td_tipork = movord.mo_oqtipo AND testoff.td_anno = movord.mo_oqanno  " & _
                         "AND testoff.td_serie = movord.mo_oqserie AND testoff.td_numord = movord.mo_oqnum  " & _
@@ -56,7 +56,7 @@ Public Partial Class CLDXXFLDO
                         "AND movord.mo_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND movord.mo_anno = TTFLDONOD.ttn_anno AND movord.mo_serie = TTFLDONOD.ttn_serie  " & _
                         "AND movord.mo_numord = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -122,7 +122,7 @@ Public Partial Class CLDXXFLDO
             'Ordini
             strSQL = "INSERT INTO TTFLDONOD " & _
                     "(codditt, instid, ttn_nodoid, ttn_tipork, ttn_anno, ttn_serie, ttn_numero, ttn_conto, ttn_desconto, ttn_datreg, ttn_numreg, ttn_rigareg, ttn_annpar, ttn_alfpar, ttn_numpar, ttn_numrata, ttn_note, ttn_livello, ttn_tipoogg, ttn_order, ttn_attrib) " & _
-                    "SELECT testord.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", td_tipork, td_anno, td_serie, td_numord, td_conto, Left(anagra.an_descr1, 40), td_datord, 0, 0, 0, '', 0, 0, '', " & NTSCInt(IIf(strTipork = "V" Or strTipork = "$", "-4", "-2")) & ", 1, 0, 0 " & _
+                    "SELECT testord.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", td_tipork, td_anno, td_serie, td_numord, td_conto, Left(an_descr1, 40), td_datord, 0, 0, 0, '', 0, 0, '', " & NTSCInt(IIf(strTipork = "V" Or strTipork = "$", "-4", "-2")) & ", 1, 0, 0 " & _
                     "FROM testord INNER JOIN anagra ON testord.codditt = anagra.codditt  " & _
                     "AND testord.td_conto = anagra.an_conto  " & _
                     "WHERE testord.codditt = " & CStrSQL(strDitta) & " AND td_tipork = " & CStrSQL(strTipork) & _
@@ -153,7 +153,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutti gli ordini da una offerta
-            strSQL = "SELECT DISTINCT testord.td_tipork, testord.td_anno, testord.td_serie, testord.td_numord, testord.td_conto, testord.td_datord, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, an_descr1, ttn_nodoid " & _
                         "FROM ((testord INNER JOIN movord ON testord.codditt = movord.codditt  " & _
                         "AND testord.td_tipork = movord.mo_tipork AND testord.td_anno = movord.mo_anno  " & _
                         "AND testord.td_serie = movord.mo_serie AND testord.td_numord = movord.mo_numord)  " & _
@@ -162,7 +162,7 @@ Public Partial Class CLDXXFLDO
                         "AND movord.mo_oqtipo = TTFLDONOD.ttn_tipork  " & _
                         "AND movord.mo_oqanno = TTFLDONOD.ttn_anno AND movord.mo_oqserie = TTFLDONOD.ttn_serie  " & _
                         "AND movord.mo_oqnum = TTFLDONOD.ttn_numero AND movord.mo_oqvers = TTFLDONOD.ttn_numreg  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 7"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 7"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -230,7 +230,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutti gli ordini dagli articoli-lavoro delle note
-            strSQL = "SELECT DISTINCT testord.td_tipork, testord.td_anno, testord.td_serie, testord.td_numord, testord.td_conto, testord.td_datord, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, an_descr1, ttn_nodoid " & _
                         "FROM (((testord INNER JOIN movord ON testord.codditt = movord.codditt  " & _
                         "AND testord.td_tipork = movord.mo_tipork AND testord.td_anno = movord.mo_anno  " & _
                         "AND testord.td_serie = movord.mo_serie AND testord.td_numord = movord.mo_numord) " & _
@@ -243,7 +243,7 @@ Public Partial Class CLDXXFLDO
                         "AND movprb.mm_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND movprb.mm_anno = TTFLDONOD.ttn_anno AND movprb.mm_serie = TTFLDONOD.ttn_serie  " & _
                         "AND movprb.mm_numdoc = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 8"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 8"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -312,7 +312,7 @@ Public Partial Class CLDXXFLDO
             '--- query classica
             '--- cerco gli ordini dei movmag la cui testata di appartenenza è un DDT o una Fattura immediata
             '--- la condizione "movmag.mm_npnum = 0" serve per escludere le righe che derivano da una nota
-            strSQL = "SELECT DISTINCT testord.td_tipork, testord.td_anno, testord.td_serie, testord.td_numord, testord.td_conto, testord.td_datord, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, an_descr1, ttn_nodoid " & _
                         "FROM (((testord INNER JOIN movord ON testord.codditt = movord.codditt  " & _
                         "AND testord.td_tipork = movord.mo_tipork AND testord.td_anno = movord.mo_anno  " & _
                         "AND testord.td_serie = movord.mo_serie AND testord.td_numord = movord.mo_numord) " & _
@@ -325,7 +325,7 @@ Public Partial Class CLDXXFLDO
                         "AND movmag.mm_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND movmag.mm_anno = TTFLDONOD.ttn_anno AND movmag.mm_serie = TTFLDONOD.ttn_serie  " & _
                         "AND movmag.mm_numdoc = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND (ttn_tipoogg = 2 OR ttn_tipoogg = 3) AND movmag.mm_npnum = 0"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND (ttn_tipoogg = 2 OR ttn_tipoogg = 3) AND movmag.mm_npnum = 0"
             '---
             '--- se devono scendere solo DDT o solo Fatture immediate
             If Not bDDT Or Not bFatture Then
@@ -405,7 +405,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutti gli ordini aperti
-            strSQL = "SELECT DISTINCT testord.td_tipork, testord.td_anno, testord.td_serie, testord.td_numord, testord.td_conto, testord.td_datord, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, an_descr1, ttn_nodoid " & _
                         "FROM testord INNER JOIN movord ON testord.codditt = movord.codditt " & _
                         "AND testord.td_tipork = movord.mo_oatipo AND testord.td_anno = movord.mo_oaanno " & _
                         "AND testord.td_serie = movord.mo_oaserie AND testord.td_numord = movord.mo_oanum " & _
@@ -413,7 +413,7 @@ Public Partial Class CLDXXFLDO
                         "AND testord.td_conto = anagra.an_conto INNER JOIN TTFLDONOD ON movord.codditt = TTFLDONOD.codditt " & _
                         "AND movord.mo_tipork = TTFLDONOD.ttn_tipork AND movord.mo_anno = TTFLDONOD.ttn_anno " & _
                         "AND movord.mo_serie = TTFLDONOD.ttn_serie AND movord.mo_numord = TTFLDONOD.ttn_numero " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -480,7 +480,7 @@ Public Partial Class CLDXXFLDO
         Try
             '--- 
             'Cerco tutti gli ordini da ordini aperti
-            strSQL = "SELECT DISTINCT testord.td_tipork, testord.td_anno, testord.td_serie, testord.td_numord, testord.td_conto, testord.td_datord, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, an_descr1, ttn_nodoid " & _
                         "FROM testord INNER JOIN movord ON testord.codditt = movord.codditt " & _
                         "AND testord.td_tipork = movord.mo_tipork AND testord.td_anno = movord.mo_anno " & _
                         "AND testord.td_serie = movord.mo_serie AND testord.td_numord = movord.mo_numord " & _
@@ -488,7 +488,7 @@ Public Partial Class CLDXXFLDO
                         "AND testord.td_conto = anagra.an_conto INNER JOIN TTFLDONOD ON movord.codditt = TTFLDONOD.codditt " & _
                         "AND movord.mo_oatipo = TTFLDONOD.ttn_tipork AND movord.mo_oaanno = TTFLDONOD.ttn_anno " & _
                         "AND movord.mo_oaserie = TTFLDONOD.ttn_serie AND movord.mo_oanum = TTFLDONOD.ttn_numero " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
             '--- 
             dtTmp = OpenRecordset(strSQL)
             '--- 
@@ -554,7 +554,7 @@ Public Partial Class CLDXXFLDO
             'Note
             strSQL = "INSERT INTO TTFLDONOD " & _
                     "(codditt, instid, ttn_nodoid, ttn_tipork, ttn_anno, ttn_serie, ttn_numero, ttn_conto, ttn_desconto, ttn_datreg, ttn_numreg, ttn_rigareg, ttn_annpar, ttn_alfpar, ttn_numpar, ttn_numrata, ttn_note, ttn_livello, ttn_tipoogg, ttn_order, ttn_attrib) " & _
-                    "SELECT testprb.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, Left(anagra.an_descr1, 40), tm_datdoc, 0, 0, 0, '', 0, 0, '', -1, 8, 0, 0 " & _
+                    "SELECT testprb.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, Left(an_descr1, 40), tm_datdoc, 0, 0, 0, '', 0, 0, '', -1, 8, 0, 0 " & _
                     "FROM testprb INNER JOIN anagra ON testprb.codditt = anagra.codditt  " & _
                     "AND testprb.tm_conto = anagra.an_conto  " & _
                     "WHERE testprb.codditt = " & CStrSQL(strDitta) & " AND tm_tipork = " & CStrSQL(strTipork) & _
@@ -585,7 +585,7 @@ Public Partial Class CLDXXFLDO
         Try
             '--- query classica
             '--- cerco le note dei movmag la cui testata di appartenenza è un DDT o una Fattura immediata
-            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM (((testprb INNER JOIN movprb ON testprb.codditt = movprb.codditt  " & _
                         "AND testprb.tm_tipork = movprb.mm_tipork AND testprb.tm_anno = movprb.mm_anno  " & _
                         "AND testprb.tm_serie = movprb.mm_serie AND testprb.tm_numdoc = movprb.mm_numdoc) " & _
@@ -598,7 +598,7 @@ Public Partial Class CLDXXFLDO
                         "AND movmag.mm_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND movmag.mm_anno = TTFLDONOD.ttn_anno AND movmag.mm_serie = TTFLDONOD.ttn_serie  " & _
                         "AND movmag.mm_numdoc = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND (ttn_tipoogg = 2 OR ttn_tipoogg = 3)"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND (ttn_tipoogg = 2 OR ttn_tipoogg = 3)"
             '---
             '--- se devono scendere solo DDT o solo Fatture immediate
             If Not bDDT Or Not bFatture Then
@@ -678,7 +678,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutte le note da ordini
-            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testprb INNER JOIN movprb ON testprb.codditt = movprb.codditt  " & _
                         "AND testprb.tm_tipork = movprb.mm_tipork AND testprb.tm_anno = movprb.mm_anno  " & _
                         "AND testprb.tm_serie = movprb.mm_serie AND testprb.tm_numdoc = movprb.mm_numdoc) " & _
@@ -687,7 +687,7 @@ Public Partial Class CLDXXFLDO
                         "AND movprb.mm_ortipo = TTFLDONOD.ttn_tipork  " & _
                         "AND movprb.mm_oranno = TTFLDONOD.ttn_anno AND movprb.mm_orserie = TTFLDONOD.ttn_serie  " & _
                         "AND movprb.mm_ornum = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -754,7 +754,7 @@ Public Partial Class CLDXXFLDO
             '---
             strSQL = "INSERT INTO TTFLDONOD " & _
                     "(codditt, instid, ttn_nodoid, ttn_tipork, ttn_anno, ttn_serie, ttn_numero, ttn_conto, ttn_desconto, ttn_datreg, ttn_numreg, ttn_rigareg, ttn_annpar, ttn_alfpar, ttn_numpar, ttn_numrata, ttn_note, ttn_livello, ttn_tipoogg, ttn_order, ttn_attrib) " & _
-                    "SELECT testmag.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, Left(anagra.an_descr1, 40), tm_datdoc, 0, 0, 0, '', 0, 0, '', 0, 2, 0, 0 " & _
+                    "SELECT testmag.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, Left(an_descr1, 40), tm_datdoc, 0, 0, 0, '', 0, 0, '', 0, 2, 0, 0 " & _
                     "FROM testmag INNER JOIN anagra ON testmag.codditt = anagra.codditt  " & _
                     "AND testmag.tm_conto = anagra.an_conto  " & _
                     "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND tm_tipork = " & CStrSQL(strTipork) & " AND (tm_tipork = 'B' OR tm_tipork = 'M' OR tm_tipork = 'T') AND tm_anno = " & nAnno.ToString & " AND tm_serie = " & CStrSQL(strSerie) & " AND tm_numdoc = " & lNumero.ToString
@@ -784,7 +784,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutti i DDT o Fatture immediate dalle note
-            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN movmag ON testmag.codditt = movmag.codditt  " & _
                         "AND testmag.tm_tipork = movmag.mm_tipork AND testmag.tm_anno = movmag.mm_anno  " & _
                         "AND testmag.tm_serie = movmag.mm_serie AND testmag.tm_numdoc = movmag.mm_numdoc) " & _
@@ -793,7 +793,7 @@ Public Partial Class CLDXXFLDO
                         "AND movmag.mm_nptipo = TTFLDONOD.ttn_tipork  " & _
                         "AND movmag.mm_npanno = TTFLDONOD.ttn_anno AND movmag.mm_npserie = TTFLDONOD.ttn_serie  " & _
                         "AND movmag.mm_npnum = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 8 " & _
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 8 " & _
                         "AND tm_tipork " & IIf(bFatimm, " NOT ", "").ToString & " IN ('B', 'M', 'T')"
             '---
             dtTmp = OpenRecordset(strSQL)
@@ -862,7 +862,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutti i DDT o Fatture immediate dagli ordini
-            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN movmag ON testmag.codditt = movmag.codditt  " & _
                         "AND testmag.tm_tipork = movmag.mm_tipork AND testmag.tm_anno = movmag.mm_anno  " & _
                         "AND testmag.tm_serie = movmag.mm_serie AND testmag.tm_numdoc = movmag.mm_numdoc) " & _
@@ -871,7 +871,7 @@ Public Partial Class CLDXXFLDO
                         "AND movmag.mm_ortipo = TTFLDONOD.ttn_tipork  " & _
                         "AND movmag.mm_oranno = TTFLDONOD.ttn_anno AND movmag.mm_orserie = TTFLDONOD.ttn_serie  " & _
                         "AND movmag.mm_ornum = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1 AND mm_npnum = 0"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 1 AND mm_npnum = 0"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -940,7 +940,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutti i DDT da Fatture
-            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN movmag ON testmag.codditt = movmag.codditt  " & _
                         "AND testmag.tm_tipork = movmag.mm_tipork AND testmag.tm_anno = movmag.mm_anno  " & _
                         "AND testmag.tm_serie = movmag.mm_serie AND testmag.tm_numdoc = movmag.mm_numdoc) " & _
@@ -949,7 +949,7 @@ Public Partial Class CLDXXFLDO
                         "AND testmag.tm_tiporkfat = TTFLDONOD.ttn_tipork  " & _
                         "AND testmag.tm_annfat = TTFLDONOD.ttn_anno AND testmag.tm_alffat = TTFLDONOD.ttn_serie  " & _
                         "AND testmag.tm_numfat = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND (ttn_tipoogg = 3 OR ttn_tipoogg = 4)"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND (ttn_tipoogg = 3 OR ttn_tipoogg = 4)"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -1016,7 +1016,7 @@ Public Partial Class CLDXXFLDO
             '---
             strSQL = "INSERT INTO TTFLDONOD " & _
                     "(codditt, instid, ttn_nodoid, ttn_tipork, ttn_anno, ttn_serie, ttn_numero, ttn_conto, ttn_desconto, ttn_datreg, ttn_numreg, ttn_rigareg, ttn_annpar, ttn_alfpar, ttn_numpar, ttn_numrata, ttn_note, ttn_livello, ttn_tipoogg, ttn_order, ttn_attrib) " & _
-                    "SELECT testmag.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, Left(anagra.an_descr1, 40), tm_datdoc, 0, 0, 0, '', 0, 0, '', 1, CASE WHEN tm_tipork IN ('D', 'P', 'K') THEN 4 ELSE 3 END, 0, 0 " & _
+                    "SELECT testmag.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, Left(an_descr1, 40), tm_datdoc, 0, 0, 0, '', 0, 0, '', 1, CASE WHEN tm_tipork IN ('D', 'P', 'K') THEN 4 ELSE 3 END, 0, 0 " & _
                     "FROM testmag INNER JOIN anagra ON testmag.codditt = anagra.codditt  " & _
                     "AND testmag.tm_conto = anagra.an_conto  " & _
                     "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND tm_tipork = " & CStrSQL(strTipork) & " AND tm_tipork <> 'B' AND tm_tipork <> 'M' AND tm_tipork <> 'T' AND tm_anno = " & nAnno.ToString & " AND tm_serie = " & CStrSQL(strSerie) & " AND tm_numdoc = " & lNumero.ToString
@@ -1046,7 +1046,7 @@ Public Partial Class CLDXXFLDO
         Try
             '--- 
             'Cerco tutte le fatture da Ddt
-            strSQL = "SELECT DISTINCT testmag.tm_tipork, testmag.tm_anno, testmag.tm_serie, testmag.tm_numdoc, testmag.tm_conto, testmag.tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT DISTINCT testmag.tm_tipork, testmag.tm_anno, testmag.tm_serie, testmag.tm_numdoc, testmag.tm_conto, testmag.tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN testmag as testmagDDT ON testmag.codditt = testmagDDT.codditt " & _
                         " AND testmag.tm_tipork = testmagDDT.tm_tiporkfat AND testmag.tm_anno = testmagDDT.tm_annfat  " & _
                         "AND testmag.tm_serie = testmagDDT.tm_alffat AND testmag.tm_numdoc = testmagDDT.tm_numfat) " & _
@@ -1055,7 +1055,7 @@ Public Partial Class CLDXXFLDO
                         "AND testmagDDT.tm_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND testmagDDT.tm_anno = TTFLDONOD.ttn_anno AND testmagDDT.tm_serie = TTFLDONOD.ttn_serie  " & _
                         "AND testmagDDT.tm_numdoc = TTFLDONOD.ttn_numero  " & _
-                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 2"
+                        "WHERE TTFLDONOD.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 2"
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -1125,7 +1125,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '---
-            strSQL = "SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN prinot ON testmag.codditt = prinot.codditt " & _
                         "AND testmag.tm_anno = prinot.pn_annpar AND testmag.tm_serie = prinot.pn_alfpar " & _
                         "AND testmag.tm_numdoc = prinot.pn_numpar) " & _
@@ -1133,7 +1133,7 @@ Public Partial Class CLDXXFLDO
                         "AND anagra.an_conto = prinot.pn_conto) INNER JOIN TTFLDONOD ON prinot.codditt = TTFLDONOD.codditt " & _
                         "AND prinot.pn_datreg = TTFLDONOD.ttn_datreg  AND prinot.pn_numreg = TTFLDONOD.ttn_numreg " & _
                         " AND prinot.pn_riga = TTFLDONOD.ttn_rigareg  " & _
-                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 5 AND testmag.tm_numpar = 0" & _
+                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 5 AND testmag.tm_numpar = 0" & _
                         " AND testmag.tm_tipork <> 'B' AND testmag.tm_tipork <> 'U' AND testmag.tm_tipork <> 'Z' AND testmag.tm_tipork <> 'M'"
             '---
             strSQL += " AND testmag.tm_tipork <> 'T'"
@@ -1146,7 +1146,7 @@ Public Partial Class CLDXXFLDO
                 strSQL += " AND testmag.tm_conto = prinot.pn_conto "
             End If
             '---
-            strSQL += " UNION SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, anagra.an_descr1, ttn_nodoid " & _
+            strSQL += " UNION SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN prinot ON testmag.codditt = prinot.codditt " & _
                         "AND testmag.tm_annpar = prinot.pn_annpar AND testmag.tm_alfpar = prinot.pn_alfpar " & _
                         "AND testmag.tm_numpar = prinot.pn_numpar) " & _
@@ -1154,7 +1154,7 @@ Public Partial Class CLDXXFLDO
                         "AND anagra.an_conto = prinot.pn_conto) INNER JOIN TTFLDONOD ON prinot.codditt = TTFLDONOD.codditt " & _
                         "AND prinot.pn_datreg = TTFLDONOD.ttn_datreg  AND prinot.pn_numreg = TTFLDONOD.ttn_numreg " & _
                         " AND prinot.pn_riga = TTFLDONOD.ttn_rigareg  " & _
-                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 5 AND testmag.tm_numpar <> 0" & _
+                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 5 AND testmag.tm_numpar <> 0" & _
                         " AND testmag.tm_tipork <> 'B' AND testmag.tm_tipork <> 'U' AND testmag.tm_tipork <> 'Z' AND testmag.tm_tipork <> 'M'"
             '---
             If strUsaContoFattDoc = "1" Then
@@ -1230,7 +1230,7 @@ Public Partial Class CLDXXFLDO
             'Prima Nota
             strSQL = "INSERT INTO TTFLDONOD " & _
                     "(codditt, instid, ttn_nodoid, ttn_tipork, ttn_anno, ttn_serie, ttn_numero, ttn_conto, ttn_desconto, ttn_datreg, ttn_numreg, ttn_rigareg, ttn_annpar, ttn_alfpar, ttn_numpar, ttn_numrata, ttn_note, ttn_livello, ttn_tipoogg, ttn_order, ttn_attrib) " & _
-                    "SELECT prinot.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", '', 0, '', 0, pn_conto, Left(anagra.an_descr1, 40), pn_datreg, pn_numreg, pn_riga, 0, '', 0, 0, '', 2, 5, 0, 0 " & _
+                    "SELECT prinot.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", '', 0, '', 0, pn_conto, Left(an_descr1, 40), pn_datreg, pn_numreg, pn_riga, 0, '', 0, 0, '', 2, 5, 0, 0 " & _
                     "FROM prinot INNER JOIN anagra ON prinot.codditt = anagra.codditt  " & _
                     "AND prinot.pn_conto = anagra.an_conto  " & _
                     "WHERE prinot.codditt = " & CStrSQL(strDitta) & " AND pn_datreg = " & CDataSQL(strDatreg) & " AND pn_numreg = " & lNumreg.ToString & " AND pn_riga = " & nRigareg.ToString
@@ -1260,7 +1260,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutte le prime note da fatture
-            strSQL = "SELECT pn_conto, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, pn_datreg, anagra.an_descr1, ttn_nodoid " & _
+            strSQL = "SELECT pn_conto, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, pn_datreg, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN prinot ON testmag.codditt = prinot.codditt " & _
                         " AND testmag.tm_anno = prinot.pn_annpar AND testmag.tm_serie = prinot.pn_alfpar " & _
                         " AND testmag.tm_numdoc = prinot.pn_numpar) " & _
@@ -1269,7 +1269,7 @@ Public Partial Class CLDXXFLDO
                         "AND testmag.tm_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND testmag.tm_anno = TTFLDONOD.ttn_anno AND testmag.tm_serie = TTFLDONOD.ttn_serie  " & _
                         "AND testmag.tm_numdoc = TTFLDONOD.ttn_numero  " & _
-                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ((ttn_tipoogg = 2 AND ttn_tipork IN ('M', 'T')) OR ttn_tipoogg = 3 OR ttn_tipoogg = 4) AND testmag.tm_numpar = 0 AND testmag.tm_tipork <> 'Z'"
+                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ((ttn_tipoogg = 2 AND ttn_tipork IN ('M', 'T')) OR ttn_tipoogg = 3 OR ttn_tipoogg = 4) AND testmag.tm_numpar = 0 AND testmag.tm_tipork <> 'Z'"
             '---
             If strUsaContoFattDoc = "1" Then
                 strSQL &= " AND CASE WHEN testmag.tm_contfatt <> 0 THEN testmag.tm_contfatt ELSE testmag.tm_conto END = prinot.pn_conto "
@@ -1277,7 +1277,7 @@ Public Partial Class CLDXXFLDO
                 strSQL += " AND testmag.tm_conto = prinot.pn_conto "
             End If
             '---
-            strSQL += " UNION SELECT pn_conto, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, pn_datreg, anagra.an_descr1, ttn_nodoid " & _
+            strSQL += " UNION SELECT pn_conto, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, pn_datreg, an_descr1, ttn_nodoid " & _
                         "FROM ((testmag INNER JOIN prinot ON testmag.codditt = prinot.codditt " & _
                         " AND testmag.tm_annpar = prinot.pn_annpar AND testmag.tm_alfpar = prinot.pn_alfpar " & _
                         " AND testmag.tm_numpar = prinot.pn_numpar) " & _
@@ -1286,7 +1286,7 @@ Public Partial Class CLDXXFLDO
                         "AND testmag.tm_tipork = TTFLDONOD.ttn_tipork  " & _
                         "AND testmag.tm_anno = TTFLDONOD.ttn_anno AND testmag.tm_serie = TTFLDONOD.ttn_serie  " & _
                         "AND testmag.tm_numdoc = TTFLDONOD.ttn_numero  " & _
-                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ((ttn_tipoogg = 2 AND ttn_tipork IN ('M', 'T')) OR ttn_tipoogg = 3 OR ttn_tipoogg = 4) AND testmag.tm_numpar <> 0"
+                        "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ((ttn_tipoogg = 2 AND ttn_tipork IN ('M', 'T')) OR ttn_tipoogg = 3 OR ttn_tipoogg = 4) AND testmag.tm_numpar <> 0"
             '---
             If strUsaContoFattDoc = "1" Then
                 strSQL &= " AND CASE WHEN testmag.tm_contfatt <> 0 THEN testmag.tm_contfatt ELSE testmag.tm_conto END = prinot.pn_conto "
@@ -1358,7 +1358,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '---
-            strSQL = "SELECT prinot.pn_conto, anagra.an_descr1, prinot.pn_datreg, prinot.pn_numreg, prinot.pn_riga, prinot.pn_annpar, prinot.pn_alfpar, prinot.pn_numpar, ttn_nodoid " & _
+            strSQL = "SELECT pn_conto, an_descr1, pn_datreg, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, ttn_nodoid " & _
                         "FROM ((prinot INNER JOIN scaden ON prinot.codditt = scaden.codditt " & _
                         " AND prinot.pn_numpar = scaden.sc_numpar AND prinot.pn_alfpar = scaden.sc_alfpar  " & _
                         "AND prinot.pn_annpar = scaden.sc_annpar AND prinot.pn_datreg = scaden.sc_datreg " & _
@@ -1367,8 +1367,8 @@ Public Partial Class CLDXXFLDO
                         " INNER JOIN TTFLDONOD ON scaden.codditt = TTFLDONOD.codditt " & _
                         " AND scaden.sc_conto = TTFLDONOD.ttn_conto AND scaden.sc_annpar = TTFLDONOD.ttn_annpar AND scaden.sc_alfpar = TTFLDONOD.ttn_alfpar" & _
                         " AND scaden.sc_numpar = TTFLDONOD.ttn_numpar AND scaden.sc_numrata = TTFLDONOD.ttn_numrata" & _
-                        " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 6" & _
-                        " UNION SELECT prinot.pn_conto, anagra.an_descr1, prinot.pn_datreg, prinot.pn_numreg, prinot.pn_riga, prinot.pn_annpar, prinot.pn_alfpar, prinot.pn_numpar, ttn_nodoid" & _
+                        " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 6" & _
+                        " UNION SELECT pn_conto, an_descr1, pn_datreg, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, ttn_nodoid" & _
                         " FROM ((prinot INNER JOIN scaden ON prinot.codditt = scaden.codditt " & _
                         " AND prinot.pn_numpar = scaden.sc_numpar AND prinot.pn_alfpar = scaden.sc_alfpar " & _
                         " AND prinot.pn_annpar = scaden.sc_annpar AND prinot.pn_numreg = scaden.sc_rgsaldato " & _
@@ -1377,8 +1377,8 @@ Public Partial Class CLDXXFLDO
                         " INNER JOIN TTFLDONOD ON scaden.codditt = TTFLDONOD.codditt " & _
                         " AND scaden.sc_conto = TTFLDONOD.ttn_conto AND scaden.sc_annpar = TTFLDONOD.ttn_annpar AND scaden.sc_alfpar = TTFLDONOD.ttn_alfpar" & _
                         " AND scaden.sc_numpar = TTFLDONOD.ttn_numpar AND scaden.sc_numrata = TTFLDONOD.ttn_numrata" & _
-                        " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 6" & _
-                        " GROUP BY prinot.pn_conto, anagra.an_descr1, prinot.pn_datreg, prinot.pn_numreg, prinot.pn_riga, prinot.pn_annpar, prinot.pn_alfpar, prinot.pn_numpar, ttn_nodoid "
+                        " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 6" & _
+                        " GROUP BY pn_conto, an_descr1, pn_datreg, pn_numreg, pn_riga, pn_annpar, pn_alfpar, pn_numpar, ttn_nodoid "
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -1443,7 +1443,7 @@ Public Partial Class CLDXXFLDO
             'Scadenze
             strSQL = "INSERT INTO TTFLDONOD " & _
                     "(codditt, instid, ttn_nodoid, ttn_tipork, ttn_anno, ttn_serie, ttn_numero, ttn_conto, ttn_desconto, ttn_datreg, ttn_numreg, ttn_rigareg, ttn_annpar, ttn_alfpar, ttn_numpar, ttn_numrata, ttn_note, ttn_livello, ttn_tipoogg, ttn_order, ttn_attrib) " & _
-                    "SELECT scaden.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", '', 0, '', 0, sc_conto, Left(anagra.an_descr1, 40), sc_datsca, 0, 0, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, '', 3, 6, 0, 0 " & _
+                    "SELECT scaden.codditt, " & lIITTFldonod & ", " & lNewProgressivo & ", '', 0, '', 0, sc_conto, Left(an_descr1, 40), sc_datsca, 0, 0, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, '', 3, 6, 0, 0 " & _
                     "FROM scaden INNER JOIN anagra ON scaden.codditt = anagra.codditt  " & _
                     "AND scaden.sc_conto = anagra.an_conto  " & _
                     "WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND sc_conto = " & lConto & " AND sc_annpar = " & nAnnpar & " AND sc_alfpar = " & CStrSQL(strAlfpar) & " AND sc_numpar = " & lNumpar & " AND sc_numrata = " & nNumrata
@@ -1473,7 +1473,7 @@ Public Partial Class CLDXXFLDO
         Try
             '---
             'Cerco tutte le scadenze 
-            strSQL = "SELECT sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, anagra.an_descr1, sc_datsca, ttn_nodoid " & _
+            strSQL = "SELECT sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, an_descr1, sc_datsca, ttn_nodoid " & _
                         "FROM ((prinot INNER JOIN scaden ON prinot.codditt = scaden.codditt " & _
                         " AND prinot.pn_numpar = scaden.sc_numpar AND prinot.pn_alfpar = scaden.sc_alfpar  " & _
                         "AND prinot.pn_annpar = scaden.sc_annpar AND prinot.pn_conto = scaden.sc_conto)" & _
@@ -1481,8 +1481,8 @@ Public Partial Class CLDXXFLDO
                         " INNER JOIN TTFLDONOD ON prinot.codditt = TTFLDONOD.codditt " & _
                         " AND prinot.pn_datreg = TTFLDONOD.ttn_datreg AND prinot.pn_numreg = TTFLDONOD.ttn_numreg" & _
                         " AND prinot.pn_riga = TTFLDONOD.ttn_rigareg " & _
-                        " WHERE prinot.codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 5 AND ((prinot.pn_datreg = sc_datreg AND prinot.pn_numreg = sc_numreg)" & _
-                        " OR (prinot.pn_datreg = sc_dtsaldato AND prinot.pn_numreg = sc_rgsaldato)) "
+                        " WHERE prinot.codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " AND ttn_tipoogg = 5 AND ((pn_datreg = sc_datreg AND pn_numreg = sc_numreg)" & _
+                        " OR (pn_datreg = sc_dtsaldato AND pn_numreg = sc_rgsaldato)) "
             '---
             dtTmp = OpenRecordset(strSQL)
             '---
@@ -1570,7 +1570,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '--- Seleziono tutte le occorrenze della connessione
-            strSQL = "SELECT * FROM TTFLDONOD WHERE codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod.ToString & " ORDER BY ttn_tipoogg"
+            strSQL = "SELECT * FROM TTFLDONOD WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod.ToString & " ORDER BY ttn_tipoogg"
             dtTmp = OpenRecordset(strSQL)
             '---
             For Each dtrT In dtTmp.Rows
@@ -1594,7 +1594,7 @@ Public Partial Class CLDXXFLDO
                 If strNote.Trim <> "" Then
                     strSQL = "UPDATE TTFLDONOD SET ttn_note = " & CStrSQL(strNote) & _
                                 " WHERE codditt = " & CStrSQL(strDitta) & _
-                                " AND TTFLDONOD.instid = " & lIITTFldonod & _
+                                " AND instid = " & lIITTFldonod & _
                                 " AND ttn_nodoid = " & NTSCInt(dtrT.Item("ttn_nodoid"))
                     '---
                     Execute(strSQL)
@@ -1670,7 +1670,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '--- 
-            strSQL = "SELECT testord.*, anagra.an_descr1, tb_destpbf " & _
+            strSQL = "SELECT testord.*, an_descr1, tb_destpbf " & _
                         "FROM ((testord INNER JOIN tabmaga ON (testord.td_magaz = tabmaga.tb_codmaga) " & _
                         "AND (testord.codditt = tabmaga.codditt)) " & _
                         "INNER JOIN tabtpbf ON (testord.td_tipobf = tabtpbf.tb_codtpbf) " & _
@@ -1723,7 +1723,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '--- 
-            strSQL = "SELECT testprb.*, anagra.an_descr1, tb_destpbf, tb_desmaga " & _
+            strSQL = "SELECT testprb.*, an_descr1, tb_destpbf, tb_desmaga " & _
                         "FROM ((testprb INNER JOIN anagra ON " & _
                         "(testprb.codditt = anagra.codditt) AND (testprb.tm_conto = anagra.an_conto)) " & _
                         "INNER JOIN tabtpbf ON (testprb.codditt = tabtpbf.codditt) " & _
@@ -1780,7 +1780,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '--- 
-            strSQL = "SELECT testmag.*, anagra.an_descr1, tb_destpbf, tb_desmaga " & _
+            strSQL = "SELECT testmag.*, an_descr1, tb_destpbf, tb_desmaga " & _
                         "FROM ((testmag INNER JOIN anagra ON " & _
                         "(testmag.codditt = anagra.codditt) AND (testmag.tm_conto = anagra.an_conto)) " & _
                         "INNER JOIN tabtpbf ON (testmag.codditt = tabtpbf.codditt) " & _
@@ -1874,7 +1874,7 @@ Public Partial Class CLDXXFLDO
         '---
         Try
             '--- 
-            strSQL = "SELECT scaden.*, anagra.an_descr1, tb_despaga " & _
+            strSQL = "SELECT scaden.*, an_descr1, tb_despaga " & _
                         "FROM (anagra INNER JOIN scaden ON (anagra.codditt = scaden.codditt) " & _
                         "AND (anagra.an_conto = scaden.sc_conto)) LEFT JOIN tabpaga " & _
                         "ON scaden.sc_codpaga = tabpaga.tb_codpaga " & _
@@ -1930,7 +1930,7 @@ Public Partial Class CLDXXFLDO
             strSQL = "SELECT TOP 1 ttn_nodoid" & _
                         " FROM TTFLDONOD " & _
                         " WHERE codditt = " & CStrSQL(strDitta) & _
-                        " AND TTFLDONOD.instid = " & lIITTFldonod
+                        " AND instid = " & lIITTFldonod
             '---
             Select Case nTipo
                 Case 1  'cerco nell'ordine
@@ -1978,7 +1978,7 @@ Public Partial Class CLDXXFLDO
         '--- 
         Try
             '--- 
-            strSQL = "SELECT * FROM TTFLDONOD WHERE codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod & _
+            strSQL = "SELECT * FROM TTFLDONOD WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod & _
                     " ORDER BY ttn_livello, ttn_tipork, ttn_nodoid DESC"
             '--- 
             dttOut = OpenRecordset(strSQL)
@@ -2005,7 +2005,7 @@ Public Partial Class CLDXXFLDO
         '--- 
         Try
             '--- 
-            strSQL = "SELECT * FROM TTFLDONOD WHERE codditt = " & CStrSQL(strDitta) & " AND TTFLDONOD.instid = " & lIITTFldonod & _
+            strSQL = "SELECT * FROM TTFLDONOD WHERE codditt = " & CStrSQL(strDitta) & " AND instid = " & lIITTFldonod & _
                         " AND ttn_nodoid = " & lNodoid
             '--- 
             dttOut = OpenRecordset(strSQL)

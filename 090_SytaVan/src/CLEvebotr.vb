@@ -131,6 +131,7 @@ Public Class CLEVEBOTR
       Try
 
          'Questo parametro fà si che il Db di lavoro sia quello relativo al parametro passato
+         Me.strDittaCorrente = strDitta
          Call oCldBotr.ValCodiceDb(strDitta, strDitta, "TABANAZ", "S", "", dttAnaz, "", , )
 
          ' ----------------------------------------------------------------------------

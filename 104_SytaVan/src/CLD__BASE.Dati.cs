@@ -165,7 +165,10 @@ namespace SytaVan
 				if (dc.Expression != "") continue;
 				if (strNome.StartsWith(strOrig)) strNome = strPrefix.ToLower() + strNome.Substring(strOrig.Length);
 				else if (strNome != "codditt" && strNome != "instid") continue;
-				if (strEscl.Contains("|" + strNome + "|") || (dttDest != null && !dttDest.Columns.Contains(strNome))) continue;
+				// A dttDest of columns "datatable"/"database" is a table of names instead: a column of dtt named in it is written under the other name.
+				bool bNomi = dttDest != null && dttDest.Columns.Contains("datatable") && dttDest.Columns.Contains("database");
+				if (bNomi) foreach (DataRow r in dttDest.Rows) if (r["datatable"].ToString().ToLower() == dc.ColumnName.ToLower()) strNome = r["database"].ToString().ToLower();
+				if (strEscl.Contains("|" + strNome + "|") || (dttDest != null && !bNomi && !dttDest.Columns.Contains(strNome))) continue;
 				lst.Add(new System.Collections.Generic.KeyValuePair<string, DataColumn>(strNome, dc));
 			}
 			return lst;

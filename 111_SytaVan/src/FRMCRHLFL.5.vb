@@ -82,7 +82,7 @@ Init_End:
 
 Init_Error:
         oErr = Me
-        strErrore = GestError(Err, oErr)
+        strErrore = GestError(Err.GetException(), oErr)
         MsgBox(strErrore, MsgBoxStyle.Critical, "Init")
         GoTo Init_End
     End Function

@@ -251,7 +251,7 @@ Partial Public Class FRMCRHLFL
                 Me.edOffCampagna.Enabled = False
                 Me.edOffCampagna.Text = "0"
 
-                Me.tsFiltri.TabPages(5).Enable = False
+                CType(Me.tsFiltri.TabPages(5), NTSTabPage).Enable = False
             Else
                 'Lancio da strumenti di vendita. No multiditta
                 Me.fmSelezioneDitta.Visible = False

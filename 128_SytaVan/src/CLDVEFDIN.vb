@@ -19,8 +19,8 @@ Public Class CLDVEFDIN
     ''' and xx_contfatt, and rebuilds xx_coddest and xx_coddest2.
     ''' </summary>
     Public strTestmagApri As String = "SELECT testmag.*, " & _
-                                     "testmagc.tm_dianno as xx_dianno, " & _
-                                     "testmagc.tm_dinumero as xx_dinumero, " & _
+                                     "tm_dianno as xx_dianno, " & _
+                                     "tm_dinumero as xx_dinumero, " & _
                                      "tb_destpbf as xx_tipobf, " & _
                                      "tb_desvalu as xx_valuta, " & _
                                      "tabpaga.tb_despaga as xx_codpaga, " & _

@@ -40,7 +40,7 @@ Partial Public Class FRMECCRDB
         AddHandler oCleCrdb.RemoteEvent, AddressOf GestisciEventiEntity
 
 
-        If Not oCleCrdb.Init(oApp, NTSScript, oMenu.oCleComm, , bRemoting, strRemoteServer, strRemotePort) Then
+        If Not oCleCrdb.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then
             Return False
         Else
             Return True

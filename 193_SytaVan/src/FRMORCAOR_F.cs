@@ -146,7 +146,7 @@ namespace SytaVan
 		public virtual void InitControls()
 		{
 			Control Container = this;
-			this.InitControlsBeginEndInit(ref Container, false);
+			this.InitControlsBeginEndInit(Container, false);
 			object oThis;
 			object oParam;
 			try
@@ -163,28 +163,28 @@ namespace SytaVan
 					ProjectData.ClearProjectError();
 				}
 				oThis = this;
-				edAnumord.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624196256250000L, "a numero ordine"), "0", 9, 0, 999999999);
+				edAnumord.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624196256250000L, "a numero ordine"), "0", 9, 0, 999999999);
 				oThis = this;
-				edDatord.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624196304843750L, "Data ordine anteriore al:"), false);
+				edDatord.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624196304843750L, "Data ordine anteriore al:"), false);
 				oThis = this;
-				edDanumord.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624196327031250L, "da numero ordine"), "0", 9, 0, 999999999);
+				edDanumord.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624196327031250L, "da numero ordine"), "0", 9, 0, 999999999);
 				oThis = this;
-				edAnno.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624196367343750L, "anno"), "0", 4, 0, 2099);
+				edAnno.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624196367343750L, "anno"), "0", 4, 0, 2099);
 				oThis = this;
-				edSerie.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624196384531250L, "serie ordine"), CLN__STD.SerieMaxLen);
+				edSerie.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624196384531250L, "serie ordine"), CLN__STD.SerieMaxLen);
 				oThis = this;
-				ckSerie.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624196410468750L, "Considera serie ordine"), "S", "N");
+				ckSerie.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624196410468750L, "Considera serie ordine"), "S", "N");
 				oThis = this;
-				ckFattur.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624190583593750L, "Solo Impegni clienti, Ordini fornitori e Ordini di produzione riferiti a documenti già fatturati"), "S", "N");
+				ckFattur.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624190583593750L, "Solo Impegni clienti, Ordini fornitori e Ordini di produzione riferiti a documenti già fatturati"), "S", "N");
 				oThis = this;
-				ckOrdfor.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624190583906250L, "Ordine fornitore"), "S", "N");
+				ckOrdfor.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624190583906250L, "Ordine fornitore"), "S", "N");
 				oThis = this;
-				ckPreven.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624190584218750L, "Preventivo"), "S", "N");
+				ckPreven.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624190584218750L, "Preventivo"), "S", "N");
 				oThis = this;
-				ckImpcli.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128624190584375000L, "Impegno cliente"), "S", "N");
+				ckImpcli.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624190584375000L, "Impegno cliente"), "S", "N");
 				oThis = this;
 				oParam = null;
-				NTSScriptExec("InitControls", ref oThis, ref oParam);
+				NTSScriptExec("InitControls", oThis, oParam);
 			}
 			catch (Exception exc)
 			{
@@ -195,7 +195,7 @@ namespace SytaVan
 			}
 
 			Container = this;
-			InitControlsBeginEndInit(ref Container, true);
+			InitControlsBeginEndInit(Container, true);
 
 		}
 

@@ -13,7 +13,7 @@ Partial Public Class FRMREGSRE
 	'
 
 	Public Overridable Function SalvaCondizioniFinali() As Boolean
-		Dim oEntVA As Object
+		Dim oEntVA As CLEVECOPA
 		Dim dttVA As New DataTable
 		Dim strErrore As String
 		'qui memorizzo le condizioni particolari dell'ultima riga...
@@ -33,7 +33,7 @@ Partial Public Class FRMREGSRE
 			End If
 
 			With oEntVA
-				AddHandler CType(oEntVA, CLE__BASE).RemoteEvent, AddressOf GestisciEventiEntity
+				AddHandler .RemoteEvent, AddressOf GestisciEventiEntity
 
 				If Not .Init(oApp, oScript, oMenu.oCleComm, "", False, "", "") Then Return False
 
@@ -131,7 +131,7 @@ Partial Public Class FRMREGSRE
 			' Runs on every exit, including the early returns, so the handler added above is
 			' always removed.
 			If Not oEntVA Is Nothing Then
-				RemoveHandler CType(oEntVA, CLE__BASE).RemoteEvent, AddressOf GestisciEventiEntity
+				RemoveHandler oEntVA.RemoteEvent, AddressOf GestisciEventiEntity
 			End If
 		End Try
 	End Function

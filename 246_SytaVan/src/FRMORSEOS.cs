@@ -987,7 +987,7 @@ namespace SytaVan
             this.ResumeLayout(false);
         }
 
-        public bool Init(ref CLE__MENU Menu, ref CLE__CLDP Param, string Ditta = "", [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
+        public bool Init(ref CLE__MENU Menu, ref CLE__CLDP Param, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue("")] string Ditta, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
         {
             oMenu = Menu;
             oApp = oMenu.App;
@@ -1026,7 +1026,7 @@ namespace SytaVan
             object oNull = null;
             // Initialisation is bracketed by the begin/end helper. The end call sits outside the
             // try so it still runs if a setup step throws.
-            InitControlsBeginEndInit(ref ctlForm, false);
+            InitControlsBeginEndInit(ctlForm, false);
             try
             {
                 // Order types offered are fixed: "O" supplier, "H" production and "X" transfer
@@ -1042,19 +1042,19 @@ namespace SytaVan
                 cbTipo.DisplayMember = "val";
                 // Year fields accept 1900 to 2099. The number accepts up to 9 digits, 0 to
                 // 999999999.
-                edAnno.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 128230023057311727L, "Anno"), "0", 4, 1900M, 2099M);
-                edSerie.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 128230023057467900L, "Serie"), CLN__STD.SerieMaxLen, false);
+                edAnno.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128230023057311727L, "Anno"), "0", 4, 1900M, 2099M);
+                edSerie.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128230023057467900L, "Serie"), CLN__STD.SerieMaxLen, false);
                 cbTipo.NTSSetParam(oApp.Tr(ref oForm, 128230023057624073L, "Tipo documento"));
-                edNumero.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 128230023057780246L, "Numero"), "0", 9, 0M, 999999999M);
-                edAnnoTc.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 128602577224531250L, "Anno TCO"), "0", 4, 1900M, 2099M);
+                edNumero.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128230023057780246L, "Numero"), "0", 9, 0M, 999999999M);
+                edAnnoTc.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128602577224531250L, "Anno TCO"), "0", 4, 1900M, 2099M);
                 // Bill/invoice type and season are validated against lookup tables 283 and 263
                 // respectively.
-                edTipobf.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oForm, 128602577538750000L, "Tipo bolla/fattura"), 283);
-                edStagione.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oForm, 128607804532656250L, "Stagione"), 263);
-                ckOpInterni.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 128607823731718750L, "Ordini interni di prod."), "S", "N");
-                edDatdoc.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 128607823732187500L, "Data documento"), false);
-                ckPrivilegiaTipoBF_CF.NTSSetParam(ref oMenu, oApp.Tr(ref oForm, 130433193399001928L, "Privilegia tipo bolla/fattura indicato in Anagrafica Clienti/Fornitori"), "S", "N");
-                NTSScriptExec("InitControls", ref oForm, ref oNull);
+                edTipobf.NTSSetParamTabe(oMenu, oApp.Tr(ref oForm, 128602577538750000L, "Tipo bolla/fattura"), 283);
+                edStagione.NTSSetParamTabe(oMenu, oApp.Tr(ref oForm, 128607804532656250L, "Stagione"), 263);
+                ckOpInterni.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128607823731718750L, "Ordini interni di prod."), "S", "N");
+                edDatdoc.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128607823732187500L, "Data documento"), false);
+                ckPrivilegiaTipoBF_CF.NTSSetParam(oMenu, oApp.Tr(ref oForm, 130433193399001928L, "Privilegia tipo bolla/fattura indicato in Anagrafica Clienti/Fornitori"), "S", "N");
+                NTSScriptExec("InitControls", oForm, oNull);
             }
             catch (Exception ex)
             {
@@ -1062,7 +1062,7 @@ namespace SytaVan
                 var cError = CLN__STD.GestError(ex, ref oErrForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
             }
             ctlForm = this;
-            InitControlsBeginEndInit(ref ctlForm, true);
+            InitControlsBeginEndInit(ctlForm, true);
         }
 
         public virtual void FRMORSEOS_Load(object sender, EventArgs e)
@@ -1148,7 +1148,7 @@ namespace SytaVan
                 // in step, because the code selects which "TipoBFNuovo" setting key is read and
                 // written. "H" splits into "OP" or "OT" on the internal-orders checkbox. An
                 // unknown type leaves the code empty.
-                string tipork = cbTipo.SelectedValue;
+                string tipork = Conversions.ToString(cbTipo.SelectedValue);
                 switch (tipork)
                 {
                     case "O":
@@ -1238,7 +1238,7 @@ namespace SytaVan
                     // instead of being set to true here.
                     GctlSetVisEnab(edSerie, false);
                 }
-                string tipork = cbTipo.SelectedValue;
+                string tipork = Conversions.ToString(cbTipo.SelectedValue);
                 switch (tipork)
                 {
                     case "O":
@@ -1273,7 +1273,7 @@ namespace SytaVan
                 }
                 // The selected order type also drives autocompletion. Setting it before
                 // ProponiNumdoc keeps both in step with the new type.
-                NTSGetDataAutocompletamentoTipork = cbTipo.SelectedValue;
+                NTSGetDataAutocompletamentoTipork = Conversions.ToString(cbTipo.SelectedValue);
                 ProponiNumdoc();
             }
             catch (Exception ex)
@@ -1291,7 +1291,7 @@ namespace SytaVan
                 // Toggling internal orders only matters for type "H", but the full mapping is
                 // rerun so the remembered bill/invoice type follows the new document code. The
                 // number is not re-proposed, because the type passed to LegNuma does not change.
-                string tipork = cbTipo.SelectedValue;
+                string tipork = Conversions.ToString(cbTipo.SelectedValue);
                 switch (tipork)
                 {
                     case "O":
@@ -1430,7 +1430,7 @@ namespace SytaVan
             int nNumDoc = 0;
             try
             {
-                if (!string.IsNullOrEmpty(cbTipo.SelectedValue))
+                if (!string.IsNullOrEmpty(Conversions.ToString(cbTipo.SelectedValue)))
                     nNumDoc = oCleGnor.LegNuma(Conversions.ToString(Interaction.IIf(string.Equals(cbTipo.SelectedValue.ToString(), "V", StringComparison.Ordinal), "VV", cbTipo.SelectedValue.ToString())), edSerie.Text, CLN__STD.NTSCInt(edAnno.Text));
 
                 edNumero.Text = nNumDoc.ToString();

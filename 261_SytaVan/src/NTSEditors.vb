@@ -790,7 +790,7 @@ Public Class NTSComboBox
     End Set
   End Property
 
-  ''' <summary>Fills the items from DataSource (one per row: the DisplayMember text; the ValueMember kept apart); as a bound combo, the first row is picked when none was.</summary>
+  ''' <summary>Fills the items from DataSource (one per row: the DisplayMember text; the ValueMember kept apart).</summary>
   Private Sub Carica()
     If oDataSource Is Nothing Then Return
     Dim vPrima As Object = SelectedValue
@@ -813,7 +813,6 @@ Public Class NTSComboBox
     End If
     Properties.Items.EndUpdate()
     If vPrima IsNot Nothing Then SelectedValue = vPrima
-    If SelectedIndex < 0 AndAlso lValori.Count > 0 Then SelectedIndex = 0
   End Sub
 
   Private Shared Function Leggi(ByVal o As Object, ByVal strMember As String) As Object

@@ -8,7 +8,7 @@ Imports SytaVan.CLN__STD
 ''' account (di_conto). The account keeps the data of its current declaration (anagra an_numdic,
 ''' an_datdic, an_scaddic, an_maxdic, an_numdicp/an_datdicp for customers); journal lines
 ''' (prinot) and documents (testmag) name the declaration they use by year and number
-''' (pn_dianno/pn_dinumero, tm_dianno/tm_dinumero).
+''' (pn_dianno/pn_dinumero, testmagc.tm_dianno/tm_dinumero).
 ''' </summary>
 Public Class CLDDIGEDI
   Inherits CLD__BASE
@@ -71,7 +71,7 @@ Public Class CLDDIGEDI
   Public Overridable Function IsDichintCancellabile(ByVal strDitta As String, ByVal strTipo As String, ByVal nAnno As Integer, ByVal nNumero As Integer, ByVal bCollega As Boolean) As Boolean
     If Tab("SELECT pn_numreg FROM prinot WHERE codditt = @p0 AND pn_dianno = @p1 AND pn_dinumero = @p2 AND pn_tregiva IN " & Registri(strTipo),
            strDitta, nAnno, nNumero).Rows.Count > 0 Then Return False
-    If bCollega AndAlso Tab("SELECT tm_numdoc FROM testmag WHERE codditt = @p0 AND tm_dianno = @p1 AND tm_dinumero = @p2", strDitta, nAnno, nNumero).Rows.Count > 0 Then Return False
+    If bCollega AndAlso Tab("SELECT tm_numdoc FROM testmagc WHERE codditt = @p0 AND tm_dianno = @p1 AND tm_dinumero = @p2", strDitta, nAnno, nNumero).Rows.Count > 0 Then Return False
     Return True
   End Function
 
@@ -197,7 +197,8 @@ Public Class CLDDIGEDI
               " ORDER BY prinot.pn_datreg, prinot.pn_numreg, prinot.pn_riga", strDitta, nAnno, nNumero)
     dtt.TableName = "PRINOT" : ds.Tables.Add(dtt)
     If bCollega Then
-      dtt = Tab("SELECT testmag.*, CAST('' AS varchar(50)) AS xx_tipork FROM testmag WHERE codditt = @p0 AND tm_dianno = @p1 AND tm_dinumero = @p2 ORDER BY tm_datdoc, tm_numdoc",
+      dtt = Tab("SELECT testmag.*, CAST('' AS varchar(50)) AS xx_tipork FROM testmag INNER JOIN testmagc ON testmagc.codditt = testmag.codditt AND testmagc.tm_tipork = testmag.tm_tipork AND testmagc.tm_anno = testmag.tm_anno AND testmagc.tm_serie = testmag.tm_serie AND testmagc.tm_numdoc = testmag.tm_numdoc" &
+                " WHERE testmag.codditt = @p0 AND testmagc.tm_dianno = @p1 AND testmagc.tm_dinumero = @p2 ORDER BY testmag.tm_datdoc, testmag.tm_numdoc",
                 strDitta, nAnno, nNumero)
       dtt.TableName = "TESTMAG" : ds.Tables.Add(dtt)
     End If

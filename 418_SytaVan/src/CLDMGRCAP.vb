@@ -105,9 +105,9 @@ Public Class CLDMGRCAP
   ''' <summary>Makes the company's keys of the provisional movements (keyprb) again from them (movprb on testprb).</summary>
   Public Overridable Function RicreaKeyprb(ByVal strDitta As String) As Integer
     ExecutePar("DELETE FROM keyprb WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
-    Return ExecutePar("INSERT INTO keyprb (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_magaz, km_carscar, km_codart, km_fase, km_ubicaz, instid)" & _
+    Return ExecutePar("INSERT INTO keyprb (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_magaz, km_carscar, km_codart, km_fase, km_ubicaz)" & _
                       " SELECT movprb.codditt, movprb.mm_tipork, movprb.mm_anno, movprb.mm_serie, movprb.mm_numdoc, movprb.mm_riga, movprb.mm_magaz," & _
-                      " COALESCE(tabcaum.tb_esist, 0), movprb.mm_codart, COALESCE(movprb.mm_fase, 0), movprb.mm_ubicaz, movprb.instid FROM movprb" & _
+                      " COALESCE(tabcaum.tb_esist, 0), movprb.mm_codart, COALESCE(movprb.mm_fase, 0), movprb.mm_ubicaz FROM movprb" & _
                       " INNER JOIN testprb ON movprb.codditt = testprb.codditt AND movprb.mm_tipork = testprb.tm_tipork AND movprb.mm_anno = testprb.tm_anno" & _
                       " AND movprb.mm_serie = testprb.tm_serie AND movprb.mm_numdoc = testprb.tm_numdoc" & _
                       " LEFT JOIN tabcaum ON movprb.mm_causale = tabcaum.tb_codcaum" & _

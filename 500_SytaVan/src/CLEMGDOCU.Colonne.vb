@@ -156,6 +156,8 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
   Public Overridable Function AfterColUpdate_CORPO_ec_codart(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    ' The row's article becomes dttArti, which the derived hooks read after this one.
+    GetMemDttArti(e.ProposedValue)
     Return True
   End Function
   Public Overridable Function AfterColUpdate_CORPO_ec_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean

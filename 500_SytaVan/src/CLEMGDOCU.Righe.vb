@@ -29,13 +29,15 @@ Partial Public Class CLEMGDOCU
       Finally
         nInSetFields -= 1
       End Try
+      ' A new row takes the head's warehouses and causal (their hooks fill the causal's columns of the row).
+      If NTSCInt(dttET.Rows(0)!et_causale) <> 0 Then dtr!ec_causale = dttET.Rows(0)!et_causale
+      If NTSCInt(dttET.Rows(0)!et_magaz) <> 0 Then dtr!ec_magaz = dttET.Rows(0)!et_magaz
+      If dttET.Columns.Contains("et_magaz2") AndAlso NTSCInt(dttET.Rows(0)!et_magaz2) <> 0 Then dtr!ec_magaz2 = dttET.Rows(0)!et_magaz2
       If strCodart <> "" Then dtr!ec_codart = strCodart
       If nFase <> 0 AndAlso dttEC.Columns.Contains("ec_fase") Then dtr!ec_fase = nFase
       Return True
     Catch ex As Exception
-      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
-      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
-      Return False
+      Return GestisciErrore(ex)
     End Try
   End Function
 
@@ -80,9 +82,7 @@ Partial Public Class CLEMGDOCU
       If Not bNoCalcolaTotali Then CalcolaTotali()
       Return True
     Catch ex As Exception
-      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
-      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
-      Return False
+      Return GestisciErrore(ex)
     End Try
   End Function
 
@@ -154,11 +154,16 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function GetMemDttArti(ByVal strCodart As Object) As DataTable
     Dim strCod As String = NTSCStr(strCodart)
     Dim dtt As DataTable = Nothing
-    If dicArti.TryGetValue(strCod, dtt) Then Return dtt
+    ' The article read last is also dttArti: the row hooks call this and then read dttArti.
+    If dicArti.TryGetValue(strCod, dtt) Then
+      dttArti = dtt
+      Return dtt
+    End If
     dtt = New DataTable
     If strCod.Trim <> "" Then ocldBase.ValCodiceDb(strCod, strDittaCorrente, "ARTICO", "S", "", dtt, "", "", "")
     If dtt Is Nothing Then dtt = New DataTable
     dicArti(strCod) = dtt
+    dttArti = dtt
     Return dtt
   End Function
 End Class

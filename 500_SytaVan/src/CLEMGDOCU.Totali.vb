@@ -88,9 +88,7 @@ Partial Public Class CLEMGDOCU
       End Try
       Return True
     Catch ex As Exception
-      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
-      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
-      Return False
+      Return GestisciErrore(ex)
     End Try
   End Function
 End Class

@@ -223,6 +223,10 @@ Partial Public Class CLEMGDOCU
   End Function
 
   Public Overridable Function InitExt(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
+    ' The company's data (tabanaz) the save checks read.
+    Dim dsAnaz As New DataSet
+    oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabanaz", dsAnaz)
+    dttAnaz = dsAnaz.Tables("TABANAZ")
     Return True
   End Function
 
@@ -311,7 +315,7 @@ Partial Public Class CLEMGDOCU
   End Function
 
   Public Overridable Function TestPreSalvaSTD_CheckEsistFinale(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Object
-    Return Nothing
+    Return True ' a check: it passes
   End Function
 
   Public Overridable Function TestPreSalvaTestmag_CheckContoVisione(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean

@@ -78,6 +78,13 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
+  ''' <summary>An unexpected error: thrown where the program wants it so, otherwise told to the form; False.</summary>
+  Protected Function GestisciErrore(ByVal ex As Exception) As Boolean
+    If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+    ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+    Return False
+  End Function
+
   ''' <summary>The third module mask of the company (none beyond the activation key's).</summary>
   Public Overridable Function ModuliSup2DittaDitt(ByVal strDitta As Object) As Integer
     Return 0
@@ -126,9 +133,7 @@ Partial Public Class CLEMGDOCU
       bHasChanges = False
       Return True
     Catch ex As Exception
-      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
-      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
-      Return False
+      Return GestisciErrore(ex)
     End Try
   End Function
 
@@ -184,9 +189,7 @@ Partial Public Class CLEMGDOCU
       SetHasChangesET = True
       Return True
     Catch ex As Exception
-      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
-      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
-      Return False
+      Return GestisciErrore(ex)
     End Try
   End Function
 

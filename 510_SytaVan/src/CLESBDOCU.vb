@@ -10,6 +10,7 @@ Imports System.Data.Common
 ''' </summary>
 Public Class CLESBDOCU
   Inherits CLE__BASN
+  Implements CLESBLINK
 
   Public oCldSbDocu As CLDSBDOCU
 
@@ -25,6 +26,17 @@ Public Class CLESBDOCU
   Public Overridable Function IsArtGesMes(ByVal strDitta As String, ByVal strCodart As String, ByVal dbConn As DbConnection) As Boolean
     Try
       Return oCldSbDocu.IsArtGesMes(strDitta, strCodart, dbConn)
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Whether the shop-floor system posts the consumption of article strCodart of company strDitta (CLESBLINK).</summary>
+  Public Overridable Function IsArtConsumedMes(ByVal strDitta As String, ByVal strCodart As String, ByVal dbConn As DbConnection) As Boolean Implements CLESBLINK.IsArtConsumedMes
+    Try
+      Return oCldSbDocu.IsArtConsumedMes(strDitta, strCodart, dbConn)
     Catch ex As Exception
       If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))

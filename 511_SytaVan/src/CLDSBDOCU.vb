@@ -21,6 +21,18 @@ Public Class CLDSBDOCU
     End Try
   End Function
 
+  ''' <summary>Whether the shop-floor system posts the consumption of the article (ar_gesmes and ar_consmes 'S').</summary>
+  Public Overridable Function IsArtConsumedMes(ByVal strDitta As String, ByVal strCodart As String, ByVal dbConn As DbConnection) As Boolean
+    Const strSQL As String = "SELECT ar_gesmes, ar_consmes FROM artico WHERE codditt = @p0 AND ar_codart = @p1"
+    Try
+      Dim dtt As DataTable = If(dbConn Is Nothing, OpenRecordsetPar(strSQL, DBTIPO.DBAZI, strDitta, strCodart),
+                                OpenRecordsetParConn(strSQL, dbConn, strDitta, strCodart))
+      Return dtt.Rows.Count > 0 AndAlso NTSCStr(dtt.Rows(0)("ar_gesmes")) = "S" AndAlso NTSCStr(dtt.Rows(0)("ar_consmes")) = "S"
+    Catch ex As Exception
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+    End Try
+  End Function
+
   ''' <summary>
   ''' Queues one message for the shop-floor system: operation strOperaz ("IN" new, "UP" change,
   ''' "DE" delete) on document line nRiga (0: the document itself) with its article, lot and

@@ -82,7 +82,6 @@ ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tcaumag integer;
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz integer;
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_anno numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_conto numeric(18,6);

@@ -436,7 +436,6 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_subcommeca varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tipork varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_ubicaz varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_valore numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movordtc (codditt varchar(12));
 ALTER TABLE movordtc ADD COLUMN IF NOT EXISTS mo_anno integer;

@@ -74,7 +74,6 @@ ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxtipork varchar(255);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_rigapick integer;
 
 CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_causale numeric(18,6);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_codagen integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_coddest integer;

@@ -3,14 +3,11 @@
 
 CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS instid integer;
 
 CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));
-ALTER TABLE leads ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_descr1 text;
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npanno numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npnum numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_npriga numeric(18,6);
@@ -23,7 +20,6 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oaanno numeric(18,6);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oanum numeric(18,6);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oaserie varchar(3);
@@ -35,7 +31,6 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqtipo varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqvers numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
@@ -43,7 +38,6 @@ ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;
@@ -54,7 +48,6 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_riga integer;
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_codpaga integer;
@@ -81,7 +74,6 @@ ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_destpbf text;
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_przbol numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alffat varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpar varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annfat numeric(18,6);
@@ -97,7 +89,6 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tiporkfat varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_valuta numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, td_vers integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers));
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_conto integer;
@@ -111,7 +102,6 @@ ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_valuta numeric(18,6);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers integer;
 
 CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codlead integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_conto integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_datord timestamp;
@@ -122,7 +112,6 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_valuta numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_vers integer;
 
 CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_conto integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_magaz integer;

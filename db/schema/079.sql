@@ -2,7 +2,6 @@
 -- shared tables merge with the other parts' files.
 
 CREATE TABLE IF NOT EXISTS keyprb (codditt varchar(12), km_tipork varchar(255), km_anno integer, km_serie varchar(255), km_numdoc integer, km_riga integer, PRIMARY KEY (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga));
-ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_anno integer;
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_carscar numeric(18,6);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_codart varchar(255);
@@ -23,7 +22,6 @@ ALTER TABLE lotcdef ADD COLUMN IF NOT EXISTS ld_quant numeric(18,6);
 ALTER TABLE lotcdef ADD COLUMN IF NOT EXISTS ld_ubicaz varchar(50);
 
 CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_nprquaeva numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
 

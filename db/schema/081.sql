@@ -10,7 +10,6 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_scaden varchar(1);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_valuta numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS instid integer;
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;

@@ -320,6 +320,7 @@ ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_unumreg numeric(18,6);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
 CREATE TABLE IF NOT EXISTS tscaden (codditt varchar(12));
+ALTER TABLE tscaden ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE tscaden ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tscaden ADD COLUMN IF NOT EXISTS sc_abi numeric(18,6);
 ALTER TABLE tscaden ADD COLUMN IF NOT EXISTS sc_alfdoc varchar(1);

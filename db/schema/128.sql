@@ -331,8 +331,6 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datapag timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datfat timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datpar timestamp;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_dianno numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_dinumero numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flagiva_1 varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flfatt varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flspinc varchar(1);

@@ -350,6 +350,7 @@ ALTER TABLE ttgegnnp ADD COLUMN IF NOT EXISTS fd_tdflevas varchar(1);
 ALTER TABLE ttgegnnp ADD COLUMN IF NOT EXISTS fd_totdoc numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttmopernp (codditt varchar(12));
+ALTER TABLE ttmopernp ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE ttmopernp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE ttmopernp ADD COLUMN IF NOT EXISTS mn_abbuono varchar(255);
 ALTER TABLE ttmopernp ADD COLUMN IF NOT EXISTS mn_abbuonov varchar(255);

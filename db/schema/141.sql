@@ -435,24 +435,103 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flstanz varchar(1);
 -- The procedures that CLDVEBOLL.ApriDocumento runs (the SQL Server stand-in turns "bussp_x a, b" into SELECT * FROM bussp_x(a, b)):
 -- the header / the lines of one document, of testmag/movmag (p_prb 0) or, for the types W and ")", of testprb/movprb (p_prb 1, given
 -- in the shape of testmag/movmag). Number -1 (a new document) gives no rows, with the columns. The lines come in row order.
-CREATE OR REPLACE FUNCTION bussp_bsveboll_apritestmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer)
-RETURNS SETOF testmag LANGUAGE sql STABLE AS $$
-  SELECT * FROM testmag
-   WHERE p_prb = 0 AND codditt = p_ditta AND tm_tipork = p_tipork AND tm_anno = p_anno AND tm_serie = p_serie AND tm_numdoc = p_numdoc
-  UNION ALL
-  SELECT (jsonb_populate_record(NULL::testmag, to_jsonb(t))).* FROM testprb t
-   WHERE p_prb = 1 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc
+-- The header comes with the decoded columns the original procedure gives beside testmag's own (the entity's head hooks read
+-- and write them): the account's kind (anagra.an_tipo, C customer / F supplier), its name, and the warehouse causal's
+-- description. Their row type is testmag_apri: a table that INHERITS testmag (it follows testmag's columns) plus those; no rows.
+CREATE TABLE IF NOT EXISTS testmag_apri (xx_tipo varchar(1), xx_conto text, xx_causale text) INHERITS (testmag);
+DROP FUNCTION IF EXISTS bussp_bsveboll_apritestmag(integer, text, text, integer, text, integer);
+CREATE FUNCTION bussp_bsveboll_apritestmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer)
+RETURNS SETOF testmag_apri LANGUAGE sql STABLE AS $$
+  SELECT (jsonb_populate_record(NULL::testmag_apri, r.j || jsonb_build_object(
+           'xx_tipo', COALESCE((SELECT a.an_tipo FROM anagra a WHERE a.codditt = p_ditta AND a.an_conto = (r.j->>'tm_conto')::numeric), ''),
+           'xx_conto', COALESCE((SELECT trim(COALESCE(a.an_descr1, '') || ' ' || COALESCE(a.an_descr2, '')) FROM anagra a
+                                  WHERE a.codditt = p_ditta AND a.an_conto = (r.j->>'tm_conto')::numeric), ''),
+           'xx_causale', COALESCE((SELECT c.tb_descaum FROM tabcaum c WHERE c.tb_codcaum = (r.j->>'tm_causale')::numeric), '')))).*
+    FROM (
+      SELECT to_jsonb(t) AS j FROM testmag t
+       WHERE p_prb = 0 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc
+      UNION ALL
+      SELECT to_jsonb(t) FROM testprb t
+       WHERE p_prb = 1 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc
+    ) r
 $$;
 
-CREATE OR REPLACE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
-RETURNS SETOF movmag LANGUAGE sql STABLE AS $$
-  SELECT r.* FROM (
-    SELECT * FROM movmag
-     WHERE p_prb = 0 AND codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc
-    UNION ALL
-    SELECT (jsonb_populate_record(NULL::movmag, to_jsonb(m))).* FROM movprb m
-     WHERE p_prb = 1 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
-  ) r ORDER BY r.mm_riga
+-- The lines come with the computed columns the original procedure gives beside movmag's own (CLEVEBOLL.SetDefaultValueMovmag
+-- and the grid read them): the project-management quantities/values of the row's task still to distribute, residual and
+-- remaining (no project tasks here: 0), its task id as text, the task's side, grouped-estimate and cost-management flags (as
+-- a new row gets them), the customer's article code (CLDVEBOLL fills it from codarfo) and the VAT-inclusive row value (for
+-- documents with VAT-inclusive prices, tm_scorpo 'S': the row's discounts, then the head's, rounded to 2 decimals; CLDVEBOLL
+-- recomputes it with the company's decimals). Their row type is movmag_apri: a table that INHERITS movmag (so it follows
+-- every column later added to or changed in movmag) plus those columns; it holds no rows.
+CREATE TABLE IF NOT EXISTS movmag_apri (xxo_pmqtadisda numeric(18,6), xxo_pmvaldisda numeric(18,6), xxo_pmqtares numeric(18,6),
+  xxo_pmvalres numeric(18,6), xxo_pmqtarim numeric(18,6), xxo_pmvalrim numeric(18,6), xxo_pmtaskid varchar(255), xxo_darave varchar(1),
+  xxo_prevgrup varchar(1), xxo_gestcost varchar(1), xxo_codarfo varchar(255), xxo_valrigaic numeric(18,6)) INHERITS (movmag);
+-- ... and the article's management flags (job, lots, serial numbers, locations, phases: artico ar_gescomm ...), and the row
+-- causal's stock sign and kind (tabcaum tb_esist, tb_testci).
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_gescomm varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_geslotti varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_gestmatr varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_gesubic varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_gesfasi varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_esist integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_testci varchar(1);
+-- ... the row causal's linked causal, work-account causals and kind, the same of the second causal (mm_causale2), the
+-- work-account flag of the row's warehouses (tabmaga tb_flclavo of mm_magaz / mm_magaz2), the article's size table and option kind.
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tipcaum varchar(1);
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_testci varchar(255);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_causec integer;
+ALTER TABLE movmag_apri ALTER COLUMN xxo_causec TYPE integer;
+-- The linked (secondary) causal is a causal code, a whole number as tb_codcaum (the row takes it as text into ec_causale2).
+ALTER TABLE tabcaum ALTER COLUMN tb_causec TYPE integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_causale text;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codcacalv integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codcacadd integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_tipcaum varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_esist2 integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_testci2 varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codcacalv2 integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codcacadd2 integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_tipcaum2 varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_flclavo varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_flclavo2 varchar(1);
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codtagl integer;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_tipoopz varchar(1);
+DROP FUNCTION IF EXISTS bussp_bsveboll_aprimovmag(integer, text, text, integer, text, integer, integer);
+CREATE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
+RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
+  SELECT (jsonb_populate_record(NULL::movmag_apri, r.j || jsonb_build_object(
+           'xxo_pmqtadisda', 0, 'xxo_pmvaldisda', 0, 'xxo_pmqtares', 0, 'xxo_pmvalres', 0, 'xxo_pmqtarim', 0, 'xxo_pmvalrim', 0,
+           'xxo_pmtaskid', COALESCE(r.j->>'mm_pmtaskid', ''), 'xxo_darave', '', 'xxo_prevgrup', 'N', 'xxo_gestcost', '1', 'xxo_codarfo', '',
+           'xxo_valrigaic', CASE WHEN t.tm_scorpo = 'S' THEN round(round(
+               COALESCE((r.j->>'mm_preziva')::numeric, 0) * COALESCE((r.j->>'mm_quant')::numeric, 0) / NULLIF((r.j->>'mm_perqta')::numeric, 0)
+               * (100 - COALESCE((r.j->>'mm_scont1')::numeric, 0)) / 100 * (100 - COALESCE((r.j->>'mm_scont2')::numeric, 0)) / 100
+               * (100 - COALESCE((r.j->>'mm_scont3')::numeric, 0)) / 100 * (100 - COALESCE((r.j->>'mm_scont4')::numeric, 0)) / 100
+               * (100 - COALESCE((r.j->>'mm_scont5')::numeric, 0)) / 100 * (100 - COALESCE((r.j->>'mm_scont6')::numeric, 0)) / 100
+               * (100 - COALESCE((r.j->>'mm_scontp')::numeric, 0)) / 100 - COALESCE((r.j->>'mm_scontv')::numeric, 0), 2)
+               * (100 - COALESCE(t.tm_scont1, 0)) / 100 * (100 - COALESCE(t.tm_scont2, 0)) / 100 * (100 - COALESCE(t.tm_scopag, 0)) / 100, 2)
+             ELSE 0 END)
+         || COALESCE((SELECT jsonb_build_object('xxo_gescomm', ar.ar_gescomm, 'xxo_geslotti', ar.ar_geslotti, 'xxo_gestmatr', ar.ar_gestmatr,
+                                                'xxo_gesubic', ar.ar_gesubic, 'xxo_gesfasi', ar.ar_gesfasi, 'xxo_codtagl', ar.ar_codtagl,
+                                                'xxo_tipoopz', ar.ar_tipoopz)
+                        FROM artico ar WHERE ar.codditt = p_ditta AND ar.ar_codart = r.j->>'mm_codart'), '{}'::jsonb)
+         || COALESCE((SELECT jsonb_build_object('xxo_esist', c.tb_esist, 'xxo_testci', c.tb_testci, 'xxo_causec', c.tb_causec,
+                                                'xxo_codcacalv', c.tb_codcacalv, 'xxo_codcacadd', c.tb_codcacadd, 'xxo_tipcaum', c.tb_tipcaum, 'xxo_causale', c.tb_descaum)
+                        FROM tabcaum c WHERE c.tb_codcaum = (r.j->>'mm_causale')::numeric), '{}'::jsonb)
+         || COALESCE((SELECT jsonb_build_object('xxo_esist2', c.tb_esist, 'xxo_testci2', c.tb_testci, 'xxo_codcacalv2', c.tb_codcacalv,
+                                                'xxo_codcacadd2', c.tb_codcacadd, 'xxo_tipcaum2', c.tb_tipcaum)
+                        FROM tabcaum c WHERE c.tb_codcaum = (r.j->>'mm_causale2')::numeric), '{}'::jsonb)
+         || jsonb_build_object(
+              'xxo_flclavo', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz')::numeric),
+              'xxo_flclavo2', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz2')::numeric)))).*
+    FROM (
+      SELECT to_jsonb(m) AS j FROM movmag m
+       WHERE p_prb = 0 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
+      UNION ALL
+      SELECT to_jsonb(m) FROM movprb m
+       WHERE p_prb = 1 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
+    ) r
+    LEFT JOIN bussp_bsveboll_apritestmag(p_prb, p_ditta, p_tipork, p_anno, p_serie, p_numdoc) t ON true
+   ORDER BY (r.j->>'mm_riga')::integer
 $$;
 -- Columns of existing tables that CLDVEBOLL.ApriDocumento reads (found running it).
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_controp integer;
@@ -515,3 +594,15 @@ ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_codlead integer;
 ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_codleaddest integer;
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_codoppo integer;
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_ole bytea;
+-- testmagc columns that CLDVEBOLL.ApriDocumento decodes.
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes integer;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes2 integer;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes3 integer;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes4 integer;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes5 integer;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes6 integer;
+-- The fictitious-invoice flag is the VAT register's (tabduri.tb_ftfig, as every query reads it) and the numbering kind is the
+-- numerator's (tabnuma.tb_numtipo): the copies earlier files gave the other table make CLDVEBOLL.IsFatturaFigurativa's join of
+-- the two ambiguous, so they go.
+ALTER TABLE tabnuma DROP COLUMN IF EXISTS tb_ftfig;
+ALTER TABLE tabduri DROP COLUMN IF EXISTS tb_numtipo;

@@ -116,10 +116,6 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tiporkor varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_ubicaz varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_ultagg timestamp;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_valore numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS td_anno numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS td_numord numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS td_serie varchar(255);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movpic (codditt varchar(12));
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_idpick numeric(18,6);
@@ -142,10 +138,6 @@ ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ubicaz varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ultagg timestamp;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_valore numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS td_anno numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS td_numord numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS td_serie varchar(255);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRIMARY KEY (codditt, tb_codcage));
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage text;
@@ -173,10 +165,6 @@ CREATE TABLE IF NOT EXISTS testpic (codditt varchar(12));
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_idpick numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS td_anno numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS td_numord numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS td_serie varchar(255);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_anno integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_commeca numeric(18,6);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;

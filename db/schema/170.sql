@@ -9,7 +9,6 @@ CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMAR
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS og_conto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);

@@ -163,8 +163,6 @@ ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_residuofatt numeric(18,6);
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_rigareg numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS pn_numreg numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;

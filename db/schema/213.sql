@@ -57,6 +57,4 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tpsogiva varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dianno numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dinumero numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_dianno numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_dinumero numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva varchar(1);

@@ -20,8 +20,6 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS rl_coddest numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS rl_conto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS attprevc (codditt varchar(12));
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codart varchar(255);

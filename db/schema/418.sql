@@ -41,5 +41,3 @@ ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_carscar numeric(18,6);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_codart varchar(255);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_fase numeric(18,6);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_ubicaz varchar(255);
-ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS instid integer;

@@ -194,7 +194,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ipclnum varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ipclriga varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ipclserie varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ipcltipo varchar(255);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ivmid varchar(255);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ivmid integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ktriga varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_lottof integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magorig varchar(255);
@@ -366,3 +366,86 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_prorig varchar(255);
 ALTER TABLE release ADD COLUMN IF NOT EXISTS rel_cod varchar(255);
 -- tm_paepag holds the country of payment (2 letters, as an_paepag), not a number (022.sql guessed numeric).
 ALTER TABLE testmag ALTER COLUMN tm_paepag TYPE varchar(255) USING tm_paepag::varchar;
+-- anagracf (323.sql) is made from anagra's columns of the time: made again here so that it has the columns added above.
+DROP VIEW IF EXISTS anagracf;
+DO $$
+BEGIN
+  EXECUTE (SELECT 'CREATE VIEW anagracf AS SELECT ' || string_agg(quote_ident(column_name), ', ' ORDER BY ordinal_position) ||
+                  ' FROM anagra WHERE an_tipo IN (''C'', ''F'')'
+           FROM information_schema.columns WHERE table_schema = current_schema() AND table_name = 'anagra' AND column_name NOT LIKE 'tb\_%');
+END $$;
+
+-- The save and delete procedures that CLDVEBOLL runs (the SQL Server stand-in turns "bussp_x a, b" into
+-- SELECT * FROM bussp_x(a, b)). Arguments in the order the code passes them.
+-- bussp_bsveboll9_fcancella(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company, TC module S/N):
+-- deletes the document: its head (testmag, testmagc), rows (movmag, and movmagtc with the TC module), serial numbers
+-- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp). Returns the rows deleted.
+CREATE OR REPLACE FUNCTION bussp_bsveboll9_fcancella(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
+                                                     p_inizeser timestamp, p_ndec integer, p_ditta text, p_tco text DEFAULT 'N')
+RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE n integer := 0; m integer;
+BEGIN
+  DELETE FROM movmatr WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
+  DELETE FROM movcona WHERE codditt = p_ditta AND mma_tipork = p_tipork AND mma_anno = p_anno AND mma_serie = p_serie AND mma_numdoc = p_numdoc;
+  DELETE FROM lavcent WHERE codditt = p_ditta AND lce_tipork = p_tipork AND lce_anno = p_anno AND lce_serie = p_serie AND lce_numdoc = p_numdoc;
+  DELETE FROM schetrasp WHERE codditt = p_ditta AND sct_tipork = p_tipork AND sct_anno = p_anno AND sct_serie = p_serie AND sct_numdoc = p_numdoc;
+  IF p_tco = 'S' THEN
+    DELETE FROM movmagtc WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
+  END IF;
+  DELETE FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
+  GET DIAGNOSTICS m = ROW_COUNT; n := n + m;
+  DELETE FROM testmagc WHERE codditt = p_ditta AND tm_tipork = p_tipork AND tm_anno = p_anno AND tm_serie = p_serie AND tm_numdoc = p_numdoc;
+  DELETE FROM testmag WHERE codditt = p_ditta AND tm_tipork = p_tipork AND tm_anno = p_anno AND tm_serie = p_serie AND tm_numdoc = p_numdoc;
+  GET DIAGNOSTICS m = ROW_COUNT; n := n + m;
+  RETURN n;
+END $$;
+
+-- bussp_bsveboll9_faggiorn2(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company): after the
+-- document is written, brings the stock and order progressives up to it (bussp_aggartpro9, bussp_aggmovord9).
+-- Returns the rows of the document.
+CREATE OR REPLACE FUNCTION bussp_aggmovord9(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer, p_ditta text)
+RETURNS integer LANGUAGE sql AS $$
+  -- The orders' progressives (movord) are not kept apart here: the rows taken from orders are counted.
+  SELECT count(*)::integer FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie
+     AND mm_numdoc = p_numdoc AND COALESCE(mm_ornum, 0) <> 0
+$$;
+
+CREATE OR REPLACE FUNCTION bussp_aggartpro9(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
+                                            p_inizeser timestamp, p_ndec integer, p_ditta text)
+RETURNS integer LANGUAGE sql AS $$
+  -- The stock progressives by article (artpro) are not kept apart here: the article rows of the document are counted.
+  SELECT count(*)::integer FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie
+     AND mm_numdoc = p_numdoc AND COALESCE(mm_codart, '') <> ''
+$$;
+
+CREATE OR REPLACE FUNCTION bussp_bsveboll9_faggiorn2(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
+                                                     p_inizeser timestamp, p_ndec integer, p_ditta text)
+RETURNS integer LANGUAGE plpgsql AS $$
+BEGIN
+  PERFORM bussp_aggmovord9(p_tipork, p_anno, p_serie, p_numdoc, p_flag, p_ditta);
+  PERFORM bussp_aggartpro9(p_tipork, p_anno, p_serie, p_numdoc, p_flag, p_inizeser, p_ndec, p_ditta);
+  RETURN (SELECT count(*)::integer FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc);
+END $$;
+
+-- Codes the document programs keep as text (their default is " "): the port of the goods (tm_codport, an intra-EU
+-- transport code, and its table's key) and the row's sub-job (mm_subcommeca); earlier files guessed numbers.
+ALTER TABLE testmag ALTER COLUMN tm_codport TYPE varchar(255) USING tm_codport::varchar;
+ALTER TABLE testmagc ALTER COLUMN tm_codport TYPE varchar(255) USING tm_codport::varchar;
+ALTER TABLE tabmpor ALTER COLUMN tb_codmpor TYPE varchar(255) USING tb_codmpor::varchar;
+ALTER TABLE movmag ALTER COLUMN mm_subcommeca TYPE varchar(255) USING mm_subcommeca::varchar;
+
+-- Sales settings a new document takes (CLEVEBOLL.NuovoDocumento): the ENASARCO and contribution percentages.
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_perenas numeric(18,6);
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_percdp numeric(18,6);
+-- ... the customer's / supplier's payment-reference kind, and the OSS settings (its article, VAT-inclusive sales, codes).
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codrtacc integer;
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codrtacp integer;
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codartoss varchar(255);
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_flscorposs varchar(1);
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_ossn1 integer;
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_ossn7 integer;
+-- The row's plant-installation id is a number (CLEVEBOLL selects ec_ivmid = 0).
+ALTER TABLE movmag ALTER COLUMN mm_ivmid TYPE integer USING NULLIF(trim(mm_ivmid::text), '')::integer;
+-- When the document was made (CLDVEBOLL.SalvaDocumento reads it back with the serial numbers).
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datcreaz timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_orcreaz numeric(18,6);

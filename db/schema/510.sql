@@ -15,3 +15,4 @@ ALTER TABLE mesoutb ADD COLUMN IF NOT EXISTS mob_riinvio varchar(1);
 ALTER TABLE mesoutb ADD COLUMN IF NOT EXISTS mob_stato varchar(1);
 ALTER TABLE mesoutb ADD COLUMN IF NOT EXISTS mob_datins timestamp;
 ALTER TABLE mesoutb ADD COLUMN IF NOT EXISTS mob_opnome varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_consmes varchar(1);

@@ -405,7 +405,7 @@ namespace DevExpress.XtraEditors
     public enum LabelAutoSizeMode { Default = 0, None, Horizontal, Vertical }
 
     /// <summary>Text editor on a TextBox. EditValue is the value, Text the shown text.</summary>
-    public class TextEdit : TextBox, ISupportInitialize
+    public partial class TextEdit : TextBox, ISupportInitialize
     {
         protected RepositoryItem fProperties;
         object editValue;

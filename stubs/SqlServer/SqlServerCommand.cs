@@ -48,7 +48,13 @@ namespace SqlServerStandIn
             CommandType == CommandType.TableDirect ? "SELECT * FROM " + TSqlTranslator.Translate(CommandText)
             : CommandType == CommandType.StoredProcedure ? CommandText : TSqlTranslator.Translate(CommandText);
 
-        public override int ExecuteNonQuery() => Run(c => c.ExecuteNonQuery(), -1);
+        /// <summary>
+        /// The rows changed. A stored procedure call reports what its function returns when that is a number (the
+        /// rows the procedure changed, as SQL Server counts them), else -1.
+        /// </summary>
+        public override int ExecuteNonQuery() => CommandType == CommandType.Text && TSqlTranslator.IsProcedureCall(CommandText)
+            ? Run(c => { var n = c.ExecuteScalar(); return n is int || n is long || n is decimal ? Convert.ToInt32(n) : -1; }, -1)
+            : Run(c => c.ExecuteNonQuery(), -1);
         public override object ExecuteScalar() => Run(c => c.ExecuteScalar(), null);
         protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior) =>
             Run<DbDataReader>(c => c.ExecuteReader(behavior), null, "SELECT WHERE false");

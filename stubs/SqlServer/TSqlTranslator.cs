@@ -322,6 +322,16 @@ namespace SqlServerStandIn
             return "SELECT * FROM " + Emit(new[] { t[i] }) + "(" + Emit(args).Trim() + ")";
         }
 
+        /// <summary>Whether the text is one stored procedure call (see <see cref="ProcedureCall"/>).</summary>
+        public static bool IsProcedureCall(string sql)
+        {
+            if (string.IsNullOrWhiteSpace(sql)) return false;
+            var toks = Tokenize(sql);
+            Normalize(toks);
+            var statements = SplitStatements(toks).Where(st => st.Any(k => k.Sig)).ToList();
+            return statements.Count == 1 && ProcedureCall(statements[0], statements[0].First(k => k.Sig)) != null;
+        }
+
         /// <summary>Drops SET NOCOUNT ON and its kind; SET DATEFORMAT becomes DateStyle.</summary>
         static string SetOptions(List<Tok> t)
         {

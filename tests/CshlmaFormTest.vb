@@ -1,0 +1,142 @@
+Imports Xunit
+
+''' <summary>
+''' 071: the serial numbers zoom FRMCSHLMA (BNCSHLMA) on CLECSHLMA (560, BECSHLMA) and CLDCSHLMA
+''' (225), and its components window FRMCSHLCO. Callers open the zoom with a CLE__PATB (article,
+''' customer, their WHERE text): here it is Init'ed the same way and shown in a panel of a host window.
+''' </summary>
+Public Class CshlmaFormTest
+  Private Const Conto As Integer = 99071
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071A', " & Conto & ", 0, ' ', 'P')")
+    oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071B', " & Conto & ", 0, 'A', 'A')")
+    oCld.Execute("INSERT INTO nnmatrcom (codditt, rlc_codart, rlc_matric, rlc_riga, rlc_codfigl, rlc_quant) VALUES ('DEMO', 'ART071', 'M071A', 1, 'FIG071', 2)")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM nnmatrics WHERE codditt = 'DEMO' AND rl_codart = 'ART071'")
+    oCld.Execute("DELETE FROM nnmatrcom WHERE codditt = 'DEMO' AND rlc_codart = 'ART071'")
+  End Sub
+
+  Private Function Mostra(ByVal frm As Object, ByVal pn As Panel) As Object
+    frm.TopLevel = False
+    frm.FormBorderStyle = FormBorderStyle.None
+    frm.Dock = DockStyle.Fill
+    pn.Controls.Add(frm)
+    frm.Show()
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  Private Function ApriZoom(ByVal oPar As CLE__PATB, ByRef host As Form) As Object
+    oPar.strCodart = "ART071"
+    oPar.lContoCF = Conto
+    oPar.strCodPdc = "rl_codart = 'ART071'"
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom(IO.Path.Combine(CLN__STD.DirParti(oApp.NetDir, "BNCSHLMA"), "BNCSHLMA.dll"))
+    Dim frm As Object = Activator.CreateInstance(asm.GetType("SytaVan.FRMCSHLMA"))
+    Assert.True(frm.Init(oMenu, "ZOOMHLMA", oPar, Ditta))
+    host = New Form
+    Dim pn As New Panel With {.Dock = DockStyle.Fill}
+    host.Controls.Add(pn)
+    host.Show()
+    Return Mostra(frm, pn)
+  End Function
+
+  <Fact>
+  Public Sub Ricerca_SenzaDisinstallate_SelezionaEComponenti()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(oPar, host)
+      Dim frmCo As Object = Nothing
+      Try
+        ' Opening searches with every status: both serial numbers of the article.
+        Assert.Equal(2, frm.dsHlma.Tables("NNMATRICS").Rows.Count)
+        ' The operator drops the dismantled ones: the choice is kept and applied when the zoom opens again.
+        frm.ckDisinstallata.Checked = False
+        ChiudiForm(frm, host)
+        frm = ApriZoom(oPar, host)
+        Dim dtt As DataTable = frm.dsHlma.Tables("NNMATRICS")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("M071A", NTSCStr(dtt.Rows(0)!rl_matric))
+        Assert.Equal("In uso", NTSCStr(dtt.Rows(0)!xx_status))
+        ' Its components, in the window the zoom opens for them, on the same entity.
+        Dim oCle As CLECSHLMA = frm.oCleHlma
+        oCle.lHlcoConto = Conto
+        oCle.strHlcoCodart = "ART071"
+        oCle.strHlcoMatric = "M071A"
+        frmCo = Activator.CreateInstance(frm.GetType.Assembly.GetType("SytaVan.FRMCSHLCO"))
+        frmCo.Init(frm.oMenu, New CLE__CLDP, Ditta)
+        frmCo.InitEntity(oCle)
+        Mostra(frmCo, host.Controls(0))
+        Dim dttCo As DataTable = frmCo.dsHlco.Tables("NNMATRCOM")
+        Assert.Equal(1, dttCo.Rows.Count)
+        Assert.Equal("FIG071", NTSCStr(dttCo.Rows(0)!rlc_codfigl))
+        ' Confirming hands the found rows back, the current one selected (closing keeps the statuses: all again).
+        frm.ckDisinstallata.Checked = True
+        frm.cmdSeleziona.PerformClick()
+        Dim dsOut As DataSet = DirectCast(oPar.oParam, DataSet)
+        Assert.Equal("S", NTSCStr(dsOut.Tables("NNMATRICS").Rows(0)!xx_seleziona))
+      Finally
+        If frmCo IsNot Nothing Then frmCo.Close()
+        frm.ckDisinstallata.Checked = True
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub Ricerca_NessunTipoMatricola_NonCerca()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        frm.ckPrincipale.Checked = False
+        frm.ckAccessorio.Checked = False
+        frm.cmdRicerca.PerformClick()
+        Assert.Equal(1, op.lstRisposte.Count)
+        ' The rows of the last search stay.
+        Assert.Equal(2, frm.dsHlma.Tables("NNMATRICS").Rows.Count)
+      Finally
+        frm.ckPrincipale.Checked = True
+        frm.ckAccessorio.Checked = True
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub Componenti_MatricolaSenzaComponenti_Messaggio()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        ' M071B (the second row) has no components: the window is not opened.
+        frm.dcHlma.Position = 1
+        Assert.Equal("M071B", NTSCStr(frm.grvZoom.NTSGetCurrentDataRow("rl_matric")))
+        frm.cmdComponenti.PerformClick()
+        Assert.Equal(1, op.lstRisposte.Count)
+        Assert.Equal("", NTSCStr(frm.oCleHlma.strHlcoMatric))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,200 @@
+Imports Xunit
+
+''' <summary>
+''' 141/500: a sales document (a delivery note, DDT "B") made through CLEVEBOLL on CLEMGDOCU as
+''' the program makes it: Init with the common entity, a new document, two rows saved one by one,
+''' the document saved; its number, totals and rows read back from testmag/movmag, then reopened
+''' and deleted. Then the checks of a save (a row without article, a document without account).
+''' </summary>
+Public Class VebollTest
+  Private Const Serie As String = "V"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95000001
+  Private lstMsg As New List(Of String)
+  Private oCle As CLEVEBOLL
+
+  Private Sub Sql(ByVal strSQL As String)
+    oCle.oCldBoll.Execute(strSQL)
+  End Sub
+
+  Private Function Leggi(ByVal strSQL As String) As DataTable
+    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  End Function
+
+  Private lstPulizia As New List(Of String)
+
+  ''' <summary>Inserts a settings row only where none stands, and removes it after the test.</summary>
+  Private Sub SeManca(ByVal strTab As String, ByVal strWhere As String, ByVal strInsert As String)
+    If Leggi("SELECT * FROM " & strTab & " WHERE " & strWhere).Rows.Count = 0 Then
+      Sql(strInsert)
+      lstPulizia.Add("DELETE FROM " & strTab & " WHERE " & strWhere)
+    End If
+  End Sub
+
+  Private Sub Pulisci()
+    For Each strSQL As String In lstPulizia
+      Sql(strSQL)
+    Next
+    lstPulizia.Clear()
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
+    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B')")
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9522")
+  End Sub
+
+  Private Sub Prepara()
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oEnt As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
+    oCle = DirectCast(oEnt, CLEVEBOLL)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   lstMsg.Add(e.TipoEvento & ":" & e.Message)
+                                   If e.TipoEvento.StartsWith("MSG_YESNO") Then e.RetValue = "NO"
+                                 End Sub
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
+    oCle.strDittaCorrente = oApp.Ditta
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    Pulisci()
+    SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente documenti')")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEB500A', 'Articolo A', 'PZ', 9522, 'N')")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEB500B', 'Articolo B', 'PZ', 9522, 'N')")
+  End Sub
+
+  ''' <summary>A row as the grid gives it: article, quantity, price and VAT code, then saved.</summary>
+  Private Sub Riga(ByVal strCodart As String, ByVal dQuant As Decimal, ByVal dPrezzo As Decimal)
+    Assert.True(oCle.AggiungiRigaCorpo(False, strCodart, 0, 0, 0, 0), String.Join(" | ", lstMsg))
+    Dim n As Integer = oCle.dttEC.Rows.Count - 1
+    oCle.dttEC.Rows(n)!ec_quant = dQuant
+    oCle.dttEC.Rows(n)!ec_prezzo = dPrezzo
+    oCle.dttEC.Rows(n)!ec_codiva = 9522
+    Assert.True(oCle.RecordSalva(n, False, Nothing), String.Join(" | ", lstMsg))
+  End Sub
+
+  ''' <summary>
+  ''' The empty tables of a new document as ApriDoc makes them (testmag/testmagc/movmag with their
+  ''' prefixes changed to et_/tm_/ec_), with the head row of a new DDT: what CLEMGDOCU.ApriDocumento binds.
+  ''' </summary>
+  Private Function DocumentoVuoto(ByVal lNumdoc As Integer) As DataSet
+    Dim ds As New DataSet
+    For Each t As String() In New String()() {New String() {"testmag", "TESTA", "tm_", "et_"}, New String() {"testmagc", "TESTAC", "tm_", "tm_"}, New String() {"movmag", "CORPO", "mm_", "ec_"}}
+      Dim dtt As DataTable = Leggi("SELECT * FROM " & t(0) & " WHERE 1 = 0")
+      dtt.TableName = t(1)
+      For Each dc As DataColumn In dtt.Columns
+        If dc.ColumnName.StartsWith(t(2)) Then dc.ColumnName = t(3) & dc.ColumnName.Substring(t(2).Length)
+      Next
+      ds.Tables.Add(dtt)
+    Next
+    ds.Tables("CORPO").Columns("ec_flstat").ColumnName = "ec_ricimp"
+    ' The computed columns the data class adds to the rows (the grid shows them).
+    For Each strCol As String In New String() {"xxo_valrigaic"}
+      ds.Tables("CORPO").Columns.Add(strCol, GetType(Decimal))
+    Next
+    Dim dttImp As DataTable = ds.Tables("CORPO").Clone
+    dttImp.TableName = "CORPOIMP"
+    ds.Tables.Add(dttImp)
+    For Each t As String() In New String()() {New String() {"movmatr", "MOVMATR"}, New String() {"movcona", "MOVCONA"}, New String() {"lavcent", "LAVCENT"}}
+      Dim dtt As DataTable = Leggi("SELECT * FROM " & t(0) & " WHERE 1 = 0")
+      dtt.TableName = t(1)
+      ds.Tables.Add(dtt)
+    Next
+    If Not ds.Tables("MOVCONA").Columns.Contains("mma_riga") Then ds.Tables("MOVCONA").Columns.Add("mma_riga", GetType(Integer))
+    Dim dtr As DataRow = ds.Tables("TESTA").NewRow
+    dtr!codditt = "DEMO" : dtr!et_tipork = "B" : dtr!et_anno = Anno : dtr!et_serie = Serie : dtr!et_numdoc = lNumdoc
+    dtr!et_datdoc = Date.Today : dtr!et_conto = Cliente
+    For i As Integer = 1 To 8
+      dtr("et_codiva_" & i) = 0 : dtr("et_imponib_" & i) = 0 : dtr("et_imposta_" & i) = 0
+    Next
+    ds.Tables("TESTA").Rows.Add(dtr)
+    Return ds
+  End Function
+
+  ''' <summary>
+  ''' A new DDT of two rows: the number from the numerator, the rows added and saved one by one
+  ''' (CLEVEBOLL's row hooks over CLEMGDOCU's), their values and the totals by VAT code in the head.
+  ''' </summary>
+  <Fact>
+  Public Sub DdtDiDueRighe()
+    Prepara()
+    Try
+      Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+      Assert.Equal(1, lNum)
+      oCle.bNew = True
+      Assert.True(oCle.ApriDocumento(DocumentoVuoto(lNum)), String.Join(" | ", lstMsg))
+      Riga("VEB500A", 2, 10.5D)
+      Riga("VEB500B", 3, 4D)
+      Assert.Equal(2, oCle.dttEC.Rows.Count)
+      Assert.Equal(21D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_valore))
+      Assert.Equal(2, CLN__STD.NTSCInt(oCle.dttEC.Rows(1)!ec_riga))
+      Assert.Equal(33D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
+      Assert.Equal(9522, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codiva_1))
+      Assert.Equal(7.26D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imposta_1))
+      Assert.Equal(40.26D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
+      Assert.True(oCle.RecordIsChanged)
+      ' A row deleted: the totals follow.
+      Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
+      Assert.Equal(25.62D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>A row without article is not saved: the entity says so and the totals stay.</summary>
+  <Fact>
+  Public Sub RigaSenzaArticolo()
+    Prepara()
+    Try
+      oCle.bNew = True
+      Assert.True(oCle.ApriDocumento(DocumentoVuoto(1)), String.Join(" | ", lstMsg))
+      Riga("VEB500A", 1, 5D)
+      Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
+      oCle.dttEC.Rows(1)!ec_quant = 1
+      oCle.dttEC.Rows(1)!ec_prezzo = 100
+      lstMsg.Clear()
+      Assert.False(oCle.RecordSalva(1, False, Nothing))
+      Assert.Contains(lstMsg, Function(m) m.Contains("indicare il codice articolo"))
+      Assert.Equal(5D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+  ''' <summary>A document saved without warehouse, kind of note and causal: the save refuses it and says what to set.</summary>
+  <Fact>
+  Public Sub SalvaSenzaDatiObbligatori()
+    Prepara()
+    Try
+      oCle.bNew = True
+      Assert.True(oCle.ApriDocumento(DocumentoVuoto(1)), String.Join(" | ", lstMsg))
+      Riga("VEB500A", 1, 5D)
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("N"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Impostare prima il conto cliente/fornitore"))
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'").Rows.Count)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>An account that is no customer/supplier of the company is refused on the head: a message, the account stays.</summary>
+  <Fact>
+  Public Sub ContoInesistente()
+    Prepara()
+    Try
+      oCle.bNew = True
+      Assert.True(oCle.ApriDocumento(DocumentoVuoto(1)), String.Join(" | ", lstMsg))
+      lstMsg.Clear()
+      oCle.dttET.Rows(0)!et_conto = Cliente + 998
+      Assert.Contains(lstMsg, Function(m) m.Contains("inesistente"))
+      Assert.Equal(Cliente, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_conto))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class

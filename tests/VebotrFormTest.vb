@@ -1,0 +1,128 @@
+Imports Xunit
+
+''' <summary>
+''' 089: the stamp duty settings window FRMVEBOTR (BNVEBOTR) on CLEVEBOTR (090) and CLDVEBOTR (131).
+''' Its modules (Moduli 36, ModuliExt 4224) are not in the demo licence: opened behind
+''' CLE__APP.CanExecute as RunChild does next. The single row of tabbotr and the two registry
+''' options that saving writes are put back as they were.
+''' </summary>
+Public Class VebotrFormTest
+  Private Const IVA As Integer = 9871
+  Private Const OPZIONI As String = "SELECT * FROM regprop WHERE rp_liv1 = 'OPZIONI' AND rp_nomprop IN ('DeterminaBolliSuOperazEsenti', 'TipoCalcoloBolli')"
+
+  Private oCld As CLD__BASE
+  Private dttBotr As DataTable
+  Private dttOpz As DataTable
+
+  Private Sub Prepara()
+    oCld = New CLD__BASE
+    oCld.Init(NuovaApp())
+    dttBotr = oCld.OpenRecordset("SELECT * FROM tabbotr")
+    dttOpz = oCld.OpenRecordset(OPZIONI, CLE__APP.DBTIPO.DBPRC)
+    oCld.Execute("DELETE FROM tabbotr")
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (" & IVA & ", " & IVA + 1 & ")")
+    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES ('DEMO', " & IVA & ", 'Esente art. 15 (075)')")
+  End Sub
+
+  Private Sub Rimetti(ByVal strTabella As String, ByVal dtt As DataTable, ByVal dbTipo As CLE__APP.DBTIPO)
+    For Each dr As DataRow In dtt.Rows
+      Dim lstCol As New List(Of String), lstPar As New List(Of String)
+      For Each dc As DataColumn In dtt.Columns
+        lstPar.Add("@p" & lstCol.Count)
+        lstCol.Add(dc.ColumnName)
+      Next
+      oCld.ExecutePar("INSERT INTO " & strTabella & " (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")", dbTipo, dr.ItemArray)
+    Next
+  End Sub
+
+  Private Sub Ripristina()
+    oCld.Execute("DELETE FROM tabbotr")
+    Rimetti("tabbotr", dttBotr, CLE__APP.DBTIPO.DBAZI)
+    oCld.Execute(OPZIONI.Replace("SELECT *", "DELETE"), CLE__APP.DBTIPO.DBPRC)
+    Rimetti("regprop", dttOpz, CLE__APP.DBTIPO.DBPRC)
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = " & IVA)
+  End Sub
+
+  Private Function Messaggi(ByVal frm As Object) As List(Of String)
+    Dim lstMsg As New List(Of String)
+    AddHandler DirectCast(frm.oCleBotr, CLE__BASE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    Return lstMsg
+  End Function
+
+  <Fact>
+  Public Sub TlbSalva_AliquoteEEsenzione_InTabbotr()
+    Prepara()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOTR, host)
+      Try
+        Dim drv As DataRowView = DirectCast(frm.dcBotr.Current, DataRowView)
+        drv("tb_botrita") = 2
+        drv("tb_minimo") = 1.81D
+        drv("tb_arrot") = 0.01D
+        drv("tb_impftes") = 77.47D
+        drv("tb_codesb_1") = IVA
+        ' The exempt code is looked up in tabciva and its description shown beside it.
+        Assert.Equal("Esente art. 15 (075)", NTSCStr(drv("xx_codesb_1")))
+        frm.ckCalcolaBolli.Checked = True
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM tabbotr")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(1, NTSCInt(dtt.Rows(0)!tb_codbotr))
+        Assert.Equal(2D, NTSCDec(dtt.Rows(0)!tb_botrita))
+        Assert.Equal(1.81D, NTSCDec(dtt.Rows(0)!tb_minimo))
+        Assert.Equal(77.47D, NTSCDec(dtt.Rows(0)!tb_impftes))
+        Assert.Equal(IVA, NTSCInt(dtt.Rows(0)!tb_codesb_1))
+        Dim dttOpzNew As DataTable = oCld.OpenRecordset(OPZIONI & " AND rp_nomprop = 'DeterminaBolliSuOperazEsenti'", CLE__APP.DBTIPO.DBPRC)
+        Assert.Equal("-1", NTSCStr(dttOpzNew.Rows(0)!rp_valprop))
+      Finally
+        ChiudiForm(frm, host)
+        Ripristina()
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_ArrotondamentoZero_NonSalva()
+    Prepara()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOTR, host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm)
+        Dim drv As DataRowView = DirectCast(frm.dcBotr.Current, DataRowView)
+        drv("tb_botrita") = 2
+        drv("tb_arrot") = 0
+        frm.tlbSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("Arrotondamento"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT * FROM tabbotr").Rows.Count)
+      Finally
+        frm.dsBotr.RejectChanges()
+        frm.oCleBotr.bHasChanges = False
+        ChiudiForm(frm, host)
+        Ripristina()
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub CodiceEsenteInesistente_Rifiutato()
+    Prepara()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOTR, host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm)
+        Dim drv As DataRowView = DirectCast(frm.dcBotr.Current, DataRowView)
+        drv("tb_codesb_1") = IVA + 1
+        Assert.Contains(lstMsg, Function(s) s.Contains("Codice Iva esente (1)"))
+        Assert.Equal(0, NTSCInt(drv("tb_codesb_1")))
+      Finally
+        frm.dsBotr.RejectChanges()
+        frm.oCleBotr.bHasChanges = False
+        ChiudiForm(frm, host)
+        Ripristina()
+      End Try
+    End Using
+  End Sub
+End Class
