@@ -439,6 +439,8 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flstanz varchar(1);
 -- and write them): the account's kind (anagra.an_tipo, C customer / F supplier), its name, and the warehouse causal's
 -- description. Their row type is testmag_apri: a table that INHERITS testmag (it follows testmag's columns) plus those; no rows.
 CREATE TABLE IF NOT EXISTS testmag_apri (xx_tipo varchar(1), xx_conto text, xx_causale text) INHERITS (testmag);
+-- The procedures name columns that later schema files add: their bodies are checked when they run.
+SET check_function_bodies = off;
 DROP FUNCTION IF EXISTS bussp_bsveboll_apritestmag(integer, text, text, integer, text, integer);
 CREATE FUNCTION bussp_bsveboll_apritestmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer)
 RETURNS SETOF testmag_apri LANGUAGE sql STABLE AS $$

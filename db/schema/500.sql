@@ -380,6 +380,7 @@ END $$;
 -- bussp_bsveboll9_fcancella(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company, TC module S/N):
 -- deletes the document: its head (testmag, testmagc), rows (movmag, and movmagtc with the TC module), serial numbers
 -- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp). Returns the rows deleted.
+SET check_function_bodies = off;
 CREATE OR REPLACE FUNCTION bussp_bsveboll9_fcancella(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
                                                      p_inizeser timestamp, p_ndec integer, p_ditta text, p_tco text DEFAULT 'N')
 RETURNS integer LANGUAGE plpgsql AS $$
