@@ -182,7 +182,7 @@ Public Class FRMRESTRU
         Dim strFont As String
         '
         Try
-            dimfont = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
+            dimfont = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
             strFont = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             If dimfont <> 8.25 Or strFont <> "Tahoma" Then
                 ImpostaFont(Me, strFont, dimfont)
