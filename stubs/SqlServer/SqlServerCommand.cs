@@ -52,7 +52,7 @@ namespace SqlServerStandIn
         /// The rows changed. A stored procedure call reports what its function returns when that is a number (the
         /// rows the procedure changed, as SQL Server counts them), else -1.
         /// </summary>
-        public override int ExecuteNonQuery() => CommandType == CommandType.Text && TSqlTranslator.IsProcedureCall(CommandText)
+        public override int ExecuteNonQuery() => CommandType == CommandType.Text && TSqlTranslator.Translate(CommandText).StartsWith("SELECT * FROM ") && TSqlTranslator.IsProcedureCall(CommandText)
             ? Run(c => { var n = c.ExecuteScalar(); return n is int || n is long || n is decimal ? Convert.ToInt32(n) : -1; }, -1)
             : Run(c => c.ExecuteNonQuery(), -1);
         public override object ExecuteScalar() => Run(c => c.ExecuteScalar(), null);
