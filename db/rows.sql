@@ -255,3 +255,48 @@ VALUES (2, 1, 5, 182, 'Stampa etichette sovracollo', 'BNVESTCO', 'FRMVESTCO', ' 
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 153;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 5, 153, 'Database di transito e-commerce', 'BNECCRDB', 'FRMECCRDB', ' ', 'Database di transito e-commerce', ' ', 2);
+
+-- 141 FRMVEBOLL (the sales documents: delivery notes, invoices, credit notes ... on testmag/movmag, 141 CLEVEBOLL / CLDVEBOLL on 500 CLEMGDOCU) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 141;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 141, 'Documenti di vendita', 'BNVEBOLL', 'FRMVEBOLL', ' ', 'Documenti di vendita', 'TESTMAG', 2);
+
+-- Tabelle > Contabilità: the heading of the accounting programs (as Vendite).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 6, 0, 'Contabilità', '.', NULL, ' ', 'Contabilità', ' ', 0);
+
+-- 192 FRMCGSCAD (the due dates, scaden: edit, split, join, set-off, bills; its dialog FRMCGVIAS, the cheque; on 162 CLECGSCAD / 590 CLDCGSCAD, 591 CLECGGNEF) under Contabilità.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 192;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 6, 192, 'Gestione scadenziario', 'BNCGSCAD', 'FRMCGSCAD', ' ', 'Gestione scadenziario', 'SCADEN', 2);
+
+-- 220 FRMCGLIQI (the periodic VAT settlement and its print: liqiva, tablipe; its dialog FRMCGLIQ3, the payment and credit data; on 223 CLECGLIQI / 015 CLDCGLIQI) under Contabilità.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 220;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 6, 220, 'Liquidazione IVA', 'BNCGLIQI', 'FRMCGLIQI', ' ', 'Liquidazione IVA', 'TABLIPE', 2);
+
+-- Tabelle > Progetti: the heading of the Progetti programs (as Vendite).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 7 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 7, 0, 'Progetti', '.', NULL, ' ', 'Progetti', ' ', 0);
+
+-- 102 FRMPMAVUT (Avanzamento attività) under Progetti.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 7 AND mnliv3 = 102;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 7, 102, 'Avanzamento attività', 'BNPMAVUT', 'FRMPMAVUT', ' ', 'Avanzamento attività', 'PRIANA', 2);
+
+-- 097 FRMCGAUTO (the authorisation batches of due dates, scaden sc_fldis/sc_anndist/sc_numdist, and their bank files; its dialog 594 FRMCGSED3; on 592 CLECGAUTO / 593 CLDCGAUTO) under Contabilità.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 97;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 6, 97, 'Autorizzazione scadenze', 'BNCGAUTO', 'FRMCGAUTO', ' ', 'Autorizzazione scadenze', 'SCADEN', 2);
+
+-- Tabelle > Controllo di gestione: the heading of the service contracts programs (as Vendite).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 8, 0, 'Controllo di gestione', '.', NULL, ' ', 'Controllo di gestione', ' ', 0);
+
+-- 084 FRMCSGSCO (the service contracts, nncontras with their renewals nnrinnovi and rows nnmovctra; its dialogs FRMCSSECO, the contract number, and FRMCSVAMA, the bulk change; on 137 CLECSGSCO / 020 CLDCSGSCO) under Controllo di gestione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 84;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 8, 84, 'Contratti di assistenza', 'BNCSGSCO', 'FRMCSGSCO', ' ', 'Contratti di assistenza', 'NNCONTRAS', 2);

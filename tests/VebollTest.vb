@@ -60,6 +60,7 @@ Public Class VebollTest
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    Assert.True(oCle.LeggePevePeac(), String.Join(" | ", lstMsg))
     Pulisci()
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
@@ -75,73 +76,69 @@ Public Class VebollTest
     oCle.dttEC.Rows(n)!ec_quant = dQuant
     oCle.dttEC.Rows(n)!ec_prezzo = dPrezzo
     oCle.dttEC.Rows(n)!ec_codiva = 9522
+    oCle.dttEC.Rows(n)!ec_controp = 95000002
     Assert.True(oCle.RecordSalva(n, False, Nothing), String.Join(" | ", lstMsg))
   End Sub
 
-  ''' <summary>
-  ''' The empty tables of a new document as ApriDoc makes them (testmag/testmagc/movmag with their
-  ''' prefixes changed to et_/tm_/ec_), with the head row of a new DDT: what CLEMGDOCU.ApriDocumento binds.
-  ''' </summary>
-  Private Function DocumentoVuoto(ByVal lNumdoc As Integer) As DataSet
-    Dim ds As New DataSet
-    For Each t As String() In New String()() {New String() {"testmag", "TESTA", "tm_", "et_"}, New String() {"testmagc", "TESTAC", "tm_", "tm_"}, New String() {"movmag", "CORPO", "mm_", "ec_"}}
-      Dim dtt As DataTable = Leggi("SELECT * FROM " & t(0) & " WHERE 1 = 0")
-      dtt.TableName = t(1)
-      For Each dc As DataColumn In dtt.Columns
-        If dc.ColumnName.StartsWith(t(2)) Then dc.ColumnName = t(3) & dc.ColumnName.Substring(t(2).Length)
-      Next
-      ds.Tables.Add(dtt)
-    Next
-    ds.Tables("CORPO").Columns("ec_flstat").ColumnName = "ec_ricimp"
-    ' The computed columns the data class adds to the rows (the grid shows them).
-    For Each strCol As String In New String() {"xxo_valrigaic"}
-      ds.Tables("CORPO").Columns.Add(strCol, GetType(Decimal))
-    Next
-    Dim dttImp As DataTable = ds.Tables("CORPO").Clone
-    dttImp.TableName = "CORPOIMP"
-    ds.Tables.Add(dttImp)
-    For Each t As String() In New String()() {New String() {"movmatr", "MOVMATR"}, New String() {"movcona", "MOVCONA"}, New String() {"lavcent", "LAVCENT"}}
-      Dim dtt As DataTable = Leggi("SELECT * FROM " & t(0) & " WHERE 1 = 0")
-      dtt.TableName = t(1)
-      ds.Tables.Add(dtt)
-    Next
-    If Not ds.Tables("MOVCONA").Columns.Contains("mma_riga") Then ds.Tables("MOVCONA").Columns.Add("mma_riga", GetType(Integer))
-    Dim dtr As DataRow = ds.Tables("TESTA").NewRow
-    dtr!codditt = "DEMO" : dtr!et_tipork = "B" : dtr!et_anno = Anno : dtr!et_serie = Serie : dtr!et_numdoc = lNumdoc
-    dtr!et_datdoc = Date.Today : dtr!et_conto = Cliente
-    For i As Integer = 1 To 8
-      dtr("et_codiva_" & i) = 0 : dtr("et_imponib_" & i) = 0 : dtr("et_imposta_" & i) = 0
-    Next
-    ds.Tables("TESTA").Rows.Add(dtr)
-    Return ds
+  ''' <summary>A new DDT as the screen makes it (NuovoDocumento), with the head values a user sets.</summary>
+  Private Function Nuovo() As Integer
+    Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+    Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+    oCle.dttET.Rows(0)!et_conto = Cliente
+    Return lNum
   End Function
 
   ''' <summary>
   ''' A new DDT of two rows: the number from the numerator, the rows added and saved one by one
-  ''' (CLEVEBOLL's row hooks over CLEMGDOCU's), their values and the totals by VAT code in the head.
+  ''' (CLEVEBOLL's row hooks over CLEMGDOCU's), the totals by VAT code in the head; saved, its
+  ''' number, totals and rows read back from testmag/movmag, opened again, then deleted.
   ''' </summary>
   <Fact>
   Public Sub DdtDiDueRighe()
     Prepara()
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9501, 'Magazzino documenti')")
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9501, 'Pagamento documenti')")
     Try
-      Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+      Dim lNum As Integer = Nuovo()
       Assert.Equal(1, lNum)
-      oCle.bNew = True
-      Assert.True(oCle.ApriDocumento(DocumentoVuoto(lNum)), String.Join(" | ", lstMsg))
+      oCle.dttET.Rows(0)!et_magaz = 9501
+      oCle.dttET.Rows(0)!et_causale = 9501
+      oCle.dttET.Rows(0)!et_tipobf = 9501
+      oCle.dttET.Rows(0)!et_codpaga = 9501
       Riga("VEB500A", 2, 10.5D)
       Riga("VEB500B", 3, 4D)
-      Assert.Equal(2, oCle.dttEC.Rows.Count)
-      Assert.Equal(21D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_valore))
       Assert.Equal(2, CLN__STD.NTSCInt(oCle.dttEC.Rows(1)!ec_riga))
-      Assert.Equal(33D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
       Assert.Equal(9522, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codiva_1))
       Assert.Equal(7.26D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imposta_1))
-      Assert.Equal(40.26D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
-      Assert.True(oCle.RecordIsChanged)
-      ' A row deleted: the totals follow.
+      ' A row deleted and added again: the totals follow.
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
       Assert.Equal(25.62D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
+      Riga("VEB500B", 3, 4D)
+      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
+      Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc FROM testmag" & strChiave)
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal(lNum, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
+      Assert.Equal(33D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce))
+      Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
+      Assert.Equal(21D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movmag" & strChiave.Replace("tm_", "mm_") & " AND mm_codart = 'VEB500A'").Rows(0)!mm_valore))
+      Assert.Equal(2, oCle.LegNuma("B", Serie, Anno))
+      ' Opened again as the screen does, then deleted.
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+      Assert.Equal(2, oCle.dttEC.Rows.Count)
+      Assert.Equal(Cliente, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_conto))
+      Assert.True(oCle.SalvaDocumento("D"), String.Join(" | ", lstMsg))
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
+      Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag" & strChiave.Replace("tm_", "mm_")).Rows.Count)
     Finally
+      Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9501")
+      Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")
+      Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
+      Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9501")
       Pulisci()
     End Try
   End Sub
@@ -151,8 +148,7 @@ Public Class VebollTest
   Public Sub RigaSenzaArticolo()
     Prepara()
     Try
-      oCle.bNew = True
-      Assert.True(oCle.ApriDocumento(DocumentoVuoto(1)), String.Join(" | ", lstMsg))
+      Nuovo()
       Riga("VEB500A", 1, 5D)
       Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
       oCle.dttEC.Rows(1)!ec_quant = 1
@@ -170,8 +166,7 @@ Public Class VebollTest
   Public Sub SalvaSenzaDatiObbligatori()
     Prepara()
     Try
-      oCle.bNew = True
-      Assert.True(oCle.ApriDocumento(DocumentoVuoto(1)), String.Join(" | ", lstMsg))
+      Nuovo()
       Riga("VEB500A", 1, 5D)
       lstMsg.Clear()
       Assert.False(oCle.SalvaDocumento("N"))
@@ -187,8 +182,7 @@ Public Class VebollTest
   Public Sub ContoInesistente()
     Prepara()
     Try
-      oCle.bNew = True
-      Assert.True(oCle.ApriDocumento(DocumentoVuoto(1)), String.Join(" | ", lstMsg))
+      Nuovo()
       lstMsg.Clear()
       oCle.dttET.Rows(0)!et_conto = Cliente + 998
       Assert.Contains(lstMsg, Function(m) m.Contains("inesistente"))

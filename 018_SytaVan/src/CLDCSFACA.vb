@@ -416,7 +416,7 @@ Public Class CLDCSFACA
 				' In a UNION the ORDER BY must come after the last SELECT and applies to the whole
 				' result.
 				If i = 2 Then
-					strSQL = strSQL & " ORDER BY nncontras.nnc_numcontr"
+					strSQL = strSQL & " ORDER BY nnc_numcontr"
 				End If
 
 				If i < 2 Then

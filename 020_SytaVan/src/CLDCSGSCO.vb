@@ -10,7 +10,7 @@ Imports System.Reflection
 ''' is never read or changed. Each failure is rethrown as an NTSException built by GestError, which
 ''' also receives the SQL text that was running.
 ''' </summary>
-Public Class CLDCSGSCO
+Partial Public Class CLDCSGSCO
     Inherits CLD__BASE
 
 

@@ -135,12 +135,13 @@ Public Class CLN__STD
     Return NTSCDec(o).ToString(CultureInfo.InvariantCulture)
   End Function
 
+  ''' <summary>A date literal that both the database and a DataTable's Select read (the code uses it in both).</summary>
   Public Shared Function CDataSQL(ByVal o As Object) As String
-    Return "'" & NTSCDate(o).ToString("yyyyMMdd", CultureInfo.InvariantCulture) & "'"
+    Return "'" & NTSCDate(o).ToString("yyyy-MM-dd", CultureInfo.InvariantCulture) & "'"
   End Function
 
   Public Shared Function CDataOraSQL(ByVal o As Object) As String
-    Return "'" & NTSCDate(o).ToString("yyyyMMdd HH:mm:ss", CultureInfo.InvariantCulture) & "'"
+    Return "'" & NTSCDate(o).ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) & "'"
   End Function
 
   ''' <summary>Strings for report formulas: quoted, with quotes doubled.</summary>

@@ -699,7 +699,7 @@ Public Class CLECRGNIC
 
                 ' The run log is written with module "BSCRGNIC" and the selection criteria
                 ' appended above.
-                oCldGnic.ScriviActLog(strDittaCorrente, "BSCRGNIC", "BSCRGNIC", , , "M", "E", strLog)
+                oCldGnic.ScriviActLog(strDittaCorrente, "BSCRGNIC", "BSCRGNIC", "", "", "M", "E", strLog)
             End If
 
 

@@ -110,7 +110,7 @@ Partial Public Class CLERMPICK
         ' A location of twelve dashes takes its value from xx_ubica, written into the chosen
         ' MOVPIC row itself.
         If strUbic = "".PadRight(12, "-"c) Then
-          VerificaAssegnazioneRiga("mp_ubicaz") = VerificaAssegnazioneRiga("xx_ubica")
+          dtrRow("mp_ubicaz") = dtrRow("xx_ubica")
         End If
       Else
         'prendiamo il resto
@@ -118,7 +118,7 @@ Partial Public Class CLERMPICK
           dtrDati("dQta") = NTSCDec(dtrRow("mp_quant")) - NTSCDec(dtrRow("mp_quantriscr"))
           VerificaAssegnazioneRiga = dtrRow
           If strUbic = "".PadRight(12, "-"c) Then
-            VerificaAssegnazioneRiga("mp_ubicaz") = VerificaAssegnazioneRiga("xx_ubica")
+            dtrRow("mp_ubicaz") = dtrRow("xx_ubica")
           End If
 
         End If

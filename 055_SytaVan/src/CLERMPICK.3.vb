@@ -9,7 +9,7 @@ Imports SytaVan.CLN__STD
 Partial Public Class CLERMPICK
 	Inherits CLE__BASE
 	'
-	Public Overridable Function Completa(ByVal strTipoDoc As String, ByRef lAnno As Integer, ByRef strSerie As String, ByRef lNum As Integer) As Boolean
+	Public Overridable Overloads Function Completa(ByVal strTipoDoc As String, ByRef lAnno As Integer, ByRef strSerie As String, ByRef lNum As Integer) As Boolean
 		'
 		Dim oDs As New DataSet
     Dim rsMOV() As DataRow

@@ -91,7 +91,7 @@ Partial Public Class CLERMPICK
         End Get
     End Property
 
-    Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As AppInt.INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
+    Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
         ' Set before the base Init runs; oCldPick is taken from ocldBase only after that call.
         strNomeDal = "BDRMPICK"
         MyBase.Init(App, oScriptEngine, oCleLbmenu, strTabella, bRemoting, strRemoteServer, strRemotePort)

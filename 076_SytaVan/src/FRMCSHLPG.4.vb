@@ -93,7 +93,7 @@ Partial Public Class FRMCSHLPG
     ''' configures. bAnnullato is set True here, so any close other than cmdConferma reports the
     ''' dialog as cancelled.
     ''' </summary>
-    Public Overridable Sub FRMCSHLPG_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Overridable Sub FRMCSHLPG_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             InitControls()
             Carica()
@@ -105,6 +105,15 @@ Partial Public Class FRMCSHLPG
             Dim strMsgError As String
             'ERRORE
             strMsgError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
+    ''' <summary>The plan of the day is read again with or without the activities that customer service has not confirmed.</summary>
+    Public Overridable Sub ckAncheNonConfermati_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckAncheNonConfermati.CheckedChanged
+        Try
+            Carica()
+        Catch ex As Exception
+            Dim strMsgError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 

@@ -54,6 +54,8 @@ Partial Public Class FRMCSGSCO
         AddHandler oCleGsco.RemoteEvent, AddressOf GestisciEventiEntity
 
         If oCleGsco.Init(oApp, oScript, oMenu.oCleComm, "NNCONTRAS", bRemoting, strRemoteServer, strRemotePort) = False Then Return False
+        ' The entity works on the window's company from the start (its settings, new contracts).
+        oCleGsco.strDittaCorrente = DittaCorrente
 
         Return True
 

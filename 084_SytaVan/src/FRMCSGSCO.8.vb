@@ -59,7 +59,7 @@ Partial Public Class FRMCSGSCO
                 ' The zoom receives this screen's code and the row's article code, ending with
                 ' ';'.
                 oPar.strTipo = "BNCSGSCO;" & NTSCStr(grvRighe.NTSGetCurrentDataRow("nnr_codart")) & ";"
-                Me.NTSZOOM.ZoomStrIn("ZOOMSCHEDEARTMATR", DittaCorrente, oPar)
+                NTSZOOM.ZoomStrIn("ZOOMSCHEDEARTMATR", DittaCorrente, oPar)
                 ' strOut holds ';'-separated values, and only the first one is written to the
                 ' cell.
                 If oPar.strOut.Trim <> "" Then

@@ -103,7 +103,7 @@ Partial Public Class FRMCSGSCO
 
   End Sub
 
-  Public Overridable Function Apri(ByVal bNew As Boolean, ByVal bDuplica As Boolean) As Boolean
+  Public Overridable Function Apri(Optional ByVal bNew As Boolean = False, Optional ByVal bDuplica As Boolean = False) As Boolean
     Dim frmSeco As FRMCSSECO = Nothing
     Dim oGest As New CLE__CLDP
 

@@ -131,6 +131,14 @@ Partial Public Class FRMCSGSCO
 
 #Region " Dichiarazioni "
 
+  Private components As System.ComponentModel.IContainer
+  Private Moduli_P As Integer
+  Private ModuliExt_P As Integer
+  Private ModuliSup_P As Integer
+  Private ModuliSupExt_P As Integer
+  Private ModuliPtn_P As Integer
+  Private ModuliPtnExt_P As Integer
+
   ''' <summary>
   ''' DebuggerNonUserCode makes the debugger step over this constructor, so breakpoints inside it
   ''' are skipped by default.

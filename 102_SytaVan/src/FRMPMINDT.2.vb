@@ -66,7 +66,7 @@ Partial Public Class FRMPMINDT
 		oCleAvut = cleAvut
 		' Call once per entity. Each call adds one more handler, so a second call delivers every
 		' RemoteEvent to GestisciEventiEntity twice.
-		AddHandler CType(oCleAvut, CLE__BASN).RemoteEvent, AddressOf GestisciEventiEntity
+		AddHandler CType(oCleAvut, CLE__BASE).RemoteEvent, AddressOf GestisciEventiEntity
 	End Sub
 
 End Class

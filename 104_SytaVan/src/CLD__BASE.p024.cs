@@ -1,8 +1,8 @@
 // The Net@Pro exchange that CLDMGDOCU (part 024) and the documents built on it reach through
 // MyBase: Net@Pro is an outside production system with a database and a socket service of its
-// own, not part of this product. These members stand where its exchange would; the callers
-// reach them only when a Net@Pro database is named, and then they report that the exchange is
-// not to be had here.
+// own, not part of this product. These members stand where its exchange would: with no Net@Pro
+// database named there is nothing to exchange (the delete of a document calls them regardless);
+// when one is named, they report that the exchange is not to be had here.
 using System;
 using System.Data;
 using System.Data.Common;
@@ -18,6 +18,7 @@ namespace SytaVan
 		/// <summary>Updates the Net@Pro production orders linked to the document in ds.</summary>
 		public virtual bool SalvaOrdineAggNetPro(ref DataSet ds, string strState, string strNetProDB, ref string strErr, ref DbConnection dbConn)
 		{
+			if (string.IsNullOrEmpty(strNetProDB)) return true;
 			strErr = "Net@Pro (" + strNetProDB + ")";
 			throw NetProNonDisponibile("SalvaOrdineAggNetPro");
 		}
@@ -31,6 +32,7 @@ namespace SytaVan
 		/// <summary>Takes back from Net@Pro the orders of a deleted document.</summary>
 		public virtual bool DeleteDocAggNetPro(ref DataSet ds, string strState, string strNetProDB, ref DbConnection dbConn)
 		{
+			if (string.IsNullOrEmpty(strNetProDB)) return true;
 			throw NetProNonDisponibile("DeleteDocAggNetPro");
 		}
 

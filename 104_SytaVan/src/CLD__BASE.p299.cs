@@ -1,5 +1,5 @@
 // The key of a code table by its name, for ValCodiceDb: TABxxxx is keyed by tb_codxxxx (described
-// by tb_desxxxx), the masters by their code (ANAGRA an_conto, ARTICO ar_codart, ORGANIG og_progr,
+// by tb_desxxxx), the masters by their code (ANAGRA an_conto, ARTICO ar_codart, ORGANIG og_progr, ANAZIVA its year ai_aanno,
 // COMMESS co_comme, ANAGCA ac_conto), TABANAZ and ANADITAC by the company itself, ANALOTTI by the lot
 // (strTipo "N" its number alo_lotto, else its text alo_lottox) of the article strPar1, when given.
 using System.Data;
@@ -25,6 +25,7 @@ namespace SytaVan
 			else if (strTab == "organig") { strKey = "og_progr"; strDes = "og_descont"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "commess") { strKey = "co_comme"; strDes = "co_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "anagca") { strKey = "ac_conto"; strDes = "ac_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "anaziva") { strKey = "ai_aanno"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "analotti") { strKey = strTipo == "N" ? "alo_lotto" : "alo_lottox"; strDes = "alo_descr"; oVal = strTipo == "N" ? (object)CLN__STD.NTSCInt(strCodice) : strCodice; }
 			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
 			{

@@ -46,6 +46,7 @@ Partial Public Class CLETVTRAS
     Public nCodPagamentoPerNuoviClienti As Integer = 0
 
     Public dttAnacli As New DataTable
+    Public lw1 As System.IO.StreamWriter    'il file dei dati verso il terminale
 
     Public bEsportaScontiGenerici As Boolean = False
 #Region " Impostazione Moduli collegati "

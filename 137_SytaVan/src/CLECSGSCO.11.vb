@@ -9,11 +9,6 @@ Imports System.Math
 Partial Public Class CLECSGSCO
     Inherits CLE__BASE
 
-    ''' <summary>
-    ''' Every code lookup below goes through this object without a null check, so it must be set
-    ''' before any column event fires.
-    ''' </summary>
-    Public oCldGsco As CLDCSGSCO
 
 #Region "CONTRATTI"
 

@@ -306,7 +306,7 @@ Partial Public Class CLECSGSCO
             Next
 
             'cerco prezzo
-            If CType(oCleComm, CLELBMENU).CercaPrezzo(strDittaCorrente, cCartCanas, 0, NTSCInt(dsShared.Tables("NNCONTRAS").Rows(0).Item("nnc_conto")), nCodListi, "", nNumSet, "P", True, 0, 0, NTSCDate(cDatadec), 0, NTSCDec(e.Row("nnr_quant")), dPrezzoUn, dspPrezzoUn, nNdecpr, sCausale) = False Then
+            If CType(oCleComm, CLELBMENU).CercaPrezzo(strDittaCorrente, cCartCanas, 0, NTSCInt(dsShared.Tables("NNCONTRAS").Rows(0).Item("nnc_conto")), nCodListi, "", nNumSet, "P", True, 0, 0, NTSCDate(cDatadec), 0, NTSCDec(e.Row("nnr_quant")), dPrezzoUn, dspPrezzoUn, nNdecpr, sCausale, 0, 0, 0, 0, "", "") = False Then
                 ' A failed lookup yields a price of 0, which is still written to the row.
                 dPrezzoUn = 0
             End If
@@ -423,7 +423,7 @@ Partial Public Class CLECSGSCO
 
 
             'query sconti
-            If CType(oCleComm, CLELBMENU).CercaSconti(strDittaCorrente, cCartCanas, NTSCInt(dsShared.Tables("NNCONTRAS").Rows(0).Item("nnc_conto")), nClascon, nClasconAna, "P", True, 0, NTSCDate(cDatadec), NTSCDec(e.Row("nnr_quant")), dScon1L, dScon2L, dScon3L, dScon4L, dScon5L, dScon6L, nQta, cSigla, , , , , , , , nCodListi) Then
+            If CType(oCleComm, CLELBMENU).CercaSconti(strDittaCorrente, cCartCanas, NTSCInt(dsShared.Tables("NNCONTRAS").Rows(0).Item("nnc_conto")), nClascon, nClasconAna, "P", True, 0, NTSCDate(cDatadec), NTSCDec(e.Row("nnr_quant")), dScon1L, dScon2L, dScon3L, dScon4L, dScon5L, dScon6L, nQta, cSigla, NTSCDate(cDatadec), NTSCDate(cDatadec), 0, 0, 0, "", " ", nCodListi) Then
                 ' Discounts are written only when CercaSconti finds some; otherwise the row keeps
                 ' its previous discounts and the method still returns True.
                 e.Row("nnr_scont1") = dScon1L

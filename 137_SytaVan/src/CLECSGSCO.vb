@@ -120,14 +120,14 @@ Partial Public Class CLECSGSCO
             End If
         End Try
     End Sub
-    Overridable Function IstanziaNTSCondCommerciali() As BN__STD.NTSCondCommerciali
+    Overridable Function IstanziaNTSCondCommerciali() As NTSCondCommerciali
         Try
             Dim oEntity As Object = Nothing
             Dim strErrore As String = ""
             If NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BECSGSCO", "BN__STD.NTSCondCommerciali", oEntity, strErrore, False, "", "") = False Then
                 Throw New NTSException(oApp.Tr(Me, 127791222114531250, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErrore & "|"))
             Else
-                Return CType(oEntity, BN__STD.NTSCondCommerciali)
+                Return CType(oEntity, NTSCondCommerciali)
             End If
         Catch ex As Exception
             If GestErrorCallThrow() Then

@@ -204,7 +204,7 @@ Partial Public Class FRMVEAVEX
 
       ' Only the "N" setting changes anything: these columns are hidden, and nothing here ever
       ' makes them visible again, so any other value leaves the designer's visibility as it is.
-      If oApp.oGvar.GestioneTempiUomoMacchina(DittaCorrente) = "N" Then
+      If Not oApp.oGvar.GestioneTempiUomoMacchina Then
         xx_tempoattu.Visible = False                    'T.Attrezz. uomo	                                          
         tempo100attu.Visible = False                    'T.Attrezz. uomo (base 100)
         xx_tempou.Visible = False                       'T.Esec. uomo                                                     

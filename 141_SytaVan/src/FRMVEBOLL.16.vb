@@ -55,7 +55,7 @@ Partial Public Class FRMVEBOLL
 			End If
 
 			' These three fields are only hidden, never shown again, by this method.
-			If oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore(DittaCorrente) Then
+			If oApp.oGvar.IvaSpeseIncassoDaImponibMaggiore Then
 				lbEt_codivaspeinc.Visible = False
 				edEt_codivaspeinc.Visible = False
 				lbXx_codivaspeinc.Visible = False

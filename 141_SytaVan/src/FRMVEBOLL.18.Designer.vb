@@ -286,7 +286,7 @@ Partial Class FRMVEBOLL
     Me.fmFiltriHome.Controls.Add(Me.lbNumDocEsteso)
     Me.fmFiltriHome.Controls.Add(Me.cmdRipristinaFiltri)
     Me.fmFiltriHome.Controls.Add(Me.cmdDesAll)
-    Me.fmFiltriHome.Controls.Add(Me.SolnonexLabel6)
+    Me.fmFiltriHome.Controls.Add(Me.NtsLabel6)
     Me.fmFiltriHome.Controls.Add(Me.edDataDa)
     Me.fmFiltriHome.Controls.Add(Me.cmdSelAll)
     Me.fmFiltriHome.Controls.Add(Me.edArticolo)

@@ -344,8 +344,8 @@ Partial Public Class FRMVEBOLL
         Dim ocLdp As New CLE__CLDP
         ocLdp.ctlPar1 = New List(Of String)({strTipoRk})
 
-        Me.NTSZOOM.ZoomStrIn("ZOOMMODELLIDOC", Me.DittaCorrente, ocLdp)
-        strModello = Me.NTSZOOM.strIn.Trim()
+        NTSZOOM.ZoomStrIn("ZOOMMODELLIDOC", Me.DittaCorrente, ocLdp)
+        strModello = NTSZOOM.strIn.Trim()
         ' An empty zoom result stops the opening. The function also returns False after an error.
         If strModello = "" Then Return False
 

@@ -240,7 +240,7 @@ Partial Public Class FRMVEBOLL
 
             ' The document is saved before the log opens. If the save does not succeed, the log is
             ' not shown.
-            If Not Me.Salva(, True) Then Exit Sub
+            If Not Me.Salva(-1, True) Then Exit Sub
 
             ' Both registry options must be true; otherwise only the message is shown.
             If oApp.ScriviActlog2 AndAlso oApp.ScriviActlogD Then

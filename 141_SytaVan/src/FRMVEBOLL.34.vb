@@ -270,7 +270,7 @@ Partial Public Class FRMVEBOLL
         ' Example: job 1234 becomes "000001234". Right(…, 9) keeps only the last 9 digits of a
         ' longer number. The item code is padded to CodartMaxLen here but not cut.
         oCmd = "APRI;" & grvRighe.NTSGetCurrentDataRow()("ec_codart").ToString.PadRight(CodartMaxLen) & "," & NTSCDate(oCleBoll.dttET.Rows(0)("et_datdoc")).ToString("dd/MM/yyyy") & "," &
-                  Right(NTSCInt(grvRighe.NTSGetCurrentDataRow()("ec_commeca")).ToString.PadLeft(9, "0"), 9) & ",000000000"
+                  Strings.Right(NTSCInt(grvRighe.NTSGetCurrentDataRow()("ec_commeca")).ToString.PadLeft(9, "0"), 9) & ",000000000"
 
       Else
         Dim oRes As DialogResult = oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 130954191811948062, "Non esiste la distinta base per l'articolo selezionato." & vbCrLf & "Creare una nuova distinta?"))

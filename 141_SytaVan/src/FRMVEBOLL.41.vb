@@ -75,7 +75,7 @@ Partial Public Class FRMVEBOLL
             'se è attiva la gestione in modalità mes non consento la cancellazione
             If oCleBoll.bModMES_WMS AndAlso grvRighe.GetFocusedDataRow IsNot Nothing AndAlso
                NTSCInt(grvRighe.GetFocusedDataRow.Item("ec_npriga")) <> 0 AndAlso
-               DirectCast(oCleBoll.oCleSbDocu, CLESBLINK).IsArtGesMes(oCleBoll.strDittaCorrente, NTSCStr(grvRighe.GetFocusedDataRow.Item("ec_codart")), Nothing) Then
+               DirectCast(oCleBoll.oCleSbDocu, CLESBDOCU).IsArtGesMes(oCleBoll.strDittaCorrente, NTSCStr(grvRighe.GetFocusedDataRow.Item("ec_codart")), Nothing) Then
                 ' Only the focused row is tested here. A line with ec_npriga not zero whose
                 ' article IsArtGesMes reports as MES-managed stops the command before anything is
                 ' saved.

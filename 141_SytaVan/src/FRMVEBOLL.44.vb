@@ -462,13 +462,13 @@ Partial Public Class FRMVEBOLL
             End If
             ' ec_disbas is always disabled here, whatever the document type.
             ec_disbas.Enabled = False
-            If Not oApp.oGvar.UsaVersioneDistinta(DittaCorrente) Then
+            If Not oApp.oGvar.UsaVersioneDistinta Then
                 ec_ciclovers.Visible = False
                 ec_ciclovers.Enabled = False
                 ec_disbasvers.Visible = False
                 ec_disbasvers.Enabled = False
             End If
-            If Not oApp.oGvar.CicliEsterni(DittaCorrente) Then
+            If Not oApp.oGvar.CicliEsterni Then
                 ec_ciclo.Visible = False
                 ec_ciclo.Enabled = False
                 ec_ciclovers.Visible = False

@@ -270,7 +270,7 @@ Partial Public Class FRMVEBOLL
             End If
 
             'Controllo se mettere "no intrastat" se il cliente non e' intracee
-            If (Me.oMenu.ModuliDittaDitt(Me.DittaCorrente) And App.ModuliDitta.Modulo_INTRASTAT) <> 0 AndAlso oCleBoll.dttET IsNot Nothing AndAlso oCleBoll.dttET.Rows.Count > 0 Then
+            If (Me.oMenu.ModuliDittaDitt(Me.DittaCorrente) And CLE__APP.ModuliDitta.Modulo_INTRASTAT) <> 0 AndAlso oCleBoll.dttET IsNot Nothing AndAlso oCleBoll.dttET.Rows.Count > 0 Then
                 ' This is only a question. Answering Yes, the default, saves with the intrastat
                 ' movement type left as it is.
                 If oCleBoll.dttET.Rows(0).Item("et_intra").ToString <> "N" AndAlso (NTSCStr(Me.oCleBoll.dttEt_conto.Rows(0).Item("an_tpsogiva")) <> "I" AndAlso NTSCStr(Me.oCleBoll.dttEt_conto.Rows(0).Item("an_tpsogiva")) <> "R") Then
@@ -437,7 +437,7 @@ Si procede comunque."))
 
             'Collaudi
             If (strAz = "N" OrElse strAz = "U") _
-                    And (Me.oCleBoll.lModuliDittaDitt And App.ModuliDitta.Modulo_COLLAUDI) <> 0 Then
+                    And (Me.oCleBoll.lModuliDittaDitt And CLE__APP.ModuliDitta.Modulo_COLLAUDI) <> 0 Then
                 If Not Me.oCleBoll Is Nothing AndAlso Not Me.oCleBoll.dttEC Is Nothing Then
                     If Me.oCleBoll.dttEC.Select("ec_flcom = 'S' AND ec_flelab = 'N'").Length > 0 Then
                         ' Asks only when the rows to test (ec_flcom 'S', ec_flelab 'N') outnumber

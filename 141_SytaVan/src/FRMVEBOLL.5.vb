@@ -65,7 +65,7 @@ Partial Public Class FRMVEBOLL
                     Call AggiornaWing()
 
                 Case "BN__WING_ARTICO_INFODOC"
-                    Call grvRighe_SOLNONEXFocusedRowChanged(Me.grvRighe, Nothing)
+                    Call grvRighe_NTSFocusedRowChanged(Me.grvRighe, Nothing)
 
             End Select
 

@@ -379,7 +379,7 @@ Partial Public Class FRMVEBOLL
                     With dsBoll.Tables("CORPO").Rows(i)
                         ' Rows whose article code starts with CONAI, in any case, are left out of
                         ' the counts and set bCorpoSenzaArticolo.
-                        If Left(NTSCStr(.Item("ec_codart")), 5).ToUpper <> "CONAI" Then
+                        If Strings.Left(NTSCStr(.Item("ec_codart")), 5).ToUpper <> "CONAI" Then
                             nColli = nColli + NTSCDec(.Item("ec_colli"))
                             nQta = nQta + NTSCDec(.Item("ec_quant"))
                             If oCleBoll.strCalcPesi = "S" Then

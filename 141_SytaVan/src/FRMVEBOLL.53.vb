@@ -92,7 +92,7 @@ Partial Public Class FRMVEBOLL
             Dim strTipoRKET As String = oCleBoll.dttET.Rows(0)("et_tipork").ToString
 
             'articolo non gestito MES
-            If Not DirectCast(oCleBoll.oCleSbDocu, CLESBLINK).IsArtGesMes(oCleBoll.strDittaCorrente, NTSCStr(dr("ec_codart")), Nothing) Then
+            If Not DirectCast(oCleBoll.oCleSbDocu, CLESBDOCU).IsArtGesMes(oCleBoll.strDittaCorrente, NTSCStr(dr("ec_codart")), Nothing) Then
                 ' Items not handled by MES always get every row column unlocked, whatever the
                 ' document type.
                 AbilDisColMES(True)

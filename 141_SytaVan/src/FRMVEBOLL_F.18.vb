@@ -1,61 +1,6 @@
 #If MODULE_VEND = False Then
 Partial Public Class FRMVEBOLL_F
     Inherits FRM__CHIL
-    ''' <summary>
-    ''' Entity behind the document; its header data is always read from row 0 of dttET and dttETC.
-    ''' </summary>
-    Public oCleBoll As CLEVEBOLL
-    Public dsBoll As DataSet
-    Public dcBollRighe As BindingSource
-    ' variabile per modifica esterna ad una colonna
-    ' settato nel metodo su CellValueChanged e Enter di grvRighe ovemai serve
-    ' usato in eventi InvalidateValue per correggere il problema di campo vuoto rimanendo in cella
-    Public strLastColEdited As String
-
-    ''' <summary>
-    ''' When True, entering the grid locks the line columns, including the analytic ones.
-    ''' </summary>
-    Public bCa2InCG As Boolean
-
-    Public WithEvents edEt_valuta As NTSTextBoxNum
-    Public WithEvents ckEt_scorpo As NTSCheckBox
-    Public WithEvents grRighe As NTSGrid
-    Public WithEvents grvRighe As NTSGridView
-    Public WithEvents ec_matric As NTSGridColumn
-    Public WithEvents ec_codart As NTSGridColumn
-    Public WithEvents ec_unmis As NTSGridColumn
-    Public WithEvents ec_colli As NTSGridColumn
-    Public WithEvents ec_quant As NTSGridColumn
-    Public WithEvents ec_preziva As NTSGridColumn
-    Public WithEvents ec_prezvalc As NTSGridColumn
-    Public WithEvents ec_prezzo As NTSGridColumn
-    Public WithEvents ec_scont1 As NTSGridColumn
-    Public WithEvents ec_scont2 As NTSGridColumn
-    Public WithEvents ec_scont3 As NTSGridColumn
-    Public WithEvents ec_scont4 As NTSGridColumn
-    Public WithEvents ec_scont5 As NTSGridColumn
-    Public WithEvents ec_scont6 As NTSGridColumn
-    Public WithEvents ec_codiva As NTSGridColumn
-    Public WithEvents ec_stasino As NTSGridColumn
-    Public WithEvents ec_codcfam As NTSGridColumn
-    Public WithEvents ec_commeca As NTSGridColumn
-    Public WithEvents ec_subcommeca As NTSGridColumn
-    Public WithEvents ec_codcena As NTSGridColumn
-    Public WithEvents ec_valore As NTSGridColumn
-    Public WithEvents ec_fase As NTSGridColumn
-    Public WithEvents ec_datini As NTSGridColumn
-    Public WithEvents ec_datfin As NTSGridColumn
-    Public WithEvents ckEt_flscdb As NTSCheckBox
-    Public WithEvents xxo_vallordo As NTSGridColumn
-    Public WithEvents ec_coddivi As NTSGridColumn
-    Public WithEvents cmdDatiTesta2 As NTSButton
-    Public WithEvents cmdDatiTesta1 As NTSButton
-    Public WithEvents pnDatiTesta1 As NTSPanel
-    Public WithEvents pnDatiTesta2 As NTSPanel
-    Public WithEvents pnPiedeTotali As NTSPanel
-    Public WithEvents cmdPiedeTrasporto As NTSButton
-    Public WithEvents cmdPiedeTotali As NTSButton
-    Public WithEvents pnPiedeTrasporto As NTSPanel
 
 #Region " Comandi - Eventi "
     '----------------------------------------------------------------------------------------------------

@@ -260,7 +260,7 @@ Partial Public Class FRMVELAVC
       ' xx_predomcent is never editable here; when the setting is "N", the man/machine time
       ' columns are also hidden.
       xx_predomcent.Enabled = False
-      If oApp.oGvar.GestioneTempiUomoMacchina(CType(oCleBoll, CLE__BASN).strDittaCorrente) = "N" Then
+      If Not oApp.oGvar.GestioneTempiUomoMacchina Then
         xx_tempatteu.Visible = False
         lce_operatte.Visible = False
         xx_tempeseu.Visible = False

@@ -100,7 +100,7 @@ Partial Public Class FRMVENUFE
 
       ' A quantity that ArrQtaDaUM returns changed has more decimals than the unit of measure
       ' handles. For example, 1.234 against a two-decimal unit is rejected.
-      If NTSCDec(sQuant) <> DirectCast(oCleBoll, CLE__BASN).ArrQtaDaUM(DittaCorrente, NTSCStr(grvRighe.NTSGetCurrentDataRow("mm_ump")), NTSCDec(sQuant)) Then
+      If NTSCDec(sQuant) <> DirectCast(oCleBoll, CLEMGDOCU).ArrQtaDaUM(DittaCorrente, NTSCStr(grvRighe.NTSGetCurrentDataRow("mm_ump")), NTSCDec(sQuant)) Then
         oApp.MsgBoxInfo(oApp.Tr(Me, 132163832513377921, "Impossibile spezzare la riga per una quantità con un numero di decimali superiore a quello gestito dall'unità di misura."))
         Exit Sub
       End If

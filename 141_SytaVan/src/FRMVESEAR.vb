@@ -96,7 +96,7 @@ Partial Public Class FRMVESEAR
             edDatavalDB.Text = Me.strDataValDb
 
             'in base al tipo di distinta mostro o nascondo alcuni campi
-            If oApp.oGvar.UsaVersioneDistinta(Me.DittaCorrente) = True Then
+            If oApp.oGvar.UsaVersioneDistinta = True Then
                 ' Date and version fields share the same position, so exactly one pair stays
                 ' visible, depending on the company's version setting.
                 Me.lbData.Visible = False

@@ -458,7 +458,7 @@ Partial Public Class FRMVEBOLL
       ValidaLastControl()
       frmNote = Nothing
       frmNote = NTSNewFormModal("FRM__MSG1")
-      frmNote.Init(oMenu, , DittaCorrente)
+      frmNote.Init(oMenu, Nothing, DittaCorrente)
       CType(frmNote.edMess, MemoEdit).Text = Me.grvRighe.GetFocusedRowCellValue(Me.ec_note).ToString
       frmNote.Text = "NOTE RIGA"
       frmNote.strDataVal = NTSCStr(Me.oCleBoll.dttET.Rows(0)("et_datdoc"))

@@ -316,7 +316,7 @@ Partial Public Class CLECSFACA
 
                     '14/04/2005 Le rate successive sono fatturate dall'accounting e fino al primo giorno del mese successivo
                     '      non si considera la sua parte di rateo per cui tronco i mesi di un unita
-                    If Day(NTSCDate(strDatini)) > 1 Then
+                    If DateAndTime.Day(NTSCDate(strDatini)) > 1 Then
                         nNumMesi = nNumMesi - 1
                         '19/04/2005 Modificato il nuovo periodo di fatturazione.
                         datafinerata = DateAdd("m", -nNumMesi, DateAdd("d", 1, NTSCDate(strDatfin)))

@@ -65,7 +65,7 @@ Partial Public Class FRMCGLIQI
         ' Attached before Init so events the engine raises while initializing reach
         ' GestisciEventiEntity.
         AddHandler oCleLiqi.RemoteEvent, AddressOf GestisciEventiEntity
-        If Not oCleLiqi.Init(oApp, NTSScript, oMenu.oCleComm, , bRemoting, strRemoteServer, strRemotePort) Then
+        If Not oCleLiqi.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then
             Return False
         End If
 

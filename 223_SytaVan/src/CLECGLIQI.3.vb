@@ -87,7 +87,7 @@ Partial Public Class CLECGLIQI
             dIvaVersata = 0
 
 
-            LogWrite("Elaborazione IVA DI GRUPPO ditta '" & Me.strDitta & "' con i seguenti parametri: liquidazione tipo '" & Me.strMentriinput & "', anno " & Me.nAnno & ", periodo " & Me.nPeriodo)
+            LogWrite("Elaborazione IVA DI GRUPPO ditta '" & Me.strDitta & "' con i seguenti parametri: liquidazione tipo '" & Me.strMentriinput & "', anno " & Me.nAnno & ", periodo " & Me.nPeriodo, False)
 
             ' Without R, an existing definitive settlement for the same year, period and type
             ' stops the run. R reprocesses over it.
@@ -159,7 +159,7 @@ Partial Public Class CLECGLIQI
                     End If
                     '*******************************************
                     Dim r As DataRow = dttCurPreg.Rows(0)
-                    LogWrite("Aggiunto saldi ditta " & CLN__STD.NTSCStr(dttPReg.Rows(nConta).Item("codditt")) & ": Iva dovuta " & r("tb_totivadov").ToString & ", Iva deducibile " & r("totivaded").ToString & ", Interessi per trim. " & r("tb_interessi").ToString)
+                    LogWrite("Aggiunto saldi ditta " & CLN__STD.NTSCStr(dttPReg.Rows(nConta).Item("codditt")) & ": Iva dovuta " & r("tb_totivadov").ToString & ", Iva deducibile " & r("totivaded").ToString & ", Interessi per trim. " & r("tb_interessi").ToString, False)
 
                     ' Each running total is rounded after every addition, so the group figure is a
                     ' rounded sum of rounded member amounts.

@@ -19,6 +19,7 @@ Public Class CLEPMAVUT
 
         'ELABORAZIONI CLASSE DI BASE OBBLIGATORIA
         MyBase.Init(App, oScriptEngine, oCleLbmenu, strTabella, bRemoting, strRemoteServer, strRemotePort)
+        If strDittaCorrente = "" Then strDittaCorrente = App.Ditta
 
         'inizializzo l'oggetto
         oCldAvut = ocldBase

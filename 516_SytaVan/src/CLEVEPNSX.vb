@@ -11,7 +11,7 @@ Option Explicit On
 ''' CausaleStanziamenti, CausaleStornoStanziamenti), which the caller may change. What stops an
 ''' accrual is written to the run log (LogFileName) and LogError is set.
 ''' </summary>
-Public Class CLEVEPNSX
+Partial Public Class CLEVEPNSX
   Inherits CLE__BASN
 
   Public oCldPnsx As CLDVEPNFA

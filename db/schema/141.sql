@@ -608,3 +608,39 @@ ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes6 integer;
 -- the two ambiguous, so they go.
 ALTER TABLE tabnuma DROP COLUMN IF EXISTS tb_ftfig;
 ALTER TABLE tabduri DROP COLUMN IF EXISTS tb_numtipo;
+-- The parameters of a document's serial-number update (CLDVEBOLL, on save).
+ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_agganmatr varchar(1);
+ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_agganmatrtpbf varchar(1);
+-- The spare parts' links to the document that transferred or invoiced them (CLDVEBOLL, on save and delete).
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_fltrasf varchar(1);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_trtipork varchar(1);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_tranno integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_trserie varchar(3);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_trnum integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_trriga integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_fatturato varchar(1);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmtiporkf varchar(1);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmannof integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmserief varchar(3);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmnumdocf integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmrigaf integer;
+-- The kind of delivery note's flag that a document's opening decodes (CLDVEBOLL).
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_flmovsalini varchar(1);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_flapcdp varchar(1);
+-- The agents' commissions 3 to 10 of a document's head (CLEVEBOLL reads and totals them).
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov3 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov4 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov5 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov6 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov7 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov8 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov9 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov10 numeric(18,6);
+ALTER TABLE anaditac ADD COLUMN IF NOT EXISTS ac_mandatiagente varchar(1);
+-- A document's foreign postage rows, removed with the document (CLDVEBOLL.DeleteDoc).
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipo varchar(1);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipork varchar(1);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_anno integer;
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_serie varchar(3);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_numdoc integer;

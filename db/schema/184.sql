@@ -14,15 +14,6 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_indir varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_prov varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_usaem varchar(1);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_anno numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_conto numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_datdoc timestamp;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_note text;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_numdoc numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_peso numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_pesonetto numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_serie varchar(255);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tp_totcoll numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto numeric(18,6), PRIMARY KEY (codditt, alo_codart, alo_lotto));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);

@@ -16,7 +16,6 @@ ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_magaz numeric(18,6);
 ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_percorso numeric(18,6);
 ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_tipo varchar(255);
 ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_ubicaz varchar(255);
-ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
@@ -28,7 +27,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codtagl integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicaz varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicst numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicst varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
 
 CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
@@ -64,11 +63,6 @@ CREATE TABLE IF NOT EXISTS lotcprotc (codditt varchar(12));
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 
 CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_oranno numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_ornum numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_orriga numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_orserie varchar(255);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_ortipo varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_anno integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_numord integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_quaeva numeric(18,6);
@@ -102,9 +96,8 @@ ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_rigapall numeric(18,6);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_rigapick integer;
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ubicaz varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ump numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ump varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_unmis varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS tp_idpall varchar(255);
 
 CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 
@@ -138,8 +131,6 @@ ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_rigapick integer;
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_tcindtagl numeric(18,6);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_unmis varchar(255);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_coddest numeric(18,6);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabpick (codditt varchar(12), tb_codpick integer, PRIMARY KEY (codditt, tb_codpick));
 ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_chiuso varchar(255);
@@ -179,13 +170,6 @@ ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_tiporkp varchar(255);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_totcoll numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS testprb (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_fase integer;
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_anno integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_coddest integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_conto integer;
@@ -200,13 +184,8 @@ ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_ultagg timestamp;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_vettor numeric(18,6);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_vistato varchar(255);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxanno numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxnumdoc numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxserie varchar(255);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tp_mxtipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS tpallet (codditt varchar(12));
-ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS mp_idpall varchar(255);
 ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_blocc varchar(1);
 ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_codcvuo numeric(18,6);
 ALTER TABLE tpallet ADD COLUMN IF NOT EXISTS tp_datins timestamp;

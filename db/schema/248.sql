@@ -24,16 +24,11 @@ ALTER TABLE analotti ADD COLUMN IF NOT EXISTS mp_lotto numeric(18,6);
 CREATE TABLE IF NOT EXISTS anaubic (codditt varchar(12));
 ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_magaz numeric(18,6);
 ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS au_ubicaz varchar(255);
-ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
-ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS mp_commeca numeric(18,6);
-ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS mp_fase numeric(18,6);
-ALTER TABLE anaubic ADD COLUMN IF NOT EXISTS mp_lotto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_codart varchar(255);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase integer;
-ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
@@ -41,9 +36,8 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesubic varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicaz varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicst numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicst varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
 
@@ -84,11 +78,6 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ubicaz varchar(255);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mp_mxriga numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmatr (codditt varchar(12));
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_anno numeric(18,6);
@@ -100,15 +89,6 @@ ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_serie varchar(255);
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_oranno numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_ornum numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_orriga numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_orserie varchar(255);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS ec_ortipo varchar(255);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mm_orserie varchar(255);
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_anno integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_numord integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_quaeva numeric(18,6);
@@ -118,20 +98,6 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_serie varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movpic (codditt varchar(12));
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_anno numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_codart varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_commeca numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_fase numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_lotto numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_magaz numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_note text;
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_numdoc numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_riga numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_ubicaz varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_ump numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mm_unmis varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_barcode varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_barcoder varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_codalflot varchar(255);
@@ -165,12 +131,8 @@ ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_tcindtagl numeric(18,6);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ubicaz varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ultagg timestamp;
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ump numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_ump varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_unmis varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 
@@ -201,12 +163,6 @@ ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_riga numeric(18,6);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_tcindtagl numeric(18,6);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_unmis varchar(255);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_coddest numeric(18,6);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 
@@ -214,14 +170,8 @@ CREATE TABLE IF NOT EXISTS tabpick (codditt varchar(12), tb_codpick integer, PRI
 ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_chiuso varchar(255);
 ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_despick text;
 ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tb_opnomest varchar(255);
-ALTER TABLE tabpick ADD COLUMN IF NOT EXISTS tp_idpick numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS an_conto numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpar varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_coddest numeric(18,6);
@@ -248,24 +198,6 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_serie varchar(255);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS testpic (codditt varchar(12));
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS mp_idpick numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_alfpar varchar(255);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_annpar numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_aspetto numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_datpar timestamp;
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_flevas varchar(1);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_numpar numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_peso numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_pesonetto numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_riferim numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_totcoll numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tm_vistato varchar(255);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_alfpar varchar(255);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_annpar numeric(18,6);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_aspetto varchar(255);

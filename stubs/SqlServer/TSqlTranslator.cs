@@ -493,7 +493,8 @@ namespace SqlServerStandIn
 
         /// <summary>
         /// The FROM clause [from, to) of UPDATE/DELETE rewritten for PostgreSQL, where the target may not be in it again.
-        /// An inner-joined target leaves the list and its ON condition goes to WHERE; otherwise (outer joins) the
+        /// An inner-joined target leaves the list and its ON condition goes to WHERE (all of them when the others name the
+        /// target, as a list of inner joins may); otherwise (outer joins) the
         /// target's entry is kept as __t and joined back to the target by ctid. Returns false if the target is not in the list.
         /// </summary>
         static bool RewriteJoin(List<Tok> t, int from, int to, string target, out string pgTarget, out string region, out string extraWhere)
@@ -523,6 +524,14 @@ namespace SqlServerStandIn
                     return true;
                 }
             }
+            // all inner joins: the other sources as a list, every ON condition to WHERE (where the target may be named)
+            if (srcs.All(s => s.Kind == "first" || s.Kind == "inner" || s.Kind == "comma"))
+            {
+                region = string.Join(", ", srcs.Where(s => s != m).Select(s => Emit(t, s.Start, s.End).Trim()));
+                var ons = srcs.Where(s => s.OnStart >= 0).Select(s => "(" + Emit(t, s.OnStart, s.OnEnd).Trim() + ")").ToList();
+                extraWhere = ons.Count > 0 ? string.Join(" AND ", ons) : null;
+                return true;
+            }
             extraWhere = reference + ".ctid = __t.ctid";
             var sb = new StringBuilder();
             for (int i = from; i < to; i++)
@@ -533,6 +542,26 @@ namespace SqlServerStandIn
             }
             region = sb.ToString().Trim();
             return true;
+        }
+
+        /// <summary>
+        /// FROM (a INNER JOIN b ON ..) INNER JOIN c ON .. -> FROM a INNER JOIN b ON .. INNER JOIN c ON ..: a leading
+        /// parenthesized join group is the same left-deep join without its parentheses, so the target inside it can be found.
+        /// </summary>
+        static List<Tok> FlattenLeadingJoins(List<Tok> t, int from)
+        {
+            for (int a = Next(t, from); a >= 0 && t[a].Op("("); a = Next(t, from))
+            {
+                int close = Close(t, a), depth = 0; bool join = false;
+                for (int k = a + 1; k < close && !join; k++)
+                {
+                    if (t[k].Op("(")) depth++; else if (t[k].Op(")")) depth--;
+                    else if (depth == 0 && t[k].Is("join")) join = true;
+                }
+                if (!join) break;
+                t = new List<Tok>(t); t.RemoveAt(close); t.RemoveAt(a);
+            }
+            return t;
         }
 
         static string WhereClause(List<Tok> t, int where, string extra)
@@ -548,6 +577,7 @@ namespace SqlServerStandIn
             int u = Next(t, -1), set = FindTop(t, u + 1, t.Count, "set");
             if (set < 0) return t;
             int from = FindTop(t, set + 1, t.Count, "from");
+            if (from >= 0) t = FlattenLeadingJoins(t, from);
             int where = FindTop(t, (from >= 0 ? from : set) + 1, t.Count, "where");
             int setEnd = from >= 0 ? from : where >= 0 ? where : t.Count;
             // SET a.col = ... -> SET col = ...
@@ -581,6 +611,7 @@ namespace SqlServerStandIn
             if (t[a].Is("from")) a = Next(t, a);
             if (a < 0 || t[a].Is("top")) return t;
             int from = FindTop(t, a, t.Count, "from");
+            if (from >= 0) t = FlattenLeadingJoins(t, from);
             int where = FindTop(t, a, t.Count, "where");
             if (from >= 0 && where >= 0 && where < from) from = -1;
             int targetEnd = from >= 0 ? from : where >= 0 ? where : t.Count;

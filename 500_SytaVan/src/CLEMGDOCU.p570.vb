@@ -1,0 +1,363 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>
+''' Members of the document entity that the sales document forms (141 FRMVEBOLL and its dialogs)
+''' set and call, written from their callers (part 570's helper). Settings and flags the form
+''' hands over; the lookups run on the data class; the side jobs whose tables and exchange
+''' formats no part holds (promotions engine, terminal files, CRM access, MES, product
+''' configurator) say that they are not available here (NonDisponibile) and give False/Nothing.
+''' </summary>
+Partial Public Class CLEMGDOCU
+#Region " Flags and settings the form hands over "
+  Public bAccmod As Boolean = False
+  Public bAccvis As Boolean = True
+  ''' <summary>The operator may keep an account of any kind on the document (an administrator).</summary>
+  Public bAmm As Boolean = True
+  Public bCaclAnnullato As Boolean = False
+  Public bChiediDest As Boolean = False
+  Public bCodartDaBarcode As Boolean = False
+  Public bImportaDaDkkons As Boolean = False
+  Public bInCreaCarprodDaDocEmesso As Boolean = False
+  Public bInScaricoGiacenzeMagazzino As Boolean = False
+  ''' <summary>The form works without the document key head (the list of documents is its head).</summary>
+  Public bInterfacciaNoIntestazione As Boolean = False
+  Public bLayoAnnullato As Boolean = False
+  Public bModCP2 As Boolean = False
+  Public bModSup2KIC As Boolean = False
+  Public bModSupRme As Boolean = False
+  Public bModSupYDC As Boolean = False
+  Public bModificheDopoApplPromo As Boolean = False
+  Public bNonBloccareContiDestDocEvasi As Boolean = False
+  Public bTermExecute As Boolean = False
+  Public bTermShowLogErr As Boolean = False
+  Public bTermSilent As Boolean = False
+  Public dsImpe As DataSet = New DataSet
+  Public dsLavc As DataSet = Nothing
+  Public dtoRicalcolaDoc As Object = Nothing
+  Public dttOmaggi As DataTable = New DataTable
+  Public dttPromozioni As DataTable = New DataTable
+  Public lCaclForn As Integer = 0
+  Public lCrighe As Integer = 0
+  Public lLead As Integer = 0
+  Public lModuliSupExtDittaDitt As Integer = 0
+  Public nCaclCodmarc As Integer = 0
+  Public nMsgControp As Integer = 0
+  Public strCodartNuovaConfigurazione As String = ""
+  Public strCodartNuovaSelezioneQtaTCO As String = ""
+  Public strEAN128Barcode As String = ""
+  Public strTermCommand As String = ""
+  Public strTermFileName As String = ""
+  Public strTermKey As String = "Terminale"
+  Protected strFormatQtaEsistCorpo_P As String = ""
+
+  ''' <summary>The format of the stock quantities the form shows for a row (the application's quantity format unless set).</summary>
+  Public Property strFormatQtaEsistCorpo As String
+    Get
+      If strFormatQtaEsistCorpo_P = "" AndAlso oApp IsNot Nothing Then Return oApp.FormatQta
+      Return strFormatQtaEsistCorpo_P
+    End Get
+    Set(ByVal value As String)
+      strFormatQtaEsistCorpo_P = value
+    End Set
+  End Property
+
+  ''' <summary>The transport sheet of the open document (SCHETRASP of dsShared; empty when none).</summary>
+  Public ReadOnly Property dttSCHETRASP As DataTable
+    Get
+      If dsShared IsNot Nothing AndAlso dsShared.Tables.Contains("SCHETRASP") Then Return dsShared.Tables("SCHETRASP")
+      Return New DataTable("SCHETRASP")
+    End Get
+  End Property
+#End Region
+
+  ''' <summary>Tells the form that strFunzione is not available in this installation.</summary>
+  Protected Sub NonDisponibile(ByVal strFunzione As String)
+    ThrowRemoteEvent(New NTSEventArgs("", "Funzione '" & strFunzione & "' non disponibile in questa installazione."))
+  End Sub
+
+#Region " Rows "
+  ''' <summary>The row number of dtr may be edited: only on a row not yet saved.</summary>
+  Public Overridable Function AbilitaDisabilitaRigaNum(ByVal dtr As DataRow) As Boolean
+    Return dtr IsNot Nothing AndAlso dtr.RowState = DataRowState.Added
+  End Function
+
+  ''' <summary>Takes back the changes of row nRow of the rows that strFilter shows.</summary>
+  Public Overridable Function RecordRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
+    Try
+      Dim dtrs() As DataRow = dttEC.Select(strFilter)
+      If nRow < 0 OrElse nRow >= dtrs.Length Then Return False
+      dtrs(nRow).RejectChanges()
+      CalcolaTotali()
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>The packages of row dtr from its quantity and the article's quantity per package (ar_qtacon).</summary>
+  Public Overridable Sub RicalcolaColliDaQuant(ByVal dtr As DataRow)
+    If dtr Is Nothing OrElse Not dtr.Table.Columns.Contains("ec_colli") Then Return
+    Dim dttArt As DataTable = oCldDocu.OpenRecordsetPar("SELECT ar_qtacon FROM artico WHERE codditt = @p0 AND ar_codart = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCStr(dtr!ec_codart))
+    If dttArt.Rows.Count = 0 OrElse NTSCDec(dttArt.Rows(0)!ar_qtacon) = 0 Then Return
+    dtr!ec_colli = Math.Ceiling(NTSCDec(dtr!ec_quant) / NTSCDec(dttArt.Rows(0)!ar_qtacon))
+  End Sub
+
+  ''' <summary>The units of measure of the company (tabumis).</summary>
+  Public Overridable Function CaricaUnMis() As DataTable
+    Try
+      Return oCldDocu.OpenRecordsetPar("SELECT * FROM tabumis ORDER BY tb_codumis", CLE__APP.DBTIPO.DBAZI)
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return Nothing
+    End Try
+  End Function
+#End Region
+
+#Region " Lookups "
+  ''' <summary>The kind of payment strCodpaga (tabpaga.tb_tippaga; 0 when unknown).</summary>
+  Public Overridable Function GetTipoPag(ByVal strCodpaga As String) As Integer
+    Dim dtt As DataTable = Nothing
+    If oCldDocu.ValCodiceDb(strCodpaga, strDittaCorrente, "TABPAGA", "N", "", dtt) AndAlso dtt IsNot Nothing AndAlso dtt.Rows.Count > 0 AndAlso dtt.Columns.Contains("tb_tippaga") Then
+      Return NTSCInt(dtt.Rows(0)!tb_tippaga)
+    End If
+    Return 0
+  End Function
+
+  ''' <summary>The state of the shipment lCodviag (the data class).</summary>
+  Public Overridable Function OttieniStatusSpedizione(ByVal lCodviag As Integer) As String
+    Return oCldDocu.OttieniStatusSpedizione(strDittaCorrente, lCodviag)
+  End Function
+
+  ''' <summary>The import/export file settings of program strLiv1 (the data class).</summary>
+  Public Overridable Function GetImpostazioniFile(ByVal strLiv1 As String, ByRef dttOut As DataTable) As Boolean
+    Return oCldDocu.GetImpostazioniFile(strLiv1, dttOut)
+  End Function
+
+  ''' <summary>The filter of the order rows account lConto may take into the open document.</summary>
+  Public Overridable Function GetWhereHlmo(ByVal lConto As Integer) As String
+    Dim dtr As DataRow = dttET.Rows(0)
+    Return oCldDocu.GetWhereHlmo(strDittaCorrente, NTSCStr(dtr!et_tipork), NTSCStr(dtr!et_scorpo), lConto, NTSCInt(dtr!et_valuta), False, True, False, 0, False, NTSCInt(dtr!et_magaz), NTSCInt(dtr!et_magaz2), NTSCInt(dtr!et_tipobf))
+  End Function
+
+  ''' <summary>The filter of the orders (heads) account lConto may take into the open document.</summary>
+  Public Overridable Function GetWhereHltd(ByVal lConto As Integer) As String
+    Dim dtr As DataRow = dttET.Rows(0)
+    Return oCldDocu.GetWhereHltd(strDittaCorrente, NTSCStr(dtr!et_tipork), False, False, True, False, NTSCInt(dtr!et_valuta), lConto, NTSCStr(dtr!et_scorpo))
+  End Function
+
+  ''' <summary>The filter of the documents of kind strTipork, currency nValuta, account lConto the open document may take from.</summary>
+  Public Overridable Function GetWhereHltm(ByVal strTipork As String, ByVal nValuta As Integer, ByVal lConto As Integer, ByVal strScorpo As String) As String
+    Return oCldDocu.GetWhereHltm(strDittaCorrente, strTipork, nValuta, lConto, strScorpo)
+  End Function
+
+  ''' <summary>The company is the master of a group of companies sharing the tables: none is here.</summary>
+  Public Overridable Function IsDittaMaster(ByVal strDitta As String) As Boolean
+    Return False
+  End Function
+
+  ''' <summary>The company takes its tables from a master: none does here.</summary>
+  Public Overridable Function IsDittaSlave(ByVal strDitta As String) As Boolean
+    Return False
+  End Function
+
+  ''' <summary>The company works with sales mandates (agency contracts): the mandates table exists and has rows for it.</summary>
+  Public Overridable Function Mandati_IsMandati(ByVal strDitta As String) As Boolean
+    Try
+      Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT COUNT(*) AS n FROM information_schema.tables WHERE table_name = 'mandati'", CLE__APP.DBTIPO.DBAZI)
+      Return dtt.Rows.Count > 0 AndAlso NTSCInt(dtt.Rows(0)!n) > 0
+    Catch
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>Reads which side tables of the company are empty: the options of metal surcharge and lots are offered only when their tables hold rows.</summary>
+  Public Overridable Sub TabEmpty(ByVal strDitta As String, ByRef bAbilitaRiportaMet As Boolean, ByRef bAbilitaLotto As Boolean)
+    bAbilitaRiportaMet = ContaRighe("tabmetal", strDitta) > 0
+    bAbilitaLotto = ContaRighe("analotti", strDitta) > 0
+  End Sub
+
+  Protected Function ContaRighe(ByVal strTabella As String, ByVal strDitta As String) As Integer
+    Try
+      Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT COUNT(*) AS n FROM " & strTabella & " WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
+      Return NTSCInt(dtt.Rows(0)!n)
+    Catch
+      Return 0
+    End Try
+  End Function
+
+  ''' <summary>The series strSerie is one of the negative-discount series (setting BSVEBOLL/OPZIONI/SerieNegDisc, series separated by ";").</summary>
+  Public Overridable Function VerificaSerieSuNegDisc(ByVal strSerie As String) As Boolean
+    Dim strSerieNeg As String = NTSCStr(oCldDocu.GetSettingBus("BSVEBOLL", "OPZIONI", ".", "SerieNegDisc", "", " ", ""))
+    If strSerieNeg.Trim = "" Then Return False
+    Return Array.IndexOf(strSerieNeg.Split(";"c), strSerie) >= 0
+  End Function
+
+  ''' <summary>The article strCodart is handled by the MES: the MES exchange isn't available here.</summary>
+  Public Overridable Function GestitoMes(ByVal strCodart As String) As Boolean
+    Return False
+  End Function
+
+  ''' <summary>The loads (receipts) of article strCodart in warehouse nMagaz, newest first.</summary>
+  Public Overridable Function LeggiCarichi(ByVal strCodart As String, ByVal nMagaz As Integer) As DataTable
+    Return oCldDocu.OpenRecordsetPar("SELECT * FROM movmag WHERE codditt = @p0 AND mm_codart = @p1 AND mm_magaz = @p2 AND mm_carscar = 'C' ORDER BY mm_datreg DESC", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, nMagaz)
+  End Function
+
+  ''' <summary>The documents of the list (the search of the form): heads of kind strTipork of the company with the filters given.</summary>
+  Public Overridable Function ZoomSelezioneDocumenti(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lConto As Integer,
+                                                     ByVal strDataDa As String, ByVal strDataA As String, ByVal nTipobf As Integer, ByVal strRiferim As String, ByVal lNumpar As Integer,
+                                                     ByVal strCodart As String, ByVal strAltro As String, ByVal htCol As Object, ByVal nMaxRow As Integer, Optional ByVal strNumDocEsteso As String = "") As DataSet
+    Dim strSQL As String = "SELECT * FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1"
+    Dim lsPar As New List(Of Object)({strDitta, strTipork})
+    If nAnno <> 0 Then lsPar.Add(nAnno) : strSQL &= " AND tm_anno = @p" & (lsPar.Count - 1)
+    If strSerie.Trim <> "" Then lsPar.Add(strSerie) : strSQL &= " AND tm_serie = @p" & (lsPar.Count - 1)
+    If lConto <> 0 Then lsPar.Add(lConto) : strSQL &= " AND tm_conto = @p" & (lsPar.Count - 1)
+    If IsDate(strDataDa) Then lsPar.Add(CDate(strDataDa)) : strSQL &= " AND tm_datdoc >= @p" & (lsPar.Count - 1)
+    If IsDate(strDataA) Then lsPar.Add(CDate(strDataA)) : strSQL &= " AND tm_datdoc <= @p" & (lsPar.Count - 1)
+    If nTipobf <> 0 Then lsPar.Add(nTipobf) : strSQL &= " AND tm_tipobf = @p" & (lsPar.Count - 1)
+    If strRiferim <> "" Then lsPar.Add("%" & strRiferim & "%") : strSQL &= " AND tm_riferim LIKE @p" & (lsPar.Count - 1)
+    If lNumpar <> 0 Then lsPar.Add(lNumpar) : strSQL &= " AND tm_numpar = @p" & (lsPar.Count - 1)
+    If strCodart.Trim <> "" Then lsPar.Add(strCodart) : strSQL &= " AND EXISTS (SELECT 1 FROM movmag WHERE movmag.codditt = testmag.codditt AND mm_tipork = tm_tipork AND mm_anno = tm_anno AND mm_serie = tm_serie AND mm_numdoc = tm_numdoc AND mm_codart = @p" & (lsPar.Count - 1) & ")"
+    strSQL &= " ORDER BY tm_anno DESC, tm_serie, tm_numdoc DESC"
+    If nMaxRow > 0 Then strSQL &= " LIMIT " & nMaxRow
+    Dim ds As New DataSet
+    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lsPar.ToArray())
+    dtt.TableName = "TESTMAG"
+    ds.Tables.Add(dtt)
+    Return ds
+  End Function
+#End Region
+
+#Region " Side jobs not available here "
+  Public Overridable Function AddArticoli(ByVal oCodart As Object, ByVal dtt As DataTable) As Boolean
+    NonDisponibile("Aggiunta articoli da configuratore") : Return False
+  End Function
+  Public Overridable Sub AggiornaCambio(ByVal nValuta As Integer, ByVal strData As String, ByVal dCambio As Decimal, ByVal bAggiorna As Boolean)
+    If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return
+    If dttET.Columns.Contains("et_cambio") Then dttET.Rows(0)!et_cambio = dCambio
+  End Sub
+  Public Overridable Function CalcSpeTrasp(ByVal strDitta As String, ByVal lConto As Integer, ByVal nDest As Integer, ByVal nVettore As Integer, ByVal strPorto As String, ByVal dPeso As Decimal, ByVal dTotdoc As Decimal, ByVal dTotmerce As Decimal) As Decimal
+    NonDisponibile("Calcolo spese di trasporto") : Return 0
+  End Function
+  Public Overridable Sub CalcolaColliPesi()
+    If dttET Is Nothing OrElse dttET.Rows.Count = 0 OrElse dttEC Is Nothing Then Return
+    Dim dColli As Decimal = 0
+    For Each dtr As DataRow In dttEC.Rows
+      If dtr.RowState <> DataRowState.Deleted AndAlso dttEC.Columns.Contains("ec_colli") Then dColli += NTSCDec(dtr!ec_colli)
+    Next
+    If dttET.Columns.Contains("et_totcoll") Then dttET.Rows(0)!et_totcoll = dColli
+  End Sub
+  Public Overridable Sub CalcolaPrezzoIva(ByVal nListino As Integer, ByVal strIvato As String, ByVal dtr As DataRow, ByRef dPrezzo As Decimal)
+    If dtr Is Nothing Then Return
+    If strIvato = "S" AndAlso dtr.Table.Columns.Contains("ec_preziva") Then dtr!ec_preziva = dPrezzo
+  End Sub
+  Public Overridable Function CaricaCorpoDaDB(ByVal strCodart As String, ByVal nFase As Integer, ByVal strUnmis As String, ByVal dColli As Decimal, ByVal strDataVal As String, ByVal strVers As String) As Boolean
+    NonDisponibile("Caricamento righe da distinta base") : Return False
+  End Function
+  Public Overridable Sub CaricaTabelleCache()
+  End Sub
+  Public Overridable Function EsportaRighe(ByRef aBuf As Object, ByVal oRighe As Object, ByVal strProg As String) As Boolean
+    NonDisponibile("Esportazione righe") : Return False
+  End Function
+  Public Overridable Function FileRegcassa() As Boolean
+    NonDisponibile("File per registratore di cassa") : Return False
+  End Function
+  ''' <summary>The MES progress rows of a work-centre row: the MES exchange isn't available here, so none (an empty table).</summary>
+  Public Overridable Function GetAVMES(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer, ByVal lRigaa As Integer) As DataTable
+    Return New DataTable("AVMES")
+  End Function
+  ''' <summary>The external progress times of a work-centre row: none kept here (Nothing, as the caller expects when there are none).</summary>
+  Public Overridable Function GetCacheDttAVEX(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer) As DataTable
+    Return Nothing
+  End Function
+  ''' <summary>InvioAMes with no fourth argument (the forms' calls).</summary>
+  Public Overridable Function InvioAMes(ByVal strPar As String, ByVal strTipo As String, ByVal oRiga As Object) As Boolean
+    Return InvioAMes(strPar, strTipo, oRiga, Nothing)
+  End Function
+  Public Overridable Function GetDisponibilitaCommessa(ByVal strCodart As String, ByVal nFase As Integer, ByVal nMagaz As Integer, ByVal lCommessa As Integer) As Boolean
+    NonDisponibile("Disponibilità per commessa") : Return False
+  End Function
+  Public Overridable Sub GetImpIca(ByRef dIca As Decimal, ByVal strCodart As String)
+    dIca = 0
+  End Sub
+  Public Overridable Function ImportaDaLista(ByVal nLista As Integer, ByVal bFlag As Boolean, Optional ByVal bFlag2 As Boolean = False) As Boolean
+    NonDisponibile("Importazione da lista") : Return False
+  End Function
+  Public Overridable Function ImportaRighe(ByRef aBuf As Object, ByVal strProg As String) As Boolean
+    NonDisponibile("Importazione righe") : Return False
+  End Function
+  Public Overridable Function ImportaRigheDaOrdDoc(ByVal dtt As DataTable) As Boolean
+    NonDisponibile("Importazione righe da ordini") : Return False
+  End Function
+  Public Overridable Sub LeggiRegistro()
+  End Sub
+  Public Overridable Sub Leggidisponibilita(ByVal strCodart As String, ByVal nMagaz As Integer, ByVal nFase As Integer, ByVal lCommeca As Integer,
+                                            ByRef dDispon As Decimal, ByRef dDispNet As Decimal, ByRef dUltCost As Decimal, ByRef dOrdinato As Decimal,
+                                            ByRef dImpegnato As Decimal, ByRef dEsistenza As Decimal, ByRef strGescomm As String, Optional ByVal nTipo As Integer = 0,
+                                            Optional ByRef dInarr As Decimal = 0, Optional ByRef dFormula1 As Decimal = 0, Optional ByRef dFormula2 As Decimal = 0)
+    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT COALESCE(SUM(CASE WHEN mm_carscar = 'C' THEN mm_quant ELSE -mm_quant END), 0) AS esist FROM movmag WHERE codditt = @p0 AND mm_codart = @p1 AND (@p2 = 0 OR mm_magaz = @p2)", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, nMagaz)
+    dEsistenza = If(dtt.Rows.Count > 0, NTSCDec(dtt.Rows(0)!esist), 0)
+    dDispon = dEsistenza : dDispNet = dEsistenza
+    dOrdinato = 0 : dImpegnato = 0 : dInarr = 0 : dUltCost = 0
+  End Sub
+  Public Overridable Function RicalcolaCondizioniDocumento(ByVal dtr As DataRow) As Boolean
+    Return True
+  End Function
+  Public Overridable Sub RemoveHandlerEntity()
+  End Sub
+  Public Overridable Function RunQueryBeforePrint(ByVal strProg As String) As Boolean
+    Return True
+  End Function
+  Public Overridable Sub SeparatePathAndFileName(ByVal strFull As String, ByRef strDir As String, ByRef strFile As String)
+    strDir = System.IO.Path.GetDirectoryName(strFull)
+    strFile = System.IO.Path.GetFileName(strFull)
+  End Sub
+  Public Overridable Function SpezzaRigheDaZoomLotti(ByVal dtt As DataTable, ByVal dtr As DataRow) As Boolean
+    NonDisponibile("Suddivisione righe per lotti") : Return False
+  End Function
+  Public Overridable Function SpezzaRigheDaZoomLottiTC(ByVal dtt As DataTable, ByVal dtr As DataRow) As Boolean
+    NonDisponibile("Suddivisione righe per lotti (taglie e colori)") : Return False
+  End Function
+  Public Overridable Function TerminaleLeggiCheck(ByVal strProg As String) As Boolean
+    NonDisponibile("Lettura da terminale") : Return False
+  End Function
+  Public Overridable Function TerminaleLeggiImportaFile(ByVal bFlag As Boolean) As Boolean
+    NonDisponibile("Lettura da terminale") : Return False
+  End Function
+  Public Overridable Function Duplica_CalcolaTipoBF(ByVal lConto As Integer, ByVal strDitta As String, ByVal strTipork As String, ByRef strTipobf As String, ByRef strSerie As String) As Boolean
+    Return True
+  End Function
+  Public Overridable Function GetTrkTpbf(ByVal strDitta As String, ByVal strTipork As String, ByVal lConto As Integer, ByRef dttOut As DataTable, ByVal strSerie As String) As Boolean
+    dttOut = Nothing : Return False
+  End Function
+  Public Overridable Function LavcentSetDataTable(ByVal strDitta As String, ByVal dtt As DataTable) As Boolean
+    Return True
+  End Function
+  Public Overridable Function LavcentRecordSalva(ByVal nRow As Integer, ByVal bDelete As Boolean, ByVal dtr As DataRow) As Boolean
+    Return True
+  End Function
+  Public Overridable Function LavcentRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
+    Try
+      dsLavc.Tables("LAVCENT").Select(strFilter)(nRow).RejectChanges()
+      Return True
+    Catch
+      Return False
+    End Try
+  End Function
+  Public Overridable Function LavcentTestPreCancella(ByVal nRow As Integer) As Boolean
+    Return True
+  End Function
+  Public Overridable Sub AggiungiArticoliOmaggio()
+    NonDisponibile("Articoli omaggio da promozioni")
+  End Sub
+  Public Overridable Sub AnnullaPromozioni()
+    NonDisponibile("Promozioni")
+  End Sub
+  Public Overridable Sub ApplicaPromozioni()
+    NonDisponibile("Promozioni")
+  End Sub
+  Public Overridable Function CancellaContratto(ByVal strContratto As String) As Boolean
+    NonDisponibile("Contratti") : Return False
+  End Function
+#End Region
+End Class

@@ -1,0 +1,202 @@
+Option Strict Off
+Option Explicit On
+Imports System.Data.Common
+
+''' <summary>
+''' The data class of the orders (CLEORGSOR): an order's head (testord, td_) and rows (movord, mo_)
+''' loaded as the document tables TESTA (et_) and CORPO (ec_) of CLEMGDOCU, the number and date of
+''' the order as et_numdoc/et_datdoc (ec_numdoc on the rows), and saved back in one transaction.
+''' </summary>
+Public Class CLDORGSOR
+  Inherits CLDMGDOCU
+
+  ''' <summary>The document names of the order's key columns (td_numord, td_datord, mo_numord).</summary>
+  Private Shared ReadOnly dicAliasTesta As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"et_numord", "et_numdoc"}, {"et_datord", "et_datdoc"}}
+  Private Shared ReadOnly dicAliasCorpo As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"ec_numord", "ec_numdoc"}}
+
+  Private Const strSelTesta As String = "SELECT * FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4"
+  ' The rows come with the article's job and size-table flags (xxo_gescomm, xxo_codtagl) that the callers read.
+  Private Const strSelCorpo As String = "SELECT movord.*, artico.ar_gescomm AS xxo_gescomm, artico.ar_codtagl AS xxo_codtagl FROM movord" &
+    " LEFT JOIN artico ON artico.codditt = movord.codditt AND artico.ar_codart = movord.mo_codart" &
+    " WHERE movord.codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2 AND mo_serie = @p3 AND mo_numord = @p4 ORDER BY mo_riga"
+
+  ''' <summary>
+  ''' Loads order strTipork/nAnno/strSerie/lNumord of strDitta into ds: TESTA, TESTAC (none for
+  ''' orders: empty), CORPO, CORPOIMP (empty, shaped as CORPO), CORPOTC and CORPOIMPTC (movordtc),
+  ''' ATTIVIT and ASSRIS. The tables are empty when no such order exists (bNew or not): the
+  ''' caller tells a free number so.
+  ''' </summary>
+  Public Overridable Function ApriOrdine(ByVal strDitta As String, ByVal bNew As Boolean, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String,
+                                         ByVal lNumord As Integer, ByRef ds As DataSet) As Boolean
+    Try
+      ds = New DataSet
+      Dim oPar() As Object = {strDitta, strTipork, nAnno, strSerie, lNumord}
+      Dim dttT As DataTable = OpenRecordsetPar(strSelTesta, CLE__APP.DBTIPO.DBAZI, oPar)
+      dttT.TableName = "TESTORD"
+      CLN__STD.CambiaPrefissoCampiDatatable(dttT, "TESTORD", "TESTA", "td_", "et_")
+      Rinomina(dttT, dicAliasTesta)
+      ds.Tables.Add(dttT)
+      ds.Tables.Add(New DataTable("TESTAC"))
+
+      Dim dttC As DataTable = OpenRecordsetPar(strSelCorpo, CLE__APP.DBTIPO.DBAZI, oPar)
+      dttC.TableName = "MOVORD"
+      CLN__STD.CambiaPrefissoCampiDatatable(dttC, "MOVORD", "CORPO", "mo_", "ec_")
+      Rinomina(dttC, dicAliasCorpo)
+      ds.Tables.Add(dttC)
+      Dim dttCI As DataTable = dttC.Clone
+      dttCI.TableName = "CORPOIMP"
+      ds.Tables.Add(dttCI)
+
+      Dim dttTC As DataTable = OpenRecordsetPar("SELECT * FROM movordtc WHERE codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2 AND mo_serie = @p3 AND mo_numord = @p4",
+                                                CLE__APP.DBTIPO.DBAZI, oPar)
+      dttTC.TableName = "MOVORDTC"
+      CLN__STD.CambiaPrefissoCampiDatatable(dttTC, "MOVORDTC", "CORPOTC", "mo_", "ec_")
+      Rinomina(dttTC, dicAliasCorpo)
+      ds.Tables.Add(dttTC)
+      Dim dttTCI As DataTable = dttTC.Clone
+      dttTCI.TableName = "CORPOIMPTC"
+      ds.Tables.Add(dttTCI)
+
+      Dim dttA As DataTable = OpenRecordsetPar("SELECT * FROM attivit WHERE codditt = @p0 AND at_tipork = @p1 AND at_anno = @p2 AND at_serie = @p3 AND at_numord = @p4",
+                                               CLE__APP.DBTIPO.DBAZI, oPar)
+      dttA.TableName = "ATTIVIT"
+      ds.Tables.Add(dttA)
+      Dim dttR As DataTable = OpenRecordsetPar("SELECT * FROM assris WHERE codditt = @p0 AND as_tipork = @p1 AND as_anno = @p2 AND as_serie = @p3 AND as_numord = @p4",
+                                               CLE__APP.DBTIPO.DBAZI, oPar)
+      dttR.TableName = "ASSRIS"
+      ds.Tables.Add(dttR)
+
+      ' New rows start from blanks and zeros as the database's columns would give them.
+      For Each strTab As String In New String() {"TESTA", "CORPO", "CORPOIMP", "CORPOTC", "CORPOIMPTC"}
+        SetTableDefaultValueFromDB(strTab, ds)
+      Next
+      ds.AcceptChanges()
+      Return True
+    Catch ex As Exception
+      GestErr(ex, Me)
+      Return False
+    End Try
+  End Function
+
+  Private Shared Sub Rinomina(ByVal dtt As DataTable, ByVal dicAlias As Dictionary(Of String, String))
+    For Each kv As KeyValuePair(Of String, String) In dicAlias
+      If dtt.Columns.Contains(kv.Key) AndAlso Not dtt.Columns.Contains(kv.Value) Then dtt.Columns(kv.Key).ColumnName = kv.Value
+    Next
+  End Sub
+
+  ''' <summary>True when order strTipork/nAnno/strSerie/lNumord of strDitta is in testord.</summary>
+  Public Overridable Function EsisteOrdine(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumord As Integer) As Boolean
+    Return OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4",
+                            CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumord).Rows.Count > 0
+  End Function
+
+  ''' <summary>
+  ''' Saves the order of ds in one transaction: its rows in testord/movord (and movordtc) are
+  ''' replaced by the head and the rows of ds; strState "D" deletes the order. The columns of ds
+  ''' that the tables lack (decodes, xx_/xxo_) are not written. strErr gets the error.
+  ''' </summary>
+  Public Overridable Function SalvaOrdine(ByRef ds As DataSet, ByVal strState As String, ByRef strErr As String) As Boolean
+    Dim dbConn As DbConnection = Nothing
+    Dim bTrans As Boolean = False
+    Try
+      Dim dtrT As DataRow = Nothing
+      For Each dtr As DataRow In ds.Tables("TESTA").Rows
+        If dtr.RowState <> DataRowState.Deleted Then dtrT = dtr : Exit For
+      Next
+      If dtrT Is Nothing Then
+        strErr = "Testata dell'ordine mancante."
+        Return False
+      End If
+      Dim oKey() As Object = {NTSCStr(dtrT!codditt), NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc)}
+
+      dbConn = ApriDB(CLE__APP.DBTIPO.DBAZI)
+      ApriTrans(dbConn)
+      bTrans = True
+      Const strWhereMo As String = " WHERE codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2 AND mo_serie = @p3 AND mo_numord = @p4"
+      ExecuteParConn("DELETE FROM movordtc" & strWhereMo, dbConn, oKey)
+      ExecuteParConn("DELETE FROM movord" & strWhereMo, dbConn, oKey)
+      ExecuteParConn("DELETE FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4", dbConn, oKey)
+
+      If strState <> "D" Then
+        Inserisci("testord", "td_", dtrT, "et_", dicAliasTesta, dbConn)
+        For Each dtr As DataRow In ds.Tables("CORPO").Rows
+          If dtr.RowState = DataRowState.Deleted Then Continue For
+          Inserisci("movord", "mo_", dtr, "ec_", dicAliasCorpo, dbConn)
+        Next
+        If ds.Tables.Contains("CORPOTC") Then
+          For Each dtr As DataRow In ds.Tables("CORPOTC").Rows
+            If dtr.RowState = DataRowState.Deleted Then Continue For
+            Inserisci("movordtc", "mo_", dtr, "ec_", dicAliasCorpo, dbConn)
+          Next
+        End If
+      End If
+      ChiudiTrans()
+      bTrans = False
+      Return True
+    Catch ex As Exception
+      If bTrans Then AnnullaTrans()
+      strErr = ex.Message
+      Return False
+    Finally
+      ChiudiDB(dbConn)
+    End Try
+  End Function
+
+  Private ReadOnly dicColonne As New Dictionary(Of String, HashSet(Of String))
+
+  ''' <summary>The columns of database table strTabella.</summary>
+  Private Function ColonneTabella(ByVal strTabella As String, ByVal dbConn As DbConnection) As HashSet(Of String)
+    Dim hs As HashSet(Of String) = Nothing
+    If dicColonne.TryGetValue(strTabella, hs) Then Return hs
+    hs = New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+    For Each dc As DataColumn In OpenRecordsetParConn("SELECT * FROM " & strTabella & " WHERE 1 = 0", dbConn).Columns
+      hs.Add(dc.ColumnName)
+    Next
+    dicColonne(strTabella) = hs
+    Return hs
+  End Function
+
+  ''' <summary>Inserts row dtr (columns strPrefDs..., named back to strPrefDb... and through dicAlias) into strTabella.</summary>
+  Private Sub Inserisci(ByVal strTabella As String, ByVal strPrefDb As String, ByVal dtr As DataRow, ByVal strPrefDs As String,
+                        ByVal dicAlias As Dictionary(Of String, String), ByVal dbConn As DbConnection)
+    Dim hsDb As HashSet(Of String) = ColonneTabella(strTabella, dbConn)
+    Dim lstCol As New List(Of String)
+    Dim lstVal As New List(Of Object)
+    For Each dc As DataColumn In dtr.Table.Columns
+      Dim strNome As String = dc.ColumnName
+      For Each kv As KeyValuePair(Of String, String) In dicAlias
+        If String.Equals(kv.Value, strNome, StringComparison.OrdinalIgnoreCase) Then strNome = kv.Key
+      Next
+      If strNome.StartsWith(strPrefDs, StringComparison.OrdinalIgnoreCase) Then strNome = strPrefDb & strNome.Substring(strPrefDs.Length)
+      If Not hsDb.Contains(strNome) Then Continue For
+      lstCol.Add(strNome)
+      lstVal.Add(dtr(dc))
+    Next
+    Dim arPar As New List(Of String)
+    For i As Integer = 0 To lstCol.Count - 1
+      arPar.Add("@p" & i)
+    Next
+    ExecuteParConn("INSERT INTO " & strTabella & " (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", arPar) & ")", dbConn, lstVal.ToArray)
+  End Sub
+
+  ''' <summary>
+  ''' bGestDateComp: the revenue account of counterpart nControp (or, with bCa, its analytic
+  ''' account) wants accrual dates (an_accperi / ac_accperi 'S').
+  ''' </summary>
+  Public Overridable Function SalvaDocumentoTestDataComp(strDitta As String, nControp As Integer, bCa As Boolean, ByRef bGestDateComp As Boolean) As Boolean
+    Try
+      bGestDateComp = False
+      Dim dtt As DataTable = OpenRecordsetPar("SELECT an_accperi, ac_accperi FROM (tabcove LEFT JOIN anagra ON tabcove.codditt = anagra.codditt AND tabcove.tb_concove = anagra.an_conto)" &
+                                              " LEFT JOIN anagca ON tabcove.codditt = anagca.codditt AND tabcove.tb_concova = anagca.ac_conto" &
+                                              " WHERE tabcove.codditt = @p0 AND tb_codcove = @p1 AND (an_accperi = 'S' OR (@p2 = 1 AND ac_accperi = 'S'))",
+                                              CLE__APP.DBTIPO.DBAZI, strDitta, nControp, If(bCa, 1, 0))
+      If dtt.Rows.Count > 0 Then
+        If NTSCStr(dtt.Rows(0)!an_accperi) = "S" OrElse NTSCStr(dtt.Rows(0)!ac_accperi) = "S" Then bGestDateComp = True
+      End If
+      Return True
+    Catch ex As Exception
+      GestErr(ex, Me)
+      Return False
+    End Try
+  End Function
+End Class

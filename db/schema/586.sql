@@ -1,0 +1,31 @@
+-- Part 586 (CLDORGSOR, the orders' data class) and 585 (CLEORGSOR, the orders entity on CLEMGDOCU): the columns of
+-- the order's head (testord, TESTA et_ <- td_, td_numord/td_datord as et_numdoc/et_datdoc) and rows (movord, CORPO
+-- ec_ <- mo_) that the entity and its callers (051 CLECRGNIC, 107 CLETVTRAS) write and the tables lack: the totals
+-- by VAT code and of the order (CLEMGDOCU.CalcolaTotali), expenses, stamp duty, the offer's organisation code,
+-- and the line of the quotation a row comes from.
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_totmerce numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_totdoc numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_1 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_2 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_3 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_4 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_5 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_6 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_7 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imponib_8 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_1 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_2 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_3 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_4 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_5 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_6 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_7 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_imposta_8 numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_speinc numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_spetra numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_bolli numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_organig integer;
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqriga integer;
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqsalcon varchar(1);
+-- The port code of an order is a code (NTSCStr, as testoff.td_porto in 367.sql), not a number.
+ALTER TABLE testord ALTER COLUMN td_porto TYPE varchar(10) USING td_porto::varchar;

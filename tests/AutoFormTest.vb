@@ -1,0 +1,132 @@
+Imports Xunit
+
+''' <summary>
+''' 097: the authorisation batches window FRMCGAUTO (BNCGAUTO) on CLECGAUTO (592, on 238 CLECGDIST)
+''' and CLDCGAUTO (593), with its batch dialog FRMCGSED3 (594). A batch is opened (Apri, through
+''' the dialog), a due date taken out of it and the batch saved; a new batch needs the selection
+''' screen FRMCGSESC, which no part holds.
+''' </summary>
+Public Class AutoFormTest
+  Private Const Conto As Integer = 99097001
+
+  ''' <summary>Answers the batch dialog FRMCGSED3 with payment type, year and number.</summary>
+  Private Class SceltaDistinta
+    Implements IDisposable
+    Private WithEvents tmr As New Timer
+    Private strTipo As String, nAnno As Integer, nNumero As Integer
+
+    Public Sub New(ByVal strTipo As String, ByVal nAnno As Integer, ByVal nNumero As Integer)
+      Me.strTipo = strTipo : Me.nAnno = nAnno : Me.nNumero = nNumero
+      tmr.Interval = 100
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      For Each f As Form In Application.OpenForms
+        If TypeOf f Is FRMCGSED3 AndAlso f.Visible Then
+          Dim dlg As FRMCGSED3 = DirectCast(f, FRMCGSED3)
+          dlg.cbTipopag.SelectedValue = strTipo
+          dlg.edAnno.Text = nAnno.ToString
+          dlg.edNumero.Text = nNumero.ToString
+          dlg.cmdOk.PerformClick()
+          Exit For
+        End If
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', " & Conto & ", 'Fornitore autorizzazioni 097', 'F')")
+    For Each r As Object() In New Object()() {New Object() {1, 300}, New Object() {2, 200}}
+      oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                   "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_dtdist, sc_opdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 97, " &
+                   r(0).ToString & ", '2031-05-31', 'A', " & r(1).ToString & ", " & r(1).ToString & ", 0, 0, 2, 'N', 0, 'N', 'S', 2031, 97991, '2031-05-01', 'admin')")
+    Next
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+  End Sub
+
+  Private Function Apri(ByRef host As Form) As Object
+    Return ApriDietroLicenza(New FRMCGAUTO, host)
+  End Function
+
+  <Fact>
+  Public Sub TlbSalva_ScadenzaTolta_EFuoriDallaDistinta()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97991)
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbApri.PerformClick()
+        Dim dtt As DataTable = DirectCast(frm.dsAuto, DataSet).Tables("SCADEN")
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(500D, NTSCDec(frm.edTotale.Text))
+        dtt.Select("sc_numrata = 2")(0)("sc_fldis") = "N"
+        frm.tlbSalva.PerformClick()
+        Dim dttDb As DataTable = oCld.OpenRecordset("SELECT sc_numrata, sc_fldis, sc_numdist FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " ORDER BY sc_numrata")
+        Assert.Equal("S", NTSCStr(dttDb.Rows(0)!sc_fldis))
+        Assert.Equal(97991, NTSCInt(dttDb.Rows(0)!sc_numdist))
+        Assert.Equal("N", NTSCStr(dttDb.Rows(1)!sc_fldis))
+        Assert.Equal(0, NTSCInt(dttDb.Rows(1)!sc_numdist))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbApri_DistintaInesistente_NonApre()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97992)
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lst As New List(Of String)
+        AddHandler DirectCast(frm.oCleAuto, CLECGAUTO).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lst.Add(e.Message)
+        frm.tlbApri.PerformClick()
+        Assert.Contains(lst, Function(s) s.Contains("inesistente"))
+        Assert.False(DirectCast(frm.grRighe, Control).Visible)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_NessunaScadenzaAutorizzata_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97991)
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lst As New List(Of String)
+        AddHandler DirectCast(frm.oCleAuto, CLECGAUTO).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lst.Add(e.Message)
+        frm.tlbApri.PerformClick()
+        For Each dtr As DataRow In DirectCast(frm.dsAuto, DataSet).Tables("SCADEN").Rows
+          dtr("sc_fldis") = "N"
+        Next
+        frm.tlbSalva.PerformClick()
+        Assert.Contains(lst, Function(s) s.Contains("Nessuna scadenza autorizzata"))
+        Assert.Equal(2, oCld.OpenRecordset("SELECT sc_numrata FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_fldis = 'S' AND sc_numdist = 97991").Rows.Count)
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

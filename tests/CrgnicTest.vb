@@ -1,0 +1,141 @@
+Imports Xunit
+
+''' <summary>
+''' 051: the customer commitments made from CRM quotations (CLECRGNIC on 253 CLDCRGNIC), made and
+''' initialised as its program does (NTSIstanziaDll of BECRGNIC, Init, InitExt, which creates the
+''' orders entity CLEORGSOR of 585): a quotation with a row becomes a commitment (testord/movord);
+''' then a quotation with only abandoned rows is refused, and the orders entity's own head checks.
+''' </summary>
+Public Class CrgnicTest
+  Private Const Anno As Integer = 2095
+  Private Const Serie As String = "G"
+  Private Const Codart As String = "ZZ051ART"
+  Private Const Conto As Integer = 90510051
+  Private Const Lead As Integer = 90510
+  Private lstMsg As New List(Of String)
+
+  Private Function Entity() As CLECRGNIC
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim obj As Object = Nothing, strErr As String = ""
+    Assert.True(NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNCRGNIC", "BECRGNIC", obj, strErr, False, "", ""), strErr)
+    Dim oCle As CLECRGNIC = CType(obj, CLECRGNIC)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+                                 End Sub
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""))
+    oCle.strDittaCorrente = Ditta
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    ' The commitments go to the test's year and series, dated as the program's fields give them.
+    oCle.nNewAnno = Anno
+    oCle.nNewSerie = Serie
+    oCle.strNewDatord = New Date(Anno, 4, 1).ToString
+    oCle.nNewMagazzino = 1
+    Return oCle
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM movoff WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+  End Sub
+
+  ''' <summary>A customer, an article and quotation 1 (version 1) of the test's year with one row (abandoned or not).</summary>
+  Private Function Offerta(ByVal oCld As CLD__BASE, ByVal strAbband As String) As DataRow
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente impegni 051', 1)")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', '" & Codart & "', 'Articolo impegni 051', 'PZ', 0, 1, 0, 0, 'N')")
+    oCld.Execute("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_datord, td_codlead, td_valuta, td_scorpo, td_tipobf, td_codpaga) VALUES" &
+                 " ('DEMO', '!', " & Anno & ", '" & Serie & "', 1, 1, '" & Anno & "-03-01', " & Lead & ", 0, 'N', 0, 0)")
+    oCld.Execute("INSERT INTO movoff (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga, mo_codart, mo_descr, mo_unmis, mo_quant, mo_prezzo, mo_perqta, mo_codiva," &
+                 " mo_abband, mo_flkit, mo_ktriga, mo_consggconf) VALUES ('DEMO', '!', " & Anno & ", '" & Serie & "', 1, 1, 1, '" & Codart & "', 'Articolo impegni 051', 'PZ', 2, 10, 1, 0, '" & strAbband & "', ' ', 0, 0)")
+    Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    Return dtt.Rows(0)
+  End Function
+
+  <Fact>
+  Public Sub GeneraDoc_OffertaConRiga_ImpegnoClienteSalvato()
+    Dim oCle As CLECRGNIC = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldGnic
+    Pulisci(oCld)
+    Try
+      Dim dtrOf As DataRow = Offerta(oCld, "N")
+      Dim strLog As String = "", nOrdine As Integer = 0
+      Assert.True(oCle.GeneraDoc(strLog, Conto, dtrOf, nOrdine), String.Join(" | ", lstMsg))
+      Assert.NotEqual(0, nOrdine)
+      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_conto, td_datord, td_totmerce, mo_codart, mo_quant, mo_valore, mo_oqtipo, mo_oqnum, mo_oqriga, mo_magaz FROM testord" &
+                                                " INNER JOIN movord ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "' AND td_numord = " & nOrdine)
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal(Conto, CInt(dtt.Rows(0)!td_conto))
+      Assert.Equal(New Date(Anno, 4, 1), CDate(dtt.Rows(0)!td_datord))
+      Assert.Equal(Codart, dtt.Rows(0)!mo_codart.ToString)
+      Assert.Equal(2D, CDec(dtt.Rows(0)!mo_quant))
+      Assert.Equal(20D, CDec(dtt.Rows(0)!mo_valore))
+      Assert.Equal(20D, CDec(dtt.Rows(0)!td_totmerce))
+      Assert.Equal(1, CInt(dtt.Rows(0)!mo_oqnum))
+      Assert.Equal(1, CInt(dtt.Rows(0)!mo_oqriga))
+      Assert.Equal(1, CInt(dtt.Rows(0)!mo_magaz))
+      ' The numerator moved past the new commitment.
+      Assert.Equal(nOrdine + 1, oCle.LegNuma("R", Serie, Anno))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub GeneraDoc_OffertaSoloRigheAbbandonate_Rifiutata()
+    Dim oCle As CLECRGNIC = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldGnic
+    Pulisci(oCld)
+    Try
+      Dim dtrOf As DataRow = Offerta(oCld, "S")
+      Dim strLog As String = "", nOrdine As Integer = 0
+      Assert.False(oCle.GeneraDoc(strLog, Conto, dtrOf, nOrdine))
+      Assert.Contains(lstMsg, Function(m) m.Contains("L'Offerta è stata scartata"))
+      Assert.Equal(0, oCld.OpenRecordset("SELECT td_numord FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'").Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub OrdineEntity_TestataSenzaContoONumeroInUso_Rifiutata()
+    Dim oCle As CLECRGNIC = Entity()
+    Dim oGsor As CLEORGSOR = oCle.oCleGsor
+    ' The program logs the orders entity's messages; the test reads them as they are raised.
+    AddHandler oGsor.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                    If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+                                  End Sub
+    Dim oCld As CLD__BASE = oCle.oCldGnic
+    Pulisci(oCld)
+    Try
+      Offerta(oCld, "N")
+      ' A head without an account is refused.
+      Dim ds As DataSet = Nothing
+      Assert.True(oGsor.ApriOrdine(Ditta, True, "R", Anno, Serie, 7, ds))
+      oGsor.bNew = True
+      oGsor.dttET.Rows.Add(oGsor.dttET.NewRow)
+      Dim dtrT As DataRow = oGsor.dttET.Rows(0)
+      dtrT!codditt = Ditta : dtrT!et_tipork = "R" : dtrT!et_anno = Anno : dtrT!et_serie = Serie : dtrT!et_numdoc = 7
+      dtrT!et_datdoc = New Date(Anno, 4, 2)
+      Assert.False(oGsor.OkTestata())
+      Assert.Contains(lstMsg, Function(m) m.Contains("Indicare il codice del cliente/fornitore"))
+      ' With the account it is saved; a second new order on the same number is refused.
+      dtrT!et_conto = Conto
+      Assert.True(oGsor.SalvaOrdine("N"), String.Join(" | ", lstMsg))
+      Assert.True(oGsor.ApriOrdine(Ditta, True, "R", Anno, Serie, 7, ds))
+      Assert.Equal(1, oGsor.dttET.Rows.Count)
+      Assert.Equal(Conto, NTSCInt(oGsor.dttET.Rows(0)!et_conto))
+      oGsor.bNew = True
+      Assert.False(oGsor.OkTestata())
+      Assert.Contains(lstMsg, Function(m) m.Contains("esiste già"))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+End Class

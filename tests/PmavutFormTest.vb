@@ -1,0 +1,156 @@
+Imports Xunit
+
+''' <summary>
+''' 102: the task progress entry FRMPMAVUT (BNPMAVUT) with its selection dialog FRMPMSEOM, on
+''' CLEPMAVUT (234) and CLDPMAVUT (605). Its module (PM, 131072) is not in the licence, so
+''' CLE__APP.CanExecute stops RunChild; the tests open it behind that check (ApriDietroLicenza).
+''' </summary>
+Public Class PmavutFormTest
+  Private Const Comm As Integer = 917601
+  Private Const Ope As Integer = 9176
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.ExecutePar("INSERT INTO commess (codditt, co_comme, co_descr1, co_conto, co_codcena) VALUES (@p0, @p1, 'Commessa avanzamento', 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    oCld.ExecutePar("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_gestcost, tsk_prevgrup, tsk_rilasciato, tsk_approvato, tsk_codcope," &
+                    " tsk_baseqta, tsk_basecost, tsk_remqta, tsk_remcost, tsk_actqta, tsk_actcost) VALUES (@p0, @p1, 1, 0, 'Montaggio', 'D', '3', 'N', 'S', 'S', @p2, 10, 500, 10, 500, 0, 0)",
+                    CLE__APP.DBTIPO.DBAZI, Ditta, Comm, Ope)
+    oCld.ExecutePar("INSERT INTO tabcope (codditt, tb_codcope, tb_descope, tb_ocosora, tb_oprzora) VALUES (@p0, @p1, 'Operaio avanzamento', 50, 80)", CLE__APP.DBTIPO.DBAZI, Ditta, Ope)
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.ExecutePar("DELETE FROM priana WHERE codditt = @p0 AND pa_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    oCld.ExecutePar("DELETE FROM proeseb WHERE codditt = @p0 AND pes_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    oCld.ExecutePar("DELETE FROM ttprianax WHERE codditt = @p0 AND pa_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    oCld.ExecutePar("DELETE FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    oCld.ExecutePar("DELETE FROM commess WHERE codditt = @p0 AND co_comme = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    oCld.ExecutePar("DELETE FROM tabcope WHERE codditt = @p0 AND tb_codcope = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Ope)
+  End Sub
+
+  ''' <summary>Fills the selection dialog FRMPMSEOM once tlbNuovo has opened it (ShowDialog): operator nOpe, job Comm, then OK.</summary>
+  Private Class SuSelezione
+    Implements IDisposable
+    Private WithEvents tmr As New Timer With {.Interval = 150}
+    Private ReadOnly nOpe As Integer
+    Public exAzione As Exception
+
+    Public Sub New(ByVal n As Integer)
+      nOpe = n
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim frm As Object = Nothing
+      For Each f As Form In Application.OpenForms
+        If f.GetType.Name = "FRMPMSEOM" AndAlso f.Visible Then frm = f
+      Next
+      If frm Is Nothing Then Return
+      tmr.Stop()
+      Try
+        frm.edCodcope.Text = nOpe.ToString
+        frm.edComme.Text = Comm.ToString
+        frm.edDatreg.Text = "10/03/2024"
+        frm.cmdOk.PerformClick()
+      Catch ex As Exception
+        exAzione = ex
+      Finally
+        If frm.Visible Then frm.Close()
+      End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+      If exAzione IsNot Nothing Then Throw New Exception("FRMPMSEOM: " & exAzione.Message, exAzione)
+    End Sub
+  End Class
+
+  ''' <summary>tlbNuovo with the dialog answered for operator nOpe; the task rows the entry proposes.</summary>
+  Private Function Nuova(ByVal frm As Object, ByVal nOpe As Integer) As DataTable
+    Using s As New SuSelezione(nOpe)
+      frm.tlbNuovo.PerformClick()
+    End Using
+    Application.DoEvents()
+    If frm.dsAvut Is Nothing OrElse Not frm.dsAvut.Tables.Contains("TTPRIANAX") Then Return Nothing
+    Return frm.dsAvut.Tables("TTPRIANAX")
+  End Function
+
+  ''' <summary>
+  ''' tlbNuovo proposes the operator's task; 2 hours on it, tlbSalva: the row is in priana at the
+  ''' operator's hourly cost (2 x 50) and its execution takes 2 hours and 100 from the task.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSalva_OreSulTask_InPrianaEDalTask()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPMAVUT, host)
+      Try
+        Dim dtt As DataTable = Nuova(frm, Ope)
+        Assert.NotNull(dtt)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Montaggio", NTSCStr(dtt.Rows(0)!pa_destask))
+        Assert.Equal(10D, NTSCDec(dtt.Rows(0)!pa_pmqtares))
+        dtt.Rows(0)!xx_quant = 2
+        frm.tlbSalva.PerformClick()
+        Dim dttPa As DataTable = oCld.OpenRecordsetPar("SELECT pa_codcope, pa_quant, pa_importo, pa_pmtaskid, pa_pmqtadis FROM priana WHERE codditt = @p0 AND pa_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+        Assert.Equal(1, dttPa.Rows.Count)
+        Assert.Equal(Ope, NTSCInt(dttPa.Rows(0)!pa_codcope))
+        Assert.Equal(2D, NTSCDec(dttPa.Rows(0)!pa_quant))
+        Assert.Equal(100D, NTSCDec(dttPa.Rows(0)!pa_importo))
+        Dim dttTsk As DataTable = oCld.OpenRecordsetPar("SELECT tsk_remqta, tsk_actqta FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+        Assert.Equal(8D, NTSCDec(dttTsk.Rows(0)!tsk_remqta))
+        Assert.Equal(2D, NTSCDec(dttTsk.Rows(0)!tsk_actqta))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>An end hour before the start hour: the entity refuses the row and nothing reaches priana.</summary>
+  <Fact>
+  Public Sub TlbSalva_OraInizialeDopoLaFinale_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPMAVUT, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleAvut, CLEPMAVUT).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Dim dtt As DataTable = Nuova(frm, Ope)
+        dtt.Rows(0)!xx_dalle = 10
+        dtt.Rows(0)!xx_alle = 9
+        frm.tlbSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("L'ora iniziale non può essere superiore"))
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT pa_progr FROM priana WHERE codditt = @p0 AND pa_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>An operator with no task to advance: tlbNuovo warns and loads nothing.</summary>
+  <Fact>
+  Public Sub TlbNuovo_OperaioSenzaTask_Avvisa()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPMAVUT, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleAvut, CLEPMAVUT).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Nuova(frm, Ope + 1)
+        Assert.Contains(lstMsg, Function(s) s.Contains("Nessuna attività da avanzare"))
+        Assert.Null(frm.grAvut.DataSource)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

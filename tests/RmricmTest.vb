@@ -1,0 +1,103 @@
+Imports Xunit
+
+''' <summary>
+''' 235: the check of received goods on the handheld (CLERMRICM on 248 CLDRMRICM), as its screen
+''' joins it: created by NTSIstanziaDll, Init with the common entity, InitExt (which creates the
+''' document entity CLEVEBOLL and the load unit entity CLERMSTUC); the load unit of a delivery note
+''' received is made (GeneraUdC, through CLERMSTUC), the note's check list made, a quantity checked
+''' and saved, the check suspended: quantities and states read back from the tables.
+''' </summary>
+Public Class RmricmTest
+  Private Const Fornitore As Integer = 95023501
+  Private lstMsg As New List(Of String)
+  Private oCle As CLERMRICM
+  Private c As CLD__BASE
+  Private Const Numa As String = " FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'UC' AND tb_numserie = '' AND tb_numcodl = 0"
+  Private dttNuma As DataTable
+
+  Private Sub Pulisci()
+    c.Execute("DELETE FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick IN (SELECT tp_idpick FROM testpic WHERE codditt = 'DEMO' AND tp_mxanno = 2091 AND tp_mxserie = 'R')")
+    c.Execute("DELETE FROM testpic WHERE codditt = 'DEMO' AND tp_mxanno = 2091 AND tp_mxserie = 'R'")
+    c.Execute("DELETE FROM movpic WHERE codditt = 'DEMO' AND mp_mxanno = 2091 AND mp_mxserie = 'R'")
+    c.Execute("DELETE FROM tpallet WHERE codditt = 'DEMO' AND tp_idpall IN (SELECT mp_idpall FROM mpallet WHERE mp_mxanno = 2091 AND mp_mxserie = 'R')")
+    c.Execute("DELETE FROM mpallet WHERE codditt = 'DEMO' AND mp_mxanno = 2091 AND mp_mxserie = 'R'")
+    c.Execute("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = 2091 AND mm_serie = 'R'")
+    c.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = 2091 AND tm_serie = 'R'")
+    c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ART235'")
+    c.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Fornitore)
+  End Sub
+
+  ''' <summary>The entity as its screen makes it, and a delivery note received (M) of 10 ART235 in 2 packages.</summary>
+  Private Sub Prepara()
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oEnt As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNRMRICM", "BERMRICM", oEnt, strErr), strErr)
+    oCle = DirectCast(oEnt, CLERMRICM)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""))
+    oCle.PassaDitta(oApp.Ditta)
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    Assert.NotNull(oCle.oCleStuc)
+    c = oCle.oCldRicm
+    dttNuma = c.OpenRecordset("SELECT tb_numprog" & Numa)
+    Pulisci()
+    c.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Fornitore & ", 'F', 'Fornitore ricevimento')")
+    c.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesubic) VALUES ('DEMO', 'ART235', 'Articolo ricevuto', 'PZ', 'N')")
+    c.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_magaz, tm_vistato) VALUES ('DEMO', 'M', 2091, 'R', 235, " & Fornitore & ", '2091-05-02', 1, 'E')")
+    c.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_unmis, mm_quant, mm_colli, mm_magaz) VALUES ('DEMO', 'M', 2091, 'R', 235, 1, 'ART235', 'PZ', 10, 2, 1)")
+  End Sub
+
+  Private Sub Chiudi()
+    Pulisci()
+    If dttNuma.Rows.Count = 0 Then c.Execute("DELETE" & Numa) Else c.Execute("UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dttNuma.Rows(0)(0)) & Numa.Substring(" FROM tabnuma".Length))
+  End Sub
+
+  ''' <summary>
+  ''' The note's load unit made, the note found among the supplier's to check, its check list made
+  ''' (the note in progress, "T"), 4 of 10 checked and saved, the check suspended ("P"): movpic
+  ''' holds the 4, and what is left to check is read back (10 against 4).
+  ''' </summary>
+  <Fact>
+  Public Sub NuovoRiscontroSospendi()
+    Prepara()
+    Try
+      Assert.True(oCle.GeneraUdC("M", 2091, "R", 235), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCle.TrovaDocu(Fornitore.ToString, dtt))
+      Assert.Equal(1, dtt.Rows.Count)
+      Dim ds As DataSet = Nothing
+      Assert.True(oCle.NuovoRicm(dtt.Rows(0), ds), String.Join(" | ", lstMsg))
+      Assert.Equal(1, ds.Tables("MOVPIC").Rows.Count)
+      Dim dtrRiga As DataRow = ds.Tables("MOVPIC").Rows(0)
+      Assert.Equal(10D, CLN__STD.NTSCDec(dtrRiga!mp_quant))
+      Assert.Equal("G", dtrRiga!xx_status.ToString)
+      Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'M' AND tm_anno = 2091 AND tm_serie = 'R' AND tm_numdoc = 235"
+      Assert.Equal("T", c.OpenRecordset("SELECT tm_vistato FROM testmag" & strChiave).Rows(0)(0).ToString)
+
+      ' Nothing checked: the check can't be completed.
+      Assert.False(oCle.Completa(dtt.Rows(0)))
+      Assert.Contains(lstMsg, Function(s) s.Contains("riscontrato almeno una riga"))
+
+      dtrRiga!mp_quantriscr = 4D
+      dtrRiga!mp_colliriscr = 1D
+      Dim bSalvato As Boolean = False
+      Assert.True(oCle.SalvaRicm(bSalvato, ds), String.Join(" | ", lstMsg))
+      Assert.True(bSalvato)
+      Assert.True(oCle.SospendiRicm(dtt.Rows(0)), String.Join(" | ", lstMsg))
+
+      Dim lIdPick As Integer = CLN__STD.NTSCInt(dtrRiga!mp_idpick)
+      Assert.Equal(4D, CLN__STD.NTSCDec(c.OpenRecordset("SELECT mp_quantriscr FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = " & lIdPick).Rows(0)(0)))
+      Assert.Equal("P", c.OpenRecordset("SELECT tb_chiuso FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = " & lIdPick).Rows(0)(0).ToString)
+      Assert.Equal("P", c.OpenRecordset("SELECT tm_vistato FROM testmag" & strChiave).Rows(0)(0).ToString)
+      Dim dttRisc As DataTable = Nothing
+      Assert.True(oCle.Riscontro(dtt.Rows(0), dttRisc))
+      Assert.Equal(1, dttRisc.Rows.Count)
+      Assert.Equal(4D, CLN__STD.NTSCDec(dttRisc.Rows(0)!xx_qtarisc))
+    Finally
+      Chiudi()
+    End Try
+  End Sub
+End Class
