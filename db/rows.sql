@@ -261,6 +261,11 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 5, 141, 'Documenti di vendita', 'BNVEBOLL', 'FRMVEBOLL', ' ', 'Documenti di vendita', 'TESTMAG', 2);
 
+-- 148 FRMVEPNSX (the accruals of the delivery notes not yet invoiced: journal entries, prinot pn_flstanz, with their reversals; on 516 CLEVEPNSX / 172 CLDVEPNFA) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 148;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 148, 'Stanziamenti fatture da emettere/ricevere', 'BNVEPNSX', 'FRMVEPNSX', ' ', 'Stanziamenti fatture da emettere/ricevere', 'PRINOT', 2);
+
 -- Tabelle > Contabilità: the heading of the accounting programs (as Vendite).
 DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 0;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
@@ -300,3 +305,23 @@ VALUES (1, 1, 8, 0, 'Controllo di gestione', '.', NULL, ' ', 'Controllo di gesti
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 84;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 8, 84, 'Contratti di assistenza', 'BNCSGSCO', 'FRMCSGSCO', ' ', 'Contratti di assistenza', 'NNCONTRAS', 2);
+
+-- 109 FRMRMSIUB (Situazione ubicazioni) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 109;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 109, 'Situazione ubicazioni', 'BNRMSIUB', 'FRMRMSIUB', ' ', 'Situazione ubicazioni', 'ANAUBIC', 2);
+
+-- 129 FRMPRCAPR (C#, the deletion of the agents' commissions up to a date, provvig; on 620 CLEPRCAPR / 621 CLDPRCAPR) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 129;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 129, 'Cancellazione provvigioni', 'BNPRCAPR', 'FRMPRCAPR', ' ', 'Cancellazione provvigioni', 'PROVVIG', 2);
+
+-- Tabelle > CRM: the heading of the CRM programs (as Vendite).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 9 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 9, 0, 'CRM', '.', NULL, ' ', 'CRM', ' ', 0);
+
+-- 096 FRMCRCRAC (the CRM activities, cract with their involved operators cractopp; on 086 CLECRCRAC / 122 CLDCRCRAC, mail through 044 CLE__SEND) under CRM.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 9 AND mnliv3 = 96;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 9, 96, 'Attività CRM', 'BNCRCRAC', 'FRMCRCRAC', ' ', 'Attività CRM', 'CRACT', 2);

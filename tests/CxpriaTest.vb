@@ -35,7 +35,13 @@ Public Class CxpriaTest
     Riga("tabcaca", "codditt = 'DEMO' AND tb_codcaca = 9186", "(codditt, tb_codcaca, tb_descaca, tb_pdoppia, tb_codpcca, tb_dval, tb_aval) VALUES ('DEMO', 9186, 'Giroconto prova', 'E', 'T186', 'S', 'S')")
     Riga("anagca", "codditt = 'DEMO' AND ac_conto = 91861", "(codditt, ac_conto, ac_descr1, ac_accperi) VALUES ('DEMO', 91861, 'Costi prova', 'N')")
     Riga("anagca", "codditt = 'DEMO' AND ac_conto = 91862", "(codditt, ac_conto, ac_descr1, ac_accperi) VALUES ('DEMO', 91862, 'Ricavi prova', 'N')")
-    Assert.True(oCle.LeggiDatiDitta(Ditta, New DataTable, New DataTable))
+    ' The company splits costs and revenues by month (the check applies when it has its accounting data).
+    Dim dttGpr As DataTable = oCle.oCldPria.OpenRecordset("SELECT ac_gprincomp FROM anaditac WHERE codditt = 'DEMO'")
+    If dttGpr.Rows.Count > 0 Then
+      Sql("UPDATE anaditac SET ac_gprincomp = 'S' WHERE codditt = 'DEMO'")
+      lstUndo.Add("UPDATE anaditac SET ac_gprincomp = " & If(IsDBNull(dttGpr.Rows(0)(0)), "NULL", CLN__STD.CStrSQL(dttGpr.Rows(0)(0))) & " WHERE codditt = 'DEMO'")
+    End If
+    Assert.True(oCle.LeggiDatiDitta(Ditta, New DataTable, New DataTable), String.Join(" | ", lstMsg))
     oCle.oCldPria.ValCodiceDb("2024", Ditta, "TABESCO", "N", "", oCle.dttTabesco)
     Return oCle
   End Function

@@ -153,4 +153,48 @@ Public Class PmavutFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' tlbSpeciali on the task row: the attributes window FRMPMAGCS opens the job for editing (co_apmod "S")
+  ''' with the task's attribute values (valtask) and frees it again when it closes.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSpeciali_AttributiDelTask_CommessaApertaEPoiLiberata()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO valtask (codditt, alv_commeca, alv_taskid, alv_codttas, alv_ncampo, alv_descamp, alv_tipcamp, alv_valtext) VALUES (@p0, @p1, 1, 'ZZ', 1, 'Colore', 10, 'Rosso')",
+                    CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPMAVUT, host)
+      Try
+        Nuova(frm, Ope)
+        Dim strApmod As String = "", nRighe As Integer = -1, strValore As String = ""
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If f.GetType.Name = "FRMPMAGCS" AndAlso f.Visible Then
+                                   tmr.Stop()
+                                   Dim g As Object = f
+                                   strApmod = NTSCStr(oCld.OpenRecordsetPar("SELECT co_apmod FROM commess WHERE codditt = @p0 AND co_comme = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm).Rows(0)(0))
+                                   nRighe = g.dsAgcs.Tables("VALTASK").Rows.Count
+                                   strValore = NTSCStr(g.dsAgcs.Tables("VALTASK").Rows(0)!xx_valore)
+                                   f.Close()
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        tmr.Start()
+        frm.tlbSpeciali.PerformClick()
+        tmr.Dispose()
+        Assert.Equal("S", strApmod)
+        Assert.Equal(1, nRighe)
+        Assert.Equal("Rosso", strValore)
+        Assert.Equal("N", NTSCStr(oCld.OpenRecordsetPar("SELECT co_apmod FROM commess WHERE codditt = @p0 AND co_comme = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm).Rows(0)(0)))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM valtask WHERE codditt = @p0 AND alv_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

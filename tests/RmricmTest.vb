@@ -100,4 +100,32 @@ Public Class RmricmTest
       Chiudi()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A scanned location, as the check takes it (TrascoUbicaz, through the document entity): a
+  ''' location barcode gives its code, an unknown one is refused; with the children of a parent
+  ''' location allowed, the zone alone is taken for its locations.
+  ''' </summary>
+  <Fact>
+  Public Sub UbicazioneLetta()
+    Prepara()
+    Try
+      c.Execute("DELETE FROM anaubic WHERE codditt = 'DEMO' AND au_magaz = 9235")
+      c.Execute("INSERT INTO anaubic (codditt, au_magaz, au_ubicaz, au_barcode, au_zona, au_scaff, au_posiz, au_piano, au_cella) VALUES" &
+                " ('DEMO', 9235, 'Z1S1P01F01C1', 'UB9235A', 'Z1', 'S1', 'P01', 'F01', 'C1'), ('DEMO', 9235, 'Z1S1P01F01C2', 'UB9235B', 'Z1', 'S1', 'P01', 'F01', 'C2')")
+      Dim s As String = "UB9235A"
+      Assert.True(oCle.TrascoUbicaz(s, 9235), String.Join(" | ", lstMsg))
+      Assert.Equal("Z1S1P01F01C1", s)
+      s = "Z1"
+      Assert.False(oCle.TrascoUbicaz(s, 9235))
+      oCle.bUsaUbicConFigli = True
+      Assert.True(oCle.TrascoUbicaz(s, 9235), String.Join(" | ", lstMsg))
+      Assert.Equal("Z1----------", s)
+      s = "Z9"
+      Assert.False(oCle.TrascoUbicaz(s, 9235))
+    Finally
+      c.Execute("DELETE FROM anaubic WHERE codditt = 'DEMO' AND au_magaz = 9235")
+      Chiudi()
+    End Try
+  End Sub
 End Class

@@ -42,6 +42,7 @@ Public Class VebollTest
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B')")
+    Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9522")
   End Sub
 
@@ -60,7 +61,6 @@ Public Class VebollTest
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
-    Assert.True(oCle.LeggePevePeac(), String.Join(" | ", lstMsg))
     Pulisci()
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
@@ -125,6 +125,10 @@ Public Class VebollTest
       Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
       Assert.Equal(21D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movmag" & strChiave.Replace("tm_", "mm_") & " AND mm_codart = 'VEB500A'").Rows(0)!mm_valore))
       Assert.Equal(2, oCle.LegNuma("B", Serie, Anno))
+      ' The stock of the article in the warehouse follows the sale (its causal unloads to a customer).
+      Dim strArtpro As String = "SELECT ap_esist, ap_scacli FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEB500A' AND ap_magaz = 9501"
+      Assert.Equal(-2D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_esist))
+      Assert.Equal(2D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_scacli))
       ' Opened again as the screen does, then deleted.
       Dim ds As New DataSet
       Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
@@ -134,6 +138,7 @@ Public Class VebollTest
       Assert.True(oCle.SalvaDocumento("D"), String.Join(" | ", lstMsg))
       Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
       Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag" & strChiave.Replace("tm_", "mm_")).Rows.Count)
+      Assert.Equal(0D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_esist))
     Finally
       Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9501")
       Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")

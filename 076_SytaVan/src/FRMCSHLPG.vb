@@ -85,7 +85,7 @@ Partial Public Class FRMCSHLPG
     ''' This field is declared without WithEvents, so Handles clauses cannot bind its events. Use
     ''' AddHandler to attach them, and RemoveHandler before assigning a different BindingSource.
     ''' </summary>
-    Public dcHlpg As System.Windows.Forms.BindingSource
+    Public dcHlpg As New System.Windows.Forms.BindingSource
     Public WithEvents ckAncheNonConfermati As SytaVan.NTSCheckBox
     Public WithEvents tt_testo21 As SytaVan.NTSGridColumn
     Public WithEvents tt_ncol21 As SytaVan.NTSGridColumn

@@ -103,7 +103,7 @@ Partial Public Class FRMCRCRAC
       Else
         ' Opportunity 42 with lead 7 gives "000000042;000000007;". Right keeps only the last 9
         ' digits of the opportunity.
-        oCleObj.strParam = Right("000000000" & NTSCInt(edCa_codoppo.Text), 9) & ";" & edCa_codlead.Text.ToString.PadLeft(9, "0"c) & ";"
+        oCleObj.strParam = Strings.Right("000000000" & NTSCInt(edCa_codoppo.Text), 9) & ";" & edCa_codlead.Text.ToString.PadLeft(9, "0"c) & ";"
       End If
 
       oMenu.RunChild("SytaVan", "FRMCROPPO", oApp.Tr(Me, 128908408070363886, "Gestione Opportunità"), DittaCorrente, "", _
@@ -138,7 +138,7 @@ Partial Public Class FRMCRCRAC
         oCleObj.strParam = "000000000"
       Else
         ' Lead 123 gives "000000123".
-        oCleObj.strParam = Right("000000000" & NTSCInt(edCa_codlead.Text), 9)
+        oCleObj.strParam = Strings.Right("000000000" & NTSCInt(edCa_codlead.Text), 9)
       End If
 
       oMenu.RunChild("SytaVan", "FRMCRLEAD", oApp.Tr(Me, 128908408070363888, "Gestione Leads"), DittaCorrente, "", _

@@ -1191,8 +1191,8 @@ Public Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional
 
     Public Overridable Sub SuonoErrore()
         Try
-            ' A missing or unplayable sound file is ignored.
-            My.Computer.Audio.Play(oApp.ChildImageDir & "\errore.wav")
+            ' A missing or unplayable sound file is ignored (Mono plays asynchronously, where a missing file is not caught here).
+            If System.IO.File.Exists(oApp.ChildImageDir & "\errore.wav") Then My.Computer.Audio.Play(oApp.ChildImageDir & "\errore.wav")
         Catch ex As Exception
         End Try
     End Sub

@@ -795,7 +795,7 @@ namespace SytaVan
 		public virtual void InitControls()
 		{
 			Control ctlThis = this;
-			InitControlsBeginEndInit(ref ctlThis, false);
+			InitControlsBeginEndInit(ctlThis, false);
 			
 			try
 			{
@@ -815,18 +815,18 @@ namespace SytaVan
 				
 				//campi
 				object objThis = this;
-				edCodageda.NTSSetParamTabe(ref oMenu, oApp.Tr(ref objThis, 128612710472968750L, "Codice Da agente"), 69);
+				edCodageda.NTSSetParamTabe(oMenu, oApp.Tr(ref objThis, 128612710472968750L, "Codice Da agente"), 69);
 				objThis = this;
-				edCodagea.NTSSetParamTabe(ref oMenu, oApp.Tr(ref objThis, 128612710506718750L, "Codice A agente"), 69);
+				edCodagea.NTSSetParamTabe(oMenu, oApp.Tr(ref objThis, 128612710506718750L, "Codice A agente"), 69);
 				objThis = this;
-				ckSaldate.NTSSetParam(ref oMenu, oApp.Tr(ref objThis, 128612698605156250L, "Solo provvigioni saldate"), "S", "N");
+				ckSaldate.NTSSetParam(oMenu, oApp.Tr(ref objThis, 128612698605156250L, "Solo provvigioni saldate"), "S", "N");
 				objThis = this;
-				edDtelaborazione.NTSSetParam(ref oMenu, oApp.Tr(ref objThis, 128612698605625000L, "Data"), false);
+				edDtelaborazione.NTSSetParam(oMenu, oApp.Tr(ref objThis, 128612698605625000L, "Data"), false);
 				//in fondo a initcontrols
 				object objNothing = null;
 				objThis = this;
 				
-				NTSScriptExec("InitControls", ref objThis, ref objNothing);
+				NTSScriptExec("InitControls", objThis, objNothing);
 			}
 			catch (Exception ex)
 			{
@@ -837,7 +837,7 @@ namespace SytaVan
 			}
 			
 			ctlThis = this;
-			InitControlsBeginEndInit(ref ctlThis, true);
+			InitControlsBeginEndInit(ctlThis, true);
 		}
 		
 		public virtual void FRMPRCAPR_Load(object sender, EventArgs e)

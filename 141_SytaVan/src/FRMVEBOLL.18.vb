@@ -28,7 +28,7 @@ Partial Public Class FRMVEBOLL
       If Not Me.Name.ToUpper.EndsWith("VEBOLL") Then SbLogStartChildShow()
 
       ' frmParent is set only when the form is hosted inside a parent control.
-      If Not Me.Parent Is Nothing Then frmParent = Me.Parent.FindForm()
+      If Not Me.Parent Is Nothing Then frmParent = TryCast(Me.Parent.FindForm(), FRM__BASE_DOC)
 
       Cursor = Cursors.WaitCursor
       ' Carica Dati della Ditta Corrente

@@ -43,7 +43,7 @@ namespace SytaVan
 		public FRMPAPNPA() : base()
 		{
 			this.Load += FRMPAPNPA_Load;
-			this.ActivatedFirst += new FRM__CHIL.ActivatedFirstEventHandler(FRMPAPNPA_ActivatedFirst);
+			this.ActivatedFirst += new System.EventHandler(FRMPAPNPA_ActivatedFirst);
 			this.KeyDown += FRMPAPNPA_KeyDown;
 			System.Collections.ArrayList obj = __ENCList;
 			lock (obj) {
@@ -1542,7 +1542,7 @@ namespace SytaVan
 			// The handler is attached before the entity's Init, so that events raised while the
 			// entity initialises are not lost.
 			oClePnfa.RemoteEvent += GestisciEventiEntity;
-			if (!oClePnfa.Init(ref oApp, ref oScript, ref oMenu.oCleComm, "TABZONE", bRemoting, strRemoteServer, strRemotePort)) {
+			if (!oClePnfa.Init(ref oApp, ref NTSScript, ref oMenu.oCleComm, "TABZONE", bRemoting, strRemoteServer, strRemotePort)) {
 				return false;
 			}
 			return true;
@@ -1555,7 +1555,7 @@ namespace SytaVan
 			object oNull = null;
 			// Control initialisation is bracketed by begin and end calls. The end call at the
 			// bottom runs even if the try block fails, because the catch does not rethrow.
-			InitControlsBeginEndInit(ref ctlThis, false);
+			InitControlsBeginEndInit(ctlThis, false);
 			try {
 				try {
 					// Missing toolbar images are swallowed on purpose. The form still opens
@@ -1573,40 +1573,40 @@ namespace SytaVan
 				}
 				this.tlbMain.NTSSetToolTip();
 
-				this.ckDtcomiva.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901295338000L, "Deroga a data comp. Iva"), "S", "N");
-				this.ckTipork1.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 129207135472187500L, "Fattura/fattura di acconto"), "S", "N");
-				this.ckTipork2.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901298926000L, "Nota di accredito/storno fattura"), "S", "N");
-				this.ckTipork3.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901299082000L, "Avviso di parcella/notula"), "S", "N");
-				this.ckTipork4.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901299706000L, "Nota di accredito"), "S", "N");
-				this.ckTipork5.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901299394000L, "Corrispettivo emesso"), "S", "N");
+				this.ckDtcomiva.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901295338000L, "Deroga a data comp. Iva"), "S", "N");
+				this.ckTipork1.NTSSetParam(oMenu, oApp.Tr(ref oThis, 129207135472187500L, "Fattura/fattura di acconto"), "S", "N");
+				this.ckTipork2.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901298926000L, "Nota di accredito/storno fattura"), "S", "N");
+				this.ckTipork3.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901299082000L, "Avviso di parcella/notula"), "S", "N");
+				this.ckTipork4.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901299706000L, "Nota di accredito"), "S", "N");
+				this.ckTipork5.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901299394000L, "Corrispettivo emesso"), "S", "N");
 
-				this.ckRielab.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901297990000L, "Contabilizza anche documenti gia' contabilizzati in precedenza"), "S", "N");
-				this.ckContinc.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765910638686000L, "Contabilizza anche incassi e pagamenti associati"), "S", "N");
+				this.ckRielab.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901297990000L, "Contabilizza anche documenti gia' contabilizzati in precedenza"), "S", "N");
+				this.ckContinc.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765910638686000L, "Contabilizza anche incassi e pagamenti associati"), "S", "N");
 
-				this.edDtcomiva.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901295650000L, "Data competenza IVA"), true);
+				this.edDtcomiva.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901295650000L, "Data competenza IVA"), true);
 				// This editor is tied to lookup table 283. Its Validated handler asks the entity
 				// for the description.
-				this.edTipobf.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128765901295962000L, "Tipo bolla/fattura"), 283);
+				this.edTipobf.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128765901295962000L, "Tipo bolla/fattura"), 283);
 				// Document numbers are limited to 0 through 999999999, nine digits. This matches
 				// the designer's default upper bound.
-				this.edNumdocA.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901296118000L, "A numero documento"), "0", 9, decimal.Zero, new decimal(999999999L));
-				this.edNumdocDa.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901296274000L, "Da numero documento"), "0", 9, decimal.Zero, new decimal(999999999L));
-				this.edSeriedoc.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901296586000L, "Da serie documento"), CLN__STD.SerieMaxLen, false);
-				this.edDatdocA.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901296742000L, "A data documento"), false);
-				this.edDatdocDa.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901296898000L, "Da data documento"), false);
+				this.edNumdocA.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901296118000L, "A numero documento"), "0", 9, decimal.Zero, new decimal(999999999L));
+				this.edNumdocDa.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901296274000L, "Da numero documento"), "0", 9, decimal.Zero, new decimal(999999999L));
+				this.edSeriedoc.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901296586000L, "Da serie documento"), CLN__STD.SerieMaxLen, false);
+				this.edDatdocA.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901296742000L, "A data documento"), false);
+				this.edDatdocDa.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901296898000L, "Da data documento"), false);
 				// The year is limited to 1900 through 2099, the same span as the default date
 				// range.
-				this.edAnnodoc.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901297054000L, "Anno documenti da contabilizzare"), "0", 4, new decimal(1900L), new decimal(2099L));
+				this.edAnnodoc.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901297054000L, "Anno documenti da contabilizzare"), "0", 4, new decimal(1900L), new decimal(2099L));
 
-				this.edDatreg.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128765901300174000L, "Data registrazione"), true);
+				this.edDatreg.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128765901300174000L, "Data registrazione"), true);
 				// The financial-year editor is tied to lookup table 170.
-				this.edEscomp.NTSSetParamTabe(ref oMenu, oApp.Tr(ref oThis, 128765901300330000L, "Esercizio di competenza"), 170);
+				this.edEscomp.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128765901300330000L, "Esercizio di competenza"), 170);
 
-				this.ckSerie.NTSSetParam(ref oMenu, oApp.Tr(ref oThis, 128934184376473945L, "Solo serie"), "S", "N");
+				this.ckSerie.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128934184376473945L, "Solo serie"), "S", "N");
 
 				// Script hooks run after every control has its parameters, so they can override
 				// any of them.
-				NTSScriptExec("InitControls", ref oThis, ref oNull);
+				NTSScriptExec("InitControls", oThis, oNull);
 			} catch (Exception exc) {
 				ProjectData.SetProjectError(exc);
 				Exception ex = exc;
@@ -1615,7 +1615,7 @@ namespace SytaVan
 				ProjectData.ClearProjectError();
 			}
 			ctlThis = this;
-			InitControlsBeginEndInit(ref ctlThis, true);
+			InitControlsBeginEndInit(ctlThis, true);
 		}
 
 		public override void GestisciEventiEntity(object sender, ref NTSEventArgs e)

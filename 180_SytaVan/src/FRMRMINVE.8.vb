@@ -376,19 +376,19 @@ Partial Public Class FRMRMINVE
 
 
   ''' <summary>
-  ''' Playback errors, such as a missing wav file, are ignored so that a sound problem never
+  ''' A missing wav file is skipped and playback errors are ignored, so that a sound problem never
   ''' interrupts scanning.
   ''' </summary>
   Public Sub SuonoErrore()
     Try
-      My.Computer.Audio.Play(oApp.ChildImageDir & "\errore.wav")
+      If System.IO.File.Exists(oApp.ChildImageDir & "\errore.wav") Then My.Computer.Audio.Play(oApp.ChildImageDir & "\errore.wav")
     Catch ex As Exception
     End Try
   End Sub
 
   Public Sub SuonoOk()
     Try
-      My.Computer.Audio.Play(oApp.ChildImageDir & "\ok.wav")
+      If System.IO.File.Exists(oApp.ChildImageDir & "\ok.wav") Then My.Computer.Audio.Play(oApp.ChildImageDir & "\ok.wav")
     Catch ex As Exception
     End Try
   End Sub

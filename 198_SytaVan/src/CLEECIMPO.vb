@@ -161,7 +161,7 @@ Public Class CLEECIMPO
             ' Default is "Admin". The user is accepted only when it exists in OPERAT.
             strUtenteDefault = ocldBase.GetSettingBus("BS--CLIE", "OPZIONI", ".", "UtentePredefinitoCrm", "Admin", " ", "Admin")
 
-            If ocldBase.ValCodiceDb(strUtenteDefault, "", "OPERAT", "S", dttTrovati:=dttUtenteCrm) _
+            If ocldBase.ValCodiceDb(strUtenteDefault, "", "OPERAT", "S", dttOut:=dttUtenteCrm) _
                     AndAlso Not dttUtenteCrm Is Nothing _
                     AndAlso dttUtenteCrm.Rows.Count > 0 Then
 
@@ -531,7 +531,7 @@ Public Class CLEECIMPO
         Try
 
             If ocldBase.ValCodiceDb(NTSCStr(lConto), strBusDitta, _
-                                        "ANAGRA", "N", dttTrovati:=dttAnagrax) _
+                                        "ANAGRA", "N", dttOut:=dttAnagrax) _
                     AndAlso Not dttAnagrax Is Nothing _
                                 AndAlso dttAnagrax.Rows.Count > 0 Then
 
@@ -1093,7 +1093,7 @@ Public Class CLEECIMPO
 
             ' The article must exist in the company. Its description, VAT code, unit and measures
             ' are copied from the record found here.
-            If Not ocldBase.ValCodiceDb(strIdBusinessArticolo, strBusDitta, "ARTICO", "S", dttTrovati:=dttArtico) _
+            If Not ocldBase.ValCodiceDb(strIdBusinessArticolo, strBusDitta, "ARTICO", "S", dttOut:=dttArtico) _
                 OrElse dttArtico Is Nothing _
                 OrElse dttArtico.Rows.Count <= 0 Then
                 strbLogArticolo.AppendLine(oApp.Tr(Me, 130415026223586003, "La riga numero '|" & NTSCStr(dtrMovordx("mo_rigax")) & "|'" & _
@@ -1310,7 +1310,7 @@ Public Class CLEECIMPO
 
         Try
 
-            If ocldBase.ValCodiceDb(strPDC, "", "TABPCON", "S", dttTrovati:=dttPdcxx) _
+            If ocldBase.ValCodiceDb(strPDC, "", "TABPCON", "S", dttOut:=dttPdcxx) _
                 AndAlso Not dttPdcxx Is Nothing AndAlso dttPdcxx.Rows.Count > 0 Then
 
                 strStrutturaPDC = NTSCStr(dttPdcxx.Rows(0)("tb_struttura"))
@@ -2244,7 +2244,7 @@ Public Class CLEECIMPO
 
         Try
 
-            If Not ocldBase.ValCodiceDb(strDitta, strDitta, "TABANAZ", "S", dttTrovati:=dttAnaz) _
+            If Not ocldBase.ValCodiceDb(strDitta, strDitta, "TABANAZ", "S", dttOut:=dttAnaz) _
                 OrElse dttAnaz Is Nothing _
                 OrElse dttAnaz.Rows.Count <= 0 Then
                 Return False
@@ -2270,7 +2270,7 @@ Public Class CLEECIMPO
 
         Try
 
-            If ocldBase.ValCodiceDb(NTSCStr(nMastro), "", "TABMAST", "N", dttTrovati:=dttTmp, strAddDenomin:=strPDC) _
+            If ocldBase.ValCodiceDb(NTSCStr(nMastro), "", "TABMAST", "N", dttOut:=dttTmp, strPar1:=strPDC) _
                 AndAlso Not dttTmp Is Nothing AndAlso dttTmp.Rows.Count > 0 Then
 
                 If Not NTSCStr(dttTmp.Rows(0)("tb_tipomast")) = "C" Then
@@ -2538,7 +2538,7 @@ Public Class CLEECIMPO
                     strTipoBF = NTSCStr(arrOpzioniTipoBF(0)("bus_opvalore"))
                     ' The B/F type must be numeric and must exist in TABTPBF for the company.
                     If IsNumeric(strTipoBF) Then
-                        If ocldBase.ValCodiceDb(strTipoBF, strDittaBus, "TABTPBF", "N", dttTrovati:=dttOpzioniTipoBF) _
+                        If ocldBase.ValCodiceDb(strTipoBF, strDittaBus, "TABTPBF", "N", dttOut:=dttOpzioniTipoBF) _
                             AndAlso Not dttOpzioniTipoBF Is Nothing AndAlso dttOpzioniTipoBF.Rows.Count > 0 Then
                             bTipBFOk = True
                         End If
@@ -2553,7 +2553,7 @@ Public Class CLEECIMPO
                     If arrOpzioniStagioneTCO.Length > 0 Then
                         strStagioneTCO = NTSCStr(arrOpzioniStagioneTCO(0)("bus_opvalore"))
                         If IsNumeric(strStagioneTCO) Then
-                            If ocldBase.ValCodiceDb(strStagioneTCO, strDittaBus, "TABSTAG", "N", dttTrovati:=dttOpzioniStagioneTCO) _
+                            If ocldBase.ValCodiceDb(strStagioneTCO, strDittaBus, "TABSTAG", "N", dttOut:=dttOpzioniStagioneTCO) _
                                 AndAlso Not dttOpzioniStagioneTCO Is Nothing AndAlso dttOpzioniStagioneTCO.Rows.Count > 0 Then
                                 bStagTCOOk = True
                             End If
@@ -2624,7 +2624,7 @@ Public Class CLEECIMPO
                 End If
 
                 If Not ocldBase.ValCodiceDb(strCodice, strBaseIdArchivio, strNomeTabella, strTipoCodice, _
-                                                dttTrovati:=dttTrovati) _
+                                                dttOut:=dttTrovati) _
                     OrElse dttTrovati Is Nothing _
                     OrElse dttTrovati.Rows.Count <= 0 Then
                     strbLog.AppendLine(oApp.Tr(Me, 130409912842289469, "Il codice |" & strNomeEntita & "| '|" & strCodice & "|' non è esistente."))

@@ -50,6 +50,8 @@ Public Class CLECSCAOP
             Me.strNomeDal = "BDCSCAOP"
         End If
         MyBase.Init(App, oScriptEngine, oCleLbmenu, strTabella, bRemoting, strRemoteServer, strRemotePort)
+        ' Every read below is of strDittaCorrente, which no Apri sets here: the program's company.
+        If strDittaCorrente = "" Then strDittaCorrente = App.Ditta
         ' The data-layer name is swapped before MyBase.Init. This cast needs ocldBase to be a
         ' CLDCSCAOP, and CType throws InvalidCastException otherwise. Init always returns True.
         oCldCaop = CType(Me.ocldBase, CLDCSCAOP)

@@ -708,16 +708,16 @@ Public Class NTSXXCRON
                 cPatb.strTipo = "L"
 
                 'zoom
-                oParent.NTSZOOM.strIn = edOrganig.Text
-                oParent.NTSZOOM.ZoomStrIn("ZOOMORGANIG", _
+                NTSZOOM.strIn = edOrganig.Text
+                NTSZOOM.ZoomStrIn("ZOOMORGANIG", _
                                           DittaCorrente, _
                                           cPatb)
 
                 ' The field is written through NTSTextDB only when a different code was picked.
-                If oParent.NTSZOOM.strIn <> edOrganig.Text Then
+                If NTSZOOM.strIn <> edOrganig.Text Then
 
                     'aggiorno eventuali collegati
-                    edOrganig.NTSTextDB = oParent.NTSZOOM.strIn
+                    edOrganig.NTSTextDB = NTSZOOM.strIn
 
                 End If
 

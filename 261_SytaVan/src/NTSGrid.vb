@@ -450,7 +450,7 @@ Partial Public Class NTSGridView
   End Property
 
   Protected Overrides Function AllowAddRowsNow() As Boolean
-    Return bAllowInsert AndAlso bEnabled AndAlso MyBase.AllowAddRowsNow()
+    Return bAllowInsert AndAlso bEnabled AndAlso Binding IsNot Nothing AndAlso MyBase.AllowAddRowsNow()
   End Function
 
   ''' <summary>The menu and the caption (used in messages) of the grid.</summary>

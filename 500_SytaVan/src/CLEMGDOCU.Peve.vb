@@ -5,8 +5,8 @@ Partial Public Class CLEMGDOCU
   Public dttPeac As DataTable = New DataTable
 
   ''' <summary>
-  ''' Reads the company's sales and purchase settings (tabpeve, tabpeac) into dttPeve / dttPeac: the form
-  ''' calls it as it loads (before its controls are set up) and again to reload the settings.
+  ''' Reads the company's sales and purchase settings (tabpeve, tabpeac) into dttPeve / dttPeac: InitExt
+  ''' calls it, and the forms again to reload the settings.
   ''' </summary>
   Public Overridable Function LeggePevePeac() As Boolean
     Try

@@ -227,7 +227,8 @@ Partial Public Class CLEMGDOCU
     Dim dsAnaz As New DataSet
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabanaz", dsAnaz)
     dttAnaz = dsAnaz.Tables("TABANAZ")
-    Return True
+    ' The sales and purchase settings a new document starts from (the document screen reads them no other way).
+    Return LeggePevePeac()
   End Function
 
   Public Overridable Function InvioAMes(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing) As Object

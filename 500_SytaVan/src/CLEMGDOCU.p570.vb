@@ -203,11 +203,11 @@ Partial Public Class CLEMGDOCU
     Return oCldDocu.OpenRecordsetPar("SELECT * FROM movmag WHERE codditt = @p0 AND mm_codart = @p1 AND mm_magaz = @p2 AND mm_carscar = 'C' ORDER BY mm_datreg DESC", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, nMagaz)
   End Function
 
-  ''' <summary>The documents of the list (the search of the form): heads of kind strTipork of the company with the filters given.</summary>
+  ''' <summary>The documents of the list (the search of the form, table SEDOC): heads of kind strTipork, with the account's name (xx_conto), of the company with the filters given.</summary>
   Public Overridable Function ZoomSelezioneDocumenti(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lConto As Integer,
                                                      ByVal strDataDa As String, ByVal strDataA As String, ByVal nTipobf As Integer, ByVal strRiferim As String, ByVal lNumpar As Integer,
                                                      ByVal strCodart As String, ByVal strAltro As String, ByVal htCol As Object, ByVal nMaxRow As Integer, Optional ByVal strNumDocEsteso As String = "") As DataSet
-    Dim strSQL As String = "SELECT * FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1"
+    Dim strSQL As String = "SELECT " & If(nMaxRow > 0, "TOP " & nMaxRow & " ", "") & "testmag.*, an_descr1 AS xx_conto FROM testmag LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND an_conto = tm_conto WHERE testmag.codditt = @p0 AND tm_tipork = @p1"
     Dim lsPar As New List(Of Object)({strDitta, strTipork})
     If nAnno <> 0 Then lsPar.Add(nAnno) : strSQL &= " AND tm_anno = @p" & (lsPar.Count - 1)
     If strSerie.Trim <> "" Then lsPar.Add(strSerie) : strSQL &= " AND tm_serie = @p" & (lsPar.Count - 1)
@@ -219,10 +219,9 @@ Partial Public Class CLEMGDOCU
     If lNumpar <> 0 Then lsPar.Add(lNumpar) : strSQL &= " AND tm_numpar = @p" & (lsPar.Count - 1)
     If strCodart.Trim <> "" Then lsPar.Add(strCodart) : strSQL &= " AND EXISTS (SELECT 1 FROM movmag WHERE movmag.codditt = testmag.codditt AND mm_tipork = tm_tipork AND mm_anno = tm_anno AND mm_serie = tm_serie AND mm_numdoc = tm_numdoc AND mm_codart = @p" & (lsPar.Count - 1) & ")"
     strSQL &= " ORDER BY tm_anno DESC, tm_serie, tm_numdoc DESC"
-    If nMaxRow > 0 Then strSQL &= " LIMIT " & nMaxRow
     Dim ds As New DataSet
     Dim dtt As DataTable = oCldDocu.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lsPar.ToArray())
-    dtt.TableName = "TESTMAG"
+    dtt.TableName = "SEDOC"
     ds.Tables.Add(dtt)
     Return ds
   End Function

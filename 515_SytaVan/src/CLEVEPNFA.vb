@@ -11,7 +11,7 @@ Option Explicit On
 ''' posted before has its old entry taken off first. What stops a posting is written to the run log
 ''' (LogFileName) and LogError is set.
 ''' </summary>
-Public Class CLEVEPNFA
+Partial Public Class CLEVEPNFA
   Inherits CLE__BASN
 
   Public oCldPnfa As CLDVEPNFA

@@ -85,8 +85,8 @@ Public Class CLERMSIUB
     Dim strPref As String = Prefisso(strUbicaz, nLiv)
     Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT u.au_ubicaz, u.au_tipo, COALESCE(u.au_capacita, 0) AS capacita," &
       " (SELECT COALESCE(SUM(m.mu_quant), 0) FROM movubic m WHERE m.codditt = u.codditt AND m.mu_magaz = u.au_magaz AND m.mu_ubicaz = u.au_ubicaz) AS giacenza," &
-      " (SELECT MIN(m.mu_codart) FROM movubic m WHERE m.codditt = u.codditt AND m.mu_magaz = u.au_magaz AND m.mu_ubicaz = u.au_ubicaz AND m.mu_codart <> @p3" &
-      " GROUP BY m.mu_codart HAVING SUM(m.mu_quant) <> 0 ORDER BY m.mu_codart LIMIT 1) AS altroart" &
+      " (SELECT MIN(x.mu_codart) FROM (SELECT m.mu_codart FROM movubic m WHERE m.codditt = u.codditt AND m.mu_magaz = u.au_magaz AND m.mu_ubicaz = u.au_ubicaz" &
+      " AND m.mu_codart <> @p3 GROUP BY m.mu_codart HAVING SUM(m.mu_quant) <> 0) x) AS altroart" &
       " FROM anaubic u WHERE u.codditt = @p0 AND u.au_magaz = @p1 AND u.au_ubicaz LIKE @p2 ORDER BY u.au_ubicaz",
       CLE__APP.DBTIPO.DBAZI, strDitta, nMaga, strPref & "%", strCodart.Trim)
     If dtt.Rows.Count = 0 Then

@@ -159,7 +159,6 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmis varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmisfa varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_valore numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_valorefa numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS apd_codattp numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS attprevcd (codditt varchar(12));
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codart varchar(255);

@@ -21,6 +21,11 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codcage numeric(18,6);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codcage2 numeric(18,6);
 -- A new contract (CLECSGSCO.Nuovo, through CLDCSGSCO.SetTableDefaultValueFromDB): one year, billed
 -- by year and not by instalments, in force, principal, fees on the header.
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_durata varchar(1);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_fatratei varchar(1);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_status varchar(1);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_tipocon varchar(255);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_assbloc numeric(18,6);
 ALTER TABLE nncontras ALTER COLUMN nnc_duranni SET DEFAULT 1;
 ALTER TABLE nncontras ALTER COLUMN nnc_durata SET DEFAULT 'A';
 ALTER TABLE nncontras ALTER COLUMN nnc_fatratei SET DEFAULT 'N';

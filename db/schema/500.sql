@@ -379,7 +379,8 @@ END $$;
 -- SELECT * FROM bussp_x(a, b)). Arguments in the order the code passes them.
 -- bussp_bsveboll9_fcancella(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company, TC module S/N):
 -- deletes the document: its head (testmag, testmagc), rows (movmag, and movmagtc with the TC module), serial numbers
--- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp). Returns the rows deleted.
+-- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp); the stock progressives of
+-- the deleted rows' articles are rebuilt without them. Returns the rows deleted.
 SET check_function_bodies = off;
 CREATE OR REPLACE FUNCTION bussp_bsveboll9_fcancella(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
                                                      p_inizeser timestamp, p_ndec integer, p_ditta text, p_tco text DEFAULT 'N')
@@ -393,8 +394,14 @@ BEGIN
   IF p_tco = 'S' THEN
     DELETE FROM movmagtc WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
   END IF;
+  CREATE TEMP TABLE IF NOT EXISTS fcancella_art (codart text, magaz numeric, fase numeric);
+  DELETE FROM fcancella_art;
+  INSERT INTO fcancella_art SELECT DISTINCT mm_codart, mm_magaz, COALESCE(mm_fase, 0) FROM movmag
+   WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc
+     AND COALESCE(mm_codart, '') <> '';
   DELETE FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
   GET DIAGNOSTICS m = ROW_COUNT; n := n + m;
+  PERFORM bussp_artpro_ricostruisci(p_ditta, p_inizeser, codart, magaz, fase) FROM fcancella_art;
   DELETE FROM testmagc WHERE codditt = p_ditta AND tm_tipork = p_tipork AND tm_anno = p_anno AND tm_serie = p_serie AND tm_numdoc = p_numdoc;
   DELETE FROM testmag WHERE codditt = p_ditta AND tm_tipork = p_tipork AND tm_anno = p_anno AND tm_serie = p_serie AND tm_numdoc = p_numdoc;
   GET DIAGNOSTICS m = ROW_COUNT; n := n + m;
@@ -411,13 +418,51 @@ RETURNS integer LANGUAGE sql AS $$
      AND mm_numdoc = p_numdoc AND COALESCE(mm_ornum, 0) <> 0
 $$;
 
+-- bussp_artpro_ricostruisci(company, start of the year, article, warehouse, phase): the stock progressives of one
+-- article in one warehouse and phase (artpro) rebuilt from the year's movements (movmag, dated by their document
+-- head): each quantity and value counted with the sign its causal (tabcaum) gives that progressive.
+CREATE OR REPLACE FUNCTION bussp_artpro_ricostruisci(p_ditta text, p_inizeser timestamp, p_codart text, p_magaz numeric, p_fase numeric)
+RETURNS void LANGUAGE plpgsql AS $$
+BEGIN
+  INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase) VALUES (p_ditta, p_codart, p_magaz, p_fase) ON CONFLICT DO NOTHING;
+  UPDATE artpro SET ap_esist = s.esist, ap_giaini = s.giaini, ap_carfor = s.carfor, ap_carpro = s.carpro, ap_carvar = s.carvar,
+         ap_scacli = s.scacli, ap_scapro = s.scapro, ap_scavar = s.scavar, ap_rescli = s.rescli, ap_resfor = s.resfor,
+         ap_vgiaini = s.vgiaini, ap_vcarfor = s.vcarfor, ap_vcarpro = s.vcarpro, ap_vcarvar = s.vcarvar, ap_vscacli = s.vscacli,
+         ap_vscapro = s.vscapro, ap_vscavar = s.vscavar, ap_vrescli = s.vrescli, ap_vresfor = s.vresfor
+    FROM (SELECT COALESCE(sum(m.mm_quant * c.tb_esist), 0) AS esist, COALESCE(sum(m.mm_quant * c.tb_giaini), 0) AS giaini,
+                 COALESCE(sum(m.mm_quant * c.tb_carfor), 0) AS carfor, COALESCE(sum(m.mm_quant * c.tb_carpro), 0) AS carpro,
+                 COALESCE(sum(m.mm_quant * c.tb_carvar), 0) AS carvar, COALESCE(sum(m.mm_quant * c.tb_scacli), 0) AS scacli,
+                 COALESCE(sum(m.mm_quant * c.tb_scapro), 0) AS scapro, COALESCE(sum(m.mm_quant * c.tb_scavar), 0) AS scavar,
+                 COALESCE(sum(m.mm_quant * c.tb_rescli), 0) AS rescli, COALESCE(sum(m.mm_quant * c.tb_resfor), 0) AS resfor,
+                 COALESCE(sum(m.mm_valore * c.tb_vgiaini), 0) AS vgiaini, COALESCE(sum(m.mm_valore * c.tb_vcarfor), 0) AS vcarfor,
+                 COALESCE(sum(m.mm_valore * c.tb_vcarpro), 0) AS vcarpro, COALESCE(sum(m.mm_valore * c.tb_vcarvar), 0) AS vcarvar,
+                 COALESCE(sum(m.mm_valore * c.tb_vscacli), 0) AS vscacli, COALESCE(sum(m.mm_valore * c.tb_vscapro), 0) AS vscapro,
+                 COALESCE(sum(m.mm_valore * c.tb_vscavar), 0) AS vscavar, COALESCE(sum(m.mm_valore * c.tb_vrescli), 0) AS vrescli,
+                 COALESCE(sum(m.mm_valore * c.tb_vresfor), 0) AS vresfor
+            FROM movmag m
+            JOIN testmag t ON t.codditt = m.codditt AND t.tm_tipork = m.mm_tipork AND t.tm_anno = m.mm_anno
+                          AND t.tm_serie = m.mm_serie AND t.tm_numdoc = m.mm_numdoc
+            JOIN tabcaum c ON c.codditt = m.codditt AND c.tb_codcaum = m.mm_causale
+           WHERE m.codditt = p_ditta AND m.mm_codart = p_codart AND m.mm_magaz = p_magaz AND m.mm_fase = p_fase
+             AND t.tm_datdoc >= p_inizeser) s
+   WHERE artpro.codditt = p_ditta AND artpro.ap_codart = p_codart AND artpro.ap_magaz = p_magaz AND artpro.ap_fase = p_fase;
+END $$;
+
+-- bussp_aggartpro9: the progressives of the articles, warehouses and phases of the document's rows rebuilt.
+-- Returns the number of them.
 CREATE OR REPLACE FUNCTION bussp_aggartpro9(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
                                             p_inizeser timestamp, p_ndec integer, p_ditta text)
-RETURNS integer LANGUAGE sql AS $$
-  -- The stock progressives by article (artpro) are not kept apart here: the article rows of the document are counted.
-  SELECT count(*)::integer FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie
-     AND mm_numdoc = p_numdoc AND COALESCE(mm_codart, '') <> ''
-$$;
+RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE r record; n integer := 0;
+BEGIN
+  FOR r IN SELECT DISTINCT mm_codart, mm_magaz, COALESCE(mm_fase, 0) AS mm_fase FROM movmag
+            WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie
+              AND mm_numdoc = p_numdoc AND COALESCE(mm_codart, '') <> '' LOOP
+    PERFORM bussp_artpro_ricostruisci(p_ditta, p_inizeser, r.mm_codart, r.mm_magaz, r.mm_fase);
+    n := n + 1;
+  END LOOP;
+  RETURN n;
+END $$;
 
 CREATE OR REPLACE FUNCTION bussp_bsveboll9_faggiorn2(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
                                                      p_inizeser timestamp, p_ndec integer, p_ditta text)

@@ -918,7 +918,7 @@ namespace DevExpress.XtraEditors
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
     }
-    public class ListBoxDrawItemEventArgs : DrawItemEventArgs
+    public partial class ListBoxDrawItemEventArgs : DrawItemEventArgs
     {
         public ListBoxDrawItemEventArgs(DrawItemEventArgs e, object item) : base(e.Graphics, e.Font, e.Bounds, e.Index, e.State, e.ForeColor, e.BackColor) { Item = item; }
         public object Item { get; private set; }

@@ -251,6 +251,8 @@ namespace SqlServerStandIn
                     t.RemoveRange(i, dot - i + 1); i--;
                 }
                 else if (t[i].Ident && i + 2 < t.Count && t[i + 1].Op(".") && t[i + 2].Op(".")) { t.RemoveRange(i, 3); i--; }
+                // x + + 'text' (unary plus, which SQL Server takes on a string too): the second + goes
+                else if (t[i].Op("+") && Prev(t, i) >= 0 && t[Prev(t, i)].Op("+")) { t.RemoveAt(i); i--; }
                 // table hints: WITH (NOLOCK), (NOLOCK), WITH (ROWLOCK, UPDLOCK), WITH (INDEX(ix))
                 else if (t[i].Op("(") && IsHintList(t, i))
                 {

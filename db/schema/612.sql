@@ -1,0 +1,27 @@
+-- 612 BDRMMOVI (CLDRMMOVI, stock-move screen 160 FRMRMMOVI): pending moves of each operator.
+CREATE TABLE IF NOT EXISTS movubic (codditt varchar(12));
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_idmovub integer NOT NULL DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_datmov timestamp;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_opnome varchar(20) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_idpall varchar(18) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_rigapall integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_barcode varchar(50) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_codart varchar(50);
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_fase integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_matric varchar(40) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_lotto integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_commecap integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_commecaa integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_tctaglia varchar(8) NOT NULL DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_tcindtagl integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_unmis varchar(3) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_colli numeric(18,6) DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_quant numeric(18,6) DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_magaz1 integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_magaz2 integer DEFAULT 0;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_ubicazp varchar(18) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_ubicaza varchar(18) DEFAULT ' ';
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_ultagg timestamp;
+ALTER TABLE movubic ADD COLUMN IF NOT EXISTS mu_flsosp varchar(1) DEFAULT 'N';
+CREATE INDEX IF NOT EXISTS movubic_mu_idmovub ON movubic (codditt, mu_idmovub);

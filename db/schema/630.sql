@@ -1,0 +1,25 @@
+-- 630 CLDRMINVE (stock-count lists, screen 180 FRMRMINVE on 242 CLERMINVE)
+CREATE TABLE IF NOT EXISTS tablsar (codditt varchar(12), tb_codlsar integer, PRIMARY KEY (codditt, tb_codlsar));
+ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_deslsar varchar(50);
+ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_dtcomp timestamp;
+ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_status varchar(1);
+ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_codmagap numeric(18,6);
+ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_opnome varchar(20);
+CREATE TABLE IF NOT EXISTS listsar (codditt varchar(12), lsa_codlsar integer, lsa_riga integer, PRIMARY KEY (codditt, lsa_codlsar, lsa_riga));
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codart varchar(255);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_fase integer;
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_tctaglia varchar(255);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_tcindtagl integer;
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_commeca numeric(18,6);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_lotto numeric(18,6);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_matric varchar(255);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_ubicaz varchar(255);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_esist numeric(18,6);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_barcode varchar(255);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_trattato varchar(1);
+CREATE TABLE IF NOT EXISTS ttstmats (codditt varchar(12), instid integer);
+ALTER TABLE ttstmats ADD COLUMN IF NOT EXISTS tt_codart varchar(255);
+ALTER TABLE ttstmats ADD COLUMN IF NOT EXISTS tt_fase numeric(18,6);
+ALTER TABLE ttstmats ADD COLUMN IF NOT EXISTS tt_matric varchar(255);
+ALTER TABLE ttstmats ADD COLUMN IF NOT EXISTS tt_destagl varchar(255);
+ALTER TABLE ttstmats ADD COLUMN IF NOT EXISTS tt_quant numeric(18,6);

@@ -1,0 +1,86 @@
+Imports Xunit
+
+''' <summary>
+''' 096: the CRM activity window FRMCRCRAC (BNCRCRAC) on CLECRCRAC (086) and CLDCRCRAC (122). The
+''' CRM module is not among the demo licence's, so the window is opened behind CLE__APP.CanExecute,
+''' created and Init'ed as RunChild does next; the operator is made a CRM user (crmop).
+''' </summary>
+<Collection("Attivita CRM")>
+Public Class CracFormTest
+  Private Const Lead As Integer = 7961
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO crmop (codditt, cop_opnome, cop_amm) VALUES ('DEMO', 'admin', 'S')")
+    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1) VALUES ('DEMO', " & Lead & ", 'Lead della finestra 096')")
+    oCld.Execute("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_tipolc, tb_prevcons) VALUES ('DEMO', " & Lead & ", 'Visita', ' ', 'S')")
+    oCld.Execute("INSERT INTO operat (opnome, opdescont, opdescont2) VALUES ('ZZ096OP', 'Operatore', 'della finestra')")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM cractopp WHERE codditt = 'DEMO' AND cap_codcrac IN (SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead & ")")
+    oCld.Execute("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead)
+    oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & Lead)
+    oCld.Execute("DELETE FROM tabtaco WHERE codditt = 'DEMO' AND tb_codtaco = " & Lead)
+    oCld.Execute("DELETE FROM crmop WHERE codditt = 'DEMO' AND cop_opnome = 'admin'")
+    oCld.Execute("DELETE FROM operat WHERE opnome = 'ZZ096OP'")
+  End Sub
+
+  ''' <summary>A new activity (the window opens on one), its lead, type and subject, saved from the toolbar.</summary>
+  Private Sub NuovaAttivita(ByVal frm As FRMCRCRAC, ByVal strOggetto As String)
+    Dim dtr As DataRow = frm.dsCrac.Tables("CRACT").Rows(0)
+    dtr!ca_codlead = Lead
+    dtr!ca_codtaco = Lead
+    dtr!ca_oggetto = strOggetto
+    dtr!ca_dataprev = New Date(2026, 6, 8)
+    ' The operator in charge, in the grid of the involved operators.
+    frm.dsCrac.Tables("CRACTOPP").Rows(0)!cap_opcrmincpr = "zz096op"
+    frm.tlbSalva.PerformClick()
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_NuovaAttivita_EInCract()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCRCRAC = ApriDietroLicenza(New FRMCRCRAC, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler frm.oCleCrac.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+        NuovaAttivita(frm, "Visita al cliente")
+        Assert.True(lstMsg.Count = 0, String.Join("|", lstMsg))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ca_oggetto, ca_codtaco FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Visita al cliente", dtt.Rows(0)!ca_oggetto.ToString)
+        Assert.Equal(Lead, NTSCInt(dtt.Rows(0)!ca_codtaco))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The entity's check before saving: an activity without a subject is refused and not written.</summary>
+  <Fact>
+  Public Sub TlbSalva_SenzaOggetto_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCRCRAC = ApriDietroLicenza(New FRMCRCRAC, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler frm.oCleCrac.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+        NuovaAttivita(frm, "")
+        Assert.Contains(lstMsg, Function(s) s.Contains("L'oggetto è un campo obbligatorio"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead).Rows.Count)
+      Finally
+        frm.dsCrac.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,142 @@
+Imports Xunit
+Imports System.Text
+
+''' <summary>
+''' 198: the e-commerce import (CLEECIMPO on 615 CLDECIMPO), made and initialised as its screen
+''' would (NTSIstanziaDll of BEECIMPO, Init, InitExt, which creates the orders entity CLEORGSOR):
+''' an order the e-commerce site left in the transit tables (testordx/movordx, reached by the
+''' connection string of this database) becomes a customer commitment (testord/movord) and is
+''' marked imported; then an order without rows and a company without options are refused.
+''' </summary>
+Public Class EcimpoTest
+  Friend Const Anno As Integer = 2096
+  Friend Const Serie As String = "E"
+  Private Const Codart As String = "ZZ198ART"
+  Private Const Conto As Integer = 96150198
+  Private Const Mastro As Integer = 9615
+  Private Const TipoBF As Integer = 961
+  Private Const Magaz As Integer = 961
+  Private Const Paga As Integer = 961
+  Friend Const Numordx As String = "WEB-198-1"
+  Friend lstMsg As New List(Of String)
+
+  Friend Function Entity() As CLEECIMPO
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim obj As Object = Nothing, strErr As String = ""
+    Assert.True(NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNECIMPO", "BEECIMPO", obj, strErr, False, "", ""), strErr)
+    Dim oCle As CLEECIMPO = CType(obj, CLEECIMPO)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+                                 End Sub
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""))
+    oCle.strDittaCorrente = Ditta
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    Return oCle
+  End Function
+
+  Friend Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM movordx WHERE codditt = 'DEMO' AND mo_numordx LIKE 'WEB-198-%'")
+    oCld.Execute("DELETE FROM testordx WHERE codditt = 'DEMO' AND td_numordx LIKE 'WEB-198-%'")
+    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSECIMPO' AND rp_idaz = 'DEMO'")
+    oCld.Execute("DELETE FROM tabmast WHERE tb_codmast = " & Mastro)
+    oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = " & TipoBF)
+    oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = " & Magaz)
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = " & Paga)
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+  End Sub
+
+  ''' <summary>The company's import options, its tables, a customer and an article; external order Numordx of the customer, with nRighe rows.</summary>
+  Friend Sub Dati(ByVal oCld As CLD__BASE, ByVal bOpzioni As Boolean, ByVal nRighe As Integer)
+    If bOpzioni Then
+      For Each kv As String() In {New String() {"MastroCliente", Mastro.ToString}, New String() {"SerieImpegno", Serie}, New String() {"TipoBFImpegno", TipoBF.ToString}}
+        oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop, rp_idaz) VALUES ('BSECIMPO', 'OPZIONI', '.', ' ', '" & kv(0) & "', '" & kv(1) & "', 'DEMO')")
+      Next
+    End If
+    oCld.Execute("INSERT INTO tabmast (codditt, tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES ('', ' ', " & Mastro & ", 'C', 'Clienti e-commerce')")
+    oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tmagazz) VALUES ('DEMO', " & TipoBF & ", 'Impegni e-commerce', " & Magaz & ")")
+    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', " & Magaz & ", 'Magazzino e-commerce')")
+    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', " & Paga & ", 'Carta di credito')")
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente e-commerce 198', " & Paga & ")")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', '" & Codart & "', 'Articolo e-commerce 198', 'PZ', 0, 1, 0, 0, 'N')")
+    oCld.Execute("INSERT INTO testordx (codditt, td_numordx, td_contox, td_coddestx, td_dtins, td_datord, td_codpaga, td_vettor, td_acuradi, td_scorpo, td_impbus) VALUES" &
+                 " ('DEMO', '" & Numordx & "', '" & Conto & "', '', '" & Anno & "-05-02', '" & Anno & "-05-02', 0, 0, 'D', 'N', 'N')")
+    For i As Integer = 1 To nRighe
+      oCld.Execute("INSERT INTO movordx (codditt, mo_numordx, mo_rigax, mo_dtins, mo_datcons, mo_codart, mo_quant, mo_prezzo, mo_tctaglia, mo_magaz) VALUES" &
+                   " ('DEMO', '" & Numordx & "', " & i & ", '" & Anno & "-05-02', '" & Anno & "-05-10', '" & Codart & "', 3, 12.5, '', " & Magaz & ")")
+    Next
+  End Sub
+
+  <Fact>
+  Public Sub Importa_OrdineECommerce_ImpegnoClienteCreato()
+    Dim oCle As CLEECIMPO = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldImpo
+    Pulisci(oCld)
+    Try
+      Dim tempo As Date = Now
+      Dati(oCld, True, 1)
+      Dim bLog As Boolean = False, strLog As String = "", strbMess As StringBuilder = Nothing
+      Assert.True(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_numord, td_conto, td_riferim, td_datord, td_magaz, mo_codart, mo_quant, mo_prezzo, mo_magaz FROM testord" &
+                                                " INNER JOIN movord ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+      Assert.True(1 = dtt.Rows.Count, strbMess.ToString & " | " & String.Join(" | ", lstMsg) & " | " & If(bLog, IO.File.ReadAllText(IO.Path.Combine(oCle.LOG_FILE_DIR, strLog)), ""))
+      Assert.Equal(Conto, CInt(dtt.Rows(0)!td_conto))
+      Assert.Equal(Numordx, dtt.Rows(0)!td_riferim.ToString)
+      Assert.Equal(New Date(Anno, 5, 2), CDate(dtt.Rows(0)!td_datord))
+      Assert.Equal(Codart, dtt.Rows(0)!mo_codart.ToString)
+      Assert.Equal(3D, CDec(dtt.Rows(0)!mo_quant))
+      Assert.Equal(12.5D, CDec(dtt.Rows(0)!mo_prezzo))
+      Assert.Equal(Magaz, CInt(dtt.Rows(0)!mo_magaz))
+      ' The external order is marked imported, with the key of the commitment.
+      Dim dttX As DataTable = oCld.OpenRecordset("SELECT td_impbus, td_tipork, td_anno, td_serie, td_numord FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & Numordx & "'")
+      Assert.Equal("S", dttX.Rows(0)!td_impbus.ToString)
+      Assert.Equal(Anno, CInt(dttX.Rows(0)!td_anno))
+      Assert.Equal(CInt(dtt.Rows(0)!td_numord), CInt(dttX.Rows(0)!td_numord))
+      Assert.Contains("importato 1 righe", strbMess.ToString)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Importa_OrdineSenzaRighe_SegnatoErrato()
+    Dim oCle As CLEECIMPO = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldImpo
+    Pulisci(oCld)
+    Try
+      Dati(oCld, True, 0)
+      Dim bLog As Boolean = False, strLog As String = "", strbMess As StringBuilder = Nothing
+      Assert.True(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess), String.Join(" | ", lstMsg))
+      Assert.True(bLog)
+      Assert.Contains("non ci sono le righe del corpo", IO.File.ReadAllText(IO.Path.Combine(oCle.LOG_FILE_DIR, strLog)))
+      Assert.Equal("E", oCld.OpenRecordset("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & Numordx & "'").Rows(0)!td_impbus.ToString)
+      Assert.Equal(0, oCld.OpenRecordset("SELECT td_numord FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'").Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Importa_DittaSenzaOpzioni_Rifiutato()
+    Dim oCle As CLEECIMPO = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldImpo
+    Pulisci(oCld)
+    ' General options (rp_idaz ' ') would stand in for the company's: none may be there.
+    Assert.Equal(0, oCld.OpenRecordset("SELECT rp_nomprop FROM regprop WHERE rp_liv1 = 'BSECIMPO' AND rp_idaz = ' '").Rows.Count)
+    Try
+      Dati(oCld, False, 1)
+      Dim bLog As Boolean = False, strLog As String = "", strbMess As StringBuilder = Nothing
+      Assert.False(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess))
+      Assert.Contains("non sono state impostate le opzioni", IO.File.ReadAllText(IO.Path.Combine(oCle.LOG_FILE_DIR, strLog)))
+      Assert.Equal("N", oCld.OpenRecordset("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & Numordx & "'").Rows(0)!td_impbus.ToString)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+End Class

@@ -1,0 +1,112 @@
+Imports Xunit
+
+''' <summary>
+''' 141: the sales documents window FRMVEBOLL (BNVEBOLL) on CLEVEBOLL/CLDVEBOLL (500 CLEMGDOCU).
+''' Its modules (sales, 36/4096) are not in the licence, so it is opened behind the purchase check
+''' as RunChild does next (ApriDietroLicenza), on its home panel (type, year, series) and its list of
+''' documents. A new document (New) stops inside CLEVEBOLL.NuovoDocumento (CLEVEBOLL.5.vb:166: the
+''' sales settings dttPeve are not read, CLEMGDOCU.InitExt being a plain body), on the save path the
+''' lead is mending; so the list and its checked date range are tested here.
+''' </summary>
+Public Class VebollFormTest
+  Private Const Serie As String = "W"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95700001
+  Private oCld As CLD__BASE
+  Private bAnaditac As Boolean = False
+
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCld.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
+  End Sub
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM testmag WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = @p0 AND mm_tipork = 'B' AND mm_anno = @p1 AND mm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM testmagc WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = 'B' AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('VEB570A', 'VEB570B')", Ditta)
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9572")
+    Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9571", Ditta)
+    Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9571")
+    Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9571", Ditta)
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9571")
+    If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
+  End Sub
+
+  Private Sub Prepara()
+    oCld = New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci()
+    If oCld.OpenRecordsetPar("SELECT codditt FROM anaditac WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta).Rows.Count = 0 Then
+      Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES (@p0, 'N')", Ditta)
+      bAnaditac = True
+    End If
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9572, 22)", Ditta)
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente documenti 570')", Ditta, Cliente)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEB570A', 'Articolo A', 'PZ', 9572, 'N')", Ditta)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEB570B', 'Articolo B', 'PZ', 9572, 'N')", Ditta)
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9571, 'Magazzino 570')", Ditta)
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9571, 'Vendita 570', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9571, 'DDT 570', 9571, 9571)", Ditta)
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9571, 'Pagamento 570')", Ditta)
+  End Sub
+
+  ''' <summary>The window opened behind the purchase check, on the home panel for DDTs of year Anno, series Serie.</summary>
+  Private Function Apri(ByRef host As Form) As Object
+    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+    frm.cbTipoDoc.SelectedValue = "B"
+    frm.edAnnoDoc.Text = Anno.ToString
+    frm.edSerieDoc.Text = Serie
+    frm.edNumDoc.Text = "0"
+    Return frm
+  End Function
+
+  ''' <summary>
+  ''' The home panel's search (RicercaDoc, through the entity's ZoomSelezioneDocumenti): the DDT of
+  ''' the series made here is listed with its account's name.
+  ''' </summary>
+  <Fact>
+  Public Sub Ricerca_ElencaIlDdtDellaSerie()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 40.26)",
+        Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        Assert.True(frm.RicercaDoc())
+        Dim dtt As DataTable = frm.dsSedo.Tables("SEDOC")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(dtt.Rows(0)!tm_conto))
+        Assert.Equal("Cliente documenti 570", CLN__STD.NTSCStr(dtt.Rows(0)!xx_conto))
+        Assert.Equal("N", CLN__STD.NTSCStr(dtt.Rows(0)!xx_selzoom))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A search from a date after the end date is refused: the dates go back to the whole year and nothing is searched.</summary>
+  <Fact>
+  Public Sub Ricerca_DataInizialeOltreLaFinale_Rifiutata()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        frm.edDataDa.TextData = New Date(Anno, 6, 1)
+        frm.edDataA.TextData = New Date(Anno, 5, 1)
+        Assert.False(frm.RicercaDoc())
+        Assert.Equal(New Date(Anno, 1, 1), CLN__STD.NTSCDate(frm.edDataDa.Text))
+        Assert.Equal(New Date(2099, 12, 31), CLN__STD.NTSCDate(frm.edDataA.Text))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+End Class
