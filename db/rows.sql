@@ -296,6 +296,11 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 6, 97, 'Autorizzazione scadenze', 'BNCGAUTO', 'FRMCGAUTO', ' ', 'Autorizzazione scadenze', 'SCADEN', 2);
 
+-- 158 FRMPAPNPA (the posting to the journal of the professional-billing documents, testmag tm_tipork 1-6 -> prinot; on 515 CLEVEPNFA / 172 CLDVEPNFA) under Contabilità.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 158;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 6, 158, 'Contabilizzazione parcelle', 'BNPAPNPA', 'FRMPAPNPA', ' ', 'Contabilizzazione parcelle', 'PRINOT', 2);
+
 -- Tabelle > Controllo di gestione: the heading of the service contracts programs (as Vendite).
 DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 0;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
@@ -311,10 +316,20 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 2, 109, 'Situazione ubicazioni', 'BNRMSIUB', 'FRMRMSIUB', ' ', 'Situazione ubicazioni', 'ANAUBIC', 2);
 
+-- 160 FRMRMMOVI (Movimenti tra ubicazioni) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 160;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 160, 'Movimenti tra ubicazioni', 'BNRMMOVI', 'FRMRMMOVI', ' ', 'Movimenti tra ubicazioni', 'MOVUBIC', 2);
+
 -- 129 FRMPRCAPR (C#, the deletion of the agents' commissions up to a date, provvig; on 620 CLEPRCAPR / 621 CLDPRCAPR) under Vendite.
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 129;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 5, 129, 'Cancellazione provvigioni', 'BNPRCAPR', 'FRMPRCAPR', ' ', 'Cancellazione provvigioni', 'PROVVIG', 2);
+
+-- 244 FRMPRSCPR (the agents' discount/commission schemes, twelve discount ranges each, tabscpr; on 645 CLEPRSCPR) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 244;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 244, 'Relazioni sconti/provvigioni', 'BNPRSCPR', 'FRMPRSCPR', ' ', 'Relazioni sconti/provvigioni', 'TABSCPR', 2);
 
 -- Tabelle > CRM: the heading of the CRM programs (as Vendite).
 DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 9 AND mnliv3 = 0;
@@ -325,3 +340,18 @@ VALUES (1, 1, 9, 0, 'CRM', '.', NULL, ' ', 'CRM', ' ', 0);
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 9 AND mnliv3 = 96;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 9, 96, 'Attività CRM', 'BNCRCRAC', 'FRMCRCRAC', ' ', 'Attività CRM', 'CRACT', 2);
+
+-- Tabelle > Tesoreria: the heading of the treasury (TF) programs (as Vendite).
+DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 10 AND mnliv3 = 0;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (1, 1, 10, 0, 'Tesoreria', '.', NULL, ' ', 'Tesoreria', ' ', 0);
+
+-- 252 FRMTFSTTE (the treasury statistics: bank balances, bank work, unpaid, net position, cash flow, work table ttsttfte; grid FRMTFSTGR; on 221 CLETFSTTE / 081 CLDTFSTTE) under Tesoreria.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 10 AND mnliv3 = 252;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 10, 252, 'Statistiche tesoreria', 'BNTFSTTE', 'FRMTFSTTE', ' ', 'Statistiche tesoreria', 'TTSTTFTE', 2);
+
+-- 180 FRMRMINVE (Liste di inventario: stock-count lists) under Magazzino.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 180;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 2, 180, 'Liste di inventario', 'BNRMINVE', 'FRMRMINVE', ' ', 'Liste di inventario', 'LISTSAR', 2);

@@ -3,10 +3,8 @@ Imports Xunit
 ''' <summary>
 ''' 141: the sales documents window FRMVEBOLL (BNVEBOLL) on CLEVEBOLL/CLDVEBOLL (500 CLEMGDOCU).
 ''' Its modules (sales, 36/4096) are not in the licence, so it is opened behind the purchase check
-''' as RunChild does next (ApriDietroLicenza), on its home panel (type, year, series) and its list of
-''' documents. A new document (New) stops inside CLEVEBOLL.NuovoDocumento (CLEVEBOLL.5.vb:166: the
-''' sales settings dttPeve are not read, CLEMGDOCU.InitExt being a plain body), on the save path the
-''' lead is mending; so the list and its checked date range are tested here.
+''' as RunChild does next (ApriDietroLicenza), on its home panel (type, year, series): a new DDT saved,
+''' the list of documents and its checked date range.
 ''' </summary>
 Public Class VebollFormTest
   Private Const Serie As String = "W"
@@ -32,6 +30,7 @@ Public Class VebollFormTest
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9571", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9571")
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
+    Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
   End Sub
 
   Private Sub Prepara()
@@ -103,6 +102,50 @@ Public Class VebollFormTest
         Assert.False(frm.RicercaDoc())
         Assert.Equal(New Date(Anno, 1, 1), CLN__STD.NTSCDate(frm.edDataDa.Text))
         Assert.Equal(New Date(2099, 12, 31), CLN__STD.NTSCDate(frm.edDataA.Text))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' New (the number from the numerator), the head and two rows set as the window binds them to the
+  ''' entity, Save: the DDT is in testmag with its total (reopening and deleting: VebollTest).
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_DdtDiDueRighe_Salvato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        ' The side panel of the customer and article (FRM__WING, in no part) is turned off, as the option NoWing does.
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = Apri(host)
+        frm.tlbNuovo.PerformClick()
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.Equal(1, oCle.dttET.Rows.Count)
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_numdoc))
+        oCle.dttET.Rows(0)!et_conto = Cliente
+        oCle.dttET.Rows(0)!et_magaz = 9571
+        oCle.dttET.Rows(0)!et_causale = 9571
+        oCle.dttET.Rows(0)!et_tipobf = 9571
+        oCle.dttET.Rows(0)!et_codpaga = 9571
+        For Each r As Object() In New Object()() {New Object() {"VEB570A", 2D, 10.5D}, New Object() {"VEB570B", 3D, 4D}}
+          Assert.True(oCle.AggiungiRigaCorpo(False, CStr(r(0)), 0, 0, 0, 0))
+          Dim n As Integer = oCle.dttEC.Rows.Count - 1
+          oCle.dttEC.Rows(n)!ec_quant = r(1)
+          oCle.dttEC.Rows(n)!ec_prezzo = r(2)
+          oCle.dttEC.Rows(n)!ec_codiva = 9572
+          oCle.dttEC.Rows(n)!ec_controp = 95700002
+          Assert.True(oCle.RecordSalva(n, False, Nothing))
+        Next
+        frm.tlbSalva.PerformClick()
+        Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

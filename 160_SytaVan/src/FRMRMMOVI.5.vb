@@ -276,7 +276,7 @@ Partial Public Class FRMRMMOVI
         lbArtico.Text = oApp.Tr(Me, 129242779362500000, "Barcode")
       End If
 
-      If oMenu.ModuliExtDittaDitt(DittaCorrente) And ModuliExt.Ubicazioni Then
+      If oMenu.ModuliExtDittaDitt(DittaCorrente) And CLN__STD.ModuliExtUbic.Ubicazioni Then
         oCleMovi.bExtended = True
       Else
         edUbicaz.Enabled = False

@@ -421,8 +421,8 @@ Partial Public Class FRMRMMOVI
     Public Sub SuonoErrore()
 
         Try
-            ' Exceptions are swallowed, so a missing sound file never interrupts the scan flow.
-            My.Computer.Audio.Play(oApp.ChildImageDir & "\errore.wav")
+            ' Exceptions are swallowed; a missing sound file is not played (under Mono it ends the process).
+            If System.IO.File.Exists(oApp.ChildImageDir & "\errore.wav") Then My.Computer.Audio.Play(oApp.ChildImageDir & "\errore.wav")
         Catch ex As Exception
         End Try
 
@@ -431,7 +431,7 @@ Partial Public Class FRMRMMOVI
     Public Sub SuonoOk()
 
         Try
-            My.Computer.Audio.Play(oApp.ChildImageDir & "\ok.wav")
+            If System.IO.File.Exists(oApp.ChildImageDir & "\ok.wav") Then My.Computer.Audio.Play(oApp.ChildImageDir & "\ok.wav")
         Catch ex As Exception
 
         End Try

@@ -84,6 +84,8 @@ Partial Class FRMRMINVE
         Me.tb_deslsar = New SytaVan.NTSGridColumn()
         Me.tb_dtcomp = New SytaVan.NTSGridColumn()
         Me.tb_opnomest = New SytaVan.NTSGridColumn()
+        Me.NtsGridColumn1 = New SytaVan.NTSGridColumn()
+        Me.NtsGridColumn2 = New SytaVan.NTSGridColumn()
         Me.pnInve = New SytaVan.NTSPanel()
         Me.cmdDxInve = New SytaVan.NTSButton()
         Me.cmdSxInve = New SytaVan.NTSButton()

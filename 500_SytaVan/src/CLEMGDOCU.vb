@@ -153,17 +153,23 @@ Partial Public Class CLEMGDOCU
   End Sub
 
   ''' <summary>
-  ''' A new document: the heir's ApriDoc (reached late bound: it is the heir's, with its data class)
-  ''' loads the empty tables, then a head row with the key, today's date and the next number of
-  ''' the numerator (lNumdoc 0), and an empty TESTAC row.
+  ''' A new document: in the DataSet the screen opened once (ApriDoc of a new document, bound to its
+  ''' controls), emptied, or else in the empty tables the heir's ApriDoc (reached late bound: it is the
+  ''' heir's, with its data class) loads; then a head row with the key, today's date and the next
+  ''' number of the numerator (lNumdoc 0), and an empty TESTAC row.
   ''' </summary>
   Public Overridable Function NuovoDocumento(ByVal strDitta As String, ByVal strTipoDoc As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal strModello As String) As Boolean
-    Dim ds As New DataSet
+    Dim ds As DataSet = dsShared
     Dim oMe As Object = Me
     Try
       strDittaCorrente = strDitta
       bNew = True
-      If Not CBool(oMe.ApriDoc(strDitta, True, strTipoDoc, nAnno, strSerie, lNumdoc, ds)) Then Return False
+      If ds IsNot Nothing AndAlso ds.Tables.Contains("TESTA") Then
+        ds.Clear()
+      Else
+        ds = New DataSet
+        If Not CBool(oMe.ApriDoc(strDitta, True, strTipoDoc, nAnno, strSerie, lNumdoc, ds)) Then Return False
+      End If
       If lNumdoc = 0 Then lNumdoc = LegNuma(TipoNuma(strTipoDoc), strSerie, nAnno)
       RimuoviHandler()
       Dim dtr As DataRow = dttET.NewRow

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Data layer of the stock-count lists (CLERMINVE): list headers in TABLSAR (tb_status 'A' open,
-''' 'S' suspended, 'C' completed; tb_opnome the operator who made it), counted rows in LISTSAR.
+''' 'S' suspended, 'C' completed; tb_opnomest the operator who made it), counted rows in LISTSAR.
 ''' Phases, sizes, handling units, lots and barcodes come from the picking data layer it inherits.
 ''' </summary>
 Public Class CLDRMINVE
@@ -24,7 +24,7 @@ Public Class CLDRMINVE
   ''' <summary>Writes the header of a new open list lCodLsar.</summary>
   Public Overridable Function CreaLista(ByVal strDitta As String, ByVal strDescr As String, ByVal lMaga As Integer, ByVal strNome As String, _
                                         ByVal lCodLsar As Integer, ByRef dttOut As DataTable) As Boolean
-    ExecutePar("INSERT INTO tablsar (codditt, tb_codlsar, tb_deslsar, tb_dtcomp, tb_status, tb_codmagap, tb_opnome) VALUES (@p0, @p1, @p2, @p3, 'A', @p4, @p5)", _
+    ExecutePar("INSERT INTO tablsar (codditt, tb_codlsar, tb_deslsar, tb_dtcomp, tb_status, tb_codmagap, tb_opnomest) VALUES (@p0, @p1, @p2, @p3, 'A', @p4, @p5)", _
                CLE__APP.DBTIPO.DBAZI, strDitta, lCodLsar, Left(strDescr, 50), Now, lMaga, strNome)
     Return True
   End Function
@@ -32,10 +32,10 @@ Public Class CLDRMINVE
   ''' <summary>Loads the rows of list lCodLsar into table LISTSAR of dsOut (with article description,
   ''' unit and alphanumeric lot) and takes the list in charge (status 'A').</summary>
   Public Overridable Function ApriInve(ByVal strDitta As String, ByVal lCodLsar As Integer, ByRef dsOut As DataSet) As Boolean
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT listsar.*, ar_descr AS xx_desart, ar_unmis AS xx_ump, alo_lottox AS xx_lottox FROM listsar " & _
-      "LEFT JOIN artico ON artico.codditt = listsar.codditt AND ar_codart = lsa_codart " & _
-      "LEFT JOIN analotti ON analotti.codditt = listsar.codditt AND alo_codart = lsa_codart AND alo_lotto = lsa_lotto " & _
-      "WHERE listsar.codditt = @p0 AND lsa_codlsar = @p1 ORDER BY lsa_riga", CLE__APP.DBTIPO.DBAZI, strDitta, lCodLsar)
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT listsar.*, artico.ar_descr AS xx_desart, artico.ar_unmis AS xx_ump, analotti.alo_lottox AS xx_lottox FROM listsar " & _
+      "LEFT JOIN artico ON artico.codditt = listsar.codditt AND artico.ar_codart = listsar.lsa_codart " & _
+      "LEFT JOIN analotti ON analotti.codditt = listsar.codditt AND analotti.alo_codart = listsar.lsa_codart AND analotti.alo_lotto = listsar.lsa_lotto " & _
+      "WHERE listsar.codditt = @p0 AND listsar.lsa_codlsar = @p1 ORDER BY listsar.lsa_riga", CLE__APP.DBTIPO.DBAZI, strDitta, lCodLsar)
     dtt.TableName = "LISTSAR"
     For Each dtc As DataColumn In dtt.Columns
       dtc.ReadOnly = False
@@ -78,8 +78,8 @@ Public Class CLDRMINVE
 
   ''' <summary>Suspended lists that can be opened, of operator strNome (all operators when empty).</summary>
   Public Overridable Function ApriElencoListe(ByVal strDitta As String, ByVal strNome As String, ByRef dttOut As DataTable) As Boolean
-    dttOut = OpenRecordsetPar("SELECT tb_codlsar, tb_deslsar, tb_dtcomp, tb_codmagap, tb_opnome FROM tablsar WHERE codditt = @p0 AND tb_status = 'S' " & _
-      "AND (@p1 = '' OR tb_opnome = @p1) ORDER BY tb_codlsar", CLE__APP.DBTIPO.DBAZI, strDitta, strNome)
+    dttOut = OpenRecordsetPar("SELECT tb_codlsar, tb_deslsar, tb_dtcomp, tb_codmagap, tb_opnomest FROM tablsar WHERE codditt = @p0 AND tb_status = 'S' " & _
+      "AND (@p1 = '' OR tb_opnomest = @p1) ORDER BY tb_codlsar", CLE__APP.DBTIPO.DBAZI, strDitta, strNome)
     Return True
   End Function
 

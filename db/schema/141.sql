@@ -439,6 +439,45 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flstanz varchar(1);
 -- and write them): the account's kind (anagra.an_tipo, C customer / F supplier), its name, and the warehouse causal's
 -- description. Their row type is testmag_apri: a table that INHERITS testmag (it follows testmag's columns) plus those; no rows.
 CREATE TABLE IF NOT EXISTS testmag_apri (xx_tipo varchar(1), xx_conto text, xx_causale text) INHERITS (testmag);
+-- ... and the decoded columns the document screen binds to its head (descriptions of the codes, the price-to-print flag, the
+-- total quantity): the procedure gives the warehouses', payment's and price flag's; the entity's head hooks fill the others (CLDVEBOLL adds
+-- its own decoded columns itself).
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_causcap text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_caustra text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen10 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen2 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen3 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen4 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen5 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen6 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen7 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen8 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codagen9 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codbanc text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codcena text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codcfam text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codcli text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_coddest text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_coddest2 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_coddivi text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codese text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codntra text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codpaga text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codport text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codrsta text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_codstag text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_contfatt text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_controp text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magaz text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magaz2 text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magimp text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_porto text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_przbol varchar(1);
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_totquant numeric(18,6);
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_valuta text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_vettor text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_vettor2 text;
 -- The procedures name columns that later schema files add: their bodies are checked when they run.
 SET check_function_bodies = off;
 DROP FUNCTION IF EXISTS bussp_bsveboll_apritestmag(integer, text, text, integer, text, integer);
@@ -448,7 +487,14 @@ RETURNS SETOF testmag_apri LANGUAGE sql STABLE AS $$
            'xx_tipo', COALESCE((SELECT a.an_tipo FROM anagra a WHERE a.codditt = p_ditta AND a.an_conto = (r.j->>'tm_conto')::numeric), ''),
            'xx_conto', COALESCE((SELECT trim(COALESCE(a.an_descr1, '') || ' ' || COALESCE(a.an_descr2, '')) FROM anagra a
                                   WHERE a.codditt = p_ditta AND a.an_conto = (r.j->>'tm_conto')::numeric), ''),
-           'xx_causale', COALESCE((SELECT c.tb_descaum FROM tabcaum c WHERE c.tb_codcaum = (r.j->>'tm_causale')::numeric), '')))).*
+           'xx_causale', COALESCE((SELECT c.tb_descaum FROM tabcaum c WHERE c.tb_codcaum = (r.j->>'tm_causale')::numeric), ''),
+           'xx_magaz', COALESCE((SELECT m.tb_desmaga FROM tabmaga m WHERE m.codditt = p_ditta AND m.tb_codmaga = (r.j->>'tm_magaz')::numeric), ''),
+           'xx_magaz2', COALESCE((SELECT m.tb_desmaga FROM tabmaga m WHERE m.codditt = p_ditta AND m.tb_codmaga = (r.j->>'tm_magaz2')::numeric), ''),
+           'xx_codpaga', COALESCE((SELECT g.tb_despaga FROM tabpaga g WHERE g.tb_codpaga = (r.j->>'tm_codpaga')::numeric), ''),
+           -- prices printed on the note: the head's choice (tm_przstp 0/2 no, 1/3 yes), else (4) the kind of note's
+           'xx_przbol', CASE WHEN (r.j->>'tm_przstp')::numeric IN (0, 2) THEN 'N' WHEN (r.j->>'tm_przstp')::numeric IN (1, 3) THEN 'S'
+                             ELSE COALESCE((SELECT CASE WHEN b.tb_przbol::text = 'S' THEN 'S' ELSE 'N' END FROM tabtpbf b
+                                            WHERE b.codditt = p_ditta AND b.tb_codtpbf = (r.j->>'tm_tipobf')::numeric), 'N') END))).*
     FROM (
       SELECT to_jsonb(t) AS j FROM testmag t
        WHERE p_prb = 0 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc

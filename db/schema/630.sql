@@ -4,7 +4,7 @@ ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_deslsar varchar(50);
 ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_dtcomp timestamp;
 ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_status varchar(1);
 ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_codmagap numeric(18,6);
-ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_opnome varchar(20);
+ALTER TABLE tablsar ADD COLUMN IF NOT EXISTS tb_opnomest varchar(20);
 CREATE TABLE IF NOT EXISTS listsar (codditt varchar(12), lsa_codlsar integer, lsa_riga integer, PRIMARY KEY (codditt, lsa_codlsar, lsa_riga));
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codart varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_fase integer;

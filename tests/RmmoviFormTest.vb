@@ -1,0 +1,87 @@
+Imports Xunit
+
+''' <summary>
+''' 160: stock moves between locations FRMRMMOVI (BNRMMOVI) on CLERMMOVI (237) and CLDRMMOVI (612).
+''' Its module is not in the licence, so CLE__APP.CanExecute stops RunChild; the tests open it
+''' behind that check (ApriDietroLicenza). The operator's pending moves (movubic) load on opening.
+''' </summary>
+Public Class RmmoviFormTest
+  Private Const Art As String = "ZZMV160"
+  Private Const Id As Integer = 916001
+
+  Private Function Dati(ByVal strIdPall As String) As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.ExecutePar("INSERT INTO movubic (codditt, mu_idmovub, mu_datmov, mu_opnome, mu_idpall, mu_codart, mu_unmis, mu_colli, mu_quant, mu_magaz1, mu_magaz2, mu_ubicazp, mu_flsosp)" &
+                    " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, 'PZ', 2, 10, 1, 1, 'A1', 'N')", CLE__APP.DBTIPO.DBAZI, Ditta, Id, Now.Date, Operatore, strIdPall, Art)
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.ExecutePar("DELETE FROM movubic WHERE codditt = @p0 AND mu_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Art)
+  End Sub
+
+  Private Function Righe(ByVal oCld As CLD__BASE) As DataTable
+    Return oCld.OpenRecordsetPar("SELECT mu_idmovub, mu_quant, mu_colli, mu_flsosp FROM movubic WHERE codditt = @p0 AND mu_codart = @p1 ORDER BY mu_idmovub",
+                                 CLE__APP.DBTIPO.DBAZI, Ditta, Art)
+  End Function
+
+  ''' <summary>
+  ''' The pending move is loaded; split (3 of 10 to a new move with the next id, colli in
+  ''' proportion), then cmdSospendi saves the moves and marks them suspended.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_Spezza_Sospendi()
+    Dim oCld As CLD__BASE = Dati(" ")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
+      Try
+        Assert.Equal(1, CType(frm.dsMovi, DataSet).Tables("MOVUBIC").Select("mu_codart = '" & Art & "'").Length)
+        Assert.True(frm.oCleMovi.Spezza(Id, 3D, frm.dsMovi))
+        Assert.Equal(2, CType(frm.dsMovi, DataSet).Tables("MOVUBIC").Select("mu_codart = '" & Art & "'").Length)
+        frm.cmdSospendi.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = Righe(oCld)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(7D, NTSCDec(dtt.Rows(0)("mu_quant")))
+        Assert.Equal(1.4D, NTSCDec(dtt.Rows(0)("mu_colli")))
+        Assert.Equal(3D, NTSCDec(dtt.Rows(1)("mu_quant")))
+        Assert.True(NTSCInt(dtt.Rows(1)("mu_idmovub")) > Id)
+        Assert.Equal("S", NTSCStr(dtt.Rows(0)("mu_flsosp")))
+        Assert.Equal("S", NTSCStr(dtt.Rows(1)("mu_flsosp")))
+      Finally
+        frm.bPuoiUscire = True
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A move of a pallet (UdC) cannot be split: the form refuses it and the table stays as it was.</summary>
+  <Fact>
+  Public Sub Spezza_RigaDiPallet_Rifiutata()
+    Dim oCld As CLD__BASE = Dati("800000916")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
+      Try
+        Dim dtt As DataTable = CType(frm.dsMovi, DataSet).Tables("MOVUBIC")
+        Dim lRiga As Integer = dtt.Rows.IndexOf(dtt.Select("mu_codart = '" & Art & "'")(0))
+        frm.grvMovi.FocusedRowHandle = lRiga
+        Dim nRisposte As Integer = op.lstRisposte.Count
+        frm.cmdSpezza_Click(frm.cmdSpezza, EventArgs.Empty)
+        Application.DoEvents()
+        Assert.True(op.lstRisposte.Count > nRisposte)
+        dtt = Righe(oCld)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(10D, NTSCDec(dtt.Rows(0)("mu_quant")))
+      Finally
+        frm.bPuoiUscire = True
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,73 @@
+Imports Xunit
+
+''' <summary>252: the treasury statistics window FRMTFSTTE (BNTFSTTE; the demo licence lacks its module, so it opens behind the check) on CLETFSTTE (221, BETFSTTE) and 081 CLDTFSTTE.</summary>
+Public Class TfstteFormTest
+  Private Const CONTO As Integer = 98765431
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.ExecutePar("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO)
+    Return oCld
+  End Function
+
+  ''' <summary>Sets the period from today with 30-day grouping, amounts in euro, all integrative codes.</summary>
+  Private Sub Periodo(ByVal frm As Object, ByVal nGGragg As Integer)
+    frm.edDataDa.Text = Date.Today.ToShortDateString
+    frm.edDataA.Text = Date.Today.AddDays(90).ToShortDateString
+    frm.edRaggruppa.Text = nGGragg.ToString
+    frm.opImportiEuro.Checked = True
+    frm.ckIntegr.Checked = True
+    Application.DoEvents()
+  End Sub
+
+  <Fact>
+  Public Sub TlbStampaVideo_RicalcolaDatpreip_RiportaLaDataPrevistaAllaScadenza()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim dtSca As Date = Date.Today.AddDays(10)
+    oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_dtprevip, sc_flsaldato, sc_integr) " & _
+                    "VALUES ('DEMO', @p0, 2026, ' ', 1, 1, @p1, @p2, 'N', 'N'), ('DEMO', @p0, 2026, ' ', 1, 2, @p1, @p2, 'S', 'N')", _
+                    CLE__APP.DBTIPO.DBAZI, CONTO, dtSca, dtSca.AddDays(30))
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTFSTTE, host)
+      Try
+        frm.opStatLavoro.Checked = True
+        Periodo(frm, 30)
+        frm.ckRicalcolaDatpreip.Checked = True
+        frm.tlbStampaVideo.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_numrata, sc_dtprevip FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 ORDER BY sc_numrata", CLE__APP.DBTIPO.DBAZI, CONTO)
+        Assert.Equal(2, dtt.Rows.Count)
+        ' The open instalment gets its due date back; the settled one keeps its date.
+        Assert.Equal(dtSca, NTSCDate(dtt.Rows(0)!sc_dtprevip))
+        Assert.Equal(dtSca.AddDays(30), NTSCDate(dtt.Rows(1)!sc_dtprevip))
+      Finally
+        ChiudiForm(frm, host)
+        Dati()
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbStampaVideo_RaggruppamentoZeroOValutaInesistente_Segnala()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTFSTTE, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleStte, CLETFSTTE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        frm.opSaldiTempo.Checked = True
+        Periodo(frm, 0)
+        frm.tlbStampaVideo.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("Giorni di raggruppamento"))
+        frm.edRaggruppa.Text = "30"
+        frm.opImportiValuta.Checked = True
+        frm.edValuta.Text = "9876"
+        frm.tlbStampaVideo.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("Codice valuta inesistente"))
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+End Class
