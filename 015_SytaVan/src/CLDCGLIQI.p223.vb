@@ -153,12 +153,18 @@ Partial Public Class CLDCGLIQI
   ''' <summary>Removes the paid-share movements ('P') that an earlier run of the period wrote for the activity.</summary>
   Public Overridable Function DeleteMovivaQ1(ByVal strDitta As String, ByVal nCodatti As Integer, ByVal strDtini As String, ByVal strDtfin As String,
                                              ByVal nAnno As Integer, ByVal strPnint As String) As Boolean
-    Esegui("DELETE FROM moviva WHERE codditt = @p0 AND mi_tipoivaed = 'P' AND mi_ieddatregr IS NOT NULL AND mi_datreg3 >= @p1 AND mi_datreg3 <= @p2" &
+    EliminaMovivaPeriodo("mi_tipoivaed = 'P' AND mi_ieddatregr IS NOT NULL", strDitta, nCodatti, strDtini, strDtfin, nAnno)
+    Return True
+  End Function
+
+  ''' <summary>Deletes the activity's VAT movements of the period (by mi_datreg3, in its registers of the year) that strFiltro picks.</summary>
+  Private Sub EliminaMovivaPeriodo(ByVal strFiltro As String, ByVal strDitta As String, ByVal nCodatti As Integer, ByVal strDtini As String,
+                                   ByVal strDtfin As String, ByVal nAnno As Integer)
+    Esegui("DELETE FROM moviva WHERE codditt = @p0 AND " & strFiltro & " AND mi_datreg3 >= @p1 AND mi_datreg3 <= @p2" &
            " AND EXISTS (SELECT 1 FROM tabduri WHERE tabduri.codditt = moviva.codditt AND tb_utipreg = mi_tregiva AND tb_unumreg = mi_nregiva" &
            " AND tb_anno = @p3 AND tb_ucodatti = @p4)",
            strDitta, NTSCDate(strDtini), NTSCDate(strDtfin), nAnno, nCodatti)
-    Return True
-  End Function
+  End Sub
 
   ''' <summary>The paid-share ('P', or with bIvaCassa the cash-basis 'O') movements of the period, for ttincsosp.</summary>
   Public Overridable Function GetDATIFromMovivaQ2(ByVal strDitta As String, ByVal nCodatti As Integer, ByVal strDtini As String, ByVal strDtfin As String,
@@ -184,10 +190,7 @@ Partial Public Class CLDCGLIQI
   ''' <summary>Removes the cash-basis rows ('O', 'P') that an earlier run of the period wrote for the activity.</summary>
   Public Overridable Function IvaCassaDeleteRk(ByVal strDitta As String, ByVal nCodatti As Integer, ByVal strDtini As String, ByVal strDtfin As String,
                                                ByVal nAnno As Integer, ByVal strPnint As String) As Boolean
-    Esegui("DELETE FROM moviva WHERE codditt = @p0 AND mi_tipoivaed IN ('O', 'P') AND mi_datreg3 >= @p1 AND mi_datreg3 <= @p2" &
-           " AND EXISTS (SELECT 1 FROM tabduri WHERE tabduri.codditt = moviva.codditt AND tb_utipreg = mi_tregiva AND tb_unumreg = mi_nregiva" &
-           " AND tb_anno = @p3 AND tb_ucodatti = @p4)",
-           strDitta, NTSCDate(strDtini), NTSCDate(strDtfin), nAnno, nCodatti)
+    EliminaMovivaPeriodo("mi_tipoivaed IN ('O', 'P')", strDitta, nCodatti, strDtini, strDtfin, nAnno)
     Return True
   End Function
 
