@@ -225,6 +225,16 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 4 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 4, 126, 'Navigazione MRP', 'BNDBNMRP', 'FRMDBNMRP', ' ', 'Navigazione MRP', 'TTALLMRP', 2);
 
+-- 136 FRMDBSTDB (the standard cost of the bills of materials: explosion into ttstdb, print, grid FRMDBGRDB, sizes FRMDBDQTA; on 187 CLEDBSTDB, 657 CLEDBTRDB) under Produzione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 4 AND mnliv3 = 136;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 4, 136, 'Costo standard distinta base', 'BNDBSTDB', 'FRMDBSTDB', ' ', 'Costo standard distinta base', 'TTSTDB', 2);
+
+-- 191 FRMDBAVEX (the production progress: operators start, suspend, complete and post the phases of production orders, avlavp; its dialogs FRMDBSECO, FRMDBTTA1, FRMSEBOLL and 667 FRMDBATLV; on 077 CLEDBAVEX / 100 CLEDBAVST, 255 CLDDBAVEX / 203 CLDDBAVST) under Produzione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 4 AND mnliv3 = 191;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 4, 191, 'Avanzamento produzione', 'BNDBAVEX', 'FRMDBAVEX', ' ', 'Avanzamento produzione', 'AVLAVP', 2);
+
 -- Tabelle > Vendite: the heading of the sales programs (as Magazzino).
 DELETE FROM menupop WHERE mnlivello = 1 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 0;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
@@ -261,6 +271,11 @@ DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 5, 141, 'Documenti di vendita', 'BNVEBOLL', 'FRMVEBOLL', ' ', 'Documenti di vendita', 'TESTMAG', 2);
 
+-- 074 FRMORGSOR (the orders: customer commitments, supplier orders, quotations ... on testord/movord, 585 CLEORGSOR / 586 CLDORGSOR on 500 CLEMGDOCU) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 74;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 74, 'Gestione ordini/impegni', 'BNORGSOR', 'FRMORGSOR', ' ', 'Gestione ordini/impegni', 'TESTORD', 2);
+
 -- 148 FRMVEPNSX (the accruals of the delivery notes not yet invoiced: journal entries, prinot pn_flstanz, with their reversals; on 516 CLEVEPNSX / 172 CLDVEPNFA) under Vendite.
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 148;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
@@ -290,6 +305,11 @@ VALUES (1, 1, 7, 0, 'Progetti', '.', NULL, ' ', 'Progetti', ' ', 0);
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 7 AND mnliv3 = 102;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 7, 102, 'Avanzamento attività', 'BNPMAVUT', 'FRMPMAVUT', ' ', 'Avanzamento attività', 'PRIANA', 2);
+
+-- 211 FRMPRCAGE (the agents, tabcage, with their commission rules, perprov, in the control 668 NTSXXPROV; its variant FRMPRCAGE_F; on 665 CLEPRCAGE / 666 CLDPRCAGE) under Progetti.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 7 AND mnliv3 = 211;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 7, 211, 'Agenti e provvigioni', 'BNPRCAGE', 'FRMPRCAGE', ' ', 'Agenti e provvigioni', 'TABCAGE', 2);
 
 -- 097 FRMCGAUTO (the authorisation batches of due dates, scaden sc_fldis/sc_anndist/sc_numdist, and their bank files; its dialog 594 FRMCGSED3; on 592 CLECGAUTO / 593 CLDCGAUTO) under Contabilità.
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 97;
@@ -355,3 +375,28 @@ VALUES (2, 1, 10, 252, 'Statistiche tesoreria', 'BNTFSTTE', 'FRMTFSTTE', ' ', 'S
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 2 AND mnliv3 = 180;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 2, 180, 'Liste di inventario', 'BNRMINVE', 'FRMRMINVE', ' ', 'Liste di inventario', 'LISTSAR', 2);
+
+-- 231 FRMTEBUVE (the sales budget, budven, with its selection FRMTESEBV and the article and payment details FRMTEBUVD/FRMTEBUVP, budvend/budvenp; on 676 CLETEBUVE / 675 CLDTEBUVE) under Vendite.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 5 AND mnliv3 = 231;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 5, 231, 'Budget vendite', 'BNTEBUVE', 'FRMTEBUVE', ' ', 'Budget vendite', 'BUDVEN', 2);
+
+-- 072 FRMCSSTAA (the service statistics: calls, their activities and spare parts, serial numbers and contracts, with the result grids FRMCSGRA1-9, FRMCSGR10/11, the details FRMCSDET1-3 and the lead FRMCSDALE; on 650 CLECSSTAA / 651 CLDCSSTAA) under Controllo di gestione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 72;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 8, 72, 'Statistiche assistenza', 'BNCSSTAA', 'FRMCSSTAA', ' ', 'Statistiche assistenza', 'MOVMAG', 2);
+
+-- 207 FRMICSDAT (the Intrastat movements, intrac, of a presentation period; its dialog FRMICSEDA picks side and period; on 662 CLEICSDAT / 663 CLDICSDAT) under Contabilità.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 6 AND mnliv3 = 207;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 6, 207, 'Movimenti Intrastat', 'BNICSDAT', 'FRMICSDAT', ' ', 'Movimenti Intrastat', 'INTRAC', 2);
+
+-- 241 FRMCXBUDG (the budgets of the management control: a budget schema caschebut/caschebud filled per entity and month in cabudget; its dialogs FRMCXSESC, FRMCXNUBU, FRMCXNUAL, FRMCXSUDD, FRMCXCOLL; on 671 CLECXBUDG / 670 CLDCXBUDG) under Controllo di gestione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 241;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 8, 241, 'Budget controllo di gestione', 'BNCXBUDG', 'FRMCXBUDG', ' ', 'Budget controllo di gestione', 'CABUDGET', 2);
+
+-- 152 FRMCPIMCO (the set-up of the product configurators: artconf and the tree of their caselle, casellx; its dialogs FRMCPSE2P, FRMCPDACO, FRMCPIMPO, FRMCPALLI, FRMCPLINC, FRMCPLISC; on 660 CLECPIMCO / 661 CLDCPIMCO) under Controllo di gestione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 152;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 8, 152, 'Configuratore di prodotto', 'BNCPIMCO', 'FRMCPIMCO', ' ', 'Configuratore di prodotto', 'ARTCONF', 2);

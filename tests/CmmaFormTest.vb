@@ -64,10 +64,18 @@ Public Class CmmaFormTest
   End Function
 
   ''' <summary>Sets the window and presses Esegui; returns the entity's messages.</summary>
+  Private Sub Deseleziona(ByVal ctl As Control)
+    For Each c As Control In ctl.Controls
+      If TypeOf c Is NTSCheckBox Then DirectCast(c, NTSCheckBox).Checked = False
+      Deseleziona(c)
+    Next
+  End Sub
+
   Private Function Esegui(ByVal frm As Object, ByVal bBolle As Boolean, ByVal strDatrif As String) As List(Of String)
     Dim lstMsg As New List(Of String)
     AddHandler DirectCast(frm.oCleCmma, CLEMGCMMA).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
     Assert.Equal("31/12/2001", CStr(frm.lbDatagg.Text))
+    Deseleziona(DirectCast(frm, Control)) ' the window ticks every type: only the one named stays
     frm.ckBolmoi.Checked = bBolle
     frm.edDatrif.Text = strDatrif
     frm.tlbEsegui.PerformClick()

@@ -93,8 +93,8 @@ Public Class CrsoffFormTest
         Assert.Equal(9228, frm.nSoffNewMagazzino)
         Assert.Equal(Now.Year, frm.nSoffNewAnno)
         Assert.False(frm.bSoffEreditaAnnoSerie)
-        ' The exchange rate at the processing date, without the nearest-rate exception.
-        Assert.Equal(2, frm.nSoffOptionOut)
+        ' The exchange rate at the processing date, with the nearest-rate exception the window ticks.
+        Assert.Equal(3, frm.nSoffOptionOut)
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT rd_nomprop, rd_valprop FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSCRSOFF' ORDER BY rd_nomprop")
         Assert.Contains(dtt.Rows.Cast(Of DataRow), Function(r) r!rd_nomprop.ToString = "CodiceMastroCliente" AndAlso r!rd_valprop.ToString = "9228")
         Assert.Contains(dtt.Rows.Cast(Of DataRow), Function(r) r!rd_nomprop.ToString = "MagazzinoOrdineNuovo" AndAlso r!rd_valprop.ToString = "9228")

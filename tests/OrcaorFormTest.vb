@@ -28,6 +28,8 @@ Public Class OrcaorFormTest
   End Function
 
   Private Sub Imposta(ByVal frm As Object, ByVal bOrdfor As Boolean, ByVal strDatord As String, ByVal nDa As Integer, ByVal nA As Integer)
+    frm.ckPreven.Checked = False ' the window ticks every type: only the orders are named
+    frm.ckImpcli.Checked = False
     frm.ckOrdfor.Checked = bOrdfor
     frm.edDatord.Text = strDatord
     frm.ckSerie.Checked = True

@@ -79,6 +79,7 @@ Public Class RcsmFormTest
     frm.ckConsideraV.Checked = True
     frm.ckNonmov.Checked = False
     frm.ckTrend.Checked = False
+    frm.ckEscludifestivi.Checked = False
     frm.ckElaborazioneManuale.Checked = bManuale
     ' What the article selection (cmdSeleziona's conditional zoom) gives back.
     frm.oCleRcsm.strWhereFiar = "ar_codart LIKE 'ZZRCSM%'"

@@ -4,7 +4,7 @@ Imports Xunit
 ''' 141: the sales documents window FRMVEBOLL (BNVEBOLL) on CLEVEBOLL/CLDVEBOLL (500 CLEMGDOCU).
 ''' Its modules (sales, 36/4096) are not in the licence, so it is opened behind the purchase check
 ''' as RunChild does next (ApriDietroLicenza), on its home panel (type, year, series): a new DDT saved,
-''' the list of documents and its checked date range.
+''' opened again and deleted, the list of documents and its checked date range.
 ''' </summary>
 Public Class VebollFormTest
   Private Const Serie As String = "W"
@@ -52,8 +52,8 @@ Public Class VebollFormTest
   End Sub
 
   ''' <summary>The window opened behind the purchase check, on the home panel for DDTs of year Anno, series Serie.</summary>
-  Private Function Apri(ByRef host As Form) As Object
-    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+  Private Function Apri(ByRef host As Form, Optional ByVal frmNuova As Form = Nothing) As Object
+    Dim frm As Object = ApriDietroLicenza(If(frmNuova, New FRMVEBOLL), host)
     frm.cbTipoDoc.SelectedValue = "B"
     frm.edAnnoDoc.Text = Anno.ToString
     frm.edSerieDoc.Text = Serie
@@ -111,10 +111,25 @@ Public Class VebollFormTest
 
   ''' <summary>
   ''' New (the number from the numerator), the head and two rows set as the window binds them to the
-  ''' entity, Save: the DDT is in testmag with its total (reopening and deleting: VebollTest).
+  ''' entity, Save: the DDT is in testmag with its total. Its number typed on the home panel and Open:
+  ''' head and rows are back in the entity; Delete (confirmed): testmag and movmag hold nothing of it.
   ''' </summary>
   <Fact>
-  Public Sub Nuovo_DdtDiDueRighe_Salvato()
+  Public Sub Nuovo_DdtDiDueRighe_SalvatoRiapertoCancellato()
+    SalvaRiapriCancella(Function() New FRMVEBOLL, False)
+  End Sub
+
+  ''' <summary>
+  ''' The other versions of the window, FRMVEBOLL_T and FRMVEBOLL_F (no menu row; /X:class opens them):
+  ''' a DDT saved in one, opened by its number in a new one and deleted there.
+  ''' </summary>
+  <Fact>
+  Public Sub AltreVersioni_DdtSalvatoRiapertoCancellato()
+    SalvaRiapriCancella(Function() New FRMVEBOLL_T, True)
+    SalvaRiapriCancella(Function() New FRMVEBOLL_F, True)
+  End Sub
+
+  Private Sub SalvaRiapriCancella(ByVal fNuova As Func(Of Form), ByVal bNuovaFinestra As Boolean)
     Prepara()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
@@ -122,7 +137,7 @@ Public Class VebollFormTest
       Try
         ' The side panel of the customer and article (FRM__WING, in no part) is turned off, as the option NoWing does.
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-        frm = Apri(host)
+        frm = Apri(host, fNuova())
         frm.tlbNuovo.PerformClick()
         Dim oCle As CLEVEBOLL = frm.oCleBoll
         Assert.Equal(1, oCle.dttET.Rows.Count)
@@ -146,6 +161,20 @@ Public Class VebollFormTest
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
+        If bNuovaFinestra Then
+          ChiudiForm(frm, host)
+          frm = Nothing
+          frm = Apri(host, fNuova())
+        End If
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        oCle = frm.oCleBoll
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_conto))
+        Assert.Equal(2, oCle.dttEC.Rows.Count)
+        Assert.Equal("VEB570B", CLN__STD.NTSCStr(oCle.dttEC.Rows(1)!ec_codart))
+        frm.tlbCancella.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT mm_numdoc FROM movmag" & strChiave.Replace("tm_", "mm_"), CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -25,7 +25,7 @@ Partial Public Class FRMCSGRA1
   ''' such a field moves those handlers from the old instance to the new one, so replacing a control
   ''' at run time keeps its handlers.
   ''' </summary>
-  Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+  Public WithEvents NtsBarManager1 As SytaVan.NTSBarManager
   Public WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
   Public WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
   Public WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl

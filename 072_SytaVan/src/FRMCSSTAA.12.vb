@@ -80,7 +80,7 @@ Partial Public Class FRMCSSTAA
             ' Text with no quote, including an empty string, comes back unchanged.
             Dim pos As Integer = InStr(1, strIn, "'")
             Do While pos > 0
-                strIn = Left(strIn, pos - 1) & StrApice & Mid(strIn, pos + 1)
+                strIn = Microsoft.VisualBasic.Left(strIn, pos - 1) & StrApice & Mid(strIn, pos + 1)
                 ' The inserted text is 11 characters long and holds three quotes of its own, so
                 ' the search resumes just past it. A smaller step would find those quotes again
                 ' and never end. For example, O'Neil becomes O' + "'" + 'Neil.

@@ -5,7 +5,7 @@ Partial Class FRMCSSTAA
     Public Overridable Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FRMCSSTAA))
-        Me.SolnonexBarManager1 = New SytaVan.NTSBarManager
+        Me.NtsBarManager1 = New SytaVan.NTSBarManager
         Me.tlbMain = New SytaVan.NTSBar
         Me.tlbZoom = New SytaVan.NTSBarButtonItem
         Me.tlbStrumenti = New SytaVan.NTSBarSubItem
@@ -21,7 +21,7 @@ Partial Class FRMCSSTAA
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl
         Me.lbStatus = New SytaVan.NTSLabel
         Me.tsStaa = New SytaVan.NTSTabControl
-        Me.SolnonexTabPage8 = New SytaVan.NTSTabPage
+        Me.NtsTabPage8 = New SytaVan.NTSTabPage
         Me.pnPag7 = New SytaVan.NTSPanel
         Me.fmTipoContratto2 = New SytaVan.NTSGroupBox
         Me.ckNnc_Assnol1 = New SytaVan.NTSCheckBox
@@ -112,7 +112,7 @@ Partial Class FRMCSSTAA
         Me.edNnc_Numcontrfin = New SytaVan.NTSTextBoxNum
         Me.lbNnc_Numcontrini = New SytaVan.NTSLabel
         Me.edNnc_Numcontrini = New SytaVan.NTSTextBoxNum
-        Me.SolnonexTabPage1 = New SytaVan.NTSTabPage
+        Me.NtsTabPage1 = New SytaVan.NTSTabPage
         Me.pnPag1 = New SytaVan.NTSPanel
         Me.cmdReset1 = New SytaVan.NTSButton
         Me.ckCoddest = New SytaVan.NTSCheckBox
@@ -144,7 +144,7 @@ Partial Class FRMCSSTAA
         Me.opTipoStampa2 = New SytaVan.NTSRadioButton
         Me.opTipoStampa1 = New SytaVan.NTSRadioButton
         Me.opTipoStampa0 = New SytaVan.NTSRadioButton
-        Me.SolnonexTabPage3 = New SytaVan.NTSTabPage
+        Me.NtsTabPage3 = New SytaVan.NTSTabPage
         Me.pnPag2 = New SytaVan.NTSPanel
         Me.edOp_Numcontrp = New SytaVan.NTSTextBoxNum
         Me.cmdReset2 = New SytaVan.NTSButton
@@ -221,7 +221,7 @@ Partial Class FRMCSSTAA
         Me.edOp_Oggetto = New SytaVan.NTSTextBoxStr
         Me.edOp_Matric1 = New SytaVan.NTSTextBoxStr
         Me.edOp_Codart = New SytaVan.NTSTextBoxStr
-        Me.SolnonexTabPage4 = New SytaVan.NTSTabPage
+        Me.NtsTabPage4 = New SytaVan.NTSTabPage
         Me.pnPag3 = New SytaVan.NTSPanel
         Me.cmdReset3 = New SytaVan.NTSButton
         Me.fmOfferta = New SytaVan.NTSGroupBox
@@ -252,7 +252,7 @@ Partial Class FRMCSSTAA
         Me.ckRi_Tipoadde0 = New SytaVan.NTSCheckBox
         Me.lbXx_codmaga = New SytaVan.NTSLabel
         Me.edRi_Codmaga = New SytaVan.NTSTextBoxNum
-        Me.SolnonexTabPage5 = New SytaVan.NTSTabPage
+        Me.NtsTabPage5 = New SytaVan.NTSTabPage
         Me.pnPag4 = New SytaVan.NTSPanel
         Me.edAp_Commeca = New SytaVan.NTSTextBoxNum
         Me.cmdReset4 = New SytaVan.NTSButton
@@ -283,7 +283,7 @@ Partial Class FRMCSSTAA
         Me.lbAp_Commeca = New SytaVan.NTSLabel
         Me.lbAp_Oggetto = New SytaVan.NTSLabel
         Me.lbAp_Codtaco = New SytaVan.NTSLabel
-        Me.SolnonexTabPage6 = New SytaVan.NTSTabPage
+        Me.NtsTabPage6 = New SytaVan.NTSTabPage
         Me.pnPag5 = New SytaVan.NTSPanel
         Me.cmdReset5 = New SytaVan.NTSButton
         Me.fmFatturatoAc = New SytaVan.NTSGroupBox
@@ -320,7 +320,7 @@ Partial Class FRMCSSTAA
         Me.edAc_Codattp = New SytaVan.NTSTextBoxNum
         Me.lbXx_Codattp = New SytaVan.NTSLabel
         Me.lbAc_Codattp = New SytaVan.NTSLabel
-        Me.SolnonexTabPage7 = New SytaVan.NTSTabPage
+        Me.NtsTabPage7 = New SytaVan.NTSTabPage
         Me.pnPag6 = New SytaVan.NTSPanel
         Me.fmSelezionaPadre = New SytaVan.NTSGroupBox
         Me.lbRl_Matricp = New SytaVan.NTSLabel
@@ -383,7 +383,7 @@ Partial Class FRMCSSTAA
         Me.cmdRl_Estensioni = New SytaVan.NTSButton
         Me.cmdRl_Selcodart = New SytaVan.NTSButton
         Me.cmdReset6 = New SytaVan.NTSButton
-        Me.SolnonexTabPage2 = New SytaVan.NTSTabPage
+        Me.NtsTabPage2 = New SytaVan.NTSTabPage
         Me.pnFiltri2 = New SytaVan.NTSPanel
         Me.cmdLock = New SytaVan.NTSButton
         Me.grFiltri1 = New SytaVan.NTSGrid
@@ -402,10 +402,10 @@ Partial Class FRMCSSTAA
         Me.lbConfermata = New SytaVan.NTSLabel
         Me.cbAp_confermato = New SytaVan.NTSComboBox
         CType(Me.dttSmartArt, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.SolnonexBarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NtsBarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.tsStaa, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tsStaa.SuspendLayout()
-        Me.SolnonexTabPage8.SuspendLayout()
+        Me.NtsTabPage8.SuspendLayout()
         CType(Me.pnPag7, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag7.SuspendLayout()
         CType(Me.fmTipoContratto2, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -485,7 +485,7 @@ Partial Class FRMCSSTAA
         CType(Me.edNnc_Codnntc.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edNnc_Numcontrfin.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edNnc_Numcontrini.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage1.SuspendLayout()
+        Me.NtsTabPage1.SuspendLayout()
         CType(Me.pnPag1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag1.SuspendLayout()
         CType(Me.ckCoddest.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -510,7 +510,7 @@ Partial Class FRMCSSTAA
         CType(Me.opTipoStampa2.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.opTipoStampa1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.opTipoStampa0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage3.SuspendLayout()
+        Me.NtsTabPage3.SuspendLayout()
         CType(Me.pnPag2, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag2.SuspendLayout()
         CType(Me.edOp_Numcontrp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -575,7 +575,7 @@ Partial Class FRMCSSTAA
         CType(Me.edOp_Oggetto.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edOp_Matric1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edOp_Codart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage4.SuspendLayout()
+        Me.NtsTabPage4.SuspendLayout()
         CType(Me.pnPag3, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag3.SuspendLayout()
         CType(Me.fmOfferta, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -607,7 +607,7 @@ Partial Class FRMCSSTAA
         CType(Me.ckRi_Tipoadde1.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ckRi_Tipoadde0.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edRi_Codmaga.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage5.SuspendLayout()
+        Me.NtsTabPage5.SuspendLayout()
         CType(Me.pnPag4, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag4.SuspendLayout()
         CType(Me.edAp_Commeca.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -626,7 +626,7 @@ Partial Class FRMCSSTAA
         CType(Me.edAp_Codcena.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edAp_Codtchi.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edAp_Idprepag.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage6.SuspendLayout()
+        Me.NtsTabPage6.SuspendLayout()
         CType(Me.pnPag5, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag5.SuspendLayout()
         CType(Me.fmFatturatoAc, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -650,7 +650,7 @@ Partial Class FRMCSSTAA
         CType(Me.edAc_Codtchi.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edAc_Idprepag.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.edAc_Codattp.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage7.SuspendLayout()
+        Me.NtsTabPage7.SuspendLayout()
         CType(Me.pnPag6, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnPag6.SuspendLayout()
         CType(Me.fmSelezionaPadre, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -700,7 +700,7 @@ Partial Class FRMCSSTAA
         CType(Me.edRl_Codart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ckRl_Estensioni.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ckRl_SelCodart.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.SolnonexTabPage2.SuspendLayout()
+        Me.NtsTabPage2.SuspendLayout()
         CType(Me.pnFiltri2, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnFiltri2.SuspendLayout()
         CType(Me.grFiltri1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -727,17 +727,17 @@ Partial Class FRMCSSTAA
         Me.frmAuto.Appearance.Options.UseBackColor = True
         Me.frmAuto.Appearance.Options.UseImage = True
         '
-        'SolnonexBarManager1
+        'NtsBarManager1
         '
-        Me.SolnonexBarManager1.AllowCustomization = False
-        Me.SolnonexBarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.tlbMain})
-        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlTop)
-        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlBottom)
-        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlLeft)
-        Me.SolnonexBarManager1.DockControls.Add(Me.barDockControlRight)
-        Me.SolnonexBarManager1.Form = Me
-        Me.SolnonexBarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.tlbStampa, Me.tlbStampaVideo, Me.tlbGuida, Me.tlbEsci, Me.tlbZoom, Me.tlbStrumenti, Me.tlbImpostaStampante, Me.tlbStampaGriglia})
-        Me.SolnonexBarManager1.MaxItemId = 21
+        Me.NtsBarManager1.AllowCustomization = False
+        Me.NtsBarManager1.Bars.AddRange(New DevExpress.XtraBars.Bar() {Me.tlbMain})
+        Me.NtsBarManager1.DockControls.Add(Me.barDockControlTop)
+        Me.NtsBarManager1.DockControls.Add(Me.barDockControlBottom)
+        Me.NtsBarManager1.DockControls.Add(Me.barDockControlLeft)
+        Me.NtsBarManager1.DockControls.Add(Me.barDockControlRight)
+        Me.NtsBarManager1.Form = Me
+        Me.NtsBarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.tlbStampa, Me.tlbStampaVideo, Me.tlbGuida, Me.tlbEsci, Me.tlbZoom, Me.tlbStrumenti, Me.tlbImpostaStampante, Me.tlbStampaGriglia})
+        Me.NtsBarManager1.MaxItemId = 21
         '
         'tlbMain
         '

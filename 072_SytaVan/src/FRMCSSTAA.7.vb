@@ -17,7 +17,6 @@ Partial Public Class FRMCSSTAA
 
 #Region "Dichiarazioni"
 
-    Public WithEvents SolnonexTabPage2 As SytaVan.NTSTabPage
 
     Public Overridable Sub CaricaCombo()
 
@@ -247,7 +246,7 @@ Partial Public Class FRMCSSTAA
             Me.ckRinnovi_CheckedChanged(Me, Nothing)
             Call ComponiDatatable(dttDefault, Me)
 
-            SolnonexTabPage2.Visible = False
+            NtsTabPage2.Visible = False
 
             ' The same strParam is also tried as "APRI;CONTRATTI;<account>". Anything without
             ' exactly three ";" parts is ignored here.

@@ -96,20 +96,20 @@ Partial Public Class FRMCSSTAA
         Me.tsStaa.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tsStaa.Location = New System.Drawing.Point(0, 112)
         Me.tsStaa.Name = "tsStaa"
-        Me.tsStaa.SelectedTabPage = Me.SolnonexTabPage5
+        Me.tsStaa.SelectedTabPage = Me.NtsTabPage5
         Me.tsStaa.Size = New System.Drawing.Size(773, 486)
         Me.tsStaa.TabIndex = 89
-        Me.tsStaa.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.SolnonexTabPage1, Me.SolnonexTabPage3, Me.SolnonexTabPage4, Me.SolnonexTabPage5, Me.SolnonexTabPage6, Me.SolnonexTabPage7, Me.SolnonexTabPage8, Me.SolnonexTabPage2})
+        Me.tsStaa.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.NtsTabPage1, Me.NtsTabPage3, Me.NtsTabPage4, Me.NtsTabPage5, Me.NtsTabPage6, Me.NtsTabPage7, Me.NtsTabPage8, Me.NtsTabPage2})
         Me.tsStaa.Text = "SolnonexTabControl1"
         '
-        'SolnonexTabPage8
+        'NtsTabPage8
         '
-        Me.SolnonexTabPage8.AllowDrop = True
-        Me.SolnonexTabPage8.Controls.Add(Me.pnPag7)
-        Me.SolnonexTabPage8.Enable = True
-        Me.SolnonexTabPage8.Name = "SolnonexTabPage8"
-        Me.SolnonexTabPage8.Size = New System.Drawing.Size(764, 456)
-        Me.SolnonexTabPage8.Text = "&7 - Contratti"
+        Me.NtsTabPage8.AllowDrop = True
+        Me.NtsTabPage8.Controls.Add(Me.pnPag7)
+        Me.NtsTabPage8.Enable = True
+        Me.NtsTabPage8.Name = "NtsTabPage8"
+        Me.NtsTabPage8.Size = New System.Drawing.Size(764, 456)
+        Me.NtsTabPage8.Text = "&7 - Contratti"
         '
         'pnPag7
         '

@@ -103,7 +103,7 @@ Partial Public Class FRMORGSOR
         Try
             ' Pending changes are saved first; if saving fails, no new order is started.
             If Not Salva(-1, False) Then Exit Sub
-            SetStato(FRMMode.EDIT_, False)
+            SetStato(0, False)
 
             edSerieDoc.Text = edSerieDoc.Text.ToUpper()
             ValidaLastControl()
@@ -165,7 +165,7 @@ Partial Public Class FRMORGSOR
 
             NumeroPost()
 
-            SetStato(FRMMode.EDIT, False)
+            SetStato(1, False)
 
             tlbNuovoOrdineDaPrec.Enabled = False
             tlbCancella.Enabled = False
@@ -191,7 +191,7 @@ Partial Public Class FRMORGSOR
         Dim strSerieOm As String = ""
         Try
             If Not Salva(-1, False) Then Exit Sub
-            SetStato(FRMMode.EDIT_, False)
+            SetStato(0, False)
 
             edSerieDoc.Text = edSerieDoc.Text.ToUpper()
 
@@ -264,7 +264,7 @@ Partial Public Class FRMORGSOR
             End If
 
             SetUnboundFiled(0)
-            SetStato(FRMMode.EDIT, False)
+            SetStato(1, False)
 
             ' Gestione abilitazione CRM
             If oCleGsor.bModuloCRM And oCleGsor.bIsCRMUser And Not oCleGsor.bAccmod Then

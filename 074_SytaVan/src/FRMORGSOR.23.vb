@@ -508,7 +508,7 @@ Partial Public Class FRMORGSOR
                 tsGsor.SelectedTabPageIndex = 0
                 GctlSetVisEnab(tlbSalva, False)
                 oCleGsor.bDocNonModificabile = False
-                SetStato(EReadWrite.Write, False)
+                SetStato(1, False)
 
                 ' attivo un mess x informare dell'avvenuta duplicazione
                 oApp.MsgBoxInfo(oApp.Tr(Me, 128602591253906250, _

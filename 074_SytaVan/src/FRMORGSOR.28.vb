@@ -45,7 +45,7 @@ Partial Public Class FRMORGSOR
       ' Runs after the dialog closes with whatever the dialog fields hold. The validity date is
       ' passed as a short date string.
       oCleGsor.CaricaCorpoDaDB(frmSearch.edCodart.Text, NTSCInt(frmSearch.edFase.Text), NTSCStr(frmSearch.cbUnmis.SelectedValue), _
-                               NTSCDec(frmSearch.edColli.Text), NTSCDate(frmSearch.edDatavalDB.Text).ToShortDateString)
+                               NTSCDec(frmSearch.edColli.Text), NTSCDate(frmSearch.edDatavalDB.Text).ToShortDateString, "")
       grvRighe.NTSNuovo("")
     Catch ex As Exception
       Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)

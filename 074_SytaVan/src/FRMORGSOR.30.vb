@@ -233,7 +233,7 @@ Partial Public Class FRMORGSOR
 
             ' A file name starting with '?' means ask the user. The text after the '?' is the
             ' suggested name, so "?righe.txt" suggests "righe.txt".
-            If Left(NameDir, 1) = "?" Then
+            If Strings.Left(NameDir, 1) = "?" Then
                 'dialog per prenderlo dall'utente
                 Dim UserDialog As New NTSOpenFileDialog
                 UserDialog.Multiselect = False
@@ -243,7 +243,7 @@ Partial Public Class FRMORGSOR
                 UserDialog.Filter = _
                         "File di testo (*.txt)|*.txt|" & _
                         "Tutti i file (*.*)|*.*"
-                UserDialog.InitialDirectory = Me.strNomeFile
+                UserDialog.InitialDirectory = SubDir
                 UserDialog.FileName = Mid(NameDir, 2)
 
                 UserDialog.oMenu = oMenu
@@ -299,7 +299,7 @@ Partial Public Class FRMORGSOR
             End If
             oCleGsor.SeparatePathAndFileName(strCFGggll(3), SubDir, NameDir)
 
-            If Left(NameDir, 1) = "?" Then
+            If Strings.Left(NameDir, 1) = "?" Then
                 'dialog per prenderlo dall'utente
                 Dim UserDialog As New NTSSaveFileDialog
                 UserDialog.ShowHelp = False

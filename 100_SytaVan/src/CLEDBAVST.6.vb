@@ -319,6 +319,7 @@ Partial Public Class CLEDBAVST
             Dim strRec As String
             Dim strNomeFile As String
             Dim lCont As Integer
+            Dim lw1 As StreamWriter
 
             Dim strDescart1 As String
 

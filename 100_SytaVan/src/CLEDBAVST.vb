@@ -9,7 +9,7 @@ Imports SytaVan.CLD__BASE
 Imports SytaVan.CLDDBAVST
 
 Imports SytaVan.NTSCondCommerciali
-Imports SytaVan.INT__SCRIPT
+'Imports SytaVan.INT__SCRIPT (an interface: nothing to import)
 Imports SytaVan.CLEVEBOLL
 Imports SytaVan.CLEMGDOCU
 

@@ -112,7 +112,7 @@ Partial Public Class FRMVEBOLL_F
 
 
             ' On failure the form fields keep their old values.
-            If Not oCleBoll.CambiaNumdoc(dsBoll, sNewTipodoc, nNewNum, sNewSerie, nNewAye, True) Then Exit Sub
+            If Not oCleBoll.CambiaNumdoc(dsBoll, sNewTipodoc, nNewNum, sNewSerie, nNewAye, True, String.Empty) Then Exit Sub
 
 
             ' GctlSetRoules reapplies the control rules for the new type.

@@ -55,7 +55,7 @@ Partial Public Class FRMVEBOLL_F
 
 			' A leading "?" means the user picks the file. For example, "?righe.txt" opens the
 			' dialog in strDirExec proposing "righe.txt".
-			If Left(strFileExec, 1) = "?" Then
+			If Strings.Left(strFileExec, 1) = "?" Then
 				'Eseguire window di selezione
 				ofdSearch = New NTSOpenFileDialog
 				ofdSearch.Multiselect = False

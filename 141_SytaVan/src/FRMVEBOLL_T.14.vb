@@ -177,7 +177,7 @@ Partial Public Class FRMVEBOLL_T
         CType(Me.grvPromo, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.pnPromoPulsanti, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnPromoPulsanti.ResumeLayout(False)
-        CType(Me.NtsBarManager1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.SolnonexBarManager1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
     End Sub
 

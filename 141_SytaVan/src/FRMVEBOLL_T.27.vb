@@ -390,7 +390,7 @@ Partial Public Class FRMVEBOLL_T
 
             ' Renumbering runs before any header field changes. If it fails, the header still
             ' shows the old type, year, series and number.
-            If Not oCleBoll.CambiaNumdoc(dsBoll, strTipo, nNumero, strSerie, nAnno, True) Then
+            If Not oCleBoll.CambiaNumdoc(dsBoll, strTipo, nNumero, strSerie, nAnno, True, String.Empty) Then
                 Exit Sub
             End If
 

@@ -30,7 +30,7 @@ Partial Public Class FRMVEBOLL_T
             oCleBoll.SeparatePathAndFileName(oCleBoll.strTermFileName, strFolderPer, strFileNamePer)
             ' A leading "?" means the user picks the file. The rest of the name is only the
             ' dialog's suggestion. Only a non-empty choice replaces strTermFileName.
-            If Left(strFileNamePer, 1) = "?" Then
+            If Strings.Left(strFileNamePer, 1) = "?" Then
                 Dim dlgOpenFile As New NTSOpenFileDialog
                 '
                 dlgOpenFile.Multiselect = False

@@ -262,7 +262,7 @@ Partial Public Class FRMVEBOLL_T
                                                  CLN__STD.NTSCInt(frm.edFase.Text), _
                                                  CLN__STD.NTSCStr(frm.cbUnmis.SelectedValue), _
                                                  CLN__STD.NTSCDec(frm.edColli.Text), _
-                                                 CLN__STD.NTSCDate(frm.edDatavalDB.Text).ToShortDateString())
+                                                 CLN__STD.NTSCDate(frm.edDatavalDB.Text).ToShortDateString(), frm.edVersDB.Text)
 
       grvRighe.NTSNuovo("")
 

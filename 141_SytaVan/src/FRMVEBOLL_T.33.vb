@@ -189,7 +189,7 @@ Partial Public Class FRMVEBOLL_T
 
             ' dsParam is the same object handed to the child through ctlPar1, and the rows to
             ' insert are read from its SALDI table.
-            If Not oCleBoll.InserisciDaCtoVisione(dsParam.Tables("SALDI")) Then
+            If Not oCleBoll.InserisciDaCtoVisione(dsParam.Tables("SALDI"), CType(oCLDP.ctlPar2, DataTable)) Then
                 Exit Sub
             End If
 

@@ -279,7 +279,7 @@ Partial Public Class FRMVEBOLL_T
         dlgFileOpen.Title = oApp.Tr(Me, 129249516494700060, "File da acquisire")
         dlgFileOpen.DefaultExt = "TXT"
         dlgFileOpen.Filter = "File di testo (*.txt)|*.txt|Tutti i file (*.*)|*.*"
-        dlgFileOpen.InitialDirectory = strNomeFile
+        dlgFileOpen.InitialDirectory = strPathK
         dlgFileOpen.FileName = Mid(strFilePathK, 2)
         dlgFileOpen.oMenu = oMenu
         dlgFileOpen.ShowDialog()

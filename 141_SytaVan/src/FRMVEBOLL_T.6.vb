@@ -51,7 +51,7 @@ Partial Public Class FRMVEBOLL_T
         CType(Me.grvPromo, System.ComponentModel.ISupportInitialize).BeginInit
         CType(Me.pnPromoPulsanti, System.ComponentModel.ISupportInitialize).BeginInit
         Me.pnPromoPulsanti.SuspendLayout
-        CType(Me.NtsBarManager1, System.ComponentModel.ISupportInitialize).BeginInit
+        CType(Me.SolnonexBarManager1, System.ComponentModel.ISupportInitialize).BeginInit
         Me.SuspendLayout
         '
         'frmPopup

@@ -311,7 +311,7 @@ Partial Public Class FRMVEBOLL_T
                                    ' "B", 2024). CambiaNumdoc then applies that number to the
                                    ' dataset.
                                    edNumDoc.Text = oCleBoll.LegNuma(strTipoDocx, edSerieDoc.Text, CLN__STD.NTSCInt(edAnnoDoc.Text)).ToString()
-                                   oCleBoll.CambiaNumdoc(dsBoll, cbTipoDoc.SelectedValue, CLN__STD.NTSCInt(edNumDoc.Text), edSerieDoc.Text, 0, False)
+                                   oCleBoll.CambiaNumdoc(dsBoll, cbTipoDoc.SelectedValue, CLN__STD.NTSCInt(edNumDoc.Text), edSerieDoc.Text, 0, False, String.Empty)
                               End If
                          End If
 
@@ -432,7 +432,7 @@ Partial Public Class FRMVEBOLL_T
 
                          cbEt_intrarettif_SelectedValueChanged(cbEt_intrarettif, Nothing)
 
-                         If Not oCleBoll.bNew And oCleBoll.bBloccaAgente1() Then
+                         If Not oCleBoll.bNew And oCleBoll.bBloccaAgente1 Then
                               edEt_codagen.Enabled = False
                          End If
 

@@ -41,6 +41,20 @@ Partial Public Class FRMCPALLI : Inherits FRM__CHIL
         AddHandler oCleAlli.RemoteEvent, AddressOf Me.GestisciEventiEntity
     End Sub
 
+    ' The window's Load (added by New): the caselle that Allinea put in dsAlli2, to choose from.
+    Public Overridable Sub FRMCPALLI_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            InitControls()
+            lbTesto.Text = oCleAlli.strAlliTesto
+            dsAlli = oCleAlli.dsAlli2
+            dcAlli.DataSource = dsAlli.Tables("CASELLX")
+            grAlli.DataSource = dcAlli
+            GctlSetRoules()
+        Catch ex As Exception
+            Dim GestErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
     Public Overridable Sub InitControls()
         Me.InitControlsBeginEndInit(Me, False)
         Try

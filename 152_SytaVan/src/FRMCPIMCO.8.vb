@@ -157,7 +157,7 @@ Partial Public Class FRMCPIMCO
             grImco.DataSource = dcImco
             ' The handler ignores its event args, so passing Nothing only sets the summary
             ' column's state for the row focused after the load.
-            grvImco_SOLNONEXFocusedRowChanged(Me, Nothing)
+            grvImco_NTSFocusedRowChanged(Me, Nothing)
 
         Catch excp As Exception
             Dim strRet As String = GestError(excp, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -295,7 +295,7 @@ Partial Public Class FRMCPIMCO
         End Try
     End Sub
 
-    Public Overridable Sub grvImco_SOLNONEXFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvImco.NTSFocusedRowChanged
+    Public Overridable Sub grvImco_NTSFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvImco.NTSFocusedRowChanged
         Try
             ' Only a row with ca_casid 0 and ca_livello other than "5" goes through
             ' GctlSetVisEnab. Every other row gets the summary column disabled directly.

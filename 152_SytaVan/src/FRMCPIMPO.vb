@@ -40,7 +40,7 @@ Public Class FRMCPIMPO
         Me.oCleImpo = oCleImpo
         bRemoting = Menu.Remoting("BNCPIMPO", strRemoteServer, strRemotePort)
         AddHandler oCleImpo.RemoteEvent, AddressOf GestisciEventiEntity
-        If Not oCleImpo.Init(oApp, oScript, oMenu.oCleComm, , bRemoting, strRemoteServer, strRemotePort) Then
+        If Not oCleImpo.Init(oApp, oScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then
             Return False
         End If
         Return True

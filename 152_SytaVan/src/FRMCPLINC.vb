@@ -42,6 +42,20 @@ Partial Public Class FRMCPLINC
     End Sub
 
 #Region "Eventi form"
+    ' The window's Load (added by the designer): the descriptions by language of the casella.
+    Public Overridable Sub FRMCPLINC_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            InitControls()
+            lbCasella.Text = oApp.Tr(Me, 130990768898700751, "Casella:") & "   " & oCleLinc.strLincCodcas & "   " & oCleLinc.strLincDescas
+            If Not oCleLinc.LincApri(dsLinc) Then Me.Close() : Exit Sub
+            dcLinc.DataSource = dsLinc.Tables("CASELING")
+            grLinc.DataSource = dcLinc
+            GctlSetRoules()
+        Catch ex As Exception
+            Dim nomeFunzione As String = GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
     Public Overridable Sub InitControls()
         Me.InitControlsBeginEndInit(Me, False)
         Try

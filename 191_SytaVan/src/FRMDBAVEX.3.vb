@@ -240,7 +240,7 @@ Partial Public Class FRMDBAVEX
 			ApplicaSospensioni()
 
 			' Only an administrative operator can see and edit the start time.
-			If oCleAvex.nRuoloOperatore <> CLE__AVEX.TYPE_OPERATORE.AMMINISTRATIVO Then
+			If oCleAvex.nRuoloOperatore <> CLEDBAVEX.TYPE_OPERATORE.AMMINISTRATIVO Then
 				GctlSetVisEnab(lce_start, False)
 			End If
 

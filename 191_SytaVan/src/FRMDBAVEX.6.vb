@@ -53,7 +53,7 @@ Partial Public Class FRMDBAVEX
       ' or trailing separator gives no empty entry.
       oCleAvex.strLavorazioni = Trim(UCase(oCleAvex.strLavorazioni))
       oCleAvex.strLavorazioni = Replace(oCleAvex.strLavorazioni, ";;", ";")
-      If Right(oCleAvex.strLavorazioni, 1) = ";" Then oCleAvex.strLavorazioni = Left(oCleAvex.strLavorazioni, Len(oCleAvex.strLavorazioni) - 1)
+      If Strings.Right(oCleAvex.strLavorazioni, 1) = ";" Then oCleAvex.strLavorazioni = Strings.Left(oCleAvex.strLavorazioni, Len(oCleAvex.strLavorazioni) - 1)
       Dim ab As String() = Split(Trim(oCleAvex.strLavorazioni), ";")
       ' Every pair is compared. Entries are already upper-case, so barcodes that differ only in
       ' case count as duplicates.

@@ -252,10 +252,10 @@ Partial Public Class FRMDBTTA1
             oCleAvex.strBarcode = "H" & _
                                   NTSCStr(grvTtat.NTSGetCurrentDataRow("at_anno")) & _
                                   NTSCStr(grvTtat.NTSGetCurrentDataRow("at_serie")) & _
-                                  Right("000000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("at_numord")), 6) & _
-                                  Right("0000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("at_suriga")), 4) & _
-                                  Right("0000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("at_fase")), 4) & _
-                                  Right("0000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("as_codcent")), 4)
+                                  Strings.Right("000000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("at_numord")), 6) & _
+                                  Strings.Right("0000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("at_suriga")), 4) & _
+                                  Strings.Right("0000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("at_fase")), 4) & _
+                                  Strings.Right("0000" & NTSCStr(grvTtat.NTSGetCurrentDataRow("as_codcent")), 4)
             ' The caller reads strBarcode after the form closes.
             Close()
 

@@ -77,7 +77,7 @@ Partial Public Class FRMICSDAT
     Public WithEvents lbModalitaLabel As SytaVan.NTSLabel
     Public WithEvents lbRegimeLabel As SytaVan.NTSLabel
     Public WithEvents xx_stato As SytaVan.NTSGridColumn
-    Public WithEvents SolnonexBarManager1 As SytaVan.NTSBarManager
+    Public WithEvents NtsBarManager1 As SytaVan.NTSBarManager
     Public WithEvents tlbMain As SytaVan.NTSBar
     Public WithEvents tlbNuovo As SytaVan.NTSBarButtonItem
     Public WithEvents tlbRecordSalva As SytaVan.NTSBarButtonItem

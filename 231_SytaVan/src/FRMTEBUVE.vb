@@ -640,14 +640,15 @@ Partial Public Class FRMTEBUVE
             dr = dsBuve.Tables("BUDVEN").Rows(dcBuve.Position)
             oCleBuve.nMese = NTSCInt(dr("bv_mese"))
             oCleBuve.nSettim = NTSCInt(dr("bv_settim"))
+            oCleBuve.nMagaz = NTSCInt(dr("bv_magaz"))
             oCleBuve.nCodage = NTSCInt(dr("bv_codage"))
             oCleBuve.strCodcfam = NTSCStr(dr("bv_codcfam"))
             oCleBuve.lConto = NTSCInt(dr("bv_conto"))
             oCleBuve.nCodgmer = NTSCInt(dr("bv_codgmer"))
             dr = Nothing
 
-            ' Unlike cmdArticoli, this handler leaves nMagaz untouched. The table is restored to
-            ' BUDVEN in Finally, so an error in the dialog still leaves the entity on BUDVEN.
+            ' The table is restored to BUDVEN in Finally, so an error in the dialog still leaves
+            ' the entity on BUDVEN.
             oCleBuve.strTabella = "BUDVENP"
 
             oFrmPagamentiDettaglio = NTSNewFormModal("FRMTEBUVP")

@@ -262,7 +262,7 @@ Partial Public Class FRMCXBUDG
 
         Try
 
-            DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BNVEBOLL", , Moduli, ModuliExt, ModuliSup, _
+            DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BNVEBOLL", "", Moduli, ModuliExt, ModuliSup, _
                                               ModuliSupExt, ModuliPtn, ModuliPtnExt, bDimenFile, bVendita)
             ' An empty company means no company was chosen. The form closes and the caller gets
             ' False.

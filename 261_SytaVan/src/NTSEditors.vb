@@ -573,6 +573,20 @@ Public Class NTSCheckBox
     End Set
   End Property
 
+  ''' <summary>A designer's True / False ticks or clears the box whatever values it keeps ("S" / "N").</summary>
+  Public Overrides Property EditValue As Object
+    Get
+      Return MyBase.EditValue
+    End Get
+    Set(ByVal value As Object)
+      If TypeOf value Is Boolean AndAlso Not TypeOf Properties.ValueChecked Is Boolean Then
+        Checked = CBool(value)
+      Else
+        MyBase.EditValue = value
+      End If
+    End Set
+  End Property
+
   Public Overridable Sub NTSSetParam(ByVal Menu As CLE__MENU, ByVal strCapt As String, ByVal oCheck As Object, ByVal oUnCheck As Object)
     oMenu = Menu
     NTSZOOM.Init(Menu)

@@ -20,15 +20,6 @@ Public Enum NTSTipoSave As Integer
   nts_Ripristina = 7
 End Enum
 
-''' <summary>A grid column's kind of data, as the NTSSetParam... calls give it.</summary>
-Public Enum NTSTipoColonna As Integer
-  nts_Str = 0
-  nts_Num = 1
-  nts_Data = 2
-  nts_Chk = 3
-  nts_Cmb = 4
-End Enum
-
 Public Class NTSRepositoryItemButtonEdit
   Inherits RepositoryItemButtonEdit
 End Class
@@ -96,7 +87,8 @@ Public Class NTSGridColumn
   Private bEnabled As Boolean = True
 
   Public oMenu As CLE__MENU
-  Public NTSTipoColonna As NTSTipoColonna = NTSTipoColonna.nts_Str
+  ''' <summary>A column's kind of data, as the NTSSetParam... calls give it: "S" text, "N" number, "D" date, "C" check box, "L" list (combo); the forms compare it with these letters.</summary>
+  Public NTSTipoColonna As String = "S"
   Public NTSMaxLength As Integer = 0
   Public NTSFormat As String = ""
   Public NTSMinValue As Decimal = Decimal.MinValue
@@ -144,7 +136,7 @@ Public Class NTSGridColumn
 
   Public Overridable Sub NTSSetParamSTR(ByVal Menu As CLE__MENU, ByVal strCaption As String, Optional ByVal nMaxLen As Integer = 0, Optional ByVal bNullable As Boolean = True, Optional ByVal bMemo As Boolean = False)
     SetBase(Menu, strCaption)
-    NTSTipoColonna = NTSTipoColonna.nts_Str
+    NTSTipoColonna = "S"
     NTSMaxLength = nMaxLen
     NTSNullable = bNullable
     If NTSRepositoryItemText Is Nothing Then NTSRepositoryItemText = New NTSRepositoryItemButtonEdit
@@ -160,7 +152,7 @@ Public Class NTSGridColumn
 
   Public Overridable Sub NTSSetParamNUM(ByVal Menu As CLE__MENU, ByVal strCaption As String, ByVal strFormat As String, Optional ByVal nMaxLen As Integer = 15, Optional ByVal dMin As Decimal = -999999999999D, Optional ByVal dMax As Decimal = 999999999999D)
     SetBase(Menu, strCaption)
-    NTSTipoColonna = NTSTipoColonna.nts_Num
+    NTSTipoColonna = "N"
     NTSFormat = strFormat
     NTSMaxLength = nMaxLen
     NTSMinValue = dMin
@@ -192,7 +184,7 @@ Public Class NTSGridColumn
   ''' <summary>A date column; strTipo "D" is a date, "X" a date with its time; dMin/dMax bound it.</summary>
   Public Overridable Sub NTSSetParamDATA(ByVal Menu As CLE__MENU, ByVal strCaption As String, Optional ByVal bNullable As Boolean = True, Optional ByVal strTipo As String = "D", Optional ByVal dMin As Date = #1/1/1900#, Optional ByVal dMax As Date = #12/31/2099#)
     SetBase(Menu, strCaption)
-    NTSTipoColonna = NTSTipoColonna.nts_Data
+    NTSTipoColonna = "D"
     NTSNullable = bNullable
     NTSMinDate = dMin
     NTSMaxDate = dMax
@@ -221,7 +213,7 @@ Public Class NTSGridColumn
   ''' <summary>A check box column that stores strCheck when ticked, strUnCheck otherwise.</summary>
   Public Overridable Sub NTSSetParamCHK(ByVal Menu As CLE__MENU, ByVal strCaption As String, Optional ByVal oCheck As Object = "S", Optional ByVal oUnCheck As Object = "N")
     SetBase(Menu, strCaption)
-    NTSTipoColonna = NTSTipoColonna.nts_Chk
+    NTSTipoColonna = "C"
     NTSCheckValue = oCheck
     NTSUnCheckValue = oUnCheck
     If NTSRepositoryItemCheck Is Nothing Then NTSRepositoryItemCheck = New NTSRepositoryItemCheckEdit
@@ -233,7 +225,7 @@ Public Class NTSGridColumn
   ''' <summary>A combo column: the list is dttValori, showing strDisplay and storing strValue.</summary>
   Public Overridable Sub NTSSetParamCMB(ByVal Menu As CLE__MENU, ByVal strCaption As String, ByVal dttValori As DataTable, ByVal strDisplay As String, ByVal strValue As String)
     SetBase(Menu, strCaption)
-    NTSTipoColonna = NTSTipoColonna.nts_Cmb
+    NTSTipoColonna = "L"
     If NTSRepositoryComboBox Is Nothing Then NTSRepositoryComboBox = New NTSRepositoryItemComboBox
     NTSRepositoryComboBox.DisplayMember = strDisplay
     NTSRepositoryComboBox.ValueMember = strValue
@@ -283,12 +275,12 @@ Public Class NTSGridColumn
   Public Overridable Function NTSCheckValueOk(ByVal oValue As Object) As String
     Dim strVal As String = If(oValue Is Nothing OrElse TypeOf oValue Is DBNull, "", oValue.ToString)
     Select Case NTSTipoColonna
-      Case NTSTipoColonna.nts_Num
+      Case "N"
         If strVal.Trim = "" Then Return ""
         Dim d As Decimal
         If Not Decimal.TryParse(strVal, d) Then Return "Valore numerico non valido"
         If d < NTSMinValue OrElse d > NTSMaxValue Then Return "Valore fuori dai limiti (" & NTSMinValue.ToString & " - " & NTSMaxValue.ToString & ")"
-      Case NTSTipoColonna.nts_Data
+      Case "D"
         If strVal.Trim = "" Then Return If(NTSNullable, "", "Data obbligatoria")
         Dim dt As Date
         If TypeOf oValue Is Date Then
@@ -297,7 +289,7 @@ Public Class NTSGridColumn
           Return "Data non valida"
         End If
         If dt < NTSMinDate OrElse dt > NTSMaxDate Then Return "Data fuori dai limiti (" & NTSMinDate.ToString("dd/MM/yyyy") & " - " & NTSMaxDate.ToString("dd/MM/yyyy") & ")"
-      Case NTSTipoColonna.nts_Str
+      Case "S"
         If NTSMaxLength > 0 AndAlso strVal.Length > NTSMaxLength Then Return "Testo troppo lungo (massimo " & NTSMaxLength.ToString & " caratteri)"
     End Select
     Return ""
@@ -544,7 +536,7 @@ Partial Public Class NTSGridView
       If Not drv.Row.Table.Columns.Contains(nc.FieldName) Then Continue For
       Dim v As Object = drv(nc.FieldName)
       Dim bVuoto As Boolean = v Is Nothing OrElse TypeOf v Is DBNull OrElse v.ToString.Trim = ""
-      If Not bVuoto AndAlso nc.NTSTipoColonna = NTSTipoColonna.nts_Num AndAlso nc.NTSTabe <> 0 AndAlso IsNumeric(v) AndAlso CDec(v) = 0 Then bVuoto = True
+      If Not bVuoto AndAlso nc.NTSTipoColonna = "N" AndAlso nc.NTSTabe <> 0 AndAlso IsNumeric(v) AndAlso CDec(v) = 0 Then bVuoto = True
       If bVuoto Then Return "Il campo '" & nc.GetCaption & "' è obbligatorio."
       Dim strErr As String = nc.NTSCheckValueOk(v)
       If strErr <> "" Then Return nc.GetCaption & ": " & strErr

@@ -294,10 +294,12 @@ Partial Public Class CLEMGDOCU
                                             ByRef dDispon As Decimal, ByRef dDispNet As Decimal, ByRef dUltCost As Decimal, ByRef dOrdinato As Decimal,
                                             ByRef dImpegnato As Decimal, ByRef dEsistenza As Decimal, ByRef strGescomm As String, Optional ByVal nTipo As Integer = 0,
                                             Optional ByRef dInarr As Decimal = 0, Optional ByRef dFormula1 As Decimal = 0, Optional ByRef dFormula2 As Decimal = 0)
-    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT COALESCE(SUM(CASE WHEN mm_carscar = 'C' THEN mm_quant ELSE -mm_quant END), 0) AS esist FROM movmag WHERE codditt = @p0 AND mm_codart = @p1 AND (@p2 = 0 OR mm_magaz = @p2)", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, nMagaz)
-    dEsistenza = If(dtt.Rows.Count > 0, NTSCDec(dtt.Rows(0)!esist), 0)
-    dDispon = dEsistenza : dDispNet = dEsistenza
-    dOrdinato = 0 : dImpegnato = 0 : dInarr = 0 : dUltCost = 0
+    ' The stock progressives (artpro, rebuilt by the document procedures) of the article in the warehouse (0: all) and phase.
+    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT COALESCE(SUM(ap_esist), 0) AS esist, COALESCE(SUM(ap_ordin), 0) AS ordin, COALESCE(SUM(ap_impeg), 0) AS impeg FROM artpro WHERE codditt = @p0 AND ap_codart = @p1 AND (@p2 = 0 OR ap_magaz = @p2) AND ap_fase = @p3", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, nMagaz, nFase)
+    dEsistenza = NTSCDec(dtt.Rows(0)!esist)
+    dOrdinato = NTSCDec(dtt.Rows(0)!ordin) : dImpegnato = NTSCDec(dtt.Rows(0)!impeg)
+    dDispon = dEsistenza + dOrdinato - dImpegnato : dDispNet = dEsistenza - dImpegnato
+    dInarr = 0 : dUltCost = 0
   End Sub
   Public Overridable Function RicalcolaCondizioniDocumento(ByVal dtr As DataRow) As Boolean
     Return True

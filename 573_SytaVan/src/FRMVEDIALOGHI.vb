@@ -101,6 +101,15 @@ Public Class FRMVERECA
 
   Public edFile As NTSTextBoxStr
   Public edComando As NTSTextBoxStr
+  ''' <summary>The caller's document entity (FRMVEBOLL_F hands it over).</summary>
+  Public oCleBoll As CLEVEBOLL = Nothing
+
+  ''' <summary>True when the window was left without saving the configuration (Cancel or closed).</summary>
+  Public ReadOnly Property bRecaAnnullato As Boolean
+    Get
+      Return Not bOk
+    End Get
+  End Property
 
   Public Sub New()
     MyBase.New()

@@ -68,8 +68,11 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_percomp numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_perenas varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_perrite varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_prioritario varchar(255);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proanno varchar(255);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_pronum varchar(255);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proanno integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_pronum integer;
+-- The proforma's year and number are compared with numbers (CLDVEBOLL.FatturaProformaEvasa).
+ALTER TABLE testmag ALTER COLUMN tm_proanno TYPE integer USING NULLIF(tm_proanno::text, '')::integer;
+ALTER TABLE testmag ALTER COLUMN tm_pronum TYPE integer USING NULLIF(tm_pronum::text, '')::integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proserie varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_protipo varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_protrif varchar(255);

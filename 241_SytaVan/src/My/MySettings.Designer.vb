@@ -43,4 +43,16 @@ Namespace My
             End Get
         End Property
     End Class
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.SytaVan.My.MySettings
+            Get
+                Return Global.SytaVan.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace

@@ -1,0 +1,1453 @@
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraGrid
+Imports DevExpress.XtraGrid.Columns
+Imports DevExpress.XtraGrid.Views.Base
+Imports SytaVan.CLN__STD
+Imports SytaVan.CLNServer__CFGLOTOTTMG
+Imports SytaVan.CLE__CLDP
+Imports SytaVan.CLSUtility
+Imports DevExpress.Data
+Imports DevExpress.Skins
+Imports DevExpress.LookAndFeel
+Imports DevExpress.XtraBars
+Imports DevExpress.XtraGrid.Views.Grid
+Imports System.Math
+Imports System.Reflection
+Imports System.Data.SqlClient
+Imports SytaVan.CLS__LOGIN
+Imports SytaVan.CLS__CPTM
+Imports SytaVan.CLE__APP
+Imports SytaVan.NTSConstants
+Imports SytaVan.CLN_COSTANTI
+Imports SytaVan.CLE__LEGENDA
+Imports SytaVan.CLS__XML
+Imports SytaVan.CLE__USERSTATISTICS
+Imports SytaVan.CLE__PREZZOUNMIS
+
+' The members the pieces of FRMVEBOLL_F call and none of them holds. This window is the version of
+' FRMVEBOLL_T: its state, currency fields and order selection are as the FRMVEBOLL_T pieces have them
+' (SetStato in FRMVEBOLL_T_cancel.vb, SettaCampiValuta in FRMVEBOLL_T.37.vb, SelezionaOrdini in FRMVEBOLL_T.37.vb, RigaConArticoloOk in FRMVEBOLL_T.37.vb); the rest as FRMVEBOLL has them, fitted to this window as in FRMVEBOLL_T.p141.vb
+' (lines on the controls the FRMVEBOLL_F window does not have, and NumeroPost of its ceColl, left out):
+' Salva, RipristinaDocumento, SetUnboundFiled, InizProtocollo, SetBlocchiRetail, CheckRiapriDocSuSalva,
+' Ripristina, RiapriDoc, RiapriFattDopoDDTSalvato.
+Partial Public Class FRMVEBOLL_F
+    Public bInClosing As Boolean = False         'indica se il controllo è in chisura
+    Public lNumRigQualit As Long = 0
+    Dim bChiudiRitornoStato0 As Boolean = False
+    Public bSalvaSilent As Boolean = False               ' Serve in caso di salvataggio automatico da DataCollection (disattiva win messages sulla procedura di salvataggio)
+
+    ''' <summary>
+    ''' Salva il documento sulla base dati.
+    ''' </summary>
+    Public Overridable Function Salva(ByVal nStampa As Integer, bAllowCancel As Boolean) As Boolean
+
+        Dim strAz As String = "U"
+
+        Dim bRiapriDoc As Boolean = CheckRiapriDocSuSalva()
+
+        'Flag indicante che il documento (testata escluida)
+        'è stato modificato, e quindi è possibile che sia necessario 
+        'riaprire la testata con dati aggiornati.
+        Dim bChangedTestata As Boolean = False
+
+        Dim nRet As DialogResult
+
+        Try
+            Me.bCreaCarProd = False
+
+            ' There is nothing to save when the header account field is hidden on a screen that
+            ' has a header, or while a restore is running. Both cases count as success.
+            If (Not Me.edEt_conto.Visible AndAlso Not oCleBoll.bInterfacciaNoIntestazione) OrElse oCleBoll.bInUnload Then
+                Return True
+            End If
+
+            Call ValidaLastControl()
+            Cursor = Cursors.WaitCursor
+
+            If Me.oCleBoll.bSalvaAncheSeNonModificato _
+                    And Not Me.oCleBoll.bNew _
+                    And Me.tlbSalva.Visible _
+                    And Me.tlbSalva.Enabled Then
+
+                ' Forces the change flag so an existing, unchanged document still goes through the
+                ' confirmation and the full save. This happens only when the save button is
+                ' usable, so the forced flag never triggers the "Impossibile salvare" refusal.
+                Me.oCleBoll.SetHasChangesET() = True
+
+            End If
+
+            'I controlli dei qta_out>0 li faccio solo se il record è stato
+            'modificato .... <<<RIGA CORRENTE o TESTATA>>>
+            If oCleBoll.RecordIsChanged Then
+                ' If the out-quantity check fails, nothing is saved. If it passes, bChangedTestata
+                ' later triggers RiapriFattDopoDDTSalvato.
+                If Not GctlControllaOutNotEqual() Then
+                    Return False
+                Else
+                    bChangedTestata = True
+                End If
+            End If
+
+            'Controllo se mettere "no intrastat" se il cliente non e' intracee
+            If (Me.oMenu.ModuliDittaDitt(Me.DittaCorrente) And CLE__APP.ModuliDitta.Modulo_INTRASTAT) <> 0 AndAlso oCleBoll.dttET IsNot Nothing AndAlso oCleBoll.dttET.Rows.Count > 0 Then
+                ' This is only a question. Answering Yes, the default, saves with the intrastat
+                ' movement type left as it is.
+                If oCleBoll.dttET.Rows(0).Item("et_intra").ToString <> "N" AndAlso (NTSCStr(Me.oCleBoll.dttEt_conto.Rows(0).Item("an_tpsogiva")) <> "I" AndAlso NTSCStr(Me.oCleBoll.dttEt_conto.Rows(0).Item("an_tpsogiva")) <> "R") Then
+                    If Me.oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me,
+                    132460166908162222,
+                    "Attenzione, si sta salvando un documento intestato ad un cliente/fornitore non Intracee/RSM ma con 'tipo movimento intrastat' diverso da 'no intrastat'. Proseguire?")) = Windows.Forms.DialogResult.No Then
+                        Return False
+                    End If
+                End If
+            End If
+
+            'Ok, OK a priori posso salvare il tutto ...
+            If oCleBoll.RecordSalva(Me.dcBollRighe.Position, False, Nothing) = False Then
+                Return False
+            End If
+
+            Cursor = Cursors.Default
+            ' strAz must be taken from bNew here, before RiapriDoc sets bNew to False. The later
+            ' "N" checks (production load, last year setting) rely on the value captured now.
+            If oCleBoll.bNew Then strAz = "N"
+
+            If Not Me.oCleBoll Is Nothing AndAlso Not Me.oCleBoll.dttET Is Nothing _
+                 AndAlso Me.oCleBoll.dttET.Rows.Count > 0 Then
+
+                Me.strLastPrezzoInbolla = NTSCStr(Me.oCleBoll.dttET.Rows(0).Item("xx_przbol"))
+
+            Else
+                Me.strLastPrezzoInbolla = IIf(Me.ckXx_przbol.Checked, "S", "N").ToString
+            End If
+
+            'Updato
+            If oCleBoll.RecordIsChanged Then
+
+                If Not Me.tlbSalva.Visible Or Not Me.tlbSalva.Enabled Then
+
+                    'Modifica vietata
+                    Me.oApp.MsgBoxInfo(Me.oApp.Tr(Me,
+                        131701797234589783,
+                        "Impossibile salvare. Annullare le modifiche apportate al documento"))
+                    Return False
+
+                End If
+
+                If Not Me.oCleBoll.dttET Is Nothing And Not Me.oCleBoll.dttEt_conto Is Nothing And Not Me.oCleBoll.dttEC Is Nothing _
+                    AndAlso Me.oCleBoll.dttET.Rows.Count > 0 And Me.oCleBoll.dttEt_conto.Rows.Count > 0 And Me.oCleBoll.dttEC.Rows.Count > 0 Then
+                    ' Warning only; the save continues after the message.
+                    If NTSCStr(Me.oCleBoll.dttEt_conto.Rows(0).Item("an_tipo")) = "C" And "ABN".Contains(NTSCStr(Me.cbTipoDoc.SelectedValue)) Then
+                        If NTSCStr(Me.oCleBoll.dttEt_conto.Rows(0).Item("an_tpsogiva")) = "I" Then
+                            If Me.oCleBoll.RigheOmaggioNonImpon() Then
+                                oApp.MsgBoxErr(oApp.Tr(Me,
+                                    132792768632351011,
+                                    "Attenzione: se il soggetto è Intracee e la cessione è Omaggio\Sconto merce il codice IVA deve essere di tipo Imponibile.
+Si procede comunque."))
+                            End If
+                        End If
+                    End If
+                End If
+
+                ' With bSalvaSilent the question is skipped and treated as Yes. Answering No
+                ' counts as success only while the form is closing, so closing can go on without
+                ' saving; otherwise the caller gets False.
+                If Not Me.bSalvaSilent Then
+                    nRet = Me.NTSChiediSalva(Nothing, True, True, oApp.Tr(Me, 128776118412186000, "Salvo il documento?"))
+
+                    If nRet = Windows.Forms.DialogResult.Cancel Then
+                        Return False
+                    ElseIf nRet = Windows.Forms.DialogResult.No Then
+                        If Me.NTSInFormClosing OrElse Me.bInClosing Then
+                            Return True
+                        Else
+                            Return False
+                        End If
+                    End If
+                Else
+                    nRet = System.Windows.Forms.DialogResult.Yes
+                End If
+
+                If nRet = Windows.Forms.DialogResult.Yes Then
+
+
+                    Cursor = Cursors.WaitCursor
+
+
+                    If Not Me.oCleBoll.RecordSalva(Me.dcBollRighe.Position, False, Nothing) Then
+                        Return False
+                    End If
+
+                    'Update Ec
+                    Me.oCleBoll.dttEC.AcceptChanges()
+
+                    If Not oCleBoll.SalvaDocumento(strAz) Then
+                        ' After a failed save, the number box shows et_numdoc from TESTA again.
+                        Me.edNumDoc.Text = NTSCInt(Me.dsBoll.Tables("TESTA").Rows(0).Item("et_numdoc")).ToString
+                        Return False
+                    End If
+
+                    'Salvo la larghezza delle colonne ....
+                    Call GctlSaveConfigGrid()
+
+                    'Deve essere il list comp a salvare tutto
+                    If Not oCleBoll.SalvaCondizioniFinali(False) Then
+                        ' A False here is returned after SalvaDocumento has already succeeded.
+                        Return False
+                    End If
+
+                    'Qta in vendita schedule...
+                    If Me.nCarProdInVendita <> 0 AndAlso Me.oCleBoll.bDocEmesso AndAlso strAz = "N" AndAlso
+                        NTSCInt(Me.oCleBoll.dttET.Rows(0).Item("et_magaz2")) = 0 _
+                        AndAlso Me.cbTipoDoc.SelectedValue <> "W" _
+                        AndAlso Me.cbTipoDoc.SelectedValue <> ")" Then
+
+                        ' Applies to a newly issued document with no second warehouse and a type
+                        ' other than W or ")". The reopen is dropped and bCreaCarProd is raised;
+                        ' it was reset to False at the start.
+                        bRiapriDoc = False
+                        bCreaCarProd = True
+
+                    End If
+                End If
+
+            Else
+                'NON è stato modificato...
+                'cmq se sono solo uscito non devo, in questo metodo, ricaricare
+                'la tabella CORPO ...
+                If Not bRiapriDoc Then
+                    ' When the document is reopened, RiapriDoc removes the lock itself. So the
+                    ' lock is removed here only when no reopen follows.
+                    oCleBoll.DocumentLockRemove()
+                    'Salvo la larghezza delle colonne ....
+                    Call GctlSaveConfigGrid()
+                End If
+            End If
+
+            'Solo se non è nuovo lo ricarico....
+            If bRiapriDoc Then
+                If Not RiapriDoc() Then
+                    Return False
+                End If
+            End If
+
+            'Funziona per l'annp di default nuovo doc
+            If strAz = "N" Then
+                Me.oMenu.SaveSettingBus("BNVEBOLL", "Recent", ".", "LastDocNewAnno", Me.edAnnoDoc.Text, " ", True, True, False)
+            End If
+
+            'Collaudi
+            If (strAz = "N" OrElse strAz = "U") _
+                    And (Me.oCleBoll.lModuliDittaDitt And CLE__APP.ModuliDitta.Modulo_COLLAUDI) <> 0 Then
+                If Not Me.oCleBoll Is Nothing AndAlso Not Me.oCleBoll.dttEC Is Nothing Then
+                    If Me.oCleBoll.dttEC.Select("ec_flcom = 'S' AND ec_flelab = 'N'").Length > 0 Then
+                        ' Asks only when the rows to test (ec_flcom 'S', ec_flelab 'N') outnumber
+                        ' lNumRigQualit. The default answer is No.
+                        If Me.oCleBoll.dttEC.Select("ec_flcom = 'S' AND ec_flelab = 'N'").Length > Me.lNumRigQualit Then
+                            If Me.oApp.MsgBoxInfoYesNo_DefNo(
+                                        oApp.Tr(Me, 129394953846376954, "Nel documento sono presenti righe da collaudare: aprire la gestione collaudi?")) = Windows.Forms.DialogResult.Yes Then
+
+                                Dim strParameters As String = ""
+                                ' Fields are separated by semicolons. The number is padded on the
+                                ' left to 9 characters, e.g. 123 becomes six spaces followed by
+                                ' 123.
+                                strParameters = "VEBOLLAPRI;" & Me.oCleBoll.dttET.Rows(0).Item("et_tipork").ToString & ";" &
+                                        Me.oCleBoll.dttET.Rows(0).Item("et_anno").ToString & ";" &
+                                        Me.oCleBoll.dttET.Rows(0).Item("et_serie").ToString & ";" &
+                                        NTSCInt(Me.oCleBoll.dttET.Rows(0).Item("et_numdoc")).ToString.PadLeft(9)
+
+                                'Chiede se apre la gestione collaudi ....
+                                Me.oMenu.RunChild("SytaVan", "FRMSQCOLL", "", Me.DittaCorrente, "", "BNSQCOLL", Nothing, strParameters, True, True)
+
+                                ' Returning here skips RiapriFattDopoDDTSalvato below, so deferred
+                                ' invoices are not reopened when the user goes on to the quality
+                                ' testing screen.
+                                Return True
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+
+            'Riapro fatture differite se è stato forzato il salvataggio 'senza visionarlo'
+            If bChangedTestata Then
+                Me.RiapriFattDopoDDTSalvato()
+            End If
+
+            Return True
+
+        Catch ex As Exception
+            ' After GestErr the function returns False, the default value of Boolean.
+            GestErr(ex, Me, "")
+        Finally
+            ' RiapriDoc leaves bInRiapriDopoSalva set when ApriDoc fails or throws. This Finally
+            ' clears it on every exit from Salva.
+            oCleBoll.bInRiapriDopoSalva = False
+            Me.Cursor = Cursors.Default
+        End Try
+    End Function
+
+    Public Overridable Function RipristinaDocumento() As Boolean
+
+        Dim nRet As Windows.Forms.DialogResult
+
+        Try
+            ' A hidden tab means there is nothing to restore, which counts as success.
+            If Not Me.tsBoll.Visible Then Return True
+
+            Call ValidaLastControl()
+
+            ' Ripristina runs even when nothing changed, without asking; only an explicit No keeps
+            ' the edits.
+            If oCleBoll.RecordIsChanged Then
+                'RECORD CAMBIATO
+                nRet = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me,
+                    127791958958281250,
+                    "Ripristinare le modifiche apportate al documento?"))
+            Else
+                'RECORD NON CAMBIATO NON CHIEDO NULLA E
+                'RI-SETTO LA RIGA( PER EVITARE IL RI APRI DOPO SALVA TAB DOPO )
+                nRet = Windows.Forms.DialogResult.Yes
+            End If
+
+            Select Case nRet
+                Case System.Windows.Forms.DialogResult.No
+                    Return False
+                Case System.Windows.Forms.DialogResult.Yes
+                    Cursor = Cursors.WaitCursor
+                    Call Ripristina()
+            End Select
+
+            ' The result of Ripristina is not passed on; True is returned once the restore is
+            ' accepted.
+            Return True
+
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        Finally
+            Cursor = Cursors.Default
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Setta alcuni valori che non vengono ricalcolati automaticamente...
+    ''' </summary>
+    Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
+        'IN:nStato----> 0---->Lettura nuova riga
+        Try
+            ' Only state 0, reading a new row, does anything. Other values leave the fields as
+            ' they are.
+            If nStato = 0 Then
+                Me.edSconto.NTSTextDB = "0"
+                Me.edPreList.NTSTextDB = "0"
+                Me.edUltCost.NTSTextDB = "0"
+                Me.edDispon.NTSTextDB = "0"
+                Me.edDispNetta.NTSTextDB = "0"
+                Me.edOrdinato.NTSTextDB = "0"
+                Me.edImpegnato.NTSTextDB = "0"
+
+                Me.edTotSpese.NTSTextDB = "0"
+                Me.edTotSpesev.NTSTextDB = "0"
+                Me.edTotImponib.NTSTextDB = "0"
+                Me.edTotImponibv.NTSTextDB = "0"
+                Me.edTotIva.NTSTextDB = "0"
+                Me.edTotIvav.NTSTextDB = "0"
+                Me.edTotale.NTSTextDB = "0"
+                Me.edTotalev.NTSTextDB = "0"
+                Me.edResiduo.NTSTextDB = "0"
+                Me.edResiduov.NTSTextDB = "0"
+
+
+
+
+            End If
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Gestisce gli enabled dei numeri e delle serie
+    ''' </summary>
+    Public Overridable Function InizProtocollo() As Boolean
+        Try
+            ' Both branches leave the protocol number, alpha and IVA register fields non-editable.
+            ' Types L and J with strAutoNumProt "S" go through GctlSetVisEnab instead of setting
+            ' Enabled directly.
+            If (oCleBoll.dttET.Rows(0).Item("et_tipork").ToString = "L" Or oCleBoll.dttET.Rows(0).Item("et_tipork").ToString = "J") And oCleBoll.strAutoNumProt = "S" Then
+                'Protocolli automatici, non si editano ...
+            Else
+            End If
+            Return True
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        End Try
+    End Function
+
+    Public Overridable Function SetBlocchiRetail(ByVal bReset As Boolean) As Boolean
+        Dim bRetail As Boolean = False
+        Try
+            If bReset Then
+                ' *** Resetto il contenuto della configurazione dei campi della griglia
+                GctlSetConfigGrid()
+                ' bCa2InCG is cleared before the unlock. The next non-reset call recomputes it
+                ' only when bit 128 of lModuliSupDittaDitt is set; otherwise it stays False.
+                bCa2InCG = False
+
+                GctlSetVisEnab(tlbRettificaTotdoc, False)
+
+                ' *** ricalcolo colli e quantita da codice a barre
+                GctlSetVisEnab(tlbRicalcolaColliQta, False)
+                GctlSetVisEnab(tlbInsRiga, False)
+
+                GctlSetVisEnab(tlbSelOrdini, False)
+                GctlSetVisEnab(tlbSelRigheOrdini, False)
+                GctlSetVisEnab(tlbRigheOrdBarcode, False)
+                ' *** Lotti e Ubicazioni ***
+                GctlSetVisEnab(tlbSelezAcconti, False)
+                ' *** Dettaglio CONAI ***
+                GctlSetVisEnab(tlbScaricaMagaz, False)
+                GctlSetVisEnab(tlbIntegraRighe, False)
+                GctlSetVisEnab(tlbSelezDaTerm, False)
+
+                GctlSetVisEnab(tlbDaLista, False)
+                GctlSetVisEnab(tlbImport, False)
+                ' *** Riga piede da figlio DB ***
+
+                GctlSetVisEnab(tlbSelectDeselect, False)
+
+                GctlSetVisEnab(tlbGiub, False)
+                GctlSetVisEnab(tlbSiub, False)
+
+                GctlSetVisEnab(edet_datdoc, False)
+                GctlSetVisEnab(edEt_conto, False)
+                GctlSetVisEnab(edEt_codpaga, False)
+                GctlSetVisEnab(edEt_scopag, False)
+                GctlSetVisEnab(edEt_datapag, False)
+                GctlSetVisEnab(edEt_scopag, False)
+                GctlSetVisEnab(edEt_scont1, False)
+                GctlSetVisEnab(edEt_scont2, False)
+                GctlSetVisEnab(ckEt_scorpo, False)
+                GctlSetVisEnab(ckEt_flspinc, False)
+                GctlSetVisEnab(ckEt_flboll, False)
+                GctlSetVisEnab(edEt_codese, False)
+                GctlSetVisEnab(edEt_listino, False)
+                GctlSetVisEnab(edEt_speacc, False)
+                GctlSetVisEnab(edEt_speaccv, False)
+
+                ' *** spese di trasporto
+
+                GctlSetVisEnab(edEt_speimb, False)
+                GctlSetVisEnab(edEt_speimbv, False)
+                GctlSetVisEnab(edEt_abbuono, False)
+                GctlSetVisEnab(edEt_abbuonov, False)
+                GctlSetVisEnab(edEt_pagato, False)
+                GctlSetVisEnab(edEt_pagatov, False)
+
+                grvRighe.NTSAllowInsert = True
+
+                GctlSetVisEnab(edEt_tipobf, False)
+                GctlSetVisEnab(edEt_causale, False)
+
+                ' *** causale di copertura e le possibilita di modificare i magazzini
+
+                GctlSetVisEnab(edEt_magaz, False)
+                GctlSetVisEnab(edEt_magaz2, False)
+
+                ' The negation reduces to: dttETC exists, has rows and tm_retail is "S". The row
+                ' columns are re-enabled only for documents that the retail branch had locked.
+                If Not (oCleBoll.dttETC Is Nothing OrElse oCleBoll.dttETC.Rows.Count <= 0 OrElse NTSCStr(oCleBoll.dttETC.Rows(0).Item("tm_retail")) <> "S") OrElse bCa2InCG Then
+                    ' *** Rigacolonna
+                    GctlSetEnable(ec_codart)
+                    GctlSetEnable(ec_fase)
+                    GctlSetEnable(ec_unmis)
+                    GctlSetEnable(ec_colli)
+                    GctlSetEnable(ec_quant)
+                    GctlSetEnable(ec_prezzo)
+                    GctlSetEnable(ec_preziva)
+                    GctlSetEnable(ec_prezvalc)
+                    GctlSetEnable(ec_scont1)
+                    GctlSetEnable(ec_scont2)
+                    GctlSetEnable(ec_scont3)
+                    GctlSetEnable(ec_scont4)
+                    GctlSetEnable(ec_scont5)
+                    GctlSetEnable(ec_scont6)
+                    GctlSetEnable(ec_codiva)
+                    GctlSetEnable(ec_stasino)
+                    If bCa2InCG Then
+                        GctlSetEnable(ec_datini)
+                        GctlSetEnable(ec_datfin)
+                        GctlSetEnable(ec_codcena)
+                        GctlSetEnable(ec_codcfam)
+                        GctlSetEnable(ec_commeca)
+                        GctlSetEnable(ec_subcommeca)
+                        GctlSetEnable(ec_coddivi)
+                    End If
+                End If
+                Return True
+            End If
+
+            ' With no header row nothing is locked and the call still reports success.
+            If oCleBoll.dttETC.Rows.Count = 0 Then
+                Return True
+            End If
+
+            If (oCleBoll.lModuliSupDittaDitt And 128) <> 0 Then
+                ' bCa2InCG is read right after this call. If bit 128 is clear, it keeps the value
+                ' left by the last reset.
+                oCleBoll.TestPreCancellaTestmag_CheckCa2(True, True, bCa2InCG)
+                If bCa2InCG Then
+                    bRetail = True
+                End If
+            End If
+
+            If NTSCStr(oCleBoll.dttETC.Rows(0).Item("tm_retail")) = "S" Then
+                oApp.MsgBoxInfo(oApp.Tr(Me, 129588241428593750, "Attenzione!" & vbCrLf & "Il documento selezionato è stato creato con il programma" & vbCrLf & "'Gestione punto vendita'." & vbCrLf & "Non sarà possibile modificare tutto ciò che potrebbe influire " & vbCrLf & "sulla determinazione dei valori del documento." & vbCrLf & "Alcune informazione specifiche del retail non saranno visualizzate"), True)
+
+
+                bRetail = True
+            Else
+                ' This Else overwrites any True set from bCa2InCG just above. The locks below,
+                ' including the bCa2InCG block, therefore apply only to documents whose tm_retail
+                ' is "S".
+                bRetail = False
+            End If
+
+            ' The retail locks only disable controls and never hide them. The reset branch above
+            ' must list every control disabled here so that it can be given back.
+            If bRetail Then
+                ' *** pannello principale
+                tlbRettificaTotdoc.Enabled = False
+
+                ' *** ricalcolo colli e quantita da codice a barre
+                tlbRicalcolaColliQta.Enabled = False
+                tlbInsRiga.Enabled = False
+
+                tlbSelOrdini.Enabled = False
+                tlbSelRigheOrdini.Enabled = False
+                tlbRigheOrdBarcode.Enabled = False
+                ' *** Lotti e Ubicazioni ***
+
+
+                tlbSelezAcconti.Enabled = False
+
+                ' *** Dettaglio CONAI ***
+                tlbScaricaMagaz.Enabled = False
+
+                tlbIntegraRighe.Enabled = False
+                tlbSelezDaTerm.Enabled = False
+
+                tlbDaLista.Enabled = False
+                tlbImport.Enabled = False
+                ' *** Riga piede da figlio DB ***
+                tlbGiub.Enabled = False
+                tlbSiub.Enabled = False
+
+                edet_datdoc.Enabled = False
+                edEt_conto.Enabled = False
+                edEt_codpaga.Enabled = False
+                edEt_scopag.Enabled = False
+                edEt_datapag.Enabled = False
+                edEt_scopag.Enabled = False
+                edEt_scont1.Enabled = False
+                edEt_scont2.Enabled = False
+                ckEt_scorpo.Enabled = False
+                ckEt_flspinc.Enabled = False
+
+                ckEt_flboll.Enabled = False
+
+                edEt_codese.Enabled = False
+                edEt_listino.Enabled = False
+                edEt_speacc.Enabled = False
+                edEt_speaccv.Enabled = False
+                edEt_speimb.Enabled = False
+                edEt_speimbv.Enabled = False
+                edEt_abbuono.Enabled = False
+                edEt_abbuonov.Enabled = False
+                edEt_pagato.Enabled = False
+                edEt_pagatov.Enabled = False
+
+                ' Blocks adding grid rows to retail documents; the reset branch sets it back to
+                ' True.
+                grvRighe.NTSAllowInsert = False
+
+                If bCa2InCG Then
+                    ' *** Intestazione solo in visualizzazione e alcuni campi in testata
+                    edEt_tipobf.Enabled = False
+                    edEt_causale.Enabled = False
+
+                    ' *** causale di copertura e le possibilita di modificare i magazzini
+
+                    edEt_magaz.Enabled = False
+                    edEt_magaz2.Enabled = False
+
+                    tlbRicalcPrzScnPro.Enabled = False
+                End If
+            End If
+            ' Success always returns True, whether or not the document was locked; bRetail is not
+            ' returned.
+            Return True
+        Catch ex As Exception
+            GestErr(ex, Me)
+            ' Exit Function inside Catch returns the default False. Callers see False only on an
+            ' exception.
+            Exit Function
+        End Try
+    End Function
+
+	''' <summary>
+	''' False when closing, on a production load, or on error. True when the setting is -1, when it
+	''' is 1 and the menu item is checked, or when the recent list holds more than one document.
+	''' </summary>
+	Public Overridable Function CheckRiapriDocSuSalva() As Boolean
+		CheckRiapriDocSuSalva = False
+		Try
+			If bInClosing Then
+				Return False
+			End If
+			If bCreaCarProd Then
+				Return False
+			Else
+				If oCleBoll.bRiapriDocSuSalva = -1 Then
+					Return True
+				Else
+					If oCleBoll.bRiapriDocSuSalva = 1 And tlbRiapriDopoSalva.Checked = True Then
+						Return True
+					Else
+						If Not dttOpens Is Nothing AndAlso dttOpens.Rows.Count > 1 Then
+							Return True
+						Else
+							Return False
+						End If
+					End If
+				End If
+			End If
+
+
+		Catch ex As Exception
+			GestErr(ex, Me, "")
+		End Try
+
+	End Function
+
+    ''' <summary>
+    ''' Ripristina il documento
+    ''' </summary>
+    Public Overridable Function Ripristina() As Boolean
+
+        'Record modificato (prima di ripristinare il doc)
+        Dim bModifiedBefore As Boolean = oCleBoll.bHasChangesET
+
+        Try
+            ' While bInUnload is True, Salva returns True at once without saving. The Finally
+            ' always sets it back to False, including on the early returns.
+            oCleBoll.bInUnload = True
+
+            'Se l'utente aveva aggiunto una riga ,annullataglila CLE
+            'In questo modo mi evito errori successivi.
+            If Me.grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
+                ' A row that was added but never saved is discarded in the business object, using
+                ' the grid position and filter, before the document is restored.
+                If Me.grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
+                    Me.oCleBoll.RecordRipristina(Me.dcBollRighe.Position, Me.dcBollRighe.Filter)
+                End If
+            End If
+
+            'Ripristino l'oggetto documento ....
+            If Not oCleBoll.RipristinaDocumento() Then
+                Return False
+            End If
+
+            If oCleBoll.bInterfacciaNoIntestazione Then
+                ' With no header interface the document is opened again (here through the toolbar's
+                ' Open), and the grid and number are not reset.
+                Call tlbApri_ItemClick(tlbApri, Nothing)
+            Else
+                'Salvo la larghezza delle colonne ....
+                Call GctlSaveConfigGrid()
+
+                ' This early return skips SetStato(0) and the number reset. bModifiedBefore was
+                ' read before RipristinaDocumento ran, so it reflects the edits being discarded.
+                If Me.tlbApriDocPrec.Visible AndAlso Me.tlbApriDocSucc.Visible AndAlso
+                    bModifiedBefore = True Then
+                    Return True
+                End If
+
+                Call SetStato(0, False)
+                oCleBoll.bInUnload = False
+                Me.edNumDoc.Text = "0"
+                Me.edNumDoc.SelectAll()
+
+                ' (FRMVEBOLL searches its home list of documents again here; this version has none.)
+            End If
+
+            Return True
+
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        Finally
+            oCleBoll.bInUnload = False
+        End Try
+    End Function
+
+    Public Overridable Function RiapriDoc() As Boolean
+
+        Dim dRowTESTA As DataRow
+        Dim lSumQuant As Decimal = 0
+        Dim nOldNumDoc As Integer = 0
+
+        Try
+
+            ' Applies to a new document whose header number differs from the screen. ApriDoc still
+            ' uses the screen number; the remembered header number is put back into edNumDoc
+            ' afterwards.
+            If Not Me.oCleBoll.dttET Is Nothing AndAlso Me.oCleBoll.dttET.Rows.Count = 1 AndAlso
+                    Me.oCleBoll.bNew AndAlso
+                    NTSCInt(Me.oCleBoll.dttET.Rows(0).Item("et_numdoc")) <> NTSCInt(Me.edNumDoc.Text) Then
+                nOldNumDoc = NTSCInt(Me.oCleBoll.dttET.Rows(0).Item("et_numdoc"))
+            End If
+
+            'Reset si capisce mai la logica delle flags ....
+            If Not Me.oCleBoll.dttET Is Nothing AndAlso Me.oCleBoll.dttET.Rows.Count > 0 Then
+                Me.oCleBoll.bNew = False
+                Call SetStato(1, False)
+            End If
+
+            'Tutte le tlb in basso vanno abiliate
+            Call GctlSetVisEnab(Me.tlbNuovoDocDaPrec, False)
+            Call GctlSetVisEnab(Me.tlbNuovoDocDaPrec, True)
+
+            ' Bindings are cleared before ApriDoc fills dsBoll again. They are restored by
+            ' Bindcontrols below.
+            Call NTSFormClearDataBinding(Me)
+
+            'Tolgo il LOCK per il documento corrente.
+            Call oCleBoll.DocumentLockRemove()
+
+            ' Set only for the duration of ApriDoc. On failure it stays set until the caller
+            ' clears it.
+            Me.oCleBoll.bInRiapriDopoSalva = True
+
+            If Not Me.oCleBoll.ApriDoc(Me.DittaCorrente, False, Me.cbTipoDoc.SelectedValue.ToString,
+                            NTSCInt(Me.edAnnoDoc.Text), Me.edSerieDoc.Text,
+                            NTSCInt(Me.edNumDoc.Text), Me.dsBoll) Then
+
+                Return False
+
+            End If
+
+            Me.oCleBoll.bInRiapriDopoSalva = False
+
+            If nOldNumDoc > 0 Then
+                Me.edNumDoc.Text = NTSCStr(nOldNumDoc)
+            End If
+
+            'Quantita' di testata.
+            'Sommo la quantita' dalla tabella CORPO, escludendo le righe
+            'dei componenti kit, dei kit fittizi (se richiesto) e dei codici CONAI
+            '=====================================================================
+            For Each dRowTESTA In dsBoll.Tables("CORPO").Rows
+                With dRowTESTA
+                    ' Example: rows of 5 (plain), 3 (ec_flkit "A") and 2 (code starting with
+                    ' CONAI, in any case) give 5. A "T" row counts unless
+                    ' bNoTotColliQuantSuRigheKitFittizie is set.
+                    If NTSCStr(.Item("ec_flkit")) <> "A" AndAlso
+                            (NTSCStr(.Item("ec_flkit")) <> "T" OrElse Not Me.oCleBoll.bNoTotColliQuantSuRigheKitFittizie) AndAlso
+                            Not NTSCStr(.Item("ec_codart")).ToUpper.StartsWith("CONAI") Then
+                        lSumQuant += NTSCDec(.Item("ec_quant"))
+                    End If
+                End With
+            Next dRowTESTA
+
+            ' Rounded to the decimals returned by TrovaNdec(0).
+            Me.oCleBoll.dttET.Rows(0).Item("xx_totquant") = ArrDbl(lSumQuant, Me.oMenu.TrovaNdec(0))
+            '=====================================================================
+
+            If Me.oCleBoll.bDocNonModificabile OrElse _
+             (Me.oCleBoll.bModuloCRM AndAlso Me.oCleBoll.bIsCRMUser AndAlso Not Me.oCleBoll.bAccmod) Then
+                Me.tlbSalva.Visible = False
+                Me.tlbCancella.Visible = False
+                ' Sets the flag as well, so the CRM case is treated as read-only from here on.
+                Me.oCleBoll.bDocNonModificabile = True
+            Else
+                'Disab solo se la form è cmq in sola lett, o conainer o sola intest
+                'non mi va bene perchè lo faccio tutto nel setvisenab
+                If Me.oCleBoll.bInterfacciaNoIntestazione Then
+                    Call GctlSetVisible(Me.tlbSalva)
+                End If
+            End If
+
+            ' grid.
+            Me.dcBoll.DataSource = Me.dsBoll.Tables("TESTA")
+            Me.dcBoll.MoveFirst()
+
+            Me.dcBollc.DataSource = Me.dsBoll.Tables("TESTAC")
+            Me.dcBollc.MoveFirst()
+
+
+            Me.dcBollRighe.DataSource = Me.dsBoll.Tables("CORPO")
+            Me.grRighe.DataSource = Me.dcBollRighe
+
+            Call Bindcontrols()
+
+            ' AcceptChanges runs after xx_totquant is written and the controls are bound. The
+            ' reopened document therefore starts with every row Unchanged, and the computed total
+            ' does not count as an edit.
+            Call Me.dsBoll.AcceptChanges()
+
+            'NON DA IL FOCUS AL GRID A VOLTE CI RIENTRA QUANDO
+            'IL DOC NON HA RIGHE....
+            If Not Me.oCleBoll.bInterfacciaNoIntestazione Then
+                ' Focus goes to the grid only when the screen shows a header.
+                Me.grRighe.Focus()
+            End If
+            Call Me.grvRighe.MoveLast()
+
+            Return True
+
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        End Try
+    End Function
+
+    Public Overridable Sub RiapriFattDopoDDTSalvato() 'Hnd_VEBOLL
+        Try
+
+            ' Nothing happens until the header table is loaded.
+            If oCleBoll.dttET Is Nothing Then Exit Sub
+
+            Dim oRow As DataRow = oCleBoll.dttET.Rows(0)
+            Dim strFlFatt As String = NTSCStr(oRow("et_flfatt"))
+            Dim strTiporkET As String = NTSCStr(oRow("et_tipork")).ToUpper
+            ' The prompt is shown only for documents flagged "S" whose type is B or M.
+            If strFlFatt = "S" AndAlso (strTiporkET = "B" Or
+                strTiporkET = "M") Then 'Bolla
+                'Apertura fattura se flag PAR RisalvaDDTApriFattura=1
+                Dim bRisalvaDDTApriFattura As Boolean = (Val(oMenu.GetSettingBusDitt(DittaCorrente, "BSVEBOLL", "OPZIONI", ".", "RisalvaDDTApriFattura", "0", "", "0")) <> 0)
+                If bRisalvaDDTApriFattura Then
+                    ' The default button is No, so Enter does not open the invoice.
+                    If oApp.MsgBoxInfoRedYesNo_DefNo(oApp.Tr(Me, 129368947840644531,
+                                                                 "Attenzione!" & vbCrLf &
+                                                                 "Il documento salvato è collegato alla Fattura differita n° |" &
+                                                                 IIf(oRow("et_alffat").ToString.Trim = "",
+                                                                    CStr(oRow("et_numfat").ToString),
+                                                                    CStr(oRow("et_numfat").ToString & "/" & oRow("et_alffat").ToString.Trim)).ToString &
+                                                                 "| del |" &
+                                                                 NTSCDate(oRow("et_datfat")).ToShortDateString &
+                                                                 "|." & vbCrLf &
+                                                                 "Aprire il programma per rielaborarla e mantenerla allineata al D.D.T.?")) = Windows.Forms.DialogResult.Yes Then
+                        Dim oCallParamsFatt As New CLE__CLDP
+                        ' This string is parsed positionally by
+                        ' ReimpostaDatiChiaveDocumentoSeAZero. Field order must stay type, year,
+                        ' series, number.
+                        oCallParamsFatt.strParam = "APRI" & ";" & NTSCStr(oRow("et_tiporkfat")) & ";" &
+                                                  NTSCStr(oRow("et_annfat")) & ";" &
+                                                  NTSCStr(oRow("et_alffat")) & ";" &
+                                                  NTSCStr(oRow("et_numfat")) & ";"
+                        oMenu.RunChild("SytaVan",
+                                        "FRMVEFDIN",
+                                        "",
+                                       DittaCorrente,
+                                        "",
+                                       "BNVEFDIN",
+                                        oCallParamsFatt,
+                                       "", False, True)
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        End Try
+    End Sub
+
+     ''' <summary>
+     ''' Sets controls and toolbar for state 0 (initial, no document open) or 1 (editing).
+     ''' </summary>
+     Public Overridable Sub SetStato(ByVal nStato As Integer, ByVal bRicaricaGctlInStato1 As Boolean)
+          Dim strOldSerie As String = "", strTipoDocx As String = ""
+
+          Try
+
+               Select Case nStato
+                    Case 0        '/*** STATO INIZIALE DA CUI Può PARTIRE LA MASCHERA *****',
+                         ' When a document was loaded, remember its keys. If a pending type is
+                         ' queued in strLastTiporktmp, restore it and consume it instead.
+                         If CLN__STD.NTSCInt(edNumDoc.Text) > 0 Then
+                              If strLastTiporktmp <> "" Then
+                                   cbTipoDoc.SelectedValue = strLastTiporktmp
+                                   strLastTiporktmp = ""
+                              Else
+                                   strLastTipork = cbTipoDoc.SelectedValue.ToUpper()
+                                   nLastAnno = CLN__STD.NTSCInt(edAnnoDoc.Text)
+                                   strLastSerie = edSerieDoc.Text
+                                   lLastNumdoc = CLN__STD.NTSCInt(edNumDoc.Text)
+                              End If
+                         End If
+
+                         ' Move focus out of the tab control before hiding it.
+                         If tsBoll.ContainsFocus Then edEt_conto.Focus()
+                         tsBoll.SelectedTabPageIndex() = 0
+                         tsBoll.Visible = False
+
+                         If oCleBoll.bModGPV Or CBool(oCleBoll.lModuliSupDittaDitt And 128) Then
+                              SetBlocchiRetail(True)
+                         End If
+
+                         GctlSetVisEnab(cbTipoDoc, True)
+                         GctlSetVisEnab(cbTipoDoc, False)
+                         GctlSetVisEnab(edAnnoDoc, False)
+                         GctlSetVisEnab(edSerieDoc, False)
+                         GctlSetVisEnab(edNumDoc, False)
+
+                         ' Fallback keys: current year, a single-space series (not empty) and
+                         ' number 0.
+                         If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString()
+                         If edSerieDoc.Text = "" Then edSerieDoc.Text = " "
+                         If edNumDoc.Text = "" Then edNumDoc.Text = "0"
+                         strLastColEdited = ""
+
+
+                         tlbNuovoDocDaPrec.Enabled = False
+                         tlbDatiContabiliSintetici.Enabled = False
+
+                         tlbModifNumDoc.Enabled = False
+                         tlbNavigazDoc.Enabled = False
+
+                         tlbMnuFile.Enabled = False
+                         tlbMnuRecord.Enabled = False
+                         tlbSalva.Enabled = False
+                         tlbCancella.Enabled = False
+
+                         tlbRipristina.Enabled = False
+                         tlbRecordCancella.Enabled = False
+                         tlbRecordRipristina.Enabled = False
+
+                         tlbStampa.Enabled = False
+                         tlbStampaVideo.Enabled = False
+                         tlbRegCassa.Enabled = False
+                         tlbStampaPdf.Enabled = False
+                         tlbStampaEtichetteRiga.Enabled = False
+                         tlbSelRigheOrdini.Enabled = False
+                         tlbSelOrdini.Enabled = False
+
+
+                         If Not bDaTastiNavigazione Then
+                              tlbApriDocPrec.Enabled = False
+                              tlbApriDocSucc.Enabled = False
+                         End If
+
+                         ' Email is visible only when bit 32 of the module flags is set, and it is
+                         ' always disabled in state 0.
+                         If Not CBool(oCleBoll.ModuliSupDittaDitt(DittaCorrente) And 32) Then tlbEmail.Visible = False
+                         tlbEmail.Enabled = False
+
+                         GctlSetVisEnab(tlbNuovo, False)
+                         GctlSetVisEnab(tlbApri, False)
+
+                         oCleBoll.bNew = False
+
+                         tsBoll.SelectedTabPageIndex() = 0
+                         GctlSetVisEnab(edEt_valuta, False)
+                         GctlSetVisEnab(ckEt_scorpo, False)
+
+
+                         SetUnboundFiled(0)
+
+                         edNumDoc.SelectAll()
+                         edNumDoc.Focus()
+                         grvRighe.NTSAllowInsert = True
+                         grvRighe.NTSAllowUpdate = True
+
+                         ckEt_flscdb.Enabled = False
+                         GctlSetVisEnab(edEt_codagen, False)
+
+                         GctlSetVisEnab(fmPa, False)
+
+                         cmdDatiTesta1_Click(cmdDatiTesta1, Nothing)
+                         cmdPiedeTotali_Click(cmdPiedeTotali, Nothing)
+
+                         tlbAggCorrFF.Enabled = False
+
+                         ' Closing from state 0 also skips the shared grid handling after the
+                         ' Select.
+                         If bChiudiRitornoStato0 Then
+                              Me.Close()
+                              Exit Sub
+                         End If
+
+                    Case 1      '/*** MODIFICA ***'
+                         tsBoll.Visible = True
+
+                         cbTipoDoc.Enabled = False
+                         edAnnoDoc.Enabled = False
+                         edSerieDoc.Enabled = False
+                         edNumDoc.Enabled = False
+
+                         ' New document: applying defaults may change the series. In that case the
+                         ' number is taken again from the counter of the type's numbering group;
+                         ' for example "D" and "N" share the "A" counter, and "K", "J" and "("
+                         ' share "L".
+                         If oCleBoll.bNew Then
+                              strOldSerie = edSerieDoc.Text
+                              GctlApplicaDefaultValue(False)
+                              If strOldSerie <> edSerieDoc.Text Then
+                                   Select Case cbTipoDoc.SelectedValue
+                                        Case "A", "D", "E", "N", "£" : strTipoDocx = "A"
+                                        Case "B" : strTipoDocx = "B"
+                                        Case "C" : strTipoDocx = "C"
+                                        Case "M" : strTipoDocx = "M"
+                                        Case "Z" : strTipoDocx = "Z"
+                                        Case "L", "K", "J", "(" : strTipoDocx = "L"
+                                        Case "W" : strTipoDocx = "W"
+                                        Case "T" : strTipoDocx = "T"
+                                        Case "U" : strTipoDocx = "U"
+                                        Case "F", "I" : strTipoDocx = "F"
+                                        Case "S" : strTipoDocx = "S"
+                                   End Select
+                                   ' Example: type "K", series "B", year 2024 calls LegNuma("L",
+                                   ' "B", 2024). CambiaNumdoc then applies that number to the
+                                   ' dataset.
+                                   edNumDoc.Text = oCleBoll.LegNuma(strTipoDocx, edSerieDoc.Text, CLN__STD.NTSCInt(edAnnoDoc.Text)).ToString()
+                                   oCleBoll.CambiaNumdoc(dsBoll, cbTipoDoc.SelectedValue, CLN__STD.NTSCInt(edNumDoc.Text), edSerieDoc.Text, 0, False, String.Empty)
+                              End If
+                         End If
+
+                         GctlSetVisEnab(tlbMnuFile, False)
+                         GctlSetVisEnab(tlbSalva, False)
+                         GctlSetVisEnab(tlbCancella, False)
+                         GctlSetVisEnab(tlbRipristina, False)
+                         GctlSetVisEnab(tlbStampa, False)
+                         GctlSetVisEnab(tlbStampaVideo, False)
+                         GctlSetVisEnab(tlbRegCassa, False)
+                         GctlSetVisEnab(tlbStampaPdf, False)
+                         GctlSetVisEnab(tlbDatiContabiliSintetici, False)
+
+                         If Not oCleBoll.bNew Then GctlSetVisEnab(tlbNuovoDocDaPrec, False)
+                         If oCleBoll.bNew Then GctlSetVisEnab(tlbModifNumDoc, False)
+
+                         GctlSetVisEnab(tlbNavigazDoc, False)
+                         GctlSetVisEnab(tlbSelRigheOrdini, False)
+                         GctlSetVisEnab(tlbSelOrdini, False)
+
+                         If oCleBoll.ModuliSupDittaDitt(DittaCorrente) And 32 Then
+                              GctlSetVisEnab(tlbEmail, False)
+                              GctlSetVisEnab(tlbEmail, True)
+                         End If
+
+                         If Not cbTipoDoc.SelectedValue.ToString = "T" Then
+                              tlbScarCollegati.Visible = False
+                              tlbLavCollegate.Visible = False
+                              tlbApriDB.Visible = False
+                         Else
+                              GctlSetVisEnab(tlbScarCollegati, True)
+                              GctlSetVisEnab(tlbLavCollegate, True)
+                              GctlSetVisEnab(tlbApriDB, True)
+                         End If
+
+                         tlbNuovo.Enabled = False
+                         tlbApri.Enabled = False
+
+
+                         ' Type "I": lines cannot be inserted or updated, and record and order
+                         ' tools are disabled.
+                         If cbTipoDoc.SelectedValue.ToString = "I" Then
+                              GctlSetVisEnab(tlbRicFiscDaRiem, False)
+                              tlbMnuRecord.Enabled = False
+
+                              GctlSetVisEnab(tlbRicFiscDaRiem, False)
+                              tlbRecordRipristina.Enabled = False
+
+                              tlbRettificaTotdoc.Enabled = False
+                              tlbSelOrdini.Enabled = False
+                              tlbSelRigheOrdini.Enabled = False
+                              grvRighe.NTSAllowInsert = False
+                              grvRighe.NTSAllowUpdate = False
+
+                         Else
+                              tlbRicFiscDaRiem.Enabled = False
+                         End If
+
+
+                         If oCleBoll.bAbilOrdiniBarcode Then
+                              GctlSetVisEnab(tlbRigheOrdBarcode, False)
+                         Else
+                              tlbRigheOrdBarcode.Enabled = False
+                         End If
+
+                         MagazzinoSecondario()
+
+                         ' Focus the first row of the grid.
+                         grvRighe.FocusedRowHandle = 0
+
+                         ' With the PM module and type "T", currency is forced to "0" and locked
+                         ' together with the exchange rate.
+                         If oCleBoll.bModPM And oCleBoll.dttET.Rows.Item(0).Item("et_tipork").ToString = "T" Then
+                              edEt_valuta.Enabled = False
+                              edEt_cambio.Enabled = False
+                              edEt_valuta.Text = "0"
+                         End If
+
+                         ' Strip any earlier " (n)" suffix before appending the new count, so
+                         ' repeated calls don't stack it: "Disp (3)" becomes "Disp", then "Disp
+                         ' (5)".
+
+
+
+                         If oCleBoll.dttET.Rows.Item(0).Item("et_tipork").ToString = "L" Or oCleBoll.dttET.Rows.Item(0).Item("et_tipork").ToString = "J" Then
+                              GctlSetVisEnab(ckEt_flscdb, False)
+                         End If
+                         ' Handlers are invoked directly with Nothing args to sync dependent
+                         ' controls to the new state.
+                         ckEt_flscdb_CheckedChanged(ckEt_flscdb, Nothing)
+
+
+                         If Not oCleBoll.bNew And oCleBoll.bBloccaAgente1 Then
+                              edEt_codagen.Enabled = False
+                         End If
+
+                         If oCleBoll.dttET.Rows.Item(0).Item("et_tipork").ToString = "B" Then
+                              GctlSetVisEnab(ckXx_przbol, False)
+                         Else
+                              ckXx_przbol.Enabled = False
+                              ' For types other than "B", the option is also unchecked.
+                              ckXx_przbol.Checked = False
+                         End If
+
+
+                         If oCleBoll.bModCP2 Then
+                              GctlSetVisEnab(tlbApriConfiguratore, True)
+                         Else
+                              tlbApriConfiguratore.Visible = False
+                         End If
+
+
+                         If cbTipoDoc.SelectedValue.ToString = "Z" Or cbTipoDoc.SelectedValue.ToString = "T" Or cbTipoDoc.SelectedValue.ToString = "I" Then
+                              fmPa.Enabled = False
+                         Else
+                              GctlSetVisEnab(fmPa, False)
+                         End If
+
+
+                         If oCleBoll.IsFatturaFigurativa(cbTipoDoc.SelectedValue, edAnnoDoc.TextInt, edSerieDoc.Text) Then
+                              GctlSetVisEnab(tlbAggCorrFF, True)
+                              GctlSetVisEnab(tlbAggCorrFF, False)
+                              ' When evading from a figurative invoice, the grid and row deletion
+                              ' are locked.
+                              If oCleBoll.bInEvasioneDaFattFigurativa Then
+                                   grvRighe.Enabled = False
+                                   tlbRecordCancella.Enabled = False
+                                   grvRighe.NTSAllowInsert = False
+                              End If
+                         Else
+                              tlbAggCorrFF.Enabled = False
+                         End If
+
+               End Select
+
+               ' Shared tail for every state, including values other than 0 and 1.
+               grvRighe.LeftCoord = 0
+               ' Start on the serial-number column when it is shown and barcode decoding is
+               ' enabled; otherwise on the article code.
+               If ec_matric.Visible And Not oCleBoll.bDisabilitaDecodificaBarcode Then
+                    grvRighe.FocusedColumn = ec_matric
+               Else
+                    grvRighe.FocusedColumn = ec_codart
+               End If
+
+
+          Catch ex As Exception
+               Dim [cStr] As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+          End Try
+     End Sub
+
+    Overridable Sub SettaCampiValuta()
+        ' Any text other than "0" is treated as a foreign currency.
+        If edEt_valuta.Text <> "0" Then
+            Call GctlSetVisEnab(edEt_cambio, False)
+            Call GctlSetVisEnab(edEt_speaccv, False)
+            Call GctlSetVisEnab(edEt_speimbv, False)
+            Call GctlSetVisEnab(edEt_pagatov, False)
+            Call GctlSetVisEnab(edEt_abbuonov, False)
+
+            ec_prezvalc.Visible = True
+            ' Foreign-currency documents always have the et_scorpo check cleared and locked.
+            ckEt_scorpo.Enabled = False
+            ckEt_scorpo.Checked = False
+            Call GctlSetVisEnab(lbValuta, True)
+            Call GctlSetVisEnab(lbValuta1, True)
+            Call GctlSetVisEnab(edEt_speaccv, True)
+            Call GctlSetVisEnab(edEt_speimbv, True)
+            Call GctlSetVisEnab(edEt_speincv, True)
+            Call GctlSetVisEnab(edEt_bolliv, True)
+            Call GctlSetVisEnab(edEt_totmercev, True)
+            Call GctlSetVisEnab(edTotSpesev, True)
+            Call GctlSetVisEnab(edTotImponibv, True)
+            Call GctlSetVisEnab(edTotIvav, True)
+            Call GctlSetVisEnab(edEt_totdocv, True)
+            Call GctlSetVisEnab(edEt_totomagv, True)
+            Call GctlSetVisEnab(edTotalev, True)
+            Call GctlSetVisEnab(edEt_pagatov, True)
+            Call GctlSetVisEnab(edEt_abbuonov, True)
+            Call GctlSetVisEnab(edResiduov, True)
+            ec_prezzo.Enabled = False
+        Else
+            edEt_cambio.Enabled = False
+            edEt_speaccv.Enabled = False
+            edEt_speimbv.Enabled = False
+            edEt_pagatov.Enabled = False
+            edEt_abbuonov.Enabled = False
+
+            ec_prezvalc.Visible = False
+            lbValuta.Visible = False
+            lbValuta1.Visible = False
+            edEt_speaccv.Visible = False
+            edEt_speimbv.Visible = False
+            edEt_speincv.Visible = False
+            edEt_bolliv.Visible = False
+            edEt_totmercev.Visible = False
+            edTotSpesev.Visible = False
+            edTotImponibv.Visible = False
+            edTotIvav.Visible = False
+            edEt_totdocv.Visible = False
+            edEt_totomagv.Visible = False
+            edTotalev.Visible = False
+            edEt_pagatov.Visible = False
+            edEt_abbuonov.Visible = False
+            edResiduov.Visible = False
+            Call GctlSetVisEnab(ec_prezzo, False)
+
+            ' With et_scorpo clear and no body rows, the currency field is locked. The exception
+            ' is a type "T" document when bModPM is set.
+            If Not ckEt_scorpo.Checked And dsBoll.Tables("CORPO").Rows.Count = 0 Then
+                If oCleBoll.dttET.Rows(0)("et_tipork").ToString() = "T" And oCleBoll.bModPM Then
+
+                Else
+                    Call GctlSetVisEnab(edEt_valuta, False)
+                End If
+            End If
+            ' The et_scorpo check is locked while the body has no rows.
+            If dsBoll.Tables("CORPO").Rows.Count = 0 Then
+                Call GctlSetVisEnab(ckEt_scorpo, False)
+            End If
+        End If
+        ' Re-runs the et_flscdb handler, passing Nothing as its event arguments, so the controls
+        ' it governs follow the new currency state.
+        ckEt_flscdb_CheckedChanged(ckEt_flscdb, Nothing)
+    End Sub
+
+    Overridable Sub SelezionaOrdini(ByVal strTipo As String)
+        Dim nContoproposto As Integer = 0
+        Dim oParamZoom As New CLE__PATB
+        Dim nQuant As Decimal = 0
+        Dim nFase As Integer = 0
+        Dim strArticolo As String = ""
+
+        Try
+            NTSZOOM.strIn = ""
+
+            ' Commits the edit in the last focused control, so the header and row checks below see
+            ' current values.
+            ValidaLastControl()
+
+            ' The header is validated in every case except a "T" import with no account set yet.
+            If NTSCInt(edEt_conto.Text) = 0 And strTipo = "T" Then
+
+            Else
+
+                If Not oCleBoll.OkTestata() Then
+                    tsBoll.Focus()
+                    Exit Sub
+                End If
+
+            End If
+
+            If (oCleBoll.lConclpriv = NTSCInt(oCleBoll.dttET.Rows(0)("et_conto"))) And oCleBoll.lConclpriv <> 0 Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776115238328000, "Impossibile acquisire ordini per un cliente generico privato."))
+                Exit Sub
+            End If
+
+            If strTipo = "T" Then
+                ' For a "T" import the current row must save successfully, or the import is
+                ' abandoned.
+                If Not oCleBoll.RecordSalva(dcBollRighe.Position, False, Nothing) Then Exit Sub
+            Else
+                If strTipo = "B" Then
+
+                    ' A "B" import is allowed only on a new document that is not type "T" and has
+                    ' no body rows yet.
+                    If cbTipoDoc.SelectedValue = "T" Then
+                        oApp.MsgBoxErr(oApp.Tr(Me, 128709715844375000, "Funzionalità non disponibile sui documenti di tipo 'Carico di produzione'."))
+                        Exit Sub
+                    End If
+
+                    If Not oCleBoll.bNew Then
+                        oApp.MsgBoxErr(oApp.Tr(Me, 128709719253906250, "Questa funzione è disponibile solo sui nuovi documenti."))
+                        Exit Sub
+                    End If
+
+                    If oCleBoll.dttEC.Rows.Count > 0 Then
+                        oApp.MsgBoxErr(oApp.Tr(Me, 128709719617187500, "Questa funzione è disponibile solo quando non ci sono righe già inserite sul corpo dei documenti."))
+                        Exit Sub
+                    End If
+
+                End If
+
+                If Not grvRighe.NTSGetCurrentDataRow Is Nothing Then
+                    ' A row that is just added or unchanged is left as it is here. Only a modified
+                    ' row is saved, and a failed save aborts the import.
+                    If oCleBoll.dttEC.Rows(dcBollRighe.Position).RowState = DataRowState.Added Then
+
+                    ElseIf oCleBoll.dttEC.Rows(dcBollRighe.Position).RowState = DataRowState.Unchanged Then
+
+                    Else
+                        If Not oCleBoll.RecordSalva(dcBollRighe.Position, False, Nothing) Then Exit Sub
+                    End If
+                End If
+            End If
+
+            ' The account is asked for only when bChiediContoOrdini is set and the import is not
+            ' "B". Issued documents search "C" accounts and the others "F". Cancelling the zoom
+            ' aborts.
+            If oCleBoll.bChiediContoOrdini And strTipo <> "B" Then
+                oParamZoom.bVisGriglia = True
+                oParamZoom.bTipoProposto = True
+                oParamZoom.nMastro = 0
+                If Me.oCleBoll.IsDocumentoEmesso(dsBoll.Tables("TESTA").Rows(0)("et_tipork").ToString(), False) Then
+                    oParamZoom.strTipo = "C"
+                Else
+                    oParamZoom.strTipo = "F"
+                End If
+                NTSZOOM.ZoomStrIn("ZOOMANAGRA", DittaCorrente, oParamZoom)
+                If NTSZOOM.strIn <> "" Then
+                    nContoproposto = NTSCInt(NTSZOOM.strIn)
+                Else
+                    Exit Sub
+                End If
+            Else
+                nContoproposto = NTSCInt(edEt_conto.Text)
+            End If
+
+            Select Case strTipo
+                Case "T"
+                    oParamZoom.strDescr = oCleBoll.GetWhereHltd(nContoproposto)
+                    oParamZoom.nTipologia = 1
+                    NTSZOOM.ZoomStrIn("ZOOMTESTORD", DittaCorrente, oParamZoom)
+                Case "R"
+
+                    If grRighe.Focused Then
+                        If Not grvRighe.NTSGetCurrentDataRow() Is Nothing Then
+                            If grvRighe.FocusedColumn.Name = "ec_codart" Then
+                                grvRighe.NTSMoveNextColunn()
+                            End If
+                            strArticolo = NTSCStr(grvRighe.NTSGetCurrentDataRow()("ec_codart"))
+                            nFase = NTSCInt(grvRighe.NTSGetCurrentDataRow()("ec_fase"))
+                            nQuant = NTSCDec(grvRighe.NTSGetCurrentDataRow()("ec_quant"))
+                        End If
+                    End If
+
+                    oParamZoom.strDescr = oCleBoll.GetWhereHlmo(nContoproposto)
+                    oParamZoom.strTipo = oCleBoll.dttET.Rows(0)("et_tipork").ToString()
+                    oParamZoom.lContoCF = nContoproposto
+                    oParamZoom.strCodart = strArticolo
+                    oParamZoom.nFase = nFase
+                    oParamZoom.dImporto = nQuant
+                    ' The header job number is passed only when bPassaCommessaTestataHLMO is set.
+                    ' Otherwise 0 is passed.
+                    oParamZoom.bFlag1 = oCleBoll.bNew
+                    oParamZoom.nAnno = NTSCInt(edAnnoDoc.Text)
+                    oParamZoom.strAlfpar = edSerieDoc.Text
+                    oParamZoom.lNumreg = NTSCInt(edNumDoc.Text)
+                    oParamZoom.nTipologia = 2
+
+                    If Not oCleBoll.bConsMultiEvasRigheOrdNote Then
+                        oParamZoom.oParam = Nothing
+                    Else
+                        ' When bConsMultiEvasRigheOrdNote is set, the zoom receives the document's
+                        ' own rows table.
+                        oParamZoom.oParam = oCleBoll.dttEC
+                    End If
+
+                    ' The value is 3 when an article was read from the current row, otherwise 1.
+                    oParamZoom.nMastro = NTSCInt(IIf(strArticolo <> "", 3, 1))
+                    NTSZOOM.ZoomStrIn("ZOOMMOVORD", DittaCorrente, oParamZoom)
+
+                    If oParamZoom Is Nothing Then Exit Sub
+                    If oParamZoom.oParam Is Nothing Then Exit Sub
+                    CType(oParamZoom.oParam, DataTable).AcceptChanges()
+
+                Case "B"
+                    oParamZoom.strDescr = oCleBoll.GetWhereHlmo(nContoproposto)
+                    ' The barcode zoom reuses general parameter slots: nAnno carries et_codpaga,
+                    ' nEscomp carries et_coddest and strAlfpar carries et_scorpo.
+                    oParamZoom.nAnno = NTSCInt(edEt_codpaga.Text)
+                    oParamZoom.nEscomp = NTSCInt(edEt_coddest.Text)
+                    oParamZoom.lContoCF = nContoproposto
+                    oParamZoom.strAlfpar = oCleBoll.dttET.Rows(0)("et_scorpo").ToString()
+                    oParamZoom.nValuta = NTSCInt(edEt_valuta.Text)
+                    oParamZoom.strTipo = cbTipoDoc.SelectedValue
+                    NTSZOOM.ZoomStrIn("ZOOMMOVORDBARCODE", DittaCorrente, oParamZoom)
+                    If oParamZoom.oParam Is Nothing Then Exit Sub
+            End Select
+
+            If oParamZoom.oParam Is Nothing Then Exit Sub
+
+            ' An empty selection ends the import without touching the rows.
+            If CType(oParamZoom.oParam, DataTable).Rows.Count = 0 Then Exit Sub
+
+            Me.Cursor = Cursors.WaitCursor
+
+            ' For "R" and "B", a current row still in the Added state is reverted before
+            ' importing.
+            If strTipo <> "T" Then
+                If Not grvRighe.NTSGetCurrentDataRow Is Nothing Then
+                    If oCleBoll.dttEC.Rows(dcBollRighe.Position).RowState = DataRowState.Added Then
+                        oCleBoll.RecordRipristina(dcBollRighe.Position, dcBollRighe.Filter)
+                    End If
+                End If
+            End If
+
+            oCleBoll.ImportaOrdini(strTipo, CType(oParamZoom.oParam, DataTable))
+            grvRighe.NTSNuovo("")
+
+        Catch ex As Exception
+            Dim sRitorno As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            ' Runs on every exit, including the early Exit Sub paths, so the wait cursor never
+            ' stays on.
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Checks run in this order: grid focused, a current row exists, the article code is set, and,
+    ''' if bSuCodart is set, the ec_codart column has focus. After an exception it returns False.
+    ''' </summary>
+    Public Overridable Function RigaConArticoloOk(ByVal bSuCodart As Boolean) As Boolean
+        Try
+            If Not grRighe.Focused Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776116006754000, "Posizionarsi prima su una riga di griglia contenente il 'codice articolo'"))
+                Return False
+            End If
+
+            If grvRighe.NTSGetCurrentDataRow Is Nothing Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776116025474000, "Posizionarsi prima su una riga di griglia contenente il 'codice articolo'"))
+                Return False
+            End If
+
+            If NTSCStr(grvRighe.NTSGetCurrentDataRow()("ec_codart")) = "" Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128689606437812500, "Posizionarsi prima su una riga di griglia con 'codice articolo' impostato"))
+                Return False
+            End If
+
+            If grvRighe.FocusedColumn.Name <> "ec_codart" And bSuCodart Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128578169100937500, "Posizionarsi prima sulla colonna 'codice articolo'"))
+                Return False
+            End If
+
+            Return True
+
+        Catch ex As Exception
+            Dim sRitorno As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Function
+
+End Class

@@ -1,0 +1,24 @@
+-- Parts 650/651 (CLECSSTAA, CLDCSSTAA): the service statistics of FRMCSSTAA (072). Its SQL reads
+-- tables the other parts' files make (nnchiam, attprevc, attconsc, nnricambi, nnmatrics,
+-- nncontras, nnrinnovi, nnmovctra, leads, anagra, testmag, organig, ttsubqcrm, nnprepag, tabifil);
+-- the conditions of a saved filter (movifil) hold, besides its key, the control, its value and
+-- lock and, for a grid cell, the key column and value of its row and the column of the value.
+
+CREATE TABLE IF NOT EXISTS movifil (mo_child varchar(255));
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_codifil numeric(18,6);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_form varchar(255);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_ordin numeric(18,6);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_control varchar(255);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_valore text;
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_locked varchar(1);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_colkeyname varchar(255);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_colkeyvalue varchar(255);
+ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_colvalue varchar(255);
+
+-- The window reserves an instance of the work table of serial numbers (TTNNMATRICS) on Load; no
+-- code of these parts fills it, so it holds only its key here.
+CREATE TABLE IF NOT EXISTS ttnnmatrics (codditt varchar(12), instid integer);
+ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS instid integer;
+ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS rl_codart varchar(255);
+ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS rl_matric varchar(255);

@@ -1,0 +1,45 @@
+-- 656 CLDDBSTDB / 187 CLEDBSTDB: the standard cost work table (one run's rows under instid) and
+-- the costs the explosion values phases with (work centre hourly rates, processing unit cost).
+CREATE TABLE IF NOT EXISTS ttstdb (codditt varchar(12), instid integer, tt_progr integer, PRIMARY KEY (codditt, instid, tt_progr));
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codart varchar(50);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_quantpadre numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_rigaciclo numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_riga numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_liv varchar(20);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codfigli varchar(50);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_unmis varchar(3);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_quant numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_ump varchar(3);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_quantump numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codmaga integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_ultmaga integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_datcons timestamp;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_note text;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codcent integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_fase integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codlavo integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_terzista varchar(1);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_costopz numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codterz integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_disegno varchar(50);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tempatt numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tempese numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tempattmo numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tempesemo numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_costoun numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_costotot numeric(18,6) DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_fasepadre integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_ultfase integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codpadre varchar(50);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tagliapadre varchar(50);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_indtagliapadre integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codtagl integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tctaglia varchar(50);
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tcindtagl integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_tipocosto varchar(3) DEFAULT ' ';
+
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_cmacora numeric(18,6) DEFAULT 0;
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_pagaora numeric(18,6) DEFAULT 0;
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_cmacoratt numeric(18,6) DEFAULT 0;
+ALTER TABLE tabcent ADD COLUMN IF NOT EXISTS tb_pagaoratt numeric(18,6) DEFAULT 0;
+ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_lavocosto numeric(18,6) DEFAULT 0;

@@ -1,0 +1,130 @@
+Imports Xunit
+
+''' <summary>
+''' 152: the product configurator's set-up FRMCPIMCO (BNCPIMCO) on CLECPIMCO (660) and CLDCPIMCO
+''' (661): a new configurator is chosen in FRMCPSE2P, a casella added in the grid and the
+''' configurator written (artconf, casellx). Its module is not in the demo licence, so the window
+''' is opened behind the licence check.
+''' </summary>
+Public Class CpimcoFormTest
+  Private Const Codice As String = "ZZ152CONF"
+
+  ''' <summary>Answers the choice dialog FRMCPSE2P with the article strCodice.</summary>
+  Private Class SceltaConfiguratore
+    Implements IDisposable
+    Private WithEvents tmr As New Timer
+    Private strCodice As String
+
+    Public Sub New(ByVal strCodice As String)
+      Me.strCodice = strCodice
+      tmr.Interval = 100
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      For Each f As Form In Application.OpenForms
+        If TypeOf f Is FRMCPSE2P AndAlso f.Visible Then
+          Dim dlg As FRMCPSE2P = DirectCast(f, FRMCPSE2P)
+          dlg.edConfiguratore.Text = strCodice
+          dlg.edConfiguratore_Validated(dlg.edConfiguratore, EventArgs.Empty)
+          dlg.cmdOk.PerformClick()
+          Exit For
+        End If
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', '" & Codice & "', 'Armadio configurabile 152')")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "'")
+    oCld.Execute("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'")
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codice & "'")
+  End Sub
+
+  ''' <summary>
+  ''' A new casella (code, description) taken with the row's save: the first typed in the grid's
+  ''' new row (tlbRecordNuovo); a further one put straight in the grid's rows, since the stand-in
+  ''' grid (a DataGridView) does not keep a new row of a sorted list focused.
+  ''' </summary>
+  Private Sub NuovaCasella(ByVal frm As Object, ByVal strCod As String, ByVal strDescr As String)
+    Dim dtt As DataTable = DirectCast(frm.dsImco, DataSet).Tables("CASELLX")
+    If dtt.Select("ca_casid > 0").Length = 0 Then
+      frm.tlbRecordNuovo.PerformClick()
+      Dim drv As DataRowView = DirectCast(frm.dcImco.Current, DataRowView)
+      drv("ca_codcas") = strCod
+      drv("ca_descase") = strDescr
+      drv.EndEdit()
+    Else
+      Dim dtr As DataRow = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr("ca_codcas") = strCod
+      dtr("ca_descase") = strDescr
+    End If
+    frm.tlbRecordSalva.PerformClick()
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_NuovoConfiguratoreConUnaCasella_EInArtconfECasellx()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaConfiguratore(Codice)
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Assert.Equal(Codice, DirectCast(frm.oCleImco, CLECPIMCO).strSe2pCodconf)
+        Assert.True(frm.pnImco.Visible)
+        NuovaCasella(frm, "ZZC1", "Colore anta")
+        Assert.Equal(1, DirectCast(frm.dsImco, DataSet).Tables("CASELLX").Select("ca_codcas = 'ZZC1' AND ca_casid > 0").Length)
+        frm.tlbSalva.PerformClick()
+        Dim dttConf As DataTable = oCld.OpenRecordset("SELECT ac_insobbcas, ac_opnome FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'")
+        Assert.Equal(1, dttConf.Rows.Count)
+        Assert.Equal("O", NTSCStr(dttConf.Rows(0)!ac_insobbcas))
+        Dim dttCas As DataTable = oCld.OpenRecordset("SELECT ca_casid, ca_livello, ca_uidpadre, ca_descase, ca_summary FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "' AND ca_codcas = 'ZZC1'")
+        Assert.Equal(1, dttCas.Rows.Count)
+        Assert.Equal(1, NTSCInt(dttCas.Rows(0)!ca_casid))
+        Assert.Equal(0, NTSCInt(dttCas.Rows(0)!ca_livello))
+        Assert.Equal(0, NTSCInt(dttCas.Rows(0)!ca_uidpadre))
+        Assert.Equal("Colore anta", NTSCStr(dttCas.Rows(0)!ca_descase))
+        Assert.Equal("N", NTSCStr(dttCas.Rows(0)!ca_summary))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbRecordSalva_CodiceCasellaRipetuto_NonScriveIlConfiguratore()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaConfiguratore(Codice)
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        frm.tlbNuovo.PerformClick()
+        AddHandler DirectCast(frm.oCleImco, CLECPIMCO).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        NuovaCasella(frm, "ZZC1", "Colore anta")
+        NuovaCasella(frm, "ZZC1", "Colore maniglia")
+        Assert.Contains(lstMsg, Function(s) s.Contains("non è univoco"))
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordset("SELECT ac_codart FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'").Rows.Count)
+      Finally
+        DirectCast(frm.dsImco, DataSet).RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

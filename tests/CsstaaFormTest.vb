@@ -1,0 +1,133 @@
+Imports Xunit
+
+''' <summary>
+''' 072: the service statistics window FRMCSSTAA (BNCSSTAA) on CLECSSTAA (650) and CLDCSSTAA (651).
+''' Its module is not among the demo licence's, so the window is opened behind CLE__APP.CanExecute,
+''' created and Init'ed as RunChild does next. "Stampa su griglia" opens the result of the statistic
+''' chosen in a modal grid (FRMCSGRA1 for the calls), which the test reads and closes.
+''' </summary>
+Public Class CsstaaFormTest
+  Private Const Lead As Integer = 907201
+  Private Const LeadSenza As Integer = 907202
+
+  ''' <summary>
+  ''' Watches the windows the statistic opens: reads the rows of the calls grid (FRMCSGRA1) and
+  ''' closes it, keeps the text of every message box and answers it (as OperatoreCheRisponde does,
+  ''' which keeps only their titles; the two together would race for the same box).
+  ''' </summary>
+  Private Class Osservatore
+    Implements IDisposable
+    Private WithEvents tmr As New Timer With {.Interval = 50}
+    Public dttRighe As DataTable = Nothing
+    Public strTitolo As String = ""
+    Public lstMessaggi As New List(Of String)
+
+    Public Sub New()
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim lstForm As New List(Of Form)
+      For Each f As Form In Application.OpenForms
+        lstForm.Add(f)
+      Next
+      For Each f As Form In lstForm
+        If TypeOf f Is FRMCSGRA1 AndAlso f.Visible AndAlso dttRighe Is Nothing Then
+          dttRighe = DirectCast(f, FRMCSGRA1).dsGraa.Tables("TABELLA").Copy
+          strTitolo = f.Text
+          f.Close()
+        ElseIf f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
+          Dim strTesto As String = f.Text
+          For Each fi As Reflection.FieldInfo In f.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If fi.FieldType Is GetType(String) AndAlso fi.Name.ToLower.Contains("text") Then strTesto = CStr(fi.GetValue(f))
+          Next
+          lstMessaggi.Add(strTesto)
+          f.DialogResult = DialogResult.OK
+        End If
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    For Each lCod As Integer In New Integer() {Lead, LeadSenza}
+      oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_opinc) VALUES (@p0, @p1, 'Lead statistiche 072', 0, 0, 0)",
+                      CLE__APP.DBTIPO.DBAZI, Ditta, lCod)
+    Next
+    ' Two calls of the lead, open and closed, with the flags the window's filters test.
+    Chiamata(oCld, Lead * 10 + 1, "A", New Date(2036, 3, 2))
+    Chiamata(oCld, Lead * 10 + 2, "C", New Date(2036, 3, 9))
+    Return oCld
+  End Function
+
+  Private Sub Chiamata(ByVal oCld As CLD__BASE, ByVal lCodchia As Integer, ByVal strStatus As String, ByVal dData As Date)
+    oCld.ExecutePar("INSERT INTO nnchiam (codditt, op_codchia, op_codlead, op_datchia, op_status, op_assegnato, op_rma, op_arrmat, op_restmat, op_prior, op_apcomm," &
+                    " op_commeca, op_codart, op_matric1, op_opresp, op_opinc, op_opricc, op_numcontr, op_idprepag, op_numcontrp)" &
+                    " VALUES (@p0, @p1, @p2, @p3, @p4, 'N', 'N', 'N', 'N', 1, 'N', 0, ' ', ' ', 0, 0, 0, 0, 0, 0)",
+                    CLE__APP.DBTIPO.DBAZI, Ditta, lCodchia, Lead, dData, strStatus)
+  End Sub
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.ExecutePar("DELETE FROM nnchiam WHERE codditt = @p0 AND op_codlead IN (@p1, @p2)", CLE__APP.DBTIPO.DBAZI, Ditta, Lead, LeadSenza)
+    oCld.ExecutePar("DELETE FROM leads WHERE codditt = @p0 AND le_codlead IN (@p1, @p2)", CLE__APP.DBTIPO.DBAZI, Ditta, Lead, LeadSenza)
+  End Sub
+
+  ''' <summary>The calls statistic (the window's first type) of lLead, through "Stampa su griglia".</summary>
+  Private Sub StampaSuGriglia(ByVal frm As FRMCSSTAA, ByVal lLead As Integer)
+    Assert.True(frm.opTipoStampa0.Checked)
+    frm.edCodlead.Text = CStr(lLead)
+    frm.tlbStampaGriglia_ItemClick(frm.tlbStampaGriglia, Nothing)
+    Application.DoEvents()
+  End Sub
+
+  <Fact>
+  Public Sub StampaSuGriglia_Chiamate_RigheDelLead()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        StampaSuGriglia(frm, Lead)
+        Assert.Empty(oss.lstMessaggi)
+        Assert.NotNull(oss.dttRighe)
+        Assert.Equal("Stampa/visualizzazione Chiamate", oss.strTitolo)
+        ' The lead's two calls, in the order of their number, with the lead's name.
+        Assert.Equal(2, oss.dttRighe.Rows.Count)
+        Assert.Equal(Lead * 10 + 1, NTSCInt(oss.dttRighe.Rows(0)!op_codchia))
+        Assert.Equal("A", NTSCStr(oss.dttRighe.Rows(0)!op_status))
+        Assert.Equal(Lead * 10 + 2, NTSCInt(oss.dttRighe.Rows(1)!op_codchia))
+        Assert.Equal("C", NTSCStr(oss.dttRighe.Rows(1)!op_status))
+        Assert.Equal("Lead statistiche 072", NTSCStr(oss.dttRighe.Rows(1)!le_descr1))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub StampaSuGriglia_LeadSenzaChiamate_NessunaGriglia()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        StampaSuGriglia(frm, LeadSenza)
+        ' The data check stops the statistic: one message, and the grid never opens.
+        Assert.Null(oss.dttRighe)
+        Assert.Equal(1, oss.lstMessaggi.Count)
+        Assert.Contains("Non esistono Chiamate", oss.lstMessaggi(0))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

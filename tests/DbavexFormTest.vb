@@ -1,0 +1,106 @@
+Imports Xunit
+
+''' <summary>
+''' 191: the production progress screen FRMDBAVEX (BNDBAVEX) on CLEDBAVEX (077, on CLEDBAVST 100)
+''' and CLDDBAVEX (255, on CLDDBAVST 203), opened behind the licence (its module isn't bought).
+''' An operator starts the work of a production order phase by its row id (barcode).
+''' </summary>
+Public Class DbavexFormTest
+  Private Const Codcope As Integer = 9871
+  Private Const IdRiga As String = "H2026Q00098700010010"
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', " & Codcope & ", 'Operaio di prova 191')")
+    oCld.Execute("INSERT INTO tabcent (codditt, tb_codcent, tb_descent) VALUES ('DEMO', 9871, 'Centro di prova 191')")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis) VALUES ('DEMO', 'Z191ART', 'Articolo di prova 191', 'PZ')")
+    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_ump, mo_quant, mo_commeca, mo_subcommeca, mo_datcons) " &
+                 "VALUES ('DEMO', 'H', 2026, 'Q', 987, 1, 'Z191ART', 'PZ', 10, 0, '0', '2026-12-31')")
+    oCld.Execute("INSERT INTO attivit (codditt, at_tipork, at_anno, at_serie, at_numord, at_riga, at_fase, at_codlavo, at_qtapr, at_qtaes, at_flevas, at_tempattpr, at_tempesepr) " &
+                 "VALUES ('DEMO', 'H', 2026, 'Q', 987, 1, 10, 0, 10, 0, 'C', 0, 0)")
+    oCld.Execute("INSERT INTO assris (codditt, as_tipork, as_anno, as_serie, as_numord, as_riga, as_fase, as_codcent, as_unlav) VALUES ('DEMO', 'H', 2026, 'Q', 987, 1, 10, 9871, '1')")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
+    oCld.Execute("DELETE FROM tabcope WHERE codditt = 'DEMO' AND tb_codcope = " & Codcope)
+    oCld.Execute("DELETE FROM tabcent WHERE codditt = 'DEMO' AND tb_codcent = 9871")
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'Z191ART'")
+    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'H' AND mo_anno = 2026 AND mo_serie = 'Q' AND mo_numord = 987")
+    oCld.Execute("DELETE FROM attivit WHERE codditt = 'DEMO' AND at_tipork = 'H' AND at_anno = 2026 AND at_serie = 'Q' AND at_numord = 987")
+    oCld.Execute("DELETE FROM assris WHERE codditt = 'DEMO' AND as_tipork = 'H' AND as_anno = 2026 AND as_serie = 'Q' AND as_numord = 987")
+  End Sub
+
+  ''' <summary>Operator, row id and work centre typed in and validated as the screen does on leaving each field.</summary>
+  Private Sub Imposta(ByVal frm As Object, ByVal strIdRiga As String)
+    frm.edCodcope.Text = Codcope.ToString
+    frm.edCodcope_Validated(frm.edCodcope, EventArgs.Empty)
+    frm.edIdRiga.Text = strIdRiga
+    frm.edIdRiga_Validated(frm.edIdRiga, EventArgs.Empty)
+    frm.edCentro.Text = "9871"
+    frm.edCentro_Validated(frm.edCentro, EventArgs.Empty)
+    Application.DoEvents()
+  End Sub
+
+  <Fact>
+  Public Sub CmdElabora_AvviaECompleta_RigaInAvlavp()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Imposta(frm, IdRiga)
+        frm.cmdElabora.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lce_stato, lce_barcode, lce_codcent, lce_orfase FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("A", NTSCStr(dtt.Rows(0)!lce_stato))
+        Assert.Equal(IdRiga, NTSCStr(dtt.Rows(0)!lce_barcode))
+        Assert.Equal(9871, NTSCInt(dtt.Rows(0)!lce_codcent))
+        ' The grid shows the started row.
+        Assert.Equal(1, DirectCast(frm.dsAvex, DataSet).Tables("AVLAVP").Select("lce_codcope = " & Codcope).Length)
+        ' The same operator and row again: the work is completed with 10 good pieces.
+        Imposta(frm, IdRiga)
+        Assert.Equal(2, CInt(frm.nStato))
+        frm.opAzione2.Checked = True
+        frm.edQtaBuona.Text = "10"
+        frm.edQtaBuona_Validated(frm.edQtaBuona, EventArgs.Empty)
+        frm.edTempoImpiegato.Text = "1"
+        frm.cmdElabora.PerformClick()
+        Application.DoEvents()
+        dtt = oCld.OpenRecordset("SELECT lce_stato, lce_qtaes FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("C", NTSCStr(dtt.Rows(0)!lce_stato))
+        Assert.Equal(10D, NTSCDec(dtt.Rows(0)!lce_qtaes))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub EdIdRiga_OrdineInesistente_Rifiutato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleAvex, CLEDBAVEX).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        ' Order 986 has no phase 10 of row 1.
+        Imposta(frm, "H2026Q00098600010010")
+        Assert.Contains(lstMsg, Function(s) s.Contains("Non esistono dati relativi all'identificativo riga di lavorazione"))
+        Assert.Equal("", CStr(frm.edIdRiga.Text))
+        Assert.False(CBool(frm.cmdElabora.Enabled))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT lce_progr FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

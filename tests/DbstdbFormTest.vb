@@ -1,0 +1,103 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' 136: the standard cost of the bills of materials FRMDBSTDB (BNDBSTDB) on CLEDBSTDB (187), its
+''' explosion base CLEDBTRDB (657) and CLDDBSTDB / CLDDBTRDB (656, 655), opened behind the licence
+''' check (the production module). A bill of two levels made here is exploded and printed from the
+''' toolbar; the work table TTSTDB holds the quantities of the explosion.
+''' </summary>
+Public Class DbstdbFormTest
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    For Each strCod As String In New String() {"ZZ136PF", "ZZ136SL", "ZZ136MP1", "ZZ136MP2"}
+      oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', '" &
+                   strCod & "', 'Articolo " & strCod & "', 'PZ', 'N', 0, 1, ' ', 0)")
+    Next
+    ' ZZ136PF: 2 ZZ136SL and 3 ZZ136MP1 each; ZZ136SL: 4 ZZ136MP2 each.
+    For Each r As String() In New String()() {New String() {"ZZ136PF", "1", "ZZ136SL", "2"}, New String() {"ZZ136PF", "2", "ZZ136MP1", "3"},
+                                              New String() {"ZZ136SL", "1", "ZZ136MP2", "4"}}
+      oCld.Execute("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant, md_unmis, md_quantump, md_ump, md_interr, md_proven) VALUES ('DEMO', '" &
+                   r(0) & "', " & r(1) & ", '" & r(2) & "', " & r(3) & ", 'PZ', " & r(3) & ", 'PZ', 'N', 'C')")
+    Next
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM movdis WHERE codditt = 'DEMO' AND md_coddb LIKE 'ZZ136%'")
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart LIKE 'ZZ136%'")
+  End Sub
+
+  ''' <summary>The article typed in the "from" field and validated as the operator leaving it.</summary>
+  Private Sub Articolo(ByVal frm As FRMDBSTDB, ByVal strCodart As String)
+    frm.edDaCodart.Text = strCodart
+    frm.edDaCodart_Validated(frm.edDaCodart, EventArgs.Empty)
+  End Sub
+
+  <Fact>
+  Public Sub TlbStampa_EsplodeLaDistintaDueLivelliEStampa()
+    Dim oCld As CLD__BASE = Dati()
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt"), "BSDBSTD*.RPT")
+      File.Copy(f, Path.Combine(strRpt, Path.GetFileName(f)), True)
+    Next
+    Dim strPrint As String = Path.Combine(strRpt, "Print")
+    If Directory.Exists(strPrint) Then Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
+      Try
+        Articolo(frm, "ZZ136PF")
+        Assert.Equal("ZZ136PF", frm.edAcodart.Text)
+        frm.edQuant.Text = "5"
+        frm.tlbStampa.PerformClick()
+
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_liv, tt_codfigli, tt_quant, tt_quantump, tt_codpadre FROM ttstdb WHERE codditt = 'DEMO' AND instid = " &
+                                                  frm.oCleStdb.nIITTstdb & " AND tt_codart = 'ZZ136PF' ORDER BY tt_progr")
+        Assert.Equal(3, dtt.Rows.Count)
+        ' In explosion order: the semi-finished part, its material one level down, the other material.
+        Assert.Equal("ZZ136SL", NTSCStr(dtt.Rows(0)!tt_codfigli).Trim)
+        Assert.Equal(10D, NTSCDec(dtt.Rows(0)!tt_quant))
+        Assert.Equal("1", NTSCStr(dtt.Rows(0)!tt_liv).Trim)
+        Assert.Equal("ZZ136MP2", NTSCStr(dtt.Rows(1)!tt_codfigli).Trim)
+        Assert.Equal(40D, NTSCDec(dtt.Rows(1)!tt_quantump))
+        Assert.Equal("2", NTSCStr(dtt.Rows(1)!tt_liv).Trim)
+        Assert.Equal("ZZ136SL", NTSCStr(dtt.Rows(1)!tt_codpadre).Trim)
+        Assert.Equal("ZZ136MP1", NTSCStr(dtt.Rows(2)!tt_codfigli).Trim)
+        Assert.Equal(15D, NTSCDec(dtt.Rows(2)!tt_quant))
+
+        Dim files() As String = Directory.GetFiles(strPrint)
+        Assert.Single(files)
+        Dim strTesto As String = File.ReadAllText(files(0))
+        Assert.Contains("ZZ136MP2", strTesto)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>An article without a bill of materials: the entity finds nothing to explode and says so; nothing is printed.</summary>
+  <Fact>
+  Public Sub TlbStampa_ArticoloSenzaDistinta_Messaggio()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler frm.oCleStdb.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Articolo(frm, "ZZ136MP1")
+        frm.tlbStampa.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("Non è stato trovato alcun articolo da elaborare"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT 1 FROM ttstdb WHERE codditt = 'DEMO' AND instid = " & frm.oCleStdb.nIITTstdb).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,130 @@
+Imports Xunit
+
+''' <summary>
+''' 074: the orders window FRMORGSOR (BNORGSOR) on CLEORGSOR (585, BEORGSOR). Its module (orders, 2)
+''' is not in the licence, so the start refuses it (CanExecute); it is opened behind that check as
+''' RunChild does next (ApriDietroLicenza), on a customer commitment (type R) of year Anno, series
+''' Serie: a new order of two rows saved from the toolbar, then a new order without its customer.
+''' </summary>
+Public Class OrgsorFormTest
+  Private Const Serie As String = "K"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95740001
+  Private oCld As CLD__BASE
+
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCld.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
+  End Sub
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM movord WHERE codditt = @p0 AND mo_tipork = 'R' AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = 'R' AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('ORG074A', 'ORG074B')", Ditta)
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9742")
+    Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9741", Ditta)
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9741")
+  End Sub
+
+  Private Sub Prepara()
+    oCld = New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci()
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9742, 22)", Ditta)
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente ordini 074')", Ditta, Cliente)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'ORG074A', 'Articolo A', 'PZ', 9742, 'N')", Ditta)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'ORG074B', 'Articolo B', 'PZ', 9742, 'N')", Ditta)
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9741, 'Magazzino 074')", Ditta)
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9741, 'Pagamento 074')", Ditta)
+  End Sub
+
+  ''' <summary>The window behind the purchase check, on the home panel for commitments of year Anno, series Serie; New pressed.</summary>
+  Private Function ApriNuovo(ByRef host As Form) As Object
+    Dim frm As Object = ApriDietroLicenza(New FRMORGSOR, host)
+    frm.cbTipoDoc.SelectedValue = "R"
+    frm.edAnnoDoc.Text = Anno.ToString
+    frm.edSerieDoc.Text = Serie
+    frm.edNumDoc.Text = "0"
+    frm.tlbNuovo.PerformClick()
+    Return frm
+  End Function
+
+  ''' <summary>
+  ''' New (the number from the numerator), the head and two rows set as the window binds them to the
+  ''' entity (rows added as its grid adds them), Save: the order is in testord with its rows in movord.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_OrdineDiDueRighe_Salvato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Assert.Equal(1, oCle.dttET.Rows.Count)
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_numdoc))
+        Assert.False(CBool(frm.edNumDoc.Enabled))
+        oCle.dttET.Rows(0)!et_conto = Cliente
+        oCle.dttET.Rows(0)!et_magaz = 9741
+        oCle.dttET.Rows(0)!et_codpaga = 9741
+        For Each r As Object() In New Object()() {New Object() {"ORG074A", 2D, 10.5D}, New Object() {"ORG074B", 3D, 4D}}
+          ' A new row of the grid: its company set first (the entity gives it the head's key and the next row number).
+          Dim dtr As DataRow = oCle.dttEC.NewRow
+          oCle.dttEC.Rows.Add(dtr)
+          dtr!codditt = Ditta
+          Dim n As Integer = oCle.dttEC.Rows.Count - 1
+          oCle.dttEC.Rows(n)!ec_codart = r(0)
+          oCle.dttEC.Rows(n)!ec_magaz = 9741
+          oCle.dttEC.Rows(n)!ec_quant = r(1)
+          oCle.dttEC.Rows(n)!ec_prezzo = r(2)
+          oCle.dttEC.Rows(n)!ec_codiva = 9742
+          Assert.True(oCle.RecordSalva(n, False, Nothing))
+        Next
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, td_conto, mo_riga, mo_codart, mo_quant, mo_prezzo FROM testord INNER JOIN movord" &
+                                                     " ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                     " WHERE testord.codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2 ORDER BY mo_riga",
+                                                     CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(1, CLN__STD.NTSCInt(dtt.Rows(0)!td_numord))
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(dtt.Rows(0)!td_conto))
+        Assert.Equal("ORG074A", CLN__STD.NTSCStr(dtt.Rows(0)!mo_codart))
+        Assert.Equal(2D, CLN__STD.NTSCDec(dtt.Rows(0)!mo_quant))
+        Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(1)!mo_codart))
+        Assert.Equal(4D, CLN__STD.NTSCDec(dtt.Rows(1)!mo_prezzo))
+        ' Saved and not reopened: the window is back on its home panel.
+        Assert.True(CBool(frm.edNumDoc.Enabled))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A new order without its customer is not saved: the entity says so and the window keeps the order open.</summary>
+  <Fact>
+  Public Sub Nuovo_SenzaCliente_NonSalvato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        oCle.dttET.Rows(0)!et_magaz = 9741
+        frm.tlbSalva.PerformClick()
+        Assert.Contains("Indicare il codice del cliente/fornitore dell'ordine.", lstMsg)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2",
+                                              CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
+        Assert.False(CBool(frm.edNumDoc.Enabled))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+End Class

@@ -1,0 +1,88 @@
+Imports Xunit
+
+''' <summary>
+''' 211: the agents program FRMPRCAGE (BNPRCAGE) on CLEPRCAGE (665) and CLDPRCAGE (666), with its
+''' commission rules in the control NTSXXPROV (668).
+''' </summary>
+Public Class PrcageFormTest
+  Private Const Codcage As Integer = 9871
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM perprov WHERE codditt = 'DEMO' AND per_codcage = " & Codcage)
+    oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage)
+  End Sub
+
+  ''' <summary>A new agent from the toolbar, its code and name typed into the bound row.</summary>
+  Private Sub NuovoAgente(ByVal frm As Object, ByVal strNome As String)
+    frm.tlbNuovo.PerformClick()
+    Dim drv As DataRowView = DirectCast(frm.dcCage.Current, DataRowView)
+    drv("tb_codcage") = Codcage
+    drv("tb_descage") = strNome
+    drv.EndEdit()
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_AgenteConProvvigione_TabcageEPerprov()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNPRCAGE", "FRMPRCAGE", host)
+      Try
+        NuovoAgente(frm, "Agente di prova 211")
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_descage, tb_tippro FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Agente di prova 211", NTSCStr(dtt.Rows(0)!tb_descage))
+        Assert.Equal("F", NTSCStr(dtt.Rows(0)!tb_tippro))
+
+        ' The commission page opens the agent's rules; a rule of 5% is added and saved.
+        frm.tsCage.SelectedTabPageIndex = 2
+        Application.DoEvents()
+        Dim dttProv As DataTable = frm.ceProvv.dttProv
+        Assert.Equal(0, dttProv.Rows.Count)
+        frm.ceProvv.tlbProvNuovo.PerformClick()
+        dttProv.Rows(0)("per_provv") = 5
+        frm.tlbSalva.PerformClick()
+        dtt = oCld.OpenRecordset("SELECT per_provv FROM perprov WHERE codditt = 'DEMO' AND per_codcage = " & Codcage)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(5D, NTSCDec(dtt.Rows(0)!per_provv))
+
+        ' Deleting the agent takes its rules away too.
+        frm.tlbCancella.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordset("SELECT per_provv FROM perprov WHERE codditt = 'DEMO' AND per_codcage = " & Codcage).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbSalva_NominativoVuoto_NonSalva()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNPRCAGE", "FRMPRCAGE", host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleCage, CLEPRCAGE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        NuovoAgente(frm, " ")
+        frm.tlbSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(s) s.Contains("Nominativo agente obbligatorio"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows.Count)
+      Finally
+        frm.dsCage.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class
