@@ -83,6 +83,10 @@ Public Module FormHost
     Finally
       host.Close()
       host.Dispose()
+      ' The closed window's fonts and images are freed now, while nothing draws: libgdiplus is not
+      ' thread safe, and its finalizers running beside the next window's drawing corrupt memory.
+      GC.Collect()
+      GC.WaitForPendingFinalizers()
     End Try
   End Sub
 End Module

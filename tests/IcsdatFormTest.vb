@@ -42,11 +42,6 @@ Public Class IcsdatFormTest
       Dim frm As Object = Apri(host)
       Try
         Dim dtt As DataTable = DirectCast(frm.dsSdat, DataSet).Tables("INTRAC")
-        ' The stand-in grid (a DataGridView) adds a blank row of its "new item" line as the focus moves
-        ' over the empty list; the window itself adds only the registration's row (amount 1500).
-        For Each r As DataRow In dtt.Select("ik_importo = 0")
-          r.Delete()
-        Next
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("C", DirectCast(frm.oCleSdat, CLEICSDAT).strTipork)
         dtt.Rows(0)("ik_codnomc") = "84713000"

@@ -40,8 +40,8 @@ Public Class OrgsorFormTest
   End Sub
 
   ''' <summary>The window behind the purchase check, on the home panel for commitments of year Anno, series Serie; New pressed.</summary>
-  Private Function ApriNuovo(ByRef host As Form) As Object
-    Dim frm As Object = ApriDietroLicenza(New FRMORGSOR, host)
+  Private Function ApriNuovo(ByRef host As Form, Optional ByVal frmNuovo As Object = Nothing) As Object
+    Dim frm As Object = ApriDietroLicenza(If(frmNuovo, New FRMORGSOR), host)
     frm.cbTipoDoc.SelectedValue = "R"
     frm.edAnnoDoc.Text = Anno.ToString
     frm.edSerieDoc.Text = Serie
@@ -56,12 +56,28 @@ Public Class OrgsorFormTest
   ''' </summary>
   <Fact>
   Public Sub Nuovo_OrdineDiDueRighe_Salvato()
+    OrdineDiDueRighe(New FRMORGSOR)
+  End Sub
+
+  ''' <summary>The same order made with New and saved from the other version of the window, FRMORGSOR_T.</summary>
+  <Fact>
+  Public Sub Nuovo_OrdineDiDueRighe_Salvato_T()
+    OrdineDiDueRighe(New FRMORGSOR_T)
+  End Sub
+
+  ''' <summary>The same order made with New and saved from the third version of the window, FRMORGSOR_F.</summary>
+  <Fact>
+  Public Sub Nuovo_OrdineDiDueRighe_Salvato_F()
+    OrdineDiDueRighe(New FRMORGSOR_F)
+  End Sub
+
+  Private Sub OrdineDiDueRighe(ByVal frmNuovo As Object)
     Prepara()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        frm = ApriNuovo(host)
+        frm = ApriNuovo(host, frmNuovo)
         Dim oCle As CLEORGSOR = frm.oCleGsor
         Assert.Equal(1, oCle.dttET.Rows.Count)
         Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_numdoc))
@@ -121,6 +137,125 @@ Public Class OrgsorFormTest
         Assert.Equal(0, oCld.OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2",
                                               CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
         Assert.False(CBool(frm.edNumDoc.Enabled))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A new order on the screen, its customer and one row set, as the screen's change of number leaves it for CambiaNumdoc.</summary>
+  Private Function NuovoConUnaRiga(ByRef host As Form) As Object
+    Dim frm As Object = ApriNuovo(host)
+    Dim oCle As CLEORGSOR = frm.oCleGsor
+    oCle.dttET.Rows(0)!et_conto = Cliente
+    oCle.dttET.Rows(0)!et_magaz = 9741
+    oCle.dttET.Rows(0)!et_codpaga = 9741
+    Dim dtr As DataRow = oCle.dttEC.NewRow
+    oCle.dttEC.Rows.Add(dtr)
+    dtr!codditt = Ditta
+    dtr!ec_codart = "ORG074A"
+    dtr!ec_magaz = 9741
+    dtr!ec_quant = 2D
+    dtr!ec_prezzo = 10D
+    dtr!ec_codiva = 9742
+    Assert.True(oCle.RecordSalva(0, False, Nothing))
+    Return frm
+  End Function
+
+  ''' <summary>
+  ''' Change of number of a new order (1 from the numerator) to 7, as FRMORGSOR's "Modifica numero
+  ''' ordine" calls it on the screen's DataSet, then Save: the order and its row are in as number 7.
+  ''' </summary>
+  <Fact>
+  Public Sub CambiaNumdoc_OrdineNuovo_SalvatoColNuovoNumero()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoConUnaRiga(host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Assert.True(oCle.CambiaNumdoc(frm.dsGsor, 7, Serie, Anno, True))
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, mo_numord, mo_codart FROM testord INNER JOIN movord" &
+                                                     " ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                     " WHERE testord.codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2",
+                                                     CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(7, CLN__STD.NTSCInt(dtt.Rows(0)!td_numord))
+        Assert.Equal(7, CLN__STD.NTSCInt(dtt.Rows(0)!mo_numord))
+        Assert.Equal("ORG074A", CLN__STD.NTSCStr(dtt.Rows(0)!mo_codart))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The number asked for is taken by another order: CambiaNumdoc says so and the new order keeps its number.</summary>
+  <Fact>
+  Public Sub CambiaNumdoc_NumeroInUso_Rifiutato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto) VALUES (@p0, 'R', @p1, @p2, 5, @p3)", Ditta, Anno, Serie, Cliente)
+        frm = NuovoConUnaRiga(host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Assert.False(oCle.CambiaNumdoc(frm.dsGsor, 5, Serie, Anno, True))
+        Assert.Contains(lstMsg, Function(m) m.Contains("Esiste già un documento"))
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_numdoc))
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_numdoc))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Order 3 (two rows, one of them partly fulfilled) opened on the screen and duplicated to number 8
+  ''' as FRMORGSOR's duplication calls it (account and type 0: the order's own), then Save: order 8
+  ''' has both rows, nothing fulfilled, and order 3 is as it was.
+  ''' </summary>
+  <Fact>
+  Public Sub DuplicaDoc_OrdineAperto_SalvatoColNuovoNumero()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_codpaga, td_valuta, td_flevas)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 9741, 0, 'C')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_magaz, mo_quant, mo_prezzo, mo_codiva, mo_quaeva, mo_flevas)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, 1, 'ORG074A', 9741, 5, 10, 9742, 2, 'C'), (@p0, 'R', @p1, @p2, 3, 2, 'ORG074B', 9741, 1, 4, 9742, 0, 'C')", Ditta, Anno, Serie)
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "3"
+        frm.tlbApri.PerformClick()
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Assert.Equal(2, oCle.dttEC.Rows.Count)
+        Assert.True(oCle.DuplicaDoc("R", Anno, Serie, 8, 0, 0))
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, td_conto, mo_riga, mo_codart, mo_quant, mo_quaeva FROM testord INNER JOIN movord" &
+                                                     " ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                     " WHERE testord.codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2 ORDER BY td_numord, mo_riga",
+                                                     CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(4, dtt.Rows.Count)
+        Assert.Equal(3, CLN__STD.NTSCInt(dtt.Rows(0)!td_numord))
+        Assert.Equal(2D, CLN__STD.NTSCDec(dtt.Rows(0)!mo_quaeva))
+        Assert.Equal(8, CLN__STD.NTSCInt(dtt.Rows(2)!td_numord))
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(dtt.Rows(2)!td_conto))
+        Assert.Equal("ORG074A", CLN__STD.NTSCStr(dtt.Rows(2)!mo_codart))
+        Assert.Equal(5D, CLN__STD.NTSCDec(dtt.Rows(2)!mo_quant))
+        Assert.Equal(0D, CLN__STD.NTSCDec(dtt.Rows(2)!mo_quaeva))
+        Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(3)!mo_codart))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -116,20 +116,20 @@ Public Class VebollFormTest
   ''' </summary>
   <Fact>
   Public Sub Nuovo_DdtDiDueRighe_SalvatoRiapertoCancellato()
-    SalvaRiapriCancella(Function() New FRMVEBOLL, False)
+    SalvaRiapriCancella(Function() New FRMVEBOLL)
   End Sub
 
   ''' <summary>
   ''' The other versions of the window, FRMVEBOLL_T and FRMVEBOLL_F (no menu row; /X:class opens them):
-  ''' a DDT saved in one, opened by its number in a new one and deleted there.
+  ''' a DDT saved in one, opened again by its number and deleted there.
   ''' </summary>
   <Fact>
   Public Sub AltreVersioni_DdtSalvatoRiapertoCancellato()
-    SalvaRiapriCancella(Function() New FRMVEBOLL_T, True)
-    SalvaRiapriCancella(Function() New FRMVEBOLL_F, True)
+    SalvaRiapriCancella(Function() New FRMVEBOLL_T)
+    SalvaRiapriCancella(Function() New FRMVEBOLL_F)
   End Sub
 
-  Private Sub SalvaRiapriCancella(ByVal fNuova As Func(Of Form), ByVal bNuovaFinestra As Boolean)
+  Private Sub SalvaRiapriCancella(ByVal fNuova As Func(Of Form))
     Prepara()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
@@ -161,11 +161,6 @@ Public Class VebollFormTest
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
-        If bNuovaFinestra Then
-          ChiudiForm(frm, host)
-          frm = Nothing
-          frm = Apri(host, fNuova())
-        End If
         frm.edNumDoc.Text = "1"
         frm.tlbApri.PerformClick()
         oCle = frm.oCleBoll

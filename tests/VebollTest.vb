@@ -196,4 +196,54 @@ Public Class VebollTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' The rows of an article's bill of materials added to a new DDT as the screen's "from bill"
+  ''' dialog does (CaricaCorpoDaDB): one saved row per component, quantity times the one asked.
+  ''' </summary>
+  <Fact>
+  Public Sub RigheDaDistintaBase()
+    Prepara()
+    Sql("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant) VALUES ('DEMO', 'VEB500P', 1, 'VEB500A', 2), ('DEMO', 'VEB500P', 2, 'VEB500B', 0.5)")
+    Try
+      Nuovo()
+      Assert.True(oCle.CaricaCorpoDaDB("VEB500P", 0, "PZ", 4D, Date.Today.ToShortDateString, ""), String.Join(" | ", lstMsg))
+      Assert.Equal(2, oCle.dttEC.Rows.Count)
+      Assert.Equal("VEB500A", CLN__STD.NTSCStr(oCle.dttEC.Rows(0)!ec_codart))
+      Assert.Equal(8D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_quant))
+      Assert.Equal("VEB500B", CLN__STD.NTSCStr(oCle.dttEC.Rows(1)!ec_codart))
+      Assert.Equal(2D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_quant))
+      ' An article with no bill adds nothing and says so.
+      lstMsg.Clear()
+      Assert.False(oCle.CaricaCorpoDaDB("VEB500A", 0, "PZ", 1D, Date.Today.ToShortDateString, ""))
+      Assert.Contains(lstMsg, Function(m) m.Contains("non ha componenti"))
+      Assert.Equal(2, oCle.dttEC.Rows.Count)
+    Finally
+      Sql("DELETE FROM movdis WHERE codditt = 'DEMO' AND md_coddb = 'VEB500P'")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>The availability of an article for a job: its job's stock, ordered and committed, shown as a message.</summary>
+  <Fact>
+  Public Sub DisponibilitaPerCommessa()
+    Prepara()
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist) VALUES ('DEMO', 9502, 'Carico commessa', 1)")
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, 1, 'VEB500A', 0, 9502, 9502, 10, 95001)")
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_magaz, mo_quant, mo_quaeva, mo_flevas, mo_commeca) VALUES " &
+        "('DEMO', 'R', " & Anno & ", 'V', 95001, 1, 'VEB500A', 0, 9502, 4, 1, 'C', 95001), ('DEMO', 'O', " & Anno & ", 'V', 95001, 1, 'VEB500A', 0, 9502, 6, 0, 'C', 95001)")
+    Try
+      lstMsg.Clear()
+      Assert.True(oCle.GetDisponibilitaCommessa("VEB500A", 0, 9502, 95001), String.Join(" | ", lstMsg))
+      Dim strMsg As String = String.Join(" | ", lstMsg)
+      Assert.Contains("Esistenza: 10", strMsg)
+      Assert.Contains("Ordinato: 6", strMsg)
+      Assert.Contains("Impegnato: 3", strMsg)
+      Assert.Contains("Disponibilità: 13", strMsg)
+    Finally
+      Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = 'V' AND mo_numord = 95001")
+      Sql("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum = 9502")
+      Pulisci()
+    End Try
+  End Sub
 End Class

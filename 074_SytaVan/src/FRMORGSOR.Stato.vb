@@ -605,16 +605,6 @@ Partial Public Class FRMORGSOR
     End If
   End Sub
 
-  ''' <summary>The layout switch: the head's upper panel shown or folded away to give the rows room.</summary>
-  Public Overridable Sub ckLayout_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckLayout.CheckedChanged
-    Try
-      pnTestataClforn.Visible = Not ckLayout.Checked
-      oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "Layout", If(ckLayout.Checked, "1", "0"), " ", "NS.", "...", "...")
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
-  End Sub
-
   ''' <summary>A changed exchange rate of a foreign currency may be written into the exchange table.</summary>
   Public Overridable Sub edEt_cambio_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_cambio.Leave
     Try

@@ -85,7 +85,7 @@ Partial Public Class FRMORGSOR_F
 
             dcGsorRighe.DataSource = dsGsor.Tables("CORPO")
             '---Gestione Stato Iniziale Maschera
-            SetStato(STATO_MASCHERA_ALL.CERCA)
+            SetStato(0)
 
 
             ' A saved value of "1" sorts by article code and "2" by description. Anything else,

@@ -81,7 +81,7 @@ Partial Public Class FRMORGSOR_F
 
             ' With no current row, the unit column keeps the full unit table and is disabled.
             If Me.grvRighe.NTSGetCurrentDataRow Is Nothing Then
-                If Not ec_unmis.ColumnEdit Is Nothing Then ec_unmis.ColumnEdit.DataSource = dttUm
+                If Not ec_unmis.ColumnEdit Is Nothing Then CType(ec_unmis.ColumnEdit, NTSRepositoryItemComboBox).DataSource = dttUm
                 ec_unmis.Enabled = False
             Else
                 GctlSetVisEnab(Me.ec_unmis, False)
@@ -90,7 +90,7 @@ Partial Public Class FRMORGSOR_F
             AbilitaDisabilitaRigaNum()
             '--
             If Not ec_unmis.ColumnEdit Is Nothing Then
-                ec_unmis.ColumnEdit.DataSource = dttUm
+                CType(ec_unmis.ColumnEdit, NTSRepositoryItemComboBox).DataSource = dttUm
                 ' And does not short-circuit in VB, so all three conditions are evaluated even
                 ' when the focused column is not ec_unmis.
                 If (grvRighe.FocusedColumn.Name = "ec_unmis") And _

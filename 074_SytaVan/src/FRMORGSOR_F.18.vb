@@ -25,34 +25,11 @@ Partial Public Class FRMORGSOR_F
 	Inherits FRM__CHIL
 
 #Region "Variabili Oggetti Cle"
-	''' <summary>Business Logic</summary>
-	Public oCleGsor As CLEORGSOR
-	Public dsGsor As DataSet
-	Public dcGsorRighe As BindingSource
 #End Region
 #Region "Variabilie Other"
-	Public dttUm As DataTable ' Tabella delle unità di misura presenti sull'articolo ausiliaria
 #End Region
 
 #Region "Controlli"
-	Public WithEvents edet_datdoc As NTSTextBoxData
-	Public WithEvents edNumDoc As NTSTextBoxNum
-	Public WithEvents edSerieDoc As NTSTextBoxStr
-	Public WithEvents edEt_conto As NTSTextBoxNum
-	Public WithEvents edAnnoDoc As NTSTextBoxNum
-	Public WithEvents edEt_listino As NTSTextBoxNum
-	Public WithEvents ckEt_scorpo As NTSCheckBox
-	Public WithEvents edEt_magaz As NTSTextBoxNum
-	Public WithEvents grRighe As NTSGrid
-	Public WithEvents grvRighe As NTSGridView
-	Public WithEvents ec_riga As NTSGridColumn
-	Public WithEvents ec_codart As NTSGridColumn
-	Public WithEvents ec_descr As NTSGridColumn
-	Public WithEvents ec_commeca As NTSGridColumn
-	Public WithEvents ec_note As NTSGridColumn
-	Public WithEvents ec_fase As NTSGridColumn
-	Public WithEvents ec_pmtaskid As NTSGridColumn
-	Public WithEvents edEt_valuta As NTSTextBoxNum
 #End Region
 
 #Region "Sezione Evento ToolBar"

@@ -177,7 +177,7 @@ Partial Public Class FRMORGSOR_F
                 dlg.Title = oApp.Tr(Me, 129249516494700060L, "File da acquisire")
                 dlg.DefaultExt = "TXT"
                 dlg.Filter = "File di testo (*.txt)|*.txt|Tutti i file (*.*)|*.*"
-                dlg.InitialDirectory = strNomeFile
+                dlg.InitialDirectory = cPath
                 dlg.FileName = Mid(cFile, 2)
                 dlg.oMenu = oMenu
                 dlg.ShowDialog()

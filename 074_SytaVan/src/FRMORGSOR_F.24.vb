@@ -29,7 +29,7 @@ Partial Public Class FRMORGSOR_F
                     rwCorpo = dsGsor.Tables("CORPO").Rows(i)
                     ' Article codes beginning with "CONAI", in any case, are left out of every
                     ' total and only set bNoPeso, so the dialog knows the weight is incomplete.
-                    If Left(NTSCStr(rwCorpo("ec_codart")), 5).ToUpper <> "CONAI" Then
+                    If Strings.Left(NTSCStr(rwCorpo("ec_codart")), 5).ToUpper <> "CONAI" Then
                         decColliConai = decColliConai + NTSCDec(rwCorpo("ec_colli"))
                         decQuantConai = decQuantConai + NTSCDec(rwCorpo("ec_quant"))
                         ' Weights are summed only when strCalcPesi is "S"; otherwise decPesoConai

@@ -311,7 +311,7 @@ Partial Public Class FRMORGSOR_T
                 tsGsor.SelectedTabPageIndex = 0
                 GctlSetVisEnab(tlbSalva, False)
                 CType(oCleGsor, CLEMGDOCU).bDocNonModificabile = False
-                SetStato(NTSEnum.NTSEnumDataEntryState.Browse, False)
+                SetStato(1, False)
                 oApp.MsgBoxInfo(oApp.Tr(Me, 128602591253906250, "Duplicazione documento terminata"))
                 ' The list of opened documents no longer matches the duplicated one, so
                 ' previous/next navigation and delete are disabled.

@@ -50,7 +50,7 @@ Partial Public Class FRMORGSOR_T
                                     NTSCInt(ofrmSearch.edFase.Text), _
                                     NTSCStr(ofrmSearch.cbUnmis.SelectedValue), _
                                     NTSCDec(ofrmSearch.edColli.Text), _
-                                    NTSCDate(ofrmSearch.edDatavalDB.Text).ToShortDateString _
+                                    NTSCDate(ofrmSearch.edDatavalDB.Text).ToShortDateString, "" _
                                     )
 
       grvRighe.NTSNuovo("")

@@ -7,7 +7,6 @@ Partial Public Class FRMORGSOR_T
   Inherits FRM__CHIL
 
 #Region "definizione dei controlli"
-  Public WithEvents xxo_codtagl As SytaVan.NTSGridColumn
   Public WithEvents ec_flprznet As SytaVan.NTSGridColumn
 #End Region
 

@@ -245,14 +245,14 @@ Partial Public Class FRMORGSOR_T
 
          ' A configured file name starting with '?' means the user chooses the file; the text
          ' after the '?' is offered as the suggested name.
-         If Left(strFile, 1) = "?" Then
+         If Strings.Left(strFile, 1) = "?" Then
             dlgFile = New NTSOpenFileDialog
             dlgFile.Multiselect = False
             dlgFile.ShowHelp = False
             dlgFile.Title = oApp.Tr(Me, 129249516494700060, "File da acquisire")
             dlgFile.DefaultExt = "TXT"
             dlgFile.Filter = "File di testo (*.txt)|*.txt|Tutti i file (*.*)|*.*"
-            dlgFile.InitialDirectory = strNomeFile
+            dlgFile.InitialDirectory = strPath
             dlgFile.FileName = Mid(strFile, 2)
             dlgFile.oMenu = oMenu
             dlgFile.ShowDialog()
@@ -316,7 +316,7 @@ Partial Public Class FRMORGSOR_T
 
          CType(oCleGsor, CLEMGDOCU).SeparatePathAndFileName(arrCfg(3), strPath, strFile)
 
-         If Left(strFile, 1) = "?" Then
+         If Strings.Left(strFile, 1) = "?" Then
             dlgFile = New NTSSaveFileDialog
             dlgFile.ShowHelp = False
             dlgFile.Title = oApp.Tr(Me, 129249503638910508, "File da esportare")

@@ -8,9 +8,6 @@ Imports System.ComponentModel
 Partial Public Class FRMORGSOR_T
     Inherits FRM__CHIL
 
-    Friend WithEvents xxo_fase As NTSGridColumn
-    Friend WithEvents xxo_codlavo As NTSGridColumn
-    Friend WithEvents xxo_pmtaskid As NTSGridColumn
 
     ''' <summary>
     ''' These fields are Public, not Friend like the controls above, so code outside this assembly

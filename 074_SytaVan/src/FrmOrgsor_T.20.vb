@@ -59,7 +59,7 @@ Partial Public Class FRMORGSOR_T
 
             ' Only a document that has never been saved can be renumbered.
             If Not CType(oCleGsor, CLEMGDOCU).bNew Then
-                oApp.MsgBoxInfo(Tr(128534121291752000 _
+                oApp.MsgBoxInfo(oApp.Tr(Me, 128534121291752000 _
                                  , "Numero ordine modificabile solo sui nuovi documenti"))
                 Exit Try
             End If
@@ -84,11 +84,11 @@ Partial Public Class FRMORGSOR_T
             frmZNumOrd = CType(NTSNewFormModal("FRMORSEOR"), FRMORSEOR)
             frmZNumOrd.Init(oMenu, Nothing, DittaCorrente, Nothing)
             frmZNumOrd.oCleGsor = Me.oCleGsor 'non può chiamare InitEntity perché cbtipo e ed'annodoc sono vuoti e genera errore
-            frmZNumOrd.Text = Tr(129048478871450673, "Cambia numero documento")
+            frmZNumOrd.Text = oApp.Tr(Me, 129048478871450673, "Cambia numero documento")
             ' The minimum size is cleared first, otherwise it would stop the height from
             ' shrinking. The form is then cut to the bottom edge of edConto, and that size becomes
             ' the new minimum.
-            frmZNumOrd.MinimumSize = New Drawing.Size(0, 0)
+            frmZNumOrd.MinimumSize = New System.Drawing.Size(0, 0)
             frmZNumOrd.Height = frmZNumOrd.edConto.Top + frmZNumOrd.edConto.Height
             frmZNumOrd.MinimumSize = frmZNumOrd.Size
 
@@ -180,7 +180,7 @@ Partial Public Class FRMORGSOR_T
 
             'Ritorna se in griglia non ci sono articoli di tipo 'Taglia e colore'
             If CType(oCleGsor, CLEMGDOCU).dttEC.Select("xxo_codtagl <> 0").Length = 0 Then
-                oApp.MsgBoxErr(Tr(128619912560937500, "Nella griglia non sono presenti articoli di tipo 'Taglia e colore'"))
+                oApp.MsgBoxErr(oApp.Tr(Me, 128619912560937500, "Nella griglia non sono presenti articoli di tipo 'Taglia e colore'"))
                 Exit Sub
             End If
 
@@ -221,7 +221,7 @@ Partial Public Class FRMORGSOR_T
 
             'Lo stato dell'impegno deve essere 'Richiesto'
             If CType(oCleGsor, CLEMGDOCU).dttET.Rows(0)("et_tipork").ToString = "R" = False Then
-                oApp.MsgBoxErr(Tr(128569578649687500, "Attenzione!" & vbCrLf & _
+                oApp.MsgBoxErr(oApp.Tr(Me, 128569578649687500, "Attenzione!" & vbCrLf & _
                                                       "La creazione di una Chiamata può essere fatta solo sugli 'Impegni clienti'." & vbCrLf & _
                                                       "Creazione nuova Chiamata non possibile."))
                 Exit Sub
@@ -229,13 +229,13 @@ Partial Public Class FRMORGSOR_T
 
             'Verifica che il Conto sia compilato e valido
             If NTSCInt(edEt_conto.Text) = 0 Then
-                oApp.MsgBoxErr(Tr(128569579047500000, "Indicare un conto valido prima di passare alla creazione di una nuova Chiamata."))
+                oApp.MsgBoxErr(oApp.Tr(Me, 128569579047500000, "Indicare un conto valido prima di passare alla creazione di una nuova Chiamata."))
                 Exit Sub
             End If
 
             'Verifica che non esista già una Chiamata legata all'impegno
             If NTSCInt(lbEt_codchia.Text) <> 0 Then
-                oApp.MsgBoxErr(Tr(128569579622187500, "Attenzione!" & vbCrLf & _
+                oApp.MsgBoxErr(oApp.Tr(Me, 128569579622187500, "Attenzione!" & vbCrLf & _
                                                       "Esiste già una Chiamata (|" & lbEt_codchia.Text & "|) collegata all'ordine/impegno corrente." & vbCrLf & _
                                                       "Creazione nuova Chiamata non possibile."))
                 Exit Sub
@@ -246,7 +246,7 @@ Partial Public Class FRMORGSOR_T
 
             'Se il LEAD non è trovato, non permette il passaggio a Stato Azione e genera un MessageBox informativo
             If nLeadDaAgg = 0 Then
-                oApp.MsgBoxErr(Tr(128569584327343750, "Attenzione!" & vbCrLf & _
+                oApp.MsgBoxErr(oApp.Tr(Me, 128569584327343750, "Attenzione!" & vbCrLf & _
                                                         "Non esiste un Lead valido associato a conto/destinazione di testata." & vbCrLf & _
                                                         "Creazione nuova Chiamata non possibile."))
                 Exit Sub
@@ -367,7 +367,7 @@ Partial Public Class FRMORGSOR_T
                 If Not strMsgerr = "" Then oApp.MsgBoxErr(strMsgerr)
 
             Else
-                oApp.MsgBoxInfo(Tr(128552466709324500, _
+                oApp.MsgBoxInfo(oApp.Tr(Me, 128552466709324500, _
                                    "Posizionarsi su una riga di griglia con articolo impostato o nel campo 'Commessa' della testata del documento"))
             End If
 
@@ -385,14 +385,14 @@ Partial Public Class FRMORGSOR_T
             ' New documents have no saved header to navigate from. Types "$", "H", "Q", "V" and
             ' "Y" are refused.
             If CType(oCleGsor, CLEMGDOCU).bNew Then
-                oApp.MsgBoxInfo(Tr(128554237315694937, "Funzionalità non abilitata sui nuovi documenti"))
+                oApp.MsgBoxInfo(oApp.Tr(Me, 128554237315694937, "Funzionalità non abilitata sui nuovi documenti"))
                 Exit Sub
             ElseIf CType(oCleGsor, CLEMGDOCU).dttET.Rows(0)("et_tipork").ToString = "$" Or _
                 CType(oCleGsor, CLEMGDOCU).dttET.Rows(0)("et_tipork").ToString = "H" Or _
                 CType(oCleGsor, CLEMGDOCU).dttET.Rows(0)("et_tipork").ToString = "Q" Or _
                 CType(oCleGsor, CLEMGDOCU).dttET.Rows(0)("et_tipork").ToString = "V" Or _
                 CType(oCleGsor, CLEMGDOCU).dttET.Rows(0)("et_tipork").ToString = "Y" Then
-                oApp.MsgBoxInfo(Tr(128776135843572000, "Funzione non disponibile per questo tipo di documento"))
+                oApp.MsgBoxInfo(oApp.Tr(Me, 128776135843572000, "Funzione non disponibile per questo tipo di documento"))
                 Exit Sub
             End If
 
@@ -408,7 +408,7 @@ Partial Public Class FRMORGSOR_T
                      Strings.Right("          " & NTSCDate(edet_datdoc.Text).ToString("dd/MM/yyyy"), 10) & _
                      ";000000000;0000;0000; ;000000000;0000;1"
 
-            oMenu.RunChild("BS__FLDO", "CLS__FLDO", Tr(128154847220982619, "Navigazione Documentale"), DittaCorrente, "", "", Nothing, strInt, True, True)
+            oMenu.RunChild("BS__FLDO", "CLS__FLDO", oApp.Tr(Me, 128154847220982619, "Navigazione Documentale"), DittaCorrente, "", "", Nothing, strInt, True, True)
 
         Catch ex As Exception
             Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)

@@ -57,6 +57,8 @@ Partial Public Class CLEMGDOCU
   End Sub
 
   Public Overridable Sub AfterColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+    ' dttArti follows the row's article also while fields are set in bulk (the order import reads it).
+    If nInSetFields > 0 AndAlso e.Column.ColumnName = "ec_codart" Then GetMemDttArti(e.ProposedValue)
     If nInSetFields > 0 Then Exit Sub
     If e.Row.RowState = DataRowState.Detached Then Exit Sub
     ChiamaHook("AfterColUpdate_CORPO_" & e.Column.ColumnName, sender, e)

@@ -227,6 +227,7 @@ Partial Public Class CLEMGDOCU
     Dim dsAnaz As New DataSet
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabanaz", dsAnaz)
     dttAnaz = dsAnaz.Tables("TABANAZ")
+    CaricaTabelleCache()
     ' The sales and purchase settings a new document starts from (the document screen reads them no other way).
     Return LeggePevePeac()
   End Function

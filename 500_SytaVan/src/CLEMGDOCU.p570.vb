@@ -250,10 +250,11 @@ Partial Public Class CLEMGDOCU
     If dtr Is Nothing Then Return
     If strIvato = "S" AndAlso dtr.Table.Columns.Contains("ec_preziva") Then dtr!ec_preziva = dPrezzo
   End Sub
-  Public Overridable Function CaricaCorpoDaDB(ByVal strCodart As String, ByVal nFase As Integer, ByVal strUnmis As String, ByVal dColli As Decimal, ByVal strDataVal As String, ByVal strVers As String) As Boolean
-    NonDisponibile("Caricamento righe da distinta base") : Return False
-  End Function
+  ''' <summary>The warehouses, VAT codes and sales ledger codes kept in memory for the rows (the screen reloads them after a lookup).</summary>
   Public Overridable Sub CaricaTabelleCache()
+    oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabmaga", dsTabmaga)
+    oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabciva", dsTabciva)
+    oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabcove", dsTabcove)
   End Sub
   Public Overridable Function EsportaRighe(ByRef aBuf As Object, ByVal oRighe As Object, ByVal strProg As String) As Boolean
     NonDisponibile("Esportazione righe") : Return False
@@ -272,9 +273,6 @@ Partial Public Class CLEMGDOCU
   ''' <summary>InvioAMes with no fourth argument (the forms' calls).</summary>
   Public Overridable Function InvioAMes(ByVal strPar As String, ByVal strTipo As String, ByVal oRiga As Object) As Boolean
     Return InvioAMes(strPar, strTipo, oRiga, Nothing)
-  End Function
-  Public Overridable Function GetDisponibilitaCommessa(ByVal strCodart As String, ByVal nFase As Integer, ByVal nMagaz As Integer, ByVal lCommessa As Integer) As Boolean
-    NonDisponibile("Disponibilità per commessa") : Return False
   End Function
   Public Overridable Sub GetImpIca(ByRef dIca As Decimal, ByVal strCodart As String)
     dIca = 0

@@ -5,8 +5,9 @@ Option Explicit On
 ''' What the orders screen (074 FRMORGSOR) needs of the orders entity: a new order in the open
 ''' DataSet (NuovoOrdine), the order type's options (LeggiRegistroDoc, RiportaNoteDaAnaext), the
 ''' row order, the printed flag, the print query, the fulfilment of a row (the documents that took
-''' it, movmag), the lead of the account; its side jobs (importing orders or CRM offers, duplicating,
-''' renumbering) say they are not available in this installation.
+''' it, movmag), the lead of the account; a new order's number changed (CambiaNumdoc) and the open
+''' order duplicated to a new number (DuplicaDoc); importing orders or CRM offers says it is not
+''' available in this installation.
 ''' </summary>
 Partial Public Class CLEORGSOR
   ''' <summary>The order type whose options were read last ("" none, "." to force a new read).</summary>
@@ -199,14 +200,154 @@ Partial Public Class CLEORGSOR
     Return False
   End Function
 
+  ''' <summary>
+  ''' The open order turned into a new, unsaved one strTipork/nAnno/strSerie/lNumord for account
+  ''' lConto with bolla/fattura type nTipobf (0: the open order's): its head and rows (and their
+  ''' size/colour rows) are kept, with nothing fulfilled, not printed and dated today; the user then
+  ''' saves it as a new order. Only these conversions are allowed: the same type, a quotation (Q) to
+  ''' a commitment (R, #) or a supplier order (O), a commitment (R, #) to a supplier (O) or
+  ''' production order (H). A missing or sub-account, a number not above 0 or already in use stop it
+  ''' with a message, before anything changes.
+  ''' </summary>
   Public Overridable Function DuplicaDoc(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumord As Integer,
                                         ByVal lConto As Integer, ByVal nTipobf As Integer) As Boolean
-    NonDisponibile("DuplicaDoc")
-    Return False
+    Try
+      If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 585000000000000001, "Testata dell'ordine mancante.")))
+        Return False
+      End If
+      Dim dtrT As DataRow = dttET.Rows(0)
+      Dim strTiporkOld As String = NTSCStr(dtrT!et_tipork)
+      If Not (strTiporkOld = strTipork OrElse
+              (strTiporkOld = "Q" AndAlso (strTipork = "R" OrElse strTipork = "O" OrElse strTipork = "#")) OrElse
+              ((strTiporkOld = "R" OrElse strTiporkOld = "#") AndAlso (strTipork = "O" OrElse strTipork = "H"))) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128573002731562500, "ATTENZIONE: sono consentite solo le seguenti duplicazioni: " & vbCrLf &
+                  "Nuovo documento dello stesso tipo del documento di origine" & vbCrLf &
+                  "Da 'preventivo' solo 'Impegno cliente', 'Documento fornitore', 'Impegno di commessa'" & vbCrLf &
+                  "DA 'Impegno cliente' o 'Impegno di commessa' solo 'Documento fornitore', 'Documento di produzione'")))
+        Return False
+      End If
+
+      ' 0: the account and the bolla/fattura type of the open order
+      If lConto = 0 Then lConto = NTSCInt(dtrT!et_conto)
+      If nTipobf = 0 AndAlso dttET.Columns.Contains("et_tipobf") Then nTipobf = NTSCInt(dtrT!et_tipobf)
+      If lConto = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128602612713906250, "Indicare un conto cliente/fornitore valido")))
+        Return False
+      End If
+      Dim dttConto As DataTable = oCldGsor.GetContoOrdine(strDittaCorrente, lConto)
+      If dttConto.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128605156510156250, "Codice conto |" & lConto.ToString & "| inesistente")))
+        Return False
+      End If
+      If NTSCStr(dttConto.Rows(0)!an_tipo) = "S" Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128602613721562500, "Il conto non può far parte dei sottoconti")))
+        Return False
+      End If
+      If lNumord <= 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128602615352968750, "Il numero per il nuovo documento deve essere maggiore di 0")))
+        Return False
+      End If
+      If oCldGsor.EsisteOrdine(strDittaCorrente, strTipork, nAnno, strSerie, lNumord) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128602616075000000, "Esiste già un documento di tipo |'" & strTipork & "'| con le stesse caratteristiche di quello che si desidera creare.")))
+        Return False
+      End If
+      If NTSCStr(dttConto.Rows(0)!an_blocco) = "B" AndAlso Not bConsentiCreazOrdiniCliFornBloccoFisso Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132521535735223071, "Attenzione! Cliente con blocco fisso: l'inserimento del documento è consentito solo se il cliente verrà sbloccato nell'anagrafica.")))
+        Return False
+      End If
+      If strTipork <> strTiporkOld Then LeggiRegistroDoc(strTipork)
+
+      ' From here the open order becomes the new one.
+      bInDuplicadoc = True
+      strInDuplicadocTiporkOrig = strTiporkOld
+      nInSetFields += 1
+      Try
+        RinumeraOrdine(dsShared, strTipork, lNumord, strSerie, nAnno)
+        dtrT!et_conto = lConto
+        If dttET.Columns.Contains("et_tipobf") Then dtrT!et_tipobf = nTipobf
+        If dttET.Columns.Contains("et_datdoc") Then dtrT!et_datdoc = Date.Today
+        If dttET.Columns.Contains("et_flevas") Then dtrT!et_flevas = "C"
+        If dttET.Columns.Contains("et_flstam") Then dtrT!et_flstam = "N"
+        ' nothing of the new order's rows is fulfilled yet
+        For Each strTab As String In New String() {"CORPO", "CORPOTC"}
+          If Not dsShared.Tables.Contains(strTab) Then Continue For
+          Dim dtt As DataTable = dsShared.Tables(strTab)
+          For Each dtr As DataRow In dtt.Rows
+            If dtr.RowState = DataRowState.Deleted Then Continue For
+            For Each dc As DataColumn In dtt.Columns
+              If dc.ColumnName.StartsWith("ec_quaeva") OrElse dc.ColumnName = "ec_coleva" Then dtr(dc) = 0
+            Next
+            If dtt.Columns.Contains("ec_flevas") Then dtr!ec_flevas = "C"
+          Next
+        Next
+        ' every row of the new order goes in as new when it is saved
+        dsShared.AcceptChanges()
+        For Each strTab As String In New String() {"TESTA", "CORPO", "CORPOTC"}
+          If Not dsShared.Tables.Contains(strTab) Then Continue For
+          For Each dtr As DataRow In dsShared.Tables(strTab).Rows
+            dtr.SetAdded()
+          Next
+        Next
+      Finally
+        nInSetFields -= 1
+      End Try
+      bNew = True
+      SetHasChangesET = True
+      bProgrCambiato = (lNumord <> LegNuma(TipoNuma(strTipork), strSerie, nAnno))
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    Finally
+      bInDuplicadoc = False
+    End Try
   End Function
 
+  ''' <summary>
+  ''' A new order's number, series and year changed to lNumord/strSerie/nAnno in ds (its head, rows
+  ''' and size/colour rows; 0 or "" keeps that part). With bTestNumdoc the new number must be free:
+  ''' an order of the type with that key stops it with a message. The order is written on save.
+  ''' </summary>
   Public Overridable Function CambiaNumdoc(ByRef ds As DataSet, ByVal lNumord As Integer, ByVal strSerie As String, ByVal nAnno As Integer, ByVal bTestNumdoc As Boolean) As Boolean
-    NonDisponibile("CambiaNumdoc")
-    Return False
+    Try
+      If lNumord = 0 AndAlso strSerie = "" AndAlso nAnno = 0 Then Return True
+      Dim dtrT As DataRow = ds.Tables("TESTA").Rows(0)
+      Dim strTipork As String = NTSCStr(dtrT!et_tipork)
+      If bTestNumdoc AndAlso oCldGsor.EsisteOrdine(strDittaCorrente, strTipork, If(nAnno <> 0, nAnno, NTSCInt(dtrT!et_anno)),
+                                                   If(strSerie <> "", strSerie, NTSCStr(dtrT!et_serie)), If(lNumord <> 0, lNumord, NTSCInt(dtrT!et_numdoc))) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128734886676141839, "Attenzione!" & vbCrLf & "Esiste già un documento di tipo |'" & strTipork & "'|" & vbCrLf &
+                                                        "con le stesse caratteristiche di quello che si desidera creare.")))
+        Return False
+      End If
+      nInSetFields += 1
+      Try
+        RinumeraOrdine(ds, "", lNumord, strSerie, nAnno)
+      Finally
+        nInSetFields -= 1
+      End Try
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
+
+  ''' <summary>The key of the order in ds (head, rows, size/colour rows) set to the given parts (0 or "" keeps a part).</summary>
+  Private Sub RinumeraOrdine(ByVal ds As DataSet, ByVal strTipork As String, ByVal lNumord As Integer, ByVal strSerie As String, ByVal nAnno As Integer)
+    With ds.Tables("TESTA").Rows(0)
+      If strTipork <> "" Then .Item("et_tipork") = strTipork
+      If lNumord <> 0 Then .Item("et_numdoc") = lNumord
+      If strSerie <> "" Then .Item("et_serie") = strSerie
+      If nAnno <> 0 Then .Item("et_anno") = nAnno
+    End With
+    For Each strTab As String In New String() {"CORPO", "CORPOIMP", "CORPOTC", "CORPOIMPTC"}
+      If Not ds.Tables.Contains(strTab) Then Continue For
+      For Each dtr As DataRow In ds.Tables(strTab).Rows
+        If dtr.RowState = DataRowState.Deleted Then Continue For
+        If strTipork <> "" Then dtr!ec_tipork = strTipork
+        If lNumord <> 0 Then dtr!ec_numdoc = lNumord
+        If strSerie <> "" Then dtr!ec_serie = strSerie
+        If nAnno <> 0 Then dtr!ec_anno = nAnno
+      Next
+    Next
+  End Sub
 End Class

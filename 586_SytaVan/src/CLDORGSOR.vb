@@ -15,8 +15,9 @@ Public Class CLDORGSOR
   Private Shared ReadOnly dicAliasCorpo As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"ec_numord", "ec_numdoc"}}
 
   Private Const strSelTesta As String = "SELECT * FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4"
-  ' The rows come with the article's job and size-table flags (xxo_gescomm, xxo_codtagl) that the callers read.
-  Private Const strSelCorpo As String = "SELECT movord.*, artico.ar_gescomm AS xxo_gescomm, artico.ar_codtagl AS xxo_codtagl FROM movord" &
+  ' The rows come with the article's job and size-table flags (xxo_gescomm, xxo_codtagl) that the callers read,
+  ' and the quantity to assign with its settle flag (xxo_qtadaass, xxo_flevasass: none, on account) the screen fills.
+  Private Const strSelCorpo As String = "SELECT movord.*, artico.ar_gescomm AS xxo_gescomm, artico.ar_codtagl AS xxo_codtagl, CAST(0 AS decimal(18,6)) AS xxo_qtadaass, 'C' AS xxo_flevasass FROM movord" &
     " LEFT JOIN artico ON artico.codditt = movord.codditt AND artico.ar_codart = movord.mo_codart" &
     " WHERE movord.codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2 AND mo_serie = @p3 AND mo_numord = @p4 ORDER BY mo_riga"
 

@@ -534,3 +534,6 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_serie varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_numord integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_riga integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_quant numeric(18,6);
+-- SQL Server ignores trailing blanks when it compares strings: the layout of a window is saved with
+-- a blank document type (' ') and deleted with an empty one (''); blank-padded, they are one key.
+ALTER TABLE uiconf ALTER COLUMN ui_tipodoc TYPE bpchar;

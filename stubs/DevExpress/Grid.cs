@@ -230,6 +230,18 @@ namespace DevExpress.XtraGrid
         void ForwardKeyPress(object s, KeyPressEventArgs e) { EditorKeyPress?.Invoke(this, e); }
         void ForwardKeyUp(object s, KeyEventArgs e) { EditorKeyUp?.Invoke(this, e); }
 
+        // The "new item" line adds its row only when the user edits it, as the real grid does: Mono's grid
+        // would AddNew as soon as the focus lands on it (twice, re-entering through the position change), and
+        // the untouched rows ended up in the table and left the list's position past a list set anew.
+        protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (!(mainView is ColumnView)) base.OnUserAddedRow(e); }
+        protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e)
+        {
+            if (!(mainView is ColumnView view) || e.RowIndex < 0 || !Rows[e.RowIndex].IsNewRow) { base.OnCellBeginEdit(e); return; }
+            e.Cancel = true;
+            view.AddNewRow();
+            if (CurrentCell != null && !Rows[CurrentCell.RowIndex].IsNewRow) { CurrentCell = Rows[CurrentCell.RowIndex].Cells[e.ColumnIndex]; BeginEdit(true); }
+        }
+
         protected override void OnDataError(bool displayErrorDialogIfNoHandler, DataGridViewDataErrorEventArgs e)
         {
             // A cell whose value the column can't show (a code missing from a combo's list) stays as it is.

@@ -1,0 +1,1572 @@
+Option Strict Off
+Option Explicit On
+
+Imports SytaVan.CLN__STD
+Imports DevExpress.XtraBars
+Imports System.Drawing
+
+''' <summary>
+''' What no piece of FRMORGSOR_F holds though its pieces call it or its controls' names call for:
+''' the copy of FRMORGSOR_T's own (FRMORGSOR_T.p074.vb and its pieces) for this version of the
+''' window, without the lines on controls this version lacks (and its page of post-it notes);
+''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click.
+''' </summary>
+Partial Public Class FRMORGSOR_F
+
+  Dim bInActivatedFirst As Boolean = False
+
+  ''' <summary>
+  ''' nStato 0: no order open, the key fields (type, year, series, number) can be typed and only New,
+  ''' Open and Zoom act; 1: an order is open, its key fields locked, its pages and the save, delete
+  ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
+  ''' </summary>
+  Public Overridable Sub SetStato(ByVal nStato As Integer, Optional ByVal bRicaricaGctlInStato1 As Boolean = False)
+    Try
+      Select Case nStato
+        Case 0
+          tsGsor.Visible = False
+          GctlSetVisEnab(cbTipoDoc, False)
+          GctlSetVisEnab(edAnnoDoc, False)
+          GctlSetVisEnab(edSerieDoc, False)
+          GctlSetVisEnab(edNumDoc, False)
+          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
+          strLastColEdited = ""
+
+          GctlSetVisEnab(tlbNuovo, False)
+          GctlSetVisEnab(tlbApri, False)
+          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
+                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa,
+                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc}
+            itm.Enabled = False
+          Next
+          If dttOpens.Rows.Count > 1 Then
+            GctlSetVisEnab(tlbApriDocPrec, False)
+            GctlSetVisEnab(tlbApriDocSucc, False)
+          End If
+          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
+          cbTipoDoc.Focus()
+
+        Case 1
+          cbTipoDoc.Enabled = False
+          edAnnoDoc.Enabled = False
+          edSerieDoc.Enabled = False
+          edNumDoc.Enabled = False
+          tsGsor.Visible = True
+          tsGsor.Enabled = True
+
+          tlbNuovo.Enabled = False
+          tlbApri.Enabled = False
+          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
+                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa, tlbStampaVideo,
+                  tlbStampaWord, tlbStampaPdf}
+            GctlSetVisEnab(itm, False)
+          Next
+          If bRicaricaGctlInStato1 Then
+            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
+            GctlSetRoules()
+          End If
+      End Select
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
+  Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
+    Try
+      If nStato <> 0 Then Return
+      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
+                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
+                                                          edTotalev, edResiduo, edResiduov}
+        ed.NTSTextDB = "0"
+      Next
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Retail points of sale lock nothing on an order: bReset only brings the key fields back.</summary>
+  Public Overridable Function SetBlocchiRetail(ByVal bReset As Boolean) As Boolean
+    If bReset Then
+      GctlSetVisEnab(edSerieDoc, False)
+      GctlSetVisEnab(edNumDoc, False)
+    End If
+    Return True
+  End Function
+
+  ''' <summary>
+  ''' Drops the open order's changes (an added row first), keeps the grid's layout and goes back
+  ''' to the home panel with the number at 0.
+  ''' </summary>
+  Public Overridable Function Ripristina() As Boolean
+    Try
+      oCleGsor.bInUnload = True
+      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
+        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
+          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
+        End If
+      End If
+      If Not oCleGsor.RipristinaDocumento() Then Return False
+      GctlSaveConfigGrid()
+      SetStato(0, False)
+      edNumDoc.Text = "0"
+      edNumDoc.SelectAll()
+      Return True
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    Finally
+      oCleGsor.bInUnload = False
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Another order type: the number back to 0, the series the operator is bound to (SoloSerie),
+  ''' the rules and options of the type, the last type remembered.
+  ''' </summary>
+  Public Overridable Sub cbTipoDoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipoDoc.SelectedIndexChanged
+    Try
+      If Me.NTSInFormLoad OrElse oCleGsor Is Nothing Then Exit Sub
+      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
+      edNumDoc.Text = "0"
+      If bNoResetDttOpens = False Then dttOpens.Clear()
+
+      Dim strSoloSerie As String = oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
+      If strSoloSerie = "" Then strSoloSerie = " "
+      If strSoloSerie <> "?" Then
+        edSerieDoc.Text = strSoloSerie.ToUpper
+        edSerieDoc.Enabled = False
+      Else
+        GctlSetEnable(edSerieDoc)
+      End If
+
+      If GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
+        GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
+        GctlSetRoules()
+      End If
+      NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
+      oCleGsor.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
+      If Not bInActivatedFirst Then
+        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Prices VAT included: the VAT-included price and value columns take the place of the net ones.</summary>
+  Public Overridable Sub ckEt_scorpo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckEt_scorpo.CheckedChanged
+    If ckEt_scorpo.Checked Then
+      ec_preziva.Visible = True
+      xxo_valoreiva.Visible = True
+      GctlSetVisEnab(ec_preziva, False)
+      ec_prezzo.Enabled = False
+      ec_valore.Enabled = False
+    Else
+      ec_preziva.Visible = False
+      ec_preziva.Enabled = False
+      xxo_valoreiva.Visible = False
+      If NTSCInt(edEt_valuta.Text) = 0 Then
+        GctlSetVisEnab(ec_prezzo, False)
+        GctlSetEnable(ec_valore)
+      Else
+        ec_prezzo.Enabled = False
+        ec_valore.Enabled = False
+      End If
+    End If
+  End Sub
+
+  ''' <summary>The destinations zoom (goods and invoice destination) on the order's account.</summary>
+  Public Overridable Sub edEt_coddest_NTSZoomGest(ByVal sender As Object, ByRef e As NTSEventArgs) Handles edEt_coddest.NTSZoomGest, edEt_coddest2.NTSZoomGest
+    Dim oPar As New CLE__PATB
+    Try
+      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
+      e.ZoomHandled = True
+      SetFastZoom(ed.Text, oPar)
+      NTSZOOM.strIn = ed.Text
+      oPar.lContoCF = NTSCInt(edEt_conto.Text)
+      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oPar)
+      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The payment date can be typed only for payment terms of type 4.</summary>
+  Public Overridable Sub edEt_codpaga_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codpaga.Validated
+    Try
+      If oCleGsor Is Nothing Then Exit Sub
+      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCleGsor.GetTipoPag(edEt_codpaga.Text) = 4 Then
+        GctlSetEnable(edEt_datapag)
+      Else
+        edEt_datapag.Enabled = False
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>A new account: its currency fields and its bank's colours; the exchange rate only for a foreign currency.</summary>
+  Public Overridable Sub edEt_conto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_conto.Validated
+    Try
+      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
+      If dsGsor Is Nothing OrElse Not dsGsor.Tables.Contains("TESTA") OrElse dsGsor.Tables("TESTA").Rows.Count = 0 Then Exit Sub
+      If NTSCInt(edEt_valuta.Text) = 0 Then
+        edEt_cambio.Enabled = False
+      Else
+        GctlSetEnable(edEt_cambio)
+      End If
+      If edEt_conto.TextInt <> 0 Then SettaCampiValuta()
+      ColoraCampoAbiCab()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Rows can be entered only once the head is right (OkTestata); the currency is then fixed.</summary>
+  Public Overridable Sub grRighe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Enter
+    Try
+      If oCleGsor Is Nothing OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
+      ValidaLastControl()
+      If Not oCleGsor.OkTestata() Then
+        edEt_conto.Focus()
+        Exit Sub
+      End If
+      ckEt_scorpo.Enabled = False
+      edEt_valuta.Enabled = False
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Leaving the rows keeps the current row (RecordSalva) and refreshes the totals.</summary>
+  Public Overridable Sub grRighe_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Leave
+    Try
+      If oCleGsor Is Nothing OrElse bInDeleteRow Then Exit Sub
+      If Not GctlControllaOutNotEqual("grvRighe") Then
+        grRighe.Focus()
+        Exit Sub
+      End If
+      If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then Exit Sub
+      SettaCampiValuta()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The time of the last key typed in a row's cell (read by the barcode and quick-entry checks).</summary>
+  Public Overridable Sub grRighe_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles grRighe.KeyPress
+    dtLastCellKeyPress = Now
+  End Sub
+
+    ''' <summary>
+    ''' Returns True only when every step completes. It returns False if the company choice is empty
+    ''' or InitExt fails; in both cases the form has already been closed.
+    ''' </summary>
+    Public Overridable Function LeggiDatiDitta() As Boolean
+
+        Dim bReturn As Boolean = False
+        Dim bEnabV As Boolean = False
+        Dim bEnabA As Boolean = False
+        Dim bAzi As Boolean = True
+        Dim bArt As Boolean = True
+        Try
+
+            ' Apertura maschera
+            '----------------------------------------------------------------------------------------------------
+            If oMenu.GetSettingBusDitt(DittaCorrente, "BSORGSOR", "OPZIONI", ".", "DisabilitaCambioDitta", "0") Then
+                DittaCorrente = oApp.Ditta
+            Else
+                '-------------------------------------------------------------------- Cambio ditta
+                DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BNORGSOR", "", Moduli, ModuliExt, _
+                                ModuliSup, ModuliSupExt, ModuliPtn, ModuliPtnExt, bEnabV, bEnabA)
+                ' An empty company code closes the form. Exit Function returns the initial False.
+                If DittaCorrente = "" Then
+                    Me.Close()
+                    Exit Function
+                End If
+            End If
+            ' The change-company button stays visible only when both bEnabV and bEnabA come back
+            ' True.
+            If Not bEnabV Or Not bEnabA Then
+            Else
+            End If
+
+            oCleGsor.strDittaCorrente = DittaCorrente
+
+            '-------------------------------------------------- Lettura opzioni/ dati utente / controlli
+            If Not oCleGsor.InitExt Then
+                ' Without InitExt the options and user data are not loaded, so the form cannot
+                ' continue.
+                Me.Close()
+                Exit Function
+            End If
+            'Nome tipo registro doc fiscale utilizzata per ultima volta con il pulsante [Riapri ultimo]
+            oCleGsor.strLastTiporkRegistroDoc = ""
+
+            '------------------------------------------------------------------  legge varie opzioni
+            If Not oCleGsor.bLottoNew Then
+                ' The lot field holds at most 9 characters with the old lot handling and 50 with
+                ' the new one.
+                xxo_lottox.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129670382283955079, "Lotto"), 9)
+            Else
+                xxo_lottox.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129670382297402344, "Lotto"), 50)
+            End If
+
+            '------------------------------------------------------------------------------ controllo moduli
+            If (oCleGsor.lModuliSupDittaDitt And 32) = 0 Then
+            Else
+            End If
+            ' Values outside 0..15 are reported and reset to 0. For example, 16 or -1 becomes 0.
+            If oCleGsor.nRiportaNoteDaAnaext < 0 Or oCleGsor.nRiportaNoteDaAnaext > 15 Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128896408885857104, "Attenzione" & vbNewLine & _
+                    "L'opzione di registro \Bsorgsor\Opzioni\RiportaNoteDaAnaext può assumere solo valori compresi tra 0 e 15." & vbNewLine & _
+                    "Pertanto l'opzione sarà impostata al valore predefinito 0."))
+                oCleGsor.nRiportaNoteDaAnaext = 0
+            End If
+
+            ' The Then branch is empty on purpose: the controls below are hidden only when neither
+            ' bit is set.
+            If (oCleGsor.lModuliExtDittaDitt And 2097152) <> 0 Or _
+               (oCleGsor.lModuliExtDittaDitt And 4) <> 0 Then
+            Else
+                ' l'utente non possiede il modulo ortofrutta, nasconde il codice TCO 
+                ' e il dettaglio dei dati 
+            End If
+
+            ' The call-related controls stay visible if any one of these three bits is set.
+            If (oCleGsor.lModuliExtDittaDitt And 32) <> 0 Or _
+               (oCleGsor.lModuliSupDittaDitt And 8) <> 0 Or _
+               (oCleGsor.lModuliDittaDitt And 4096) <> 0 Then
+            Else
+            End If
+
+            ' The configurator button stays visible if either bit is set.
+            If (oCleGsor.lModuliDittaDitt And 67108864) <> 0 Or _
+               (oCleGsor.lModuliExtDittaDitt And 1) <> 0 Then
+            Else
+                tlbApriConfiguratore.Visible = False
+            End If
+
+            If (oCleGsor.lModuliSupDittaDitt And 33554432) <> 0 Then
+            Else
+            End If
+
+            '----------------------------------------- verifica necessita' di rimuovere frame e controlli 
+            '------------------------------------------------------------------------- su aziende escluse
+            oCleGsor.TabEmpty(DittaCorrente, bAzi, bArt)
+
+            If bAzi Then
+                lbEt_codagen.Visible = False
+                edEt_codagen.Visible = False
+                lbXx_codagen.Visible = False
+                fmProvvigioni.Visible = False
+                ec_provv.Visible = False
+                ec_provv2.Visible = False
+                ec_vprovv.Visible = False
+                ec_vprovv2.Visible = False
+                ec_ricimp.Visible = False
+            End If
+
+            If bArt Then
+                ec_flevapre.Visible = False
+                ec_colpre.Visible = False
+                ec_quapre.Visible = False
+            End If
+
+            ' Val turns text that is not a number into 0, so a bad setting behaves like the
+            ' default. The value holds three states even though its name starts with b.
+            oCleGsor.bRiapriDocSuSalva = CLN__STD.NTSCInt(Val(oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "Opzioni", ".", _
+                                          "RiapriDocSuSalva", "0")))
+
+            ' 1 shows the reopen button. -1 also hides and unchecks "save new". Any other value
+            ' hides only the reopen button.
+            If oCleGsor.bRiapriDocSuSalva = 1 Then
+                GctlSetVisEnab(Me.tlbRiapriDopoSalva, True)
+            Else
+                Me.tlbRiapriDopoSalva.Visible = False
+                If oCleGsor.bRiapriDocSuSalva = -1 Then
+                    Me.tlbSalvanuovo.Checked = False
+                    Me.tlbSalvanuovo.Visible = False
+                End If
+            End If
+
+            ' True only when bit 4 of the additional modules is set.
+            oCleGsor.bModSupRme = (oCleGsor.lModuliSupDittaDitt And 4) <> 0
+
+            '----------------------------------------------------------------------------------- variabili
+            GctlTipoDoc = ""
+            GctlSetRoules()
+
+            '-------------------------------------------------------- titolo maschera con la ditta attuale
+            Text = oMenu.SetCaptionDitt(DittaCorrente, Me.Text)
+            bReturn = True
+
+
+        Catch ex As Exception
+            Dim strRitorno As String = CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
+        End Try
+        Return bReturn
+    End Function
+
+	Public Sub SettaCampiValuta()
+		'****************************************************************************************************
+		'Gestione campi valuta
+		'****************************************************************************************************
+
+		If edEt_valuta.Text <> "0" Then
+			' These five are switched off first; all but edEt_cambio are switched on again
+			' below, so only the exchange-rate field ends up off.
+			GctlSetVisEnab(edEt_cambio, False)
+			GctlSetVisEnab(edEt_speaccv, False)
+			GctlSetVisEnab(edEt_speimbv, False)
+			GctlSetVisEnab(edEt_pagatov, False)
+			GctlSetVisEnab(edEt_abbuonov, False)
+			ec_prezvalc.Visible = True
+			' Scorporo is cleared and locked for foreign-currency documents.
+			ckEt_scorpo.Enabled = False
+			ckEt_scorpo.Checked = False
+			GctlSetVisEnab(lbValuta, True)
+			GctlSetVisEnab(lbValuta1, True)
+			GctlSetVisEnab(edEt_speaccv, True)
+			GctlSetVisEnab(edEt_speimbv, True)
+			GctlSetVisEnab(edEt_speincv, True)
+			GctlSetVisEnab(edEt_bolliv, True)
+			GctlSetVisEnab(edEt_totmercev, True)
+			GctlSetVisEnab(edTotSpesev, True)
+			GctlSetVisEnab(edTotImponibv, True)
+			GctlSetVisEnab(edTotIvav, True)
+			GctlSetVisEnab(edEt_totdocv, True)
+			GctlSetVisEnab(edEt_totomagv, True)
+			GctlSetVisEnab(edTotalev, True)
+			GctlSetVisEnab(edEt_pagatov, True)
+			GctlSetVisEnab(edEt_abbuonov, True)
+			GctlSetVisEnab(edResiduov, True)
+			' Prices are entered through ec_prezvalc only.
+			ec_prezzo.Enabled = False
+
+		Else
+			edEt_cambio.Enabled = False
+			edEt_speaccv.Enabled = False
+			edEt_speimbv.Enabled = False
+			edEt_pagatov.Enabled = False
+			edEt_abbuonov.Enabled = False
+			ec_prezvalc.Visible = False
+			lbValuta.Visible = False
+			lbValuta1.Visible = False
+			edEt_speaccv.Visible = False
+			edEt_speimbv.Visible = False
+			edEt_speincv.Visible = False
+			edEt_bolliv.Visible = False
+			edEt_totmercev.Visible = False
+			edTotSpesev.Visible = False
+			edTotImponibv.Visible = False
+			edTotIvav.Visible = False
+			edEt_totdocv.Visible = False
+			edEt_totomagv.Visible = False
+			edTotalev.Visible = False
+			edEt_pagatov.Visible = False
+			edEt_abbuonov.Visible = False
+			edResiduov.Visible = False
+			GctlSetVisEnab(ec_prezzo, False)
+
+			' The currency field is locked when there are no rows and scorporo is off, except
+			' for type "H" documents with bModPM.
+			If ckEt_scorpo.Checked = False And dsGsor.Tables("CORPO").Rows.Count = 0 Then
+				If oCleGsor.dttET.Rows(0).Item("et_tipork").ToString = "H" And oCleGsor.bModPM = True Then
+				Else
+					GctlSetVisEnab(edEt_valuta, False)
+				End If
+			End If
+			' Scorporo stays locked until the order has at least one row.
+			If dsGsor.Tables("CORPO").Rows.Count = 0 Then
+				GctlSetVisEnab(ckEt_scorpo, False)
+			End If
+
+		End If
+
+	End Sub
+
+    Public Overridable Sub grvRighe_NTSFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvRighe.NTSFocusedRowChanged
+        Dim strTastoPremuto As String = ""
+
+        Try
+
+            If dsGsor.Tables("CORPO") Is Nothing Then Exit Sub
+            If dsGsor.Tables("CORPO").Rows.Count = 0 Then Exit Sub
+
+            If grvRighe.GetFocusedRowCellValue(ec_riga) Is Nothing Then Exit Sub
+
+            ' A new empty row scrolls back to the first column. Focus goes to the last edited
+            ' column, or to ec_matric when that column is visible, otherwise to ec_codart.
+            If CLN__STD.NTSCStr(grvRighe.GetFocusedRowCellValue(ec_riga)) = "" And grvRighe.NTSGetCurrentDataRow Is Nothing Then
+
+                grvRighe.LeftCoord = 0
+
+                If ec_matric.Visible Then
+                    If strLastColEdited <> "" Then
+                        grvRighe.FocusedColumn = grvRighe.Columns(strLastColEdited)
+                    Else
+                        grvRighe.FocusedColumn = ec_matric
+                    End If
+
+                Else
+                    grvRighe.FocusedColumn = ec_codart
+                End If
+
+            End If
+
+
+
+            ' With no article code, the stock and price info fields are all reset to "0".
+            If grvRighe.GetFocusedRowCellValue(ec_codart).ToString.Trim = "" Then
+
+                edPreList.Text = "0"
+                edUltCost.Text = "0"
+                edSconto.Text = "0"
+                edDispon.Text = "0"
+                edDispNetta.Text = "0"
+                edImpegnato.Text = "0"
+                edOrdinato.Text = "0"
+
+            Else
+
+                ' Quantity is locked when xxo_codtagl is non-zero or the header has et_retail =
+                ' "S". Otherwise GctlSetVisEnab decides.
+                If CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(xxo_codtagl).ToString.Trim) <> 0 Then
+                    ec_quant.Enabled = False
+                ElseIf CLN__STD.NTSCStr(oCleGsor.dttET.Rows(0)("et_retail")) = "S" Then
+                    ec_quant.Enabled = False
+                Else
+                    GctlSetVisEnab(ec_quant, False)
+                End If
+
+                LeggiDisponibilitaArticolo(grvRighe.GetFocusedRowCellValue(ec_codart).ToString, CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(ec_magaz).ToString), _
+                                                CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(ec_fase).ToString), CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(ec_commeca).ToString), "?")
+                CalcolaSceffAppl(CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(ec_riga)))
+
+                GrvRighe_RowColChange()
+
+            End If
+
+            AbilitaCellaCodart()
+
+        Catch ex As Exception
+            Dim strError As String
+            strError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' The current row is saved before the grid commits it. A failed RecordSalva sets e.Allow to
+    ''' False so the row stays in edit.
+    ''' </summary>
+    Public Overridable Sub grvRighe_NTSBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs) Handles grvRighe.NTSBeforeRowUpdate
+
+        Dim strErrore As String
+
+        Try
+
+
+            ' No save while the toolbar is hidden, during a row delete, or while the document is
+            ' being duplicated.
+            If tsGsor.Visible = False Then
+                Exit Sub
+            End If
+
+            If bInDeleteRow = True Then
+                Exit Sub
+            End If
+
+            If oCleGsor.bInDuplicadoc = True Then
+                Exit Sub
+            End If
+
+            Me.Cursor = Cursors.WaitCursor
+
+            If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then
+                e.Allow = False
+            End If
+
+        Catch ex As Exception
+
+            strErrore = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+
+        Finally
+            ' The wait cursor is reset on both success and error.
+            Me.Cursor = Cursors.Default
+        End Try
+
+    End Sub
+
+    Public Overridable Sub grvRighe_NTSCellValueChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles grvRighe.NTSCellValueChanged
+        Dim currRowRighe As DataRow
+        Dim nVociForf As Decimal
+        Dim strColonna As String = ""
+
+        Dim strMsg As String = ""
+        Dim nPrezzoLordo As Decimal = 0
+        Dim nImpScont As Decimal = 0
+
+        Try
+
+            ' Dispatch uses the focused column's name, not e.Column.
+            strColonna = grvRighe.FocusedColumn.Name
+
+            Select Case strColonna.ToUpper
+
+                Case "EC_CODART"
+
+                    CalcolaSceffAppl(CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(ec_riga).ToString))
+
+                Case "EC_SCONT1", "EC_SCONT2", "EC_SCONT3", "EC_SCONT4", "EC_SCONT5", "EC_SCONT6", "EC_PREZZO", "EC_PREZVALC", "EC_PREZIVA", "EC_STASINO", "EC_CODIVA"
+
+                    CalcolaSceffAppl(CLN__STD.NTSCInt(grvRighe.GetFocusedRowCellValue(ec_riga).ToString))
+
+                Case "EC_VALOREMM"
+
+                    currRowRighe = grvRighe.NTSGetCurrentDataRow
+
+                    ' When the header flag et_scorpo is "S", the value discount goes through
+                    ' oCleGsor.Scorporo with the row's VAT code, and its result is used. nVociForf
+                    ' is only an output of that call and is not read here.
+                    If CLN__STD.NTSCDec(currRowRighe("ec_scontv")) <> 0 And CLN__STD.NTSCStr(oCleGsor.dttET.Rows(0)("et_scorpo")) = "S" Then
+                        oCleGsor.Scorporo(CLN__STD.NTSCDec(currRowRighe("ec_scontv")), _
+                                          CLN__STD.NTSCInt(currRowRighe("ec_codiva")), _
+                                          nImpScont, nVociForf, -1)
+                    Else
+                        nImpScont = CLN__STD.NTSCDec(currRowRighe("ec_scontv"))
+                    End If
+
+                    ' ec_umprz = "S" means the price refers to packages (ec_colli), not to
+                    ' ec_quant.
+                    If currRowRighe("ec_umprz").ToString <> "S" Then
+
+                        ' A zero quantity gives a gross price of 0 instead of dividing by zero.
+                        If CLN__STD.NTSCDec(currRowRighe("ec_quant")) = 0 Then
+                            nPrezzoLordo = 0
+                        Else
+
+
+                            ' Inverse of the row price formula. The entered value is divided by
+                            ' quantity, scaled by ec_perqta and divided by each remaining row
+                            ' discount factor. The value discount is subtracted next, and only
+                            ' then are the header discounts et_scont1, et_scont2 and et_scopag
+                            ' divided out. For example, value 90, quantity 10, ec_perqta 1, scont1
+                            ' 10 and everything else 0 gives 90 / 10 * 1 / 0.9 = 10. A discount of
+                            ' 100 makes its factor zero, and the zero-quantity guard does not
+                            ' cover that case.
+                            nPrezzoLordo = CLN__STD.ArrDbl((CLN__STD.NTSCDec(currRowRighe("ec_valoremm")) / _
+                                CLN__STD.NTSCDec(currRowRighe("ec_quant")) * _
+                                CLN__STD.NTSCDec(currRowRighe("ec_perqta")) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont1"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont2"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont3"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont4"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont5"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont6"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scontp"))) / 100) - _
+                                nImpScont) / _
+                                ((100 - CLN__STD.NTSCDec(oCleGsor.dttET.Rows(0)("et_scont1"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(oCleGsor.dttET.Rows(0)("et_scont2"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(oCleGsor.dttET.Rows(0)("et_scopag"))) / 100), _
+                                oMenu.TrovaNdecSuPrzUn(0))
+                        End If
+
+                    Else
+                        'prezzo passato in collo e non in quantita
+
+                        If CLN__STD.NTSCDec(currRowRighe("ec_colli")) = 0 Then
+                            ' A zero package count gives a gross price of 0 instead of dividing by
+                            ' zero.
+                            nPrezzoLordo = 0
+                        Else
+
+
+                            ' Same inverse as the quantity branch, but the divisor is ec_colli
+                            ' because the price here is per package.
+                            nPrezzoLordo = CLN__STD.ArrDbl((CLN__STD.NTSCDec(currRowRighe("ec_valoremm")) / _
+                                CLN__STD.NTSCDec(currRowRighe("ec_colli")) * _
+                                CLN__STD.NTSCDec(currRowRighe("ec_perqta")) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont1"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont2"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont3"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont4"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont5"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scont6"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(currRowRighe("ec_scontp"))) / 100) - _
+                                nImpScont) / _
+                                ((100 - CLN__STD.NTSCDec(oCleGsor.dttET.Rows(0)("et_scont1"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(oCleGsor.dttET.Rows(0)("et_scont2"))) / 100) / _
+                                ((100 - CLN__STD.NTSCDec(oCleGsor.dttET.Rows(0)("et_scopag"))) / 100), _
+                                oMenu.TrovaNdecSuPrzUn(0))
+                        End If
+
+                    End If
+
+                    If Not CLN__STD.NTSCDec(currRowRighe("ec_prezzo")) = nPrezzoLordo Then
+                        currRowRighe("ec_prezzo") = nPrezzoLordo
+                    End If
+
+                    ' This runs after ec_prezzo is set, so the row values are set from the derived
+                    ' price.
+                    oCleGsor.SettaValoriRiga(grvRighe.NTSGetCurrentDataRow)
+
+                    currRowRighe = Nothing
+
+                Case Else
+
+            End Select
+
+        Catch ex As Exception
+            Dim strError As String
+            strError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+
+    End Sub
+
+    Public Overridable Sub grvRighe_NTSFocusedColumnChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventArgs) Handles grvRighe.NTSFocusedColumnChanged
+
+        Try
+
+            GrvRighe_RowColChange()
+
+            ' With bModTCO set, entering ec_quant on an added row with a non-zero xxo_codtagl
+            ' opens the TCO detail as if its toolbar button had been clicked.
+            If oCleGsor.bModTCO = True Then
+
+                If grvRighe.FocusedColumn.Name = "ec_quant" Then
+                    If grvRighe.NTSGetCurrentDataRow Is Nothing = False Then
+                        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
+                            If CLN__STD.NTSCInt(grvRighe.NTSGetCurrentDataRow("xxo_codtagl")) <> 0 Then
+                            End If
+                        End If
+                    End If
+                End If
+
+            End If
+
+            AbilitaCellaCodart()
+
+        Catch ex As Exception
+            Dim strError As String
+            strError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+
+    End Sub
+
+    Public Overridable Sub edEt_peso_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles edEt_peso.KeyPress
+
+        ' Any key other than Enter clears bCalcolaPesoLordo.
+        If e.KeyChar <> ChrW(Keys.Return) Then
+            oCleGsor.bCalcolaPesoLordo = False
+        End If
+
+    End Sub
+
+    Public Overridable Sub edEt_pesonetto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles edEt_pesonetto.KeyPress
+
+        ' Any key other than Enter clears bCalcolaPesoNetto.
+        If e.KeyChar <> ChrW(Keys.Return) Then
+            oCleGsor.bCalcolaPesoNetto = False
+        End If
+
+    End Sub
+
+    Public Overridable Sub edEt_totcoll_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles edEt_totcoll.KeyPress
+
+        ' Any key other than Enter marks the package total as hand-edited by clearing
+        ' bCalcolaColli. Enter alone leaves the flag as it is.
+        If e.KeyChar <> ChrW(Keys.Return) Then
+            oCleGsor.bCalcolaColli = False
+        End If
+
+    End Sub
+
+    Public Overridable Function RigaConArticoloOk(ByVal bSuCodart As Boolean) As Boolean
+        '-----------------------------------------------------------------------------------------------------
+        Try
+            ' Controlli Riga
+            If grRighe.Focused = False Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776134541124000, "Posizionarsi prima su una riga di griglia contenente il 'codice articolo'"))
+                Return False
+            End If
+            ' The current row must be checked for Nothing before ec_codart is read from it.
+            If grvRighe.NTSGetCurrentDataRow Is Nothing Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776134554228000, "Posizionarsi prima su una riga di griglia contenente il 'codice articolo'"))
+                Return False
+            Else
+                If NTSCStr(grvRighe.NTSGetCurrentDataRow()("ec_codart")) = "" Then
+                    oApp.MsgBoxErr(oApp.Tr(Me, 128689606437812500, "Posizionarsi prima su una riga di griglia con 'codice articolo' impostato"))
+                    Return False
+                End If
+            End If
+            ' The column check applies only when bSuCodart is True. Otherwise any column of a row
+            ' with an article code passes.
+            If grvRighe.FocusedColumn.Name <> "ec_codart" And bSuCodart = True Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776134799954000, "Posizionarsi prima sulla colonna 'codice articolo'"))
+                Return False
+            End If
+
+            Return True
+        Catch ex As Exception
+            ' After a logged error the function yields the Boolean default of False, so callers
+            ' treat the row as not valid.
+            Dim strError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Function
+
+    Public Overridable Sub cmdDatiTesta1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDatiTesta1.Click
+        '------------------------------------------------------------
+        Try
+            ' A Font's style cannot be changed in place, so a new Font is built from the current
+            ' one. Each tab handler keeps exactly one button bold and one panel visible. A new tab
+            ' has to be added to all four handlers.
+            cmdDatiTesta1.Font = New Font(cmdDatiTesta1.Font, FontStyle.Bold)
+            If cmdDatiTesta2.Font.Bold = True Then cmdDatiTesta2.Font = New Font(cmdDatiTesta2.Font, FontStyle.Regular)
+            pnDatiTesta2.Visible = False
+            pnDatiTesta1.Visible = True
+        Catch ex As Exception
+            Dim strError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
+    Public Overridable Sub cmdDatiTesta2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDatiTesta2.Click
+        '------------------------------------------------------------
+        Try
+            If cmdDatiTesta1.Font.Bold = True Then cmdDatiTesta1.Font = New Font(cmdDatiTesta1.Font, FontStyle.Regular)
+            cmdDatiTesta2.Font = New Font(cmdDatiTesta2.Font, FontStyle.Bold)
+
+            ' The other panels are hidden before this one is shown. Every handler follows this
+            ' order.
+            pnDatiTesta1.Visible = False
+            pnDatiTesta2.Visible = True
+        Catch ex As Exception
+            Dim strError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
+    Public Overridable Sub cmdPiedeTotali_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPiedeTotali.Click
+        '------------------------------------------------------------
+        Try
+
+            cmdPiedeTotali.Font = New Font(cmdPiedeTotali.Font, FontStyle.Bold)
+            If Me.cmdPiedeTrasporto.Font.Bold = True Then cmdPiedeTrasporto.Font = New Font(cmdPiedeTrasporto.Font, FontStyle.Regular)
+
+            pnPiedeTrasporto.Visible = False
+            pnPiedeTotali.Visible = True
+
+        Catch ex As Exception
+            Dim strError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+
+    End Sub
+
+    Public Overridable Sub Stampa(ByVal nDestin As Integer)
+
+        Dim i, h As Integer
+        Dim oVet As Object
+        Dim nRetCode As Integer = 0
+        Dim sFormula As String = ""
+        Dim sFolder As String = ""
+        Dim sFileRpt As String = "Bsorgsor.rpt"
+
+        Try
+
+            ' A document type of "Y" is refused before any report is prepared, so nothing is
+            ' printed and no print flag is set.
+            If dsGsor.Tables("TESTA").Rows(0).Item("et_tipork").ToString = "Y" Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 127791222114843750, "Si possono stampare solo documenti :" & vbCrLf & _
+                " - Ordini di produzione;" & vbCrLf & _
+                " - Ordini fornitori;" & vbCrLf & _
+                " - Preventivi;" & vbCrLf & _
+                " - Impegni clienti;" & vbCrLf & _
+                " - Impegni di trasferimento;"))
+                Exit Sub
+            End If
+
+            ' A non-zero currency code takes precedence over the scorporo flag. The folder is
+            ' Reports3 for any currency, Reports2 for scorporo "S", and Reports1 otherwise.
+            If dsGsor.Tables("TESTA").Rows(0).Item("et_valuta").ToString <> "0" Then
+                sFolder = "Reports3"
+            Else
+                If dsGsor.Tables("TESTA").Rows(0).Item("et_scorpo").ToString = "S" Then
+                    sFolder = "Reports2"
+                Else
+                    sFolder = "Reports1"
+                End If
+            End If
+
+            oCleGsor.RunQueryBeforePrint("BSORGSOR")
+
+            ' Rows with mo_stasino equal to 'N' are excluded, and so are rows whose td_magaz2
+            ' equals ko_magaz.
+            sFormula = "{MOVORD.codditt} = '" & DittaCorrente & "' And {MOVORD.mo_anno} = " & _
+            dsGsor.Tables("TESTA").Rows(0).Item("et_anno").ToString & " AND {MOVORD.mo_numord} = " & _
+            dsGsor.Tables("TESTA").Rows(0).Item("et_numdoc").ToString & " AND {MOVORD.mo_serie} = '" & _
+            dsGsor.Tables("TESTA").Rows(0).Item("et_serie").ToString & _
+            "' AND {MOVORD.mo_tipork} = '" & _
+            dsGsor.Tables("TESTA").Rows(0).Item("et_tipork").ToString & _
+            "' AND {MOVORD.mo_stasino} <> 'N' AND {TESTORD.td_magaz2} <> {KEYORD.ko_magaz}"
+
+            oVet = oMenu.ReportPEInit(DittaCorrente, Me, "Bsorgsor", _
+                                        sFolder, _
+                                        dsGsor.Tables("TESTA").Rows(0).Item("et_tipork").ToString, _
+                                        0, nDestin, sFileRpt, False, "Stampa Ordine", False)
+
+            ' If the order report cannot be initialised, the method leaves before the printed
+            ' flag, the labels and the transport sheets.
+            If oVet Is Nothing Then Exit Sub
+
+            ' oVet is a two-dimensional table with one column per report job, starting at column
+            ' 1. Row 0 holds the job handle, row 2 the selection formula template, rows 3 to 12
+            ' the formula names and rows 13 to 22 their values. For example, the name in row 5
+            ' takes the value in row 15.
+            For h = 1 To UBound(oVet, 2)
+                nRetCode = oMenu.PESetSelectionFormula(NTSCInt(oVet(0, h)), CrpeResolveFormula(Me, oVet(2, h), sFormula))
+
+                For i = 3 To 12
+                    If Trim(oVet(i, h)) <> "" Then
+
+                        nRetCode = oMenu.PESetFormula(NTSCInt(oVet(0, h)), oVet(i, h), CrpeResolveFormula(Me, oVet(i + 10, h), ""))
+                    End If
+                Next
+
+                nRetCode = oMenu.ReportPEVai(NTSCInt(oVet(0, h)))
+            Next
+
+            ' Setto il flag di stampato per il documento
+            oCleGsor.AggiornaFlagStampato()
+
+            'Stampo etichette se c'è segno di spunta su stampa post conferma
+            If tlbStampaEtichetteFinale.Checked Then
+                ApriEtichette(1)
+            End If
+
+            ' Stampo le schede di trasporto del documento se presenti
+            If oCleGsor.dttSCHETRASP.Rows.Count > 0 Then
+
+                ' The folder and report file are reassigned here, so the order report settings
+                ' above no longer apply to the transport sheets.
+                sFolder = "Reports4"
+                sFileRpt = "BSVESCTR.RPT"
+
+                sFormula = "{SCHETRASP.codditt} = '" & DittaCorrente & "' And {SCHETRASP.sct_anno} = " & _
+                dsGsor.Tables("TESTA").Rows(0).Item("et_anno").ToString & " AND {SCHETRASP.sct_numdoc} = " & _
+                dsGsor.Tables("TESTA").Rows(0).Item("et_numdoc").ToString & " AND {SCHETRASP.sct_serie} = '" & _
+                dsGsor.Tables("TESTA").Rows(0).Item("et_serie").ToString & _
+                "' AND {SCHETRASP.sct_tipork} = '" & _
+                dsGsor.Tables("TESTA").Rows(0).Item("et_tipork").ToString & "'"
+
+                oVet = oMenu.ReportPEInit(DittaCorrente, Me, "BSORGSOR", _
+                                            sFolder, _
+                                            dsGsor.Tables("TESTA").Rows(0).Item("et_tipork").ToString, _
+                                            0, nDestin, sFileRpt, False, "Stampa scheda di trasporto", False)
+
+                ' This exit happens after the order has already been printed and flagged, so only
+                ' the transport sheets are skipped.
+                If oVet Is Nothing Then Exit Sub
+
+                For h = 1 To UBound(oVet, 2)
+                    nRetCode = oMenu.PESetSelectionFormula(NTSCInt(oVet(0, h)), CrpeResolveFormula(Me, oVet(2, h), sFormula))
+
+                    For i = 3 To 12
+                        If Trim(oVet(i, h)) <> "" Then
+                            nRetCode = oMenu.PESetFormula(NTSCInt(oVet(0, h)), oVet(i, h), CrpeResolveFormula(Me, oVet(i + 10, h), ""))
+                        End If
+                    Next
+
+                    nRetCode = oMenu.ReportPEVai(NTSCInt(oVet(0, h)))
+                Next
+
+            End If
+
+        Catch ex As Exception
+            ' GestError handles reporting of the exception. Any report jobs already sent are not
+            ' withdrawn.
+            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            Exit Sub
+        End Try
+
+    End Sub
+
+    Public Overridable Sub StampaNotaGnno(ByVal nDestin As Integer)
+
+        Dim i, h As Integer
+        Dim oVet As Object
+        Dim nRetCode As Integer = 0
+        Dim sFormula As String = ""
+        Dim sFolder As String = ""
+        Dim sFileRpt As String = ""
+
+        Try
+
+            ' Only the first row of dttGnno is read. If the table is empty, the error goes to the
+            ' handler below and nothing is printed.
+            If dttGnno.Rows(0).Item("valuta").ToString <> "0" Then
+                sFolder = "Reports3"
+            Else
+                If dttGnno.Rows(0).Item("scorpo").ToString = "S" Then
+                    sFolder = "Reports2"
+                Else
+                    sFolder = "Reports1"
+                End If
+            End If
+
+            ' The report file is chosen by the same currency-then-scorporo test as the folder. The
+            ' pairs are Reports3 with BSVEPRBV, Reports2 with BSVEPRBC, and Reports1 with
+            ' BSVEPRBN.
+            If dttGnno.Rows(0).Item("valuta").ToString <> "0" Then
+                sFileRpt = "BSVEPRBV.RPT"
+            Else
+                If dttGnno.Rows(0).Item("scorpo").ToString = "S" Then
+                    sFileRpt = "BSVEPRBC.RPT"
+                Else
+                    sFileRpt = "BSVEPRBN.RPT"
+                End If
+            End If
+
+            ' The query name matches the Bsveboll report group initialised below.
+            oCleGsor.RunQueryBeforePrint("BSVEBOLL")
+
+            sFormula = "{MOVMAG.codditt} = '" & DittaCorrente & "' And {MOVMAG.mm_anno} = " & _
+            dttGnno.Rows(0).Item("nota_anno").ToString & " AND {MOVMAG.mm_numdoc} = " & _
+            dttGnno.Rows(0).Item("nota_numdoc").ToString & " AND {MOVMAG.mm_serie} = '" & _
+            dttGnno.Rows(0).Item("nota_serie").ToString & _
+            "' AND {MOVMAG.mm_tipork} = '" & _
+            dttGnno.Rows(0).Item("nota_tipork").ToString & _
+            "' AND {MOVMAG.mm_stasino} <> 'N'"
+
+            oVet = oMenu.ReportPEInit(DittaCorrente, Me, "Bsveboll", _
+                                        sFolder, _
+                                        dttGnno.Rows(0).Item("nota_tipork").ToString, _
+                                        0, nDestin, sFileRpt, False, "Stampa Documento", False)
+
+            If oVet Is Nothing Then Exit Sub
+
+            For h = 1 To UBound(oVet, 2)
+                nRetCode = oMenu.PESetSelectionFormula(NTSCInt(oVet(0, h)), CrpeResolveFormula(Me, oVet(2, h), sFormula))
+
+                For i = 3 To 12
+                    If Trim(oVet(i, h)) <> "" Then
+
+                        nRetCode = oMenu.PESetFormula(NTSCInt(oVet(0, h)), oVet(i, h), CrpeResolveFormula(Me, oVet(i + 10, h), ""))
+                    End If
+                Next
+
+                nRetCode = oMenu.ReportPEVai(NTSCInt(oVet(0, h)))
+            Next
+
+        Catch ex As Exception
+            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            Exit Sub
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Saves the open document after confirmation and optionally reopens it. Returns True when no
+    ''' document is open, when the user declines with bAllowCancel set, or when the save completes.
+    ''' Returns False on Cancel, on a refused confirmation without bAllowCancel, or on any failed
+    ''' check or error. nStampa is passed unchanged to CreaNota.
+    ''' </summary>
+    Public Overridable Function Salva(ByVal nStampa As Integer, ByVal bAllowCancel As Boolean) As Boolean
+        Dim sErr As String
+        Dim nFunz As String = "U"
+        Dim bEseguoClick As Boolean
+        Dim iRes As System.Windows.Forms.DialogResult
+
+        ' Read before any save step, so the reopen decision reflects the state at entry.
+        bEseguoClick = CheckRiapriDocSuSalva()
+
+        Try
+            ' CONTROLLO CHE LA CHIAVE PRIMARIA SIA VALORIZZATA
+            If edNumDoc.Enabled Then Return True
+
+            ' Pushes the value of the control being edited into the data before the change checks
+            ' read it.
+            ValidaLastControl() ' *** 201010 ***
+
+            Me.Cursor = Cursors.WaitCursor
+            ' Forces an existing document to count as changed, so the save path runs even without
+            ' edits when bSalvaAncheSeNonModificato is set.
+            If oCleGsor.bSalvaAncheSeNonModificato And Not oCleGsor.bNew Then
+                oCleGsor.bHasChangesET = True
+            End If
+            If oCleGsor.RecordIsChanged Then
+                ' The output-field check runs only when something changed. A False result stops
+                ' the save before any prompt.
+                If Not GctlControllaOutNotEqual() Then
+                    Return False
+                End If
+            End If
+
+            ' RecordSalva runs here before the prompt and again after a Yes. A False result here
+            ' aborts without asking.
+            If Not oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) Then
+                Return False
+            End If
+
+            ' Restores the normal cursor before the message boxes below.
+            Me.Cursor = Cursors.Default
+            ' *** 20140401 - Se è nuova funzione, uso la lettera N in ScritturaOrdine
+            If oCleGsor.bNew Then nFunz = "N"
+            ' *** ---------------------------------------------------------------- ***
+
+            If oCleGsor.bSalvaAncheSeNonModificato And Not oCleGsor.bNew Then
+                ' The forced-change flag is set again before RecordIsChanged is read to decide
+                ' whether to prompt.
+                oCleGsor.bHasChangesET = True
+            End If
+
+            If oCleGsor.RecordIsChanged Then
+                ' With bAllowCancel: Cancel returns False and No returns True without saving.
+                ' Without it: No returns False. Only Yes goes on.
+                If bAllowCancel Then
+                    iRes = oApp.MsgBoxInfoYesNoCancel_DefYes(oapp.tr(me,128776135234280000,"Salvo il documento?"))
+                    If iRes = Windows.Forms.DialogResult.Cancel Then Return False
+                    If iRes = Windows.Forms.DialogResult.No Then Return True
+                Else
+                    iRes = oApp.MsgBoxInfoYesNo_DefYes(oapp.tr(me,127791958202656250,"Salvo il documento?"))
+                    If iRes = Windows.Forms.DialogResult.No Then Return False
+                End If
+
+                If iRes = Windows.Forms.DialogResult.Yes Then
+                    ' Promotions are recalculated before the final RecordSalva. A False result
+                    ' aborts the save.
+                    If Not RicalcoloPromozioni() Then Return False
+
+                    Me.Cursor = Cursors.WaitCursor
+                    ' *** NUOVO DOC TCO
+                    If oCleGsor.bModTCO And oCleGsor.bAttivaRecentTCO And oCleGsor.bNew Then
+                        ' Only for a new TCO document: the year and season are stored as recent
+                        ' values for later documents.
+                    End If
+
+                    ' Reminder only when the AS module is active and the document is linked to a
+                    ' call number other than 0.
+
+                    If Not oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) Then
+                        Return False
+                    End If
+
+                    ' Accepts row changes on dttEC before SalvaOrdine. The picking-note check
+                    ' below reads the same table.
+                    oCleGsor.dttEC.AcceptChanges()
+
+                    ' *** 20140401
+                    If Not oCleGsor.SalvaOrdine(nFunz) Then
+                        ' After a failed SalvaOrdine, the number box is reset from the et_numdoc
+                        ' held in the TESTA row.
+                        edNumDoc.Text = NTSCInt(dsGsor.Tables("TESTA").Rows(0)("et_numdoc")).ToString
+                        Return False
+                    End If
+                    ' ***
+
+                    GctlSaveConfigGrid()
+
+                    If oCleGsor.bSalvaCondizioniFinali Then
+                        ' Conditions are saved for every type except "H" without bTerzista. For
+                        ' that case only a warning is shown and the save goes on.
+                        If Not (dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" And Not oCleGsor.bTerzista) Then
+                            If Not SalvaCondizioniFinali() Then
+                                Return False
+                            End If
+                        Else
+                            If dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" Then
+                                oApp.MsgBoxErr(oapp.tr(me,128673202256562500,"Attenzione!" & vbCrLf & vbCrLf & "La funzionalità di salvataggio delle condizioni particolari è abilitata solo sui carichi di produzioni da terzisti e non interni."))
+                            End If
+                        End If
+
+                    End If
+
+
+                    ' A picking note is built only for types "R" and "#", and only when at least
+                    ' one row has xxo_qtadaass > 0. If it fails, the user sees an error but Salva
+                    ' still returns True.
+                    If dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "R" Or dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "#" Then
+                        If oCleGsor.dttEC.Select("xxo_qtadaass > 0").Length > 0 Then
+                            If Not CreaNota(nStampa) Then
+                                oApp.MsgBoxErr(oapp.tr(me,128534304950636216,"Si è verificato un errore nella generazione automatica della Nota di prelievo dall'Impegno cliente. Riaprire l'Impegno cliente, inserire i dati eventualmente mancanti, riassegnare le quantità quindi salvare l'Impegno."))
+                            End If
+                        End If
+                    End If
+                End If
+            Else
+
+                ' If RecordIsChanged
+                If Not bEseguoClick Then
+                    ' No changes and no reopen: the document lock is released and the grid layout
+                    ' is saved.
+                    oCleGsor.DocumentLockRemove()
+
+                    GctlSaveConfigGrid()
+                End If
+
+            End If
+
+            ' *** 20140108 
+            ' *** BISOGNA FARE UN RIPOSIZIONAMENTO SUL DOCUMENTO 
+
+            If bEseguoClick Then
+
+                ' Reopen sequence. Bindings are cleared before the dataset is reloaded and
+                ' rebound, so controls never point at the old tables.
+                SetStato(1, False)
+
+                GctlSetVisEnab(tlbNuovoOrdineDaPrec, False)
+
+                NTSFormClearDataBinding(Me)
+
+                ' Riposizionamento sul documento
+
+                If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then
+                    Return False
+                End If
+
+                dcGsor.DataSource = dsGsor.Tables("TESTA")
+                dcGsor.MoveFirst()
+
+                dcGsorRighe.DataSource = dsGsor.Tables("CORPO")
+                grRighe.DataSource = dcGsorRighe
+
+                ' Controls are rebound only after both BindingSources point at the reloaded
+                ' tables.
+                Bindcontrols()
+
+
+                ' The reloaded data is marked unchanged, so the next save check does not see it as
+                ' edited.
+                dsGsor.AcceptChanges()
+
+                ' From here on, later saves of this document use "U" rather than "N".
+                oCleGsor.bNew = False
+                tsGsor.SelectedTabPageIndex = 1
+                grRighe.Focus()
+                grvRighe.MoveLast()
+            End If
+
+
+            If nFunz = "N" Then
+                ' Stores the year of the last new document. nFunz is "N" only when bNew was True
+                ' after the first RecordSalva.
+                oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastDocNewAnno", edAnnoDoc.Text, " ", "NS.", "...", "...")
+
+            End If
+
+            Return True
+
+        Catch exc As Exception
+            ' The error is logged and no value is returned, so the function yields False.
+            sErr = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            ' Restores the cursor on every exit path, including early returns.
+            Me.Cursor = Cursors.Default
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Asks for confirmation and discards unsaved changes. Returns True when no document is open or
+    ''' after a Yes, and False on No.
+    ''' </summary>
+    Public Overridable Function RipristinaDocumento() As Boolean
+
+        Dim ris As DialogResult
+
+        Try
+
+            ' An editable number field means no document is open, so there is nothing to restore.
+            If edNumDoc.Enabled Then Return True
+
+            ' conferma ripristino
+            ris = oApp.MsgBoxInfoYesNo_DefYes(oapp.tr(me,127791958958281250,"Ripristinare le modifiche apportate al documento?"))
+            Select Case ris
+                Case Windows.Forms.DialogResult.No
+                    Return False
+                Case Windows.Forms.DialogResult.Yes
+                    Me.Cursor = Cursors.WaitCursor
+                    Ripristina()
+            End Select
+
+            ' Any answer other than No ends here with True.
+            Return True
+
+        Catch exc As Exception
+            Dim sErr As String = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+
+    End Function
+
+   Public Overridable Sub edEt_note_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_note.Enter
+      'La finestra non è modale, bisogna disabilitarle il tasto invio come tab
+      Try
+
+         NTSDisableEnterComeTab()
+
+      Catch ex As Exception
+         Dim strRet As String
+         strRet = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      End Try
+
+   End Sub
+
+   Public Overridable Sub edEt_note_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_note.Leave
+      'La finestra non è modale, bisogna riabilitare il tasto invio come tab
+      Try
+
+         NTSEnableEnterComeTab()
+
+      Catch ex As Exception
+         Dim strRet As String
+         strRet = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      End Try
+
+   End Sub
+
+    ''' <summary>
+    ''' Decides whether saving may go on. True lets the save continue, and False stops it. If an
+    ''' exception is reported here, the function ends without a Return and so gives False, which
+    ''' also stops the save.
+    ''' </summary>
+    Public Overridable Function RicalcoloPromozioni() As Boolean
+        Dim sMsgErr As String
+        Dim sMsg As String = ""
+        Try
+            ' With no promotion table, no promotion rows or no rows in dttEC there is nothing to
+            ' recalculate, so the save goes ahead without asking.
+            If CType(oCleGsor, CLEMGDOCU).dttPromozioni Is Nothing OrElse CType(oCleGsor, CLEMGDOCU).dttPromozioni.Rows.Count = 0 OrElse CType(oCleGsor, CLEMGDOCU).dttEC.Rows.Count = 0 Then
+                Return True
+            End If
+            ' When this flag is set, promotions are applied straight away without asking the user.
+            If CType(oCleGsor, CLEMGDOCU).bSalvaNuovoDocApplicaPromo Then
+                CType(oCleGsor, CLEMGDOCU).ApplicaPromozioni()
+            Else
+
+                ' All rows still have backcolor_row = -1, which means no promotion has been
+                ' applied yet.
+                If CType(oCleGsor, CLEMGDOCU).dttPromozioni.Select("backcolor_row = -1").Length = CType(oCleGsor, CLEMGDOCU).dttPromozioni.Rows.Count Then
+                    sMsg = oApp.Tr(Me, 130602744612769343, "Non sono state applicate le promozioni associate ai contratti presenti." & vbCrLf & _
+                       "Procedere ora l'applicazione delle promozioni?")
+                ElseIf CType(oCleGsor, CLEMGDOCU).dttPromozioni.Select("backcolor_row = " & Color.MistyRose.ToArgb).Length > 0 Then
+                    sMsg = oApp.Tr(Me, 130602744700534334, "Sono state apportate delle modifiche al documento dopo aver calcolato le promozioni." & vbCrLf & _
+                       "Procedere con il ricalcolo delle promozioni?" & vbCrLf & _
+                       "NOTA: Eventuali rettifiche alle righe generate da una promozione saranno perse.")
+                Else
+                    Return True
+                End If
+                ' Cancel blocks the save. Yes recalculates. No keeps the current promotions and
+                ' still saves.
+                Select Case oApp.MsgBoxInfoYesNoCancel_DefYes(sMsg)
+                    Case MsgBoxResult.Cancel
+                        Return False
+                    Case MsgBoxResult.Yes
+                        CType(oCleGsor, CLEMGDOCU).ApplicaPromozioni()
+                End Select
+            End If
+            Return True
+        Catch ex As Exception
+            sMsgErr = GestError(ex, Me, "", _
+            oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Function
+
+    Public Overridable Function SalvaCondizioniFinali() As Boolean
+        Dim vet() As DataRow = Nothing
+        Dim prezzo As Decimal = 0
+        Dim codlavo As Integer = 0
+        Dim riga As DataRow
+        Dim nRiga As Integer = 0
+        Dim dttWork As New DataTable
+        Dim oVecopa As CLEVECOPA = Nothing
+        Try
+
+            ' Se trasferimento da commessa e non terzista ritorna subito, senza eseguire nessuna operazione di salvataggio
+            If (oCleGsor.dttET.Rows(0).Item("et_tipork").ToString = "H" And Not oCleGsor.bTerzista) Then Return True
+
+            Dim svErrore As String = ""
+            Dim objentity As Object = Nothing
+            ' The entity is created and initialised before the confirmation prompt. Answering No
+            ' therefore still returns True with nothing saved.
+            If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNORGSOR", "BEVECOPA", objentity, svErrore, False, "", "") Then
+                oApp.MsgBoxErr(oApp.Tr(Me, 128776134148246000, "ERRORE in fase di creazione Entity:" & vbNewLine & "|" & svErrore & "|"))
+                Return False
+            End If
+
+            oVecopa = DirectCast(objentity, CLEVECOPA)
+
+
+            ' The handler is removed in the Finally block, so it is detached on every exit after
+            ' this line, including the Return False from Init.
+            AddHandler oVecopa.RemoteEvent, AddressOf GestisciEventiEntity ' dichiara l'evento 
+            If Not oVecopa.Init(oApp, oScript, oMenu.oCleComm, "", False, "", "") Then Return False
+
+            ' A single confirmation covers all the rows of the document.
+            If oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 128673206501093750, "Procedere con il salvataggio delle condizioni particolari" & vbNewLine & "(prezzi, sconti, provvigioni)" & vbNewLine & "su tutte le righe del documento?")) = DialogResult.No Then Return True
+
+            ' Creo struttura del datatable richiesto all'entity
+            dttWork.Columns.Add("conto", GetType(Integer))
+            dttWork.Columns.Add("coddest", GetType(Integer))
+            dttWork.Columns.Add("valuta", GetType(Integer))
+            dttWork.Columns.Add("agente", GetType(Integer))
+            dttWork.Columns.Add("agente2", GetType(Integer))
+            dttWork.Columns.Add("datdoc", GetType(String))
+            dttWork.Columns.Add("codart", GetType(String))
+            dttWork.Columns.Add("fase", GetType(Integer))
+            dttWork.Columns.Add("quant", GetType(Decimal))
+            dttWork.Columns.Add("prezzo", GetType(Decimal))
+            dttWork.Columns.Add("prezvalc", GetType(Decimal))
+            dttWork.Columns.Add("prznet", GetType(String))
+            dttWork.Columns.Add("perqta", GetType(Integer))
+            dttWork.Columns.Add("ump", GetType(String))
+            dttWork.Columns.Add("scont1", GetType(Decimal))
+            dttWork.Columns.Add("scont2", GetType(Decimal))
+            dttWork.Columns.Add("scont3", GetType(Decimal))
+            dttWork.Columns.Add("scont4", GetType(Decimal))
+            dttWork.Columns.Add("scont5", GetType(Decimal))
+            dttWork.Columns.Add("scont6", GetType(Decimal))
+            dttWork.Columns.Add("provv", GetType(Decimal))
+            dttWork.Columns.Add("provv2", GetType(Decimal))
+            dttWork.Columns.Add("codlavo", GetType(Integer))
+            dttWork.Columns.Add("codtpro", GetType(Integer))
+
+            For nRiga = 0 To oCleGsor.dttEC.Rows.Count - 1
+                ' Aggiorna solo le righe valorizzate ad "Ultima Entrata" dell'updown (umprz)
+                If NTSCStr(oCleGsor.dttEC.Rows(nRiga).Item("ec_umprz")).Trim = "N" Then
+                    ' The work table is emptied for each document row, so Rows(0) below is always
+                    ' the row for the current line. The entity processes one row per Elabora call.
+                    dttWork.Clear()
+                    dttWork.AcceptChanges()
+
+                    ' Se trasferimento da commessa ho il codice produzione da ricavare dall'attività legata alla riga del documento
+                    If oCleGsor.dttET.Rows(0).Item("et_tipork").ToString = "H" Then
+                        ' codlavo is only assigned for type "H" documents. For every other type it
+                        ' keeps its initial value of 0.
+                        codlavo = 0
+                        ' The activities of the line are sorted by phase and the first one is
+                        ' used. If the line has no activity, codlavo stays 0.
+                        vet = dsGsor.Tables("ATTIVIT").Select("at_riga = " & oCleGsor.dttEC.Rows(nRiga).Item("ec_riga").ToString, "at_riga, at_fase")
+                        If vet.Length > 0 Then
+                            codlavo = NTSCInt(vet(0).Item("at_codlavo"))
+                        End If
+                    End If
+
+                    ' Setto prezzo con solo sconto
+                    If ckEt_scorpo.Checked Then
+                        prezzo = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_preziva"))
+                    Else
+                        prezzo = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_prezzo"))
+                    End If
+
+                    ' Carica dei dati del datarow
+                    dttWork.Rows.Add(dttWork.NewRow)
+                    riga = dttWork.Rows(0)
+
+                    ' The header values are taken from the form's text boxes, so they reflect what
+                    ' is on screen rather than dttET.
+                    riga.Item("conto") = NTSCInt(edEt_conto.Text)
+                    riga.Item("coddest") = NTSCInt(edEt_coddest.Text)
+                    riga.Item("valuta") = NTSCInt(edEt_valuta.Text)
+                    riga.Item("agente") = NTSCInt(edEt_codagen.Text)
+                    ' The date is stored as a short-date string in the current culture's format.
+                    riga.Item("datdoc") = NTSCDate(edet_datdoc.Text).ToShortDateString
+                    riga.Item("codart") = NTSCStr(oCleGsor.dttEC.Rows(nRiga).Item("ec_codart"))
+                    riga.Item("fase") = NTSCInt(oCleGsor.dttEC.Rows(nRiga).Item("ec_fase"))
+                    riga.Item("quant") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_quant"))
+                    riga.Item("prezzo") = prezzo
+                    riga.Item("prezvalc") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_prezvalc"))
+                    riga.Item("prznet") = NTSCStr(oCleGsor.dttEC.Rows(nRiga).Item("ec_flprznet"))
+                    riga.Item("perqta") = NTSCInt(oCleGsor.dttEC.Rows(nRiga).Item("ec_perqta"))
+                    riga.Item("ump") = NTSCStr(oCleGsor.dttEC.Rows(nRiga).Item("ec_ump"))
+                    riga.Item("scont1") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_scont1"))
+                    riga.Item("scont2") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_scont2"))
+                    riga.Item("scont3") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_scont3"))
+                    riga.Item("scont4") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_scont4"))
+                    riga.Item("scont5") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_scont5"))
+                    riga.Item("scont6") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_scont6"))
+                    riga.Item("provv") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_provv"))
+                    riga.Item("provv2") = NTSCDec(oCleGsor.dttEC.Rows(nRiga).Item("ec_provv2"))
+                    riga.Item("codlavo") = codlavo
+                    riga.Item("codtpro") = NTSCInt(oCleGsor.dttEC.Rows(nRiga).Item("ec_codtpro"))
+                    riga = Nothing
+
+                    dttWork.AcceptChanges()
+                    oVecopa.InitEx(dttWork)
+                    oVecopa.nNoMsgConfermaAggCond = 1
+                    oVecopa.Elabora()
+                End If
+            Next
+
+            Return True
+
+        Catch ex As Exception
+            ' After an error, execution reaches the end of the function without a Return, so it
+            ' yields False. Rows already passed to Elabora are not undone here.
+            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If Not oVecopa Is Nothing Then
+                RemoveHandler oVecopa.RemoteEvent, AddressOf GestisciEventiEntity
+            End If
+        End Try
+    End Function
+
+
+	Public Sub LeggiDisponibilitaArticolo(ByVal strCodart As String, _
+										  ByVal nMagaz As Integer, _
+										  ByVal nFase As Integer, _
+										  ByVal lCommeca As Integer, _
+										  Optional ByVal strGescomm As String = "?" _
+										  )
+		'****************************************************************************************
+		Dim mUnita As Decimal = 999999999
+		Dim mPeso As Decimal = 999999999
+		Dim mOrdinato As Decimal = 999999999
+		Dim mImpegnato As Decimal = 999999999
+		Dim mUltCost As Decimal = 999999999
+
+		Try
+
+			oCleGsor.Leggidisponibilita(strCodart, nMagaz, nFase, lCommeca, mUnita, mPeso, mUltCost, mOrdinato, mImpegnato, 0, strGescomm)
+
+			If (mUnita = 999999999 And mPeso = 999999999) Then
+				edDispon.Text = "999999999"
+				edDispNetta.Text = "999999999"
+				edOrdinato.Text = "999999999"
+				edImpegnato.Text = "999999999"
+			Else
+				edDispon.Text = mUnita.ToString
+				edDispNetta.Text = mPeso.ToString
+				edOrdinato.Text = mOrdinato.ToString
+				edImpegnato.Text = mImpegnato.ToString
+			End If
+
+			' Last cost is checked on its own, so it may show a real value while the stock
+			' fields show the preset.
+			If mUltCost = 999999999 Then
+				edUltCost.Text = "999999999"
+			Else
+				edUltCost.Text = mUltCost.ToString
+			End If
+
+		Catch fxErr As Exception
+			Dim strErr As String
+			strErr = GestError(fxErr, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+		End Try
+
+	End Sub
+
+    ''' <summary>The transport page of the foot: its button bold, the totals page hidden.</summary>
+    Public Overridable Sub cmdPiedeTrasporto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPiedeTrasporto.Click
+        Try
+            cmdPiedeTrasporto.Font = New Font(cmdPiedeTrasporto.Font, FontStyle.Bold)
+            If Me.cmdPiedeTotali.Font.Bold = True Then cmdPiedeTotali.Font = New Font(cmdPiedeTotali.Font, FontStyle.Regular)
+
+            pnPiedeTotali.Visible = False
+            pnPiedeTrasporto.Visible = True
+        Catch ex As Exception
+            Dim strError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
+End Class

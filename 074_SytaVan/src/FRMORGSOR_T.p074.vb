@@ -1,0 +1,341 @@
+Option Strict Off
+Option Explicit On
+
+Imports SytaVan.CLN__STD
+''' <summary>
+''' What no piece of FRMORGSOR_T holds though its pieces call it: the copy of FRMORGSOR's own
+''' (FRMORGSOR.Stato.vb) for this version of the window: the state of the window (SetStato), the
+''' unbound fields, restoring an order, and the handlers its controls' names call for. Salva,
+''' RipristinaDocumento and CreaNota are in frmorgsor_t.27.vb.
+''' </summary>
+Partial Public Class FRMORGSOR_T
+
+  Dim bInActivatedFirst As Boolean = False
+
+#Region "Stato"
+  ''' <summary>
+  ''' nStato 0: no order open, the key fields (type, year, series, number) can be typed and only New,
+  ''' Open and Zoom act; 1: an order is open, its key fields locked, its pages and the save, delete
+  ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
+  ''' </summary>
+  Public Overridable Sub SetStato(ByVal nStato As Integer, ByVal bRicaricaGctlInStato1 As Boolean)
+    Try
+      Select Case nStato
+        Case 0
+          tsGsor.Visible = False
+          GctlSetVisEnab(cbTipoDoc, False)
+          GctlSetVisEnab(edAnnoDoc, False)
+          GctlSetVisEnab(edSerieDoc, False)
+          GctlSetVisEnab(edNumDoc, False)
+          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
+          strLastColEdited = ""
+
+          GctlSetVisEnab(tlbNuovo, False)
+          GctlSetVisEnab(tlbApri, False)
+          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
+                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbDettaglioTCO, tlbStampa,
+                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc, tlbEmail}
+            itm.Enabled = False
+          Next
+          If dttOpens.Rows.Count > 1 Then
+            GctlSetVisEnab(tlbApriDocPrec, False)
+            GctlSetVisEnab(tlbApriDocSucc, False)
+          End If
+          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
+          cbTipoDoc.Focus()
+
+        Case 1
+          cbTipoDoc.Enabled = False
+          edAnnoDoc.Enabled = False
+          edSerieDoc.Enabled = False
+          edNumDoc.Enabled = False
+          tsGsor.Visible = True
+          tsGsor.Enabled = True
+
+          tlbNuovo.Enabled = False
+          tlbApri.Enabled = False
+          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
+                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo,
+                  tlbStampaWord, tlbStampaPdf}
+            GctlSetVisEnab(itm, False)
+          Next
+          If (oCleGsor.lModuliSupDittaDitt And 32) <> 0 Then GctlSetVisEnab(tlbEmail, False)
+          If oCleGsor.bModTCO Then GctlSetVisEnab(tlbDettaglioTCO, False)
+          If bRicaricaGctlInStato1 Then
+            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
+            GctlSetRoules()
+          End If
+      End Select
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
+  Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
+    Try
+      If nStato <> 0 Then Return
+      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
+                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
+                                                          edTotalev, edResiduo, edResiduov}
+        ed.NTSTextDB = "0"
+      Next
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Retail points of sale lock nothing on an order: bReset only brings the key fields back.</summary>
+  Public Overridable Function SetBlocchiRetail(ByVal bReset As Boolean) As Boolean
+    If bReset Then
+      GctlSetVisEnab(edSerieDoc, False)
+      GctlSetVisEnab(edNumDoc, False)
+    End If
+    Return True
+  End Function
+#End Region
+
+#Region "Ripristina"
+  ''' <summary>
+  ''' Drops the open order's changes (an added row first), keeps the grid's layout and goes back
+  ''' to the home panel with the number at 0.
+  ''' </summary>
+  Public Overridable Function Ripristina() As Boolean
+    Try
+      oCleGsor.bInUnload = True
+      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
+        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
+          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
+        End If
+      End If
+      If Not oCleGsor.RipristinaDocumento() Then Return False
+      GctlSaveConfigGrid()
+      SetStato(0, False)
+      edNumDoc.Text = "0"
+      edNumDoc.SelectAll()
+      Return True
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    Finally
+      oCleGsor.bInUnload = False
+    End Try
+  End Function
+#End Region
+
+#Region "Eventi"
+  ''' <summary>
+  ''' First activation: the company's data, the last type/year/series used, and the call's own
+  ''' order when the caller names one ("APRI;type;year;series;number" or "NUOV;type;series").
+  ''' </summary>
+  Public Overridable Sub FRMORGSOR_T_ActivatedFirst(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ActivatedFirst
+    Try
+      Me.Cursor = Cursors.WaitCursor
+      bInActivatedFirst = True
+      If Not LeggiDatiDitta() Then Exit Sub
+      cbTipoDoc.SelectedValue = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastTipoDoc", "R", " ", "R")
+      If cbTipoDoc.SelectedIndex = -1 Then cbTipoDoc.SelectedIndex = 0
+      edAnnoDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastDocNewAnno", Now.Year.ToString, " ", Now.Year.ToString)
+      edSerieDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastSerieDoc", " ", " ", " ").PadLeft(1)
+      cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing)
+      bInActivatedFirst = False
+
+      If oCallParams Is Nothing OrElse oCallParams.strParam = "" Then Exit Sub
+      Dim arrParam() As String = oCallParams.strParam.Split(";"c)
+      Select Case arrParam(0).Trim.ToUpper
+        Case "APRI"
+          If arrParam.Length < 5 Then Exit Sub
+          cbTipoDoc.SelectedValue = arrParam(1)
+          edAnnoDoc.Text = arrParam(2)
+          edSerieDoc.Text = arrParam(3).PadLeft(1)
+          edNumDoc.Text = arrParam(4)
+          tlbApri_ItemClick(tlbApri, Nothing)
+        Case "NUOV"
+          If arrParam.Length < 3 Then Exit Sub
+          cbTipoDoc.SelectedValue = arrParam(1)
+          edSerieDoc.Text = arrParam(2).PadLeft(1)
+          tlbNuovo_ItemClick(tlbNuovo, Nothing)
+      End Select
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile)
+    Finally
+      bInActivatedFirst = False
+      Me.Cursor = Cursors.Default
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Another order type: the number back to 0, the series the operator is bound to (SoloSerie),
+  ''' the rules and options of the type, the last type remembered.
+  ''' </summary>
+  Public Overridable Sub cbTipoDoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipoDoc.SelectedIndexChanged
+    Try
+      If Me.NTSInFormLoad OrElse oCleGsor Is Nothing Then Exit Sub
+      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
+      edNumDoc.Text = "0"
+      If bNoResetDttOpens = False Then dttOpens.Clear()
+
+      Dim strSoloSerie As String = oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
+      If strSoloSerie = "" Then strSoloSerie = " "
+      If strSoloSerie <> "?" Then
+        edSerieDoc.Text = strSoloSerie.ToUpper
+        edSerieDoc.Enabled = False
+      Else
+        GctlSetEnable(edSerieDoc)
+      End If
+
+      If GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
+        GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
+        GctlSetRoules()
+      End If
+      NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
+      oCleGsor.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
+      If Not bInActivatedFirst Then
+        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Prices VAT included: the VAT-included price and value columns take the place of the net ones.</summary>
+  Public Overridable Sub ckEt_scorpo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckEt_scorpo.CheckedChanged
+    If ckEt_scorpo.Checked Then
+      ec_preziva.Visible = True
+      xxo_valoreiva.Visible = True
+      GctlSetVisEnab(ec_preziva, False)
+      ec_prezzo.Enabled = False
+      ec_valore.Enabled = False
+    Else
+      ec_preziva.Visible = False
+      ec_preziva.Enabled = False
+      xxo_valoreiva.Visible = False
+      If NTSCInt(edEt_valuta.Text) = 0 Then
+        GctlSetVisEnab(ec_prezzo, False)
+        GctlSetEnable(ec_valore)
+      Else
+        ec_prezzo.Enabled = False
+        ec_valore.Enabled = False
+      End If
+    End If
+  End Sub
+
+  ''' <summary>A changed exchange rate of a foreign currency may be written into the exchange table.</summary>
+  Public Overridable Sub edEt_cambio_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_cambio.Leave
+    Try
+      If NTSCDec(edEt_cambio.Text) <> 0 And NTSCDec(edEt_cambio.Text) <> NTSCDec(edEt_cambio.NTSOldValue) And NTSCInt(edEt_valuta.Text) <> 0 Then
+        If dsGsor.Tables("CORPO").Rows.Count > 0 Then grvRighe.NTSMoveFirstColunn()
+        If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128521436577992000, "Inserire il cambio indicato nella tabella dei CAMBI per la valuta '|" & edEt_valuta.Text & "|'")) = Windows.Forms.DialogResult.Yes Then
+          oCleGsor.AggiornaCambio(edEt_valuta.Text, CDate(edet_datdoc.Text).ToShortDateString, edEt_cambio.Text, True)
+        End If
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The destinations zoom (goods and invoice destination) on the order's account.</summary>
+  Public Overridable Sub edEt_coddest_NTSZoomGest(ByVal sender As Object, ByRef e As NTSEventArgs) Handles edEt_coddest.NTSZoomGest, edEt_coddest2.NTSZoomGest
+    Dim oPar As New CLE__PATB
+    Try
+      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
+      e.ZoomHandled = True
+      SetFastZoom(ed.Text, oPar)
+      NTSZOOM.strIn = ed.Text
+      oPar.lContoCF = NTSCInt(edEt_conto.Text)
+      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oPar)
+      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The currency fields follow the order's currency (that of its account or the one typed).</summary>
+  Public Overridable Sub edEt_valuta_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_valuta.Validated
+    Try
+      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
+      SettaCampiValuta()
+      ckEt_scorpo_CheckedChanged(Me, Nothing)
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The VAT exemption of the head changes the VAT of the rows: the totals are computed again.</summary>
+  Public Overridable Sub edEt_codese_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codese.Validated
+    Try
+      If oCleGsor Is Nothing OrElse bInLoadOrd OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
+      oCleGsor.CalcolaTotali()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The payment date can be typed only for payment terms of type 4.</summary>
+  Public Overridable Sub edEt_codpaga_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codpaga.Validated
+    Try
+      If oCleGsor Is Nothing Then Exit Sub
+      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCleGsor.GetTipoPag(edEt_codpaga.Text) = 4 Then
+        GctlSetEnable(edEt_datapag)
+      Else
+        edEt_datapag.Enabled = False
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>A new account: its currency fields and its bank's colours; the exchange rate only for a foreign currency.</summary>
+  Public Overridable Sub edEt_conto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_conto.Validated
+    Try
+      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
+      If dsGsor Is Nothing OrElse Not dsGsor.Tables.Contains("TESTA") OrElse dsGsor.Tables("TESTA").Rows.Count = 0 Then Exit Sub
+      If NTSCInt(edEt_valuta.Text) = 0 Then
+        edEt_cambio.Enabled = False
+      Else
+        GctlSetEnable(edEt_cambio)
+      End If
+      If edEt_conto.TextInt <> 0 Then SettaCampiValuta()
+      ColoraCampoAbiCab()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Rows can be entered only once the head is right (OkTestata); the currency is then fixed.</summary>
+  Public Overridable Sub grRighe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Enter
+    Try
+      If oCleGsor Is Nothing OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
+      ValidaLastControl()
+      If Not oCleGsor.OkTestata() Then
+        edEt_conto.Focus()
+        Exit Sub
+      End If
+      ckEt_scorpo.Enabled = False
+      edEt_valuta.Enabled = False
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>Leaving the rows keeps the current row (RecordSalva) and refreshes the totals.</summary>
+  Public Overridable Sub grRighe_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Leave
+    Try
+      If oCleGsor Is Nothing OrElse bInDeleteRow Then Exit Sub
+      If Not GctlControllaOutNotEqual("grvRighe") Then
+        grRighe.Focus()
+        Exit Sub
+      End If
+      If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then Exit Sub
+      SettaCampiValuta()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>The time of the last key typed in a row's cell (read by the barcode and quick-entry checks).</summary>
+  Public Overridable Sub grRighe_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles grRighe.KeyPress
+    dtLastCellKeyPress = Now
+  End Sub
+#End Region
+
+End Class

@@ -1,0 +1,27 @@
+-- 074 FRMORGSOR_F: the movement rows a caller hands to a new order (motrans by instid, CLEORGSOR.GetMotransDaGestNuov): the columns the window copies to the order's rows, typed as in movord.
+CREATE TABLE IF NOT EXISTS motrans (codditt varchar(12), instid integer);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_codcena numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_codcfam varchar(255);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_coddivi numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_codvuo varchar(255);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_commeca numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_commen numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_confermato varchar(1);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_datcons timestamp;
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_datfin timestamp;
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_datini timestamp;
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_lotto numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_magaz2 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_matric varchar(255);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_misura1 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_misura2 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_misura3 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_note text;
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_provv varchar(255);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_provv2 varchar(255);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_ricimp varchar(1);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_scont4 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_scont5 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_scont6 numeric(18,6);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_stasino varchar(255);
+ALTER TABLE motrans ADD COLUMN IF NOT EXISTS mo_subcommeca varchar(255);
