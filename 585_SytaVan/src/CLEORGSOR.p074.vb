@@ -235,7 +235,8 @@ Partial Public Class CLEORGSOR
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128602612713906250, "Indicare un conto cliente/fornitore valido")))
         Return False
       End If
-      Dim dttConto As DataTable = oCldGsor.GetContoOrdine(strDittaCorrente, lConto)
+      Dim dttConto As DataTable = Nothing
+      oCldGsor.ValCodiceDb(NTSCStr(lConto), strDittaCorrente, "ANAGRA", "N", "", dttConto)
       If dttConto.Rows.Count = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128605156510156250, "Codice conto |" & lConto.ToString & "| inesistente")))
         Return False
