@@ -5,8 +5,7 @@ Imports Xunit
 ''' 201: the point of sale FRMREGSRE (BNREGSRE) on CLEREGSRE (455) and CLDREGSRE (456). Its module
 ''' is not in the demo licence, so it opens behind CLE__APP.CanExecute as RunChild does next
 ''' (ApriDietroLicenza), on a cash point made for this computer with an opening of the register.
-''' The window is reached late bound: BNREGSRE and BNRECLIE (098) both hold a window FRMRESTRU of
-''' their own, so the tests reference the part without its assembly.
+''' The window is reached late bound, as RunChild reaches it.
 ''' </summary>
 Public Class RegsreFormTest
   Private Const ART As String = "Z201ART"
@@ -190,6 +189,38 @@ Public Class RegsreFormTest
       Finally
         host.Close()
         host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The tools menu (FRMRESTRU, one window with the customer card's): the point of sale's button chosen runs the register's method of its name.</summary>
+  <Fact>
+  Public Sub Strumenti_PulsanteDellaCassa_EseguitoDallaCassa()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 200}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is FRMRESTRU AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim dlg As FRMRESTRU = DirectCast(f, FRMRESTRU)
+                                 dlg.BUTTON_Click(dlg.cmdLottiAperti, EventArgs.Empty)
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Try
+        frm = Apri(host, New List(Of String))
+        Cursor.Position = frm.cmdStrumenti.PointToScreen(New Point(5, 5))
+        Application.DoEvents()
+        tmr.Start()
+        frm.cmdStrumenti_Click(frm.cmdStrumenti, EventArgs.Empty)
+        ' "Lotti aperti" on an order with no line: the register asks for the article first.
+        Assert.Single(op.lstRisposte)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci(oCld)
       End Try
     End Using

@@ -1,4 +1,9 @@
-Public Class FRMRESTRU
+''' <summary>
+''' The tools menu of the customer card (098, on CLERECLIE) and of the point of sale (201, on
+''' CLEREGSRE): one window of both, built in BNRECLIE; 201's FRMRESTRU.VB holds the point of
+''' sale's own members. The designer holds the buttons of both, InitEntity shows the caller's.
+''' </summary>
+Partial Public Class FRMRESTRU
     Inherits SytaVan.FRM__CHIL
 
     Public oCallParams As CLE__CLDP
@@ -35,6 +40,18 @@ Public Class FRMRESTRU
         Try
             'ribalta nella classe globale
             oCleClie = cleClie
+            ' The customer card's buttons where its own window had them; the point of sale's hidden.
+            For Each cmd As NTSButton In New NTSButton() {cmdCreaClie, cmdSelTerm, cmdSelDaLista, cmdEleva, cmdLottiAperti, cmdRettifica, cmdSalvaCondPart, cmdGiftCard, cmdGenNumComm, cmdCreaDest}
+                cmd.Visible = False
+            Next
+            Me.cmdSintesi.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+            Me.cmdSintesi.Location = New System.Drawing.Point(12, 81)
+            Me.cmdSchedaCliente.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+            Me.cmdSchedaCliente.Location = New System.Drawing.Point(88, 81)
+            Me.cmdSchedaCliente.TabIndex = 613
+            Me.cmdEsci.Location = New System.Drawing.Point(164, 147)
+            Me.cmdEsci.TabIndex = 614
+            Me.ClientSize = New System.Drawing.Size(246, 219)
 
         Catch Err As Exception
             Dim sMsgErr As String
@@ -61,6 +78,16 @@ Public Class FRMRESTRU
                 cmdCalcolaCodFisc.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_lottiaperti.gif")
             Catch Err As Exception
             End Try
+            Try
+                cmdLottiAperti.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_lottiaperti.gif")
+                cmdSelTerm.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_importariga.gif")
+                cmdSelDaLista.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_importariga.gif")
+                cmdSintesi.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_sintesi.gif")
+                cmdRettifica.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_modifica.gif")
+                cmdGenNumComm.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_generacommeca.gif")
+                cmdSalvaCondPart.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\recinsert.gif")
+            Catch ex As Exception
+            End Try
 
 
             NTSScriptExec("InitControls", Me, Nothing)
@@ -75,6 +102,8 @@ Public Class FRMRESTRU
 
     Public Overridable Sub FRMRESTRU_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim dttAppo As New DataTable
+        ' The point of sale's window loads its own way (201's FRMRESTRU.VB).
+        If oCleGsre IsNot Nothing Then FRMRESTRU_LoadGsre(sender, e) : Return
         Try
 
             pnAll.Visible = False
@@ -167,6 +196,7 @@ Public Class FRMRESTRU
                 Me.Size = oSizeSTD
                 Me.Height += 20 ' rischio per bottoni con didascalia
                 Me.Controls.Item("pnKeyb").Visible = False
+                Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
 
             End If
 
@@ -262,7 +292,8 @@ Public Class FRMRESTRU
 
     End Function
 
-    Public Overridable Sub BUTTON_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSintesi.Click, cmdStorico.Click, cmdMovPunti.Click, cmdPremi.Click, cmdClie.Click, cmdDestDiv.Click, cmdCalcolaCodFisc.Click, cmdSchedaCliente.Click
+    Public Overridable Sub BUTTON_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSintesi.Click, cmdStorico.Click, cmdMovPunti.Click, cmdPremi.Click, cmdClie.Click, cmdDestDiv.Click, cmdCalcolaCodFisc.Click, cmdSchedaCliente.Click, _
+            cmdCreaClie.Click, cmdSelTerm.Click, cmdSelDaLista.Click, cmdEleva.Click, cmdLottiAperti.Click, cmdRettifica.Click, cmdSalvaCondPart.Click, cmdGiftCard.Click, cmdGenNumComm.Click, cmdCreaDest.Click
         Try
             ' strPulsante gets the button's Name, for example "cmdSintesi". bOk stays False when
             ' the form closes by mouse leave or cmdEsci.
@@ -277,6 +308,8 @@ Public Class FRMRESTRU
     End Sub
 
     Public Overridable Sub tmTime_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmTime.Tick
+        ' The point of sale's window closes by its own bounds (201's FRMRESTRU.VB).
+        If oCleGsre IsNot Nothing Then tmTime_TickGsre(sender, e) : Return
         Try
 
             ' pnAll is hidden in Load, so the first tick after showing does the placement and

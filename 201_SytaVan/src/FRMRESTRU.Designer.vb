@@ -26,6 +26,12 @@ Partial Class FRMRESTRU
     Public WithEvents cmdGiftCard As NTSButton
     Public WithEvents cmdEsci As NTSButton
     Public WithEvents cmdCreaDest As NTSButton
+    Public WithEvents cmdStorico As NTSButton
+    Public WithEvents cmdMovPunti As NTSButton
+    Public WithEvents cmdPremi As NTSButton
+    Public WithEvents cmdClie As NTSButton
+    Public WithEvents cmdDestDiv As NTSButton
+    Public WithEvents cmdCalcolaCodFisc As NTSButton
 
     Public Overridable Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
@@ -45,6 +51,12 @@ Partial Class FRMRESTRU
         Me.cmdEleva = New NTSButton
         Me.tmTime = New System.Windows.Forms.Timer(Me.components)
         Me.cmdCreaDest = New SytaVan.NTSButton
+        Me.cmdCalcolaCodFisc = New SytaVan.NTSButton
+        Me.cmdDestDiv = New SytaVan.NTSButton
+        Me.cmdClie = New SytaVan.NTSButton
+        Me.cmdStorico = New SytaVan.NTSButton
+        Me.cmdMovPunti = New SytaVan.NTSButton
+        Me.cmdPremi = New SytaVan.NTSButton
         CType(Me.dttSmartArt, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.pnAll, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnAll.SuspendLayout()
@@ -83,6 +95,12 @@ Partial Class FRMRESTRU
         Me.pnAll.Controls.Add(Me.cmdCreaClie)
         Me.pnAll.Controls.Add(Me.cmdSelTerm)
         Me.pnAll.Controls.Add(Me.cmdEleva)
+        Me.pnAll.Controls.Add(Me.cmdCalcolaCodFisc)
+        Me.pnAll.Controls.Add(Me.cmdDestDiv)
+        Me.pnAll.Controls.Add(Me.cmdClie)
+        Me.pnAll.Controls.Add(Me.cmdStorico)
+        Me.pnAll.Controls.Add(Me.cmdMovPunti)
+        Me.pnAll.Controls.Add(Me.cmdPremi)
         Me.pnAll.Cursor = System.Windows.Forms.Cursors.Default
         Me.pnAll.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnAll.Location = New System.Drawing.Point(0, 0)
@@ -336,6 +354,117 @@ Partial Class FRMRESTRU
         Me.cmdCreaDest.TabIndex = 154
         Me.cmdCreaDest.TabStop = False
         Me.cmdCreaDest.Text = "Crea destin."
+        '
+        'cmdCalcolaCodFisc
+        '
+        Me.cmdCalcolaCodFisc.AllowFocus = False
+        Me.cmdCalcolaCodFisc.Appearance.Options.UseTextOptions = True
+        Me.cmdCalcolaCodFisc.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdCalcolaCodFisc.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Bottom
+        Me.cmdCalcolaCodFisc.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.cmdCalcolaCodFisc.Image = CType(resources.GetObject("cmdCalcolaCodFisc.Image"), System.Drawing.Image)
+        Me.cmdCalcolaCodFisc.ImageAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdCalcolaCodFisc.ImagePath = ""
+        Me.cmdCalcolaCodFisc.ImageText = "Calc. cod. fis."
+        Me.cmdCalcolaCodFisc.Location = New System.Drawing.Point(88, 147)
+        Me.cmdCalcolaCodFisc.Name = "cmdCalcolaCodFisc"
+        Me.cmdCalcolaCodFisc.NTSContextMenu = Nothing
+        Me.cmdCalcolaCodFisc.Size = New System.Drawing.Size(70, 60)
+        Me.cmdCalcolaCodFisc.TabIndex = 612
+        Me.cmdCalcolaCodFisc.TabStop = False
+        Me.cmdCalcolaCodFisc.Text = "Calc. cod. fis."
+        '
+        'cmdDestDiv
+        '
+        Me.cmdDestDiv.AllowFocus = False
+        Me.cmdDestDiv.Appearance.Options.UseTextOptions = True
+        Me.cmdDestDiv.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdDestDiv.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Bottom
+        Me.cmdDestDiv.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.cmdDestDiv.Image = CType(resources.GetObject("cmdDestDiv.Image"), System.Drawing.Image)
+        Me.cmdDestDiv.ImageAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdDestDiv.ImagePath = ""
+        Me.cmdDestDiv.ImageText = "Dest. div."
+        Me.cmdDestDiv.Location = New System.Drawing.Point(12, 147)
+        Me.cmdDestDiv.Name = "cmdDestDiv"
+        Me.cmdDestDiv.NTSContextMenu = Nothing
+        Me.cmdDestDiv.Size = New System.Drawing.Size(70, 60)
+        Me.cmdDestDiv.TabIndex = 611
+        Me.cmdDestDiv.TabStop = False
+        Me.cmdDestDiv.Text = "Dest. div."
+        '
+        'cmdClie
+        '
+        Me.cmdClie.AllowFocus = False
+        Me.cmdClie.Appearance.Options.UseTextOptions = True
+        Me.cmdClie.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdClie.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Bottom
+        Me.cmdClie.Appearance.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
+        Me.cmdClie.Image = CType(resources.GetObject("cmdClie.Image"), System.Drawing.Image)
+        Me.cmdClie.ImageAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdClie.ImagePath = ""
+        Me.cmdClie.ImageText = "Anag. compl."
+        Me.cmdClie.Location = New System.Drawing.Point(164, 81)
+        Me.cmdClie.Name = "cmdClie"
+        Me.cmdClie.NTSContextMenu = Nothing
+        Me.cmdClie.Size = New System.Drawing.Size(70, 60)
+        Me.cmdClie.TabIndex = 610
+        Me.cmdClie.TabStop = False
+        Me.cmdClie.Text = "Anag. compl."
+        '
+        'cmdStorico
+        '
+        Me.cmdStorico.AllowFocus = False
+        Me.cmdStorico.Appearance.Options.UseTextOptions = True
+        Me.cmdStorico.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdStorico.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Bottom
+        Me.cmdStorico.Image = CType(resources.GetObject("cmdStorico.Image"), System.Drawing.Image)
+        Me.cmdStorico.ImageAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdStorico.ImagePath = ""
+        Me.cmdStorico.ImageText = "Storico punti"
+        Me.cmdStorico.Location = New System.Drawing.Point(164, 12)
+        Me.cmdStorico.Name = "cmdStorico"
+        Me.cmdStorico.NTSContextMenu = Nothing
+        Me.cmdStorico.Size = New System.Drawing.Size(70, 60)
+        Me.cmdStorico.TabIndex = 609
+        Me.cmdStorico.TabStop = False
+        Me.cmdStorico.Text = "Storico punti"
+        '
+        'cmdMovPunti
+        '
+        Me.cmdMovPunti.AllowFocus = False
+        Me.cmdMovPunti.Appearance.Options.UseTextOptions = True
+        Me.cmdMovPunti.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdMovPunti.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Bottom
+        Me.cmdMovPunti.Image = CType(resources.GetObject("cmdMovPunti.Image"), System.Drawing.Image)
+        Me.cmdMovPunti.ImageAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdMovPunti.ImagePath = ""
+        Me.cmdMovPunti.ImageText = "Gestisci punti"
+        Me.cmdMovPunti.Location = New System.Drawing.Point(88, 12)
+        Me.cmdMovPunti.Name = "cmdMovPunti"
+        Me.cmdMovPunti.NTSContextMenu = Nothing
+        Me.cmdMovPunti.Size = New System.Drawing.Size(70, 60)
+        Me.cmdMovPunti.TabIndex = 608
+        Me.cmdMovPunti.TabStop = False
+        Me.cmdMovPunti.Text = "Gestisci punti"
+        '
+        'cmdPremi
+        '
+        Me.cmdPremi.AllowFocus = False
+        Me.cmdPremi.Appearance.Options.UseTextOptions = True
+        Me.cmdPremi.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdPremi.Appearance.TextOptions.VAlignment = DevExpress.Utils.VertAlignment.Bottom
+        Me.cmdPremi.Image = CType(resources.GetObject("cmdPremi.Image"), System.Drawing.Image)
+        Me.cmdPremi.ImageAlignment = DevExpress.Utils.HorzAlignment.Center
+        Me.cmdPremi.ImagePath = ""
+        Me.cmdPremi.ImageText = "Premi"
+        Me.cmdPremi.Location = New System.Drawing.Point(12, 12)
+        Me.cmdPremi.Name = "cmdPremi"
+        Me.cmdPremi.NTSContextMenu = Nothing
+        Me.cmdPremi.Size = New System.Drawing.Size(70, 60)
+        Me.cmdPremi.TabIndex = 607
+        Me.cmdPremi.TabStop = False
+        Me.cmdPremi.Text = "Premi"
         '
         'FRMRESTRU
         '
