@@ -8,8 +8,8 @@ End Enum
 ' What FRMRECLIE needs and no file held: its Init (as the other retail screens have it: the layout,
 ' the entity CLERECLIE of BERECLIE, the controls), the company's data it reads before opening a
 ' customer (LeggiDatiDitta), the binding of the fields (Bindcontrols) and the descriptions beside
-' the codes (CaricaColonneUnbound). The form has no Load of its own (unjoined-events.txt's Me.Load
-' has no method): what a Load would do is done here in Init.
+' the codes (CaricaColonneUnbound), and its Load (the controls, as the other retail screens set
+' them up on loading).
 Partial Public Class FRMRECLIE
 
   Public Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional ByVal Ditta As String = "", Optional ByRef SharedControls As CLE__EVNT = Nothing) As Boolean
@@ -38,12 +38,18 @@ Partial Public Class FRMRECLIE
     bRemoting = Menu.Remoting("BNRECLIE", strRemoteServer, strRemotePort)
     AddHandler oCleClie.RemoteEvent, AddressOf GestisciEventiEntity
     If Not oCleClie.Init(oApp, oScript, oMenu.oCleComm, "ANAGRA", bRemoting, strRemoteServer, strRemotePort) Then Return False
-
-    InitControls()
-    ModificaMaschera()
-    SetStato(CLEAPPSTA.NOTINIT)
     Return True
   End Function
+
+  Public Overridable Sub FRMRECLIE_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Try
+      InitControls()
+      ModificaMaschera()
+      SetStato(CLEAPPSTA.NOTINIT)
+    Catch ex As Exception
+      GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    End Try
+  End Sub
 
   Public Overridable Sub InitControls()
     InitControlsBeginEndInit(Me, False)
