@@ -67,27 +67,31 @@ Partial Public Class FRMRESTRU
         Try
 
 
+            ' Each caller's buttons take their images (the point of sale's window is opened with CLEREGSRE).
             ' A missing image file stops the remaining loads, and those buttons keep their
             ' designer images.
-            Try
-                cmdStorico.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_storico.gif")
-                cmdMovPunti.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_traspunti_piccola.gif")
-                cmdPremi.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_conspremi_piccola.gif")
-                cmdSintesi.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_sintesi.gif")
-                cmdClie.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_eleva.gif")
-                cmdCalcolaCodFisc.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_lottiaperti.gif")
-            Catch Err As Exception
-            End Try
-            Try
-                cmdLottiAperti.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_lottiaperti.gif")
-                cmdSelTerm.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_importariga.gif")
-                cmdSelDaLista.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_importariga.gif")
-                cmdSintesi.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_sintesi.gif")
-                cmdRettifica.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_modifica.gif")
-                cmdGenNumComm.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_generacommeca.gif")
-                cmdSalvaCondPart.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\recinsert.gif")
-            Catch ex As Exception
-            End Try
+            If oCleGsre Is Nothing Then
+                Try
+                    cmdStorico.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_storico.gif")
+                    cmdMovPunti.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_traspunti_piccola.gif")
+                    cmdPremi.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_conspremi_piccola.gif")
+                    cmdSintesi.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_sintesi.gif")
+                    cmdClie.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_eleva.gif")
+                    cmdCalcolaCodFisc.Image = Image.FromFile(oApp.ChildImageDir & "\RETAIL_lottiaperti.gif")
+                Catch Err As Exception
+                End Try
+            Else
+                Try
+                    cmdLottiAperti.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_lottiaperti.gif")
+                    cmdSelTerm.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_importariga.gif")
+                    cmdSelDaLista.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_importariga.gif")
+                    cmdSintesi.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_sintesi.gif")
+                    cmdRettifica.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_modifica.gif")
+                    cmdGenNumComm.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\RETAIL_generacommeca.gif")
+                    cmdSalvaCondPart.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & "\recinsert.gif")
+                Catch ex As Exception
+                End Try
+            End If
 
 
             NTSScriptExec("InitControls", Me, Nothing)
