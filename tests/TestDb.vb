@@ -42,6 +42,7 @@ Public Module TestDb
     Dim s As Dictionary(Of String, String) = Settings()
     Dim strConn As String = Connessione()
     Dim strTmp As String = Path.Combine(Path.GetTempPath, "sytavan")
+    Directory.CreateDirectory(strTmp)
     SqlServerStandIn.SqlServerFactory.Register()
     Dim oApp As New CLE__APP
     oApp.InitParametri(strOperatore, strPassword, s("DB_NAME"), "", "", False, "", True)
