@@ -106,6 +106,8 @@ Public Class CediFormTest
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT al_descr FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE '%" & Dest & "%'")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Contains("Statistiche di vendita", NTSCStr(dtt.Rows(0)!al_descr))
+        ' Each question and message once: the dialog sharing the entity answers while it is open.
+        Assert.Equal(4, op.lstRisposte.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -185,6 +187,7 @@ Public Class CediFormTest
           frm.cmdImporta.PerformClick()
         End Using
         Assert.Contains(lstMsg, Function(s) s.Contains("Procedere con l'importazione dei dati dalla ditta '" & Orig & "'"))
+        Assert.Equal(5, op.lstRisposte.Count)
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = '" & Dest & "'")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(901, NTSCInt(dtt.Rows(0)!tb_codzone))

@@ -87,4 +87,39 @@ Public Class GesfFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>"Crea directory" in zz062gesf, the name typed in the input box and confirmed: the folder is made and listed.</summary>
+  <Fact>
+  Public Sub CmdCreaDir_NomeDigitato_CartellaCreata()
+    Dim strDir As String = Cartella()
+    Dim host As Form = Nothing
+    Dim frm As Object = ApriForm("BN__GESF", "FRM__GESF", host)
+    Dim op As New OperatoreCheRisponde
+    Try
+      Posiziona(frm, "zz062gesf")
+      frm.cmdPassaa.PerformClick()
+      Application.DoEvents()
+      Using tmr As New Timer
+        tmr.Interval = 100
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If f.Modal AndAlso f.Controls.OfType(Of TextBox).Any Then
+                                   f.Controls.OfType(Of TextBox).First.Text = "nuova"
+                                   f.AcceptButton.PerformClick()
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        tmr.Start()
+        frm.cmdCreaDir.PerformClick()
+      End Using
+      Assert.Empty(op.lstRisposte)
+      Assert.True(Directory.Exists(Path.Combine(strDir, "nuova")))
+      Assert.True(frm.dcFile.Find("xx_name", "nuova") >= 0)
+    Finally
+      op.Dispose()
+      ChiudiForm(frm, host)
+      Directory.Delete(strDir, True)
+    End Try
+  End Sub
 End Class

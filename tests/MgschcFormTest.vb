@@ -116,6 +116,8 @@ Public Class MgschcFormTest
         Dim strConto1 As String = "", strTot1 As String = "", strConto2 As String = ""
         Dim dtt1 As DataTable = Nothing, dtt2 As DataTable = Nothing
         Using g As New SuGriglia(Sub(f)
+                                   Assert.Equal(7, DirectCast(f, Form).Controls.Count)
+                                   Assert.Same(f.dcGrcf, f.grGrcf.DataSource)
                                    strConto1 = f.lbConto.Text
                                    strTot1 = f.lbTot.Text
                                    dtt1 = Righe(f)

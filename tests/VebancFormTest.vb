@@ -120,6 +120,46 @@ Public Class VebancFormTest
     End Using
   End Sub
 
+  ''' <summary>An ABI code typed in a new bank and left with Tab: one that is not in abi refused with the code's message, one that is taken (the CAB then within it).</summary>
+  <Fact>
+  Public Sub EdTb_abi_Digitato_CercatoInAbi()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM abi WHERE abiabi = 98711")
+    oCld.Execute("DELETE FROM abicab WHERE abcabi = 98711")
+    oCld.Execute("INSERT INTO abi (abiabi, abibanc) VALUES (98711, 'Banca ABI 075')")
+    oCld.Execute("INSERT INTO abicab (abcabi, abccab, abccomune, abcswift) VALUES (98711, 1234, 'Comune 075', 'SWIFT075')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm.oCleBanc)
+        frm.tlbNuovo.PerformClick()
+        Dim drv As DataRowView = DirectCast(frm.dcBanc.Current, DataRowView)
+        For Each strAbi As String In New String() {"98712", "98711"}
+          frm.edTb_abi.Focus()
+          frm.edTb_abi.Text = strAbi
+          frm.edTb_desbanc2.Focus()
+          Application.DoEvents()
+        Next
+        Assert.Single(lstMsg, "Cod. ABI inesistente.")
+        Assert.Equal(98711, NTSCInt(drv("tb_abi")))
+        frm.edTb_cab.Focus()
+        frm.edTb_cab.Text = "1234"
+        frm.edTb_desbanc2.Focus()
+        Application.DoEvents()
+        Assert.Equal(1234, NTSCInt(drv("tb_cab")))
+        Assert.Equal("SWIFT075", NTSCStr(drv("tb_swift")))
+      Finally
+        frm.dsBanc.RejectChanges()
+        frm.oCleBanc.bHasChanges = False
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM abi WHERE abiabi = 98711")
+        oCld.Execute("DELETE FROM abicab WHERE abcabi = 98711")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub TlbSalva_CodiceZero_NonSalva()
     Dim oCld As CLD__BASE = Dati()

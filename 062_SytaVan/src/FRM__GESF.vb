@@ -569,8 +569,8 @@ Public Class FRM__GESF
         End Try
     End Sub
     Private Function IsInsideFolder(ByVal strBase As String, ByVal strPath As String) As Boolean
-        Dim strFullBase As String = Path.GetFullPath(strBase & "\").TrimEnd("\"c) & "\"
-        Dim strFullPath As String = Path.GetFullPath(strPath).TrimEnd("\"c)
+        Dim strFullBase As String = Path.GetFullPath(strBase & "\").TrimEnd("\"c, "/"c) & Path.DirectorySeparatorChar
+        Dim strFullPath As String = Path.GetFullPath(strPath).TrimEnd("\"c, "/"c)
         Return strFullPath.Length > strFullBase.Length AndAlso _
             strFullPath.StartsWith(strFullBase, StringComparison.OrdinalIgnoreCase)
     End Function

@@ -15,7 +15,7 @@ namespace SytaVan
 		/// </summary>
 		public virtual bool? ValCodiceDbPerNome(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, DbConnection dbConn = null, string strPar1 = "")
 		{
-			string strTab = strTabella.ToLower();
+			string strTab = strTabella.ToLower() == "cab" ? "abicab" : strTabella.ToLower();
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTab + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			string strKey = null, strDes = null;
 			object oVal = strTipo == "N" ? (object)CLN__STD.NTSCDec(strCodice) : strCodice;
@@ -26,6 +26,8 @@ namespace SytaVan
 			else if (strTab == "commess") { strKey = "co_comme"; strDes = "co_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "anagca") { strKey = "ac_conto"; strDes = "ac_descr1"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "anaziva") { strKey = "ai_aanno"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "abi") { strKey = "abiabi"; strDes = "abibanc"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "abicab") { strKey = "abccab"; strDes = "abccomune"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "analotti") { strKey = strTipo == "N" ? "alo_lotto" : "alo_lottox"; strDes = "alo_descr"; oVal = strTipo == "N" ? (object)CLN__STD.NTSCInt(strCodice) : strCodice; }
 			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
 			{
@@ -34,11 +36,12 @@ namespace SytaVan
 			}
 			if (strKey == null) return null;
 			string strSQL = "SELECT * FROM " + strTab + " WHERE " + strKey + " = @p0";
-			if (strKey != "codditt" && dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = @p1";
-			bool bArticolo = strTab == "analotti" && (strPar1 ?? "").Trim() != "";
-			if (bArticolo) strSQL += " AND alo_codart = @p2";
+			if (strKey != "codditt" && strTab != "abi" && strTab != "abicab" && dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = @p1";
+			// A lot within the article strPar1, a CAB within the ABI strPar1.
+			bool bDentroPar1 = (strTab == "analotti" && (strPar1 ?? "").Trim() != "") || strTab == "abicab";
+			if (bDentroPar1) strSQL += strTab == "abicab" ? " AND abcabi = @p2" : " AND alo_codart = @p2";
 			if (strTab == "analotti") strSQL += " ORDER BY alo_codart, alo_lotto";
-			dttOut = bArticolo ? OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta, strPar1)
+			dttOut = bDentroPar1 ? OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta, strTab == "abicab" ? (object)CLN__STD.NTSCInt(strPar1) : strPar1)
 			                   : OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta);
 			strDescr = dttOut.Rows.Count > 0 && strDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][strDes]) : "";
 			return dttOut.Rows.Count > 0;

@@ -23,6 +23,11 @@ Partial Public Class FRMMGGRCF
 
 
 #Region "Init"
+    ''' <summary>The designer's InitializeComponent runs in Init, not here.</summary>
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
     ''' <summary>
     ''' An empty Ditta falls back to the application's current company. InitializeComponent runs
     ''' here rather than in a constructor, and the designer size becomes the minimum size.

@@ -235,11 +235,17 @@ Partial Public Class FRM__CHIL
   End Sub
 
   ''' <summary>
-  ''' Whether an entity event is meant for this form. The entity raises it while this form calls
-  ''' it (no remote server here: CLE__MENU.Remoting gives none), so it always is.
+  ''' Whether an entity event is meant for this form. Windows that share an entity (a screen and the
+  ''' dialog it opens on it) all hear its events: the event is the live window's on top, the last
+  ''' program window shown modally, or this one when none is.
   ''' </summary>
   Public Overridable Function IsMyThrowRemoteEvent() As Boolean
-    Return True
+    If IsDisposed Then Return False
+    Dim frmTop As Form = Nothing
+    For Each f As Form In Application.OpenForms
+      If f.Modal AndAlso TypeOf f Is FRM__CHIL AndAlso Not f.IsDisposed Then frmTop = f
+    Next
+    Return frmTop Is Nothing OrElse frmTop Is Me
   End Function
 
   ''' <summary>Focuses the control named strDove ("edConto", or "grRighe.ec_codart" for a grid column).</summary>

@@ -151,21 +151,13 @@ Public Class CLDCGSCAD
   End Function
 
   ''' <summary>
-  ''' The ABI, CAB and delivery-address tables by their keys (CAB within the ABI strPar1, the
-  ''' address within the account strPar1); the others go the common way.
+  ''' The delivery-address table by its key (the address within the account strPar1); the others
+  ''' (ABI, CAB within the ABI strPar1 among them) go the common way.
   ''' </summary>
   Public Overrides Function ValCodiceDb(ByVal strCodice As String, ByVal strDitta As String, ByVal strTabella As String, ByVal strTipo As String, _
                                         Optional ByRef strDescr As String = "", Optional ByRef dttOut As DataTable = Nothing, Optional ByVal strPar1 As String = "", _
                                         Optional ByVal strPar2 As String = "", Optional ByVal strPar3 As String = "", Optional ByVal dbConn As DbConnection = Nothing) As Boolean
     Select Case strTabella.ToUpper
-      Case "ABI"
-        dttOut = OpenRecordsetPar("SELECT * FROM abi WHERE abiabi = @p0", CLE__APP.DBTIPO.DBAZI, NTSCInt(strCodice))
-        strDescr = If(dttOut.Rows.Count > 0, NTSCStr(dttOut.Rows(0)("abibanc")), "")
-        Return dttOut.Rows.Count > 0
-      Case "CAB"
-        dttOut = OpenRecordsetPar("SELECT * FROM abicab WHERE abcabi = @p0 AND abccab = @p1", CLE__APP.DBTIPO.DBAZI, NTSCInt(strPar1), NTSCInt(strCodice))
-        strDescr = If(dttOut.Rows.Count > 0, NTSCStr(dttOut.Rows(0)("abccomune")), "")
-        Return dttOut.Rows.Count > 0
       Case "DESTDIV"
         dttOut = OpenRecordsetPar("SELECT * FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(strPar1), NTSCInt(strCodice))
         strDescr = If(dttOut.Rows.Count > 0, NTSCStr(dttOut.Rows(0)("dd_nomdest")), "")

@@ -438,10 +438,6 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_webpwd varchar(50);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_website varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_webuid varchar(50);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_zona numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS ant_codtric numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS ant_conto numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS ant_kpcra numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS ant_kpcrd numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS anasto (ag_cap varchar(50));

@@ -189,12 +189,8 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_webpwd varchar(50);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_website varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_webuid varchar(50);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_zona numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS anc_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS anl_anconto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tb_codcovp integer;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tb_codpcon varchar(50);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS tb_concove numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS analink (codditt varchar(12));
 ALTER TABLE analink ADD COLUMN IF NOT EXISTS an_conto integer;
@@ -214,13 +210,10 @@ ALTER TABLE anptric ADD COLUMN IF NOT EXISTS pct_codpcon varchar(50);
 ALTER TABLE anptric ADD COLUMN IF NOT EXISTS pct_conto integer;
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS an_conto integer;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS an_tipo varchar(50);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;
 

@@ -17,7 +17,6 @@ CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMAR
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS og_codruaz varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS xxx_conto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS cract (codditt varchar(12), ca_codcrac integer, PRIMARY KEY (codditt, ca_codcrac));

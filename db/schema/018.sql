@@ -83,17 +83,6 @@ ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz integer;
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_anno numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_conto numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_datdoc timestamp;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_descr varchar(50);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_flsel varchar(50);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_numdoc numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_serie varchar(50);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_tipo integer;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_tipork varchar(50);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS fd_totdoc numeric(18,6);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS nnc_conto integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numcontr numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc integer;

@@ -535,7 +535,6 @@ ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_taskid integer;
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_uidpadre integer;
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc integer;

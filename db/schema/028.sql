@@ -27,7 +27,6 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_qtacon2 numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis2 numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS lsa_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12), ap_codart varchar(255), ap_magaz integer, ap_fase integer, ap_esist numeric(18,6), PRIMARY KEY (codditt, ap_codart, ap_magaz, ap_fase));
 
@@ -43,8 +42,6 @@ ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 text;
 
 CREATE TABLE IF NOT EXISTS listsar (codditt varchar(12), lsa_codlsar integer, lsa_riga integer, PRIMARY KEY (codditt, lsa_codlsar, lsa_riga));
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codart varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codlsar integer;
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_commeca numeric(18,6);

@@ -319,8 +319,6 @@ ALTER TABLE princpag ADD COLUMN IF NOT EXISTS tm_datregef timestamp;
 ALTER TABLE princpag ADD COLUMN IF NOT EXISTS tm_numregef numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS mc_datreg timestamp;
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS mc_numreg numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfdoc varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpro varchar(255);
@@ -394,8 +392,6 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_topagr numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_tregiva varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_ultagg timestamp;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_ultdesc varchar(255);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS tm_datregef timestamp;
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS tm_numregef numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS provvig (codditt varchar(12));
 ALTER TABLE provvig ADD COLUMN IF NOT EXISTS pv_anno integer;
@@ -411,8 +407,6 @@ ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_codrepc varchar(255);
 ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_contrinc numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS mc_datreg timestamp;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS mc_numreg numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_abi numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_anndist numeric(18,6);
@@ -453,14 +447,6 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_salcon varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_speins numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_tippaga numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_ultagg timestamp;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tb_codstpg numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tb_tippaga numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tm_abbuono numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tm_abbuonov numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
 
@@ -479,22 +465,9 @@ ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_codcacalv numeric(18,6);
 ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_testci varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS mm_valore numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_aliq numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipacq numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_alffat varchar(255);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_annfat numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_codiva_ numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_numfat numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_scont1 numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_scont2 numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_scopag numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tm_tiporkfat varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
 ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_concova numeric(18,6);

@@ -61,11 +61,6 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_scomax numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_scomin numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipoopz varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS arv_codvar varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS arv_descr text;
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS per_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS so_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS artkit (codditt varchar(12));
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_codart varchar(255);

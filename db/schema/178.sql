@@ -120,8 +120,6 @@ CREATE TABLE IF NOT EXISTS priana (codditt varchar(12));
 CREATE TABLE IF NOT EXISTS priana2 (codditt varchar(12));
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pa2_progr numeric(18,6);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pa2_riga numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;
