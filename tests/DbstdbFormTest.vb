@@ -100,4 +100,48 @@ Public Class DbstdbFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' "U" beside the to-article: a variant article becomes the last variant of its root; an article
+  ''' without sizes and an unknown code are left as typed.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdUltimo_UltimaVarianteDellArticoloA()
+    Dim oCld As CLD__BASE = Dati()
+    For Each strCod As String In New String() {"ZZ136V01", "ZZ136V03", "ZZ136V02"}
+      oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_codroot, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', '" &
+                   strCod & "', 'Variante', 'PZ', 'N', 1, 'ZZ136V', 1, ' ', 0)")
+    Next
+    ' The arrows work for the sizes and colours module (MLxIN); without it they stay disabled.
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    oApp.ActKey.ModuliExtAzienda = CLE__MENU.MNU__DITTMOD.MLxIN
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim frm As New FRMDBSTDB
+    Assert.True(frm.Init(oMenu, Nothing, Ditta))
+    Dim host As New Form
+    Using op As New OperatoreCheRisponde
+      Try
+        frm.TopLevel = False
+        host.Controls.Add(frm)
+        host.Show()
+        frm.Show()
+        Application.DoEvents()
+        Assert.True(frm.cmdUltimo.Enabled)
+        frm.edAcodart.Text = "ZZ136V01"
+        frm.cmdUltimo.PerformClick()
+        Assert.Equal("ZZ136V03", frm.edAcodart.Text)
+        frm.edAcodart.Text = "ZZ136PF"
+        frm.cmdUltimo.PerformClick()
+        Assert.Equal("ZZ136PF", frm.edAcodart.Text)
+        frm.edAcodart.Text = "ZZ136NONCE"
+        frm.cmdUltimo.PerformClick()
+        Assert.Equal("ZZ136NONCE", frm.edAcodart.Text)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -552,6 +552,33 @@ Partial Public Class FRMDBSTDB
         End Try
     End Sub
 
+    Public Overridable Sub cmdUltimo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUltimo.Click
+
+        Dim dtArticolo As New System.Data.DataTable
+        Dim msgErr As String = ""
+
+        Try
+            ' As cmdPrimo for the "to" article: the last variant ("U") of its root.
+            If Trim(edAcodart.Text) <> "" Then
+
+                If oCleStdb.ValidaCodiceArticolo(edAcodart.Text, "", dtArticolo) Then
+                    If NTSCInt(dtArticolo.Rows(0).Item("ar_codtagl")) <> 0 Then
+                        If oCleStdb.CercaVariante(NTSCStr(IIf(dtArticolo.Rows(0).Item("ar_codroot").Equals(System.DBNull.Value), edAcodart.Text, NTSCStr(dtArticolo.Rows(0).Item("ar_codroot")))), "U", msgErr) Then
+                            If UCase(msgErr) <> UCase(edAcodart.Text) Then
+                                edAcodart.Text = msgErr
+                            End If
+                        End If
+                    End If
+                End If
+
+            End If
+
+
+        Catch ex As Exception
+            Dim sMsg As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        End Try
+    End Sub
+
 
 #End Region
 
