@@ -84,4 +84,37 @@ Public Class RmmoviFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The locations are worked only with the company's "Logistica estesa" module (ModuliExt 32768):
+  ''' with it the location field is open and located articles are accepted; with the "Easy" bit 4096
+  ''' alone they are not.
+  ''' </summary>
+  <Fact>
+  Public Sub Load_UbicazioniSoloColModuloLogisticaEstesa()
+    For Each nModuli As Integer In New Integer() {32768, 4096}
+      Dim oApp As CLE__APP = NuovaApp()
+      oApp.Batch = False
+      oApp.ActKey.ModuliExtAzienda = nModuli
+      Dim oMenu As New CLE__MENU
+      oMenu.Init(oApp)
+      Dim frm As New FRMRMMOVI
+      Assert.True(frm.Init(oMenu, Nothing, Ditta))
+      Dim host As New Form
+      Using op As New OperatoreCheRisponde
+        Try
+          frm.TopLevel = False
+          host.Controls.Add(frm)
+          host.Show()
+          frm.Show()
+          Application.DoEvents()
+          Assert.Equal(nModuli = 32768, frm.oCleMovi.bExtended)
+          Assert.Equal(nModuli = 32768, frm.edUbicaz.Enabled)
+        Finally
+          frm.bPuoiUscire = True
+          ChiudiForm(frm, host)
+        End Try
+      End Using
+    Next
+  End Sub
 End Class
