@@ -96,4 +96,33 @@ Public Class SpafFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The credit fields beside the balance: total risk (balance, nothing else open) and overrun of the
+  ''' credit limit (70 against a limit of 50 gives 20; an account without a limit has none), summed.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampa_RischioTotaleESforamentoFido()
+    Dim oCld As CLD__BASE = Dati(987100002, "anagra.an_descr1")
+    oCld.Execute("UPDATE parstca SET pfc_nomcampo = '#drischiototale' WHERE pfc_codform = 9871 AND pfc_riga = 3")
+    oCld.Execute("INSERT INTO parstca (pfc_codform, pfc_riga, pfc_nomcampo, pfc_size, pfc_tipcampo) VALUES (9871, 4, '#dsforamento', 12, 6)")
+    oCld.Execute("UPDATE anagra SET an_fido = 50 WHERE codditt = 'DEMO' AND an_conto = 987100001")
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Dim lst As List(Of String) = Stampa(oCld, host, frm, New List(Of String))
+        Assert.Equal(3, lst.Count)
+        Assert.Contains(Format(70D, "#,##0.00"), lst(0))
+        Assert.EndsWith(" " & Format(20D, "#,##0.00"), lst(0))
+        Assert.Contains(Format(5D, "#,##0.00"), lst(1))
+        Assert.EndsWith(" " & Format(0D, "#,##0.00"), lst(1))
+        Assert.EndsWith(Format(20D, "#,##0.00"), lst(2))
+        Assert.Equal(20D, NTSCDec(oCld.OpenRecordset("SELECT zz_dsforamento FROM zzdcst WHERE codditt = 'DEMO' AND an_conto = 987100001").Rows(0)(0)))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -261,9 +261,8 @@ Public Class CLE__SPAF
   ''' <summary>
   ''' Puts into the lines the value of the "#" total fields of the account each line is about (the
   ''' selection of the format read again, in the same order), keeping the account's figures in
-  ''' zzdcst (emptied first when bAggzzdcst), and sums them in decTotali. Only the accounting
-  ''' balance (#dsaldocontabile: dare - avere of prinot up to the print date) is worked out here;
-  ''' the other "#" fields print blank.
+  ''' zzdcst (emptied first when bAggzzdcst), and sums them in decTotali: the credit figures of the
+  ''' account (FigureConto) under the names of CLD__SPAF.MarcatoreCampoSomma.
   ''' </summary>
   Public Overridable Sub CalcolaTotaliDcst(ByVal dtrParstaf As DataRow, ByVal dttParstca As DataTable, ByVal dttRighe As DataTable, _
                                            ByVal nPos() As Integer, ByRef decTotali() As Decimal)
@@ -285,10 +284,12 @@ Public Class CLE__SPAF
         Dim nSize As Integer = NTSCInt(dttParstca.Rows(nCol)!pfc_size)
         If nPos(nCol) + nSize > strRiga.Length Then Continue For
         Dim strValore As String = Space(nSize)
-        If strNome.ToLower = "#dsaldocontabile" Then
-          Dim decSaldo As Decimal = SaldoContabile(lConto)
-          decTotali(nCol) += decSaldo
-          strValore = Right(Space(nSize) & Format(decSaldo, "#,##0.00"), nSize)
+        Dim strColonna As String = "zz_" & strNome.Substring(1).ToLower
+        Dim dtrFig As DataRow = FigureConto(lConto)
+        If dtrFig IsNot Nothing AndAlso dtrFig.Table.Columns.Contains(strColonna) Then
+          Dim decValore As Decimal = NTSCDec(dtrFig(strColonna))
+          decTotali(nCol) += decValore
+          strValore = Right(Space(nSize) & Format(decValore, If(strNome.ToLower.StartsWith("#l"), "#,##0", "#,##0.00")), nSize)
         End If
         strRiga = strRiga.Remove(nPos(nCol), nSize).Insert(nPos(nCol), strValore)
       Next
@@ -297,16 +298,59 @@ Public Class CLE__SPAF
     Next
   End Sub
 
-  ''' <summary>The accounting balance of an account (from zzdcst when already worked out).</summary>
-  Public Overridable Function SaldoContabile(ByVal lConto As Integer) As Decimal
-    Dim dtt As DataTable = oCldSpaf.OpenRecordsetPar("SELECT zz_dsaldocontabile FROM zzdcst WHERE codditt = @p0 AND an_conto = @p1", _
-                                                     CLE__APP.DBTIPO.DBAZI, Ditta, lConto)
-    If dtt.Rows.Count > 0 Then Return NTSCDec(dtt.Rows(0)!zz_dsaldocontabile)
+  ''' <summary>
+  ''' The figures of the "#" fields of account lConto (its zzdcst row, worked out and kept there the
+  ''' first time), as 302 CLECGDCST reads them from 185 CLDCGDCST at the print date: the accounting
+  ''' balance (prinot up to the date), the bank receipts at risk on the effects account (TABPECG 1),
+  ''' the RD in a batch and overdue, the invoices not posted and of the year, the delivery notes to
+  ''' invoice, the orders to deliver, the unpaid of the last 12 months and still to collect (amount
+  ''' and number); first risk = balance + receipts at risk, total risk = that + invoices not posted
+  ''' + delivery notes + orders (CLECGDCST's exposure), overrun = total risk beyond the credit limit
+  ''' (an_fido, when set). Nothing when the account does not exist.
+  ''' </summary>
+  Public Overridable Function FigureConto(ByVal lConto As Integer) As DataRow
+    Dim dtt As DataTable = oCldSpaf.OpenRecordsetPar("SELECT * FROM zzdcst WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lConto)
+    If dtt.Rows.Count > 0 Then Return dtt.Rows(0)
+    Dim dttConto As DataTable = oCldSpaf.OpenRecordsetPar("SELECT an_tipo, an_fido FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lConto)
+    If dttConto.Rows.Count = 0 Then Return Nothing
+    Dim strTipo As String = NTSCStr(dttConto.Rows(0)!an_tipo)
+    Dim decFido As Decimal = NTSCDec(dttConto.Rows(0)!an_fido)
     Dim dtData As Date = IIf(IsDate(strData), NTSCDate(strData), Date.Today)
-    dtt = oCldSpaf.OpenRecordsetPar("SELECT SUM(pn_dare) AS dare, SUM(pn_avere) AS avere FROM prinot WHERE codditt = @p0 AND pn_conto = @p1 AND pn_datreg <= @p2", _
-                                    CLE__APP.DBTIPO.DBAZI, Ditta, lConto, dtData)
-    Dim decSaldo As Decimal = NTSCDec(dtt.Rows(0)!dare) - NTSCDec(dtt.Rows(0)!avere)
-    oCldSpaf.ExecutePar("INSERT INTO zzdcst (codditt, an_conto, zz_dsaldocontabile) VALUES (@p0, @p1, @p2)", CLE__APP.DBTIPO.DBAZI, Ditta, lConto, decSaldo)
-    Return decSaldo
+    Dim strDataX As String = dtData.ToShortDateString
+    Dim oCldDcst As New CLDCGDCST
+    oCldDcst.Init(oApp)
+
+    Dim dttSaldo As DataTable = oCldSpaf.OpenRecordsetPar("SELECT SUM(pn_dare) AS dare, SUM(pn_avere) AS avere FROM prinot WHERE codditt = @p0 AND pn_conto = @p1 AND pn_datreg <= @p2", _
+                                                          CLE__APP.DBTIPO.DBAZI, Ditta, lConto, dtData)
+    Dim decSaldo As Decimal = NTSCDec(dttSaldo.Rows(0)!dare) - NTSCDec(dttSaldo.Rows(0)!avere)
+    Dim decRB As Decimal = 0
+    Dim dttPecg As New DataTable
+    If oCldDcst.ValCodiceDb("1", Ditta, "TABPECG", "N", "", dttPecg) Then
+      Dim lConeff As Integer = oCldDcst.TrovaContoDaContrEConto(Ditta, NTSCInt(dttPecg.Rows(0)!tb_contreff), NTSCInt(dttPecg.Rows(0)!tb_coneff))
+      If lConeff <> 0 Then decRB = oCldDcst.GetRBrischio(Ditta, lConto, lConeff, strDataX, 0)
+    End If
+    Dim decFattNonCont As Decimal = oCldDcst.GetFattureNonContab(Ditta, lConto, strTipo, strDataX)
+    Dim decBolle As Decimal = oCldDcst.GetBolleDaFatturare(Ditta, lConto, strTipo, strDataX)
+    ' -999999999 says that there is no delivery note to invoice.
+    If decBolle = -999999999 Then decBolle = 0
+    Dim decOrdini As Decimal = oCldDcst.GetOrdiniDaEvadere(Ditta, lConto, strTipo, strDataX, False, False, False, False, "", 0, "", 0)
+    Dim strInizio As String = If(IsDate(strDtineser), strDtineser, "01/01/" & dtData.Year)
+    Dim decFattTot As Decimal = oCldDcst.GetFatturato(Ditta, lConto, NTSCDate(strInizio).Year, strInizio, strDataX)
+    Dim lNinsol12 As Integer = 0
+    Dim decInsol12 As Decimal = oCldDcst.GetInsolutiUmtimiMesi(Ditta, lConto, lNinsol12, strDataX)
+    Dim lNinsolTot As Integer = 0
+    Dim decInsolTot As Decimal = oCldDcst.GetInsolutiTot(Ditta, lConto, lNinsolTot, strDataX)
+    Dim decRDDist As Decimal = oCldDcst.GetRimesseDiretteNoDistinta(Ditta, lConto)
+    Dim decRDScad As Decimal = oCldDcst.GetRDscadute(Ditta, lConto, True, strDataX)
+    Dim decRischioPrimo As Decimal = decSaldo + decRB
+    Dim decRischioTot As Decimal = decRischioPrimo + decFattNonCont + decBolle + decOrdini
+    Dim decSforamento As Decimal = If(decFido > 0 AndAlso decRischioTot > decFido, decRischioTot - decFido, 0D)
+
+    oCldSpaf.ExecutePar("INSERT INTO zzdcst (codditt, an_conto, zz_dsaldocontabile, zz_dbolledafatt, zz_dfattnoncont, zz_dfatttotale, zz_dimpinsol12mesi," & _
+                        " zz_dimpinsolinessere, zz_dordinidaevad, zz_drbrischio, zz_drdindistinta, zz_drdscadute, zz_drischioprimo, zz_drischiototale," & _
+                        " zz_dsforamento, zz_lninsol12mesi, zz_lninsolinessere) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, @p16)", _
+                        CLE__APP.DBTIPO.DBAZI, Ditta, lConto, decSaldo, decBolle, decFattNonCont, decFattTot, decInsol12, decInsolTot, decOrdini, decRB, _
+                        decRDDist, decRDScad, decRischioPrimo, decRischioTot, decSforamento, lNinsol12, lNinsolTot)
+    Return oCldSpaf.OpenRecordsetPar("SELECT * FROM zzdcst WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lConto).Rows(0)
   End Function
 End Class

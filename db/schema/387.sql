@@ -145,3 +145,18 @@ ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS tt_riga numeric(18,6);
 ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS tt_desstampa varchar(255);
 ALTER TABLE ttstaf ALTER COLUMN tt_desstampa TYPE varchar(255);
 ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dsaldocontabile numeric(18,6);
+-- The other "#" fields of CLD__SPAF.MarcatoreCampoSomma, as CLE__SPAF.FigureConto keeps them.
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dbolledafatt numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dfattnoncont numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dfatttotale numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dimpinsol12mesi numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dimpinsolinessere numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dordinidaevad numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_drbrischio numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_drdindistinta numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_drdscadute numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_drischioprimo numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_drischiototale numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dsforamento numeric(18,6);
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_lninsol12mesi integer;
+ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_lninsolinessere integer;
