@@ -400,3 +400,11 @@ VALUES (2, 1, 8, 241, 'Budget controllo di gestione', 'BNCXBUDG', 'FRMCXBUDG', '
 DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 152;
 INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
 VALUES (2, 1, 8, 152, 'Configuratore di prodotto', 'BNCPIMCO', 'FRMCPIMCO', ' ', 'Configuratore di prodotto', 'ARTCONF', 2);
+
+-- 183 FRMCSICHI (the service call entry: a call, nnchiam, made, saved, opened again through its selection FRMCSSELC and deleted; on 678 CLECSICHI / 677 CLDCSICHI) under Controllo di gestione.
+DELETE FROM menupop WHERE mnlivello = 2 AND mnliv1 = 1 AND mnliv2 = 8 AND mnliv3 = 183;
+INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mncodstringa, mncaption, mnnomtabella, mnlungdescr)
+VALUES (2, 1, 8, 183, 'Inserimento chiamate', 'BNCSICHI', 'FRMCSICHI', ' ', 'Inserimento chiamate', 'NNCHIAM', 2);
+-- The call type 9999, with which the entry makes its calls (its window does not open without it).
+DELETE FROM tabtchi WHERE codditt = 'DEMO' AND tb_codtchi = 9999;
+INSERT INTO tabtchi (codditt, tb_codtchi, tb_destchi) VALUES ('DEMO', 9999, 'Chiamata da verificare');

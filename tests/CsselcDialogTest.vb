@@ -1,8 +1,8 @@
 Imports Xunit
 
 ''' <summary>
-''' 183: the call selection FRMCSSELC (BNCSICHI) on 678 CLECSICHI and 677 CLDCSICHI. Its caller,
-''' the call entry FRMCSICHI, has no layout nor Init in the program, so the test creates the entity
+''' 183: the call selection FRMCSSELC (BNCSICHI) on 678 CLECSICHI and 677 CLDCSICHI, opened as
+''' the call entry FRMCSICHI's tlbApri opens it: the test creates the entity
 ''' and opens the dialog the way that window's tlbApri does (Init, InitEntity, show).
 ''' </summary>
 Public Class CsselcDialogTest

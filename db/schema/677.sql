@@ -8,3 +8,9 @@ DO $$ BEGIN
     ALTER TABLE nnchiam ALTER COLUMN op_oggetto TYPE varchar(255) USING op_oggetto::varchar;
   END IF;
 END $$;
+-- op_persona is the name of the person who called, typed when not coded (FRMCSICHI's edOp_persona): earlier files typed it numeric.
+DO $$ BEGIN
+  IF (SELECT data_type FROM information_schema.columns WHERE table_name = 'nnchiam' AND column_name = 'op_persona') = 'numeric' THEN
+    ALTER TABLE nnchiam ALTER COLUMN op_persona TYPE varchar(255) USING op_persona::varchar;
+  END IF;
+END $$;
