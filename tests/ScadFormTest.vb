@@ -153,4 +153,83 @@ Public Class ScadFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Picks company strDitta in the zoom of the companies (FRM__HLDI) when it opens, once.</summary>
+  Private Class SceltaDitta
+    Implements IDisposable
+    Private WithEvents tmr As New Timer With {.Interval = 50}
+    Private ReadOnly strDitta As String
+    Public bFatto As Boolean = False
+
+    Public Sub New(ByVal strD As String)
+      strDitta = strD
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      For Each f As Form In Application.OpenForms
+        Dim zoom As FRM__HLDI = TryCast(f, FRM__HLDI)
+        If zoom Is Nothing OrElse Not zoom.Visible OrElse bFatto Then Continue For
+        bFatto = True
+        For Each r As DataGridViewRow In zoom.grDitte.Rows
+          If NTSCStr(r.Cells("codditt").Value).Trim = strDitta Then zoom.grDitte.CurrentCell = r.Cells(0)
+        Next
+        zoom.Scegli()
+        Exit For
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  ''' <summary>
+  ''' "Cambio ditta" goes to the company picked among the database's when the window's modules
+  ''' (Moduli 37) are the new company's: the window and its entity then work on it; without them
+  ''' the program is refused for it and stays on its own company.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbCambioDitta_DittaScelta_SeHaIModuli()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabanaz WHERE codditt = 'ZZ192'")
+    oCld.Execute("INSERT INTO tabanaz (codditt, tb_azrags1, tb_escomp) VALUES ('ZZ192', 'Ditta 192', 2026)")
+    Try
+      For Each nModuli As Integer In New Integer() {1, 0}
+        Dim oApp As CLE__APP = NuovaApp()
+        oApp.Batch = False
+        oApp.ActKey.ModuliAzienda = nModuli
+        Dim oMenu As New CLE__MENU
+        oMenu.Init(oApp)
+        Dim frm As New FRMCGSCAD
+        Assert.True(frm.Init(oMenu, Nothing, Ditta))
+        Dim host As New Form
+        Using op As New OperatoreCheRisponde
+          Try
+            frm.TopLevel = False
+            host.Controls.Add(frm)
+            host.Show()
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal(Ditta, frm.DittaCorrente)
+            Assert.True(frm.tlbCambioDitta.Visible)
+            Using sc As New SceltaDitta("ZZ192")
+              frm.tlbCambioDitta.PerformClick()
+              Assert.True(sc.bFatto)
+            End Using
+            Dim strAttesa As String = If(nModuli <> 0, "ZZ192", Ditta)
+            Assert.Equal(strAttesa, frm.DittaCorrente)
+            Assert.Equal(strAttesa, frm.oCleScad.strDittaCorrente)
+            Assert.EndsWith(" - " & strAttesa, frm.Text)
+          Finally
+            ChiudiForm(frm, host)
+          End Try
+        End Using
+      Next
+    Finally
+      oCld.Execute("DELETE FROM tabanaz WHERE codditt = 'ZZ192'")
+    End Try
+  End Sub
 End Class

@@ -65,9 +65,34 @@ Partial Public Class FRMCGSCAD
         End Try
     End Function
 
-    ''' <summary>The company's data for the entity (and the window's title).</summary>
-    Public Overridable Function LeggiDatiDitta() As Boolean
+    ''' <summary>The window's title without its company.</summary>
+    Public strTitolo As String = ""
+
+    ''' <summary>
+    ''' The company's data for the entity (and the window's title), through oMenu.CambioDitta as
+    ''' 075 FRMVEBANC does: on loading the window's company; with bCambio the one the operator picks
+    ''' (allowed for the program's modules; none picked: the window stays on its own). The switch is
+    ''' shown when there are companies to go to.
+    ''' </summary>
+    Public Overridable Function LeggiDatiDitta(Optional ByVal bCambio As Boolean = False) As Boolean
+        Dim bCambioVisibile As Boolean = False
+        Dim bCambioAbilitato As Boolean = False
         Try
+            Dim strDitta As String = oMenu.CambioDitta(oCallParams, If(bCambio, "", DittaCorrente), "BNCGSCAD", "", Moduli, ModuliExt, ModuliSup, ModuliSupExt, _
+                                                       ModuliPtn, ModuliPtnExt, bCambioVisibile, bCambioAbilitato)
+            If strDitta = "" Then Return bCambio
+            If Not bCambioVisibile Or Not bCambioAbilitato Then
+                tlbCambioDitta.Visible = False
+            Else
+                GctlSetVisEnab(tlbCambioDitta, True)
+            End If
+            If strTitolo = "" Then strTitolo = Me.Text
+            DittaCorrente = strDitta
+            oCleScad.strDittaCorrente = DittaCorrente
+            ' The new treasury follows the company's module mask, as Init reads it.
+            bNuovaTesoreria = (oMenu.ModuliSupDittaDitt(DittaCorrente) And 1024) <> 0
+            oCleScad.IsNuovaTesoreria = bNuovaTesoreria
+            Me.Text = oMenu.SetCaptionDitt(DittaCorrente, strTitolo)
             If Not oCleScad.LeggiDatiDitta(DittaCorrente) Then Return False
             If oCleScad.dttAnaz.Rows.Count = 0 Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 130047100000000001, "Dati della ditta |" & DittaCorrente & "| non trovati"))
@@ -273,7 +298,7 @@ Partial Public Class FRMCGSCAD
     Public Overridable Sub tlbCambioDitta_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCambioDitta.ItemClick
         Try
             If Salva() = False Then Exit Sub
-            LeggiDatiDitta()
+            If Not LeggiDatiDitta(True) Then Exit Sub
             SetStato(0)
         Catch ex As Exception
             Dim strError As String = CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
