@@ -30,7 +30,7 @@ Public Class RcapFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    For Each strTab As String In New String() {"movmag", "testmag", "keymag", "artpro", "artdef", "tabanaz"}
+    For Each strTab As String In New String() {"movmag", "testmag", "keymag", "artpro", "artdef", "tabanaz", "movord", "testord", "keyord"}
       oCld.Execute("DELETE FROM " & strTab & " WHERE codditt = '" & DittaRcap & "'")
     Next
     oCld.Execute("DELETE FROM tabcaum WHERE tb_codcaum IN (9801, 9802)")
@@ -99,6 +99,53 @@ Public Class RcapFormTest
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT ap_esist FROM artpro WHERE codditt = '" & DittaRcap & "'")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(99D, NTSCDec(dtt.Rows(0)!ap_esist))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>An order of kind strTipork with one row of article strCodart, warehouse 1: quantity, delivered, value, fulfilled flag.</summary>
+  Private Sub Ordine(ByVal oCld As CLD__BASE, ByVal strTipork As String, ByVal nNum As Integer, ByVal strCodart As String, ByVal dQuant As Decimal,
+                     ByVal dEvasa As Decimal, ByVal dValore As Decimal, ByVal strFlevas As String)
+    oCld.Execute("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto) VALUES ('" & DittaRcap & "', '" & strTipork & "', 2091, ' ', " & nNum & ", 0)")
+    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_magaz, mo_fase, mo_quant, mo_quaeva, mo_valore, mo_flevas)" & _
+                 " VALUES ('" & DittaRcap & "', '" & strTipork & "', 2091, ' ', " & nNum & ", 1, '" & strCodart & "', 1, 0, " & CDblSQL(dQuant) & ", " & CDblSQL(dEvasa) & ", " &
+                 CDblSQL(dValore) & ", '" & strFlevas & "')")
+  End Sub
+
+  ''' <summary>
+  ''' The order progressives come from the open order rows, residual quantity and value: ordered (O, H),
+  ''' committed (R, Y), booked (V), to order ($); a fulfilled row counts for nothing; an article with
+  ''' orders only gets its row; keyord is made again with the open rows.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbElabora_ProgressiviOrdiniDaiMovimenti()
+    Dim oCld As CLD__BASE = Dati()
+    Ordine(oCld, "O", 1, "ZZRCAP1", 10D, 4D, 200D, "C")
+    Ordine(oCld, "H", 2, "ZZRCAP1", 2D, 0D, 20D, "C")
+    Ordine(oCld, "O", 3, "ZZRCAP1", 9D, 0D, 90D, "S")
+    Ordine(oCld, "R", 4, "ZZRCAP1", 3D, 0D, 30D, "C")
+    Ordine(oCld, "V", 5, "ZZRCAP1", 2D, 0D, 20D, "C")
+    Ordine(oCld, "$", 6, "ZZRCAP2", 5D, 0D, 50D, "C")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriRcap(host)
+      Try
+        frm.ckRicreakeymag.Checked = True
+        frm.tlbElabora.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ap_codart, ap_esist, ap_ordin, ap_vordin, ap_impeg, ap_prenot, ap_daordi, ap_vdaordi FROM artpro WHERE codditt = '" & DittaRcap & "' ORDER BY ap_codart")
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(11D, NTSCDec(dtt.Rows(0)!ap_esist))
+        Assert.Equal(8D, NTSCDec(dtt.Rows(0)!ap_ordin))
+        Assert.Equal(140D, NTSCDec(dtt.Rows(0)!ap_vordin))
+        Assert.Equal(3D, NTSCDec(dtt.Rows(0)!ap_impeg))
+        Assert.Equal(2D, NTSCDec(dtt.Rows(0)!ap_prenot))
+        Assert.Equal("ZZRCAP2", NTSCStr(dtt.Rows(1)!ap_codart))
+        Assert.Equal(5D, NTSCDec(dtt.Rows(1)!ap_daordi))
+        Assert.Equal(50D, NTSCDec(dtt.Rows(1)!ap_vdaordi))
+        Assert.Equal(5, oCld.OpenRecordset("SELECT ko_numord FROM keyord WHERE codditt = '" & DittaRcap & "'").Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

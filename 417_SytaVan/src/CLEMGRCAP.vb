@@ -7,7 +7,8 @@ Imports SytaVan.CLN__STD
 ''' Business layer of the rebuild of the warehouse progressives (FRMMGRCAP): the stock progressives
 ''' of each article, warehouse and phase (artpro) are made again from the definitive ones (artdef)
 ''' plus the movements dated after the last definitive update, each moved by the kinds of its
-''' reason (tabcaum); on request the movement keys (keymag) are made again too.
+''' reason (tabcaum), and the order progressives (ordered, committed, booked, to order) from the
+''' open order rows (movord); on request the keys (keymag, keyord, keyprb) are made again too.
 ''' </summary>
 Public Class CLEMGRCAP
   Inherits CLE__BASN
@@ -47,8 +48,9 @@ Public Class CLEMGRCAP
 
   ''' <summary>
   ''' Rebuilds artpro: definitive progressives (artdef) plus the movements dated after strDtulap;
-  ''' refused when the date is not one or a movement names a reason that does not exist (nothing is
-  ''' written then). With bRicreaKeymag the movement keys are made again.
+  ''' the order progressives from the open order rows; refused when the date is not one or a movement
+  ''' names a reason that does not exist (nothing is written then). With bRicreaKeymag the keys of
+  ''' the movements, orders and provisional movements are made again.
   ''' </summary>
   Public Overridable Function Elabora(ByVal bRicreaKeymag As Boolean, ByVal strDtulap As String) As Boolean
     Try
@@ -74,6 +76,10 @@ Public Class CLEMGRCAP
         dttProg.Columns.Add("ap_" & p(0), GetType(Decimal)).DefaultValue = 0D
         If p(2) <> "" Then dttProg.Columns.Add("ap_" & p(2), GetType(Decimal)).DefaultValue = 0D
       Next
+      For Each p As String() In CLDMGRCAP.ProgressiviOrdini
+        dttProg.Columns.Add("ap_" & p(0), GetType(Decimal)).DefaultValue = 0D
+        dttProg.Columns.Add("ap_v" & p(0), GetType(Decimal)).DefaultValue = 0D
+      Next
       dttProg.PrimaryKey = New DataColumn() {dttProg.Columns("ap_codart"), dttProg.Columns("ap_magaz"), dttProg.Columns("ap_fase")}
 
       For Each dtrDef As DataRow In oCldRcap.LeggiArtdef(strDittaCorrente).Rows
@@ -91,9 +97,18 @@ Public Class CLEMGRCAP
         Next
       Next
 
+      For Each dtrOrd As DataRow In oCldRcap.SommaOrdini(strDittaCorrente).Rows
+        Dim dtr As DataRow = Riga(dttProg, NTSCStr(dtrOrd!mo_codart), NTSCInt(dtrOrd!mo_magaz), NTSCInt(dtrOrd!mo_fase))
+        For Each p As String() In CLDMGRCAP.ProgressiviOrdini
+          dtr("ap_" & p(0)) = NTSCDec(dtrOrd(p(0)))
+          dtr("ap_v" & p(0)) = NTSCDec(dtrOrd("v" & p(0)))
+        Next
+      Next
+
       oCldRcap.ScriviArtpro(strDittaCorrente, dttProg)
       If bRicreaKeymag Then
         oCldRcap.RicreaKeymag(strDittaCorrente)
+        oCldRcap.RicreaKeyord(strDittaCorrente)
         oCldRcap.RicreaKeyprb(strDittaCorrente)
       End If
       Return True

@@ -7,8 +7,8 @@ Imports SytaVan.CLN__STD
 ''' Data access of the rebuild of the warehouse progressives (FRMMGRCAP, CLEMGRCAP): the company's
 ''' row (tabanaz: current year, date of the last definitive update), the definitive progressives
 ''' (artdef), the stock movements after that date summed by article, warehouse and phase through the
-''' kinds of their reason (tabcaum), and the writing of the progressives (artpro) and of the
-''' movement keys (keymag).
+''' kinds of their reason (tabcaum), the open order rows (movord) summed the same way, and the
+''' writing of the progressives (artpro) and of the movement keys (keymag, keyord, keyprb).
 ''' </summary>
 Public Class CLDMGRCAP
   Inherits CLD__BASE
@@ -25,6 +25,37 @@ Public Class CLDMGRCAP
     New String() {"scapro", "scapro", "vscapro", "vscapro"}, _
     New String() {"scavar", "scavar", "vscavar", "vscavar"}, _
     New String() {"resfor", "resfor", "vresfor", "vresfor"}}
+
+  ''' <summary>
+  ''' The order progressives and the order kinds (mo_tipork) each sums: ordered (supplier and
+  ''' production orders), committed (customer and production commitments), booked (open customer
+  ''' commitments), to order (open supplier orders); each with its value column (v + name).
+  ''' </summary>
+  Public Shared ReadOnly ProgressiviOrdini()() As String = { _
+    New String() {"ordin", "'O', 'H'"}, _
+    New String() {"impeg", "'R', 'Y'"}, _
+    New String() {"prenot", "'V'"}, _
+    New String() {"daordi", "'$'"}}
+
+  ''' <summary>The residual quantity of an order row (ordered less delivered) and its value in proportion.</summary>
+  Private Const RESIDUO As String = "(COALESCE(movord.mo_quant, 0) - COALESCE(movord.mo_quaeva, 0))"
+  Private Const VRESIDUO As String = "(CASE WHEN COALESCE(movord.mo_quant, 0) <> 0 THEN COALESCE(movord.mo_valore, 0) * " & RESIDUO & " / movord.mo_quant ELSE 0 END)"
+
+  ''' <summary>
+  ''' The open rows (not fulfilled: mo_flevas not S) of the company's orders summed by article,
+  ''' warehouse and phase into the order progressives (ProgressiviOrdini): their residual quantity
+  ''' and value.
+  ''' </summary>
+  Public Overridable Function SommaOrdini(ByVal strDitta As String) As DataTable
+    Dim strCol As String = ""
+    For Each p As String() In ProgressiviOrdini
+      strCol &= ", SUM(CASE WHEN movord.mo_tipork IN (" & p(1) & ") THEN " & RESIDUO & " ELSE 0 END) AS " & p(0) & _
+                ", SUM(CASE WHEN movord.mo_tipork IN (" & p(1) & ") THEN " & VRESIDUO & " ELSE 0 END) AS v" & p(0)
+    Next
+    Return OpenRecordsetPar("SELECT movord.mo_codart, movord.mo_magaz, COALESCE(movord.mo_fase, 0) AS mo_fase" & strCol & " FROM movord" & _
+                            " WHERE movord.codditt = @p0 AND COALESCE(movord.mo_flevas, ' ') <> 'S' AND movord.mo_codart IS NOT NULL" & _
+                            " GROUP BY movord.mo_codart, movord.mo_magaz, COALESCE(movord.mo_fase, 0)", CLE__APP.DBTIPO.DBAZI, strDitta)
+  End Function
 
   ''' <summary>The company's row in table tabanaz, with the description of its current year (tb_desesco).</summary>
   Public Overridable Function LeggiAnaz(ByVal strDitta As String, ByRef dsOut As DataSet) As Boolean
@@ -100,6 +131,24 @@ Public Class CLDMGRCAP
                       " AND movmag.mm_serie = testmag.tm_serie AND movmag.mm_numdoc = testmag.tm_numdoc" & _
                       " LEFT JOIN tabcaum ON movmag.mm_causale = tabcaum.tb_codcaum" & _
                       " WHERE movmag.codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
+  End Function
+
+  ''' <summary>
+  ''' Makes the company's order keys (keyord) again from its open order rows (movord on testord):
+  ''' the residual quantity as ordered or committed by the kind of the order (ProgressiviOrdini).
+  ''' </summary>
+  Public Overridable Function RicreaKeyord(ByVal strDitta As String) As Integer
+    ExecutePar("DELETE FROM keyord WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
+    Return ExecutePar("INSERT INTO keyord (codditt, ko_tipork, ko_anno, ko_serie, ko_numord, ko_riga, ko_codart, ko_magaz, ko_fase, ko_conto, ko_datcons," & _
+                      " ko_ordin, ko_impeg, ko_commecap, ko_ubicaz)" & _
+                      " SELECT movord.codditt, movord.mo_tipork, movord.mo_anno, movord.mo_serie, movord.mo_numord, movord.mo_riga, movord.mo_codart, movord.mo_magaz," & _
+                      " COALESCE(movord.mo_fase, 0), testord.td_conto, movord.mo_datcons," & _
+                      " CASE WHEN movord.mo_tipork IN (" & ProgressiviOrdini(0)(1) & ") THEN " & RESIDUO & " ELSE 0 END," & _
+                      " CASE WHEN movord.mo_tipork IN (" & ProgressiviOrdini(1)(1) & ") THEN " & RESIDUO & " ELSE 0 END," & _
+                      " movord.mo_commeca, movord.mo_ubicaz FROM movord" & _
+                      " INNER JOIN testord ON movord.codditt = testord.codditt AND movord.mo_tipork = testord.td_tipork AND movord.mo_anno = testord.td_anno" & _
+                      " AND movord.mo_serie = testord.td_serie AND movord.mo_numord = testord.td_numord" & _
+                      " WHERE movord.codditt = @p0 AND COALESCE(movord.mo_flevas, ' ') <> 'S' AND movord.mo_codart IS NOT NULL", CLE__APP.DBTIPO.DBAZI, strDitta)
   End Function
 
   ''' <summary>Makes the company's keys of the provisional movements (keyprb) again from them (movprb on testprb).</summary>

@@ -41,3 +41,6 @@ ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_carscar numeric(18,6);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_codart varchar(255);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_fase numeric(18,6);
 ALTER TABLE keyprb ADD COLUMN IF NOT EXISTS km_ubicaz varchar(255);
+-- The order progressives (CLDMGRCAP.SommaOrdini): quantities and values with decimals, as the stock ones.
+ALTER TABLE artpro ALTER COLUMN ap_daordi TYPE numeric(18,6);
+ALTER TABLE artpro ALTER COLUMN ap_vdaordi TYPE numeric(18,6);
