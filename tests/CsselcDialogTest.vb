@@ -1,9 +1,9 @@
 Imports Xunit
 
 ''' <summary>
-''' 183: the call selection FRMCSSELC (BNCSICHI) on 678 CLECSICHI and 677 CLDCSICHI, opened as
-''' the call entry FRMCSICHI's tlbApri opens it: the test creates the entity
-''' and opens the dialog the way that window's tlbApri does (Init, InitEntity, show).
+''' 183: the call selection FRMCSSELC (BNCSICHI) on 678 CLECSICHI and 677 CLDCSICHI: the test
+''' creates the entity and opens the dialog the way the call entry FRMCSICHI's tlbApri does (Init,
+''' InitEntity, show).
 ''' </summary>
 Public Class CsselcDialogTest
   Private Const IDCHIA As Integer = 987651
