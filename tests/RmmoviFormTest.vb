@@ -39,6 +39,8 @@ Public Class RmmoviFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
       Try
         Assert.Equal(1, CType(frm.dsMovi, DataSet).Tables("MOVUBIC").Select("mu_codart = '" & Art & "'").Length)
+        ' Load's InitExt, before PassaDitta, works on the company and makes the document entity.
+        Assert.NotNull(frm.oCleMovi.oCleBoll)
         Assert.True(frm.oCleMovi.Spezza(Id, 3D, frm.dsMovi))
         Assert.Equal(2, CType(frm.dsMovi, DataSet).Tables("MOVUBIC").Select("mu_codart = '" & Art & "'").Length)
         frm.cmdSospendi.PerformClick()

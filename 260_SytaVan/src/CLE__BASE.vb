@@ -47,6 +47,8 @@ Public Class CLE__BASE
   Public Overridable Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, _
                                    ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
     oApp = App
+    ' The entity works on the application's current company until PassaDitta / Apri name another.
+    strDittaCorrente = App.Ditta
     oScript = oScriptEngine
     Me.oCleLbmenu = oCleLbmenu
     oCleComm = oCleLbmenu
