@@ -67,4 +67,52 @@ Public Class CaumTest
     Assert.Equal(1, CInt(oCle.oCldCaum.OpenRecordset("SELECT tb_esist FROM tabcaum WHERE tb_codcaum = 9113").Rows(0)!tb_esist))
     Pulisci(oCle)
   End Sub
+
+  ''' <summary>
+  ''' With the program's activity log on (option ScriviActlog "-1"), a changed reason and a deleted one
+  ''' each leave a line in actlog (M and A, keyed by the code); without it the save logs nothing.
+  ''' </summary>
+  <Fact>
+  Public Sub Salva_ConActlog_ScriveModificaECancellazione()
+    Dim ds As DataSet = Nothing
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Dim strLog As String = "SELECT al_tipo, al_oper, al_tabella, al_chiave, al_descr FROM actlog WHERE al_prog = 'BSMGCAUM' AND al_chiave = '9113' ORDER BY al_id"
+    oCld.Execute("DELETE FROM actlog WHERE al_prog = 'BSMGCAUM' AND al_chiave = '9113'")
+    oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSMGCAUM' AND rp_nomprop = 'ScriviActlog'")
+    Try
+      ' Without the option: a save writes no log.
+      Dim oCle As CLEMGCAUM = Entity(ds)
+      oCle.Nuovo()
+      Dim dtr As DataRow = ds.Tables("TABCAUM").Rows(ds.Tables("TABCAUM").Rows.Count - 1)
+      dtr!tb_codcaum = 9113
+      dtr!tb_descaum = "Causale registrata"
+      Assert.True(oCle.Salva(False))
+      dtr!tb_descaum = "Causale cambiata senza log"
+      Assert.True(oCle.Salva(False))
+      Assert.Equal(0, oCld.OpenRecordset(strLog).Rows.Count)
+      ' With it: the change and the deletion are logged.
+      oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES ('BSMGCAUM', 'OPZIONI', '.', ' ', 'ScriviActlog', '-1')")
+      ds = New DataSet
+      Assert.True(oCle.Apri(Ditta, ds))
+      dtr = ds.Tables("TABCAUM").Select("tb_codcaum = 9113")(0)
+      dtr!tb_descaum = "Causale cambiata"
+      Assert.True(oCle.Salva(False))
+      dtr.Delete()
+      Assert.True(oCle.Salva(True))
+      Dim dtt As DataTable = oCld.OpenRecordset(strLog)
+      Assert.Equal(2, dtt.Rows.Count)
+      Assert.Equal("M", dtt.Rows(0)!al_tipo.ToString)
+      Assert.Equal("D", dtt.Rows(0)!al_oper.ToString)
+      Assert.Equal("tabcaum", dtt.Rows(0)!al_tabella.ToString)
+      Assert.Equal("UPDATE: Causali di magazzino (9113)", dtt.Rows(0)!al_descr.ToString)
+      Assert.Equal("A", dtt.Rows(1)!al_tipo.ToString)
+      Assert.Equal("DELETE: Causali di magazzino (9113)", dtt.Rows(1)!al_descr.ToString)
+      Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codcaum FROM tabcaum WHERE tb_codcaum = 9113").Rows.Count)
+    Finally
+      oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSMGCAUM' AND rp_nomprop = 'ScriviActlog'")
+      oCld.Execute("DELETE FROM actlog WHERE al_prog = 'BSMGCAUM' AND al_chiave = '9113'")
+      oCld.Execute("DELETE FROM tabcaum WHERE tb_codcaum = 9113")
+    End Try
+  End Sub
 End Class

@@ -117,6 +117,23 @@ namespace SytaVan
 				da.SelectCommand = NuovoComando("SELECT * FROM " + strNomeTabella, conn);
 				DbCommandBuilder cb = f.CreateCommandBuilder();
 				cb.DataAdapter = da;
+				if (!string.IsNullOrEmpty(strActLogProg))
+				{
+					// One log line per deleted ("A") and changed ("M") row, keyed by the table's primary key
+					// (original values), as 008 CLD__NUMG logs; the description leaves out the key's first
+					// column when there are more.
+					DataTable dttSchema = new DataTable();
+					da.FillSchema(dttSchema, SchemaType.Source);
+					foreach (DataRow dtr in dtt.Select(null, null, DataViewRowState.Deleted | DataViewRowState.ModifiedCurrent))
+					{
+						string strKey = "";
+						foreach (DataColumn dc in dttSchema.PrimaryKey)
+							strKey += (strKey == "" ? "" : ",") + ValoreSQL(dtr[dc.ColumnName, DataRowVersion.Original], dc.DataType);
+						bool bDel = dtr.RowState == DataRowState.Deleted;
+						ScriviActLog(strDitta, strActLogProg, strActLogNomOggLog, strNomeTabella.ToLower(), strKey, bDel ? "A" : "M", "D",
+							(bDel ? "DELETE: " : "UPDATE: ") + strActLogDesLog + " (" + strKey.Substring(strKey.IndexOf(",") + 1) + ")", false, conn);
+					}
+				}
 				return da.Update(dtt);
 			});
 			dttTable.AcceptChanges();
@@ -269,7 +286,7 @@ namespace SytaVan
 			Execute("INSERT INTO actlog (codditt, al_data, al_opnome, al_prog, al_nomogg, al_tabella, al_chiave, al_tipo, al_oper, al_descr) VALUES (" +
 				CLN__STD.CStrSQL(strDitta) + ", " + CLN__STD.CDataOraSQL(DateTime.Now) + ", " + CLN__STD.CStrSQL(this.oApp_P.User.Nome) + ", " + CLN__STD.CStrSQL(strProg) + ", " +
 				CLN__STD.CStrSQL(strNomOgg) + ", " + CLN__STD.CStrSQL(strTabella) + ", " + CLN__STD.CStrSQL(strChiave) + ", " + CLN__STD.CStrSQL(strTipo) + ", " +
-				CLN__STD.CStrSQL(strOper) + ", " + CLN__STD.CStrSQL(strDescr) + ")", CLE__APP.DBTIPO.DBAZI, dbConn);
+				CLN__STD.CStrSQL(strOper) + ", " + CLN__STD.CStrSQL(strDescr) + ")", bPar ? CLE__APP.DBTIPO.DBPRC : CLE__APP.DBTIPO.DBAZI, dbConn);
 			return true;
 		}
 
