@@ -28,6 +28,9 @@ Partial Public Class CLE__APP
     Public Function Gest_Abilitato(ByVal strDitta As String) As Boolean
       Return False
     End Function
+    Public Function Gest_Appalti(ByVal strDitta As String) As Boolean
+      Return True
+    End Function
     Public Function Gest_ArticoliAccessori(ByVal strDitta As String) As Boolean
       Return True
     End Function

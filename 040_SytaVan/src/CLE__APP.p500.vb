@@ -10,13 +10,6 @@ Partial Public Class CLE__APP
   ''' <summary>The company's interface options.</summary>
   Public ConfUI As New ConfUIDitta
 
-  Public Class ConfUIDitta
-    ''' <summary>Contracts (appalti) are managed for the company: not in this installation.</summary>
-    Public Function Gest_Appalti(ByVal strDitta As String) As Boolean
-      Return False
-    End Function
-  End Class
-
   ''' <summary>The module list of the company as the authorization levels take it (the activation key's masks).</summary>
   Public Function ListaModuliDitt(ByVal strDitta As String) As String
     Return ActKey.ModuliAzienda & ";" & ActKey.ModuliExtAzienda & ";" & ActKey.ModuliSupAzienda & ";" & ActKey.ModuliSupExtAzienda

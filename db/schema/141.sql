@@ -387,6 +387,14 @@ ALTER TABLE tabaocl ADD COLUMN IF NOT EXISTS tb_desaocl text;
 
 CREATE TABLE IF NOT EXISTS tabappa (codditt varchar(12), tb_codappa integer, PRIMARY KEY (codditt, tb_codappa));
 ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_desappa text;
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_conto integer;
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_idcig varchar(15);
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_idcup varchar(15);
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_riford varchar(20);
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_datord timestamp;
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_datainival timestamp;
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_datafinval timestamp;
+ALTER TABLE tabappa ADD COLUMN IF NOT EXISTS tb_chiuso varchar(1);
 
 CREATE TABLE IF NOT EXISTS taberog (tb_coderog varchar(255), PRIMARY KEY (tb_coderog));
 ALTER TABLE taberog ADD COLUMN IF NOT EXISTS tb_deserog text;
