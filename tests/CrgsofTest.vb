@@ -120,4 +120,60 @@ Public Class CrgsofTest
       Pulisci(oCld)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' The stamp duty of a quotation's totals (et_flboll "S") is that of the stamp settings (tabbotr): due
+  ''' when the taxable of their exempt VAT codes passes their least amount, not on other codes.
+  ''' </summary>
+  <Fact>
+  Public Sub CalcolaTotali_BolloDallaTabellaBolli()
+    ' The VAT codes first: the entity keeps the company's codes from its start.
+    Dim oCldB As New CLD__BASE
+    oCldB.Init(NuovaApp())
+    oCldB.Execute("DELETE FROM tabciva WHERE tb_codciva IN (91321, 91322)")
+    oCldB.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES ('DEMO', 91321, 'Esente bollo 132', 0), ('DEMO', 91322, 'Non imponibile 132', 0)")
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Pulisci(oCld)
+    Dim dttBotr As DataTable = oCld.OpenRecordset("SELECT * FROM tabbotr")
+    oCld.Execute("DELETE FROM tabbotr")
+    oCld.Execute("INSERT INTO tabbotr (tb_codbotr, tb_arrot, tb_impftes, tb_impboes, tb_codesb_1) VALUES (1, 1, 50, 2.5, 91321)")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
+                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', '" & Codart & "', 'Articolo esente 132', 'PZ', 91321, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')")
+    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', " & Lead & ", 'Lead offerta 132', 0, 0, 0, 0, 0)")
+    Try
+      Dim ds As DataSet = Nothing
+      NuovaOfferta(oCle, ds)
+      oCle.dttET.Rows(0)!et_codlead = Lead
+      oCle.dttET.Rows(0)!et_flboll = "S"
+      Dim dtr As DataRow = oCle.dttEC.NewRow
+      oCle.dttEC.Rows.Add(dtr)
+      dtr!ec_codart = Codart
+      dtr!ec_quant = 6D
+      dtr!ec_prezzo = 10D
+      dtr!ec_codiva = 91321
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.True(oCle.CalcolaTotali())
+      Assert.Equal(2.5D, CDec(oCle.dttET.Rows(0)!et_bolli))
+      Assert.Equal(62.5D, CDec(oCle.dttET.Rows(0)!et_totdoc))
+      ' Up to the least amount, or on a code the settings don't list, no duty.
+      dtr!ec_quant = 5D
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.True(oCle.CalcolaTotali())
+      Assert.Equal(0D, CDec(oCle.dttET.Rows(0)!et_bolli))
+      dtr!ec_quant = 6D
+      dtr!ec_codiva = 91322
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.True(oCle.CalcolaTotali())
+      Assert.Equal(0D, CDec(oCle.dttET.Rows(0)!et_bolli))
+    Finally
+      Pulisci(oCld)
+      oCld.Execute("DELETE FROM tabbotr")
+      For Each dtrB As DataRow In dttBotr.Rows
+        dtrB.SetAdded()
+      Next
+      oCld.ScriviTabellaSemplice(Ditta, "tabbotr", dttBotr)
+      oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (91321, 91322)")
+    End Try
+  End Sub
 End Class

@@ -72,14 +72,12 @@ Public Class LbmenuTest
       Dim oTes As CLELBMENU.OutTestata = Nothing
       Dim oCorpo() As CLELBMENU.OutCorpo = Nothing
       Dim strMsg As String = ""
-      Assert.True(o.CalcolaDoc(Ditta, New CLELBMENU.Parametri With {.bCalcolaBolli = True}, dttET.Rows(0), Nothing, dttEC, oTes, oCorpo, strMsg))
+      Assert.True(o.CalcolaDoc(Ditta, New CLELBMENU.Parametri, dttET.Rows(0), Nothing, dttEC, oTes, oCorpo, strMsg))
       Assert.Equal(180D, oTes.dTotMerce)
       Assert.Equal(95D, oTes.dImponib(0))
       Assert.Equal(20.9D, oTes.dImposta(0))
       Assert.Equal(90D, oTes.dImponib(1))
-      ' The exempt part passes the threshold of the stamp duty.
-      Assert.Equal(2D, oTes.dBolli)
-      Assert.Equal(95D + 90D + 20.9D + 2D, oTes.dTotdoc)
+      Assert.Equal(95D + 90D + 20.9D, oTes.dTotdoc)
     Finally
       o.oCldLbme.ExecutePar(strDel, CLE__APP.DBTIPO.DBAZI)
     End Try

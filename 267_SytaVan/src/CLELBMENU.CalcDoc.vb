@@ -3,10 +3,6 @@ Option Explicit On
 
 Partial Public Class CLELBMENU
 
-  ''' <summary>The stamp duty on exempt operations, and the exempt amount above which it is due.</summary>
-  Public dImportoBolli As Decimal = 2D
-  Public dSogliaBolli As Decimal = 77.47D
-
   ''' <summary>A column of a row, 0/"" when the table has no such column.</summary>
   Protected Shared Function Col(ByVal dtr As DataRow, ByVal strCol As String) As Object
     If dtr Is Nothing OrElse Not dtr.Table.Columns.Contains(strCol) Then Return Nothing
@@ -21,8 +17,9 @@ Partial Public Class CLELBMENU
   ''' (et_perspegen % with et_flspegen "S", on oclPar.nCodivaspegen) and fund contribution (the
   ''' amount et_cascom with et_flcascom "S", on oclPar.nCodivacascom) join the VAT code with the
   ''' largest taxable; the VAT is the code's rate (tabciva.tb_aliq) on its taxable. The stamp duty
-  ''' (with bCalcolaBolli) is due when the exempt taxable passes the threshold, else the header's
-  ''' stays. The withholding (et_perrite %) is on the fees plus general expenses. Results in
+  ''' (with bCalcolaBolli) is that of the stamp settings (tabbotr.tb_impboes), due when the taxable of
+  ''' their exempt VAT codes (tb_codesb_1..8) passes their least amount (tb_impftes), else the
+  ''' header's stays. The withholding (et_perrite %) is on the fees plus general expenses. Results in
   ''' oTestata (8 VAT lines from index 0, 20 counterparts) and oCorpo (one per body row).
   ''' </summary>
   Public Overridable Function CalcolaDoc(ByVal strDitta As String, ByRef oclPar As Parametri, ByVal dtrET As DataRow, ByVal dttETC As DataTable,
@@ -119,6 +116,11 @@ Partial Public Class CLELBMENU
           strMsg = oApp.Tr(Me, 130100000000267010, "Il documento ha più di 8 codici IVA: sono considerati i primi 8.")
         End If
         Dim dEsente As Decimal = 0
+        Dim dttBotr As DataTable = ocldBase.OpenRecordset("SELECT * FROM tabbotr")
+        Dim lstEsenti As New List(Of Integer)
+        For j As Integer = 1 To 8
+          If dttBotr.Rows.Count > 0 Then lstEsenti.Add(NTSCInt(dttBotr.Rows(0)("tb_codesb_" & j)))
+        Next
         For i As Integer = 0 To Math.Min(lstCod.Count, 8) - 1
           Dim nCod As Integer = lstCod(i)
           Dim dAliq As Decimal = oCldLbme.LeggiAliquotaIva(nCod)
@@ -127,7 +129,7 @@ Partial Public Class CLELBMENU
           .dImponibv(i) = dImpV(nCod)
           .dImposta(i) = Math.Round(dImp(nCod) * dAliq / 100D, nDec, MidpointRounding.AwayFromZero)
           .dImpostav(i) = Math.Round(dImpV(nCod) * dAliq / 100D, nDecV, MidpointRounding.AwayFromZero)
-          If dAliq = 0 Then dEsente += dImp(nCod)
+          If nCod <> 0 AndAlso lstEsenti.Contains(nCod) Then dEsente += dImp(nCod)
           .dTotImpon += .dImponib(i) : .dTotImponv += .dImponibv(i)
           .dTotIva += .dImposta(i) : .dTotIvav += .dImpostav(i)
         Next
@@ -135,7 +137,7 @@ Partial Public Class CLELBMENU
         ' --- stamp duty
         .dBolli = NTSCDec(Col(dtrET, "et_bolli")) : .dBolliv = NTSCDec(Col(dtrET, "et_bolliv"))
         If oclPar.bCalcolaBolli Then
-          .dBolli = If(dEsente > dSogliaBolli, dImportoBolli, 0D)
+          .dBolli = If(dttBotr.Rows.Count > 0 AndAlso dEsente > NTSCDec(dttBotr.Rows(0)("tb_impftes")), NTSCDec(dttBotr.Rows(0)("tb_impboes")), 0D)
           .dBolliv = 0
         End If
         .dTotSpese = .dSpeinc + .dSpeacc + dSpeimb + .dBolli
