@@ -228,7 +228,7 @@ ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codciva integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_estrdat2 varchar(255);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tdociva numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva integer;
 
 CREATE TABLE IF NOT EXISTS tabduri (codditt varchar(12));
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS codditt varchar(12);

@@ -85,7 +85,7 @@ CREATE TABLE IF NOT EXISTS tabbanc (codditt varchar(12), tb_codbanc integer, PRI
 CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRIMARY KEY (codditt, tb_codcage));
 
 CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva integer;
 
 CREATE TABLE IF NOT EXISTS tabduri (codditt varchar(12));
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);

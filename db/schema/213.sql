@@ -57,4 +57,5 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tpsogiva varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dianno numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dinumero numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva varchar(1);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipiva integer;
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_natura varchar(10);

@@ -4,9 +4,9 @@ Imports System.Data.Common
 
 ''' <summary>
 ''' Members of CLDVEBOLL that 141 CLEVEBOLL calls (written by helper 500): VAT of amounts, the
-''' activity-log text of a row, and the data of modules this installation does not hold
-''' (declarations of intent, project tasks, retail, ICY link, OSS), which answer that there is
-''' nothing to find.
+''' activity-log text of a row, the declarations of intent (plafond) of a document, and the data of
+''' modules this installation does not hold (project tasks, retail, ICY link, OSS), which answer that
+''' there is nothing to find.
 ''' </summary>
 Partial Public Class CLDVEBOLL
 
@@ -93,29 +93,97 @@ Partial Public Class CLDVEBOLL
   Public Overridable Function DestinazioneDiversaEstera(ByVal ParamArray args() As Object) As Boolean
     Return False
   End Function
-  ''' <summary>Declarations of intent (plafond): none are kept here.</summary>
-  Public Overridable Function TestDichintNew(ByVal ParamArray args() As Object) As Boolean
+  ''' <summary>Whether declaration of intent strTipo/nAnno/nNumero of account lConto exists (dichint).</summary>
+  Public Overridable Function TestDichintNew(ByVal strDitta As String, ByVal strTipo As String, ByVal nAnno As Integer, ByVal nNumero As Integer, ByVal lConto As Integer) As Boolean
+    Return OpenRecordsetPar("SELECT di_numero FROM dichint WHERE codditt = @p0 AND di_tipo = @p1 AND di_anno = @p2 AND di_numero = @p3 AND di_conto = @p4",
+                            CLE__APP.DBTIPO.DBAZI, strDitta, strTipo, nAnno, nNumero, lConto).Rows.Count > 0
+  End Function
+
+  ''' <summary>
+  ''' Declaration strTipo/nAnno/nNumero into dsPlafond (table DICHINT) for the plafond check of a document;
+  ''' bPlafondFinito when it has no plafond to check (no maximum amount: di_impmaxplaf 0). False when
+  ''' there is no such declaration.
+  ''' </summary>
+  Public Overridable Function LeggiDatiPlafondDich(ByVal strDitta As String, ByVal strTipo As String, ByVal nAnno As Integer, ByVal nNumero As Integer, ByVal bDichint As Boolean,
+                                                   ByRef bPlafondFinito As Boolean, ByRef dsPlafond As DataSet, ByVal bMantieniPlafondMG As Boolean, ByVal bDi2Dich As Boolean) As Boolean
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT * FROM dichint WHERE codditt = @p0 AND di_tipo = @p1 AND di_anno = @p2 AND di_numero = @p3", CLE__APP.DBTIPO.DBAZI, strDitta, strTipo, nAnno, nNumero)
+    dtt.TableName = "DICHINT"
+    dsPlafond = New DataSet
+    dsPlafond.Tables.Add(dtt)
+    If dtt.Rows.Count = 0 Then Return False
+    bPlafondFinito = NTSCDec(dtt.Rows(0)!di_impmaxplaf) = 0
     Return True
   End Function
-  Public Overridable Function LeggiDatiPlafondDich(ByVal ParamArray args() As Object) As Boolean
-    Return True
+
+  ''' <summary>
+  ''' The plafond of declaration nAnno/nNumero (type strTipo, "C" a customer's) used in the general ledger:
+  ''' the taxables of the journal lines linked to it (prinot pn_dianno/pn_dinumero) of its registers (sales for
+  ''' a customer's, purchases for a supplier's) and of exempt VAT codes (VAT type 3, with art. 8c also 2);
+  ''' sales lines count with their sign turned, as the declarations program (CLEDIGEDI) counts them.
+  ''' </summary>
+  Public Overridable Function Dichint_CalcolaImportoUsatoCG(ByVal strDitta As String, ByVal strTipo As String, ByVal nAnno As Integer, ByVal nNumero As Integer,
+                                                          ByVal strAnaditacDi2Dich As String, ByVal strTestArt8c As String, ByVal strDatreg As String, ByVal lNumreg As Integer) As Decimal
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT SUM(CASE WHEN pn_tregiva IN ('A', 'T') THEN pn_imponib ELSE -pn_imponib END) FROM prinot" &
+                                            " INNER JOIN tabciva ON tabciva.tb_codciva = prinot.pn_codiva" &
+                                            " WHERE prinot.codditt = @p0 AND pn_dianno = @p1 AND pn_dinumero = @p2 AND pn_tregiva IN " & If(strTipo = "C", "('V', 'C', 'S')", "('A', 'T')") &
+                                            " AND tb_tipiva IN " & If(strTestArt8c = "1", "(2, 3)", "(3)"), CLE__APP.DBTIPO.DBAZI, strDitta, nAnno, nNumero)
+    Return NTSCDec(dtt.Rows(0)(0))
   End Function
-  Public Overridable Function Dichint_CalcolaImportoUsatoCG(ByVal ParamArray args() As Object) As Decimal
-    Return 0
-  End Function
+
+  ''' <summary>Whether account lConto has declarations of intent (dichint) not revoked.</summary>
   Public Overridable Function IsSoggettoconDichiarazioni(ByVal strDitta As String, ByVal lConto As Integer) As Boolean
-    Return False
+    Return OpenRecordsetPar("SELECT di_numero FROM dichint WHERE codditt = @p0 AND di_conto = @p1 AND COALESCE(di_revocata, 'N') <> 'S'",
+                            CLE__APP.DBTIPO.DBAZI, strDitta, lConto).Rows.Count > 0
   End Function
-  Public Overridable Function GetDichint(ByVal ParamArray args() As Object) As Boolean
-    Return True
+
+  ''' <summary>
+  ''' The declarations of intent of account lConto (of type strTipo, "T" both) into dsHldi (table DICHINT),
+  ''' with the plafond left in xx_residuo (di_impmaxplaf less the used by the ledger and the documents):
+  ''' revoked and closed ones only with bRevocate / bChiuse, with bInValidita only those in force on
+  ''' strDatval (di_datainval to di_datascad), with bAncheEsaurite also those whose plafond is used up.
+  ''' True when there is one.
+  ''' </summary>
+  Public Overridable Function GetDichint(ByVal strDitta As String, ByVal lConto As Integer, ByVal strTipo As String, ByVal bRevocate As Boolean, ByVal bChiuse As Boolean,
+                                         ByVal bInValidita As Boolean, ByVal strDatval As String, ByRef dsHldi As DataSet, ByVal bAncheEsaurite As Boolean,
+                                         ByVal bMantieniPlafondMG As Boolean) As Boolean
+    Dim strSQL As String = "SELECT dichint.*, CAST(0 AS numeric) AS xx_residuo FROM dichint WHERE codditt = @p0 AND di_conto = @p1"
+    Dim lstVal As New List(Of Object)(New Object() {strDitta, lConto})
+    If strTipo <> "T" Then strSQL &= " AND di_tipo = @p" & lstVal.Count : lstVal.Add(strTipo)
+    If Not bRevocate Then strSQL &= " AND COALESCE(di_revocata, 'N') <> 'S'"
+    If Not bChiuse Then strSQL &= " AND COALESCE(di_chiusa, 'N') <> 'S'"
+    If bInValidita Then
+      strSQL &= " AND COALESCE(di_datainval, @p" & lstVal.Count & ") <= @p" & lstVal.Count & " AND COALESCE(di_datascad, @p" & lstVal.Count & ") >= @p" & lstVal.Count
+      lstVal.Add(NTSCDate(strDatval))
+    End If
+    Dim dtt As DataTable = OpenRecordsetPar(strSQL & " ORDER BY di_anno, di_numero", CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
+    For Each dc As DataColumn In dtt.Columns
+      dc.ReadOnly = False
+    Next
+    ' Whether documents take two declarations, as CLEVEBOLL reads it (anaditac.ac_di2dich).
+    Dim dttAnaditac As DataTable = OpenRecordsetPar("SELECT ac_di2dich FROM anaditac WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
+    Dim strDi2 As String = If(dttAnaditac.Rows.Count > 0, NTSCStr(dttAnaditac.Rows(0)!ac_di2dich), "N")
+    For Each dtr As DataRow In dtt.Select()
+      Dim strTipoDi As String = NTSCStr(dtr!di_tipo)
+      dtr!xx_residuo = NTSCDec(dtr!di_impmaxplaf) - Dichint_CalcolaImportoUsatoCG(strDitta, strTipoDi, NTSCInt(dtr!di_anno), NTSCInt(dtr!di_numero), strDi2, "", "", 0) -
+                       Dichint_CalcolaImportoUsatoMG(strDitta, strTipoDi, NTSCInt(dtr!di_anno), NTSCInt(dtr!di_numero), strDi2, "", Nothing, GetScenarioContoFatt(strDitta), bMantieniPlafondMG)
+      If Not bAncheEsaurite AndAlso NTSCDec(dtr!di_impmaxplaf) <> 0 AndAlso NTSCDec(dtr!xx_residuo) <= 0 Then dtr.Delete()
+    Next
+    dtt.AcceptChanges()
+    dtt.TableName = "DICHINT"
+    dsHldi = New DataSet
+    dsHldi.Tables.Add(dtt)
+    Return dtt.Rows.Count > 0
   End Function
   ''' <summary>The rows of the document may be scorporated (always, here).</summary>
   Public Overridable Function VerificaRecordCorpoPerScorporo(ByVal strDitta As String, ByVal bPar As Boolean) As Boolean
     Return True
   End Function
-  ''' <summary>How stock documents link to the declarations (not linked here: "").</summary>
+  ''' <summary>
+  ''' How stock documents link to the declarations of intent: "S" (customers' and suppliers') when the
+  ''' declarations program links them (its option CollegaMGDI, as CLDDIGEDI reads it), else "" (not linked).
+  ''' </summary>
   Public Overridable Function TipoCollegamentoMGDI(ByVal strDitta As String) As String
-    Return ""
+    Return If(NTSCInt(GetSettingBusDitt(strDitta, "BSDIGEDI", "OPZIONI", ".", "CollegaMGDI", "0", " ", "0")) <> 0, "S", "")
   End Function
   ''' <summary>The document was made by the point-of-sale program (no retail module here: no).</summary>
   Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
