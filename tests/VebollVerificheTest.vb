@@ -201,6 +201,12 @@ Public Class VebollVerificheTest
       oCle.dttETC.Rows(0)!tm_dianno = Anno
       oCle.dttETC.Rows(0)!tm_dinumero = 9531
       oCle.dttETC.Rows(0)!tm_diimporto = 800
+      ' A declaration the customer doesn't have is refused.
+      oCle.dttETC.Rows(0)!tm_dinumero = 9539
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("N"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Dichiarazione di intento inesistente"))
+      oCle.dttETC.Rows(0)!tm_dinumero = 9531
       lstMsg.Clear()
       Assert.False(oCle.SalvaDocumento("N"))
       Assert.Contains(lstMsg, Function(m) m.Contains("SFORAMENTO") AndAlso m.Contains("1300") AndAlso m.Contains("Impossibile salvare"))
@@ -250,6 +256,34 @@ Public Class VebollVerificheTest
       Assert.Contains("Rows of testmag: 1", strTesto)
     Finally
       If IO.File.Exists(strRpt) Then IO.File.Delete(strRpt)
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A DDT in exemption (et_codese of VAT type 3) with no declaration linked takes the customer's only
+  ''' one in force with plafond left (option Sel_Dichiarazione_Autom) and is saved with it.
+  ''' </summary>
+  <Fact>
+  Public Sub DichiarazioneIntento_AgganciataInAutomatico()
+    Prepara(9532)
+    Try
+      Opzione("BSDIGEDI", "OPZIONI", ".", "CollegaMGDI", "-1")
+      Opzione("OPZIONI", ".", ".", "Sel_Dichiarazione_Autom", "-1")
+      Sql("INSERT INTO dichint (codditt, di_tipo, di_anno, di_numero, di_conto, di_tipodich, di_impmaxplaf, di_datainval, di_datascad, di_revocata) VALUES " &
+          "('DEMO', 'C', " & Anno & ", 9531, " & Cliente & ", '1', 1000, '2026-01-01', '2026-12-31', 'N'), " &
+          "('DEMO', 'C', " & Anno - 1 & ", 9531, " & Cliente & ", '1', 1000, '2025-01-01', '2025-12-31', 'N')")
+      oCle.lModuliSupDittaDitt = 2097152
+      Nuovo()
+      oCle.dttET.Rows(0)!et_datdoc = New Date(Anno, 6, 10)
+      oCle.dttET.Rows(0)!et_codese = 9532
+      Riga(2, 100D, 9532)
+      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = Leggi("SELECT tm_dianno, tm_dinumero FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+      Assert.Equal(Anno, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dianno))
+      Assert.Equal(9531, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dinumero))
+    Finally
+      Sql("DELETE FROM dichint WHERE codditt = 'DEMO' AND di_anno = " & Anno - 1 & " AND di_numero = 9531")
       Pulisci()
     End Try
   End Sub
