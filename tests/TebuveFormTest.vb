@@ -7,7 +7,7 @@ Imports Xunit
 Public Class TebuveFormTest
   Private Const ANNO As Integer = 2091
 
-  ''' <summary>Fills the selection dialog FRMTESEBV when it opens (a new monthly budget by agent of year ANNO) and confirms it.</summary>
+  ''' <summary>Fills the selection dialog FRMTESEBV when it opens (a new budget by agent of year ANNO, of the type it proposes) and confirms it.</summary>
   Private Class Selezione
     Implements IDisposable
     Private WithEvents tmr As New Timer
@@ -25,8 +25,9 @@ Public Class TebuveFormTest
       Next
       If frm Is Nothing Then Return
       tmr.Stop()
+      Application.DoEvents()
       Try
-        frm.cbTipo.SelectedValue = "M"
+        ' The type is left as the dialog proposes it on its first showing (monthly).
         frm.edAnno.Text = ANNO.ToString
         frm.ckNuovoCodage.Checked = True
         frm.cmdOk.PerformClick()
@@ -64,6 +65,8 @@ Public Class TebuveFormTest
       frm.tlbNuovo.PerformClick()
     End Using
     Assert.True(frm.pnForm.Visible)
+    Assert.Equal("Mensile", CStr(frm.lbTipobudget.Text))
+    Assert.Equal(ANNO.ToString, CStr(frm.lbAnno.Text))
     frm.tlbRecordNuovo.PerformClick()
     Dim drv As DataRowView = DirectCast(frm.dcBuve.Current, DataRowView)
     drv("bv_mese") = 3

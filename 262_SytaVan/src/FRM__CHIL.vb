@@ -117,6 +117,12 @@ Partial Public Class FRM__CHIL
     End If
   End Sub
 
+  ''' <summary>A window that nothing activates (no window manager, as under Xvfb) takes its first showing as its first activation.</summary>
+  Protected Overrides Sub OnShown(ByVal e As EventArgs)
+    MyBase.OnShown(e)
+    If Not NTSActiveFirstOccured Then OnActivated(e)
+  End Sub
+
   ''' <summary>A window shown inside a container (RunChild's ctlContenitore) is never activated: its first showing, after Load, stands for that.</summary>
   Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
     MyBase.OnVisibleChanged(e)
