@@ -44,6 +44,8 @@ Public Class VebollTest
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B')")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9522")
+    Sql("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart IN ('VEB500A', 'VEB500B')")
+    Sql("DELETE FROM sconti WHERE codditt = 'DEMO' AND so_codart IN ('VEB500A', 'VEB500B')")
   End Sub
 
   Private Sub Prepara()
@@ -64,19 +66,23 @@ Public Class VebollTest
     Pulisci()
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente documenti')")
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEB500A', 'Articolo A', 'PZ', 9522, 'N')")
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEB500B', 'Articolo B', 'PZ', 9522, 'N')")
+    ' A customer with payment terms 9501, price list 1 and a head discount; two articles with their VAT and sales counter-account,
+    ' priced in list 1, the second with a discount for the customer.
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino, an_scont1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente documenti', 9501, 1, 3)")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEB500A', 'Articolo A', 'PZ', 9522, 'N', 95000002)")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEB500B', 'Articolo B', 'PZ', 9522, 'N', 95000002)")
+    Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
+        "('DEMO', 'VEB500A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10.5, 'N', 0, ' '), ('DEMO', 'VEB500B', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 4, 'N', 0, ' ')")
+    Sql("INSERT INTO sconti (codditt, so_codart, so_clscar, so_conto, so_clscan, so_coddest, so_codtpro, so_fase, so_unmis, so_daquant, so_aquant, so_scont1, so_scont2, so_scont3, so_scont4, so_scont5, so_scont6) VALUES " &
+        "('DEMO', 'VEB500B', 0, " & Cliente & ", 0, 0, 0, 0, ' ', 0, 0, 50, 0, 0, 0, 0, 0)")
   End Sub
 
-  ''' <summary>A row as the grid gives it: article, quantity, price and VAT code, then saved.</summary>
-  Private Sub Riga(ByVal strCodart As String, ByVal dQuant As Decimal, ByVal dPrezzo As Decimal)
-    Assert.True(oCle.AggiungiRigaCorpo(False, strCodart, 0, 0, 0, 0), String.Join(" | ", lstMsg))
+  ''' <summary>A row as the grid gives it: the article code typed in a new row, then the quantity; saved.</summary>
+  Private Sub Riga(ByVal strCodart As String, ByVal dQuant As Decimal)
+    Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0), String.Join(" | ", lstMsg))
     Dim n As Integer = oCle.dttEC.Rows.Count - 1
+    oCle.dttEC.Rows(n)!ec_codart = strCodart
     oCle.dttEC.Rows(n)!ec_quant = dQuant
-    oCle.dttEC.Rows(n)!ec_prezzo = dPrezzo
-    oCle.dttEC.Rows(n)!ec_codiva = 9522
-    oCle.dttEC.Rows(n)!ec_controp = 95000002
     Assert.True(oCle.RecordSalva(n, False, Nothing), String.Join(" | ", lstMsg))
   End Sub
 
@@ -89,9 +95,11 @@ Public Class VebollTest
   End Function
 
   ''' <summary>
-  ''' A new DDT of two rows: the number from the numerator, the rows added and saved one by one
-  ''' (CLEVEBOLL's row hooks over CLEMGDOCU's), the totals by VAT code in the head; saved, its
-  ''' number, totals and rows read back from testmag/movmag, opened again, then deleted.
+  ''' A new DDT of two rows: the number from the numerator, the customer's payment terms, price list and
+  ''' discount taken into the head, the rows typed by article code only and saved one by one (CLEVEBOLL's
+  ''' row hooks over CLEMGDOCU's) taking description, price, VAT, counter-account and discount from the
+  ''' tables, the totals by VAT code in the head; saved, its number, totals, due dates and rows read back
+  ''' from testmag/movmag, opened again, then deleted.
   ''' </summary>
   <Fact>
   Public Sub DdtDiDueRighe()
@@ -99,30 +107,50 @@ Public Class VebollTest
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9501, 'Magazzino documenti')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9501, 'Pagamento documenti')")
+    ' Two instalments at 30 and 60 days.
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
+        "VALUES ('DEMO', 9501, 'Pagamento documenti', 2, 1, 2, 30, 0, 30, 0, 0, 0, '0', 'N', 'N', ' ')")
     Try
       Dim lNum As Integer = Nuovo()
       Assert.Equal(1, lNum)
       oCle.dttET.Rows(0)!et_magaz = 9501
       oCle.dttET.Rows(0)!et_causale = 9501
       oCle.dttET.Rows(0)!et_tipobf = 9501
-      oCle.dttET.Rows(0)!et_codpaga = 9501
-      Riga("VEB500A", 2, 10.5D)
-      Riga("VEB500B", 3, 4D)
-      Assert.Equal(2, CLN__STD.NTSCInt(oCle.dttEC.Rows(1)!ec_riga))
+      oCle.dttET.Rows(0)!et_datdoc = New Date(Anno, 3, 10)
+      Assert.Equal(9501, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codpaga))
+      Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_listino))
+      Assert.Equal(3D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_scont1))
+      Riga("VEB500A", 2)
+      Riga("VEB500B", 3)
+      Dim dtrB As DataRow = oCle.dttEC.Rows(1)
+      Assert.Equal(2, CLN__STD.NTSCInt(dtrB!ec_riga))
+      Assert.Equal("Articolo B", CLN__STD.NTSCStr(dtrB!ec_descr))
+      Assert.Equal("PZ", CLN__STD.NTSCStr(dtrB!ec_unmis))
+      Assert.Equal(4D, CLN__STD.NTSCDec(dtrB!ec_prezzo))
+      Assert.Equal(50D, CLN__STD.NTSCDec(dtrB!ec_scont1))
+      Assert.Equal(9522, CLN__STD.NTSCInt(dtrB!ec_codiva))
+      Assert.Equal(95000002, CLN__STD.NTSCInt(dtrB!ec_controp))
+      Assert.Equal(10.5D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_prezzo))
+      Assert.Equal(0D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_scont1))
       Assert.Equal(9522, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codiva_1))
-      Assert.Equal(7.26D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imposta_1))
+      Assert.Equal(5.94D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imposta_1))
       ' A row deleted and added again: the totals follow.
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
       Assert.Equal(25.62D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
-      Riga("VEB500B", 3, 4D)
+      Riga("VEB500B", 3)
       Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
       Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
-      Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc FROM testmag" & strChiave)
+      Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc, tm_datsca_1, tm_impsca_1, tm_datsca_2, tm_impsca_2, tm_tippaga_2 FROM testmag" & strChiave)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(lNum, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
-      Assert.Equal(33D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce))
-      Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
+      Assert.Equal(27D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce))
+      Assert.Equal(32.94D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
+      ' The due dates of the payment terms are computed on saving and kept.
+      Assert.Equal(New Date(Anno, 4, 10), CLN__STD.NTSCDate(dtt.Rows(0)!tm_datsca_1))
+      Assert.Equal(16.47D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_1))
+      Assert.Equal(New Date(Anno, 5, 10), CLN__STD.NTSCDate(dtt.Rows(0)!tm_datsca_2))
+      Assert.Equal(16.47D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_2))
+      Assert.Equal(2, CLN__STD.NTSCInt(dtt.Rows(0)!tm_tippaga_2))
       Assert.Equal(21D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movmag" & strChiave.Replace("tm_", "mm_") & " AND mm_codart = 'VEB500A'").Rows(0)!mm_valore))
       Assert.Equal(2, oCle.LegNuma("B", Serie, Anno))
       ' The stock of the article in the warehouse follows the sale (its causal unloads to a customer).
@@ -154,14 +182,14 @@ Public Class VebollTest
     Prepara()
     Try
       Nuovo()
-      Riga("VEB500A", 1, 5D)
+      Riga("VEB500A", 1)
       Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
       oCle.dttEC.Rows(1)!ec_quant = 1
       oCle.dttEC.Rows(1)!ec_prezzo = 100
       lstMsg.Clear()
       Assert.False(oCle.RecordSalva(1, False, Nothing))
       Assert.Contains(lstMsg, Function(m) m.Contains("indicare il codice articolo"))
-      Assert.Equal(5D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
+      Assert.Equal(10.5D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
     Finally
       Pulisci()
     End Try
@@ -172,7 +200,7 @@ Public Class VebollTest
     Prepara()
     Try
       Nuovo()
-      Riga("VEB500A", 1, 5D)
+      Riga("VEB500A", 1)
       lstMsg.Clear()
       Assert.False(oCle.SalvaDocumento("N"))
       Assert.Contains(lstMsg, Function(m) m.Contains("Impostare prima il conto cliente/fornitore"))

@@ -145,7 +145,30 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function AfterColUpdate_TESTA_et_codpaga(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return True
   End Function
+  ''' <summary>
+  ''' The account typed in the head of a new document (its row in dttEt_conto, read by the Before hook) gives the head
+  ''' its defaults from anagra: payment (the account's for the kind of document, else an_codpag), price list (of the
+  ''' destination, else the account's), discounts, VAT exemption, carriers, port, bank, currency and agents; its
+  ''' customer discount class and language go to nClscan / nTabling for the rows.
+  ''' </summary>
   Public Overridable Function AfterColUpdate_TESTA_et_conto(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    If dttEt_conto Is Nothing OrElse dttEt_conto.Rows.Count = 0 OrElse NTSCInt(e.Row("et_conto")) = 0 Then Return True
+    Dim dtrA As DataRow = dttEt_conto.Rows(0)
+    nClscan = NTSCInt(dtrA!an_clascon)
+    If dtrA.Table.Columns.Contains("an_codling") Then nTabling = NTSCInt(dtrA!an_codling)
+    If Not bNew Then Return True
+    Dim oComm As CLELBMENU = CType(oCleComm, CLELBMENU)
+    Dim nCodpaga As Integer = oComm.LeggiCodpagaCltipb(strDittaCorrente, NTSCInt(e.Row("et_conto")), NTSCInt(e.Row("et_tipobf")))
+    e.Row("et_codpaga") = If(nCodpaga <> 0, nCodpaga, NTSCInt(dtrA!an_codpag))
+    Dim nListino As Integer = oComm.RitornaListinoDaAnagraDestdiv(strDittaCorrente, NTSCInt(e.Row("et_conto")), NTSCInt(e.Row("et_coddest")))
+    e.Row("et_listino") = If(nListino <> 0, nListino, NTSCInt(dtrA!an_listino))
+    For Each strCol As String() In New String()() {New String() {"et_scont1", "an_scont1"}, New String() {"et_scont2", "an_scont2"}, New String() {"et_codese", "an_codese"},
+                                                  New String() {"et_vettor", "an_vett"}, New String() {"et_vettor2", "an_vett2"}, New String() {"et_porto", "an_porto"},
+                                                  New String() {"et_codbanc", "an_codbanc"}, New String() {"et_abi", "an_abi"}, New String() {"et_cab", "an_cab"},
+                                                  New String() {"et_banc1", "an_banc1"}, New String() {"et_banc2", "an_banc2"}, New String() {"et_valuta", "an_valuta"},
+                                                  New String() {"et_codagen", "an_agente"}, New String() {"et_codagen2", "an_agente2"}}
+      If e.Row.Table.Columns.Contains(strCol(0)) AndAlso dtrA.Table.Columns.Contains(strCol(1)) AndAlso Not IsDBNull(dtrA(strCol(1))) Then e.Row(strCol(0)) = dtrA(strCol(1))
+    Next
     Return True
   End Function
 #End Region
@@ -157,10 +180,67 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function AfterColUpdate_CORPO_ec_commeca(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return True
   End Function
+  ''' <summary>
+  ''' The article typed in a row, as 132 CLECRGSOF's AfterColUpdate_CORPO_ec_codart_STD: it becomes dttArti (the derived
+  ''' hooks read it after this one) and the row takes its units of measure (ar_umdapr: P main, S second, C package,
+  ''' Q fourth), kit flag, quantity from the packages, VAT code (the head's exemption when it has one), counter-account
+  ''' (sales ar_controp, purchases ar_controa), phase, price unit, family, descriptions and notes (in the customer's
+  ''' language when it has one), then its price, discounts and commissions (SettaCondCommerciali). False when the code
+  ''' is blank or no article.
+  ''' </summary>
   Public Overridable Function AfterColUpdate_CORPO_ec_codart(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    ' The row's article becomes dttArti, which the derived hooks read after this one.
-    GetMemDttArti(e.ProposedValue)
-    Return True
+    Dim dQtaUMP As Decimal = 0
+    Dim strErr As String = ""
+    Dim strDescr As String = "", strDesint As String = "", strNote As String = ""
+    Try
+      bInValidazCodart = True
+      If GetMemDttArti(e.ProposedValue).Rows.Count = 0 OrElse NTSCStr(e.ProposedValue).Trim = "" Then Return False
+      Dim dtrA As DataRow = dttArti.Rows(0)
+      Dim dtr As DataRow = e.Row
+      Dim oComm As CLELBMENU = CType(oCleComm, CLELBMENU)
+      dtr!ec_ump = NTSCStr(dtrA!ar_unmis)
+      Dim strUnmis As String = NTSCStr(dtrA!ar_unmis)
+      If NTSCStr(dtr!ec_codart) <> "D" AndAlso NTSCStr(dtr!ec_codart) <> "M" Then
+        Select Case NTSCStr(dtrA!ar_umdapr)
+          Case "S" : If NTSCStr(dtrA!ar_unmis2).Trim <> "" Then strUnmis = NTSCStr(dtrA!ar_unmis2)
+          Case "C" : If NTSCStr(dtrA!ar_confez2).Trim <> "" Then strUnmis = NTSCStr(dtrA!ar_confez2)
+          Case "Q" : If dtrA.Table.Columns.Contains("ar_um4") AndAlso NTSCStr(dtrA!ar_um4).Trim <> "" Then strUnmis = NTSCStr(dtrA!ar_um4)
+        End Select
+      End If
+      dtr!ec_unmis = strUnmis
+      dtr!ec_flkit = NTSCStr(dtrA!ar_tipokit)
+      If NTSCStr(dtrA!ar_tipokit).Trim = "" Then dtr!ec_ktriga = 0
+      ' The quantity follows the packages when there are some (0 when the unit can't be converted).
+      If NTSCDec(dtr!ec_colli) <> 0 Then
+        dtr!ec_quant = If(oComm.ConvQuantUMP(strDittaCorrente, NTSCStr(dtr!ec_codart), strUnmis, NTSCDec(dtr!ec_colli), NTSCDec(dtr!ec_misura1), NTSCDec(dtr!ec_misura2),
+                                              NTSCDec(dtr!ec_misura3), dQtaUMP, False, strErr, oApp.NDecQta), dQtaUMP, 0D)
+        If strErr <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strErr))
+      End If
+      dtr!ec_codiva = If(NTSCInt(dttET.Rows(0)!et_codese) <> 0, NTSCInt(dttET.Rows(0)!et_codese), NTSCInt(dtrA!ar_codiva))
+      If dtr.Table.Columns.Contains("ec_controp") Then
+        dtr!ec_controp = If("LKJM(".Contains(NTSCStr(dtr!ec_tipork)) AndAlso NTSCStr(dtr!ec_tipork) <> "", NTSCInt(dtrA!ar_controa), NTSCInt(dtrA!ar_controp))
+      End If
+      dtr!ec_fase = If(NTSCStr(dtrA!ar_gesfasi) = "N", 0, NTSCInt(dtrA!ar_ultfase))
+      dtr!ec_perqta = If(NTSCDec(dtrA!ar_perqta) = 0, 1D, NTSCDec(dtrA!ar_perqta))
+      If NTSCStr(dtrA!ar_famprod) <> "" Then dtr!ec_codcfam = NTSCStr(dtrA!ar_famprod)
+      If dtr.Table.Columns.Contains("xxo_gesfasi") Then dtr!xxo_gesfasi = NTSCStr(dtrA!ar_gesfasi)
+      dtr!ec_descr = NTSCStr(dtrA!ar_descr)
+      dtr!ec_desint = NTSCStr(dtrA!ar_desint)
+      dtr!ec_note = If(NTSCStr(dtrA!ar_pesoca) = "1", "", NTSCStr(dtrA!ar_note))
+      If nTabling > 0 AndAlso oComm.TrovaCodartDescrLingua(strDittaCorrente, NTSCStr(dtr!ec_codart), nTabling, strDescr, strDesint, strNote) Then
+        dtr!ec_descr = strDescr
+        dtr!ec_desint = strDesint
+        dtr!ec_note = strNote
+      End If
+      SettaCondCommerciali(True, True, True, dtr, NTSCInt(dtrA!ar_clascon), nClscan)
+      ' dttArti is the row's article again for the hooks that follow.
+      GetMemDttArti(dtr!ec_codart)
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    Finally
+      bInValidazCodart = False
+    End Try
   End Function
   Public Overridable Function AfterColUpdate_CORPO_ec_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return True

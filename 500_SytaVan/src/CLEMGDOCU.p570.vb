@@ -299,8 +299,60 @@ Partial Public Class CLEMGDOCU
     dDispon = dEsistenza + dOrdinato - dImpegnato : dDispNet = dEsistenza - dImpegnato
     dInarr = 0 : dUltCost = 0
   End Sub
+  ''' <summary>
+  ''' Recalculates the commercial conditions of the document, as 132 CLECRGSOF: the account's agents, payment and bank
+  ''' read again into the head (setting RECENT/RicalcRileggiDaAnangra of the program, default S), then price and
+  ''' discounts (RicalcPrezzi, RicalcPrezziListino, RicalcSconti) of the rows RicalcRigheElab says (C the current row
+  ''' dtr, S the selected ones, else all), their values and the totals.
+  ''' </summary>
   Public Overridable Function RicalcolaCondizioniDocumento(ByVal dtr As DataRow) As Boolean
-    Return True
+    Dim dtrRighe() As DataRow = Nothing
+    Dim strProg As String = "BS" & Me.GetType.Name.Substring(3)
+    Try
+      bRicalcolaValoriRiga = True
+      If NTSCStr(oCldDocu.GetSettingBus(strProg, "RECENT", ".", "RicalcRileggiDaAnangra", "S", ".", "S")) = "S" Then
+        Dim dttAn As New DataTable
+        If oCldDocu.ValCodiceDb(NTSCStr(dttET.Rows(0)!et_conto), strDittaCorrente, "ANAGRA", "N", "", dttAn) AndAlso dttAn.Rows.Count > 0 Then
+          With dttET.Rows(0)
+            !et_codagen = dttAn.Rows(0)!an_agente
+            !et_codagen2 = dttAn.Rows(0)!an_agente2
+            ' The payment of the account for the kind of document first, else the account's own.
+            !et_codpaga = CType(oCleComm, CLELBMENU).LeggiCodpagaCltipb(strDittaCorrente, NTSCInt(!et_conto), NTSCInt(!et_tipobf))
+            If NTSCInt(!et_codpaga) = 0 Then !et_codpaga = dttAn.Rows(0)!an_codpag
+            !et_abi = dttAn.Rows(0)!an_abi
+            !et_cab = dttAn.Rows(0)!an_cab
+            !et_banc1 = dttAn.Rows(0)!an_banc1
+            !et_banc2 = dttAn.Rows(0)!an_banc2
+          End With
+        Else
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130409078765922094, "Conto non valido, i dati di testata non verrano riletti.")))
+        End If
+      End If
+      Select Case NTSCStr(oCldDocu.GetSettingBus(strProg, "RECENT", ".", "RicalcRigheElab", "T", ".", "T"))
+        Case "C" : If dtr IsNot Nothing Then dtrRighe = New DataRow() {dtr}
+        Case "S" : dtrRighe = dttEC.Select("xx_sel = 'S'")
+        Case Else : dtrRighe = dttEC.Select()
+      End Select
+      If dtr Is Nothing OrElse dtrRighe Is Nothing OrElse dtrRighe.Length = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130409085846635801, "Non sono state trovate righe da trattare.")))
+        Return False
+      End If
+      Dim bPrezzi As Boolean = NTSCStr(oCldDocu.GetSettingBus(strProg, "RECENT", ".", "RicalcPrezzi", "S", ".", "S")) = "S" OrElse
+                               NTSCStr(oCldDocu.GetSettingBus(strProg, "RECENT", ".", "RicalcPrezziListino", "S", ".", "S")) = "S"
+      Dim bSconti As Boolean = NTSCStr(oCldDocu.GetSettingBus(strProg, "RECENT", ".", "RicalcSconti", "S", ".", "S")) = "S"
+      If bPrezzi OrElse bSconti Then
+        For Each dtrRiga As DataRow In dtrRighe
+          SettaCondCommerciali(bPrezzi, bSconti, False, dtrRiga, 0, nClscan, True)
+          SettaValoriRiga(dtrRiga)
+        Next
+      End If
+      CalcolaTotali()
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    Finally
+      bRicalcolaValoriRiga = False
+    End Try
   End Function
   Public Overridable Sub RemoveHandlerEntity()
   End Sub

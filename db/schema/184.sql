@@ -89,7 +89,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant24 numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ump numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ump varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmagtc (codditt varchar(12));
@@ -132,7 +132,7 @@ ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_quant24 numeric(18,6);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_riga numeric(18,6);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_ump numeric(18,6);
+ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_ump varchar(255);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmatr (codditt varchar(12));

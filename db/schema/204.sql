@@ -123,7 +123,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_salcon varchar(1);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ump numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ump varchar(255);
 
 CREATE TABLE IF NOT EXISTS rappnc (codditt varchar(12));
 ALTER TABLE rappnc ADD COLUMN IF NOT EXISTS nc_anno numeric(18,6);
