@@ -144,7 +144,7 @@ ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_scont5 numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_scont6 numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_stasino varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_subcommeca varchar(255);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ump numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ump varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_unmis varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_valorev numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_vprovv numeric(18,6);
