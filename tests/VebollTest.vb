@@ -163,6 +163,9 @@ Public Class VebollTest
       Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
       Assert.Equal(2, oCle.dttEC.Rows.Count)
       Assert.Equal(Cliente, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_conto))
+      ' Neither posted to accounts nor its commissions extracted (what the screen warns of on opening).
+      Assert.Equal("N", CLN__STD.NTSCStr(oCle.dttET.Rows(0)!et_flcont))
+      Assert.Equal("N", CLN__STD.NTSCStr(oCle.dttET.Rows(0)!et_flprov))
       Assert.True(oCle.SalvaDocumento("D"), String.Join(" | ", lstMsg))
       Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
       Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag" & strChiave.Replace("tm_", "mm_")).Rows.Count)

@@ -77,9 +77,10 @@ Partial Public Class CLEMGDOCU
   End Sub
 
 #Region " Rows "
-  ''' <summary>The row number of dtr may be edited: only on a row not yet saved.</summary>
+  ''' <summary>The row number of dtr may be edited (as 132 CLECRGSOF): when there is no row yet, on a row not yet saved, on a closed row that is no kit's.</summary>
   Public Overridable Function AbilitaDisabilitaRigaNum(ByVal dtr As DataRow) As Boolean
-    Return dtr IsNot Nothing AndAlso dtr.RowState = DataRowState.Added
+    If dtr Is Nothing OrElse dtr.RowState = DataRowState.Added Then Return True
+    Return NTSCStr(dtr!ec_flevas) = "C" AndAlso NTSCStr(dtr!ec_flkit) = " "
   End Function
 
   ''' <summary>Takes back the changes of row nRow of the rows that strFilter shows.</summary>

@@ -179,6 +179,10 @@ Partial Public Class CLEMGDOCU
       dtr!et_serie = strSerie
       dtr!et_numdoc = lNumdoc
       If dttET.Columns.Contains("et_datdoc") Then dtr!et_datdoc = Date.Today
+      ' Not yet posted to accounts, nor its agents' commissions extracted.
+      For Each strFlag As String In New String() {"et_flcont", "et_flprov"}
+        If dttET.Columns.Contains(strFlag) Then dtr(strFlag) = "N"
+      Next
       dttET.Rows.Add(dtr)
       If dttETC.Columns.Contains("tm_tipork") AndAlso dttETC.Rows.Count = 0 Then
         Dim dtrC As DataRow = dttETC.NewRow
