@@ -29,6 +29,8 @@ Public Class VebollFormTest
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9571")
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9571", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9571")
+    Sql("DELETE FROM listini WHERE codditt = @p0 AND lc_codart IN ('VEB570A', 'VEB570B')", Ditta)
+    Sql("DELETE FROM sconti WHERE codditt = @p0 AND so_codart IN ('VEB570A', 'VEB570B')", Ditta)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
   End Sub
@@ -42,13 +44,20 @@ Public Class VebollFormTest
       bAnaditac = True
     End If
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9572, 22)", Ditta)
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente documenti 570')", Ditta, Cliente)
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEB570A', 'Articolo A', 'PZ', 9572, 'N')", Ditta)
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEB570B', 'Articolo B', 'PZ', 9572, 'N')", Ditta)
+    ' A customer with payment terms and price list 1; the articles priced there, the second discounted for the customer.
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino) VALUES (@p0, @p1, 'C', 'Cliente documenti 570', 9571, 1)", Ditta, Cliente)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES (@p0, 'VEB570A', 'Articolo A', 'PZ', 9572, 'N', 95700002)", Ditta)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES (@p0, 'VEB570B', 'Articolo B', 'PZ', 9572, 'N', 95700002)", Ditta)
+    Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
+        "(@p0, 'VEB570A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10.5, 'N', 0, ' '), (@p0, 'VEB570B', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 8, 'N', 0, ' ')", Ditta)
+    Sql("INSERT INTO sconti (codditt, so_codart, so_clscar, so_conto, so_clscan, so_coddest, so_codtpro, so_fase, so_unmis, so_daquant, so_aquant, so_scont1, so_scont2, so_scont3, so_scont4, so_scont5, so_scont6) VALUES " &
+        "(@p0, 'VEB570B', 0, @p1, 0, 0, 0, 0, ' ', 0, 0, 50, 0, 0, 0, 0, 0)", Ditta, Cliente)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9571, 'Magazzino 570')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9571, 'Vendita 570', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9571, 'DDT 570', 9571, 9571)", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9571, 'Pagamento 570')", Ditta)
+    ' Paid at 30 days.
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
+        "VALUES (@p0, 9571, 'Pagamento 570', 2, 1, 1, 30, 0, 0, 0, 0, 0, '0', 'N', 'N', ' ')", Ditta)
   End Sub
 
   ''' <summary>The window opened behind the purchase check, on the home panel for DDTs of year Anno, series Serie.</summary>
@@ -146,21 +155,29 @@ Public Class VebollFormTest
         oCle.dttET.Rows(0)!et_magaz = 9571
         oCle.dttET.Rows(0)!et_causale = 9571
         oCle.dttET.Rows(0)!et_tipobf = 9571
-        oCle.dttET.Rows(0)!et_codpaga = 9571
-        For Each r As Object() In New Object()() {New Object() {"VEB570A", 2D, 10.5D}, New Object() {"VEB570B", 3D, 4D}}
-          Assert.True(oCle.AggiungiRigaCorpo(False, CStr(r(0)), 0, 0, 0, 0))
+        ' The customer's payment terms and price list came with the account.
+        Assert.Equal(9571, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codpaga))
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_listino))
+        ' Two rows typed by article code only, then their quantities.
+        For Each r As Object() In New Object()() {New Object() {"VEB570A", 2D}, New Object() {"VEB570B", 3D}}
+          Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
           Dim n As Integer = oCle.dttEC.Rows.Count - 1
+          oCle.dttEC.Rows(n)!ec_codart = r(0)
           oCle.dttEC.Rows(n)!ec_quant = r(1)
-          oCle.dttEC.Rows(n)!ec_prezzo = r(2)
-          oCle.dttEC.Rows(n)!ec_codiva = 9572
-          oCle.dttEC.Rows(n)!ec_controp = 95700002
           Assert.True(oCle.RecordSalva(n, False, Nothing))
         Next
+        Assert.Equal("Articolo B", CLN__STD.NTSCStr(oCle.dttEC.Rows(1)!ec_descr))
+        Assert.Equal(8D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_prezzo))
+        Assert.Equal(50D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_scont1))
+        Assert.Equal(9572, CLN__STD.NTSCInt(oCle.dttEC.Rows(1)!ec_codiva))
         frm.tlbSalva.PerformClick()
         Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
-        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc, tm_datdoc, tm_datsca_1, tm_impsca_1 FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
+        ' Its due date computed on saving and kept: the whole at 30 days.
+        Assert.Equal(CLN__STD.NTSCDate(dtt.Rows(0)!tm_datdoc).AddMonths(1), CLN__STD.NTSCDate(dtt.Rows(0)!tm_datsca_1))
+        Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_1))
         frm.edNumDoc.Text = "1"
         frm.tlbApri.PerformClick()
         oCle = frm.oCleBoll

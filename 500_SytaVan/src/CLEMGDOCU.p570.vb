@@ -80,7 +80,7 @@ Partial Public Class CLEMGDOCU
   ''' <summary>The row number of dtr may be edited (as 132 CLECRGSOF): when there is no row yet, on a row not yet saved, on a closed row that is no kit's.</summary>
   Public Overridable Function AbilitaDisabilitaRigaNum(ByVal dtr As DataRow) As Boolean
     If dtr Is Nothing OrElse dtr.RowState = DataRowState.Added Then Return True
-    Return NTSCStr(dtr!ec_flevas) = "C" AndAlso NTSCStr(dtr!ec_flkit) = " "
+    Return dtr.Table.Columns.Contains("ec_flevas") AndAlso NTSCStr(dtr!ec_flevas) = "C" AndAlso NTSCStr(dtr!ec_flkit) = " "
   End Function
 
   ''' <summary>Takes back the changes of row nRow of the rows that strFilter shows.</summary>

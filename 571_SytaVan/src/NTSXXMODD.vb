@@ -60,6 +60,8 @@ Public Class NTSXXMODD
     If Not Menu Is Nothing Then oApp = Menu.App
     If strTitle <> "" Then lbModello.Text = strTitle
     strProgramma = strProg
+    ' Shown only where the installation works with document models: elsewhere the screen's own type combo, which it covers, is used.
+    Visible = oApp IsNot Nothing AndAlso oApp.oGvar.bModelliDoc
   End Sub
 
   ''' <summary>Keeps the document types of the combo's source (a DataTable with a cod column) as the types a model may be of.</summary>
