@@ -158,6 +158,10 @@ Public Class VebollFormTest
         Next
         frm.tlbSalva.PerformClick()
         Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
+        ' Without an activation key the licence's expiry check refuses the new document; behind it
+        ' (as CrgsofTest saves) the data class writes it as the screen's entity handed it over.
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
+        Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))

@@ -116,8 +116,16 @@ Public Class VebollTest
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
       Assert.Equal(25.62D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
       Riga("VEB500B", 3, 4D)
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
       Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
+      ' Without an activation key the entity's save of a new document is refused by the licence's
+      ' expiry check (TestPreSalvaSTD, CheckExpireDate); nothing is written.
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("N"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
+      ' Behind that check (as CrgsofTest saves): the data class writes the document as the entity
+      ' handed it over after its checks; opened again, it is saved and deleted by the entity.
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
       Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc FROM testmag" & strChiave)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(lNum, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
@@ -144,6 +152,29 @@ Public Class VebollTest
       Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")
       Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
       Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9501")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' An operator lock (accconf, with the company's locks on): the operator may not insert documents
+  ''' of a document type (B/F); the save says so before anything is written.
+  ''' </summary>
+  <Fact>
+  Public Sub SalvaRifiutatoDalBloccoOperatore()
+    Prepara()
+    Sql("INSERT INTO accconf (codditt, ac_opnome, ac_tipo, ac_riga, ac_operaz, ac_serie, ac_tipobf, ac_codmaga, ac_caumag, ac_caucon) VALUES ('DEMO', '" & oCle.oApp.User.Nome & "', 'B', 9501, 'INS', ' ', 9501, 0, 0, 0)")
+    Try
+      oCle.oApp.oGvar.bGestAccconf = True
+      Nuovo()
+      oCle.dttET.Rows(0)!et_tipobf = 9501
+      Riga("VEB500A", 1, 5D)
+      lstMsg.Clear()
+      Assert.False(oCle.TestPreSalvaSTD())
+      Assert.Contains(lstMsg, Function(m) m.Contains("Utente non abilitato ad inserire documenti con tipo B/F '9501'"))
+    Finally
+      oCle.oApp.oGvar.bGestAccconf = False
+      Sql("DELETE FROM accconf WHERE codditt = 'DEMO' AND ac_riga = 9501")
       Pulisci()
     End Try
   End Sub

@@ -4,6 +4,11 @@ Option Explicit On
 ''' <summary>What 500 CLEMGDOCU and 141 CLEVEBOLL read of the article codes through the document data class.</summary>
 Partial Public Class CLDMGDOCU
 
+  ''' <summary>The rows of documents of the company (movmag; the demo version allows 500).</summary>
+  Public Overridable Function GetNrecTot(ByVal strDitta As String) As Integer
+    Return NTSCInt(OpenRecordsetPar("SELECT COUNT(*) AS quanti FROM movmag WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)!quanti)
+  End Function
+
   ''' <summary>Whether the company's barcode and supplier-code (codarfo) tables are empty (their lookups are skipped then).</summary>
   Public Overridable Function CheckBarcodeCodarfo(ByVal strDitta As String, ByRef bTableBarcodeEmpty As Boolean, ByRef bTableCodarfoEmpty As Boolean) As Boolean
     bTableBarcodeEmpty = OpenRecordsetPar("SELECT COUNT(*) FROM barcode WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)(0) = 0

@@ -4,7 +4,9 @@ Option Explicit On
 ''' <summary>
 ''' The column hooks of the document: a change in a column of the head (TESTA, dttET) or of a row
 ''' (CORPO, dttEC) calls BeforeColUpdate_TESTA_&lt;column&gt; / AfterColUpdate_TESTA_&lt;column&gt;
-''' (and the CORPO ones) when the entity has one; a Before hook that returns False keeps the old value.
+''' (and the CORPO ones) when the entity has one; a Before hook that refuses a value puts the old
+''' one back in e.ProposedValue itself (its Boolean only tells of it, as the hooks of 132 and 141
+''' are written).
 ''' </summary>
 Partial Public Class CLEMGDOCU
 
@@ -25,10 +27,10 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  ''' <summary>Before a column of the head changes: the column's hook; False keeps the old value.</summary>
+  ''' <summary>Before a column of the head changes: the column's hook (it keeps the old value itself when it refuses).</summary>
   Public Overridable Sub BeforeColUpdate_TESTA(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     If nInSetFields > 0 Then Exit Sub
-    If Not ChiamaHook("BeforeColUpdate_TESTA_" & e.Column.ColumnName, sender, e) Then e.ProposedValue = e.Row(e.Column.ColumnName, DataRowVersion.Current)
+    ChiamaHook("BeforeColUpdate_TESTA_" & e.Column.ColumnName, sender, e)
   End Sub
 
   Public Overridable Sub AfterColUpdate_TESTA(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
@@ -40,7 +42,7 @@ Partial Public Class CLEMGDOCU
 
   Public Overridable Sub BeforeColUpdate_TESTAC(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     If nInSetFields > 0 Then Exit Sub
-    If Not ChiamaHook("BeforeColUpdate_TESTAC_" & e.Column.ColumnName, sender, e) Then e.ProposedValue = e.Row(e.Column.ColumnName, DataRowVersion.Current)
+    ChiamaHook("BeforeColUpdate_TESTAC_" & e.Column.ColumnName, sender, e)
   End Sub
 
   Public Overridable Sub AfterColUpdate_TESTAC(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
@@ -49,11 +51,11 @@ Partial Public Class CLEMGDOCU
     ChiamaHook("AfterColUpdate_TESTAC_" & e.Column.ColumnName, sender, e)
   End Sub
 
-  ''' <summary>Before a column of a row changes: the column's hook; False keeps the old value.</summary>
+  ''' <summary>Before a column of a row changes: the column's hook (it keeps the old value itself when it refuses).</summary>
   Public Overridable Sub BeforeColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     If nInSetFields > 0 Then Exit Sub
     If e.Row.RowState = DataRowState.Detached Then Exit Sub
-    If Not ChiamaHook("BeforeColUpdate_CORPO_" & e.Column.ColumnName, sender, e) Then e.ProposedValue = e.Row(e.Column.ColumnName, DataRowVersion.Current)
+    ChiamaHook("BeforeColUpdate_CORPO_" & e.Column.ColumnName, sender, e)
   End Sub
 
   Public Overridable Sub AfterColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
@@ -112,7 +114,10 @@ Partial Public Class CLEMGDOCU
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_datdoc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     ' A document date must be a date.
-    If Not IsDate(e.ProposedValue) Then Return False
+    If Not IsDate(e.ProposedValue) Then
+      e.ProposedValue = e.Row(e.Column.ColumnName)
+      Return False
+    End If
     Return True
   End Function
   ''' <summary>The account of the document: it must be a customer/supplier of the company; its row goes to dttEt_conto.</summary>

@@ -6,16 +6,106 @@ Option Explicit On
 ''' promotions, locks ...): plain bodies, a check passes (True), a lookup gives Nothing.
 ''' </summary>
 Partial Public Class CLEMGDOCU
-  Public Overridable Function Accconf_CheckBeforecolupdate(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>The document type (B/F) the open document had when it was opened (Accconf_CheckVis): a change of it is checked on save too.</summary>
+  Public nCodtpbfOpen As Integer = 0
+
+  ''' <summary>
+  ''' The operator's locks (accconf, through 267 AccconfCheck) on a code typed in the head: strTipo
+  ''' "BF" a document type, "CA"/"CS" a stock causal, "MA"/"M2"/"MS" a warehouse, each checked only
+  ''' under the kind of locks the company keeps (nGestAccconfMagaz 0, 1, 2); False with a message
+  ''' when the operator may not use it in a new (or changed) document.
+  ''' </summary>
+  Public Overridable Function Accconf_CheckBeforecolupdate(ByVal strTipo As String, ByVal nCod As Integer) As Boolean
+    Dim strMsg As String
+    Try
+      If nCod = 0 Then Return True
+      If oApp.oGvar.bGestAccconf = False Then Return True
+      If strTipo = "BF" AndAlso oApp.oGvar.nGestAccconfMagaz <> 0 Then Return True
+      If (strTipo = "CA" OrElse strTipo = "CS") AndAlso oApp.oGvar.nGestAccconfMagaz <> 1 Then Return True
+      If (strTipo = "MA" OrElse strTipo = "M2" OrElse strTipo = "MS") AndAlso oApp.oGvar.nGestAccconfMagaz <> 2 Then Return True
+
+      If oCleComm.AccconfCheck(dttAccconf, If(bNew, "INS", "MOD"), strDittaCorrente, NTSCStr(dttET.Rows(0)!et_tipork), NTSCStr(dttET.Rows(0)!et_serie),
+                                                 If(strTipo = "BF", nCod, 0), If(strTipo = "MA" OrElse strTipo = "M2" OrElse strTipo = "MS", nCod, 0),
+                                                 If(strTipo = "CA" OrElse strTipo = "CS", nCod, 0), 0) = False Then
+        strMsg = oApp.Tr(Me, 129543542396289063, "Utente non abilitato all'utilizzo")
+        If bNew Then
+          strMsg &= oApp.Tr(Me, 129544092200263672, " in nuovi documenti")
+        Else
+          strMsg &= oApp.Tr(Me, 129544092327705078, " in documenti in modifica")
+        End If
+        Select Case strTipo
+          Case "BF" : strMsg &= oApp.Tr(Me, 129543542722119141, " del tipo bolla/fattura")
+          Case "CA", "CS" : strMsg &= oApp.Tr(Me, 129543543818261719, " della causale di magazzino")
+          Case "MA", "M2", "MS" : strMsg &= oApp.Tr(Me, 129543543806660157, " del magazzino")
+        End Select
+        ThrowRemoteEvent(New NTSEventArgs("", strMsg & " '" & nCod.ToString & "'"))
+        Return False
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
-  Public Overridable Function Accconf_CheckSalvaCancella(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The operator's locks (accconf, through 267 AccconfCheck) on saving (strOperaz "INS", "MOD")
+  ''' or deleting ("CANC") the document of its series and document type (B/F), and of the type it
+  ''' was opened with when that changed; strModello names the document model the locks were read
+  ''' for (a new document from a model). False with a message when a lock forbids it.
+  ''' </summary>
+  Public Overridable Function Accconf_CheckSalvaCancella(ByVal strOperaz As String, ByVal strModello As String) As Boolean
+    Dim strMsg As String = ""
+    Try
+      If oApp.oGvar.bGestAccconf = False Then Return True
+      Select Case strOperaz
+        Case "INS" : strMsg = oApp.Tr(Me, 129543555604824219, "Utente non abilitato ad inserire documenti con ")
+        Case "MOD" : strMsg = oApp.Tr(Me, 129543555591464844, "Utente non abilitato a modificare documenti con ")
+        Case "CANC" : strMsg = oApp.Tr(Me, 129543555578984375, "Utente non abilitato a cancellare documenti con ")
+      End Select
+      If strModello.Trim <> "" Then strMsg = oApp.Tr(Me, 500000000000000101, "(modello |" & strModello.Trim & "|) ") & strMsg
+      If oApp.oGvar.nGestAccconfMagaz = 0 Then
+        Dim dtrT As DataRow = dttET.Rows(0)
+        Dim strOp As String = If(strOperaz = "CANC", "CAN", strOperaz)
+        If NTSCInt(dtrT!et_tipobf) <> 0 Then
+          If oCleComm.AccconfCheck(dttAccconf, strOp, strDittaCorrente, NTSCStr(dtrT!et_tipork), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_tipobf), 0, 0, 0) = False Then
+            ThrowRemoteEvent(New NTSEventArgs("", strMsg & oApp.Tr(Me, 129543555544023438, "tipo B/F |'" & NTSCInt(dtrT!et_tipobf).ToString & "'|")))
+            Return False
+          End If
+          If Not bNew AndAlso nCodtpbfOpen <> 0 AndAlso nCodtpbfOpen <> NTSCInt(dtrT!et_tipobf) Then
+            If oCleComm.AccconfCheck(dttAccconf, strOp, strDittaCorrente, NTSCStr(dtrT!et_tipork), NTSCStr(dtrT!et_serie), nCodtpbfOpen, 0, 0, 0) = False Then
+              ThrowRemoteEvent(New NTSEventArgs("", strMsg & oApp.Tr(Me, 129543555522421875, "tipo B/F di origine |'" & nCodtpbfOpen.ToString & "'|")))
+              Return False
+            End If
+          End If
+        End If
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
-  Public Overridable Function Accconf_CheckVis(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The operator's locks (accconf, through 267 AccconfCheck) on viewing the document just opened,
+  ''' by its document type (B/F); the type is kept (nCodtpbfOpen) for the checks of its save.
+  ''' False with a message when the operator may not see it.
+  ''' </summary>
+  Public Overridable Function Accconf_CheckVis() As Boolean
+    Try
+      If oApp.oGvar.bGestAccconf = False Then Return True
+      If bNew Then Return True
+      Dim dtrT As DataRow = dsShared.Tables("TESTA").Rows(0)
+      If oApp.oGvar.nGestAccconfMagaz = 0 AndAlso NTSCInt(dtrT!et_tipobf) <> 0 Then
+        If oCleComm.AccconfCheck(dttAccconf, "VIS", strDittaCorrente, NTSCStr(dtrT!et_tipork), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_tipobf), 0, 0, 0) = False Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129543506273583985, "Utente non abilitato a visualizzare documenti con tipo B/F |'" & NTSCInt(dtrT!et_tipobf).ToString & "'|")))
+          Return False
+        End If
+      End If
+      nCodtpbfOpen = NTSCInt(dtrT!et_tipobf)
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function AggDisimpegnoTc(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
@@ -98,9 +188,72 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function CheckFidoInsol(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The credit check of account lConto for the document dttEt (as 132's CheckFidoInsol): the
+  ''' entity of the check (302 CLECGDCST, BECGDCST) is asked the exposure against the credit
+  ''' limit, the unpaid items and the overdue direct remittances, with the document at its total;
+  ''' before a save (not bDopo) it may block the account (its options), after it only reports.
+  ''' bBloccaCli says the account was blocked; objParamFido tells what was exceeded and whether the
+  ''' document's options (Bl_cliente_sup_fido, Bl_cliente_per_insol, Bl_cliente_RD_scadute) stop
+  ''' its save. False on error.
+  ''' </summary>
+  Public Overridable Function CheckFidoInsol(ByVal bDopo As Boolean, ByVal lConto As Integer, ByRef dttEt As DataTable, ByRef bBloccaCli As Boolean,
+                                             Optional ByRef objParamFido As DTOMGDOCU_ParamFido = Nothing) As Boolean
+    Dim oDcst As New CLE__DCST
+    Dim eEntity As CLECGDCST = Nothing
+    Dim nEscomp As Integer = 0
+    Dim strErr As String = ""
+    Dim objTmp As Object = Nothing
+    Try
+      If objParamFido Is Nothing Then objParamFido = New DTOMGDOCU_ParamFido
+      oCldDocu.EscompFromDate(strDittaCorrente, NTSCDate(dttEt.Rows(0)!et_datdoc), nEscomp)
+      With oDcst
+        .lConto = lConto
+        .nEscomp = nEscomp
+        .strData = NTSCDate(dttEt.Rows(0)!et_datdoc).ToShortDateString
+        .bControllaFido = True
+        .bControllaInsoluti = True
+        .bStatPagamenti = True
+        .dttMotrans = dttEC
+        .dImpOdierno = NTSCDec(dttEt.Rows(0)!et_totdoc)
+        .bOpendoc = Not bNew
+        .strTipork = NTSCStr(dttEt.Rows(0)!et_tipork)
+        .nAnno = NTSCInt(dttEt.Rows(0)!et_anno)
+        .strSerie = NTSCStr(dttEt.Rows(0)!et_serie)
+        .lNumdoc = NTSCInt(dttEt.Rows(0)!et_numdoc)
+        .bBlocca = Not bDopo
+        .bVisForm = False
+        .bVismess = True
+      End With
+      If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BEMGDOCU", "BECGDCST", objTmp, strErr, False) Then
+        Throw New NTSException(oApp.Tr(Me, 127791222114531250, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      End If
+      eEntity = CType(objTmp, CLECGDCST)
+      AddHandler eEntity.RemoteEvent, AddressOf GestisciEventiEntityDcst
+      If Not eEntity.Init(oApp, oScript, oCleComm, "") Then Return True
+      eEntity.oDcst = oDcst
+      If Not eEntity.Esegui(strDittaCorrente) Then Return False
+      bBloccaCli = oDcst.bClienteBloccatoOut
+      With objParamFido
+        .bSforamentoFido = eEntity.bFidoSuperato
+        .bSforamentoInsoluti = eEntity.lNumeroInsoluti > 0
+        .bSforamentoRD = eEntity.dRDScadute <> 0
+        .bBloccaSalvataggio = (.bSforamentoFido AndAlso strBloccaSforamFido.Trim <> "") OrElse
+                              (.bSforamentoInsoluti AndAlso strBloccainsolu.Trim <> "") OrElse
+                              (.bSforamentoRD AndAlso strBloccaRDscadute.Trim.ToUpper = "S")
+      End With
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    Finally
+      If eEntity IsNot Nothing Then RemoveHandler eEntity.RemoteEvent, AddressOf GestisciEventiEntityDcst
+    End Try
   End Function
+
+  ''' <summary>The messages of the credit check's entity, passed on as this entity's own.</summary>
+  Public Overridable Sub GestisciEventiEntityDcst(ByVal sender As Object, ByRef e As NTSEventArgs)
+    ThrowRemoteEvent(e)
+  End Sub
 
   Public Overridable Function CheckScaricoLavorazione(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
     Return Nothing
@@ -206,16 +359,26 @@ Partial Public Class CLEMGDOCU
     Return Nothing
   End Function
 
-  Public Overridable Function GetNoteCfNuovoDocumento(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The notes of a new document: the notes that new documents of its type take (strTestoNote, 267 GetNoteCF) added after those already typed (strNoteCf), on a new line; either alone when the other is empty.</summary>
+  Public Overridable Function GetNoteCfNuovoDocumento(ByVal strTestoNote As String, ByVal strNoteCf As String) As String
+    If strTestoNote.Trim = "" Then Return strNoteCf
+    If strNoteCf.Trim = "" Then Return strTestoNote
+    If strNoteCf.Contains(strTestoNote) Then Return strNoteCf
+    Return strNoteCf.TrimEnd & vbCrLf & strTestoNote
   End Function
 
-  Public Overridable Function GetTabcoveRow(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The row of counter-account nCodcove in the cached table (dsTabcove, CaricaTabelleCache), Nothing when unknown.</summary>
+  Public Overridable Function GetTabcoveRow(ByVal nCodcove As Integer) As DataRow
+    If dsTabcove Is Nothing OrElse Not dsTabcove.Tables.Contains("TABCOVE") Then Return Nothing
+    Dim dtr() As DataRow = dsTabcove.Tables("TABCOVE").Select("tb_codcove = " & nCodcove.ToString)
+    Return If(dtr.Length > 0, dtr(0), Nothing)
   End Function
 
-  Public Overridable Function GetTabmagaRow(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The row of warehouse nCodmaga in the cached table (dsTabmaga, CaricaTabelleCache), Nothing when unknown.</summary>
+  Public Overridable Function GetTabmagaRow(ByVal nCodmaga As Integer) As DataRow
+    If dsTabmaga Is Nothing OrElse Not dsTabmaga.Tables.Contains("TABMAGA") Then Return Nothing
+    Dim dtr() As DataRow = dsTabmaga.Tables("TABMAGA").Select("tb_codmaga = " & nCodmaga.ToString)
+    Return If(dtr.Length > 0, dtr(0), Nothing)
   End Function
 
   Public Overridable Function ImpostaFormatQtaEsistCorpo(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
@@ -312,8 +475,70 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function TestPreSalvaSTD(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The licence's expiry check of a save (as 132 and 181 make it): a new document dated after
+  ''' the expiry of the activation key (ActKey.DataScad) is refused, and a demonstration key
+  ''' refuses it beyond 500 rows of documents (GetNrecTot of the data class: movmag, or movord for
+  ''' orders). True when the save must be blocked (a message says why); existing documents pass.
+  ''' </summary>
+  Public Overridable Function CheckExpireDate(ByVal strDatdoc As String) As Boolean
+    Dim lNumRec As Integer = 0
+    Try
+      If Not bNew Then Return False
+      If NTSCDate(strDatdoc) > NTSCDate(oApp.ActKey.DataScad) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128526534944286000, "La data del documento, che si cerca di salvare, (|" & NTSCDate(strDatdoc).ToShortDateString &
+                                                                              "|) è succesiva alla data di scadenza della chiave di attivazione del programma (|" &
+                                                                              NTSCDate(oApp.ActKey.DataScad).ToShortDateString & "|)." & vbCrLf & vbCrLf & "Impossibile proseguire.")))
+        Return True
+      End If
+      If oApp.ActKey.Demo = "S" Then
+        lNumRec = oCldDocu.GetNrecTot(strDittaCorrente)
+        If lNumRec > 500 Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129709347416594556, "Questa è una versione dimostrativa del prodotto pertanto non consente di inserire oltre le 500 righe di documento: attualmente sono presenti |" &
+                                                                                lNumRec & "| righe." & vbCrLf & vbCrLf & "Impossibile proseguire.")))
+          Return True
+        End If
+      End If
+      Return False
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return True
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' The standard checks of a save (TestPreSalvaTestmag calls them after its own, as 132's
+  ''' TestPreSalvaSTD): a head to save, no VAT-inclusive new document under an exemption, an
+  ''' exchange rate for a foreign currency, no row without article, the operator's locks (Accconf_CheckSalvaCancella), then the licence's expiry
+  ''' (CheckExpireDate). False with a message at the first that fails.
+  ''' </summary>
+  Public Overridable Function TestPreSalvaSTD() As Boolean
+    Try
+      If bInUnload Then Return False
+      If dttET.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127791222099843750, "Impossibile salvare: non è presente nessun documento da trattare")))
+        Return False
+      End If
+      Dim dtrT As DataRow = dttET.Rows(0)
+      If bNew AndAlso NTSCInt(dtrT!et_codese) <> 0 AndAlso NTSCStr(dtrT!et_scorpo) = "S" Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523713058482000, "Un documento in esenzione non può essere di tipo IVA inclusa (scorporo)")))
+        Return False
+      End If
+      If NTSCInt(dtrT!et_valuta) <> 0 AndAlso NTSCDec(dtrT!et_cambio) = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523168912287500, "Il cambio deve essere diverso da 0 quando è indicata la valuta")))
+        Return False
+      End If
+      If dttEC.Select("ec_codart = ' ' OR ec_codart = ''").Length > 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128547908506380000, "Impossibile salvare: nel corpo del documento sono presenti righe senza codice articolo")))
+        Return False
+      End If
+      If Not Accconf_CheckSalvaCancella(If(bNew, "INS", "MOD"), "") Then Return False
+      'Testiamo la data di scadenza chiave
+      If CheckExpireDate(NTSCDate(dtrT!et_datdoc).ToShortDateString) Then Return False
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function TestPreSalvaSTD_CheckEsistFinale(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Object
@@ -324,8 +549,34 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function TestPreSalvaTestmag_CheckFido(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The credit check of a save (CheckFidoInsol) of an issued document with an account, when the
+  ''' document type asks for it (option Contr_fido_insol_doc not "N"; quotations skipped with
+  ''' bNoCheckFidoSuPrev). Before the save a limit
+  ''' exceeded that the options block refuses it with a message; strDopoSalva "DopoSalva" (after
+  ''' the save) only reports.
+  ''' </summary>
+  Public Overridable Function TestPreSalvaTestmag_CheckFido(ByVal strDopoSalva As String) As Boolean
+    Dim bDopo As Boolean = (strDopoSalva = "DopoSalva")
+    Dim bBloccaCli As Boolean = False
+    Dim objParamFido As New DTOMGDOCU_ParamFido
+    Try
+      Dim dtrT As DataRow = dttET.Rows(0)
+      If strContrFidoInsolinInsDoc = "N" OrElse strContrFidoInsolinInsDoc = "" Then Return True
+      If Not bDocEmesso OrElse NTSCInt(dtrT!et_conto) = 0 Then Return True
+      If NTSCStr(dtrT!et_tipork) = "Q" AndAlso bNoCheckFidoSuPrev Then Return True
+      If Not CheckFidoInsol(bDopo, NTSCInt(dtrT!et_conto), dttET, bBloccaCli, objParamFido) Then Return bDopo
+      If bDopo OrElse Not objParamFido.bBloccaSalvataggio Then Return True
+      Dim strMsg As String = oApp.Tr(Me, 132654579616118119, "Attenzione! A causa dello sforamento ")
+      If objParamFido.bSforamentoFido Then strMsg &= "FIDO/"
+      If objParamFido.bSforamentoInsoluti Then strMsg &= "Insoluti/"
+      If objParamFido.bSforamentoRD Then strMsg &= "RD/"
+      strMsg = strMsg.Substring(0, strMsg.Length - 1) & oApp.Tr(Me, 132654698566040880, " non è possibile salvare il documento.")
+      ThrowRemoteEvent(New NTSEventArgs("", strMsg))
+      Return False
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function TestPreSalvaTestmag_CheckRigheTipoSpesaTS(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
@@ -336,8 +587,9 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function TipoNumaDaTipoRk(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The numerator of document type strTipork (TipoNuma).</summary>
+  Public Overridable Function TipoNumaDaTipoRk(ByVal strTipork As String) As String
+    Return TipoNuma(strTipork)
   End Function
 
   Public Overridable Function TrascodificaUbicazione(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing) As Boolean
@@ -364,8 +616,16 @@ Partial Public Class CLEMGDOCU
     Return Nothing
   End Function
 
-  Public Overridable Function VerificaCodicePagamentoContanti(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>Whether payment code nCodpaga is paid in cash: its instalment kind (tabpaga tb_tippaga) is cash (4, "rimessa diretta contanti", as the data class's PagamentoInContanti reads it). False for no code or an unknown one.</summary>
+  Public Overridable Function VerificaCodicePagamentoContanti(ByVal nCodpaga As Integer) As Boolean
+    Dim dtt As New DataTable
+    Try
+      If nCodpaga = 0 Then Return False
+      If Not oCldDocu.ValCodiceDb(nCodpaga.ToString, strDittaCorrente, "TABPAGA", "N", "", dtt, "", "", "") OrElse dtt.Rows.Count = 0 Then Return False
+      Return NTSCInt(dtt.Rows(0)!tb_tippaga) = 4
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function VerificaUsoSettaCondCommerciali(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean

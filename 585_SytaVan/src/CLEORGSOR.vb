@@ -134,8 +134,10 @@ Public Class CLEORGSOR
 
   ''' <summary>
   ''' Saves the open order: strState "N" a new one (its head checked, the numerator moved up to its
-  ''' number), "U" a changed one, "D" deletes it. The totals are computed first. False with a
-  ''' message when the data class can't write it.
+  ''' number), "U" a changed one, "D" deletes it. The totals are computed first; the operator's
+  ''' locks and the licence's expiry (CheckExpireDate: a new order dated after the key's expiry)
+  ''' are checked as a document's save checks them. False with a message when refused or when the
+  ''' data class can't write it.
   ''' </summary>
   Public Overridable Function SalvaOrdine(ByVal strState As String) As Boolean
     Dim strErr As String = ""
@@ -148,6 +150,11 @@ Public Class CLEORGSOR
       If strState <> "D" Then
         If strState = "N" AndAlso Not OkTestata() Then Return False
         CalcolaTotali()
+        If Not Accconf_CheckSalvaCancella(If(bNew, "INS", "MOD"), "") Then Return False
+        'Testiamo la data di scadenza chiave
+        If CheckExpireDate(NTSCDate(dtrT!et_datdoc).ToShortDateString) Then Return False
+      ElseIf Not Accconf_CheckSalvaCancella("CANC", "") Then
+        Return False
       End If
       If Not oCldGsor.SalvaOrdine(dsShared, strState, strErr) Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 585000000000000006, "Errore nel salvataggio dell'ordine:" & vbCrLf & "|" & strErr & "|")))

@@ -10,6 +10,11 @@ Imports System.Data.Common
 Public Class CLDORGSOR
   Inherits CLDMGDOCU
 
+  ''' <summary>The rows of orders of the company (movord; the demo version allows 500).</summary>
+  Public Overrides Function GetNrecTot(ByVal strDitta As String) As Integer
+    Return NTSCInt(OpenRecordsetPar("SELECT COUNT(*) AS quanti FROM movord WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)!quanti)
+  End Function
+
   ''' <summary>The document names of the order's key columns (td_numord, td_datord, mo_numord).</summary>
   Private Shared ReadOnly dicAliasTesta As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"et_numord", "et_numdoc"}, {"et_datord", "et_datdoc"}}
   Private Shared ReadOnly dicAliasCorpo As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"ec_numord", "ec_numdoc"}}
