@@ -125,9 +125,15 @@ Public Class CrgnicTest
       dtrT!et_datdoc = New Date(Anno, 4, 2)
       Assert.False(oGsor.OkTestata())
       Assert.Contains(lstMsg, Function(m) m.Contains("Indicare il codice del cliente/fornitore"))
-      ' With the account it is saved; a second new order on the same number is refused.
+      ' With the account it passes the head's checks; the entity's save of a new order stands
+      ' behind the licence's expiry check (no key: refused), so its data class writes it. A second
+      ' new order on the same number is refused.
       dtrT!et_conto = Conto
-      Assert.True(oGsor.SalvaOrdine("N"), String.Join(" | ", lstMsg))
+      Assert.True(oGsor.OkTestata(), String.Join(" | ", lstMsg))
+      Assert.False(oGsor.SalvaOrdine("N"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+      Dim strErr As String = ""
+      Assert.True(oGsor.oCldGsor.SalvaOrdine(oGsor.dsShared, "N", strErr), strErr)
       Assert.True(oGsor.ApriOrdine(Ditta, True, "R", Anno, Serie, 7, ds))
       Assert.Equal(1, oGsor.dttET.Rows.Count)
       Assert.Equal(Conto, NTSCInt(oGsor.dttET.Rows(0)!et_conto))

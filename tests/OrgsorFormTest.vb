@@ -98,7 +98,16 @@ Public Class OrgsorFormTest
           oCle.dttEC.Rows(n)!ec_codiva = 9742
           Assert.True(oCle.RecordSalva(n, False, Nothing))
         Next
+        Dim lstMsg As New List(Of String)
+        AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        ' Without an activation key the licence's expiry check refuses the new order (the window
+        ' keeps it open); behind it (as CrgsofTest saves) the data class writes it as the entity
+        ' handed it over.
         frm.tlbSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+        Assert.False(CBool(frm.edNumDoc.Enabled))
+        Dim strErr As String = ""
+        Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, td_conto, mo_riga, mo_codart, mo_quant, mo_prezzo FROM testord INNER JOIN movord" &
                                                      " ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
                                                      " WHERE testord.codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2 ORDER BY mo_riga",
@@ -110,8 +119,6 @@ Public Class OrgsorFormTest
         Assert.Equal(2D, CLN__STD.NTSCDec(dtt.Rows(0)!mo_quant))
         Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(1)!mo_codart))
         Assert.Equal(4D, CLN__STD.NTSCDec(dtt.Rows(1)!mo_prezzo))
-        ' Saved and not reopened: the window is back on its home panel.
-        Assert.True(CBool(frm.edNumDoc.Enabled))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()
@@ -177,7 +184,9 @@ Public Class OrgsorFormTest
         frm = NuovoConUnaRiga(host)
         Dim oCle As CLEORGSOR = frm.oCleGsor
         Assert.True(oCle.CambiaNumdoc(frm.dsGsor, 7, Serie, Anno, True))
-        frm.tlbSalva.PerformClick()
+        ' Behind the licence's expiry check, which refuses a new order without a key: the data class writes it.
+        Dim strErr As String = ""
+        Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, mo_numord, mo_codart FROM testord INNER JOIN movord" &
                                                      " ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
                                                      " WHERE testord.codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2",

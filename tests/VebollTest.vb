@@ -179,6 +179,77 @@ Public Class VebollTest
     End Try
   End Sub
 
+  ''' <summary>
+  ''' A value typed in the head's extension (TESTAC) stays as the column hooks of the first commit take
+  ''' it: a known loyalty card (tm_codtes, its description beside it); an unknown card is refused and
+  ''' the column keeps its card.
+  ''' </summary>
+  <Fact>
+  Public Sub TestataEstesaTessera()
+    Prepara()
+    Sql("INSERT INTO refites (codditt, ret_codtes, ret_destes) VALUES ('DEMO', 9501, 'Tessera documenti')")
+    Try
+      Nuovo()
+      Dim dtrC As DataRow = oCle.dttETC.Rows(0)
+      dtrC!tm_codtes = 9501
+      Assert.Equal(9501, CLN__STD.NTSCInt(dtrC!tm_codtes))
+      If dtrC.Table.Columns.Contains("xx_codtes") Then Assert.Equal("Tessera documenti", CLN__STD.NTSCStr(dtrC!xx_codtes))
+      lstMsg.Clear()
+      dtrC!tm_codtes = 9599
+      Assert.Contains(lstMsg, Function(m) m.Contains("Codice tessera 9599 inesistente"))
+      Assert.Equal(9501, CLN__STD.NTSCInt(dtrC!tm_codtes))
+    Finally
+      Sql("DELETE FROM refites WHERE codditt = 'DEMO' AND ret_codtes = 9501")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A DDT over the customer's credit limit (an_fido): saved behind the licence's expiry check, opened
+  ''' again and saved by the entity with the document type's credit check on (Contr_fido_insol_doc "S",
+  ''' Bl_cliente_sup_fido set), the save is refused with the code's message and the document stays
+  ''' as it was.
+  ''' </summary>
+  <Fact>
+  Public Sub SalvaOltreFidoRifiutato()
+    Prepara()
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9501, 'Magazzino documenti')")
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9501, 'Pagamento documenti')")
+    Sql("UPDATE anagra SET an_fido = 10 WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Try
+      Dim lNum As Integer = Nuovo()
+      oCle.dttET.Rows(0)!et_magaz = 9501
+      oCle.dttET.Rows(0)!et_causale = 9501
+      oCle.dttET.Rows(0)!et_tipobf = 9501
+      oCle.dttET.Rows(0)!et_codpaga = 9501
+      Riga("VEB500A", 2, 10.5D)
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+      ' An opened document is no longer new (the screen says so to its entity, FRMVEBOLL.45).
+      oCle.bNew = False
+      oCle.strContrFidoInsolinInsDoc = "S"
+      oCle.strBloccaSforamFido = "F"
+      oCle.dttEC.Rows(0)!ec_quant = 3
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("superiore al fido"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("A causa dello sforamento FIDO non è possibile salvare il documento."))
+      Assert.Equal(2D, CLN__STD.NTSCDec(Leggi("SELECT mm_quant FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'").Rows(0)!mm_quant))
+    Finally
+      Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9501")
+      Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")
+      Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
+      Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9501")
+      Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
+      Pulisci()
+    End Try
+  End Sub
+
   ''' <summary>A row without article is not saved: the entity says so and the totals stay.</summary>
   <Fact>
   Public Sub RigaSenzaArticolo()

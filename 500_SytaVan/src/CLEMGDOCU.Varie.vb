@@ -311,8 +311,17 @@ Partial Public Class CLEMGDOCU
     Return Nothing
   End Function
 
-  Public Overridable Function CreaArticoliSuCodarfo(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>Whether some pair of dtCodArfo (ec_codart, ec_codarfo: the rows' articles and the account's own codes for them) is not yet among the codes of account lConto (codarfo): the save then asks to create them (InserisciCodArfo).</summary>
+  Public Overridable Function CreaArticoliSuCodarfo(ByVal lConto As Integer, ByVal dtCodArfo As DataTable) As Boolean
+    Try
+      For Each dtr As DataRow In dtCodArfo.Rows
+        If NTSCStr(dtr!ec_codarfo).Trim = "" OrElse NTSCStr(dtr!ec_codart).Trim = "" Then Continue For
+        If oCldDocu.GetArticoloDaCodarfo(strDittaCorrente, lConto, NTSCStr(dtr!ec_codarfo)) = "" Then Return True
+      Next
+      Return False
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function DescrBlocco(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
@@ -467,8 +476,28 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function TestPreCancellaTestmag(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The checks of a delete: not while the screen unloads, the operator's locks on deleting
+  ''' (Accconf_CheckSalvaCancella "CANC"), then those of the document program when it has them
+  ''' (the sales documents: TestPreCancellaTestmag_CheckCa2 for the second analytical accounting,
+  ''' _GPV for the point of sale's documents, _ACCONTI for advance invoices). False at the first
+  ''' that fails.
+  ''' </summary>
+  Public Overridable Function TestPreCancellaTestmag() As Boolean
+    Dim oMe As Object = Me
+    Try
+      If bInUnload Then Return False
+      If Not Accconf_CheckSalvaCancella("CANC", "") Then Return False
+      If Me.GetType.GetMethod("TestPreCancellaTestmag_CheckCa2") IsNot Nothing Then
+        Dim bBloccoxCg As Boolean = False
+        If Not CBool(oMe.TestPreCancellaTestmag_CheckCa2(False, False, bBloccoxCg)) Then Return False
+      End If
+      If Me.GetType.GetMethod("TestPreCancellaTestmag_GPV") IsNot Nothing AndAlso Not CBool(oMe.TestPreCancellaTestmag_GPV()) Then Return False
+      If Me.GetType.GetMethod("TestPreCancellaTestmag_ACCONTI") IsNot Nothing AndAlso Not CBool(oMe.TestPreCancellaTestmag_ACCONTI()) Then Return False
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function TestPreSalva_CheckContropCADCImpCollegati(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
@@ -596,8 +625,30 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function ValidaContratto(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The loyalty card lCodtes typed in column strCampo of the document's extension row dtrRow
+  ''' (TESTAC tm_codtes .. tm_codtes6): a known card (refites) gives its description to
+  ''' strCampoDescr and is the value to keep; an unknown one is refused with a message and the
+  ''' column keeps its value; 0 clears the description.
+  ''' </summary>
+  Public Overridable Function ValidaContratto(ByVal dtrRow As DataRow, ByVal lCodtes As Integer, ByVal strCampo As String, ByVal strCampoDescr As String) As Integer
+    Try
+      Dim bDescr As Boolean = dtrRow.Table.Columns.Contains(strCampoDescr)
+      If lCodtes = 0 Then
+        If bDescr Then dtrRow(strCampoDescr) = ""
+        Return 0
+      End If
+      Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT ret_destes FROM refites WHERE codditt = @p0 AND ret_codtes = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, lCodtes)
+      If dtt.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000102, "Codice tessera |" & lCodtes.ToString & "| inesistente.")))
+        Return NTSCInt(dtrRow(strCampo))
+      End If
+      If bDescr Then dtrRow(strCampoDescr) = NTSCStr(dtt.Rows(0)!ret_destes)
+      Return lCodtes
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return NTSCInt(dtrRow(strCampo))
+    End Try
   End Function
 
   Public Overridable Function ValorizzaProduzione(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object

@@ -121,8 +121,22 @@ Partial Public Class CLDVEBOLL
   Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
     Return False
   End Function
-  ''' <summary>Records the supplier code of an article (kept by the article programs: nothing here).</summary>
-  Public Overridable Function InserisciCodArfo(ByVal ParamArray args() As Object) As Boolean
+  ''' <summary>
+  ''' Records strCodarfo as account lConto's own code of article strCodart (codarfo). Without
+  ''' bMultiforn an account keeps one code per article: when it has another, nothing is written and
+  ''' nRet is 0; otherwise nRet is 1 (also when the code is already there).
+  ''' </summary>
+  Public Overridable Function InserisciCodArfo(ByVal strDitta As String, ByVal lConto As Integer, ByVal strCodart As String, ByVal strCodarfo As String,
+                                               ByVal bMultiforn As Boolean, ByRef nRet As Integer) As Boolean
+    nRet = 1
+    If OpenRecordsetPar("SELECT caf_codart FROM codarfo WHERE codditt = @p0 AND caf_conto = @p1 AND caf_codarfo = @p2", CLE__APP.DBTIPO.DBAZI,
+                        strDitta, lConto, strCodarfo).Rows.Count > 0 Then Return True
+    If Not bMultiforn AndAlso OpenRecordsetPar("SELECT caf_codarfo FROM codarfo WHERE codditt = @p0 AND caf_conto = @p1 AND caf_codart = @p2", CLE__APP.DBTIPO.DBAZI,
+                                               strDitta, lConto, strCodart).Rows.Count > 0 Then
+      nRet = 0
+      Return True
+    End If
+    ExecutePar("INSERT INTO codarfo (codditt, caf_conto, caf_codart, caf_codarfo) VALUES (@p0, @p1, @p2, @p3)", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, strCodart, strCodarfo)
     Return True
   End Function
   ''' <summary>The ICY link to an external database (not connected here).</summary>
