@@ -162,6 +162,8 @@ Public Class VebollFormTest
         ' (as CrgsofTest saves) the data class writes it as the screen's entity handed it over.
         Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
         Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
+        ' The window back on its home panel, as after its own save (the document no longer new).
+        frm.SetStato(0, False)
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))

@@ -477,7 +477,7 @@ Partial Public Class CLEMGDOCU
   End Function
 
   ''' <summary>
-  ''' The checks of a delete: not while the screen unloads, the operator's locks on deleting
+  ''' The checks of a delete: the operator's locks on deleting
   ''' (Accconf_CheckSalvaCancella "CANC"), then those of the document program when it has them
   ''' (the sales documents: TestPreCancellaTestmag_CheckCa2 for the second analytical accounting,
   ''' _GPV for the point of sale's documents, _ACCONTI for advance invoices). False at the first
@@ -486,7 +486,6 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function TestPreCancellaTestmag() As Boolean
     Dim oMe As Object = Me
     Try
-      If bInUnload Then Return False
       If Not Accconf_CheckSalvaCancella("CANC", "") Then Return False
       If Me.GetType.GetMethod("TestPreCancellaTestmag_CheckCa2") IsNot Nothing Then
         Dim bBloccoxCg As Boolean = False
