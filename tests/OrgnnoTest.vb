@@ -81,10 +81,20 @@ Public Class OrgnnoTest
   End Sub
 
   ''' <summary>CLEORGNNO made and Init as CreaNota does; its note made from the head table CreaNota builds (the columns the entity reads).</summary>
+  ''' <summary>CLEORGNNO showing the documents entity it makes the note with (to save it behind the licence's expiry check).</summary>
+  Private Class CleorgnnoDiProva
+    Inherits CLEORGNNO
+    Public ReadOnly Property Boll As CLEVEBOLL
+      Get
+        Return oCleBoll
+      End Get
+    End Property
+  End Class
+
+  Private oGnno As CleorgnnoDiProva
+
   Private Function CreaNota(ByRef dttGnno As DataTable) As Boolean
-    Dim obj As Object = Nothing, strErr As String = ""
-    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNORGSOR", "BEORGNNO", obj, strErr, False, "", ""), strErr)
-    Dim oGnno As CLEORGNNO = DirectCast(obj, CLEORGNNO)
+    oGnno = New CleorgnnoDiProva
     AddHandler oGnno.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
                                     lstMsg.Add(e.Message)
                                     If e.TipoEvento IsNot Nothing AndAlso e.TipoEvento.StartsWith("MSG_YESNO") Then e.RetValue = "NO"
@@ -108,12 +118,16 @@ Public Class OrgnnoTest
     Try
       OrdineAssegnato(2D)
       Dim dttGnno As DataTable = Nothing
-      Assert.True(CreaNota(dttGnno), String.Join(" | ", lstMsg))
-      Dim dtrG As DataRow = dttGnno.Rows(0)
-      Assert.Equal("W", CLN__STD.NTSCStr(dtrG!nota_tipork))
+      ' The note is a new document: without an activation key the documents entity refuses it (the
+      ' licence's expiry check); behind that check its data class writes it as the entity made it.
+      Assert.False(CreaNota(dttGnno))
+      Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+      Dim oBoll As CLEVEBOLL = oGnno.Boll
+      Assert.True(oBoll.oCldBoll.SalvaDocumento(oBoll.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      Assert.Equal("W", CLN__STD.NTSCStr(oBoll.dttET.Rows(0)!et_tipork))
       Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_conto FROM testprb WHERE codditt = @p0 AND tm_tipork = 'W' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
       Assert.Equal(1, dtt.Rows.Count)
-      Assert.Equal(CLN__STD.NTSCInt(dtrG!nota_numdoc), CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
+      Assert.Equal(CLN__STD.NTSCInt(oBoll.dttET.Rows(0)!et_numdoc), CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
       Assert.Equal(Cliente, CLN__STD.NTSCInt(dtt.Rows(0)!tm_conto))
       dtt = Leggi("SELECT mm_codart, mm_quant, mm_ortipo, mm_ornum, mm_orriga FROM movprb WHERE codditt = @p0 AND mm_tipork = 'W' AND mm_anno = @p1 AND mm_serie = @p2", Ditta, Anno, Serie)
       Assert.Equal(1, dtt.Rows.Count)

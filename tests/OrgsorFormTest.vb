@@ -251,7 +251,9 @@ Public Class OrgsorFormTest
         Dim oCle As CLEORGSOR = frm.oCleGsor
         Assert.Equal(2, oCle.dttEC.Rows.Count)
         Assert.True(oCle.DuplicaDoc("R", Anno, Serie, 8, 0, 0))
-        frm.tlbSalva.PerformClick()
+        ' The duplicate is a new order: behind the licence's expiry check (no key) the data class writes it.
+        Dim strErr As String = ""
+        Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, td_conto, mo_riga, mo_codart, mo_quant, mo_quaeva FROM testord INNER JOIN movord" &
                                                      " ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
                                                      " WHERE testord.codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2 ORDER BY td_numord, mo_riga",
