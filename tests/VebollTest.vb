@@ -47,13 +47,20 @@ Public Class VebollTest
   End Sub
 
   Private Sub Prepara()
+    oCle = Entita()
+    Pulisci()
+    Anagrafiche()
+  End Sub
+
+  ''' <summary>The documents entity as the program makes it: Init with the common entity, InitExt.</summary>
+  Private Function Entita() As CLEVEBOLL
     Dim oApp As CLE__APP = NuovaApp()
     Dim oComm As New CLELBMENU
     Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
     Dim oEnt As Object = Nothing
     Dim strErr As String = ""
     Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
-    oCle = DirectCast(oEnt, CLEVEBOLL)
+    Dim oCle As CLEVEBOLL = DirectCast(oEnt, CLEVEBOLL)
     AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
                                    lstMsg.Add(e.TipoEvento & ":" & e.Message)
                                    If e.TipoEvento.StartsWith("MSG_YESNO") Then e.RetValue = "NO"
@@ -61,7 +68,10 @@ Public Class VebollTest
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
-    Pulisci()
+    Return oCle
+  End Function
+
+  Private Sub Anagrafiche()
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente documenti')")
@@ -246,6 +256,42 @@ Public Class VebollTest
       Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
       Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9501")
       Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A DDT open in one screen (the company's check of documents in use, ControllaConcorrenzaOggetti 1):
+  ''' opened in a second one it says who holds it and can't be saved there; once the first gives
+  ''' it back (DocumentLockRemove) no lock stays in doclock.
+  ''' </summary>
+  <Fact>
+  Public Sub DocumentoApertoDaAltri_NonSalvabile()
+    Prepara()
+    Dim oPrimo As CLEVEBOLL = oCle
+    Try
+      Dim lNum As Integer = Nuovo()
+      Riga("VEB500A", 1, 5D)
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      oPrimo.nControllaConcorrenzaOggetti = 1
+      Dim ds As New DataSet
+      Assert.True(oPrimo.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.Equal(1, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_anno = " & Anno & " AND dl_serie = '" & Serie & "' AND dl_numdoc = " & lNum).Rows.Count)
+      ' The same document opened by a second screen.
+      Dim oSecondo As CLEVEBOLL = Entita()
+      oSecondo.nControllaConcorrenzaOggetti = 1
+      lstMsg.Clear()
+      Dim ds2 As New DataSet
+      Assert.True(oSecondo.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds2), String.Join(" | ", lstMsg))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Il documento è già aperto dall'operatore") AndAlso m.Contains("Non sarà possibile salvare il documento in apertura"))
+      oSecondo.bNew = False
+      lstMsg.Clear()
+      Assert.False(oSecondo.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("un altro operatore lo aveva già"))
+      Assert.True(oPrimo.DocumentLockRemove())
+      Assert.Equal(0, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_numdoc = " & lNum & " AND dl_serie = '" & Serie & "'").Rows.Count)
+    Finally
+      Sql("DELETE FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_serie = '" & Serie & "'")
       Pulisci()
     End Try
   End Sub

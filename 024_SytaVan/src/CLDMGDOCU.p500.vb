@@ -4,6 +4,35 @@ Option Explicit On
 ''' <summary>What 500 CLEMGDOCU and 141 CLEVEBOLL read of the article codes through the document data class.</summary>
 Partial Public Class CLDMGDOCU
 
+  ''' <summary>Takes lock dtDataLock of the current operator on a document (doclock).</summary>
+  Public Overridable Function DocumentLockAdd(ByVal strDitta As String, ByVal dtDataLock As Date, ByVal strTipork As String, ByVal nAnno As Integer,
+                                              ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lVers As Integer) As Boolean
+    ExecutePar("INSERT INTO doclock (codditt, dl_datalock, dl_opnome, dl_tipork, dl_anno, dl_serie, dl_numdoc, dl_vers) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
+               CLE__APP.DBTIPO.DBAZI, strDitta, dtDataLock, oApp.User.Nome, strTipork, nAnno, strSerie, lNumdoc, lVers)
+    Return True
+  End Function
+
+  ''' <summary>Gives back lock dtDataLock of the current operator.</summary>
+  Public Overridable Function DocumentLockRemove(ByVal strDitta As String, ByVal dtDataLock As Date) As Boolean
+    ExecutePar("DELETE FROM doclock WHERE codditt = @p0 AND dl_datalock = @p1 AND dl_opnome = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, dtDataLock, oApp.User.Nome)
+    Return True
+  End Function
+
+  ''' <summary>The locks on a document other than lstMine of the current operator: strMsgOut names the first (operator and since when), "" when none.</summary>
+  Public Overridable Function DocumentLockCheck(ByVal strDitta As String, ByVal lstMine As List(Of Date), ByVal strTipork As String, ByVal nAnno As Integer,
+                                                ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lVers As Integer, ByRef strMsgOut As String) As Boolean
+    strMsgOut = ""
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT dl_opnome, dl_datalock FROM doclock WHERE codditt = @p0 AND dl_tipork = @p1 AND dl_anno = @p2 AND dl_serie = @p3" &
+                                            " AND dl_numdoc = @p4 AND dl_vers = @p5 ORDER BY dl_datalock", CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc, lVers)
+    For Each dtr As DataRow In dtt.Rows
+      Dim dtLock As Date = NTSCDate(dtr!dl_datalock)
+      If NTSCStr(dtr!dl_opnome) = oApp.User.Nome AndAlso lstMine.Exists(Function(d) Math.Abs((d - dtLock).TotalMilliseconds) < 1) Then Continue For
+      strMsgOut = oApp.Tr(Me, 500000000000000103, "Il documento è già aperto dall'operatore '|" & NTSCStr(dtr!dl_opnome) & "|' dal |" & dtLock.ToString & "|.")
+      Exit For
+    Next
+    Return True
+  End Function
+
   ''' <summary>The rows of documents of the company (movmag; the demo version allows 500).</summary>
   Public Overridable Function GetNrecTot(ByVal strDitta As String) As Integer
     Return NTSCInt(OpenRecordsetPar("SELECT COUNT(*) AS quanti FROM movmag WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)!quanti)

@@ -336,16 +336,64 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function DocumentLockAdd(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>The document locks this entity holds (doclock, by their moment): the one of the open document is dtControllaConcorrenzaOggettiDataLock.</summary>
+  Public lstDocumentLock As New List(Of Date)
+  Public dtControllaConcorrenzaOggettiDataLock As Date = Date.MinValue
+
+  ''' <summary>
+  ''' With the company's option ControllaConcorrenzaOggetti (1 or -1) the operator takes a lock
+  ''' (doclock) on document strTipork/nAnno/strSerie/lNumdoc (lVers 0): the one open on the screen
+  ''' (bDocumentoAperto) or another one the document takes rows from (orders, notes). The locks go
+  ''' with DocumentLockRemove; DocumentLockCheck shows those of the others.
+  ''' </summary>
+  Public Overridable Function DocumentLockAdd(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer,
+                                              ByVal lVers As Integer, ByVal bDocumentoAperto As Boolean) As Boolean
+    Try
+      If Not (nControllaConcorrenzaOggetti = 1 OrElse nControllaConcorrenzaOggetti = -1) Then Return True
+      ' A new document (no number yet) has nothing to lock.
+      If lNumdoc = 0 Then Return True
+      ' Each lock has its own moment (the key of doclock with the operator).
+      Dim dtLock As Date = Date.Now
+      If lstDocumentLock.Count > 0 AndAlso dtLock <= lstDocumentLock(lstDocumentLock.Count - 1) Then dtLock = lstDocumentLock(lstDocumentLock.Count - 1).AddMilliseconds(10)
+      If Not oCldDocu.DocumentLockAdd(strDittaCorrente, dtLock, strTipork, nAnno, strSerie, lNumdoc, lVers) Then Return False
+      lstDocumentLock.Add(dtLock)
+      If bDocumentoAperto Then dtControllaConcorrenzaOggettiDataLock = dtLock
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
-  Public Overridable Function DocumentLockCheck(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' Whether other operators (or other screens) hold document strTipork/nAnno/strSerie/lNumdoc:
+  ''' strMsgOut names the first such lock, "" when there is none (this entity's own locks don't
+  ''' count). bDocumentLockNoSave is cleared first; the callers set it by the option.
+  ''' </summary>
+  Public Overridable Function DocumentLockCheck(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer,
+                                                ByVal lVers As Integer, ByRef strMsgOut As String) As Boolean
+    Try
+      strMsgOut = ""
+      bDocumentLockNoSave = False
+      If Not (nControllaConcorrenzaOggetti = 1 OrElse nControllaConcorrenzaOggetti = -1) Then Return True
+      Return oCldDocu.DocumentLockCheck(strDittaCorrente, lstDocumentLock, strTipork, nAnno, strSerie, lNumdoc, lVers, strMsgOut)
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
-  Public Overridable Function DocumentLockRemove(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>Gives back the document locks this entity holds (DocumentLockAdd).</summary>
+  Public Overridable Function DocumentLockRemove() As Boolean
+    Try
+      If Not (nControllaConcorrenzaOggetti = 1 OrElse nControllaConcorrenzaOggetti = -1) Then Return True
+      For Each dtLock As Date In lstDocumentLock
+        If Not oCldDocu.DocumentLockRemove(strDittaCorrente, dtLock) Then Return False
+      Next
+      lstDocumentLock.Clear()
+      dtControllaConcorrenzaOggettiDataLock = Date.MinValue
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function FileApriCaricaPM(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
@@ -400,6 +448,8 @@ Partial Public Class CLEMGDOCU
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabanaz", dsAnaz)
     dttAnaz = dsAnaz.Tables("TABANAZ")
     CaricaTabelleCache()
+    ' The company's check of documents open by several operators (document locks, doclock).
+    nControllaConcorrenzaOggetti = NTSCInt(oCldDocu.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "ControllaConcorrenzaOggetti", "0", " ", "0"))
     ' The sales and purchase settings a new document starts from (the document screen reads them no other way).
     Return LeggePevePeac()
   End Function
