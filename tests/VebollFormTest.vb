@@ -172,6 +172,12 @@ Public Class VebollFormTest
         Assert.Equal(9572, CLN__STD.NTSCInt(oCle.dttEC.Rows(1)!ec_codiva))
         frm.tlbSalva.PerformClick()
         Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
+        ' Without an activation key the licence's expiry check refuses the new document; behind it
+        ' (as CrgsofTest saves) the data class writes it as the screen's entity handed it over.
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
+        Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
+        ' The window back on its home panel, as after its own save (the document no longer new).
+        frm.SetStato(0, False)
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc, tm_datdoc, tm_datsca_1, tm_impsca_1 FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(40.26D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))

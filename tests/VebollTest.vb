@@ -49,13 +49,20 @@ Public Class VebollTest
   End Sub
 
   Private Sub Prepara()
+    oCle = Entita()
+    Pulisci()
+    Anagrafiche()
+  End Sub
+
+  ''' <summary>The documents entity as the program makes it: Init with the common entity, InitExt.</summary>
+  Private Function Entita() As CLEVEBOLL
     Dim oApp As CLE__APP = NuovaApp()
     Dim oComm As New CLELBMENU
     Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
     Dim oEnt As Object = Nothing
     Dim strErr As String = ""
     Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
-    oCle = DirectCast(oEnt, CLEVEBOLL)
+    Dim oCle As CLEVEBOLL = DirectCast(oEnt, CLEVEBOLL)
     AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
                                    lstMsg.Add(e.TipoEvento & ":" & e.Message)
                                    If e.TipoEvento.StartsWith("MSG_YESNO") Then e.RetValue = "NO"
@@ -63,7 +70,10 @@ Public Class VebollTest
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
-    Pulisci()
+    Return oCle
+  End Function
+
+  Private Sub Anagrafiche()
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
     ' A customer with payment terms 9501, price list 1 and a head discount; two articles with their VAT and sales counter-account,
@@ -138,8 +148,16 @@ Public Class VebollTest
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
       Assert.Equal(25.62D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
       Riga("VEB500B", 3)
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
       Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
+      ' Without an activation key the entity's save of a new document is refused by the licence's
+      ' expiry check (TestPreSalvaSTD, CheckExpireDate); nothing is written.
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("N"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
+      ' Behind that check (as CrgsofTest saves): the data class writes the document as the entity
+      ' handed it over after its checks; opened again, it is saved and deleted by the entity.
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
       Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc, tm_datsca_1, tm_impsca_1, tm_datsca_2, tm_impsca_2, tm_tippaga_2 FROM testmag" & strChiave)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(lNum, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
@@ -175,6 +193,136 @@ Public Class VebollTest
       Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")
       Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
       Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9501")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' An operator lock (accconf, with the company's locks on): the operator may not insert documents
+  ''' of a document type (B/F); the save says so before anything is written.
+  ''' </summary>
+  <Fact>
+  Public Sub SalvaRifiutatoDalBloccoOperatore()
+    Prepara()
+    Sql("INSERT INTO accconf (codditt, ac_opnome, ac_tipo, ac_riga, ac_operaz, ac_serie, ac_tipobf, ac_codmaga, ac_caumag, ac_caucon) VALUES ('DEMO', '" & oCle.oApp.User.Nome & "', 'B', 9501, 'INS', ' ', 9501, 0, 0, 0)")
+    Try
+      oCle.oApp.oGvar.bGestAccconf = True
+      Nuovo()
+      oCle.dttET.Rows(0)!et_tipobf = 9501
+      Riga("VEB500A", 1)
+      lstMsg.Clear()
+      Assert.False(oCle.TestPreSalvaSTD())
+      Assert.Contains(lstMsg, Function(m) m.Contains("Utente non abilitato ad inserire documenti con tipo B/F '9501'"))
+    Finally
+      oCle.oApp.oGvar.bGestAccconf = False
+      Sql("DELETE FROM accconf WHERE codditt = 'DEMO' AND ac_riga = 9501")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A value typed in the head's extension (TESTAC) stays as the column hooks of the first commit take
+  ''' it: a known loyalty card (tm_codtes, its description beside it); an unknown card is refused and
+  ''' the column keeps its card.
+  ''' </summary>
+  <Fact>
+  Public Sub TestataEstesaTessera()
+    Prepara()
+    Sql("INSERT INTO refites (codditt, ret_codtes, ret_destes) VALUES ('DEMO', 9501, 'Tessera documenti')")
+    Try
+      Nuovo()
+      Dim dtrC As DataRow = oCle.dttETC.Rows(0)
+      dtrC!tm_codtes = 9501
+      Assert.Equal(9501, CLN__STD.NTSCInt(dtrC!tm_codtes))
+      If dtrC.Table.Columns.Contains("xx_codtes") Then Assert.Equal("Tessera documenti", CLN__STD.NTSCStr(dtrC!xx_codtes))
+      lstMsg.Clear()
+      dtrC!tm_codtes = 9599
+      Assert.Contains(lstMsg, Function(m) m.Contains("Codice tessera 9599 inesistente"))
+      Assert.Equal(9501, CLN__STD.NTSCInt(dtrC!tm_codtes))
+    Finally
+      Sql("DELETE FROM refites WHERE codditt = 'DEMO' AND ret_codtes = 9501")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A DDT over the customer's credit limit (an_fido): saved behind the licence's expiry check, opened
+  ''' again and saved by the entity with the document type's credit check on (Contr_fido_insol_doc "S",
+  ''' Bl_cliente_sup_fido set), the save is refused with the code's message and the document stays
+  ''' as it was.
+  ''' </summary>
+  <Fact>
+  Public Sub SalvaOltreFidoRifiutato()
+    Prepara()
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9501, 'Magazzino documenti')")
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9501, 'Pagamento documenti')")
+    Sql("UPDATE anagra SET an_fido = 10 WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Try
+      Dim lNum As Integer = Nuovo()
+      oCle.dttET.Rows(0)!et_magaz = 9501
+      oCle.dttET.Rows(0)!et_causale = 9501
+      oCle.dttET.Rows(0)!et_tipobf = 9501
+      oCle.dttET.Rows(0)!et_codpaga = 9501
+      Riga("VEB500A", 2)
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+      ' An opened document is no longer new (the screen says so to its entity, FRMVEBOLL.45).
+      oCle.bNew = False
+      oCle.strContrFidoInsolinInsDoc = "S"
+      oCle.strBloccaSforamFido = "F"
+      oCle.dttEC.Rows(0)!ec_quant = 3
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("superiore al fido"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("A causa dello sforamento FIDO non è possibile salvare il documento."))
+      Assert.Equal(2D, CLN__STD.NTSCDec(Leggi("SELECT mm_quant FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'").Rows(0)!mm_quant))
+    Finally
+      Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9501")
+      Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")
+      Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
+      Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9501")
+      Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A DDT open in one screen (the company's check of documents in use, ControllaConcorrenzaOggetti 1):
+  ''' opened in a second one it says who holds it and can't be saved there; once the first gives
+  ''' it back (DocumentLockRemove) no lock stays in doclock.
+  ''' </summary>
+  <Fact>
+  Public Sub DocumentoApertoDaAltri_NonSalvabile()
+    Prepara()
+    Dim oPrimo As CLEVEBOLL = oCle
+    Try
+      Dim lNum As Integer = Nuovo()
+      Riga("VEB500A", 1)
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      oPrimo.nControllaConcorrenzaOggetti = 1
+      Dim ds As New DataSet
+      Assert.True(oPrimo.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.Equal(1, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_anno = " & Anno & " AND dl_serie = '" & Serie & "' AND dl_numdoc = " & lNum).Rows.Count)
+      ' The same document opened by a second screen.
+      Dim oSecondo As CLEVEBOLL = Entita()
+      oSecondo.nControllaConcorrenzaOggetti = 1
+      lstMsg.Clear()
+      Dim ds2 As New DataSet
+      Assert.True(oSecondo.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds2), String.Join(" | ", lstMsg))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Il documento è già aperto dall'operatore") AndAlso m.Contains("Non sarà possibile salvare il documento in apertura"))
+      oSecondo.bNew = False
+      lstMsg.Clear()
+      Assert.False(oSecondo.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("un altro operatore lo aveva già"))
+      Assert.True(oPrimo.DocumentLockRemove())
+      Assert.Equal(0, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_numdoc = " & lNum & " AND dl_serie = '" & Serie & "'").Rows.Count)
+    Finally
+      Sql("DELETE FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_serie = '" & Serie & "'")
       Pulisci()
     End Try
   End Sub
