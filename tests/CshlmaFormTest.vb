@@ -96,6 +96,66 @@ Public Class CshlmaFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' F5 on the parent article, a field set up with its table number (1, the articles): the
+  ''' articles zoom opens (code and descriptions) and the code picked comes into the field.
+  ''' </summary>
+  <Fact>
+  Public Sub Zoom_PadreConNumeroTabella_ScegliLArticolo()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'PAD071'")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis) VALUES ('DEMO', 'PAD071', 'Padre di prova', 'PZ')")
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde, z As New SceltaDaZoom("ar_codart", "PAD071")
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        frm.ckPadre.Checked = True
+        frm.edPadre.Focus()
+        Application.DoEvents()
+        frm.FRMCSHLMA_KeyDown(frm, New KeyEventArgs(Keys.F5))
+        Assert.Equal("PAD071", NTSCStr(frm.edPadre.Text))
+        Assert.Equal("ar_codart", z.lstColonne(0))
+        Assert.Contains("ar_descr", z.lstColonne)
+        Assert.DoesNotContain("ar_unmis", z.lstColonne)
+      Finally
+        frm.ckPadre.Checked = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'PAD071'")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' F5 on the destination (the customer's filter on): the destinations zoom lists only the
+  ''' destinations of the customer the caller gives (lContoCF) and the one picked gives its code
+  ''' (dd_coddest), not the customer's.
+  ''' </summary>
+  <Fact>
+  Public Sub Zoom_Destinazione_SoloDelClienteEDaIlSuoCodice()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto IN (" & Conto & ", " & Conto + 1 & ")")
+    oCld.Execute("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES ('DEMO', " & Conto & ", 1, 'Sede'), ('DEMO', " & Conto & ", 2, 'Magazzino'), ('DEMO', " & Conto + 1 & ", 3, 'Altro cliente')")
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde, z As New SceltaDaZoom("dd_coddest", "2")
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        frm.ckCoddest.Checked = True
+        frm.edCoddest.Focus()
+        Application.DoEvents()
+        frm.FRMCSHLMA_KeyDown(frm, New KeyEventArgs(Keys.F5))
+        Assert.Equal("2", NTSCStr(frm.edCoddest.Text))
+        Assert.Equal({"1", "2"}, z.lstCodici.ToArray)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto IN (" & Conto & ", " & Conto + 1 & ")")
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub Ricerca_NessunTipoMatricola_NonCerca()
     Dim oCld As CLD__BASE = Dati()

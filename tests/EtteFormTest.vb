@@ -43,11 +43,22 @@ Public Class EtteFormTest
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
   End Sub
 
-  ''' <summary>Three labels on one track of article strArt (its filter as the article zoom gives it back), printed from the toolbar.</summary>
-  Private Sub StampaEtichette(ByVal frm As Object, ByVal strArt As String)
+  ''' <summary>
+  ''' Three labels on one track of article strArt, picked in the article zoom (cmdArtico; a code the
+  ''' zoom can't list is set as the filter the zoom would give back), printed from the toolbar.
+  ''' </summary>
+  Private Sub StampaEtichette(ByVal frm As Object, ByVal strArt As String, Optional ByVal bDalloZoom As Boolean = True)
     frm.cbOrigine.SelectedValue = "A"
     frm.cbTipostp.SelectedValue = "0"
-    frm.strWhereArtico = "artico.ar_codart = '" & strArt & "'"
+    If bDalloZoom Then
+      Using z As New SceltaDaZoom("ar_codart", strArt)
+        frm.cmdArtico.PerformClick()
+        Assert.Contains(strArt, z.lstCodici)
+      End Using
+      Assert.Equal("artico.ar_codart IN ('" & strArt & "')", frm.strWhereArtico)
+    Else
+      frm.strWhereArtico = "artico.ar_codart = '" & strArt & "'"
+    End If
     frm.edEtiche.Text = "3"
     frm.tlbStampa.PerformClick()
     Application.DoEvents()
@@ -133,7 +144,7 @@ Public Class EtteFormTest
       Try
         Dim lstMsg As New List(Of String)
         AddHandler DirectCast(frm.oCleEtte, CLEMGETTE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
-        StampaEtichette(frm, Art & "X")
+        StampaEtichette(frm, Art & "X", False)
         Assert.Contains(lstMsg, Function(s) s.Contains("Nessun articolo selezionato"))
         Assert.Equal(0, oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats)).Rows.Count)
       Finally

@@ -81,9 +81,11 @@ Public Class RcsmFormTest
     frm.ckTrend.Checked = False
     frm.ckEscludifestivi.Checked = False
     frm.ckElaborazioneManuale.Checked = bManuale
-    ' What the article selection (cmdSeleziona's conditional zoom) gives back.
-    frm.oCleRcsm.strWhereFiar = "ar_codart LIKE 'ZZRCSM%'"
-    frm.oCleRcsm.bSeleziona = True
+    ' The two articles picked in the article selection (cmdSeleziona's conditional zoom).
+    Using z As New SceltaDaZoom("ar_codart", "ZZRCSM1", "ZZRCSM2")
+      frm.cmdSeleziona.PerformClick()
+    End Using
+    Assert.True(frm.oCleRcsm.bSeleziona)
   End Sub
 
   ''' <summary>

@@ -43,10 +43,12 @@ Public Class VqtaFormTest
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
   End Sub
 
-  ''' <summary>The test article as the article zoom gives it back (cmdSeleziona), then Elabora from the toolbar.</summary>
+  ''' <summary>The test article picked in the article zoom (cmdSeleziona), then Elabora from the toolbar.</summary>
   Private Sub Elabora(ByVal frm As Object)
-    frm.oCleVqta.strWhereFiar = "ar_codart = '" & Art & "'"
-    frm.oCleVqta.bSeleziona = True
+    Using z As New SceltaDaZoom("ar_codart", Art)
+      frm.cmdSeleziona.PerformClick()
+    End Using
+    Assert.True(frm.oCleVqta.bSeleziona)
     frm.tlbElabora.PerformClick()
     Application.DoEvents()
   End Sub

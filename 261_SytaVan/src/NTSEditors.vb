@@ -133,15 +133,16 @@ Public Class NTSTextBox
   End Sub
 
   ''' <summary>
-  ''' Runs the box's zoom (as F5 does): the text goes to NTSZOOM.strIn and the code picked comes back.
-  ''' False when the box has no zoom.
+  ''' Runs the box's zoom (as F5 does; the zoom set, else the one of its table number): the text goes
+  ''' to NTSZOOM.strIn and the code picked comes back. False when the box has no zoom.
   ''' </summary>
   Public Overridable Function NTSCallZoom() As Boolean
-    If strZoom = "" OrElse Properties.ReadOnly OrElse Not Enabled Then Return False
+    Dim strNomeZoom As String = If(strZoom <> "", strZoom, NTSZOOM.ZoomDiTabe(NTSTabe))
+    If strNomeZoom = "" OrElse Properties.ReadOnly OrElse Not Enabled Then Return False
     NTSZOOM.strIn = NTSTextDB
     Dim strPrima As String = NTSZOOM.strIn
     Dim strDitta As String = If(oMenu IsNot Nothing, oMenu.App.Ditta, "")
-    NTSZOOM.ZoomStrIn(strZoom, strDitta, Nothing)
+    NTSZOOM.ZoomStrIn(strNomeZoom, strDitta, Nothing)
     If NTSZOOM.strIn <> strPrima Then
       NTSTextDB = NTSZOOM.strIn
       IsModified = True

@@ -705,18 +705,19 @@ Partial Public Class NTSGridView
   End Sub
 
   ''' <summary>
-  ''' Runs the zoom of the focused column (as F5 does): the cell's value goes to NTSZOOM.strIn, and
+  ''' Runs the zoom of the focused column (as F5 does; the zoom set, else the one of its table number): the cell's value goes to NTSZOOM.strIn, and
   ''' the code picked in the zoom comes back into the cell. False when the column has no zoom.
   ''' </summary>
   Public Overridable Function NTSCallZoom() As Boolean
     Dim nc As NTSGridColumn = TryCast(FocusedColumn, NTSGridColumn)
-    If nc Is Nothing OrElse nc.strZoom = "" OrElse nc.ReadOnly Then Return False
+    Dim strNomeZoom As String = If(nc Is Nothing, "", If(nc.strZoom <> "", nc.strZoom, NTSZOOM.ZoomDiTabe(nc.NTSTabe)))
+    If strNomeZoom = "" OrElse nc.ReadOnly Then Return False
     If Not PostEditor() Then Return False
     Dim v As Object = GetFocusedRowCellValue(nc)
     NTSZOOM.strIn = If(v Is Nothing OrElse TypeOf v Is DBNull, "", v.ToString)
     Dim strPrima As String = NTSZOOM.strIn
     Dim strDitta As String = If(oMenu IsNot Nothing, oMenu.App.Ditta, "")
-    NTSZOOM.ZoomStrIn(nc.strZoom, strDitta, Nothing)
+    NTSZOOM.ZoomStrIn(strNomeZoom, strDitta, Nothing)
     If NTSZOOM.strIn <> strPrima Then SetFocusedRowCellValue(nc, NTSZOOM.strIn)
     Return True
   End Function

@@ -29,41 +29,212 @@ Public Module NTSZOOM
   End Function
 
   ''' <summary>
-  ''' Opens the zoom strZoom on company strDitta: its rows are listed, the one whose code is strIn comes
-  ''' first focused; the code of the row picked (Enter, double click or OK) goes into strIn. True when
-  ''' a row was picked; with Cancel strIn stays as it was.
+  ''' The zoom of table number nTabe (NTSSetParamNUMTabe / NTSSetParamSTRTabe / NTSSetParamTabe): the
+  ''' table the same fields are checked against (their ValCodiceDb calls, the zooms and joins beside
+  ''' them). "" for a number no file ties to a table.
+  ''' </summary>
+  Public Function ZoomDiTabe(ByVal nTabe As Integer) As String
+    Select Case nTabe
+      Case 1, 355 : Return "ZOOMARTICO"
+      Case 2 : Return "ZOOMARTFASI"
+      Case 3, 4, 5, 6, 7, 356 : Return "ZOOMANAGRA"
+      Case 8 : Return "ZOOMDESTDIV"
+      Case 10 : Return "ZOOMCOMMESS"
+      Case 11 : Return "ZOOMSUBCOMM"
+      Case 12, 327 : Return "ZOOMANAGCA"
+      Case 14 : Return "ZOOMLEADS"
+      Case 48 : Return "ZOOMABI"
+      Case 49 : Return "ZOOMCAB"
+      Case 57 : Return "ZOOMTABAPPR"
+      Case 59 : Return "ZOOMTABASPE"
+      Case 62 : Return "ZOOMTABBANC"
+      Case 69 : Return "ZOOMTABCAGE"
+      Case 72 : Return "ZOOMTABCAMC"
+      Case 74 : Return "ZOOMTABCAMP"
+      Case 75 : Return "ZOOMTABCANA"
+      Case 81 : Return "ZOOMTABCATE"
+      Case 86 : Return "ZOOMTABCAUC"
+      Case 87 : Return "ZOOMTABCAUM"
+      Case 97 : Return "ZOOMTABCENA"
+      Case 98 : Return "ZOOMTABCENT"
+      Case 99 : Return "ZOOMTABCFAM"
+      Case 110 : Return "ZOOMTABCIVA"
+      Case 125 : Return "ZOOMTABCOPE"
+      Case 127 : Return "ZOOMTABCOVE"
+      Case 138 : Return "ZOOMTABCSCL"
+      Case 170 : Return "ZOOMTABESCO"
+      Case 173 : Return "ZOOMTABGMER"
+      Case 175 : Return "ZOOMTABGRUA"
+      Case 190 : Return "ZOOMTABLAVO"
+      Case 191 : Return "ZOOMTABLING"
+      Case 193 : Return "ZOOMTABLIST"
+      Case 200 : Return "ZOOMTABMAGA"
+      Case 202 : Return "ZOOMTABMACA"
+      Case 205 : Return "ZOOMTABMPOR"
+      Case 206 : Return "ZOOMTABMSOS"
+      Case 208 : Return "ZOOMTABNNTC"
+      Case 211 : Return "ZOOMTABNTRA"
+      Case 39, 215 : Return "ZOOMTABPAGA"
+      Case 223 : Return "ZOOMTABPERV"
+      Case 225 : Return "ZOOMTABPORT"
+      Case 226 : Return "ZOOMTABPQUA"
+      Case 247 : Return "ZOOMTABRSTA"
+      Case 256 : Return "ZOOMTABSMEL"
+      Case 263 : Return "ZOOMTABSTAG"
+      Case 268 : Return "ZOOMTABTACO"
+      Case 269 : Return "ZOOMTABTACQ"
+      Case 283 : Return "ZOOMTABTPBF"
+      Case 288 : Return "ZOOMTABTPRO"
+      Case 301 : Return "ZOOMTABVALU"
+      Case 304 : Return "ZOOMTABVETT"
+      Case 306 : Return "ZOOMTABZONE"
+      Case 309 : Return "ZOOMANACESP"
+      Case 312 : Return "ZOOMOPPORTUN"
+      Case 315 : Return "ZOOMTABSTAB"
+      Case 317 : Return "ZOOMCRACT"
+      Case 318 : Return "ZOOMNNCHIAM"
+      Case 328 : Return "ZOOMTABDICA"
+      Case 329 : Return "ZOOMTABTCDC"
+      Case 334 : Return "ZOOMTABESCG"
+      Case 335 : Return "ZOOMTABDIVI"
+      Case 340 : Return "ZOOMTABRERE"
+      Case 341 : Return "ZOOMTABREEC"
+      Case 342 : Return "ZOOMTABREPR"
+      Case 344 : Return "ZOOMTABRETT"
+      Case 345 : Return "ZOOMTABTSLA"
+      Case 346 : Return "ZOOMTABTCHI"
+      Case 347 : Return "ZOOMTABSTPG"
+      Case 348 : Return "ZOOMTABNAUT"
+      Case 351 : Return "ZOOMTABMODI"
+      Case 364 : Return "ZOOMTABCPOS"
+      Case 422 : Return "ZOOMTABMACC"
+      Case 432 : Return "ZOOMTABUTCN"
+    End Select
+    Return ""
+  End Function
+
+  ''' <summary>The filters a caller puts in oParam (CLE__PATB, CLE__CLDP): its member and the column (by its ending) it narrows.</summary>
+  Private ReadOnly FiltriParam As String(,) = {{"lContoCF", "_conto"}, {"nMagaz", "_magaz"}, {"strCodart", "_codart"}, {"lCommessa", "_commeca"},
+                                               {"nFase", "_fase"}, {"strCodPdc", "_codpcon"}, {"nMastro", "_codmast"}}
+
+  ''' <summary>The value of member strNome of oParam (Nothing when it has none).</summary>
+  Private Function ValoreParam(ByVal oParam As Object, ByVal strNome As String) As Object
+    If oParam Is Nothing Then Return Nothing
+    Dim fi As Reflection.FieldInfo = oParam.GetType.GetField(strNome)
+    Return If(fi Is Nothing, Nothing, fi.GetValue(oParam))
+  End Function
+
+  Private Sub ImpostaParam(ByVal oParam As Object, ByVal strNome As String, ByVal oVal As Object)
+    If oParam Is Nothing Then Return
+    Dim fi As Reflection.FieldInfo = oParam.GetType.GetField(strNome)
+    If fi IsNot Nothing Then fi.SetValue(oParam, Convert.ChangeType(oVal, fi.FieldType))
+  End Sub
+
+  ''' <summary>
+  ''' The key of table strTab without the company: its primary key's columns, the code last (destdiv:
+  ''' dd_conto, dd_coddest); without one, the named key ValCodiceDb takes (tb_codxxxx), else the
+  ''' table's first column.
+  ''' </summary>
+  Private Function ChiaveTabella(ByVal oCld As CLD__BASE, ByVal strTab As String, ByVal dttStru As DataTable) As List(Of String)
+    Dim lst As New List(Of String)
+    Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT k.column_name FROM information_schema.table_constraints c INNER JOIN information_schema.key_column_usage k" &
+                                                 " ON k.constraint_name = c.constraint_name AND k.table_name = c.table_name" &
+                                                 " WHERE c.constraint_type = 'PRIMARY KEY' AND c.table_name = @p0 ORDER BY k.ordinal_position", CLE__APP.DBTIPO.DBAZI, strTab)
+    For Each r As DataRow In dtt.Rows
+      If NTSCStr(r(0)).ToLower <> "codditt" Then lst.Add(NTSCStr(r(0)).ToLower)
+    Next
+    If lst.Count = 0 AndAlso strTab.StartsWith("tab") AndAlso dttStru.Columns.Contains("tb_cod" & strTab.Substring(3)) Then lst.Add("tb_cod" & strTab.Substring(3))
+    If lst.Count = 0 Then
+      For Each c As DataColumn In dttStru.Columns
+        If c.ColumnName.ToLower <> "codditt" Then
+          lst.Add(c.ColumnName.ToLower)
+          Exit For
+        End If
+      Next
+    End If
+    Return lst
+  End Function
+
+  ''' <summary>The first column of dttStru whose name ends with strFine, "" when none.</summary>
+  Private Function ColonnaFine(ByVal dttStru As DataTable, ByVal strFine As String) As String
+    For Each c As DataColumn In dttStru.Columns
+      If c.ColumnName.ToLower.EndsWith(strFine) Then Return c.ColumnName.ToLower
+    Next
+    Return ""
+  End Function
+
+  ''' <summary>
+  ''' Opens the zoom strZoom on company strDitta: the rows of its table narrowed by the filters the
+  ''' caller put in oParam (account, warehouse, article ...: FiltriParam) are listed with their key
+  ''' and descriptions, the one whose code is strIn comes first focused; the key of the row picked
+  ''' (Enter, double click or OK) goes into strIn. oParam gets back CANCELZOOM, strOut (the code;
+  ''' with no grid asked for, bVisGriglia False on a CLE__PATB, the condition on the table that
+  ''' selects the rows picked), nAnnpar and dCambio (the row's year and its exchange rate or, for
+  ''' a declaration of intent, its amount). True when a row was picked; with Annulla strIn stays.
   ''' </summary>
   Public Function ZoomStrIn(ByVal strZoom As String, ByVal strDitta As String, ByRef oParam As Object) As Boolean
     If oMenu Is Nothing Then Return False
     Dim oApp As CLE__APP = oMenu.App
     Dim strTab As String = TabellaZoom(strZoom)
     Dim dtt As DataTable = Nothing
+    Dim strCodCol As String = ""
+    Dim strAnno As String = ""
+    Dim strCambio As String = ""
     Try
       Dim oCld As New CLD__BASE
       oCld.Init(oApp)
-      dtt = oCld.OpenRecordset("SELECT * FROM " & strTab & " WHERE 1 = 0")
-      Dim strSQL As String = "SELECT * FROM " & strTab
-      If dtt.Columns.Contains("codditt") Then strSQL &= " WHERE codditt = " & CStrSQL(If(strDitta = "", oApp.Ditta, strDitta))
-      dtt = oCld.OpenRecordset(strSQL)
+      Dim dttStru As DataTable = oCld.OpenRecordset("SELECT * FROM " & strTab & " WHERE 1 = 0")
+      Dim lstCol As List(Of String) = ChiaveTabella(oCld, strTab, dttStru)
+      strCodCol = lstCol(lstCol.Count - 1)
+      strAnno = ColonnaFine(dttStru, "_anno")
+      strCambio = ColonnaFine(dttStru, "_cambio")
+      If strCambio = "" Then strCambio = ColonnaFine(dttStru, "_impmaxplaf")
+      Dim nChiave As Integer = lstCol.Count
+      For Each c As DataColumn In dttStru.Columns
+        Dim n As String = c.ColumnName.ToLower
+        If Not lstCol.Contains(n) AndAlso (n.Contains("des") OrElse n.Contains("nom") OrElse n = strAnno OrElse n = strCambio) Then lstCol.Add(n)
+      Next
+      Dim lstWhere As New List(Of String)
+      Dim lstPar As New List(Of Object)
+      If dttStru.Columns.Contains("codditt") Then
+        lstWhere.Add("codditt = @p0")
+        lstPar.Add(If(strDitta = "", oApp.Ditta, strDitta))
+      End If
+      For i As Integer = 0 To FiltriParam.GetUpperBound(0)
+        Dim v As Object = ValoreParam(oParam, FiltriParam(i, 0))
+        Dim strCol As String = ColonnaFine(dttStru, FiltriParam(i, 1))
+        If v Is Nothing OrElse NTSCStr(v).Trim = "" OrElse NTSCStr(v) = "0" OrElse strCol = "" OrElse strCol = strCodCol Then Continue For
+        lstWhere.Add(strCol & " = @p" & lstPar.Count)
+        lstPar.Add(v)
+      Next
+      Dim strSQL As String = "SELECT " & String.Join(", ", lstCol) & " FROM " & strTab
+      If lstWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", lstWhere)
+      dtt = oCld.OpenRecordsetPar(strSQL & " ORDER BY " & String.Join(", ", lstCol.GetRange(0, nChiave)), CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
     Catch ex As Exception
       oApp.MsgBoxErr("Zoom " & strZoom & " non disponibile: " & ex.Message)
       Return False
     End Try
 
-    Dim strCodCol As String = ""
-    For Each c As DataColumn In dtt.Columns
-      If c.ColumnName.ToLower <> "codditt" Then
-        strCodCol = c.ColumnName
-        Exit For
-      End If
-    Next
-    If strCodCol = "" Then Return False
-
+    Dim bFiltro As Boolean = oParam IsNot Nothing AndAlso oParam.GetType.Name = "CLE__PATB" AndAlso Not CBool(ValoreParam(oParam, "bVisGriglia"))
     Dim strFiltro As String = strFastZoom
     strFastZoom = ""
-    Using frm As New FrmZoom(strZoom, dtt, strCodCol, strIn, strFiltro)
-      If frm.ShowDialog() = DialogResult.OK AndAlso frm.oCodice IsNot Nothing Then
-        strIn = NTSCStr(frm.oCodice)
+    ImpostaParam(oParam, "CANCELZOOM", True)
+    Using frm As New FrmZoom(strZoom, dtt, strCodCol, strIn, strFiltro, bFiltro)
+      If frm.ShowDialog() = DialogResult.OK AndAlso frm.lstScelti.Count > 0 Then
+        Dim r As DataRow = frm.lstScelti(0)
+        strIn = NTSCStr(r(strCodCol))
+        ImpostaParam(oParam, "CANCELZOOM", False)
+        If bFiltro Then
+          Dim lstCod As New List(Of String)
+          For Each rs As DataRow In frm.lstScelti
+            lstCod.Add(If(TypeOf rs(strCodCol) Is String, CStrSQL(NTSCStr(rs(strCodCol))), Convert.ToString(rs(strCodCol), Globalization.CultureInfo.InvariantCulture)))
+          Next
+          ImpostaParam(oParam, "strOut", strTab & "." & strCodCol & " IN (" & String.Join(", ", lstCod) & ")")
+        Else
+          ImpostaParam(oParam, "strOut", strIn)
+        End If
+        If strAnno <> "" Then ImpostaParam(oParam, "nAnnpar", NTSCInt(r(strAnno)))
+        If strCambio <> "" Then ImpostaParam(oParam, "dCambio", NTSCDec(r(strCambio)))
         Return True
       End If
     End Using
@@ -87,17 +258,23 @@ Public Module NTSZOOM
     Return oMenu.RunChild("BN__" & strSig, "FRM__" & strSig, "", strDitta, "", "BN__" & strSig, oParam, strParam, True)
   End Function
 
-  ''' <summary>The zoom window: a list of the table's rows with a search box.</summary>
-  Private Class FrmZoom
+  ''' <summary>
+  ''' The zoom window: a list of the table's rows with a search box, OK and Annulla. With bFiltro
+  ''' (the caller asks for a selection) several rows may be picked.
+  ''' </summary>
+  Public Class FrmZoom
     Inherits Form
 
-    Private ReadOnly grid As New DataGridView
-    Private ReadOnly edCerca As New TextBox
+    Public ReadOnly grid As New DataGridView
+    Public ReadOnly edCerca As New TextBox
+    Public ReadOnly cmdOk As New Button With {.Text = "OK", .Dock = DockStyle.Right}
+    Public ReadOnly cmdAnnulla As New Button With {.Text = "Annulla", .DialogResult = DialogResult.Cancel, .Dock = DockStyle.Right}
     Private ReadOnly dv As DataView
     Private ReadOnly strCodCol As String
-    Public oCodice As Object
+    ''' <summary>The rows picked (in the grid's order).</summary>
+    Public lstScelti As New List(Of DataRow)
 
-    Public Sub New(ByVal strZoom As String, ByVal dtt As DataTable, ByVal strCod As String, ByVal strIniziale As String, ByVal strFiltro As String)
+    Public Sub New(ByVal strZoom As String, ByVal dtt As DataTable, ByVal strCod As String, ByVal strIniziale As String, ByVal strFiltro As String, ByVal bFiltro As Boolean)
       strCodCol = strCod
       dv = dtt.DefaultView
       Text = "Zoom " & strZoom
@@ -110,18 +287,16 @@ Public Module NTSZOOM
       edCerca.Width = 260
       pnTop.Controls.Add(lb)
       pnTop.Controls.Add(edCerca)
-      Dim pnBot As New Panel With {.Dock = DockStyle.Bottom, .Height = 34}
-      Dim cmdOk As New Button With {.Text = "OK", .DialogResult = DialogResult.None, .Anchor = AnchorStyles.Right Or AnchorStyles.Top, .Location = New Point(470, 5)}
-      Dim cmdAnn As New Button With {.Text = "Annulla", .DialogResult = DialogResult.Cancel, .Anchor = AnchorStyles.Right Or AnchorStyles.Top, .Location = New Point(550, 5)}
+      Dim pnBot As New Panel With {.Dock = DockStyle.Bottom, .Height = 30, .Padding = New Padding(3)}
       pnBot.Controls.Add(cmdOk)
-      pnBot.Controls.Add(cmdAnn)
-      CancelButton = cmdAnn
+      pnBot.Controls.Add(cmdAnnulla)
+      CancelButton = cmdAnnulla
       grid.Dock = DockStyle.Fill
       grid.ReadOnly = True
       grid.AllowUserToAddRows = False
       grid.AllowUserToDeleteRows = False
       grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
-      grid.MultiSelect = False
+      grid.MultiSelect = bFiltro
       grid.RowHeadersVisible = False
       grid.DataSource = dv
       Controls.Add(grid)
@@ -180,7 +355,12 @@ Public Module NTSZOOM
 
     Private Sub Scegli()
       If grid.CurrentRow Is Nothing Then Return
-      oCodice = grid.CurrentRow.Cells(strCodCol).Value
+      lstScelti.Clear()
+      For Each gr As DataGridViewRow In grid.Rows
+        If gr.Selected OrElse gr Is grid.CurrentRow Then
+          If gr Is grid.CurrentRow Then lstScelti.Insert(0, CType(gr.DataBoundItem, DataRowView).Row) Else lstScelti.Add(CType(gr.DataBoundItem, DataRowView).Row)
+        End If
+      Next
       DialogResult = DialogResult.OK
       Close()
     End Sub
