@@ -105,4 +105,47 @@ Public Class PromFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The promotion's articles (Dettagli, FRMMGARPR): "Seleziona" opens the article zoom, the two
+  ''' articles picked in it (OK) are added to the promotion.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbDettagli_ArticoliSceltiNelloZoom_AggiuntiAllaPromozione()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZPROM2'")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', 'ZZPROM2', 'Balsamo 250 ml')")
+    oCld.Execute("INSERT INTO tabtpro (codditt, tb_codtpro, tb_destpro) VALUES ('DEMO', 9871, 'Con articoli')")
+    Dim host As Form = Nothing
+    Dim nRighe As Integer = -1
+    Using op As New OperatoreCheRisponde, z As New SceltaDaZoom("ar_codart", "ZZPROM1", "ZZPROM2"), tmr As New Timer
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               Dim fa As FRMMGARPR = TryCast(f, FRMMGARPR)
+                               If fa IsNot Nothing AndAlso fa.Visible Then
+                                 tmr.Stop()
+                                 fa.cmdSeleziona.PerformClick()
+                                 nRighe = fa.dsArpr.Tables("artprom").Rows.Count
+                                 fa.Close()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Interval = 100
+      tmr.Start()
+      Dim frm As FRMMGPROM = Apri(host)
+      Try
+        frm.dcProm.Position = frm.dcProm.Find("tb_codtpro", 9871D)
+        frm.tlbDettagli.PerformClick()
+        Assert.Equal(2, nRighe)
+        Assert.Equal(2, oCld.OpenRecordset("SELECT apr_codart FROM artprom WHERE codditt = 'DEMO' AND apr_codtpro = 9871 AND apr_codart IN ('ZZPROM1', 'ZZPROM2')").Rows.Count)
+      Finally
+        frm.Close()
+        host.Close()
+        host.Dispose()
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZPROM2'")
+      End Try
+    End Using
+  End Sub
 End Class

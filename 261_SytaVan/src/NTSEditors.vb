@@ -142,7 +142,10 @@ Public Class NTSTextBox
     NTSZOOM.strIn = NTSTextDB
     Dim strPrima As String = NTSZOOM.strIn
     Dim strDitta As String = If(oMenu IsNot Nothing, oMenu.App.Ditta, "")
-    NTSZOOM.ZoomStrIn(strNomeZoom, strDitta, Nothing)
+    Dim oFiltri As New NTSZOOM.FiltriZoom
+    If TypeOf CliePerDestdiv Is Control Then oFiltri.lContoCF = NTSCInt(CType(CliePerDestdiv, Control).Text)
+    If TypeOf ArtiPerFase Is Control Then oFiltri.strCodart = CType(ArtiPerFase, Control).Text
+    NTSZOOM.ZoomStrIn(strNomeZoom, strDitta, oFiltri)
     If NTSZOOM.strIn <> strPrima Then
       NTSTextDB = NTSZOOM.strIn
       IsModified = True

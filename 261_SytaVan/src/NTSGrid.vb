@@ -717,7 +717,10 @@ Partial Public Class NTSGridView
     NTSZOOM.strIn = If(v Is Nothing OrElse TypeOf v Is DBNull, "", v.ToString)
     Dim strPrima As String = NTSZOOM.strIn
     Dim strDitta As String = If(oMenu IsNot Nothing, oMenu.App.Ditta, "")
-    NTSZOOM.ZoomStrIn(strNomeZoom, strDitta, Nothing)
+    Dim oFiltri As New NTSZOOM.FiltriZoom
+    If TypeOf nc.CliePerDestdiv Is GridColumn Then oFiltri.lContoCF = NTSCInt(GetFocusedRowCellValue(CType(nc.CliePerDestdiv, GridColumn)))
+    If TypeOf nc.ArtiPerFase Is GridColumn Then oFiltri.strCodart = NTSCStr(GetFocusedRowCellValue(CType(nc.ArtiPerFase, GridColumn)))
+    NTSZOOM.ZoomStrIn(strNomeZoom, strDitta, oFiltri)
     If NTSZOOM.strIn <> strPrima Then SetFocusedRowCellValue(nc, NTSZOOM.strIn)
     Return True
   End Function

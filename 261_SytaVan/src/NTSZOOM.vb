@@ -113,6 +113,18 @@ Public Module NTSZOOM
     Return ""
   End Function
 
+  ''' <summary>
+  ''' The filters of a field's own zoom (NTSCallZoom): the customer whose destinations it lists
+  ''' (the field CliePerDestdiv names) and the article whose phases it lists (ArtiPerFase); the
+  ''' zoom's outputs come back in it as in the callers' CLE__PATB.
+  ''' </summary>
+  Public Class FiltriZoom
+    Public lContoCF As Integer = 0
+    Public strCodart As String = ""
+    Public CANCELZOOM As Boolean = False
+    Public strOut As String = ""
+  End Class
+
   ''' <summary>The filters a caller puts in oParam (CLE__PATB, CLE__CLDP): its member and the column (by its ending) it narrows.</summary>
   Private ReadOnly FiltriParam As String(,) = {{"lContoCF", "_conto"}, {"nMagaz", "_magaz"}, {"strCodart", "_codart"}, {"lCommessa", "_commeca"},
                                                {"nFase", "_fase"}, {"strCodPdc", "_codpcon"}, {"nMastro", "_codmast"}}
