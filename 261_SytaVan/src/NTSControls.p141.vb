@@ -42,8 +42,9 @@ Partial Public Class NTSTextBox
       Return NTSOldValue
     End Get
   End Property
-  ''' <summary>Proposes the codes used lately: opens the field's zoom (NTSCallZoom).</summary>
+  ''' <summary>Proposes the codes used lately, when the style option StyleAutocompleteRecent is on ("N" off, as FRMREGSRE sets it): opens the field's zoom (NTSCallZoom).</summary>
   Public Overridable Sub AvviaPropostaRecent()
+    If oMenu Is Nothing OrElse oMenu.App.StyleAutocompleteRecent = "N" Then Return
     NTSCallZoom()
   End Sub
 End Class
