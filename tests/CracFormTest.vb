@@ -83,4 +83,32 @@ Public Class CracFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' Operator codes are upper-cased by the entity ("zz096lc" becomes "ZZ096LC") and looked up in operat, which
+  ''' holds them as written: text compares without case, as on SQL Server, so the operator is found.
+  ''' </summary>
+  <Fact>
+  Public Sub GrigliaOperatori_CodiceInMinuscolo_Trovato()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO operat (opnome, opdescont, opdescont2) VALUES ('zz096lc', 'Operatore', 'in minuscolo')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCRCRAC = ApriDietroLicenza(New FRMCRCRAC, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler frm.oCleCrac.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+        frm.grvCractop.FocusedRowHandle = 0
+        frm.grvCractop.FocusedColumn = frm.cap_opcrmincpr
+        frm.grvCractop.SetFocusedRowCellValue(frm.cap_opcrmincpr, "zz096lc")
+        frm.grvCractop.UpdateCurrentRow()
+        Assert.DoesNotContain(lstMsg, Function(s) s.Contains("Codice operatore inesistente"))
+        Assert.Equal("ZZ096LC", NTSCStr(frm.dsCrac.Tables("CRACTOPP").Rows(0)!cap_opcrmincpr))
+      Finally
+        frm.dsCrac.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM operat WHERE opnome = 'zz096lc'")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -21,9 +21,9 @@ Public Class EccrdbFormTest
     frm.opAutenticazioneIDPassword.Checked = True
     frm.edLogin.Text = "sytavan"
     frm.edPassword.Text = "sytavan"
-    frm.edDatabase.Text = "sytavan"
+    frm.edDatabase.Text = Settings()("DB_NAME")
     ' The server's master database is, on the stand-in, this one (db/schema/565.sql shows its catalog as sysdatabases).
-    Environment.SetEnvironmentVariable("SQLSERVER_STANDIN_NPGSQL", "Database=sytavan")
+    Environment.SetEnvironmentVariable("SQLSERVER_STANDIN_NPGSQL", "Database=" & Settings()("DB_NAME"))
     Try
       frm.cmdConnetti.PerformClick()
     Finally
@@ -94,7 +94,7 @@ Public Class EccrdbFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
       Try
         frm.edServerIstanza.Text = ""
-        frm.edDatabase.Text = "sytavan"
+        frm.edDatabase.Text = Settings()("DB_NAME")
         frm.cmdConnetti.PerformClick()
         Assert.False(CBool(frm.bConnesso))
       Finally

@@ -108,3 +108,5 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tctaglia varchar(5);
 -- A destination's province and telephone are text (as in destgen / deststo and the transit database).
 ALTER TABLE destdiv ALTER COLUMN dd_prodest TYPE varchar(50) USING dd_prodest::varchar;
 ALTER TABLE destdiv ALTER COLUMN dd_telef TYPE varchar(50) USING dd_telef::varchar;
+-- Whether an operator is a CRM user: the import reads it of its default operator (UtentePredefinitoCrm, "Admin").
+ALTER TABLE operat ADD COLUMN IF NOT EXISTS opiscrmus varchar(1) NOT NULL DEFAULT 'N';

@@ -299,8 +299,41 @@ namespace SqlServerStandIn
             Selects(t);
             OrderBy(t);
             for (int i = 0; i < t.Count; i++)
-                if (t[i].Is("like")) t[i] = new Tok(Kind.Word, "ILIKE");                              // SQL Server's default collation ignores case
+            {
+                if (t[i].Is("like")) LikePattern(t, i);
+                else if (t[i].Kind == Kind.Str && t[i].Text == "''" && (Comparison(PrevTok(t, i)) || Comparison(NextTok(t, i))))
+                    t[i] = new Tok(Kind.Str, "''::text");                                              // a date = '' is 1900-01-01 (setup.sql)
+            }
             return prefix + Emit(t);
+        }
+
+        static bool Comparison(Tok k) => k.Kind == Kind.Op && (k.Text == "=" || k.Text == "<>" || k.Text == "!=" || k.Text == "<" || k.Text == ">" || k.Text == "<=" || k.Text == ">=");
+
+        /// <summary>
+        /// LIKE -> ILIKE (SQL Server's default collation ignores case), its pattern's first term with the collation "C":
+        /// text columns compare without case through a collation on which PostgreSQL refuses pattern matching.
+        /// </summary>
+        static void LikePattern(List<Tok> t, int like)
+        {
+            t[like] = new Tok(Kind.Word, "ILIKE");
+            int p = Next(t, like);
+            if (p < 0) return;
+            int end = p;
+            if (t[p].Op("(")) end = Close(t, p);
+            else if (t[p].Is("case"))                                                                  // LIKE CASE .. END
+            {
+                for (int depth = 0; end < t.Count; end++)
+                    if (t[end].Is("case")) depth++;
+                    else if (t[end].Is("end") && --depth == 0) break;
+                if (end >= t.Count) return;
+            }
+            else if (t[p].Ident)
+            {
+                while (NextTok(t, end).Op(".") && Next(t, Next(t, end)) > 0 && t[Next(t, Next(t, end))].Ident) end = Next(t, Next(t, end));
+                if (NextTok(t, end).Op("(")) end = Close(t, Next(t, end));
+            }
+            else if (!(t[p].Kind == Kind.Str || t[p].Kind == Kind.Var || t[p].Kind == Kind.Num)) return;
+            t.Insert(end + 1, new Tok(Kind.Word, " COLLATE \"C\""));
         }
 
         static readonly HashSet<string> StatementWords = Set(

@@ -21,6 +21,21 @@ CREATE OR REPLACE FUNCTION mssql_intbooleq(integer, boolean) RETURNS boolean
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT ($1 <> 0) = $2 $$;
 CREATE OR REPLACE FUNCTION mssql_intboolne(integer, boolean) RETURNS boolean
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT ($1 <> 0) <> $2 $$;
+-- A date compared with '' (the translator types that literal as text): SQL Server reads '' as 1900-01-01.
+CREATE OR REPLACE FUNCTION mssql_totimestamp(text) RETURNS timestamp
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN trim($1) = '' THEN timestamp '1900-01-01' ELSE $1::timestamp END $$;
+CREATE OR REPLACE FUNCTION mssql_tseq(timestamp, text) RETURNS boolean
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 = mssql_totimestamp($2) $$;
+CREATE OR REPLACE FUNCTION mssql_tsne(timestamp, text) RETURNS boolean
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 <> mssql_totimestamp($2) $$;
+CREATE OR REPLACE FUNCTION mssql_tslt(timestamp, text) RETURNS boolean
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 < mssql_totimestamp($2) $$;
+CREATE OR REPLACE FUNCTION mssql_tsle(timestamp, text) RETURNS boolean
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 <= mssql_totimestamp($2) $$;
+CREATE OR REPLACE FUNCTION mssql_tsgt(timestamp, text) RETURNS boolean
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 > mssql_totimestamp($2) $$;
+CREATE OR REPLACE FUNCTION mssql_tsge(timestamp, text) RETURNS boolean
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 >= mssql_totimestamp($2) $$;
 
 DO $$
 DECLARE op record;
@@ -34,7 +49,13 @@ BEGIN
       ('=',  'boolean',   'integer', 'mssql_booleq'),
       ('<>', 'boolean',   'integer', 'mssql_boolne'),
       ('=',  'integer',   'boolean', 'mssql_intbooleq'),
-      ('<>', 'integer',   'boolean', 'mssql_intboolne')) AS t(name, l, r, fn)
+      ('<>', 'integer',   'boolean', 'mssql_intboolne'),
+      ('=',  'timestamp', 'text',    'mssql_tseq'),
+      ('<>', 'timestamp', 'text',    'mssql_tsne'),
+      ('<',  'timestamp', 'text',    'mssql_tslt'),
+      ('<=', 'timestamp', 'text',    'mssql_tsle'),
+      ('>',  'timestamp', 'text',    'mssql_tsgt'),
+      ('>=', 'timestamp', 'text',    'mssql_tsge')) AS t(name, l, r, fn)
   LOOP
     IF NOT EXISTS (SELECT 1 FROM pg_operator
                    WHERE oprname = op.name AND oprleft = op.l::regtype AND oprright = op.r::regtype) THEN
@@ -186,11 +207,11 @@ CREATE OR REPLACE FUNCTION datalength(text) RETURNS integer
 CREATE OR REPLACE FUNCTION datalength(bytea) RETURNS integer
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT octet_length($1) $$;
 CREATE OR REPLACE FUNCTION charindex(needle text, haystack text) RETURNS integer
-  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT strpos(haystack, needle) $$;
+  LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT strpos(lower(haystack) COLLATE "C", lower(needle)) $$;
 CREATE OR REPLACE FUNCTION charindex(needle text, haystack text, start integer) RETURNS integer
   LANGUAGE sql IMMUTABLE STRICT AS $$
-  SELECT CASE WHEN strpos(substr(haystack, greatest(start, 1)), needle) = 0 THEN 0
-              ELSE strpos(substr(haystack, greatest(start, 1)), needle) + greatest(start, 1) - 1 END $$;
+  SELECT CASE WHEN charindex(needle, substr(haystack, greatest(start, 1))) = 0 THEN 0
+              ELSE charindex(needle, substr(haystack, greatest(start, 1))) + greatest(start, 1) - 1 END $$;
 CREATE OR REPLACE FUNCTION space(n integer) RETURNS text
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT repeat(' ', n) $$;
 CREATE OR REPLACE FUNCTION replicate(s text, n integer) RETURNS text
@@ -220,3 +241,35 @@ CREATE OR REPLACE FUNCTION round(numeric, integer, integer) RETURNS numeric
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN $3 = 0 THEN round($1, $2) ELSE trunc($1, $2) END $$;
 CREATE OR REPLACE FUNCTION square(double precision) RETURNS double precision
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 * $1 $$;
+
+-- Text compared as SQL Server's default collation compares it: without case. Every text column of a table made
+-- (by the schema or by the program: CREATE TABLE, SELECT INTO, ALTER TABLE ADD) takes the collation ci.
+-- PostgreSQL refuses LIKE and substring searches on it: the translator gives LIKE's pattern the collation "C"
+-- (ILIKE, so still without case), charindex above does the same.
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_collation WHERE collname = 'ci') THEN
+    CREATE COLLATION ci (provider = icu, locale = 'und-u-ks-level2', deterministic = false);
+  END IF;
+END $$;
+CREATE OR REPLACE FUNCTION mssql_ci_columns() RETURNS event_trigger LANGUAGE plpgsql AS $$
+DECLARE c record;
+BEGIN
+  FOR c IN SELECT DISTINCT a.attrelid::regclass AS tab, a.attname, format_type(a.atttypid, a.atttypmod) AS typ
+             FROM pg_event_trigger_ddl_commands() d
+             JOIN pg_class r ON r.oid = d.objid AND r.relkind IN ('r', 'p')
+             JOIN pg_attribute a ON a.attrelid = r.oid AND a.attnum > 0 AND NOT a.attisdropped
+            WHERE d.object_type = 'table' AND a.atttypid IN ('text'::regtype, 'varchar'::regtype, 'bpchar'::regtype)
+              AND a.attcollation = 'default'::regcollation LOOP
+    EXECUTE format('ALTER TABLE %s ALTER COLUMN %I TYPE %s COLLATE ci', c.tab, c.attname, c.typ);
+  END LOOP;
+END $$;
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_event_trigger WHERE evtname = 'mssql_ci_columns') THEN
+    CREATE EVENT TRIGGER mssql_ci_columns ON ddl_command_end
+      WHEN TAG IN ('CREATE TABLE', 'CREATE TABLE AS', 'SELECT INTO', 'ALTER TABLE') EXECUTE FUNCTION mssql_ci_columns();
+  END IF;
+EXCEPTION WHEN insufficient_privilege THEN
+  RAISE NOTICE 'not a superuser: text columns keep the database collation';
+END $$;
