@@ -129,4 +129,21 @@ Public Class AutoFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>The batch's total shows as an amount (the due dates' amounts are money, two decimals), not "500.000000".</summary>
+  <Fact>
+  Public Sub TlbApri_Distinta_TotaleComeImporto()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97991)
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbApri.PerformClick()
+        Assert.Equal(500D.ToString("0.00"), NTSCStr(frm.edTotale.Text))
+        Assert.Equal("2031", NTSCStr(oCld.OpenRecordset("SELECT sc_annpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_numrata = 1").Rows(0)!sc_annpar))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

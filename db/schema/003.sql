@@ -7,13 +7,13 @@ ALTER TABLE anaziva ADD COLUMN IF NOT EXISTS ai_codivapr numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS artest (ae_codartf varchar(255));
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codartf varchar(255);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codiva numeric(18,6);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codmarc numeric(18,6);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_forn numeric(18,6);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codiva integer;
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codmarc integer;
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_forn integer;
 
 CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva integer;
 
 CREATE TABLE IF NOT EXISTS movcom (mc_codiva numeric(18,6));
 ALTER TABLE movcom ADD COLUMN IF NOT EXISTS mc_codiva numeric(18,6);
@@ -29,7 +29,7 @@ ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_rigareg numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_anno integer;
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_codiva integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numdoc integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
@@ -37,7 +37,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movoff (codditt varchar(12), mo_tipork varchar(50), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_vers integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga));
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_anno integer;
-ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_codiva numeric(18,6);
+ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_codiva integer;
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_numord integer;
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_riga integer;
 ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_serie varchar(255);
@@ -46,23 +46,23 @@ ALTER TABLE movoff ADD COLUMN IF NOT EXISTS mo_vers integer;
 
 CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_anno integer;
-ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codiva numeric(18,6);
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codiva integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_numord integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_riga integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_serie varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tipork varchar(255);
 
-CREATE TABLE IF NOT EXISTS movpar (mm_anno numeric(18,6));
-ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_anno numeric(18,6);
-ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
-ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_numdoc numeric(18,6);
+CREATE TABLE IF NOT EXISTS movpar (mm_anno integer);
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_anno integer;
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_codiva integer;
+ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_numdoc integer;
 ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movpar ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_anno integer;
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_codiva numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_codiva integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_numdoc integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
@@ -85,13 +85,13 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_riga integer;
 
 CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codagr numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codagr integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codciva integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_coddetr numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codindetr numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codteor numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codtpel numeric(18,6);
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_mvcodiva numeric(18,6);
+ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_mvcodiva integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipacq numeric(18,6);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_tipel numeric(18,6);
 
@@ -106,7 +106,7 @@ ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_codpecg integer;
 CREATE TABLE IF NOT EXISTS tabpriv (tb_anno numeric(18,6));
 ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_numereg numeric(18,6);
-ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_pcodiva numeric(18,6);
+ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_pcodiva integer;
 ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_tiporeg varchar(50);
 
 CREATE TABLE IF NOT EXISTS tabrear (codditt varchar(12), tb_codrear numeric(18,6), PRIMARY KEY (codditt, tb_codrear));
@@ -114,9 +114,9 @@ ALTER TABLE tabrear ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS tabriel (tb_annoes varchar(50));
 ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_annoes varchar(50);
-ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_pcodiva numeric(18,6);
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_pcodiva integer;
 ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_tipork varchar(50);
-ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_unumreg numeric(18,6);
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_unumreg integer;
 ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_utipreg varchar(50);
 
 CREATE TABLE IF NOT EXISTS tabsmel (codditt varchar(12), tb_codsmel numeric(18,6), tb_numsmel numeric(18,6), PRIMARY KEY (codditt, tb_codsmel, tb_numsmel));
@@ -134,7 +134,7 @@ ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codtpco numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabvpar (tb_codvpar numeric(18,6), PRIMARY KEY (tb_codvpar));
 ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_codvpar numeric(18,6);
-ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_pcodiva numeric(18,6);
+ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_pcodiva integer;
 
 CREATE TABLE IF NOT EXISTS testcom (tc_codiva_1 integer);
 ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_codiva_1 integer;

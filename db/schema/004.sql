@@ -195,7 +195,7 @@ ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_mod_7 numeric(18,6);
 ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_mod_8 numeric(18,6);
 ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_mod_9 numeric(18,6);
 ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_nomtabcs varchar(50);
-ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_numcodlg numeric(18,6);
+ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_numcodlg integer;
 ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_numprogg numeric(18,6);
 ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_numserieg varchar(50);
 ALTER TABLE accazi ADD COLUMN IF NOT EXISTS tb_numtipog varchar(50);

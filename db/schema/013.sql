@@ -106,7 +106,7 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_commeca integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_cup varchar(50);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_dtmandrid timestamp;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_iban varchar(50);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_impvalda numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_impvalda numeric(18,2);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numcc varchar(30);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_opnome varchar(20);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_prefiban varchar(10);

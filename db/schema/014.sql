@@ -12,11 +12,11 @@ ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_causale integer;
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_codvalu numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_codvalu integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_escomp integer;
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_importo numeric(18,6);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_impval numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_importo numeric(18,2);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_impval numeric(18,2);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_integr varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));

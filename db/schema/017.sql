@@ -23,7 +23,7 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS xxx_conto numeric(18,6);
 CREATE TABLE IF NOT EXISTS cract (codditt varchar(12), ca_codcrac integer, PRIMARY KEY (codditt, ca_codcrac));
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codcrac integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codlead integer;
-ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codoppo numeric(18,6);
+ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codoppo integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codtaco integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
@@ -61,9 +61,9 @@ CREATE TABLE IF NOT EXISTS regdir (codditt varchar(12), rd_liv1 varchar(50), rd_
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_liv1 varchar(50);
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_liv2 varchar(50);
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_liv3 varchar(50);
-ALTER TABLE regdir ADD COLUMN IF NOT EXISTS sc_coddest numeric(18,6);
+ALTER TABLE regdir ADD COLUMN IF NOT EXISTS sc_coddest integer;
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS sc_codlead numeric(18,6);
-ALTER TABLE regdir ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
+ALTER TABLE regdir ADD COLUMN IF NOT EXISTS sc_conto integer;
 
 CREATE TABLE IF NOT EXISTS regprop (rp_liv1 varchar(255), rp_liv2 varchar(255), rp_liv3 varchar(255), rp_idut varchar(50), rp_nomprop varchar(255), rp_idaz varchar(50), PRIMARY KEY (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop));
 ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_idaz varchar(50);
@@ -77,8 +77,8 @@ ALTER TABLE regprop ADD COLUMN IF NOT EXISTS rp_valprop text;
 
 CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRIMARY KEY (codditt, tb_codcage));
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS og_codcage numeric(18,6);
-ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS op_opinc numeric(18,6);
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS og_codcage integer;
+ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS op_opinc integer;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_codcage integer;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage text;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS xxx_codcage numeric(18,6);
@@ -92,7 +92,7 @@ ALTER TABLE tabcate ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabcate ADD COLUMN IF NOT EXISTS tb_codcate numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabruaz (tb_codruaz varchar(50), PRIMARY KEY (tb_codruaz));
-ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS og_codcage numeric(18,6);
+ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS og_codcage integer;
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS og_codruaz varchar(255);
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_codruaz varchar(50);
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_desruaz text;
@@ -113,6 +113,6 @@ ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead integer;
 CREATE TABLE IF NOT EXISTS ttsubqcrm (codditt varchar(12));
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest integer;
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_codlead numeric(18,6);
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto integer;

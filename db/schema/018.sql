@@ -41,18 +41,18 @@ ALTER TABLE listsel ADD COLUMN IF NOT EXISTS lse_conto integer;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnc_codnntc numeric(18,6);
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnc_conto integer;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnc_durata numeric(18,6);
-ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnc_numcontr numeric(18,6);
+ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnc_numcontr integer;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_datadec timestamp;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_datascad timestamp;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_dtfcultf timestamp;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_periodfc varchar(50);
-ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS nnr_statusp varchar(50);
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_anno integer;
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magaz numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magaz integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numdoc integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
@@ -72,8 +72,8 @@ ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codpaga integer;
 CREATE TABLE IF NOT EXISTS tabpeca (tb_codpeca integer, PRIMARY KEY (tb_codpeca));
 ALTER TABLE tabpeca ADD COLUMN IF NOT EXISTS tb_codpeca integer;
 
-CREATE TABLE IF NOT EXISTS tabstag (codditt varchar(12), tb_codstag numeric(18,6), PRIMARY KEY (codditt, tb_codstag));
-ALTER TABLE tabstag ADD COLUMN IF NOT EXISTS tb_codstag numeric(18,6);
+CREATE TABLE IF NOT EXISTS tabstag (codditt varchar(12), tb_codstag integer, PRIMARY KEY (codditt, tb_codstag));
+ALTER TABLE tabstag ADD COLUMN IF NOT EXISTS tb_codstag integer;
 
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_codtpbf integer;

@@ -18,18 +18,18 @@ ALTER TABLE anagca ADD COLUMN IF NOT EXISTS ac_conto integer;
 
 CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_blocco varchar(255);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpag integer;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codtpbf numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codtpbf integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_contfatt numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_clascon numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_clascon integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codiva integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_contros numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
@@ -55,8 +55,8 @@ ALTER TABLE artval ADD COLUMN IF NOT EXISTS ax_note text;
 
 CREATE TABLE IF NOT EXISTS attconsc (codditt varchar(12));
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codart varchar(255);
-ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codattc numeric(18,6);
-ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codattp numeric(18,6);
+ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codattc integer;
+ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codattp integer;
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codcena numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codcfam numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_codchia numeric(18,6);
@@ -99,7 +99,7 @@ ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codattc numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codattp numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codcfam numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_codlavo numeric(18,6);
-ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_contoca numeric(18,6);
+ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_contoca integer;
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_paprogr numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_prezzo numeric(18,6);
 ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_prezzofa numeric(18,6);
@@ -114,10 +114,10 @@ ALTER TABLE attconscd ADD COLUMN IF NOT EXISTS acd_valorefa numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS attprevc (codditt varchar(12));
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcena numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcfam varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcrac numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codlavo numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codlead numeric(18,6);
@@ -136,14 +136,14 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_luogo varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_note text;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oggetto varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc integer;
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc1 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc2 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc3 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc4 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc5 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc6 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc7 numeric(18,6);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc8 numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc1 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc2 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc3 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc4 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc5 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc6 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc7 integer;
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opinc8 integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_opnome varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_oraprev numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_persona numeric(18,6);
@@ -185,13 +185,13 @@ ALTER TABLE calop ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE calop ADD COLUMN IF NOT EXISTS tb_codcal numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS clitipb (codditt varchar(12));
-ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codpaga numeric(18,6);
+ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codpaga integer;
 ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codtpbf numeric(18,6);
 ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_conto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_comme numeric(18,6);
-ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_conto numeric(18,6);
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_conto integer;
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_descr1 text;
 
 CREATE TABLE IF NOT EXISTS destdiv (codditt varchar(12), dd_conto integer, dd_coddest integer, PRIMARY KEY (codditt, dd_conto, dd_coddest));
@@ -199,7 +199,7 @@ ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_agente numeric(18,6);
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_agente2 numeric(18,6);
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_coddest integer;
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_conto integer;
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_vett numeric(18,6);
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_vett integer;
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_vett2 numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS lavmano (codditt varchar(12));
@@ -233,13 +233,13 @@ ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_assegnato varchar(1);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codart varchar(255);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcena numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcfam varchar(255);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia integer;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_coddest numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codlead numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codlead integer;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codmsos numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codperv numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codprob integer;
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codtchi numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codtchi integer;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_commeca numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_conto numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_contofat numeric(18,6);
@@ -281,11 +281,11 @@ ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_assbloc numeric(18,6);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_clifor varchar(1);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_codnntc numeric(18,6);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_codtipa numeric(18,6);
-ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_conto numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_conto integer;
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_datascan timestamp;
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_datdisd timestamp;
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_note varchar(255);
-ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_numcontr numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_numcontr integer;
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_status varchar(1);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_tipocon varchar(255);
 
@@ -308,7 +308,7 @@ ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_coddest integer;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_conto integer;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_datman1 timestamp;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_dtrilascio timestamp;
-ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_incarass numeric(18,6);
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_incarass integer;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_matric varchar(255);
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_matrprod varchar(255);
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_opnome varchar(255);
@@ -326,7 +326,7 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_datdisd timestamp;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_datiniz timestamp;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_matric varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 
 CREATE TABLE IF NOT EXISTS nnprepag (codditt varchar(12));
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_assbloc numeric(18,6);
@@ -335,31 +335,31 @@ ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_conto numeric(18,6);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_datascan timestamp;
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_datastip timestamp;
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_fattantic varchar(255);
-ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_numprep numeric(18,6);
+ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_numprep integer;
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_qtaore numeric(18,6);
 ALTER TABLE nnprepag ADD COLUMN IF NOT EXISTS nnp_valtick numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS nnricambi (codditt varchar(12));
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_causale numeric(18,6);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_causale integer;
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codattc numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codcena numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codcfam varchar(255);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codchia numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codiva numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codmaga numeric(18,6);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codiva integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codmaga integer;
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codrica numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_commeca numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_contoca numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_controp numeric(18,6);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_controp integer;
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_contropco numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_genimp varchar(1);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmanno numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmnumdoc numeric(18,6);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmnumdoc integer;
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmriga numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmserie varchar(255);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmtipork varchar(255);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_moanno numeric(18,6);
-ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_monumord numeric(18,6);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_monumord integer;
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_moriga numeric(18,6);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_moserie varchar(255);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_motipork varchar(255);
@@ -370,7 +370,7 @@ ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_datadec timestamp;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_datascad timestamp;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_dtfcultf timestamp;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
-ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_statusp varchar(255);
 
 CREATE TABLE IF NOT EXISTS organig (codditt varchar(12), og_progr integer, PRIMARY KEY (codditt, og_progr));
@@ -384,7 +384,7 @@ ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr integer;
 
 CREATE TABLE IF NOT EXISTS priana (codditt varchar(12));
 ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_codcena numeric(18,6);
-ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_conto numeric(18,6);
+ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_conto integer;
 ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_escomp numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS priana2 (codditt varchar(12));
@@ -399,9 +399,9 @@ CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRI
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_codforn numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum integer, PRIMARY KEY (tb_codcaum));
-ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_causec numeric(18,6);
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_causec integer;
 ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_descaum text;
-ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tcaumag numeric(18,6);
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tcaumag integer;
 
 CREATE TABLE IF NOT EXISTS tabcena (codditt varchar(12), tb_codcena integer, PRIMARY KEY (codditt, tb_codcena));
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_descena text;
@@ -421,14 +421,14 @@ CREATE TABLE IF NOT EXISTS tabcope (codditt varchar(12), tb_codcope numeric(18,6
 CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
 ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;
 
-CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco numeric(18,6), PRIMARY KEY (codditt, tb_codesco));
+CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco integer, PRIMARY KEY (codditt, tb_codesco));
 
 CREATE TABLE IF NOT EXISTS tablavo (codditt varchar(12), tb_codlavo numeric(18,6), PRIMARY KEY (codditt, tb_codlavo));
 ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo text;
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_tmagazz numeric(18,6);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_tmagazz integer;
 
 CREATE TABLE IF NOT EXISTS tabmsos (codditt varchar(12), tb_codmsos numeric(18,6), PRIMARY KEY (codditt, tb_codmsos));
 ALTER TABLE tabmsos ADD COLUMN IF NOT EXISTS tb_desmsos text;
@@ -449,12 +449,12 @@ CREATE TABLE IF NOT EXISTS tabperv (codditt varchar(12), tb_codperv numeric(18,6
 ALTER TABLE tabperv ADD COLUMN IF NOT EXISTS tb_desperv text;
 
 CREATE TABLE IF NOT EXISTS tabpeve (tb_codpeve numeric(18,6), PRIMARY KEY (tb_codpeve));
-ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_conclpriv numeric(18,6);
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_conclpriv integer;
 
 CREATE TABLE IF NOT EXISTS tabprob (codditt varchar(12), tb_codprob numeric(18,6), PRIMARY KEY (codditt, tb_codprob));
 ALTER TABLE tabprob ADD COLUMN IF NOT EXISTS tb_desprob text;
 
-CREATE TABLE IF NOT EXISTS tabstag (codditt varchar(12), tb_codstag numeric(18,6), PRIMARY KEY (codditt, tb_codstag));
+CREATE TABLE IF NOT EXISTS tabstag (codditt varchar(12), tb_codstag integer, PRIMARY KEY (codditt, tb_codstag));
 
 CREATE TABLE IF NOT EXISTS tabtaco (codditt varchar(12), tb_codtaco integer, PRIMARY KEY (codditt, tb_codtaco));
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_destaco text;

@@ -11,7 +11,7 @@ ALTER TABLE artdefx ADD COLUMN IF NOT EXISTS adx_lvgiaini numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_controp integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_perqta numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_unmis varchar(255);
@@ -121,15 +121,15 @@ ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_dtulap timestamp;
 
 CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum integer, PRIMARY KEY (tb_codcaum));
 
-CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco numeric(18,6), PRIMARY KEY (codditt, tb_codesco));
+CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco integer, PRIMARY KEY (codditt, tb_codesco));
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 
 CREATE TABLE IF NOT EXISTS tabpeve (tb_codpeve numeric(18,6), PRIMARY KEY (tb_codpeve));
-ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_conclpriv numeric(18,6);
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_conclpriv integer;
 
 CREATE TABLE IF NOT EXISTS ttdwcost (codditt varchar(12));
-ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_anno numeric(18,6);
+ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_anno integer;
 ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_codart varchar(255);
 ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_costoun numeric(18,6);
 ALTER TABLE ttdwcost ADD COLUMN IF NOT EXISTS tt_fase numeric(18,6);

@@ -7,14 +7,14 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 
 CREATE TABLE IF NOT EXISTS artest (codditt varchar(12));
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS codditt varchar(12);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_clascon numeric(18,6);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_clascon integer;
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codartf varchar(255);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codiva numeric(18,6);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codmarc numeric(18,6);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codiva integer;
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_codmarc integer;
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_famprod varchar(255);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_forn numeric(18,6);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_gruppo numeric(18,6);
-ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_sotgru numeric(18,6);
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_forn integer;
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_gruppo integer;
+ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_sotgru integer;
 ALTER TABLE artest ADD COLUMN IF NOT EXISTS ae_ultagg timestamp;
 
 CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));

@@ -11,12 +11,12 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS replace_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12));
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
-ALTER TABLE barcode ADD COLUMN IF NOT EXISTS ar_codtagl numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS ar_codtagl integer;
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_code varchar(255);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datagg timestamp;
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_datins timestamp;
-ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_fase numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_fase integer;
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_oragg numeric(18,6);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_orins numeric(18,6);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_quant numeric(18,6);

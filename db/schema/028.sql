@@ -1,9 +1,9 @@
 -- Part 028 (CLDMGLSAR): the tables and columns that its SQL reads and writes, in their
 -- plainest form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto numeric(18,6), PRIMARY KEY (codditt, alo_codart, alo_lotto));
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto integer, PRIMARY KEY (codditt, alo_codart, alo_lotto));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto integer;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
@@ -34,7 +34,7 @@ CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12), ap_codart varchar(255), 
 CREATE TABLE IF NOT EXISTS barcode (codditt varchar(12));
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_code varchar(255);
-ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_fase numeric(18,6);
+ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_fase integer;
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_quant numeric(18,6);
 ALTER TABLE barcode ADD COLUMN IF NOT EXISTS bc_unmis varchar(255);
 
@@ -47,10 +47,10 @@ ALTER TABLE listsar ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS bc_codart varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codart varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_codlsar integer;
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_commeca numeric(18,6);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_commeca integer;
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_fase integer;
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_flag varchar(255);
-ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_lotto numeric(18,6);
+ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_lotto integer;
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_note varchar(255);
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_riga integer;
 ALTER TABLE listsar ADD COLUMN IF NOT EXISTS lsa_trattato varchar(1);

@@ -14,14 +14,14 @@ END $$;
 CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_tipo varchar(255);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu integer;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro integer;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_unmis varchar(255);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_daquant numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_aquant numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datagg timestamp;
@@ -30,7 +30,7 @@ ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_prezzo numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_perqta numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_netto varchar(50);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_ultagg timestamp;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr integer;
 CREATE OR REPLACE VIEW busvw_listini AS
   SELECT codditt, lc_codart AS ar_codart, lc_aquant, lc_codlavo, lc_codtpro, lc_codvalu, lc_conto, lc_daquant, lc_datagg,
          lc_datscad, lc_fase, lc_listino, lc_prezzo, lc_tipo, lc_unmis

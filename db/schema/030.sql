@@ -9,9 +9,9 @@ ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_causale numeric(18,6);
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_magaz integer;
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clanno numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clnum numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clriga numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clanno integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clnum integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clriga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_clserie varchar(3);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_cltipo varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_pranno numeric(18,6);
@@ -28,7 +28,7 @@ CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRI
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf integer;
 
 CREATE TABLE IF NOT EXISTS ttstrcl (codditt varchar(12));
 ALTER TABLE ttstrcl ADD COLUMN IF NOT EXISTS instid integer;

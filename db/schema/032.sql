@@ -21,7 +21,7 @@ ALTER TABLE keyord ADD COLUMN IF NOT EXISTS ko_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS lavcent (codditt varchar(12));
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_oranno numeric(18,6);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orfase numeric(18,6);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orfase integer;
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_ornum numeric(18,6);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orriga numeric(18,6);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orserie varchar(255);
@@ -29,10 +29,10 @@ ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_ortipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_coldisimp numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_commen numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_commen integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_oranno integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ornum integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orriga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_qtadisimp numeric(18,6);
@@ -56,9 +56,9 @@ ALTER TABLE movordtc ADD COLUMN IF NOT EXISTS mo_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_coldisimp numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_oranno integer;
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ornum integer;
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orriga integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_qtadisimp numeric(18,6);

@@ -5,7 +5,7 @@ CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMAR
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_citta varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_prov varchar(255);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_zona numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_zona integer;
 
 CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
@@ -23,10 +23,10 @@ CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), 
 CREATE TABLE IF NOT EXISTS movpic (codditt varchar(12));
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_idpall varchar(255);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_idpick numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
-ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxriga numeric(18,6);
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_idpick integer;
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxanno integer;
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxnumdoc integer;
+ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxriga integer;
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
 ALTER TABLE movpic ADD COLUMN IF NOT EXISTS mp_quantriscr numeric(18,6);
@@ -36,8 +36,8 @@ CREATE TABLE IF NOT EXISTS movprb (codditt varchar(12), mm_tipork varchar(255), 
 
 CREATE TABLE IF NOT EXISTS mpallet (codditt varchar(12));
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_idpall varchar(255);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxanno numeric(18,6);
-ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxnumdoc numeric(18,6);
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxanno integer;
+ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxnumdoc integer;
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
 
@@ -60,15 +60,15 @@ ALTER TABLE tabvett ADD COLUMN IF NOT EXISTS tb_desvett text;
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codese integer;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_idpick numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_idpick integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_ultagg timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_vistato varchar(255);
 
 CREATE TABLE IF NOT EXISTS testpic (codditt varchar(12));
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_conto integer;
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_idpick numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxanno numeric(18,6);
-ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxnumdoc numeric(18,6);
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_idpick integer;
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxanno integer;
+ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxnumdoc integer;
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxserie varchar(255);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_mxtipork varchar(255);
 ALTER TABLE testpic ADD COLUMN IF NOT EXISTS tp_rigapick integer;
@@ -81,10 +81,10 @@ ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_codese integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_conto integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_flevas varchar(1);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_idpick numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_idpick integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_magaz integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_porto numeric(18,6);
-ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipobf numeric(18,6);
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_tipobf integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_ultagg timestamp;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_vettor numeric(18,6);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_vistato varchar(255);

@@ -10,4 +10,4 @@ ALTER TABLE tabaext ADD COLUMN IF NOT EXISTS tb_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabelle (cb_destab varchar(255));
 ALTER TABLE tabelle ADD COLUMN IF NOT EXISTS cb_nomtab varchar(255);
-ALTER TABLE tabelle ADD COLUMN IF NOT EXISTS cb_tipocampo numeric(18,6);
+ALTER TABLE tabelle ADD COLUMN IF NOT EXISTS cb_tipocampo integer;

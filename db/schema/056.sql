@@ -44,7 +44,7 @@ ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_despack text;
 ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_codvuo numeric(18,6);
 ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_code varchar(255);
 ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_matric varchar(255);
-ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_lotto numeric(18,6);
+ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_lotto integer;
 ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_datscad timestamp;
 ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_note text;
 ALTER TABLE movpac ADD COLUMN IF NOT EXISTS mp_tctaglia varchar(255);
@@ -72,7 +72,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_um4 varchar(255);
 
 CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto integer;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_dtcarbus timestamp;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_nazprov varchar(255);

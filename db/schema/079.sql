@@ -34,5 +34,5 @@ ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_codart varchar(50);
 ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_fase numeric(18,6);
 ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_magaz integer;
 ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_qtacar numeric(18,6);
-ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_quant numeric(18,6);
+ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_quant integer;
 ALTER TABLE ttstlocs ADD COLUMN IF NOT EXISTS tt_ubicaz varchar(255);

@@ -14,4 +14,4 @@ ALTER TABLE tabpdon ADD COLUMN IF NOT EXISTS tb_arro_6 numeric(18,6);
 ALTER TABLE tabpdon ADD COLUMN IF NOT EXISTS tb_arro_7 numeric(18,6);
 ALTER TABLE tabpdon ADD COLUMN IF NOT EXISTS tb_arro_8 numeric(18,6);
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codcas varchar(1);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr integer;

@@ -36,5 +36,5 @@ ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_dtulsca varchar(1);
 CREATE TABLE IF NOT EXISTS tabcaca (codditt varchar(12) NOT NULL, tb_codcaca integer NOT NULL, PRIMARY KEY (codditt, tb_codcaca));
 ALTER TABLE tabcaca ADD COLUMN IF NOT EXISTS tb_descaca varchar(40);
 
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_causale numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_causale numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_causale integer;
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_causale integer;

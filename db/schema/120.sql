@@ -8,7 +8,7 @@ ALTER TABLE abi ADD COLUMN IF NOT EXISTS abicodalf varchar(11);
 
 CREATE TABLE IF NOT EXISTS cabudget (codditt varchar(12));
 ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_tipork varchar(255);
-ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_codcena numeric(18,6);
+ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_codcena integer;
 ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_codcfam varchar(255);
-ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_commeca numeric(18,6);
+ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_commeca integer;
 ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS bu_escomp numeric(18,6);

@@ -11,7 +11,7 @@ CREATE TABLE IF NOT EXISTS cract (codditt varchar(12), ca_codcrac integer, PRIMA
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codcamp numeric(18,6);
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codcrac integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codlead integer;
-ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codoppo numeric(18,6);
+ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codoppo integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codtaco integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_opnome varchar(255);
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_opnomeinc varchar(255);
@@ -54,9 +54,9 @@ ALTER TABLE tabcamp ADD COLUMN IF NOT EXISTS tb_tipolc varchar(1);
 
 CREATE TABLE IF NOT EXISTS tabtaco (codditt varchar(12), tb_codtaco integer, PRIMARY KEY (codditt, tb_codtaco));
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codcamp numeric(18,6);
-ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codcrac numeric(18,6);
-ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codlead numeric(18,6);
-ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codoppo numeric(18,6);
+ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codcrac integer;
+ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codlead integer;
+ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codoppo integer;
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_codtaco numeric(18,6);
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_opnome varchar(255);
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS ca_opnomeinc varchar(50);

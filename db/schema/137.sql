@@ -2,7 +2,7 @@
 -- their code reads and writes beyond those of 020 (CLDCSGSCO). Idempotent.
 CREATE TABLE IF NOT EXISTS nncontras (codditt varchar(12));
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_dtmaxd timestamp;
-ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_duranni numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_duranni integer;
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_fatturato varchar(1);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_ncontrpr numeric(18,6);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_opnome varchar(255);
@@ -17,8 +17,8 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_scont3 numeric(18,6);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_scont4 numeric(18,6);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_scont5 numeric(18,6);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_scont6 numeric(18,6);
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codcage numeric(18,6);
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codcage2 numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codcage integer;
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codcage2 integer;
 -- A new contract (CLECSGSCO.Nuovo, through CLDCSGSCO.SetTableDefaultValueFromDB): one year, billed
 -- by year and not by instalments, in force, principal, fees on the header.
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_durata varchar(1);

@@ -134,7 +134,7 @@ ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_codivabus varchar(255);
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_contropbus varchar(255);
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_desart text;
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_fasebus integer;
-ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_importo numeric(18,6);
+ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_importo numeric(18,2);
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_imposta numeric(18,6);
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_natura varchar(255);
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_numdoc integer;

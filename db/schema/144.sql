@@ -5,9 +5,9 @@ CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMAR
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 
-CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto numeric(18,6), PRIMARY KEY (codditt, alo_codart, alo_lotto));
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto integer, PRIMARY KEY (codditt, alo_codart, alo_lotto));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto integer;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
@@ -26,17 +26,17 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_geslotti varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gestmatr varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesubic varchar(1);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_livmindb numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gruppo integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_livmindb integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipoopz varchar(255);
 
 CREATE TABLE IF NOT EXISTS cicli (codditt varchar(12));
-ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_codcent numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_codcent integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_coddb varchar(255);
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_dtfival timestamp;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_dtinval timestamp;
-ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_fase numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_fase integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_magcent numeric(18,6);
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_magtran numeric(18,6);
 
@@ -91,7 +91,7 @@ ALTER TABLE tablavo ADD COLUMN IF NOT EXISTS tb_deslavo text;
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_flclavo varchar(1);
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_magconto numeric(18,6);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_magconto integer;
 
 CREATE TABLE IF NOT EXISTS tabvalu (tb_codvalu numeric(18,6), PRIMARY KEY (tb_codvalu));
 ALTER TABLE tabvalu ADD COLUMN IF NOT EXISTS tb_desvalu text;
@@ -107,7 +107,7 @@ CREATE TABLE IF NOT EXISTS ttassris (codditt varchar(12));
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_cmacora numeric(18,6);
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_cmacoratt numeric(18,6);
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_codcena numeric(18,6);
-ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_codcent numeric(18,6);
+ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_codcent integer;
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_contocontr numeric(18,6);
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_controp numeric(18,6);
 ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS as_fase numeric(18,6);
@@ -121,10 +121,10 @@ ALTER TABLE ttassris ADD COLUMN IF NOT EXISTS instid numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttattivit (codditt varchar(12));
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_coddb varchar(255);
-ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_codlavo numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_codlavo integer;
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_datcons timestamp;
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_dtminima timestamp;
-ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_fase numeric(18,6);
+ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_fase integer;
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_flevas varchar(255);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_idproj numeric(18,6);
 ALTER TABLE ttattivit ADD COLUMN IF NOT EXISTS at_note varchar(255);
@@ -285,12 +285,12 @@ ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant23 numeric(18,6);
 ALTER TABLE ttorlisttc ADD COLUMN IF NOT EXISTS ol_quant24 numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS zzassris (codditt varchar(12));
-ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_codcent numeric(18,6);
+ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_codcent integer;
 ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_controp numeric(18,6);
 ALTER TABLE zzassris ADD COLUMN IF NOT EXISTS as_progr integer;
 
 CREATE TABLE IF NOT EXISTS zzattivit (codditt varchar(12));
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_coddb varchar(255);
-ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_codlavo numeric(18,6);
+ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_codlavo integer;
 ALTER TABLE zzattivit ADD COLUMN IF NOT EXISTS at_progr integer;
 

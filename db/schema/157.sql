@@ -18,7 +18,7 @@ ALTER TABLE imppn ADD COLUMN IF NOT EXISTS pn_numreg integer;
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_codbanc integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numpar integer;
@@ -42,12 +42,12 @@ ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_numcom varchar(255);
 CREATE TABLE IF NOT EXISTS testf24 (codditt varchar(12));
 ALTER TABLE testf24 ADD COLUMN IF NOT EXISTS tf_anno varchar(255);
 ALTER TABLE testf24 ADD COLUMN IF NOT EXISTS tf_codbanc numeric(18,6);
-ALTER TABLE testf24 ADD COLUMN IF NOT EXISTS tf_mese numeric(18,6);
+ALTER TABLE testf24 ADD COLUMN IF NOT EXISTS tf_mese integer;
 ALTER TABLE testf24 ADD COLUMN IF NOT EXISTS tf_num varchar(255);
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno integer;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codbanc numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codbanc integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
@@ -60,7 +60,7 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_serie varchar(255);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS testpar (codditt varchar(12));
-ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_anno numeric(18,6);
-ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_codbanc numeric(18,6);
-ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_numdoc numeric(18,6);
+ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_anno integer;
+ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_codbanc integer;
+ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_numdoc integer;
 ALTER TABLE testpar ADD COLUMN IF NOT EXISTS tm_serie varchar(255);

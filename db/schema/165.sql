@@ -46,7 +46,7 @@ ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_num integer;
 ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_sezione varchar(1);
 ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_riga integer;
 ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_codtrib varchar(6);
-ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_importo numeric(18,6);
+ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_importo numeric(18,2);
 ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_progr integer;
 ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_note varchar(255);
 ALTER TABLE movf24 ADD COLUMN IF NOT EXISTS mf_rate varchar(4);

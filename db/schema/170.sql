@@ -65,42 +65,42 @@ ALTER TABLE suliste ADD COLUMN IF NOT EXISTS sur_relid numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS supostal (spa_codsuli numeric(18,6));
 ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spa_postid numeric(18,6);
-ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostar (spar_postid numeric(18,6));
 ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spar_relid numeric(18,6);
-ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostc (spd_postid numeric(18,6));
-ALTER TABLE supostc ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostc ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostco (spc_opnome varchar(255));
-ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_postid numeric(18,6);
+ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_postid integer;
 ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_riga numeric(18,6);
-ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostd (spd_idfile varchar(255));
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_path varchar(255);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_postid numeric(18,6);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_riga numeric(18,6);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipo varchar(255);
-ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostlk (spk_dtorlikeit timestamp);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_opnome varchar(255);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_postid numeric(18,6);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_riga numeric(18,6);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_valore numeric(18,6);
-ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostn (sn_coperat varchar(255));
 ALTER TABLE supostn ADD COLUMN IF NOT EXISTS sn_postid numeric(18,6);
-ALTER TABLE supostn ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostn ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostt (codditt varchar(12));
-ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spc_postid numeric(18,6);
+ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spc_postid integer;
 ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_opnome varchar(255);
-ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_postid numeric(18,6);
+ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_postid integer;
 ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spt_ultagg timestamp;
 
 CREATE TABLE IF NOT EXISTS surelaz (sur_relid integer, sur_attiva varchar(1), PRIMARY KEY (sur_relid));
@@ -138,14 +138,14 @@ ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_anno integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_codlead integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_numord integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_serie varchar(255);
-ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipobf numeric(18,6);
+ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipobf integer;
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 ALTER TABLE testoff ADD COLUMN IF NOT EXISTS td_vers integer;
 
 CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_anno integer;
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_coddest numeric(18,6);
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_commeca numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_coddest integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_commeca integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_conto integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_numord integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_serie varchar(255);
@@ -153,6 +153,6 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS ttsubqcrm (codditt varchar(12));
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest integer;
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_codlead numeric(18,6);
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto integer;

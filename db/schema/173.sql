@@ -10,9 +10,9 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
 
-CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto numeric(18,6), PRIMARY KEY (codditt, alo_codart, alo_lotto));
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto integer, PRIMARY KEY (codditt, alo_codart, alo_lotto));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto integer;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
@@ -32,7 +32,7 @@ ALTER TABLE leads ADD COLUMN IF NOT EXISTS le_conto integer;
 CREATE TABLE IF NOT EXISTS listsel (codditt varchar(12), lse_codlsel integer, lse_conto integer, PRIMARY KEY (codditt, lse_codlsel, lse_conto));
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS lse_codlsel integer;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS lse_conto integer;
-ALTER TABLE listsel ADD COLUMN IF NOT EXISTS tm_conto numeric(18,6);
+ALTER TABLE listsel ADD COLUMN IF NOT EXISTS tm_conto integer;
 
 CREATE TABLE IF NOT EXISTS movifil (mo_child varchar(255));
 ALTER TABLE movifil ADD COLUMN IF NOT EXISTS mo_codifil numeric(18,6);
@@ -52,10 +52,10 @@ ALTER TABLE tabifil ADD COLUMN IF NOT EXISTS tb_users varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga text;
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_tippaga numeric(18,6);
+ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_tippaga integer;
 
 CREATE TABLE IF NOT EXISTS ttsubqcrm (codditt varchar(12));
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest integer;
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_codlead numeric(18,6);
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto integer;

@@ -5,6 +5,6 @@
 CREATE TABLE IF NOT EXISTS clitipb (codditt varchar(12));
 ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_conto numeric(18,6);
 ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codtpbf numeric(18,6);
-ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codpaga numeric(18,6);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_listino numeric(18,6);
-ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_listino numeric(18,6);
+ALTER TABLE clitipb ADD COLUMN IF NOT EXISTS ctp_codpaga integer;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_listino integer;
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_listino integer;

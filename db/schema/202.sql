@@ -7,7 +7,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 
 CREATE TABLE IF NOT EXISTS artprom (codditt varchar(12));
 ALTER TABLE artprom ADD COLUMN IF NOT EXISTS apr_codart varchar(255);
-ALTER TABLE artprom ADD COLUMN IF NOT EXISTS apr_coddpro numeric(18,6);
+ALTER TABLE artprom ADD COLUMN IF NOT EXISTS apr_coddpro integer;
 ALTER TABLE artprom ADD COLUMN IF NOT EXISTS apr_codtpro numeric(18,6);
 ALTER TABLE artprom ADD COLUMN IF NOT EXISTS apr_note text;
 ALTER TABLE artprom ADD COLUMN IF NOT EXISTS apr_opnome varchar(255);

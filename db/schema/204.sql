@@ -1,10 +1,10 @@
 -- Part 204 (CLDSQCOLL): the tables and columns that its SQL reads and writes, in their plainest
 -- form. Types from the code; shared tables merge with the other parts' files.
 
-CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto numeric(18,6), PRIMARY KEY (codditt, alo_codart, alo_lotto));
+CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12), alo_codart varchar(255), alo_lotto integer, PRIMARY KEY (codditt, alo_codart, alo_lotto));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(255);
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_descr text;
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto integer;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(255);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12), af_codart varchar(255), af_fase integer, PRIMARY KEY (codditt, af_codart, af_fase));
@@ -80,42 +80,42 @@ ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_serie varchar(255);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS lavcent (codditt varchar(12));
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_anno numeric(18,6);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_anno integer;
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codart varchar(255);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codcent numeric(18,6);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codcope numeric(18,6);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codlavo numeric(18,6);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codcent integer;
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codcope integer;
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_codlavo integer;
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_commeca numeric(18,6);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_flevas varchar(255);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_note text;
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_numdoc numeric(18,6);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_numdoc integer;
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_oranno numeric(18,6);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orfase numeric(18,6);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orfase integer;
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_ornum numeric(18,6);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orriga numeric(18,6);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_orserie varchar(255);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_ortipo varchar(255);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_qtaes numeric(18,6);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_qtascart numeric(18,6);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_riga numeric(18,6);
-ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_rigaa numeric(18,6);
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_riga integer;
+ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_rigaa integer;
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_serie varchar(255);
 ALTER TABLE lavcent ADD COLUMN IF NOT EXISTS lce_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_anno integer;
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_causale numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_causale integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_codart varchar(255);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_commeca numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_commeca integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_descr text;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_desint text;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_flelab varchar(1);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_lotto numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_lotto integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_note text;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_numdoc integer;
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_oranno numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ornum numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orriga numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_oranno integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ornum integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orriga integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_orserie varchar(3);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_ortipo varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
@@ -161,7 +161,7 @@ ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_desval text;
 ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_ncampo numeric(18,6);
 ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_progrcoll numeric(18,6);
 ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_result varchar(255);
-ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_tipcamp numeric(18,6);
+ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_tipcamp integer;
 ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_valcombo varchar(255);
 ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_valdata numeric(18,6);
 ALTER TABLE valcoll ADD COLUMN IF NOT EXISTS alv_valdouble numeric(18,6);

@@ -13,5 +13,5 @@ ALTER TABLE tabrepc ADD COLUMN IF NOT EXISTS tb_fittizio varchar(1);
 ALTER TABLE tabrepc ADD COLUMN IF NOT EXISTS tb_codcpos integer;
 CREATE TABLE IF NOT EXISTS repcpaga (codditt varchar(12));
 ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_codrepc varchar(255);
-ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_codpaga numeric(18,6);
-ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_contrinc numeric(18,6);
+ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_codpaga integer;
+ALTER TABLE repcpaga ADD COLUMN IF NOT EXISTS pp_contrinc integer;

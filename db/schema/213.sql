@@ -45,7 +45,7 @@ CREATE TABLE IF NOT EXISTS ttdichint (instid integer, codditt varchar(12), di_ti
 
 CREATE TABLE IF NOT EXISTS listsel (codditt varchar(12));
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS sc_codlsel integer;
-ALTER TABLE listsel ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
+ALTER TABLE listsel ADD COLUMN IF NOT EXISTS sc_conto integer;
 
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_numdic varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_datdic timestamp;
@@ -53,7 +53,7 @@ ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_scaddic timestamp;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_maxdic numeric(18,6);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_numdicp varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_datdicp timestamp;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codese integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tpsogiva varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dianno numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dinumero numeric(18,6);

@@ -23,12 +23,12 @@ CREATE TABLE IF NOT EXISTS intrac (codditt varchar(12));
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_codrsta numeric(18,6);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_pndatreg timestamp;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_pnnumreg numeric(18,6);
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_progr numeric(18,6);
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_progr integer;
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfdoc varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar varchar(255);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datdoc timestamp;
@@ -46,7 +46,7 @@ CREATE TABLE IF NOT EXISTS tabrsta (tb_codrsta numeric(18,6), PRIMARY KEY (tb_co
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datregef timestamp;
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numregef numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numregef integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_pagato numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS valvari (codditt varchar(12));

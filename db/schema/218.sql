@@ -5,7 +5,7 @@ CREATE TABLE IF NOT EXISTS tabbanc (codditt varchar(12), tb_codbanc integer, PRI
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_desbanc text;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_desbanc2 varchar(30);
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_desbanc3 varchar(30);
-ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_conbanc numeric(18,6);
+ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_conbanc integer;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_abi integer;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_cab integer;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_swift varchar(14);
@@ -43,7 +43,7 @@ ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_prefiban varchar(4);
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_codbdoc numeric(18,6);
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_tiporapdf varchar(4);
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_saldoanticipaz numeric(18,6);
-ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_conanticip numeric(18,6);
+ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_conanticip integer;
 
 CREATE TABLE IF NOT EXISTS condban (codditt varchar(12));
 ALTER TABLE condban ADD COLUMN IF NOT EXISTS cb_codbanc numeric(18,6);

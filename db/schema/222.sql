@@ -44,7 +44,7 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numpar integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numrata integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datsca timestamp;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_importo numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_importo numeric(18,2);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_codpaga integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_codbanc integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datreg timestamp;

@@ -26,19 +26,19 @@ ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_codart varchar(255);
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_codartp varchar(255);
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_coddest integer;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_conto integer;
-ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_incarass numeric(18,6);
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_incarass integer;
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_matric varchar(255);
 
 CREATE TABLE IF NOT EXISTS nnmovctra (codditt varchar(12));
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codart varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_matric varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 
 CREATE TABLE IF NOT EXISTS nnrinnovi (codditt varchar(12));
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_codart varchar(50);
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
-ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_statusp varchar(255);
 
 CREATE TABLE IF NOT EXISTS organig (codditt varchar(12), og_progr integer, og_conto integer, PRIMARY KEY (codditt, og_progr));

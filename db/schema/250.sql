@@ -10,13 +10,13 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 
 CREATE TABLE IF NOT EXISTS listini (codditt varchar(12));
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codart varchar(255);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest numeric(18,6);
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_coddest integer;
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codlavo integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codtpro integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_codvalu integer;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_conto integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datagg timestamp;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_datscad timestamp;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_fase integer;
 ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_listino integer;
-ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr numeric(18,6);
+ALTER TABLE listini ADD COLUMN IF NOT EXISTS lc_progr integer;

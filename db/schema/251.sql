@@ -8,25 +8,25 @@ ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_matric varchar(255);
 CREATE TABLE IF NOT EXISTS anagra (codditt varchar(12), an_conto integer, PRIMARY KEY (codditt, an_conto));
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_blocco varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpag integer;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codtpbf numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codtpbf integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_descr1 text;
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_zona numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_zona integer;
 
 CREATE TABLE IF NOT EXISTS artico (codditt varchar(12), ar_codart varchar(255), PRIMARY KEY (codditt, ar_codart));
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codart varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_sotgru integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ultfase integer;
 
 CREATE TABLE IF NOT EXISTS attprevc (codditt varchar(12));
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codattp integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcena numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcfam varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codchia integer;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codcrac numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codlavo numeric(18,6);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_codlead numeric(18,6);
@@ -52,7 +52,7 @@ ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_ultagg timestamp;
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmis varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS ap_unmisfa varchar(255);
 ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS rl_codart varchar(255);
-ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS rl_incarass numeric(18,6);
+ALTER TABLE attprevc ADD COLUMN IF NOT EXISTS rl_incarass integer;
 
 CREATE TABLE IF NOT EXISTS attprevcd (codditt varchar(12));
 ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS apd_codart varchar(255);
@@ -88,13 +88,13 @@ ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_assegnato varchar(1);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codart varchar(255);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcena numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codcfam varchar(255);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia integer;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_coddest numeric(18,6);
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codlead numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codlead integer;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codmsos numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codperv numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codprob integer;
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codtchi numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codtchi integer;
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_commeca numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_conto numeric(18,6);
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_contofat numeric(18,6);
@@ -137,7 +137,7 @@ ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_assbloc numeric(18,6);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_codnntc numeric(18,6);
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_datascan timestamp;
 ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_dtinibl timestamp;
-ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_numcontr numeric(18,6);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_numcontr integer;
 
 CREATE TABLE IF NOT EXISTS nnmanprg (codditt varchar(12));
 ALTER TABLE nnmanprg ADD COLUMN IF NOT EXISTS mp_codart varchar(255);
@@ -183,8 +183,8 @@ CREATE TABLE IF NOT EXISTS nnmovctra (codditt varchar(12));
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_codart varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_matric varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_riga numeric(18,6);
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_riga integer;
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 
 CREATE TABLE IF NOT EXISTS nnricambi (codditt varchar(12));
 
@@ -198,7 +198,7 @@ ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcope numeric(18,6);
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont text;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 text;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr integer;
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS rl_incarass numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS rl_incarass integer;
 
 CREATE TABLE IF NOT EXISTS tabaext (codditt varchar(12));
 ALTER TABLE tabaext ADD COLUMN IF NOT EXISTS tb_tipork varchar(255);
@@ -208,7 +208,7 @@ ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_escomp integer;
 
 CREATE TABLE IF NOT EXISTS tabcaum (tb_codcaum integer, PRIMARY KEY (tb_codcaum));
 ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_descaum text;
-ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tcaumag numeric(18,6);
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_tcaumag integer;
 
 CREATE TABLE IF NOT EXISTS tabcope (codditt varchar(12), tb_codcope numeric(18,6), PRIMARY KEY (codditt, tb_codcope));
 ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_ocosora numeric(18,6);
@@ -216,7 +216,7 @@ ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_oprzora numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_tmagazz numeric(18,6);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_tmagazz integer;
 
 CREATE TABLE IF NOT EXISTS tabnntc (codditt varchar(12), tb_codnntc numeric(18,6), PRIMARY KEY (codditt, tb_codnntc));
 ALTER TABLE tabnntc ADD COLUMN IF NOT EXISTS tb_assnol varchar(255);
@@ -236,10 +236,10 @@ ALTER TABLE tabzone ADD COLUMN IF NOT EXISTS tb_deszone text;
 
 CREATE TABLE IF NOT EXISTS ttattprevc (codditt varchar(12));
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codart varchar(255);
-ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codattp numeric(18,6);
+ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codattp integer;
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codcena numeric(18,6);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codcfam varchar(255);
-ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codchia numeric(18,6);
+ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codchia integer;
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codcrac numeric(18,6);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codlavo numeric(18,6);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_codlead numeric(18,6);
@@ -252,7 +252,7 @@ ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_dataprev timestamp;
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_flevas varchar(255);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_libint1 numeric(18,6);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_oggetto numeric(18,6);
-ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_opinc numeric(18,6);
+ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_opinc integer;
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_oraprev numeric(18,6);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_persona numeric(18,6);
 ALTER TABLE ttattprevc ADD COLUMN IF NOT EXISTS ap_quant numeric(18,6);

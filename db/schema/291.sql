@@ -15,15 +15,15 @@ ALTER TABLE vociric ADD COLUMN IF NOT EXISTS vr_descr varchar(100);
 CREATE TABLE IF NOT EXISTS anatric (codditt varchar(12));
 ALTER TABLE anatric ADD COLUMN IF NOT EXISTS ant_conto integer;
 ALTER TABLE anatric ADD COLUMN IF NOT EXISTS ant_codtric numeric(18,6);
-ALTER TABLE anatric ADD COLUMN IF NOT EXISTS ant_kpcrd numeric(18,6);
-ALTER TABLE anatric ADD COLUMN IF NOT EXISTS ant_kpcra numeric(18,6);
+ALTER TABLE anatric ADD COLUMN IF NOT EXISTS ant_kpcrd integer;
+ALTER TABLE anatric ADD COLUMN IF NOT EXISTS ant_kpcra integer;
 -- The general ledger as the totals read it.
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_escomp integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_darave varchar(1);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_importo numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_importo numeric(18,2);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_integr varchar(1);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_chiusecb varchar(1);
 -- The company's register numbers (REI, CCIAA).

@@ -10,4 +10,4 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_impfat numeric(18,6);
 CREATE TABLE IF NOT EXISTS ttstrief (codditt varchar(12), instid integer, sc_conto integer, sc_annpar integer, sc_alfpar varchar(255), sc_numpar integer, sc_numrata integer);
 ALTER TABLE ttstrief ADD COLUMN IF NOT EXISTS sc_datreg timestamp;
 ALTER TABLE ttstrief ADD COLUMN IF NOT EXISTS sc_numreg integer;
-ALTER TABLE ttstrief ADD COLUMN IF NOT EXISTS sc_importo numeric(18,6);
+ALTER TABLE ttstrief ADD COLUMN IF NOT EXISTS sc_importo numeric(18,2);

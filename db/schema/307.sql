@@ -11,7 +11,7 @@ ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_coddivi integer;
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_codstab integer;
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
 ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_coddicv varchar(255);
-ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_codtcdc numeric(18,6);
+ALTER TABLE tabcena ADD COLUMN IF NOT EXISTS tb_codtcdc integer;
 
 CREATE TABLE IF NOT EXISTS ripcena (codditt varchar(12), rc_codcena integer, rc_codcena2 integer, rc_codcfam varchar(255), rc_codart varchar(255),
   PRIMARY KEY (codditt, rc_codcena, rc_codcena2, rc_codcfam, rc_codart));
@@ -41,7 +41,7 @@ CREATE TABLE IF NOT EXISTS tabdicv (codditt varchar(12), tb_coddicv varchar(255)
 ALTER TABLE tabdicv ADD COLUMN IF NOT EXISTS tb_coddica varchar(255);
 ALTER TABLE tabdicv ADD COLUMN IF NOT EXISTS tb_desdicv text;
 
-CREATE TABLE IF NOT EXISTS tabtcdc (tb_codtcdc numeric(18,6), PRIMARY KEY (tb_codtcdc));
+CREATE TABLE IF NOT EXISTS tabtcdc (tb_codtcdc integer, PRIMARY KEY (tb_codtcdc));
 ALTER TABLE tabtcdc ADD COLUMN IF NOT EXISTS tb_destcdc text;
 
 CREATE TABLE IF NOT EXISTS tabcfam (codditt varchar(12), tb_codcfam varchar(255), PRIMARY KEY (codditt, tb_codcfam));
@@ -53,12 +53,12 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_descr text;
 CREATE TABLE IF NOT EXISTS priana (codditt varchar(12));
 ALTER TABLE priana ADD COLUMN IF NOT EXISTS pa_codcena numeric(18,6);
 CREATE TABLE IF NOT EXISTS priana2 (codditt varchar(12));
-ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_codcena numeric(18,6);
+ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_codcena integer;
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codcena numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codcena integer;
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12), mm_tipork varchar(255), mm_anno integer, mm_serie varchar(255), mm_numdoc integer, mm_riga integer, PRIMARY KEY (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga));
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_codcena numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_codcena integer;
 CREATE TABLE IF NOT EXISTS testord (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord));
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codcena numeric(18,6);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codcena integer;
 CREATE TABLE IF NOT EXISTS movord (codditt varchar(12), mo_tipork varchar(255), mo_anno integer, mo_serie varchar(255), mo_numord integer, mo_riga integer, PRIMARY KEY (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga));
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codcena numeric(18,6);

@@ -38,7 +38,7 @@ ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_tipork varchar(1);
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codlead integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coddest integer;
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_contatto numeric(18,6);
+ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_contatto integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_coperat varchar(50);
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcage integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codruaz varchar(255);

@@ -141,7 +141,7 @@ CREATE TABLE IF NOT EXISTS zzdcst (codditt varchar(12), an_conto integer);
 ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS an_conto integer;
 ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS tt_riga numeric(18,6);
+ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS tt_riga integer;
 ALTER TABLE ttstaf ADD COLUMN IF NOT EXISTS tt_desstampa varchar(255);
 ALTER TABLE ttstaf ALTER COLUMN tt_desstampa TYPE varchar(255);
 ALTER TABLE zzdcst ADD COLUMN IF NOT EXISTS zz_dsaldocontabile numeric(18,6);

@@ -48,7 +48,7 @@ ALTER TABLE lotcdef ADD COLUMN IF NOT EXISTS ld_ubicaz varchar(50);
 
 CREATE TABLE IF NOT EXISTS analotti (codditt varchar(12));
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_codart varchar(50);
-ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto numeric(18,6);
+ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lotto integer;
 ALTER TABLE analotti ADD COLUMN IF NOT EXISTS alo_lottox varchar(50);
 
 CREATE TABLE IF NOT EXISTS artfasi (codditt varchar(12) NOT NULL, af_codart varchar(50) NOT NULL, af_fase integer NOT NULL, PRIMARY KEY (codditt, af_codart, af_fase));

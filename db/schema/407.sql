@@ -4,7 +4,7 @@
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_flclavo varchar(1);
-ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_magconto numeric(18,6);
+ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_magconto integer;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_appscmin varchar(1);
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_datacs timestamp;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_progr integer;
@@ -34,7 +34,7 @@ CREATE TABLE IF NOT EXISTS tabstab (codditt varchar(12), tb_codstab integer);
 ALTER TABLE tabstab ADD COLUMN IF NOT EXISTS tb_desstab varchar(50);
 
 CREATE TABLE IF NOT EXISTS movmag (codditt varchar(12));
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magaz numeric(18,6);
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magaz2 numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magaz integer;
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_magaz2 integer;
 CREATE TABLE IF NOT EXISTS artpro (codditt varchar(12));
 ALTER TABLE artpro ADD COLUMN IF NOT EXISTS ap_magaz integer;

@@ -21,6 +21,6 @@ CREATE TABLE IF NOT EXISTS codarfo (codditt varchar(12));
 ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_codarfo varchar(255);
 ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_codart varchar(255);
 ALTER TABLE codarfo ADD COLUMN IF NOT EXISTS caf_conto numeric(18,6);
-CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco numeric(18,6), PRIMARY KEY (codditt, tb_codesco));
+CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco integer, PRIMARY KEY (codditt, tb_codesco));
 ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_desesco varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesfasi varchar(1);

@@ -212,7 +212,7 @@ ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_funzione varchar(50);
 ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_img varchar(255);
 ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_testo varchar(255);
 ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_valnum1 numeric(18,6);
-ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_valnum2 numeric(18,6);
+ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_valnum2 integer;
 ALTER TABLE reconfpu ADD COLUMN IF NOT EXISTS rb_valstr1 varchar(255);
 -- The pick lists the order takes lines from (ImportaDaLista).
 CREATE TABLE IF NOT EXISTS movlist (codditt varchar(12) NOT NULL, ml_numlist integer NOT NULL, ml_riga integer NOT NULL,

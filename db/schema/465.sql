@@ -9,7 +9,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ggant numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ggpost numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ggragg numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ggrior numeric(18,6);
-ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_maxlotto numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_maxlotto integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ricar1 numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ricar2 numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_rrfence numeric(18,6);

@@ -3,7 +3,7 @@
 -- (and the report's {KEYMAG.km_commeca}); a key written without one is job 0.
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_commeca integer DEFAULT 0;
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_aammgg timestamp;
-ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_conto numeric(18,6);
+ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_conto integer;
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_causale numeric(18,6);
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_codart varchar(255);
 ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_fase numeric(18,6);
@@ -20,10 +20,10 @@ END $$;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen2 integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);
-ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_categ numeric(18,6);
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_categ integer;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
 CREATE TABLE IF NOT EXISTS ttsubqcrm (codditt varchar(12));
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS instid integer;
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto numeric(18,6);
-ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest numeric(18,6);
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_conto integer;
+ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_coddest integer;
 ALTER TABLE ttsubqcrm ADD COLUMN IF NOT EXISTS sc_codlead numeric(18,6);

@@ -76,7 +76,7 @@ ALTER TABLE testmag ALTER COLUMN tm_pronum TYPE integer USING NULLIF(tm_pronum::
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proserie varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_protipo varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_protrif varchar(255);
-ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_przstp numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_przstp integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_ritenut varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_salacceva varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_salacceva2 varchar(255);

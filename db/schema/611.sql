@@ -9,7 +9,7 @@ ALTER TABLE opportun ADD COLUMN IF NOT EXISTS op_oggetto varchar(50);
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_altrep numeric(18,6);
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codcrac integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codlead integer;
-ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codoppo numeric(18,6);
+ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codoppo integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_codtaco integer;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_dataes timestamp;
 ALTER TABLE cract ADD COLUMN IF NOT EXISTS ca_dataprev timestamp;

@@ -1,15 +1,15 @@
 -- Parts 662/663 (CLEICSDAT/CLDICSDAT, the Intrastat movements of screen 207 FRMICSDAT): the
 -- columns of intrac that the screen edits, keyed by company and progressive (ik_progr).
 CREATE TABLE IF NOT EXISTS intrac (codditt varchar(12));
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_progr numeric(18,6);
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_progr integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_tipork varchar(50);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_conto integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_annpar integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_alfpar varchar(10);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_numpar integer;
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_annopres numeric(18,6);
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_trimpres numeric(18,6);
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_mesepres numeric(18,6);
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_annopres integer;
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_trimpres integer;
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_mesepres integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_annorif integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_trimrif integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_meserif integer;
@@ -17,11 +17,11 @@ ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_codntra numeric(18,6);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_codrsta numeric(18,6);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_codmpor varchar(10);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_codnomc varchar(50);
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_importo numeric(18,6);
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_importo numeric(18,2);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_valstat numeric(18,6);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_codvalu integer;
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_cambio numeric(18,9);
-ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_impval numeric(18,6);
+ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_impval numeric(18,2);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_massakg numeric(18,6);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_massaum2 numeric(18,6);
 ALTER TABLE intrac ADD COLUMN IF NOT EXISTS ik_paedest varchar(2);

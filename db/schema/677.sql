@@ -1,6 +1,6 @@
 -- 677 CLDCSICHI (the service call entry 183, its selection FRMCSSELC): the calls, nnchiam, looked up by op_codchia.
 CREATE TABLE IF NOT EXISTS nnchiam (codditt varchar(12));
-ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia numeric(18,6);
+ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_codchia integer;
 -- op_oggetto is the call's subject (text, 255 characters, searched with UPPER/LIKE by 239): earlier files typed it numeric.
 ALTER TABLE nnchiam ADD COLUMN IF NOT EXISTS op_oggetto varchar(255);
 DO $$ BEGIN
