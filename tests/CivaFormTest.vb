@@ -83,7 +83,7 @@ Public Class CivaFormTest
       Try
         frm.tlbNuovo.PerformClick()
         Dim drv As DataRowView = DirectCast(frm.dcCiva.Current, DataRowView)
-        Assert.True(drv.IsNew)
+        Assert.Equal(DataRowState.Added, drv.Row.RowState)
         drv("tb_codciva") = 7103
         drv("tb_desciva") = "Salvata dalla form"
         frm.tlbSalva.PerformClick()

@@ -89,4 +89,45 @@ Public Module FormHost
       GC.WaitForPendingFinalizers()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' Types strText into the cell of column strColonna (the GridColumn's name or field) of row nRiga, as the user
+  ''' does: the cell is focused, its editor opened (False when the cell takes no input), the text typed and the
+  ''' editor left. A combo cell picks the entry whose text is strText.
+  ''' </summary>
+  Public Function ScriviCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strColonna As String, ByVal strText As String) As Boolean
+    grid.Focus()
+    Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Name = strColonna OrElse c.DataPropertyName = strColonna)
+    grid.CurrentCell = grid.Rows(nRiga).Cells(col.Index)
+    If Not grid.BeginEdit(True) OrElse grid.EditingControl Is Nothing Then Return False
+    Dim cb As ComboBox = TryCast(grid.EditingControl, ComboBox)
+    If cb IsNot Nothing Then
+      cb.SelectedIndex = cb.FindStringExact(strText)
+    Else
+      grid.EditingControl.Text = strText
+    End If
+    grid.NotifyCurrentCellDirty(True)
+    Return grid.EndEdit()
+  End Function
+
+  ''' <summary>
+  ''' Gives ctl the focus, as Tab or a click does, and types strText on the keyboard: each key reaches the control as
+  ''' the window system's key-down, character and key-up messages.
+  ''' </summary>
+  Public Sub Digita(ByVal ctl As Control, ByVal strText As String)
+    DirectCast(ctl.TopLevelControl, Form).Activate()
+    ctl.Focus()
+    Application.DoEvents()
+    Assert.True(ctl.Focused, ctl.Name & " takes no focus")
+    Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    For Each ch As Char In strText
+      Dim nKey As Integer = Asc(Char.ToUpper(ch))
+      For Each m As Message In New Message() {Message.Create(ctl.Handle, &H100, New IntPtr(nKey), IntPtr.Zero),
+                                               Message.Create(ctl.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero),
+                                               Message.Create(ctl.Handle, &H101, New IntPtr(nKey), IntPtr.Zero)}
+        mi.Invoke(ctl, New Object() {m})
+      Next
+      Application.DoEvents()
+    Next
+  End Sub
 End Module

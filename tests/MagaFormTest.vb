@@ -53,7 +53,7 @@ Public Class MagaFormTest
   Private Function NuovoMagazzino(ByVal frm As Object, ByVal nCodice As Integer, ByVal strDescr As String) As DataRowView
     frm.tlbNuovo.PerformClick()
     Dim drv As DataRowView = DirectCast(frm.dcMaga.Current, DataRowView)
-    Assert.True(drv.IsNew)
+    Assert.Equal(DataRowState.Added, drv.Row.RowState)
     drv("tb_codmaga") = nCodice
     drv("tb_desmaga") = strDescr
     drv("tb_flclavo") = "F"

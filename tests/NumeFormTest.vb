@@ -60,4 +60,28 @@ Public Class NumeFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>A new numerator row from the toolbar is in the table (Added), so its series and year cells take input.</summary>
+  <Fact>
+  Public Sub TlbNuovo_NuovaRiga_SerieEAnnoScrivibili()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        frm.liTipo.SelectedValue = "Q"
+        Application.DoEvents()
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grDati
+        Dim nRiga As Integer = frm.grvDati.FocusedRowHandle
+        Assert.Equal(DataRowState.Added, DirectCast(frm.dcNume.Current, DataRowView).Row.RowState)
+        Assert.True(ScriviCella(grid, nRiga, "tb_numserie", "Z9"))
+        Assert.Equal("Z9", NTSCStr(grid.Rows(nRiga).Cells("tb_numserie").Value))
+        Assert.True(ScriviCella(grid, nRiga, "tb_numcodl", "2032"))
+      Finally
+        frm.dsNume.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
 End Class

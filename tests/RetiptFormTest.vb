@@ -35,4 +35,32 @@ Public Class RetiptFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>The type picked in the grid's combo ("Card") is written as its code, which the one-letter column takes.</summary>
+  <Fact>
+  Public Sub GrigliaTipologia_Card_ScriveIlCodice()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9136")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grTipt
+        Dim nRiga As Integer = frm.grvTipt.FocusedRowHandle
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleTipt, CLERETIPT).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Assert.True(ScriviCella(grid, nRiga, "tb_codrett", "9136"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_desrett", "Tessera card"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_tipo", "Card"))
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_tipo FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9136")
+        Assert.True(dtt.Rows.Count = 1, String.Join("|", lstMsg) & "|" & NTSCStr(frm.dcTipt.Current("tb_tipo")) & "|" & NTSCStr(frm.dcTipt.Current("tb_codrett")))
+        Assert.Equal("C", NTSCStr(dtt.Rows(0)!tb_tipo))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9136")
+      End Try
+    End Using
+  End Sub
 End Class

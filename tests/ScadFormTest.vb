@@ -153,4 +153,25 @@ Public Class ScadFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>The grid, bound while the window had nothing open (disabled), takes input in its cells once Nuovo enables it.</summary>
+  <Fact>
+  Public Sub TlbNuovo_GrigliaLegataDisabilitata_CelleScrivibili()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        frm.tlbRecNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grScad
+        Dim nRiga As Integer = frm.grvScad.FocusedRowHandle
+        Assert.True(ScriviCella(grid, nRiga, "sc_numpar", "12"))
+        Assert.Equal(12, NTSCInt(DirectCast(frm.dcScad.Current, DataRowView)("sc_numpar")))
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -260,6 +260,18 @@ namespace DevExpress.XtraGrid
 
 namespace DevExpress.XtraGrid.Columns
 {
+    public class LookupComboBoxCell : DataGridViewComboBoxCell
+    {
+        /// <summary>The entry picked is written as its ValueMember, not as the text shown (Mono's cell keeps the text).</summary>
+        public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, TypeConverter formattedValueTypeConverter, TypeConverter valueTypeConverter)
+        {
+            if (formattedValue is string text && DataSource is DataTable t && t.Columns.Contains(ValueMember ?? ""))
+                foreach (DataRow r in t.Rows)
+                    if (Convert.ToString(r[t.Columns.Contains(DisplayMember ?? "") ? DisplayMember : ValueMember]) == text) return r[ValueMember];
+            return base.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter);
+        }
+    }
+
     /// <summary>A check box cell for columns that store other values than true/false ("S"/"N"):
     /// the value is shown ticked when it is the column's TrueValue, and ticking stores TrueValue.</summary>
     public class ValueCheckBoxCell : DataGridViewCheckBoxCell
@@ -896,7 +908,7 @@ namespace DevExpress.XtraGrid.Views.Base
             }
             if (edit is RepositoryItemLookUpEdit lk && lk.DataSource != null)
             {
-                var col = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing, FlatStyle = FlatStyle.Flat, DisplayMember = lk.DisplayMember, ValueMember = lk.ValueMember };
+                var col = new DataGridViewComboBoxColumn { CellTemplate = new LookupComboBoxCell(), DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing, FlatStyle = FlatStyle.Flat, DisplayMember = lk.DisplayMember, ValueMember = lk.ValueMember };
                 col.DataSource = LookupSourceFor(gc, lk);
                 return col;
             }
@@ -981,6 +993,8 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             if (grid == null) return;
             grid.ReadOnly = !OptionsBehavior.Editable || OptionsBehavior.ReadOnly;
+            foreach (GridColumn gc in Columns)                      // columns built while the grid was disabled take input again
+                if (gc.UiColumn != null && gc.UiColumn.DataGridView != null) gc.UiColumn.ReadOnly = gc.ReadOnly || grid.ReadOnly;
             grid.AllowUserToAddRows = AllowAddRowsNow();
             grid.AllowUserToDeleteRows = false;
             grid.RowHeadersVisible = OptionsView.ShowIndicator;
@@ -1218,6 +1232,13 @@ namespace DevExpress.XtraGrid.Views.Base
             finally { if (userRow) grid.AllowUserToAddRows = true; }
             int h = bs.Count - 1;
             OnInitNewRow(h);
+            if (h >= 0 && bs[h] is DataRowView drv && drv.IsNew)
+            {
+                // the new row goes into its table (Added, not Detached), where a sorted list may place it elsewhere
+                var row = drv.Row;
+                drv.EndEdit();
+                for (int i = 0; i < bs.Count; i++) if (bs[i] is DataRowView v && v.Row == row) { h = i; break; }
+            }
             FocusedRowHandle = h;
         }
         public virtual void DeleteRow(int rowHandle)
