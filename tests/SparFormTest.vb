@@ -57,4 +57,28 @@ Public Class SparFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' Typed in a filter value, "abc" is upper-cased by the box's own TextChanged handler letter by letter: the caret
+  ''' stays at the end, so the text is "ABC" (not "CBA"). A box entered selects its text, so a value typed replaces it.
+  ''' </summary>
+  <Fact>
+  Public Sub EdPzVal1_Digitato_MaiuscoloNellOrdine()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+      Try
+        frm.cbParstag.SelectedValue = "9681"
+        Application.DoEvents()
+        Digita(frm.edPz_Val1, "abc")
+        Assert.Equal("ABC", NTSCStr(frm.edPz_Val1.Text))
+        frm.cbPz_Op1.Focus()
+        Digita(frm.edPz_Val1, "xy")
+        Assert.Equal("XY", NTSCStr(frm.edPz_Val1.Text))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
 End Class

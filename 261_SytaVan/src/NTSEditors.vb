@@ -157,6 +157,12 @@ Public Class NTSTextBox
     MyBase.OnEnter(e)
   End Sub
 
+  ''' <summary>Entering a box selects its text, so what is typed replaces it (a 0, a new record's blank).</summary>
+  Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+    MyBase.OnGotFocus(e)
+    SelectAll()
+  End Sub
+
   Protected Overrides Sub OnValidated(ByVal e As EventArgs)
     MyBase.OnValidated(e)
     If Text <> NTSOldValue Then

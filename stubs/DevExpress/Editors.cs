@@ -468,10 +468,11 @@ namespace DevExpress.XtraEditors
             if (first && Focused) Modified?.Invoke(this, EventArgs.Empty);
             OnEditValueChanged();
         }
+        /// <summary>Text set while the user types (a TextChanged handler upper-casing it) leaves the caret at the end.</summary>
         public override string Text
         {
             get { return base.Text; }
-            set { base.Text = value; }
+            set { bool typing = SelectionLength == 0 && SelectionStart > 0 && SelectionStart == TextLength; base.Text = value; if (typing) SelectionStart = TextLength; }
         }
         public bool DoValidate() { var e = new CancelEventArgs(); OnValidating(e); if (!e.Cancel) OnValidated(EventArgs.Empty); return !e.Cancel; }
         public void Reset() { EditValue = null; }
