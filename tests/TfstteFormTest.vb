@@ -70,4 +70,28 @@ Public Class TfstteFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' The balance projection reads the receivables presented to a bank (sc_dtdist &lt;&gt; ''): a date compared with '' is
+  ''' 1900-01-01, as on SQL Server, so the query runs and the program's error log gets no database error.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampaVideo_SaldiNelTempo_NessunErroreSulleDateInDistinta()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTFSTTE, host)
+      Try
+        Dim strLog As String = NTSCStr(frm.oApp.ErrorLogFile)
+        Assert.NotEqual("", strLog)
+        Dim nPrima As Integer = If(IO.File.Exists(strLog), IO.File.ReadAllBytes(strLog).Length, 0)
+        frm.opSaldiTempo.Checked = True
+        Periodo(frm, 30)
+        frm.tlbStampaVideo.PerformClick()
+        Dim bLog As Byte() = If(IO.File.Exists(strLog), IO.File.ReadAllBytes(strLog), New Byte() {})
+        Dim strNuovo As String = Text.Encoding.UTF8.GetString(bLog, nPrima, bLog.Length - nPrima)
+        Assert.DoesNotContain("22007", strNuovo)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class
