@@ -6,7 +6,7 @@ ALTER TABLE abi ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS anacent (codditt varchar(12));
 ALTER TABLE anacent ADD COLUMN IF NOT EXISTS anc_conto integer;
-ALTER TABLE anacent ADD COLUMN IF NOT EXISTS anc_contoca numeric(18,6);
+ALTER TABLE anacent ADD COLUMN IF NOT EXISTS anc_contoca integer;
 
 CREATE TABLE IF NOT EXISTS anacent2 (codditt varchar(12));
 ALTER TABLE anacent2 ADD COLUMN IF NOT EXISTS anc2_conto integer;
@@ -46,14 +46,14 @@ ALTER TABLE incdiff ADD COLUMN IF NOT EXISTS in_datscad timestamp;
 
 CREATE TABLE IF NOT EXISTS moviva (codditt varchar(12));
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_alfdoc varchar(255);
-ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_conto numeric(18,6);
-ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_contocf numeric(18,6);
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_conto integer;
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_contocf integer;
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_datdoc timestamp;
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_datreg timestamp;
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_ieddatregr timestamp;
-ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_iednumregr numeric(18,6);
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_iednumregr integer;
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_iedrigaregr integer;
-ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_importo numeric(18,6);
+ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_importo numeric(18,2);
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_numdoc integer;
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_numreg integer;
 ALTER TABLE moviva ADD COLUMN IF NOT EXISTS mi_riga integer;
@@ -121,15 +121,15 @@ CREATE TABLE IF NOT EXISTS priana2 (codditt varchar(12));
 
 CREATE TABLE IF NOT EXISTS prinot (codditt varchar(12));
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_alfpar varchar(255);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_annpar integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_causale integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_conto integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_dare numeric(18,6);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_datreg timestamp;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_ieddatregr timestamp;
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_iednumregr numeric(18,6);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_iedrigaregr numeric(18,6);
-ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_importo numeric(18,6);
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_iednumregr integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_iedrigaregr integer;
+ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_importo numeric(18,2);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_integr varchar(255);
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numpar integer;
 ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg integer;
@@ -141,8 +141,8 @@ ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_7annoc numeric(18,6);
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_7cdtri numeric(18,6);
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_7totfat numeric(18,6);
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_alfdoc varchar(255);
-ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_codtpco numeric(18,6);
-ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_conto numeric(18,6);
+ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_codtpco integer;
+ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_conto integer;
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_datdoc timestamp;
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_datreg timestamp;
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rt_numdoc numeric(18,6);
@@ -155,24 +155,24 @@ ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_datdoc timestamp;
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_datreg timestamp;
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_netto numeric(18,6);
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_numdoc numeric(18,6);
-ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_numreg numeric(18,6);
+ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_numreg integer;
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_residuo numeric(18,6);
 ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_residuofatt numeric(18,6);
-ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_rigareg numeric(18,6);
+ALTER TABLE ritenut ADD COLUMN IF NOT EXISTS rx_rigareg integer;
 
 CREATE TABLE IF NOT EXISTS scaden (codditt varchar(12));
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_annpar integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_conto integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_datreg timestamp;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_dtsaldato timestamp;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_flsaldato varchar(1);
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_importo numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_importo numeric(18,2);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_integr varchar(255);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numpar integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numrata integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg integer;
-ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato numeric(18,6);
+ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato integer;
 
 CREATE TABLE IF NOT EXISTS tabbanc (codditt varchar(12), tb_codbanc integer, PRIMARY KEY (codditt, tb_codbanc));
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_codbdoc numeric(18,6);
@@ -195,13 +195,13 @@ CREATE TABLE IF NOT EXISTS tabnaut (tb_codnaut numeric(18,6), PRIMARY KEY (tb_co
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_flpagab varchar(1);
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_tippaga numeric(18,6);
+ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_tippaga integer;
 
 CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), PRIMARY KEY (tb_codstat));
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_siglaiso numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabstpg (tb_codstpg numeric(18,6), PRIMARY KEY (tb_codstpg));
-ALTER TABLE tabstpg ADD COLUMN IF NOT EXISTS tb_tippaga numeric(18,6);
+ALTER TABLE tabstpg ADD COLUMN IF NOT EXISTS tb_tippaga integer;
 
 CREATE TABLE IF NOT EXISTS tabtpco (tb_codtpco numeric(18,6), PRIMARY KEY (tb_codtpco));
 ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_destpco text;
@@ -233,11 +233,11 @@ ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_netto numeric(18,6);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_nettoinc numeric(18,6);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_nonsogg numeric(18,6);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_numdoc numeric(18,6);
-ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_numreg numeric(18,6);
+ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_numreg integer;
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_percomp numeric(18,6);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_perrite numeric(18,6);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_residuo numeric(18,6);
-ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_rigareg numeric(18,6);
+ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_rigareg integer;
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_ritenut numeric(18,6);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_tipork varchar(255);
 ALTER TABLE ttprfatt ADD COLUMN IF NOT EXISTS rx_totdoc numeric(18,6);
