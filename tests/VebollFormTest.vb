@@ -173,8 +173,10 @@ Public Class VebollFormTest
         frm.tlbSalva.PerformClick()
         Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
         ' Without an activation key the licence's expiry check refuses the new document; behind it
-        ' (as CrgsofTest saves) the data class writes it as the screen's entity handed it over.
+        ' (as CrgsofTest saves) the entity computes the instalments as its save does after the check,
+        ' and the data class writes the document as the screen's entity handed it over.
         Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_totdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
+        Assert.True(oCle.CalcolaScadenzeStandard(False))
         Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
         ' The window back on its home panel, as after its own save (the document no longer new).
         frm.SetStato(0, False)

@@ -155,8 +155,10 @@ Public Class VebollTest
       Assert.False(oCle.SalvaDocumento("N"))
       Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
       Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
-      ' Behind that check (as CrgsofTest saves): the data class writes the document as the entity
-      ' handed it over after its checks; opened again, it is saved and deleted by the entity.
+      ' Behind that check (as CrgsofTest saves): the instalments computed by the entity as its save
+      ' does after the check (CLEVEBOLL.SalvaDocumento), then the data class writes the document as
+      ' the entity handed it over; opened again, it is saved and deleted by the entity.
+      Assert.True(oCle.CalcolaScadenzeStandard(False), String.Join(" | ", lstMsg))
       Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
       Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc, tm_datsca_1, tm_impsca_1, tm_datsca_2, tm_impsca_2, tm_tippaga_2 FROM testmag" & strChiave)
       Assert.Equal(1, dtt.Rows.Count)
