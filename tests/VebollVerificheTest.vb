@@ -115,6 +115,22 @@ Public Class VebollVerificheTest
     Assert.True(oCle.RecordSalva(n, False, Nothing), String.Join(" | ", lstMsg))
   End Sub
 
+  ''' <summary>
+  ''' The entity's save of a new document, refused without an activation key by the licence's expiry
+  ''' check (TestPreSalvaSTD, CheckExpireDate) before the checks that follow it in TestPreSalvaTestmag.
+  ''' </summary>
+  Private Sub SalvaRifiutatoDallaScadenza()
+    lstMsg.Clear()
+    Assert.False(oCle.SalvaDocumento("N"))
+    Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+    lstMsg.Clear()
+  End Sub
+
+  ''' <summary>Behind the expiry check (as CrgsofTest saves): the data class writes the document as the entity hands it over after its checks.</summary>
+  Private Sub ScriviDocumento()
+    Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+  End Sub
+
   Private Function Salvati() As Integer
     Return Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'").Rows.Count
   End Function
@@ -162,13 +178,15 @@ Public Class VebollVerificheTest
           "('DEMO', 'VEH2A', 9531, 0, 0, 'A1', 2, 0, 0, 0), ('DEMO', 'VEH2A', 9531, 0, 0, 'B2', 50, 0, 0, 0)")
       Nuovo()
       Riga(3, 10D, 9531, "A1")
-      lstMsg.Clear()
-      Assert.False(oCle.SalvaDocumento("N"))
+      ' Behind the expiry check, the save's own location check (TestPreSalvaTestmag_CheckUbicaz).
+      SalvaRifiutatoDallaScadenza()
+      Assert.False(oCle.TestPreSalvaTestmag_CheckUbicaz())
       Assert.Contains(lstMsg, Function(m) m.Contains("ubicazione |A1|") OrElse (m.Contains("A1") AndAlso m.Contains("inferiore alla quantità")))
       Assert.Equal(0, Salvati())
       ' With 5 in the location the 3 can go.
       Sql("UPDATE lotcpro SET lp_esist = 5 WHERE codditt = 'DEMO' AND lp_codart = 'VEH2A' AND lp_ubicaz = 'A1'")
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      Assert.True(oCle.TestPreSalvaTestmag_CheckUbicaz(), String.Join(" | ", lstMsg))
+      ScriviDocumento()
       Assert.Equal(1, Salvati())
     Finally
       Pulisci()
@@ -203,17 +221,20 @@ Public Class VebollVerificheTest
       oCle.dttETC.Rows(0)!tm_diimporto = 800
       ' A declaration the customer doesn't have is refused.
       oCle.dttETC.Rows(0)!tm_dinumero = 9539
-      lstMsg.Clear()
-      Assert.False(oCle.SalvaDocumento("N"))
+      ' Behind the expiry check, the save's own check of the declarations (TestPreSalvaTestmag_CheckDichint).
+      SalvaRifiutatoDallaScadenza()
+      Dim strTipo As String = "F"
+      Assert.False(oCle.TestPreSalvaTestmag_CheckDichint(strTipo))
       Assert.Contains(lstMsg, Function(m) m.Contains("Dichiarazione di intento inesistente"))
       oCle.dttETC.Rows(0)!tm_dinumero = 9531
       lstMsg.Clear()
-      Assert.False(oCle.SalvaDocumento("N"))
+      Assert.False(oCle.TestPreSalvaTestmag_CheckDichint(strTipo))
       Assert.Contains(lstMsg, Function(m) m.Contains("SFORAMENTO") AndAlso m.Contains("1300") AndAlso m.Contains("Impossibile salvare"))
       Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc <> 900").Rows.Count)
       ' When the earlier DDT took 100, the 800 fit: the DDT is saved with its share of the declaration.
       Sql("UPDATE testmagc SET tm_diimporto = 100 WHERE codditt = 'DEMO' AND tm_serie = '" & Serie & "' AND tm_numdoc = 900")
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      Assert.True(oCle.TestPreSalvaTestmag_CheckDichint(strTipo), String.Join(" | ", lstMsg))
+      ScriviDocumento()
       Dim dtt As DataTable = Leggi("SELECT tm_dinumero, tm_diimporto FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc <> 900")
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(9531, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dinumero))
@@ -237,8 +258,12 @@ Public Class VebollVerificheTest
       If IO.File.Exists(strRpt) Then IO.File.Delete(strRpt)
       Dim lNum As Integer = Nuovo()
       Riga(2, 10D, 9531)
-      lstMsg.Clear()
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      ' Behind the expiry check: the document written, then its PDF as the save makes it once written
+      ' (bGeneraAllole: the common entity's CreazionePDFDocumento).
+      SalvaRifiutatoDallaScadenza()
+      Assert.True(oCle.bGeneraAllole)
+      ScriviDocumento()
+      Assert.False(oComm.CreazionePDFDocumento("DEMO", "B", Anno, Serie, lNum, 0, False))
       Assert.Contains(lstMsg, Function(m) m.Contains("BSVEBOLL.RPT") AndAlso m.Contains("non trovato"))
       Assert.Equal(0, Leggi("SELECT ao_nomedoc FROM allole WHERE codditt = 'DEMO' AND ao_annodoc = " & Anno & " AND ao_seriedoc = '" & Serie & "'").Rows.Count)
       ' With the layout: the PDF is written and attached.
@@ -246,7 +271,8 @@ Public Class VebollVerificheTest
       IO.File.WriteAllText(strRpt, "TABLE testmag tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_totdoc" & vbLf)
       lNum = Nuovo()
       Riga(3, 10D, 9531)
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      ScriviDocumento()
+      Assert.True(oComm.CreazionePDFDocumento("DEMO", "B", Anno, Serie, lNum, 0, False), String.Join(" | ", lstMsg))
       Dim dtt As DataTable = Leggi("SELECT ao_nomedoc, ao_cartella FROM allole WHERE codditt = 'DEMO' AND ao_tipo = 'O' AND ao_tipodoc = 'B' AND ao_annodoc = " & Anno &
                                    " AND ao_seriedoc = '" & Serie & "' AND ao_numdoc = " & lNum)
       Assert.Equal(1, dtt.Rows.Count)
@@ -278,7 +304,10 @@ Public Class VebollVerificheTest
       oCle.dttET.Rows(0)!et_datdoc = New Date(Anno, 6, 10)
       oCle.dttET.Rows(0)!et_codese = 9532
       Riga(2, 100D, 9532)
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      ' Behind the expiry check, the save's own check of the declarations (TestPreSalvaTestmag_CheckDichint) links it.
+      SalvaRifiutatoDallaScadenza()
+      Assert.True(oCle.TestPreSalvaTestmag_CheckDichint("F"), String.Join(" | ", lstMsg))
+      ScriviDocumento()
       Dim dtt As DataTable = Leggi("SELECT tm_dianno, tm_dinumero FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
       Assert.Equal(Anno, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dianno))
       Assert.Equal(9531, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dinumero))
