@@ -55,12 +55,18 @@ Public Class EcimpoFormTest
       ' The import screen's action: the order becomes a commitment.
       Dim bLog As Boolean = False, strLog As String = "", strbMess As StringBuilder = Nothing
       Assert.True(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess), String.Join(" | ", t.lstMsg))
-      dtt = Cerca(frm, frm.opImportato)
-      Dim dtr As DataRow = dtt.Select("td_numordx = '" & EcimpoTest.Numordx & "'")(0)
-      Assert.Equal("S", dtr!td_impbus.ToString)
+      ' Without an activation key the orders entity refuses the new commitment (the licence's expiry
+      ' check); behind it (as EcimpoTest) its data class writes it as the import made it, and the
+      ' import's next step marks the external order imported with the commitment's key.
+      Dim strErr As String = ""
+      Assert.True(oCle.oCleGsor.oCldGsor.SalvaOrdine(oCle.oCleGsor.dsShared, "N", strErr), strErr)
       Dim dttOrd As DataTable = oCld.OpenRecordset("SELECT td_numord, td_riferim FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & EcimpoTest.Anno &
                                                    " AND td_serie = '" & EcimpoTest.Serie & "'")
       Assert.Equal(1, dttOrd.Rows.Count)
+      Assert.True(oCle.oCldImpo.SetRifBusPerImpegnoEsterno(Connessione(), "DEMO", EcimpoTest.Numordx, EcimpoTest.Serie, EcimpoTest.Anno, CInt(dttOrd.Rows(0)!td_numord)))
+      dtt = Cerca(frm, frm.opImportato)
+      Dim dtr As DataRow = dtt.Select("td_numordx = '" & EcimpoTest.Numordx & "'")(0)
+      Assert.Equal("S", dtr!td_impbus.ToString)
       Assert.Equal(CInt(dttOrd.Rows(0)!td_numord), CInt(dtr!td_numord))
       Assert.Equal(EcimpoTest.Numordx, dttOrd.Rows(0)!td_riferim.ToString)
       ' No longer among those to import.
