@@ -28,6 +28,27 @@ Public Class PapnpaFormTest
     oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9158, 9159)")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9158")
     oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9158")
+    oCld.Execute("DELETE FROM moviva WHERE codditt = 'DEMO' AND mi_codiva = 9158")
+    oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = 9158001")
+    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9159")
+    oCld.Execute("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga IN (9158, 9159)")
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 9158")
+    oCld.Execute("DELETE FROM liqiva WHERE codditt = 'DEMO' AND li_codiva = 9158")
+    For Each strTab As String In New String() {"tablipe WHERE codditt = 'DEMO' AND tb_lipeanno", "tabduri WHERE codditt = 'DEMO' AND tb_anno", "tabatti WHERE codditt = 'DEMO' AND tb_anno", "anaziva WHERE codditt = 'DEMO' AND ai_aanno"}
+      oCld.Execute("DELETE FROM " & strTab & " = " & Anno)
+    Next
+  End Sub
+
+  ''' <summary>VAT code 9158 at 22% on the documents, the causal's sales register 58 and its activity 58 of the year, for the settlement.</summary>
+  Private Sub Iva(ByVal oCld As CLD__BASE)
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva, tb_inded, tb_codagr, tb_art73t, tb_nocalcint) VALUES (9158, 'IVA 22 PNPA', 22, 0, 0, 0, '0', 'N')")
+    oCld.Execute("UPDATE tabcauc SET tb_tipreg = 'V', tb_numregi = 58 WHERE tb_codcauc = 9158")
+    oCld.Execute("UPDATE testmag SET tm_codiva_1 = 9158 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    oCld.Execute("INSERT INTO tabatti (codditt, tb_codatti, tb_anno, tb_atmentri, tb_prorata, tb_ventilcorr, tb_agricsem, tb_beniusat, tb_aliqesen, tb_desatti) VALUES ('DEMO', 58, " & Anno & ", 'M', 'N', 'N', 'N', 'N', 0, 'PNPA')")
+    oCld.Execute("INSERT INTO anaziva (codditt, ai_aanno, ai_codditcg, ai_pgulrir) VALUES ('DEMO', " & Anno & ", '', 0)")
+    For Each strTipo As String In New String() {"A", "V"}
+      oCld.Execute("INSERT INTO tabduri (codditt, tb_anno, tb_ucodatti, tb_utipreg, tb_unumreg) VALUES ('DEMO', " & Anno & ", 58, '" & strTipo & "', 58)")
+    Next
   End Sub
 
   Private Sub Documento(ByVal oCld As CLD__BASE, ByVal strTipork As String, ByVal lNumdoc As Integer, ByVal nTipobf As Integer)
@@ -102,6 +123,128 @@ Public Class PapnpaFormTest
         Assert.True(oCle.LogError)
         Assert.Contains("non ha una causale contabile", IO.File.ReadAllText(oCle.LogFileName))
         Assert.Equal(0, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbElabora_DueFatture_RigheIvaEScadenzeInLiquidazioneENelloScadenzario()
+    Dim oCld As CLD__BASE = Dati()
+    Documento(oCld, "1", 5, 9158)
+    Documento(oCld, "1", 6, 9158)
+    Iva(oCld)
+    ' The second invoice is paid in two instalments.
+    oCld.Execute("UPDATE testmag SET tm_datsca_1 = '" & Anno & "-04-30', tm_impsca_1 = 144, tm_datsca_2 = '" & Anno & "-05-31', tm_impsca_2 = 100 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_numdoc = 6")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
+      Try
+        Selezione(frm, New Date(Anno, 3, 31).ToShortDateString)
+        frm.tlbElabora.PerformClick()
+        Assert.False(CType(frm.oClePnfa, CLEVEPNFA).LogError)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+      Try
+        ' Each entry's VAT line with its code, rate, taxable and register, and its line of the VAT book.
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_tmnumdoc, pn_conto, pn_importo, pn_codiva, pn_aliqiva, pn_imponib, pn_tregiva, pn_nregiva FROM prinot" &
+                                                  " WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " AND pn_codiva <> 0 ORDER BY pn_tmnumdoc")
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(9158003, NTSCInt(dtt.Rows(1)!pn_conto))
+        Assert.Equal(44D, NTSCDec(dtt.Rows(1)!pn_importo))
+        Assert.Equal(22D, NTSCDec(dtt.Rows(1)!pn_aliqiva))
+        Assert.Equal(200D, NTSCDec(dtt.Rows(1)!pn_imponib))
+        Assert.Equal("V", NTSCStr(dtt.Rows(1)!pn_tregiva))
+        Assert.Equal(58, NTSCInt(dtt.Rows(1)!pn_nregiva))
+        Assert.Equal(2, oCld.OpenRecordset("SELECT mi_riga FROM moviva WHERE codditt = 'DEMO' AND mi_codiva = 9158").Rows.Count)
+        ' The due dates: one on the date of the first invoice, the two instalments of the second.
+        dtt = oCld.OpenRecordset("SELECT sc_numpar, sc_numrata, sc_datsca, sc_importo, sc_flsaldato FROM scaden WHERE codditt = 'DEMO' AND sc_conto = 9158001 ORDER BY sc_numpar, sc_numrata")
+        Assert.Equal(3, dtt.Rows.Count)
+        Assert.Equal(244D, NTSCDec(dtt.Rows(0)!sc_importo))
+        Assert.Equal(New Date(Anno, 3, 10), CDate(dtt.Rows(0)!sc_datsca).Date)
+        Assert.Equal(2, NTSCInt(dtt.Rows(2)!sc_numrata))
+        Assert.Equal(100D, NTSCDec(dtt.Rows(2)!sc_importo))
+        Assert.Equal("N", NTSCStr(dtt.Rows(2)!sc_flsaldato))
+        ' The schedule shows them.
+        Dim frmScad As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+        Try
+          Dim ds As DataSet = Nothing
+          Assert.True(CType(frmScad.oCleScad, CLECGSCAD).Apri("sc_conto = 9158001", ds))
+          Assert.Equal(3, ds.Tables("SCADEN").Rows.Count)
+        Finally
+          ChiudiForm(frmScad, host)
+        End Try
+        ' The VAT settlement of March takes both invoices: 400 taxable, 88 VAT on sales.
+        Dim frmLiqi As Object = ApriDietroLicenza(New FRMCGLIQI, host)
+        Try
+          Dim oCle As CLECGLIQI = frmLiqi.oCleLiqi
+          Dim strDataLiqIni As String = "", strDataLiqFin As String = "", strTest As String = "", strReg As String = "", strVersData As String = "", strVersAzcr As String = ""
+          Dim nMese, nAnnoLiq, lCountLog, nRc As Integer, dVers As Decimal = 0, lDipe As Integer = 0, lAzie As Integer = 0
+          oCle.strDitta = Ditta
+          oCle.lIILiqiva = frmLiqi.lIILiqiva
+          oCle.lIITTProvent = frmLiqi.lIITTProvent
+          oCle.lIITTIncsosp = frmLiqi.lIITTIncsosp
+          oCle.LogWrite("START", False)
+          Assert.True(oCle.CalcolaLiquidazione("P", 3, IntSetDate("01/03/" & Anno), IntSetDate("31/03/" & Anno), "", "A", False, "R", strDataLiqIni, strDataLiqFin,
+                                               nMese, nAnnoLiq, "M", False, "S", strTest, 0, dVers, strVersData, strVersAzcr, lDipe, lAzie,
+                                               False, Anno, False, "M", 0, strReg, False, False, True, False, nRc, lCountLog))
+          dtt = oCld.OpenRecordset("SELECT li_imponve, li_imposve FROM liqiva WHERE codditt = 'DEMO' AND instid = " & CInt(frmLiqi.lIILiqiva) & " AND li_codatti = 58 AND li_codiva = 9158")
+          Assert.Equal(1, dtt.Rows.Count)
+          Assert.Equal(400D, NTSCDec(dtt.Rows(0)!li_imponve))
+          Assert.Equal(88D, NTSCDec(dtt.Rows(0)!li_imposve))
+        Finally
+          ChiudiForm(frmLiqi, host)
+        End Try
+      Finally
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TlbElabora_ConIncassi_FatturaInContantiConIlSuoIncasso()
+    Dim oCld As CLD__BASE = Dati()
+    ' Payment 9158: cash on account 9158004 with receipt causal 9159; 9159: cash with no causal.
+    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc) VALUES ('DEMO', 9159, 'Incasso di prova')")
+    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_concassp, tb_codcauc) VALUES ('DEMO', 9158, 'Contanti', 9158004, 9159)")
+    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_concassp, tb_codcauc) VALUES ('DEMO', 9159, 'Contanti senza causale', 9158004, 0)")
+    Documento(oCld, "1", 7, 9158)
+    Documento(oCld, "1", 8, 9158)
+    Documento(oCld, "1", 9, 9158)
+    oCld.Execute("UPDATE testmag SET tm_codpaga = 9158 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_numdoc = 7")
+    oCld.Execute("UPDATE testmag SET tm_codpaga = 9159 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_numdoc = 9")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
+      Try
+        Selezione(frm, New Date(Anno, 3, 31).ToShortDateString)
+        frm.ckContinc.Checked = True
+        frm.tlbElabora.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tm_numdoc, tm_flcont, tm_numregef, tm_numrgin FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_numdoc")
+        ' The cash invoice has its receipt entry: the cash account in debit, the customer's item in credit, its due date settled by it.
+        Dim lNumrgin As Integer = NTSCInt(dtt.Rows(0)!tm_numrgin)
+        Assert.NotEqual(0, lNumrgin)
+        Assert.NotEqual(NTSCInt(dtt.Rows(0)!tm_numregef), lNumrgin)
+        Dim dttInc As DataTable = oCld.OpenRecordset("SELECT pn_conto, pn_darave, pn_importo, pn_causale FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " AND pn_numreg = " & lNumrgin & " ORDER BY pn_riga")
+        Assert.Equal(2, dttInc.Rows.Count)
+        Assert.Equal(9158004, NTSCInt(dttInc.Rows(0)!pn_conto))
+        Assert.Equal("D", NTSCStr(dttInc.Rows(0)!pn_darave))
+        Assert.Equal(9158001, NTSCInt(dttInc.Rows(1)!pn_conto))
+        Assert.Equal(244D, NTSCDec(dttInc.Rows(1)!pn_importo))
+        Assert.Equal(9159, NTSCInt(dttInc.Rows(1)!pn_causale))
+        Dim dttSc As DataTable = oCld.OpenRecordset("SELECT sc_numpar, sc_flsaldato, sc_rgsaldato FROM scaden WHERE codditt = 'DEMO' AND sc_conto = 9158001 ORDER BY sc_numpar")
+        Assert.Equal("S", NTSCStr(dttSc.Rows(0)!sc_flsaldato))
+        Assert.Equal(lNumrgin, NTSCInt(dttSc.Rows(0)!sc_rgsaldato))
+        ' The invoice with no payment term keeps its due date open; the one whose cash payment has no causal is not posted.
+        Assert.Equal("S", NTSCStr(dtt.Rows(1)!tm_flcont))
+        Assert.Equal(0, NTSCInt(dtt.Rows(1)!tm_numrgin))
+        Assert.Equal("N", NTSCStr(dttSc.Rows(1)!sc_flsaldato))
+        Assert.NotEqual("S", NTSCStr(dtt.Rows(2)!tm_flcont))
+        Assert.True(CType(frm.oClePnfa, CLEVEPNFA).LogError)
+        Assert.Contains("non ha la causale dell'incasso", IO.File.ReadAllText(CType(frm.oClePnfa, CLEVEPNFA).LogFileName))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

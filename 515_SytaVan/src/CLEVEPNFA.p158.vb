@@ -121,7 +121,6 @@ Partial Public Class CLEVEPNFA
       ' refuses is gathered into the run's log.
       Dim lstLog As New List(Of String)
       Dim nOk As Integer = 0, nKo As Integer = 0
-      If bIncassi Then lstLog.Add(oApp.Tr(Me, 134015000000000107, "La contabilizzazione degli incassi e pagamenti associati non è disponibile: contabilizzati i soli documenti."))
       For Each dtrD As DataRow In dttDoc.Rows
         Dim strTipork As String = NTSCStr(dtrD("tm_tipork")), strSerie As String = NTSCStr(dtrD("tm_serie")), lNumdoc As Integer = NTSCInt(dtrD("tm_numdoc"))
         ThrowRemoteEvent(New NTSEventArgs("AGGIOLABEL", oApp.Tr(Me, 134015000000000108, "Contabilizzazione documento |" & strTipork & " " & nAnnoDoc & "/" & strSerie & "/" & lNumdoc & "|")))
@@ -132,7 +131,10 @@ Partial Public Class CLEVEPNFA
                                                                DBTIPO.DBAZI, strDittaCorrente, strTipork, nAnnoDoc, strSerie, lNumdoc)
             Dim dtReg As Date = NTSCDate(dttTm.Rows(0)("tm_datregef")), lNumreg As Integer = NTSCInt(dttTm.Rows(0)("tm_numregef"))
             If bInt Then oCldPnfa.ExecutePar("UPDATE prinot SET pn_integr = 'S' WHERE codditt = @p0 AND pn_datreg = @p1 AND pn_numreg = @p2", DBTIPO.DBAZI, strDittaCorrente, dtReg, lNumreg)
+            If bInt Then oCldPnfa.ExecutePar("UPDATE moviva SET mi_integr = 'S' WHERE codditt = @p0 AND mi_datreg = @p1 AND mi_numreg = @p2", DBTIPO.DBAZI, strDittaCorrente, dtReg, lNumreg)
             If bDerogaIva Then oCldPnfa.ExecutePar("UPDATE prinot SET pn_dtcomiva = @p3 WHERE codditt = @p0 AND pn_datreg = @p1 AND pn_numreg = @p2", DBTIPO.DBAZI,
+                                                   strDittaCorrente, dtReg, lNumreg, CDate(strDtcomivaForm).Date)
+            If bDerogaIva Then oCldPnfa.ExecutePar("UPDATE moviva SET mi_dtcomiva = @p3 WHERE codditt = @p0 AND mi_datreg = @p1 AND mi_numreg = @p2", DBTIPO.DBAZI,
                                                    strDittaCorrente, dtReg, lNumreg, CDate(strDtcomivaForm).Date)
           End If
         Else
