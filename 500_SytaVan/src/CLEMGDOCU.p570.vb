@@ -329,11 +329,60 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function GetTrkTpbf(ByVal strDitta As String, ByVal strTipork As String, ByVal lConto As Integer, ByRef dttOut As DataTable, ByVal strSerie As String) As Boolean
     dttOut = Nothing : Return False
   End Function
+  ''' <summary>
+  ''' The work-centre rows (lavcent) of the current row (dtrHT) of a production load, as the dialog
+  ''' FRMVELAVC edits them in dsLavc: new rows of dtt take the company strDitta, the document's key
+  ''' and the row with its article.
+  ''' </summary>
   Public Overridable Function LavcentSetDataTable(ByVal strDitta As String, ByVal dtt As DataTable) As Boolean
-    Return True
+    Try
+      Dim dtrET As DataRow = dttET.Rows(0)
+      For Each o As Object() In New Object()() {New Object() {"codditt", strDitta}, New Object() {"lce_tipork", NTSCStr(dtrET!et_tipork)}, New Object() {"lce_anno", NTSCInt(dtrET!et_anno)},
+                                                New Object() {"lce_serie", NTSCStr(dtrET!et_serie)}, New Object() {"lce_numdoc", NTSCInt(dtrET!et_numdoc)},
+                                                New Object() {"lce_riga", If(dtrHT Is Nothing, 0, NTSCInt(dtrHT!ec_riga))}, New Object() {"lce_codart", If(dtrHT Is Nothing, "", NTSCStr(dtrHT!ec_codart))}}
+        If dtt.Columns.Contains(CStr(o(0))) Then dtt.Columns(CStr(o(0))).DefaultValue = o(1)
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
+  ''' <summary>
+  ''' Saves the work-centre row at position nRow of dsLavc: its work centre must exist (tabcent: its
+  ''' description, its subcontractor's warehouse and its predominance go on the row, as the save of
+  ''' the document reads them, and its counterpart and analytic centre where the row has none) and a
+  ''' new row takes the next number of the row's works (lce_rigaa).
+  ''' With bDelete the grid has taken the row (dtr) off already. The document is then changed.
+  ''' </summary>
   Public Overridable Function LavcentRecordSalva(ByVal nRow As Integer, ByVal bDelete As Boolean, ByVal dtr As DataRow) As Boolean
-    Return True
+    Try
+      If Not bDelete Then
+        Dim dtrs() As DataRow = dsLavc.Tables("LAVCENT").Select()
+        If nRow < 0 OrElse nRow >= dtrs.Length OrElse dtrs(nRow).RowState = DataRowState.Unchanged Then Return True
+        Dim dtrL As DataRow = dtrs(nRow)
+        Dim dttCent As DataTable = oCldDocu.OpenRecordsetPar("SELECT tb_descent, tb_magterz, tb_predomin, tb_ccodcontr, tb_ccodcena FROM tabcent WHERE codditt = @p0 AND tb_codcent = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCInt(dtrL!lce_codcent))
+        If dttCent.Rows.Count = 0 Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000057001, "Riga di lavorazione: centro di lavoro |" & NTSCInt(dtrL!lce_codcent) & "| inesistente.")))
+          Return False
+        End If
+        For Each o As Object() In New Object()() {New Object() {"xx_codcent", NTSCStr(dttCent.Rows(0)!tb_descent)}, New Object() {"xx_magterz", NTSCInt(dttCent.Rows(0)!tb_magterz)}, New Object() {"xx_predomcent", NTSCStr(dttCent.Rows(0)!tb_predomin)}}
+          If dtrL.Table.Columns.Contains(CStr(o(0))) Then dtrL(CStr(o(0))) = o(1)
+        Next
+        If NTSCInt(dtrL!lce_controp) = 0 Then dtrL!lce_controp = NTSCInt(dttCent.Rows(0)!tb_ccodcontr)
+        If NTSCInt(dtrL!lce_codcena) = 0 Then dtrL!lce_codcena = NTSCInt(dttCent.Rows(0)!tb_ccodcena)
+        If NTSCInt(dtrL!lce_rigaa) = 0 Then
+          Dim nMax As Integer = 0
+          For Each d As DataRow In dtrs
+            nMax = Math.Max(nMax, NTSCInt(d!lce_rigaa))
+          Next
+          dtrL!lce_rigaa = nMax + 1
+        End If
+      End If
+      SetHasChangesET = True
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Function LavcentRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
     Try
@@ -343,8 +392,23 @@ Partial Public Class CLEMGDOCU
       Return False
     End Try
   End Function
+  ''' <summary>
+  ''' Whether the work-centre row at position nRow of dsLavc may be deleted: there must be one there;
+  ''' one that closes its order's phase (lce_flevas "S") reopens it, so the operator is asked.
+  ''' </summary>
   Public Overridable Function LavcentTestPreCancella(ByVal nRow As Integer) As Boolean
-    Return True
+    Try
+      Dim dtrs() As DataRow = dsLavc.Tables("LAVCENT").Select()
+      If nRow < 0 OrElse nRow >= dtrs.Length Then Return False
+      If NTSCInt(dtrs(nRow)!lce_ornum) <> 0 AndAlso NTSCStr(dtrs(nRow)!lce_flevas) = "S" Then
+        Dim e As New NTSEventArgs("MSG_NOYES", oApp.Tr(Me, 500000000000057002, "La lavorazione chiude la fase |" & NTSCInt(dtrs(nRow)!lce_orfase) & "| dell'ordine |" & NTSCInt(dtrs(nRow)!lce_ornum) & "|: cancellarla?"))
+        ThrowRemoteEvent(e)
+        If e.RetValue = "NO" Then Return False
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Sub AggiungiArticoliOmaggio()
     NonDisponibile("Articoli omaggio da promozioni")

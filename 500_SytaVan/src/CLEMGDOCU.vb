@@ -306,7 +306,7 @@ Partial Public Class CLEMGDOCU
     Return DescrTipork(strTipork)
   End Function
 
-  ''' <summary>Checks code e.ProposedValue in table strTabella (ValCodiceDb): a message and False when unknown; the description goes to strCampoDescr of the row.</summary>
+  ''' <summary>Checks code e.ProposedValue in the table of code strTabella ("CAUM": tabcaum, ValCodiceDb): a message and False when unknown; the description goes to strCampoDescr of the row.</summary>
   Public Overridable Function ValCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strMsg As String,
                                         ByVal strTipo As String, Optional ByRef dttOut As DataTable = Nothing) As Boolean
     Dim strDescr As String = ""
@@ -315,7 +315,7 @@ Partial Public Class CLEMGDOCU
       If strCampoDescr <> "" AndAlso e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = ""
       Return True
     End If
-    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr, dttOut, "", "", "") Then
+    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "TAB" & strTabella, strTipo, strDescr, dttOut, "", "", "") Then
       ThrowRemoteEvent(New NTSEventArgs("", strMsg))
       e.ProposedValue = e.Row(e.Column.ColumnName)
       Return False
