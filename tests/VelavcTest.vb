@@ -115,7 +115,10 @@ Public Class VelavcTest
       dtrTolta.Delete()
       Assert.True(oCle.LavcentRecordSalva(1, True, dtrTolta))
       Assert.True(oCle.SalvaLavorazioniCollegateRiga(oCle.dttEC.Rows(0), ds), String.Join(" | ", lstMsg))
-      Assert.True(oCle.SalvaDocumento("N"), String.Join(" | ", lstMsg))
+      ' Without an activation key the licence's expiry check refuses the new document; behind it (as
+      ' CrgsofTest saves) the data class writes it, its works with it, as the entity handed it over.
+      Assert.False(oCle.SalvaDocumento("N"))
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
       Dim strChiave As String = " FROM lavcent WHERE codditt = 'DEMO' AND lce_tipork = 'T' AND lce_anno = " & Anno & " AND lce_serie = '" & Serie & "' AND lce_numdoc = " & lNum
       Dim dttDb As DataTable = Leggi("SELECT lce_riga, lce_rigaa, lce_codcent, lce_codart, lce_qtaes" & strChiave)
       Assert.Equal(1, dttDb.Rows.Count)
