@@ -231,6 +231,8 @@ Public Class ScadFormTest
     Finally
       oCld.Execute("DELETE FROM tabanaz WHERE codditt = 'ZZ192'")
     End Try
+  End Sub
+
   ''' <summary>The grid, bound while the window had nothing open (disabled), takes input in its cells once Nuovo enables it.</summary>
   <Fact>
   Public Sub TlbNuovo_GrigliaLegataDisabilitata_CelleScrivibili()
