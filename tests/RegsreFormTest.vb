@@ -11,6 +11,11 @@ Public Class RegsreFormTest
   Private Const ART As String = "Z201ART"
   Private Const IVA As Integer = 9201
   Private Const REPARTO As Integer = 9201
+  ''' <summary>The generic customer of the register, its bill type (with causal and warehouse) and payment.</summary>
+  Private Const CLIENTE As Integer = 92019001
+  Private Const TIPOBF As Integer = 9201
+  Private Const PAGA As Integer = 9201
+  Private Const TESSERA As Integer = 9201
 
   Private Function PuntoCassa() As String
     Return Environment.MachineName.ToUpper
@@ -23,12 +28,20 @@ Public Class RegsreFormTest
     Dim strPc As String = PuntoCassa()
     oCld.ExecutePar("INSERT INTO tabrepc (codditt, tb_codrepc, tb_codrere, tb_desrepc, tb_nomepc) VALUES (@p0, @p1, @p2, 'Cassa 201', @p1)", CLE__APP.DBTIPO.DBAZI, Ditta, strPc, REPARTO)
     oCld.ExecutePar("INSERT INTO tabrere (codditt, tb_codrere, tb_codstab, tb_desrere) VALUES (@p0, @p1, 0, 'Reparto 201')", CLE__APP.DBTIPO.DBAZI, Ditta, REPARTO)
-    For Each strPers As String In {"RetailDefTipobf", "RetailDefPagaAziende", "RetailDefPaga"}
-      oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, @p1, @p2, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, strPers, Operatore)
+    For Each kv As KeyValuePair(Of String, Integer) In {New KeyValuePair(Of String, Integer)("RetailDefTipobf", TIPOBF), New KeyValuePair(Of String, Integer)("RetailDefPagaAziende", 1), _
+                                                         New KeyValuePair(Of String, Integer)("RetailDefPaga", PAGA), New KeyValuePair(Of String, Integer)("RetailClieGenerico", CLIENTE), _
+                                                         New KeyValuePair(Of String, Integer)("RetailDefMagaz", TIPOBF)}
+      oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, @p1, @p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, kv.Key, Operatore, kv.Value)
     Next
+    oCld.ExecutePar("INSERT INTO anaditac (codditt, ac_flgiobol) SELECT @p0, 'N' WHERE NOT EXISTS (SELECT 1 FROM anaditac WHERE codditt = @p0)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente banco 201')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
+    oCld.ExecutePar("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Negozio 201')", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
+    oCld.ExecutePar("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita banco 201', -1, 1, 0, 0, 0, 'N', 'V')", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
+    oCld.ExecutePar("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'Banco 201', @p1, @p1)", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
+    oCld.ExecutePar("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_gioiniz, tb_gioperi) VALUES (@p0, @p1, 'Contanti 201', 1, 1, 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, PAGA)
     oCld.ExecutePar("INSERT INTO movcassa (codditt, mc_progr, mc_causale, mc_codrepc, mc_datmov, mc_idchiusura, mc_importo) VALUES (@p0, 920101, 'V', @p1, @p2, 0, 100)", CLE__APP.DBTIPO.DBAZI, Ditta, strPc, Date.Today)
     oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, codditt) VALUES (@p0, 'IVA 201', 22, @p1)", CLE__APP.DBTIPO.DBAZI, IVA, Ditta)
-    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva) VALUES (@p0, @p1, 'Articolo 201', 'PZ', @p2)", CLE__APP.DBTIPO.DBAZI, Ditta, ART, IVA)
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES (@p0, @p1, 'Articolo 201', 'PZ', @p2, 'N', 92010002)", CLE__APP.DBTIPO.DBAZI, Ditta, ART, IVA)
     oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_prezzo, lc_conto) VALUES (@p0, @p1, 1, 10, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
     Return oCld
   End Function
@@ -42,7 +55,17 @@ Public Class RegsreFormTest
     oCld.ExecutePar("DELETE FROM movcassa WHERE codditt = @p0 AND mc_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, strPc)
     oCld.ExecutePar("DELETE FROM tabrepc WHERE codditt = @p0 AND tb_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, strPc)
     oCld.ExecutePar("DELETE FROM tabrere WHERE codditt = @p0 AND tb_codrere = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, REPARTO)
-    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_opnome = @p1 AND re_tipo IN ('RetailDefTipobf', 'RetailDefPagaAziende', 'RetailDefPaga')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_opnome = @p1 AND re_tipo IN ('RetailDefTipobf', 'RetailDefPagaAziende', 'RetailDefPaga', 'RetailClieGenerico', 'RetailDefMagaz')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = @p0 AND tm_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
+    oCld.ExecutePar("DELETE FROM artpro WHERE codditt = @p0 AND ap_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
+    oCld.ExecutePar("DELETE FROM movpunti WHERE codditt = @p0 AND mp_codtes = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TESSERA)
+    oCld.ExecutePar("DELETE FROM refites WHERE codditt = @p0 AND ret_codtes = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TESSERA)
+    oCld.ExecutePar("DELETE FROM tabrepr WHERE codditt = @p0 AND tb_codrepr IN (9201, 9202)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
+    oCld.ExecutePar("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
+    oCld.ExecutePar("DELETE FROM tabcaum WHERE tb_codcaum = @p0", CLE__APP.DBTIPO.DBAZI, TIPOBF)
+    oCld.ExecutePar("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
+    oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = @p0", CLE__APP.DBTIPO.DBAZI, PAGA)
     oCld.ExecutePar("DELETE FROM listini WHERE codditt = @p0 AND lc_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
     oCld.ExecutePar("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
     oCld.ExecutePar("DELETE FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, IVA)
@@ -107,22 +130,30 @@ Public Class RegsreFormTest
     End Using
   End Sub
 
-  ''' <summary>The quick sale (a configured button: document C, cash): the order becomes a TESTMAG/MOVMAG document and its payment a cash movement.</summary>
+  ''' <summary>The quick sale (a configured button: document C, cash): the order becomes a document through the documents entity, numbered by the numbering of documents, moving the stock, and its payment a cash movement.</summary>
   <Fact>
   Public Sub GeneraDocumento_VenditaInTestmagEMovcassa()
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
     Using op As New OperatoreCheRisponde
       Try
-        frm = Apri(host, New List(Of String))
+        frm = Apri(host, lstMsg)
         frm.AggiungiArticolo(ART, 2D)
-        frm.GeneraDocumento("C", 1, 1)
+        Dim oNuma As New CLD__BASE
+        oNuma.Init(NuovaApp())
+        Dim lNum As Integer = oNuma.LegNuma(Ditta, "C", "", Date.Today.Year, True)
+        frm.GeneraDocumento("C", TIPOBF, PAGA)
         Application.DoEvents()
-        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_totdoc, mm_codart, mm_quant, mm_valore FROM testmag INNER JOIN movmag ON movmag.codditt = testmag.codditt AND movmag.mm_tipork = testmag.tm_tipork" & _
+        ' Numbered by the documents' numbering, which moves on; the article's stock goes down.
+        Assert.True(lNum + 1 = oNuma.LegNuma(Ditta, "C", "", Date.Today.Year, True), String.Join(" | ", lstMsg.Concat(op.lstRisposte)))
+        Assert.Equal(-2D, NTSCDec(oCld.OpenRecordsetPar("SELECT SUM(ap_esist) AS e FROM artpro WHERE codditt = @p0 AND ap_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART).Rows(0)!e))
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_numdoc, tm_totdoc, mm_codart, mm_quant, mm_valore FROM testmag INNER JOIN movmag ON movmag.codditt = testmag.codditt AND movmag.mm_tipork = testmag.tm_tipork" & _
                                                      " AND movmag.mm_anno = testmag.tm_anno AND movmag.mm_serie = testmag.tm_serie AND movmag.mm_numdoc = testmag.tm_numdoc" & _
-                                                     " WHERE testmag.codditt = @p0 AND testmag.tm_codrepc = @p1 AND testmag.tm_tipork = 'C'", CLE__APP.DBTIPO.DBAZI, Ditta, PuntoCassa())
+                                                     " WHERE testmag.codditt = @p0 AND testmag.tm_conto = @p1 AND testmag.tm_tipork = 'C'", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
         Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(lNum, NTSCInt(dtt.Rows(0)!tm_numdoc))
         Assert.Equal(2D, NTSCDec(dtt.Rows(0)!mm_quant))
         Assert.Equal(20D, NTSCDec(dtt.Rows(0)!mm_valore))
         Assert.Equal(24.4D, NTSCDec(dtt.Rows(0)!tm_totdoc))
@@ -221,6 +252,251 @@ Public Class RegsreFormTest
         Assert.Single(op.lstRisposte)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Runs ApriTotali with fai doing the operator's part in each window that opens (by its class name); the windows seen, in order.</summary>
+  Private Function Totali(ByVal frm As Object, ByVal fai As Action(Of Form)) As List(Of String)
+    Dim lstViste As New List(Of String)
+    Dim setFatte As New HashSet(Of Form)
+    Using tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Visible AndAlso Not setFatte.Contains(f) AndAlso f.GetType.Name Like "FRM*" AndAlso f.GetType.Name <> "FRMREGSRE" Then
+                                 setFatte.Add(f)
+                                 lstViste.Add(f.GetType.Name)
+                                 Dim fr As Form = f
+                                 f.BeginInvoke(Sub() fai(fr))
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      frm.ApriTotali(0)
+    End Using
+    Return lstViste
+  End Function
+
+  ''' <summary>The totals confirmed with the whole amount paid with payment code nPaga, nothing printed.</summary>
+  Private Sub Conferma(ByVal f As Object, ByVal nPaga As Integer)
+    Dim drE As DataRow = f.oCleGsre.dttEt.Rows(0)
+    drE!et_codpaga = nPaga
+    drE!et_pagato = drE!xx_dapagare
+    f.oCleGsre.CalcolaTotali()
+    f.ckPrnScontrino.Checked = False
+    f.ckPrnDoc.Checked = False
+    f.ckPrnScreen.Checked = False
+    f.edOperat.Text = Operatore
+    f.cmdConferma.PerformClick()
+  End Sub
+
+  ''' <summary>An article typed at the till gets its description and price; an unknown code is refused and leaves no line.</summary>
+  <Fact>
+  Public Sub ArticoloDigitato_DescrizionePrezzo_CodiceIgnotoRifiutato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, lstMsg)
+        frm.edCodart.Text = ART
+        frm.edCodart_Validated(frm.edCodart, EventArgs.Empty)
+        Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("ec_codart <> ''")
+        Assert.Single(drC)
+        Assert.Equal("Articolo 201", NTSCStr(drC(0)!ec_descr))
+        Assert.Equal(1D, NTSCDec(drC(0)!ec_quant))
+        Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+        frm.edCodart.Text = "R7NONE"
+        frm.edCodart_Validated(frm.edCodart, EventArgs.Empty)
+        Assert.Contains(lstMsg, Function(s) s.Contains("R7NONE") AndAlso s.Contains("inesistente"))
+        Assert.Equal(1, frm.dsGsre.Tables("CORPO").Select("").Length)
+        Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The sale's windows: the total adjusted (FRMVERTTD) to 20, the VAT summary (FRMRECAST) with the
+  ''' article's VAT, then the sale completed in cash under the progress window (FRMRESPLA).
+  ''' </summary>
+  <Fact>
+  Public Sub Finestre_RettificaCastellettiAvanzamento()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim nIvaCastelletto As Integer = -1
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, New List(Of String))
+        frm.AggiungiArticolo(ART, 2D)
+        Using tmr As New Timer With {.Interval = 150}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                   If TypeOf f Is FRMVERTTD AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     Dim w As FRMVERTTD = DirectCast(f, FRMVERTTD)
+                                     w.edDiventi.Text = "20"
+                                     w.cmdOk.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          frm.cmdRettifica()
+        End Using
+        Assert.Equal(20D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!et_totdoc))
+        Dim lst As List(Of String) = Totali(frm, Sub(f As Form)
+                                                   Select Case f.GetType.Name
+                                                     Case "FRMRETOTA"
+                                                       CallByName(f, "cmdCastelletti", CallType.Get).PerformClick()
+                                                       Conferma(f, 1)
+                                                     Case "FRMRECAST"
+                                                       nIvaCastelletto = NTSCInt(CallByName(f, "ds", CallType.Get).Tables("IVA").Rows(0)!xx_codiva)
+                                                       CallByName(f, "cmdOk", CallType.Get).PerformClick()
+                                                   End Select
+                                                 End Sub)
+        Assert.Equal({"FRMRETOTA", "FRMRECAST"}, lst.Take(2).ToArray)
+        ' Completed under the progress window: the register goes on with a new order.
+        Assert.Equal(0, frm.dsGsre.Tables("CORPO").Rows.Count)
+        Assert.Equal(IVA, nIvaCastelletto)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT * FROM testmag WHERE codditt = @p0 AND tm_conto = @p1 AND tm_totdoc = 20", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE).Rows.Count)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The card payment through the cash point's terminal (its stand-in answers the amount asked):
+  ''' paid with the terminal's debit code, the sale is completed; with the terminal off, the
+  ''' payment is refused with the terminal's message and the totals open again.
+  ''' </summary>
+  <Fact>
+  Public Sub PagamentoCarta_TerminaleRispondeONonRisponde()
+    Dim oCld As CLD__BASE = Dati()
+    Dim strDir As String = Path.Combine(Path.GetTempPath, "sytavan")
+    Directory.CreateDirectory(strDir)
+    Dim strIn As String = Path.Combine(strDir, "pos9201.in"), strOut As String = Path.Combine(strDir, "pos9201.out")
+    File.Delete(strIn) : File.Delete(strOut)
+    oCld.ExecutePar("DELETE FROM tabcpos WHERE codditt = @p0 AND tb_codcpos = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO tabcpos (codditt, tb_codcpos, tb_descpos, tb_filein, tb_fileout, tb_timeout, tb_bloccapaga, tb_cfgnum1, tb_cfgnum2) VALUES (@p0, 9201, 'POS 201', @p1, @p2, 1, 'S', 9211, 9212)", _
+                    CLE__APP.DBTIPO.DBAZI, Ditta, strIn, strOut)
+    oCld.ExecutePar("UPDATE tabrepc SET tb_codcpos = 9201 WHERE codditt = @p0 AND tb_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, PuntoCassa())
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, lstMsg)
+        frm.AggiungiArticolo(ART, 1D)
+        Dim nTotali As Integer = 0
+        Using pos As New TerminalePOS.Terminale(strIn, strOut)
+          pos.Avvia()
+          Totali(frm, Sub(f As Form) If f.GetType.Name = "FRMRETOTA" Then Conferma(f, 9211))
+        End Using
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mc_importo FROM movcassa WHERE codditt = @p0 AND mc_codrepc = @p1 AND mc_causale = 'A' AND mc_codpaga = 9211", CLE__APP.DBTIPO.DBAZI, Ditta, PuntoCassa())
+        Assert.Equal(12.2D, NTSCDec(dtt.Rows(0)!mc_importo))
+        Assert.DoesNotContain(lstMsg, Function(s) s.Contains("POS"))
+        ' The terminal off: no answer within its timeout.
+        frm.AggiungiArticolo(ART, 1D)
+        Dim lst As List(Of String) = Totali(frm, Sub(f As Form)
+                                                   If f.GetType.Name <> "FRMRETOTA" Then Return
+                                                   nTotali += 1
+                                                   If nTotali = 1 Then Conferma(f, 9211) Else CallByName(f, "cmdAnnulla", CallType.Get).PerformClick()
+                                                 End Sub)
+        Assert.Contains(lstMsg, Function(s) s.Contains("non ha risposto"))
+        Assert.Equal(2, nTotali)
+        Assert.Equal("POS_PAGAME,A1220,P1", File.ReadAllText(strIn))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM tabcpos WHERE codditt = @p0 AND tb_codcpos = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' A discount promotion on the article and a points promotion linked to the card's type (a point
+  ''' every 10.00): the line takes the discount, and the sale completed gives the card its points.
+  ''' </summary>
+  <Fact>
+  Public Sub Promozioni_ScontoEPuntiDellaTessera()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("DELETE FROM tabrett WHERE codditt = @p0 AND tb_codrett = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM relinkpt WHERE codditt = @p0 AND rel_codrett = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO tabrett (codditt, tb_codrett, tb_desrett, tb_sologpv) VALUES (@p0, 9201, 'Fedelta 201', 'S')", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO refites (codditt, ret_codtes, ret_codrett, ret_conto) VALUES (@p0, @p1, 9201, @p2)", CLE__APP.DBTIPO.DBAZI, Ditta, TESSERA, CLIENTE)
+    oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_scont1) VALUES (@p0, 9201, 'Sconto 201', 'S', @p1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
+    oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_fltutti, tb_ptiacc, tb_valric) VALUES (@p0, 9202, 'Punti 201', 'V', 'S', 1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO relinkpt (codditt, rel_codrett, rel_codrepr, rel_abilitato, rel_prior, rel_interrompi) VALUES (@p0, 9201, 9202, 'S', 1, 'N')", CLE__APP.DBTIPO.DBAZI, Ditta)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, New List(Of String))
+        frm.oCleGsre.lTessera = TESSERA
+        frm.AggiungiArticolo(ART, 2D)
+        Dim drC As DataRow = frm.dsGsre.Tables("CORPO").Rows(0)
+        Assert.Equal(10D, NTSCDec(drC!ec_scont1))
+        Assert.Equal("9201", NTSCStr(drC!ec_codrepr1))
+        Assert.Equal(21.96D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+        frm.GeneraDocumento("C", TIPOBF, PAGA)
+        Assert.Equal(2D, NTSCDec(oCld.OpenRecordsetPar("SELECT SUM(mp_punti) AS p FROM movpunti WHERE codditt = @p0 AND mp_codtes = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TESSERA).Rows(0)!p))
+        frm.oCleGsre.AggiornaPuntiEPremi(TESSERA)
+        Assert.Equal(2D, NTSCDec(frm.oCleGsre.dttClie.Rows(0)!xx_punti))
+        ' Without the card the points promotion of its type doesn't hold.
+        frm.oCleGsre.lTessera = 0
+        frm.oCleGsre.CaricaPromozioni()
+        Assert.Equal(0D, NTSCDec(frm.oCleGsre.CalcolaPuntiDocumento()))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM relinkpt WHERE codditt = @p0 AND rel_codrett = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
+        oCld.ExecutePar("DELETE FROM tabrett WHERE codditt = @p0 AND tb_codrett = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The instalments of the sale (FRMRETOTA's Scadenze) from its payment terms: two, 30 and 60 days on, confirmed in the instalments window.</summary>
+  <Fact>
+  Public Sub Scadenze_DalCodicePagamento()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = 9202", CLE__APP.DBTIPO.DBAZI)
+    oCld.ExecutePar("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_gioiniz, tb_gioperi, tb_decpaga) VALUES (@p0, 9202, 'Due rate 201', 1, 2, 30, 30, 1)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim aRate(8) As Decimal, dtPrima As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, New List(Of String))
+        frm.AggiungiArticolo(ART, 2D)
+        Totali(frm, Sub(f As Form)
+                      Select Case f.GetType.Name
+                        Case "FRMRETOTA"
+                          Dim drE As DataRow = CallByName(f, "oCleGsre", CallType.Get).dttEt.Rows(0)
+                          drE!et_codpaga = 9202
+                          CallByName(f, "cmdScadenze", CallType.Get).PerformClick()
+                          For i As Integer = 1 To 8
+                            aRate(i) = NTSCDec(drE("et_impsca_" & i))
+                          Next
+                          dtPrima = drE!et_datsca_1
+                          CallByName(f, "cmdAnnulla", CallType.Get).PerformClick()
+                        Case "FRMREDTSC"
+                          CallByName(f, "cmdOk", CallType.Get).PerformClick()
+                      End Select
+                    End Sub)
+        Assert.Equal({0D, 12.2D, 12.2D, 0D, 0D, 0D, 0D, 0D, 0D}, aRate)
+        Assert.Equal(Date.Today.AddDays(30), NTSCDate(dtPrima))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = 9202", CLE__APP.DBTIPO.DBAZI)
         Pulisci(oCld)
       End Try
     End Using

@@ -82,7 +82,7 @@ Partial Public Class FRMREGSRE
         Dim TipoDiv As Integer = 0
         Dim TotExista As Decimal = 0
         Dim TotDiventi As Decimal = 0
-        Dim wFrm As Object = Nothing
+        Dim wFrm As FRMVERTTD = Nothing
         Try
             ValidaLastControl()
             ' The current row is saved first so the total includes it. If the save fails, the

@@ -8,7 +8,7 @@ Partial Public Class FRMREGSRE
   ''' </summary>
   Public Overridable Function ApriTotali(ByVal lSelTabIndex As Integer) As Boolean
     Dim oFrmM As FRMRETOTA = Nothing
-    Dim oFrmPlay As Object = Nothing
+    Dim oFrmPlay As FRMRESPLA = Nothing
 
     Try
       Dim bBloccoTotali As Boolean

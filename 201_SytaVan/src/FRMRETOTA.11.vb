@@ -331,7 +331,7 @@ Partial Public Class FRMRETOTA
       Dim dttIVA As New DataTable
       Dim dttControp As New DataTable
       Dim nMax As Integer = 0
-      Dim oFrmCastellet As Object = Nothing
+      Dim oFrmCastellet As FRMRECAST = Nothing
 
       Try
         Dim oTestata As CLELBMENU.OutTestata = Nothing

@@ -39,15 +39,35 @@ Partial Public Class CLEREGSRE
         End Try
     End Function
 
-    ''' <summary>The points of card lCodtes (sum of its MOVPUNTI) into the customer's xx_punti.</summary>
+    ''' <summary>
+    ''' The points of card lCodtes (the sum of its MOVPUNTI mp_punti) into the customer's xx_punti,
+    ''' and the prizes they reach into dttPremi: the promotions in force of type P (a prize: gift
+    ''' article tb_artomg for tb_ptiacc points) whose points the card has.
+    ''' </summary>
     Public Overridable Sub AggiornaPuntiEPremi(ByVal lCodtes As Integer)
         Try
-            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT COUNT(*) AS punti FROM movpunti WHERE codditt = @p0 AND mp_codtes = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, lCodtes)
-            If dttClie.Rows.Count > 0 Then dttClie.Rows(0)!xx_punti = If(dtt.Rows.Count > 0, NTSCDec(dtt.Rows(0)!punti), 0D)
-            dttPremi = New DataTable
+            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT SUM(mp_punti) AS punti FROM movpunti WHERE codditt = @p0 AND mp_codtes = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, lCodtes)
+            Dim dPunti As Decimal = If(dtt.Rows.Count > 0, NTSCDec(dtt.Rows(0)!punti), 0D)
+            If dttClie.Rows.Count > 0 Then dttClie.Rows(0)!xx_punti = dPunti
+            dttPremi = ocldBase.OpenRecordsetPar("SELECT tb_codrepr, tb_desrepr, tb_artomg, tb_artqta, tb_ptiacc FROM tabrepr WHERE codditt = @p0 AND tb_tipopr = 'P'" & _
+                                                 " AND (tb_datini IS NULL OR tb_datini <= @p1) AND (tb_datfin IS NULL OR tb_datfin >= @p1) AND tb_ptiacc > 0 AND tb_ptiacc <= @p2 ORDER BY tb_ptiacc", _
+                                                 CLE__APP.DBTIPO.DBAZI, strDittaCorrente, Date.Today, If(lCodtes = 0, 0D, dPunti))
         Catch ex As Exception
             Errore(ex)
         End Try
+    End Sub
+
+    ''' <summary>The points the sale gave (CalcolaPuntiDocumento) go to the card as a MOVPUNTI row of document strTipork/nAnno/strSerie/lNumdoc.</summary>
+    Protected Overridable Sub ScriviPuntiDocumento(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer)
+        Dim dPunti As Decimal = CalcolaPuntiDocumento()
+        If dPunti = 0 Then Return
+        Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT MAX(mp_progr) AS maxnum FROM movpunti WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDittaCorrente)
+        Dim d As New Dictionary(Of String, Object)
+        d("codditt") = strDittaCorrente
+        d("mp_progr") = If(dtt.Rows.Count = 0 OrElse IsDBNull(dtt.Rows(0)!maxnum), 1, NTSCInt(dtt.Rows(0)!maxnum) + 1)
+        d("mp_codtes") = lTessera : d("mp_punti") = dPunti : d("mp_datmov") = Date.Today
+        d("mp_tipork") = strTipork : d("mp_anno") = nAnno : d("mp_serie") = strSerie : d("mp_numdoc") = lNumdoc
+        oCldGsre.Inserisci("movpunti", d)
     End Sub
 
     ''' <summary>Notes today as the date the customer's data was confirmed (ANAGRA an_dtricdati).</summary>
@@ -79,37 +99,150 @@ Partial Public Class CLEREGSRE
 #End Region
 
 #Region " Promozioni e omaggi "
-    ''' <summary>The promotions in force today for this department (TABREPR) into dttPromo.</summary>
+    ''' <summary>
+    ''' The promotions in force now (TABREPR) for this department into dttPromo: within their dates,
+    ''' on today's weekday (tb_fllun .. tb_fldom; none ticked: every day) and between their hours
+    ''' (tb_orini, tb_orfin). A promotion linked to card types (RELINKPT) holds only for a card of a
+    ''' linked type with the link enabled, in the link's order (rel_prior, xx_prior) and with its stop
+    ''' flag (rel_interrompi, xx_interrompi); a card takes only the promotions its type allows
+    ''' (CompatibilitaTipoTesseraPromozioni on the card type's tb_sologpv). Points (V, Q) need a card.
+    ''' </summary>
     Public Overridable Sub CaricaPromozioni()
         Try
             Dim nRep As Integer = If(dttReparto.Rows.Count > 0, NTSCInt(dttReparto.Rows(0)!tb_codrere), 0)
-            dttPromo = ocldBase.OpenRecordsetPar("SELECT * FROM tabrepr WHERE codditt = @p0 AND (tb_datini IS NULL OR tb_datini <= @p1) AND (tb_datfin IS NULL OR tb_datfin >= @p1)" & _
-                                                 " AND (tb_codrere = @p2 OR tb_codrere IS NULL OR tb_codrere = 0) ORDER BY tb_codrepr", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, Date.Today, nRep)
+            Dim dtOra As DateTime = DateTime.Now
+            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT * FROM tabrepr WHERE codditt = @p0 AND (tb_datini IS NULL OR tb_datini <= @p1) AND (tb_datfin IS NULL OR tb_datfin >= @p1)" & _
+                                                             " AND (tb_codrere = @p2 OR tb_codrere IS NULL OR tb_codrere = 0) ORDER BY tb_codrepr", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, dtOra.Date, nRep)
+            Dim nTipoTess As Integer = 0, strSoloGpv As String = ""
+            If lTessera <> 0 Then
+                Dim dttT As DataTable = oCldGsre.LeggiTessera(strDittaCorrente, lTessera.ToString)
+                If dttT.Rows.Count > 0 Then nTipoTess = NTSCInt(dttT.Rows(0)!ret_codrett) : strSoloGpv = NTSCStr(dttT.Rows(0)!tb_sologpv)
+            End If
+            Dim dttLink As DataTable = ocldBase.OpenRecordsetPar("SELECT * FROM relinkpt WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDittaCorrente)
+            dttPromo = dtt.Clone
+            dttPromo.Columns.Add("xx_prior", GetType(Integer))
+            dttPromo.Columns.Add("xx_interrompi", GetType(String))
+            ' Promotions blocked on the totals (date 1-1-1900, hour 0): none holds.
+            If dttEt.Rows.Count > 0 AndAlso NTSCDate(dttEt.Rows(0)!et_datpromo) = New Date(1900, 1, 1) AndAlso NTSCDec(dttEt.Rows(0)!et_orpromo) = 0 Then Return
+            Dim aGiorni As String() = {"tb_fldom", "tb_fllun", "tb_flmar", "tb_flmer", "tb_flgio", "tb_flven", "tb_flsab"}
+            For Each dr As DataRow In dtt.Rows
+                Dim bUnGiorno As Boolean = False
+                For Each c As String In aGiorni
+                    If NTSCStr(dr(c)) = "S" Then bUnGiorno = True
+                Next
+                If bUnGiorno AndAlso NTSCStr(dr(aGiorni(CInt(dtOra.DayOfWeek)))) <> "S" Then Continue For
+                Dim strOra As String = dtOra.ToString("HH:mm")
+                If NTSCStr(dr!tb_orini).Trim <> "" AndAlso String.CompareOrdinal(strOra, NTSCStr(dr!tb_orini).Trim.PadLeft(5, "0"c)) < 0 Then Continue For
+                If NTSCStr(dr!tb_orfin).Trim <> "" AndAlso String.CompareOrdinal(strOra, NTSCStr(dr!tb_orfin).Trim.PadLeft(5, "0"c)) > 0 Then Continue For
+                Dim strTipoPr As String = NTSCStr(dr!tb_tipopr).Trim.ToUpper
+                If lTessera = 0 AndAlso (strTipoPr = "V" OrElse strTipoPr = "Q") Then Continue For
+                If lTessera <> 0 AndAlso Not CompatibilitaTipoTesseraPromozioni(strTipoPr, strSoloGpv) Then Continue For
+                Dim drLinks() As DataRow = dttLink.Select("rel_codrepr = " & NTSCInt(dr!tb_codrepr))
+                Dim nPrior As Integer = Integer.MaxValue, strStop As String = "N"
+                If drLinks.Length > 0 Then
+                    Dim drL() As DataRow = dttLink.Select("rel_codrepr = " & NTSCInt(dr!tb_codrepr) & " AND rel_codrett = " & nTipoTess & " AND (rel_abilitato IS NULL OR rel_abilitato <> 'N')")
+                    If lTessera = 0 OrElse drL.Length = 0 Then Continue For
+                    nPrior = NTSCInt(drL(0)!rel_prior)
+                    strStop = If(NTSCStr(drL(0)!rel_interrompi) = "S", "S", "N")
+                End If
+                Dim drP As DataRow = dttPromo.NewRow
+                drP.ItemArray = dr.ItemArray.Concat(New Object() {nPrior, strStop}).ToArray
+                dttPromo.Rows.Add(drP)
+            Next
+            dttPromo.DefaultView.Sort = "xx_prior, tb_codrepr"
+            dttPromo = dttPromo.DefaultView.ToTable
         Catch ex As Exception
             Errore(ex)
         End Try
     End Sub
 
+    ''' <summary>Whether promotion drP takes article drA: all articles, its article, its product family (ar_famprod), group and subgroup, or its article list (LISTSAR).</summary>
+    Protected Overridable Function PromoSuArticolo(ByVal drP As DataRow, ByVal drA As DataRow) As Boolean
+        If NTSCStr(drP!tb_fltutti) = "S" Then Return True
+        Dim strArt As String = NTSCStr(drA!ar_codart)
+        If NTSCStr(drP!tb_codart).Trim <> "" Then Return NTSCStr(drP!tb_codart).Trim = strArt
+        If NTSCInt(drP!tb_codlsar) <> 0 Then
+            Return ocldBase.OpenRecordsetPar("SELECT lsa_riga FROM listsar WHERE codditt = @p0 AND lsa_codlsar = @p1 AND lsa_codart = @p2", CLE__APP.DBTIPO.DBAZI, _
+                                             strDittaCorrente, NTSCInt(drP!tb_codlsar), strArt).Rows.Count > 0
+        End If
+        Dim bFiltro As Boolean = False
+        If NTSCStr(drP!tb_codcfam).Trim <> "" Then
+            If NTSCStr(drP!tb_codcfam).Trim <> NTSCStr(drA!ar_famprod).Trim Then Return False
+            bFiltro = True
+        End If
+        If NTSCInt(drP!tb_gruppo) <> 0 Then
+            If NTSCInt(drP!tb_gruppo) <> NTSCInt(drA!ar_gruppo) Then Return False
+            bFiltro = True
+        End If
+        If NTSCInt(drP!tb_sotgru) <> 0 Then
+            If NTSCInt(drP!tb_sotgru) <> NTSCInt(drA!ar_sotgru) Then Return False
+            bFiltro = True
+        End If
+        Return bFiltro
+    End Function
+
     ''' <summary>
-    ''' Applies the discount promotions in force (dttPromo, tb_sconto on an article, group or all)
-    ''' to the lines, noting the promotion in ec_codrepr1; then the totals.
+    ''' Applies the promotions in force (dttPromo, in their order) to the lines: on the articles each
+    ''' takes, once the order is worth at least tb_valmin (VAT included, before the promotions),
+    ''' discounts 1-6 (tb_scont1..6; tb_sconto as the first when they are none), the discount in value
+    ''' tb_scontv a piece and, for M x N (tb_quantm, tb_quantn), the pieces given every M as a
+    ''' discount in value. The promotions given to a line go in ec_codrepr1..6; a link's stop flag
+    ''' ends the promotions of that line. Points promotions (V, Q) change no price. Then the totals.
     ''' </summary>
     Public Overridable Sub CalcolaPromozioni(Optional ByVal bRicarica As Boolean = False, Optional ByVal bTotali As Boolean = True)
         Try
             If bNoCaricaPromo OrElse bInCalcoloPromo Then Return
             bInCalcoloPromo = True
             If bRicarica OrElse dttPromo.Columns.Count = 0 Then CaricaPromozioni()
+            ' The lines go back to no promotion, and the order's value before them.
+            Dim dValore As Decimal = 0
             For Each dr As DataRow In dttEc.Rows
-                If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" Then Continue For
-                For Each drP As DataRow In dttPromo.Rows
-                    If NTSCDec(drP!tb_sconto) = 0 Then Continue For
-                    Dim strArt As String = NTSCStr(drP!tb_codart).Trim
-                    If NTSCStr(drP!tb_fltutti) <> "S" AndAlso strArt <> NTSCStr(dr!ec_codart) Then Continue For
-                    dr!ec_scont1 = NTSCDec(drP!tb_sconto)
-                    dr!ec_codrepr1 = NTSCStr(drP!tb_codrepr)
+                If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" OrElse NTSCStr(dr!ec_stasino) = "O" Then Continue For
+                If NTSCStr(dr!ec_codrepr1) <> "" Then
+                    For i As Integer = 1 To 6
+                        dr("ec_scont" & i) = 0D
+                        dr("ec_codrepr" & i) = ""
+                    Next
+                    dr!ec_scontv = 0D
                     CalcolaRiga(dr)
-                    Exit For
+                End If
+                dValore += NTSCDec(dr!xxo_valoreiva)
+            Next
+            For Each dr As DataRow In dttEc.Rows
+                If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" OrElse NTSCStr(dr!ec_stasino) = "O" Then Continue For
+                Dim dttArt As DataTable = oCldGsre.LeggiArtico(strDittaCorrente, NTSCStr(dr!ec_codart))
+                If dttArt.Rows.Count = 0 Then Continue For
+                Dim nApplicate As Integer = 0
+                For Each drP As DataRow In dttPromo.Rows
+                    If nApplicate >= 6 Then Exit For
+                    Dim strTipoPr As String = NTSCStr(drP!tb_tipopr).Trim.ToUpper
+                    If strTipoPr = "V" OrElse strTipoPr = "Q" Then Continue For
+                    If dValore < NTSCDec(drP!tb_valmin) OrElse Not PromoSuArticolo(drP, dttArt.Rows(0)) Then Continue For
+                    Dim bSconti As Boolean = False
+                    For i As Integer = 1 To 6
+                        If NTSCDec(drP("tb_scont" & i)) <> 0 Then bSconti = True
+                    Next
+                    If bSconti Then
+                        For i As Integer = 1 To 6
+                            If NTSCDec(drP("tb_scont" & i)) <> 0 Then dr("ec_scont" & i) = NTSCDec(drP("tb_scont" & i))
+                        Next
+                    ElseIf NTSCDec(drP!tb_sconto) <> 0 Then
+                        dr!ec_scont1 = NTSCDec(drP!tb_sconto)
+                    End If
+                    Dim dQta As Decimal = NTSCDec(dr!ec_quant)
+                    Dim dScontv As Decimal = NTSCDec(drP!tb_scontv) * dQta
+                    Dim dM As Decimal = NTSCDec(drP!tb_quantm), dN As Decimal = NTSCDec(drP!tb_quantn)
+                    If dM > 0 AndAlso dN >= 0 AndAlso dN < dM Then
+                        Dim bScorpo As Boolean = NTSCStr(dttEt.Rows(0)!et_scorpo) = "S"
+                        dScontv += Math.Floor(dQta / dM) * (dM - dN) * If(bScorpo, NTSCDec(dr!ec_preziva), NTSCDec(dr!ec_prezzo))
+                    End If
+                    If dScontv <> 0 Then dr!ec_scontv = NTSCDec(dr!ec_scontv) + dScontv
+                    If Not bSconti AndAlso NTSCDec(drP!tb_sconto) = 0 AndAlso dScontv = 0 Then Continue For
+                    nApplicate += 1
+                    dr("ec_codrepr" & nApplicate) = NTSCStr(drP!tb_codrepr)
+                    If NTSCStr(drP!xx_interrompi) = "S" Then Exit For
                 Next
+                CalcolaRiga(dr)
             Next
             If bTotali Then CalcolaTotali()
         Catch ex As Exception
@@ -119,19 +252,51 @@ Partial Public Class CLEREGSRE
         End Try
     End Sub
 
-    ''' <summary>The gift articles the promotions give (TABREPR tb_artomg for tb_artqta sold) into dttOmaggi.</summary>
+    ''' <summary>
+    ''' The points the sale gives the card (promotions V, points on value: tb_ptiacc every tb_valric
+    ''' of the lines' value VAT included; Q, on quantity: every tb_qtaric pieces) on the articles
+    ''' each takes, once the order is worth tb_valmin.
+    ''' </summary>
+    Public Overridable Function CalcolaPuntiDocumento() As Decimal
+        Dim dPunti As Decimal = 0
+        If lTessera = 0 Then Return 0
+        If dttPromo.Columns.Count = 0 Then CaricaPromozioni()
+        Dim dValore As Decimal = 0
+        For Each dr As DataRow In dttEc.Rows
+            If dr.RowState <> DataRowState.Deleted AndAlso NTSCStr(dr!ec_tiporiga) <> "S" Then dValore += NTSCDec(dr!xxo_valoreiva)
+        Next
+        For Each drP As DataRow In dttPromo.Rows
+            Dim strTipoPr As String = NTSCStr(drP!tb_tipopr).Trim.ToUpper
+            If (strTipoPr <> "V" AndAlso strTipoPr <> "Q") OrElse dValore < NTSCDec(drP!tb_valmin) Then Continue For
+            Dim dBase As Decimal = 0
+            For Each dr As DataRow In dttEc.Rows
+                If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" Then Continue For
+                Dim dttArt As DataTable = oCldGsre.LeggiArtico(strDittaCorrente, NTSCStr(dr!ec_codart))
+                If dttArt.Rows.Count = 0 OrElse Not PromoSuArticolo(drP, dttArt.Rows(0)) Then Continue For
+                dBase += If(strTipoPr = "V", NTSCDec(dr!xxo_valoreiva), NTSCDec(dr!ec_quant))
+            Next
+            Dim dOgni As Decimal = If(strTipoPr = "V", NTSCDec(drP!tb_valric), NTSCDec(drP!tb_qtaric))
+            If dOgni <= 0 Then dOgni = 1
+            dPunti += Math.Floor(dBase / dOgni) * NTSCDec(drP!tb_ptiacc)
+        Next
+        Return dPunti
+    End Function
+
+    ''' <summary>The gift articles the promotions give (TABREPR tb_artomg, one for every tb_artqta sold of the articles each takes) into dttOmaggi.</summary>
     Public Overridable Function CalcolaOmaggiDaPromozioni() As Boolean
         Try
             dttOmaggi.Clear()
             For Each drP As DataRow In dttPromo.Rows
                 Dim strOmg As String = NTSCStr(drP!tb_artomg).Trim
                 If strOmg = "" OrElse NTSCDec(drP!tb_artqta) = 0 Then Continue For
+                If NTSCStr(drP!tb_tipopr).Trim.ToUpper = "P" Then Continue For
                 Dim dVenduta As Decimal = 0
                 For Each dr As DataRow In dttEc.Rows
-                    If dr.RowState = DataRowState.Deleted Then Continue For
-                    If NTSCStr(drP!tb_fltutti) = "S" OrElse NTSCStr(dr!ec_codart) = NTSCStr(drP!tb_codart) Then dVenduta += NTSCDec(dr!ec_quant)
+                    If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" OrElse NTSCStr(dr!ec_stasino) = "O" Then Continue For
+                    Dim dttArt As DataTable = oCldGsre.LeggiArtico(strDittaCorrente, NTSCStr(dr!ec_codart))
+                    If dttArt.Rows.Count > 0 AndAlso PromoSuArticolo(drP, dttArt.Rows(0)) Then dVenduta += NTSCDec(dr!ec_quant)
                 Next
-                Dim dOmg As Decimal = Math.Floor(dVenduta / NTSCDec(drP!tb_artqta)) * Math.Max(1D, NTSCDec(drP!tb_quantn))
+                Dim dOmg As Decimal = Math.Floor(dVenduta / NTSCDec(drP!tb_artqta))
                 If dOmg > 0 Then dttOmaggi.Rows.Add(strOmg, NTSCStr(drP!tb_desrepr), "", NTSCStr(drP!tb_codrepr), dOmg)
             Next
             Return True
@@ -576,12 +741,74 @@ Partial Public Class CLEREGSRE
     End Function
 
     ''' <summary>
-    ''' A card payment through the POS terminal: no terminal is reachable from here, so the
-    ''' payment is refused with a message (the screen then keeps the order open).
+    ''' The card payment through the payment terminal of the cash point (TABREPC tb_codcpos): each
+    ''' payment of the sale made with one of the terminal's card codes (TABCPOS tb_cfgnum1 debit,
+    ''' tb_cfgnum2 credit card) is asked to the terminal (CLE__GPOS, through its command and reply
+    ''' files) and waited for; the card the terminal read may change the payment code. Without a
+    ''' terminal, or with no card payment, there is nothing to ask. False, with the terminal's
+    ''' message, when it refuses or doesn't answer in time.
     ''' </summary>
     Public Overridable Function RichiestaPagamentoPOS() As Boolean
-        Messaggio(oApp.Tr(Me, 130100000000020206, "Terminale POS non disponibile: registrare il pagamento come pagamento manuale."))
-        Return False
+        Try
+            Dim nPos As Integer = If(dttPC.Rows.Count > 0 AndAlso dttPC.Columns.Contains("tb_codcpos"), NTSCInt(dttPC.Rows(0)!tb_codcpos), 0)
+            If nPos = 0 Then Return True
+            Dim dttPos As DataTable = ocldBase.OpenRecordsetPar("SELECT * FROM tabcpos WHERE codditt = @p0 AND tb_codcpos = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, nPos)
+            If dttPos.Rows.Count = 0 Then Return True
+            Dim nDebito As Integer = NTSCInt(dttPos.Rows(0)!tb_cfgnum1)
+            Dim nCredito As Integer = NTSCInt(dttPos.Rows(0)!tb_cfgnum2)
+            Dim drE As DataRow = dttEt.Rows(0)
+            For Each strN As String In {"", "2"}
+                Dim nPaga As Integer = NTSCInt(drE("et_codpaga" & strN))
+                Dim dImporto As Decimal = NTSCDec(drE("et_pagato" & strN))
+                If nPaga = 0 OrElse dImporto = 0 OrElse (nPaga <> nDebito AndAlso nPaga <> nCredito) Then Continue For
+                Dim nTipo As CLE__GPOS.TipoPagamentoPOS = If(nPaga = nDebito, CLE__GPOS.TipoPagamentoPOS.ForzaCartaDiDebito, CLE__GPOS.TipoPagamentoPOS.ForzaCartaDiCredito)
+                Dim nPagaPOS As Integer = 0
+                If Not PagamentoSulTerminale(nPos, dImporto, nTipo, nPagaPOS) Then Return False
+                If nPagaPOS <> 0 Then drE("et_codpaga" & strN) = nPagaPOS
+            Next
+            Return True
+        Catch ex As Exception
+            Return Errore(ex)
+        End Try
+    End Function
+
+    ''' <summary>Asks terminal nPos for dImporto and waits for its answer; nPagaPOS gets the payment code of the card it read (0: as asked).</summary>
+    Protected Overridable Function PagamentoSulTerminale(ByVal nPos As Integer, ByVal dImporto As Decimal, ByVal nTipo As CLE__GPOS.TipoPagamentoPOS, ByRef nPagaPOS As Integer) As Boolean
+        Dim oGpos As New CLE__GPOS
+        Dim evEsito As New Threading.ManualResetEvent(False)
+        Dim strTipo As String = "", strEsito As String = ""
+        Dim lstMsg As New List(Of String)
+        ' The terminal's answer comes on a timer's thread: it is noted here and told to the screen from this one.
+        Dim hEvento As NTSEventHandler = Sub(sender As Object, ByRef e As NTSEventArgs)
+                                                               SyncLock lstMsg
+                                                                   If e.TipoEvento.StartsWith("POS_") OrElse lstMsg.Count = 0 Then strTipo = e.TipoEvento : strEsito = e.Message
+                                                                   If Not e.TipoEvento.StartsWith("POS_") Then lstMsg.Add(e.Message)
+                                                               End SyncLock
+                                                               evEsito.Set()
+                                                           End Sub
+        If Not oGpos.Init(oApp, Nothing, oCleLbmenu, "", False, "", "") Then Return False
+        AddHandler oGpos.RemoteEvent, hEvento
+        Try
+            If Not oGpos.InizializzaPOS(strDittaCorrente, nPos) OrElse Not oGpos.InviaPagamento(dImporto, nTipo) Then
+                For Each s As String In lstMsg
+                    Messaggio(s)
+                Next
+                Return False
+            End If
+            Dim nAttesa As Integer = (NTSCInt(oGpos.dttPOS.Rows(0)!tb_timeout) + 5) * 1000
+            If Not evEsito.WaitOne(nAttesa) Then strTipo = "POS_ERROR" : strEsito = ""
+            SyncLock lstMsg
+                If strTipo <> "POS_OK" Then
+                    Messaggio(If(strEsito <> "", strEsito, oApp.Tr(Me, 130100000000020206, "Il POS non ha risposto entro il tempo previsto.")))
+                    Return False
+                End If
+                ' "CodPaga=<n>;"
+                nPagaPOS = NTSCInt(strEsito.Replace("CodPaga=", "").Replace(";", ""))
+            End SyncLock
+            Return True
+        Finally
+            RemoveHandler oGpos.RemoteEvent, hEvento
+        End Try
     End Function
 
     ''' <summary>The change (et_resto) goes on the customer's prepaid card: a MOVCASSA row, its progressive in dttResto (mc_progr).</summary>
@@ -621,22 +848,37 @@ Partial Public Class CLEREGSRE
         End Try
     End Function
 
-    ''' <summary>The instalments of the payment (TABPAGA tb_numrate, equal parts every 30 days) into et_datsca_N / et_impsca_N.</summary>
+    ''' <summary>
+    ''' The instalments of the sale from its payment terms (CLELBMENU.CalcolaScad of the menu, as
+    ''' CLE__PAGA.CalcolaScadenze computes them; from the document date, on the total and its VAT)
+    ''' into et_datsca_N / et_impsca_N / et_tippaga_N (N 1 to 8); False with its message when the
+    ''' terms can't give them.
+    ''' </summary>
     Public Overridable Function ApriScadenze() As Boolean
         Try
+            CalcolaTotali()
             Dim drE As DataRow = dttEt.Rows(0)
-            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT * FROM tabpaga WHERE codditt = @p0 AND tb_codpaga = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCInt(drE!et_codpaga))
-            Dim nRate As Integer = If(dtt.Rows.Count > 0, Math.Max(1, NTSCInt(dtt.Rows(0)!tb_numrate)), 1)
-            nRate = Math.Min(nRate, 6)
-            Dim dTot As Decimal = NTSCDec(drE!et_totdoc)
-            Dim dRata As Decimal = Math.Round(dTot / nRate, 2)
-            For i As Integer = 1 To 6
+            Dim strDatsca(8) As String
+            Dim dImpsca(8) As Decimal
+            Dim dImpscaval(8) As Decimal
+            Dim nTippaga(8) As Integer
+            Dim strErr As String = ""
+            Dim dtDoc As Date = If(IsDBNull(drE!et_datdoc), Date.Today, NTSCDate(drE!et_datdoc))
+            Dim nRate As Integer = NTSCInt(oCleLbmenu.CalcolaScad(strDittaCorrente, NTSCInt(drE!et_codpaga), dtDoc.ToShortDateString, NTSCDec(drE!et_totdoc), 0D, _
+                                                                  NTSCDec(drE!xx_totiva), 0D, 0D, 0D, strDatsca, dImpsca, dImpscaval, nTippaga, strErr, 0, NTSCInt(drE!et_conto)))
+            If strErr <> "" Then
+                Messaggio(strErr)
+                Return False
+            End If
+            For i As Integer = 1 To 8
                 If i <= nRate Then
-                    drE("et_datsca_" & i) = Date.Today.AddDays(30 * (i - 1))
-                    drE("et_impsca_" & i) = If(i = nRate, dTot - dRata * (nRate - 1), dRata)
+                    drE("et_datsca_" & i) = NTSCDate(strDatsca(i))
+                    drE("et_impsca_" & i) = dImpsca(i)
+                    drE("et_tippaga_" & i) = nTippaga(i)
                 Else
                     drE("et_datsca_" & i) = DBNull.Value
                     drE("et_impsca_" & i) = 0D
+                    drE("et_tippaga_" & i) = 0
                 End If
             Next
             Return True

@@ -3,8 +3,6 @@ Partial Public Class CLEREGSRE
 
     Private dttStrTestcom As DataTable = Nothing
     Private dttStrMovcom As DataTable = Nothing
-    Private dttStrTestmag As DataTable = Nothing
-    Private dttStrMovmag As DataTable = Nothing
 
 #Region " Nuova / apri "
     ''' <summary>
@@ -92,12 +90,15 @@ Partial Public Class CLEREGSRE
             CopiaDaDb(dttT.Rows(0), strPreT, drT, "et_")
             dttEt.Rows.Add(drT)
             If strPreT = "tm_" Then drT!et_tipork = strTipoRk : drT!et_numdoc = lNum
+            ' The saved lines come back as they were, not filled anew from their articles.
+            bInCompilaRiga = True
             For Each drDb As DataRow In dttC.Rows
                 Dim drC As DataRow = dttEc.NewRow
                 CopiaDaDb(drDb, strPreC, drC, "ec_")
                 drC!xxo_aliq = oCldGsre.AliquotaIva(NTSCInt(drC!ec_codiva))
                 dttEc.Rows.Add(drC)
             Next
+            bInCompilaRiga = False
             For Each drC As DataRow In dttEc.Rows
                 CalcolaRiga(drC)
             Next
@@ -160,25 +161,47 @@ Partial Public Class CLEREGSRE
                 Messaggio(oApp.Tr(Me, 130100000000020102, "Documento non modificabile."))
                 Return False
             End If
-            Dim dttArt As DataTable = oCldGsre.LeggiArtico(strDittaCorrente, NTSCStr(strCodart).Trim)
-            If dttArt.Rows.Count = 0 Then
-                Messaggio(oApp.Tr(Me, 130100000000020103, "Articolo |" & strCodart & "| inesistente."))
-                Return False
-            End If
-            Dim drA As DataRow = dttArt.Rows(0)
-            If NTSCStr(drA!ar_blocco) = "S" Then
-                Messaggio(oApp.Tr(Me, 130100000000020104, "Articolo |" & strCodart & "| bloccato."))
-                Return False
-            End If
-            Dim drE As DataRow = dttEt.Rows(0)
+            Dim drA As DataRow = ArticoloValido(strCodart)
+            If drA Is Nothing Then Return False
             Dim dr As DataRow = dttEc.NewRow
             dr!ec_riga = ProssimaRiga()
+            CompilaRigaDaArticolo(dr, drA, dQuant)
+            dttEc.Rows.Add(dr)
+            bHasChanges = True
+            CalcolaTotali()
+            Return True
+        Catch ex As Exception
+            Return Errore(ex)
+        End Try
+    End Function
+
+    ''' <summary>The article of code (or alternative code) strCodart with its VAT rate; Nothing, with a message, when it is unknown or blocked.</summary>
+    Protected Function ArticoloValido(ByVal strCodart As String) As DataRow
+        Dim dttArt As DataTable = oCldGsre.LeggiArtico(strDittaCorrente, NTSCStr(strCodart).Trim)
+        If dttArt.Rows.Count = 0 Then
+            Messaggio(oApp.Tr(Me, 130100000000020103, "Articolo |" & strCodart & "| inesistente."))
+            Return Nothing
+        End If
+        If NTSCStr(dttArt.Rows(0)!ar_blocco) = "S" Then
+            Messaggio(oApp.Tr(Me, 130100000000020104, "Articolo |" & strCodart & "| bloccato."))
+            Return Nothing
+        End If
+        Return dttArt.Rows(0)
+    End Function
+
+    ''' <summary>Fills line dr with article drA (description, unit, VAT, sales account, the order's warehouse) at the price of the order's price list for dQuant.</summary>
+    Protected Sub CompilaRigaDaArticolo(ByVal dr As DataRow, ByVal drA As DataRow, ByVal dQuant As Decimal)
+        Dim bPrima As Boolean = bInCompilaRiga
+        bInCompilaRiga = True
+        Try
+            Dim drE As DataRow = dttEt.Rows(0)
             dr!ec_codart = NTSCStr(drA!ar_codart)
             dr!ec_descr = NTSCStr(drA!ar_descr)
             dr!ec_desint = NTSCStr(drA!ar_desint)
             dr!ec_unmis = NTSCStr(drA!ar_unmis)
             dr!ec_ump = NTSCStr(drA!ar_unmis)
             dr!ec_codiva = NTSCInt(drA!ar_codiva)
+            dr!ec_controp = NTSCInt(drA!ar_controp)
             dr!xxo_aliq = NTSCDec(drA!xx_aliq)
             dr!ec_magaz = NTSCInt(drE!et_magaz)
             dr!ec_commeca = NTSCInt(drE!et_commeca)
@@ -201,14 +224,46 @@ Partial Public Class CLEREGSRE
             dr!ec_preziva = Math.Round(dPrezzo * (1D + NTSCDec(dr!xxo_aliq) / 100D), 2)
             If bReso Then dr!ec_quant = -Math.Abs(dQuant) : dr!xxo_reso = "S"
             CalcolaRiga(dr)
-            dttEc.Rows.Add(dr)
-            bHasChanges = True
-            CalcolaTotali()
-            Return True
-        Catch ex As Exception
-            Return Errore(ex)
+        Finally
+            bInCompilaRiga = bPrima
         End Try
-    End Function
+    End Sub
+
+    Private bInCompilaRiga As Boolean = False
+    Private drArticoloRifiutato As DataRow = Nothing
+    Private drArticoloAccettato As DataRow = Nothing
+
+    ''' <summary>
+    ''' An article code put on a line (typed at the till, in the grid or picked from the zoom) is
+    ''' checked as AggiungiArticolo checks it: an unknown or blocked one is refused with its message.
+    ''' </summary>
+    Protected Overridable Sub BeforeColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+        If bInCompilaRiga OrElse e.Column.ColumnName <> "ec_codart" Then Return
+        Dim strCod As String = NTSCStr(e.ProposedValue).Trim
+        If strCod = "" OrElse strCod = NTSCStr(e.Row!ec_codart).Trim Then Return
+        If ArticoloValido(strCod) IsNot Nothing Then drArticoloAccettato = e.Row : Return
+        e.ProposedValue = e.Row!ec_codart
+        ' A line with nothing else on it (the new line of the till) goes away with the code refused.
+        If NTSCStr(e.Row!ec_descr).Trim = "" Then drArticoloRifiutato = e.Row
+    End Sub
+
+    ''' <summary>The article accepted fills its line (description, price of the price list, VAT; one piece when no quantity was given), then the totals.</summary>
+    Protected Overridable Sub AfterColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+        If bInCompilaRiga OrElse e.Column.ColumnName <> "ec_codart" Then Return
+        If drArticoloRifiutato Is e.Row Then
+            drArticoloRifiutato = Nothing
+            If e.Row.RowState <> DataRowState.Detached Then e.Row.Delete()
+            Return
+        End If
+        If drArticoloAccettato IsNot e.Row Then Return
+        drArticoloAccettato = Nothing
+        Dim drA As DataRow = ArticoloValido(NTSCStr(e.Row!ec_codart))
+        If drA Is Nothing Then Return
+        If NTSCInt(e.Row!ec_riga) = 0 Then e.Row!ec_riga = ProssimaRiga()
+        CompilaRigaDaArticolo(e.Row, drA, If(NTSCDec(e.Row!ec_quant) = 0, 1D, NTSCDec(e.Row!ec_quant)))
+        bHasChanges = True
+        If e.Row.RowState <> DataRowState.Detached Then CalcolaTotali()
+    End Sub
 
     Protected Function ProssimaRiga() As Integer
         Dim n As Integer = 0
@@ -509,9 +564,13 @@ Partial Public Class CLEREGSRE
     End Function
 
     ''' <summary>
-    ''' Makes the order the document of its type (et_tipork, et_anno, et_serie; the next number),
-    ''' TESTMAG and its lines MOVMAG, and takes the order out of the open ones; the payment goes to
-    ''' the cash movements (MOVCASSA). bModifica: the document opened is written again.
+    ''' Makes the order the document of its type (et_tipork, et_anno, et_serie) through the
+    ''' documents entity (CLEVEBOLL on CLEMGDOCU), as the documents screen makes one: the number
+    ''' from the document numbering (tabnuma), the head from the order (customer, bill type and its
+    ''' causal, payment, warehouse, price list), each line added and saved by the entity (its stock
+    ''' and progressives move on saving), then the entity's checks and saving. The order leaves the
+    ''' open ones; the payment goes to the cash movements (MOVCASSA). bModifica: the document
+    ''' opened is written again (the old one deleted, the new one with its number).
     ''' </summary>
     Public Overridable Function GeneraDocumento(ByVal bModifica As Boolean) As Boolean
         Try
@@ -525,26 +584,61 @@ Partial Public Class CLEREGSRE
                 If Not CorpoTestPreSalva(dttEc, i) Then Return False
             Next
             CalcolaTotali()
-            If dttStrTestmag Is Nothing Then dttStrTestmag = oCldGsre.StrutturaTabella("testmag")
-            If dttStrMovmag Is Nothing Then dttStrMovmag = oCldGsre.StrutturaTabella("movmag")
+            If Not EntityDocumenti() Then Return False
             Dim strTipork As String = NTSCStr(drE!et_tipork).Trim
             Dim nAnno As Integer = NTSCInt(drE!et_anno)
             Dim strSerie As String = NTSCStr(drE!et_serie)
-            Dim lNumdoc As Integer = NTSCInt(drE!et_numdoc)
-            If Not bModifica OrElse lNumdoc = 0 Then lNumdoc = oCldGsre.ProssimoNumDoc(strDittaCorrente, strTipork, nAnno, strSerie)
-            drE!et_numdoc = lNumdoc
-            If IsDBNull(drE!et_datdoc) Then drE!et_datdoc = Date.Today
-            Dim dT As Dictionary(Of String, Object) = VersoDb(drE, "et_", dttStrTestmag, "tm_")
-            dT("tm_tipork") = strTipork : dT("tm_anno") = nAnno : dT("tm_serie") = strSerie : dT("tm_numdoc") = lNumdoc
-            Dim lst As New List(Of Dictionary(Of String, Object))
+            Dim lNumdoc As Integer = If(bModifica, NTSCInt(drE!et_numdoc), 0)
+            Dim ds As New DataSet
+            If lNumdoc <> 0 Then
+                If Not oCleBoll.ApriDoc(strDittaCorrente, False, strTipork, nAnno, strSerie, lNumdoc, ds) OrElse Not oCleBoll.ApriDocumento(ds) Then Return False
+                If Not oCleBoll.SalvaDocumento("D") Then Return False
+                ds = New DataSet
+            End If
+            If Not oCleBoll.ApriDoc(strDittaCorrente, True, strTipork, 0, " ", 0, ds) Then Return False
+            oCleBoll.ResetVar()
+            oCleBoll.strProgChiamante = "BEREGSRE"
+            If lNumdoc = 0 Then lNumdoc = oCleBoll.LegNuma(strTipork, strSerie, nAnno)
+            If Not oCleBoll.NuovoDocumento(strDittaCorrente, strTipork, nAnno, strSerie, lNumdoc) Then Return False
+            oCleBoll.bInNuovoDocSilent = True
+            oCleBoll.bDisabilitaMsgPrezzoZero = True
+            oCleBoll.bDisabilitaMsgQuantZero = True
+            ' The head: the order's columns the document has.
+            Dim drT As DataRow = oCleBoll.dttET.Rows(0)
+            For Each strCol As String In {"conto", "coddest", "tipobf", "codpaga", "magaz", "commeca", "subcommeca", "codagen", "codagen2", "datdoc", "codrepc", "opnome", "numsco", "abbuono"}
+                If Not oCleBoll.dttET.Columns.Contains("et_" & strCol) OrElse IsDBNull(drE("et_" & strCol)) Then Continue For
+                If NTSCStr(drE("et_" & strCol)).Trim = "" OrElse NTSCStr(drE("et_" & strCol)) = "0" Then Continue For
+                drT("et_" & strCol) = drE("et_" & strCol)
+            Next
+            ' The stock causal (and the warehouse, when the order has none) of the bill type.
+            If NTSCInt(drT!et_tipobf) <> 0 AndAlso NTSCInt(drT!et_causale) = 0 Then
+                Dim dttTpbf As DataTable = ocldBase.OpenRecordsetPar("SELECT tb_tcaumag, tb_tmagazz FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = @p1", _
+                                                                     CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCInt(drT!et_tipobf))
+                If dttTpbf.Rows.Count > 0 Then
+                    drT!et_causale = NTSCInt(dttTpbf.Rows(0)!tb_tcaumag)
+                    If NTSCInt(drT!et_magaz) = 0 Then drT!et_magaz = NTSCInt(dttTpbf.Rows(0)!tb_tmagazz)
+                End If
+            End If
+            ' The lines, at their net prices and discounts.
             For Each dr As DataRow In dttEc.Rows
                 If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" Then Continue For
-                Dim d As Dictionary(Of String, Object) = VersoDb(dr, "ec_", dttStrMovmag, "mm_")
-                d("mm_tipork") = strTipork : d("mm_anno") = nAnno : d("mm_serie") = strSerie : d("mm_numdoc") = lNumdoc
-                lst.Add(d)
+                If Not oCleBoll.AggiungiRigaCorpo(True, NTSCStr(dr!ec_codart), NTSCInt(dr!ec_fase), 0, 0, NTSCInt(dr!ec_magaz)) Then Return False
+                Dim n As Integer = oCleBoll.dttEC.Rows.Count - 1
+                Dim drC As DataRow = oCleBoll.dttEC.Rows(n)
+                For Each strCol As String In {"magaz", "descr", "desint", "unmis", "codiva", "controp", "quant", "prezzo", "scont1", "scont2", "scont3", "scont4", "scont5", "scont6", "scontv", "lotto", "matric", "note", "commeca"}
+                    If Not oCleBoll.dttEC.Columns.Contains("ec_" & strCol) OrElse IsDBNull(dr("ec_" & strCol)) Then Continue For
+                    If strCol <> "quant" AndAlso strCol <> "prezzo" AndAlso (NTSCStr(dr("ec_" & strCol)).Trim = "" OrElse NTSCStr(dr("ec_" & strCol)) = "0") Then Continue For
+                    drC("ec_" & strCol) = dr("ec_" & strCol)
+                Next
+                If Not oCleBoll.RecordSalva(n, False, Nothing) Then Return False
             Next
-            Dim lNumCom As Integer = If(strTipo = "C" AndAlso Not bNew, NTSCInt(drE!et_numcom), 0)
-            If Not oCldGsre.ScriviDocumento(dT, lst, strDittaCorrente, lNumCom, bModifica) Then Return False
+            If Not oCleBoll.SalvaDocumento("N") Then Return False
+            lNumdoc = NTSCInt(drT!et_numdoc)
+            drE!et_numdoc = lNumdoc
+            If IsDBNull(drE!et_datdoc) Then drE!et_datdoc = Date.Today
+            ' The order became the document: it leaves the open orders.
+            If strTipo = "C" AndAlso Not bNew Then oCldGsre.CancellaComanda(strDittaCorrente, NTSCInt(drE!et_numcom))
+            If Not bModifica Then ScriviPuntiDocumento(strTipork, nAnno, strSerie, lNumdoc)
             ' The return practice of the order goes with the document's key.
             Dim dttPr As DataTable = dsShared.Tables("REPRATRESI")
             If dttPr.Rows.Count > 0 AndAlso dttPr.Rows(0).RowState <> DataRowState.Deleted Then
@@ -583,6 +677,28 @@ Partial Public Class CLEREGSRE
             Return Errore(ex)
         End Try
     End Function
+    Protected oCleBoll As CLEVEBOLL = Nothing
+
+    ''' <summary>The documents entity (BEVEBOLL) the sale's documents are made by, its messages this entity's.</summary>
+    Protected Overridable Function EntityDocumenti() As Boolean
+        If oCleBoll IsNot Nothing Then Return True
+        Dim obj As Object = Nothing, strErr As String = ""
+        If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BEREGSRE", "BEVEBOLL", obj, strErr, False, "", "") Then
+            Messaggio(oApp.Tr(Me, 130100000000020111, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+            Return False
+        End If
+        Dim oBoll As CLEVEBOLL = CType(obj, CLEVEBOLL)
+        AddHandler oBoll.RemoteEvent, AddressOf GestisciEventiEntityBoll
+        If Not oBoll.Init(oApp, oScript, oCleLbmenu, "", False, "", "") Then Return False
+        oBoll.strDittaCorrente = strDittaCorrente
+        If Not oBoll.InitExt() Then Return False
+        oCleBoll = oBoll
+        Return True
+    End Function
+
+    Protected Overridable Sub GestisciEventiEntityBoll(ByVal sender As Object, ByRef e As NTSEventArgs)
+        ThrowRemoteEvent(e)
+    End Sub
 #End Region
 
 #Region " Ricerche "

@@ -12,10 +12,10 @@ Public Class CLEREGSRE
     Public oCldGsre As CLDREGSRE
 
 #Region " Colonne "
-    Private Shared ReadOnly TESTA_S As String() = {"et_tipork", "et_serie", "et_scorpo", "et_flevas", "et_flfatt", "et_codrepc", "et_opnome", "et_andescr1", "et_andescr2", "et_ancodfis", "et_anprov", "et_ancitta", "et_ancap", "et_anindir", "et_orasco", "et_flstampato", "et_flacconto", "et_tippaga_1", "et_tippaga_2", "et_tippaga_3", "et_tippaga_4", "et_tippaga_5", "et_tippaga_6"}
-    Private Shared ReadOnly TESTA_I As String() = {"et_numcom", "et_anno", "et_numdoc", "et_conto", "et_coddest", "et_codpaga", "et_codpaga2", "et_tipobf", "et_magaz", "et_listino", "et_commeca", "et_subcommeca", "et_codagen", "et_codagen2", "et_numsco", "et_orpromo", "et_codiva_1", "et_codiva_2", "et_codiva_3", "et_codiva_4", "et_codiva_5", "et_codiva_6", "et_codiva_7", "et_codiva_8"}
-    Private Shared ReadOnly TESTA_D As String() = {"et_pagato", "et_pagato2", "et_pagato2v", "et_pagato2cambio", "et_resto", "et_totdoc", "et_abbuono", "et_imponib_1", "et_imposta_1", "et_imponib_2", "et_imposta_2", "et_imponib_3", "et_imposta_3", "et_imponib_4", "et_imposta_4", "et_imponib_5", "et_imposta_5", "et_imponib_6", "et_imposta_6", "et_imponib_7", "et_imposta_7", "et_imponib_8", "et_imposta_8", "et_impsca_1", "et_impsca_2", "et_impsca_3", "et_impsca_4", "et_impsca_5", "et_impsca_6"}
-    Private Shared ReadOnly TESTA_T As String() = {"et_datcom", "et_datdoc", "et_dtcomiva", "et_datsco", "et_datpromo", "et_datsca_1", "et_datsca_2", "et_datsca_3", "et_datsca_4", "et_datsca_5", "et_datsca_6"}
+    Private Shared ReadOnly TESTA_S As String() = {"et_tipork", "et_serie", "et_scorpo", "et_flevas", "et_flfatt", "et_codrepc", "et_opnome", "et_andescr1", "et_andescr2", "et_ancodfis", "et_anprov", "et_ancitta", "et_ancap", "et_anindir", "et_orasco", "et_flstampato", "et_flacconto"}
+    Private Shared ReadOnly TESTA_I As String() = {"et_numcom", "et_anno", "et_numdoc", "et_conto", "et_coddest", "et_codpaga", "et_codpaga2", "et_tipobf", "et_magaz", "et_listino", "et_commeca", "et_subcommeca", "et_codagen", "et_codagen2", "et_numsco", "et_orpromo", "et_codiva_1", "et_codiva_2", "et_codiva_3", "et_codiva_4", "et_codiva_5", "et_codiva_6", "et_codiva_7", "et_codiva_8", "et_tippaga_1", "et_tippaga_2", "et_tippaga_3", "et_tippaga_4", "et_tippaga_5", "et_tippaga_6", "et_tippaga_7", "et_tippaga_8"}
+    Private Shared ReadOnly TESTA_D As String() = {"et_pagato", "et_pagato2", "et_pagato2v", "et_pagato2cambio", "et_resto", "et_totdoc", "et_abbuono", "et_imponib_1", "et_imposta_1", "et_imponib_2", "et_imposta_2", "et_imponib_3", "et_imposta_3", "et_imponib_4", "et_imposta_4", "et_imponib_5", "et_imposta_5", "et_imponib_6", "et_imposta_6", "et_imponib_7", "et_imposta_7", "et_imponib_8", "et_imposta_8", "et_impsca_1", "et_impsca_2", "et_impsca_3", "et_impsca_4", "et_impsca_5", "et_impsca_6", "et_impsca_7", "et_impsca_8"}
+    Private Shared ReadOnly TESTA_T As String() = {"et_datcom", "et_datdoc", "et_dtcomiva", "et_datsco", "et_datpromo", "et_datsca_1", "et_datsca_2", "et_datsca_3", "et_datsca_4", "et_datsca_5", "et_datsca_6", "et_datsca_7", "et_datsca_8"}
     Private Shared ReadOnly TESTAXX_S As String() = {"xx_coddest", "xx_codpaga", "xx_codpaga2", "xx_commeca", "xx_pagato2valu"}
     Private Shared ReadOnly TESTAXX_I As String() = {}
     Private Shared ReadOnly TESTAXX_D As String() = {"xx_dapagare", "xx_totimpon", "xx_totiva", "xx_calcqtatot", "xx_calcresitot"}
@@ -153,6 +153,8 @@ Public Class CLEREGSRE
         AggiungiColonne(dttEc, CORPOXX_S, CORPOXX_I, CORPOXX_D, CORPOXX_T)
         dttEc.Columns("xxo_gift").DefaultValue = "N"
         dttEc.Columns("xxo_reso").DefaultValue = "N"
+        AddHandler dttEc.ColumnChanging, AddressOf BeforeColUpdate_CORPO
+        AddHandler dttEc.ColumnChanged, AddressOf AfterColUpdate_CORPO
         dsGsre = New DataSet("GSRE")
         dsGsre.Tables.Add(dttEt)
         dsGsre.Tables.Add(dttEc)

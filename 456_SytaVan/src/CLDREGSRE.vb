@@ -120,42 +120,6 @@ Public Class CLDREGSRE
 #End Region
 
 #Region " Documenti "
-    ''' <summary>The next number of the documents of type strTipork, year nAnno, series strSerie.</summary>
-    Public Overridable Function ProssimoNumDoc(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String) As Integer
-        Dim dtt As DataTable = OpenRecordsetPar("SELECT MAX(tm_numdoc) AS maxnum FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3", _
-                                                CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie)
-        If dtt.Rows.Count = 0 OrElse IsDBNull(dtt.Rows(0)!maxnum) Then Return 1
-        Return CInt(dtt.Rows(0)!maxnum) + 1
-    End Function
-
-    ''' <summary>Writes a document (a TESTMAG row and its MOVMAG rows) in one transaction.</summary>
-    Public Overridable Function ScriviDocumento(ByVal drTesta As Dictionary(Of String, Object), ByVal lstRighe As List(Of Dictionary(Of String, Object)), ByVal strDitta As String, ByVal lNumCom As Integer, Optional ByVal bSostituisci As Boolean = False) As Boolean
-        Dim dbConn As System.Data.Common.DbConnection = ApriDB(CLE__APP.DBTIPO.DBAZI)
-        Try
-            ApriTrans(dbConn)
-            If bSostituisci Then
-                ExecuteParConn("DELETE FROM movmag WHERE codditt = @p0 AND mm_tipork = @p1 AND mm_anno = @p2 AND mm_serie = @p3 AND mm_numdoc = @p4", dbConn, drTesta("codditt"), drTesta("tm_tipork"), drTesta("tm_anno"), drTesta("tm_serie"), drTesta("tm_numdoc"))
-                ExecuteParConn("DELETE FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4", dbConn, drTesta("codditt"), drTesta("tm_tipork"), drTesta("tm_anno"), drTesta("tm_serie"), drTesta("tm_numdoc"))
-            End If
-            Inserisci("testmag", drTesta, dbConn)
-            For Each drRiga As Dictionary(Of String, Object) In lstRighe
-                Inserisci("movmag", drRiga, dbConn)
-            Next
-            ' The order becomes the document: it leaves the open orders.
-            If lNumCom <> 0 Then
-                ExecuteParConn("DELETE FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1", dbConn, strDitta, lNumCom)
-                ExecuteParConn("DELETE FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", dbConn, strDitta, lNumCom)
-            End If
-            ChiudiTrans()
-            Return True
-        Catch ex As Exception
-            Try : AnnullaTrans() : Catch : End Try
-            Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
-        Finally
-            dbConn.Close()
-        End Try
-    End Function
-
     ''' <summary>The header of a document (TESTMAG).</summary>
     Public Overridable Function LeggiTestmag(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As DataTable
         Return OpenRecordsetPar("SELECT * FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4", _

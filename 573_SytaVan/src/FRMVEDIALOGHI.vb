@@ -232,6 +232,8 @@ Public Class FRMVERTTD
   Inherits FRMVEDIALOGBASE
 
   Public oCleBoll As CLEVEBOLL = Nothing
+  ''' <summary>The point of sale's entity, when the point of sale opens the window (FRMREGSRE.cmdRettifica).</summary>
+  Public oCleGsre As CLEREGSRE = Nothing
   Public lbAttuale As NTSLabel
   Public opDiventi As NTSRadioButton
   Public opDiminuiscaDel As NTSRadioButton

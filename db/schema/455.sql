@@ -236,3 +236,17 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numcom integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codrepc varchar(50);
 ALTER TABLE movcassa ADD COLUMN IF NOT EXISTS mc_codpaga integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_dtricdati timestamp;
+-- The eight instalments of the order as TESTA holds them (the totals and the instalments window).
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_tippaga_7 VARCHAR(255);
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_tippaga_8 VARCHAR(255);
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_impsca_7 NUMERIC(18,6);
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_impsca_8 NUMERIC(18,6);
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_datsca_7 TIMESTAMP;
+ALTER TABLE testcom ADD COLUMN IF NOT EXISTS tc_datsca_8 TIMESTAMP;
+-- The points a sale gives a card (movpunti: the card, the points, the document that gave them and its date).
+ALTER TABLE movpunti ADD COLUMN IF NOT EXISTS mp_punti numeric(18,6);
+ALTER TABLE movpunti ADD COLUMN IF NOT EXISTS mp_tipork varchar(1);
+ALTER TABLE movpunti ADD COLUMN IF NOT EXISTS mp_anno integer;
+ALTER TABLE movpunti ADD COLUMN IF NOT EXISTS mp_serie varchar(3);
+ALTER TABLE movpunti ADD COLUMN IF NOT EXISTS mp_numdoc integer;
+ALTER TABLE movpunti ADD COLUMN IF NOT EXISTS mp_datmov timestamp;
