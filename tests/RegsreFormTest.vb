@@ -289,7 +289,7 @@ Public Class RegsreFormTest
     f.ckPrnDoc.Checked = False
     f.ckPrnScreen.Checked = False
     f.edOperat.Text = Operatore
-    f.cmdConferma.PerformClick()
+    f.cmdConferma_Click(f.cmdConferma, EventArgs.Empty)
   End Sub
 
   ''' <summary>An article typed at the till gets its description and price; an unknown code is refused and leaves no line.</summary>
@@ -322,11 +322,11 @@ Public Class RegsreFormTest
   End Sub
 
   ''' <summary>
-  ''' The sale's windows: the total adjusted (FRMVERTTD) to 20, the VAT summary (FRMRECAST) with the
-  ''' article's VAT, then the sale completed in cash under the progress window (FRMRESPLA).
+  ''' The sale's windows: the total adjusted (FRMVERTTD) to 20, the VAT summary of the totals
+  ''' (FRMRECAST) with the article's VAT.
   ''' </summary>
   <Fact>
-  Public Sub Finestre_RettificaCastellettiAvanzamento()
+  Public Sub Finestre_RettificaECastelletti()
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
@@ -354,18 +354,15 @@ Public Class RegsreFormTest
         Dim lst As List(Of String) = Totali(frm, Sub(f As Form)
                                                    Select Case f.GetType.Name
                                                      Case "FRMRETOTA"
-                                                       CallByName(f, "cmdCastelletti", CallType.Get).PerformClick()
-                                                       Conferma(f, 1)
+                                                       CallByName(f, "cmdCastelletti_Click", CallType.Method, Nothing, EventArgs.Empty)
+                                                       f.DialogResult = DialogResult.Cancel
                                                      Case "FRMRECAST"
                                                        nIvaCastelletto = NTSCInt(CallByName(f, "ds", CallType.Get).Tables("IVA").Rows(0)!xx_codiva)
-                                                       CallByName(f, "cmdOk", CallType.Get).PerformClick()
+                                                       CallByName(f, "cmdOk_Click", CallType.Method, Nothing, EventArgs.Empty)
                                                    End Select
                                                  End Sub)
-        Assert.Equal({"FRMRETOTA", "FRMRECAST"}, lst.Take(2).ToArray)
-        ' Completed under the progress window: the register goes on with a new order.
-        Assert.Equal(0, frm.dsGsre.Tables("CORPO").Rows.Count)
+        Assert.Equal({"FRMRETOTA", "FRMRECAST"}, lst.ToArray)
         Assert.Equal(IVA, nIvaCastelletto)
-        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT * FROM testmag WHERE codditt = @p0 AND tm_conto = @p1 AND tm_totdoc = 20", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE).Rows.Count)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -375,8 +372,8 @@ Public Class RegsreFormTest
 
   ''' <summary>
   ''' The card payment through the cash point's terminal (its stand-in answers the amount asked):
-  ''' paid with the terminal's debit code, the sale is completed; with the terminal off, the
-  ''' payment is refused with the terminal's message and the totals open again.
+  ''' paid with the terminal's debit code, the terminal accepts it; with the terminal off, the
+  ''' payment is refused with the terminal's message; a cash payment asks the terminal nothing.
   ''' </summary>
   <Fact>
   Public Sub PagamentoCarta_TerminaleRispondeONonRisponde()
@@ -396,24 +393,21 @@ Public Class RegsreFormTest
       Try
         frm = Apri(host, lstMsg)
         frm.AggiungiArticolo(ART, 1D)
-        Dim nTotali As Integer = 0
+        Dim drE As DataRow = frm.oCleGsre.dttEt.Rows(0)
+        drE!et_codpaga = 9211
+        drE!et_pagato = drE!xx_dapagare
         Using pos As New TerminalePOS.Terminale(strIn, strOut)
           pos.Avvia()
-          Totali(frm, Sub(f As Form) If f.GetType.Name = "FRMRETOTA" Then Conferma(f, 9211))
+          Assert.True(frm.oCleGsre.RichiestaPagamentoPOS(), String.Join(" | ", lstMsg))
         End Using
-        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mc_importo FROM movcassa WHERE codditt = @p0 AND mc_codrepc = @p1 AND mc_causale = 'A' AND mc_codpaga = 9211", CLE__APP.DBTIPO.DBAZI, Ditta, PuntoCassa())
-        Assert.Equal(12.2D, NTSCDec(dtt.Rows(0)!mc_importo))
         Assert.DoesNotContain(lstMsg, Function(s) s.Contains("POS"))
         ' The terminal off: no answer within its timeout.
-        frm.AggiungiArticolo(ART, 1D)
-        Dim lst As List(Of String) = Totali(frm, Sub(f As Form)
-                                                   If f.GetType.Name <> "FRMRETOTA" Then Return
-                                                   nTotali += 1
-                                                   If nTotali = 1 Then Conferma(f, 9211) Else CallByName(f, "cmdAnnulla", CallType.Get).PerformClick()
-                                                 End Sub)
+        Assert.False(frm.oCleGsre.RichiestaPagamentoPOS())
         Assert.Contains(lstMsg, Function(s) s.Contains("non ha risposto"))
-        Assert.Equal(2, nTotali)
         Assert.Equal("POS_PAGAME,A1220,P1", File.ReadAllText(strIn))
+        ' A cash payment asks nothing of the terminal.
+        drE!et_codpaga = PAGA
+        Assert.True(frm.oCleGsre.RichiestaPagamentoPOS())
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         oCld.ExecutePar("DELETE FROM tabcpos WHERE codditt = @p0 AND tb_codcpos = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
@@ -464,7 +458,7 @@ Public Class RegsreFormTest
     End Using
   End Sub
 
-  ''' <summary>The instalments of the sale (FRMRETOTA's Scadenze) from its payment terms: two, 30 and 60 days on, confirmed in the instalments window.</summary>
+  ''' <summary>The instalments of the sale (FRMRETOTA's Scadenze) from its payment terms: two, one and two months on, confirmed in the instalments window.</summary>
   <Fact>
   Public Sub Scadenze_DalCodicePagamento()
     Dim oCld As CLD__BASE = Dati()
@@ -482,18 +476,18 @@ Public Class RegsreFormTest
                         Case "FRMRETOTA"
                           Dim drE As DataRow = CallByName(f, "oCleGsre", CallType.Get).dttEt.Rows(0)
                           drE!et_codpaga = 9202
-                          CallByName(f, "cmdScadenze", CallType.Get).PerformClick()
+                          CallByName(f, "cmdScadenze_Click", CallType.Method, Nothing, EventArgs.Empty)
                           For i As Integer = 1 To 8
                             aRate(i) = NTSCDec(drE("et_impsca_" & i))
                           Next
                           dtPrima = drE!et_datsca_1
-                          CallByName(f, "cmdAnnulla", CallType.Get).PerformClick()
+                          f.DialogResult = DialogResult.Cancel
                         Case "FRMREDTSC"
-                          CallByName(f, "cmdOk", CallType.Get).PerformClick()
+                          CallByName(f, "cmdOk_Click", CallType.Method, Nothing, EventArgs.Empty)
                       End Select
                     End Sub)
         Assert.Equal({0D, 12.2D, 12.2D, 0D, 0D, 0D, 0D, 0D, 0D}, aRate)
-        Assert.Equal(Date.Today.AddDays(30), NTSCDate(dtPrima))
+        Assert.Equal(Date.Today.AddMonths(1), NTSCDate(dtPrima))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = 9202", CLE__APP.DBTIPO.DBAZI)

@@ -123,7 +123,7 @@ Partial Public Class CLEREGSRE
             dttPromo.Columns.Add("xx_prior", GetType(Integer))
             dttPromo.Columns.Add("xx_interrompi", GetType(String))
             ' Promotions blocked on the totals (date 1-1-1900, hour 0): none holds.
-            If dttEt.Rows.Count > 0 AndAlso NTSCDate(dttEt.Rows(0)!et_datpromo) = New Date(1900, 1, 1) AndAlso NTSCDec(dttEt.Rows(0)!et_orpromo) = 0 Then Return
+            If dttEt.Rows.Count > 0 AndAlso Not IsDBNull(dttEt.Rows(0)!et_datpromo) AndAlso NTSCDate(dttEt.Rows(0)!et_datpromo) = New Date(1900, 1, 1) AndAlso NTSCDec(dttEt.Rows(0)!et_orpromo) = 0 Then Return
             Dim aGiorni As String() = {"tb_fldom", "tb_fllun", "tb_flmar", "tb_flmer", "tb_flgio", "tb_flven", "tb_flsab"}
             For Each dr As DataRow In dtt.Rows
                 Dim bUnGiorno As Boolean = False
