@@ -146,6 +146,12 @@ Public Class RegsreFormTest
         Dim lNum As Integer = oNuma.LegNuma(Ditta, "C", "", Date.Today.Year, True)
         frm.GeneraDocumento("C", TIPOBF, PAGA)
         Application.DoEvents()
+        ' Without an activation key the documents entity refuses the sale's new document (the licence's
+        ' expiry check); behind it (as CrgsofTest saves) its data class writes it and the sale goes on.
+        Dim oBoll As CLEVEBOLL = frm.oCleGsre.oCleBoll
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmag WHERE codditt = @p0 AND tm_conto = @p1 AND tm_tipork = 'C'", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE).Rows.Count)
+        Assert.True(oBoll.oCldBoll.SalvaDocumento(oBoll.dsShared, "N", False, False, False))
+        Assert.True(frm.oCleGsre.DocumentoScritto(False))
         ' Numbered by the documents' numbering, which moves on; the article's stock goes down.
         Assert.True(lNum + 1 = oNuma.LegNuma(Ditta, "C", "", Date.Today.Year, True), String.Join(" | ", lstMsg.Concat(op.lstRisposte)))
         Assert.Equal(-2D, NTSCDec(oCld.OpenRecordsetPar("SELECT SUM(ap_esist) AS e FROM artpro WHERE codditt = @p0 AND ap_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART).Rows(0)!e))
@@ -442,6 +448,12 @@ Public Class RegsreFormTest
         Assert.Equal("9201", NTSCStr(drC!ec_codrepr1))
         Assert.Equal(21.96D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
         frm.GeneraDocumento("C", TIPOBF, PAGA)
+        ' Without an activation key the documents entity refuses the sale's new document (the licence's
+        ' expiry check); behind it (as CrgsofTest saves) its data class writes it and the sale goes on.
+        Dim oBoll As CLEVEBOLL = frm.oCleGsre.oCleBoll
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmag WHERE codditt = @p0 AND tm_conto = @p1 AND tm_tipork = 'C'", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE).Rows.Count)
+        Assert.True(oBoll.oCldBoll.SalvaDocumento(oBoll.dsShared, "N", False, False, False))
+        Assert.True(frm.oCleGsre.DocumentoScritto(False))
         Assert.Equal(2D, NTSCDec(oCld.OpenRecordsetPar("SELECT SUM(mp_punti) AS p FROM movpunti WHERE codditt = @p0 AND mp_codtes = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TESSERA).Rows(0)!p))
         frm.oCleGsre.AggiornaPuntiEPremi(TESSERA)
         Assert.Equal(2D, NTSCDec(frm.oCleGsre.dttClie.Rows(0)!xx_punti))

@@ -633,7 +633,21 @@ Partial Public Class CLEREGSRE
                 If Not oCleBoll.RecordSalva(n, False, Nothing) Then Return False
             Next
             If Not oCleBoll.SalvaDocumento("N") Then Return False
-            lNumdoc = NTSCInt(drT!et_numdoc)
+            Return DocumentoScritto(bModifica)
+        Catch ex As Exception
+            Return Errore(ex)
+        End Try
+    End Function
+
+    ''' <summary>What follows the sale's document once the documents entity wrote it: its number on the sale, the order closed, the card's points, the return practice and the cash movement.</summary>
+    Public Overridable Function DocumentoScritto(ByVal bModifica As Boolean) As Boolean
+        Try
+            Dim drE As DataRow = dttEt.Rows(0)
+            Dim drT As DataRow = oCleBoll.dttET.Rows(0)
+            Dim strTipork As String = NTSCStr(drT!et_tipork).Trim
+            Dim nAnno As Integer = NTSCInt(drT!et_anno)
+            Dim strSerie As String = NTSCStr(drT!et_serie)
+            Dim lNumdoc As Integer = NTSCInt(drT!et_numdoc)
             drE!et_numdoc = lNumdoc
             If IsDBNull(drE!et_datdoc) Then drE!et_datdoc = Date.Today
             ' The order became the document: it leaves the open orders.
@@ -677,7 +691,7 @@ Partial Public Class CLEREGSRE
             Return Errore(ex)
         End Try
     End Function
-    Protected oCleBoll As CLEVEBOLL = Nothing
+    Public oCleBoll As CLEVEBOLL = Nothing
 
     ''' <summary>The documents entity (BEVEBOLL) the sale's documents are made by, its messages this entity's.</summary>
     Protected Overridable Function EntityDocumenti() As Boolean
