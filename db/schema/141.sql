@@ -544,6 +544,10 @@ ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_flclavo varchar(1);
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_flclavo2 varchar(1);
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codtagl integer;
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_tipoopz varchar(1);
+-- ... and the last update of the order row (or pro-forma row) a row takes, which CLDVEBOLL.ApriDocumentoCaricaTimestamp fills
+-- and the save (GetTimeStampTestmagOrdin) compares with the order row's, to tell a change made by someone else meanwhile.
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_orultagg timestamp;
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_npultagg timestamp;
 DROP FUNCTION IF EXISTS bussp_bsveboll_aprimovmag(integer, text, text, integer, text, integer, integer);
 CREATE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
 RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$

@@ -382,8 +382,9 @@ END $$;
 -- SELECT * FROM bussp_x(a, b)). Arguments in the order the code passes them.
 -- bussp_bsveboll9_fcancella(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company, TC module S/N):
 -- deletes the document: its head (testmag, testmagc), rows (movmag, and movmagtc with the TC module), serial numbers
--- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp); the stock progressives of
--- the deleted rows' articles are rebuilt without them. Returns the rows deleted.
+-- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp); the order rows they took
+-- are given back (bussp_aggmovord9) and the stock progressives of the deleted rows' articles rebuilt without them.
+-- Returns the rows deleted.
 SET check_function_bodies = off;
 CREATE OR REPLACE FUNCTION bussp_bsveboll9_fcancella(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer,
                                                      p_inizeser timestamp, p_ndec integer, p_ditta text, p_tco text DEFAULT 'N')
@@ -402,6 +403,7 @@ BEGIN
   INSERT INTO fcancella_art SELECT DISTINCT mm_codart, mm_magaz, COALESCE(mm_fase, 0) FROM movmag
    WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc
      AND COALESCE(mm_codart, '') <> '';
+  PERFORM bussp_aggmovord9(p_tipork, p_anno, p_serie, p_numdoc, 1, p_ditta);
   DELETE FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
   GET DIAGNOSTICS m = ROW_COUNT; n := n + m;
   PERFORM bussp_artpro_ricostruisci(p_ditta, p_inizeser, codart, magaz, fase) FROM fcancella_art;
@@ -414,12 +416,48 @@ END $$;
 -- bussp_bsveboll9_faggiorn2(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company): after the
 -- document is written, brings the stock and order progressives up to it (bussp_aggartpro9, bussp_aggmovord9).
 -- Returns the rows of the document.
+-- bussp_aggmovord9(tipork, anno, serie, numdoc, flag, company): the order rows (movord) the document's rows take
+-- (mm_ortipo .. mm_orriga) made again from all the stock rows that take them: fulfilled quantity and packages
+-- (mo_quaeva, mo_coleva), fulfilled (mo_flevas 'S') when all is taken or a row closes it (mm_salcon 'S'), else open
+-- ('C'); flag 1 leaves the document's own rows out (its rows given back: deleted or reversed). Then the ordered and
+-- committed progressives (artpro ap_ordin / ap_impeg and values) of those rows' articles from the open order rows.
+-- Returns the order rows updated.
 CREATE OR REPLACE FUNCTION bussp_aggmovord9(p_tipork text, p_anno numeric, p_serie text, p_numdoc numeric, p_flag integer, p_ditta text)
-RETURNS integer LANGUAGE sql AS $$
-  -- The orders' progressives (movord) are not kept apart here: the rows taken from orders are counted.
-  SELECT count(*)::integer FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie
-     AND mm_numdoc = p_numdoc AND COALESCE(mm_ornum, 0) <> 0
-$$;
+RETURNS integer LANGUAGE plpgsql AS $$
+DECLARE r record; n integer := 0;
+BEGIN
+  FOR r IN SELECT DISTINCT o.mo_tipork, o.mo_anno, o.mo_serie, o.mo_numord, o.mo_riga, o.mo_codart, o.mo_magaz, COALESCE(o.mo_fase, 0) AS mo_fase
+             FROM movmag m JOIN movord o ON o.codditt = m.codditt AND o.mo_tipork = m.mm_ortipo AND o.mo_anno = m.mm_oranno
+                                       AND o.mo_serie = m.mm_orserie AND o.mo_numord = m.mm_ornum AND o.mo_riga = m.mm_orriga
+            WHERE m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie
+              AND m.mm_numdoc = p_numdoc AND COALESCE(m.mm_ornum, 0) <> 0 LOOP
+    UPDATE movord SET mo_quaeva = s.quaeva, mo_coleva = s.coleva,
+           mo_flevas = CASE WHEN s.saldo OR (COALESCE(movord.mo_quant, 0) > 0 AND s.quaeva >= movord.mo_quant) THEN 'S' ELSE 'C' END
+      FROM (SELECT COALESCE(sum(m.mm_quant), 0) AS quaeva, COALESCE(sum(m.mm_colli), 0) AS coleva,
+                   COALESCE(bool_or(m.mm_salcon = 'S'), false) AS saldo
+              FROM movmag m
+             WHERE m.codditt = p_ditta AND m.mm_ortipo = r.mo_tipork AND m.mm_oranno = r.mo_anno AND m.mm_orserie = r.mo_serie
+               AND m.mm_ornum = r.mo_numord AND m.mm_orriga = r.mo_riga
+               AND NOT (p_flag = 1 AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc)) s
+     WHERE movord.codditt = p_ditta AND movord.mo_tipork = r.mo_tipork AND movord.mo_anno = r.mo_anno AND movord.mo_serie = r.mo_serie
+       AND movord.mo_numord = r.mo_numord AND movord.mo_riga = r.mo_riga;
+    n := n + 1;
+    IF COALESCE(r.mo_codart, '') <> '' THEN
+      INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase) VALUES (p_ditta, r.mo_codart, r.mo_magaz, r.mo_fase) ON CONFLICT DO NOTHING;
+      UPDATE artpro SET ap_ordin = s.ordin, ap_vordin = s.vordin, ap_impeg = s.impeg, ap_vimpeg = s.vimpeg
+        FROM (SELECT COALESCE(sum(CASE WHEN mo_tipork IN ('O', 'H') THEN mo_quant - COALESCE(mo_quaeva, 0) ELSE 0 END), 0) AS ordin,
+                     COALESCE(sum(CASE WHEN mo_tipork IN ('O', 'H') AND COALESCE(mo_quant, 0) <> 0
+                                       THEN COALESCE(mo_valore, 0) * (mo_quant - COALESCE(mo_quaeva, 0)) / mo_quant ELSE 0 END), 0) AS vordin,
+                     COALESCE(sum(CASE WHEN mo_tipork IN ('R', 'Y') THEN mo_quant - COALESCE(mo_quaeva, 0) ELSE 0 END), 0) AS impeg,
+                     COALESCE(sum(CASE WHEN mo_tipork IN ('R', 'Y') AND COALESCE(mo_quant, 0) <> 0
+                                       THEN COALESCE(mo_valore, 0) * (mo_quant - COALESCE(mo_quaeva, 0)) / mo_quant ELSE 0 END), 0) AS vimpeg
+                FROM movord WHERE codditt = p_ditta AND mo_codart = r.mo_codart AND mo_magaz = r.mo_magaz
+                 AND COALESCE(mo_fase, 0) = r.mo_fase AND COALESCE(mo_flevas, ' ') <> 'S') s
+       WHERE artpro.codditt = p_ditta AND artpro.ap_codart = r.mo_codart AND artpro.ap_magaz = r.mo_magaz AND artpro.ap_fase = r.mo_fase;
+    END IF;
+  END LOOP;
+  RETURN n;
+END $$;
 
 -- bussp_artpro_ricostruisci(company, start of the year, article, warehouse, phase): the stock progressives of one
 -- article in one warehouse and phase (artpro) rebuilt from the year's movements (movmag, dated by their document
