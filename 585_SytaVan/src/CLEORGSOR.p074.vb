@@ -190,14 +190,79 @@ Partial Public Class CLEORGSOR
     Return " AND testoff.to_codlead = " & lCodlea.ToString & " AND testoff.to_valuta = " & nValuta.ToString
   End Function
 
+  ''' <summary>
+  ''' The order rows picked in the zoom of the rows to take (ZOOMMOVORD: mo_tipork .. mo_riga, the
+  ''' quantity to take xx_quadaeva) added to the open order as new rows: article, description, unit,
+  ''' warehouse, price, discounts and VAT of the order row, the quantity picked (what is left when
+  ''' none was given). A row no longer there or already fulfilled is not added: the operator is told.
+  ''' </summary>
   Public Overridable Function ImportaOrdini(ByVal dttSel As DataTable, ByVal strPar As String) As Boolean
-    NonDisponibile("ImportaOrdini")
-    Return False
+    Try
+      Dim strScartate As String = ""
+      For Each dtrSel As DataRow In dttSel.Rows
+        Dim dttMo As DataTable = oCldGsor.OpenRecordsetPar("SELECT * FROM movord WHERE codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2" &
+                                                           " AND mo_serie = @p3 AND mo_numord = @p4 AND mo_riga = @p5", CLE__APP.DBTIPO.DBAZI,
+                                                           strDittaCorrente, NTSCStr(dtrSel!mo_tipork), NTSCInt(dtrSel!mo_anno), NTSCStr(dtrSel!mo_serie),
+                                                           NTSCInt(dtrSel!mo_numord), NTSCInt(dtrSel!mo_riga))
+        If dttMo.Rows.Count = 0 OrElse NTSCStr(dttMo.Rows(0)!mo_flevas) = "S" Then
+          strScartate &= vbCrLf & NTSCStr(dtrSel!mo_tipork) & " " & NTSCInt(dtrSel!mo_anno) & "/" & NTSCStr(dtrSel!mo_serie) & "/" &
+                         NTSCInt(dtrSel!mo_numord) & " riga " & NTSCInt(dtrSel!mo_riga)
+          Continue For
+        End If
+        Dim dtrMo As DataRow = dttMo.Rows(0)
+        Dim dQuant As Decimal = If(dttSel.Columns.Contains("xx_quadaeva"), NTSCDec(dtrSel!xx_quadaeva), 0D)
+        If dQuant = 0 Then dQuant = NTSCDec(dtrMo!mo_quant) - NTSCDec(dtrMo!mo_quaeva)
+        If Not ImportaRiga(dtrMo, dQuant) Then Return False
+      Next
+      If strScartate <> "" Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 585000000000000007, "Righe d'ordine non importate perché inesistenti o già evase:") & strScartate))
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
+  ''' <summary>
+  ''' The rows (movoff) of the offers picked in the offers zoom (ZOOMTESTOFF: td_tipork, td_anno,
+  ''' td_serie, td_numord, td_vers of testoff) added to the open order as new rows. With the option
+  ''' of confirmed offers only (strSoloConfermate), an offer not confirmed is not taken: the operator
+  ''' is told.
+  ''' </summary>
   Public Overridable Function ImportaOfferte(ByVal dttSel As DataTable) As Boolean
-    NonDisponibile("ImportaOfferte")
-    Return False
+    Try
+      For Each dtrSel As DataRow In dttSel.Rows
+        Dim par() As Object = {strDittaCorrente, NTSCStr(dtrSel!td_tipork), NTSCInt(dtrSel!td_anno), NTSCStr(dtrSel!td_serie), NTSCInt(dtrSel!td_numord), NTSCInt(dtrSel!td_vers)}
+        Dim dttTo As DataTable = oCldGsor.OpenRecordsetPar("SELECT td_confermato FROM testoff WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2" &
+                                                           " AND td_serie = @p3 AND td_numord = @p4 AND td_vers = @p5", CLE__APP.DBTIPO.DBAZI, par)
+        If dttTo.Rows.Count = 0 OrElse (strSoloConfermate = "S" AndAlso NTSCStr(dttTo.Rows(0)!td_confermato) <> "S") Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 585000000000000008, "L'offerta |" & NTSCInt(dtrSel!td_anno) & "/" & NTSCStr(dtrSel!td_serie) & "/" &
+                                                          NTSCInt(dtrSel!td_numord) & "| non è confermata o non esiste: non viene importata.")))
+          Continue For
+        End If
+        For Each dtrMo As DataRow In oCldGsor.OpenRecordsetPar("SELECT * FROM movoff WHERE codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2" &
+                                                                " AND mo_serie = @p3 AND mo_numord = @p4 AND mo_vers = @p5 ORDER BY mo_riga", CLE__APP.DBTIPO.DBAZI, par).Rows
+          If Not ImportaRiga(dtrMo, NTSCDec(dtrMo!mo_quant)) Then Return False
+        Next
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>A row of an order or offer (its mo_ columns) added to the open order with quantity dQuant and saved as the grid saves it.</summary>
+  Public Overridable Function ImportaRiga(ByVal dtrMo As DataRow, ByVal dQuant As Decimal) As Boolean
+    Dim dtr As DataRow = dttEC.NewRow
+    dttEC.Rows.Add(dtr)
+    dtr!codditt = strDittaCorrente
+    dtr!ec_codart = dtrMo!mo_codart
+    For Each strCol As String In New String() {"descr", "desint", "unmis", "codiva", "prezzo", "scont1", "scont2", "scont3", "scont4", "scont5", "scont6", "perqta", "datcons", "note"}
+      If dtrMo.Table.Columns.Contains("mo_" & strCol) AndAlso dttEC.Columns.Contains("ec_" & strCol) AndAlso Not IsDBNull(dtrMo("mo_" & strCol)) Then dtr("ec_" & strCol) = dtrMo("mo_" & strCol)
+    Next
+    If dtrMo.Table.Columns.Contains("mo_magaz") AndAlso NTSCInt(dtrMo!mo_magaz) <> 0 Then dtr!ec_magaz = dtrMo!mo_magaz
+    dtr!ec_quant = dQuant
+    Return RecordSalva(dttEC.Rows.Count - 1, False, Nothing)
   End Function
 
   ''' <summary>
