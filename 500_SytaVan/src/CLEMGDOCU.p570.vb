@@ -256,8 +256,32 @@ Partial Public Class CLEMGDOCU
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabciva", dsTabciva)
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabcove", dsTabcove)
   End Sub
+  ''' <summary>
+  ''' Writes the rows oRighe (DataRow()) to the file of the export layout aBuf (the pipe-separated
+  ''' setting strProg/&lt;key&gt;/Export01): aBuf(3) the file, aBuf(11) the field separator, aBuf(12)
+  ''' the decimal separator, aBuf(13) a heading line first when true; a line a row: article,
+  ''' quantity, price, description. What can't be written goes to the log.
+  ''' </summary>
   Public Overridable Function EsportaRighe(ByRef aBuf As Object, ByVal oRighe As Object, ByVal strProg As String) As Boolean
-    NonDisponibile("Esportazione righe") : Return False
+    Try
+      Dim strSep As String = NTSCStr(aBuf(11)), strDec As String = NTSCStr(aBuf(12))
+      If strSep = "" Then strSep = ";"
+      Dim nfi As Globalization.NumberFormatInfo = DirectCast(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone, Globalization.NumberFormatInfo)
+      If strDec <> "" Then nfi.NumberDecimalSeparator = strDec
+      LogStart(strProg, "Esportazione righe")
+      Dim lsRighe As New List(Of String)
+      If NTSCInt(aBuf(13)) <> 0 Then lsRighe.Add(String.Join(strSep, New String() {"Articolo", "Quantita", "Prezzo", "Descrizione"}))
+      For Each dtr As DataRow In DirectCast(oRighe, DataRow())
+        lsRighe.Add(String.Join(strSep, New String() {NTSCStr(dtr!ec_codart), NTSCDec(dtr!ec_quant).ToString(nfi), NTSCDec(dtr!ec_prezzo).ToString(nfi),
+                                                     NTSCStr(dtr!ec_descr).Replace(strSep, " ")}))
+      Next
+      IO.File.WriteAllLines(NTSCStr(aBuf(3)).Replace("\", IO.Path.DirectorySeparatorChar), lsRighe.ToArray)
+      LogStop()
+      Return True
+    Catch ex As Exception
+      LogWrite("Esportazione non eseguita: " & ex.Message, True)
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Function FileRegcassa() As Boolean
     NonDisponibile("File per registratore di cassa") : Return False
@@ -280,8 +304,49 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function ImportaDaLista(ByVal nLista As Integer, ByVal bFlag As Boolean, Optional ByVal bFlag2 As Boolean = False) As Boolean
     NonDisponibile("Importazione da lista") : Return False
   End Function
+  ''' <summary>
+  ''' Adds the rows of the file of the import layout aBuf (the pipe-separated setting
+  ''' strProg/&lt;key&gt;/Import01, as EsportaRighe writes it): aBuf(3) the file, aBuf(11) the field
+  ''' separator, aBuf(12) the decimal separator, aBuf(13) the first line skipped when true; a line
+  ''' a row: article, quantity (1 when missing), price (the article's when missing). A line whose
+  ''' article is unknown goes to the log; a missing file stops it with a message.
+  ''' </summary>
   Public Overridable Function ImportaRighe(ByRef aBuf As Object, ByVal strProg As String) As Boolean
-    NonDisponibile("Importazione righe") : Return False
+    Try
+      If aBuf.Length <= 13 Then Return False
+      Dim strFile As String = NTSCStr(aBuf(3)).Replace("\", IO.Path.DirectorySeparatorChar)
+      If Not IO.File.Exists(strFile) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000591, "File |" & strFile & "| inesistente.")))
+        Return False
+      End If
+      Dim strSep As String = NTSCStr(aBuf(11)), strDec As String = NTSCStr(aBuf(12))
+      If strSep = "" Then strSep = ";"
+      Dim nfi As Globalization.NumberFormatInfo = DirectCast(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone, Globalization.NumberFormatInfo)
+      If strDec <> "" Then nfi.NumberDecimalSeparator = strDec
+      LogStart(strProg, "Importazione righe da " & strFile)
+      Dim strRighe() As String = IO.File.ReadAllLines(strFile)
+      For i As Integer = If(NTSCInt(aBuf(13)) <> 0, 1, 0) To strRighe.Length - 1
+        If strRighe(i).Trim = "" Then Continue For
+        Dim v() As String = strRighe(i).Split(New String() {strSep}, StringSplitOptions.None)
+        Dim dttArt As DataTable = Nothing
+        oCldDocu.ValCodiceDb(v(0).Trim, strDittaCorrente, "ARTICO", "S", "", dttArt)
+        If dttArt Is Nothing OrElse dttArt.Rows.Count = 0 Then
+          LogWrite("Riga " & (i + 1) & " non importata, articolo inesistente: " & strRighe(i), True)
+          Continue For
+        End If
+        If Not AggiungiRigaCorpo(True, v(0).Trim) Then Return False
+        Dim dtr As DataRow = dttEC.Rows(dttEC.Rows.Count - 1)
+        Dim d As Decimal = 1D
+        If v.Length > 1 AndAlso v(1).Trim <> "" Then d = Decimal.Parse(v(1).Trim, Globalization.NumberStyles.Any, nfi)
+        dtr!ec_quant = d
+        If v.Length > 2 AndAlso v(2).Trim <> "" Then dtr!ec_prezzo = Decimal.Parse(v(2).Trim, Globalization.NumberStyles.Any, nfi)
+        If Not RecordSalva(dttEC.Rows.Count - 1, False, Nothing) Then LogWrite("Riga " & (i + 1) & " non salvata: " & strRighe(i), True)
+      Next
+      LogStop()
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Function ImportaRigheDaOrdDoc(ByVal dtt As DataTable) As Boolean
     NonDisponibile("Importazione righe da ordini") : Return False
