@@ -56,6 +56,11 @@ Public Class CLEORGSOR
       If Not oCldGsor.ApriOrdine(strDitta, bNewOrd, strTipork, nAnno, strSerie, lNumord, ds) Then Return False
       bNew = bNewOrd
       If Not ApriDocumento(ds) Then Return False
+      ' The order's account row, as the head's hook gives it to a typed account (the screen reads it on opening).
+      If dttET.Rows.Count > 0 AndAlso NTSCInt(dttET.Rows(0)!et_conto) <> 0 Then
+        ocldBase.ValCodiceDb(NTSCInt(dttET.Rows(0)!et_conto).ToString, strDittaCorrente, "ANAGRACF", "N", "", dttEt_conto, "", "", "")
+        lContoCF = NTSCInt(dttET.Rows(0)!et_conto)
+      End If
       dttECIMPTC = ds.Tables("CORPOIMPTC")
       dttATTIVIT = ds.Tables("ATTIVIT")
       dttASSRIS = ds.Tables("ASSRIS")
