@@ -382,11 +382,107 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function SpezzaRigheDaZoomLottiTC(ByVal dtt As DataTable, ByVal dtr As DataRow) As Boolean
     NonDisponibile("Suddivisione righe per lotti (taglie e colori)") : Return False
   End Function
+  ''' <summary>The reader of the terminal file's layout (475 CLEMGLSAR, the settings 176 FRMMGTERM edits), made by TerminaleLeggiCheck.</summary>
+  Public oCleLsar As CLEMGLSAR
+  ''' <summary>
+  ''' Reads the terminal file layout strTermKey of program strProg through CLEMGLSAR.TerminaleLeggiCheck
+  ''' and takes what the screen uses of it (the file, the command to run first and how, the log).
+  ''' </summary>
   Public Overridable Function TerminaleLeggiCheck(ByVal strProg As String) As Boolean
-    NonDisponibile("Lettura da terminale") : Return False
+    Try
+      If oCleLsar Is Nothing Then
+        Dim oEnt As Object = Nothing, strErr As String = ""
+        If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGLSAR", oEnt, strErr, False, "", "") Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000592, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|")))
+          Return False
+        End If
+        oCleLsar = CType(oEnt, CLEMGLSAR)
+        AddHandler oCleLsar.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) ThrowRemoteEvent(e)
+        If Not oCleLsar.Init(oApp, Nothing, oCleLbmenu, "", False, "", "") Then Return False
+      End If
+      oCleLsar.strTermKey = strTermKey
+      If Not oCleLsar.TerminaleLeggiCheck(strProg) Then Return False
+      strTermFileName = oCleLsar.strTermFileName
+      strTermCommand = oCleLsar.strTermCommand
+      bTermExecute = oCleLsar.bTermExecute
+      bTermSilent = oCleLsar.bTermSilent
+      bTermShowLogErr = oCleLsar.bTermShowLogErr
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
-  Public Overridable Function TerminaleLeggiImportaFile(ByVal bFlag As Boolean) As Boolean
-    NonDisponibile("Lettura da terminale") : Return False
+  ''' <summary>
+  ''' The lines of the terminal file (strTermFileName, in the layout TerminaleLeggiCheck read) become
+  ''' rows (bSostituisci: in place of the rows there are): the article by its code or barcode (as the
+  ''' layout says), the quantity read (1 when not in the layout) divided by the layout's divisor, and
+  ''' the lot, location and job when the layout has them. A line whose article isn't found goes to the
+  ''' log; the file is deleted after when the layout asks. A missing file stops it with a message.
+  ''' </summary>
+  Public Overridable Function TerminaleLeggiImportaFile(ByVal bSostituisci As Boolean) As Boolean
+    Try
+      If oCleLsar Is Nothing Then Return False
+      Dim o As CLEMGLSAR = oCleLsar
+      Dim strFile As String = strTermFileName.Replace("\", IO.Path.DirectorySeparatorChar)
+      If Not IO.File.Exists(strFile) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000593, "File terminale |" & strFile & "| inesistente.")))
+        Return False
+      End If
+      Dim nfi As Globalization.NumberFormatInfo = DirectCast(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone, Globalization.NumberFormatInfo)
+      If o.strTermDecimalSep <> "" Then nfi.NumberDecimalSeparator = o.strTermDecimalSep
+      If bSostituisci Then
+        For i As Integer = dttEC.Rows.Count - 1 To 0 Step -1
+          If dttEC.Rows(i).RowState <> DataRowState.Deleted Then RecordSalva(i, True, Nothing)
+        Next
+      End If
+      LogStart(o.strTermPrgOwner, "Lettura da terminale: " & strFile)
+      Dim strRighe() As String = IO.File.ReadAllLines(strFile)
+      For i As Integer = If(o.bTermIgnoreFirstRow, 1, 0) To strRighe.Length - 1
+        Dim strRiga As String = strRighe(i)
+        If strRiga.Trim = "" Then Continue For
+        Dim v() As String = strRiga.Split(New String() {o.strTermFieldSep}, StringSplitOptions.None)
+        ' A field of the line: by its column (delimited file) or its first and last character (fixed).
+        Dim Campo = Function(nPos As Integer, nStart As Integer, nStop As Integer) As String
+                      If o.strTermFileType = "F" Then
+                        If nStart <= 0 OrElse nStart > strRiga.Length Then Return ""
+                        Return Mid(strRiga, nStart, Math.Max(1, nStop - nStart + 1)).Trim
+                      End If
+                      If nPos <= 0 OrElse nPos > v.Length Then Return ""
+                      Return v(nPos - 1).Trim
+                    End Function
+        Dim strCod As String = Campo(o.nTermCodartPos, o.nTermCodartStart, o.nTermCodartStop)
+        Dim strCodart As String = "", nFase As Integer = 0
+        Dim dtt As DataTable = Nothing
+        If o.strTermTipoArt <> "B" Then
+          oCldDocu.ValCodiceDb(strCod, strDittaCorrente, "ARTICO", "S", "", dtt)
+          If dtt IsNot Nothing AndAlso dtt.Rows.Count > 0 Then strCodart = strCod
+        End If
+        If strCodart = "" AndAlso o.strTermTipoArt <> "C" Then
+          dtt = oCldDocu.OpenRecordsetPar("SELECT bc_codart, bc_fase FROM barcode WHERE codditt = @p0 AND bc_code = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCod)
+          If dtt.Rows.Count > 0 Then strCodart = NTSCStr(dtt.Rows(0)!bc_codart) : nFase = NTSCInt(dtt.Rows(0)!bc_fase)
+        End If
+        If strCodart = "" Then
+          LogWrite("Riga " & (i + 1) & " non importata, articolo inesistente: " & strRiga, True)
+          Continue For
+        End If
+        If o.bTermFase AndAlso Campo(o.nTermFasePos, o.nTermFaseStart, o.nTermFaseStop) <> "" Then nFase = NTSCInt(Campo(o.nTermFasePos, o.nTermFaseStart, o.nTermFaseStop))
+        If Not AggiungiRigaCorpo(True, strCodart, nFase) Then Return False
+        Dim dtr As DataRow = dttEC.Rows(dttEC.Rows.Count - 1)
+        Dim dQuant As Decimal = 1D
+        Dim strQta As String = If(o.bTermEsis, Campo(o.nTermEsisPos, o.nTermEsisStart, o.nTermEsisStop), "")
+        If strQta <> "" Then dQuant = Decimal.Parse(strQta, Globalization.NumberStyles.Any, nfi) / o.nTermDivEsis
+        dtr!ec_quant = dQuant
+        If o.bTermLotto AndAlso dttEC.Columns.Contains("ec_lotto") Then dtr!ec_lotto = Campo(o.nTermLottoPos, o.nTermLottoStart, o.nTermLottoStop)
+        If o.bTermUbic AndAlso dttEC.Columns.Contains("ec_ubicaz") Then dtr!ec_ubicaz = Campo(o.nTermUbicPos, o.nTermUbicStart, o.nTermUbicStop)
+        If o.bTermCom AndAlso dttEC.Columns.Contains("ec_commeca") Then dtr!ec_commeca = NTSCInt(Campo(o.nTermComPos, o.nTermComStart, o.nTermComStop))
+        If Not RecordSalva(dttEC.Rows.Count - 1, False, Nothing) Then LogWrite("Riga " & (i + 1) & " non salvata: " & strRiga, True)
+      Next
+      LogStop()
+      If o.bTermDeleteAfter Then IO.File.Delete(strFile)
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Function Duplica_CalcolaTipoBF(ByVal lConto As Integer, ByVal strDitta As String, ByVal strTipork As String, ByRef strTipobf As String, ByRef strSerie As String) As Boolean
     Return True
