@@ -283,8 +283,44 @@ Partial Public Class CLEMGDOCU
       Return GestisciErrore(ex)
     End Try
   End Function
+  ''' <summary>
+  ''' Writes the open document to the cash register's file (the setting BSVEBOLL/RegCassa File that
+  ''' 573 FRMVERECA keeps) as the point of sale writes its receipts (455 CLEREGSRE): the receipt
+  ''' line, a line a row (description, quantity, VAT-inclusive value), the payment and the total;
+  ''' then runs the register's command (RegCassa Comando) when one is set. With no file set the
+  ''' operator is told and nothing is written.
+  ''' </summary>
   Public Overridable Function FileRegcassa() As Boolean
-    NonDisponibile("File per registratore di cassa") : Return False
+    Try
+      If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return False
+      Dim strFile As String = NTSCStr(oCldDocu.GetSettingBusDitt(strDittaCorrente, "BSVEBOLL", "RegCassa", ".", "File", "", " ", "")).Trim.Replace("\", IO.Path.DirectorySeparatorChar)
+      Dim strComando As String = NTSCStr(oCldDocu.GetSettingBusDitt(strDittaCorrente, "BSVEBOLL", "RegCassa", ".", "Comando", "", " ", "")).Trim
+      If strFile = "" Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000594, "File del registratore di cassa non impostato: indicarlo in 'Configura registratore di cassa'.")))
+        Return False
+      End If
+      Dim ci As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+      Dim dtrT As DataRow = dttET.Rows(0)
+      Dim lst As New List(Of String)
+      lst.Add("SCONTRINO;" & NTSCStr(dtrT!et_tipork) & ";" & NTSCInt(dtrT!et_anno) & ";" & NTSCStr(dtrT!et_serie) & ";" & NTSCInt(dtrT!et_numdoc))
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted OrElse NTSCStr(dtr!ec_codart) = "" Then Continue For
+        lst.Add("ART;" & NTSCStr(dtr!ec_descr) & ";" & NTSCDec(dtr!ec_quant).ToString(ci) & ";" &
+                CalcolaValoreRiga(dtr, NTSCDec(dtr!ec_preziva), NTSCDec(dtr!ec_quant), "I").ToString(ci))
+      Next
+      lst.Add("PAG;" & NTSCInt(dtrT!et_codpaga) & ";" & NTSCDec(dtrT!et_pagato).ToString(ci))
+      lst.Add("TOT;" & NTSCDec(dtrT!et_totdoc).ToString(ci))
+      If IO.Path.GetDirectoryName(strFile) <> "" Then IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strFile))
+      IO.File.AppendAllLines(strFile, lst)
+      If strComando <> "" Then
+        Using p As Process = Process.Start(strComando)
+          p.WaitForExit()
+        End Using
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   ''' <summary>The MES progress rows of a work-centre row: the MES exchange isn't available here, so none (an empty table).</summary>
   Public Overridable Function GetAVMES(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer, ByVal lRigaa As Integer) As DataTable
