@@ -235,8 +235,39 @@ Partial Public Class CLEMGDOCU
     If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return
     If dttET.Columns.Contains("et_cambio") Then dttET.Rows(0)!et_cambio = dCambio
   End Sub
+  ''' <summary>
+  ''' The transport charges of a document from the carriers' charges (spetrasp, edited in 119
+  ''' FRMVESPRT) of carrier nVettore and transport mode strPorto: charged by weight (st_addclie P:
+  ''' dPeso) or value (V: dTotdoc, the document's total without the charges), the first band whose
+  ''' maximum (st_base1..8) holds it gives its value (st_val1..8; above them all st_val9), a
+  ''' percentage of dTotdoc when the bands are percentages (st_percval P); the fixed amount
+  ''' (st_fisso) is added and the minimum (st_minimo) kept. No charges for them: the operator is
+  ''' told and 0 comes back.
+  ''' </summary>
   Public Overridable Function CalcSpeTrasp(ByVal strDitta As String, ByVal lConto As Integer, ByVal nDest As Integer, ByVal nVettore As Integer, ByVal strPorto As String, ByVal dPeso As Decimal, ByVal dTotdoc As Decimal, ByVal dTotmerce As Decimal) As Decimal
-    NonDisponibile("Calcolo spese di trasporto") : Return 0
+    Try
+      Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT * FROM spetrasp WHERE codditt = @p0 AND st_codvett = @p1 AND st_codport = @p2", CLE__APP.DBTIPO.DBAZI,
+                                                       strDitta, nVettore, NTSCInt(strPorto))
+      If dtt.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000595, "Nessuna spesa di trasporto definita per il vettore |" & nVettore & "| e il porto |" & strPorto & "|.")))
+        Return 0
+      End If
+      Dim dtr As DataRow = dtt.Rows(0)
+      Dim dBase As Decimal = If(NTSCStr(dtr!st_addclie) = "P", dPeso, dTotdoc)
+      Dim dVal As Decimal = NTSCDec(dtr!st_val9)
+      For i As Integer = 1 To 8
+        If NTSCDec(dtr("st_base" & i)) <> 0 AndAlso dBase <= NTSCDec(dtr("st_base" & i)) Then
+          dVal = NTSCDec(dtr("st_val" & i))
+          Exit For
+        End If
+      Next
+      If NTSCStr(dtr!st_percval) = "P" Then dVal = dTotdoc * dVal / 100
+      dVal += NTSCDec(dtr!st_fisso)
+      Return Math.Round(Math.Max(dVal, NTSCDec(dtr!st_minimo)), 2, MidpointRounding.AwayFromZero)
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return 0
+    End Try
   End Function
   Public Overridable Sub CalcolaColliPesi()
     If dttET Is Nothing OrElse dttET.Rows.Count = 0 OrElse dttEC Is Nothing Then Return
