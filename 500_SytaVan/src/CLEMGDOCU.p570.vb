@@ -231,9 +231,11 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function AddArticoli(ByVal oCodart As Object, ByVal dtt As DataTable) As Boolean
     NonDisponibile("Aggiunta articoli da configuratore") : Return False
   End Function
+  ''' <summary>The document's exchange rate set to dCambio, and recorded in the rates table (cambi) as currency nValuta's of strData (bAggiorna: in place of one of that day).</summary>
   Public Overridable Sub AggiornaCambio(ByVal nValuta As Integer, ByVal strData As String, ByVal dCambio As Decimal, ByVal bAggiorna As Boolean)
     If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return
     If dttET.Columns.Contains("et_cambio") Then dttET.Rows(0)!et_cambio = dCambio
+    oCldDocu.AggiornaCambio(nValuta, strData, dCambio, bAggiorna)
   End Sub
   ''' <summary>
   ''' The transport charges of a document from the carriers' charges (spetrasp, edited in 119
@@ -269,13 +271,22 @@ Partial Public Class CLEMGDOCU
       Return 0
     End Try
   End Function
+  ''' <summary>The head's packages, gross and net weight (et_totcoll, et_peso, et_pesonetto) from the rows: their packages, and their quantities by the articles' gross and net weights (artico ar_pesolor, ar_pesonet).</summary>
   Public Overridable Sub CalcolaColliPesi()
     If dttET Is Nothing OrElse dttET.Rows.Count = 0 OrElse dttEC Is Nothing Then Return
-    Dim dColli As Decimal = 0
+    Dim dColli As Decimal = 0, dPeso As Decimal = 0, dPesoNetto As Decimal = 0
     For Each dtr As DataRow In dttEC.Rows
-      If dtr.RowState <> DataRowState.Deleted AndAlso dttEC.Columns.Contains("ec_colli") Then dColli += NTSCDec(dtr!ec_colli)
+      If dtr.RowState = DataRowState.Deleted Then Continue For
+      If dttEC.Columns.Contains("ec_colli") Then dColli += NTSCDec(dtr!ec_colli)
+      Dim dttArt As DataTable = Nothing
+      If NTSCStr(dtr!ec_codart) <> "" AndAlso oCldDocu.ValCodiceDb(NTSCStr(dtr!ec_codart), strDittaCorrente, "ARTICO", "S", "", dttArt) AndAlso dttArt.Rows.Count > 0 Then
+        dPeso += NTSCDec(dtr!ec_quant) * NTSCDec(dttArt.Rows(0)!ar_pesolor)
+        dPesoNetto += NTSCDec(dtr!ec_quant) * NTSCDec(dttArt.Rows(0)!ar_pesonet)
+      End If
     Next
     If dttET.Columns.Contains("et_totcoll") Then dttET.Rows(0)!et_totcoll = dColli
+    If dttET.Columns.Contains("et_peso") Then dttET.Rows(0)!et_peso = dPeso
+    If dttET.Columns.Contains("et_pesonetto") Then dttET.Rows(0)!et_pesonetto = dPesoNetto
   End Sub
   Public Overridable Sub CalcolaPrezzoIva(ByVal nListino As Integer, ByVal strIvato As String, ByVal dtr As DataRow, ByRef dPrezzo As Decimal)
     If dtr Is Nothing Then Return
