@@ -228,8 +228,31 @@ Partial Public Class CLEMGDOCU
 #End Region
 
 #Region " Side jobs not available here "
-  Public Overridable Function AddArticoli(ByVal oCodart As Object, ByVal dtt As DataTable) As Boolean
-    NonDisponibile("Aggiunta articoli da configuratore") : Return False
+  ''' <summary>
+  ''' The accessory articles picked in the articles zoom for the row oRiga (dtt: their codes, codart,
+  ''' and a quantity, quant, when given: else the row's) added as new rows after the others, each
+  ''' saved as the grid saves it. An article that isn't there is told and skipped.
+  ''' </summary>
+  Public Overridable Function AddArticoli(ByVal oRiga As Object, ByVal dtt As DataTable) As Boolean
+    Try
+      Dim dQuantRiga As Decimal = If(TypeOf oRiga Is DataRow, NTSCDec(DirectCast(oRiga, DataRow)!ec_quant), 1D)
+      For Each dtrAcc As DataRow In dtt.Rows
+        If dtrAcc.RowState = DataRowState.Deleted Then Continue For
+        Dim strCodart As String = NTSCStr(dtrAcc!codart)
+        Dim dttArt As DataTable = Nothing
+        If Not oCldDocu.ValCodiceDb(strCodart, strDittaCorrente, "ARTICO", "S", "", dttArt) OrElse dttArt.Rows.Count = 0 Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000596, "Articolo accessorio |" & strCodart & "| inesistente: non aggiunto.")))
+          Continue For
+        End If
+        If Not AggiungiRigaCorpo(True, strCodart) Then Return False
+        Dim dQuant As Decimal = If(dtt.Columns.Contains("quant"), NTSCDec(dtrAcc!quant), 0D)
+        dttEC.Rows(dttEC.Rows.Count - 1)!ec_quant = If(dQuant <> 0, dQuant, dQuantRiga)
+        If Not RecordSalva(dttEC.Rows.Count - 1, False, Nothing) Then Return False
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   ''' <summary>The document's exchange rate set to dCambio, and recorded in the rates table (cambi) as currency nValuta's of strData (bAggiorna: in place of one of that day).</summary>
   Public Overridable Sub AggiornaCambio(ByVal nValuta As Integer, ByVal strData As String, ByVal dCambio As Decimal, ByVal bAggiorna As Boolean)
