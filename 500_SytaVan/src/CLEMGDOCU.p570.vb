@@ -229,23 +229,88 @@ Partial Public Class CLEMGDOCU
 #End Region
 
 #Region " Side jobs not available here "
-  Public Overridable Function AddArticoli(ByVal oCodart As Object, ByVal dtt As DataTable) As Boolean
-    NonDisponibile("Aggiunta articoli da configuratore") : Return False
+  ''' <summary>
+  ''' The accessory articles picked in the articles zoom for the row oRiga (dtt: their codes, codart,
+  ''' and a quantity, quant, when given: else the row's) added as new rows after the others, each
+  ''' saved as the grid saves it. An article that isn't there is told and skipped.
+  ''' </summary>
+  Public Overridable Function AddArticoli(ByVal oRiga As Object, ByVal dtt As DataTable) As Boolean
+    Try
+      Dim dQuantRiga As Decimal = If(TypeOf oRiga Is DataRow, NTSCDec(DirectCast(oRiga, DataRow)!ec_quant), 1D)
+      For Each dtrAcc As DataRow In dtt.Rows
+        If dtrAcc.RowState = DataRowState.Deleted Then Continue For
+        Dim strCodart As String = NTSCStr(dtrAcc!codart)
+        Dim dttArt As DataTable = Nothing
+        If Not oCldDocu.ValCodiceDb(strCodart, strDittaCorrente, "ARTICO", "S", "", dttArt) OrElse dttArt.Rows.Count = 0 Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000596, "Articolo accessorio |" & strCodart & "| inesistente: non aggiunto.")))
+          Continue For
+        End If
+        If Not AggiungiRigaCorpo(True, strCodart) Then Return False
+        Dim dQuant As Decimal = If(dtt.Columns.Contains("quant"), NTSCDec(dtrAcc!quant), 0D)
+        dttEC.Rows(dttEC.Rows.Count - 1)!ec_quant = If(dQuant <> 0, dQuant, dQuantRiga)
+        If Not RecordSalva(dttEC.Rows.Count - 1, False, Nothing) Then Return False
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
+  ''' <summary>The document's exchange rate set to dCambio, and recorded in the rates table (cambi) as currency nValuta's of strData (bAggiorna: in place of one of that day).</summary>
   Public Overridable Sub AggiornaCambio(ByVal nValuta As Integer, ByVal strData As String, ByVal dCambio As Decimal, ByVal bAggiorna As Boolean)
     If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return
     If dttET.Columns.Contains("et_cambio") Then dttET.Rows(0)!et_cambio = dCambio
+    oCldDocu.AggiornaCambio(nValuta, strData, dCambio, bAggiorna)
   End Sub
+  ''' <summary>
+  ''' The transport charges of a document from the carriers' charges (spetrasp, edited in 119
+  ''' FRMVESPRT) of carrier nVettore and transport mode strPorto: charged by weight (st_addclie P:
+  ''' dPeso) or value (V: dTotdoc, the document's total without the charges), the first band whose
+  ''' maximum (st_base1..8) holds it gives its value (st_val1..8; above them all st_val9), a
+  ''' percentage of dTotdoc when the bands are percentages (st_percval P); the fixed amount
+  ''' (st_fisso) is added and the minimum (st_minimo) kept. No charges for them: the operator is
+  ''' told and 0 comes back.
+  ''' </summary>
   Public Overridable Function CalcSpeTrasp(ByVal strDitta As String, ByVal lConto As Integer, ByVal nDest As Integer, ByVal nVettore As Integer, ByVal strPorto As String, ByVal dPeso As Decimal, ByVal dTotdoc As Decimal, ByVal dTotmerce As Decimal) As Decimal
-    NonDisponibile("Calcolo spese di trasporto") : Return 0
+    Try
+      Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT * FROM spetrasp WHERE codditt = @p0 AND st_codvett = @p1 AND st_codport = @p2", CLE__APP.DBTIPO.DBAZI,
+                                                       strDitta, nVettore, NTSCInt(strPorto))
+      If dtt.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000595, "Nessuna spesa di trasporto definita per il vettore |" & nVettore & "| e il porto |" & strPorto & "|.")))
+        Return 0
+      End If
+      Dim dtr As DataRow = dtt.Rows(0)
+      Dim dBase As Decimal = If(NTSCStr(dtr!st_addclie) = "P", dPeso, dTotdoc)
+      Dim dVal As Decimal = NTSCDec(dtr!st_val9)
+      For i As Integer = 1 To 8
+        If NTSCDec(dtr("st_base" & i)) <> 0 AndAlso dBase <= NTSCDec(dtr("st_base" & i)) Then
+          dVal = NTSCDec(dtr("st_val" & i))
+          Exit For
+        End If
+      Next
+      If NTSCStr(dtr!st_percval) = "P" Then dVal = dTotdoc * dVal / 100
+      dVal += NTSCDec(dtr!st_fisso)
+      Return Math.Round(Math.Max(dVal, NTSCDec(dtr!st_minimo)), 2, MidpointRounding.AwayFromZero)
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return 0
+    End Try
   End Function
+  ''' <summary>The head's packages, gross and net weight (et_totcoll, et_peso, et_pesonetto) from the rows: their packages, and their quantities by the articles' gross and net weights (artico ar_pesolor, ar_pesonet).</summary>
   Public Overridable Sub CalcolaColliPesi()
     If dttET Is Nothing OrElse dttET.Rows.Count = 0 OrElse dttEC Is Nothing Then Return
-    Dim dColli As Decimal = 0
+    Dim dColli As Decimal = 0, dPeso As Decimal = 0, dPesoNetto As Decimal = 0
     For Each dtr As DataRow In dttEC.Rows
-      If dtr.RowState <> DataRowState.Deleted AndAlso dttEC.Columns.Contains("ec_colli") Then dColli += NTSCDec(dtr!ec_colli)
+      If dtr.RowState = DataRowState.Deleted Then Continue For
+      If dttEC.Columns.Contains("ec_colli") Then dColli += NTSCDec(dtr!ec_colli)
+      Dim dttArt As DataTable = Nothing
+      If NTSCStr(dtr!ec_codart) <> "" AndAlso oCldDocu.ValCodiceDb(NTSCStr(dtr!ec_codart), strDittaCorrente, "ARTICO", "S", "", dttArt) AndAlso dttArt.Rows.Count > 0 Then
+        dPeso += NTSCDec(dtr!ec_quant) * NTSCDec(dttArt.Rows(0)!ar_pesolor)
+        dPesoNetto += NTSCDec(dtr!ec_quant) * NTSCDec(dttArt.Rows(0)!ar_pesonet)
+      End If
     Next
     If dttET.Columns.Contains("et_totcoll") Then dttET.Rows(0)!et_totcoll = dColli
+    If dttET.Columns.Contains("et_peso") Then dttET.Rows(0)!et_peso = dPeso
+    If dttET.Columns.Contains("et_pesonetto") Then dttET.Rows(0)!et_pesonetto = dPesoNetto
   End Sub
   Public Overridable Sub CalcolaPrezzoIva(ByVal nListino As Integer, ByVal strIvato As String, ByVal dtr As DataRow, ByRef dPrezzo As Decimal)
     If dtr Is Nothing Then Return
@@ -257,11 +322,71 @@ Partial Public Class CLEMGDOCU
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabciva", dsTabciva)
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabcove", dsTabcove)
   End Sub
+  ''' <summary>
+  ''' Writes the rows oRighe (DataRow()) to the file of the export layout aBuf (the pipe-separated
+  ''' setting strProg/&lt;key&gt;/Export01): aBuf(3) the file, aBuf(11) the field separator, aBuf(12)
+  ''' the decimal separator, aBuf(13) a heading line first when true; a line a row: article,
+  ''' quantity, price, description. What can't be written goes to the log.
+  ''' </summary>
   Public Overridable Function EsportaRighe(ByRef aBuf As Object, ByVal oRighe As Object, ByVal strProg As String) As Boolean
-    NonDisponibile("Esportazione righe") : Return False
+    Try
+      Dim strSep As String = NTSCStr(aBuf(11)), strDec As String = NTSCStr(aBuf(12))
+      If strSep = "" Then strSep = ";"
+      Dim nfi As Globalization.NumberFormatInfo = DirectCast(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone, Globalization.NumberFormatInfo)
+      If strDec <> "" Then nfi.NumberDecimalSeparator = strDec
+      LogStart(strProg, "Esportazione righe")
+      Dim lsRighe As New List(Of String)
+      If NTSCInt(aBuf(13)) <> 0 Then lsRighe.Add(String.Join(strSep, New String() {"Articolo", "Quantita", "Prezzo", "Descrizione"}))
+      For Each dtr As DataRow In DirectCast(oRighe, DataRow())
+        lsRighe.Add(String.Join(strSep, New String() {NTSCStr(dtr!ec_codart), NTSCDec(dtr!ec_quant).ToString(nfi), NTSCDec(dtr!ec_prezzo).ToString(nfi),
+                                                     NTSCStr(dtr!ec_descr).Replace(strSep, " ")}))
+      Next
+      IO.File.WriteAllLines(NTSCStr(aBuf(3)).Replace("\", IO.Path.DirectorySeparatorChar), lsRighe.ToArray)
+      LogStop()
+      Return True
+    Catch ex As Exception
+      LogWrite("Esportazione non eseguita: " & ex.Message, True)
+      Return GestisciErrore(ex)
+    End Try
   End Function
+  ''' <summary>
+  ''' Writes the open document to the cash register's file (the setting BSVEBOLL/RegCassa File that
+  ''' 573 FRMVERECA keeps) as the point of sale writes its receipts (455 CLEREGSRE): the receipt
+  ''' line, a line a row (description, quantity, VAT-inclusive value), the payment and the total;
+  ''' then runs the register's command (RegCassa Comando) when one is set. With no file set the
+  ''' operator is told and nothing is written.
+  ''' </summary>
   Public Overridable Function FileRegcassa() As Boolean
-    NonDisponibile("File per registratore di cassa") : Return False
+    Try
+      If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return False
+      Dim strFile As String = NTSCStr(oCldDocu.GetSettingBusDitt(strDittaCorrente, "BSVEBOLL", "RegCassa", ".", "File", "", " ", "")).Trim.Replace("\", IO.Path.DirectorySeparatorChar)
+      Dim strComando As String = NTSCStr(oCldDocu.GetSettingBusDitt(strDittaCorrente, "BSVEBOLL", "RegCassa", ".", "Comando", "", " ", "")).Trim
+      If strFile = "" Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000594, "File del registratore di cassa non impostato: indicarlo in 'Configura registratore di cassa'.")))
+        Return False
+      End If
+      Dim ci As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+      Dim dtrT As DataRow = dttET.Rows(0)
+      Dim lst As New List(Of String)
+      lst.Add("SCONTRINO;" & NTSCStr(dtrT!et_tipork) & ";" & NTSCInt(dtrT!et_anno) & ";" & NTSCStr(dtrT!et_serie) & ";" & NTSCInt(dtrT!et_numdoc))
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted OrElse NTSCStr(dtr!ec_codart) = "" Then Continue For
+        lst.Add("ART;" & NTSCStr(dtr!ec_descr) & ";" & NTSCDec(dtr!ec_quant).ToString(ci) & ";" &
+                CalcolaValoreRiga(dtr, NTSCDec(dtr!ec_preziva), NTSCDec(dtr!ec_quant), "I").ToString(ci))
+      Next
+      lst.Add("PAG;" & NTSCInt(dtrT!et_codpaga) & ";" & NTSCDec(dtrT!et_pagato).ToString(ci))
+      lst.Add("TOT;" & NTSCDec(dtrT!et_totdoc).ToString(ci))
+      If IO.Path.GetDirectoryName(strFile) <> "" Then IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strFile))
+      IO.File.AppendAllLines(strFile, lst)
+      If strComando <> "" Then
+        Using p As Process = Process.Start(strComando)
+          p.WaitForExit()
+        End Using
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   ''' <summary>The MES progress rows of a work-centre row: the MES exchange isn't available here, so none (an empty table).</summary>
   Public Overridable Function GetAVMES(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer, ByVal lRigaa As Integer) As DataTable
@@ -281,8 +406,49 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function ImportaDaLista(ByVal nLista As Integer, ByVal bFlag As Boolean, Optional ByVal bFlag2 As Boolean = False) As Boolean
     NonDisponibile("Importazione da lista") : Return False
   End Function
+  ''' <summary>
+  ''' Adds the rows of the file of the import layout aBuf (the pipe-separated setting
+  ''' strProg/&lt;key&gt;/Import01, as EsportaRighe writes it): aBuf(3) the file, aBuf(11) the field
+  ''' separator, aBuf(12) the decimal separator, aBuf(13) the first line skipped when true; a line
+  ''' a row: article, quantity (1 when missing), price (the article's when missing). A line whose
+  ''' article is unknown goes to the log; a missing file stops it with a message.
+  ''' </summary>
   Public Overridable Function ImportaRighe(ByRef aBuf As Object, ByVal strProg As String) As Boolean
-    NonDisponibile("Importazione righe") : Return False
+    Try
+      If aBuf.Length <= 13 Then Return False
+      Dim strFile As String = NTSCStr(aBuf(3)).Replace("\", IO.Path.DirectorySeparatorChar)
+      If Not IO.File.Exists(strFile) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000591, "File |" & strFile & "| inesistente.")))
+        Return False
+      End If
+      Dim strSep As String = NTSCStr(aBuf(11)), strDec As String = NTSCStr(aBuf(12))
+      If strSep = "" Then strSep = ";"
+      Dim nfi As Globalization.NumberFormatInfo = DirectCast(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone, Globalization.NumberFormatInfo)
+      If strDec <> "" Then nfi.NumberDecimalSeparator = strDec
+      LogStart(strProg, "Importazione righe da " & strFile)
+      Dim strRighe() As String = IO.File.ReadAllLines(strFile)
+      For i As Integer = If(NTSCInt(aBuf(13)) <> 0, 1, 0) To strRighe.Length - 1
+        If strRighe(i).Trim = "" Then Continue For
+        Dim v() As String = strRighe(i).Split(New String() {strSep}, StringSplitOptions.None)
+        Dim dttArt As DataTable = Nothing
+        oCldDocu.ValCodiceDb(v(0).Trim, strDittaCorrente, "ARTICO", "S", "", dttArt)
+        If dttArt Is Nothing OrElse dttArt.Rows.Count = 0 Then
+          LogWrite("Riga " & (i + 1) & " non importata, articolo inesistente: " & strRighe(i), True)
+          Continue For
+        End If
+        If Not AggiungiRigaCorpo(True, v(0).Trim) Then Return False
+        Dim dtr As DataRow = dttEC.Rows(dttEC.Rows.Count - 1)
+        Dim d As Decimal = 1D
+        If v.Length > 1 AndAlso v(1).Trim <> "" Then d = Decimal.Parse(v(1).Trim, Globalization.NumberStyles.Any, nfi)
+        dtr!ec_quant = d
+        If v.Length > 2 AndAlso v(2).Trim <> "" Then dtr!ec_prezzo = Decimal.Parse(v(2).Trim, Globalization.NumberStyles.Any, nfi)
+        If Not RecordSalva(dttEC.Rows.Count - 1, False, Nothing) Then LogWrite("Riga " & (i + 1) & " non salvata: " & strRighe(i), True)
+      Next
+      LogStop()
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Function ImportaRigheDaOrdDoc(ByVal dtt As DataTable) As Boolean
     NonDisponibile("Importazione righe da ordini") : Return False
@@ -370,11 +536,107 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function SpezzaRigheDaZoomLottiTC(ByVal dtt As DataTable, ByVal dtr As DataRow) As Boolean
     NonDisponibile("Suddivisione righe per lotti (taglie e colori)") : Return False
   End Function
+  ''' <summary>The reader of the terminal file's layout (475 CLEMGLSAR, the settings 176 FRMMGTERM edits), made by TerminaleLeggiCheck.</summary>
+  Public oCleLsar As CLEMGLSAR
+  ''' <summary>
+  ''' Reads the terminal file layout strTermKey of program strProg through CLEMGLSAR.TerminaleLeggiCheck
+  ''' and takes what the screen uses of it (the file, the command to run first and how, the log).
+  ''' </summary>
   Public Overridable Function TerminaleLeggiCheck(ByVal strProg As String) As Boolean
-    NonDisponibile("Lettura da terminale") : Return False
+    Try
+      If oCleLsar Is Nothing Then
+        Dim oEnt As Object = Nothing, strErr As String = ""
+        If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGLSAR", oEnt, strErr, False, "", "") Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000592, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|")))
+          Return False
+        End If
+        oCleLsar = CType(oEnt, CLEMGLSAR)
+        AddHandler oCleLsar.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) ThrowRemoteEvent(e)
+        If Not oCleLsar.Init(oApp, Nothing, oCleLbmenu, "", False, "", "") Then Return False
+      End If
+      oCleLsar.strTermKey = strTermKey
+      If Not oCleLsar.TerminaleLeggiCheck(strProg) Then Return False
+      strTermFileName = oCleLsar.strTermFileName
+      strTermCommand = oCleLsar.strTermCommand
+      bTermExecute = oCleLsar.bTermExecute
+      bTermSilent = oCleLsar.bTermSilent
+      bTermShowLogErr = oCleLsar.bTermShowLogErr
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
-  Public Overridable Function TerminaleLeggiImportaFile(ByVal bFlag As Boolean) As Boolean
-    NonDisponibile("Lettura da terminale") : Return False
+  ''' <summary>
+  ''' The lines of the terminal file (strTermFileName, in the layout TerminaleLeggiCheck read) become
+  ''' rows (bSostituisci: in place of the rows there are): the article by its code or barcode (as the
+  ''' layout says), the quantity read (1 when not in the layout) divided by the layout's divisor, and
+  ''' the lot, location and job when the layout has them. A line whose article isn't found goes to the
+  ''' log; the file is deleted after when the layout asks. A missing file stops it with a message.
+  ''' </summary>
+  Public Overridable Function TerminaleLeggiImportaFile(ByVal bSostituisci As Boolean) As Boolean
+    Try
+      If oCleLsar Is Nothing Then Return False
+      Dim o As CLEMGLSAR = oCleLsar
+      Dim strFile As String = strTermFileName.Replace("\", IO.Path.DirectorySeparatorChar)
+      If Not IO.File.Exists(strFile) Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000593, "File terminale |" & strFile & "| inesistente.")))
+        Return False
+      End If
+      Dim nfi As Globalization.NumberFormatInfo = DirectCast(Globalization.CultureInfo.InvariantCulture.NumberFormat.Clone, Globalization.NumberFormatInfo)
+      If o.strTermDecimalSep <> "" Then nfi.NumberDecimalSeparator = o.strTermDecimalSep
+      If bSostituisci Then
+        For i As Integer = dttEC.Rows.Count - 1 To 0 Step -1
+          If dttEC.Rows(i).RowState <> DataRowState.Deleted Then RecordSalva(i, True, Nothing)
+        Next
+      End If
+      LogStart(o.strTermPrgOwner, "Lettura da terminale: " & strFile)
+      Dim strRighe() As String = IO.File.ReadAllLines(strFile)
+      For i As Integer = If(o.bTermIgnoreFirstRow, 1, 0) To strRighe.Length - 1
+        Dim strRiga As String = strRighe(i)
+        If strRiga.Trim = "" Then Continue For
+        Dim v() As String = strRiga.Split(New String() {o.strTermFieldSep}, StringSplitOptions.None)
+        ' A field of the line: by its column (delimited file) or its first and last character (fixed).
+        Dim Campo = Function(nPos As Integer, nStart As Integer, nStop As Integer) As String
+                      If o.strTermFileType = "F" Then
+                        If nStart <= 0 OrElse nStart > strRiga.Length Then Return ""
+                        Return Mid(strRiga, nStart, Math.Max(1, nStop - nStart + 1)).Trim
+                      End If
+                      If nPos <= 0 OrElse nPos > v.Length Then Return ""
+                      Return v(nPos - 1).Trim
+                    End Function
+        Dim strCod As String = Campo(o.nTermCodartPos, o.nTermCodartStart, o.nTermCodartStop)
+        Dim strCodart As String = "", nFase As Integer = 0
+        Dim dtt As DataTable = Nothing
+        If o.strTermTipoArt <> "B" Then
+          oCldDocu.ValCodiceDb(strCod, strDittaCorrente, "ARTICO", "S", "", dtt)
+          If dtt IsNot Nothing AndAlso dtt.Rows.Count > 0 Then strCodart = strCod
+        End If
+        If strCodart = "" AndAlso o.strTermTipoArt <> "C" Then
+          dtt = oCldDocu.OpenRecordsetPar("SELECT bc_codart, bc_fase FROM barcode WHERE codditt = @p0 AND bc_code = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCod)
+          If dtt.Rows.Count > 0 Then strCodart = NTSCStr(dtt.Rows(0)!bc_codart) : nFase = NTSCInt(dtt.Rows(0)!bc_fase)
+        End If
+        If strCodart = "" Then
+          LogWrite("Riga " & (i + 1) & " non importata, articolo inesistente: " & strRiga, True)
+          Continue For
+        End If
+        If o.bTermFase AndAlso Campo(o.nTermFasePos, o.nTermFaseStart, o.nTermFaseStop) <> "" Then nFase = NTSCInt(Campo(o.nTermFasePos, o.nTermFaseStart, o.nTermFaseStop))
+        If Not AggiungiRigaCorpo(True, strCodart, nFase) Then Return False
+        Dim dtr As DataRow = dttEC.Rows(dttEC.Rows.Count - 1)
+        Dim dQuant As Decimal = 1D
+        Dim strQta As String = If(o.bTermEsis, Campo(o.nTermEsisPos, o.nTermEsisStart, o.nTermEsisStop), "")
+        If strQta <> "" Then dQuant = Decimal.Parse(strQta, Globalization.NumberStyles.Any, nfi) / o.nTermDivEsis
+        dtr!ec_quant = dQuant
+        If o.bTermLotto AndAlso dttEC.Columns.Contains("ec_lotto") Then dtr!ec_lotto = Campo(o.nTermLottoPos, o.nTermLottoStart, o.nTermLottoStop)
+        If o.bTermUbic AndAlso dttEC.Columns.Contains("ec_ubicaz") Then dtr!ec_ubicaz = Campo(o.nTermUbicPos, o.nTermUbicStart, o.nTermUbicStop)
+        If o.bTermCom AndAlso dttEC.Columns.Contains("ec_commeca") Then dtr!ec_commeca = NTSCInt(Campo(o.nTermComPos, o.nTermComStart, o.nTermComStop))
+        If Not RecordSalva(dttEC.Rows.Count - 1, False, Nothing) Then LogWrite("Riga " & (i + 1) & " non salvata: " & strRiga, True)
+      Next
+      LogStop()
+      If o.bTermDeleteAfter Then IO.File.Delete(strFile)
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   Public Overridable Function Duplica_CalcolaTipoBF(ByVal lConto As Integer, ByVal strDitta As String, ByVal strTipork As String, ByRef strTipobf As String, ByRef strSerie As String) As Boolean
     Return True
