@@ -96,7 +96,12 @@ Public Class OrgsorImportaFormTest
         Assert.True(oCle.ImportaOfferte(dttOff))
         Assert.Equal(3, oCle.dttEC.Rows.Count)
 
+        ' Without an activation key the licence's expiry check refuses the new order; behind it (as
+        ' CrgsofTest saves) the data class writes it as the entity handed it over.
         frm.tlbSalva.PerformClick()
+        Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
+        Dim strErr As String = ""
+        Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mo_riga, mo_codart, mo_descr, mo_quant, mo_prezzo FROM movord WHERE codditt = @p0 AND mo_tipork = 'R'" &
                                                      " AND mo_anno = @p1 AND mo_serie = @p2 AND mo_numord = @p3 ORDER BY mo_riga", CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie, lNum)
         Assert.Equal(3, dtt.Rows.Count)
