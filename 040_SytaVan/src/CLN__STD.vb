@@ -19,8 +19,6 @@ Public Class CLN__STD
   Public Shared DesartMaxLen As Integer = 40
   Public Shared dMoltiplicatoreInterfaccia As Decimal = 1
 
-  Private Shared ReadOnly itCulture As CultureInfo = CultureInfo.GetCultureInfo("it-IT")
-
 #Region " Conversioni "
   Private Shared Function IsEmpty(ByVal o As Object) As Boolean
     Return o Is Nothing OrElse TypeOf o Is DBNull
@@ -60,7 +58,6 @@ Public Class CLN__STD
     If s = "" Then Return IntSetDate("01/01/1900")
     Dim d As Date
     If Date.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then Return d
-    If Date.TryParse(s, itCulture, DateTimeStyles.None, d) Then Return d
     Return Date.Parse(s, CultureInfo.InvariantCulture)
   End Function
 
