@@ -36,6 +36,9 @@ Public Class CLN__STD
       Dim s As String = CStr(o).Trim
       If s = "" Then Return 0
       Dim d As Decimal
+      ' A point with no comma is a decimal point (text the code wrote invariant), not a thousands one.
+      If Decimal.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
+      If Decimal.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return d
       If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.CurrentCulture, d) Then Return d
       If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.InvariantCulture, d) Then Return d
       Return CDec(Val(s))
