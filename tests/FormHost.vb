@@ -6,11 +6,12 @@ Imports Xunit
 ''' since in batch the questions of CLE__APP give no answer; Operatore answers them.
 ''' </summary>
 Public Module FormHost
-  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their texts.</summary>
+  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their titles (lstRisposte) and messages (lstTesti).</summary>
   Public Class OperatoreCheRisponde
     Implements IDisposable
     Private WithEvents tmr As New Timer
     Public lstRisposte As New List(Of String)
+    Public lstTesti As New List(Of String)
 
     Public Sub New()
       tmr.Interval = 100
@@ -25,6 +26,8 @@ Public Module FormHost
       For Each f As Form In lstForm
         If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
           lstRisposte.Add(f.Text)
+          Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+          lstTesti.Add(If(fi Is Nothing, "", CStr(fi.GetValue(f))))
           f.DialogResult = DialogResult.Yes
         End If
       Next
