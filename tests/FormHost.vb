@@ -80,6 +80,19 @@ Public Module FormHost
     Return frm
   End Function
 
+  ''' <summary>
+  ''' A key pressed in ctl as the message loop hands it on: first PreProcessMessage (the window's
+  ''' shortcuts and dialog keys), then the control's own WM_KEYDOWN (the window's KeyPreview, then
+  ''' the control's KeyDown), and WM_KEYUP; then what the key queued runs.
+  ''' </summary>
+  Public Sub PremiTasto(ByVal ctl As Control, ByVal k As Keys)
+    Dim wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(CInt(k)), IntPtr.Zero)
+    If Not ctl.PreProcessMessage(m) Then wp.Invoke(ctl, New Object() {m})
+    wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H101, New IntPtr(CInt(k)), IntPtr.Zero)})
+    Application.DoEvents()
+  End Sub
+
   Public Sub ChiudiForm(ByVal frm As Object, ByVal host As Form)
     Try
       frm.Close()
