@@ -103,6 +103,33 @@ Public Class CivaFormTest
     End Using
   End Sub
 
+  ''' <summary>A new code that another workstation has saved meanwhile: the save fails, and its error is shown to the operator.</summary>
+  <Fact>
+  Public Sub TlbSalva_CodiceSalvatoNelFrattempo_MostraLErrore()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7107")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim drv As DataRowView = DirectCast(frm.dcCiva.Current, DataRowView)
+        drv("tb_codciva") = 7107
+        drv("tb_desciva") = "Doppione"
+        oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7107, 'Altra postazione')")
+        frm.tlbSalva.PerformClick()
+        ' "Save the changes?" answered Yes, then the error of the save.
+        Assert.Equal(2, op.lstTesti.Count)
+        Assert.Contains("23505", op.lstTesti(1))
+        Assert.Equal("Altra postazione", NTSCStr(oCld.OpenRecordset("SELECT tb_desciva FROM tabciva WHERE tb_codciva = 7107").Rows(0)!tb_desciva))
+      Finally
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7107")
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7107")
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' Stampa: the layout asked in FRM__SRPT (confirmed as the operator would) goes through
   ''' CLE__MENU.ReportPEInit / ReportPEVai and CRPE_NET to the report engine stand-in, which

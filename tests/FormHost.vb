@@ -6,11 +6,12 @@ Imports Xunit
 ''' since in batch the questions of CLE__APP give no answer; Operatore answers them.
 ''' </summary>
 Public Module FormHost
-  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their texts.</summary>
+  ''' <summary>Answers Yes to every message box that opens while it runs, keeping their titles (lstRisposte) and messages (lstTesti).</summary>
   Public Class OperatoreCheRisponde
     Implements IDisposable
     Private WithEvents tmr As New Timer
     Public lstRisposte As New List(Of String)
+    Public lstTesti As New List(Of String)
 
     Public Sub New()
       tmr.Interval = 100
@@ -25,6 +26,8 @@ Public Module FormHost
       For Each f As Form In lstForm
         If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
           lstRisposte.Add(f.Text)
+          Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+          lstTesti.Add(If(fi Is Nothing, "", CStr(fi.GetValue(f))))
           f.DialogResult = DialogResult.Yes
         End If
       Next
@@ -76,6 +79,19 @@ Public Module FormHost
     Application.DoEvents()
     Return frm
   End Function
+
+  ''' <summary>
+  ''' A key pressed in ctl as the message loop hands it on: first PreProcessMessage (the window's
+  ''' shortcuts and dialog keys), then the control's own WM_KEYDOWN (the window's KeyPreview, then
+  ''' the control's KeyDown), and WM_KEYUP; then what the key queued runs.
+  ''' </summary>
+  Public Sub PremiTasto(ByVal ctl As Control, ByVal k As Keys)
+    Dim wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(CInt(k)), IntPtr.Zero)
+    If Not ctl.PreProcessMessage(m) Then wp.Invoke(ctl, New Object() {m})
+    wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H101, New IntPtr(CInt(k)), IntPtr.Zero)})
+    Application.DoEvents()
+  End Sub
 
   Public Sub ChiudiForm(ByVal frm As Object, ByVal host As Form)
     Try

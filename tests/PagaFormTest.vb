@@ -88,4 +88,53 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Calcola scadenze: the trial window FRM__TEST (modal, handled as the operator would while it is
+  ''' open) takes the document date it proposes (today, written as dates are in Italy) and shows the
+  ''' two instalments of the payment.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbCalcolaScadenze_DataProposta_MostraLeRate()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim lstImporti As New List(Of Decimal)
+    Dim tmr As New Timer With {.Interval = 200}
+    AddHandler tmr.Tick, Sub()
+                           For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                             If f.GetType.Name <> "FRM__TEST" OrElse Not f.Visible Then Continue For
+                             tmr.Stop()
+                             Dim ft As Object = f
+                             ft.cmdCalcola.PerformClick()
+                             Dim dtt As DataTable = TryCast(ft.grScad.DataSource, DataTable)
+                             If dtt IsNot Nothing Then
+                               For Each r As DataRow In dtt.Rows
+                                 lstImporti.Add(NTSCDec(r!importo))
+                               Next
+                             End If
+                             f.Close()
+                           Next
+                         End Sub
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        Dim drv As DataRowView = NuovaRiga(frm, New List(Of String))
+        drv("tb_codpaga") = 9872
+        drv("tb_despaga") = "Test scadenze"
+        drv("tb_flcondp") = "S"
+        drv("tb_numrate") = 2
+        drv("tb_quota_1") = 40 : drv("tb_giorni_1") = 30
+        drv("tb_quota_2") = 60 : drv("tb_giorni_2") = 60
+        tmr.Start()
+        frm.tlbCalcolaScadenze.PerformClick()
+        ' Only the window's "save?" before the trial: no "Data documento non valida".
+        Assert.Equal(New String() {"Salvo la forma di pagamento?"}, op.lstTesti.ToArray)
+        Assert.Equal(New Decimal() {400D, 600D}, lstImporti.ToArray)
+      Finally
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
 End Class

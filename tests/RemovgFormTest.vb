@@ -43,4 +43,31 @@ Public Class RemovgFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Enter in the barcode box, as the reader sends it: the box's own KeyDown shows the card's movements, then the window moves on as Tab does.</summary>
+  <Fact>
+  Public Sub InvioNelBarcode_MostraIMovimentiEPassaOltre()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM movgift WHERE codditt = 'DEMO' AND mg_barcode = 'ZZ196INVIO'")
+    oCld.Execute("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', 919611, 'ZZ196INVIO', 'GIFT50', 50, 0, " &
+                 CDataSQL(Today) & ", " & CDataSQL(Today.AddYears(1)) & ", " & CDataOraSQL(Now) & ", 'C')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim ed As Control = frm.edBarcode
+        ed.Select()
+        Assert.Same(ed, frm.ActiveControl)
+        ed.Text = "ZZ196INVIO"
+        PremiTasto(ed, Keys.Enter)
+        Assert.NotNull(frm.dttMov)
+        Assert.Equal(1, CType(frm.dttMov, DataTable).Rows.Count)
+        Assert.NotSame(ed, frm.ActiveControl)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM movgift WHERE codditt = 'DEMO' AND mg_barcode = 'ZZ196INVIO'")
+      End Try
+    End Using
+  End Sub
 End Class

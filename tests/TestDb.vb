@@ -37,8 +37,9 @@ Public Module TestDb
     Return "Data Source=" & s("DB_HOST") & ";Initial Catalog=" & s("DB_NAME") & ";User ID=" & s("DB_USER") & ";Password=" & s("DB_PASSWORD")
   End Function
 
-  ''' <summary>A CLE__APP set up as the start sets it, logged in as strOperatore on company DEMO.</summary>
+  ''' <summary>A CLE__APP set up as the start sets it (in the culture of BusNet.settings), logged in as strOperatore on company DEMO.</summary>
   Public Function NuovaApp(Optional ByVal strOperatore As String = Operatore, Optional ByVal strPassword As String = Password) As CLE__APP
+    Avvio.ImpostaCultura()
     Dim s As Dictionary(Of String, String) = Settings()
     Dim strConn As String = Connessione()
     Dim strTmp As String = Path.Combine(Path.GetTempPath, "sytavan")

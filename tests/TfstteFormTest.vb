@@ -94,4 +94,39 @@ Public Class TfstteFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Stampa of "Statistiche lavoro bancario": its report BSTFSTT2 prints the postings on the bank's account in the period.</summary>
+  <Fact>
+  Public Sub TlbStampa_StatisticheLavoro_StampaLeRegistrazioniDellaBanca()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = 9252")
+    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = 925201")
+    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_conbanc) VALUES ('DEMO', 9252, 'Banca 252', " & CONTO & ")")
+    oCld.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_dare, pn_avere, pn_integr, pn_codvalu) VALUES ('DEMO', " &
+                 CDataSQL(Date.Today.AddDays(5)) & ", 925201, 1, " & CONTO & ", 150, 0, 'N', 0)")
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSTFSTT2.RPT"), IO.Path.Combine(strRpt, "BSTFSTT2.RPT"), True)
+    Dim strPrint As String = IO.Path.Combine(strRpt, "Print")
+    If IO.Directory.Exists(strPrint) Then IO.Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTFSTTE, host)
+      Try
+        frm.opStatLavoro.Checked = True
+        Periodo(frm, 30)
+        frm.edBancaDa.Text = "9252"
+        frm.edBancaA.Text = "9252"
+        frm.tlbStampa.PerformClick()
+        Assert.Empty(op.lstTesti)
+        Dim strTesto As String = IO.File.ReadAllText(IO.Directory.GetFiles(strPrint, "BSTFSTT2*").Single)
+        Assert.Contains("Rows of tabbanc: 1", strTesto)
+        Assert.Contains("9252 | Banca 252 | " & CONTO, strTesto)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = 9252")
+        oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = 925201")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -19,8 +19,6 @@ Public Class CLN__STD
   Public Shared DesartMaxLen As Integer = 40
   Public Shared dMoltiplicatoreInterfaccia As Decimal = 1
 
-  Private Shared ReadOnly itCulture As CultureInfo = CultureInfo.GetCultureInfo("it-IT")
-
 #Region " Conversioni "
   Private Shared Function IsEmpty(ByVal o As Object) As Boolean
     Return o Is Nothing OrElse TypeOf o Is DBNull
@@ -38,6 +36,9 @@ Public Class CLN__STD
       Dim s As String = CStr(o).Trim
       If s = "" Then Return 0
       Dim d As Decimal
+      ' A point with no comma is a decimal point (text the code wrote invariant), not a thousands one.
+      If Decimal.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
+      If Decimal.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return d
       If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.CurrentCulture, d) Then Return d
       If Decimal.TryParse(s, NumberStyles.Any, CultureInfo.InvariantCulture, d) Then Return d
       Return CDec(Val(s))
@@ -60,7 +61,6 @@ Public Class CLN__STD
     If s = "" Then Return IntSetDate("01/01/1900")
     Dim d As Date
     If Date.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then Return d
-    If Date.TryParse(s, itCulture, DateTimeStyles.None, d) Then Return d
     Return Date.Parse(s, CultureInfo.InvariantCulture)
   End Function
 
@@ -167,7 +167,8 @@ Public Class CLN__STD
 #Region " Errori "
   ''' <summary>
   ''' Builds the error text (message, origin, SQL, context), appends it to strLogFile when one is
-  ''' named and returns it, for the caller to wrap in NTSException or show.
+  ''' named and returns it, for the caller to wrap in NTSException; with bShow the message is shown
+  ''' through the CLE__APP of obj (its oApp), which in batch writes it to BusNet_msgbox.log.
   ''' </summary>
   Public Shared Function GestError(ByVal ex As Exception, ByRef obj As Object, Optional ByVal strAdd As String = "", Optional ByVal strInfo As String = "", _
                                    Optional ByVal strLogFile As String = "", Optional ByVal bShow As Boolean = False) As String
@@ -180,8 +181,25 @@ Public Class CLN__STD
       Catch
       End Try
     End If
-    If bShow Then WriteMsgBoxToLog(strLog)
+    If bShow Then
+      Dim oApp As CLE__APP = AppDi(obj)
+      If oApp Is Nothing Then WriteMsgBoxToLog(strLog) Else oApp.MsgBoxErr(strMsg)
+    End If
     Return strMsg
+  End Function
+
+  ''' <summary>The CLE__APP that obj (a window, an entity, a data class) keeps in its oApp; Nothing if none.</summary>
+  Private Shared Function AppDi(ByVal obj As Object) As CLE__APP
+    Const bf As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.IgnoreCase Or BindingFlags.DeclaredOnly
+    Dim t As Type = If(obj Is Nothing, Nothing, obj.GetType)
+    While t IsNot Nothing
+      Dim f As FieldInfo = t.GetField("oApp", bf)
+      If f IsNot Nothing AndAlso GetType(CLE__APP).IsAssignableFrom(f.FieldType) Then Return CType(f.GetValue(obj), CLE__APP)
+      Dim p As PropertyInfo = t.GetProperty("oApp", bf)
+      If p IsNot Nothing AndAlso GetType(CLE__APP).IsAssignableFrom(p.PropertyType) Then Return CType(p.GetValue(obj, Nothing), CLE__APP)
+      t = t.BaseType
+    End While
+    Return Nothing
   End Function
 
   ''' <summary>Entities rethrow what they catch, so forms report it.</summary>

@@ -131,7 +131,7 @@ Partial Public Class FRMRECLIE
             Dim dtFont As Decimal
             Dim strFont As String
             With oMenu
-                dtFont = NTSCDec(IntSetNum(.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+                dtFont = NTSCDec(.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
                 strFont = .GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             End With
 

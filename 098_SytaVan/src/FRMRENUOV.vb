@@ -166,7 +166,7 @@ Partial Public Class FRMRENUOV
             End If
 
             '*** gestione dimensione carattere
-            dFont = (NTSCDec(IntSetNum(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))))
+            dFont = (NTSCDec(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
             strFont = Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' 8.25 is 33/4, which is exact in binary, so this comparison is exact. The font is

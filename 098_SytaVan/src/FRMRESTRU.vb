@@ -224,7 +224,7 @@ Partial Public Class FRMRESTRU
 
         Try
 
-            Dimensione = CLN__STD.NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            Dimensione = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Carattere = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' Controls are walked only when the configured face or size differs from Tahoma 8.25.

@@ -139,7 +139,7 @@ Partial Public Class FRMMGELAR
                 Case 3 : oCleElar.strArroPrx = "0,001"
                 Case 4 : oCleElar.strArroPrx = "0,0001"
             End Select
-            edArrotond.Text = IntSetNum(oCleElar.strArroPrx)
+            edArrotond.Text = NTSCStr(oCleElar.strArroPrx)
 
             edRicar1.Text = "0"
             edRicar2.Text = "0"

@@ -203,7 +203,7 @@ Partial Public Class FRMMGELAR_F
                     oCleElar.strArroPrx = "0,0001"
             End Select
 
-            edArrotond.Text = IntSetNum(oCleElar.strArroPrx)
+            edArrotond.Text = NTSCStr(oCleElar.strArroPrx)
             edRicar1.Text = "0"
             edRicar2.Text = "0"
             edValore.Text = "0"

@@ -367,7 +367,7 @@ Partial Public Class FRMRESTOR
 
 		Try
 
-			imp = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+			imp = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
 			St = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
 			' ImpostaFont is skipped when the settings equal Tahoma 8.25, their own defaults.

@@ -200,7 +200,7 @@ Partial Public Class FRMRETIPT
         Try
             ' The default "8,25" uses a comma as its decimal separator, matching the stored
             ' setting.
-            Dim decFont As Decimal = CLN__STD.NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            Dim decFont As Decimal = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Dim StrFontName As String = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' Fonts are rewritten only when the user setting differs from the designer default,

@@ -183,7 +183,7 @@ Partial Public Class FRMREAPRC
         Try
             Dim Dimensioni As Decimal
 
-            Dimensioni = CLN__STD.NTSCDec(CLN__STD.IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            Dimensioni = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Dim FontName As String = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' The fonts are walked only when the setting differs from the designer's 8.25 Tahoma.

@@ -182,7 +182,7 @@ Dim strFont As String
       Try
 
          ' The default is written with a comma as "8,25", the same form the stored setting uses: read the Italian way.
-         dFontSize = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+         dFontSize = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
          strFont = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
          ' The whole control tree is walked only when the user's font or size differs from the

@@ -94,8 +94,8 @@ Partial Public Class FRMRECIVA
 
     Public Overridable Function ModificaMaschera() As Boolean
         Try
-            Dim nDimFont As Decimal = CLN__STD.NTSCDec(CLN__STD.IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", _
-                            "DimFont", "8,25", ".", "8,25")))
+            Dim nDimFont As Decimal = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", _
+                            "DimFont", "8,25", ".", "8,25"))
             Dim xFTNM As String = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             ' The control tree is walked only when the user setting differs from the default
             ' Tahoma 8.25.

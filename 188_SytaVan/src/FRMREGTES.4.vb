@@ -180,13 +180,13 @@ Partial Public Class FRMREGTES
     Dim DimFont As Decimal, Font As String
     Try
       'controllo impostazioni del font passato come parametro all'ES.
-      DimFont = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", _
+      DimFont = NTSCDec(oMenu.GetSettingBus("BSREMENU", _
                                             "OPZIONIUT", _
                                             ".", _
                                             "DimFont", _
                                             "8,25", _
                                             ".", _
-                                            "8,25")))
+                                            "8,25"))
 
 
       Font = oMenu.GetSettingBus("BSREMENU", _

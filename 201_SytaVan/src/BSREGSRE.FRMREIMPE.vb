@@ -140,7 +140,7 @@ Partial Public Class FRMREIMPE
 	Public Overridable Function ModificaMaschera() As Boolean
 		Try
 			' Fonts are reapplied only when the setting differs from Tahoma 8.25.
-			Dim dDimFont As Decimal = NTSCDec(IntSetNum(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+			Dim dDimFont As Decimal = NTSCDec(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
 			Dim strFont As String = Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 			If dDimFont <> 8.25 Or strFont <> "Tahoma" Then
 				ImpostaFont(Me, strFont, dDimFont)

@@ -284,7 +284,7 @@ Partial Public Class FRMREAPRI
         Dim strErr As String
         Try
             ' Forza le modifiche dopo l'inizializzazione dei controlli
-            dblFont = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            dblFont = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             strFont = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             ' When both settings match the designer defaults of Tahoma at 8.25, the control tree
             ' is not walked at all.

@@ -526,7 +526,7 @@ Partial Public Class FRMREARTI
         Dim strNomeFont As String
 
         Try
-            dFont = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            dFont = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             strNomeFont = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' The font pass is skipped when the settings match the default Tahoma 8.25.

@@ -221,7 +221,7 @@ Public Class FRMREDETP
 
             ' The defaults are 8.25 and Tahoma. When both settings match them, the control tree is
             ' not walked.
-            decDimFont = CLN__STD.NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            decDimFont = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             sFont = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' When the settings are unchanged, the form keeps its designer fonts.

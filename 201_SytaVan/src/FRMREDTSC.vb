@@ -339,7 +339,7 @@ Partial Public Class FRMREDTSC
     Public Overridable Function ModificaMaschera() As Boolean
         Try
             '---------------------------------------------------------------------------------------------------
-            Dim dFont As Decimal = CLN__STD.NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            Dim dFont As Decimal = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Dim strFont As String = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             ' Fonts are rewritten only when the configured face or size differs from Tahoma 8.25.
             If (dFont <> 8.25) Or (strFont <> "Tahoma") Then

@@ -96,7 +96,7 @@ Partial Public Class FRMREGIFT
             Dim dFont As Decimal
             Dim strFont As String
 
-            dFont = CLN__STD.NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))) 'dimensione font
+            dFont = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")) 'dimensione font
             strFont = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' Fonts are rebuilt only when the settings differ from the 8.25 Tahoma default.

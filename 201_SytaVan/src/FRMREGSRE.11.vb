@@ -72,7 +72,7 @@ Partial Public Class FRMREGSRE
         Try
             ' The default size is written with a comma, and it must convert to 8.25 for the
             ' comparison below to skip ImpostaFont.
-            nSize = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            nSize = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             strFontName = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             'Considero anche la dimensione di default perchè si possono aver problemi di sfocatura

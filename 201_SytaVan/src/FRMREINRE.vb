@@ -65,7 +65,7 @@ Public Class FRMREINRE
         Dim dFont As Decimal
         Dim strFont As String
         Try
-            dFont = CLN__STD.NTSCDec(IntSetNum(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            dFont = CLN__STD.NTSCDec(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             strFont = Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             ' With the default Tahoma 8.25 nothing is walked, and the designer fonts stay as they
             ' are.

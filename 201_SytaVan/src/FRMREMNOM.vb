@@ -215,7 +215,7 @@ Public Class FRMREMNOM
     Public Overridable Function ModificaMaschera() As Boolean
         Dim dFonte As Decimal
         Try
-            dFonte = CLN__STD.NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            dFonte = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Dim strFont As String = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' Fonts are reapplied only when either setting differs from the Tahoma 8.25 default.

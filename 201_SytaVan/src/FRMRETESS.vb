@@ -110,7 +110,7 @@ Partial Public Class FRMRETESS
         Try
             '
             'Modifica carattere e dimensione del font nei controlli della maschera
-            Font = NTSCDec(IntSetNum(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            Font = NTSCDec(Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Carattere = Me.oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             ' The control tree is walked only when the setting differs from the default Tahoma
             ' 8.25.

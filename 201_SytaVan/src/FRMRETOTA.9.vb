@@ -344,7 +344,7 @@ Partial Public Class FRMRETOTA
 
             ' Fonts are walked only when they differ from Tahoma 8.25, which skips the whole
             ' control tree in the usual case.
-            dFont = NTSCDec(IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            dFont = NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             strFontName = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
             'L'estetica consigliata è tahoma 8.25 senza grassetti
             If dFont <> 8.25 Or strFontName <> "Tahoma" Then

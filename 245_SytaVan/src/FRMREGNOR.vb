@@ -331,7 +331,7 @@ Public Class FRMREGNOR
         Dim strErrore As String
         Try
 
-            dDimFont = CLN__STD.NTSCDec(CLN__STD.IntSetNum(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25")))
+            dDimFont = CLN__STD.NTSCDec(oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "DimFont", "8,25", ".", "8,25"))
             Dim strFont As String = oMenu.GetSettingBus("BSREMENU", "OPZIONIUT", ".", "Font", "Tahoma", ".", "Tahoma")
 
             ' Fonts are changed only when the user setting differs from Tahoma 8.25.

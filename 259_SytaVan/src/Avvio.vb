@@ -37,6 +37,7 @@ Public NotInheritable Class Avvio
     If Not bBatch Then Application.EnableVisualStyles()
 
     Dim s As Dictionary(Of String, String) = LeggiImpostazioni(Path.Combine(strDir, "BusNet.settings"))
+    ImpostaCultura(Par(s, "Cultura"))
     Dim strConn As String = "Data Source=" & Par(s, "Server") & ";Initial Catalog=" & Par(s, "Database") & _
                             ";User ID=" & Par(s, "User") & ";Password=" & Par(s, "Password")
     SqlServerStandIn.SqlServerFactory.Register()
@@ -134,6 +135,21 @@ Public NotInheritable Class Avvio
     End If
     Return oMenu.RunChild("SytaVan", strCls, "", oMenu.App.Ditta, "", strAsm, Nothing, strParam, bModale, True)
   End Function
+
+  ''' <summary>
+  ''' The culture the program is written for (dates dd/MM/yyyy, decimal comma): Cultura of
+  ''' BusNet.settings, on this thread and on the ones started after it. The tests call it as the
+  ''' start does.
+  ''' </summary>
+  Public Shared Sub ImpostaCultura(Optional ByVal strCultura As String = Nothing)
+    If strCultura Is Nothing Then strCultura = Par(LeggiImpostazioni(Path.Combine(DirProgramma(), "BusNet.settings")), "Cultura")
+    If strCultura = "" Then Return
+    Dim ci As New Globalization.CultureInfo(strCultura)
+    Threading.Thread.CurrentThread.CurrentCulture = ci
+    Threading.Thread.CurrentThread.CurrentUICulture = ci
+    Globalization.CultureInfo.DefaultThreadCurrentCulture = ci
+    Globalization.CultureInfo.DefaultThreadCurrentUICulture = ci
+  End Sub
 
   ''' <summary>"/K:value" (or -K:value) arguments by upper-case key; a bare "/K" has value "".</summary>
   Private Shared Function LeggiParametri(ByVal args() As String) As Dictionary(Of String, String)

@@ -328,12 +328,13 @@ Public Class NTSTextBoxNum
     End Set
   End Property
 
-  ''' <summary>Reads a number as typed (thousands separators allowed, current culture); 0 if it isn't one.</summary>
+  ''' <summary>Reads a number as typed (current culture, thousands separators allowed; a point with no comma is the keypad's decimal point); 0 if it isn't one.</summary>
   Public Shared Function ParseNum(ByVal strText As String) As Decimal
     Dim d As Decimal
     If strText Is Nothing OrElse strText.Trim = "" Then Return 0
-    If Decimal.TryParse(strText.Trim, NumberStyles.Number Or NumberStyles.AllowCurrencySymbol, CultureInfo.CurrentCulture, d) Then Return d
+    If Decimal.TryParse(strText.Trim, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
     If Decimal.TryParse(strText.Trim, NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return d
+    If Decimal.TryParse(strText.Trim, NumberStyles.Number Or NumberStyles.AllowCurrencySymbol, CultureInfo.CurrentCulture, d) Then Return d
     Return 0
   End Function
 

@@ -130,27 +130,39 @@ Partial Public Class FRM__CHIL
   End Sub
 
   ''' <summary>
-  ''' After the window's KeyDown handlers, Enter in a field moves to the next control as Tab does,
-  ''' unless the handlers took it (NTSKeyDownEnterNotEmulateTabNow) or the window switched it off;
+  ''' Enter in a field moves to the next control as Tab does, after the window's KeyDown handlers
+  ''' (it sees the keys first) and the field's own (which come after this one), unless they took it
+  ''' (NTSKeyDownEnterNotEmulateTabNow, or the field moved the focus) or the window switched it off;
   ''' grids, buttons and multiline boxes keep their own Enter.
   ''' </summary>
   Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+    If e.KeyCode = Keys.Enter Then bEnterNonComeTabOra = False
     MyBase.OnKeyDown(e)
     If e.KeyCode <> Keys.Enter OrElse e.Modifiers <> Keys.None Then Return
-    If bEnterNonComeTabOra Then
-      bEnterNonComeTabOra = False
-      Return
-    End If
     If e.Handled OrElse Not bEnterComeTab Then Return
+    Dim ctl As Control = ControlloAttivo()
+    If ctl Is Nothing OrElse GrigliaDi(ctl) IsNot Nothing OrElse TypeOf ctl Is ButtonBase Then Return
+    If TypeOf ctl Is TextBoxBase AndAlso DirectCast(ctl, TextBoxBase).Multiline Then Return
+    BeginInvoke(New Action(Of Control)(AddressOf InvioComeTab), ctl)
+  End Sub
+
+  ''' <summary>The field that has the focus, inside the containers.</summary>
+  Private Function ControlloAttivo() As Control
     Dim ctl As Control = Me.ActiveControl
     While TypeOf ctl Is ContainerControl AndAlso DirectCast(ctl, ContainerControl).ActiveControl IsNot Nothing
       ctl = DirectCast(ctl, ContainerControl).ActiveControl
     End While
-    If ctl Is Nothing OrElse GrigliaDi(ctl) IsNot Nothing OrElse TypeOf ctl Is ButtonBase Then Return
-    If TypeOf ctl Is TextBoxBase AndAlso DirectCast(ctl, TextBoxBase).Multiline Then Return
+    Return ctl
+  End Function
+
+  ''' <summary>The move of an Enter in ctl, once its KeyDown handlers have run.</summary>
+  Private Sub InvioComeTab(ByVal ctl As Control)
+    If bEnterNonComeTabOra Then
+      bEnterNonComeTabOra = False
+      Return
+    End If
+    If IsDisposed OrElse ControlloAttivo() IsNot ctl Then Return
     Me.SelectNextControl(ctl, True, True, True, True)
-    e.Handled = True
-    e.SuppressKeyPress = True
   End Sub
 
   Public Sub NTSDisableEnterComeTab()

@@ -329,27 +329,36 @@ namespace CrystalDecisions.CrystalReports.Engine
 		/// <summary>
 		/// A record selection in the formula language as an SQL condition: {table.field} becomes the
 		/// column, quoted texts, numbers and Date(y, m, d) become parameters, and/or/not and the
-		/// comparisons stay; a range "x In a To b" becomes BETWEEN.
+		/// comparisons stay; a range "x In a To b" becomes BETWEEN, a list "x In [a, b]" IN (a, b), and
+		/// "x Like" takes its pattern's * and ? as % and _.
 		/// </summary>
 		static string SelectionToSql(string formula, DbCommand cmd)
 		{
 			if (string.IsNullOrWhiteSpace(formula)) return "";
-			var tok = new Regex(@"\{[^}]*\}|""(?:[^""]|"""")*""|'(?:[^']|'')*'|Date\s*\(\s*\d+\s*,\s*\d+\s*,\s*\d+\s*\)|\d+(?:\.\d+)?|<>|<=|>=|[=<>()]|\b(?:and|or|not)\b|\S+", RegexOptions.IgnoreCase);
+			var tok = new Regex(@"\{[^}]*\}|""(?:[^""]|"""")*""|'(?:[^']|'')*'|Date\s*\(\s*\d+\s*,\s*\d+\s*,\s*\d+\s*\)|\d+(?:\.\d+)?|<>|<=|>=|[=<>()\[\],]|\b(?:and|or|not)\b|[^\s\[\],()=<>]+", RegexOptions.IgnoreCase);
 			var sb = new StringBuilder();
-			foreach (Match m in tok.Matches(formula))
+			Match[] ms = tok.Matches(formula).Cast<Match>().ToArray();
+			for (int i = 0; i < ms.Length; i++)
 			{
-				string s = m.Value;
+				string s = ms[i].Value;
 				object value = null;
+				bool like = i > 0 && string.Equals(ms[i - 1].Value, "like", StringComparison.OrdinalIgnoreCase);
 				if (s.StartsWith("{")) s = s.Trim('{', '}');
-				else if (s.StartsWith("\"") || s.StartsWith("'")) value = s.Substring(1, s.Length - 2).Replace(s.Substring(0, 1) + s.Substring(0, 1), s.Substring(0, 1));
+				else if (s.StartsWith("\"") || s.StartsWith("'"))
+				{
+					value = s.Substring(1, s.Length - 2).Replace(s.Substring(0, 1) + s.Substring(0, 1), s.Substring(0, 1));
+					if (like) value = ((string)value).Replace('*', '%').Replace('?', '_');
+				}
 				else if (s.StartsWith("Date", StringComparison.OrdinalIgnoreCase))
 				{
 					var n = Regex.Matches(s, @"\d+").Cast<Match>().Select(x => int.Parse(x.Value)).ToArray();
 					value = new DateTime(n[0], n[1], n[2]);
 				}
 				else if (char.IsDigit(s[0])) value = decimal.Parse(s, CultureInfo.InvariantCulture);
-				else if (Regex.IsMatch(s, @"^(in|to)$", RegexOptions.IgnoreCase)) s = s.ToLower() == "in" ? "BETWEEN" : "AND"; // a range: x In a To b
-				else if (!Regex.IsMatch(s, @"^(<>|<=|>=|[=<>()]|and|or|not)$", RegexOptions.IgnoreCase))
+				else if (string.Equals(s, "in", StringComparison.OrdinalIgnoreCase)) s = i + 1 < ms.Length && ms[i + 1].Value == "[" ? "IN" : "BETWEEN"; // a list or a range: x In a To b
+				else if (string.Equals(s, "to", StringComparison.OrdinalIgnoreCase)) s = "AND";
+				else if (s == "[" || s == "]") s = s == "[" ? "(" : ")";
+				else if (!Regex.IsMatch(s, @"^(<>|<=|>=|[=<>(),]|and|or|not|like)$", RegexOptions.IgnoreCase))
 					throw new NotSupportedException("Record selection not understood: " + formula);
 				if (value != null)
 				{

@@ -57,7 +57,7 @@ namespace SqlServerStandIn
             : Run(c => c.ExecuteNonQuery(), -1);
         public override object ExecuteScalar() => Run(c => c.ExecuteScalar(), null);
         protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior) =>
-            Run<DbDataReader>(c => c.ExecuteReader(behavior), null, "SELECT WHERE false");
+            Run<DbDataReader>(c => new SqlServerDataReader(c.ExecuteReader(behavior)), null, "SELECT WHERE false");
 
         /// <summary>Runs the translated text; <paramref name="emptyText"/> stands in when nothing is left (readers need one).</summary>
         T Run<T>(Func<NpgsqlCommand, T> execute, T nothing, string emptyText = null)
