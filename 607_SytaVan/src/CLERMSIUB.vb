@@ -143,10 +143,12 @@ Public Class CLERMSIUB
 
   ''' <summary>
   ''' The articles in stock (movubic: mu_codart, giacenza) in the part strRiga under location
-  ''' strUbicaz of warehouse nMaga; only article strCodart when given.
+  ''' strUbicaz of warehouse nMaga (as the box holds it while typed: dashes for what is not given yet);
+  ''' only article strCodart when given.
   ''' </summary>
   Public Overridable Function UbicSupGiacenza(ByVal strDitta As String, ByVal strRiga As String, ByVal strUbicaz As String, ByVal nMaga As Integer,
                                               ByVal strCodart As String, ByRef dttGiac As DataTable) As Boolean
+    strUbicaz = strUbicaz.PadRight(12, "-"c)
     Dim nLiv As Integer = Livello(strUbicaz)
     If nLiv < 0 OrElse nLiv >= 5 Then Return False
     dttGiac = ocldBase.OpenRecordsetPar("SELECT mu_codart, SUM(mu_quant) AS giacenza FROM movubic WHERE codditt = @p0 AND mu_magaz = @p1 AND mu_ubicaz LIKE @p2" &
