@@ -1,5 +1,6 @@
 // Part of the SQL Server stand-in: the reader of a command's rows, over Npgsql's. PostgreSQL gives a
-// numeric(18,6) value with its six decimals (2.000000); a whole number comes back without them (2), so the
+// numeric(18,6) value with its six decimals (2.000000); a whole number of such a column (read with scale 6;
+// money columns with 2 decimals keep theirs) comes back without them (2), so the
 // code that keeps integers there writes them into its SQL text and DataTable filters as it means them, in
 // any culture ("2", not "2,000000").
 using System;
@@ -14,7 +15,7 @@ namespace SqlServerStandIn
         readonly DbDataReader r;
         public SqlServerDataReader(DbDataReader inner) { r = inner; }
 
-        static object Norm(object v) => v is decimal d && d == decimal.Truncate(d) ? decimal.Truncate(d) : v;
+        static object Norm(object v) => v is decimal d && ((decimal.GetBits(d)[3] >> 16) & 0xFF) == 6 && d == decimal.Truncate(d) ? decimal.Truncate(d) : v;
 
         public override object GetValue(int i) => Norm(r.GetValue(i));
         public override int GetValues(object[] values)
