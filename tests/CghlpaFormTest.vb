@@ -141,4 +141,23 @@ Public Class CghlpaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The grid, bound before its list was loaded, shows the postings' values in its cells.</summary>
+  <Fact>
+  Public Sub Apertura_RegistrazioniNelleCelle()
+    Dim oCld As CLD__BASE = Dati("N")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(New CLE__PATB, host)
+      Try
+        Dim grid As DataGridView = frm.grHlpa
+        Assert.Equal(3, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        Assert.Equal(99101, NTSCInt(grid.Rows(0).Cells("pn_numreg").Value))
+        Assert.Equal(250D, NTSCDec(grid.Rows(2).Cells("pn_importo").Value))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -18,7 +18,7 @@ Public Class GregFormTest
     oCld.Execute("DELETE FROM regdir WHERE rd_liv1 = '" & LIV1 & "'")
   End Sub
 
-  ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar.</summary>
+  ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar (with no value, stops at the new row).</summary>
   Private Sub NuovaProprieta(ByVal frm As Object, ByVal strNome As String, ByVal strValore As String)
     Dim nodRoot As TreeNode = frm.nodReg
     frm.ApriRamo(nodRoot)
@@ -34,6 +34,7 @@ Public Class GregFormTest
     Application.DoEvents()
     Assert.True(CBool(frm.tlbRecordNuovo.Enabled))
     frm.tlbRecordNuovo.PerformClick()
+    If strValore Is Nothing Then Return  ' the caller types the row
     Dim drv As DataRowView = DirectCast(frm.dcGreg.Current, DataRowView)
     If strNome <> "" Then drv("rp_nomprop") = strNome
     drv("rp_valprop") = strValore
@@ -100,6 +101,35 @@ Public Class GregFormTest
         NuovaProprieta(frm, "", "senza nome")
         Assert.Contains(lstMsg, Function(s) s.Contains("non può essere vuoto"))
         Assert.Equal(0, oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "'").Rows.Count)
+      Finally
+        frm.dsGreg.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A property typed in the grid's cells after Nuovo is saved into regprop, and the save leaves no second, empty row in the grid.</summary>
+  <Fact>
+  Public Sub TlbRecordSalva_ProprietaDigitata_EInRegprop()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm)
+        NuovaProprieta(frm, Nothing, Nothing)
+        Dim grid As DataGridView = frm.grProp
+        Dim nRiga As Integer = frm.grvProp.FocusedRowHandle
+        Assert.True(ScriviCella(grid, nRiga, "rp_nomprop", "ProvaGreg"))
+        Assert.True(ScriviCella(grid, nRiga, "rp_valprop", "42"))
+        frm.tlbRecordSalva.PerformClick()
+        Application.DoEvents()
+        Assert.DoesNotContain(lstMsg, Function(s) s.Contains("non può essere vuoto"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "' AND rp_nomprop = 'ProvaGreg'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("42", NTSCStr(dtt.Rows(0)!rp_valprop))
+        Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
       Finally
         frm.dsGreg.RejectChanges()
         ChiudiForm(frm, host)

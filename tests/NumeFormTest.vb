@@ -84,4 +84,26 @@ Public Class NumeFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The numerators already in tabnuma show their values in the grid's cells once the type is picked (the grid bound anew).</summary>
+  <Fact>
+  Public Sub LiTipo_NumeratoriEsistenti_NelleCelle()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'Q', 'Z9', 2030, 12)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        frm.liTipo.SelectedValue = "Q"
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grDati
+        Dim riga As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) NTSCStr(r.Cells("tb_numserie").Value) = "Z9")
+        Assert.Equal(2030, NTSCInt(riga.Cells("tb_numcodl").Value))
+        Assert.Equal(12, NTSCInt(riga.Cells("tb_numprog").Value))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
 End Class

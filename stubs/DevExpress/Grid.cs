@@ -204,12 +204,16 @@ namespace DevExpress.XtraGrid
             BindingSource bs = null;
             if (dataSource is BindingSource b) bs = b;
             else if (dataSource != null) bs = new BindingSource(dataSource, dataMember);
+            if (Binding != null) { Binding.DataSourceChanged -= Binding_DataSourceChanged; Binding.DataMemberChanged -= Binding_DataSourceChanged; }
+            if (bs != null) { bs.DataSourceChanged += Binding_DataSourceChanged; bs.DataMemberChanged += Binding_DataSourceChanged; }
             Binding = bs;
             var view = mainView as ColumnView;
             if (view != null && bs != null && view.Columns.Count == 0) view.PopulateColumns();
             view?.BuildColumns();
             base.DataSource = bs;
         }
+        /// <summary>A new list on the same BindingSource binds the columns anew (Mono's grid only shows its rows again).</summary>
+        void Binding_DataSourceChanged(object sender, EventArgs e) { if (sender == Binding && !Binding_InProgress) Rebind(); }
         public void RefreshDataSource() { Binding?.ResetBindings(false); Refresh(); }
         public void ForceInitialize() { Rebind(); }
         public void BeginInit() { initCount++; }
@@ -888,6 +892,7 @@ namespace DevExpress.XtraGrid.Views.Base
                     var ui = CreateUiColumn(gc);
                     ui.Tag = gc;
                     gc.UiColumn = ui;
+                    ui.DataPropertyName = gc.FieldName;     // before Add: Mono binds a column to its field only as it is added (or the grid bound anew)
                     grid.Columns.Add(ui);
                     ApplyColumn(gc);
                 }
