@@ -106,4 +106,34 @@ Public Class NumeFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A numerator typed in the grid's cells after Nuovo is saved by Salva, and the grid shows no other row than the table's.</summary>
+  <Fact>
+  Public Sub TlbSalva_NumeratoreDigitato_EInTabnuma()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        frm.liTipo.SelectedValue = "Q"
+        Application.DoEvents()
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grDati
+        Dim nRiga As Integer = frm.grvDati.FocusedRowHandle
+        Assert.True(ScriviCella(grid, nRiga, "tb_numserie", "Z9"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_numcodl", "2033"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_numprog", "7"))
+        frm.tlbSalva.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'Q' AND tb_numserie = 'Z9' AND tb_numcodl = 2033")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(7, NTSCInt(dtt.Rows(0)!tb_numprog))
+        Assert.Equal(DirectCast(frm.dcNume, BindingSource).Count, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+      Finally
+        frm.dsNume.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -65,4 +65,34 @@ Public Class NumgFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A counter typed in the grid after Nuovo is saved when Nuovo is pressed again; the grid shows the table's rows, no empty ones piled up.</summary>
+  <Fact>
+  Public Sub TlbNuovo_NumeratoreDigitato_SalvatoSenzaRigheVuote()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUMG", "FRM__NUMG", host)
+      Try
+        frm.liTipo.SelectedValue = "SX"
+        Application.DoEvents()
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grDati
+        Dim nRiga As Integer = frm.grvDati.FocusedRowHandle
+        Assert.True(ScriviCella(grid, nRiga, "tb_numserieg", "Z9NUMG"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_numcodlg", "7"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_numprogg", "41"))
+        frm.tlbNuovo.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_numprogg FROM tabnumg WHERE tb_numtipog = 'SX' AND tb_numserieg = 'Z9NUMG' AND tb_numcodlg = 7")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(41, NTSCInt(dtt.Rows(0)!tb_numprogg))
+        Assert.Equal(DirectCast(frm.dcNumg, BindingSource).Count, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+      Finally
+        frm.dsNumg.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -204,8 +204,8 @@ namespace DevExpress.XtraGrid
             BindingSource bs = null;
             if (dataSource is BindingSource b) bs = b;
             else if (dataSource != null) bs = new BindingSource(dataSource, dataMember);
-            if (Binding != null) { Binding.DataSourceChanged -= Binding_DataSourceChanged; Binding.DataMemberChanged -= Binding_DataSourceChanged; }
-            if (bs != null) { bs.DataSourceChanged += Binding_DataSourceChanged; bs.DataMemberChanged += Binding_DataSourceChanged; }
+            if (Binding != null) { Binding.DataSourceChanged -= Binding_DataSourceChanged; Binding.DataMemberChanged -= Binding_DataSourceChanged; Binding.ListChanged -= Binding_ListChanged; }
+            if (bs != null) { bs.DataSourceChanged += Binding_DataSourceChanged; bs.DataMemberChanged += Binding_DataSourceChanged; bs.ListChanged += Binding_ListChanged; }
             Binding = bs;
             var view = mainView as ColumnView;
             if (view != null && bs != null && view.Columns.Count == 0) view.PopulateColumns();
@@ -214,6 +214,12 @@ namespace DevExpress.XtraGrid
         }
         /// <summary>A new list on the same BindingSource binds the columns anew (Mono's grid only shows its rows again).</summary>
         void Binding_DataSourceChanged(object sender, EventArgs e) { if (sender == Binding && !Binding_InProgress) Rebind(); }
+        /// <summary>Mono's DataView tells a new row's commit as one more ItemAdded, for which Mono's grid adds a second,
+        /// empty row: the rows are then shown again from the list.</summary>
+        void Binding_ListChanged(object sender, ListChangedEventArgs e)
+        {
+            if (e.ListChangedType == ListChangedType.ItemAdded && sender == Binding && Rows.Count - (NewRowIndex >= 0 ? 1 : 0) > Binding.Count) Binding.ResetBindings(false);
+        }
         public void RefreshDataSource() { Binding?.ResetBindings(false); Refresh(); }
         public void ForceInitialize() { Rebind(); }
         public void BeginInit() { initCount++; }
