@@ -3,24 +3,30 @@ Imports Xunit
 ''' <summary>
 ''' 153: the transit database window FRMECCRDB (BNECCRDB) on CLEECCRDB (166) and CLDECCRDB (565). Its module
 ''' (ModuliSup &H400000) is not in the licence, so CLE__APP.CanExecute stops RunChild; the tests open it
-''' behind the licence check, as RunChild does next. The transit database is this one (sytavan).
+''' behind the licence check, as RunChild does next. The transit database is this one (db/settings), on the
+''' server the company database is on; the objects are made by the program's own scripts.
 ''' </summary>
 Public Class EccrdbFormTest
-  Private Const SCRIPT_CONFX As String = "CREATE TABLE [dbo].[confx] ([codditt] [varchar](12) NOT NULL, [cf_progr] [int] NOT NULL)"
-
   Private Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
-    oCld.Execute("DROP TABLE IF EXISTS confx")
+    Pulisci(oCld)
     Return oCld
   End Function
 
-  ''' <summary>Connects to the transit database (this one), opens the list of views/tables and leaves only confx selected, with strScript as its script.</summary>
-  Private Function ConnettiEScegliConfx(ByVal frm As Object, ByVal strScript As String) As DataRow
-    frm.edServerIstanza.Text = "127.0.0.1"
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DROP VIEW IF EXISTS vendite")
+    For Each strTab As String In New String() {"confx", "confy", "releasex"}
+      oCld.Execute("DROP TABLE IF EXISTS " & strTab)
+    Next
+  End Sub
+
+  ''' <summary>Connects to the transit database (this one) and opens the list of views/tables.</summary>
+  Private Sub Connetti(ByVal frm As Object)
+    frm.edServerIstanza.Text = Settings()("DB_HOST")
     frm.opAutenticazioneIDPassword.Checked = True
-    frm.edLogin.Text = "sytavan"
-    frm.edPassword.Text = "sytavan"
+    frm.edLogin.Text = Settings()("DB_USER")
+    frm.edPassword.Text = Settings()("DB_PASSWORD")
     frm.edDatabase.Text = Settings()("DB_NAME")
     ' The server's master database is, on the stand-in, this one (db/schema/565.sql shows its catalog as sysdatabases).
     Environment.SetEnvironmentVariable("SQLSERVER_STANDIN_NPGSQL", "Database=" & Settings()("DB_NAME"))
@@ -32,33 +38,51 @@ Public Class EccrdbFormTest
     Assert.True(CBool(frm.bConnesso))
     frm.tsCrdb.SelectedTabPageIndex = 1
     Application.DoEvents()
-    Dim dtt As DataTable = frm.dttCrdb
-    Dim drConfx As DataRow = Nothing
-    For i As Integer = 0 To dtt.Rows.Count - 1
-      dtt.Rows(i)("xx_sel") = If(NTSCStr(dtt.Rows(i)("xx_tabella")) = "confx", "S", "N")
-      If NTSCStr(dtt.Rows(i)("xx_tabella")) = "confx" Then drConfx = dtt.Rows(i) : frm.grvCrdb.FocusedRowHandle = i
-    Next
+  End Sub
+
+  ''' <summary>Clicks the row of strNome in the grid; with bSpunta its check box is ticked with the space bar too.</summary>
+  Private Function Riga(ByVal frm As Object, ByVal strNome As String, Optional ByVal bSpunta As Boolean = False) As DataRow
+    Dim grid As DataGridView = frm.grCrdb
+    Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCStr(CType(r.DataBoundItem, DataRowView)!xx_tabella) = strNome).Index
+    grid.CurrentCell = grid.Rows(nRiga).Cells("xx_sel")
+    If bSpunta Then Digita(grid, " ")
     Application.DoEvents()
-    frm.edScript.Text = strScript
-    Return drConfx
+    Return CType(grid.Rows(nRiga).DataBoundItem, DataRowView).Row
   End Function
 
   <Fact>
-  Public Sub TlbCrea_TabellaScelta_CreataNelDatabaseDiTransito()
+  Public Sub TlbCrea_TabelleEVistaSpuntate_CreateConGliScriptDelProgramma()
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
       Try
-        Dim drConfx As DataRow = ConnettiEScegliConfx(frm, SCRIPT_CONFX)
+        Connetti(frm)
+        ' The new tables (confx, releasex) come ticked; the views are unticked with the toolbar and one ticked.
+        frm.tlbDeselViste.PerformClick()
+        Dim drVendite As DataRow = Riga(frm, "vendite", True)
+        Dim drConfx As DataRow = Riga(frm, "confx")
+        Dim drReleasex As DataRow = Riga(frm, "releasex")
+        ' The transit tables already there (db/schema/615.sql) are known as existing: not ticked.
+        Assert.Equal("S", NTSCStr(Riga(frm, "anagrax")!xx_exist))
+        Assert.Equal({"confx", "releasex", "vendite"}, CType(frm.dttCrdb, DataTable).Select("xx_sel = 'S'").Select(Function(r) NTSCStr(r!xx_tabella)).OrderBy(Function(x) x))
         frm.tlbCrea.PerformClick()
-        Assert.Equal("S", NTSCStr(drConfx("xx_exist")))
-        Assert.Equal(1, oCld.OpenRecordset("SELECT table_name FROM information_schema.tables WHERE table_name = 'confx'").Rows.Count)
-        oCld.Execute("INSERT INTO confx (codditt, cf_progr) VALUES ('DEMO', 7)")
-        Assert.Equal(7, NTSCInt(oCld.OpenRecordset("SELECT cf_progr FROM confx WHERE codditt = 'DEMO'").Rows(0)!cf_progr))
+        For Each dr As DataRow In New DataRow() {drConfx, drReleasex, drVendite}
+          Assert.Equal("", NTSCStr(dr!xx_errore))       ' not red
+          Assert.Equal("S", NTSCStr(dr!xx_exist))
+        Next
+        Assert.Equal(2, oCld.OpenRecordset("SELECT table_name FROM information_schema.tables WHERE table_name IN ('confx', 'releasex') AND table_type = 'BASE TABLE'").Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordset("SELECT table_name FROM information_schema.views WHERE table_name = 'vendite'").Rows.Count)
+        ' The defaults (ALTER TABLE .. ADD CONSTRAINT .. DEFAULT .. FOR), the descriptions and releasex's first row.
+        oCld.Execute("INSERT INTO confx (cf_progr) VALUES (7)")
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT codditt, cf_libnum03, col_description('confx'::regclass, 2) AS xx_descr FROM confx")
+        Assert.Equal("PROVA", NTSCStr(dtt.Rows(0)!codditt))
+        Assert.Equal(0, NTSCInt(dtt.Rows(0)!cf_libnum03))
+        Assert.Equal("Progressivo", NTSCStr(dtt.Rows(0)!xx_descr))
+        Assert.Equal(4, NTSCInt(oCld.OpenRecordset("SELECT rel_minor FROM releasex").Rows(0)!rel_minor))
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DROP TABLE IF EXISTS confx")
+        Pulisci(oCld)
       End Try
     End Using
   End Sub
@@ -70,15 +94,17 @@ Public Class EccrdbFormTest
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
       Try
-        Dim drConfx As DataRow = ConnettiEScegliConfx(frm, SCRIPT_CONFX.Replace("[confx]", "[confy]"))
+        Connetti(frm)
+        frm.tlbDeselViste.PerformClick()
+        Dim drConfx As DataRow = Riga(frm, "confx")
+        frm.edScript.Text = CStr(frm.edScript.Text).Replace("[confx]", "[confy]")
         frm.tlbCrea.PerformClick()
         Assert.Contains("confx", NTSCStr(drConfx("xx_errore")))
         Assert.Equal("N", NTSCStr(drConfx("xx_exist")))
         Assert.Equal(0, oCld.OpenRecordset("SELECT table_name FROM information_schema.tables WHERE table_name IN ('confx', 'confy')").Rows.Count)
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DROP TABLE IF EXISTS confx")
-        oCld.Execute("DROP TABLE IF EXISTS confy")
+        Pulisci(oCld)
       End Try
     End Using
   End Sub

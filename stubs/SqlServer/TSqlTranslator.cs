@@ -195,12 +195,16 @@ namespace SqlServerStandIn
             t.InsertRange(from, Tokenize(text));
         }
 
+        static readonly HashSet<string> LineStatements = Set("alter create exec execute");
+
         static List<List<Tok>> SplitStatements(List<Tok> t)
         {
             var r = new List<List<Tok>> { new List<Tok>() }; int depth = 0;
             foreach (var k in t)
             {
                 if (k.Op("(")) depth++; else if (k.Op(")")) depth--;
+                var cur = r[r.Count - 1];      // a script's statements one a line, without ';': ALTER/CREATE/EXEC opening a line
+                if (depth == 0 && k.IsAny(LineStatements) && cur.Count > 0 && cur[cur.Count - 1].Kind == Kind.Ws && cur[cur.Count - 1].Text.Contains("\n") && cur.Any(x => x.Sig)) r.Add(new List<Tok>());
                 if (depth == 0 && k.Op(";")) r.Add(new List<Tok>()); else r[r.Count - 1].Add(k);
             }
             return r;
@@ -243,11 +247,11 @@ namespace SqlServerStandIn
             }
             for (int i = 0; i < t.Count; i++)
             {
-                // dbo.x, db.dbo.x, db..x -> x
+                // dbo.x, db.dbo.x, server.db.dbo.x, db..x -> x
                 if (t[i].Ident && t[i].Name == "dbo" && NextTok(t, i).Op("."))
                 {
                     int dot = Next(t, i), p = Prev(t, i);
-                    if (p >= 0 && t[p].Op(".") && Prev(t, p) >= 0 && t[Prev(t, p)].Ident) i = Prev(t, p);
+                    while (p >= 0 && t[p].Op(".") && Prev(t, p) >= 0 && t[Prev(t, p)].Ident) { i = Prev(t, p); p = Prev(t, i); }   // server.db.dbo.x too
                     t.RemoveRange(i, dot - i + 1); i--;
                 }
                 else if (t[i].Ident && i + 2 < t.Count && t[i + 1].Op(".") && t[i + 2].Op(".")) { t.RemoveRange(i, 3); i--; }
@@ -286,6 +290,10 @@ namespace SqlServerStandIn
             var split = SplitAfterValues(t).ToList();
             if (split.Count > 1) return prefix + string.Join(";\n", split.Select(TranslateStatement));
             var first = t.First(k => k.Sig);
+            var sig = t.Where(k => k.Sig).ToList();
+            if (sig.Count > 4 && first.Is("alter") && sig[3].Is("check") && sig[4].Is("constraint")) return prefix.TrimEnd().TrimEnd(';');   // ALTER TABLE t CHECK CONSTRAINT c: it is on
+            var comment = ExtendedProperty(t, first);
+            if (comment != null) return prefix + comment;
             var call = ProcedureCall(t, first);
             if (call != null) return prefix + call;
             for (int i = 0; i < t.Count; i++)    // BEGIN/COMMIT/ROLLBACK TRAN
@@ -303,6 +311,8 @@ namespace SqlServerStandIn
                 if (t[i].Is("like")) LikePattern(t, i);
                 else if (t[i].Kind == Kind.Str && t[i].Text == "''" && (Comparison(PrevTok(t, i)) || Comparison(NextTok(t, i))))
                     t[i] = new Tok(Kind.Str, "''::text");                                              // a date = '' is 1900-01-01 (setup.sql)
+                else if (t[i].Ident && t[i].Name == "table_schema" && !PrevTok(t, i).Op(".") && Comparison(NextTok(t, i)))
+                    t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() THEN 'dbo' ELSE table_schema END)");   // INFORMATION_SCHEMA: the current schema is SQL Server's dbo
             }
             return prefix + Emit(t);
         }
@@ -355,6 +365,24 @@ namespace SqlServerStandIn
             var args = after < 0 ? new List<Tok>() : t.Skip(after).ToList();
             Functions(args);
             return "SELECT * FROM " + Emit(new[] { t[i] }) + "(" + Emit(args).Trim() + ")";
+        }
+
+        /// <summary>EXEC sys.sp_addextendedproperty @name=.., @value=v, @level1name=t[, @level2type='COLUMN', @level2name=c] -> COMMENT ON.</summary>
+        static string ExtendedProperty(List<Tok> t, Tok first)
+        {
+            int n = Next(t, t.IndexOf(first));
+            if (!(first.Is("exec") || first.Is("execute")) || n < 0) return null;
+            if (NextTok(t, n).Op(".")) n = Next(t, Next(t, n));                                        // sys.
+            if (n < 0 || !t[n].Is("sp_addextendedproperty")) return null;
+            var a = new Dictionary<string, string>();
+            foreach (var (from, to) in SplitTop(t, n + 1, t.Count))
+            {
+                int v = Next(t, from - 1), eq = v < 0 ? -1 : Next(t, v);
+                if (eq > 0 && eq < to && t[eq].Op("=")) a[t[v].Lower.TrimStart('@')] = Emit(t, eq + 1, to).Trim();
+            }
+            string Name(string k) => a.TryGetValue(k, out var x) ? QuotedName(x.Trim('\'')).Text : "";
+            bool column = a.TryGetValue("level2type", out var l2) && l2.Trim('\'').Equals("column", StringComparison.OrdinalIgnoreCase);
+            return "COMMENT ON " + (column ? "COLUMN " + Name("level1name") + "." + Name("level2name") : "TABLE " + Name("level1name")) + " IS " + a["value"];
         }
 
         /// <summary>Whether the text is one stored procedure call (see <see cref="ProcedureCall"/>).</summary>
@@ -416,6 +444,16 @@ namespace SqlServerStandIn
                     Splice(t, i, end, "GENERATED BY DEFAULT AS IDENTITY");
                 }
                 else if (k.Is("clustered") || k.Is("nonclustered")) t.RemoveAt(i);
+                else if (k.Is("with") && NextTok(t, i).IsAny(Set("check nocheck")) && NextTok(t, Next(t, i)).Is("add"))
+                    t.RemoveRange(i, Next(t, i) - i + 1);                                              // ALTER TABLE t WITH CHECK ADD ..
+                else if (k.Is("constraint") && PrevTok(t, i).Is("add") && NextTok(t, Next(t, i)).Is("default") && FindTop(t, i, t.Count, "for") is int f && f > 0)
+                {                                                                                      // ADD CONSTRAINT df DEFAULT (v) FOR c
+                    int add = Prev(t, i), d = Next(t, Next(t, i));
+                    Splice(t, add, Next(t, f), "ALTER COLUMN " + NextTok(t, f).Text + " SET " + Emit(t, d, f).Trim());
+                    i = add;
+                }
+                else if (k.Is("constraint") && !PrevTok(t, i).Op(",") && !PrevTok(t, i).Op("(") && !PrevTok(t, i).Is("add") && ColumnList(t, Next(t, Next(t, i))))
+                    t.Insert(i, new Tok(Kind.Op, ", "));                                               // col type NULL CONSTRAINT pk PRIMARY KEY (..): a table constraint
                 else if ((k.Is("on") || k.Is("textimage_on")) && NextTok(t, i).Ident && NextTok(t, i).Name == "primary")
                     t.RemoveRange(i, Next(t, i) - i + 1);
                 else if (k.Is("with") && NextTok(t, i).Op("(") && Emit(t, i, Close(t, Next(t, i))).ToLowerInvariant().Contains("pad_index"))
@@ -424,6 +462,10 @@ namespace SqlServerStandIn
                     t.RemoveAt(i);                                                                     // PRIMARY KEY (id ASC)
             }
         }
+
+        /// <summary>PRIMARY KEY (..), UNIQUE (..), FOREIGN KEY (..) at <paramref name="kw"/>: a constraint with its column list.</summary>
+        static bool ColumnList(List<Tok> t, int kw) =>
+            kw > 0 && t[kw].IsAny(Set("primary unique foreign")) && NextTok(t, t[kw].Is("unique") ? kw : Next(t, kw)).Op("(");
 
         static string MapType(string type)
         {
