@@ -88,6 +88,48 @@ Public Class ReclieFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' In the dialog FRMRENUOV the ledger is typed into its box, a code box with a zoom button: the whole code shows
+  ''' clear of the button, and leaving the box takes it (its description shows).
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_MastroDigitato_SiVedeInteroEVieneAccettato()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim host As Form = Nothing
+    Dim nFineTesto, nPulsante As Integer
+    Dim strDescr As String = ""
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host)
+      Dim tmr As New Timer With {.Interval = 200}
+      AddHandler tmr.Tick, Sub()
+                             Dim dlg As FRMRENUOV = Application.OpenForms.OfType(Of FRMRENUOV).FirstOrDefault(Function(f) f.Visible)
+                             If dlg Is Nothing Then Return
+                             tmr.Stop()
+                             dlg.opAn_privatoN.Checked = True
+                             Digita(dlg.edMastro, MASTRO.ToString)
+                             Dim strUltima As String = dlg.edMastro.Text.Substring(dlg.edMastro.Text.Length - 1)
+                             nFineTesto = dlg.edMastro.GetPositionFromCharIndex(dlg.edMastro.Text.Length - 1).X + TextRenderer.MeasureText(strUltima, dlg.edMastro.Font, Size.Empty, TextFormatFlags.NoPadding).Width
+                             nPulsante = dlg.edMastro.Controls.OfType(Of Button).Single.Left
+                             dlg.edProgr.Focus()
+                             Application.DoEvents()
+                             strDescr = dlg.lbMastro.Text
+                             dlg.cmdAnnulla.PerformClick()
+                           End Sub
+      Try
+        tmr.Start()
+        frm.cmdNuovo_Click(frm.cmdNuovo, EventArgs.Empty)
+        Assert.True(nFineTesto <= nPulsante, "the ledger's last digit ends at " & nFineTesto & ", under the zoom button at " & nPulsante)
+        Assert.Equal("Clienti retail 098", strDescr)
+        Assert.Empty(op.lstRisposte)
+      Finally
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub Salva_SenzaRagioneSociale_Rifiutato()
     Dim oCld As CLD__BASE = Db()

@@ -511,6 +511,17 @@ namespace DevExpress.XtraEditors
                 buttonControls.Add(b);
                 Controls.Add(b);
             }
+            // The text keeps clear of the buttons (a right-aligned number would run under them): Mono's text box
+            // aligns its text to its document's right margin, which gets the buttons' width.
+            const System.Reflection.BindingFlags inner = System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic;
+            var doc = typeof(TextBoxBase).GetField("document", inner)?.GetValue(this);
+            var margin = doc?.GetType().GetField("right_margin", inner);
+            if (margin == null) return;
+            doc.GetType().GetMethod("UpdateMargins", inner)?.Invoke(doc, null);
+            int width = 0;
+            foreach (var x in buttonControls) width += x.Width;
+            margin.SetValue(doc, (int)margin.GetValue(doc) + width);
+            typeof(TextBoxBase).GetMethod("CalculateDocument", inner)?.Invoke(this, null);
         }
         /// <summary>Whether a button is drawn; the NTS boxes show theirs only when a zoom is set.</summary>
         protected virtual bool ShowButton(EditorButton button) { return true; }
