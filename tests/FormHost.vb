@@ -110,6 +110,17 @@ Public Module FormHost
     Return grid.EndEdit()
   End Function
 
+  ''' <summary>Clicks ctl with the left button nX pixels from its left edge, halfway down, as the window system sends it.</summary>
+  Public Sub Clicca(ByVal ctl As Control, ByVal nX As Integer)
+    DirectCast(ctl.TopLevelControl, Form).Activate()
+    Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    Dim lp As New IntPtr((ctl.ClientSize.Height \ 2) << 16 Or nX)
+    For Each m As Message In New Message() {Message.Create(ctl.Handle, &H201, New IntPtr(1), lp), Message.Create(ctl.Handle, &H202, IntPtr.Zero, lp)}
+      mi.Invoke(ctl, New Object() {m})
+      Application.DoEvents()
+    Next
+  End Sub
+
   ''' <summary>
   ''' Gives ctl the focus, as Tab or a click does, and types strText on the keyboard: each key reaches the control as
   ''' the window system's key-down, character and key-up messages.

@@ -89,7 +89,8 @@ Public Class ReclieFormTest
   End Sub
 
   ''' <summary>
-  ''' In the dialog FRMRENUOV the ledger is typed into its box, a code box with a zoom button: the whole code shows
+  ''' In the dialog FRMRENUOV the ledger's box, a code box with a zoom button, is clicked at its left (before its 0)
+  ''' and the ledger typed: it replaces the 0, the whole code shows
   ''' clear of the button, and leaving the box takes it (its description shows).
   ''' </summary>
   <Fact>
@@ -107,6 +108,7 @@ Public Class ReclieFormTest
                              If dlg Is Nothing Then Return
                              tmr.Stop()
                              dlg.opAn_privatoN.Checked = True
+                             Clicca(dlg.edMastro, 4)
                              Digita(dlg.edMastro, MASTRO.ToString)
                              Dim strUltima As String = dlg.edMastro.Text.Substring(dlg.edMastro.Text.Length - 1)
                              nFineTesto = dlg.edMastro.GetPositionFromCharIndex(dlg.edMastro.Text.Length - 1).X + TextRenderer.MeasureText(strUltima, dlg.edMastro.Font, Size.Empty, TextFormatFlags.NoPadding).Width

@@ -165,6 +165,22 @@ Public Class NTSTextBox
   Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
     MyBase.OnGotFocus(e)
     SelectAll()
+    bEntrando = True
+    If IsHandleCreated Then BeginInvoke(New MethodInvoker(Sub() bEntrando = False))
+  End Sub
+
+  Private bEntrando, bEntratoCliccando As Boolean
+
+  ''' <summary>A click that enters the box leaves its text selected too (its caret would keep the 0 before what is typed).</summary>
+  Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+    bEntratoCliccando = bEntrando
+    MyBase.OnMouseDown(e)
+  End Sub
+
+  Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+    MyBase.OnMouseUp(e)
+    If bEntratoCliccando AndAlso SelectionLength = 0 Then SelectAll()
+    bEntratoCliccando = False
   End Sub
 
   Protected Overrides Sub OnValidated(ByVal e As EventArgs)
