@@ -19,6 +19,7 @@ Public Class OrgsorFormTest
   Private Sub Pulisci()
     Sql("DELETE FROM movord WHERE codditt = @p0 AND mo_tipork = 'R' AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
     Sql("DELETE FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM keyord WHERE codditt = @p0 AND ko_tipork = 'R' AND ko_anno = @p1 AND ko_serie = @p2", Ditta, Anno, Serie)
     Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = 'R' AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
     Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
     Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('ORG074A', 'ORG074B')", Ditta)
@@ -120,6 +121,49 @@ Public Class OrgsorFormTest
         Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(1)!mo_codart))
         Assert.Equal(4D, CLN__STD.NTSCDec(dtt.Rows(1)!mo_prezzo))
       Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Order 3 opened on the screen, Stampa a video: its layout Bsorgsor.rpt prints the order's rows with
+  ''' the customer's name (the rows' warehouse keys in keyord, as the rebuild of the keys writes them).
+  ''' </summary>
+  <Fact>
+  Public Sub StampaVideo_OrdineAperto_StampaLeRigheColCliente()
+    Prepara()
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "Bsorgsor.rpt"), IO.Path.Combine(strRpt, "Bsorgsor.rpt"), True)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim frmPreview As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_magaz2, td_codpaga, td_valuta, td_scorpo)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 0, 9741, 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_magaz, mo_quant, mo_prezzo, mo_codiva, mo_stasino)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, 1, 'ORG074A', 'Articolo A', 9741, 5, 10, 9742, 'S'), (@p0, 'R', @p1, @p2, 3, 2, 'ORG074B', 'Articolo B', 9741, 1, 4, 9742, 'S')", Ditta, Anno, Serie)
+        Sql("INSERT INTO keyord (codditt, ko_tipork, ko_anno, ko_serie, ko_numord, ko_riga, ko_codart, ko_magaz) VALUES (@p0, 'R', @p1, @p2, 3, 1, 'ORG074A', 9741), (@p0, 'R', @p1, @p2, 3, 2, 'ORG074B', 9741)", Ditta, Anno, Serie)
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "3"
+        frm.tlbApri.PerformClick()
+        frm.tlbStampaVideo.PerformClick()
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Dim strTesto As String = CStr(CObj(frmPreview.Controls("oView")).PageText)
+        Assert.Contains("Rows of movord: 2", strTesto)
+        Assert.Contains("3 | 1 | ORG074A | Articolo A", strTesto)
+        Assert.Contains("Cliente ordini 074", strTesto)
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()
       End Try

@@ -119,6 +119,45 @@ Public Class VebollFormTest
   End Sub
 
   ''' <summary>
+  ''' Stampa a video of a DDT picked in the home panel's list: its layout BSVEBOLL.RPT prints the
+  ''' document's rows with the customer's name.
+  ''' </summary>
+  <Fact>
+  Public Sub StampaVideo_DdtDellaLista_StampaLeRigheColCliente()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_tipobf, tm_scorpo, tm_valuta, tm_przstp) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 21, 9571, 'N', 0, 1)",
+        Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_quant, mm_prezzo, mm_valore, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 2, 10.5, 21, 'S')",
+        Ditta, Anno, Serie)
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSVEBOLL.RPT"), IO.Path.Combine(strRpt, "BSVEBOLL.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim frmPreview As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        Assert.True(frm.RicercaDoc())
+        frm.tlbStampaVideo.PerformClick()
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Dim strTesto As String = CStr(CObj(frmPreview.Controls("oView")).PageText)
+        Assert.Contains("BSVEBOLL.RPT", strTesto)
+        Assert.Contains("Rows of movmag: 1", strTesto)
+        Assert.Contains("1 | VEB570A | Articolo A", strTesto)
+        Assert.Contains("Cliente documenti 570", strTesto)
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' New (the number from the numerator), the head and two rows set as the window binds them to the
   ''' entity, Save: the DDT is in testmag with its total. Its number typed on the home panel and Open:
   ''' head and rows are back in the entity; Delete (confirmed): testmag and movmag hold nothing of it.

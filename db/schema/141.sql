@@ -702,3 +702,6 @@ ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipork varchar(1);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_anno integer;
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_serie varchar(3);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_numdoc integer;
+-- A DDT type's "prices on the delivery note" flag is S/N (CLDVEBOLL's print of the documents picked in
+-- the list reads it as xx_przbol and sets 'S' or 'N' there).
+ALTER TABLE tabtpbf ALTER COLUMN tb_przbol TYPE varchar(1) USING tb_przbol::varchar;

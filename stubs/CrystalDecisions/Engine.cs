@@ -1,6 +1,6 @@
 // Stand-in for CrystalDecisions.CrystalReports.Engine (the Crystal Reports .NET report engine), as
 // CRPE_NET (039) drives it. No layout rendering: a report file is read as a plain text definition
-// (lines "TABLE name [field, ...]", "LINK table ON condition" (a table joined to the first),
+// (lines "TABLE name [field, ...]", "LINK [LEFT] table ON condition" (a table joined to the first),
 // "FORMULA name = text", "PARAMETER name | prompt",
 // "SORT {table.field} [DESC]", "SELECTION formula"; other lines, or a file that is not text, add
 // nothing). The report takes its connection, formulas, parameters, sort and record selection from
@@ -42,7 +42,9 @@ namespace CrystalDecisions.CrystalReports.Engine
 	{
 		public FormulaFieldDefinition() { Kind = FieldKind.FormulaField; }
 		public override string FormulaName => "{@" + Name + "}";
-		public string Text { get; set; } = "";
+		string text = "";
+		/// <summary>The formula's text; it ends at a NUL, as the engine reads the C string the program may give (NTSSTAMPAFIRMA).</summary>
+		public string Text { get => text; set => text = (value ?? "").Split('\0')[0]; }
 	}
 
 	public class ParameterFieldDefinition : FieldDefinition
@@ -223,9 +225,11 @@ namespace CrystalDecisions.CrystalReports.Engine
 						Database.Tables.Add(t);
 						break;
 					case "LINK":
+						bool left = arg.StartsWith("LEFT ", StringComparison.OrdinalIgnoreCase);
+						if (left) arg = arg.Substring(5).Trim();
 						var link = arg.Split(new[] { ' ' }, 2);
 						Database.Tables.Add(new Table(link[0]));
-						links.Add("JOIN " + arg);
+						links.Add((left ? "LEFT JOIN " : "JOIN ") + arg);
 						break;
 					case "FORMULA":
 						int eq = arg.IndexOf('=');
@@ -330,12 +334,13 @@ namespace CrystalDecisions.CrystalReports.Engine
 		/// A record selection in the formula language as an SQL condition: {table.field} becomes the
 		/// column, quoted texts, numbers and Date(y, m, d) become parameters, and/or/not and the
 		/// comparisons stay; a range "x In a To b" becomes BETWEEN, a list "x In [a, b]" IN (a, b), and
-		/// "x Like" takes its pattern's * and ? as % and _.
+		/// "x Like" takes its pattern's * and ? as % and _, IsNull(x) becomes "x is null".
 		/// </summary>
 		static string SelectionToSql(string formula, DbCommand cmd)
 		{
 			if (string.IsNullOrWhiteSpace(formula)) return "";
-			var tok = new Regex(@"\{[^}]*\}|""(?:[^""]|"""")*""|'(?:[^']|'')*'|Date\s*\(\s*\d+\s*,\s*\d+\s*,\s*\d+\s*\)|\d+(?:\.\d+)?|<>|<=|>=|[=<>()\[\],]|\b(?:and|or|not)\b|[^\s\[\],()=<>]+", RegexOptions.IgnoreCase);
+			formula = Regex.Replace(formula, @"\bIsNull\s*\(\s*(\{[^}]*\})\s*\)", "($1 is null)", RegexOptions.IgnoreCase);
+			var tok = new Regex(@"\{[^}]*\}|""(?:[^""]|"""")*""|'(?:[^']|'')*'|Date\s*\(\s*\d+\s*,\s*\d+\s*,\s*\d+\s*\)|-?\d+(?:\.\d+)?|<>|<=|>=|[=<>()\[\],]|\b(?:and|or|not)\b|[^\s\[\],()=<>]+", RegexOptions.IgnoreCase);
 			var sb = new StringBuilder();
 			Match[] ms = tok.Matches(formula).Cast<Match>().ToArray();
 			for (int i = 0; i < ms.Length; i++)
@@ -354,11 +359,11 @@ namespace CrystalDecisions.CrystalReports.Engine
 					var n = Regex.Matches(s, @"\d+").Cast<Match>().Select(x => int.Parse(x.Value)).ToArray();
 					value = new DateTime(n[0], n[1], n[2]);
 				}
-				else if (char.IsDigit(s[0])) value = decimal.Parse(s, CultureInfo.InvariantCulture);
+				else if (char.IsDigit(s[0]) || s[0] == '-') value = decimal.Parse(s, CultureInfo.InvariantCulture);
 				else if (string.Equals(s, "in", StringComparison.OrdinalIgnoreCase)) s = i + 1 < ms.Length && ms[i + 1].Value == "[" ? "IN" : "BETWEEN"; // a list or a range: x In a To b
 				else if (string.Equals(s, "to", StringComparison.OrdinalIgnoreCase)) s = "AND";
 				else if (s == "[" || s == "]") s = s == "[" ? "(" : ")";
-				else if (!Regex.IsMatch(s, @"^(<>|<=|>=|[=<>(),]|and|or|not|like)$", RegexOptions.IgnoreCase))
+				else if (!Regex.IsMatch(s, @"^(<>|<=|>=|[=<>(),]|and|or|not|like|is|null)$", RegexOptions.IgnoreCase))
 					throw new NotSupportedException("Record selection not understood: " + formula);
 				if (value != null)
 				{
