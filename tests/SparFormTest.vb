@@ -81,4 +81,38 @@ Public Class SparFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' Setup 9681 printing PAR0010.RPT, Stampa a video: the articles of the company print with their usual
+  ''' supplier, an article without one too (the program's IsNull({anagra.codditt})).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampaVideo_Par0010_StampaGliArticoliAncheSenzaFornitore()
+    Dim oCld As CLD__BASE = Dati("SELECT ar_codart FROM artico", False)
+    oCld.Execute("UPDATE parstag SET pz_nomrpt = 'PAR0010.RPT' WHERE pz_codform = '9681'")
+    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'SPA068'")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_forn) VALUES ('DEMO', 'SPA068', 'Senza fornitore 068', 0)")
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "PAR0010.RPT"), IO.Path.Combine(strRpt, "PAR0010.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frmPreview As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+      Try
+        frm.cbParstag.SelectedValue = "9681"
+        Application.DoEvents()
+        frm.tlbStampaVideo.PerformClick()
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Assert.Contains("SPA068 | Senza fornitore 068", CStr(CObj(frmPreview.Controls("oView")).PageText))
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+        oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'SPA068'")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -22,3 +22,18 @@ ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS rl_codart varchar(255);
 ALTER TABLE ttnnmatrics ADD COLUMN IF NOT EXISTS rl_matric varchar(255);
+-- The fields FRMCSSTAA's record selection names for its reports BSCSSTA* (the spare part's article,
+-- kind and confirmation, the further operators of an activity done, a serial's disposal date, the
+-- contract's flags).
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codart varchar(255);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_tipoadde varchar(1);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_conferm varchar(1);
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_dtdisin timestamp;
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_flag1 varchar(1);
+ALTER TABLE nncontras ADD COLUMN IF NOT EXISTS nnc_flag2 varchar(1);
+DO $$
+BEGIN
+  FOR i IN 1..8 LOOP
+    EXECUTE format('ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_opinc%s integer', i);
+  END LOOP;
+END $$;
