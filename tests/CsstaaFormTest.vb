@@ -130,4 +130,43 @@ Public Class CsstaaFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' "Matricole + Chiamate relative" printed on screen for a customer: its report BSCSSTA9 prints the
+  ''' customer's serial number with the lead's call on it.
+  ''' </summary>
+  <Fact>
+  Public Sub StampaVideo_MatricoleEChiamate_StampaLaChiamataDellaMatricola()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    oCld.ExecutePar("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest) VALUES (@p0, 'ART072', 'M072', @p1, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    oCld.ExecutePar("UPDATE nnchiam SET op_codart = 'ART072', op_matric1 = 'M072' WHERE codditt = @p0 AND op_codchia = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead * 10 + 1)
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCSSTA9.RPT"), IO.Path.Combine(strRpt, "BSCSSTA9.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frmPreview As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.opTipoStampa8.Checked = True
+        frm.edConto.Text = CStr(Lead)
+        frm.tlbStampaVideo_ItemClick(frm.tlbStampaVideo, Nothing)
+        Application.DoEvents()
+        Assert.Empty(oss.lstMessaggi)
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Dim strTesto As String = CStr(CObj(frmPreview.Controls("oView")).PageText)
+        Assert.Contains("Rows of nnmatrics: 1", strTesto)
+        Assert.Contains("ART072 | M072 | " & Lead, strTesto)
+        Assert.Contains((Lead * 10 + 1) & " | " & Lead & " | Lead statistiche 072", strTesto)
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -62,12 +62,12 @@ namespace CrystalDecisions.CrystalReports.Engine
 	{
 		readonly string table;
 		public DatabaseFieldDefinitions(string table) { this.table = table; }
-		/// <summary>A field by name; a field the definition did not list is taken as one of the table.</summary>
+		/// <summary>A field by name (listed with or without its table); a field the definition did not list is taken as one of the table.</summary>
 		public DatabaseFieldDefinition this[string name]
 		{
 			get
 			{
-			var f = this.FirstOrDefault(x => string.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase));
+			var f = this.FirstOrDefault(x => string.Equals(x.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(x.Name, table + "." + name, StringComparison.OrdinalIgnoreCase));
 			if (f == null) { f = new DatabaseFieldDefinition { Name = name, TableName = table }; Add(f); }
 			return f;
 			}
