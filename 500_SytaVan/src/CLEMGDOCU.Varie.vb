@@ -267,14 +267,6 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CaricaContrattiCliente(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function CaricaPromozioni(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   Public Overridable Function CheckAperturaSchetrasp(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
     Return True
   End Function
@@ -375,10 +367,6 @@ Partial Public Class CLEMGDOCU
   End Function
 
   Public Overridable Function ColoraCelle(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function ColoraGrigliaPromozioni(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
     Return True
   End Function
 
@@ -570,6 +558,9 @@ Partial Public Class CLEMGDOCU
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabanaz", dsAnaz)
     dttAnaz = dsAnaz.Tables("TABANAZ")
     CaricaTabelleCache()
+    ' The company's modules of the activation key: contracts and commercial conditions (33554432) among them.
+    lModuliSupDittaDitt = ModuliSupDittaDitt(strDittaCorrente)
+    bModCCC = (lModuliSupDittaDitt And 33554432) <> 0
     ' The company's check of documents open by several operators (document locks, doclock).
     nControllaConcorrenzaOggetti = NTSCInt(oCldDocu.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "ControllaConcorrenzaOggetti", "0", " ", "0"))
     ' The sales and purchase settings a new document starts from (the document screen reads them no other way).

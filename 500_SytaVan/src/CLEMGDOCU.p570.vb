@@ -5,7 +5,7 @@ Option Explicit On
 ''' Members of the document entity that the sales document forms (141 FRMVEBOLL and its dialogs)
 ''' set and call, written from their callers (part 570's helper). Settings and flags the form
 ''' hands over; the lookups run on the data class; the side jobs whose tables and exchange
-''' formats no part holds (promotions engine, terminal files, CRM access, MES, product
+''' formats no part holds (terminal files, CRM access, MES, product
 ''' configurator) say that they are not available here (NonDisponibile) and give False/Nothing.
 ''' </summary>
 Partial Public Class CLEMGDOCU
@@ -724,18 +724,6 @@ Partial Public Class CLEMGDOCU
     Catch ex As Exception
       Return GestisciErrore(ex)
     End Try
-  End Function
-  Public Overridable Sub AggiungiArticoliOmaggio()
-    NonDisponibile("Articoli omaggio da promozioni")
-  End Sub
-  Public Overridable Sub AnnullaPromozioni()
-    NonDisponibile("Promozioni")
-  End Sub
-  Public Overridable Sub ApplicaPromozioni()
-    NonDisponibile("Promozioni")
-  End Sub
-  Public Overridable Function CancellaContratto(ByVal strContratto As String) As Boolean
-    NonDisponibile("Contratti") : Return False
   End Function
 #End Region
 End Class

@@ -344,6 +344,8 @@ ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_impcontv_7 numeric(18,6);
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_impcontv_8 numeric(18,6);
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_impcontv_9 numeric(18,6);
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_orpromo numeric(18,6);
+-- The date the document's contracts and promotions are in force on (CLEMGDOCU.CaricaContrattiCliente, CLEVEBOLL's hooks).
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_datpromo timestamp;
 
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_clirevc varchar(255);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_codpagadet integer;

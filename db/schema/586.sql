@@ -29,3 +29,13 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqriga integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqsalcon varchar(1);
 -- The port code of an order is a code (NTSCStr, as testoff.td_porto in 367.sql), not a number.
 ALTER TABLE testord ALTER COLUMN td_porto TYPE varchar(10) USING td_porto::varchar;
+-- An order's contracts (refites) and the date and hour of its promotions, that the contracts tab of FRMORGSOR
+-- binds (testa.et_codtes..6, et_datpromo, et_orpromo) and CLEMGDOCU.CaricaContrattiCliente fills.
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes2 integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes3 integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes4 integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes5 integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes6 integer;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_datpromo timestamp;
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_orpromo numeric(18,6);
