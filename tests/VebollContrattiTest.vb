@@ -119,12 +119,21 @@ Public Class VebollContrattiTest
     End Try
   End Sub
 
-  ''' <summary>The promotions are not applied to a document without rows, nor while a row lacks its article: the code says so and nothing changes.</summary>
+  ''' <summary>
+  ''' Without a customer the contracts loaded empty the slots (a contract typed goes) and no
+  ''' promotion is loaded; the promotions are not applied to a document without rows, nor while a
+  ''' row lacks its article: the code says so and nothing changes.
+  ''' </summary>
   <Fact>
-  Public Sub ApplicaPromozioni_SenzaRigheOConRigaSbagliata_Rifiutata()
+  Public Sub SenzaClienteORighe_NienteContrattiNePromozioni()
     Prepara()
     Try
       Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, 1, ""), String.Join(" | ", lstMsg))
+      oCle.dttETC.Rows(0)!tm_codtes = 9517
+      Assert.Equal(9517, CLN__STD.NTSCInt(oCle.dttETC.Rows(0)!tm_codtes))
+      Assert.True(oCle.CaricaContrattiCliente())
+      Assert.Equal(0, CLN__STD.NTSCInt(oCle.dttETC.Rows(0)!tm_codtes))
+      Assert.Equal(0, oCle.dttPromozioni.Rows.Count)
       oCle.dttET.Rows(0)!et_conto = Cliente
       Assert.False(oCle.ApplicaPromozioni())
       Assert.Contains(lstMsg, Function(m) m.Contains("inserire almeno una riga nel corpo"))
@@ -220,7 +229,7 @@ Public Class VebollContrattiTest
   ''' <summary>
   ''' FRMVEBOLL's load-contracts button (opened behind the purchase check, the module taken as
   ''' bought) on a new DDT: the customer's contract in the first slot and its promotion in the
-  ''' promotions' grid; without a customer the slots are emptied and nothing is loaded.
+  ''' promotions' grid.
   ''' </summary>
   <Fact>
   Public Sub BottoneCaricaContratti_Form()
@@ -246,9 +255,6 @@ Public Class VebollContrattiTest
         Assert.Equal("Contratto 517", CLN__STD.NTSCStr(oCleF.dttETC.Rows(0)!xx_codtes))
         Assert.Equal(0, CLN__STD.NTSCInt(oCleF.dttETC.Rows(0)!tm_codtes2))
         Assert.Equal(1, CType(frm.grPromo.DataSource, BindingSource).Count)
-        oCleF.dttET.Rows(0)!et_conto = 0
-        frm.cmdCaricaContratti_Click(Nothing, EventArgs.Empty)
-        Assert.Equal(0, CLN__STD.NTSCInt(oCleF.dttETC.Rows(0)!tm_codtes))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
