@@ -1,10 +1,12 @@
 Imports Xunit
 
 ''' <summary>
-''' 141/500: contracts and promotions on a DDT (CLEVEBOLL on CLEMGDOCU, the contracts tab of
-''' FRMVEBOLL), behind the purchase check of the module of contracts and commercial conditions
-''' (bModCCC, not in the licence): the customer's contract loaded, a promotion on an article applied
-''' to its row and saved, its free goods added, the promotions taken off, a contract excluded.
+''' 141/500: contracts and promotions on a DDT (CLEVEBOLL on CLEMGDOCU, what the contracts tab of
+''' FRMVEBOLL calls; the load-contracts button is tried on an order, OrgsorContrattiFormTest), behind
+''' the purchase check of the module of contracts and commercial conditions (bModCCC, not in the
+''' licence): the customer's contract loaded as the promotions' date is typed, a promotion on an
+''' article applied to its row and saved, its free goods added, the promotions taken off, a
+''' contract excluded.
 ''' </summary>
 Public Class VebollContrattiTest
   Private Const Serie As String = "P"
@@ -224,42 +226,5 @@ Public Class VebollContrattiTest
     Finally
       Pulisci()
     End Try
-  End Sub
-
-  ''' <summary>
-  ''' FRMVEBOLL's load-contracts button (opened behind the purchase check, the module taken as
-  ''' bought) on a new DDT: the customer's contract in the first slot and its promotion in the
-  ''' promotions' grid.
-  ''' </summary>
-  <Fact>
-  Public Sub BottoneCaricaContratti_Form()
-    Prepara()
-    Dim host As Form = Nothing
-    Dim frm As Object = Nothing
-    Using op As New OperatoreCheRisponde
-      Try
-        ' The side panel of the customer and article (FRM__WING, in no part) is turned off, as the option NoWing does.
-        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-        frm = ApriDietroLicenza(New FRMVEBOLL, host)
-        frm.cbTipoDoc.SelectedValue = "B"
-        frm.edAnnoDoc.Text = Anno.ToString
-        frm.edSerieDoc.Text = Serie
-        frm.edNumDoc.Text = "0"
-        frm.tlbNuovo.PerformClick()
-        Dim oCleF As CLEVEBOLL = frm.oCleBoll
-        oCleF.dttET.Rows(0)!et_conto = Cliente
-        oCleF.dttETC.Rows(0)!tm_datpromo = New Date(Anno, 3, 10)
-        oCleF.bModCCC = True
-        frm.cmdCaricaContratti_Click(Nothing, EventArgs.Empty)
-        Assert.Equal(9517, CLN__STD.NTSCInt(oCleF.dttETC.Rows(0)!tm_codtes))
-        Assert.Equal("Contratto 517", CLN__STD.NTSCStr(oCleF.dttETC.Rows(0)!xx_codtes))
-        Assert.Equal(0, CLN__STD.NTSCInt(oCleF.dttETC.Rows(0)!tm_codtes2))
-        Assert.Equal(1, CType(frm.grPromo.DataSource, BindingSource).Count)
-      Finally
-        If frm IsNot Nothing Then ChiudiForm(frm, host)
-        Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
-        Pulisci()
-      End Try
-    End Using
   End Sub
 End Class
