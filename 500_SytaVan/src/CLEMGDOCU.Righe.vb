@@ -86,7 +86,7 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  ''' <summary>Checks row nRow before it is saved: an article or a description, a unit factor not zero.</summary>
+  ''' <summary>Checks row nRow before it is saved: an article or a description, a unit factor not zero, its price not below cost (CorpoCheckRiga).</summary>
   Public Overridable Function CorpoBeforeUpdate(ByVal nRow As Integer) As Boolean
     Dim dtr As DataRow = dttEC.Rows(nRow)
     If NTSCStr(dtr!ec_codart).Trim = "" Then
@@ -94,6 +94,9 @@ Partial Public Class CLEMGDOCU
       Return False
     End If
     If dttEC.Columns.Contains("ec_perqta") AndAlso NTSCDec(dtr!ec_perqta) = 0 Then dtr!ec_perqta = 1
+    ' Its price against its cost (as 132's rows): rows of a new document and new rows, the changed ones of a saved document
+    ' when the type says so (TestSottoCostoModificaRigheEsist).
+    If (bNew OrElse dtr.RowState = DataRowState.Added OrElse bTestSottoCostoModificaRigheEsist) AndAlso Not CorpoCheckRiga(3, dtr) Then Return False
     Return True
   End Function
   Public Overridable Function CorpoAfterUpdate(ByVal nRow As Integer) As Boolean

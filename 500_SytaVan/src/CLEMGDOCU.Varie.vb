@@ -112,9 +112,58 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function AggiungiColonneUnbound(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
+  ''' <summary>
+  ''' The rows' columns the tables don't hold (as 132 CLECRGSOF's): net price (xxo_prznet), markup and margin per cent and
+  ''' margin value (xxo_percricarico, xxo_percmargine, xxo_marginevalore) against the cost of the list the document type
+  ''' names (ListinoCalcoloRicaricoMargine); added when missing, computed for every row.
+  ''' </summary>
+  Public Overridable Sub AggiungiColonneUnbound(ByRef ds As DataSet)
+    Try
+      Dim dtc As DataColumnCollection = ds.Tables("CORPO").Columns
+      For Each strCol As String In New String() {"xxo_prznet", "xxo_percricarico", "xxo_percmargine", "xxo_marginevalore"}
+        If Not dtc.Contains(strCol) Then dtc.Add(strCol, GetType(Decimal))
+      Next
+      For Each dtr As DataRow In ds.Tables("CORPO").Rows
+        If dtr.RowState = DataRowState.Deleted Then Continue For
+        CalcolaMargineRicarico(dtr, NTSCDate(ds.Tables("TESTA").Rows(0)!et_datdoc))
+        CalcolaPrezzoNetto(dtr)
+      Next
+    Catch ex As Exception
+      GestisciErrore(ex)
+    End Try
+  End Sub
+
+  ''' <summary>Markup and margin of a row against the cost of list nListinoCalcoloRicaricoMargine (0 the last cost, negative the average ones), as 132's.</summary>
+  Public Overridable Sub CalcolaMargineRicarico(ByVal dtrRow As DataRow, ByVal dtDataDoc As DateTime)
+    With dtrRow
+      If NTSCDec(!ec_quant) = 0 Then
+        !xxo_percricarico = 0
+        !xxo_percmargine = 0
+        !xxo_marginevalore = 0
+        Return
+      End If
+      Dim dCosto As Decimal = oCldDocu.RitornaPrezzoPerCalcoloRic_Marg(strDittaCorrente, NTSCStr(!ec_codart), 0, 0, nListinoCalcoloRicaricoMargine, 0, 0, dtDataDoc.ToShortDateString,
+                                                                      NTSCDec(!ec_quant), NTSCInt(!ec_fase), NTSCStr(!ec_ump))
+      Dim dUnitario As Decimal = NTSCDec(!ec_valore) / NTSCDec(!ec_quant)
+      If dCosto <> 0 Then !xxo_percricarico = (dUnitario - dCosto) / dCosto * 100
+      If dUnitario <> 0 Then !xxo_percmargine = (dUnitario - dCosto) / dUnitario * 100
+      !xxo_marginevalore = If(bMargineValoreUnitario, dUnitario - dCosto, NTSCDec(!ec_valore) - dCosto * NTSCDec(!ec_quant))
+    End With
+  End Sub
+
+  ''' <summary>The net unit price of a row, as 132's: its value by quantity and price unit, or without a quantity its price net of the row's and the head's discounts.</summary>
+  Public Overridable Sub CalcolaPrezzoNetto(ByVal dtrEc As DataRow)
+    With dtrEc
+      If NTSCDec(!ec_quant) = 0 Then
+        Dim dT As DataRow = dttET.Rows(0)
+        !xxo_prznet = ArrDbl(ArrDbl(NTSCDec(!ec_prezzo) * (100 - NTSCDec(!ec_scont1)) / 100 * (100 - NTSCDec(!ec_scont2)) / 100 * (100 - NTSCDec(!ec_scont3)) / 100 *
+                                    (100 - NTSCDec(!ec_scont4)) / 100 * (100 - NTSCDec(!ec_scont5)) / 100 * (100 - NTSCDec(!ec_scont6)) / 100 * (100 - NTSCDec(!ec_scontp)) / 100, oCldDocu.TrovaNdec(0)) *
+                             (100 - NTSCDec(dT!et_scont1)) / 100 * (100 - NTSCDec(dT!et_scont2)) / 100 * (100 - NTSCDec(dT!et_scopag)) / 100, oCldDocu.TrovaNdec(0))
+      Else
+        !xxo_prznet = NTSCDec(!ec_valore) / NTSCDec(!ec_quant) / If(NTSCDec(!ec_perqta) = 0, 1D, NTSCDec(!ec_perqta))
+      End If
+    End With
+  End Sub
 
   Public Overridable Function AggResAltriRkCorpo(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, ByRef p6 As Object, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
     Return True
@@ -124,12 +173,60 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function AlertSottoCosto(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' After a save, with the alerts on (Abilita_Alert): the rows of the saved document (not of a kit) that sell below cost
+  ''' under the document type's below-cost check (its mode for a new or a changed document, SottoCosto), told in one alert
+  ''' of the common entity (Verifica_Genera_Alert); none, no alert.
+  ''' </summary>
+  Public Overridable Function AlertSottoCosto() As Boolean
+    Dim dNetto As Decimal, dCosto As Decimal
+    Dim strMsg As String = "", strRighe As String = ""
+    Try
+      Dim strModo As String = If(bNew, strTestSottoCosto, strTestSottoCostoModifica)
+      If strModo <> "A" AndAlso strModo <> "P" AndAlso strModo <> "B" Then Return True
+      Dim dtrT As DataRow = dttET.Rows(0)
+      For Each dtrEC As DataRow In dttEC.Select("ec_flkit <> 'A' AND ec_flkit <> 'T'")
+        If SottoCosto(NTSCStr(dtrEC!ec_codart), NTSCInt(dtrEC!ec_fase), NTSCDec(dtrEC!ec_quant), NTSCDec(dtrEC!ec_prezzo), NTSCDate(dtrT!et_datdoc), NTSCInt(dtrT!et_valuta),
+                      New Decimal() {NTSCDec(dtrEC!ec_scont1), NTSCDec(dtrEC!ec_scont2), NTSCDec(dtrEC!ec_scont3), NTSCDec(dtrEC!ec_scont4), NTSCDec(dtrEC!ec_scont5), NTSCDec(dtrEC!ec_scont6),
+                                     NTSCDec(dtrT!et_scont1), NTSCDec(dtrT!et_scont2), NTSCDec(dtrT!et_scopag), NTSCDec(dtrEC!ec_scontp)}, NTSCDec(dtrEC!ec_scontv),
+                      strTestSottoCostoTipo, strTestSottoCostoZero, dTestSottoCostoRicaricoMinimo, If(NTSCStr(dtrEC!ec_umprz) = "S", NTSCStr(dtrEC!ec_unmis), Nothing), dNetto, dCosto, strMsg) Then
+          strRighe &= oApp.Tr(Me, 130586178543478346, " . Riga: '|" & NTSCStr(dtrEC!ec_riga) & "|', articolo: '|" & NTSCStr(dtrEC!ec_codart) & "|', prezzo netto: |" & dNetto.ToString(oApp.FormatPrzUn) &
+                              "| <--> costo|" & strMsg & "|: |" & If(bTestSottoCostoOscuraCosto, "*********", dCosto.ToString(oApp.FormatPrzUn)) & "|") & vbCrLf
+        End If
+      Next
+      If strRighe = "" Then Return True
+      Dim dttAlert As DataTable = CType(oCleComm, CLELBMENU).CreaDynasetAlert
+      dttAlert.Rows.Add(dttAlert.NewRow)
+      dttAlert.Rows(0)!codditt = strDittaCorrente
+      dttAlert.Rows(0)!strMsg = oApp.Tr(Me, 130586178180037685, "Documento tipo '|" & NTSCStr(dtrT!et_tipork) & "|' anno |" & NTSCStr(dtrT!et_anno) & "| serie '|" & NTSCStr(dtrT!et_serie) &
+                                        "|' numero |" & NTSCStr(dtrT!et_numdoc) & "| salvato con righe vendute sotto costo:") & vbCrLf & strRighe
+      dttAlert.AcceptChanges()
+      CType(oCleComm, CLELBMENU).Verifica_Genera_Alert(2, strDittaCorrente, "BSVEBOLL", 1, 0, dttAlert)
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
-  Public Overridable Function AlertSuperamentoSogliaDichint(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' After the save's check of the declarations of intent: declaration nAnno/nNumero has used dPercUso per cent of its
+  ''' plafond, past the company's threshold (dPercControlloImportoDich); told in an alert of the common entity.
+  ''' </summary>
+  Public Overridable Function AlertSuperamentoSogliaDichint(ByVal nAnno As Integer, ByVal nNumero As Integer, ByVal dPercUso As Decimal) As Boolean
+    Try
+      Dim dtrT As DataRow = dttET.Rows(0)
+      Dim dttAlert As DataTable = CType(oCleComm, CLELBMENU).CreaDynasetAlert
+      dttAlert.Rows.Add(dttAlert.NewRow)
+      dttAlert.Rows(0)!codditt = strDittaCorrente
+      dttAlert.Rows(0)!strMsg = oApp.Tr(Me, 132725483245554767, "La dichiarazione d'intento |" & nNumero & "/" & nAnno & "| del conto |" & NTSCInt(dtrT!et_conto) & "| ha raggiunto il |" &
+                                        dPercUso.ToString("0.00") & "|% del plafond, oltre la soglia del |" & dPercControlloImportoDich.ToString("0.00") & "|% (documento tipo '|" & NTSCStr(dtrT!et_tipork) &
+                                        "|' anno |" & NTSCStr(dtrT!et_anno) & "| serie '|" & NTSCStr(dtrT!et_serie) & "|' numero |" & NTSCStr(dtrT!et_numdoc) & "|).")
+      dttAlert.AcceptChanges()
+      CType(oCleComm, CLELBMENU).Verifica_Genera_Alert(2, strDittaCorrente, "BSVEBOLL", 4, 0, dttAlert)
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function ApriSaldiClavEx(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing, Optional ByRef p13 As Object = Nothing, Optional ByRef p14 As Object = Nothing, Optional ByRef p15 As Object = Nothing, Optional ByRef p16 As Object = Nothing) As Boolean
@@ -157,8 +254,9 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function CalcolaImportiDichint_GetSegno(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The sign document type strTipork gives the plafond of a declaration of intent (the data class's: notes of credit take it back).</summary>
+  Public Overridable Function CalcolaImportiDichint_GetSegno(ByVal strTipork As String) As Integer
+    Return oCldDocu.Dichint_CalcolaSegnoSingoloDocumento(strDittaCorrente, strTipork)
   End Function
 
   Public Overridable Function calcolaPVRCheck(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
@@ -374,16 +472,64 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function ColoraCelle(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The colours of a row in the grid (backcolor_row and backcolor_&lt;column&gt;, added when missing), as 132 CLECRGSOF's:
+  ''' kit components (B, T) and the kinds of row (M, S, O) their own; a price, discount or commission changed by hand
+  ''' (ec_flprzmod, ec_flsc1mod .. 6, ec_flprov1mod/2mod S) light blue.
+  ''' </summary>
+  Public Overridable Function ColoraCelle(ByVal dtrRow As DataRow) As Boolean
+    Try
+      Dim dtc As DataColumnCollection = dtrRow.Table.Columns
+      Dim lMod As Integer = System.Drawing.Color.LightBlue.ToArgb, lBianco As Integer = System.Drawing.Color.White.ToArgb
+      ' Each coloured column and the flag telling it was changed by hand.
+      Dim aCol()() As String = {New String() {"ec_prezzo", "ec_flprzmod"}, New String() {"ec_preziva", "ec_flprzmod"}, New String() {"ec_prezvalc", "ec_flprzmod"},
+                                New String() {"ec_scont1", "ec_flsc1mod"}, New String() {"ec_scont2", "ec_flsc2mod"}, New String() {"ec_scont3", "ec_flsc3mod"},
+                                New String() {"ec_scont4", "ec_flsc4mod"}, New String() {"ec_scont5", "ec_flsc5mod"}, New String() {"ec_scont6", "ec_flsc6mod"},
+                                New String() {"ec_provv", "ec_flprov1mod"}, New String() {"ec_vprovv", "ec_flprov1mod"}, New String() {"ec_provv2", "ec_flprov2mod"},
+                                New String() {"ec_vprovv2", "ec_flprov2mod"}}
+      If Not dtc.Contains("backcolor_row") Then dtc.Add("backcolor_row")
+      For Each a As String() In aCol
+        If Not dtc.Contains("backcolor_" & a(0)) Then dtc.Add("backcolor_" & a(0))
+      Next
+      Dim lRiga As Integer = If(NTSCStr(dtrRow!ec_flkit) = "B" OrElse NTSCStr(dtrRow!ec_flkit) = "T", System.Drawing.Color.FromArgb(-3604536).ToArgb, lBianco)
+      If dtc.Contains("ec_tiporiga") Then
+        Select Case NTSCStr(dtrRow!ec_tiporiga)
+          Case "M" : lRiga = System.Drawing.Color.LightGreen.ToArgb
+          Case "S" : lRiga = System.Drawing.Color.DodgerBlue.ToArgb
+          Case "O" : lRiga = System.Drawing.Color.MediumSeaGreen.ToArgb
+        End Select
+      End If
+      dtrRow!backcolor_row = lRiga
+      For Each a As String() In aCol
+        dtrRow("backcolor_" & a(0)) = If(dtc.Contains(a(1)) AndAlso NTSCStr(dtrRow(a(1))) = "S", lMod, lBianco)
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function ColoraGrigliaPromozioni(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
     Return True
   End Function
 
-  Public Overridable Function ControllaCastelletti(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The summary boxes of a document whose boxes were unlocked (et_flscdb S, TestPreSalvaTestmag_ControllaCastelletti,
+  ''' CastControllaCastelletti): the counter-accounts' amounts must add up to the VAT boxes' taxable amount, in the
+  ''' company's currency and in the document's; False with a message when they don't.
+  ''' </summary>
+  Public Overridable Function ControllaCastelletti(ByVal dTotImponib As Decimal, ByVal dTotContr As Decimal, ByVal dTotImponibVal As Decimal, ByVal dTotContrVal As Decimal) As Boolean
+    If dTotImponib <> dTotContr Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667188606562501, "Il totale delle contropartite (|" & dTotContr.ToString(oApp.FormatImporti) &
+                                                   "|) non coincide con il totale imponibile dei castelletti IVA (|" & dTotImponib.ToString(oApp.FormatImporti) & "|).")))
+      Return False
+    End If
+    If dTotImponibVal <> dTotContrVal Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128667188606562502, "Il totale in valuta delle contropartite (|" & dTotContrVal.ToString(oApp.FormatImporti) &
+                                                   "|) non coincide con il totale imponibile in valuta dei castelletti IVA (|" & dTotImponibVal.ToString(oApp.FormatImporti) & "|).")))
+      Return False
+    End If
+    Return True
   End Function
 
   Public Overridable Function ControllaCoerenzaSerieTipoBFInDuplica(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
@@ -402,16 +548,44 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CorpoCheckRiga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The check of a row before it goes into the rows (as 132 CLECRGSOF's): unless lTipo is 1, its price against the cost
+  ''' (TestSottoCostoSTD) when the document type checks it on the rows (TestSottoCostoQuando A or C), in the mode of a new
+  ''' or a changed document; kit components (ec_flkit A, T) are not checked.
+  ''' </summary>
+  Public Overridable Function CorpoCheckRiga(ByVal lTipo As Integer, ByRef dtrEC As DataRow) As Boolean
+    Try
+      If lTipo = 1 Then Return True
+      Dim strModo As String = If(bNew, strTestSottoCosto, strTestSottoCostoModifica)
+      If strModo <> "A" AndAlso strModo <> "P" AndAlso strModo <> "B" Then Return True
+      If strTestSottoCostoQuando <> "A" AndAlso strTestSottoCostoQuando <> "C" Then Return True
+      If NTSCStr(dtrEC!ec_flkit) = "A" OrElse NTSCStr(dtrEC!ec_flkit) = "T" Then Return True
+      Dim dtrT As DataRow = dttET.Rows(0)
+      If strTestSottoPWD = "" Then strTestSottoPWD = UCase(oCldDocu.GetSettingBusDitt(strDittaCorrente, "BSVEBOLL", "Opzioni", ".", "TestSottoCostoPWD", "CHANGEME", NTSCStr(dtrT!et_tipork), "CHANGEME"))
+      Return TestSottoCostoSTD(NTSCStr(dtrEC!ec_codart), NTSCInt(dtrEC!ec_fase), NTSCDec(dtrEC!ec_quant), NTSCDec(dtrEC!ec_prezzo), NTSCDate(dtrT!et_datdoc), NTSCInt(dtrT!et_valuta),
+                               NTSCDec(dtrEC!ec_scont1), NTSCDec(dtrEC!ec_scont2), NTSCDec(dtrEC!ec_scont3), NTSCDec(dtrEC!ec_scont4), NTSCDec(dtrEC!ec_scont5), NTSCDec(dtrEC!ec_scont6),
+                               NTSCDec(dtrT!et_scont1), NTSCDec(dtrT!et_scont2), NTSCDec(dtrT!et_scopag), NTSCStr(dtrEC!ec_flkit), strTestSottoPWD, strModo, strTestSottoCostoTipo,
+                               strTestSottoCostoZero, strTestSottoCostoQuando, False, dTestSottoCostoRicaricoMinimo, bTestSottoCostoOscuraCosto, NTSCInt(dtrEC!ec_riga),
+                               NTSCInt(dtrEC!ec_codtpro), NTSCStr(dtrEC!ec_flprznet), NTSCDec(dtrEC!ec_scontp), NTSCDec(dtrEC!ec_scontv),
+                               If(NTSCStr(dtrEC!ec_umprz) = "S", NTSCStr(dtrEC!ec_unmis), Nothing))
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   Public Overridable Function CorpoImpRecordSalva(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
     Return True
   End Function
 
-  Public Overridable Function CoveAggControp(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The company's counter-account nCodcove moved by the account's offset (an_agcontrop, lAgControp) when the moved code
+  ''' is one of the company's counter-accounts (dsTabcove), as 172 CLDVEPNFA's does on posting; else nCodcove.
+  ''' </summary>
+  Public Overridable Function CoveAggControp(ByVal nCodcove As Integer) As Integer
+    If lAgControp = 0 OrElse nCodcove = 0 Then Return nCodcove
+    If dsTabcove Is Nothing OrElse Not dsTabcove.Tables.Contains("TABCOVE") Then Return nCodcove
+    If dsTabcove.Tables("TABCOVE").Select("tb_codcove = " & (nCodcove + lAgControp).ToString).Length > 0 Then Return nCodcove + lAgControp
+    Return nCodcove
   End Function
 
   ''' <summary>Whether some pair of dtCodArfo (ec_codart, ec_codarfo: the rows' articles and the account's own codes for them) is not yet among the codes of account lConto (codarfo): the save then asks to create them (InserisciCodArfo).</summary>
@@ -564,7 +738,15 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function InitExt(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
+  ''' <summary>
+  ''' What the document entity reads of the company once (the screens call it after choosing the company): its module
+  ''' masks, its data (tabanaz), the cached tables, the document locks' option and the sales and purchase settings.
+  ''' </summary>
+  Public Overridable Function InitExt() As Boolean
+    ' The company's module masks, read as the orders' entity reads the first (CLEORGSOR.Init) and CLEVEBOLL asks them.
+    lModuliDittaDitt = ModuliDittaDitt(strDittaCorrente)
+    lModuliExtDittaDitt = ModuliExtDittaDitt(strDittaCorrente)
+    lModuliSupDittaDitt = ModuliSupDittaDitt(strDittaCorrente)
     ' The company's data (tabanaz) the save checks read.
     Dim dsAnaz As New DataSet
     oCldDocu.LeggiTabellaSemplice(strDittaCorrente, "tabanaz", dsAnaz)
@@ -860,12 +1042,90 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function TestPreSalvaSTD_CheckEsistFinale(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Object
-    Return True ' a check: it passes
+  ''' <summary>
+  ''' The final stock on save (TestPreSalvaTestmag_CheckEsistFinale), with the document type's stock check on (Test_esistenza
+  ''' not N; on a saved document only with Test_esistenza_modif): what the save unloads by article, phase and warehouse (rows
+  ''' whose causal takes from the stock, tb_esist -1, less what the saved document took, its movmag rows) against the stock of
+  ''' artpro (ChekEsistenzaFinale; with TestEsistCome D the net availability, stock less committed). Stock left below zero:
+  ''' B refuses, any other setting asks whether to go on.
+  ''' </summary>
+  Public Overridable Function TestPreSalvaSTD_CheckEsistFinale() As Boolean
+    Try
+      If strTestEsist.Trim = "" OrElse UCase(strTestEsist) = "N" Then Return True
+      If Not bNew AndAlso nTestEsistModif = 0 Then Return True
+      Dim dicEsist As New Dictionary(Of Integer, Integer)
+      Dim dicQta As New Dictionary(Of String, Decimal)
+      Dim Aggiungi = Sub(oCodart As Object, oFase As Object, oMagaz As Object, oCaus As Object, dQuant As Decimal)
+                       Dim strCodart As String = NTSCStr(oCodart).Trim
+                       If strCodart = "" OrElse strCodart = "D" OrElse strCodart = "M" Then Return
+                       Dim nCaus As Integer = NTSCInt(oCaus)
+                       If Not dicEsist.ContainsKey(nCaus) Then
+                         Dim dttCaum As New DataTable
+                         oCldDocu.ValCodiceDb(nCaus.ToString, strDittaCorrente, "TABCAUM", "N", "", dttCaum, "", "", "")
+                         dicEsist(nCaus) = If(dttCaum.Rows.Count > 0, NTSCInt(dttCaum.Rows(0)!tb_esist), 0)
+                       End If
+                       If dicEsist(nCaus) <> -1 Then Return
+                       Dim strKey As String = strCodart & ControlChars.Tab & NTSCInt(oFase) & ControlChars.Tab & NTSCInt(oMagaz)
+                       dicQta(strKey) = If(dicQta.ContainsKey(strKey), dicQta(strKey), 0D) + dQuant
+                     End Sub
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState <> DataRowState.Deleted Then Aggiungi(dtr!ec_codart, dtr!ec_fase, dtr!ec_magaz, dtr!ec_causale, NTSCDec(dtr!ec_quant))
+      Next
+      If Not bNew Then
+        ' What the saved document already took from the stock.
+        Dim dtrT As DataRow = dttET.Rows(0)
+        For Each dtr As DataRow In oCldDocu.OpenRecordsetPar("SELECT mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant FROM movmag WHERE codditt = @p0 AND mm_tipork = @p1 AND mm_anno = @p2 AND mm_serie = @p3 AND mm_numdoc = @p4",
+                                                             CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc)).Rows
+          Aggiungi(dtr!mm_codart, dtr!mm_fase, dtr!mm_magaz, dtr!mm_causale, -NTSCDec(dtr!mm_quant))
+        Next
+      End If
+      For Each kv As KeyValuePair(Of String, Decimal) In dicQta
+        If kv.Value <= 0 Then Continue For
+        Dim aKey() As String = kv.Key.Split(ControlChars.Tab)
+        Dim dtt As New DataTable
+        oCldDocu.ChekEsistenzaFinale(strDittaCorrente, aKey(0), NTSCInt(aKey(1)), NTSCInt(aKey(2)), dtt)
+        If dtt.Rows.Count = 0 Then Continue For
+        Dim dEsist As Decimal = NTSCDec(dtt.Rows(0)!ap_esist)
+        If UCase(strTestEsistCome) = "D" Then dEsist -= NTSCDec(dtt.Rows(0)!ap_impeg)
+        If dEsist - kv.Value >= 0 Then Continue For
+        Dim strMsg As String = oApp.Tr(Me, 128667379321093751, "L'esistenza finale dell'articolo |" & aKey(0) & "|" & If(NTSCInt(aKey(1)) <> 0, " (fase |" & aKey(1) & "|)", "") &
+                                       " nel magazzino |" & aKey(2) & "| sarebbe negativa: |" & dEsist.ToString(oApp.FormatQta) & "| disponibili, |" & kv.Value.ToString(oApp.FormatQta) & "| scaricati dal documento.")
+        If UCase(strTestEsist) = "B" Then
+          ThrowRemoteEvent(New NTSEventArgs("", strMsg))
+          Return False
+        End If
+        Dim oEvt As New NTSEventArgs("MSG_NOYES", strMsg & vbCrLf & oApp.Tr(Me, 131713701021527392, "Proseguire ugualmente?"))
+        ThrowRemoteEvent(oEvt)
+        If oEvt.RetValue = "NO" Then Return False
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
-  Public Overridable Function TestPreSalvaTestmag_CheckContoVisione(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The rows taken from documents on approval (ec_cvtipo/anno/serie/num): those documents must be of the account of this
+  ''' one (the head's account can't change while such rows stand, BeforeColUpdate_TESTA_et_conto); False with a message
+  ''' naming the first row of another account's.
+  ''' </summary>
+  Public Overridable Function TestPreSalvaTestmag_CheckContoVisione() As Boolean
+    Try
+      If Not dttEC.Columns.Contains("ec_cvanno") Then Return True
+      Dim lConto As Integer = NTSCInt(dttET.Rows(0)!et_conto)
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted OrElse NTSCInt(dtr!ec_cvanno) = 0 Then Continue For
+        Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT tm_conto FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4",
+                                                         CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCStr(dtr!ec_cvtipo), NTSCInt(dtr!ec_cvanno), NTSCStr(dtr!ec_cvserie), NTSCInt(dtr!ec_cvnum))
+        If dtt.Rows.Count > 0 AndAlso NTSCInt(dtt.Rows(0)!tm_conto) = lConto Then Continue For
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133264527563684843, "La riga |" & NTSCInt(dtr!ec_riga) & "| si riferisce al documento di conto visione |" & NTSCStr(dtr!ec_cvtipo) & " " &
+                                                     NTSCInt(dtr!ec_cvanno) & "/" & NTSCStr(dtr!ec_cvserie).Trim & "/" & NTSCInt(dtr!ec_cvnum) & "|, che non è intestato al conto |" & lConto & "| del documento.")))
+        Return False
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -911,8 +1171,13 @@ Partial Public Class CLEMGDOCU
     Return TipoNuma(strTipork)
   End Function
 
-  Public Overridable Function TrascodificaUbicazione(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' TrascodificaUbicazione (p055) where bAmmettiTutte tells whether the pattern of all dashes, any location of the
+  ''' warehouse, stands for a location typed; without it such a pattern is refused.
+  ''' </summary>
+  Public Overridable Function TrascodificaUbicazione(ByVal lMaga As Integer, ByRef strUbicaz As String, ByVal bConFigli As Boolean, ByVal bTrascoBarcode As Boolean, ByVal bAmmettiTutte As Boolean) As Boolean
+    If Not TrascodificaUbicazione(lMaga, strUbicaz, bConFigli, bTrascoBarcode) Then Return False
+    Return bAmmettiTutte OrElse strUbicaz <> "".PadRight(12, "-"c)
   End Function
 
   ''' <summary>
@@ -945,13 +1210,63 @@ Partial Public Class CLEMGDOCU
     Return Nothing
   End Function
 
-  Public Overridable Function VariazioneScorporo(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' An order taken up by a document whose prices are (or are not) with VAT (et_scorpo): the order (testord td_scorpo)
+  ''' is turned to the document's way, its rows keeping their net price and getting the price with VAT of their VAT
+  ''' code (mo_preziva; 0 without). 1 when turned (or already so), 0 when it can't be (strOut says why: not found, or
+  ''' an order already taken up in part by other documents).
+  ''' </summary>
+  Public Overridable Function VariazioneScorporo(ByRef oParam As DTOMGDOCU_ParamVariazScorpo) As Integer
+    Return VariaScorporo(oParam, "testord", "td", "td_numord", "movord", "mo", "mo_numord", "mo_quaeva")
   End Function
 
-  Public Overridable Function VariazioneScorporoDoc(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>VariazioneScorporo for a document (a note taken up: testmag tm_scorpo, movmag mm_preziva).</summary>
+  Public Overridable Function VariazioneScorporoDoc(ByRef oParam As DTOMGDOCU_ParamVariazScorpo) As Integer
+    Return VariaScorporo(oParam, "testmag", "tm", "tm_numdoc", "movmag", "mm", "mm_numdoc", "")
   End Function
+
+  Protected Overridable Function VariaScorporo(ByRef oParam As DTOMGDOCU_ParamVariazScorpo, ByVal strTesta As String, ByVal t As String, ByVal strNumT As String,
+                                               ByVal strCorpo As String, ByVal m As String, ByVal strNumM As String, ByVal strEvasa As String) As Integer
+    Try
+      Dim strS As String = If(oParam.bConScorporo, "S", "N")
+      Dim strKeyT As String = " WHERE codditt = @p0 AND " & t & "_tipork = @p1 AND " & t & "_anno = @p2 AND " & t & "_serie = @p3 AND " & strNumT & " = @p4"
+      Dim strKeyM As String = " WHERE codditt = @p0 AND " & m & "_tipork = @p1 AND " & m & "_anno = @p2 AND " & m & "_serie = @p3 AND " & strNumM & " = @p4"
+      Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT " & t & "_scorpo FROM " & strTesta & strKeyT, CLE__APP.DBTIPO.DBAZI, strDittaCorrente, oParam.strTipoRk, oParam.nAnno, oParam.strSerie, oParam.lNumdoc)
+      If dtt.Rows.Count = 0 Then
+        oParam.strOut = oApp.Tr(Me, 133094516917987626, "documento non trovato.")
+        Return 0
+      End If
+      If NTSCStr(dtt.Rows(0)(0)) = strS Then Return 1
+      If strEvasa <> "" AndAlso oCldDocu.OpenRecordsetPar("SELECT " & m & "_riga FROM " & strCorpo & strKeyM & " AND " & strEvasa & " <> 0", CLE__APP.DBTIPO.DBAZI,
+                                   strDittaCorrente, oParam.strTipoRk, oParam.nAnno, oParam.strSerie, oParam.lNumdoc).Rows.Count > 0 Then
+        oParam.strOut = oApp.Tr(Me, 133094516917987627, "il documento è già stato evaso in parte da altri documenti.")
+        Return 0
+      End If
+      oCldDocu.ExecutePar("UPDATE " & strTesta & " SET " & t & "_scorpo = @p5" & strKeyT, CLE__APP.DBTIPO.DBAZI, strDittaCorrente, oParam.strTipoRk, oParam.nAnno, oParam.strSerie, oParam.lNumdoc, strS)
+      Dim dttRighe As DataTable = oCldDocu.OpenRecordsetPar("SELECT " & m & "_riga, " & m & "_prezzo, " & m & "_codiva FROM " & strCorpo & strKeyM, CLE__APP.DBTIPO.DBAZI,
+                                                            strDittaCorrente, oParam.strTipoRk, oParam.nAnno, oParam.strSerie, oParam.lNumdoc)
+      For Each dtr As DataRow In dttRighe.Rows
+        Dim dPreziva As Decimal = 0
+        If oParam.bConScorporo Then
+          Dim dtrIva As DataRow = Nothing
+          If dsTabciva IsNot Nothing AndAlso dsTabciva.Tables.Contains("TABCIVA") Then
+            Dim a() As DataRow = dsTabciva.Tables("TABCIVA").Select("tb_codciva = " & NTSCInt(dtr(2)).ToString)
+            If a.Length > 0 Then dtrIva = a(0)
+          End If
+          dPreziva = CDec(ArrDbl(NTSCDec(dtr(1)) * (100 + If(dtrIva Is Nothing, 0D, NTSCDec(dtrIva!tb_aliq))) / 100, oCldDocu.TrovaNdecSuPrzUn(0)))
+        End If
+        oCldDocu.ExecutePar("UPDATE " & strCorpo & " SET " & m & "_preziva = @p6" & strKeyM & " AND " & m & "_riga = @p5", CLE__APP.DBTIPO.DBAZI,
+                            strDittaCorrente, oParam.strTipoRk, oParam.nAnno, oParam.strSerie, oParam.lNumdoc, NTSCInt(dtr(0)), dPreziva)
+      Next
+      oParam.strOut = ""
+      Return 1
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return -2
+    End Try
+  End Function
+
+
 
   Public Overridable Function VerificaAutorizzazioneModuloCloud(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
     Return Nothing

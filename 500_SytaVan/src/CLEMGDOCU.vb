@@ -228,9 +228,113 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-''' <summary>The below-cost check of a row price (price, discounts, kit flag, password, kind): no cost limits are kept here, it passes.</summary>
-  Public Overridable Function TestSottoCostoSTD(ByVal ParamArray args() As Object) As Boolean
-    Return True
+''' <summary>
+  ''' The below-cost check of a row, as 132 CLECRGSOF's: the price net of the row's discounts (ec_scontp too, and the value
+  ''' discount ec_scontv by unit), the head's and the payment's, against the cost of kind strTestSottoCostoTipo (SottoCosto)
+  ''' with the minimum markup. Below it, mode A warns (with bTestFinale it asks whether to go on), P asks the password until
+  ''' it fits (none given refuses), B refuses. strUnmis: the unit the price is by (Nothing the main one).
+  ''' </summary>
+  Public Overridable Function TestSottoCostoSTD(ByVal strCodart As String, ByVal nFase As Integer, ByVal dQuant As Decimal, ByVal dPrezzo As Decimal, ByVal dtDatdoc As Date, ByVal nCodValu As Integer,
+                                                ByVal dSc1 As Decimal, ByVal dSc2 As Decimal, ByVal dSc3 As Decimal, ByVal dSc4 As Decimal, ByVal dSc5 As Decimal, ByVal dSc6 As Decimal,
+                                                ByVal dSt1 As Decimal, ByVal dSt2 As Decimal, ByVal dScPag As Decimal, ByVal strTKit As String, ByVal strTestSottoPWD As String,
+                                                ByVal strTestSottoCosto As String, ByVal strTestSottoCostoTipo As String, ByVal strTestSottoCostoZero As String, ByVal strTestSottoCostoQuando As String,
+                                                ByVal bTestFinale As Boolean, ByVal dTestSottoCostoRicaricoMinimo As Decimal, ByVal bTestSottoCostoOscuraCosto As Boolean, ByVal nRiga As Integer,
+                                                ByVal nCodtpro As Integer, ByVal strPrzNet As String, Optional ByVal dScontp As Decimal = 0, Optional ByVal dScontv As Decimal = 0,
+                                                Optional ByVal strUnmis As String = Nothing) As Boolean
+    Dim dNetto As Decimal = 0, dCosto As Decimal = 0
+    Dim strMsg As String = ""
+    Try
+      If strTestSottoCosto <> "A" AndAlso strTestSottoCosto <> "P" AndAlso strTestSottoCosto <> "B" Then Return True
+      If strTestSottoCostoQuando <> "A" AndAlso strTestSottoCostoQuando <> "B" AndAlso strTestSottoCostoQuando <> "C" Then Return True
+      If Not SottoCosto(strCodart, nFase, dQuant, dPrezzo, dtDatdoc, nCodValu, New Decimal() {dSc1, dSc2, dSc3, dSc4, dSc5, dSc6, dSt1, dSt2, dScPag, dScontp}, dScontv,
+                        strTestSottoCostoTipo, strTestSottoCostoZero, dTestSottoCostoRicaricoMinimo, strUnmis, dNetto, dCosto, strMsg) Then Return True
+      Dim strAvviso As String = oApp.Tr(Me, 128913656303904860, "Attenzione! Il prezzo di vendita, al netto degli sconti, dell'articolo |'" & strCodart & "' (" & dNetto & ")| sulla riga |" & nRiga.ToString &
+                                        "| è inferiore al listino costo |" & strMsg & "| (|" & If(bTestSottoCostoOscuraCosto, "*********", dCosto.ToString(oApp.FormatPrzUn)) & "|).")
+      Select Case strTestSottoCosto
+        Case "A"
+          If bTestFinale Then
+            Dim oEvt As New NTSEventArgs("MSG_YESNO", strAvviso & ControlChars.CrLf & ControlChars.CrLf & oApp.Tr(Me, 128526609851280000, "Continuare il controllo?"))
+            ThrowRemoteEvent(oEvt)
+            If oEvt.RetValue = "NO" Then Return False
+          Else
+            ThrowRemoteEvent(New NTSEventArgs("", strAvviso))
+          End If
+        Case "P"
+          Dim oEventPwd As New NTSEventArgs("INPUTPWD", strAvviso & ControlChars.CrLf & ControlChars.CrLf & oApp.Tr(Me, 127794831301770525, "Inserire la Password per sbloccare le vendite sotto-costo:"))
+          Do
+            ThrowRemoteEvent(oEventPwd)
+            If NTSCStr(oEventPwd.RetValue) = "" Then Return False
+            If UCase(oEventPwd.RetValue) = UCase(strTestSottoPWD) Then Exit Do
+          Loop
+        Case "B"
+          ThrowRemoteEvent(New NTSEventArgs("", strAvviso & oApp.Tr(Me, 127791222092343750, " Impossibile continuare.")))
+          Return False
+      End Select
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Whether a row sells below cost: its price net of the discounts in cascade (aSconti) and of the value discount by unit
+  ''' (dScontv / dQuant), against the cost of kind strTipo (U list 0, the last cost; M list -2, the average, both of the
+  ''' article's progressives, RitornaPrezzoPerCalcoloRic_Marg; S tabpeac's standard cost list; 1-9999 that list, through the
+  ''' commercial conditions, CercaCondCommerciali; strMsg names it) raised by the minimum markup. A net price of 0 is below
+  ''' cost only when strZero is S.
+  ''' </summary>
+  Protected Overridable Function SottoCosto(ByVal strCodart As String, ByVal nFase As Integer, ByVal dQuant As Decimal, ByVal dPrezzo As Decimal, ByVal dtDatdoc As Date, ByVal nCodValu As Integer,
+                                            ByVal aSconti() As Decimal, ByVal dScontv As Decimal, ByVal strTipo As String, ByVal strZero As String, ByVal dRicarico As Decimal,
+                                            ByVal strUnmis As String, ByRef dNetto As Decimal, ByRef dCosto As Decimal, ByRef strMsg As String) As Boolean
+    Dim dVal As Decimal = dPrezzo
+    For Each dSc As Decimal In aSconti
+      dVal = dVal * (100 - dSc) / 100
+    Next
+    If dScontv <> 0 AndAlso dQuant <> 0 Then dVal -= dScontv / dQuant
+    dNetto = CDec(ArrDbl(dVal, oApp.NDecPrzUn))
+    If strZero <> "S" AndAlso dNetto = 0 Then Return False
+    Dim nListino As Integer = 0
+    Select Case strTipo
+      Case "U" : nListino = 0 : strMsg = "l'ultimo costo di acquisto"
+      Case "M" : nListino = -2 : strMsg = " medio "
+      Case "S"
+        If dttPeac IsNot Nothing AndAlso dttPeac.Rows.Count > 0 AndAlso dttPeac.Columns.Contains("tb_listcstd") Then nListino = NTSCInt(dttPeac.Rows(0)!tb_listcstd)
+        strMsg = " standard " & nListino
+      Case Else
+        If Not IsNumeric(strTipo) OrElse NTSCInt(strTipo) < 1 OrElse NTSCInt(strTipo) > 9999 Then Return False
+        nListino = NTSCInt(strTipo)
+        strMsg = " listino " & nListino.ToString
+    End Select
+    If nListino <= 0 Then
+      ' The last cost (0) and the average one (-2) of the article's progressives, as the markup of the rows reads them.
+      dCosto = oCldDocu.RitornaPrezzoPerCalcoloRic_Marg(strDittaCorrente, strCodart, 0, 0, nListino, nCodValu, 0, dtDatdoc.ToShortDateString, dQuant, nFase, If(strUnmis, ""))
+      If dRicarico <> 0 Then dCosto = CDec(ArrDbl(dCosto + dCosto * dRicarico / 100, oCldDocu.TrovaNdecSuPrzUn(0)))
+      Return dNetto < dCosto
+    End If
+    If Not SettaCondCommerciali_IstanziaNTSCondCommerciali() Then Return False
+    Dim oCond As NTSCondCommerciali = CType(oCondCommerciali, NTSCondCommerciali)
+    oCond.bCalcolaPrezzo = True
+    oCond.bCalcolaSconti = False
+    oCond.bCalcolaProvvigioni = False
+    With oCond.Input
+      .strDitta = strDittaCorrente
+      .strCodart = strCodart
+      .nFase = nFase
+      .strTipoval = "P"
+      .bConspromo = True
+      .dtDatdoc = dtDatdoc
+      .nCodvalu = nCodValu
+      .dQuant = dQuant
+      .nListino = nListino
+      If strUnmis IsNot Nothing Then
+        .strUnmis = strUnmis
+        .bPrezziPerUnmis = True
+      End If
+    End With
+    CType(oCleComm, CLELBMENU).CercaCondCommerciali(oCond)
+    dCosto = oCond.OutputPrezzo.dPrezzo
+    If dRicarico <> 0 Then dCosto = CDec(ArrDbl(dCosto + dCosto * dRicarico / 100, oCldDocu.TrovaNdecSuPrzUn(0)))
+    Return dNetto < dCosto
   End Function
 
 #Region " Numerazione "

@@ -28,8 +28,8 @@ Partial Public Class CLEORGSOR
   Public bAttivaRecentTCO As Boolean = False
 
   ''' <summary>The document base's settings, then the orders' own options of the company.</summary>
-  Public Overrides Function InitExt(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    If Not MyBase.InitExt(p1, p2, p3, p4, p5, p6) Then Return False
+  Public Overrides Function InitExt() As Boolean
+    If Not MyBase.InitExt() Then Return False
     Try
       nRiportaNoteDaAnaext = NTSCInt(Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "RiportaNoteDaAnaext", "0", " ", "0")))
       bPMSoloTaskRilasciatiOR = Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "PMSoloTaskRilasciati", "0", " ", "0")) <> 0

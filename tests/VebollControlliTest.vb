@@ -1,0 +1,203 @@
+Imports Xunit
+
+''' <summary>
+''' 141/500: the checks of a sales document (a DDT "B", CLEVEBOLL on CLEMGDOCU) on its rows and on its save, with the
+''' document type's options (regdir) as a company sets them: the price against the cost, the final stock.
+''' </summary>
+Public Class VebollControlliTest
+  Private Const Serie As String = "U"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95000031
+  Private lstMsg As New List(Of String)
+  Private oCle As CLEVEBOLL
+  Private lstPulizia As New List(Of String)
+
+  Private Sub Sql(ByVal strSQL As String)
+    oCle.oCldBoll.Execute(strSQL)
+  End Sub
+
+  Private Function Leggi(ByVal strSQL As String) As DataTable
+    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  End Function
+
+  ''' <summary>A company option of the documents (regdir), removed after the test.</summary>
+  Private Sub Opzione(ByVal strNome As String, ByVal strValore As String)
+    Dim strWhere As String = "codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.' AND rd_nomprop = '" & strNome & "'"
+    Sql("DELETE FROM regdir WHERE " & strWhere)
+    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', ' ', '" & strNome & "', '" & strValore & "')")
+    lstPulizia.Add("DELETE FROM regdir WHERE " & strWhere)
+  End Sub
+
+  Private Sub Pulisci()
+    For Each strSQL As String In lstPulizia
+      Sql(strSQL)
+    Next
+    lstPulizia.Clear()
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEU5A'")
+    Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEU5A'")
+    Sql("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = 'VEU5A'")
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9541")
+    Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9541")
+    Sql("DELETE FROM tabcaum WHERE tb_codcaum IN (9541, 9542)")
+    Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9541")
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9541")
+  End Sub
+
+  ''' <summary>
+  ''' The entity as the document screen makes it, a customer on price list 1, an article sold at 10 in list 1 and costing 8
+  ''' in list 9, a warehouse, a causal that unloads to customers, a document type and a payment; the options given.
+  ''' </summary>
+  Private Sub Prepara(ByVal ParamArray aOpzioni() As String)
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    AddHandler oComm.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add("ALERT:" & e.Message)
+    Dim oEnt As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
+    oCle = DirectCast(oEnt, CLEVEBOLL)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   lstMsg.Add(e.TipoEvento & ":" & e.Message)
+                                   If e.TipoEvento.StartsWith("MSG_YESNO") OrElse e.TipoEvento.StartsWith("MSG_NOYES") Then e.RetValue = "NO"
+                                 End Sub
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
+    oCle.strDittaCorrente = oApp.Ditta
+    Pulisci()
+    If Leggi("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0 Then
+      Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
+      lstPulizia.Add("DELETE FROM anaditac WHERE codditt = 'DEMO'")
+    End If
+    For i As Integer = 0 To aOpzioni.Length - 1 Step 2
+      Opzione(aOpzioni(i), aOpzioni(i + 1))
+    Next
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES ('DEMO', 9541, 'Ordinaria 22', 22, 1)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente controlli', 1)")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEU5A', 'Articolo controlli', 'PZ', 9541, 'N', 95000002)")
+    Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
+        "('DEMO', 'VEU5A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10, 'N', 0, ' '), ('DEMO', 'VEU5A', 9, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 8, 'N', 0, ' ')")
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9541, 'Magazzino controlli')")
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9541, 'Vendita controlli', -1, 1, 0, 0, 0, 'N', 'V')")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9541, 'DDT controlli', 9541, 9541)")
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9541, 'Pagamento controlli')")
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+  End Sub
+
+  ''' <summary>A new DDT with its head set as a user sets it.</summary>
+  Private Function Nuovo() As Integer
+    Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+    Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+    With oCle.dttET.Rows(0)
+      !et_conto = Cliente
+      !et_magaz = 9541
+      !et_causale = 9541
+      !et_tipobf = 9541
+      !et_codpaga = 9541
+      !et_datdoc = New Date(Anno, 3, 10)
+    End With
+    Return lNum
+  End Function
+
+  ''' <summary>A row typed by article and quantity (and a discount), then saved as the grid saves it: whether it went in.</summary>
+  Private Function Riga(ByVal dQuant As Decimal, Optional ByVal dSconto As Decimal = 0) As Boolean
+    Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0), String.Join(" | ", lstMsg))
+    Dim dtr As DataRow = oCle.dttEC.Rows(oCle.dttEC.Rows.Count - 1)
+    dtr!ec_codart = "VEU5A"
+    dtr!ec_quant = dQuant
+    If dSconto <> 0 Then dtr!ec_scont1 = dSconto
+    Return oCle.RecordSalva(oCle.dttEC.Rows.Count - 1, False, Nothing)
+  End Function
+
+  ''' <summary>The saved document opened again as the screen opens it (no longer new).</summary>
+  Private Sub Riapri(ByVal lNum As Integer)
+    Dim ds As New DataSet
+    Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+    Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+    oCle.bNew = False
+  End Sub
+
+  Private Function Movmag(ByVal strCol As String) As Decimal
+    Return CLN__STD.NTSCDec(Leggi("SELECT " & strCol & " FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_riga = 1").Rows(0)(0))
+  End Function
+
+  ''' <summary>
+  ''' Below cost (TestSottoCosto B, on the rows and on save, the cost of list 9): a row typed with a discount that takes its
+  ''' price under the cost is refused with the code's message, one within it goes in; the DDT saved (behind the licence's
+  ''' expiry check), opened again and its price lowered under the cost is refused on save and stays as it was. With the
+  ''' check only warning (A) and the alerts on, the save goes through and tells of the row in an alert.
+  ''' </summary>
+  <Fact>
+  Public Sub SottoCosto_RigaESalvataggioRifiutati()
+    Prepara("TestSottoCosto", "B", "TestSottoCostoModifica", "B", "TestSottoCostoQuando", "C", "TestSottoCostoTipo", "9", "Abilita_Alert", "-1")
+    Try
+      Dim lNum As Integer = Nuovo()
+      lstMsg.Clear()
+      Assert.False(Riga(2, 30))
+      Assert.Contains(lstMsg, Function(m) m.Contains("VEU5A") AndAlso m.Contains("è inferiore al listino costo") AndAlso m.Contains("Impossibile continuare"))
+      oCle.dttEC.Rows(0)!ec_scont1 = 10
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
+      Assert.Equal(9D, Movmag("mm_valore") / 2)
+      Riapri(lNum)
+      oCle.dttEC.Rows(0)!ec_prezzo = 8.5D
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("VEU5A") AndAlso m.Contains("è inferiore al listino costo") AndAlso m.Contains("Impossibile continuare"))
+      Assert.Equal(10D, Movmag("mm_prezzo"))
+      ' Only a warning: saved, and the alert names the row.
+      oCle.strTestSottoCostoModifica = "A"
+      lstMsg.Clear()
+      Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
+      Assert.Equal(8.5D, Movmag("mm_prezzo"))
+      Assert.Contains(lstMsg, Function(m) m.StartsWith("ALERT:") AndAlso m.Contains("sotto costo") AndAlso m.Contains("VEU5A"))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The final stock (Test_esistenza B): a DDT of 3 out of a stock of 5 saved (behind the licence's expiry check) leaves 2;
+  ''' opened again, its quantity raised to 8 would take the stock under zero and the save is refused with the code's
+  ''' message; raised to 4 it is saved. With the check asking (S) and the user saying no, the save stops too.
+  ''' </summary>
+  <Fact>
+  Public Sub EsistenzaFinale_NegativaRifiutata()
+    Prepara("Test_esistenza", "B")
+    Try
+      ' A stock of 5 loaded by a received DDT (the progressives follow the movements).
+      Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist) VALUES ('DEMO', 9542, 'Carico controlli', 1)")
+      Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant) VALUES ('DEMO', 'M', " & Anno & ", '" & Serie & "', 900, 1, 'VEU5A', 0, 9541, 9542, 5)")
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES ('DEMO', 'M', " & Anno & ", '" & Serie & "', 900, '" & Anno & "-01-05')")
+      Sql("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_esist, ap_impeg, ap_ordin, ap_prenot) VALUES ('DEMO', 'VEU5A', 9541, 0, 5, 0, 0, 0)")
+      Dim lNum As Integer = Nuovo()
+      Assert.True(Riga(3), String.Join(" | ", lstMsg))
+      Assert.True(oCle.TestPreSalvaTestmag_CheckEsistFinale(), String.Join(" | ", lstMsg))
+      oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
+      Dim strArtpro As String = "SELECT ap_esist FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEU5A' AND ap_magaz = 9541"
+      Assert.Equal(2D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_esist))
+      Riapri(lNum)
+      oCle.dttEC.Rows(0)!ec_quant = 8
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("L'esistenza finale dell'articolo") AndAlso m.Contains("VEU5A") AndAlso m.Contains("sarebbe negativa"))
+      Assert.Equal(3D, Movmag("mm_quant"))
+      oCle.strTestEsist = "S"
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.StartsWith("MSG_NOYES") AndAlso m.Contains("sarebbe negativa") AndAlso m.Contains("Proseguire ugualmente?"))
+      oCle.dttEC.Rows(0)!ec_quant = 4
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
+      Assert.Equal(4D, Movmag("mm_quant"))
+      Assert.Equal(1D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_esist))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class
