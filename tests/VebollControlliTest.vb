@@ -161,6 +161,46 @@ Public Class VebollControlliTest
   End Sub
 
   ''' <summary>
+  ''' A saved DDT opened again and saved: with its summary boxes unlocked (et_flscdb S) the counter-accounts' amounts must
+  ''' make the VAT boxes' taxable amount, else the save is refused with the code's message; a row taken from a document on
+  ''' approval of another customer is refused too, one of this customer's goes.
+  ''' </summary>
+  <Fact>
+  Public Sub Salvataggio_CastellettiEContoVisione()
+    Prepara()
+    Try
+      Dim lNum As Integer = Nuovo()
+      Assert.True(Riga(2), String.Join(" | ", lstMsg))
+      oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
+      ' A document on approval (B 901) of another customer.
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 901, '" & Anno & "-01-05', 95000032)")
+      Riapri(lNum)
+      oCle.dttET.Rows(0)!et_flscdb = "S"
+      oCle.dttETC.Rows(0)!tm_ccontr_1 = 95000002
+      oCle.dttETC.Rows(0)!tm_impcont_1 = 5
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("non coincide con il totale imponibile dei castelletti IVA"))
+      oCle.dttETC.Rows(0)!tm_impcont_1 = 20
+      With oCle.dttEC.Rows(0)
+        !ec_cvtipo = "B"
+        !ec_cvanno = Anno
+        !ec_cvserie = Serie
+        !ec_cvnum = 901
+      End With
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      lstMsg.Clear()
+      Assert.False(oCle.SalvaDocumento("U"))
+      Assert.Contains(lstMsg, Function(m) m.Contains("si riferisce al documento di conto visione") AndAlso m.Contains("non è intestato al conto"))
+      Sql("UPDATE testmag SET tm_conto = " & Cliente & " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_numdoc = 901 AND tm_serie = '" & Serie & "'")
+      lstMsg.Clear()
+      Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
   ''' The final stock (Test_esistenza B): a DDT of 3 out of a stock of 5 saved (behind the licence's expiry check) leaves 2;
   ''' opened again, its quantity raised to 8 would take the stock under zero and the save is refused with the code's
   ''' message; raised to 4 it is saved. With the check asking (S) and the user saying no, the save stops too.

@@ -259,8 +259,9 @@ Partial Public Class CLEMGDOCU
     Return oCldDocu.Dichint_CalcolaSegnoSingoloDocumento(strDittaCorrente, strTipork)
   End Function
 
-  Public Overridable Function calcolaPVRCheck(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The check digit of a payment slip's reference number (CLN__STD's).</summary>
+  Public Overridable Function calcolaPVRCheck(ByVal strNum As String) As Integer
+    Return CLN__STD.calcolaPVRCheck(strNum)
   End Function
 
   ''' <summary>
@@ -609,8 +610,9 @@ Partial Public Class CLEMGDOCU
     Return Nothing
   End Function
 
-  Public Overridable Function DisabilitaMsgCambioNumDoc(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>The renumbering of a new document whose number another took is not told (option DisabilitaMsgCambioNumDoc): the save goes on with the new number.</summary>
+  Public Overridable Function DisabilitaMsgCambioNumDoc() As Boolean
+    Return nDisabilitaMsgCambioNumDoc <> 0
   End Function
 
   ''' <summary>The document locks this entity holds (doclock, by their moment): the one of the open document is dtControllaConcorrenzaOggettiDataLock.</summary>
@@ -673,9 +675,9 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function FileApriCaricaPM(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
-  End Function
+  ''' <summary>The project management's file of the document (bModPM): the company's key holds no PM, nothing to load.</summary>
+  Public Overridable Sub FileApriCaricaPM()
+  End Sub
 
   Public Overridable Function GAP_GetCorrispondenzaCampi_Evasione(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
     Return True
@@ -734,9 +736,10 @@ Partial Public Class CLEMGDOCU
     Return If(dtr.Length > 0, dtr(0), Nothing)
   End Function
 
-  Public Overridable Function ImpostaFormatQtaEsistCorpo(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
+  ''' <summary>The format the rows' stock is shown in (strFormatQtaEsistCorpo, the screen reads it): the document type's FormatQtaEsistCorpo, else the program's quantities'.</summary>
+  Public Overridable Sub ImpostaFormatQtaEsistCorpo(ByVal strFormat As String)
+    strFormatQtaEsistCorpo = If(NTSCStr(strFormat).Trim = "", oApp.FormatQta, strFormat)
+  End Sub
 
   ''' <summary>
   ''' What the document entity reads of the company once (the screens call it after choosing the company): its module
@@ -758,15 +761,19 @@ Partial Public Class CLEMGDOCU
     Return LeggePevePeac()
   End Function
 
-  Public Overridable Function InvioAMes(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The rows sent to the shop-floor system (MES, bModMES_WMS): the company's key holds no MES, nothing is sent (True, no message).</summary>
+  Public Overridable Function InvioAMes(ByVal strPar As String, ByVal strTipo As String, ByVal oRiga As Object, ByRef strMsg As String) As Boolean
+    strMsg = ""
+    Return True
   End Function
 
-  Public Overridable Function IsDocumentoOSS_IOSS(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>Whether the open document is one of the OSS/IOSS schemes (bsModOSS): the company's key holds no OSS, it isn't.</summary>
+  Public Overridable Function IsDocumentoOSS_IOSS() As Boolean
+    Return False
   End Function
 
-  Public Overridable Function IsRowMesEnable(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
+  ''' <summary>Whether row nRow may change its causal (rows sent to the MES keep theirs): without the MES in the company's key, every row.</summary>
+  Public Overridable Function IsRowMesEnable(ByVal nRow As Integer) As Boolean
     Return True
   End Function
 
@@ -774,19 +781,31 @@ Partial Public Class CLEMGDOCU
     Return Nothing
   End Function
 
-  Public Overridable Function LeggiLottoRiga(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The lot of row lRiga of document strTipoDoc/nAnno/strSerie/lNumdoc (the data class's).</summary>
+  Public Overridable Function LeggiLottoRiga(ByVal strTipoDoc As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer) As Integer
+    Return oCldDocu.LeggiLottoRiga(strDittaCorrente, strTipoDoc, nAnno, strSerie, lNumdoc, lRiga)
   End Function
 
   Public Overridable Function PropostaUbicazione(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, ByRef p6 As Object, ByRef p7 As Object, ByRef p8 As Object, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing, Optional ByRef p13 As Object = Nothing, Optional ByRef p14 As Object = Nothing) As Boolean
     Return True
   End Function
 
-  Public Overridable Function RitornaCodIvaSpeseIncasso(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The VAT code of the collection and transport charges of a sales document on its date, from the company's sales
+  ''' settings (tabpeve) as 181 CLEPABOLL reads them: before the end of the third code's validity that one, before the end
+  ''' of the second's that one, else tb_ivainc.
+  ''' </summary>
+  Public Overridable Function RitornaCodIvaSpeseIncasso() As Integer
+    If dttPeve Is Nothing OrElse dttPeve.Rows.Count = 0 Then Return 0
+    Dim dtrP As DataRow = dttPeve.Rows(0)
+    Dim dtDoc As Date = NTSCDate(dttET.Rows(0)!et_datdoc)
+    If Not IsDBNull(dtrP!tb_datfinivainc3) AndAlso dtDoc < NTSCDate(dtrP!tb_datfinivainc3) Then Return NTSCInt(dtrP!tb_ivainc3)
+    If Not IsDBNull(dtrP!tb_datfinivainc2) AndAlso dtDoc < NTSCDate(dtrP!tb_datfinivainc2) Then Return NTSCInt(dtrP!tb_ivainc2)
+    Return NTSCInt(dtrP!tb_ivainc)
   End Function
 
-  Public Overridable Function ScorporaIVASuArticolo_OSS(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
+  ''' <summary>The VAT of an OSS row taken out of its price: without OSS in the company's key the row keeps its VAT.</summary>
+  Public Overridable Function ScorporaIVASuArticolo_OSS(ByVal dtrEC As DataRow, ByVal bRicalcola As Boolean) As Boolean
     Return True
   End Function
 
@@ -794,8 +813,10 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function SerieOSS_IOSS_Valida(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>Whether year nAnno and series strSerie are an OSS/IOSS series (its document types in dtt): without OSS in the company's key, none is.</summary>
+  Public Overridable Function SerieOSS_IOSS_Valida(ByVal nAnno As Integer, ByVal strSerie As String, ByRef dtt As DataTable) As Boolean
+    dtt = New DataTable
+    Return False
   End Function
 
   ''' <summary>The article code is being validated (AfterColUpdate_CORPO_ec_codart): the conditions are read again also on a saved row.</summary>
@@ -925,28 +946,47 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function SettaDatiCreazione(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Object
-    Return Nothing
-  End Function
+  ''' <summary>A new document's creation date and time (et_datcreaz, et_orcreaz as hhmmss), which order the movements of one day (serial numbers).</summary>
+  Public Overridable Sub SettaDatiCreazione()
+    Dim dtNow As DateTime = DateTime.Now
+    If dttET.Columns.Contains("et_datcreaz") Then dttET.Rows(0)!et_datcreaz = dtNow.Date
+    If dttET.Columns.Contains("et_orcreaz") Then dttET.Rows(0)!et_orcreaz = CDec(dtNow.ToString("HHmmss"))
+  End Sub
 
   Public Overridable Function SettaSaldoRigaScarichiELavorazioni(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
     Return True
   End Function
 
-  Public Overridable Function SistemaPMSalconDaQta(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
+  ''' <summary>The project management's residuals of a row from its quantity (ec_pm*, bModPM): the company's key holds no PM, the row stays as it is.</summary>
+  Public Overridable Sub SistemaPMSalconDaQta(ByVal dtrEC As DataRow)
+  End Sub
 
-  Public Overridable Function SistemaPMSalconDaQta_VarF(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
-  End Function
+  ''' <summary>The project management's split of a row taken up (dFCostores, dFQtares) by its quantity and value: without PM in the company's key, nothing to split.</summary>
+  Public Overridable Sub SistemaPMSalconDaQta_VarF(ByVal dQuant As Decimal, ByVal dValore As Decimal)
+  End Sub
 
   Public Overridable Function SommaSpeseTrasporto(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
     Return True
   End Function
 
-  Public Overridable Function SpeseIncSoloSuPrimaFatt(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' With the document type's option SpeseIncSoloSuPrimaFatt, an invoice gets no collection charges (the caller clears
+  ''' et_flspinc) when another invoice of the same account and month already bears them (tm_flspinc S).
+  ''' </summary>
+  Public Overridable Function SpeseIncSoloSuPrimaFatt() As Boolean
+    Try
+      If Not bSpeseIncSoloSuPrimaFatt Then Return False
+      Dim dtrT As DataRow = dttET.Rows(0)
+      If Not "ADS".Contains(NTSCStr(dtrT!et_tipork)) OrElse NTSCStr(dtrT!et_tipork) = "" OrElse NTSCInt(dtrT!et_conto) = 0 Then Return False
+      Dim dtDoc As Date = NTSCDate(dtrT!et_datdoc)
+      Dim dtInizio As New Date(dtDoc.Year, dtDoc.Month, 1)
+      Return oCldDocu.OpenRecordsetPar("SELECT tm_numdoc FROM testmag WHERE codditt = @p0 AND tm_tipork IN ('A', 'D', 'S') AND tm_conto = @p1 AND tm_flspinc = 'S'" &
+                                       " AND tm_datdoc >= @p2 AND tm_datdoc < @p3 AND NOT (tm_tipork = @p4 AND tm_anno = @p5 AND tm_serie = @p6 AND tm_numdoc = @p7)", CLE__APP.DBTIPO.DBAZI,
+                                       strDittaCorrente, NTSCInt(dtrT!et_conto), dtInizio, dtInizio.AddMonths(1), NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno),
+                                       NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc)).Rows.Count > 0
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -1162,7 +1202,8 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function TestWorkFlow(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
+  ''' <summary>The workflow's check of a save (extended module 4): the company's key holds no workflow, the save goes on.</summary>
+  Public Overridable Function TestWorkFlow(ByVal strState As String, ByRef AllWfDT As ArrayList) As Boolean
     Return True
   End Function
 
@@ -1268,8 +1309,10 @@ Partial Public Class CLEMGDOCU
 
 
 
-  Public Overridable Function VerificaAutorizzazioneModuloCloud(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The cloud module (bModuloNCT): the company's key doesn't hold it; False, strMsg says so.</summary>
+  Public Overridable Function VerificaAutorizzazioneModuloCloud(ByRef strMsg As String) As Boolean
+    strMsg = oApp.Tr(Me, 129588241428593751, "Modulo cloud non attivo per la ditta.")
+    Return False
   End Function
 
   ''' <summary>Whether payment code nCodpaga is paid in cash: its instalment kind (tabpaga tb_tippaga) is cash (4, "rimessa diretta contanti", as the data class's PagamentoInContanti reads it). False for no code or an unknown one.</summary>
@@ -1303,7 +1346,11 @@ Partial Public Class CLEMGDOCU
     End Try
   End Sub
 
-  Public Overridable Function VisMsg(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' Whether the checks of a row may stop the user with a message (as 181 CLEPABOLL's): not while rows are made by the
+  ''' program (an article inserted from a lookup, a document duplicated, rows pasted).
+  ''' </summary>
+  Public Overridable Function VisMsg() As Boolean
+    Return Not (bInInsertArticoDaZoom OrElse bInDuplicadoc OrElse bInIncollaRiga)
   End Function
 End Class
