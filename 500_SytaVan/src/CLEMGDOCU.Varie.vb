@@ -237,8 +237,19 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function ApriSaldiClavProd(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The balances of subcontracting of article strCodart/nFase in the subcontractor's warehouse nMagClav, by the
+  ''' production document they come from (the data class's ApriSaldiClavProd, leaving out the open document unless new);
+  ''' with bSilenzioso a failure is not told (the caller skips the article).
+  ''' </summary>
+  Public Overridable Function ApriSaldiClavProd(ByVal dtrT As DataRow, ByVal strCodart As String, ByVal nFase As Integer, ByVal nMagClav As Integer, ByRef dttOut As DataTable,
+                                                Optional ByVal bSilenzioso As Boolean = False) As Boolean
+    Try
+      Return oCldDocu.ApriSaldiClavProd(strDittaCorrente, strCodart, bNew, nMagClav, NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc), nFase, dttOut)
+    Catch ex As Exception
+      If bSilenzioso Then Return False
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -378,7 +389,8 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function CheckCrm(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
+  ''' <summary>The CRM's check of the operator's access to the document's account on opening (extended module 32): the company's key holds no CRM, the document opens (bRipristina stays).</summary>
+  Public Overridable Function CheckCrm(ByRef bRipristina As Boolean) As Boolean
     Return True
   End Function
 
