@@ -2,8 +2,10 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Members of the document entity reached only on side paths (checks of other modules, MES, contracts,
-''' promotions, locks ...): plain bodies, a check passes (True), a lookup gives Nothing.
+''' Members of the document entity reached on side paths (checks of other modules, MES, contracts, promotions,
+''' locks ...), written from their callers; those serving a module the company's key lacks (MES, PM, OSS/IOSS,
+''' workflow, cloud, CRM) answer as the module being off. Those still taking placeholder parameters (ByRef p1 As
+''' Object) are not written yet: a check of theirs passes, a lookup gives Nothing.
 ''' </summary>
 Partial Public Class CLEMGDOCU
   ''' <summary>The document type (B/F) the open document had when it was opened (Accconf_CheckVis): a change of it is checked on save too.</summary>
@@ -614,8 +616,16 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function DescrBlocco(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The name of a customer block of an order's head (td_blocco), as the orders' screen lists them.</summary>
+  Public Overridable Function DescrBlocco(ByVal strBlocco As String) As String
+    Select Case strBlocco
+      Case "N" : Return oApp.Tr(Me, 128705506979843751, "Nessun blocco")
+      Case "B" : Return oApp.Tr(Me, 128705506979843752, "Blocco fisso")
+      Case "F" : Return oApp.Tr(Me, 128705506979843753, "Blocco fuori Fido")
+      Case "I" : Return oApp.Tr(Me, 128705506979843754, "Blocco insoluti")
+      Case "R" : Return oApp.Tr(Me, 128705506979843755, "Blocco RD Scadute")
+    End Select
+    Return strBlocco
   End Function
 
   Public Overridable Function DeterminaValoreStatistico(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Object
@@ -789,8 +799,13 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function LeggiCommessaRiga(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The job (and in strSubComm its sub-job) of row lRiga of document strTipoDoc/nAnno/strSerie/lNumdoc (movmag), 0 when the row isn't there.</summary>
+  Public Overridable Function LeggiCommessaRiga(ByVal strTipoDoc As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer,
+                                                ByRef strSubComm As String) As Integer
+    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT mm_commeca, mm_subcommeca FROM movmag WHERE codditt = @p0 AND mm_tipork = @p1 AND mm_anno = @p2 AND mm_serie = @p3 AND mm_numdoc = @p4 AND mm_riga = @p5",
+                                                     CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strTipoDoc, nAnno, strSerie, lNumdoc, lRiga)
+    strSubComm = If(dtt.Rows.Count > 0, NTSCStr(dtt.Rows(0)!mm_subcommeca), "")
+    Return If(dtt.Rows.Count > 0, NTSCInt(dtt.Rows(0)!mm_commeca), 0)
   End Function
 
   ''' <summary>The lot of row lRiga of document strTipoDoc/nAnno/strSerie/lNumdoc (the data class's).</summary>
