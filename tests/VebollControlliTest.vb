@@ -36,6 +36,8 @@ Public Class VebollControlliTest
     Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
     Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
     Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
+    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEU5A'")
@@ -236,6 +238,45 @@ Public Class VebollControlliTest
       Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
       Assert.Equal(4D, Movmag("mm_quant"))
       Assert.Equal(1D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_esist))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' An order without VAT-inclusive prices taken up by a DDT with them (VariazioneScorporoInEvasione -1): the order is
+  ''' turned to VAT-inclusive prices, its rows keeping the net price and getting the price with VAT, and the import goes on;
+  ''' an order already taken up in part by other documents can't be turned and its row is left out, as the code says.
+  ''' </summary>
+  <Fact>
+  Public Sub EvasioneOrdine_VariazioneScorporo()
+    Prepara("VariazioneScorporoInEvasione", "-1")
+    Try
+      Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_scorpo) VALUES " &
+          "('DEMO', 'R', " & Anno & ", '" & Serie & "', 95401, " & Cliente & ", '" & Anno & "-03-01', 'N'), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 95402, " & Cliente & ", '" & Anno & "-03-01', 'N')")
+      Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_quant, mo_quaeva, mo_prezzo, mo_codiva) VALUES " &
+          "('DEMO', 'R', " & Anno & ", '" & Serie & "', 95401, 1, 'VEU5A', 4, 0, 10, 9541), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 95402, 1, 'VEU5A', 4, 1, 10, 9541)")
+      Nuovo()
+      oCle.dttET.Rows(0)!et_scorpo = "S"
+      Dim dttOrd As New DataTable
+      For Each strCol As String In New String() {"tt_tipork", "tt_anno", "tt_serie", "tt_numero"}
+        dttOrd.Columns.Add(strCol)
+      Next
+      For Each lNumord As Integer In New Integer() {95401, 95402}
+        dttOrd.Rows.Add("R", Anno, Serie, lNumord)
+      Next
+      Dim strKey As String = " WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "' AND td_numord = "
+      lstMsg.Clear()
+      Assert.Equal("T", oCle.ImportaOrdini_VariazioneIndicazioneScorporo(Leggi("SELECT * FROM testord" & strKey & "95401"), dttOrd.Rows(0)))
+      Assert.Contains(lstMsg, Function(m) m.Contains("reso correttamente con scorporo"))
+      Assert.Equal("S", CLN__STD.NTSCStr(Leggi("SELECT td_scorpo FROM testord" & strKey & "95401").Rows(0)(0)))
+      Dim dtrRiga As DataRow = Leggi("SELECT mo_prezzo, mo_preziva FROM movord WHERE codditt = 'DEMO' AND mo_serie = '" & Serie & "' AND mo_numord = 95401").Rows(0)
+      Assert.Equal(10D, CLN__STD.NTSCDec(dtrRiga!mo_prezzo))
+      Assert.Equal(12.2D, CLN__STD.NTSCDec(dtrRiga!mo_preziva))
+      lstMsg.Clear()
+      Assert.Equal("S", oCle.ImportaOrdini_VariazioneIndicazioneScorporo(Leggi("SELECT * FROM testord" & strKey & "95402"), dttOrd.Rows(1)))
+      Assert.Contains(lstMsg, Function(m) m.Contains("già stato evaso in parte") AndAlso m.Contains("La riga sarà scartata"))
+      Assert.Equal("N", CLN__STD.NTSCStr(Leggi("SELECT td_scorpo FROM testord" & strKey & "95402").Rows(0)(0)))
     Finally
       Pulisci()
     End Try
