@@ -1225,7 +1225,8 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function TestPreSalvaTestmag_CheckRigheTipoSpesaTS(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
+  ''' <summary>The rows' expense types of the health card's system (bsModTS): the company's key holds no TS module, nothing to check.</summary>
+  Public Overridable Function TestPreSalvaTestmag_CheckRigheTipoSpesaTS() As Boolean
     Return True
   End Function
 
