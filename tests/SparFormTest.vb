@@ -12,12 +12,12 @@ Public Class SparFormTest
   End Function
 
   ''' <summary>Opens the window on setup 9681 and runs its action query from the toolbar (Elabora), with value strVal in filter field 1.</summary>
-  Private Function Elabora(ByRef host As Form, ByVal strVal As String, ByVal lstMsg As List(Of String)) As Object
+  Private Function Elabora(ByRef host As Form, ByVal strVal As String, ByVal lstMsg As List(Of String), Optional ByVal strOp As String = "=") As Object
     Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
     AddHandler DirectCast(frm.oCleSpar, CLE__SPAR).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
     frm.cbParstag.SelectedValue = "9681"
     Application.DoEvents()
-    frm.cbPz_Op1.Text = "="
+    frm.cbPz_Op1.Text = strOp
     frm.edPz_Val1.Text = strVal
     frm.tlbElabora.PerformClick()
     Application.DoEvents()
@@ -57,6 +57,53 @@ Public Class SparFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A setup whose filter (field 1 on pz_tipo1, which holds 7) has no clause order (pz_stroprel): the action query
+  ''' runs with the filter added to its WHERE, so it changes the row only when the value typed fits.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbElabora_FiltroSenzaOrdineDeiFiltri_EseguelaQueryFiltrata()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", True)
+    oCld.Execute("UPDATE parstag SET pz_column1 = 'pz_tipo1' WHERE pz_codform = '9681'")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Nothing
+      Try
+        Dim lstMsg As New List(Of String)
+        frm = Elabora(host, "8", lstMsg)
+        Assert.Equal("Prova 9681", oCld.OpenRecordset("SELECT pz_titstam FROM parstag WHERE pz_codform = '9681'").Rows(0)!pz_titstam.ToString)
+        frm.edPz_Val1.Text = "7"
+        frm.tlbElabora.PerformClick()
+        Application.DoEvents()
+        Assert.Equal("Eseguita", oCld.OpenRecordset("SELECT pz_titstam FROM parstag WHERE pz_codform = '9681'").Rows(0)!pz_titstam.ToString)
+        Assert.Empty(lstMsg)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A filter with a description but no operator picked: the check asks for the operator and the query is not run.</summary>
+  <Fact>
+  Public Sub TlbElabora_OperatoreVuoto_ChiedeLOperatore()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Nothing
+      Try
+        Dim lstMsg As New List(Of String)
+        frm = Elabora(host, "701", lstMsg, "")
+        Assert.Contains(lstMsg, Function(s) s.Contains("'Importo'") AndAlso s.Contains("indicare l'operatore"))
+        Assert.Equal("Prova 9681", oCld.OpenRecordset("SELECT pz_titstam FROM parstag WHERE pz_codform = '9681'").Rows(0)!pz_titstam.ToString)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' Typed in a filter value, "abc" is upper-cased by the box's own TextChanged handler letter by letter: the caret
   ''' stays at the end, so the text is "ABC" (not "CBA"). A box entered selects its text, so a value typed replaces it.

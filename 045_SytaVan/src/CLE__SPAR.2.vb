@@ -449,10 +449,10 @@ Partial Public Class CLE__SPAR
 
                 j = InStr(strOnlyMainTab, "{{")
                 If j > 0 Then
-                    strOnlyMainTab = Left$(strOnlyMainTab, j - 1) & Mid$(strOprel, k, l - 1) & " " & Mid$(strOnlyMainTab, j + 2)
+                    strOnlyMainTab = Left$(strOnlyMainTab, j - 1) & Mid$(strOprel, k, Math.Max(l - 1, 0)) & " " & Mid$(strOnlyMainTab, j + 2)
                 Else
                     j = InStr(1, strOnlyMainTab, " WHERE ", vbTextCompare) + 7
-                    strOnlyMainTab = Left$(strOnlyMainTab, j - 1) & Mid$(strOprel, k, l - 1) & " " & Mid$(strOnlyMainTab, j)
+                    strOnlyMainTab = Left$(strOnlyMainTab, j - 1) & Mid$(strOprel, k, Math.Max(l - 1, 0)) & " " & Mid$(strOnlyMainTab, j)
                 End If
 
                 k = l + 1

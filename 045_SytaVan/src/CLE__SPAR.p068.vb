@@ -65,14 +65,16 @@ Partial Public Class CLE__SPAR
     End Function
 
     ''' <summary>
-    ''' A field with a description, an operator other than IS (NOT) NULL and the type nTipo needs a
-    ''' value fit for that type; otherwise it says which field and gives False.
+    ''' A field with a description needs an operator and, unless it is IS (NOT) NULL, a value fit
+    ''' for the type nTipo; otherwise it says which field and gives False.
     ''' </summary>
     Private Function ValoreAdatto(ByVal nCampo As Integer, ByVal nTipo As Integer, ByVal strOp As String, ByVal strDescam As String, ByVal strVal As String) As Boolean
-        If strDescam.Trim = "" OrElse strOp.Trim = "" Then Return True
+        If strDescam.Trim = "" Then Return True
         If strOp.Trim.ToUpper = "IS NULL" OrElse strOp.Trim.ToUpper = "IS NOT NULL" Then Return True
         Dim strErr As String = ""
-        If strVal.Trim = "" Then
+        If strOp.Trim = "" Then
+            strErr = "Campo |" & nCampo.ToString & "| '|" & strDescam & "|': indicare l'operatore."
+        ElseIf strVal.Trim = "" Then
             strErr = "Campo |" & nCampo.ToString & "| '|" & strDescam & "|': indicare il valore."
         ElseIf nTipo >= 3 AndAlso nTipo <= 7 AndAlso Not IsNumeric(strVal) Then
             strErr = "Campo |" & nCampo.ToString & "| '|" & strDescam & "|': il valore '|" & strVal & "|' non è numerico."
