@@ -105,6 +105,43 @@ Public Class CpimcoFormTest
     End Using
   End Sub
 
+  ''' <summary>A casella typed by the user in the grid's new row (at its bottom) is taken with the row's save and the configurator's.</summary>
+  <Fact>
+  Public Sub GrigliaRigaNuova_CasellaDigitata_InCasellx()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaConfiguratore(Codice)
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grImco
+        ' The user clicks the grid's new row (nothing may go wrong there), then types its code and description.
+        Dim strLog As String = IO.Path.Combine(If(CLN__STD.LogDir = "", IO.Path.GetTempPath, CLN__STD.LogDir), "BusNet_msgbox.log")
+        Dim nPrima As Integer = If(IO.File.Exists(strLog), IO.File.ReadAllText(strLog).Length, 0)
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(grid.Rows.Count - 1).Cells("ca_codcas")
+        Application.DoEvents()
+        Assert.DoesNotContain("FRMCPIMCO", If(IO.File.Exists(strLog), IO.File.ReadAllText(strLog).Substring(nPrima), ""))
+        ' Typing starts the row: the grid adds it and opens the cell's editor.
+        grid.BeginEdit(True)
+        Assert.True(grid.IsCurrentCellInEditMode)
+        grid.EditingControl.Text = "ZZC2"
+        grid.NotifyCurrentCellDirty(True)
+        Assert.True(grid.EndEdit())
+        Dim nRiga As Integer = grid.CurrentCell.RowIndex
+        Assert.True(ScriviCella(grid, nRiga, "ca_descase", "Maniglia"))
+        frm.tlbRecordSalva.PerformClick()
+        frm.tlbSalva.PerformClick()
+        Dim dttCas As DataTable = oCld.OpenRecordset("SELECT ca_descase FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "' AND ca_codcas = 'ZZC2'")
+        Assert.Equal(1, dttCas.Rows.Count)
+        Assert.Equal("Maniglia", NTSCStr(dttCas.Rows(0)!ca_descase))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub TlbRecordSalva_CodiceCasellaRipetuto_NonScriveIlConfiguratore()
     Dim oCld As CLD__BASE = Dati()

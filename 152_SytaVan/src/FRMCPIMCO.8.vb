@@ -299,9 +299,9 @@ Partial Public Class FRMCPIMCO
         Try
             ' Only a row with ca_casid 0 and ca_livello other than "5" goes through
             ' GctlSetVisEnab. Every other row gets the summary column disabled directly.
-            If NTSCInt(grvImco.GetFocusedRowCellValue(ca_casid).ToString.Trim) <> 0 Then
+            If NTSCInt(NTSCStr(grvImco.GetFocusedRowCellValue(ca_casid)).Trim) <> 0 Then
                 ca_summary.Enabled = False
-            ElseIf grvImco.GetFocusedRowCellValue(ca_livello).ToString <> "5" Then
+            ElseIf NTSCStr(grvImco.GetFocusedRowCellValue(ca_livello)) <> "5" Then
                 GctlSetVisEnab(ca_summary, False)
             Else
                 ca_summary.Enabled = False
