@@ -34,12 +34,11 @@ Public Class DbavexFormTest
     oCld.Execute("DELETE FROM assris WHERE codditt = 'DEMO' AND as_tipork = 'H' AND as_anno = 2026 AND as_serie = 'Q' AND as_numord = 987")
   End Sub
 
-  ''' <summary>Operator, row id and work centre typed in and validated as the screen does on leaving each field.</summary>
+  ''' <summary>Operator, row id (typed in its box and Enter, as the operator or the barcode reader does) and work centre validated as the screen does on leaving each field.</summary>
   Private Sub Imposta(ByVal frm As Object, ByVal strIdRiga As String)
     frm.edCodcope.Text = Codcope.ToString
     frm.edCodcope_Validated(frm.edCodcope, EventArgs.Empty)
-    frm.edIdRiga.Text = strIdRiga
-    frm.edIdRiga_Validated(frm.edIdRiga, EventArgs.Empty)
+    Digita(frm.edIdRiga, strIdRiga & vbCr)
     frm.edCentro.Text = "9871"
     frm.edCentro_Validated(frm.edCentro, EventArgs.Empty)
     Application.DoEvents()
@@ -75,6 +74,33 @@ Public Class DbavexFormTest
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("C", NTSCStr(dtt.Rows(0)!lce_stato))
         Assert.Equal(10D, NTSCDec(dtt.Rows(0)!lce_qtaes))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' A valid row id typed over the one the box holds (entering the box selects it): the typed id replaces it and is
+  ''' taken, though the window holds back its first H (the start of a scanned command) and puts it back with the next key.
+  ''' </summary>
+  <Fact>
+  Public Sub EdIdRiga_DigitatoSulPrecedente_Accettato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleAvex, CLEDBAVEX).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Imposta(frm, IdRiga)
+        Digita(frm.edIdRiga, IdRiga & vbCr)
+        Assert.DoesNotContain(lstMsg, Function(s) s.Contains("non valido"))
+        Assert.Equal(IdRiga, CStr(frm.edIdRiga.Text))
+        frm.cmdElabora.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(IdRiga, NTSCStr(oCld.OpenRecordset("SELECT lce_barcode FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope).Rows(0)!lce_barcode))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

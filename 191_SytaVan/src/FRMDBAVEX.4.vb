@@ -50,9 +50,10 @@ Partial Public Class FRMDBAVEX
                                             oFocus.Text &= Chr(e.KeyValue)
                                     End Select
                                 ' The suppressed H never reached this box, so it is added back in
-                                ' front of the new key.
+                                ' front of the new key, in place of the box's selection (all of its
+                                ' text once the box is entered) as typing does.
                                 Case Else
-                                    oFocus.Text &= "H" & Chr(e.KeyValue)
+                                    CType(oFocus, DevExpress.XtraEditors.TextEdit).SelectedText = "H" & Chr(e.KeyValue)
                             End Select
                             If oFocus.GetType.ToString.IndexOf("NTSTextBox") > -1 Then
                                 CType(oFocus, NTSTextBox).SelectionStart = oFocus.Text.Length
