@@ -140,6 +140,37 @@ Public Class RechicFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' The first save of the closing fails in the database (here a constraint on rechiusc, then dropped); saved again,
+  ''' the withdrawal at closing holds the cash and the card takings as a first save does.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdSalva_DopoUnSalvataggioFallito_PrelievoCompleto()
+    Dim oCld As CLD__BASE = Dati()
+    Movimento(oCld, 914901, "V", 100D, "C")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECHIC, host)
+      Try
+        frm.cmdPreleva.PerformClick()
+        oCld.Execute("ALTER TABLE rechiusc ADD CONSTRAINT zz149_prova CHECK (cc_codrepc <> '" & PC & "') NOT VALID")
+        frm.cmdSalva.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordset("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'").Rows.Count)
+        oCld.Execute("ALTER TABLE rechiusc DROP CONSTRAINT zz149_prova")
+        frm.cmdSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT cd_contanti, cd_cartecredito, cd_totale FROM rechiuscd WHERE codditt = 'DEMO' AND cd_causale = 'F' AND cd_progr IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "')")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(222D, NTSCDec(dtt.Rows(0)!cd_contanti))
+        Assert.Equal(61D, NTSCDec(dtt.Rows(0)!cd_cartecredito))
+        Assert.Equal(283D, NTSCDec(dtt.Rows(0)!cd_totale))
+      Finally
+        oCld.Execute("ALTER TABLE rechiusc DROP CONSTRAINT IF EXISTS zz149_prova")
+        Chiudi(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A past closing of the cash point (header and its withdrawal and total rows).</summary>
   Private Sub Chiusura(ByVal oCld As CLD__BASE, ByVal lProgr As Integer, ByVal dContanti As Decimal)
     oCld.Execute("INSERT INTO rechiusc (codditt, cc_progr, cc_codrepc, cc_dachiu, cc_orachiu, cc_codvaluta1) VALUES ('DEMO', " & lProgr & ", '" & PC & "', " & CDataSQL(Today) & ", " & (lProgr Mod 100) * 100 & ", 0)")

@@ -328,6 +328,7 @@ Public Class CLERECHIC
         Dim strSerieChium As String = ""
         Dim swrFileChius As IO.StreamWriter = Nothing
         Dim i As Integer
+        Dim arrPrelievo() As Object = Nothing, arrTotale() As Object = Nothing
 
         Try
 
@@ -345,6 +346,8 @@ Public Class CLERECHIC
             'ma che invece servono per il totale finale. Questo avviene perchè sulla stampa servono 
             'alcune informazioni e per non andare a fare una query più complicata mi conviene farlo 
             'qua.
+            arrPrelievo = dttChic.Rows(nRigaPrelChius).ItemArray
+            arrTotale = dttChic.Rows(nRigaTotale).ItemArray
             With dttChic.Rows(nRigaPrelChius)
                 ' The card, debit card, financing and other totals move from the total row into
                 ' the closing-withdrawal row. Its cd_totale grows by the same amounts. The lines
@@ -462,6 +465,8 @@ Public Class CLERECHIC
 
             Return True
         Catch Err As Exception
+            ' A failed save leaves the withdrawal and total rows as they were, so that saving again moves the card takings again.
+            If arrPrelievo IsNot Nothing Then dttChic.Rows(nRigaPrelChius).ItemArray = arrPrelievo : dttChic.Rows(nRigaTotale).ItemArray = arrTotale
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
             Call ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
         End Try
