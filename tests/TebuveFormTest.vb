@@ -45,6 +45,98 @@ Public Class TebuveFormTest
     End Sub
   End Class
 
+  ''' <summary>The dialog FRMTESEBV as the user fills it: the type picked in its combo with the keyboard (Settimanale, then Mensile), the year typed, the agent ticked.</summary>
+  Private Class SelezioneAMano
+    Implements IDisposable
+    Private WithEvents tmr As New Timer With {.Interval = 100}
+    Public strTipoSettimanale As String = ""
+    Private exAzione As Exception
+
+    Public Sub New()
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      Dim frm As Object = Nothing
+      For Each f As Form In Application.OpenForms
+        If f.GetType.Name = "FRMTESEBV" AndAlso f.Visible Then frm = f
+      Next
+      If frm Is Nothing Then Return
+      tmr.Stop()
+      Application.DoEvents()
+      Try
+        Freccia(frm.cbTipo, Keys.Down)
+        strTipoSettimanale = NTSCStr(frm.cbTipo.SelectedValue)
+        Freccia(frm.cbTipo, Keys.Up)
+        Digita(frm.edAnno, ANNO.ToString)
+        If Not CBool(frm.ckNuovoCodage.Checked) Then Digita(frm.ckNuovoCodage, " ")
+        frm.cmdOk.PerformClick()
+      Catch ex As Exception
+        exAzione = ex
+      Finally
+        If frm.Visible Then frm.Close()
+      End Try
+    End Sub
+
+    ''' <summary>The arrow key nKey pressed in ctl (focused first), as the window system sends it.</summary>
+    Private Sub Freccia(ByVal ctl As Control, ByVal nKey As Keys)
+      ctl.Focus()
+      Application.DoEvents()
+      Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+      For Each m As Message In New Message() {Message.Create(ctl.Handle, &H100, New IntPtr(nKey), IntPtr.Zero), Message.Create(ctl.Handle, &H101, New IntPtr(nKey), IntPtr.Zero)}
+        mi.Invoke(ctl, New Object() {m})
+      Next
+      Application.DoEvents()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Stop()
+      tmr.Dispose()
+      If exAzione IsNot Nothing Then Throw New Exception("FRMTESEBV: " & exAzione.Message, exAzione)
+    End Sub
+  End Class
+
+  ''' <summary>
+  ''' The user's way: the selection filled by hand (the type combo takes Settimanale, then Mensile), the budget's labels
+  ''' shown, Record nuovo from the toolbar, the row's cells typed in the grid and the budget saved: budven holds it.
+  ''' </summary>
+  <Fact>
+  Public Sub SelezioneAMano_RigaDigitata_EInBudven()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTEBUVE, host)
+      Try
+        Dim strSett As String
+        Using sel As New SelezioneAMano
+          frm.tlbNuovo.PerformClick()
+          strSett = sel.strTipoSettimanale
+        End Using
+        Assert.Equal("S", strSett)
+        Assert.True(frm.pnForm.Visible)
+        Assert.Equal("Mensile", CStr(frm.lbTipobudget.Text))
+        Assert.Equal(ANNO.ToString, CStr(frm.lbAnno.Text))
+        frm.tlbRecordNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grBuve
+        Dim nRiga As Integer = frm.grvBuve.FocusedRowHandle
+        Assert.True(ScriviCella(grid, nRiga, "bv_mese", "Marzo"))
+        Assert.True(ScriviCella(grid, nRiga, "bv_codage", "9871"))
+        Assert.True(ScriviCella(grid, nRiga, "bv_qtaini", "10"))
+        Assert.True(ScriviCella(grid, nRiga, "bv_valini", "250"))
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT bv_tipork, bv_valini FROM budven WHERE codditt = 'DEMO' AND bv_anno = " & ANNO & " AND bv_mese = 3 AND bv_codage = 9871")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("M", NTSCStr(dtt.Rows(0)!bv_tipork))
+        Assert.Equal(250D, NTSCDec(dtt.Rows(0)!bv_valini))
+        ' Saved, the window goes back to the selection.
+        Assert.False(frm.pnForm.Visible)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   Private Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
@@ -74,27 +166,6 @@ Public Class TebuveFormTest
     drv("bv_qtaini") = 10
     drv("bv_valini") = 250
     frm.tlbSalva.PerformClick()
-  End Sub
-
-  <Fact>
-  Public Sub TlbSalva_NuovoBudgetPerAgente_EInBudven()
-    Dim oCld As CLD__BASE = Dati()
-    Dim host As Form = Nothing
-    Using op As New OperatoreCheRisponde
-      Dim frm As Object = ApriDietroLicenza(New FRMTEBUVE, host)
-      Try
-        NuovaRiga(frm, 9871)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT bv_tipork, bv_magaz, bv_valini FROM budven WHERE codditt = 'DEMO' AND bv_anno = " & ANNO & " AND bv_mese = 3 AND bv_codage = 9871")
-        Assert.Equal(1, dtt.Rows.Count)
-        Assert.Equal("M", NTSCStr(dtt.Rows(0)!bv_tipork))
-        Assert.Equal(250D, NTSCDec(dtt.Rows(0)!bv_valini))
-        ' Saved, the window goes back to the selection.
-        Assert.False(frm.pnForm.Visible)
-      Finally
-        ChiudiForm(frm, host)
-        Pulisci(oCld)
-      End Try
-    End Using
   End Sub
 
   <Fact>
