@@ -33,6 +33,7 @@ Public Class RegsreFormTest
                                                          New KeyValuePair(Of String, Integer)("RetailDefMagaz", TIPOBF)}
       oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, @p1, @p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, kv.Key, Operatore, kv.Value)
     Next
+    oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valstr) VALUES (@p0, 'RetailDocAbilitati', @p1, 'C')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
     oCld.ExecutePar("INSERT INTO anaditac (codditt, ac_flgiobol) SELECT @p0, 'N' WHERE NOT EXISTS (SELECT 1 FROM anaditac WHERE codditt = @p0)", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente banco 201')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
     oCld.ExecutePar("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Negozio 201')", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
@@ -55,7 +56,7 @@ Public Class RegsreFormTest
     oCld.ExecutePar("DELETE FROM movcassa WHERE codditt = @p0 AND mc_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, strPc)
     oCld.ExecutePar("DELETE FROM tabrepc WHERE codditt = @p0 AND tb_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, strPc)
     oCld.ExecutePar("DELETE FROM tabrere WHERE codditt = @p0 AND tb_codrere = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, REPARTO)
-    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_opnome = @p1 AND re_tipo IN ('RetailDefTipobf', 'RetailDefPagaAziende', 'RetailDefPaga', 'RetailClieGenerico', 'RetailDefMagaz')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_opnome = @p1 AND re_tipo IN ('RetailDocAbilitati', 'RetailDefTipobf', 'RetailDefPagaAziende', 'RetailDefPaga', 'RetailClieGenerico', 'RetailDefMagaz')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
     oCld.ExecutePar("DELETE FROM testmag WHERE codditt = @p0 AND tm_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
     oCld.ExecutePar("DELETE FROM artpro WHERE codditt = @p0 AND ap_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
     oCld.ExecutePar("DELETE FROM movpunti WHERE codditt = @p0 AND mp_codtes = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, TESSERA)
@@ -284,6 +285,43 @@ Public Class RegsreFormTest
     End Using
     Return lstViste
   End Function
+
+  ''' <summary>
+  ''' A sale confirmed in the totals (FRMRETOTA's Conferma, paid in cash) on a till that issues receipts
+  ''' (RetailDocAbilitati "C"): the receipt's type is offered and taken, and the documents entity refuses the new
+  ''' document by the licence's expiry check (no key here); the totals stay open for the operator, who closes
+  ''' them, and the order keeps its line.
+  ''' </summary>
+  <Fact>
+  Public Sub Conferma_Corrispettivo_RifiutatoDallaScadenzaDellaLicenza()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, lstMsg)
+        frm.AggiungiArticolo(ART, 1D)
+        Dim bCorrispettivo As Boolean = False, bAperta As Boolean = False
+        Totali(frm, Sub(f As Form)
+                      If f.GetType.Name <> "FRMRETOTA" Then Return
+                      Dim t As Object = f
+                      bCorrispettivo = CBool(t.opCorrispettivo.Visible) AndAlso CBool(t.opCorrispettivo.Checked)
+                      Conferma(f, PAGA)
+                      bAperta = f.Visible
+                      f.Close()
+                    End Sub)
+        Assert.True(bCorrispettivo)
+        Assert.Contains(lstMsg, Function(x) x.Contains("La data del documento, che si cerca di salvare"))
+        Assert.True(bAperta)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmag WHERE codditt = @p0 AND tm_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE).Rows.Count)
+        Assert.Equal(1, frm.dsGsre.Tables("CORPO").Rows.Count)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 
   ''' <summary>The totals confirmed with the whole amount paid with payment code nPaga, nothing printed.</summary>
   Private Sub Conferma(ByVal f As Object, ByVal nPaga As Integer)
