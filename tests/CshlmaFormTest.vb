@@ -97,6 +97,53 @@ Public Class CshlmaFormTest
   End Sub
 
   ''' <summary>
+  ''' Estensioni: the extended fields window FRM__HLE3 lists anaext's fields; a colour typed for ax_descr1 with "="
+  ''' and OK, the search finds only the serial number whose extension has it.
+  ''' </summary>
+  <Fact>
+  Public Sub Estensioni_FiltroSuUnCampo_SoloLaMatricolaCheLoHa()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM anaext WHERE codditt = 'DEMO' AND ax_codart = 'ART071'")
+    oCld.Execute("INSERT INTO anaext (codditt, ax_codart, ax_matric, ax_descr1) VALUES ('DEMO', 'ART071', 'M071A', 'ROSSO')")
+    oCld.Execute("INSERT INTO anaext (codditt, ax_codart, ax_matric, ax_descr1) VALUES ('DEMO', 'ART071', 'M071B', 'BLU')")
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Dim lstCampi As New List(Of String)
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRM__HLE3" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim h As Object = f
+                                 Dim grid As DataGridView = h.grCampi
+                                 For Each r As DataGridViewRow In grid.Rows : lstCampi.Add(NTSCStr(r.Cells("xx_campo").Value)) : Next
+                                 Dim nRiga As Integer = lstCampi.IndexOf("ax_descr1")
+                                 ScriviCella(grid, nRiga, "xx_operatore", "=")
+                                 ScriviCella(grid, nRiga, "xx_valore", "ROSSO")
+                                 h.cmdOk.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        tmr.Start()
+        frm.cmdEstensioni.PerformClick()
+        Assert.Contains("ax_descr1", lstCampi)
+        Assert.DoesNotContain("ax_matric", lstCampi)
+        frm.cmdRicerca.PerformClick()
+        Dim dtt As DataTable = frm.dsHlma.Tables("NNMATRICS")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("M071A", NTSCStr(dtt.Rows(0)!rl_matric))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM anaext WHERE codditt = 'DEMO' AND ax_codart = 'ART071'")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' F5 on the parent article, a field set up with its table number (1, the articles): the
   ''' articles zoom opens (code and descriptions) and the code picked comes into the field.
   ''' </summary>

@@ -112,6 +112,41 @@ Public Class CsstaaFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' The serial numbers' extended fields filter (cmdRl_Estensioni, the window FRM__HLE4): a value typed for ax_descr1
+  ''' with "=" and OK give the print its WHERE on anaext and the same as the report's selection.
+  ''' </summary>
+  <Fact>
+  Public Sub Estensioni_FiltroSuUnCampo_PerLaQueryEIlReport()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRM__HLE4" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim h As Object = f
+                                 Dim grid As DataGridView = h.grCampi
+                                 Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCStr(r.Cells("xx_campo").Value) = "ax_descr1").Index
+                                 ScriviCella(grid, nRiga, "xx_operatore", "=")
+                                 ScriviCella(grid, nRiga, "xx_valore", "ROSSO")
+                                 h.cmdOk.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.ckRl_Estensioni.Checked = True
+        tmr.Start()
+        frm.cmdRl_Estensioni_Click(frm.cmdRl_Estensioni, EventArgs.Empty)
+        Assert.Equal("anaext.ax_descr1 = 'ROSSO'", frm.oCleStaa.strFxaxWhereSQLMatr)
+        Assert.Equal("{anaext.ax_descr1} = 'ROSSO'", frm.oCleStaa.strFxaxWhereSQLMatrRpt)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub StampaSuGriglia_LeadSenzaChiamate_NessunaGriglia()
     Dim oCld As CLD__BASE = Dati()

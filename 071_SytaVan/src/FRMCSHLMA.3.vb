@@ -116,7 +116,7 @@ Partial Public Class FRMCSHLMA
     End Sub
 
     Public Overridable Sub cmdEstensioni_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEstensioni.Click
-        Dim oEstensioni As Object = Nothing ' FRM__HLE3 (extended fields window) is in no part of the build: reached late bound
+        Dim oEstensioni As FRM__HLE3 = Nothing
         Try
             Dim oParam As New CLE__CLDP
             oParam.strPar1 = "M"

@@ -106,7 +106,7 @@ Partial Public Class FRMCSSTAA
     End Sub
 
     Public Overridable Sub cmdRl_Estensioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRl_Estensioni.Click
-        Dim oMST As Object = Nothing ' FRM__HLE4 (extended fields filter window) is in no part of the build: reached late bound
+        Dim oMST As FRM__HLE4 = Nothing
         Try
             ' Both extension filters are cleared before the dialog opens, so closing it without
             ' confirming leaves no extension filter active.
