@@ -144,7 +144,7 @@ Public Class VebollFormTest
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        ' The side panel of the customer and article (FRM__WING, in no part) is turned off, as the option NoWing does.
+        ' The side panel of the customer and article (FRM__WING) is turned off, as the option NoWing does.
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
         frm = Apri(host, fNuova())
         frm.tlbNuovo.PerformClick()
