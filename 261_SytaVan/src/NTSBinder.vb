@@ -10,6 +10,9 @@ Public Class NTSBinder
   Private ReadOnly fnLeggi As Func(Of Object)
   Private ReadOnly fnMostra As Action(Of Object)
   Private bMostra As Boolean = False
+  Private bScrive As Boolean = False
+  ''' <summary>The table of the rows shown, whose column changes (an entity's hook filling a description) reach the control.</summary>
+  Private dttAscoltata As DataTable = Nothing
 
   ''' <summary>
   ''' fnLeggiControllo gives the control's value (Nothing for a control that only shows the column);
@@ -24,13 +27,31 @@ Public Class NTSBinder
     AddHandler dc.CurrentItemChanged, AddressOf Source_Changed
     AddHandler dc.ListChanged, AddressOf Source_ListChanged
     If fnLeggi IsNot Nothing Then AddHandler ctl.Validated, AddressOf Control_Validated
+    AscoltaTabella()
     Mostra()
+  End Sub
+
+  Private Sub AscoltaTabella()
+    Dim dv As DataView = TryCast(Source.List, DataView)
+    Dim dtt As DataTable = If(dv Is Nothing, Nothing, dv.Table)
+    If dtt Is dttAscoltata Then Return
+    If dttAscoltata IsNot Nothing Then RemoveHandler dttAscoltata.ColumnChanged, AddressOf Tabella_ColumnChanged
+    dttAscoltata = dtt
+    If dtt IsNot Nothing Then AddHandler dtt.ColumnChanged, AddressOf Tabella_ColumnChanged
+  End Sub
+
+  ''' <summary>The column of the current row changed by code (not by this control): shown at once.</summary>
+  Private Sub Tabella_ColumnChanged(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+    If bMostra OrElse bScrive OrElse Control.IsDisposed OrElse Not String.Equals(e.Column.ColumnName, Column, StringComparison.OrdinalIgnoreCase) Then Return
+    Dim drv As DataRowView = RigaCorrente()
+    If drv IsNot Nothing AndAlso drv.Row Is e.Row Then Mostra()
   End Sub
 
   Public Sub Detach()
     RemoveHandler Source.CurrentItemChanged, AddressOf Source_Changed
     RemoveHandler Source.ListChanged, AddressOf Source_ListChanged
     RemoveHandler Control.Validated, AddressOf Control_Validated
+    If dttAscoltata IsNot Nothing Then RemoveHandler dttAscoltata.ColumnChanged, AddressOf Tabella_ColumnChanged
   End Sub
 
   ''' <summary>True while the binder itself is putting a value on the control.</summary>
@@ -69,7 +90,12 @@ Public Class NTSBinder
     If dc.ReadOnly Then Return
     Dim v As Object = Converti(fnLeggi(), dc)
     If Uguali(drv(Column), v) Then Return
-    drv(Column) = v
+    bScrive = True
+    Try
+      drv(Column) = v
+    Finally
+      bScrive = False
+    End Try
   End Sub
 
   ''' <summary>A value in the type of column dc (empty becomes DBNull where allowed, else 0 or "").</summary>
@@ -114,7 +140,7 @@ Public Class NTSBinder
   End Sub
 
   Private Sub Source_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
-    If e.ListChangedType = System.ComponentModel.ListChangedType.Reset AndAlso Not Control.IsDisposed Then Mostra()
+    If e.ListChangedType = System.ComponentModel.ListChangedType.Reset AndAlso Not Control.IsDisposed Then AscoltaTabella() : Mostra()
   End Sub
 
   Private Sub Control_Validated(ByVal sender As Object, ByVal e As EventArgs)

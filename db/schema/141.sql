@@ -481,6 +481,7 @@ ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magaz text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magaz2 text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magimp text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_porto text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_tipobf text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_przbol varchar(1);
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_totquant numeric(18,6);
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_valuta text;
