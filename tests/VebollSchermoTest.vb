@@ -26,6 +26,8 @@ Public Class VebollSchermoTest
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9573", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9573")
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+    Sql("DELETE FROM tabvett WHERE codditt = @p0 AND tb_codvett = 9573", Ditta)
+    Sql("DELETE FROM schetrasp WHERE codditt = @p0 AND sct_tipork = 'B' AND sct_anno = @p1 AND sct_serie = @p2", Ditta, Anno, Serie)
   End Sub
 
   Private Sub Prepara()
@@ -39,6 +41,7 @@ Public Class VebollSchermoTest
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9573, 'Vendita 571', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9573, 'DDT 571', 9573, 9573)", Ditta)
     Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9573, 'Rimessa 571')", Ditta)
+    Sql("INSERT INTO tabvett (codditt, tb_codvett, tb_desvett) VALUES (@p0, 9573, 'Trasporti 571')", Ditta)
   End Sub
 
   ''' <summary>The window behind the purchase check, New pressed for a DDT of year Anno, series Serie.</summary>
@@ -126,6 +129,113 @@ Public Class VebollSchermoTest
         Assert.Contains("Codice magazzino 9579 non corretto", lstMsg)
         Assert.Equal(9573, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_magaz))
         Assert.Equal("Magazzino 571", CStr(frm.lbXx_magaz.Text))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The transport by carrier typed in the head (kind "Vettore", the carrier's code).</summary>
+  Private Sub DigitaVettore(ByVal frm As Object)
+    frm.cbEt_acuradi.Focus()
+    frm.cbEt_acuradi.SelectedValue = "V"
+    Digita(frm.edEt_vettor, "9573")
+    frm.edEt_codpaga.Focus()
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>
+  ''' A DDT transported by carrier: the toolbar's transport sheet opens FRMMGSCTR with the carrier and the date proposed;
+  ''' filled and confirmed, the sheet is the document's; behind the licence's expiry check (which refuses a new document
+  ''' without a key) the data class writes it with the DDT.
+  ''' </summary>
+  <Fact>
+  Public Sub SchedaTrasporto_CompilataDallaBarra_SalvataColDocumento()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim strVettoreProposto As String = Nothing
+    Using op As New OperatoreCheRisponde
+      Using tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If f.Name = "FRMMGSCTR" AndAlso f.Visible Then
+                                   tmr.Stop()
+                                   Dim fs As Object = f
+                                   strVettoreProposto = fs.lbXx_vettcod.Text
+                                   fs.edEt_committ.Text = "Cliente schermo 571"
+                                   fs.edEt_luogocar.Text = "Lodi"
+                                   fs.edEt_luogosca.Text = "Pavia"
+                                   fs.cmdConferma.PerformClick()
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        Try
+          Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+          frm = ApriNuovo(host)
+          DigitaTesta(frm)
+          DigitaVettore(frm)
+          Dim oCle As CLEVEBOLL = frm.oCleBoll
+          tmr.Start()
+          frm.tlbSchedatrasporto.PerformClick()
+          Assert.Equal("Trasporti 571", strVettoreProposto)
+          Dim dtt As DataTable = oCle.dsShared.Tables("SCHETRASP")
+          Assert.Equal(1, dtt.Rows.Count)
+          Assert.Equal(9573, CLN__STD.NTSCInt(dtt.Rows(0)!et_vettor))
+          Assert.Equal("Pavia", CLN__STD.NTSCStr(dtt.Rows(0)!et_luogosca))
+          ' The save asks for the sheet no more.
+          Dim bBlocca As Boolean = True
+          Assert.False(oCle.CheckAperturaSchetrasp(True, bBlocca))
+          Assert.False(bBlocca)
+          Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
+          dtt = oCld.OpenRecordsetPar("SELECT sct_vettor, sct_committ, sct_luogocar, sct_luogosca FROM schetrasp WHERE codditt = @p0 AND sct_tipork = 'B' AND sct_anno = @p1 AND sct_serie = @p2",
+                                      CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+          Assert.Equal(1, dtt.Rows.Count)
+          Assert.Equal(9573, CLN__STD.NTSCInt(dtt.Rows(0)!sct_vettor))
+          Assert.Equal("Cliente schermo 571", CLN__STD.NTSCStr(dtt.Rows(0)!sct_committ))
+          Assert.Equal("Lodi", CLN__STD.NTSCStr(dtt.Rows(0)!sct_luogocar))
+        Finally
+          If frm IsNot Nothing Then ChiudiForm(frm, host)
+          Pulisci()
+        End Try
+      End Using
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The save's check of the transport sheet: a DDT not transported by carrier asks for none (and the toolbar says why);
+  ''' by carrier without its carrier the save stops with the code's message; with it, and no sheet yet, the save asks for it.
+  ''' </summary>
+  <Fact>
+  Public Sub SchedaTrasporto_ControlloDelSalvataggio()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = ApriNuovo(host)
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        DigitaTesta(frm)
+        Dim bBlocca As Boolean = True
+        Assert.False(oCle.CheckAperturaSchetrasp(True, bBlocca))
+        Assert.False(bBlocca)
+        Assert.False(oCle.CheckAperturaSchetrasp(False, False))
+        Assert.Contains("La scheda di trasporto si compila per il trasporto a cura del vettore.", lstMsg)
+        frm.cbEt_acuradi.Focus()
+        frm.cbEt_acuradi.SelectedValue = "V"
+        frm.edEt_codpaga.Focus()
+        Application.DoEvents()
+        Assert.False(oCle.CheckAperturaSchetrasp(True, bBlocca))
+        Assert.True(bBlocca)
+        Assert.Contains("Trasporto a cura del vettore: indicare il vettore.", lstMsg)
+        DigitaVettore(frm)
+        Assert.True(oCle.CheckAperturaSchetrasp(True, bBlocca))
+        Assert.False(bBlocca)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

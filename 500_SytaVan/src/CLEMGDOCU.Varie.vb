@@ -275,7 +275,33 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function CheckAperturaSchetrasp(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
+  ''' <summary>
+  ''' Whether the transport sheet (SCHETRASP, FRMMGSCTR) is to be opened: it belongs to a transport by carrier (et_acuradi
+  ''' "V"), and needs the carrier (et_vettor). From the toolbar (not bInSalva) False tells why it can't be opened. On saving
+  ''' (bInSalva) True asks the screen to open it while the document has none (with the option ConfermacompilazioneSchedaTrasp
+  ''' the operator is asked first); a carrier transport without its carrier sets bBloccaSalva, and the save stops.
+  ''' </summary>
+  Public Overridable Function CheckAperturaSchetrasp(ByVal bInSalva As Boolean, ByRef bBloccaSalva As Boolean) As Boolean
+    bBloccaSalva = False
+    If dttET.Rows.Count = 0 Then Return False
+    With dttET.Rows(0)
+      If NTSCStr(!et_acuradi) <> "V" Then
+        If Not bInSalva Then ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000121, "La scheda di trasporto si compila per il trasporto a cura del vettore.")))
+        Return False
+      End If
+      If NTSCInt(!et_vettor) = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000122, "Trasporto a cura del vettore: indicare il vettore.")))
+        bBloccaSalva = bInSalva
+        Return False
+      End If
+    End With
+    If Not bInSalva Then Return True
+    If dttSCHETRASP.Rows.Count > 0 Then Return False
+    If bConfermacompilazioneSchedaTrasp Then
+      Dim evnt As New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 500000000000000123, "Trasporto a cura del vettore: compilare la scheda di trasporto?"))
+      ThrowRemoteEvent(evnt)
+      Return evnt.RetValue = "YES"
+    End If
     Return True
   End Function
 
