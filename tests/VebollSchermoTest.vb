@@ -242,4 +242,65 @@ Public Class VebollSchermoTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Types strTesto into the cell of column strCol of row nRiga (the new-item row when -1) as a user: a click on the cell, the typing.</summary>
+  Private Sub DigitaCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strCol As String, ByVal strTesto As String)
+    If nRiga < 0 Then nRiga = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.IsNewRow).Index
+    Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Name = strCol OrElse c.DataPropertyName = strCol)
+    grid.CurrentCell = grid.Rows(nRiga).Cells(col.Index)
+    Application.DoEvents()
+    grid.BeginEdit(True)
+    Application.DoEvents()
+    Assert.NotNull(grid.EditingControl)
+    Digita(grid.EditingControl, strTesto)
+  End Sub
+
+  ''' <summary>
+  ''' Two rows typed in the grid by article code, each then its quantity in the next cell clicked: the typing stays in
+  ''' the cell clicked, each row gets its article's description, and behind the licence's expiry check the data class
+  ''' writes the DDT with both rows.
+  ''' </summary>
+  <Fact>
+  Public Sub Righe_DigitateNellaGriglia_Salvate()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = ApriNuovo(host)
+        DigitaTesta(frm)
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grRighe
+        grid.Focus()
+        Application.DoEvents()
+        For Each r As Object() In New Object()() {New Object() {"VEB571A", "2"}, New Object() {"VEB571B", "3"}}
+          DigitaCella(grid, -1, "ec_codart", CStr(r(0)))
+          Dim nRiga As Integer = grid.CurrentCell.RowIndex
+          DigitaCella(grid, nRiga, "ec_quant", CStr(r(1)))
+          Assert.Equal("ec_quant", grid.Columns(grid.CurrentCell.ColumnIndex).DataPropertyName)
+          Assert.Equal(CStr(r(1)), grid.EditingControl.Text)
+        Next
+        frm.tsBoll.SelectedTabPageIndex = 0
+        Application.DoEvents()
+        Assert.Equal(2, oCle.dttEC.Rows.Count)
+        Assert.Equal("VEB571A", CLN__STD.NTSCStr(oCle.dttEC.Rows(0)!ec_codart))
+        Assert.Equal("Articolo schermo A", CLN__STD.NTSCStr(oCle.dttEC.Rows(0)!ec_descr))
+        Assert.Equal(2D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_quant))
+        Assert.Equal("VEB571B", CLN__STD.NTSCStr(oCle.dttEC.Rows(1)!ec_codart))
+        Assert.Equal(3D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_quant))
+        Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mm_codart, mm_quant FROM movmag WHERE codditt = @p0 AND mm_tipork = 'B' AND mm_anno = @p1 AND mm_serie = @p2 ORDER BY mm_riga",
+                                                     CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal("VEB571A", CLN__STD.NTSCStr(dtt.Rows(0)!mm_codart))
+        Assert.Equal(3D, CLN__STD.NTSCDec(dtt.Rows(1)!mm_quant))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -128,6 +128,7 @@ Partial Public Class CLEMGDOCU
       AddHandler dttETC.ColumnChanged, AddressOf AfterColUpdate_TESTAC
       AddHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
       AddHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
+      AddHandler dttEC.TableNewRow, AddressOf NuovaRiga_CORPO
       If dttET.Rows.Count > 0 AndAlso Not bNew Then CalcolaTotali()
       bHasChangesET = False
       bHasChanges = False
@@ -149,7 +150,28 @@ Partial Public Class CLEMGDOCU
     If dttEC IsNot Nothing Then
       RemoveHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
       RemoveHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
+      RemoveHandler dttEC.TableNewRow, AddressOf NuovaRiga_CORPO
     End If
+  End Sub
+
+  ''' <summary>A new row of the rows (the screen's grid adds it empty) takes the key of the head and the next row number.</summary>
+  Protected Overridable Sub NuovaRiga_CORPO(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs)
+    If dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Exit Sub
+    Dim nRiga As Integer = 0
+    For Each r As DataRow In dttEC.Rows
+      If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nRiga Then nRiga = NTSCInt(r!ec_riga)
+    Next
+    nInSetFields += 1
+    Try
+      e.Row!codditt = strDittaCorrente
+      e.Row!ec_tipork = dttET.Rows(0)!et_tipork
+      e.Row!ec_anno = dttET.Rows(0)!et_anno
+      e.Row!ec_serie = dttET.Rows(0)!et_serie
+      e.Row!ec_numdoc = dttET.Rows(0)!et_numdoc
+      e.Row!ec_riga = nRiga + 1
+    Finally
+      nInSetFields -= 1
+    End Try
   End Sub
 
   ''' <summary>

@@ -703,3 +703,13 @@ ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipork varchar(1);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_anno integer;
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_serie varchar(3);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_numdoc integer;
+-- The CONAI components of an article (artcona) that a row typed in FRMVEBOLL reads (CLDVEBOLL.GetArticoFigliconai): by phase,
+-- validity dates and use code, of the articles that manage CONAI (artico.ar_gescon).
+CREATE TABLE IF NOT EXISTS artcona (codditt varchar(12));
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codart varchar(255);
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_riga integer;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_fase integer;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_datini timestamp;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_datfin timestamp;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codutcn integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gescon varchar(1);

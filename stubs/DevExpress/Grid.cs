@@ -217,6 +217,12 @@ namespace DevExpress.XtraGrid
         public void BeginUpdate() { initCount++; }
         public void EndUpdate() { EndInit(); }
 
+        // Enter runs when the focus comes into the grid, not again when its own cell editor takes it (Mono raises it then
+        // too, and a screen's Enter, that sets the column to start from, sent the next cell's typing back there).
+        bool entered;
+        protected override void OnEnter(EventArgs e) { if (entered) return; entered = true; base.OnEnter(e); }
+        protected override void OnLeave(EventArgs e) { entered = false; base.OnLeave(e); }
+
         protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
         {
             base.OnEditingControlShowing(e);
