@@ -273,4 +273,64 @@ Public Class OrgsorFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A new order's two rows typed in the grid as a user does (article, then quantity and price in the cells clicked next):
+  ''' the save is refused by the licence's expiry check; behind it the data class writes the order with both rows.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_RigheDigitateNellaGriglia_Salvate()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        oCle.dttET.Rows(0)!et_conto = Cliente
+        oCle.dttET.Rows(0)!et_magaz = 9741
+        oCle.dttET.Rows(0)!et_codpaga = 9741
+        Dim grid As DataGridView = frm.grRighe
+        For i As Integer = 0 To frm.tsGsor.TabPages.Count - 1
+          If frm.tsGsor.TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
+        Next
+        Application.DoEvents()
+        grid.Focus()
+        Application.DoEvents()
+        For Each r As String() In New String()() {New String() {"ORG074A", "2", "10"}, New String() {"ORG074B", "3", "4"}}
+          DigitaCella(grid, -1, "ec_codart", r(0))
+          Dim nRiga As Integer = grid.CurrentCell.RowIndex
+          DigitaCella(grid, nRiga, "ec_quant", r(1))
+          DigitaCella(grid, nRiga, "ec_prezzo", r(2))
+        Next
+        frm.edNumDoc.Focus()
+        Application.DoEvents()
+        frm.tlbSalva.PerformClick()
+        Dim strErr As String = ""
+        Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mo_riga, mo_codart, mo_quant, mo_prezzo FROM movord WHERE codditt = @p0 AND mo_tipork = 'R' AND mo_anno = @p1 AND mo_serie = @p2 ORDER BY mo_riga",
+                                                     CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal("ORG074A", CLN__STD.NTSCStr(dtt.Rows(0)!mo_codart))
+        Assert.Equal(2D, CLN__STD.NTSCDec(dtt.Rows(0)!mo_quant))
+        Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(1)!mo_codart))
+        Assert.Equal(4D, CLN__STD.NTSCDec(dtt.Rows(1)!mo_prezzo))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Types strTesto into the cell of column strCol of row nRiga (the new-item row when -1) as a user: a click on the cell, the typing.</summary>
+  Private Sub DigitaCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strCol As String, ByVal strTesto As String)
+    If nRiga < 0 Then nRiga = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.IsNewRow).Index
+    Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Name = strCol OrElse c.DataPropertyName = strCol)
+    grid.CurrentCell = grid.Rows(nRiga).Cells(col.Index)
+    Application.DoEvents()
+    grid.BeginEdit(True)
+    Application.DoEvents()
+    Assert.NotNull(grid.EditingControl)
+    Digita(grid.EditingControl, strTesto)
+  End Sub
 End Class
