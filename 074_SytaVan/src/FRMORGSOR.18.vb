@@ -321,7 +321,7 @@ Partial Public Class FRMORGSOR
         CType(ec_unmis.ColumnEdit, NTSRepositoryItemComboBox).DataSource = dttUm
         ' In the unit column with an article set, only that article's units are accepted.
         If grvRighe.FocusedColumn.Name = "ec_unmis" And _
-         grvRighe.GetFocusedRowCellValue(ec_codart).ToString <> "" And _
+         NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)) <> "" And _
          NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)).Trim <> "" Then
 
           grvRighe.liListCmb.Visible = False
