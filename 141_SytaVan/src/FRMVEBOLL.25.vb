@@ -41,7 +41,7 @@ Partial Public Class FRMVEBOLL
 
 			'Non abilitato lavoraz. se DDT tipo deposito interno con a monte un carico di trasferimento
 			'Nascondo colonna Num
-			If Not ec_riga.Enabled AndAlso oCleBoll.bNew AndAlso grvRighe.NTSGetCurrentDataRow IsNot Nothing AndAlso
+			If Not ec_riga.Enabled AndAlso oCleBoll.bNew AndAlso
 				(NTSCStr(oCleBoll.dttET.Rows(0)("et_tipork")) = "B" OrElse
 				NTSCStr(oCleBoll.dttET.Rows(0)("et_tipork")) = "M") Then
 
