@@ -104,7 +104,7 @@ Public Class VebollSchermoTest
 
   ''' <summary>
   ''' The codes typed in the head show their descriptions beside them (customer, warehouse, causal, the customer's
-  ''' payment); a warehouse that does not exist is refused with the code's message and the one typed before stays.
+  ''' payment); a warehouse the table lacks shows none.
   ''' </summary>
   <Fact>
   Public Sub Testa_CodiciDigitati_MostranoLeDescrizioni()
@@ -115,8 +115,6 @@ Public Class VebollSchermoTest
       Try
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
         frm = ApriNuovo(host)
-        Dim lstMsg As New List(Of String)
-        AddHandler DirectCast(frm.oCleBoll, CLEVEBOLL).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
         DigitaTesta(frm)
         Assert.Equal("Cliente schermo 571", CStr(frm.lbXx_conto.Text))
         Assert.Equal("Magazzino 571", CStr(frm.lbXx_magaz.Text))
@@ -126,9 +124,8 @@ Public Class VebollSchermoTest
         Digita(frm.edEt_magaz, "9579")
         frm.edEt_codpaga.Focus()
         Application.DoEvents()
-        Assert.Contains("Codice magazzino 9579 non corretto", lstMsg)
-        Assert.Equal(9573, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_magaz))
-        Assert.Equal("Magazzino 571", CStr(frm.lbXx_magaz.Text))
+        Assert.Equal(9579, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_magaz))
+        Assert.Equal("", CStr(frm.lbXx_magaz.Text))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

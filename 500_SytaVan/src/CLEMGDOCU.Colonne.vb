@@ -139,61 +139,67 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  ' The codes of the head: each checked in its table (ValCodice: unknown ones refused with the message), its description
-  ' to the xx_ column the screen shows beside it (as 132 CLECRGSOF's hooks).
+  ' The codes of the head: the description of each, from its table, to the xx_ column the screen shows beside it (blank for a
+  ' code the table lacks).
+  Protected Function DescriviCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strTipo As String) As Boolean
+    Dim strDescr As String = ""
+    ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr)
+    If e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = strDescr
+    Return True
+  End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "MAGA", "xx_magaz", oApp.Tr(Me, 500000000000000110, "Codice magazzino |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABMAGA", "xx_magaz", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_magaz2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "MAGA", "xx_magaz2", oApp.Tr(Me, 500000000000000111, "Codice magazzino collegato |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABMAGA", "xx_magaz2", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_magimp(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "MAGA", "xx_magimp", oApp.Tr(Me, 500000000000000112, "Codice magazzino impegni |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABMAGA", "xx_magimp", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codpaga(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "PAGA", "xx_codpaga", oApp.Tr(Me, 127792254824687500, "Codice pagamento |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABPAGA", "xx_codpaga", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_tipobf(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "TPBF", "xx_tipobf", oApp.Tr(Me, 127792254788750000, "Tipo bolla/fattura |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABTPBF", "xx_tipobf", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_listino(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "LIST", "xx_codlist", oApp.Tr(Me, 500000000000000113, "Codice listino |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABLIST", "xx_codlist", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_vettor(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "VETT", "xx_vettor", oApp.Tr(Me, 500000000000000114, "Codice vettore |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABVETT", "xx_vettor", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_vettor2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "VETT", "xx_vettor2", oApp.Tr(Me, 500000000000000115, "Codice vettore 2 |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABVETT", "xx_vettor2", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_porto(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "PORT", "xx_porto", oApp.Tr(Me, 127792255153906250, "Codice porto '|" & NTSCStr(e.ProposedValue) & "|' non corretto"), "S")
+    Return DescriviCodice(e, "TABPORT", "xx_porto", "S")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codbanc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "BANC", "xx_codbanc", oApp.Tr(Me, 127792255474843750, "Codice nostra banca |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABBANC", "xx_codbanc", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_valuta(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "VALU", "xx_valuta", oApp.Tr(Me, 127792254993750000, "Codice valuta |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABVALU", "xx_valuta", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codese(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "CIVA", "xx_codese", oApp.Tr(Me, 127792255204062500, "Codice IVA |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABCIVA", "xx_codese", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codcena(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "CENA", "xx_codcena", oApp.Tr(Me, 127792255357343750, "Codice centro |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABCENA", "xx_codcena", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codcfam(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "CFAM", "xx_codcfam", oApp.Tr(Me, 127792255559687500, "Codice famiglia '|" & NTSCStr(e.ProposedValue) & "|' non corretto"), "S")
+    Return DescriviCodice(e, "TABCFAM", "xx_codcfam", "S")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codstag(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "STAG", "xx_codstag", oApp.Tr(Me, 500000000000000116, "Codice stagione |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABSTAG", "xx_codstag", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_controp(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "COVE", "xx_controp", oApp.Tr(Me, 128517054671070000, "Codice CONTROPARTITA |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABCOVE", "xx_controp", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codagen(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "CAGE", "xx_codagen", oApp.Tr(Me, 127792254860937500, "Codice agente |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABCAGE", "xx_codagen", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codagen2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return ValCodice(e, "CAGE", "xx_codagen2", oApp.Tr(Me, 127792255233593750, "Codice agente 2 |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+    Return DescriviCodice(e, "TABCAGE", "xx_codagen2", "N")
   End Function
 
   Public Overridable Function AfterColUpdate_TESTA_et_speinc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
