@@ -135,7 +135,71 @@ Partial Public Class CLEMGDOCU
     End If
     dttEt_conto = dtt
     lContoCF = NTSCInt(e.ProposedValue)
+    If e.Row.Table.Columns.Contains("xx_conto") Then e.Row("xx_conto") = (NTSCStr(dtt.Rows(0)!an_descr1) & " " & NTSCStr(dtt.Rows(0)!an_descr2)).Trim
     Return True
+  End Function
+
+  ' The codes of the head: the description of each, from its table, to the xx_ column the screen shows beside it (blank for a
+  ' code the table lacks).
+  Protected Function DescriviCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strTipo As String) As Boolean
+    Dim strDescr As String = ""
+    ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr)
+    If e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = strDescr
+    Return True
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABMAGA", "xx_magaz", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_magaz2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABMAGA", "xx_magaz2", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_magimp(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABMAGA", "xx_magimp", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codpaga(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABPAGA", "xx_codpaga", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_tipobf(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABTPBF", "xx_tipobf", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_listino(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABLIST", "xx_codlist", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_vettor(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABVETT", "xx_vettor", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_vettor2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABVETT", "xx_vettor2", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_porto(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABPORT", "xx_porto", "S")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codbanc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABBANC", "xx_codbanc", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_valuta(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABVALU", "xx_valuta", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codese(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABCIVA", "xx_codese", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codcena(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABCENA", "xx_codcena", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codcfam(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABCFAM", "xx_codcfam", "S")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codstag(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABSTAG", "xx_codstag", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_controp(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABCOVE", "xx_controp", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codagen(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABCAGE", "xx_codagen", "N")
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_codagen2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return DescriviCodice(e, "TABCAGE", "xx_codagen2", "N")
   End Function
 
   Public Overridable Function AfterColUpdate_TESTA_et_speinc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
@@ -157,6 +221,8 @@ Partial Public Class CLEMGDOCU
   ''' customer discount class and language go to nClscan / nTabling for the rows.
   ''' </summary>
   Public Overridable Function AfterColUpdate_TESTA_et_conto(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    ' The screen shows the new account (its side panel, FRMVEBOLL's ContoCambiato).
+    ThrowRemoteEvent(New NTSEventArgs("ContoCambiato", ""))
     If dttEt_conto Is Nothing OrElse dttEt_conto.Rows.Count = 0 OrElse NTSCInt(e.Row("et_conto")) = 0 Then Return True
     Dim dtrA As DataRow = dttEt_conto.Rows(0)
     nClscan = NTSCInt(dtrA!an_clascon)

@@ -481,6 +481,7 @@ ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magaz text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magaz2 text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_magimp text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_porto text;
+ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_tipobf text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_przbol varchar(1);
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_totquant numeric(18,6);
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_valuta text;
@@ -705,3 +706,13 @@ ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_numdoc integer;
 -- A DDT type's "prices on the delivery note" flag is S/N (CLDVEBOLL's print of the documents picked in
 -- the list reads it as xx_przbol and sets 'S' or 'N' there).
 ALTER TABLE tabtpbf ALTER COLUMN tb_przbol TYPE varchar(1) USING tb_przbol::varchar;
+-- The CONAI components of an article (artcona) that a row typed in FRMVEBOLL reads (CLDVEBOLL.GetArticoFigliconai): by phase,
+-- validity dates and use code, of the articles that manage CONAI (artico.ar_gescon).
+CREATE TABLE IF NOT EXISTS artcona (codditt varchar(12));
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codart varchar(255);
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_riga integer;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_fase integer;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_datini timestamp;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_datfin timestamp;
+ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codutcn integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gescon varchar(1);
