@@ -530,11 +530,77 @@ Partial Public Class CLEMGDOCU
     strDir = System.IO.Path.GetDirectoryName(strFull)
     strFile = System.IO.Path.GetFileName(strFull)
   End Sub
+  ''' <summary>
+  ''' The row dtr split over the lots picked in the lots zoom (dtt, a row a lot: the row's columns it gives, as
+  ''' ec_lotto, ec_ubicaz, and the quantity taken of it, ec_quant): the first lot stays in dtr, each
+  ''' other one gets a new row, a copy of dtr; the packages follow the quantity when the zoom gives none; each
+  ''' row is saved as the grid saves it.
+  ''' </summary>
   Public Overridable Function SpezzaRigheDaZoomLotti(ByVal dtt As DataTable, ByVal dtr As DataRow) As Boolean
-    NonDisponibile("Suddivisione righe per lotti") : Return False
+    Return SpezzaRigheLotti(dtt, dtr, False)
   End Function
+  ''' <summary>
+  ''' As SpezzaRigheDaZoomLotti, for an article by sizes and colours: the zoom gives each lot's quantities by
+  ''' size (ec_quant01 ..), whose sum is the row's quantity; an entity that keeps the rows' sizes (CORPOTC)
+  ''' gets them there too, copied for each new row.
+  ''' </summary>
   Public Overridable Function SpezzaRigheDaZoomLottiTC(ByVal dtt As DataTable, ByVal dtr As DataRow) As Boolean
-    NonDisponibile("Suddivisione righe per lotti (taglie e colori)") : Return False
+    Return SpezzaRigheLotti(dtt, dtr, True)
+  End Function
+  Protected Overridable Function SpezzaRigheLotti(ByVal dtt As DataTable, ByVal dtr As DataRow, ByVal bTC As Boolean) As Boolean
+    Dim aChiave() As String = {"codditt", "ec_tipork", "ec_anno", "ec_serie", "ec_numdoc", "ec_riga"}
+    Try
+      If dtt Is Nothing OrElse dtr Is Nothing OrElse dtt.Rows.Count = 0 Then Return True
+      Dim aOrig() As Object = dtr.ItemArray
+      Dim dQuantOrig As Decimal = NTSCDec(dtr!ec_quant), dColliOrig As Decimal = NTSCDec(dtr!ec_colli)
+      Dim dtrTcOrig As DataRow = Nothing
+      If bTC AndAlso dttECTC.Columns.Contains("ec_riga") Then
+        Dim aTc() As DataRow = dttECTC.Select("ec_riga = " & NTSCInt(dtr!ec_riga))
+        If aTc.Length > 0 Then dtrTcOrig = aTc(0)
+      End If
+      Dim aTcOrig() As Object = If(dtrTcOrig Is Nothing, Nothing, dtrTcOrig.ItemArray)
+      For i As Integer = 0 To dtt.Rows.Count - 1
+        Dim dtrLotto As DataRow = dtt.Rows(i)
+        Dim dtrRiga As DataRow = dtr
+        Dim dtrTc As DataRow = dtrTcOrig
+        If i > 0 Then
+          If Not AggiungiRigaCorpo(True, "") Then Return False
+          dtrRiga = dttEC.Rows(dttEC.Rows.Count - 1)
+          ' The copy of the row as it was, without its hooks (as a row read from a document).
+          nInSetFields += 1
+          Try
+            For Each dc As DataColumn In dttEC.Columns
+              If Array.IndexOf(aChiave, dc.ColumnName) < 0 AndAlso Not dc.ReadOnly AndAlso dc.Expression = "" Then dtrRiga(dc) = aOrig(dc.Ordinal)
+            Next
+          Finally
+            nInSetFields -= 1
+          End Try
+          If aTcOrig IsNot Nothing Then
+            dtrTc = dttECTC.NewRow
+            dtrTc.ItemArray = aTcOrig
+            dtrTc!ec_riga = dtrRiga!ec_riga
+            dttECTC.Rows.Add(dtrTc)
+          End If
+        End If
+        For Each dc As DataColumn In dtt.Columns
+          If Array.IndexOf(aChiave, dc.ColumnName) >= 0 Then Continue For
+          If dttEC.Columns.Contains(dc.ColumnName) Then dtrRiga(dc.ColumnName) = dtrLotto(dc)
+          If dtrTc IsNot Nothing AndAlso dttECTC.Columns.Contains(dc.ColumnName) AndAlso dc.ColumnName <> "ec_quant" Then dtrTc(dc.ColumnName) = dtrLotto(dc)
+        Next
+        If bTC AndAlso Not dtt.Columns.Contains("ec_quant") Then
+          Dim dQuant As Decimal = 0
+          For nTaglia As Integer = 1 To 24
+            If dtt.Columns.Contains("ec_quant" & nTaglia.ToString("00")) Then dQuant += NTSCDec(dtrLotto("ec_quant" & nTaglia.ToString("00")))
+          Next
+          dtrRiga!ec_quant = dQuant
+        End If
+        If Not dtt.Columns.Contains("ec_colli") AndAlso dQuantOrig <> 0 Then dtrRiga!ec_colli = dColliOrig * NTSCDec(dtrRiga!ec_quant) / dQuantOrig
+        If Not RecordSalva(dtrRiga, False, Nothing) Then Return False
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   ''' <summary>The reader of the terminal file's layout (475 CLEMGLSAR, the settings 176 FRMMGTERM edits), made by TerminaleLeggiCheck.</summary>
   Public oCleLsar As CLEMGLSAR
