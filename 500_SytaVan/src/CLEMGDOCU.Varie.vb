@@ -229,10 +229,6 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CalcolaSpeseTrasportoDaOrdiniCollegati(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The payment terms by amount of the customer (an_codpaga2 up to an_codpagscagl1, an_codpaga3 from an_codpagscagl2,
   ''' an_codpag between): the code of the band the document total falls in replaces et_codpaga, asking first unless
@@ -756,10 +752,6 @@ Partial Public Class CLEMGDOCU
   End Function
 
   Public Overridable Function SistemaPMSalconDaQta_VarF(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function SommaSpeseTrasporto(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
     Return True
   End Function
 

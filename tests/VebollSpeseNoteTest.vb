@@ -1,0 +1,97 @@
+Imports Xunit
+
+''' <summary>
+''' 141/500: a DDT that imports two picking notes (CLEVEBOLL.ImportaNote, FRMVEBOLL's tlbNotaPrel with the
+''' notes picked): its transport charges by the document's option CumulaSpeseTraspInEvasNote: 0 the first
+''' note's, 1 the two notes' summed (SommaSpeseTrasporto), 2 those of the orders the notes' rows took, each
+''' order once (CalcolaSpeseTrasportoDaOrdiniCollegati).
+''' </summary>
+Public Class VebollSpeseNoteTest
+  Private Const Serie As String = "N"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95300011
+  Private lstMsg As New List(Of String)
+  Private oCle As CLEVEBOLL
+
+  Private Sub Sql(ByVal strSQL As String)
+    oCle.oCldBoll.Execute(strSQL)
+  End Sub
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
+    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBNOT1'")
+    Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9531")
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9531")
+    Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9531")
+    Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9531")
+  End Sub
+
+  ''' <summary>The entity with its option CumulaSpeseTraspInEvasNote (which InitExt reads from the document settings) at nCumula, and the data.</summary>
+  Private Sub Prepara(ByVal nCumula As Integer)
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oEnt As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
+    oCle = DirectCast(oEnt, CLEVEBOLL)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   lstMsg.Add(e.TipoEvento & ":" & e.Message)
+                                   If e.TipoEvento.StartsWith("MSG_YESNO") Then e.RetValue = "YES"
+                                 End Sub
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
+    oCle.strDittaCorrente = oApp.Ditta
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    oCle.CumulaSpeseTraspInEvasNote = nCumula
+    Pulisci()
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9531, 22)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente note')")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBNOT1', 'Articolo note', 'PZ', 9531, 'N')")
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9531, 'Magazzino note')")
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9531, 'Vendita note', -1, 1, 0, 0, 0, 'N', 'V')")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tprofor, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9531, 'DDT note', 'N', 9531, 9531)")
+    ' Two orders with transport charges 7.00 and 5.00.
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_speacc, td_speaccv) VALUES " &
+        "('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", 7, 0), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", 5, 0)")
+    ' Two picking notes with charges 3.00 and 4.00: the first takes order 1, the second orders 1 and 2.
+    Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_magaz, tm_tipobf, tm_valuta, tm_scorpo, tm_speacc, tm_speaccv) VALUES " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", '2026-03-01', 9531, 9531, 0, 'N', 3, 0), " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", '2026-03-02', 9531, 9531, 0, 'N', 4, 0)")
+    Sql("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_magaz, mm_quant, mm_prezzo, mm_codiva, mm_ortipo, mm_oranno, mm_orserie, mm_ornum, mm_orriga, mm_nprflevas) VALUES " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, 1, 'VEBNOT1', 9531, 1, 10, 9531, 'R', " & Anno & ", '" & Serie & "', 1, 1, 'N'), " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 1, 'VEBNOT1', 9531, 2, 10, 9531, 'R', " & Anno & ", '" & Serie & "', 1, 2, 'N'), " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 2, 'VEBNOT1', 9531, 3, 10, 9531, 'R', " & Anno & ", '" & Serie & "', 2, 1, 'N')")
+  End Sub
+
+  ''' <summary>A new DDT for the customer that imports the two notes picked; its transport charges.</summary>
+  Private Function SpeseDopoImportazione() As Decimal
+    Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, 1, ""), String.Join(" | ", lstMsg))
+    oCle.dttET.Rows(0)!et_conto = Cliente
+    oCle.dttET.Rows(0)!et_tipobf = 9531
+    oCle.dttET.Rows(0)!et_magaz = 9531
+    oCle.dttET.Rows(0)!et_causale = 9531
+    Dim dttNote As DataTable = oCle.oCldBoll.OpenRecordset("SELECT * FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_numdoc")
+    Assert.Equal(2, dttNote.Rows.Count)
+    Assert.True(oCle.ImportaNote(dttNote), String.Join(" | ", lstMsg))
+    Assert.Equal(3, oCle.dttEC.Rows.Count)
+    Return CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_speacc)
+  End Function
+
+  <Fact>
+  Public Sub SpeseTrasportoDelleNoteEDegliOrdini()
+    Try
+      Prepara(0)
+      Assert.Equal(3D, SpeseDopoImportazione())
+      Prepara(1)
+      Assert.Equal(7D, SpeseDopoImportazione())
+      Prepara(2)
+      Assert.Equal(12D, SpeseDopoImportazione())
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class
