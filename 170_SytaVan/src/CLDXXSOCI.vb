@@ -2469,7 +2469,7 @@ Public Class CLDXXSOCI
     End Function
 
     '---------------------------------------------
-    Public Overridable Function GetNumPostVisibiliPerOggetto(ByVal dtrDati As DataRow, ByRef lNumPost As Integer) As Boolean
+    Public Overridable Function GetNumPostVisibiliPerOggetto(ByVal dtrDati As DataRow, ByRef lNumPost As Integer, Optional ByRef dttOut As DataTable = Nothing) As Boolean
         '---------------------------------------------
         Dim dttPost As DataTable
         Dim strSQL As String = ""
@@ -2560,6 +2560,8 @@ Public Class CLDXXSOCI
             ' The result is joined to supostd without DISTINCT, so lNumPost counts attachment
             ' rows. A visible post linked twice to the same object adds 2.
             lNumPost = dttPost.Rows.Count
+            ' The posts themselves (spt_postid, a row an attachment), for the list of the posts box (571 NTSXXCOLL).
+            dttOut = dttPost
             Return True
 
         Catch ex As Exception

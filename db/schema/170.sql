@@ -61,41 +61,33 @@ CREATE TABLE IF NOT EXISTS sudefault (spt_coperat varchar(255), PRIMARY KEY (spt
 
 CREATE TABLE IF NOT EXISTS suliste (sul_codsuli integer, sul_relid integer, PRIMARY KEY (sul_codsuli, sul_relid));
 ALTER TABLE suliste ADD COLUMN IF NOT EXISTS sul_relid integer;
-ALTER TABLE suliste ADD COLUMN IF NOT EXISTS sur_relid numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS supostal (spa_codsuli numeric(18,6));
 ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spa_postid numeric(18,6);
-ALTER TABLE supostal ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostar (spar_postid numeric(18,6));
 ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spar_relid numeric(18,6);
-ALTER TABLE supostar ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostc (spd_postid numeric(18,6));
-ALTER TABLE supostc ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostco (spc_opnome varchar(255));
 ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_postid integer;
 ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_riga numeric(18,6);
-ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostd (spd_idfile varchar(255));
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_path varchar(255);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_postid numeric(18,6);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_riga numeric(18,6);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipo varchar(255);
-ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostlk (spk_dtorlikeit timestamp);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_opnome varchar(255);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_postid numeric(18,6);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_riga numeric(18,6);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_valore numeric(18,6);
-ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostn (sn_coperat varchar(255));
 ALTER TABLE supostn ADD COLUMN IF NOT EXISTS sn_postid numeric(18,6);
-ALTER TABLE supostn ADD COLUMN IF NOT EXISTS spt_postid integer;
 
 CREATE TABLE IF NOT EXISTS supostt (codditt varchar(12));
 ALTER TABLE supostt ADD COLUMN IF NOT EXISTS spc_postid integer;
