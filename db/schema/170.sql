@@ -79,6 +79,10 @@ ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_path varchar(255);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_postid numeric(18,6);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_riga numeric(18,6);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipo varchar(255);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_conto integer;
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_codart varchar(255);
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_vers integer;
+ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_int1 integer;
 
 CREATE TABLE IF NOT EXISTS supostlk (spk_dtorlikeit timestamp);
 ALTER TABLE supostlk ADD COLUMN IF NOT EXISTS spk_opnome varchar(255);
