@@ -16,7 +16,7 @@ Public Class VebollLottiTest
 
   Private Sub Pulisci()
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBLOT1'")
-    Sql("DELETE FROM tabciva WHERE tb_codciva = 9532")
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9582")
   End Sub
 
   ''' <summary>A new DDT with a row of 10 (5 packages) of VEBLOT1 at 2.00, as the grid saves it.</summary>
@@ -33,8 +33,8 @@ Public Class VebollLottiTest
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9532, 22)")
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_geslotti) VALUES ('DEMO', 'VEBLOT1', 'Articolo a lotti', 'PZ', 9532, 'N', 'S')")
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9582, 22)")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_geslotti) VALUES ('DEMO', 'VEBLOT1', 'Articolo a lotti', 'PZ', 9582, 'N', 'S')")
     Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, 1, ""), String.Join(" | ", lstMsg))
     Assert.True(oCle.AggiungiRigaCorpo(False, "VEBLOT1"), String.Join(" | ", lstMsg))
     Dim dtr As DataRow = oCle.dttEC.Rows(0)

@@ -24,13 +24,14 @@ Public Class VebollSpeseNoteTest
     Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBNOT1'")
-    Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9531")
-    Sql("DELETE FROM tabciva WHERE tb_codciva = 9531")
-    Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9531")
-    Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9531")
+    Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9581")
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9581")
+    Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9581")
+    Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9581")
+    Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_nomprop = 'CumulaSpeseTraspInEvasNote'")
   End Sub
 
-  ''' <summary>The entity with its option CumulaSpeseTraspInEvasNote (which InitExt reads from the document settings) at nCumula, and the data.</summary>
+  ''' <summary>The entity, the DDTs' option CumulaSpeseTraspInEvasNote at nCumula (read with the document's settings when the DDT is made), and the data.</summary>
   Private Sub Prepara(ByVal nCumula As Integer)
     Dim oApp As CLE__APP = NuovaApp()
     Dim oComm As New CLELBMENU
@@ -46,34 +47,35 @@ Public Class VebollSpeseNoteTest
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
-    oCle.CumulaSpeseTraspInEvasNote = nCumula
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9531, 22)")
+    ' The option of the DDTs among the company's document options, as the user sets it.
+    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', 'B', 'CumulaSpeseTraspInEvasNote', '" & nCumula & "')")
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9581, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente note')")
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBNOT1', 'Articolo note', 'PZ', 9531, 'N')")
-    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9531, 'Magazzino note')")
-    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9531, 'Vendita note', -1, 1, 0, 0, 0, 'N', 'V')")
-    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tprofor, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9531, 'DDT note', 'N', 9531, 9531)")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBNOT1', 'Articolo note', 'PZ', 9581, 'N')")
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9581, 'Magazzino note')")
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9581, 'Vendita note', -1, 1, 0, 0, 0, 'N', 'V')")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tprofor, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9581, 'DDT note', 'N', 9581, 9581)")
     ' Two orders with transport charges 7.00 and 5.00.
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_speacc, td_speaccv) VALUES " &
         "('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", 7, 0), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", 5, 0)")
     ' Two picking notes with charges 3.00 and 4.00: the first takes order 1, the second orders 1 and 2.
     Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_magaz, tm_tipobf, tm_valuta, tm_scorpo, tm_speacc, tm_speaccv) VALUES " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", '2026-03-01', 9531, 9531, 0, 'N', 3, 0), " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", '2026-03-02', 9531, 9531, 0, 'N', 4, 0)")
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", '2026-03-01', 9581, 9581, 0, 'N', 3, 0), " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", '2026-03-02', 9581, 9581, 0, 'N', 4, 0)")
     Sql("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_magaz, mm_quant, mm_prezzo, mm_codiva, mm_ortipo, mm_oranno, mm_orserie, mm_ornum, mm_orriga, mm_nprflevas) VALUES " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, 1, 'VEBNOT1', 9531, 1, 10, 9531, 'R', " & Anno & ", '" & Serie & "', 1, 1, 'N'), " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 1, 'VEBNOT1', 9531, 2, 10, 9531, 'R', " & Anno & ", '" & Serie & "', 1, 2, 'N'), " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 2, 'VEBNOT1', 9531, 3, 10, 9531, 'R', " & Anno & ", '" & Serie & "', 2, 1, 'N')")
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, 1, 'VEBNOT1', 9581, 1, 10, 9581, 'R', " & Anno & ", '" & Serie & "', 1, 1, 'N'), " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 1, 'VEBNOT1', 9581, 2, 10, 9581, 'R', " & Anno & ", '" & Serie & "', 1, 2, 'N'), " &
+        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 2, 'VEBNOT1', 9581, 3, 10, 9581, 'R', " & Anno & ", '" & Serie & "', 2, 1, 'N')")
   End Sub
 
   ''' <summary>A new DDT for the customer that imports the two notes picked; its transport charges.</summary>
   Private Function SpeseDopoImportazione() As Decimal
     Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, 1, ""), String.Join(" | ", lstMsg))
     oCle.dttET.Rows(0)!et_conto = Cliente
-    oCle.dttET.Rows(0)!et_tipobf = 9531
-    oCle.dttET.Rows(0)!et_magaz = 9531
-    oCle.dttET.Rows(0)!et_causale = 9531
+    oCle.dttET.Rows(0)!et_tipobf = 9581
+    oCle.dttET.Rows(0)!et_magaz = 9581
+    oCle.dttET.Rows(0)!et_causale = 9581
     Dim dttNote As DataTable = oCle.oCldBoll.OpenRecordset("SELECT * FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_numdoc")
     Assert.Equal(2, dttNote.Rows.Count)
     Assert.True(oCle.ImportaNote(dttNote), String.Join(" | ", lstMsg))

@@ -27,7 +27,7 @@ Partial Public Class CLEMGDOCU
   End Sub
 
   ''' <summary>
-  ''' A note imported after the first (dtrNota, its testmag row): with CumulaSpeseTraspInEvasNote 1 its transport
+  ''' A note imported after the first (dtrNota, its testprb row): with CumulaSpeseTraspInEvasNote 1 its transport
   ''' charges (tm_speacc, tm_speaccv) are added to the head's.
   ''' </summary>
   Public Overridable Function SommaSpeseTrasporto(ByVal dtrNota As DataRow) As Boolean
@@ -43,7 +43,7 @@ Partial Public Class CLEMGDOCU
   End Function
 
   ''' <summary>
-  ''' After the notes dttNote (their testmag rows) are imported: with CumulaSpeseTraspInEvasNote 2 the head's
+  ''' After the notes dttNote (their testprb rows) are imported: with CumulaSpeseTraspInEvasNote 2 the head's
   ''' transport charges are those of the orders (testord td_speacc, td_speaccv) that the notes' rows took
   ''' (their rows, movprb mm_ortipo .. mm_ornum), each order counted once; notes that took no order keep theirs.
   ''' </summary>
