@@ -112,6 +112,41 @@ Public Class CsstaaFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' The serial numbers' extended fields filter (cmdRl_Estensioni, the window FRM__HLE4): a value typed for ax_descr1
+  ''' with "=" and OK give the print its WHERE on anaext and the same as the report's selection.
+  ''' </summary>
+  <Fact>
+  Public Sub Estensioni_FiltroSuUnCampo_PerLaQueryEIlReport()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRM__HLE4" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim h As Object = f
+                                 Dim grid As DataGridView = h.grCampi
+                                 Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCStr(r.Cells("xx_campo").Value) = "ax_descr1").Index
+                                 ScriviCella(grid, nRiga, "xx_operatore", "=")
+                                 ScriviCella(grid, nRiga, "xx_valore", "ROSSO")
+                                 h.cmdOk.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.ckRl_Estensioni.Checked = True
+        tmr.Start()
+        frm.cmdRl_Estensioni_Click(frm.cmdRl_Estensioni, EventArgs.Empty)
+        Assert.Equal("anaext.ax_descr1 = 'ROSSO'", frm.oCleStaa.strFxaxWhereSQLMatr)
+        Assert.Equal("{anaext.ax_descr1} = 'ROSSO'", frm.oCleStaa.strFxaxWhereSQLMatrRpt)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub StampaSuGriglia_LeadSenzaChiamate_NessunaGriglia()
     Dim oCld As CLD__BASE = Dati()
@@ -126,6 +161,45 @@ Public Class CsstaaFormTest
         Assert.Contains("Non esistono Chiamate", oss.lstMessaggi(0))
       Finally
         ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+  ''' <summary>
+  ''' "Matricole + Chiamate relative" printed on screen for a customer: its report BSCSSTA9 prints the
+  ''' customer's serial number with the lead's call on it.
+  ''' </summary>
+  <Fact>
+  Public Sub StampaVideo_MatricoleEChiamate_StampaLaChiamataDellaMatricola()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    oCld.ExecutePar("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest) VALUES (@p0, 'ART072', 'M072', @p1, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    oCld.ExecutePar("UPDATE nnchiam SET op_codart = 'ART072', op_matric1 = 'M072' WHERE codditt = @p0 AND op_codchia = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead * 10 + 1)
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCSSTA9.RPT"), IO.Path.Combine(strRpt, "BSCSSTA9.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frmPreview As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.opTipoStampa8.Checked = True
+        frm.edConto.Text = CStr(Lead)
+        frm.tlbStampaVideo_ItemClick(frm.tlbStampaVideo, Nothing)
+        Application.DoEvents()
+        Assert.Empty(oss.lstMessaggi)
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Dim strTesto As String = CStr(CObj(frmPreview.Controls("oView")).PageText)
+        Assert.Contains("Rows of nnmatrics: 1", strTesto)
+        Assert.Contains("ART072 | M072 | " & Lead, strTesto)
+        Assert.Contains((Lead * 10 + 1) & " | " & Lead & " | Lead statistiche 072", strTesto)
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
         Pulisci(oCld)
       End Try
     End Using

@@ -12,6 +12,7 @@ Public Class VebollSpeseNoteTest
   Private Const Cliente As Integer = 95300011
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
+  Private bAnaditac As Boolean = False
 
   Private Sub Sql(ByVal strSQL As String)
     oCle.oCldBoll.Execute(strSQL)
@@ -29,6 +30,7 @@ Public Class VebollSpeseNoteTest
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9581")
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9581")
     Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_nomprop = 'CumulaSpeseTraspInEvasNote'")
+    If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'") : bAnaditac = False
   End Sub
 
   ''' <summary>The entity, the DDTs' option CumulaSpeseTraspInEvasNote at nCumula (read with the document's settings when the DDT is made), and the data.</summary>
@@ -48,6 +50,11 @@ Public Class VebollSpeseNoteTest
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
     Pulisci()
+    ' The company's document settings (anaditac), without which the document's options are not read.
+    If oCle.oCldBoll.OpenRecordset("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0 Then
+      Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
+      bAnaditac = True
+    End If
     ' The option of the DDTs among the company's document options, as the user sets it.
     Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', 'B', 'CumulaSpeseTraspInEvasNote', '" & nCumula & "')")
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9581, 22)")

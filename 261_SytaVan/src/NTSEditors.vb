@@ -165,6 +165,22 @@ Public Class NTSTextBox
   Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
     MyBase.OnGotFocus(e)
     SelectAll()
+    bEntrando = True
+    If IsHandleCreated Then BeginInvoke(New MethodInvoker(Sub() bEntrando = False))
+  End Sub
+
+  Private bEntrando, bEntratoCliccando As Boolean
+
+  ''' <summary>A click that enters the box leaves its text selected too (its caret would keep the 0 before what is typed).</summary>
+  Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+    bEntratoCliccando = bEntrando
+    MyBase.OnMouseDown(e)
+  End Sub
+
+  Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+    MyBase.OnMouseUp(e)
+    If bEntratoCliccando AndAlso SelectionLength = 0 Then SelectAll()
+    bEntratoCliccando = False
   End Sub
 
   Protected Overrides Sub OnValidated(ByVal e As EventArgs)
@@ -328,12 +344,13 @@ Public Class NTSTextBoxNum
     End Set
   End Property
 
-  ''' <summary>Reads a number as typed (thousands separators allowed, current culture); 0 if it isn't one.</summary>
+  ''' <summary>Reads a number as typed (current culture, thousands separators allowed; a point with no comma is the keypad's decimal point); 0 if it isn't one.</summary>
   Public Shared Function ParseNum(ByVal strText As String) As Decimal
     Dim d As Decimal
     If strText Is Nothing OrElse strText.Trim = "" Then Return 0
-    If Decimal.TryParse(strText.Trim, NumberStyles.Number Or NumberStyles.AllowCurrencySymbol, CultureInfo.CurrentCulture, d) Then Return d
+    If Decimal.TryParse(strText.Trim, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
     If Decimal.TryParse(strText.Trim, NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return d
+    If Decimal.TryParse(strText.Trim, NumberStyles.Number Or NumberStyles.AllowCurrencySymbol, CultureInfo.CurrentCulture, d) Then Return d
     Return 0
   End Function
 
