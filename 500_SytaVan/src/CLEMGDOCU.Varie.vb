@@ -341,10 +341,6 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CalcolaSpeseTrasportoDaOrdiniCollegati(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The payment terms by amount of the customer (an_codpaga2 up to an_codpagscagl1, an_codpaga3 from an_codpagscagl2,
   ''' an_codpag between): the code of the band the document total falls in replaces et_codpaga, asking first unless
@@ -1007,10 +1003,6 @@ Partial Public Class CLEMGDOCU
   ''' <summary>The project management's split of a row taken up (dFCostores, dFQtares) by its quantity and value: without PM in the company's key, nothing to split.</summary>
   Public Overridable Sub SistemaPMSalconDaQta_VarF(ByVal dQuant As Decimal, ByVal dValore As Decimal)
   End Sub
-
-  Public Overridable Function SommaSpeseTrasporto(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
 
   ''' <summary>
   ''' With the document type's option SpeseIncSoloSuPrimaFatt, an invoice gets no collection charges (the caller clears
