@@ -281,4 +281,33 @@ Public Class VebollControlliTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' The statistical value of the rows: a percentage typed on a row raises its value by it (20 at 10% is 22); on save, with
+  ''' the option to spread the accessory expenses on it (Rip_spesa_acc S), the head's 5 are shared by the rows' values
+  ''' (20 and 30: 2 and 3) and saved.
+  ''' </summary>
+  <Fact>
+  Public Sub ValoreStatistico_PercentualeESpeseAccessorie()
+    Prepara()
+    Try
+      Dim lNum As Integer = Nuovo()
+      Assert.True(Riga(2), String.Join(" | ", lstMsg))
+      oCle.dttEC.Rows(0)!ec_percvst = 10
+      Assert.Equal(22D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_valstat))
+      Assert.True(Riga(3), String.Join(" | ", lstMsg))
+      oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
+      Riapri(lNum)
+      oCle.strRipartiSpeaccSuValstat = "S"
+      oCle.dttET.Rows(0)!et_speacc = 5
+      oCle.nPeveIvaInc = 9541
+      lstMsg.Clear()
+      Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = Leggi("SELECT mm_valstat FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' ORDER BY mm_riga")
+      Assert.Equal(24D, CLN__STD.NTSCDec(dtt.Rows(0)!mm_valstat))
+      Assert.Equal(33D, CLN__STD.NTSCDec(dtt.Rows(1)!mm_valstat))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

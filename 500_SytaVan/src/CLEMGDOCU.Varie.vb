@@ -171,8 +171,36 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function AggSpeaccRiga(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' On save, with the register's option Rip_spesa_acc "S" (strRipartiSpeaccSuValstat), the head's accessory expenses
+  ''' (et_speacc) are spread over the rows' statistical value (ec_valstat) in proportion to their value; the rounding
+  ''' remainder goes to the last row with a value.
+  ''' </summary>
+  Public Overridable Function AggSpeaccRiga() As Boolean
+    Try
+      If strRipartiSpeaccSuValstat <> "S" Then Return True
+      Dim dSpeacc As Decimal = NTSCDec(dttET.Rows(0)!et_speacc)
+      Dim dTot As Decimal = 0
+      Dim dtrUltima As DataRow = Nothing
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted OrElse NTSCDec(dtr!ec_valore) = 0 Then Continue For
+        dTot += NTSCDec(dtr!ec_valore)
+        dtrUltima = dtr
+      Next
+      Dim dResto As Decimal = dSpeacc
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted Then Continue For
+        Dim dQuota As Decimal = 0
+        If dTot <> 0 AndAlso NTSCDec(dtr!ec_valore) <> 0 Then
+          dQuota = If(dtr Is dtrUltima, dResto, CDec(ArrDbl(dSpeacc * NTSCDec(dtr!ec_valore) / dTot, oCldDocu.TrovaNdec(0))))
+          dResto -= dQuota
+        End If
+        dtr!ec_valstat = DeterminaValoreStatistico(dtr, 0D) + dQuota
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -455,12 +483,29 @@ Partial Public Class CLEMGDOCU
     ThrowRemoteEvent(e)
   End Sub
 
-  Public Overridable Function CheckScaricoLavorazione(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The passive subcontracting of the document (as CheckScaricoCLavAttivo for the active one): the head's warehouse
+  ''' when it is kept at a subcontractor (tabmaga tb_flclavo F or X), with bScaricoLavPass set; 0 (ControlloMagazClav
+  ''' NON_GESTIRE) otherwise.
+  ''' </summary>
+  Public Overridable Function CheckScaricoLavorazione(ByRef bScaricoLavPass As Boolean) As Integer
+    Return CheckScaricoLavorazioneRiga(NTSCInt(dttET.Rows(0)!et_magaz), bScaricoLavPass)
   End Function
 
-  Public Overridable Function CheckScaricoLavorazioneRiga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The passive subcontracting of warehouse nMagaz (a row's): nMagaz when it is kept at a subcontractor (tb_flclavo F or X), with bScaricoLavoraz set; 0 otherwise.</summary>
+  Public Overridable Function CheckScaricoLavorazioneRiga(ByVal nMagaz As Integer, ByRef bScaricoLavoraz As Boolean) As Integer
+    Try
+      bScaricoLavoraz = False
+      If nMagaz = 0 Then Return 0
+      Dim dtrMaga As DataRow = GetTabmagaRow(nMagaz)
+      If dtrMaga Is Nothing Then Return 0
+      If NTSCStr(dtrMaga!tb_flclavo) <> "F" AndAlso NTSCStr(dtrMaga!tb_flclavo) <> "X" Then Return 0
+      bScaricoLavoraz = True
+      Return nMagaz
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return 0
+    End Try
   End Function
 
   Public Overridable Function CheckStabMaga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
@@ -576,8 +621,25 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CorpoImpRecordSalva(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' Saves row nRow of the unloads of a production document (CORPOIMP, dttECIMP) as RecordSalva saves a row of the
+  ''' body: with bDelete it is deleted, otherwise its value is computed (SettaValoriRiga); the document has changes.
+  ''' </summary>
+  Public Overridable Function CorpoImpRecordSalva(ByVal nRow As Integer, Optional ByVal bDelete As Boolean = False, Optional ByVal dtrRiga As DataRow = Nothing) As Boolean
+    Try
+      If dttECIMP Is Nothing OrElse nRow < 0 OrElse nRow >= dttECIMP.Rows.Count Then Return True
+      Dim dtr As DataRow = dttECIMP.Rows(nRow)
+      If dtr.RowState = DataRowState.Deleted OrElse dtr.RowState = DataRowState.Detached Then Return True
+      If bDelete Then
+        dtr.Delete()
+      Else
+        SettaValoriRiga(dtr)
+      End If
+      bHasChanges = True
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -616,8 +678,13 @@ Partial Public Class CLEMGDOCU
     Return strBlocco
   End Function
 
-  Public Overridable Function DeterminaValoreStatistico(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The statistical value of a row: its value (dValore, or the row's ec_valore when 0) raised by its percentage
+  ''' of statistical value (ec_percvst), rounded to the currency's decimals: value 1000 at 10% gives 1100.
+  ''' </summary>
+  Public Overridable Function DeterminaValoreStatistico(ByVal dtrEC As DataRow, ByVal dValore As Decimal) As Decimal
+    If dValore = 0 Then dValore = NTSCDec(dtrEC!ec_valore)
+    Return CDec(ArrDbl(dValore * (100 + NTSCDec(dtrEC!ec_percvst)) / 100, oCldDocu.TrovaNdec(0)))
   End Function
 
   ''' <summary>The renumbering of a new document whose number another took is not told (option DisabilitaMsgCambioNumDoc): the save goes on with the new number.</summary>
@@ -1265,9 +1332,28 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function ValorizzaProduzione(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
-  End Function
+  ''' <summary>
+  ''' The load row of a production document (T) is valued at the cost of its unloads (the CORPOIMP rows whose
+  ''' ec_prriga is its ec_riga): their value over its quantity gives its price, so that SettaValoriRiga, which the
+  ''' callers run next, makes its value the unloads' value. A row without unloads or quantity keeps its price.
+  ''' </summary>
+  Public Overridable Sub ValorizzaProduzione(ByVal dtrEC As DataRow)
+    Try
+      If dtrEC Is Nothing OrElse dttECIMP Is Nothing OrElse NTSCStr(dttET.Rows(0)!et_tipork) <> "T" Then Return
+      If dtrEC.RowState = DataRowState.Deleted OrElse dtrEC.RowState = DataRowState.Detached Then Return
+      Dim dQuant As Decimal = NTSCDec(dtrEC!ec_quant)
+      Dim aImp() As DataRow = dttECIMP.Select("ec_prriga = " & NTSCInt(dtrEC!ec_riga))
+      If aImp.Length = 0 OrElse dQuant = 0 Then Return
+      Dim dValore As Decimal = 0
+      For Each dtr As DataRow In aImp
+        dValore += NTSCDec(dtr!ec_valore)
+      Next
+      Dim dPerqta As Decimal = If(NTSCDec(dtrEC!ec_perqta) = 0, 1D, NTSCDec(dtrEC!ec_perqta))
+      dtrEC!ec_prezzo = CDec(ArrDbl(dValore * dPerqta / dQuant, oCldDocu.TrovaNdecSuPrzUn(0)))
+    Catch ex As Exception
+      GestisciErrore(ex)
+    End Try
+  End Sub
 
   ''' <summary>
   ''' An order taken up by a document whose prices are (or are not) with VAT (et_scorpo): the order (testord td_scorpo)
