@@ -310,4 +310,26 @@ Public Class VebollControlliTest
       Pulisci()
     End Try
   End Sub
+  ''' <summary>
+  ''' Stock kept by plant: a DDT on a warehouse of plant 2 made by an operator of plant 1 is refused leaving the head, with the
+  ''' code's message; by an operator of plant 2 it goes on.
+  ''' </summary>
+  <Fact>
+  Public Sub Stabilimento_MagazzinoDiAltroStabilimentoRifiutato()
+    Prepara()
+    Try
+      Nuovo()
+      oCle.GetTabmagaRow(9541)!tb_codstab = 2
+      oCle.dtoGestStab.bGestStab = True
+      oCle.dtoGestStab.nCodStab = 1
+      lstMsg.Clear()
+      Assert.False(oCle.OkTestata())
+      Assert.Contains(lstMsg, Function(m) m.Contains("Impossibile emettere documento su magazzino 9541") AndAlso m.Contains("stabilimento 2"))
+      oCle.dtoGestStab.nCodStab = 2
+      lstMsg.Clear()
+      Assert.True(oCle.OkTestata(), String.Join(" | ", lstMsg))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

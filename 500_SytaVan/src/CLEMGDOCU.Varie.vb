@@ -291,8 +291,24 @@ Partial Public Class CLEMGDOCU
     Return strDatdoc
   End Function
 
-  Public Overridable Function CalcolaDateCompletenza_DeterminaNuoveDateDiRiga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The economic competence dates of the rows (ec_datini, ec_datfin) taken from a document dated dtDataOrig move with
+  ''' the new document's date dtDataNuova (option DataCompAggiornaSempre 1): each set date by the days between the two.
+  ''' </summary>
+  Public Overridable Function CalcolaDateCompletenza_DeterminaNuoveDateDiRiga(ByVal dtDataOrig As Date, ByVal dtDataNuova As Date) As Boolean
+    Try
+      Dim nGiorni As Integer = CInt((dtDataNuova.Date - dtDataOrig.Date).TotalDays)
+      If nGiorni = 0 OrElse dtDataOrig = Date.MinValue OrElse dtDataNuova = Date.MinValue Then Return True
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted Then Continue For
+        For Each strCol As String In New String() {"ec_datini", "ec_datfin"}
+          If Not IsDBNull(dtr(strCol)) AndAlso NTSCDate(dtr(strCol)) > New Date(1900, 1, 1) Then dtr(strCol) = NTSCDate(dtr(strCol)).AddDays(nGiorni)
+        Next
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>The sign document type strTipork gives the plafond of a declaration of intent (the data class's: notes of credit take it back).</summary>
@@ -508,8 +524,12 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CheckStabMaga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' Whether the warehouses of the head (strTipo "T") are checked against the operator's plant (OkTestata): when the
+  ''' company keeps stock by plant and the operator works on one (dtoGestStab.nCodStab).
+  ''' </summary>
+  Public Overridable Function CheckStabMaga(ByVal dtrTesta As DataRow, ByVal strTipo As String) As Boolean
+    Return dtoGestStab.bGestStab AndAlso dtoGestStab.nCodStab <> 0
   End Function
 
   Public Overridable Function CheckValidità(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
