@@ -167,7 +167,11 @@ Partial Public Class CLEMGDOCU
     End With
   End Sub
 
-  Public Overridable Function AggResAltriRkCorpo(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, ByRef p6 As Object, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
+  ''' <summary>
+  ''' The project management's residuals of the other rows of a task (bModPM, after a row of dttCorpo linked to a task is
+  ''' saved): the company's key holds no PM, nothing to update.
+  ''' </summary>
+  Public Overridable Function AggResAltriRkCorpo(ByVal nRigaDa As Integer, ByVal nRigaA As Integer, ByVal dttCorpo As DataTable, ByVal dtrRiga As DataRow, ByRef dQtadispass As Decimal, ByRef dValdispass As Decimal) As Boolean
     Return True
   End Function
 
@@ -1057,8 +1061,22 @@ Partial Public Class CLEMGDOCU
     If dttET.Columns.Contains("et_orcreaz") Then dttET.Rows(0)!et_orcreaz = CDec(dtNow.ToString("HHmmss"))
   End Sub
 
-  Public Overridable Function SettaSaldoRigaScarichiELavorazioni(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' A production load row (T) closed at balance (ec_salcon, or ec_npsalcon for a pick note's) closes its unloads too
+  ''' (the CORPOIMP rows whose ec_prriga is its ec_riga).
+  ''' </summary>
+  Public Overridable Function SettaSaldoRigaScarichiELavorazioni(ByVal dtrEC As DataRow) As Boolean
+    Try
+      If dttECIMP Is Nothing Then Return True
+      For Each dtr As DataRow In dttECIMP.Select("ec_prriga = " & NTSCInt(dtrEC!ec_riga))
+        For Each strCol As String In New String() {"ec_salcon", "ec_npsalcon"}
+          If dtrEC.Table.Columns.Contains(strCol) AndAlso dttECIMP.Columns.Contains(strCol) AndAlso NTSCStr(dtrEC(strCol)) = "S" Then dtr(strCol) = "S"
+        Next
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>The project management's residuals of a row from its quantity (ec_pm*, bModPM): the company's key holds no PM, the row stays as it is.</summary>
