@@ -167,12 +167,44 @@ Partial Public Class CLEMGDOCU
     End With
   End Sub
 
-  Public Overridable Function AggResAltriRkCorpo(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, ByRef p6 As Object, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
+  ''' <summary>
+  ''' The project management's residuals of the other rows of a task (bModPM, after a row of dttCorpo linked to a task is
+  ''' saved): the company's key holds no PM, nothing to update.
+  ''' </summary>
+  Public Overridable Function AggResAltriRkCorpo(ByVal nRigaDa As Integer, ByVal nRigaA As Integer, ByVal dttCorpo As DataTable, ByVal dtrRiga As DataRow, ByRef dQtadispass As Decimal, ByRef dValdispass As Decimal) As Boolean
     Return True
   End Function
 
-  Public Overridable Function AggSpeaccRiga(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' On save, with the register's option Rip_spesa_acc "S" (strRipartiSpeaccSuValstat), the head's accessory expenses
+  ''' (et_speacc) are spread over the rows' statistical value (ec_valstat) in proportion to their value; the rounding
+  ''' remainder goes to the last row with a value.
+  ''' </summary>
+  Public Overridable Function AggSpeaccRiga() As Boolean
+    Try
+      If strRipartiSpeaccSuValstat <> "S" Then Return True
+      Dim dSpeacc As Decimal = NTSCDec(dttET.Rows(0)!et_speacc)
+      Dim dTot As Decimal = 0
+      Dim dtrUltima As DataRow = Nothing
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted OrElse NTSCDec(dtr!ec_valore) = 0 Then Continue For
+        dTot += NTSCDec(dtr!ec_valore)
+        dtrUltima = dtr
+      Next
+      Dim dResto As Decimal = dSpeacc
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted Then Continue For
+        Dim dQuota As Decimal = 0
+        If dTot <> 0 AndAlso NTSCDec(dtr!ec_valore) <> 0 Then
+          dQuota = If(dtr Is dtrUltima, dResto, CDec(ArrDbl(dSpeacc * NTSCDec(dtr!ec_valore) / dTot, oCldDocu.TrovaNdec(0))))
+          dResto -= dQuota
+        End If
+        dtr!ec_valstat = DeterminaValoreStatistico(dtr, 0D) + dQuota
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -263,8 +295,24 @@ Partial Public Class CLEMGDOCU
     Return strDatdoc
   End Function
 
-  Public Overridable Function CalcolaDateCompletenza_DeterminaNuoveDateDiRiga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' The economic competence dates of the rows (ec_datini, ec_datfin) taken from a document dated dtDataOrig move with
+  ''' the new document's date dtDataNuova (option DataCompAggiornaSempre 1): each set date by the days between the two.
+  ''' </summary>
+  Public Overridable Function CalcolaDateCompletenza_DeterminaNuoveDateDiRiga(ByVal dtDataOrig As Date, ByVal dtDataNuova As Date) As Boolean
+    Try
+      Dim nGiorni As Integer = CInt((dtDataNuova.Date - dtDataOrig.Date).TotalDays)
+      If nGiorni = 0 OrElse dtDataOrig = Date.MinValue OrElse dtDataNuova = Date.MinValue Then Return True
+      For Each dtr As DataRow In dttEC.Rows
+        If dtr.RowState = DataRowState.Deleted Then Continue For
+        For Each strCol As String In New String() {"ec_datini", "ec_datfin"}
+          If Not IsDBNull(dtr(strCol)) AndAlso NTSCDate(dtr(strCol)) > New Date(1900, 1, 1) Then dtr(strCol) = NTSCDate(dtr(strCol)).AddDays(nGiorni)
+        Next
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>The sign document type strTipork gives the plafond of a declaration of intent (the data class's: notes of credit take it back).</summary>
@@ -477,16 +525,37 @@ Partial Public Class CLEMGDOCU
     ThrowRemoteEvent(e)
   End Sub
 
-  Public Overridable Function CheckScaricoLavorazione(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The passive subcontracting of the document (as CheckScaricoCLavAttivo for the active one): the head's warehouse
+  ''' when it is kept at a subcontractor (tabmaga tb_flclavo F or X), with bScaricoLavPass set; 0 (ControlloMagazClav
+  ''' NON_GESTIRE) otherwise.
+  ''' </summary>
+  Public Overridable Function CheckScaricoLavorazione(ByRef bScaricoLavPass As Boolean) As Integer
+    Return CheckScaricoLavorazioneRiga(NTSCInt(dttET.Rows(0)!et_magaz), bScaricoLavPass)
   End Function
 
-  Public Overridable Function CheckScaricoLavorazioneRiga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>The passive subcontracting of warehouse nMagaz (a row's): nMagaz when it is kept at a subcontractor (tb_flclavo F or X), with bScaricoLavoraz set; 0 otherwise.</summary>
+  Public Overridable Function CheckScaricoLavorazioneRiga(ByVal nMagaz As Integer, ByRef bScaricoLavoraz As Boolean) As Integer
+    Try
+      bScaricoLavoraz = False
+      If nMagaz = 0 Then Return 0
+      Dim dtrMaga As DataRow = GetTabmagaRow(nMagaz)
+      If dtrMaga Is Nothing Then Return 0
+      If NTSCStr(dtrMaga!tb_flclavo) <> "F" AndAlso NTSCStr(dtrMaga!tb_flclavo) <> "X" Then Return 0
+      bScaricoLavoraz = True
+      Return nMagaz
+    Catch ex As Exception
+      GestisciErrore(ex)
+      Return 0
+    End Try
   End Function
 
-  Public Overridable Function CheckStabMaga(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' Whether the warehouses of the head (strTipo "T") are checked against the operator's plant (OkTestata): when the
+  ''' company keeps stock by plant and the operator works on one (dtoGestStab.nCodStab).
+  ''' </summary>
+  Public Overridable Function CheckStabMaga(ByVal dtrTesta As DataRow, ByVal strTipo As String) As Boolean
+    Return dtoGestStab.bGestStab AndAlso dtoGestStab.nCodStab <> 0
   End Function
 
   Public Overridable Function CheckValidità(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
@@ -598,8 +667,25 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function CorpoImpRecordSalva(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' Saves row nRow of the unloads of a production document (CORPOIMP, dttECIMP) as RecordSalva saves a row of the
+  ''' body: with bDelete it is deleted, otherwise its value is computed (SettaValoriRiga); the document has changes.
+  ''' </summary>
+  Public Overridable Function CorpoImpRecordSalva(ByVal nRow As Integer, Optional ByVal bDelete As Boolean = False, Optional ByVal dtrRiga As DataRow = Nothing) As Boolean
+    Try
+      If dttECIMP Is Nothing OrElse nRow < 0 OrElse nRow >= dttECIMP.Rows.Count Then Return True
+      Dim dtr As DataRow = dttECIMP.Rows(nRow)
+      If dtr.RowState = DataRowState.Deleted OrElse dtr.RowState = DataRowState.Detached Then Return True
+      If bDelete Then
+        dtr.Delete()
+      Else
+        SettaValoriRiga(dtr)
+      End If
+      bHasChanges = True
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>
@@ -638,8 +724,13 @@ Partial Public Class CLEMGDOCU
     Return strBlocco
   End Function
 
-  Public Overridable Function DeterminaValoreStatistico(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Object
-    Return Nothing
+  ''' <summary>
+  ''' The statistical value of a row: its value (dValore, or the row's ec_valore when 0) raised by its percentage
+  ''' of statistical value (ec_percvst), rounded to the currency's decimals: value 1000 at 10% gives 1100.
+  ''' </summary>
+  Public Overridable Function DeterminaValoreStatistico(ByVal dtrEC As DataRow, ByVal dValore As Decimal) As Decimal
+    If dValore = 0 Then dValore = NTSCDec(dtrEC!ec_valore)
+    Return CDec(ArrDbl(dValore * (100 + NTSCDec(dtrEC!ec_percvst)) / 100, oCldDocu.TrovaNdec(0)))
   End Function
 
   ''' <summary>The renumbering of a new document whose number another took is not told (option DisabilitaMsgCambioNumDoc): the save goes on with the new number.</summary>
@@ -992,8 +1083,22 @@ Partial Public Class CLEMGDOCU
     If dttET.Columns.Contains("et_orcreaz") Then dttET.Rows(0)!et_orcreaz = CDec(dtNow.ToString("HHmmss"))
   End Sub
 
-  Public Overridable Function SettaSaldoRigaScarichiELavorazioni(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
+  ''' <summary>
+  ''' A production load row (T) closed at balance (ec_salcon, or ec_npsalcon for a pick note's) closes its unloads too
+  ''' (the CORPOIMP rows whose ec_prriga is its ec_riga).
+  ''' </summary>
+  Public Overridable Function SettaSaldoRigaScarichiELavorazioni(ByVal dtrEC As DataRow) As Boolean
+    Try
+      If dttECIMP Is Nothing Then Return True
+      For Each dtr As DataRow In dttECIMP.Select("ec_prriga = " & NTSCInt(dtrEC!ec_riga))
+        For Each strCol As String In New String() {"ec_salcon", "ec_npsalcon"}
+          If dtrEC.Table.Columns.Contains(strCol) AndAlso dttECIMP.Columns.Contains(strCol) AndAlso NTSCStr(dtrEC(strCol)) = "S" Then dtr(strCol) = "S"
+        Next
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>The project management's residuals of a row from its quantity (ec_pm*, bModPM): the company's key holds no PM, the row stays as it is.</summary>
@@ -1283,9 +1388,28 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function ValorizzaProduzione(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Object
-    Return Nothing
-  End Function
+  ''' <summary>
+  ''' The load row of a production document (T) is valued at the cost of its unloads (the CORPOIMP rows whose
+  ''' ec_prriga is its ec_riga): their value over its quantity gives its price, so that SettaValoriRiga, which the
+  ''' callers run next, makes its value the unloads' value. A row without unloads or quantity keeps its price.
+  ''' </summary>
+  Public Overridable Sub ValorizzaProduzione(ByVal dtrEC As DataRow)
+    Try
+      If dtrEC Is Nothing OrElse dttECIMP Is Nothing OrElse NTSCStr(dttET.Rows(0)!et_tipork) <> "T" Then Return
+      If dtrEC.RowState = DataRowState.Deleted OrElse dtrEC.RowState = DataRowState.Detached Then Return
+      Dim dQuant As Decimal = NTSCDec(dtrEC!ec_quant)
+      Dim aImp() As DataRow = dttECIMP.Select("ec_prriga = " & NTSCInt(dtrEC!ec_riga))
+      If aImp.Length = 0 OrElse dQuant = 0 Then Return
+      Dim dValore As Decimal = 0
+      For Each dtr As DataRow In aImp
+        dValore += NTSCDec(dtr!ec_valore)
+      Next
+      Dim dPerqta As Decimal = If(NTSCDec(dtrEC!ec_perqta) = 0, 1D, NTSCDec(dtrEC!ec_perqta))
+      dtrEC!ec_prezzo = CDec(ArrDbl(dValore * dPerqta / dQuant, oCldDocu.TrovaNdecSuPrzUn(0)))
+    Catch ex As Exception
+      GestisciErrore(ex)
+    End Try
+  End Sub
 
   ''' <summary>
   ''' An order taken up by a document whose prices are (or are not) with VAT (et_scorpo): the order (testord td_scorpo)
