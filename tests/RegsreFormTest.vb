@@ -271,7 +271,9 @@ Public Class RegsreFormTest
     Using tmr As New Timer With {.Interval = 150}
       AddHandler tmr.Tick, Sub()
                              For Each f As Form In Application.OpenForms
-                               If f.Visible AndAlso Not setFatte.Contains(f) AndAlso f.GetType.Name Like "FRM*" AndAlso f.GetType.Name <> "FRMREGSRE" Then
+                               ' The totals are the operator's once their loading has shown the tabs (an error box while loading lets the timer in before).
+                               If f.Visible AndAlso Not setFatte.Contains(f) AndAlso f.GetType.Name Like "FRM*" AndAlso f.GetType.Name <> "FRMREGSRE" AndAlso
+                                  (f.GetType.Name <> "FRMRETOTA" OrElse CBool(CObj(f).tcPaga.Visible)) Then
                                  setFatte.Add(f)
                                  lstViste.Add(f.GetType.Name)
                                  Dim fr As Form = f
