@@ -4,12 +4,13 @@ Imports SytaVan.CLN__STD
 ''' The extended fields filter of the serial numbers (FRMCSHLMA's cmdEstensioni): the extended fields
 ''' of anaext, each with an operator and a value; OK gives the caller's parameters bPar1 True and in
 ''' strPar1 the WHERE conditions on anaext (joined by AND, with the one closing character the caller
-''' drops). Annulla leaves bPar1 False.
+''' drops). Annulla leaves bPar1 False. FRM__HLE4 (072) is the same window for the print.
 ''' </summary>
 Public Class FRM__HLE3
   Inherits FRM__CHIL
 
   Public oCleHlma As CLECSHLMA
+  Public dttStru As DataTable
   Public grCampi As DataGridView
   Public dttCampi As DataTable
   Public cmdOk As NTSButton
@@ -28,11 +29,15 @@ Public Class FRM__HLE3
     AddHandler cmdAnnulla.Click, Sub() Close()
   End Sub
 
-  ''' <summary>The extended fields of anaext (the ax_ columns that are no key), with operator and value.</summary>
+  ''' <summary>The extended fields of anaext, read through the serial numbers' entity.</summary>
   Public Overridable Sub InitEntity(ByVal oCle As CLECSHLMA)
     oCleHlma = oCle
-    Dim dttStru As DataTable = Nothing
-    oCleHlma.ocldBase.GetTableStructure("anaext", False, dttStru)
+    CaricaCampi(oCle.ocldBase)
+  End Sub
+
+  ''' <summary>The extended fields of anaext (the ax_ columns that are no key), with operator and value, read through oCld.</summary>
+  Public Sub CaricaCampi(ByVal oCld As CLD__BASE)
+    oCld.GetTableStructure("anaext", False, dttStru)
     dttCampi = New DataTable("CAMPI")
     dttCampi.Columns.Add("xx_campo", GetType(String))
     dttCampi.Columns.Add("xx_operatore", GetType(String))
@@ -44,32 +49,40 @@ Public Class FRM__HLE3
     grCampi.Columns("xx_campo").ReadOnly = True
   End Sub
 
-  ''' <summary>The WHERE conditions of the fields with an operator and a value, as the caller takes them.</summary>
+  ''' <summary>
+  ''' The conditions of the fields with an operator and a value, joined by AND with the one closing character the
+  ''' caller drops: on anaext for the SQL, or with bReport as the report's selection ({anaext.field}).
+  ''' </summary>
+  Public Function Condizioni(ByVal bReport As Boolean) As String
+    Dim lstCond As New List(Of String)
+    For Each dtr As DataRow In dttCampi.Rows
+      Dim strOp As String = NTSCStr(dtr!xx_operatore).Trim.ToUpper
+      If strOp = "" OrElse NTSCStr(dtr!xx_valore).Trim = "" Then Continue For
+      Dim strCampo As String = NTSCStr(dtr!xx_campo)
+      Dim strVal As String = NTSCStr(dtr!xx_valore).Trim
+      Dim tipo As Type = dttStru.Columns(strCampo).DataType
+      If tipo Is GetType(Date) Then
+        strVal = If(bReport, "Date(" & NTSCDate(strVal).ToString("yyyy,M,d") & ")", CDataSQL(NTSCDate(strVal)))
+      ElseIf tipo Is GetType(String) Then
+        strVal = CStrSQL(strVal)
+      Else
+        strVal = CDblSQL(NTSCDec(strVal))
+      End If
+      lstCond.Add(If(bReport, "{anaext." & strCampo & "}", "anaext." & strCampo) & " " & strOp & " " & strVal)
+    Next
+    Return If(lstCond.Count = 0, "", String.Join(" AND ", lstCond) & ",")
+  End Function
+
+  ''' <summary>What OK gives the caller: bPar1 True and the SQL conditions in strPar1.</summary>
+  Public Overridable Sub PassaCondizioni()
+    oCallParams.bPar1 = True
+    oCallParams.strPar1 = Condizioni(False)
+  End Sub
+
   Public Overridable Sub cmdOk_Click(ByVal sender As Object, ByVal e As EventArgs)
     Try
       grCampi.EndEdit()
-      Dim dttStru As DataTable = Nothing
-      oCleHlma.ocldBase.GetTableStructure("anaext", False, dttStru)
-      Dim lstCond As New List(Of String)
-      For Each dtr As DataRow In dttCampi.Rows
-        Dim strOp As String = NTSCStr(dtr!xx_operatore).Trim.ToUpper
-        If strOp = "" OrElse NTSCStr(dtr!xx_valore).Trim = "" Then Continue For
-        Dim strCampo As String = NTSCStr(dtr!xx_campo)
-        Dim strVal As String = NTSCStr(dtr!xx_valore).Trim
-        Dim tipo As Type = dttStru.Columns(strCampo).DataType
-        If tipo Is GetType(Date) Then
-          strVal = CDataSQL(NTSCDate(strVal))
-        ElseIf tipo Is GetType(String) Then
-          strVal = CStrSQL(strVal)
-        Else
-          strVal = CDblSQL(NTSCDec(strVal))
-        End If
-        lstCond.Add("anaext." & strCampo & " " & strOp & " " & strVal)
-      Next
-      If oCallParams IsNot Nothing Then
-        oCallParams.bPar1 = True
-        oCallParams.strPar1 = If(lstCond.Count = 0, "", String.Join(" AND ", lstCond) & ",")
-      End If
+      If oCallParams IsNot Nothing Then PassaCondizioni()
       Close()
     Catch ex As Exception
       Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)

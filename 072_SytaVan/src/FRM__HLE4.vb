@@ -1,85 +1,26 @@
 Imports SytaVan.CLN__STD
 
 ''' <summary>
-''' The extended fields filter of the serial numbers' print (FRMCSSTAA's cmdRl_Estensioni): the
-''' extended fields of anaext, each with an operator and a value; OK gives the caller's parameters
-''' bPar1 True, in strPar1 the WHERE conditions on anaext and in strPar2 the same as the report's
-''' selection ({anaext.field}), each joined by AND with the one closing character the caller drops.
-''' Annulla leaves bPar1 False.
+''' The extended fields filter of the serial numbers' print (FRMCSSTAA's cmdRl_Estensioni): 071's FRM__HLE3,
+''' whose OK also gives in strPar2 the conditions as the report's selection ({anaext.field}).
 ''' </summary>
 Public Class FRM__HLE4
-  Inherits FRM__CHIL
+  Inherits FRM__HLE3
 
   Public oCleStaa As CLECSSTAA
-  Public grCampi As DataGridView
-  Public dttCampi As DataTable
-  Public cmdOk As NTSButton
-  Public cmdAnnulla As NTSButton
 
   Public Sub New()
     MyBase.New()
     Name = "FRM__HLE4"
-    Text = "Filtro su estensioni anagrafiche"
-    ClientSize = New Size(460, 320)
-    grCampi = New DataGridView With {.Left = 8, .Top = 8, .Width = 444, .Height = 264, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .RowHeadersVisible = False}
-    cmdOk = New NTSButton With {.Text = "&Ok", .Left = 292, .Top = 284, .Width = 76}
-    cmdAnnulla = New NTSButton With {.Text = "&Annulla", .Left = 376, .Top = 284, .Width = 76}
-    Controls.AddRange(New Control() {grCampi, cmdOk, cmdAnnulla})
-    AddHandler cmdOk.Click, AddressOf cmdOk_Click
-    AddHandler cmdAnnulla.Click, Sub() Close()
   End Sub
 
-  ''' <summary>The extended fields of anaext (the ax_ columns that are no key), with operator and value.</summary>
-  Public Overridable Sub InitEntity(ByVal oCle As CLECSSTAA)
+  Public Overloads Sub InitEntity(ByVal oCle As CLECSSTAA)
     oCleStaa = oCle
-    Dim dttStru As DataTable = Nothing
-    oCleStaa.ocldBase.GetTableStructure("anaext", False, dttStru)
-    dttCampi = New DataTable("CAMPI")
-    dttCampi.Columns.Add("xx_campo", GetType(String))
-    dttCampi.Columns.Add("xx_operatore", GetType(String))
-    dttCampi.Columns.Add("xx_valore", GetType(String))
-    For Each dc As DataColumn In dttStru.Columns
-      If System.Text.RegularExpressions.Regex.IsMatch(dc.ColumnName.ToLower, "^ax_(check|combo|data|descr|desext|memo|num|tipo)\d+$") Then dttCampi.Rows.Add(dc.ColumnName.ToLower, "", "")
-    Next
-    grCampi.DataSource = dttCampi
-    grCampi.Columns("xx_campo").ReadOnly = True
+    CaricaCampi(oCle.ocldBase)
   End Sub
 
-  ''' <summary>The WHERE conditions of the fields with an operator and a value, as the caller takes them.</summary>
-  Public Overridable Sub cmdOk_Click(ByVal sender As Object, ByVal e As EventArgs)
-    Try
-      grCampi.EndEdit()
-      Dim dttStru As DataTable = Nothing
-      oCleStaa.ocldBase.GetTableStructure("anaext", False, dttStru)
-      Dim lstCond As New List(Of String), lstRpt As New List(Of String)
-      For Each dtr As DataRow In dttCampi.Rows
-        Dim strOp As String = NTSCStr(dtr!xx_operatore).Trim.ToUpper
-        If strOp = "" OrElse NTSCStr(dtr!xx_valore).Trim = "" Then Continue For
-        Dim strCampo As String = NTSCStr(dtr!xx_campo)
-        Dim strVal As String = NTSCStr(dtr!xx_valore).Trim
-        Dim strRpt As String
-        Dim tipo As Type = dttStru.Columns(strCampo).DataType
-        If tipo Is GetType(Date) Then
-          strRpt = "Date(" & NTSCDate(strVal).ToString("yyyy,M,d") & ")"
-          strVal = CDataSQL(NTSCDate(strVal))
-        ElseIf tipo Is GetType(String) Then
-          strVal = CStrSQL(strVal)
-          strRpt = strVal
-        Else
-          strVal = CDblSQL(NTSCDec(strVal))
-          strRpt = strVal
-        End If
-        lstCond.Add("anaext." & strCampo & " " & strOp & " " & strVal)
-        lstRpt.Add("{anaext." & strCampo & "} " & strOp & " " & strRpt)
-      Next
-      If oCallParams IsNot Nothing Then
-        oCallParams.bPar1 = True
-        oCallParams.strPar1 = If(lstCond.Count = 0, "", String.Join(" AND ", lstCond) & ",")
-        oCallParams.strPar2 = If(lstRpt.Count = 0, "", String.Join(" AND ", lstRpt) & ",")
-      End If
-      Close()
-    Catch ex As Exception
-      Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+  Public Overrides Sub PassaCondizioni()
+    MyBase.PassaCondizioni()
+    oCallParams.strPar2 = Condizioni(True)
   End Sub
 End Class
