@@ -94,35 +94,49 @@ Partial Public Class FRMORGSOR
   ''' charges, the row's article, quantity and price are locked. bReset gives them back (and the key fields).
   ''' </summary>
   Public Overridable Function SetBlocchiRetail(ByVal bReset As Boolean) As Boolean
-    Try
-      Dim ctrls() As Object = {tlbRicalcolaColliQta, tlbInsRiga, tlbSelezLottoUbicaz, tlbSelezArtAcc, tlbSelezArtSucc, tlbSelezDaTerm, tlbDaLista,
+    Return BlocchiRetail(Me, oCleGsor, bReset, New Object() {tlbRicalcolaColliQta, tlbInsRiga, tlbSelezLottoUbicaz, tlbSelezArtAcc, tlbSelezArtSucc, tlbSelezDaTerm, tlbDaLista,
                               tlbImport, tlbInsRigheDaFigliDB, edet_datdoc, edEt_conto, edEt_codpaga, edEt_scopag, edEt_datapag, edEt_scont1,
                               edEt_scont2, ckEt_scorpo, ckEt_flspinc, edEt_codese, edEt_listino, edEt_speacc, edEt_speaccv, edEt_speimb,
-                              edEt_speimbv, edEt_abbuono, edEt_abbuonov, edEt_pagato, edEt_pagatov, fmContratti, fmPromozioni}
+                              edEt_speimbv, edEt_abbuono, edEt_abbuonov, edEt_pagato, edEt_pagatov, fmContratti, fmPromozioni},
+                         edSerieDoc, edNumDoc, grvRighe, New NTSGridColumn() {ec_codart, ec_unmis, ec_colli, ec_quant, ec_prezzo, ec_scont1, ec_scont2, ec_scont3, ec_codiva})
+  End Function
+
+  ''' <summary>
+  ''' SetBlocchiRetail of the order screens (FRMORGSOR and its layouts _T and _F) on the screen frm: ctrls its toolbar jobs
+  ''' and head fields, edSerie / edNum its key fields, grv and cols its rows' grid and the columns locked (Nothing where the
+  ''' layout locks no rows).
+  ''' </summary>
+  Public Shared Function BlocchiRetail(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal bReset As Boolean, ByVal ctrls() As Object,
+                                       ByVal edSerie As Object, ByVal edNum As Object, ByVal grv As NTSGridView, ByVal cols() As NTSGridColumn) As Boolean
+    Try
       If bReset Then
-        GctlSetVisEnab(edSerieDoc, False)
-        GctlSetVisEnab(edNumDoc, False)
+        frm.GctlSetVisEnab(edSerie, False)
+        frm.GctlSetVisEnab(edNum, False)
         For Each ctrl As Object In ctrls
-          GctlSetVisEnab(ctrl, False)
+          frm.GctlSetVisEnab(ctrl, False)
         Next
-        grvRighe.NTSAllowInsert = True
-        For Each col As NTSGridColumn In New NTSGridColumn() {ec_codart, ec_unmis, ec_colli, ec_quant, ec_prezzo, ec_scont1, ec_scont2, ec_scont3, ec_codiva}
-          GctlSetEnable(col)
-        Next
+        If grv IsNot Nothing Then
+          grv.NTSAllowInsert = True
+          For Each col As NTSGridColumn In cols
+            frm.GctlSetEnable(col)
+          Next
+        End If
         Return True
       End If
-      If oCleGsor.dttET.Rows.Count = 0 OrElse NTSCStr(oCleGsor.dttET.Rows(0)("et_retail")) <> "S" Then Return True
-      oApp.MsgBoxInfo(oApp.Tr(Me, 129588241428593750, "Attenzione!" & vbCrLf & "Il documento selezionato è stato creato con il programma" & vbCrLf & "'Gestione punto vendita'." & vbCrLf & "Non sarà possibile modificare tutto ciò che potrebbe influire " & vbCrLf & "sulla determinazione dei valori del documento." & vbCrLf & "Alcune informazione specifiche del retail non saranno visualizzate"), True)
+      If oCle.dttET.Rows.Count = 0 OrElse NTSCStr(oCle.dttET.Rows(0)("et_retail")) <> "S" Then Return True
+      frm.oApp.MsgBoxInfo(frm.oApp.Tr(frm, 129588241428593750, "Attenzione!" & vbCrLf & "Il documento selezionato è stato creato con il programma" & vbCrLf & "'Gestione punto vendita'." & vbCrLf & "Non sarà possibile modificare tutto ciò che potrebbe influire " & vbCrLf & "sulla determinazione dei valori del documento." & vbCrLf & "Alcune informazione specifiche del retail non saranno visualizzate"), True)
       For Each ctrl As Object In ctrls
         ctrl.Enabled = False
       Next
-      grvRighe.NTSAllowInsert = False
-      For Each col As NTSGridColumn In New NTSGridColumn() {ec_codart, ec_unmis, ec_colli, ec_quant, ec_prezzo, ec_scont1, ec_scont2, ec_scont3, ec_codiva}
-        col.Enabled = False
-      Next
+      If grv IsNot Nothing Then
+        grv.NTSAllowInsert = False
+        For Each col As NTSGridColumn In cols
+          col.Enabled = False
+        Next
+      End If
       Return True
     Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
       Return False
     End Try
   End Function

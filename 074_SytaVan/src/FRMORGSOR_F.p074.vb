@@ -91,36 +91,10 @@ Partial Public Class FRMORGSOR_F
   ''' charges, the row's article, quantity and price are locked. bReset gives them back (and the key fields).
   ''' </summary>
   Public Overridable Function SetBlocchiRetail(ByVal bReset As Boolean) As Boolean
-    Try
-      Dim ctrls() As Object = {tlbRicalcolaColliQta, tlbInsRiga, tlbSelezDaTerm, tlbDaLista, tlbImport, edet_datdoc, edEt_conto, edEt_codpaga,
+    Return FRMORGSOR.BlocchiRetail(Me, oCleGsor, bReset, New Object() {tlbRicalcolaColliQta, tlbInsRiga, tlbSelezDaTerm, tlbDaLista, tlbImport, edet_datdoc, edEt_conto, edEt_codpaga,
                               edEt_scopag, edEt_datapag, edEt_scont1, edEt_scont2, ckEt_scorpo, ckEt_flspinc, edEt_codese, edEt_listino,
-                              edEt_speacc, edEt_speaccv, edEt_speimb, edEt_speimbv, edEt_abbuono, edEt_abbuonov, edEt_pagato, edEt_pagatov}
-      If bReset Then
-        GctlSetVisEnab(edSerieDoc, False)
-        GctlSetVisEnab(edNumDoc, False)
-        For Each ctrl As Object In ctrls
-          GctlSetVisEnab(ctrl, False)
-        Next
-        grvRighe.NTSAllowInsert = True
-        For Each col As NTSGridColumn In New NTSGridColumn() {ec_codart, ec_unmis, ec_colli, ec_quant, ec_prezzo, ec_scont1, ec_scont2, ec_scont3, ec_codiva}
-          GctlSetEnable(col)
-        Next
-        Return True
-      End If
-      If oCleGsor.dttET.Rows.Count = 0 OrElse NTSCStr(oCleGsor.dttET.Rows(0)("et_retail")) <> "S" Then Return True
-      oApp.MsgBoxInfo(oApp.Tr(Me, 129588241428593750, "Attenzione!" & vbCrLf & "Il documento selezionato è stato creato con il programma" & vbCrLf & "'Gestione punto vendita'." & vbCrLf & "Non sarà possibile modificare tutto ciò che potrebbe influire " & vbCrLf & "sulla determinazione dei valori del documento." & vbCrLf & "Alcune informazione specifiche del retail non saranno visualizzate"), True)
-      For Each ctrl As Object In ctrls
-        ctrl.Enabled = False
-      Next
-      grvRighe.NTSAllowInsert = False
-      For Each col As NTSGridColumn In New NTSGridColumn() {ec_codart, ec_unmis, ec_colli, ec_quant, ec_prezzo, ec_scont1, ec_scont2, ec_scont3, ec_codiva}
-        col.Enabled = False
-      Next
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-      Return False
-    End Try
+                              edEt_speacc, edEt_speaccv, edEt_speimb, edEt_speimbv, edEt_abbuono, edEt_abbuonov, edEt_pagato, edEt_pagatov},
+                                   edSerieDoc, edNumDoc, grvRighe, New NTSGridColumn() {ec_codart, ec_unmis, ec_colli, ec_quant, ec_prezzo, ec_scont1, ec_scont2, ec_scont3, ec_codiva})
   End Function
 
   ''' <summary>

@@ -91,29 +91,11 @@ Partial Public Class FRMORGSOR_T
   ''' charges are locked. bReset gives them back (and the key fields).
   ''' </summary>
   Public Overridable Function SetBlocchiRetail(ByVal bReset As Boolean) As Boolean
-    Try
-      Dim ctrls() As Object = {tlbRicalcolaColliQta, tlbInsRiga, tlbSelezLottoUbicaz, tlbSelezArtAcc, tlbSelezArtSucc, tlbSelezDaTerm, tlbDaLista,
+    Return FRMORGSOR.BlocchiRetail(Me, oCleGsor, bReset, New Object() {tlbRicalcolaColliQta, tlbInsRiga, tlbSelezLottoUbicaz, tlbSelezArtAcc, tlbSelezArtSucc, tlbSelezDaTerm, tlbDaLista,
                               tlbImport, tlbInsRigheDaFigliDB, edet_datdoc, edEt_conto, edEt_codpaga, edEt_scopag, edEt_datapag, edEt_scont1,
                               edEt_scont2, ckEt_scorpo, ckEt_flspinc, edEt_codese, edEt_listino, edEt_speacc, edEt_speaccv, edEt_speimb,
-                              edEt_speimbv, edEt_abbuono, edEt_abbuonov, edEt_pagato, edEt_pagatov, fmContratti, fmPromozioni}
-      If bReset Then
-        GctlSetVisEnab(edSerieDoc, False)
-        GctlSetVisEnab(edNumDoc, False)
-        For Each ctrl As Object In ctrls
-          GctlSetVisEnab(ctrl, False)
-        Next
-        Return True
-      End If
-      If oCleGsor.dttET.Rows.Count = 0 OrElse NTSCStr(oCleGsor.dttET.Rows(0)("et_retail")) <> "S" Then Return True
-      oApp.MsgBoxInfo(oApp.Tr(Me, 129588241428593750, "Attenzione!" & vbCrLf & "Il documento selezionato è stato creato con il programma" & vbCrLf & "'Gestione punto vendita'." & vbCrLf & "Non sarà possibile modificare tutto ciò che potrebbe influire " & vbCrLf & "sulla determinazione dei valori del documento." & vbCrLf & "Alcune informazione specifiche del retail non saranno visualizzate"), True)
-      For Each ctrl As Object In ctrls
-        ctrl.Enabled = False
-      Next
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-      Return False
-    End Try
+                              edEt_speimbv, edEt_abbuono, edEt_abbuonov, edEt_pagato, edEt_pagatov, fmContratti, fmPromozioni},
+                                   edSerieDoc, edNumDoc, Nothing, Nothing)
   End Function
 #End Region
 
