@@ -802,18 +802,6 @@ Partial Public Class CLEMGDOCU
   Public Overridable Sub FileApriCaricaPM()
   End Sub
 
-  Public Overridable Function GAP_GetCorrispondenzaCampi_Evasione(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function GAP_GetCorrispondenzaCampi_Evasione_ProduzioneCollegata(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function GAP_SetCorrispondenzaCampi_Evasione(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The units of measure a row of article strCodart may take, joined by "§" (the main one, the second, the package
   ''' and the fourth), as the unit combo and the import read them; "" when there is no such article. With bAvvisa an
