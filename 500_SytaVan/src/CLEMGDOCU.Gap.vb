@@ -39,8 +39,7 @@ Partial Public Class CLEMGDOCU
   ''' <summary>
   ''' Carries into dtrTarget (the document's head when bTestata, else one of its rows) the fields of dtrSource
   ''' that the mapping dttCorrispondenza names: for each of its rows, xx_campoorig into xx_campodest, where
-  ''' both columns exist, the value converted to the target's type (a value that does not convert, or a null
-  ''' where the target takes none, is left out). No mapping (Nothing or empty) carries nothing.
+  ''' both columns exist. No mapping (Nothing or empty) carries nothing.
   ''' </summary>
   Public Overridable Function GAP_SetCorrispondenzaCampi_Evasione(ByVal bTestata As Boolean, ByVal dtrTarget As DataRow, ByVal dtrSource As DataRow,
                                                                   ByVal dttCorrispondenza As DataTable) As Boolean
@@ -51,19 +50,7 @@ Partial Public Class CLEMGDOCU
         Dim strOrig As String = NTSCStr(dtrCorr!xx_campoorig).Trim
         Dim strDest As String = NTSCStr(dtrCorr!xx_campodest).Trim
         If Not dtrSource.Table.Columns.Contains(strOrig) OrElse Not dtrTarget.Table.Columns.Contains(strDest) Then Continue For
-        Dim dcDest As DataColumn = dtrTarget.Table.Columns(strDest)
-        Dim oVal As Object = dtrSource(strOrig)
-        If oVal Is DBNull.Value Then
-          If Not dcDest.AllowDBNull Then Continue For
-        ElseIf Not dcDest.DataType.IsInstanceOfType(oVal) Then
-          Try
-            oVal = Convert.ChangeType(oVal, dcDest.DataType, Globalization.CultureInfo.InvariantCulture)
-          Catch exConv As Exception When TypeOf exConv Is InvalidCastException OrElse TypeOf exConv Is FormatException OrElse TypeOf exConv Is OverflowException
-            Continue For
-          End Try
-        End If
-        If TypeOf oVal Is String AndAlso dcDest.MaxLength > 0 AndAlso CStr(oVal).Length > dcDest.MaxLength Then oVal = CStr(oVal).Substring(0, dcDest.MaxLength)
-        dtrTarget(strDest) = oVal
+        dtrTarget(strDest) = dtrSource(strOrig)
       Next
       Return True
     Catch ex As Exception
