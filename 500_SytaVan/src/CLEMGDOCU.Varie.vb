@@ -562,14 +562,6 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  Public Overridable Function ChiudiIpApertiSuOpChiusiCollegati(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function ChiudiNpAperteSuIpDaChiudere(ByRef p1 As Object, ByRef p2 As Object, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The colours of a row in the grid (backcolor_row and backcolor_&lt;column&gt;, added when missing), as 132 CLECRGSOF's:
   ''' kit components (B, T) and the kinds of row (M, S, O) their own; a price, discount or commission changed by hand
