@@ -238,7 +238,7 @@ namespace SytaVan
 				strDescr = "";
 				return true;
 			}
-			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn, strPar1);
+			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn, strPar1, strPar2);
 			if (bPerNome.HasValue) return bPerNome.Value;
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			DataColumn dcKey = null, dcDes = null;

@@ -1,7 +1,8 @@
 // The key of a code table by its name, for ValCodiceDb: TABxxxx is keyed by tb_codxxxx (described
 // by tb_desxxxx), the masters by their code (ANAGRA an_conto, ARTICO ar_codart, ORGANIG og_progr, ANAZIVA its year ai_aanno,
 // COMMESS co_comme, ANAGCA ac_conto), TABANAZ and ANADITAC by the company itself, ANALOTTI by the lot
-// (strTipo "N" its number alo_lotto, else its text alo_lottox) of the article strPar1, when given.
+// (strTipo "N" its number alo_lotto, else its text alo_lottox) of the article strPar1, when given; ARTMAGA, an article's
+// data in a warehouse, by the warehouse am_codmaga of the article strPar1 and its phase strPar2.
 using System.Data;
 using System.Data.Common;
 using System.Globalization;
@@ -13,7 +14,7 @@ namespace SytaVan
 		/// ValCodiceDb by the table's named key: true/false whether strCodice is there (its row in
 		/// dttOut); null when strTabella follows none of these names.
 		/// </summary>
-		public virtual bool? ValCodiceDbPerNome(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, DbConnection dbConn = null, string strPar1 = "")
+		public virtual bool? ValCodiceDbPerNome(string strCodice, string strDitta, string strTabella, string strTipo, ref string strDescr, ref DataTable dttOut, DbConnection dbConn = null, string strPar1 = "", string strPar2 = "")
 		{
 			string strTab = strTabella.ToLower() == "cab" ? "abicab" : strTabella.ToLower();
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTab + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
@@ -28,6 +29,7 @@ namespace SytaVan
 			else if (strTab == "anaziva") { strKey = "ai_aanno"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "abi") { strKey = "abiabi"; strDes = "abibanc"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "abicab") { strKey = "abccab"; strDes = "abccomune"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "artmaga") { strKey = "am_codmaga"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "analotti") { strKey = strTipo == "N" ? "alo_lotto" : "alo_lottox"; strDes = "alo_descr"; oVal = strTipo == "N" ? (object)CLN__STD.NTSCInt(strCodice) : strCodice; }
 			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
 			{
@@ -41,7 +43,9 @@ namespace SytaVan
 			bool bDentroPar1 = (strTab == "analotti" && (strPar1 ?? "").Trim() != "") || strTab == "abicab";
 			if (bDentroPar1) strSQL += strTab == "abicab" ? " AND abcabi = @p2" : " AND alo_codart = @p2";
 			if (strTab == "analotti") strSQL += " ORDER BY alo_codart, alo_lotto";
-			dttOut = bDentroPar1 ? OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta, strTab == "abicab" ? (object)CLN__STD.NTSCInt(strPar1) : strPar1)
+			if (strTab == "artmaga")
+				dttOut = OpenRecordsetPar(strSQL + " AND am_codart = @p2 AND COALESCE(am_fase, 0) = @p3", CLE__APP.DBTIPO.DBAZI, oVal, strDitta, strPar1 ?? "", CLN__STD.NTSCInt(strPar2));
+			else dttOut = bDentroPar1 ? OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta, strTab == "abicab" ? (object)CLN__STD.NTSCInt(strPar1) : strPar1)
 			                   : OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oVal, strDitta);
 			strDescr = dttOut.Rows.Count > 0 && strDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][strDes]) : "";
 			return dttOut.Rows.Count > 0;

@@ -110,10 +110,6 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function AggDisimpegnoTc(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The rows' columns the tables don't hold (as 132 CLECRGSOF's): net price (xxo_prznet), markup and margin per cent and
   ''' margin value (xxo_percricarico, xxo_percmargine, xxo_marginevalore) against the cost of the list the document type
@@ -558,10 +554,6 @@ Partial Public Class CLEMGDOCU
     Return dtoGestStab.bGestStab AndAlso dtoGestStab.nCodStab <> 0
   End Function
 
-  Public Overridable Function CheckValidità(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   Public Overridable Function ChiudiIpApertiSuOpChiusiCollegati(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
     Return True
   End Function
@@ -623,10 +615,6 @@ Partial Public Class CLEMGDOCU
                                                    "|) non coincide con il totale imponibile in valuta dei castelletti IVA (|" & dTotImponibVal.ToString(oApp.FormatImporti) & "|).")))
       Return False
     End If
-    Return True
-  End Function
-
-  Public Overridable Function ControllaCoerenzaSerieTipoBFInDuplica(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
     Return True
   End Function
 
@@ -916,10 +904,6 @@ Partial Public Class CLEMGDOCU
     Return oCldDocu.LeggiLottoRiga(strDittaCorrente, strTipoDoc, nAnno, strSerie, lNumdoc, lRiga)
   End Function
 
-  Public Overridable Function PropostaUbicazione(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, ByRef p6 As Object, ByRef p7 As Object, ByRef p8 As Object, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing, Optional ByRef p13 As Object = Nothing, Optional ByRef p14 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The VAT code of the collection and transport charges of a sales document on its date, from the company's sales
   ''' settings (tabpeve) as 181 CLEPABOLL reads them: before the end of the third code's validity that one, before the end
@@ -1150,10 +1134,6 @@ Partial Public Class CLEMGDOCU
     Catch ex As Exception
       Return GestisciErrore(ex)
     End Try
-  End Function
-
-  Public Overridable Function TestPreSalva_CheckContropCADCImpCollegati(Optional ByRef p1 As Object = Nothing, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing) As Boolean
-    Return True
   End Function
 
   ''' <summary>

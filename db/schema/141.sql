@@ -716,3 +716,10 @@ ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_datini timestamp;
 ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_datfin timestamp;
 ALTER TABLE artcona ADD COLUMN IF NOT EXISTS ak_codutcn integer;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gescon varchar(1);
+-- The prices printed on a DDT, by customer and by destination (CLDVEBOLL.RitornaStampaPrezzi, on a copy of a document).
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_przstpddte integer DEFAULT 0;
+ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipoprzstpddte integer DEFAULT 0;
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_przstpddte integer DEFAULT 0;
+ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_tipoprzstpddte integer DEFAULT 0;
+-- The extended number of a document (FRMVEBOLL's testac.tm_numdocex, cleared on a copy).
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
