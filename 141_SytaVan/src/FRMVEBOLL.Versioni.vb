@@ -109,4 +109,274 @@ Partial Public Class FRMVEBOLL
       Return False
     End Try
   End Function
+  ''' <summary>
+  ''' Salva (FRMVEBOLL.45.vb) of FRMVEBOLL_T and FRMVEBOLL_F on the screen frm, its entity oCle, dataset ds and rows' binding
+  ''' dcRighe: bRiapriDoc is its CheckRiapriDocSuSalva, fRiapriDoc and fRiapriFatt its RiapriDoc and RiapriFattDopoDDTSalvato;
+  ''' fRicalcoloPromozioni (the promotions recomputed before saving) and edEt_codchia (the service call) Nothing where the window
+  ''' has none. bCreaCarProd and strLastPrezzoInbolla are the window's fields, set here.
+  ''' </summary>
+  Public Shared Function SalvaVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal ds As DataSet, ByVal dcRighe As BindingSource,
+                                       ByVal edEt_conto As Control, ByVal tlbSalva As NTSBarButtonItem, ByVal ckXx_przbol As NTSCheckBox,
+                                       ByVal cbTipoDoc As NTSComboBox, ByVal edAnnoDoc As Control, ByVal edNumDoc As Control, ByVal edEt_codchia As Control,
+                                       ByVal bSalvaSilent As Boolean, ByVal bInClosing As Boolean, ByVal lNumRigQualit As Long,
+                                       ByVal nCarProdInVendita As Integer, ByVal bRiapriDoc As Boolean, ByRef bCreaCarProd As Boolean,
+                                       ByRef strLastPrezzoInbolla As String, ByVal fRicalcoloPromozioni As Func(Of Boolean),
+                                       ByVal fRiapriDoc As Func(Of Boolean), ByVal fRiapriFatt As Action) As Boolean
+
+    Dim strAz As String = "U"
+
+    'Flag indicante che il documento (testata escluida)
+    'è stato modificato, e quindi è possibile che sia necessario 
+    'riaprire la testata con dati aggiornati.
+    Dim bChangedTestata As Boolean = False
+
+    Dim nRet As DialogResult
+
+    Try
+      bCreaCarProd = False
+
+      ' There is nothing to save when the header account field is hidden on a screen that
+      ' has a header, or while a restore is running. Both cases count as success.
+      If (Not edEt_conto.Visible AndAlso Not oCle.bInterfacciaNoIntestazione) OrElse oCle.bInUnload Then
+        Return True
+      End If
+
+      Call frm.ValidaLastControl()
+      frm.Cursor = Cursors.WaitCursor
+
+      If oCle.bSalvaAncheSeNonModificato _
+              And Not oCle.bNew _
+              And tlbSalva.Visible _
+              And tlbSalva.Enabled Then
+
+        ' Forces the change flag so an existing, unchanged document still goes through the
+        ' confirmation and the full save. This happens only when the save button is
+        ' usable, so the forced flag never triggers the "Impossibile salvare" refusal.
+        oCle.SetHasChangesET() = True
+
+      End If
+
+      'I controlli dei qta_out>0 li faccio solo se il record è stato
+      'modificato .... <<<RIGA CORRENTE o TESTATA>>>
+      If oCle.RecordIsChanged Then
+        ' If the out-quantity check fails, nothing is saved. If it passes, bChangedTestata
+        ' later triggers RiapriFattDopoDDTSalvato.
+        If Not frm.GctlControllaOutNotEqual() Then
+          Return False
+        Else
+          bChangedTestata = True
+        End If
+      End If
+
+      'Controllo se mettere "no intrastat" se il cliente non e' intracee
+      If (frm.oMenu.ModuliDittaDitt(frm.DittaCorrente) And CLE__APP.ModuliDitta.Modulo_INTRASTAT) <> 0 AndAlso oCle.dttET IsNot Nothing AndAlso oCle.dttET.Rows.Count > 0 Then
+        ' This is only a question. Answering Yes, the default, saves with the intrastat
+        ' movement type left as it is.
+        If oCle.dttET.Rows(0).Item("et_intra").ToString <> "N" AndAlso (NTSCStr(oCle.dttEt_conto.Rows(0).Item("an_tpsogiva")) <> "I" AndAlso NTSCStr(oCle.dttEt_conto.Rows(0).Item("an_tpsogiva")) <> "R") Then
+          If frm.oApp.MsgBoxInfoYesNo_DefYes(frm.oApp.Tr(frm,
+          132460166908162222,
+          "Attenzione, si sta salvando un documento intestato ad un cliente/fornitore non Intracee/RSM ma con 'tipo movimento intrastat' diverso da 'no intrastat'. Proseguire?")) = Windows.Forms.DialogResult.No Then
+            Return False
+          End If
+        End If
+      End If
+
+      'Ok, OK a priori posso salvare il tutto ...
+      If oCle.RecordSalva(dcRighe.Position, False, Nothing) = False Then
+        Return False
+      End If
+
+      frm.Cursor = Cursors.Default
+      ' strAz must be taken from bNew here, before RiapriDoc sets bNew to False. The later
+      ' "N" checks (production load, last year setting) rely on the value captured now.
+      If oCle.bNew Then strAz = "N"
+
+      If Not oCle Is Nothing AndAlso Not oCle.dttET Is Nothing _
+           AndAlso oCle.dttET.Rows.Count > 0 Then
+
+        strLastPrezzoInbolla = NTSCStr(oCle.dttET.Rows(0).Item("xx_przbol"))
+
+      Else
+        strLastPrezzoInbolla = IIf(ckXx_przbol.Checked, "S", "N").ToString
+      End If
+
+      'Updato
+      If oCle.RecordIsChanged Then
+
+        If Not tlbSalva.Visible Or Not tlbSalva.Enabled Then
+
+          'Modifica vietata
+          frm.oApp.MsgBoxInfo(frm.oApp.Tr(frm,
+              131701797234589783,
+              "Impossibile salvare. Annullare le modifiche apportate al documento"))
+          Return False
+
+        End If
+
+        If Not oCle.dttET Is Nothing And Not oCle.dttEt_conto Is Nothing And Not oCle.dttEC Is Nothing _
+            AndAlso oCle.dttET.Rows.Count > 0 And oCle.dttEt_conto.Rows.Count > 0 And oCle.dttEC.Rows.Count > 0 Then
+          ' Warning only; the save continues after the message.
+          If NTSCStr(oCle.dttEt_conto.Rows(0).Item("an_tipo")) = "C" And "ABN".Contains(NTSCStr(cbTipoDoc.SelectedValue)) Then
+            If NTSCStr(oCle.dttEt_conto.Rows(0).Item("an_tpsogiva")) = "I" Then
+              If oCle.RigheOmaggioNonImpon() Then
+                frm.oApp.MsgBoxErr(frm.oApp.Tr(frm,
+                    132792768632351011,
+                    "Attenzione: se il soggetto è Intracee e la cessione è Omaggio\Sconto merce il codice IVA deve essere di tipo Imponibile.
+Si procede comunque."))
+              End If
+            End If
+          End If
+        End If
+
+        ' With bSalvaSilent the question is skipped and treated as Yes. Answering No
+        ' counts as success only while the form is closing, so closing can go on without
+        ' saving; otherwise the caller gets False.
+        If Not bSalvaSilent Then
+          nRet = frm.NTSChiediSalva(Nothing, True, True, frm.oApp.Tr(frm, 128776118412186000, "Salvo il documento?"))
+
+          If nRet = Windows.Forms.DialogResult.Cancel Then
+            Return False
+          ElseIf nRet = Windows.Forms.DialogResult.No Then
+            If frm.NTSInFormClosing OrElse bInClosing Then
+              Return True
+            Else
+              Return False
+            End If
+          End If
+        Else
+          nRet = System.Windows.Forms.DialogResult.Yes
+        End If
+
+        If nRet = Windows.Forms.DialogResult.Yes Then
+
+          If fRicalcoloPromozioni IsNot Nothing AndAlso Not fRicalcoloPromozioni() Then
+            Return False
+          End If
+
+          frm.Cursor = Cursors.WaitCursor
+
+          If edEt_codchia IsNot Nothing AndAlso (oCle.bModuloAS _
+                  And NTSCInt(edEt_codchia.Text) <> 0) Then
+
+            frm.oApp.MsgBoxInfo(frm.oApp.Tr(frm,
+                128673225594687500,
+                "Attenzione!" & vbCrLf &
+                "Qualora siano state modificate quantità e/o prezzi di riga" & vbCrLf &
+                "ricordarsi di modificare opportunamente la parte 'Ricambi'" & vbCrLf &
+                "della Chiamata n.'|" & edEt_codchia.Text & "|'."))
+          End If
+
+          If Not oCle.RecordSalva(dcRighe.Position, False, Nothing) Then
+            Return False
+          End If
+
+          'Update Ec
+          oCle.dttEC.AcceptChanges()
+
+          If Not oCle.SalvaDocumento(strAz) Then
+            ' After a failed save, the number box shows et_numdoc from TESTA again.
+            edNumDoc.Text = NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_numdoc")).ToString
+            Return False
+          End If
+
+          'Salvo la larghezza delle colonne ....
+          Call frm.GctlSaveConfigGrid()
+
+          'Deve essere il list comp a salvare tutto
+          If Not oCle.SalvaCondizioniFinali(False) Then
+            ' A False here is returned after SalvaDocumento has already succeeded.
+            Return False
+          End If
+
+          'Qta in vendita schedule...
+          If nCarProdInVendita <> 0 AndAlso oCle.bDocEmesso AndAlso strAz = "N" AndAlso
+              NTSCInt(oCle.dttET.Rows(0).Item("et_magaz2")) = 0 _
+              AndAlso cbTipoDoc.SelectedValue <> "W" _
+              AndAlso cbTipoDoc.SelectedValue <> ")" Then
+
+            ' Applies to a newly issued document with no second warehouse and a type
+            ' other than W or ")". The reopen is dropped and bCreaCarProd is raised;
+            ' it was reset to False at the start.
+            bRiapriDoc = False
+            bCreaCarProd = True
+
+          End If
+        End If
+
+      Else
+        'NON è stato modificato...
+        'cmq se sono solo uscito non devo, in questo metodo, ricaricare
+        'la tabella CORPO ...
+        If Not bRiapriDoc Then
+          ' When the document is reopened, RiapriDoc removes the lock itself. So the
+          ' lock is removed here only when no reopen follows.
+          oCle.DocumentLockRemove()
+          'Salvo la larghezza delle colonne ....
+          Call frm.GctlSaveConfigGrid()
+        End If
+      End If
+
+      'Solo se non è nuovo lo ricarico....
+      If bRiapriDoc Then
+        If Not fRiapriDoc() Then
+          Return False
+        End If
+      End If
+
+      'Funziona per l'annp di default nuovo doc
+      If strAz = "N" Then
+        frm.oMenu.SaveSettingBus("BNVEBOLL", "Recent", ".", "LastDocNewAnno", edAnnoDoc.Text, " ", True, True, False)
+      End If
+
+      'Collaudi
+      If (strAz = "N" OrElse strAz = "U") _
+              And (oCle.lModuliDittaDitt And CLE__APP.ModuliDitta.Modulo_COLLAUDI) <> 0 Then
+        If Not oCle Is Nothing AndAlso Not oCle.dttEC Is Nothing Then
+          If oCle.dttEC.Select("ec_flcom = 'S' AND ec_flelab = 'N'").Length > 0 Then
+            ' Asks only when the rows to test (ec_flcom 'S', ec_flelab 'N') outnumber
+            ' lNumRigQualit. The default answer is No.
+            If oCle.dttEC.Select("ec_flcom = 'S' AND ec_flelab = 'N'").Length > lNumRigQualit Then
+              If frm.oApp.MsgBoxInfoYesNo_DefNo(
+                          frm.oApp.Tr(frm, 129394953846376954, "Nel documento sono presenti righe da collaudare: aprire la gestione collaudi?")) = Windows.Forms.DialogResult.Yes Then
+
+                Dim strParameters As String = ""
+                ' Fields are separated by semicolons. The number is padded on the
+                ' left to 9 characters, e.g. 123 becomes six spaces followed by
+                ' 123.
+                strParameters = "VEBOLLAPRI;" & oCle.dttET.Rows(0).Item("et_tipork").ToString & ";" &
+                        oCle.dttET.Rows(0).Item("et_anno").ToString & ";" &
+                        oCle.dttET.Rows(0).Item("et_serie").ToString & ";" &
+                        NTSCInt(oCle.dttET.Rows(0).Item("et_numdoc")).ToString.PadLeft(9)
+
+                'Chiede se apre la gestione collaudi ....
+                frm.oMenu.RunChild("SytaVan", "FRMSQCOLL", "", frm.DittaCorrente, "", "BNSQCOLL", Nothing, strParameters, True, True)
+
+                ' Returning here skips RiapriFattDopoDDTSalvato below, so deferred
+                ' invoices are not reopened when the user goes on to the quality
+                ' testing screen.
+                Return True
+              End If
+            End If
+          End If
+        End If
+      End If
+
+      'Riapro fatture differite se è stato forzato il salvataggio 'senza visionarlo'
+      If bChangedTestata Then
+        fRiapriFatt()
+      End If
+
+      Return True
+
+    Catch ex As Exception
+      ' After GestErr the function returns False.
+      GestErr(ex, frm, "")
+      Return False
+    Finally
+      ' RiapriDoc leaves bInRiapriDopoSalva set when ApriDoc fails or throws. This Finally
+      ' clears it on every exit from Salva.
+      oCle.bInRiapriDopoSalva = False
+      frm.Cursor = Cursors.Default
+    End Try
+  End Function
 End Class
