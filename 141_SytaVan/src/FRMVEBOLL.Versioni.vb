@@ -379,4 +379,251 @@ Si procede comunque."))
       frm.Cursor = Cursors.Default
     End Try
   End Function
+
+  ''' <summary>
+  ''' RiapriDoc (FRMVEBOLL.45.vb) of FRMVEBOLL_T and FRMVEBOLL_F: the document saved on the screen frm is opened again in its
+  ''' entity oCle and dataset ds and bound to dcBoll, dcBollc and dcRighe (the rows' grid grRighe / grvRighe); fSetStato and
+  ''' fBindcontrols are the window's SetStato and Bindcontrols, fNumeroPost its NumeroPost (Nothing where it has none).
+  ''' </summary>
+  Public Shared Function RiapriDocVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal ds As DataSet, ByVal dcBoll As BindingSource,
+                                           ByVal dcBollc As BindingSource, ByVal dcRighe As BindingSource, ByVal cbTipoDoc As NTSComboBox,
+                                           ByVal edAnnoDoc As Control, ByVal edSerieDoc As Control, ByVal edNumDoc As Control,
+                                           ByVal tlbNuovoDocDaPrec As NTSBarButtonItem, ByVal tlbSalva As NTSBarButtonItem, ByVal tlbCancella As NTSBarButtonItem,
+                                           ByVal grRighe As NTSGrid, ByVal grvRighe As NTSGridView, ByVal fSetStato As Action(Of Integer, Boolean),
+                                           ByVal fNumeroPost As Action, ByVal fBindcontrols As Action) As Boolean
+
+    Dim dRowTESTA As DataRow
+    Dim lSumQuant As Decimal = 0
+    Dim nOldNumDoc As Integer = 0
+
+    Try
+
+      ' Applies to a new document whose header number differs from the screen. ApriDoc still
+      ' uses the screen number; the remembered header number is put back into edNumDoc
+      ' afterwards.
+      If Not oCle.dttET Is Nothing AndAlso oCle.dttET.Rows.Count = 1 AndAlso
+              oCle.bNew AndAlso
+              NTSCInt(oCle.dttET.Rows(0).Item("et_numdoc")) <> NTSCInt(edNumDoc.Text) Then
+        nOldNumDoc = NTSCInt(oCle.dttET.Rows(0).Item("et_numdoc"))
+      End If
+
+      'Reset si capisce mai la logica delle flags ....
+      If Not oCle.dttET Is Nothing AndAlso oCle.dttET.Rows.Count > 0 Then
+        oCle.bNew = False
+        fSetStato(1, False)
+      End If
+
+      'Tutte le tlb in basso vanno abiliate
+      Call frm.GctlSetVisEnab(tlbNuovoDocDaPrec, False)
+      Call frm.GctlSetVisEnab(tlbNuovoDocDaPrec, True)
+
+      ' Bindings are cleared before ApriDoc fills dsBoll again. They are restored by
+      ' Bindcontrols below.
+      Call frm.NTSFormClearDataBinding(frm)
+
+      'Tolgo il LOCK per il documento corrente.
+      Call oCle.DocumentLockRemove()
+
+      ' Set only for the duration of ApriDoc. On failure it stays set until the caller
+      ' clears it.
+      oCle.bInRiapriDopoSalva = True
+
+      If Not oCle.ApriDoc(frm.DittaCorrente, False, cbTipoDoc.SelectedValue.ToString,
+                      NTSCInt(edAnnoDoc.Text), edSerieDoc.Text,
+                      NTSCInt(edNumDoc.Text), ds) Then
+
+        Return False
+
+      End If
+
+      oCle.bInRiapriDopoSalva = False
+
+      If nOldNumDoc > 0 Then
+        edNumDoc.Text = NTSCStr(nOldNumDoc)
+      End If
+
+      'Quantita' di testata.
+      'Sommo la quantita' dalla tabella CORPO, escludendo le righe
+      'dei componenti kit, dei kit fittizi (se richiesto) e dei codici CONAI
+      '=====================================================================
+      For Each dRowTESTA In ds.Tables("CORPO").Rows
+        With dRowTESTA
+          ' Example: rows of 5 (plain), 3 (ec_flkit "A") and 2 (code starting with
+          ' CONAI, in any case) give 5. A "T" row counts unless
+          ' bNoTotColliQuantSuRigheKitFittizie is set.
+          If NTSCStr(.Item("ec_flkit")) <> "A" AndAlso
+                  (NTSCStr(.Item("ec_flkit")) <> "T" OrElse Not oCle.bNoTotColliQuantSuRigheKitFittizie) AndAlso
+                  Not NTSCStr(.Item("ec_codart")).ToUpper.StartsWith("CONAI") Then
+            lSumQuant += NTSCDec(.Item("ec_quant"))
+          End If
+        End With
+      Next dRowTESTA
+
+      ' Rounded to the decimals returned by TrovaNdec(0).
+      oCle.dttET.Rows(0).Item("xx_totquant") = ArrDbl(lSumQuant, frm.oMenu.TrovaNdec(0))
+      '=====================================================================
+
+      If oCle.bDocNonModificabile OrElse
+       (oCle.bModuloCRM AndAlso oCle.bIsCRMUser AndAlso Not oCle.bAccmod) Then
+        tlbSalva.Visible = False
+        tlbCancella.Visible = False
+        ' Sets the flag as well, so the CRM case is treated as read-only from here on.
+        oCle.bDocNonModificabile = True
+      Else
+        'Disab solo se la form è cmq in sola lett, o conainer o sola intest
+        'non mi va bene perchè lo faccio tutto nel setvisenab
+        If oCle.bInterfacciaNoIntestazione Then
+          Call frm.GctlSetVisible(tlbSalva)
+        End If
+      End If
+
+      ' Header tables are bound and NumeroPost (where the window has it) runs before the rows
+      ' are attached to the grid.
+      dcBoll.DataSource = ds.Tables("TESTA")
+      dcBoll.MoveFirst()
+
+      dcBollc.DataSource = ds.Tables("TESTAC")
+      dcBollc.MoveFirst()
+
+      If fNumeroPost IsNot Nothing Then fNumeroPost()
+
+      dcRighe.DataSource = ds.Tables("CORPO")
+      grRighe.DataSource = dcRighe
+
+      fBindcontrols()
+
+      ' AcceptChanges runs after xx_totquant is written and the controls are bound. The
+      ' reopened document therefore starts with every row Unchanged, and the computed total
+      ' does not count as an edit.
+      Call ds.AcceptChanges()
+
+      'NON DA IL FOCUS AL GRID A VOLTE CI RIENTRA QUANDO
+      'IL DOC NON HA RIGHE....
+      If Not oCle.bInterfacciaNoIntestazione Then
+        ' Focus goes to the grid only when the screen shows a header.
+        grRighe.Focus()
+      End If
+      Call grvRighe.MoveLast()
+
+      Return True
+
+    Catch ex As Exception
+      GestErr(ex, frm, "")
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Ripristina (FRMVEBOLL.45.vb) of FRMVEBOLL_T and FRMVEBOLL_F: the entity oCle drops the screen frm's changes (a row just
+  ''' added in grvRighe / dcRighe first); fApri opens the document again where the window has no head, else fSetStato (the
+  ''' window's SetStato) takes it back to its home panel with edNumDoc at 0, unless it browses documents (tlbApriDocPrec and
+  ''' tlbApriDocSucc shown) and the document had changes.
+  ''' </summary>
+  Public Shared Function RipristinaVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal grvRighe As NTSGridView, ByVal dcRighe As BindingSource,
+                                            ByVal tlbApriDocPrec As NTSBarButtonItem, ByVal tlbApriDocSucc As NTSBarButtonItem, ByVal edNumDoc As NTSTextBoxNum,
+                                            ByVal fApri As Action, ByVal fSetStato As Action(Of Integer, Boolean)) As Boolean
+
+    'Record modificato (prima di ripristinare il doc)
+    Dim bModifiedBefore As Boolean = oCle.bHasChangesET
+
+    Try
+      ' While bInUnload is True, Salva returns True at once without saving. The Finally
+      ' always sets it back to False, including on the early returns.
+      oCle.bInUnload = True
+
+      'Se l'utente aveva aggiunto una riga ,annullataglila CLE
+      'In questo modo mi evito errori successivi.
+      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
+        ' A row that was added but never saved is discarded in the business object, using
+        ' the grid position and filter, before the document is restored.
+        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
+          oCle.RecordRipristina(dcRighe.Position, dcRighe.Filter)
+        End If
+      End If
+
+      'Ripristino l'oggetto documento ....
+      If Not oCle.RipristinaDocumento() Then
+        Return False
+      End If
+
+      If oCle.bInterfacciaNoIntestazione Then
+        ' With no header interface the document is opened again (here through the toolbar's
+        ' Open), and the grid and number are not reset.
+        fApri()
+      Else
+        'Salvo la larghezza delle colonne ....
+        Call frm.GctlSaveConfigGrid()
+
+        ' This early return skips SetStato(0) and the number reset. bModifiedBefore was
+        ' read before RipristinaDocumento ran, so it reflects the edits being discarded.
+        If tlbApriDocPrec.Visible AndAlso tlbApriDocSucc.Visible AndAlso
+            bModifiedBefore = True Then
+          Return True
+        End If
+
+        fSetStato(0, False)
+        oCle.bInUnload = False
+        edNumDoc.Text = "0"
+        edNumDoc.SelectAll()
+
+        ' (FRMVEBOLL searches its home list of documents again here; these versions have none.)
+      End If
+
+      Return True
+
+    Catch ex As Exception
+      GestErr(ex, frm, "")
+      Return False
+    Finally
+      oCle.bInUnload = False
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' RipristinaDocumento (FRMVEBOLL.45.vb) of FRMVEBOLL_T and FRMVEBOLL_F: with the screen frm's tab tsBoll shown, asks
+  ''' (only when the entity oCle has changes) and runs fRipristina, the window's Ripristina.
+  ''' </summary>
+  Public Shared Function RipristinaDocumentoVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal tsBoll As Control,
+                                                     ByVal fRipristina As Func(Of Boolean)) As Boolean
+
+    Dim nRet As Windows.Forms.DialogResult
+
+    Try
+      ' A hidden tab means there is nothing to restore, which counts as success.
+      If Not tsBoll.Visible Then Return True
+
+      Call frm.ValidaLastControl()
+
+      ' Ripristina runs even when nothing changed, without asking; only an explicit No keeps
+      ' the edits.
+      If oCle.RecordIsChanged Then
+        'RECORD CAMBIATO
+        nRet = frm.oApp.MsgBoxInfoYesNo_DefYes(frm.oApp.Tr(frm,
+            127791958958281250,
+            "Ripristinare le modifiche apportate al documento?"))
+      Else
+        'RECORD NON CAMBIATO NON CHIEDO NULLA E
+        'RI-SETTO LA RIGA( PER EVITARE IL RI APRI DOPO SALVA TAB DOPO )
+        nRet = Windows.Forms.DialogResult.Yes
+      End If
+
+      Select Case nRet
+        Case System.Windows.Forms.DialogResult.No
+          Return False
+        Case System.Windows.Forms.DialogResult.Yes
+          frm.Cursor = Cursors.WaitCursor
+          Call fRipristina()
+      End Select
+
+      ' The result of Ripristina is not passed on; True is returned once the restore is
+      ' accepted.
+      Return True
+
+    Catch ex As Exception
+      GestErr(ex, frm, "")
+      Return False
+    Finally
+      frm.Cursor = Cursors.Default
+    End Try
+  End Function
 End Class

@@ -48,45 +48,7 @@ Partial Public Class FRMVEBOLL_T
     End Function
 
     Public Overridable Function RipristinaDocumento() As Boolean
-
-        Dim nRet As Windows.Forms.DialogResult
-
-        Try
-            ' A hidden tab means there is nothing to restore, which counts as success.
-            If Not Me.tsBoll.Visible Then Return True
-
-            Call ValidaLastControl()
-
-            ' Ripristina runs even when nothing changed, without asking; only an explicit No keeps
-            ' the edits.
-            If oCleBoll.RecordIsChanged Then
-                'RECORD CAMBIATO
-                nRet = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me,
-                    127791958958281250,
-                    "Ripristinare le modifiche apportate al documento?"))
-            Else
-                'RECORD NON CAMBIATO NON CHIEDO NULLA E
-                'RI-SETTO LA RIGA( PER EVITARE IL RI APRI DOPO SALVA TAB DOPO )
-                nRet = Windows.Forms.DialogResult.Yes
-            End If
-
-            Select Case nRet
-                Case System.Windows.Forms.DialogResult.No
-                    Return False
-                Case System.Windows.Forms.DialogResult.Yes
-                    Cursor = Cursors.WaitCursor
-                    Call Ripristina()
-            End Select
-
-            ' The result of Ripristina is not passed on; True is returned once the restore is
-            ' accepted.
-            Return True
-
-        Catch ex As Exception
-            GestErr(ex, Me, "")
-        Finally
-            Cursor = Cursors.Default
-        End Try
+        Return FRMVEBOLL.RipristinaDocumentoVersione(Me, oCleBoll, tsBoll, AddressOf Ripristina)
     End Function
 
     Public Overridable Function ApriAnagraficaPrivata(ByVal bAutoOpen As Boolean) As Boolean
@@ -256,60 +218,8 @@ Partial Public Class FRMVEBOLL_T
     ''' Ripristina il documento
     ''' </summary>
     Public Overridable Function Ripristina() As Boolean
-
-        'Record modificato (prima di ripristinare il doc)
-        Dim bModifiedBefore As Boolean = oCleBoll.bHasChangesET
-
-        Try
-            ' While bInUnload is True, Salva returns True at once without saving. The Finally
-            ' always sets it back to False, including on the early returns.
-            oCleBoll.bInUnload = True
-
-            'Se l'utente aveva aggiunto una riga ,annullataglila CLE
-            'In questo modo mi evito errori successivi.
-            If Me.grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
-                ' A row that was added but never saved is discarded in the business object, using
-                ' the grid position and filter, before the document is restored.
-                If Me.grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
-                    Me.oCleBoll.RecordRipristina(Me.dcBollRighe.Position, Me.dcBollRighe.Filter)
-                End If
-            End If
-
-            'Ripristino l'oggetto documento ....
-            If Not oCleBoll.RipristinaDocumento() Then
-                Return False
-            End If
-
-            If oCleBoll.bInterfacciaNoIntestazione Then
-                ' With no header interface the document is opened again (here through the toolbar's
-                ' Open), and the grid and number are not reset.
-                Call tlbApri_ItemClick(tlbApri, Nothing)
-            Else
-                'Salvo la larghezza delle colonne ....
-                Call GctlSaveConfigGrid()
-
-                ' This early return skips SetStato(0) and the number reset. bModifiedBefore was
-                ' read before RipristinaDocumento ran, so it reflects the edits being discarded.
-                If Me.tlbApriDocPrec.Visible AndAlso Me.tlbApriDocSucc.Visible AndAlso
-                    bModifiedBefore = True Then
-                    Return True
-                End If
-
-                Call SetStato(0, False)
-                oCleBoll.bInUnload = False
-                Me.edNumDoc.Text = "0"
-                Me.edNumDoc.SelectAll()
-
-                ' (FRMVEBOLL searches its home list of documents again here; this version has none.)
-            End If
-
-            Return True
-
-        Catch ex As Exception
-            GestErr(ex, Me, "")
-        Finally
-            oCleBoll.bInUnload = False
-        End Try
+        Return FRMVEBOLL.RipristinaVersione(Me, oCleBoll, grvRighe, dcBollRighe, tlbApriDocPrec, tlbApriDocSucc, edNumDoc,
+                                            Sub() tlbApri_ItemClick(tlbApri, Nothing), AddressOf SetStato)
     End Function
 
     ''' <summary>
@@ -407,125 +317,9 @@ Partial Public Class FRMVEBOLL_T
     End Function
 
     Public Overridable Function RiapriDoc() As Boolean
-
-        Dim dRowTESTA As DataRow
-        Dim lSumQuant As Decimal = 0
-        Dim nOldNumDoc As Integer = 0
-
-        Try
-
-            ' Applies to a new document whose header number differs from the screen. ApriDoc still
-            ' uses the screen number; the remembered header number is put back into edNumDoc
-            ' afterwards.
-            If Not Me.oCleBoll.dttET Is Nothing AndAlso Me.oCleBoll.dttET.Rows.Count = 1 AndAlso
-                    Me.oCleBoll.bNew AndAlso
-                    NTSCInt(Me.oCleBoll.dttET.Rows(0).Item("et_numdoc")) <> NTSCInt(Me.edNumDoc.Text) Then
-                nOldNumDoc = NTSCInt(Me.oCleBoll.dttET.Rows(0).Item("et_numdoc"))
-            End If
-
-            'Reset si capisce mai la logica delle flags ....
-            If Not Me.oCleBoll.dttET Is Nothing AndAlso Me.oCleBoll.dttET.Rows.Count > 0 Then
-                Me.oCleBoll.bNew = False
-                Call SetStato(1, False)
-            End If
-
-            'Tutte le tlb in basso vanno abiliate
-            Call GctlSetVisEnab(Me.tlbNuovoDocDaPrec, False)
-            Call GctlSetVisEnab(Me.tlbNuovoDocDaPrec, True)
-
-            ' Bindings are cleared before ApriDoc fills dsBoll again. They are restored by
-            ' Bindcontrols below.
-            Call NTSFormClearDataBinding(Me)
-
-            'Tolgo il LOCK per il documento corrente.
-            Call oCleBoll.DocumentLockRemove()
-
-            ' Set only for the duration of ApriDoc. On failure it stays set until the caller
-            ' clears it.
-            Me.oCleBoll.bInRiapriDopoSalva = True
-
-            If Not Me.oCleBoll.ApriDoc(Me.DittaCorrente, False, Me.cbTipoDoc.SelectedValue.ToString,
-                            NTSCInt(Me.edAnnoDoc.Text), Me.edSerieDoc.Text,
-                            NTSCInt(Me.edNumDoc.Text), Me.dsBoll) Then
-
-                Return False
-
-            End If
-
-            Me.oCleBoll.bInRiapriDopoSalva = False
-
-            If nOldNumDoc > 0 Then
-                Me.edNumDoc.Text = NTSCStr(nOldNumDoc)
-            End If
-
-            'Quantita' di testata.
-            'Sommo la quantita' dalla tabella CORPO, escludendo le righe
-            'dei componenti kit, dei kit fittizi (se richiesto) e dei codici CONAI
-            '=====================================================================
-            For Each dRowTESTA In dsBoll.Tables("CORPO").Rows
-                With dRowTESTA
-                    ' Example: rows of 5 (plain), 3 (ec_flkit "A") and 2 (code starting with
-                    ' CONAI, in any case) give 5. A "T" row counts unless
-                    ' bNoTotColliQuantSuRigheKitFittizie is set.
-                    If NTSCStr(.Item("ec_flkit")) <> "A" AndAlso
-                            (NTSCStr(.Item("ec_flkit")) <> "T" OrElse Not Me.oCleBoll.bNoTotColliQuantSuRigheKitFittizie) AndAlso
-                            Not NTSCStr(.Item("ec_codart")).ToUpper.StartsWith("CONAI") Then
-                        lSumQuant += NTSCDec(.Item("ec_quant"))
-                    End If
-                End With
-            Next dRowTESTA
-
-            ' Rounded to the decimals returned by TrovaNdec(0).
-            Me.oCleBoll.dttET.Rows(0).Item("xx_totquant") = ArrDbl(lSumQuant, Me.oMenu.TrovaNdec(0))
-            '=====================================================================
-
-            If Me.oCleBoll.bDocNonModificabile OrElse _
-             (Me.oCleBoll.bModuloCRM AndAlso Me.oCleBoll.bIsCRMUser AndAlso Not Me.oCleBoll.bAccmod) Then
-                Me.tlbSalva.Visible = False
-                Me.tlbCancella.Visible = False
-                ' Sets the flag as well, so the CRM case is treated as read-only from here on.
-                Me.oCleBoll.bDocNonModificabile = True
-            Else
-                'Disab solo se la form è cmq in sola lett, o conainer o sola intest
-                'non mi va bene perchè lo faccio tutto nel setvisenab
-                If Me.oCleBoll.bInterfacciaNoIntestazione Then
-                    Call GctlSetVisible(Me.tlbSalva)
-                End If
-            End If
-
-            ' Header tables are bound and NumeroPost runs before the rows are attached to the
-            ' grid.
-            Me.dcBoll.DataSource = Me.dsBoll.Tables("TESTA")
-            Me.dcBoll.MoveFirst()
-
-            Me.dcBollc.DataSource = Me.dsBoll.Tables("TESTAC")
-            Me.dcBollc.MoveFirst()
-
-            Call NumeroPost()
-
-            Me.dcBollRighe.DataSource = Me.dsBoll.Tables("CORPO")
-            Me.grRighe.DataSource = Me.dcBollRighe
-
-            Call Bindcontrols()
-
-            ' AcceptChanges runs after xx_totquant is written and the controls are bound. The
-            ' reopened document therefore starts with every row Unchanged, and the computed total
-            ' does not count as an edit.
-            Call Me.dsBoll.AcceptChanges()
-
-            'NON DA IL FOCUS AL GRID A VOLTE CI RIENTRA QUANDO
-            'IL DOC NON HA RIGHE....
-            If Not Me.oCleBoll.bInterfacciaNoIntestazione Then
-                ' Focus goes to the grid only when the screen shows a header.
-                Me.grRighe.Focus()
-            End If
-            Call Me.grvRighe.MoveLast()
-
-            Return True
-
-        Catch ex As Exception
-            GestErr(ex, Me, "")
-        End Try
+        Return FRMVEBOLL.RiapriDocVersione(Me, oCleBoll, dsBoll, dcBoll, dcBollc, dcBollRighe, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc,
+                                           tlbNuovoDocDaPrec, tlbSalva, tlbCancella, grRighe, grvRighe, AddressOf SetStato,
+                                           AddressOf NumeroPost, AddressOf Bindcontrols)
     End Function
 
     Public Overridable Sub RiapriFattDopoDDTSalvato() 'Hnd_VEBOLL
