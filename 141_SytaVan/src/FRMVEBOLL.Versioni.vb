@@ -626,4 +626,110 @@ Si procede comunque."))
       frm.Cursor = Cursors.Default
     End Try
   End Function
+
+  ''' <summary>
+  ''' CheckRiapriDocSuSalva (FRMVEBOLL.25.vb) of FRMVEBOLL_T and FRMVEBOLL_F, with the screen frm's flags bInClosing and
+  ''' bCreaCarProd, its menu item tlbRiapriDopoSalva and its list of documents opened dttOpens.
+  ''' </summary>
+  Public Shared Function RiapriDocSuSalva(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal bInClosing As Boolean, ByVal bCreaCarProd As Boolean,
+                                          ByVal tlbRiapriDopoSalva As NTSBarMenuItem, ByVal dttOpens As DataTable) As Boolean
+    Try
+      If bInClosing Then
+        Return False
+      End If
+      If bCreaCarProd Then
+        Return False
+      Else
+        If oCle.bRiapriDocSuSalva = -1 Then
+          Return True
+        Else
+          If oCle.bRiapriDocSuSalva = 1 And tlbRiapriDopoSalva.Checked = True Then
+            Return True
+          Else
+            If Not dttOpens Is Nothing AndAlso dttOpens.Rows.Count > 1 Then
+              Return True
+            Else
+              Return False
+            End If
+          End If
+        End If
+      End If
+    Catch ex As Exception
+      GestErr(ex, frm, "")
+      Return False
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' RiapriFattDopoDDTSalvato (FRMVEBOLL.53.vb) of FRMVEBOLL_T and FRMVEBOLL_F: a DDT of the entity oCle already in a deferred
+  ''' invoice offers, with the company's option RisalvaDDTApriFattura, to open the invoice again (FRMVEFDIN) from the screen frm.
+  ''' </summary>
+  Public Shared Sub RiapriFattDopoDDT(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL)
+    Try
+
+      ' Nothing happens until the header table is loaded.
+      If oCle.dttET Is Nothing Then Exit Sub
+
+      Dim oRow As DataRow = oCle.dttET.Rows(0)
+      Dim strFlFatt As String = NTSCStr(oRow("et_flfatt"))
+      Dim strTiporkET As String = NTSCStr(oRow("et_tipork")).ToUpper
+      ' The prompt is shown only for documents flagged "S" whose type is B or M.
+      If strFlFatt = "S" AndAlso (strTiporkET = "B" Or
+        strTiporkET = "M") Then 'Bolla
+        'Apertura fattura se flag PAR RisalvaDDTApriFattura=1
+        Dim bRisalvaDDTApriFattura As Boolean = (Val(frm.oMenu.GetSettingBusDitt(frm.DittaCorrente, "BSVEBOLL", "OPZIONI", ".", "RisalvaDDTApriFattura", "0", "", "0")) <> 0)
+        If bRisalvaDDTApriFattura Then
+          ' The default button is No, so Enter does not open the invoice.
+          If frm.oApp.MsgBoxInfoRedYesNo_DefNo(frm.oApp.Tr(frm, 129368947840644531,
+                                                       "Attenzione!" & vbCrLf &
+                                                       "Il documento salvato è collegato alla Fattura differita n° |" &
+                                                       IIf(oRow("et_alffat").ToString.Trim = "",
+                                                          CStr(oRow("et_numfat").ToString),
+                                                          CStr(oRow("et_numfat").ToString & "/" & oRow("et_alffat").ToString.Trim)).ToString &
+                                                       "| del |" &
+                                                       NTSCDate(oRow("et_datfat")).ToShortDateString &
+                                                       "|." & vbCrLf &
+                                                       "Aprire il programma per rielaborarla e mantenerla allineata al D.D.T.?")) = Windows.Forms.DialogResult.Yes Then
+            Dim oCallParamsFatt As New CLE__CLDP
+            ' This string is parsed positionally by
+            ' ReimpostaDatiChiaveDocumentoSeAZero. Field order must stay type, year,
+            ' series, number.
+            oCallParamsFatt.strParam = "APRI" & ";" & NTSCStr(oRow("et_tiporkfat")) & ";" &
+                                      NTSCStr(oRow("et_annfat")) & ";" &
+                                      NTSCStr(oRow("et_alffat")) & ";" &
+                                      NTSCStr(oRow("et_numfat")) & ";"
+            frm.oMenu.RunChild("SytaVan",
+                            "FRMVEFDIN",
+                            "",
+                           frm.DittaCorrente,
+                            "",
+                           "BNVEFDIN",
+                            oCallParamsFatt,
+                           "", False, True)
+          End If
+        End If
+      End If
+    Catch ex As Exception
+      GestErr(ex, frm, "")
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' SetUnboundFiled (FRMVEBOLL.45.vb) of FRMVEBOLL_T and FRMVEBOLL_F: on reading a new row (nStato 0) the screen frm's
+  ''' fields not bound to the document, eds, go back to 0.
+  ''' </summary>
+  Public Shared Sub AzzeraNonLegati(ByVal frm As FRM__CHIL, ByVal nStato As Integer, ByVal eds() As NTSTextBox)
+    'IN:nStato----> 0---->Lettura nuova riga
+    Try
+      ' Only state 0, reading a new row, does anything. Other values leave the fields as
+      ' they are.
+      If nStato = 0 Then
+        For Each ed As NTSTextBox In eds
+          ed.NTSTextDB = "0"
+        Next
+      End If
+    Catch ex As Exception
+      GestErr(ex, frm, "")
+    End Try
+  End Sub
 End Class

@@ -53,37 +53,8 @@ Partial Public Class FRMVEBOLL_F
     ''' Setta alcuni valori che non vengono ricalcolati automaticamente...
     ''' </summary>
     Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
-        'IN:nStato----> 0---->Lettura nuova riga
-        Try
-            ' Only state 0, reading a new row, does anything. Other values leave the fields as
-            ' they are.
-            If nStato = 0 Then
-                Me.edSconto.NTSTextDB = "0"
-                Me.edPreList.NTSTextDB = "0"
-                Me.edUltCost.NTSTextDB = "0"
-                Me.edDispon.NTSTextDB = "0"
-                Me.edDispNetta.NTSTextDB = "0"
-                Me.edOrdinato.NTSTextDB = "0"
-                Me.edImpegnato.NTSTextDB = "0"
-
-                Me.edTotSpese.NTSTextDB = "0"
-                Me.edTotSpesev.NTSTextDB = "0"
-                Me.edTotImponib.NTSTextDB = "0"
-                Me.edTotImponibv.NTSTextDB = "0"
-                Me.edTotIva.NTSTextDB = "0"
-                Me.edTotIvav.NTSTextDB = "0"
-                Me.edTotale.NTSTextDB = "0"
-                Me.edTotalev.NTSTextDB = "0"
-                Me.edResiduo.NTSTextDB = "0"
-                Me.edResiduov.NTSTextDB = "0"
-
-
-
-
-            End If
-        Catch ex As Exception
-            GestErr(ex, Me, "")
-        End Try
+        FRMVEBOLL.AzzeraNonLegati(Me, nStato, New NTSTextBox() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
+                                  edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale, edTotalev, edResiduo, edResiduov})
     End Sub
 
     ''' <summary>
@@ -124,34 +95,7 @@ Partial Public Class FRMVEBOLL_F
 	''' is 1 and the menu item is checked, or when the recent list holds more than one document.
 	''' </summary>
 	Public Overridable Function CheckRiapriDocSuSalva() As Boolean
-		CheckRiapriDocSuSalva = False
-		Try
-			If bInClosing Then
-				Return False
-			End If
-			If bCreaCarProd Then
-				Return False
-			Else
-				If oCleBoll.bRiapriDocSuSalva = -1 Then
-					Return True
-				Else
-					If oCleBoll.bRiapriDocSuSalva = 1 And tlbRiapriDopoSalva.Checked = True Then
-						Return True
-					Else
-						If Not dttOpens Is Nothing AndAlso dttOpens.Rows.Count > 1 Then
-							Return True
-						Else
-							Return False
-						End If
-					End If
-				End If
-			End If
-
-
-		Catch ex As Exception
-			GestErr(ex, Me, "")
-		End Try
-
+		Return FRMVEBOLL.RiapriDocSuSalva(Me, oCleBoll, bInClosing, bCreaCarProd, tlbRiapriDopoSalva, dttOpens)
 	End Function
 
     ''' <summary>
@@ -169,53 +113,7 @@ Partial Public Class FRMVEBOLL_F
     End Function
 
     Public Overridable Sub RiapriFattDopoDDTSalvato() 'Hnd_VEBOLL
-        Try
-
-            ' Nothing happens until the header table is loaded.
-            If oCleBoll.dttET Is Nothing Then Exit Sub
-
-            Dim oRow As DataRow = oCleBoll.dttET.Rows(0)
-            Dim strFlFatt As String = NTSCStr(oRow("et_flfatt"))
-            Dim strTiporkET As String = NTSCStr(oRow("et_tipork")).ToUpper
-            ' The prompt is shown only for documents flagged "S" whose type is B or M.
-            If strFlFatt = "S" AndAlso (strTiporkET = "B" Or
-                strTiporkET = "M") Then 'Bolla
-                'Apertura fattura se flag PAR RisalvaDDTApriFattura=1
-                Dim bRisalvaDDTApriFattura As Boolean = (Val(oMenu.GetSettingBusDitt(DittaCorrente, "BSVEBOLL", "OPZIONI", ".", "RisalvaDDTApriFattura", "0", "", "0")) <> 0)
-                If bRisalvaDDTApriFattura Then
-                    ' The default button is No, so Enter does not open the invoice.
-                    If oApp.MsgBoxInfoRedYesNo_DefNo(oApp.Tr(Me, 129368947840644531,
-                                                                 "Attenzione!" & vbCrLf &
-                                                                 "Il documento salvato è collegato alla Fattura differita n° |" &
-                                                                 IIf(oRow("et_alffat").ToString.Trim = "",
-                                                                    CStr(oRow("et_numfat").ToString),
-                                                                    CStr(oRow("et_numfat").ToString & "/" & oRow("et_alffat").ToString.Trim)).ToString &
-                                                                 "| del |" &
-                                                                 NTSCDate(oRow("et_datfat")).ToShortDateString &
-                                                                 "|." & vbCrLf &
-                                                                 "Aprire il programma per rielaborarla e mantenerla allineata al D.D.T.?")) = Windows.Forms.DialogResult.Yes Then
-                        Dim oCallParamsFatt As New CLE__CLDP
-                        ' This string is parsed positionally by
-                        ' ReimpostaDatiChiaveDocumentoSeAZero. Field order must stay type, year,
-                        ' series, number.
-                        oCallParamsFatt.strParam = "APRI" & ";" & NTSCStr(oRow("et_tiporkfat")) & ";" &
-                                                  NTSCStr(oRow("et_annfat")) & ";" &
-                                                  NTSCStr(oRow("et_alffat")) & ";" &
-                                                  NTSCStr(oRow("et_numfat")) & ";"
-                        oMenu.RunChild("SytaVan",
-                                        "FRMVEFDIN",
-                                        "",
-                                       DittaCorrente,
-                                        "",
-                                       "BNVEFDIN",
-                                        oCallParamsFatt,
-                                       "", False, True)
-                    End If
-                End If
-            End If
-        Catch ex As Exception
-            GestErr(ex, Me, "")
-        End Try
+        FRMVEBOLL.RiapriFattDopoDDT(Me, oCleBoll)
     End Sub
 
      ''' <summary>
