@@ -29,7 +29,8 @@ Imports SytaVan.CLE__PREZZOUNMIS
 ' (SetStato in FRMVEBOLL_T_cancel.vb, SettaCampiValuta in FRMVEBOLL_T.37.vb, SelezionaOrdini in FRMVEBOLL_T.37.vb, RigaConArticoloOk in FRMVEBOLL_T.37.vb); the rest as FRMVEBOLL has them, fitted to this window as in FRMVEBOLL_T.p141.vb
 ' (lines on the controls the FRMVEBOLL_F window does not have, and NumeroPost of its ceColl, left out):
 ' Salva, RipristinaDocumento, SetUnboundFiled, InizProtocollo, SetBlocchiRetail, CheckRiapriDocSuSalva,
-' Ripristina, RiapriDoc, RiapriFattDopoDDTSalvato.
+' Ripristina, RiapriDoc, RiapriFattDopoDDTSalvato (all but InizProtocollo run their logic in FRMVEBOLL.Versioni.vb,
+' shared with FRMVEBOLL_T).
 Partial Public Class FRMVEBOLL_F
     Public bInClosing As Boolean = False         'indica se il controllo è in chisura
     Public lNumRigQualit As Long = 0

@@ -31,7 +31,8 @@ Imports SytaVan.CLE__PREZZOUNMIS
 ' SetUnboundFiled (FRMVEBOLL.45.vb), InizProtocollo (FRMVEBOLL.45.vb), SetBlocchiRetail (FRMVEBOLL.44.vb),
 ' CheckRiapriDocSuSalva (FRMVEBOLL.25.vb), Ripristina (FRMVEBOLL.45.vb), ApriScadenze (FRMVEBOLL.45.vb),
 ' MagazzinoSecondario (FRMVEBOLL.44.vb), RiapriDoc (FRMVEBOLL.45.vb),
-' RiapriFattDopoDDTSalvato (FRMVEBOLL.53.vb)
+' RiapriFattDopoDDTSalvato (FRMVEBOLL.53.vb). All but ApriAnagraficaPrivata, InizProtocollo, ApriScadenze and
+' MagazzinoSecondario run their logic in FRMVEBOLL.Versioni.vb, shared with FRMVEBOLL_F.
 Partial Public Class FRMVEBOLL_T
     Public bInClosing As Boolean = False         'indica se il controllo è in chisura
     Public lNumRigQualit As Long = 0
