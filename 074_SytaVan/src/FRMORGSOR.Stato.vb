@@ -21,57 +21,10 @@ Partial Public Class FRMORGSOR
   ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
   ''' </summary>
   Public Overridable Sub SetStato(ByVal nStato As Integer, ByVal bRicaricaGctlInStato1 As Boolean)
-    Try
-      Select Case nStato
-        Case 0
-          tsGsor.Visible = False
-          GctlSetVisEnab(cbTipoDoc, False)
-          GctlSetVisEnab(edAnnoDoc, False)
-          GctlSetVisEnab(edSerieDoc, False)
-          GctlSetVisEnab(edNumDoc, False)
-          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
-          strLastColEdited = ""
-
-          GctlSetVisEnab(tlbNuovo, False)
-          GctlSetVisEnab(tlbApri, False)
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbDettaglioTCO, tlbStampa,
-                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc, tlbEmail}
-            itm.Enabled = False
-          Next
-          If dttOpens.Rows.Count > 1 Then
-            GctlSetVisEnab(tlbApriDocPrec, False)
-            GctlSetVisEnab(tlbApriDocSucc, False)
-          End If
-          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
-          cbTipoDoc.Focus()
-
-        Case 1
-          cbTipoDoc.Enabled = False
-          edAnnoDoc.Enabled = False
-          edSerieDoc.Enabled = False
-          edNumDoc.Enabled = False
-          tsGsor.Visible = True
-          tsGsor.Enabled = True
-
-          tlbNuovo.Enabled = False
-          tlbApri.Enabled = False
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo,
-                  tlbStampaWord, tlbStampaPdf}
-            GctlSetVisEnab(itm, False)
-          Next
-          If (oCleGsor.lModuliSupDittaDitt And 32) <> 0 Then GctlSetVisEnab(tlbEmail, False)
-          If oCleGsor.bModTCO Then GctlSetVisEnab(tlbDettaglioTCO, False)
-          If bRicaricaGctlInStato1 Then
-            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-            GctlSetRoules()
-          End If
-          SetStatoOggettiAssociatiRiga()
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    StatoVersione(Me, oCleGsor, nStato, bRicaricaGctlInStato1, tsGsor, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovo, tlbApri,
+                  New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella, tlbRecordRipristina, tlbMnuRecord,
+                      tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo, tlbStampaWord, tlbStampaPdf},
+                  tlbApriDocPrec, tlbApriDocSucc, tlbEmail, tlbDettaglioTCO, dttOpens, strLastColEdited, AddressOf SetStatoOggettiAssociatiRiga)
   End Sub
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
@@ -282,23 +235,7 @@ Partial Public Class FRMORGSOR
 
   ''' <summary>Asks for confirmation and discards unsaved changes (the copy of FRMORGSOR_T's). True when no order is open or after a Yes.</summary>
   Public Overridable Function RipristinaDocumento() As Boolean
-    Dim ris As DialogResult
-    Try
-      If edNumDoc.Enabled Then Return True
-      ris = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 127791958958281250, "Ripristinare le modifiche apportate al documento?"))
-      Select Case ris
-        Case Windows.Forms.DialogResult.No
-          Return False
-        Case Windows.Forms.DialogResult.Yes
-          Me.Cursor = Cursors.WaitCursor
-          Ripristina()
-      End Select
-      Return True
-    Catch exc As Exception
-      Dim sErr As String = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      Me.Cursor = Cursors.Default
-    End Try
+    Return RipristinaDocumentoVersione(Me, edNumDoc, AddressOf Ripristina)
   End Function
 
   ''' <summary>
@@ -306,24 +243,7 @@ Partial Public Class FRMORGSOR
   ''' to the home panel with the number at 0.
   ''' </summary>
   Public Overridable Function Ripristina() As Boolean
-    Try
-      oCleGsor.bInUnload = True
-      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
-        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
-          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
-        End If
-      End If
-      If Not oCleGsor.RipristinaDocumento() Then Return False
-      GctlSaveConfigGrid()
-      SetStato(0, False)
-      edNumDoc.Text = "0"
-      edNumDoc.SelectAll()
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      oCleGsor.bInUnload = False
-    End Try
+    Return RipristinaVersione(Me, oCleGsor, grvRighe, dcGsorRighe, edNumDoc, AddressOf SetStato)
   End Function
 
     ''' <summary>

@@ -21,54 +21,10 @@ Partial Public Class FRMORGSOR_F
   ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
   ''' </summary>
   Public Overridable Sub SetStato(ByVal nStato As Integer, Optional ByVal bRicaricaGctlInStato1 As Boolean = False)
-    Try
-      Select Case nStato
-        Case 0
-          tsGsor.Visible = False
-          GctlSetVisEnab(cbTipoDoc, False)
-          GctlSetVisEnab(edAnnoDoc, False)
-          GctlSetVisEnab(edSerieDoc, False)
-          GctlSetVisEnab(edNumDoc, False)
-          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
-          strLastColEdited = ""
-
-          GctlSetVisEnab(tlbNuovo, False)
-          GctlSetVisEnab(tlbApri, False)
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa,
-                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc}
-            itm.Enabled = False
-          Next
-          If dttOpens.Rows.Count > 1 Then
-            GctlSetVisEnab(tlbApriDocPrec, False)
-            GctlSetVisEnab(tlbApriDocSucc, False)
-          End If
-          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
-          cbTipoDoc.Focus()
-
-        Case 1
-          cbTipoDoc.Enabled = False
-          edAnnoDoc.Enabled = False
-          edSerieDoc.Enabled = False
-          edNumDoc.Enabled = False
-          tsGsor.Visible = True
-          tsGsor.Enabled = True
-
-          tlbNuovo.Enabled = False
-          tlbApri.Enabled = False
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa, tlbStampaVideo,
-                  tlbStampaWord, tlbStampaPdf}
-            GctlSetVisEnab(itm, False)
-          Next
-          If bRicaricaGctlInStato1 Then
-            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-            GctlSetRoules()
-          End If
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.StatoVersione(Me, oCleGsor, nStato, bRicaricaGctlInStato1, tsGsor, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovo, tlbApri,
+                  New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella, tlbRecordRipristina, tlbMnuRecord,
+                      tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa, tlbStampaVideo, tlbStampaWord, tlbStampaPdf},
+                  tlbApriDocPrec, tlbApriDocSucc, Nothing, Nothing, dttOpens, strLastColEdited, Nothing)
   End Sub
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
@@ -102,24 +58,7 @@ Partial Public Class FRMORGSOR_F
   ''' to the home panel with the number at 0.
   ''' </summary>
   Public Overridable Function Ripristina() As Boolean
-    Try
-      oCleGsor.bInUnload = True
-      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
-        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
-          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
-        End If
-      End If
-      If Not oCleGsor.RipristinaDocumento() Then Return False
-      GctlSaveConfigGrid()
-      SetStato(0, False)
-      edNumDoc.Text = "0"
-      edNumDoc.SelectAll()
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      oCleGsor.bInUnload = False
-    End Try
+    Return FRMORGSOR.RipristinaVersione(Me, oCleGsor, grvRighe, dcGsorRighe, edNumDoc, AddressOf SetStato)
   End Function
 
   ''' <summary>
@@ -1272,35 +1211,9 @@ Partial Public Class FRMORGSOR_F
     ''' Asks for confirmation and discards unsaved changes. Returns True when no document is open or
     ''' after a Yes, and False on No.
     ''' </summary>
-    Public Overridable Function RipristinaDocumento() As Boolean
-
-        Dim ris As DialogResult
-
-        Try
-
-            ' An editable number field means no document is open, so there is nothing to restore.
-            If edNumDoc.Enabled Then Return True
-
-            ' conferma ripristino
-            ris = oApp.MsgBoxInfoYesNo_DefYes(oapp.tr(me,127791958958281250,"Ripristinare le modifiche apportate al documento?"))
-            Select Case ris
-                Case Windows.Forms.DialogResult.No
-                    Return False
-                Case Windows.Forms.DialogResult.Yes
-                    Me.Cursor = Cursors.WaitCursor
-                    Ripristina()
-            End Select
-
-            ' Any answer other than No ends here with True.
-            Return True
-
-        Catch exc As Exception
-            Dim sErr As String = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-        Finally
-            Me.Cursor = Cursors.Default
-        End Try
-
-    End Function
+  Public Overridable Function RipristinaDocumento() As Boolean
+    Return FRMORGSOR.RipristinaDocumentoVersione(Me, edNumDoc, AddressOf Ripristina)
+  End Function
 
    Public Overridable Sub edEt_note_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_note.Enter
       'La finestra non è modale, bisogna disabilitarle il tasto invio come tab
