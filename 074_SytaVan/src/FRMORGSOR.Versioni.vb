@@ -124,4 +124,152 @@ Partial Public Class FRMORGSOR
       frm.Cursor = Cursors.Default
     End Try
   End Function
+
+  ''' <summary>
+  ''' cbTipoDoc_SelectedIndexChanged of the order screens: another order type puts edNumDoc back to 0 (and clears dttOpens
+  ''' unless bNoResetDttOpens), edSerieDoc to the series the operator is bound to (SoloSerie), applies the rules of the
+  ''' type and reads its register in oCle; the last type is remembered unless bInActivatedFirst.
+  ''' </summary>
+  Public Shared Sub TipoDocCambiato(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal cbTipoDoc As NTSComboBox, ByVal edSerieDoc As Control,
+                                    ByVal edNumDoc As Control, ByVal bNoResetDttOpens As Boolean, ByVal dttOpens As DataTable, ByVal bInActivatedFirst As Boolean)
+    Try
+      If frm.NTSInFormLoad OrElse oCle Is Nothing Then Exit Sub
+      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
+      edNumDoc.Text = "0"
+      If bNoResetDttOpens = False Then dttOpens.Clear()
+
+      Dim strSoloSerie As String = frm.oMenu.GetSettingBusDitt(frm.DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
+      If strSoloSerie = "" Then strSoloSerie = " "
+      If strSoloSerie <> "?" Then
+        edSerieDoc.Text = strSoloSerie.ToUpper
+        edSerieDoc.Enabled = False
+      Else
+        frm.GctlSetEnable(edSerieDoc)
+      End If
+
+      If frm.GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
+        frm.GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
+        frm.GctlSetRoules()
+      End If
+      frm.NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
+      oCle.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
+      If Not bInActivatedFirst Then
+        frm.oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' ckEt_scorpo_CheckedChanged of the order screens: prices VAT included (ckEt_scorpo) show the VAT-included price and
+  ''' value columns (ec_preziva, xxo_valoreiva) in the place of the net ones (ec_prezzo, ec_valore, typed only in the
+  ''' company's currency, edEt_valuta 0).
+  ''' </summary>
+  Public Shared Sub ScorpoCambiato(ByVal frm As FRM__CHIL, ByVal ckEt_scorpo As NTSCheckBox, ByVal ec_preziva As NTSGridColumn, ByVal xxo_valoreiva As NTSGridColumn,
+                                   ByVal ec_prezzo As NTSGridColumn, ByVal ec_valore As NTSGridColumn, ByVal edEt_valuta As Control)
+    If ckEt_scorpo.Checked Then
+      ec_preziva.Visible = True
+      xxo_valoreiva.Visible = True
+      frm.GctlSetVisEnab(ec_preziva, False)
+      ec_prezzo.Enabled = False
+      ec_valore.Enabled = False
+    Else
+      ec_preziva.Visible = False
+      ec_preziva.Enabled = False
+      xxo_valoreiva.Visible = False
+      If NTSCInt(edEt_valuta.Text) = 0 Then
+        frm.GctlSetVisEnab(ec_prezzo, False)
+        frm.GctlSetEnable(ec_valore)
+      Else
+        ec_prezzo.Enabled = False
+        ec_valore.Enabled = False
+      End If
+    End If
+  End Sub
+
+  ''' <summary>edEt_coddest_NTSZoomGest of the order screens: the destinations zoom of the field sender on the account edEt_conto.</summary>
+  Public Shared Sub ZoomDestinazioni(ByVal frm As FRM__CHIL, ByVal sender As Object, ByRef e As NTSEventArgs, ByVal edEt_conto As Control)
+    Dim oPar As New CLE__PATB
+    Try
+      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
+      e.ZoomHandled = True
+      frm.SetFastZoom(ed.Text, oPar)
+      NTSZOOM.strIn = ed.Text
+      oPar.lContoCF = NTSCInt(edEt_conto.Text)
+      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", frm.DittaCorrente, oPar)
+      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>edEt_codpaga_Validated of the order screens: the payment date edEt_datapag is typed only for payment terms of type 4.</summary>
+  Public Shared Sub CodPagaValidato(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal edEt_codpaga As Control, ByVal edEt_datapag As Control)
+    Try
+      If oCle Is Nothing Then Exit Sub
+      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCle.GetTipoPag(edEt_codpaga.Text) = 4 Then
+        frm.GctlSetEnable(edEt_datapag)
+      Else
+        edEt_datapag.Enabled = False
+      End If
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' edEt_conto_Validated of the order screens (not while bInLoadOrd): a new account gives the currency fields
+  ''' (fSettaCampiValuta) and the bank's colours (fColoraCampoAbiCab); the exchange rate edEt_cambio only for a foreign currency.
+  ''' </summary>
+  Public Shared Sub ContoValidato(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal bInLoadOrd As Boolean, ByVal ds As DataSet, ByVal edEt_conto As NTSTextBoxNum,
+                                  ByVal edEt_valuta As Control, ByVal edEt_cambio As Control, ByVal fSettaCampiValuta As Action, ByVal fColoraCampoAbiCab As Action)
+    Try
+      If oCle Is Nothing OrElse bInLoadOrd Then Exit Sub
+      If ds Is Nothing OrElse Not ds.Tables.Contains("TESTA") OrElse ds.Tables("TESTA").Rows.Count = 0 Then Exit Sub
+      If NTSCInt(edEt_valuta.Text) = 0 Then
+        edEt_cambio.Enabled = False
+      Else
+        frm.GctlSetEnable(edEt_cambio)
+      End If
+      If edEt_conto.TextInt <> 0 Then fSettaCampiValuta()
+      fColoraCampoAbiCab()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>grRighe_Enter of the order screens: rows only once the head is right (OkTestata, else back to edEt_conto); then
+  ''' ckEt_scorpo and the currency edEt_valuta are fixed.</summary>
+  Public Shared Sub RigheEntrata(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal edEt_conto As Control, ByVal ckEt_scorpo As Control, ByVal edEt_valuta As Control)
+    Try
+      If oCle Is Nothing OrElse oCle.dttET Is Nothing OrElse oCle.dttET.Rows.Count = 0 Then Exit Sub
+      frm.ValidaLastControl()
+      If Not oCle.OkTestata() Then
+        edEt_conto.Focus()
+        Exit Sub
+      End If
+      ckEt_scorpo.Enabled = False
+      edEt_valuta.Enabled = False
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
+
+  ''' <summary>grRighe_Leave of the order screens (not while bInDeleteRow): the current row of dcRighe kept (RecordSalva) and
+  ''' the totals refreshed (fSettaCampiValuta); a field out of its rules keeps the focus on grRighe.</summary>
+  Public Shared Sub RigheUscita(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal bInDeleteRow As Boolean, ByVal grRighe As Control, ByVal dcRighe As BindingSource,
+                                ByVal fSettaCampiValuta As Action)
+    Try
+      If oCle Is Nothing OrElse bInDeleteRow Then Exit Sub
+      If Not frm.GctlControllaOutNotEqual("grvRighe") Then
+        grRighe.Focus()
+        Exit Sub
+      End If
+      If oCle.RecordSalva(dcRighe.Position, False, Nothing) = False Then Exit Sub
+      fSettaCampiValuta()
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
 End Class

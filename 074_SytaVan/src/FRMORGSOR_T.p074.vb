@@ -109,55 +109,12 @@ Partial Public Class FRMORGSOR_T
   ''' the rules and options of the type, the last type remembered.
   ''' </summary>
   Public Overridable Sub cbTipoDoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipoDoc.SelectedIndexChanged
-    Try
-      If Me.NTSInFormLoad OrElse oCleGsor Is Nothing Then Exit Sub
-      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
-      edNumDoc.Text = "0"
-      If bNoResetDttOpens = False Then dttOpens.Clear()
-
-      Dim strSoloSerie As String = oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
-      If strSoloSerie = "" Then strSoloSerie = " "
-      If strSoloSerie <> "?" Then
-        edSerieDoc.Text = strSoloSerie.ToUpper
-        edSerieDoc.Enabled = False
-      Else
-        GctlSetEnable(edSerieDoc)
-      End If
-
-      If GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
-        GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-        GctlSetRoules()
-      End If
-      NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
-      oCleGsor.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
-      If Not bInActivatedFirst Then
-        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.TipoDocCambiato(Me, oCleGsor, cbTipoDoc, edSerieDoc, edNumDoc, bNoResetDttOpens, dttOpens, bInActivatedFirst)
   End Sub
 
   ''' <summary>Prices VAT included: the VAT-included price and value columns take the place of the net ones.</summary>
   Public Overridable Sub ckEt_scorpo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckEt_scorpo.CheckedChanged
-    If ckEt_scorpo.Checked Then
-      ec_preziva.Visible = True
-      xxo_valoreiva.Visible = True
-      GctlSetVisEnab(ec_preziva, False)
-      ec_prezzo.Enabled = False
-      ec_valore.Enabled = False
-    Else
-      ec_preziva.Visible = False
-      ec_preziva.Enabled = False
-      xxo_valoreiva.Visible = False
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        GctlSetVisEnab(ec_prezzo, False)
-        GctlSetEnable(ec_valore)
-      Else
-        ec_prezzo.Enabled = False
-        ec_valore.Enabled = False
-      End If
-    End If
+    FRMORGSOR.ScorpoCambiato(Me, ckEt_scorpo, ec_preziva, xxo_valoreiva, ec_prezzo, ec_valore, edEt_valuta)
   End Sub
 
   ''' <summary>A changed exchange rate of a foreign currency may be written into the exchange table.</summary>
@@ -176,18 +133,7 @@ Partial Public Class FRMORGSOR_T
 
   ''' <summary>The destinations zoom (goods and invoice destination) on the order's account.</summary>
   Public Overridable Sub edEt_coddest_NTSZoomGest(ByVal sender As Object, ByRef e As NTSEventArgs) Handles edEt_coddest.NTSZoomGest, edEt_coddest2.NTSZoomGest
-    Dim oPar As New CLE__PATB
-    Try
-      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
-      e.ZoomHandled = True
-      SetFastZoom(ed.Text, oPar)
-      NTSZOOM.strIn = ed.Text
-      oPar.lContoCF = NTSCInt(edEt_conto.Text)
-      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oPar)
-      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.ZoomDestinazioni(Me, sender, e, edEt_conto)
   End Sub
 
   ''' <summary>The currency fields follow the order's currency (that of its account or the one typed).</summary>
@@ -213,64 +159,22 @@ Partial Public Class FRMORGSOR_T
 
   ''' <summary>The payment date can be typed only for payment terms of type 4.</summary>
   Public Overridable Sub edEt_codpaga_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codpaga.Validated
-    Try
-      If oCleGsor Is Nothing Then Exit Sub
-      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCleGsor.GetTipoPag(edEt_codpaga.Text) = 4 Then
-        GctlSetEnable(edEt_datapag)
-      Else
-        edEt_datapag.Enabled = False
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.CodPagaValidato(Me, oCleGsor, edEt_codpaga, edEt_datapag)
   End Sub
 
   ''' <summary>A new account: its currency fields and its bank's colours; the exchange rate only for a foreign currency.</summary>
   Public Overridable Sub edEt_conto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_conto.Validated
-    Try
-      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
-      If dsGsor Is Nothing OrElse Not dsGsor.Tables.Contains("TESTA") OrElse dsGsor.Tables("TESTA").Rows.Count = 0 Then Exit Sub
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        edEt_cambio.Enabled = False
-      Else
-        GctlSetEnable(edEt_cambio)
-      End If
-      If edEt_conto.TextInt <> 0 Then SettaCampiValuta()
-      ColoraCampoAbiCab()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.ContoValidato(Me, oCleGsor, bInLoadOrd, dsGsor, edEt_conto, edEt_valuta, edEt_cambio, AddressOf SettaCampiValuta, AddressOf ColoraCampoAbiCab)
   End Sub
 
   ''' <summary>Rows can be entered only once the head is right (OkTestata); the currency is then fixed.</summary>
   Public Overridable Sub grRighe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Enter
-    Try
-      If oCleGsor Is Nothing OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
-      ValidaLastControl()
-      If Not oCleGsor.OkTestata() Then
-        edEt_conto.Focus()
-        Exit Sub
-      End If
-      ckEt_scorpo.Enabled = False
-      edEt_valuta.Enabled = False
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.RigheEntrata(Me, oCleGsor, edEt_conto, ckEt_scorpo, edEt_valuta)
   End Sub
 
   ''' <summary>Leaving the rows keeps the current row (RecordSalva) and refreshes the totals.</summary>
   Public Overridable Sub grRighe_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Leave
-    Try
-      If oCleGsor Is Nothing OrElse bInDeleteRow Then Exit Sub
-      If Not GctlControllaOutNotEqual("grvRighe") Then
-        grRighe.Focus()
-        Exit Sub
-      End If
-      If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then Exit Sub
-      SettaCampiValuta()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.RigheUscita(Me, oCleGsor, bInDeleteRow, grRighe, dcGsorRighe, AddressOf SettaCampiValuta)
   End Sub
 
   ''' <summary>The time of the last key typed in a row's cell (read by the barcode and quick-entry checks).</summary>
