@@ -272,4 +272,146 @@ Partial Public Class FRMORGSOR
       Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' Salva of FRMORGSOR and FRMORGSOR_F (the copy of FRMORGSOR_T's, frmorgsor_t.27.vb) on the screen frm with its entity oCle,
+  ''' dataset ds and bindings dcGsor / dcRighe: saves the open order after confirmation and, with bEseguoClick (its
+  ''' CheckRiapriDocSuSalva), opens it again. The f* are the screen's members; edEt_annotco / edEt_codstag (the TCO season
+  ''' remembered), lbEt_codchia (the service call) and fNumeroPost are Nothing where the screen has none. True when no order
+  ''' is open, when the user declines with bAllowCancel set, or when the save completes.
+  ''' </summary>
+  Public Shared Function SalvaVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal nStampa As Integer, ByVal bAllowCancel As Boolean,
+                                       ByVal bEseguoClick As Boolean, ByVal ds As DataSet, ByVal dcGsor As BindingSource, ByVal dcRighe As BindingSource,
+                                       ByVal tsGsor As NTSTabControl, ByVal grRighe As NTSGrid, ByVal grvRighe As NTSGridView, ByVal cbTipoDoc As NTSComboBox,
+                                       ByVal edAnnoDoc As Control, ByVal edSerieDoc As Control, ByVal edNumDoc As Control, ByVal tlbNuovoOrdineDaPrec As BarItem,
+                                       ByVal edEt_annotco As Control, ByVal edEt_codstag As Control, ByVal lbEt_codchia As Control,
+                                       ByVal fRicalcoloPromozioni As Func(Of Boolean), ByVal fSalvaCondizioniFinali As Func(Of Boolean),
+                                       ByVal fCreaNota As Func(Of Integer, Boolean), ByVal fSetStato As Action(Of Integer, Boolean),
+                                       ByVal fBindcontrols As Action, ByVal fNumeroPost As Action) As Boolean
+    Dim sErr As String
+    Dim nFunz As String = "U"
+    Dim iRes As System.Windows.Forms.DialogResult
+
+    Try
+      ' CONTROLLO CHE LA CHIAVE PRIMARIA SIA VALORIZZATA
+      If edNumDoc.Enabled Then Return True
+
+      frm.ValidaLastControl()
+
+      frm.Cursor = Cursors.WaitCursor
+      If oCle.bSalvaAncheSeNonModificato And Not oCle.bNew Then
+        oCle.bHasChangesET = True
+      End If
+      If oCle.RecordIsChanged Then
+        If Not frm.GctlControllaOutNotEqual() Then
+          Return False
+        End If
+      End If
+
+      If Not oCle.RecordSalva(dcRighe.Position, False, Nothing) Then
+        Return False
+      End If
+
+      frm.Cursor = Cursors.Default
+      If oCle.bNew Then nFunz = "N"
+
+      If oCle.bSalvaAncheSeNonModificato And Not oCle.bNew Then
+        oCle.bHasChangesET = True
+      End If
+
+      If oCle.RecordIsChanged Then
+        If bAllowCancel Then
+          iRes = frm.oApp.MsgBoxInfoYesNoCancel_DefYes(frm.oApp.Tr(frm, 128776135234280000, "Salvo il documento?"))
+          If iRes = Windows.Forms.DialogResult.Cancel Then Return False
+          If iRes = Windows.Forms.DialogResult.No Then Return True
+        Else
+          iRes = frm.oApp.MsgBoxInfoYesNo_DefYes(frm.oApp.Tr(frm, 127791958202656250, "Salvo il documento?"))
+          If iRes = Windows.Forms.DialogResult.No Then Return False
+        End If
+
+        If iRes = Windows.Forms.DialogResult.Yes Then
+          If Not fRicalcoloPromozioni() Then Return False
+
+          frm.Cursor = Cursors.WaitCursor
+          If edEt_annotco IsNot Nothing AndAlso (oCle.bModTCO And oCle.bAttivaRecentTCO And oCle.bNew) Then
+            frm.oMenu.SaveSettingBus("BSORGSOR", "RECENT", ".", "AnnoTCO", edEt_annotco.Text, " ", "NS.", "...", "...")
+            frm.oMenu.SaveSettingBus("BSORGSOR", "RECENT", ".", "CodstagTCO", edEt_codstag.Text, " ", "NS.", "...", "...")
+          End If
+
+          If lbEt_codchia IsNot Nothing AndAlso (oCle.bModuloAS And Not NTSCInt(lbEt_codchia.Text) = 0) Then
+            frm.oApp.MsgBoxInfo(frm.oApp.Tr(frm, 127791222092187500, "Qualora siano state modificate quantità e/o prezzi di riga" & vbCrLf & "ricordarsi di modificare opportunamente la parte 'Ricambi'" & vbCrLf & "della Chiamata n.|'" & lbEt_codchia.Text & "'|."))
+          End If
+
+          If Not oCle.RecordSalva(dcRighe.Position, False, Nothing) Then
+            Return False
+          End If
+
+          oCle.dttEC.AcceptChanges()
+
+          If Not oCle.SalvaOrdine(nFunz) Then
+            edNumDoc.Text = NTSCInt(ds.Tables("TESTA").Rows(0)("et_numdoc")).ToString
+            Return False
+          End If
+
+          frm.GctlSaveConfigGrid()
+
+          If oCle.bSalvaCondizioniFinali Then
+            If Not (ds.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" And Not oCle.bTerzista) Then
+              If Not fSalvaCondizioniFinali() Then
+                Return False
+              End If
+            Else
+              If ds.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" Then
+                frm.oApp.MsgBoxErr(frm.oApp.Tr(frm, 128673202256562500, "Attenzione!" & vbCrLf & vbCrLf & "La funzionalità di salvataggio delle condizioni particolari è abilitata solo sui carichi di produzioni da terzisti e non interni."))
+              End If
+            End If
+          End If
+
+          If ds.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "R" Or ds.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "#" Then
+            If oCle.dttEC.Columns.Contains("xxo_qtadaass") AndAlso oCle.dttEC.Select("xxo_qtadaass > 0").Length > 0 Then
+              If Not fCreaNota(nStampa) Then
+                frm.oApp.MsgBoxErr(frm.oApp.Tr(frm, 128534304950636216, "Si è verificato un errore nella generazione automatica della Nota di prelievo dall'Impegno cliente. Riaprire l'Impegno cliente, inserire i dati eventualmente mancanti, riassegnare le quantità quindi salvare l'Impegno."))
+              End If
+            End If
+          End If
+        End If
+      Else
+        If Not bEseguoClick Then
+          oCle.DocumentLockRemove()
+          frm.GctlSaveConfigGrid()
+        End If
+      End If
+
+      If bEseguoClick Then
+        fSetStato(1, False)
+        frm.GctlSetVisEnab(tlbNuovoOrdineDaPrec, False)
+        frm.NTSFormClearDataBinding(frm)
+        If Not oCle.ApriOrdine(frm.DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), ds) Then
+          Return False
+        End If
+        dcGsor.DataSource = ds.Tables("TESTA")
+        dcGsor.MoveFirst()
+        dcRighe.DataSource = ds.Tables("CORPO")
+        grRighe.DataSource = dcRighe
+        fBindcontrols()
+        If fNumeroPost IsNot Nothing Then fNumeroPost()
+        ds.AcceptChanges()
+        oCle.bNew = False
+        tsGsor.SelectedTabPageIndex = 1
+        grRighe.Focus()
+        grvRighe.MoveLast()
+      End If
+
+      If nFunz = "N" Then
+        frm.oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastDocNewAnno", edAnnoDoc.Text, " ", "NS.", "...", "...")
+      End If
+
+      Return True
+
+    Catch exc As Exception
+      sErr = GestError(exc, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    Finally
+      frm.Cursor = Cursors.Default
+    End Try
+  End Function
 End Class
