@@ -8,7 +8,8 @@ Imports SytaVan.CLN__STD
 ''' window (SetStato 0: the home panel, type/year/series/number to type; 1: an order open), the
 ''' unbound fields, restoring an order, and the handlers its controls' names call for. Salva and
 ''' RipristinaDocumento and CreaNota (the picking note, CLEORGNNO) are the copy of the other
-''' version of this window (FRMORGSOR_T, frmorgsor_t.27.vb), which holds them.
+''' version of this window (FRMORGSOR_T, frmorgsor_t.27.vb), which holds them. The logic of all but CreaNota and a
+''' few handlers is in FRMORGSOR.Versioni.vb, one copy for this window and its versions FRMORGSOR_T and FRMORGSOR_F.
 ''' </summary>
 Partial Public Class FRMORGSOR
 
@@ -29,16 +30,8 @@ Partial Public Class FRMORGSOR
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
   Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
-    Try
-      If nStato <> 0 Then Return
-      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
-                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
-                                                          edTotalev, edResiduo, edResiduov}
-        ed.NTSTextDB = "0"
-      Next
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    AzzeraNonLegati(Me, nStato, New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato, edTotSpese,
+                    edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale, edTotalev, edResiduo, edResiduov})
   End Sub
 
   ''' <summary>
@@ -354,39 +347,8 @@ Partial Public Class FRMORGSOR
   ''' order when the caller names one ("APRI;type;year;series;number" or "NUOV;type;series").
   ''' </summary>
   Public Overridable Sub FRMORGSOR_ActivatedFirst(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ActivatedFirst
-    Try
-      Me.Cursor = Cursors.WaitCursor
-      bInActivatedFirst = True
-      If Not LeggiDatiDitta() Then Exit Sub
-      cbTipoDoc.SelectedValue = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastTipoDoc", "R", " ", "R")
-      If cbTipoDoc.SelectedIndex = -1 Then cbTipoDoc.SelectedIndex = 0
-      edAnnoDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastDocNewAnno", Now.Year.ToString, " ", Now.Year.ToString)
-      edSerieDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastSerieDoc", " ", " ", " ").PadLeft(1)
-      cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing)
-      bInActivatedFirst = False
-
-      If oCallParams Is Nothing OrElse oCallParams.strParam = "" Then Exit Sub
-      Dim arrParam() As String = oCallParams.strParam.Split(";"c)
-      Select Case arrParam(0).Trim.ToUpper
-        Case "APRI"
-          If arrParam.Length < 5 Then Exit Sub
-          cbTipoDoc.SelectedValue = arrParam(1)
-          edAnnoDoc.Text = arrParam(2)
-          edSerieDoc.Text = arrParam(3).PadLeft(1)
-          edNumDoc.Text = arrParam(4)
-          tlbApri_ItemClick(tlbApri, Nothing)
-        Case "NUOV"
-          If arrParam.Length < 3 Then Exit Sub
-          cbTipoDoc.SelectedValue = arrParam(1)
-          edSerieDoc.Text = arrParam(2).PadLeft(1)
-          tlbNuovo_ItemClick(tlbNuovo, Nothing)
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile)
-    Finally
-      bInActivatedFirst = False
-      Me.Cursor = Cursors.Default
-    End Try
+    PrimaAttivazione(Me, Sub(b) bInActivatedFirst = b, AddressOf LeggiDatiDitta, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc,
+                     Sub() cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing), Sub() tlbApri_ItemClick(tlbApri, Nothing), Sub() tlbNuovo_ItemClick(tlbNuovo, Nothing))
   End Sub
 
   ''' <summary>

@@ -414,4 +414,60 @@ Partial Public Class FRMORGSOR
       frm.Cursor = Cursors.Default
     End Try
   End Function
+
+  ''' <summary>
+  ''' ActivatedFirst of FRMORGSOR and FRMORGSOR_T on the screen frm: the company's data (fLeggiDatiDitta), the last
+  ''' type/year/series used (cbTipoDoc, edAnnoDoc, edSerieDoc, then fTipoDoc, the screen's type handler), and the call's
+  ''' own order when the caller names one ("APRI;type;year;series;number" through fApri, "NUOV;type;series" through fNuovo);
+  ''' fInActivatedFirst sets the screen's flag read by its type handler meanwhile.
+  ''' </summary>
+  Public Shared Sub PrimaAttivazione(ByVal frm As FRM__CHIL, ByVal fInActivatedFirst As Action(Of Boolean), ByVal fLeggiDatiDitta As Func(Of Boolean),
+                                     ByVal cbTipoDoc As NTSComboBox, ByVal edAnnoDoc As Control, ByVal edSerieDoc As Control, ByVal edNumDoc As Control,
+                                     ByVal fTipoDoc As Action, ByVal fApri As Action, ByVal fNuovo As Action)
+    Try
+      frm.Cursor = Cursors.WaitCursor
+      fInActivatedFirst(True)
+      If Not fLeggiDatiDitta() Then Exit Sub
+      cbTipoDoc.SelectedValue = frm.oMenu.GetSettingBusDitt(frm.DittaCorrente, "BNORGSOR", "Recent", ".", "LastTipoDoc", "R", " ", "R")
+      If cbTipoDoc.SelectedIndex = -1 Then cbTipoDoc.SelectedIndex = 0
+      edAnnoDoc.Text = frm.oMenu.GetSettingBusDitt(frm.DittaCorrente, "BNORGSOR", "Recent", ".", "LastDocNewAnno", Now.Year.ToString, " ", Now.Year.ToString)
+      edSerieDoc.Text = frm.oMenu.GetSettingBusDitt(frm.DittaCorrente, "BNORGSOR", "Recent", ".", "LastSerieDoc", " ", " ", " ").PadLeft(1)
+      fTipoDoc()
+      fInActivatedFirst(False)
+
+      If frm.oCallParams Is Nothing OrElse frm.oCallParams.strParam = "" Then Exit Sub
+      Dim arrParam() As String = frm.oCallParams.strParam.Split(";"c)
+      Select Case arrParam(0).Trim.ToUpper
+        Case "APRI"
+          If arrParam.Length < 5 Then Exit Sub
+          cbTipoDoc.SelectedValue = arrParam(1)
+          edAnnoDoc.Text = arrParam(2)
+          edSerieDoc.Text = arrParam(3).PadLeft(1)
+          edNumDoc.Text = arrParam(4)
+          fApri()
+        Case "NUOV"
+          If arrParam.Length < 3 Then Exit Sub
+          cbTipoDoc.SelectedValue = arrParam(1)
+          edSerieDoc.Text = arrParam(2).PadLeft(1)
+          fNuovo()
+      End Select
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile)
+    Finally
+      fInActivatedFirst(False)
+      frm.Cursor = Cursors.Default
+    End Try
+  End Sub
+
+  ''' <summary>SetUnboundFiled of the order screens: in state 0 (a new row read) the screen frm's unbound fields eds start at zero.</summary>
+  Public Shared Sub AzzeraNonLegati(ByVal frm As FRM__CHIL, ByVal nStato As Integer, ByVal eds() As NTSTextBoxNum)
+    Try
+      If nStato <> 0 Then Return
+      For Each ed As NTSTextBoxNum In eds
+        ed.NTSTextDB = "0"
+      Next
+    Catch ex As Exception
+      Dim strErr As String = GestError(ex, frm, "", frm.oApp.InfoError, frm.oApp.ErrorLogFile, True)
+    End Try
+  End Sub
 End Class

@@ -9,7 +9,8 @@ Imports System.Drawing
 ''' What no piece of FRMORGSOR_F holds though its pieces call it or its controls' names call for:
 ''' the copy of FRMORGSOR_T's own (FRMORGSOR_T.p074.vb and its pieces) for this version of the
 ''' window, without the lines on controls this version lacks (and its page of post-it notes);
-''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click.
+''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click. The state, restore, save
+''' and head handlers run the logic FRMORGSOR.Versioni.vb holds for the three versions, with this window's controls.
 ''' </summary>
 Partial Public Class FRMORGSOR_F
 
@@ -29,16 +30,8 @@ Partial Public Class FRMORGSOR_F
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
   Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
-    Try
-      If nStato <> 0 Then Return
-      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
-                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
-                                                          edTotalev, edResiduo, edResiduov}
-        ed.NTSTextDB = "0"
-      Next
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.AzzeraNonLegati(Me, nStato, New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato, edTotSpese,
+                              edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale, edTotalev, edResiduo, edResiduov})
   End Sub
 
   ''' <summary>
