@@ -8,7 +8,8 @@ Imports SytaVan.CLN__STD
 ''' window (SetStato 0: the home panel, type/year/series/number to type; 1: an order open), the
 ''' unbound fields, restoring an order, and the handlers its controls' names call for. Salva and
 ''' RipristinaDocumento and CreaNota (the picking note, CLEORGNNO) are the copy of the other
-''' version of this window (FRMORGSOR_T, frmorgsor_t.27.vb), which holds them.
+''' version of this window (FRMORGSOR_T, frmorgsor_t.27.vb), which holds them. The logic of all but CreaNota and a
+''' few handlers is in FRMORGSOR.Versioni.vb, one copy for this window and its versions FRMORGSOR_T and FRMORGSOR_F.
 ''' </summary>
 Partial Public Class FRMORGSOR
 
@@ -21,71 +22,16 @@ Partial Public Class FRMORGSOR
   ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
   ''' </summary>
   Public Overridable Sub SetStato(ByVal nStato As Integer, ByVal bRicaricaGctlInStato1 As Boolean)
-    Try
-      Select Case nStato
-        Case 0
-          tsGsor.Visible = False
-          GctlSetVisEnab(cbTipoDoc, False)
-          GctlSetVisEnab(edAnnoDoc, False)
-          GctlSetVisEnab(edSerieDoc, False)
-          GctlSetVisEnab(edNumDoc, False)
-          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
-          strLastColEdited = ""
-
-          GctlSetVisEnab(tlbNuovo, False)
-          GctlSetVisEnab(tlbApri, False)
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbDettaglioTCO, tlbStampa,
-                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc, tlbEmail}
-            itm.Enabled = False
-          Next
-          If dttOpens.Rows.Count > 1 Then
-            GctlSetVisEnab(tlbApriDocPrec, False)
-            GctlSetVisEnab(tlbApriDocSucc, False)
-          End If
-          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
-          cbTipoDoc.Focus()
-
-        Case 1
-          cbTipoDoc.Enabled = False
-          edAnnoDoc.Enabled = False
-          edSerieDoc.Enabled = False
-          edNumDoc.Enabled = False
-          tsGsor.Visible = True
-          tsGsor.Enabled = True
-
-          tlbNuovo.Enabled = False
-          tlbApri.Enabled = False
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo,
-                  tlbStampaWord, tlbStampaPdf}
-            GctlSetVisEnab(itm, False)
-          Next
-          If (oCleGsor.lModuliSupDittaDitt And 32) <> 0 Then GctlSetVisEnab(tlbEmail, False)
-          If oCleGsor.bModTCO Then GctlSetVisEnab(tlbDettaglioTCO, False)
-          If bRicaricaGctlInStato1 Then
-            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-            GctlSetRoules()
-          End If
-          SetStatoOggettiAssociatiRiga()
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    StatoVersione(Me, oCleGsor, nStato, bRicaricaGctlInStato1, tsGsor, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovo, tlbApri,
+                  New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella, tlbRecordRipristina, tlbMnuRecord,
+                      tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo, tlbStampaWord, tlbStampaPdf},
+                  tlbApriDocPrec, tlbApriDocSucc, tlbEmail, tlbDettaglioTCO, dttOpens, strLastColEdited, AddressOf SetStatoOggettiAssociatiRiga)
   End Sub
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
   Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
-    Try
-      If nStato <> 0 Then Return
-      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
-                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
-                                                          edTotalev, edResiduo, edResiduov}
-        ed.NTSTextDB = "0"
-      Next
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    AzzeraNonLegati(Me, nStato, New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato, edTotSpese,
+                    edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale, edTotalev, edResiduo, edResiduov})
   End Sub
 
   ''' <summary>
@@ -150,155 +96,15 @@ Partial Public Class FRMORGSOR
   ''' failed check.
   ''' </summary>
   Public Overridable Function Salva(ByVal nStampa As Integer, ByVal bAllowCancel As Boolean) As Boolean
-    Dim sErr As String
-    Dim nFunz As String = "U"
-    Dim bEseguoClick As Boolean
-    Dim iRes As System.Windows.Forms.DialogResult
-
-    bEseguoClick = CheckRiapriDocSuSalva()
-
-    Try
-      ' CONTROLLO CHE LA CHIAVE PRIMARIA SIA VALORIZZATA
-      If edNumDoc.Enabled Then Return True
-
-      ValidaLastControl()
-
-      Me.Cursor = Cursors.WaitCursor
-      If oCleGsor.bSalvaAncheSeNonModificato And Not oCleGsor.bNew Then
-        oCleGsor.bHasChangesET = True
-      End If
-      If oCleGsor.RecordIsChanged Then
-        If Not GctlControllaOutNotEqual() Then
-          Return False
-        End If
-      End If
-
-      If Not oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) Then
-        Return False
-      End If
-
-      Me.Cursor = Cursors.Default
-      If oCleGsor.bNew Then nFunz = "N"
-
-      If oCleGsor.bSalvaAncheSeNonModificato And Not oCleGsor.bNew Then
-        oCleGsor.bHasChangesET = True
-      End If
-
-      If oCleGsor.RecordIsChanged Then
-        If bAllowCancel Then
-          iRes = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 128776135234280000, "Salvo il documento?"))
-          If iRes = Windows.Forms.DialogResult.Cancel Then Return False
-          If iRes = Windows.Forms.DialogResult.No Then Return True
-        Else
-          iRes = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 127791958202656250, "Salvo il documento?"))
-          If iRes = Windows.Forms.DialogResult.No Then Return False
-        End If
-
-        If iRes = Windows.Forms.DialogResult.Yes Then
-          If Not RicalcoloPromozioni() Then Return False
-
-          Me.Cursor = Cursors.WaitCursor
-          If oCleGsor.bModTCO And oCleGsor.bAttivaRecentTCO And oCleGsor.bNew Then
-            oMenu.SaveSettingBus("BSORGSOR", "RECENT", ".", "AnnoTCO", edEt_annotco.Text, " ", "NS.", "...", "...")
-            oMenu.SaveSettingBus("BSORGSOR", "RECENT", ".", "CodstagTCO", edEt_codstag.Text, " ", "NS.", "...", "...")
-          End If
-
-          If oCleGsor.bModuloAS And Not NTSCInt(lbEt_codchia.Text) = 0 Then
-            oApp.MsgBoxInfo(oApp.Tr(Me, 127791222092187500, "Qualora siano state modificate quantità e/o prezzi di riga" & vbCrLf & "ricordarsi di modificare opportunamente la parte 'Ricambi'" & vbCrLf & "della Chiamata n.|'" & lbEt_codchia.Text & "'|."))
-          End If
-
-          If Not oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) Then
-            Return False
-          End If
-
-          oCleGsor.dttEC.AcceptChanges()
-
-          If Not oCleGsor.SalvaOrdine(nFunz) Then
-            edNumDoc.Text = NTSCInt(dsGsor.Tables("TESTA").Rows(0)("et_numdoc")).ToString
-            Return False
-          End If
-
-          GctlSaveConfigGrid()
-
-          If oCleGsor.bSalvaCondizioniFinali Then
-            If Not (dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" And Not oCleGsor.bTerzista) Then
-              If Not SalvaCondizioniFinali() Then
-                Return False
-              End If
-            Else
-              If dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" Then
-                oApp.MsgBoxErr(oApp.Tr(Me, 128673202256562500, "Attenzione!" & vbCrLf & vbCrLf & "La funzionalità di salvataggio delle condizioni particolari è abilitata solo sui carichi di produzioni da terzisti e non interni."))
-              End If
-            End If
-          End If
-
-          If dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "R" Or dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "#" Then
-            If oCleGsor.dttEC.Columns.Contains("xxo_qtadaass") AndAlso oCleGsor.dttEC.Select("xxo_qtadaass > 0").Length > 0 Then
-              If Not CreaNota(nStampa) Then
-                oApp.MsgBoxErr(oApp.Tr(Me, 128534304950636216, "Si è verificato un errore nella generazione automatica della Nota di prelievo dall'Impegno cliente. Riaprire l'Impegno cliente, inserire i dati eventualmente mancanti, riassegnare le quantità quindi salvare l'Impegno."))
-              End If
-            End If
-          End If
-        End If
-      Else
-        If Not bEseguoClick Then
-          oCleGsor.DocumentLockRemove()
-          GctlSaveConfigGrid()
-        End If
-      End If
-
-      If bEseguoClick Then
-        SetStato(1, False)
-        GctlSetVisEnab(tlbNuovoOrdineDaPrec, False)
-        NTSFormClearDataBinding(Me)
-        If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then
-          Return False
-        End If
-        dcGsor.DataSource = dsGsor.Tables("TESTA")
-        dcGsor.MoveFirst()
-        dcGsorRighe.DataSource = dsGsor.Tables("CORPO")
-        grRighe.DataSource = dcGsorRighe
-        Bindcontrols()
-        NumeroPost()
-        dsGsor.AcceptChanges()
-        oCleGsor.bNew = False
-        tsGsor.SelectedTabPageIndex = 1
-        grRighe.Focus()
-        grvRighe.MoveLast()
-      End If
-
-      If nFunz = "N" Then
-        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastDocNewAnno", edAnnoDoc.Text, " ", "NS.", "...", "...")
-      End If
-
-      Return True
-
-    Catch exc As Exception
-      sErr = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      Me.Cursor = Cursors.Default
-    End Try
+    Return SalvaVersione(Me, oCleGsor, nStampa, bAllowCancel, CheckRiapriDocSuSalva(), dsGsor, dcGsor, dcGsorRighe, tsGsor, grRighe, grvRighe, cbTipoDoc,
+                         edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovoOrdineDaPrec, edEt_annotco, edEt_codstag, lbEt_codchia,
+                         AddressOf RicalcoloPromozioni, AddressOf SalvaCondizioniFinali, AddressOf CreaNota, AddressOf SetStato,
+                         AddressOf Bindcontrols, AddressOf NumeroPost)
   End Function
 
   ''' <summary>Asks for confirmation and discards unsaved changes (the copy of FRMORGSOR_T's). True when no order is open or after a Yes.</summary>
   Public Overridable Function RipristinaDocumento() As Boolean
-    Dim ris As DialogResult
-    Try
-      If edNumDoc.Enabled Then Return True
-      ris = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 127791958958281250, "Ripristinare le modifiche apportate al documento?"))
-      Select Case ris
-        Case Windows.Forms.DialogResult.No
-          Return False
-        Case Windows.Forms.DialogResult.Yes
-          Me.Cursor = Cursors.WaitCursor
-          Ripristina()
-      End Select
-      Return True
-    Catch exc As Exception
-      Dim sErr As String = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      Me.Cursor = Cursors.Default
-    End Try
+    Return RipristinaDocumentoVersione(Me, edNumDoc, AddressOf Ripristina)
   End Function
 
   ''' <summary>
@@ -306,24 +112,7 @@ Partial Public Class FRMORGSOR
   ''' to the home panel with the number at 0.
   ''' </summary>
   Public Overridable Function Ripristina() As Boolean
-    Try
-      oCleGsor.bInUnload = True
-      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
-        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
-          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
-        End If
-      End If
-      If Not oCleGsor.RipristinaDocumento() Then Return False
-      GctlSaveConfigGrid()
-      SetStato(0, False)
-      edNumDoc.Text = "0"
-      edNumDoc.SelectAll()
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      oCleGsor.bInUnload = False
-    End Try
+    Return RipristinaVersione(Me, oCleGsor, grvRighe, dcGsorRighe, edNumDoc, AddressOf SetStato)
   End Function
 
     ''' <summary>
@@ -558,39 +347,8 @@ Partial Public Class FRMORGSOR
   ''' order when the caller names one ("APRI;type;year;series;number" or "NUOV;type;series").
   ''' </summary>
   Public Overridable Sub FRMORGSOR_ActivatedFirst(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ActivatedFirst
-    Try
-      Me.Cursor = Cursors.WaitCursor
-      bInActivatedFirst = True
-      If Not LeggiDatiDitta() Then Exit Sub
-      cbTipoDoc.SelectedValue = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastTipoDoc", "R", " ", "R")
-      If cbTipoDoc.SelectedIndex = -1 Then cbTipoDoc.SelectedIndex = 0
-      edAnnoDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastDocNewAnno", Now.Year.ToString, " ", Now.Year.ToString)
-      edSerieDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastSerieDoc", " ", " ", " ").PadLeft(1)
-      cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing)
-      bInActivatedFirst = False
-
-      If oCallParams Is Nothing OrElse oCallParams.strParam = "" Then Exit Sub
-      Dim arrParam() As String = oCallParams.strParam.Split(";"c)
-      Select Case arrParam(0).Trim.ToUpper
-        Case "APRI"
-          If arrParam.Length < 5 Then Exit Sub
-          cbTipoDoc.SelectedValue = arrParam(1)
-          edAnnoDoc.Text = arrParam(2)
-          edSerieDoc.Text = arrParam(3).PadLeft(1)
-          edNumDoc.Text = arrParam(4)
-          tlbApri_ItemClick(tlbApri, Nothing)
-        Case "NUOV"
-          If arrParam.Length < 3 Then Exit Sub
-          cbTipoDoc.SelectedValue = arrParam(1)
-          edSerieDoc.Text = arrParam(2).PadLeft(1)
-          tlbNuovo_ItemClick(tlbNuovo, Nothing)
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile)
-    Finally
-      bInActivatedFirst = False
-      Me.Cursor = Cursors.Default
-    End Try
+    PrimaAttivazione(Me, Sub(b) bInActivatedFirst = b, AddressOf LeggiDatiDitta, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc,
+                     Sub() cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing), Sub() tlbApri_ItemClick(tlbApri, Nothing), Sub() tlbNuovo_ItemClick(tlbNuovo, Nothing))
   End Sub
 
   ''' <summary>
@@ -598,55 +356,12 @@ Partial Public Class FRMORGSOR
   ''' the rules and options of the type, the last type remembered.
   ''' </summary>
   Public Overridable Sub cbTipoDoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipoDoc.SelectedIndexChanged
-    Try
-      If Me.NTSInFormLoad OrElse oCleGsor Is Nothing Then Exit Sub
-      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
-      edNumDoc.Text = "0"
-      If bNoResetDttOpens = False Then dttOpens.Clear()
-
-      Dim strSoloSerie As String = oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
-      If strSoloSerie = "" Then strSoloSerie = " "
-      If strSoloSerie <> "?" Then
-        edSerieDoc.Text = strSoloSerie.ToUpper
-        edSerieDoc.Enabled = False
-      Else
-        GctlSetEnable(edSerieDoc)
-      End If
-
-      If GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
-        GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-        GctlSetRoules()
-      End If
-      NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
-      oCleGsor.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
-      If Not bInActivatedFirst Then
-        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    TipoDocCambiato(Me, oCleGsor, cbTipoDoc, edSerieDoc, edNumDoc, bNoResetDttOpens, dttOpens, bInActivatedFirst)
   End Sub
 
   ''' <summary>Prices VAT included: the VAT-included price and value columns take the place of the net ones.</summary>
   Public Overridable Sub ckEt_scorpo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckEt_scorpo.CheckedChanged
-    If ckEt_scorpo.Checked Then
-      ec_preziva.Visible = True
-      xxo_valoreiva.Visible = True
-      GctlSetVisEnab(ec_preziva, False)
-      ec_prezzo.Enabled = False
-      ec_valore.Enabled = False
-    Else
-      ec_preziva.Visible = False
-      ec_preziva.Enabled = False
-      xxo_valoreiva.Visible = False
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        GctlSetVisEnab(ec_prezzo, False)
-        GctlSetEnable(ec_valore)
-      Else
-        ec_prezzo.Enabled = False
-        ec_valore.Enabled = False
-      End If
-    End If
+    ScorpoCambiato(Me, ckEt_scorpo, ec_preziva, xxo_valoreiva, ec_prezzo, ec_valore, edEt_valuta)
   End Sub
 
   ''' <summary>A changed exchange rate of a foreign currency may be written into the exchange table.</summary>
@@ -665,18 +380,7 @@ Partial Public Class FRMORGSOR
 
   ''' <summary>The destinations zoom (goods and invoice destination) on the order's account.</summary>
   Public Overridable Sub edEt_coddest_NTSZoomGest(ByVal sender As Object, ByRef e As NTSEventArgs) Handles edEt_coddest.NTSZoomGest, edEt_coddest2.NTSZoomGest
-    Dim oPar As New CLE__PATB
-    Try
-      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
-      e.ZoomHandled = True
-      SetFastZoom(ed.Text, oPar)
-      NTSZOOM.strIn = ed.Text
-      oPar.lContoCF = NTSCInt(edEt_conto.Text)
-      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oPar)
-      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    ZoomDestinazioni(Me, sender, e, edEt_conto)
   End Sub
 
   ''' <summary>The currency fields follow the order's currency (that of its account or the one typed).</summary>
@@ -702,64 +406,22 @@ Partial Public Class FRMORGSOR
 
   ''' <summary>The payment date can be typed only for payment terms of type 4.</summary>
   Public Overridable Sub edEt_codpaga_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codpaga.Validated
-    Try
-      If oCleGsor Is Nothing Then Exit Sub
-      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCleGsor.GetTipoPag(edEt_codpaga.Text) = 4 Then
-        GctlSetEnable(edEt_datapag)
-      Else
-        edEt_datapag.Enabled = False
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    CodPagaValidato(Me, oCleGsor, edEt_codpaga, edEt_datapag)
   End Sub
 
   ''' <summary>A new account: its currency fields and its bank's colours; the exchange rate only for a foreign currency.</summary>
   Public Overridable Sub edEt_conto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_conto.Validated
-    Try
-      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
-      If dsGsor Is Nothing OrElse Not dsGsor.Tables.Contains("TESTA") OrElse dsGsor.Tables("TESTA").Rows.Count = 0 Then Exit Sub
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        edEt_cambio.Enabled = False
-      Else
-        GctlSetEnable(edEt_cambio)
-      End If
-      If edEt_conto.TextInt <> 0 Then SettaCampiValuta()
-      ColoraCampoAbiCab()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    ContoValidato(Me, oCleGsor, bInLoadOrd, dsGsor, edEt_conto, edEt_valuta, edEt_cambio, AddressOf SettaCampiValuta, AddressOf ColoraCampoAbiCab)
   End Sub
 
   ''' <summary>Rows can be entered only once the head is right (OkTestata); the currency is then fixed.</summary>
   Public Overridable Sub grRighe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Enter
-    Try
-      If oCleGsor Is Nothing OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
-      ValidaLastControl()
-      If Not oCleGsor.OkTestata() Then
-        edEt_conto.Focus()
-        Exit Sub
-      End If
-      ckEt_scorpo.Enabled = False
-      edEt_valuta.Enabled = False
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    RigheEntrata(Me, oCleGsor, edEt_conto, ckEt_scorpo, edEt_valuta)
   End Sub
 
   ''' <summary>Leaving the rows keeps the current row (RecordSalva) and refreshes the totals.</summary>
   Public Overridable Sub grRighe_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Leave
-    Try
-      If oCleGsor Is Nothing OrElse bInDeleteRow Then Exit Sub
-      If Not GctlControllaOutNotEqual("grvRighe") Then
-        grRighe.Focus()
-        Exit Sub
-      End If
-      If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then Exit Sub
-      SettaCampiValuta()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    RigheUscita(Me, oCleGsor, bInDeleteRow, grRighe, dcGsorRighe, AddressOf SettaCampiValuta)
   End Sub
 
   ''' <summary>The time of the last key typed in a row's cell (read by the barcode and quick-entry checks).</summary>

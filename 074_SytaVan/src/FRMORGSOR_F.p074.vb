@@ -9,7 +9,8 @@ Imports System.Drawing
 ''' What no piece of FRMORGSOR_F holds though its pieces call it or its controls' names call for:
 ''' the copy of FRMORGSOR_T's own (FRMORGSOR_T.p074.vb and its pieces) for this version of the
 ''' window, without the lines on controls this version lacks (and its page of post-it notes);
-''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click.
+''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click. The state, restore, save
+''' and head handlers run the logic FRMORGSOR.Versioni.vb holds for the three versions, with this window's controls.
 ''' </summary>
 Partial Public Class FRMORGSOR_F
 
@@ -21,68 +22,16 @@ Partial Public Class FRMORGSOR_F
   ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
   ''' </summary>
   Public Overridable Sub SetStato(ByVal nStato As Integer, Optional ByVal bRicaricaGctlInStato1 As Boolean = False)
-    Try
-      Select Case nStato
-        Case 0
-          tsGsor.Visible = False
-          GctlSetVisEnab(cbTipoDoc, False)
-          GctlSetVisEnab(edAnnoDoc, False)
-          GctlSetVisEnab(edSerieDoc, False)
-          GctlSetVisEnab(edNumDoc, False)
-          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
-          strLastColEdited = ""
-
-          GctlSetVisEnab(tlbNuovo, False)
-          GctlSetVisEnab(tlbApri, False)
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa,
-                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc}
-            itm.Enabled = False
-          Next
-          If dttOpens.Rows.Count > 1 Then
-            GctlSetVisEnab(tlbApriDocPrec, False)
-            GctlSetVisEnab(tlbApriDocSucc, False)
-          End If
-          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
-          cbTipoDoc.Focus()
-
-        Case 1
-          cbTipoDoc.Enabled = False
-          edAnnoDoc.Enabled = False
-          edSerieDoc.Enabled = False
-          edNumDoc.Enabled = False
-          tsGsor.Visible = True
-          tsGsor.Enabled = True
-
-          tlbNuovo.Enabled = False
-          tlbApri.Enabled = False
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa, tlbStampaVideo,
-                  tlbStampaWord, tlbStampaPdf}
-            GctlSetVisEnab(itm, False)
-          Next
-          If bRicaricaGctlInStato1 Then
-            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-            GctlSetRoules()
-          End If
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.StatoVersione(Me, oCleGsor, nStato, bRicaricaGctlInStato1, tsGsor, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovo, tlbApri,
+                  New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella, tlbRecordRipristina, tlbMnuRecord,
+                      tlbMnuFile, tlbNuovoOrdineDaPrec, tlbStampa, tlbStampaVideo, tlbStampaWord, tlbStampaPdf},
+                  tlbApriDocPrec, tlbApriDocSucc, Nothing, Nothing, dttOpens, strLastColEdited, Nothing)
   End Sub
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
   Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
-    Try
-      If nStato <> 0 Then Return
-      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
-                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
-                                                          edTotalev, edResiduo, edResiduov}
-        ed.NTSTextDB = "0"
-      Next
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.AzzeraNonLegati(Me, nStato, New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato, edTotSpese,
+                              edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale, edTotalev, edResiduo, edResiduov})
   End Sub
 
   ''' <summary>
@@ -102,24 +51,7 @@ Partial Public Class FRMORGSOR_F
   ''' to the home panel with the number at 0.
   ''' </summary>
   Public Overridable Function Ripristina() As Boolean
-    Try
-      oCleGsor.bInUnload = True
-      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
-        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
-          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
-        End If
-      End If
-      If Not oCleGsor.RipristinaDocumento() Then Return False
-      GctlSaveConfigGrid()
-      SetStato(0, False)
-      edNumDoc.Text = "0"
-      edNumDoc.SelectAll()
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      oCleGsor.bInUnload = False
-    End Try
+    Return FRMORGSOR.RipristinaVersione(Me, oCleGsor, grvRighe, dcGsorRighe, edNumDoc, AddressOf SetStato)
   End Function
 
   ''' <summary>
@@ -127,133 +59,37 @@ Partial Public Class FRMORGSOR_F
   ''' the rules and options of the type, the last type remembered.
   ''' </summary>
   Public Overridable Sub cbTipoDoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipoDoc.SelectedIndexChanged
-    Try
-      If Me.NTSInFormLoad OrElse oCleGsor Is Nothing Then Exit Sub
-      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
-      edNumDoc.Text = "0"
-      If bNoResetDttOpens = False Then dttOpens.Clear()
-
-      Dim strSoloSerie As String = oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
-      If strSoloSerie = "" Then strSoloSerie = " "
-      If strSoloSerie <> "?" Then
-        edSerieDoc.Text = strSoloSerie.ToUpper
-        edSerieDoc.Enabled = False
-      Else
-        GctlSetEnable(edSerieDoc)
-      End If
-
-      If GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
-        GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-        GctlSetRoules()
-      End If
-      NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
-      oCleGsor.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
-      If Not bInActivatedFirst Then
-        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.TipoDocCambiato(Me, oCleGsor, cbTipoDoc, edSerieDoc, edNumDoc, bNoResetDttOpens, dttOpens, bInActivatedFirst)
   End Sub
 
   ''' <summary>Prices VAT included: the VAT-included price and value columns take the place of the net ones.</summary>
   Public Overridable Sub ckEt_scorpo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckEt_scorpo.CheckedChanged
-    If ckEt_scorpo.Checked Then
-      ec_preziva.Visible = True
-      xxo_valoreiva.Visible = True
-      GctlSetVisEnab(ec_preziva, False)
-      ec_prezzo.Enabled = False
-      ec_valore.Enabled = False
-    Else
-      ec_preziva.Visible = False
-      ec_preziva.Enabled = False
-      xxo_valoreiva.Visible = False
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        GctlSetVisEnab(ec_prezzo, False)
-        GctlSetEnable(ec_valore)
-      Else
-        ec_prezzo.Enabled = False
-        ec_valore.Enabled = False
-      End If
-    End If
+    FRMORGSOR.ScorpoCambiato(Me, ckEt_scorpo, ec_preziva, xxo_valoreiva, ec_prezzo, ec_valore, edEt_valuta)
   End Sub
 
   ''' <summary>The destinations zoom (goods and invoice destination) on the order's account.</summary>
   Public Overridable Sub edEt_coddest_NTSZoomGest(ByVal sender As Object, ByRef e As NTSEventArgs) Handles edEt_coddest.NTSZoomGest, edEt_coddest2.NTSZoomGest
-    Dim oPar As New CLE__PATB
-    Try
-      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
-      e.ZoomHandled = True
-      SetFastZoom(ed.Text, oPar)
-      NTSZOOM.strIn = ed.Text
-      oPar.lContoCF = NTSCInt(edEt_conto.Text)
-      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oPar)
-      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.ZoomDestinazioni(Me, sender, e, edEt_conto)
   End Sub
 
   ''' <summary>The payment date can be typed only for payment terms of type 4.</summary>
   Public Overridable Sub edEt_codpaga_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codpaga.Validated
-    Try
-      If oCleGsor Is Nothing Then Exit Sub
-      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCleGsor.GetTipoPag(edEt_codpaga.Text) = 4 Then
-        GctlSetEnable(edEt_datapag)
-      Else
-        edEt_datapag.Enabled = False
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.CodPagaValidato(Me, oCleGsor, edEt_codpaga, edEt_datapag)
   End Sub
 
   ''' <summary>A new account: its currency fields and its bank's colours; the exchange rate only for a foreign currency.</summary>
   Public Overridable Sub edEt_conto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_conto.Validated
-    Try
-      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
-      If dsGsor Is Nothing OrElse Not dsGsor.Tables.Contains("TESTA") OrElse dsGsor.Tables("TESTA").Rows.Count = 0 Then Exit Sub
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        edEt_cambio.Enabled = False
-      Else
-        GctlSetEnable(edEt_cambio)
-      End If
-      If edEt_conto.TextInt <> 0 Then SettaCampiValuta()
-      ColoraCampoAbiCab()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.ContoValidato(Me, oCleGsor, bInLoadOrd, dsGsor, edEt_conto, edEt_valuta, edEt_cambio, AddressOf SettaCampiValuta, AddressOf ColoraCampoAbiCab)
   End Sub
 
   ''' <summary>Rows can be entered only once the head is right (OkTestata); the currency is then fixed.</summary>
   Public Overridable Sub grRighe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Enter
-    Try
-      If oCleGsor Is Nothing OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
-      ValidaLastControl()
-      If Not oCleGsor.OkTestata() Then
-        edEt_conto.Focus()
-        Exit Sub
-      End If
-      ckEt_scorpo.Enabled = False
-      edEt_valuta.Enabled = False
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.RigheEntrata(Me, oCleGsor, edEt_conto, ckEt_scorpo, edEt_valuta)
   End Sub
 
   ''' <summary>Leaving the rows keeps the current row (RecordSalva) and refreshes the totals.</summary>
   Public Overridable Sub grRighe_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Leave
-    Try
-      If oCleGsor Is Nothing OrElse bInDeleteRow Then Exit Sub
-      If Not GctlControllaOutNotEqual("grvRighe") Then
-        grRighe.Focus()
-        Exit Sub
-      End If
-      If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then Exit Sub
-      SettaCampiValuta()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.RigheUscita(Me, oCleGsor, bInDeleteRow, grRighe, dcGsorRighe, AddressOf SettaCampiValuta)
   End Sub
 
   ''' <summary>The time of the last key typed in a row's cell (read by the barcode and quick-entry checks).</summary>
@@ -1074,233 +910,20 @@ Partial Public Class FRMORGSOR_F
     ''' check or error. nStampa is passed unchanged to CreaNota.
     ''' </summary>
     Public Overridable Function Salva(ByVal nStampa As Integer, ByVal bAllowCancel As Boolean) As Boolean
-        Dim sErr As String
-        Dim nFunz As String = "U"
-        Dim bEseguoClick As Boolean
-        Dim iRes As System.Windows.Forms.DialogResult
-
-        ' Read before any save step, so the reopen decision reflects the state at entry.
-        bEseguoClick = CheckRiapriDocSuSalva()
-
-        Try
-            ' CONTROLLO CHE LA CHIAVE PRIMARIA SIA VALORIZZATA
-            If edNumDoc.Enabled Then Return True
-
-            ' Pushes the value of the control being edited into the data before the change checks
-            ' read it.
-            ValidaLastControl() ' *** 201010 ***
-
-            Me.Cursor = Cursors.WaitCursor
-            ' Forces an existing document to count as changed, so the save path runs even without
-            ' edits when bSalvaAncheSeNonModificato is set.
-            If oCleGsor.bSalvaAncheSeNonModificato And Not oCleGsor.bNew Then
-                oCleGsor.bHasChangesET = True
-            End If
-            If oCleGsor.RecordIsChanged Then
-                ' The output-field check runs only when something changed. A False result stops
-                ' the save before any prompt.
-                If Not GctlControllaOutNotEqual() Then
-                    Return False
-                End If
-            End If
-
-            ' RecordSalva runs here before the prompt and again after a Yes. A False result here
-            ' aborts without asking.
-            If Not oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) Then
-                Return False
-            End If
-
-            ' Restores the normal cursor before the message boxes below.
-            Me.Cursor = Cursors.Default
-            ' *** 20140401 - Se è nuova funzione, uso la lettera N in ScritturaOrdine
-            If oCleGsor.bNew Then nFunz = "N"
-            ' *** ---------------------------------------------------------------- ***
-
-            If oCleGsor.bSalvaAncheSeNonModificato And Not oCleGsor.bNew Then
-                ' The forced-change flag is set again before RecordIsChanged is read to decide
-                ' whether to prompt.
-                oCleGsor.bHasChangesET = True
-            End If
-
-            If oCleGsor.RecordIsChanged Then
-                ' With bAllowCancel: Cancel returns False and No returns True without saving.
-                ' Without it: No returns False. Only Yes goes on.
-                If bAllowCancel Then
-                    iRes = oApp.MsgBoxInfoYesNoCancel_DefYes(oapp.tr(me,128776135234280000,"Salvo il documento?"))
-                    If iRes = Windows.Forms.DialogResult.Cancel Then Return False
-                    If iRes = Windows.Forms.DialogResult.No Then Return True
-                Else
-                    iRes = oApp.MsgBoxInfoYesNo_DefYes(oapp.tr(me,127791958202656250,"Salvo il documento?"))
-                    If iRes = Windows.Forms.DialogResult.No Then Return False
-                End If
-
-                If iRes = Windows.Forms.DialogResult.Yes Then
-                    ' Promotions are recalculated before the final RecordSalva. A False result
-                    ' aborts the save.
-                    If Not RicalcoloPromozioni() Then Return False
-
-                    Me.Cursor = Cursors.WaitCursor
-                    ' *** NUOVO DOC TCO
-                    If oCleGsor.bModTCO And oCleGsor.bAttivaRecentTCO And oCleGsor.bNew Then
-                        ' Only for a new TCO document: the year and season are stored as recent
-                        ' values for later documents.
-                    End If
-
-                    ' Reminder only when the AS module is active and the document is linked to a
-                    ' call number other than 0.
-
-                    If Not oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) Then
-                        Return False
-                    End If
-
-                    ' Accepts row changes on dttEC before SalvaOrdine. The picking-note check
-                    ' below reads the same table.
-                    oCleGsor.dttEC.AcceptChanges()
-
-                    ' *** 20140401
-                    If Not oCleGsor.SalvaOrdine(nFunz) Then
-                        ' After a failed SalvaOrdine, the number box is reset from the et_numdoc
-                        ' held in the TESTA row.
-                        edNumDoc.Text = NTSCInt(dsGsor.Tables("TESTA").Rows(0)("et_numdoc")).ToString
-                        Return False
-                    End If
-                    ' ***
-
-                    GctlSaveConfigGrid()
-
-                    If oCleGsor.bSalvaCondizioniFinali Then
-                        ' Conditions are saved for every type except "H" without bTerzista. For
-                        ' that case only a warning is shown and the save goes on.
-                        If Not (dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" And Not oCleGsor.bTerzista) Then
-                            If Not SalvaCondizioniFinali() Then
-                                Return False
-                            End If
-                        Else
-                            If dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "H" Then
-                                oApp.MsgBoxErr(oapp.tr(me,128673202256562500,"Attenzione!" & vbCrLf & vbCrLf & "La funzionalità di salvataggio delle condizioni particolari è abilitata solo sui carichi di produzioni da terzisti e non interni."))
-                            End If
-                        End If
-
-                    End If
-
-
-                    ' A picking note is built only for types "R" and "#", and only when at least
-                    ' one row has xxo_qtadaass > 0. If it fails, the user sees an error but Salva
-                    ' still returns True.
-                    If dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "R" Or dsGsor.Tables("TESTA").Rows(0)(("et_tipork")).ToString = "#" Then
-                        If oCleGsor.dttEC.Select("xxo_qtadaass > 0").Length > 0 Then
-                            If Not CreaNota(nStampa) Then
-                                oApp.MsgBoxErr(oapp.tr(me,128534304950636216,"Si è verificato un errore nella generazione automatica della Nota di prelievo dall'Impegno cliente. Riaprire l'Impegno cliente, inserire i dati eventualmente mancanti, riassegnare le quantità quindi salvare l'Impegno."))
-                            End If
-                        End If
-                    End If
-                End If
-            Else
-
-                ' If RecordIsChanged
-                If Not bEseguoClick Then
-                    ' No changes and no reopen: the document lock is released and the grid layout
-                    ' is saved.
-                    oCleGsor.DocumentLockRemove()
-
-                    GctlSaveConfigGrid()
-                End If
-
-            End If
-
-            ' *** 20140108 
-            ' *** BISOGNA FARE UN RIPOSIZIONAMENTO SUL DOCUMENTO 
-
-            If bEseguoClick Then
-
-                ' Reopen sequence. Bindings are cleared before the dataset is reloaded and
-                ' rebound, so controls never point at the old tables.
-                SetStato(1, False)
-
-                GctlSetVisEnab(tlbNuovoOrdineDaPrec, False)
-
-                NTSFormClearDataBinding(Me)
-
-                ' Riposizionamento sul documento
-
-                If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then
-                    Return False
-                End If
-
-                dcGsor.DataSource = dsGsor.Tables("TESTA")
-                dcGsor.MoveFirst()
-
-                dcGsorRighe.DataSource = dsGsor.Tables("CORPO")
-                grRighe.DataSource = dcGsorRighe
-
-                ' Controls are rebound only after both BindingSources point at the reloaded
-                ' tables.
-                Bindcontrols()
-
-
-                ' The reloaded data is marked unchanged, so the next save check does not see it as
-                ' edited.
-                dsGsor.AcceptChanges()
-
-                ' From here on, later saves of this document use "U" rather than "N".
-                oCleGsor.bNew = False
-                tsGsor.SelectedTabPageIndex = 1
-                grRighe.Focus()
-                grvRighe.MoveLast()
-            End If
-
-
-            If nFunz = "N" Then
-                ' Stores the year of the last new document. nFunz is "N" only when bNew was True
-                ' after the first RecordSalva.
-                oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastDocNewAnno", edAnnoDoc.Text, " ", "NS.", "...", "...")
-
-            End If
-
-            Return True
-
-        Catch exc As Exception
-            ' The error is logged and no value is returned, so the function yields False.
-            sErr = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-        Finally
-            ' Restores the cursor on every exit path, including early returns.
-            Me.Cursor = Cursors.Default
-        End Try
+        ' No TCO season, service call or post-it notes on this version.
+        Return FRMORGSOR.SalvaVersione(Me, oCleGsor, nStampa, bAllowCancel, CheckRiapriDocSuSalva(), dsGsor, dcGsor, dcGsorRighe, tsGsor, grRighe,
+                                       grvRighe, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovoOrdineDaPrec, Nothing, Nothing, Nothing,
+                                       AddressOf RicalcoloPromozioni, AddressOf SalvaCondizioniFinali, AddressOf CreaNota, AddressOf SetStato,
+                                       AddressOf Bindcontrols, Nothing)
     End Function
 
     ''' <summary>
     ''' Asks for confirmation and discards unsaved changes. Returns True when no document is open or
     ''' after a Yes, and False on No.
     ''' </summary>
-    Public Overridable Function RipristinaDocumento() As Boolean
-
-        Dim ris As DialogResult
-
-        Try
-
-            ' An editable number field means no document is open, so there is nothing to restore.
-            If edNumDoc.Enabled Then Return True
-
-            ' conferma ripristino
-            ris = oApp.MsgBoxInfoYesNo_DefYes(oapp.tr(me,127791958958281250,"Ripristinare le modifiche apportate al documento?"))
-            Select Case ris
-                Case Windows.Forms.DialogResult.No
-                    Return False
-                Case Windows.Forms.DialogResult.Yes
-                    Me.Cursor = Cursors.WaitCursor
-                    Ripristina()
-            End Select
-
-            ' Any answer other than No ends here with True.
-            Return True
-
-        Catch exc As Exception
-            Dim sErr As String = GestError(exc, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-        Finally
-            Me.Cursor = Cursors.Default
-        End Try
-
-    End Function
+  Public Overridable Function RipristinaDocumento() As Boolean
+    Return FRMORGSOR.RipristinaDocumentoVersione(Me, edNumDoc, AddressOf Ripristina)
+  End Function
 
    Public Overridable Sub edEt_note_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_note.Enter
       'La finestra non è modale, bisogna disabilitarle il tasto invio come tab

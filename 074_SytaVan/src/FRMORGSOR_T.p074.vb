@@ -6,7 +6,8 @@ Imports SytaVan.CLN__STD
 ''' What no piece of FRMORGSOR_T holds though its pieces call it: the copy of FRMORGSOR's own
 ''' (FRMORGSOR.Stato.vb) for this version of the window: the state of the window (SetStato), the
 ''' unbound fields, restoring an order, and the handlers its controls' names call for. Salva,
-''' RipristinaDocumento and CreaNota are in frmorgsor_t.27.vb.
+''' RipristinaDocumento and CreaNota are in frmorgsor_t.27.vb. The members here run the logic FRMORGSOR.Versioni.vb holds
+''' for the three versions, with this window's controls.
 ''' </summary>
 Partial Public Class FRMORGSOR_T
 
@@ -19,70 +20,16 @@ Partial Public Class FRMORGSOR_T
   ''' and row commands on. bRicaricaGctlInStato1 applies the rules of the order's type again.
   ''' </summary>
   Public Overridable Sub SetStato(ByVal nStato As Integer, ByVal bRicaricaGctlInStato1 As Boolean)
-    Try
-      Select Case nStato
-        Case 0
-          tsGsor.Visible = False
-          GctlSetVisEnab(cbTipoDoc, False)
-          GctlSetVisEnab(edAnnoDoc, False)
-          GctlSetVisEnab(edSerieDoc, False)
-          GctlSetVisEnab(edNumDoc, False)
-          If edAnnoDoc.Text = "" Then edAnnoDoc.Text = Date.Now.Year.ToString
-          strLastColEdited = ""
-
-          GctlSetVisEnab(tlbNuovo, False)
-          GctlSetVisEnab(tlbApri, False)
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbDettaglioTCO, tlbStampa,
-                  tlbStampaVideo, tlbStampaWord, tlbStampaPdf, tlbApriDocPrec, tlbApriDocSucc, tlbEmail}
-            itm.Enabled = False
-          Next
-          If dttOpens.Rows.Count > 1 Then
-            GctlSetVisEnab(tlbApriDocPrec, False)
-            GctlSetVisEnab(tlbApriDocSucc, False)
-          End If
-          If oCleGsor IsNot Nothing Then oCleGsor.DocumentLockRemove()
-          cbTipoDoc.Focus()
-
-        Case 1
-          cbTipoDoc.Enabled = False
-          edAnnoDoc.Enabled = False
-          edSerieDoc.Enabled = False
-          edNumDoc.Enabled = False
-          tsGsor.Visible = True
-          tsGsor.Enabled = True
-
-          tlbNuovo.Enabled = False
-          tlbApri.Enabled = False
-          For Each itm As DevExpress.XtraBars.BarItem In New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella,
-                  tlbRecordRipristina, tlbMnuRecord, tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo,
-                  tlbStampaWord, tlbStampaPdf}
-            GctlSetVisEnab(itm, False)
-          Next
-          If (oCleGsor.lModuliSupDittaDitt And 32) <> 0 Then GctlSetVisEnab(tlbEmail, False)
-          If oCleGsor.bModTCO Then GctlSetVisEnab(tlbDettaglioTCO, False)
-          If bRicaricaGctlInStato1 Then
-            GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-            GctlSetRoules()
-          End If
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.StatoVersione(Me, oCleGsor, nStato, bRicaricaGctlInStato1, tsGsor, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc, tlbNuovo, tlbApri,
+                  New DevExpress.XtraBars.BarItem() {tlbSalva, tlbCancella, tlbRipristina, tlbRecordCancella, tlbRecordRipristina, tlbMnuRecord,
+                      tlbMnuFile, tlbNuovoOrdineDaPrec, tlbSelOFA, tlbSelOfferta, tlbStampa, tlbStampaVideo, tlbStampaWord, tlbStampaPdf},
+                  tlbApriDocPrec, tlbApriDocSucc, tlbEmail, tlbDettaglioTCO, dttOpens, strLastColEdited, Nothing)
   End Sub
 
   ''' <summary>State 0 (a new row read): the row's price, stock and the order's totals start at zero.</summary>
   Public Overridable Sub SetUnboundFiled(ByVal nStato As Integer)
-    Try
-      If nStato <> 0 Then Return
-      For Each ed As NTSTextBoxNum In New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato,
-                                                          edTotSpese, edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale,
-                                                          edTotalev, edResiduo, edResiduov}
-        ed.NTSTextDB = "0"
-      Next
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.AzzeraNonLegati(Me, nStato, New NTSTextBoxNum() {edSconto, edPreList, edUltCost, edDispon, edDispNetta, edOrdinato, edImpegnato, edTotSpese,
+                              edTotSpesev, edTotImponib, edTotImponibv, edTotIva, edTotIvav, edTotale, edTotalev, edResiduo, edResiduov})
   End Sub
 
   ''' <summary>
@@ -105,24 +52,7 @@ Partial Public Class FRMORGSOR_T
   ''' to the home panel with the number at 0.
   ''' </summary>
   Public Overridable Function Ripristina() As Boolean
-    Try
-      oCleGsor.bInUnload = True
-      If grvRighe.NTSGetCurrentDataRow() IsNot Nothing Then
-        If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
-          oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter)
-        End If
-      End If
-      If Not oCleGsor.RipristinaDocumento() Then Return False
-      GctlSaveConfigGrid()
-      SetStato(0, False)
-      edNumDoc.Text = "0"
-      edNumDoc.SelectAll()
-      Return True
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    Finally
-      oCleGsor.bInUnload = False
-    End Try
+    Return FRMORGSOR.RipristinaVersione(Me, oCleGsor, grvRighe, dcGsorRighe, edNumDoc, AddressOf SetStato)
   End Function
 #End Region
 
@@ -132,39 +62,8 @@ Partial Public Class FRMORGSOR_T
   ''' order when the caller names one ("APRI;type;year;series;number" or "NUOV;type;series").
   ''' </summary>
   Public Overridable Sub FRMORGSOR_T_ActivatedFirst(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ActivatedFirst
-    Try
-      Me.Cursor = Cursors.WaitCursor
-      bInActivatedFirst = True
-      If Not LeggiDatiDitta() Then Exit Sub
-      cbTipoDoc.SelectedValue = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastTipoDoc", "R", " ", "R")
-      If cbTipoDoc.SelectedIndex = -1 Then cbTipoDoc.SelectedIndex = 0
-      edAnnoDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastDocNewAnno", Now.Year.ToString, " ", Now.Year.ToString)
-      edSerieDoc.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BNORGSOR", "Recent", ".", "LastSerieDoc", " ", " ", " ").PadLeft(1)
-      cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing)
-      bInActivatedFirst = False
-
-      If oCallParams Is Nothing OrElse oCallParams.strParam = "" Then Exit Sub
-      Dim arrParam() As String = oCallParams.strParam.Split(";"c)
-      Select Case arrParam(0).Trim.ToUpper
-        Case "APRI"
-          If arrParam.Length < 5 Then Exit Sub
-          cbTipoDoc.SelectedValue = arrParam(1)
-          edAnnoDoc.Text = arrParam(2)
-          edSerieDoc.Text = arrParam(3).PadLeft(1)
-          edNumDoc.Text = arrParam(4)
-          tlbApri_ItemClick(tlbApri, Nothing)
-        Case "NUOV"
-          If arrParam.Length < 3 Then Exit Sub
-          cbTipoDoc.SelectedValue = arrParam(1)
-          edSerieDoc.Text = arrParam(2).PadLeft(1)
-          tlbNuovo_ItemClick(tlbNuovo, Nothing)
-      End Select
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile)
-    Finally
-      bInActivatedFirst = False
-      Me.Cursor = Cursors.Default
-    End Try
+    FRMORGSOR.PrimaAttivazione(Me, Sub(b) bInActivatedFirst = b, AddressOf LeggiDatiDitta, cbTipoDoc, edAnnoDoc, edSerieDoc, edNumDoc,
+                               Sub() cbTipoDoc_SelectedIndexChanged(cbTipoDoc, Nothing), Sub() tlbApri_ItemClick(tlbApri, Nothing), Sub() tlbNuovo_ItemClick(tlbNuovo, Nothing))
   End Sub
 
   ''' <summary>
@@ -172,55 +71,12 @@ Partial Public Class FRMORGSOR_T
   ''' the rules and options of the type, the last type remembered.
   ''' </summary>
   Public Overridable Sub cbTipoDoc_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbTipoDoc.SelectedIndexChanged
-    Try
-      If Me.NTSInFormLoad OrElse oCleGsor Is Nothing Then Exit Sub
-      If cbTipoDoc.SelectedIndex = -1 Then Exit Sub
-      edNumDoc.Text = "0"
-      If bNoResetDttOpens = False Then dttOpens.Clear()
-
-      Dim strSoloSerie As String = oMenu.GetSettingBusDitt(DittaCorrente, "Bsorgsor", "OpzioniDocUt", ".", "SoloSerie", "?", cbTipoDoc.SelectedValue.ToString, "?")
-      If strSoloSerie = "" Then strSoloSerie = " "
-      If strSoloSerie <> "?" Then
-        edSerieDoc.Text = strSoloSerie.ToUpper
-        edSerieDoc.Enabled = False
-      Else
-        GctlSetEnable(edSerieDoc)
-      End If
-
-      If GctlTipoDoc <> NTSCStr(cbTipoDoc.SelectedValue) Then
-        GctlTipoDoc = NTSCStr(cbTipoDoc.SelectedValue)
-        GctlSetRoules()
-      End If
-      NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
-      oCleGsor.LeggiRegistroDoc(NTSCStr(cbTipoDoc.SelectedValue))
-      If Not bInActivatedFirst Then
-        oMenu.SaveSettingBus("BNORGSOR", "Recent", ".", "LastTipoDoc", NTSCStr(cbTipoDoc.SelectedValue), " ", "NS.", "...", "...")
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.TipoDocCambiato(Me, oCleGsor, cbTipoDoc, edSerieDoc, edNumDoc, bNoResetDttOpens, dttOpens, bInActivatedFirst)
   End Sub
 
   ''' <summary>Prices VAT included: the VAT-included price and value columns take the place of the net ones.</summary>
   Public Overridable Sub ckEt_scorpo_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckEt_scorpo.CheckedChanged
-    If ckEt_scorpo.Checked Then
-      ec_preziva.Visible = True
-      xxo_valoreiva.Visible = True
-      GctlSetVisEnab(ec_preziva, False)
-      ec_prezzo.Enabled = False
-      ec_valore.Enabled = False
-    Else
-      ec_preziva.Visible = False
-      ec_preziva.Enabled = False
-      xxo_valoreiva.Visible = False
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        GctlSetVisEnab(ec_prezzo, False)
-        GctlSetEnable(ec_valore)
-      Else
-        ec_prezzo.Enabled = False
-        ec_valore.Enabled = False
-      End If
-    End If
+    FRMORGSOR.ScorpoCambiato(Me, ckEt_scorpo, ec_preziva, xxo_valoreiva, ec_prezzo, ec_valore, edEt_valuta)
   End Sub
 
   ''' <summary>A changed exchange rate of a foreign currency may be written into the exchange table.</summary>
@@ -239,18 +95,7 @@ Partial Public Class FRMORGSOR_T
 
   ''' <summary>The destinations zoom (goods and invoice destination) on the order's account.</summary>
   Public Overridable Sub edEt_coddest_NTSZoomGest(ByVal sender As Object, ByRef e As NTSEventArgs) Handles edEt_coddest.NTSZoomGest, edEt_coddest2.NTSZoomGest
-    Dim oPar As New CLE__PATB
-    Try
-      Dim ed As NTSTextBoxNum = CType(sender, NTSTextBoxNum)
-      e.ZoomHandled = True
-      SetFastZoom(ed.Text, oPar)
-      NTSZOOM.strIn = ed.Text
-      oPar.lContoCF = NTSCInt(edEt_conto.Text)
-      NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oPar)
-      If NTSZOOM.strIn <> ed.Text Then ed.NTSTextDB = NTSZOOM.strIn
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.ZoomDestinazioni(Me, sender, e, edEt_conto)
   End Sub
 
   ''' <summary>The currency fields follow the order's currency (that of its account or the one typed).</summary>
@@ -276,64 +121,22 @@ Partial Public Class FRMORGSOR_T
 
   ''' <summary>The payment date can be typed only for payment terms of type 4.</summary>
   Public Overridable Sub edEt_codpaga_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_codpaga.Validated
-    Try
-      If oCleGsor Is Nothing Then Exit Sub
-      If NTSCInt(edEt_codpaga.Text) <> 0 AndAlso oCleGsor.GetTipoPag(edEt_codpaga.Text) = 4 Then
-        GctlSetEnable(edEt_datapag)
-      Else
-        edEt_datapag.Enabled = False
-      End If
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.CodPagaValidato(Me, oCleGsor, edEt_codpaga, edEt_datapag)
   End Sub
 
   ''' <summary>A new account: its currency fields and its bank's colours; the exchange rate only for a foreign currency.</summary>
   Public Overridable Sub edEt_conto_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_conto.Validated
-    Try
-      If oCleGsor Is Nothing OrElse bInLoadOrd Then Exit Sub
-      If dsGsor Is Nothing OrElse Not dsGsor.Tables.Contains("TESTA") OrElse dsGsor.Tables("TESTA").Rows.Count = 0 Then Exit Sub
-      If NTSCInt(edEt_valuta.Text) = 0 Then
-        edEt_cambio.Enabled = False
-      Else
-        GctlSetEnable(edEt_cambio)
-      End If
-      If edEt_conto.TextInt <> 0 Then SettaCampiValuta()
-      ColoraCampoAbiCab()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.ContoValidato(Me, oCleGsor, bInLoadOrd, dsGsor, edEt_conto, edEt_valuta, edEt_cambio, AddressOf SettaCampiValuta, AddressOf ColoraCampoAbiCab)
   End Sub
 
   ''' <summary>Rows can be entered only once the head is right (OkTestata); the currency is then fixed.</summary>
   Public Overridable Sub grRighe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Enter
-    Try
-      If oCleGsor Is Nothing OrElse oCleGsor.dttET Is Nothing OrElse oCleGsor.dttET.Rows.Count = 0 Then Exit Sub
-      ValidaLastControl()
-      If Not oCleGsor.OkTestata() Then
-        edEt_conto.Focus()
-        Exit Sub
-      End If
-      ckEt_scorpo.Enabled = False
-      edEt_valuta.Enabled = False
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.RigheEntrata(Me, oCleGsor, edEt_conto, ckEt_scorpo, edEt_valuta)
   End Sub
 
   ''' <summary>Leaving the rows keeps the current row (RecordSalva) and refreshes the totals.</summary>
   Public Overridable Sub grRighe_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles grRighe.Leave
-    Try
-      If oCleGsor Is Nothing OrElse bInDeleteRow Then Exit Sub
-      If Not GctlControllaOutNotEqual("grvRighe") Then
-        grRighe.Focus()
-        Exit Sub
-      End If
-      If oCleGsor.RecordSalva(dcGsorRighe.Position, False, Nothing) = False Then Exit Sub
-      SettaCampiValuta()
-    Catch ex As Exception
-      Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
-    End Try
+    FRMORGSOR.RigheUscita(Me, oCleGsor, bInDeleteRow, grRighe, dcGsorRighe, AddressOf SettaCampiValuta)
   End Sub
 
   ''' <summary>The time of the last key typed in a row's cell (read by the barcode and quick-entry checks).</summary>
