@@ -263,14 +263,6 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  Public Overridable Function ApriSaldiClavEx(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing, Optional ByRef p8 As Object = Nothing, Optional ByRef p9 As Object = Nothing, Optional ByRef p10 As Object = Nothing, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing, Optional ByRef p13 As Object = Nothing, Optional ByRef p14 As Object = Nothing, Optional ByRef p15 As Object = Nothing, Optional ByRef p16 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function ApriSaldiClavExRESO(ByRef p1 As Object, ByRef p2 As Object, ByRef p3 As Object, ByRef p4 As Object, ByRef p5 As Object, ByRef p6 As Object, ByRef p7 As Object, ByRef p8 As Object, ByRef p9 As Object, ByRef p10 As Object, Optional ByRef p11 As Object = Nothing, Optional ByRef p12 As Object = Nothing, Optional ByRef p13 As Object = Nothing, Optional ByRef p14 As Object = Nothing, Optional ByRef p15 As Object = Nothing, Optional ByRef p16 As Object = Nothing) As Boolean
-    Return True
-  End Function
-
   ''' <summary>
   ''' The balances of subcontracting of article strCodart/nFase in the subcontractor's warehouse nMagClav, by the
   ''' production document they come from (the data class's ApriSaldiClavProd, leaving out the open document unless new);
@@ -936,10 +928,6 @@ Partial Public Class CLEMGDOCU
 
   ''' <summary>The VAT of an OSS row taken out of its price: without OSS in the company's key the row keeps its VAT.</summary>
   Public Overridable Function ScorporaIVASuArticolo_OSS(ByVal dtrEC As DataRow, ByVal bRicalcola As Boolean) As Boolean
-    Return True
-  End Function
-
-  Public Overridable Function ScriviMovCla(ByRef p1 As Object, Optional ByRef p2 As Object = Nothing, Optional ByRef p3 As Object = Nothing, Optional ByRef p4 As Object = Nothing, Optional ByRef p5 As Object = Nothing, Optional ByRef p6 As Object = Nothing, Optional ByRef p7 As Object = Nothing) As Boolean
     Return True
   End Function
 

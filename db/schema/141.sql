@@ -618,7 +618,8 @@ ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desstag;
 ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_destpbf;
 ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desvalu;
 ALTER TABLE tabcove DROP COLUMN IF EXISTS tb_desvett;
-ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_carscar varchar(255);
+-- mc_carscar is the sign of a link (1 a load, -1 an unload): CLDVEBOLL multiplies and compares it as a number.
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_carscar integer;
 ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_conto integer;
 ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_flevas varchar(255);
 ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_inanno integer;
@@ -638,6 +639,13 @@ ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ounum integer;
 ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ouriga integer;
 ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ouserie varchar(255);
 ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_outipo varchar(255);
+-- The rest of a subcontracting link that CLEVEBOLL.AggMovcla, FRMVECLAV and CLEMGDOCU.ScriviMovCla write.
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_incolli numeric(18,6);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_oucodart varchar(50);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_ouquant numeric(18,6);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_oucolli numeric(18,6);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_coefcons numeric(18,8);
+ALTER TABLE movcla ADD COLUMN IF NOT EXISTS mc_note text;
 ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_fase integer;
 ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_matric varchar(255);
 ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_quant numeric(18,6);

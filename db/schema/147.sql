@@ -20,6 +20,8 @@ ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_filtart varchar(50);
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_filtart2 varchar(50);
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_perpian numeric(18,6);
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_perpian2 numeric(18,6);
+-- The pieces of the article md_quant is given for (CLEVEBOLL.LeggiArticoliMovCla, 016 CLDCPCONP).
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_perpz numeric(18,6);
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_fasefigli integer;
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_faseiniz integer;
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_misura1 numeric(18,6);

@@ -384,7 +384,7 @@ END $$;
 -- SELECT * FROM bussp_x(a, b)). Arguments in the order the code passes them.
 -- bussp_bsveboll9_fcancella(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company, TC module S/N):
 -- deletes the document: its head (testmag, testmagc), rows (movmag, and movmagtc with the TC module), serial numbers
--- (movmatr), CONAI rows (movcona), work centres (lavcent) and transport sheet (schetrasp); the order rows they took
+-- (movmatr), CONAI rows (movcona), subcontracting links (movcla), work centres (lavcent) and transport sheet (schetrasp); the order rows they took
 -- are given back (bussp_aggmovord9) and the stock progressives of the deleted rows' articles rebuilt without them.
 -- Returns the rows deleted.
 SET check_function_bodies = off;
@@ -395,6 +395,7 @@ DECLARE n integer := 0; m integer;
 BEGIN
   DELETE FROM movmatr WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
   DELETE FROM movcona WHERE codditt = p_ditta AND mma_tipork = p_tipork AND mma_anno = p_anno AND mma_serie = p_serie AND mma_numdoc = p_numdoc;
+  DELETE FROM movcla WHERE codditt = p_ditta AND mc_outipo = p_tipork AND mc_ouanno = p_anno AND mc_ouserie = p_serie AND mc_ounum = p_numdoc;
   DELETE FROM lavcent WHERE codditt = p_ditta AND lce_tipork = p_tipork AND lce_anno = p_anno AND lce_serie = p_serie AND lce_numdoc = p_numdoc;
   DELETE FROM schetrasp WHERE codditt = p_ditta AND sct_tipork = p_tipork AND sct_anno = p_anno AND sct_serie = p_serie AND sct_numdoc = p_numdoc;
   IF p_tco = 'S' THEN

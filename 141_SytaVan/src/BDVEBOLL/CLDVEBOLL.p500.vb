@@ -86,9 +86,6 @@ Partial Public Class CLDVEBOLL
   Public Overridable Function ControllaSalconFratelliDao(ByVal ParamArray args() As Object) As Boolean
     Return True
   End Function
-  Public Overridable Function LeggiMP(ByVal ParamArray args() As Object) As Boolean
-    Return True
-  End Function
   ''' <summary>The destination of the document is abroad while the account is not (destinations are not kept apart here: no).</summary>
   Public Overridable Function DestinazioneDiversaEstera(ByVal ParamArray args() As Object) As Boolean
     Return False
