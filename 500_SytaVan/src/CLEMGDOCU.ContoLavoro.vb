@@ -13,7 +13,7 @@ Partial Public Class CLEMGDOCU
   ''' (mm_cltipo, mm_clanno, mm_clserie, mm_clnum, mm_clriga) with mm_codart, mm_magaz, its date (Datdoc), its
   ''' transfer commitment (NumIT), its lot (mm_lotto) and what is left of it (Saldo), oldest first: the data class's
   ''' ApriSaldiClav (job lCommeca, 0 any; the saved copy of the open document left out) with the rows of the open
-  ''' document that move the load line in nMagClav, by the sign of their causal (xxo_esist, xxo_esist2), so the
+  ''' document (of a production load, of its unload too) that move the load line in nMagClav, by the sign of their causal (xxo_esist, xxo_esist2), so the
   ''' balance is net of this document (below 0: what it moves beyond the load). With lLotto only that lot's loads;
   ''' with bTMclav (option ChiediNumITPerClav) and a transfer commitment lTmNumIT only that commitment's. A load
   ''' left at 0 is dropped. With bSilenzioso a failure is not told (the caller skips the article).
@@ -29,15 +29,18 @@ Partial Public Class CLEMGDOCU
       dttOut = dttSaldi.DefaultView.ToTable(False, "mm_codart", "mm_magaz", "mm_cltipo", "mm_clanno", "mm_clserie", "mm_clnum", "mm_clriga", "Datdoc", "Somma", "NumIT", "mm_lotto")
       dttOut.Columns("Somma").ColumnName = "Saldo"
       dttOut.AcceptChanges()
+      ' A production load (T) moves the materials with the rows of its unload (dttECIMP).
+      Dim lsCorpi As New List(Of DataTable)({dttEC})
+      If NTSCStr(dtrT!et_tipork) = "T" AndAlso dttECIMP IsNot Nothing Then lsCorpi.Add(dttECIMP)
       For Each dtrS As DataRow In dttOut.Rows
         If (lLotto <> 0 AndAlso NTSCInt(dtrS!mm_lotto) <> lLotto) OrElse (bTMclav AndAlso lTmNumIT <> 0 AndAlso NTSCInt(dtrS!NumIT) <> lTmNumIT) Then
           dtrS.Delete()
           Continue For
         End If
         Dim dSaldo As Decimal = NTSCDec(dtrS!Saldo)
-        For Each dtrE As DataRow In dttEC.Select("ec_codart = " & CStrSQL(strCodart) & " AND ec_fase = " & nFase & " AND ec_cltipo = " & CStrSQL(dtrS!mm_cltipo) &
+        For Each dtrE As DataRow In lsCorpi.SelectMany(Function(dtt) dtt.Select("ec_codart = " & CStrSQL(strCodart) & " AND ec_fase = " & nFase & " AND ec_cltipo = " & CStrSQL(dtrS!mm_cltipo) &
                                                  " AND ec_clanno = " & NTSCInt(dtrS!mm_clanno) & " AND ec_clserie = " & CStrSQL(dtrS!mm_clserie) &
-                                                 " AND ec_clnum = " & NTSCInt(dtrS!mm_clnum) & " AND ec_clriga = " & NTSCInt(dtrS!mm_clriga))
+                                                 " AND ec_clnum = " & NTSCInt(dtrS!mm_clnum) & " AND ec_clriga = " & NTSCInt(dtrS!mm_clriga)))
           If NTSCInt(dtrE!ec_magaz) = nMagClav Then dSaldo += NTSCDec(dtrE!ec_quant) * NTSCInt(dtrE!xxo_esist)
           If NTSCInt(dtrE!ec_magaz2) = nMagClav Then dSaldo += NTSCDec(dtrE!ec_quant) * NTSCInt(dtrE!xxo_esist2)
         Next
