@@ -97,6 +97,27 @@ Public Class VebollFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Closed from its home panel, the window validates its active control only, as Windows Forms does: the handlers of
+  ''' the head's fields, with no document loaded, don't run (the currency's failed on the empty head).
+  ''' </summary>
+  <Fact>
+  Public Sub Chiudi_DallaPaginaIniziale_NessunErrore()
+    Dim host As Form = Nothing
+    Dim lstErrori As New List(Of Exception)
+    Dim hErrore As New Threading.ThreadExceptionEventHandler(Sub(s, e) lstErrori.Add(e.Exception))
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      AddHandler Application.ThreadException, hErrore
+      Try
+        ChiudiForm(frm, host)
+      Finally
+        RemoveHandler Application.ThreadException, hErrore
+      End Try
+    End Using
+    Assert.Empty(lstErrori)
+  End Sub
+
   ''' <summary>A search from a date after the end date is refused: the dates go back to the whole year and nothing is searched.</summary>
   <Fact>
   Public Sub Ricerca_DataInizialeOltreLaFinale_Rifiutata()

@@ -147,6 +147,7 @@ Public Class VepnsxFormTest
       Try
         Dim lstMsg As New List(Of String)
         AddHandler DirectCast(frm.oClePnsx, CLE__BASE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Selezione(frm)
         frm.edCodtpbf.Text = "9148"
         frm.edCodtpbf_Validated(frm.edCodtpbf, EventArgs.Empty)
         Assert.Contains(lstMsg, Function(s) s.Contains("inesistente"))

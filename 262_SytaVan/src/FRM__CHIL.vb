@@ -146,6 +146,55 @@ Partial Public Class FRM__CHIL
     BeginInvoke(New Action(Of Control)(AddressOf InvioComeTab), ctl)
   End Sub
 
+  ''' <summary>True while the window handles its WM_CLOSE.</summary>
+  Private bInWmClose As Boolean = False
+
+  ''' <summary>
+  ''' Closing the window validates its active control only, as Windows Forms does: Mono's closing validates every
+  ''' control of the window (ValidateChildren), so the Validated handlers of fields nobody had left ran on closing
+  ''' (FRMVEBOLL's currency on the emptied head).
+  ''' </summary>
+  Protected Overrides Sub WndProc(ByRef m As Message)
+    If m.Msg <> &H10 Then
+      MyBase.WndProc(m)
+      Return
+    End If
+    bInWmClose = True
+    Try
+      MyBase.WndProc(m)
+    Finally
+      bInWmClose = False
+    End Try
+  End Sub
+
+  Public Overrides Function ValidateChildren() As Boolean
+    If Not bInWmClose Then Return MyBase.ValidateChildren()
+    bInWmClose = False
+    Dim ctlAttivo As Control = ControlloAttivo()
+    If ctlAttivo Is Nothing Then Return True
+    ' The other controls sit out this validation (Mono's ContainerControl.Validate validates nothing).
+    Dim lstFuori As New List(Of Control)
+    FuoriDallaValidazione(Me, ctlAttivo, lstFuori)
+    Try
+      Return MyBase.ValidateChildren()
+    Finally
+      For Each ctl As Control In lstFuori
+        ctl.CausesValidation = True
+      Next
+    End Try
+  End Function
+
+  ''' <summary>Turns CausesValidation off (noting them in lst) on the controls of ctlParent that neither are nor hold ctlAttivo.</summary>
+  Private Shared Sub FuoriDallaValidazione(ByVal ctlParent As Control, ByVal ctlAttivo As Control, ByVal lst As List(Of Control))
+    For Each ctl As Control In ctlParent.Controls
+      If ctl.CausesValidation AndAlso ctl IsNot ctlAttivo AndAlso Not ctl.Contains(ctlAttivo) Then
+        ctl.CausesValidation = False
+        lst.Add(ctl)
+      End If
+      FuoriDallaValidazione(ctl, ctlAttivo, lst)
+    Next
+  End Sub
+
   ''' <summary>The field that has the focus, inside the containers.</summary>
   Private Function ControlloAttivo() As Control
     Dim ctl As Control = Me.ActiveControl
