@@ -339,35 +339,6 @@ Partial Public Class CLDRMPICK
 
     End Function
 
-    ''this subroutine runs the queries defined by the user before a print
-    Public Overridable Sub RunQueryBeforePrint(ByVal strDitta As String, ByVal strChild As String)
-        Const cNomeFunzione As String = "RunQueryBeforePrint"
-        Dim i As Integer
-        Dim strQuery As String
-
-        Try
-
-            ' Reads QueryStampa1 to QueryStampa20 and stops at the first empty setting, so a gap
-            ' hides every later query. A failing query is ignored and the next one still runs.
-            For i = 1 To 20
-                strQuery = Trim(GetSettingBusDitt(strDitta, strChild, "Opzioni", ".", "QueryStampa" & i, " ", " ", ""))
-                If strQuery <> "" Then
-                    Try
-                        Execute(strQuery)
-                    Catch ex As Exception
-                        'niente, un po' brutale ma pazienza
-                    End Try
-                Else
-                    Exit For
-                End If
-            Next
-
-        Catch Err As Exception
-            Throw New NTSException(GestError(Err, Me, "", oApp.InfoError))
-        End Try
-
-    End Sub
-
     Public Overridable Function CheckRigheRiscontrate(ByVal strDitta As String, ByVal lIdPick As Integer) As Boolean
         Const cNomeFunzione As String = "CheckRigheRiscontrate"
         Dim strConnection As String = ""

@@ -360,16 +360,10 @@ Public Class CLDCRGSOF
            " ORDER BY movoff.mo_riga"
   End Function
 
-  ''' <summary>Runs the query that the settings give the print program strChild (OPZIONI\QueryBeforePrint), when there is one.</summary>
+  ''' <summary>Runs the queries the company configured for the print program strChild (the base data class's RunQueryBeforePrint, one copy for every print).</summary>
   Public Overridable Function RunQueryBeforePrint(ByVal strChild As String) As Boolean
-    Dim strSQL As String = ""
-    Try
-      strSQL = GetSettingBus(strChild, "OPZIONI", ".", "QueryBeforePrint", "", " ", "")
-      If strSQL.Trim <> "" Then Execute(strSQL, DBTIPO.DBAZI)
-      Return True
-    Catch ex As Exception
-      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
-    End Try
+    MyBase.RunQueryBeforePrint(oApp.Ditta, strChild)
+    Return True
   End Function
 #End Region
 

@@ -523,9 +523,6 @@ Partial Public Class CLEMGDOCU
   End Function
   Public Overridable Sub RemoveHandlerEntity()
   End Sub
-  Public Overridable Function RunQueryBeforePrint(ByVal strProg As String) As Boolean
-    Return True
-  End Function
   Public Overridable Sub SeparatePathAndFileName(ByVal strFull As String, ByRef strDir As String, ByRef strFile As String)
     strDir = System.IO.Path.GetDirectoryName(strFull)
     strFile = System.IO.Path.GetFileName(strFull)
@@ -703,12 +700,6 @@ Partial Public Class CLEMGDOCU
     Catch ex As Exception
       Return GestisciErrore(ex)
     End Try
-  End Function
-  Public Overridable Function Duplica_CalcolaTipoBF(ByVal lConto As Integer, ByVal strDitta As String, ByVal strTipork As String, ByRef strTipobf As String, ByRef strSerie As String) As Boolean
-    Return True
-  End Function
-  Public Overridable Function GetTrkTpbf(ByVal strDitta As String, ByVal strTipork As String, ByVal lConto As Integer, ByRef dttOut As DataTable, ByVal strSerie As String) As Boolean
-    dttOut = Nothing : Return False
   End Function
   ''' <summary>
   ''' The work-centre rows (lavcent) of the current row (dtrHT) of a production load, as the dialog

@@ -85,8 +85,12 @@ Partial Public Class CLEMGDOCU
     Return False
   End Function
 
-  ''' <summary>The third module mask of the company (none beyond the activation key's).</summary>
-  Public Overridable Function ModuliSup2DittaDitt(ByVal strDitta As Object) As Integer
+  ''' <summary>
+  ''' The company's second supplementary module mask (nesting bit 2, shipments bit 16). The activation key holds four
+  ''' masks (ModuliDittaDitt, ModuliExtDittaDitt, ModuliSupDittaDitt, ModuliSupExtDittaDitt: MES is bit 2 of the last, so
+  ''' this is none of them) and no such one: its modules are off.
+  ''' </summary>
+  Public Overridable Function ModuliSup2DittaDitt(ByVal strDitta As String) As Integer
     Return 0
   End Function
 
@@ -245,9 +249,33 @@ Partial Public Class CLEMGDOCU
     Return NTSCInt(nDefault)
   End Function
 
-  ''' <summary>The plant check of a save: the rows' warehouses belong to the plant of the document (not kept per plant here: passes).</summary>
+  ''' <summary>
+  ''' The plant check of a production load's save: when the company keeps stock by plant and the operator works on one
+  ''' (CheckStabMaga, as OkTestata checks the head), the warehouses of its rows and of its unloads (CORPOIMP) must belong
+  ''' to the operator's plant (tabmaga.tb_codstab); a row on another plant's is refused with its number. A warehouse
+  ''' without a TABMAGA row is not checked, as OkTestata's.
+  ''' </summary>
   Public Overridable Function TestPreSalvaSTD_CheckMultiStab() As Boolean
-    Return True
+    Try
+      If Not CheckStabMaga(dttET.Rows(0), "C") Then Return True
+      For Each dtt As DataTable In New DataTable() {dttEC, dttECIMP}
+        If dtt Is Nothing OrElse Not dtt.Columns.Contains("ec_magaz") Then Continue For
+        For Each dtr As DataRow In dtt.Rows
+          If dtr.RowState = DataRowState.Deleted Then Continue For
+          For Each strCol As String In New String() {"ec_magaz", "ec_magaz2"}
+            If Not dtt.Columns.Contains(strCol) OrElse NTSCInt(dtr(strCol)) = 0 Then Continue For
+            Dim dtrMaga As DataRow = GetTabmagaRow(NTSCInt(dtr(strCol)))
+            If dtrMaga Is Nothing OrElse NTSCInt(dtrMaga!tb_codstab) = dtoGestStab.nCodStab Then Continue For
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000701, "Impossibile emettere documento: la riga |" & NTSCInt(dtr!ec_riga) & "| è sul magazzino |" &
+                                                  NTSCInt(dtr(strCol)) & "| associato allo stabilimento |" & NTSCInt(dtrMaga!tb_codstab) & "|.")))
+            Return False
+          Next
+        Next
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
 ''' <summary>
