@@ -361,7 +361,7 @@ Public Class CLDCRGSOF
   End Function
 
   ''' <summary>Runs the queries the company configured for the print program strChild (the base data class's RunQueryBeforePrint, one copy for every print).</summary>
-  Public Overridable Function RunQueryBeforePrint(ByVal strChild As String) As Boolean
+  Public Overridable Overloads Function RunQueryBeforePrint(ByVal strChild As String) As Boolean
     MyBase.RunQueryBeforePrint(oApp.Ditta, strChild)
     Return True
   End Function
