@@ -94,24 +94,6 @@ Partial Public Class CLEMGDOCU
   End Function
 
 #Region " Testa "
-  Public Overridable Function BeforeColUpdate_TESTA_et_speacc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function BeforeColUpdate_TESTA_et_speaccv(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function BeforeColUpdate_TESTA_et_speimb(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function BeforeColUpdate_TESTA_et_speimbv(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function BeforeColUpdate_TESTA_et_speinc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function BeforeColUpdate_TESTA_et_speincv(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_datdoc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     ' A document date must be a date.
     If Not IsDate(e.ProposedValue) Then
@@ -202,18 +184,6 @@ Partial Public Class CLEMGDOCU
     Return DescriviCodice(e, "TABCAGE", "xx_codagen2", "N")
   End Function
 
-  Public Overridable Function AfterColUpdate_TESTA_et_speinc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function AfterColUpdate_TESTA_et_cambio(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function AfterColUpdate_TESTA_et_pagato(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function AfterColUpdate_TESTA_et_codpaga(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
   ''' <summary>
   ''' The account typed in the head of a new document (its row in dttEt_conto, read by the Before hook) gives the head
   ''' its defaults from anagra: payment (the account's for the kind of document, else an_codpag), price list (of the

@@ -1,0 +1,113 @@
+Imports Xunit
+
+''' <summary>
+''' 141/500: the head of a new DDT (CLEVEBOLL on CLEMGDOCU) as a user fills it: the expenses of a
+''' foreign-currency document and their twins in the currency, the collection expenses and payment
+''' discount a payment code brings, a new exchange rate taking the prices and expenses from their
+''' currency amounts; each read back from the document's tables.
+''' </summary>
+Public Class VebollTestaTest
+  Private Const Serie As String = "H"
+  Private Const Anno As Integer = 2026
+  Private Const Valuta As Integer = 9527
+  Private lstMsg As New List(Of String)
+  Private oCle As CLEVEBOLL
+
+  Private Sub Sql(ByVal strSQL As String)
+    oCle.oCldBoll.Execute(strSQL)
+  End Sub
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    Sql("DELETE FROM tabvalu WHERE tb_codvalu = " & Valuta)
+    Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga IN (9528, 9529)")
+  End Sub
+
+  ''' <summary>A new DDT as the screen makes it (the entity as the program makes it, NuovoDocumento), its head's row.</summary>
+  Private Function Nuovo() As DataRow
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oEnt As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
+    oCle = DirectCast(oEnt, CLEVEBOLL)
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.TipoEvento & ":" & e.Message)
+    Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
+    oCle.strDittaCorrente = oApp.Ditta
+    Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
+    Pulisci()
+    Sql("INSERT INTO tabvalu (codditt, tb_codvalu, tb_desvalu, tb_moltdiv, tb_ndec) VALUES ('DEMO', " & Valuta & ", 'Valuta testa', 'D', 2)")
+    Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, oCle.LegNuma("B", Serie, Anno), ""), String.Join(" | ", lstMsg))
+    Return oCle.dttET.Rows(0)
+  End Function
+
+  ''' <summary>In a document in a foreign currency at rate 2, collection expenses typed in the company's currency get their twin in the currency.</summary>
+  <Fact>
+  Public Sub SpeseInValuta()
+    Try
+      Dim dtrT As DataRow = Nuovo()
+      dtrT!et_valuta = Valuta
+      dtrT!et_cambio = 2
+      dtrT!et_flspinc = "S"
+      dtrT!et_speinc = 10
+      Assert.Equal(20D, CLN__STD.NTSCDec(dtrT!et_speincv))
+      Assert.Equal(10D, CLN__STD.NTSCDec(dtrT!et_totdoc))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A payment code typed in the head brings its payment discount and, when the document charges them, its collection
+  ''' expenses (tabpaga), into the totals; the due dates follow it again. Without the charge, none.
+  ''' </summary>
+  <Fact>
+  Public Sub SpeseIncassoDalPagamento()
+    Try
+      Dim dtrT As DataRow = Nuovo()
+      Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_speinca, tb_scopaga) VALUES ('DEMO', 9528, 'Pagamento testa', 2, 2.5, 1.5), ('DEMO', 9529, 'Pagamento testa 2', 2, 4, 0)")
+      oCle.bModifCastScad = True
+      dtrT!et_flspinc = "S"
+      dtrT!et_codpaga = 9528
+      Assert.Equal(2.5D, CLN__STD.NTSCDec(dtrT!et_speinc))
+      Assert.Equal(1.5D, CLN__STD.NTSCDec(dtrT!et_scopag))
+      Assert.Equal(2.5D, CLN__STD.NTSCDec(dtrT!et_totdoc))
+      Assert.False(oCle.bModifCastScad)
+      dtrT!et_flspinc = "N"
+      dtrT!et_codpaga = 9529
+      Assert.Equal(0D, CLN__STD.NTSCDec(dtrT!et_speinc))
+      Assert.Equal(0D, CLN__STD.NTSCDec(dtrT!et_scopag))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A new exchange rate: the row's price comes again from its price in the currency and its value follows, the
+  ''' collection expenses from their currency amount, the totals too; a rate taken away clears the currency expenses.
+  ''' </summary>
+  <Fact>
+  Public Sub CambioRicalcolaPrezziESpese()
+    Try
+      Dim dtrT As DataRow = Nuovo()
+      dtrT!et_valuta = Valuta
+      dtrT!et_cambio = 2
+      dtrT!et_flspinc = "S"
+      Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0), String.Join(" | ", lstMsg))
+      Dim dtrR As DataRow = oCle.dttEC.Rows(0)
+      dtrR!ec_quant = 3
+      dtrR!ec_prezvalc = 10
+      dtrT!et_speincv = 8
+      dtrT!et_cambio = 4
+      Assert.Equal(2.5D, CLN__STD.NTSCDec(dtrR!ec_prezzo))
+      Assert.Equal(7.5D, CLN__STD.NTSCDec(dtrR!ec_valore))
+      Assert.Equal(2D, CLN__STD.NTSCDec(dtrT!et_speinc))
+      Assert.Equal(7.5D, CLN__STD.NTSCDec(dtrT!et_totmerce))
+      dtrT!et_cambio = 0
+      Assert.Equal(0D, CLN__STD.NTSCDec(dtrT!et_speincv))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class
