@@ -12,6 +12,8 @@ Public Class VebollTestaTest
   Private Const Valuta As Integer = 9527
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
+  Private oApp As CLE__APP
+  Private oComm As CLELBMENU
 
   Private Sub Sql(ByVal strSQL As String)
     oCle.oCldBoll.Execute(strSQL)
@@ -25,8 +27,8 @@ Public Class VebollTestaTest
 
   ''' <summary>A new DDT as the screen makes it (the entity as the program makes it, NuovoDocumento), its head's row.</summary>
   Private Function Nuovo() As DataRow
-    Dim oApp As CLE__APP = NuovaApp()
-    Dim oComm As New CLELBMENU
+    oApp = NuovaApp()
+    oComm = New CLELBMENU
     Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
     Dim oEnt As Object = Nothing
     Dim strErr As String = ""
@@ -42,7 +44,10 @@ Public Class VebollTestaTest
     Return oCle.dttET.Rows(0)
   End Function
 
-  ''' <summary>In a document in a foreign currency at rate 2, collection expenses typed in the company's currency get their twin in the currency.</summary>
+  ''' <summary>
+  ''' In a document in a foreign currency at rate 2, collection expenses typed in the company's currency get their twin in
+  ''' the currency, into the totals; in an order, an expense typed in the currency its company's amount.
+  ''' </summary>
   <Fact>
   Public Sub SpeseInValuta()
     Try
@@ -53,6 +58,22 @@ Public Class VebollTestaTest
       dtrT!et_speinc = 10
       Assert.Equal(20D, CLN__STD.NTSCDec(dtrT!et_speincv))
       Assert.Equal(10D, CLN__STD.NTSCDec(dtrT!et_totdoc))
+      ' An order (CLEORGSOR, on the same base without hooks of its own): transport typed in the currency gives the
+      ' company's amount, packing typed in the company's currency the currency one.
+      Dim obj As Object = Nothing, strErr As String = ""
+      Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNORGSOR", "BEORGSOR", obj, strErr), strErr)
+      Dim oGsor As CLEORGSOR = DirectCast(obj, CLEORGSOR)
+      Assert.True(oGsor.Init(oApp, Nothing, oComm, "", False, "", ""))
+      oGsor.strDittaCorrente = "DEMO"
+      Assert.True(oGsor.InitExt())
+      Assert.True(oGsor.NuovoOrdine("DEMO", "R", Anno, Serie, 9527))
+      Dim dtrO As DataRow = oGsor.dttET.Rows(0)
+      dtrO!et_valuta = Valuta
+      dtrO!et_cambio = 2
+      dtrO!et_speaccv = 20
+      dtrO!et_speimb = 3
+      Assert.Equal(10D, CLN__STD.NTSCDec(dtrO!et_speacc))
+      Assert.Equal(6D, CLN__STD.NTSCDec(dtrO!et_speimbv))
     Finally
       Pulisci()
     End Try

@@ -13,12 +13,13 @@ Partial Public Class CLEMGDOCU
   ''' <summary>
   ''' The twin of an expense typed in the head, in a foreign-currency document: the company's amount typed gives the
   ''' currency one (CLD__BASE.ConvImpEur), the currency amount typed the company's (ConvImpValuta), at the rate et_cambio.
-  ''' The twin is written without its own hooks, so that one edit never converts back.
+  ''' The twin is written without its own hooks, so that one edit never converts back; a head without the twin (the
+  ''' orders keep collection expenses in the company's currency only) has none.
   ''' </summary>
   Protected Function ConvertiSpesaGemella(ByVal e As DataColumnChangeEventArgs, ByVal strGemella As String, ByVal bDaValuta As Boolean) As Boolean
     Try
       With e.Row
-        If NTSCInt(!et_valuta) = 0 Then Return True
+        If NTSCInt(!et_valuta) = 0 OrElse Not .Table.Columns.Contains(strGemella) Then Return True
         Dim dImporto As Decimal
         If bDaValuta Then
           dImporto = oCldDocu.ConvImpValuta(strDittaCorrente, False, NTSCDec(e.ProposedValue), NTSCInt(!et_valuta), NTSCDate(!et_datdoc), NTSCDec(!et_cambio), False)
@@ -65,8 +66,8 @@ Partial Public Class CLEMGDOCU
   ''' <summary>
   ''' A new exchange rate (132): in a foreign-currency document every row's price comes again from its currency price
   ''' (ec_prezvalc) and its value follows; with a rate the expenses and stamps come from their currency amounts (the
-  ''' collection ones when not zero, the others when positive), without one the currency amounts are cleared; then the
-  ''' totals.
+  ''' collection ones when not zero, the others when positive; those the head keeps in the currency), without one the
+  ''' currency amounts are cleared; then the totals.
   ''' </summary>
   Public Overridable Function AfterColUpdate_TESTA_et_cambio(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Try
@@ -81,6 +82,7 @@ Partial Public Class CLEMGDOCU
           Next
         End If
         For Each strCol As String In New String() {"et_speinc", "et_speimb", "et_bolli", "et_speacc"}
+          If Not dtrT.Table.Columns.Contains(strCol & "v") Then Continue For
           Dim dValuta As Decimal = NTSCDec(dtrT(strCol & "v"))
           If NTSCDec(dtrT!et_cambio) = 0 Then
             If dValuta <> 0 Then dtrT(strCol & "v") = 0
