@@ -116,6 +116,30 @@ Public Class VebollContoLavoroTest
   End Sub
 
   ''' <summary>
+  ''' A new DDT returning 3 worked VEB523P (2 of the customer's material each) from the customer's goods warehouse (9523, C),
+  ''' subcontracting kept by hand: the row typed takes the warehouse's flag at once (so does a second warehouse, 9525 F), and
+  ''' the line's links to the customer's loads, made on the line's detail before any save, take the 6 of material it uses.
+  ''' </summary>
+  <Fact>
+  Public Sub RigaNuovaNelMagazzinoDelCliente()
+    Prepara(True)
+    Try
+      Sql("INSERT INTO movcla (codditt, mc_intipo, mc_inanno, mc_inserie, mc_innum, mc_inriga, mc_indatdoc, mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga, mc_carscar, mc_incodart, mc_inquant, mc_incodmaga, mc_flevas) VALUES " &
+          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'M', " & Anno & ", '" & Serie & "', 901, 1, 1, 'VEB523C', 10, 9523, 'N')")
+      Nuovo(9523, 9523, "VEB523P", 3)
+      Dim dtrEc As DataRow = oCle.dttEC.Rows(0)
+      Assert.Equal("C", CLN__STD.NTSCStr(dtrEc!xxo_flclavo))
+      dtrEc!ec_magaz2 = 9525
+      Assert.Equal("F", CLN__STD.NTSCStr(dtrEc!xxo_flclavo2))
+      dtrEc!ec_magaz2 = 0
+      Assert.True(oCle.ScriviMovCla(dtrEc, True), String.Join(" | ", lstMsg))
+      Assert.Equal(6D, CLN__STD.NTSCDec(oCle.dttMOVCLA.Compute("SUM(mc_inquant)", "mc_carscar = -1 AND mc_ouriga = 1")))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
   ''' A load of 10 of the material sent to the subcontractor (warehouse 9525, its own load line) on 5 February: the
   ''' screen's zoom of the loads for a row unloading it shows 10 left; once the row is tied to that load the zoom
   ''' shows what the row leaves (6). Saved and opened again, the row raised to 12 is refused by the save's quantity

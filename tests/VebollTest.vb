@@ -329,6 +329,57 @@ Public Class VebollTest
     End Try
   End Sub
 
+  ''' <summary>
+  ''' The job typed in a row (CLEVEBOLL's hook over CLEMGDOCU's): one not in commess is refused with the code's message and
+  ''' the row keeps its job; an existing one is taken.
+  ''' </summary>
+  <Fact>
+  Public Sub CommessaDellaRiga()
+    Prepara()
+    Sql("INSERT INTO commess (codditt, co_comme, co_descr1) VALUES ('DEMO', 95001, 'Commessa documenti')")
+    Try
+      Nuovo()
+      Riga("VEB500A", 1)
+      lstMsg.Clear()
+      oCle.dttEC.Rows(0)!ec_commeca = 95002
+      Assert.Equal(0, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_commeca))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Codice commessa 95002 non corretto"))
+      oCle.dttEC.Rows(0)!ec_commeca = 95001
+      Assert.Equal(95001, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_commeca))
+    Finally
+      Sql("DELETE FROM commess WHERE codditt = 'DEMO' AND co_comme = 95001")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A saved DDT of two rows whose first row's goods a later document took (mm_inarquaeva, as that document's save writes),
+  ''' opened again: deleting that row is refused with the code's message and the row stays; the other row is deleted.
+  ''' </summary>
+  <Fact>
+  Public Sub RigaEvasaNonCancellabile()
+    Prepara()
+    Try
+      Dim lNum As Integer = Nuovo()
+      Riga("VEB500A", 2)
+      Riga("VEB500B", 3)
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      Sql("UPDATE movmag SET mm_inarquaeva = 2 WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_riga = 1")
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+      oCle.bNew = False
+      lstMsg.Clear()
+      Assert.False(oCle.RecordSalva(0, True, Nothing))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Impossibile eliminare la riga 1: è già stata evasa"))
+      Assert.Equal(DataRowState.Unchanged, oCle.dttEC.Rows(0).RowState)
+      Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
+      Assert.Equal(DataRowState.Deleted, oCle.dttEC.Rows(1).RowState)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
   ''' <summary>A row without article is not saved: the entity says so and the totals stay.</summary>
   <Fact>
   Public Sub RigaSenzaArticolo()

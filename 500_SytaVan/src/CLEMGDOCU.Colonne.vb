@@ -245,12 +245,6 @@ Partial Public Class CLEMGDOCU
 #End Region
 
 #Region " Corpo "
-  Public Overridable Function BeforeColUpdate_CORPO_ec_commeca(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function AfterColUpdate_CORPO_ec_commeca(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
   ''' <summary>
   ''' The article typed in a row, as 132 CLECRGSOF's AfterColUpdate_CORPO_ec_codart_STD: it becomes dttArti (the derived
   ''' hooks read it after this one) and the row takes its units of measure (ar_umdapr: P main, S second, C package,
@@ -312,12 +306,6 @@ Partial Public Class CLEMGDOCU
     Finally
       bInValidazCodart = False
     End Try
-  End Function
-  Public Overridable Function AfterColUpdate_CORPO_ec_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
-  End Function
-  Public Overridable Function AfterColUpdate_CORPO_ec_magaz2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return True
   End Function
 #End Region
 End Class

@@ -99,19 +99,6 @@ Partial Public Class CLEMGDOCU
     If (bNew OrElse dtr.RowState = DataRowState.Added OrElse bTestSottoCostoModificaRigheEsist) AndAlso Not CorpoCheckRiga(3, dtr) Then Return False
     Return True
   End Function
-  Public Overridable Function CorpoAfterUpdate(ByVal nRow As Integer) As Boolean
-    Return True
-  End Function
-  Public Overridable Function CorpoAfterInsert(ByVal nRow As Integer) As Boolean
-    Return True
-  End Function
-  ''' <summary>A row of a document already issued (bDocEmesso) that the program may not change can't be deleted.</summary>
-  Public Overridable Function CorpoTestPreCancella(ByVal nRow As Integer) As Boolean
-    Return True
-  End Function
-  Public Overridable Function CorpoAfterDelete(ByRef dtrDeleted As DataRow) As Boolean
-    Return True
-  End Function
 
   ''' <summary>
   ''' The value of a row: quantity x price / price unit (ec_perqta), less the discounts ec_scont1..6

@@ -1,0 +1,137 @@
+Option Strict Off
+Option Explicit On
+
+''' <summary>
+''' The row hooks the heirs (141 CLEVEBOLL) override and call first: a job typed in a row checked and described, a
+''' warehouse typed in a row giving the row its subcontracting flag (as the document's opening query does), a row
+''' taken up by another document kept from deletion, and what follows a row's insert, change or deletion.
+''' </summary>
+Partial Public Class CLEMGDOCU
+
+  ''' <summary>The job (commessa) typed in a row: it must exist (commess); its description goes to xxo_commeca. 0 clears it.</summary>
+  Public Overridable Function BeforeColUpdate_CORPO_ec_commeca(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Dim strDescr As String = ""
+    Dim dttComm As New DataTable
+    Try
+      If NTSCInt(e.ProposedValue) <> 0 AndAlso Not ocldBase.ValCodiceDb(NTSCInt(e.ProposedValue).ToString, strDittaCorrente, "COMMESS", "N", strDescr, dttComm, "", "", "") Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127989790849531250, "Codice commessa |" & NTSCInt(e.ProposedValue).ToString & "| non corretto")))
+        e.ProposedValue = e.Row("ec_commeca")
+        Return False
+      End If
+      If e.Row.Table.Columns.Contains("xxo_commeca") Then e.Row("xxo_commeca") = strDescr
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>The job of a row changed: the row's update (CorpoAfterUpdate) carries it to the rows depending on it.</summary>
+  Public Overridable Function AfterColUpdate_CORPO_ec_commeca(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    bCambioCommessa = True
+    Return True
+  End Function
+
+  ''' <summary>The warehouse typed in a row: its subcontracting flag (tabmaga tb_flclavo) and description, as the document's opening gives them.</summary>
+  Public Overridable Function AfterColUpdate_CORPO_ec_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return SettaDatiMagazRiga(e.Row, NTSCInt(e.ProposedValue), "")
+  End Function
+
+  ''' <summary>The second warehouse typed in a row: its flag and description in xxo_flclavo2 / xxo_magaz2.</summary>
+  Public Overridable Function AfterColUpdate_CORPO_ec_magaz2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return SettaDatiMagazRiga(e.Row, NTSCInt(e.ProposedValue), "2")
+  End Function
+
+  ''' <summary>
+  ''' Warehouse nMagaz of row dtrEC (strSuff "" the first, "2" the second): xxo_flclavo&lt;strSuff&gt; takes its subcontracting
+  ''' flag (C customer's goods, F at a subcontractor, X both), xxo_magaz&lt;strSuff&gt; its description when the rows have it; from
+  ''' the cached warehouses, else from tabmaga. Blank when no warehouse.
+  ''' </summary>
+  Protected Function SettaDatiMagazRiga(ByVal dtrEC As DataRow, ByVal nMagaz As Integer, ByVal strSuff As String) As Boolean
+    Dim strFlclavo As String = "", strDescr As String = ""
+    Try
+      If nMagaz <> 0 Then
+        Dim dtrMaga As DataRow = GetTabmagaRow(nMagaz)
+        If dtrMaga Is Nothing Then
+          Dim dttMaga As New DataTable
+          If ocldBase.ValCodiceDb(nMagaz.ToString, strDittaCorrente, "TABMAGA", "N", strDescr, dttMaga, "", "", "") AndAlso dttMaga.Rows.Count > 0 Then dtrMaga = dttMaga.Rows(0)
+        End If
+        If dtrMaga IsNot Nothing Then
+          strFlclavo = NTSCStr(dtrMaga!tb_flclavo)
+          strDescr = NTSCStr(dtrMaga!tb_desmaga)
+        End If
+      End If
+      If dtrEC.Table.Columns.Contains("xxo_flclavo" & strSuff) Then dtrEC("xxo_flclavo" & strSuff) = strFlclavo
+      If dtrEC.Table.Columns.Contains("xxo_magaz" & strSuff) Then dtrEC("xxo_magaz" & strSuff) = strDescr
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Row nRow may be deleted unless another document already took it up: an order row evaded in part or in full
+  ''' (ec_quaeva), a row of a note whose goods a later document took (ec_inarquaeva). False for no row.
+  ''' </summary>
+  Public Overridable Function CorpoTestPreCancella(ByVal nRow As Integer) As Boolean
+    Try
+      If nRow < 0 OrElse nRow >= dttEC.Rows.Count Then Return False
+      Dim dtr As DataRow = dttEC.Rows(nRow)
+      If dtr.RowState = DataRowState.Deleted Then Return False
+      For Each strCol As String In New String() {"ec_quaeva", "ec_inarquaeva"}
+        If dttEC.Columns.Contains(strCol) AndAlso NTSCDec(dtr(strCol)) <> 0 Then
+          ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000027001, "Impossibile eliminare la riga |" & NTSCInt(dtr!ec_riga) & "|: è già stata evasa da un altro documento (quantità evasa |" & NTSCDec(dtr(strCol)).ToString & "|).")))
+          Return False
+        End If
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>A row was added and checked (RecordSalva; the totals follow).</summary>
+  Public Overridable Function CorpoAfterInsert(ByVal nRow As Integer) As Boolean
+    Return True
+  End Function
+
+  ''' <summary>
+  ''' Row nRow was changed and checked (RecordSalva; the totals follow): when its job changed (bCambioCommessa, which
+  ''' CLEVEBOLL's override clears after), the unloads of a production load (dttECIMP, ec_prriga the row) take it too.
+  ''' </summary>
+  Public Overridable Function CorpoAfterUpdate(ByVal nRow As Integer) As Boolean
+    Try
+      Dim dtrEC As DataRow = dttEC.Rows(nRow)
+      If bCambioCommessa AndAlso dttECIMP IsNot Nothing AndAlso dttECIMP.Columns.Contains("ec_prriga") Then
+        For Each dtrImp As DataRow In dttECIMP.Select("ec_prriga = " & NTSCInt(dtrEC!ec_riga).ToString)
+          dtrImp!ec_commeca = dtrEC!ec_commeca
+        Next
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Row dtrDeleted was deleted (a copy of it; RecordSalva, the totals follow): its sizes (CORPOTC) and its links to the
+  ''' subcontracting loads (MOVCLA, mc_ouriga) go with it.
+  ''' </summary>
+  Public Overridable Function CorpoAfterDelete(ByRef dtrDeleted As DataRow) As Boolean
+    Try
+      Dim nRiga As Integer = NTSCInt(dtrDeleted!ec_riga)
+      If dsShared IsNot Nothing AndAlso dsShared.Tables.Contains("CORPOTC") Then
+        For Each dtr As DataRow In dsShared.Tables("CORPOTC").Select("ec_riga = " & nRiga.ToString)
+          dtr.Delete()
+        Next
+      End If
+      If dttMOVCLA IsNot Nothing AndAlso dttMOVCLA.Columns.Contains("mc_ouriga") Then
+        For Each dtr As DataRow In dttMOVCLA.Select("mc_ouriga = " & nRiga.ToString)
+          dtr.Delete()
+        Next
+      End If
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+End Class
