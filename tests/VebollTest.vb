@@ -41,7 +41,8 @@ Public Class VebollTest
     Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
-    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B')")
+    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B', 'VEB500K')")
+    Sql("DELETE FROM artkit WHERE codditt = 'DEMO' AND ak_codart = 'VEB500K'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9522")
     Sql("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart IN ('VEB500A', 'VEB500B')")
@@ -375,6 +376,31 @@ Public Class VebollTest
       Assert.Equal(DataRowState.Unchanged, oCle.dttEC.Rows(0).RowState)
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
       Assert.Equal(DataRowState.Deleted, oCle.dttEC.Rows(1).RowState)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A kit article (VEB500K, assembled: 2 of VEB500A and 1 of VEB500B each) typed in a row of 3: the row saved gets its
+  ''' components as rows of their own, linked to it, their quantity per kit times 3, priced from the list as typed rows.
+  ''' </summary>
+  <Fact>
+  Public Sub KitConIComponenti()
+    Prepara()
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_tipokit) VALUES ('DEMO', 'VEB500K', 'Kit', 'PZ', 9522, 'N', 'A')")
+    Sql("INSERT INTO artkit (codditt, ak_codart, ak_riga, ak_codfigli, ak_quant, ak_ump, ak_unmis) VALUES ('DEMO', 'VEB500K', 1, 'VEB500A', 2, 'PZ', 'PZ'), ('DEMO', 'VEB500K', 2, 'VEB500B', 1, 'PZ', 'PZ')")
+    Try
+      Nuovo()
+      Riga("VEB500K", 3)
+      Assert.Equal(3, oCle.dttEC.Rows.Count)
+      Dim dtrA As DataRow = oCle.dttEC.Rows(1)
+      Assert.Equal("VEB500A", CLN__STD.NTSCStr(dtrA!ec_codart))
+      Assert.Equal("B", CLN__STD.NTSCStr(dtrA!ec_flkit))
+      Assert.Equal(1, CLN__STD.NTSCInt(dtrA!ec_ktriga))
+      Assert.Equal(6D, CLN__STD.NTSCDec(dtrA!ec_quant))
+      Assert.Equal(10.5D, CLN__STD.NTSCDec(dtrA!ec_prezzo))
+      Assert.Equal(3D, CLN__STD.NTSCDec(oCle.dttEC.Rows(2)!ec_quant))
     Finally
       Pulisci()
     End Try

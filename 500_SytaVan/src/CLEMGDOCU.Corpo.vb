@@ -4,7 +4,8 @@ Option Explicit On
 ''' <summary>
 ''' The row hooks the heirs (141 CLEVEBOLL) override and call first: a job typed in a row checked and described, a
 ''' warehouse typed in a row giving the row its subcontracting flag (as the document's opening query does), a row
-''' taken up by another document kept from deletion, and what follows a row's insert, change or deletion.
+''' taken up by another document kept from deletion, a kit's components written after it, and what follows a row's change
+''' or deletion.
 ''' </summary>
 Partial Public Class CLEMGDOCU
 
@@ -89,9 +90,72 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  ''' <summary>A row was added and checked (RecordSalva; the totals follow).</summary>
+  ''' <summary>
+  ''' Row nRow was added and checked (RecordSalva; the totals follow): a kit (ec_flkit A or S, as 132 CLECRGSOF's) gets its
+  ''' components as rows of their own after it (ScriviRigheKit).
+  ''' </summary>
   Public Overridable Function CorpoAfterInsert(ByVal nRow As Integer) As Boolean
+    Dim dtrEC As DataRow = dttEC.Rows(nRow)
+    If NTSCStr(dtrEC!ec_flkit) = "A" OrElse NTSCStr(dtrEC!ec_flkit) = "S" Then Return ScriviRigheKit(dtrEC)
     Return True
+  End Function
+
+  ''' <summary>
+  ''' The components of kit row dtrEC (artkit), as 132 CLECRGSOF's: none found is told and the kit stays alone; each is
+  ''' written by ScriviRigaKit (those failing their checks are left out and the others still written).
+  ''' </summary>
+  Public Overridable Function ScriviRigheKit(ByVal dtrEC As DataRow) As Boolean
+    Dim dttKit As New DataTable
+    Try
+      If Not oCldDocu.GetArticoFigliKit(strDittaCorrente, NTSCStr(dtrEC!ec_codart), dttKit) Then Return False
+      If dttKit.Rows.Count = 0 Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128552539613529952, "Per l'articolo kit '|" & NTSCStr(dtrEC!ec_codart) & "|' non sono stati trovati articoli componenti.")))
+        Return True
+      End If
+      For Each dtrKit As DataRow In dttKit.Rows
+        ScriviRigaKit(dtrKit, dtrEC)
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' Component dtrKit of kit row dtrPadre as a new row (the article's hooks fill it): B under an assembled kit (A), T under a
+  ''' standard one (S), linked by ec_ktriga, its quantity per kit times the kit's; a main unit other than the component's
+  ''' drops it. Under a standard kit it carries no price nor discounts (not printed when bNonStampareFigliKitSintetici); its
+  ''' note is the component's description with bDescrAggKitSuNote. The row is then saved as the grid saves one (RecordSalva).
+  ''' </summary>
+  Public Overridable Function ScriviRigaKit(ByVal dtrKit As DataRow, ByVal dtrPadre As DataRow) As Boolean
+    Try
+      If Not AggiungiRigaCorpo(True, NTSCStr(dtrKit!ak_codfigli)) Then Return False
+      Dim dtrEC As DataRow = dttEC.Rows(dttEC.Rows.Count - 1)
+      dtrEC!ec_flkit = If(NTSCStr(dtrPadre!ec_flkit) = "A", "B", "T")
+      dtrEC!ec_ktriga = NTSCInt(dtrPadre!ec_riga)
+      If NTSCStr(dtrKit!ak_codfigli) = "D" Then dtrEC!ec_descr = NTSCStr(dtrKit!ak_desfigli)
+      If NTSCStr(dtrEC!ec_ump).ToUpper <> NTSCStr(dtrKit!ak_ump).ToUpper Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128553323999837500, "Unità di misura principale '|" & NTSCStr(dtrKit!ak_ump) & "|' indicata nel componente kit '|" & NTSCStr(dtrKit!ak_codfigli) & "|' differisce da quella indicata sulla sua anagrafica.")))
+        dtrEC.Delete()
+        Return False
+      End If
+      dtrEC!ec_unmis = NTSCStr(dtrKit!ak_unmis)
+      dtrEC!ec_quant = NTSCDec(dtrKit!ak_quant) * NTSCDec(dtrPadre!ec_quant)
+      If NTSCStr(dtrPadre!ec_flkit) = "S" Then
+        For Each strCol As String In New String() {"ec_prezvalc", "ec_preziva", "ec_prezzo", "ec_prelist", "ec_scont1", "ec_scont2", "ec_scont3", "ec_scont4", "ec_scont5", "ec_scont6", "ec_codtpro"}
+          If dttEC.Columns.Contains(strCol) Then dtrEC(strCol) = 0
+        Next
+        If dttEC.Columns.Contains("ec_flprznet") Then dtrEC!ec_flprznet = "N"
+        If bNonStampareFigliKitSintetici AndAlso dttEC.Columns.Contains("ec_stasino") Then dtrEC!ec_stasino = "N"
+      End If
+      If bDescrAggKitSuNote Then dtrEC!ec_note = NTSCStr(dtrKit!ak_desfigli)
+      ' A component failing the row's checks is removed rather than left half-filled.
+      If RecordSalva(dttEC.Rows.Count - 1) Then Return True
+      dtrEC.Delete()
+      Return False
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
 
   ''' <summary>

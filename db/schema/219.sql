@@ -115,7 +115,7 @@ ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_colli numeric(18,6);
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_desfigli text;
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_quant numeric(18,6);
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_riga integer;
-ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_ump numeric(18,6);
+ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_ump varchar(255);
 ALTER TABLE artkit ADD COLUMN IF NOT EXISTS ak_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS artmaga (codditt varchar(12));
