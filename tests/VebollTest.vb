@@ -41,7 +41,8 @@ Public Class VebollTest
     Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
-    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B')")
+    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B', 'VEB500K')")
+    Sql("DELETE FROM artkit WHERE codditt = 'DEMO' AND ak_codart = 'VEB500K'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9522")
     Sql("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart IN ('VEB500A', 'VEB500B')")
@@ -325,6 +326,82 @@ Public Class VebollTest
       Assert.Equal(0, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_numdoc = " & lNum & " AND dl_serie = '" & Serie & "'").Rows.Count)
     Finally
       Sql("DELETE FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_serie = '" & Serie & "'")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The job typed in a row (CLEVEBOLL's hook over CLEMGDOCU's): one not in commess is refused with the code's message and
+  ''' the row keeps its job; an existing one is taken.
+  ''' </summary>
+  <Fact>
+  Public Sub CommessaDellaRiga()
+    Prepara()
+    Sql("INSERT INTO commess (codditt, co_comme, co_descr1) VALUES ('DEMO', 95001, 'Commessa documenti')")
+    Try
+      Nuovo()
+      Riga("VEB500A", 1)
+      lstMsg.Clear()
+      oCle.dttEC.Rows(0)!ec_commeca = 95002
+      Assert.Equal(0, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_commeca))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Codice commessa 95002 non corretto"))
+      oCle.dttEC.Rows(0)!ec_commeca = 95001
+      Assert.Equal(95001, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_commeca))
+    Finally
+      Sql("DELETE FROM commess WHERE codditt = 'DEMO' AND co_comme = 95001")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A saved DDT of two rows whose first row's goods a later document took (mm_inarquaeva, as that document's save writes),
+  ''' opened again: deleting that row is refused with the code's message and the row stays; the other row is deleted.
+  ''' </summary>
+  <Fact>
+  Public Sub RigaEvasaNonCancellabile()
+    Prepara()
+    Try
+      Dim lNum As Integer = Nuovo()
+      Riga("VEB500A", 2)
+      Riga("VEB500B", 3)
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+      Sql("UPDATE movmag SET mm_inarquaeva = 2 WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_riga = 1")
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+      oCle.bNew = False
+      lstMsg.Clear()
+      Assert.False(oCle.RecordSalva(0, True, Nothing))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Impossibile eliminare la riga 1: è già stata evasa"))
+      Assert.Equal(DataRowState.Unchanged, oCle.dttEC.Rows(0).RowState)
+      Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
+      Assert.Equal(DataRowState.Deleted, oCle.dttEC.Rows(1).RowState)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A kit article (VEB500K, assembled: 2 of VEB500A and 1 of VEB500B each) typed in a row of 3: the row saved gets its
+  ''' components as rows of their own, linked to it, their quantity per kit times 3, priced from the list as typed rows.
+  ''' </summary>
+  <Fact>
+  Public Sub KitConIComponenti()
+    Prepara()
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_tipokit) VALUES ('DEMO', 'VEB500K', 'Kit', 'PZ', 9522, 'N', 'A')")
+    Sql("INSERT INTO artkit (codditt, ak_codart, ak_riga, ak_codfigli, ak_quant, ak_ump, ak_unmis) VALUES ('DEMO', 'VEB500K', 1, 'VEB500A', 2, 'PZ', 'PZ'), ('DEMO', 'VEB500K', 2, 'VEB500B', 1, 'PZ', 'PZ')")
+    Try
+      Nuovo()
+      Riga("VEB500K", 3)
+      Assert.Equal(3, oCle.dttEC.Rows.Count)
+      Dim dtrA As DataRow = oCle.dttEC.Rows(1)
+      Assert.Equal("VEB500A", CLN__STD.NTSCStr(dtrA!ec_codart))
+      Assert.Equal("B", CLN__STD.NTSCStr(dtrA!ec_flkit))
+      Assert.Equal(1, CLN__STD.NTSCInt(dtrA!ec_ktriga))
+      Assert.Equal(6D, CLN__STD.NTSCDec(dtrA!ec_quant))
+      Assert.Equal(10.5D, CLN__STD.NTSCDec(dtrA!ec_prezzo))
+      Assert.Equal(3D, CLN__STD.NTSCDec(oCle.dttEC.Rows(2)!ec_quant))
+    Finally
       Pulisci()
     End Try
   End Sub
