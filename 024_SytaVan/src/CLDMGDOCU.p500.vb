@@ -63,7 +63,11 @@ Partial Public Class CLDMGDOCU
     Return True
   End Function
 
-  ''' <summary>The state of shipment lCodviag (no shipping module here: "").</summary>
+  ''' <summary>
+  ''' The status of shipment lCodviag ("S" shipped, "Z" delivered) as the shipping service gives it: its
+  ''' callers ask only with the shipping modules of the key (bModSup2KSP / bModSup2KIC, module bit 16 of
+  ''' ModuliSup2), which the company's key does not hold, and the shipments (testviag) keep no status: "".
+  ''' </summary>
   Public Overridable Function OttieniStatusSpedizione(ByVal strDitta As String, ByVal lCodviag As Integer) As String
     Return ""
   End Function

@@ -2,13 +2,6 @@ Imports SytaVan.CLN__STD
 
 ' Members of CLDXXFLDO that CLEXXFLDO (522) calls for 167 NTSXXFLDO and the class lacked.
 Partial Public Class CLDXXFLDO
-  ''' <summary>A stock document made at a POS terminal of the former point of sale: its head in testmag carries tm_codcpos.</summary>
-  Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT tm_codcpos FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4", _
-                                            CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc)
-    Return dtt.Rows.Count > 0 AndAlso NTSCInt(dtt.Rows(0)(0)) <> 0
-  End Function
-
   ''' <summary>A stock document made by the retail program: its head extension testmagc carries tm_retail = 'S'.</summary>
   Public Overridable Function IsDocRetailNew(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
     Dim dtt As DataTable = OpenRecordsetPar("SELECT tm_retail FROM testmagc WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4", _

@@ -3,7 +3,8 @@
 // (tasks: tsk_commeca, tsk_taskid, with their budget tsk_base*); each analytic row that draws
 // on a task (pa_commeca, pa_pmtaskid, pa_pmqtadis, pa_pmvaldis) is an execution of it, kept in
 // proeseb. ttproesec is the work copy of proeseb and tttasks the work copy of tasks, one set of
-// rows per instance id (GetTblInstId/ResetTblInstId).
+// rows per instance id (GetTblInstId/ResetTblInstId). The task reads (LegTaskGr, IdTaskOk,
+// LegGestCostPadreDao, ControllaSalconFratelliDao) serve 141 CLDVEBOLL, 316 CLDCXPRIA and 605 CLDPMAVUT.
 using System;
 using System.Data;
 using System.Data.Common;
@@ -192,6 +193,83 @@ namespace SytaVan
 				", tsk_actcost = ISNULL(tsk_actcost, 0) + " + CLN__STD.CDblSQL(dValore) +
 				", tsk_remcost = ISNULL(tsk_remcost, 0) - " + CLN__STD.CDblSQL(dValore) +
 				" WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tsk_commeca = " + lCommeca + " AND tsk_taskid = " + lTaskid;
+		}
+
+		/// <summary>
+		/// Reads task strTaskid of job strCommeca from strTabella (tasks, or the work copy tttasks of
+		/// instance lInstId): its WBS code, its Dare/Avere kind (tsk_darave), its type, its cost
+		/// handling, its group budget flag, and "S" in strAggSubTask when other tasks hang from it (a
+		/// group task). False when the task does not exist. bPar changes nothing here.
+		/// </summary>
+		public virtual bool LegTaskGr(string strDitta, string strCommeca, string strTaskid, string strTabella, int lInstId, bool bPar,
+			ref string strWbsId, ref string strDarave, ref string strTipotask, ref string strGestcost, ref string strPrevgrup, ref string strAggSubTask,
+			DbConnection dbConn = null)
+		{
+			bool bTemp = strTabella.ToUpper() != "TASKS";
+			string strIst = bTemp ? " AND instid = @p3" : "";
+			DataTable dtt = OpenRecordsetPar("SELECT * FROM " + strTabella + " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2" + strIst,
+				CLE__APP.DBTIPO.DBAZI, strDitta, CLN__STD.NTSCInt(strCommeca), CLN__STD.NTSCInt(strTaskid), lInstId);
+			if (dtt.Rows.Count == 0) return false;
+			DataRow dtr = dtt.Rows[0];
+			strWbsId = dtt.Columns.Contains("tsk_wbs") && CLN__STD.NTSCStr(dtr["tsk_wbs"]).Trim() != "" ? CLN__STD.NTSCStr(dtr["tsk_wbs"]).Trim() : CLN__STD.NTSCInt(dtr["tsk_taskid"]).ToString();
+			strDarave = CLN__STD.NTSCStr(dtr["tsk_darave"]);
+			strTipotask = CLN__STD.NTSCStr(dtr["tsk_tipotask"]);
+			strGestcost = CLN__STD.NTSCStr(dtr["tsk_gestcost"]);
+			strPrevgrup = CLN__STD.NTSCStr(dtr["tsk_prevgrup"]) == "" ? "N" : CLN__STD.NTSCStr(dtr["tsk_prevgrup"]);
+			strAggSubTask = OpenRecordsetPar("SELECT tsk_taskid FROM " + strTabella + " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_uidpadre = @p2" + strIst,
+				CLE__APP.DBTIPO.DBAZI, strDitta, CLN__STD.NTSCInt(strCommeca), CLN__STD.NTSCInt(strTaskid), lInstId).Rows.Count > 0 ? "S" : "N";
+			return true;
+		}
+
+		/// <summary>
+		/// Whether task lTaskid of job lCommeca, of type strTipotask, may take a document row: it exists
+		/// with that type and is neither cancelled (tsk_annullato) nor closed (tsk_flevas). nCausale, the
+		/// row's stock reason, changes nothing here.
+		/// </summary>
+		public virtual bool IdTaskOk(string strDitta, string strTipotask, int lCommeca, int lTaskid, int nCausale)
+		{
+			return OpenRecordsetPar("SELECT tsk_taskid FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2 AND tsk_tipotask = @p3" +
+				" AND COALESCE(tsk_annullato, 'N') <> 'S' AND COALESCE(tsk_flevas, 'N') <> 'S'", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, strTipotask).Rows.Count > 0;
+		}
+
+		/// <summary>The cost handling (tsk_gestcost) of the parent of task lTaskid, "" when it has none.</summary>
+		public virtual string LegGestCostPadreDao(string strDitta, int lCommeca, int lTaskid)
+		{
+			DataTable dtt = OpenRecordsetPar("SELECT padre.tsk_gestcost FROM tasks INNER JOIN tasks padre ON padre.codditt = tasks.codditt" +
+				" AND padre.tsk_commeca = tasks.tsk_commeca AND padre.tsk_taskid = tasks.tsk_uidpadre" +
+				" WHERE tasks.codditt = @p0 AND tasks.tsk_commeca = @p1 AND tasks.tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid);
+			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["tsk_gestcost"]) : "";
+		}
+
+		/// <summary>
+		/// For a task closed in full: the other tasks with the same parent (the same group budget) must
+		/// be closed too, that is evaded (tsk_flevas "S") or with nothing left to spend, counting the
+		/// executions of the work table strTabEsec (instance lInstEsec) not yet saved; the work copy
+		/// strTabTasks (instance lInstTasks) wins over tasks for a task it holds. False with the open
+		/// ones listed in strMsg. bPar changes nothing here.
+		/// </summary>
+		public virtual bool ControllaSalconFratelliDao(string strDitta, string strTabEsec, int lInstEsec, string strTabTasks, int lInstTasks,
+			int lCommeca, int lTaskid, bool bPar, ref string strMsg, DbConnection dbConn)
+		{
+			strMsg = "";
+			DataTable dttPadre = OpenRecordsetPar("SELECT tsk_uidpadre FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2",
+				CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid);
+			int lPadre = dttPadre.Rows.Count > 0 ? CLN__STD.NTSCInt(dttPadre.Rows[0]["tsk_uidpadre"]) : 0;
+			if (lPadre == 0) return true;
+			DataTable dtt = OpenRecordsetPar("SELECT t.tsk_taskid, t.tsk_descr, t.tsk_flevas, COALESCE(w.tsk_remcost, t.tsk_remcost, 0) AS xx_remcost," +
+				" (SELECT COALESCE(SUM(e.pes_valore), 0) FROM " + strTabEsec + " e WHERE e.codditt = t.codditt AND e.instid = @p3" +
+				" AND e.pes_commeca = t.tsk_commeca AND e.pes_taskid = t.tsk_taskid" +
+				" AND NOT EXISTS (SELECT 1 FROM proeseb p WHERE p.codditt = e.codditt AND p.pes_esecid = e.pes_esecid)) AS xx_nuove" +
+				" FROM tasks t LEFT JOIN " + strTabTasks + " w ON w.codditt = t.codditt AND w.instid = @p4 AND w.tsk_commeca = t.tsk_commeca AND w.tsk_taskid = t.tsk_taskid" +
+				" WHERE t.codditt = @p0 AND t.tsk_commeca = @p1 AND t.tsk_uidpadre = @p2 AND t.tsk_taskid <> @p5 ORDER BY t.tsk_taskid",
+				CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lPadre, lInstEsec, lInstTasks, lTaskid);
+			foreach (DataRow dtr in dtt.Rows)
+			{
+				if (CLN__STD.NTSCStr(dtr["tsk_flevas"]) == "S") continue;
+				if (CLN__STD.NTSCDec(dtr["xx_remcost"]) - CLN__STD.NTSCDec(dtr["xx_nuove"]) <= 0) continue;
+				strMsg += "\r\nTask " + CLN__STD.NTSCInt(dtr["tsk_taskid"]).ToString() + " " + CLN__STD.NTSCStr(dtr["tsk_descr"]).Trim();
+			}
+			return strMsg == "";
 		}
 	}
 }

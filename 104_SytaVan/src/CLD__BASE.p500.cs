@@ -1,5 +1,6 @@
-// Part 500 (CLEMGDOCU, CLEVEBOLL): the options of a document type in one table, and the
-// declarations of intent (plafond) that the sales documents ask of the base data class.
+// Part 500 (CLEMGDOCU, CLEVEBOLL): the options of a document type in one table, the
+// declarations of intent (plafond) that the sales documents ask of the base data class, and
+// whether a stock document was made at a point of sale (also for 037 CLDXXFLDO, 364 CLDDWQVDA).
 using System;
 using System.Data;
 using System.Data.Common;
@@ -109,6 +110,14 @@ namespace SytaVan
 		public virtual int Dichint_CalcolaSegnoSingoloDocumento(string strDitta, string strTipork, params object[] args)
 		{
 			return (strTipork == "N" || strTipork == "J" || strTipork == "(") ? -1 : 1;
+		}
+
+		/// <summary>Whether the stock document was made at a POS terminal of the point of sale: its head in testmag carries tm_codcpos.</summary>
+		public virtual bool IsDocRetail(string strDitta, string strTipork, int nAnno, string strSerie, int lNumdoc)
+		{
+			DataTable dtt = OpenRecordsetPar("SELECT tm_codcpos FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4",
+				CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc);
+			return dtt.Rows.Count > 0 && CLN__STD.NTSCInt(dtt.Rows[0]["tm_codcpos"]) != 0;
 		}
 	}
 }

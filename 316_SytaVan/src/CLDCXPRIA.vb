@@ -219,39 +219,6 @@ Public Class CLDCXPRIA
                             CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid).Rows.Count > 0
   End Function
 
-  ''' <summary>
-  ''' Reads task strTaskid of job strCommeca from strTabella (tasks, or the work copy tttasks of
-  ''' instance lInstId): its WBS code, its Dare/Avere kind (tsk_darave), its type, its cost
-  ''' handling, its group budget flag, and "S" in strAggSubTask when other tasks hang from it (a
-  ''' group task). False when the task does not exist. bPar changes nothing here.
-  ''' </summary>
-  Public Overridable Function LegTaskGr(ByVal strDitta As String, ByVal strCommeca As String, ByVal strTaskid As String, ByVal strTabella As String, ByVal lInstId As Integer,
-                                        ByVal bPar As Boolean, ByRef strWbsId As String, ByRef strDarave As String, ByRef strTipotask As String, ByRef strGestcost As String,
-                                        ByRef strPrevgrup As String, ByRef strAggSubTask As String) As Boolean
-    Dim bTemp As Boolean = strTabella.ToUpper <> "TASKS"
-    Dim strSQL As String = "SELECT * FROM " & strTabella & " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2" & If(bTemp, " AND instid = @p3", "")
-    Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(strCommeca), NTSCInt(strTaskid), lInstId)
-    If dtt.Rows.Count = 0 Then Return False
-    With dtt.Rows(0)
-      strWbsId = If(dtt.Columns.Contains("tsk_wbs") AndAlso NTSCStr(!tsk_wbs).Trim <> "", NTSCStr(!tsk_wbs).Trim, NTSCInt(!tsk_taskid).ToString)
-      strDarave = NTSCStr(!tsk_darave)
-      strTipotask = NTSCStr(!tsk_tipotask)
-      strGestcost = NTSCStr(!tsk_gestcost)
-      strPrevgrup = If(NTSCStr(!tsk_prevgrup) = "", "N", NTSCStr(!tsk_prevgrup))
-    End With
-    strAggSubTask = If(OpenRecordsetPar("SELECT tsk_taskid FROM " & strTabella & " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_uidpadre = @p2" & If(bTemp, " AND instid = @p3", ""),
-                                        CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(strCommeca), NTSCInt(strTaskid), lInstId).Rows.Count > 0, "S", "N")
-    Return True
-  End Function
-
-  ''' <summary>The cost handling (tsk_gestcost) of the parent of task lTaskid, "" when it has none.</summary>
-  Public Overridable Function LegGestCostPadreDao(ByVal strDitta As String, ByVal lCommeca As Integer, ByVal lTaskid As Integer) As String
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT padre.tsk_gestcost FROM tasks INNER JOIN tasks padre ON padre.codditt = tasks.codditt" &
-                                            " AND padre.tsk_commeca = tasks.tsk_commeca AND padre.tsk_taskid = tasks.tsk_uidpadre" &
-                                            " WHERE tasks.codditt = @p0 AND tasks.tsk_commeca = @p1 AND tasks.tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid)
-    Return If(dtt.Rows.Count > 0, NTSCStr(dtt.Rows(0)!tsk_gestcost), "")
-  End Function
-
   ''' <summary>The parent task of task lTaskid (0 when none).</summary>
   Public Overridable Function GetTaskPadre(ByVal strDitta As String, ByVal lCommeca As Integer, ByVal lTaskid As Integer) As Integer
     Dim dtt As DataTable = OpenRecordsetPar("SELECT tsk_uidpadre FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid)
@@ -262,34 +229,6 @@ Public Class CLDCXPRIA
   Public Overridable Function GetTaskFromTaskIdETaskIdPadre(ByVal strDitta As String, ByVal lCommeca As Integer, ByVal lTaskid As Integer, ByVal lTaskidPadre As Integer) As Boolean
     Return OpenRecordsetPar("SELECT tsk_taskid FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2 AND tsk_uidpadre = @p3",
                             CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, lTaskidPadre).Rows.Count > 0
-  End Function
-
-  ''' <summary>
-  ''' For a task closed in full: the other tasks with the same parent (the same group budget) must
-  ''' be closed too, that is evaded (tsk_flevas "S") or with nothing left to spend, counting the
-  ''' executions of the work table strTabEsec (instance lInstEsec) not yet saved; the work copy
-  ''' strTabTasks (instance lInstTasks) wins over tasks for a task it holds. False with the open
-  ''' ones listed in strMsg. bPar changes nothing here.
-  ''' </summary>
-  Public Overridable Function ControllaSalconFratelliDao(ByVal strDitta As String, ByVal strTabEsec As String, ByVal lInstEsec As Integer, ByVal strTabTasks As String,
-                                                         ByVal lInstTasks As Integer, ByVal lCommeca As Integer, ByVal lTaskid As Integer, ByVal bPar As Boolean,
-                                                         ByRef strMsg As String, ByVal dbConn As DbConnection) As Boolean
-    Dim lPadre As Integer = GetTaskPadre(strDitta, lCommeca, lTaskid)
-    strMsg = ""
-    If lPadre = 0 Then Return True
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT t.tsk_taskid, t.tsk_descr, t.tsk_flevas, COALESCE(w.tsk_remcost, t.tsk_remcost, 0) AS xx_remcost," &
-                                            " (SELECT COALESCE(SUM(e.pes_valore), 0) FROM " & strTabEsec & " e WHERE e.codditt = t.codditt AND e.instid = @p3" &
-                                            " AND e.pes_commeca = t.tsk_commeca AND e.pes_taskid = t.tsk_taskid" &
-                                            " AND NOT EXISTS (SELECT 1 FROM proeseb p WHERE p.codditt = e.codditt AND p.pes_esecid = e.pes_esecid)) AS xx_nuove" &
-                                            " FROM tasks t LEFT JOIN " & strTabTasks & " w ON w.codditt = t.codditt AND w.instid = @p4 AND w.tsk_commeca = t.tsk_commeca AND w.tsk_taskid = t.tsk_taskid" &
-                                            " WHERE t.codditt = @p0 AND t.tsk_commeca = @p1 AND t.tsk_uidpadre = @p2 AND t.tsk_taskid <> @p5 ORDER BY t.tsk_taskid",
-                                            CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lPadre, lInstEsec, lInstTasks, lTaskid)
-    For Each dtr As DataRow In dtt.Rows
-      If NTSCStr(dtr!tsk_flevas) = "S" Then Continue For
-      If NTSCDec(dtr!xx_remcost) - NTSCDec(dtr!xx_nuove) <= 0 Then Continue For
-      strMsg &= vbCrLf & "Task " & NTSCInt(dtr!tsk_taskid).ToString & " " & NTSCStr(dtr!tsk_descr).Trim
-    Next
-    Return strMsg = ""
   End Function
 
   ''' <summary>

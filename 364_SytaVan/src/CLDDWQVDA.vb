@@ -385,17 +385,6 @@ Public Class CLDDWQVDA
     End Try
   End Function
 
-  ''' <summary>Whether the document was made at a POS terminal (its head in testmag carries tm_codcpos).</summary>
-  Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
-    Dim strSQL As String = "SELECT tm_codcpos FROM testmag WHERE codditt = @p0 AND tm_tipork = @p1 AND tm_anno = @p2 AND tm_serie = @p3 AND tm_numdoc = @p4"
-    Try
-      Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc)
-      Return dtt.Rows.Count > 0 AndAlso NTSCInt(dtt.Rows(0)!tm_codcpos) <> 0
-    Catch ex As Exception
-      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
-    End Try
-  End Function
-
   ''' <summary>The company a look-up reads: the row's one when given, else the current one.</summary>
   Protected Overridable Function DittaLettura(ByVal strDittaCorrente As String, ByVal strDittaAttuale As String) As String
     Return IIf(NTSCStr(strDittaAttuale).Trim = "", strDittaCorrente, strDittaAttuale).ToString

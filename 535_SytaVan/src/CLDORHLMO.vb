@@ -155,7 +155,7 @@ Public Class CLDORHLMO
   End Function
 
   ''' <summary>Made by the former point-of-sale program (not kept here: no order is).</summary>
-  Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
+  Public Overrides Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
     Return False
   End Function
 

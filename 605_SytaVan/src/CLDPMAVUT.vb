@@ -272,36 +272,6 @@ Public Class CLDPMAVUT
     Return NTSCInt(OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray).Rows(0)!quanti) > 0
   End Function
 
-  ''' <summary>The cost handling (tsk_gestcost) of the parent of task lTaskid, "" when it has none.</summary>
-  Public Overridable Function LegGestCostPadreDao(ByVal strDitta As String, ByVal lCommeca As Integer, ByVal lTaskid As Integer) As String
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT padre.tsk_gestcost FROM tasks INNER JOIN tasks padre ON padre.codditt = tasks.codditt" &
-                                            " AND padre.tsk_commeca = tasks.tsk_commeca AND padre.tsk_taskid = tasks.tsk_uidpadre" &
-                                            " WHERE tasks.codditt = @p0 AND tasks.tsk_commeca = @p1 AND tasks.tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid)
-    Return If(dtt.Rows.Count > 0, NTSCStr(dtt.Rows(0)!tsk_gestcost), "")
-  End Function
-
-  ''' <summary>
-  ''' For a task closed in full: the other tasks with the same parent must be closed too (evaded,
-  ''' or with nothing left to spend; the work copy strTabTasks, instance lInstTasks, wins over
-  ''' tasks). False with the open ones listed in strMsg.
-  ''' </summary>
-  Public Overridable Function ControllaSalconFratelliDao(ByVal strDitta As String, ByVal strTabEsec As String, ByVal lInstEsec As Integer, ByVal strTabTasks As String,
-                                                         ByVal lInstTasks As Integer, ByVal lCommeca As Integer, ByVal lTaskid As Integer, ByVal bPar As Boolean,
-                                                         ByRef strMsg As String, ByVal dbConn As DbConnection) As Boolean
-    strMsg = ""
-    Dim dttPadre As DataTable = OpenRecordsetPar("SELECT tsk_uidpadre FROM tasks WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid)
-    Dim lPadre As Integer = If(dttPadre.Rows.Count > 0, NTSCInt(dttPadre.Rows(0)!tsk_uidpadre), 0)
-    If lPadre = 0 Then Return True
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT t.tsk_taskid, t.tsk_descr, t.tsk_flevas, COALESCE(w.tsk_remcost, t.tsk_remcost, 0) AS xx_remcost" &
-                                            " FROM tasks t LEFT JOIN " & strTabTasks & " w ON w.codditt = t.codditt AND w.instid = @p3 AND w.tsk_commeca = t.tsk_commeca AND w.tsk_taskid = t.tsk_taskid" &
-                                            " WHERE t.codditt = @p0 AND t.tsk_commeca = @p1 AND t.tsk_uidpadre = @p2 AND t.tsk_taskid <> @p4 ORDER BY t.tsk_taskid",
-                                            CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lPadre, lInstTasks, lTaskid)
-    For Each dtr As DataRow In dtt.Rows
-      If NTSCStr(dtr!tsk_flevas) = "S" OrElse NTSCDec(dtr!xx_remcost) <= 0 Then Continue For
-      strMsg &= vbCrLf & "Task " & NTSCInt(dtr!tsk_taskid).ToString & " " & NTSCStr(dtr!tsk_descr).Trim
-    Next
-    Return strMsg = ""
-  End Function
 #End Region
 
 #Region "Documenti della commessa (FRMPMINDT) e attributi del task (FRMPMAGCS)"

@@ -651,6 +651,12 @@ ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_matric varchar(255);
 ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_quant numeric(18,6);
 ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_riga integer;
 ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_rigaa integer;
+-- The CONAI detail of a row as CLEVEBOLL writes and groups it (cleveboll.95 AggiornaConai, ScriviRigheDaConai, TestPreSalvaTestmag_CheckConai).
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_perescon numeric(18,6);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_conaiprod varchar(1);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_descresenzione varchar(255);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_composiz varchar(255);
+ALTER TABLE movcona ADD COLUMN IF NOT EXISTS mma_note text;
 ALTER TABLE proesec ADD COLUMN IF NOT EXISTS pes_commeca integer;
 ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS sct_anno integer;
 ALTER TABLE schetrasp ADD COLUMN IF NOT EXISTS sct_numdoc integer;

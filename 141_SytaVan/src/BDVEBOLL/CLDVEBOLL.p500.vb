@@ -4,9 +4,10 @@ Imports System.Data.Common
 
 ''' <summary>
 ''' Members of CLDVEBOLL that 141 CLEVEBOLL calls (written by helper 500): VAT of amounts, the
-''' activity-log text of a row, the declarations of intent (plafond) of a document, and the data of
-''' modules this installation does not hold (project tasks, retail, ICY link, OSS), which answer that
-''' there is nothing to find.
+''' activity-log text of a row, the declarations of intent (plafond) of a document, a foreign
+''' destination, the VAT-inclusive rows of the company, and the members of modules the company's key
+''' does not hold (ICY link, OSS/IOSS), which answer as the module being off. The project tasks and the
+''' point-of-sale test are the base data class's (CLD__BASE).
 ''' </summary>
 Partial Public Class CLDVEBOLL
 
@@ -72,23 +73,16 @@ Partial Public Class CLDVEBOLL
     Return ds
   End Function
 
-#Region " Moduli non presenti: nessun dato "
-  ''' <summary>The project task group (no project module here: found, nothing to add).</summary>
-  Public Overridable Function LegTaskGr(ByVal ParamArray args() As Object) As Boolean
-    Return True
-  End Function
-  Public Overridable Function IdTaskOk(ByVal ParamArray args() As Object) As Boolean
-    Return True
-  End Function
-  Public Overridable Function LegGestCostPadreDao(ByVal strDitta As String, ByVal lCommessa As Integer, ByVal lTaskid As Integer) As String
-    Return ""
-  End Function
-  Public Overridable Function ControllaSalconFratelliDao(ByVal ParamArray args() As Object) As Boolean
-    Return True
-  End Function
-  ''' <summary>The destination of the document is abroad while the account is not (destinations are not kept apart here: no).</summary>
-  Public Overridable Function DestinazioneDiversaEstera(ByVal ParamArray args() As Object) As Boolean
-    Return False
+#Region " Destinazioni, moduli non presenti "
+  ''' <summary>
+  ''' Whether destination nCoddest of account lConto (destdiv) lies abroad: its country (dd_stato) is
+  ''' given and differs from the company's (tabanaz.tb_azstato).
+  ''' </summary>
+  Public Overridable Function DestinazioneDiversaEstera(ByVal strDitta As String, ByVal lConto As Integer, ByVal nCoddest As Integer) As Boolean
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT destdiv.dd_stato, tabanaz.tb_azstato FROM destdiv LEFT JOIN tabanaz ON tabanaz.codditt = destdiv.codditt" &
+                                            " WHERE destdiv.codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, nCoddest)
+    If dtt.Rows.Count = 0 OrElse NTSCStr(dtt.Rows(0)!dd_stato).Trim = "" Then Return False
+    Return NTSCStr(dtt.Rows(0)!dd_stato).Trim.ToUpper <> NTSCStr(dtt.Rows(0)!tb_azstato).Trim.ToUpper
   End Function
   ''' <summary>Whether declaration of intent strTipo/nAnno/nNumero of account lConto exists (dichint).</summary>
   Public Overridable Function TestDichintNew(ByVal strDitta As String, ByVal strTipo As String, ByVal nAnno As Integer, ByVal nNumero As Integer, ByVal lConto As Integer) As Boolean
@@ -171,9 +165,15 @@ Partial Public Class CLDVEBOLL
     dsHldi.Tables.Add(dtt)
     Return dtt.Rows.Count > 0
   End Function
-  ''' <summary>The rows of the document may be scorporated (always, here).</summary>
+  ''' <summary>
+  ''' Whether the company already holds rows of documents kept VAT included (movmag of a testmag head
+  ''' with tm_scorpo "S"): CLEVEBOLL then leaves off, unless it is set, the option that recomputes their
+  ''' VAT-included price on a change of VAT code. bPar changes nothing here.
+  ''' </summary>
   Public Overridable Function VerificaRecordCorpoPerScorporo(ByVal strDitta As String, ByVal bPar As Boolean) As Boolean
-    Return True
+    Return OpenRecordsetPar("SELECT movmag.mm_riga FROM movmag INNER JOIN testmag ON testmag.codditt = movmag.codditt AND testmag.tm_tipork = movmag.mm_tipork" &
+                            " AND testmag.tm_anno = movmag.mm_anno AND testmag.tm_serie = movmag.mm_serie AND testmag.tm_numdoc = movmag.mm_numdoc" &
+                            " WHERE movmag.codditt = @p0 AND testmag.tm_scorpo = 'S'", CLE__APP.DBTIPO.DBAZI, strDitta).Rows.Count > 0
   End Function
   ''' <summary>
   ''' How stock documents link to the declarations of intent: "S" (customers' and suppliers') when the
@@ -181,10 +181,6 @@ Partial Public Class CLDVEBOLL
   ''' </summary>
   Public Overridable Function TipoCollegamentoMGDI(ByVal strDitta As String) As String
     Return If(NTSCInt(GetSettingBusDitt(strDitta, "BSDIGEDI", "OPZIONI", ".", "CollegaMGDI", "0", " ", "0")) <> 0, "S", "")
-  End Function
-  ''' <summary>The document was made by the point-of-sale program (no retail module here: no).</summary>
-  Public Overridable Function IsDocRetail(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean
-    Return False
   End Function
   ''' <summary>
   ''' Records strCodarfo as account lConto's own code of article strCodart (codarfo). Without
@@ -204,14 +200,30 @@ Partial Public Class CLDVEBOLL
     ExecutePar("INSERT INTO codarfo (codditt, caf_conto, caf_codart, caf_codarfo) VALUES (@p0, @p1, @p2, @p3)", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, strCodart, strCodarfo)
     Return True
   End Function
-  ''' <summary>The ICY link to an external database (not connected here).</summary>
-  Public Overridable Function ICY_Connetti(ByVal ParamArray args() As Object) As Boolean
+  ''' <summary>
+  ''' The intercompany (ICY) link to the database of the company that made document dtrT: the company's
+  ''' key does not hold the intercompany module (bModIcy), so there is no other database to reach:
+  ''' bAllinIcy False, nothing to run, no connection.
+  ''' </summary>
+  Public Overridable Function ICY_Connetti(ByVal dtrT As DataRow, ByRef bAllinIcy As Boolean, ByRef strTipoCommand As String, ByRef strQuery As String,
+                                           ByRef lConnAzi As Integer, ByRef Cn As System.Data.SqlClient.SqlConnection) As Boolean
+    bAllinIcy = False
+    strTipoCommand = ""
+    strQuery = ""
+    lConnAzi = 0
+    Cn = Nothing
     Return True
   End Function
-  Public Overridable Function ICY_ModificaDocOrigine(ByVal ParamArray args() As Object) As Boolean
+  ''' <summary>
+  ''' Updates in the other company the document that intercompany document dtrT came from (bPar: on
+  ''' save rather than on delete): without the intercompany module (see ICY_Connetti) there is none.
+  ''' </summary>
+  Public Overridable Function ICY_ModificaDocOrigine(ByVal bPar As Boolean, ByVal dtrT As DataRow, ByVal bAllinIcy As Boolean, ByVal strTipoCommand As String,
+                                                     ByVal strQuery As String, ByVal lConnAzi As Integer, ByVal Cn As System.Data.SqlClient.SqlConnection,
+                                                     ByRef ds_Cnt_Rag As DataSet) As Boolean
     Return True
   End Function
-  ''' <summary>The OSS/IOSS kind of a series ("": none).</summary>
+  ''' <summary>The OSS/IOSS kind of series strSerie of year nAnno: the company's key does not hold the OSS module (bsModOSS), so none ("").</summary>
   Public Overridable Function GettTipoOSS_IOSS(ByVal strDitta As String, ByVal nAnno As Integer, ByVal strSerie As String) As String
     Return ""
   End Function

@@ -1,0 +1,171 @@
+Imports Xunit
+
+''' <summary>
+''' 141: what CLEVEBOLL asks of its data layer (CLDVEBOLL / CLD__BASE) on its jobs: the CONAI rows of a
+''' document to a foreign destination, a document made at the point of sale opened with the retail
+''' module on, and the default of the VAT-included price option by the company's VAT-included rows.
+''' </summary>
+Public Class VebollDatiTest
+  Private Const Serie As String = "R"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95031001
+  Private lstMsg As New List(Of String)
+  Private oCle As CLEVEBOLL
+  Private bAnaditac As Boolean
+
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
+  End Sub
+
+  Private Sub Pulisci()
+    For Each strTab As String In {"testmag", "testmagc"}
+      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Next
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
+    Sql("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", Cliente)
+    Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB310A', 'VEB310C')")
+    Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB310A', 'VEB310C')")
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9531")
+    If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
+    bAnaditac = False
+  End Sub
+
+  ''' <summary>The documents entity as the program makes it (as VebollTest), with a customer managed for CONAI and two articles.</summary>
+  Private Sub Prepara()
+    oCle = Entita()
+    Pulisci()
+    ' The company's document settings (anaditac), which the document type's options are read with.
+    bAnaditac = oCle.oCldBoll.OpenRecordset("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
+    If bAnaditac Then Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9531, 22)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_gescon) VALUES ('DEMO', @p0, 'C', 'Cliente CONAI', 'S')", Cliente)
+    Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest, dd_stato) VALUES ('DEMO', @p0, 1, 'Deposito Lione', 'F'), ('DEMO', @p0, 2, 'Deposito Torino', 'I')", Cliente)
+    For Each strArt As String In {"VEB310A", "VEB310C"}
+      Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', @p0, @p0, 'PZ', 9531, 'N', 95000002)", strArt)
+    Next
+  End Sub
+
+  Private Function Entita() As CLEVEBOLL
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim oComm As New CLELBMENU
+    Assert.True(oComm.Init(oApp, Nothing, Nothing, "", False, "", ""))
+    Dim oEnt As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
+    Dim oEntBoll As CLEVEBOLL = DirectCast(oEnt, CLEVEBOLL)
+    AddHandler oEntBoll.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                       lstMsg.Add(e.TipoEvento & ":" & e.Message)
+                                       If e.TipoEvento.StartsWith("MSG_YESNO") Then e.RetValue = "NO"
+                                     End Sub
+    Assert.True(oEntBoll.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
+    oEntBoll.strDittaCorrente = oApp.Ditta
+    Assert.True(oEntBoll.InitExt(), String.Join(" | ", lstMsg))
+    Return oEntBoll
+  End Function
+
+  ''' <summary>A new DDT for the customer (as the screen makes it), one row of article VEB310A, saved by the data layer.</summary>
+  Private Function DdtSalvato() As Integer
+    Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+    Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+    oCle.dttET.Rows(0)!et_conto = Cliente
+    Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0), String.Join(" | ", lstMsg))
+    oCle.dttEC.Rows(0)!ec_codart = "VEB310A"
+    oCle.dttEC.Rows(0)!ec_quant = 1
+    Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+    Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
+    Return lNum
+  End Function
+
+  ''' <summary>
+  ''' The CONAI rows of a DDT (ScriviRigheDaConai) with the option that exempts destinations abroad
+  ''' (NoConaiSuDestDiv1Estere): to a destination in another country than the company's, 100 packaging
+  ''' units exempt at 20% are charged for 80 and the other 20 go on a row at no price; to a destination
+  ''' in the company's country all 100 are charged.
+  ''' </summary>
+  <Fact>
+  Public Sub ConaiDestinazioneEstera()
+    Prepara()
+    Dim strStato As String = CLN__STD.NTSCStr(oCle.oCldBoll.OpenRecordset("SELECT tb_azstato FROM tabanaz WHERE codditt = 'DEMO'").Rows(0)!tb_azstato)
+    Sql("UPDATE tabanaz SET tb_azstato = 'I' WHERE codditt = 'DEMO'")
+    Try
+      For Each nDest As Integer In {1, 2}
+        Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+        Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+        oCle.dttET.Rows(0)!et_conto = Cliente
+        oCle.dttET.Rows(0)!et_coddest = nDest
+        oCle.nNoConaiSuDestDiv1Estere = -1
+        Dim dtrC As DataRow = oCle.dttMOVCONA.NewRow
+        dtrC!codditt = "DEMO"
+        dtrC!mma_codart = "VEB310C"
+        dtrC!mma_quant = 100
+        dtrC!mma_prezzo = 0.5D
+        dtrC!mma_prezval = 0
+        dtrC!mma_perescon = 20
+        oCle.dttMOVCONA.Rows.Add(dtrC)
+        Assert.True(oCle.ScriviRigheDaConai(True), String.Join(" | ", lstMsg))
+        Dim aRighe() As DataRow = oCle.dttEC.Select("ec_codart = 'VEB310C'", "ec_prezzo DESC")
+        If nDest = 1 Then
+          Assert.Equal(2, aRighe.Length)
+          Assert.Equal(80D, CLN__STD.NTSCDec(aRighe(0)!ec_quant))
+          Assert.Equal(0.5D, CLN__STD.NTSCDec(aRighe(0)!ec_prezzo))
+          Assert.Equal(20D, CLN__STD.NTSCDec(aRighe(1)!ec_quant))
+          Assert.Equal(0D, CLN__STD.NTSCDec(aRighe(1)!ec_prezzo))
+        Else
+          Assert.Single(aRighe)
+          Assert.Equal(100D, CLN__STD.NTSCDec(aRighe(0)!ec_quant))
+        End If
+      Next
+    Finally
+      Sql("UPDATE tabanaz SET tb_azstato = @p0 WHERE codditt = 'DEMO'", strStato)
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A DDT made at a point of sale (tm_codcpos) opened with the retail module on: the entity says it
+  ''' was made by the point-of-sale program and keeps it locked (bDocRetail); an ordinary DDT opens as usual.
+  ''' </summary>
+  <Fact>
+  Public Sub DocumentoRetailBloccato()
+    Prepara()
+    Try
+      Dim lNum As Integer = DdtSalvato()
+      Dim lNumPos As Integer = DdtSalvato()
+      Sql("UPDATE testmag SET tm_codcpos = 3 WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = @p2", Anno, Serie, lNumPos)
+      oCle.bModGPV = True
+      For Each nNum As Integer In {lNumPos, lNum}
+        lstMsg.Clear()
+        Dim ds As New DataSet
+        Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, nNum, ds), String.Join(" | ", lstMsg))
+        Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+        Assert.Equal(nNum = lNumPos, oCle.bDocRetail)
+        Assert.Equal(nNum = lNumPos, lstMsg.Exists(Function(m) m.Contains("'Gestione Punto Vendita'")))
+      Next
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The option that recomputes the VAT-included price of a row when its VAT code changes
+  ''' (ScorporoRicalcolaPrezzoIvaCambioCodIva), not set, as a new DDT reads it: on for a company with no
+  ''' rows of documents kept VAT included, off (as before it existed) once the company holds one.
+  ''' </summary>
+  <Fact>
+  Public Sub ScorporoRicalcoloPerDefault()
+    Prepara()
+    Try
+      Dim lNum As Integer = DdtSalvato()
+      Assert.True(oCle.bScorporoRicalcolaPrezzoIvaCambioCodIva)
+      Sql("UPDATE testmag SET tm_scorpo = 'S' WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = @p2", Anno, Serie, lNum)
+      ' A new entity (the options are read once per document type).
+      Dim oCle2 As CLEVEBOLL = Entita()
+      Assert.True(oCle2.NuovoDocumento("DEMO", "B", Anno, Serie, lNum + 1, ""), String.Join(" | ", lstMsg))
+      Assert.False(oCle2.bScorporoRicalcolaPrezzoIvaCambioCodIva)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+End Class
