@@ -28,6 +28,9 @@ Public Class VebollDatiTest
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB310A', 'VEB310C')")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB310A', 'VEB310C')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9531")
+    Sql("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 95301")
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'T' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     bAnaditac = False
   End Sub
@@ -164,6 +167,41 @@ Public Class VebollDatiTest
       Dim oCle2 As CLEVEBOLL = Entita()
       Assert.True(oCle2.NuovoDocumento("DEMO", "B", Anno, Serie, lNum + 1, ""), String.Join(" | ", lstMsg))
       Assert.False(oCle2.bScorporoRicalcolaPrezzoIvaCambioCodIva)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+  ''' <summary>
+  ''' A production load's rows taken from orders linked to a project task (ImportaOrdini's step for the
+  ''' tasks): a row on a task of the same Dare/Avere kind as its causal, not a group task, with budget
+  ''' left keeps its task (its cost handling beside it); a row on a task of the other kind
+  ''' loses it, with the code's messages.
+  ''' </summary>
+  <Fact>
+  Public Sub CaricoProduzioneTaskDiProgetto()
+    Prepara()
+    Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_prevgrup, tsk_basecost, tsk_baseqta)" &
+        " VALUES ('DEMO', 95301, 1, 0, 'Montaggio', 'D', '1', '2', 'N', 100, 10), ('DEMO', 95301, 2, 0, 'Collaudo', 'A', '1', '2', 'N', 100, 10)")
+    Try
+      Dim lNum As Integer = oCle.LegNuma("T", Serie, Anno)
+      Assert.True(oCle.NuovoDocumento("DEMO", "T", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+      For nTask As Integer = 1 To 2
+        Assert.True(oCle.AggiungiRigaCorpo(False, "VEB310A", 0, 0, 0, 0), String.Join(" | ", lstMsg))
+        With oCle.dttEC.Rows(oCle.dttEC.Rows.Count - 1)
+          !ec_quant = 1
+          !ec_commeca = 95301
+          !ec_pmtaskid = nTask
+          !xxo_testci = "D"
+        End With
+      Next
+      lstMsg.Clear()
+      Assert.True(oCle.ImportaOrdini_SistemaProjectManagement(0, 0), String.Join(" | ", lstMsg))
+      Dim aRighe() As DataRow = oCle.dttEC.Select("", "ec_riga")
+      Assert.Equal(1, CLN__STD.NTSCInt(aRighe(0)!ec_pmtaskid))
+      Assert.Equal("2", CLN__STD.NTSCStr(aRighe(0)!xxo_gestcost))
+      Assert.Equal(0, CLN__STD.NTSCInt(aRighe(1)!ec_pmtaskid))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Task 2 ha un segno Dare/avere di C.A. non compatibile"))
+      Assert.Equal(1, lstMsg.FindAll(Function(m) m.Contains("si perderà il riferimento al Task")).Count)
     Finally
       Pulisci()
     End Try
