@@ -174,18 +174,21 @@ Public Class VebollDatiTest
   ''' <summary>
   ''' A production load's rows taken from orders linked to a project task (ImportaOrdini's step for the
   ''' tasks): a row on a task of the same Dare/Avere kind as its causal, not a group task, with budget
-  ''' left keeps its task (its cost handling beside it); a row on a task of the other kind
-  ''' loses it, with the code's messages.
+  ''' left keeps its task (its cost handling beside it); a row on a task of the other kind, or on a
+  ''' cancelled task of a type the document doesn't take by itself (IdTaskOk), loses it, with the
+  ''' code's messages.
   ''' </summary>
   <Fact>
   Public Sub CaricoProduzioneTaskDiProgetto()
     Prepara()
     Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_prevgrup, tsk_basecost, tsk_baseqta)" &
-        " VALUES ('DEMO', 95301, 1, 0, 'Montaggio', 'D', '1', '2', 'N', 100, 10), ('DEMO', 95301, 2, 0, 'Collaudo', 'A', '1', '2', 'N', 100, 10)")
+        " VALUES ('DEMO', 95301, 1, 0, 'Montaggio', 'D', '1', '2', 'N', 100, 10), ('DEMO', 95301, 2, 0, 'Collaudo', 'A', '1', '2', 'N', 100, 10)," &
+        " ('DEMO', 95301, 3, 0, 'Trasporto', 'D', '2', '2', 'N', 100, 10)")
+    Sql("UPDATE tasks SET tsk_annullato = 'S' WHERE codditt = 'DEMO' AND tsk_commeca = 95301 AND tsk_taskid = 3")
     Try
       Dim lNum As Integer = oCle.LegNuma("T", Serie, Anno)
       Assert.True(oCle.NuovoDocumento("DEMO", "T", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
-      For nTask As Integer = 1 To 2
+      For nTask As Integer = 1 To 3
         Assert.True(oCle.AggiungiRigaCorpo(False, "VEB310A", 0, 0, 0, 0), String.Join(" | ", lstMsg))
         With oCle.dttEC.Rows(oCle.dttEC.Rows.Count - 1)
           !ec_quant = 1
@@ -201,7 +204,9 @@ Public Class VebollDatiTest
       Assert.Equal("2", CLN__STD.NTSCStr(aRighe(0)!xxo_gestcost))
       Assert.Equal(0, CLN__STD.NTSCInt(aRighe(1)!ec_pmtaskid))
       Assert.Contains(lstMsg, Function(m) m.Contains("Task 2 ha un segno Dare/avere di C.A. non compatibile"))
-      Assert.Equal(1, lstMsg.FindAll(Function(m) m.Contains("si perderà il riferimento al Task")).Count)
+      Assert.Equal(0, CLN__STD.NTSCInt(aRighe(2)!ec_pmtaskid))
+      Assert.Contains(lstMsg, Function(m) m.Contains("Task 3 non compatibile con il tipo di registrazioni correnti"))
+      Assert.Equal(2, lstMsg.FindAll(Function(m) m.Contains("si perderà il riferimento al Task")).Count)
     Finally
       Pulisci()
     End Try
