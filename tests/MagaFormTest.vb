@@ -163,4 +163,26 @@ Public Class MagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The focus moved down to the grid's new-item line: the line reads as a row not yet keyed, its code column opens, no error.</summary>
+  <Fact>
+  Public Sub Griglia_SullaRigaNuova_CodiceDaDigitare()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim strLog As String = NTSCStr(frm.oApp.ErrorLogFile)
+        Dim nPrima As Long = If(File.Exists(strLog), New FileInfo(strLog).Length, 0L)
+        frm.grvMaga.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle
+        Application.DoEvents()
+        Assert.Equal(DevExpress.XtraGrid.GridControl.NewItemRowHandle, CInt(frm.grvMaga.FocusedRowHandle))
+        Assert.True(CBool(frm.tb_codmaga.Enabled))
+        Assert.Equal(nPrima, If(File.Exists(strLog), New FileInfo(strLog).Length, 0L))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -148,4 +148,35 @@ Public Class PromFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A new promotion given up (Ripristina) leaves the grid empty with no cell focused: the focus is on its
+  ''' new-item line, whose code reads as not yet keyed (the row handler logs no error).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbRipristina_NuovaPromozione_GrigliaVuotaSullaRigaNuova()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMMGPROM = Apri(host)
+      Try
+        Dim strLog As String = CLN__STD.NTSCStr(frm.oApp.ErrorLogFile)
+        Dim nPrima As Integer = If(IO.File.Exists(strLog), IO.File.ReadAllBytes(strLog).Length, 0)
+        frm.tlbNuovo.PerformClick()
+        DirectCast(frm.dcProm.Current, DataRowView)("tb_codtpro") = 9872
+        frm.tlbRipristina_ItemClick(frm.tlbRipristina, Nothing)
+        Application.DoEvents()
+        Assert.Equal(0, frm.dcProm.Count)
+        Assert.Equal(DevExpress.XtraGrid.GridControl.NewItemRowHandle, frm.grvProm.FocusedRowHandle)
+        Dim bLog As Byte() = If(IO.File.Exists(strLog), IO.File.ReadAllBytes(strLog), New Byte() {})
+        Assert.DoesNotContain("NTSFocusedRowChanged", Text.Encoding.UTF8.GetString(bLog, nPrima, bLog.Length - nPrima))
+      Finally
+        frm.dsProm.RejectChanges()
+        frm.Close()
+        host.Close()
+        host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -261,4 +261,31 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A row the program adds to a new DDT (AggiungiRigaCorpo) before the rows page is shown is the grid's
+  ''' first row, not its new-item line: the rows grid's handlers read its cells and log no error.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_RigaAggiuntaDalProgramma_GrigliaSenzaErrori()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = Apri(host, New FRMVEBOLL_T)
+        frm.tlbNuovo.PerformClick()
+        Dim strLog As String = CLN__STD.NTSCStr(frm.oApp.ErrorLogFile)
+        Dim nPrima As Long = If(IO.File.Exists(strLog), New IO.FileInfo(strLog).Length, 0L)
+        Assert.True(frm.oCleBoll.AggiungiRigaCorpo(False, "VEB570A", 0, 0, 0, 0))
+        Application.DoEvents()
+        Assert.Equal(1, frm.oCleBoll.dttEC.Rows.Count)
+        Assert.Equal(nPrima, If(IO.File.Exists(strLog), New IO.FileInfo(strLog).Length, 0L))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

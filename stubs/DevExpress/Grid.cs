@@ -1047,14 +1047,16 @@ namespace DevExpress.XtraGrid.Views.Base
             {
                 if (grid == null) return GridControl.InvalidRowHandle;
                 var cur = grid.CurrentCell;
+                // the new-item line is the focused row when no list row lies behind it (a row the code adds shows
+                // there until Mono's grid adds its own), and when an empty list leaves no cell focused
                 if (cur != null)
                 {
-                    if (cur.RowIndex >= 0 && cur.RowIndex < grid.Rows.Count && grid.Rows[cur.RowIndex].IsNewRow) return GridControl.NewItemRowHandle;
+                    if (cur.RowIndex >= RowCount && cur.RowIndex < grid.Rows.Count && grid.Rows[cur.RowIndex].IsNewRow) return GridControl.NewItemRowHandle;
                     return cur.RowIndex;
                 }
                 var bs = Binding;
                 if (bs != null && bs.Count > 0 && bs.Position >= 0) return bs.Position;
-                return GridControl.InvalidRowHandle;
+                return bs != null && bs.Count == 0 && grid.AllowUserToAddRows ? GridControl.NewItemRowHandle : GridControl.InvalidRowHandle;
             }
             set
             {
@@ -1122,6 +1124,8 @@ namespace DevExpress.XtraGrid.Views.Base
             var r = GetRow(rowHandle);
             if (r is DataRowView drv) return drv.Row.Table.Columns.Contains(fieldName) ? drv[fieldName] : null;
             if (r != null) { var p = TypeDescriptor.GetProperties(r).Find(fieldName, true); return p?.GetValue(r); }
+            // the new item row not yet edited holds a new row's values (DBNull, or the column's default)
+            if (rowHandle == GridControl.NewItemRowHandle && Binding?.List is DataView dv && dv.Table.Columns.Contains(fieldName)) return dv.Table.Columns[fieldName].DefaultValue;
             return null;
         }
         public object GetFocusedRowCellValue(GridColumn column) { return GetRowCellValue(FocusedRowHandle, column); }
