@@ -95,4 +95,25 @@ Public Class NumgFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Another numbering picked in the list: the grid, bound anew to its counters, logs no error from its row handler.</summary>
+  <Fact>
+  Public Sub LiTipo_AltraNumerazione_NessunErrore()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUMG", "FRM__NUMG", host)
+      Try
+        Dim strLog As String = NTSCStr(frm.oApp.ErrorLogFile)
+        Dim nPrima As Long = If(IO.File.Exists(strLog), New IO.FileInfo(strLog).Length, 0L)
+        frm.liTipo.SelectedValue = "SX"
+        Application.DoEvents()
+        Assert.Equal("SX", frm.strTipoSelected)
+        Assert.Equal(nPrima, If(IO.File.Exists(strLog), New IO.FileInfo(strLog).Length, 0L))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

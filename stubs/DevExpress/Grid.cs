@@ -1037,7 +1037,9 @@ namespace DevExpress.XtraGrid.Views.Base
         internal void AfterRebind()
         {
             ApplyEditable();
-            RaiseFocusChanges();
+            // a grid left without a data source (while a screen binds it anew) has no row to focus: no focus change
+            // is reported until a source is bound
+            if (Binding == null) lastRowHandle = GridControl.InvalidRowHandle; else RaiseFocusChanges();
         }
 
         // ---- rows ----
