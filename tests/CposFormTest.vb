@@ -86,4 +86,24 @@ Public Class CposFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A description typed in its box and saved from the toolbar without leaving the box (a toolbar click keeps the focus) is saved.</summary>
+  <Fact>
+  Public Sub TlbSalva_DescrizioneDigitataSenzaUscire_Salvata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim bs As BindingSource = frm.dcCpos
+        bs.Position = bs.Find("tb_codcpos", 9113)
+        Digita(frm.edTb_descpos, "Cassa bar")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal("Cassa bar", NTSCStr(oCld.OpenRecordset("SELECT tb_descpos FROM tabcpos WHERE codditt = 'DEMO' AND tb_codcpos = 9113").Rows(0)!tb_descpos))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -170,9 +170,17 @@ Partial Public Class FRM__CHIL
   Public Overrides Function ValidateChildren() As Boolean
     If Not bInWmClose Then Return MyBase.ValidateChildren()
     bInWmClose = False
+    Return Validate()
+  End Function
+
+  ''' <summary>
+  ''' Validates the active control (and the containers holding it), as Windows Forms does: Mono's ContainerControl.Validate
+  ''' validates nothing, so the value typed in the field a toolbar button acts on (ValidaLastControl) was not written.
+  ''' </summary>
+  Public Overloads Function Validate() As Boolean
     Dim ctlAttivo As Control = ControlloAttivo()
     If ctlAttivo Is Nothing Then Return True
-    ' The other controls sit out this validation (Mono's ContainerControl.Validate validates nothing).
+    ' The other controls sit out this validation.
     Dim lstFuori As New List(Of Control)
     FuoriDallaValidazione(Me, ctlAttivo, lstFuori)
     Try

@@ -43,6 +43,8 @@ Public Class CLD__CPOS
   ''' <summary>Writes the added, changed and deleted rows of dtt (the xx_ columns are read only) to TABCPOS of strDitta.</summary>
   Public Overridable Function ScriviTabCpos(ByVal strDitta As String, ByVal dtt As DataTable) As Boolean
     For Each dr As DataRow In dtt.Rows
+      ' The screen's fields write through the row's view, which keeps them as an edit in progress: ended here.
+      If dr.RowState <> DataRowState.Deleted AndAlso dr.HasVersion(DataRowVersion.Proposed) Then dr.EndEdit()
       Select Case dr.RowState
         Case DataRowState.Deleted
           ExecutePar("DELETE FROM tabcpos WHERE codditt = @p0 AND tb_codcpos = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(dr("tb_codcpos", DataRowVersion.Original)))
