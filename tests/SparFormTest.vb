@@ -14,10 +14,11 @@ Public Class SparFormTest
   ''' <summary>Opens the window on setup 9681 and runs its action query from the toolbar (Elabora), with value strVal in filter field 1.</summary>
   Private Function Elabora(ByRef host As Form, ByVal strVal As String, ByVal lstMsg As List(Of String), Optional ByVal strOp As String = "=") As Object
     Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
-    AddHandler DirectCast(frm.oCleSpar, CLE__SPAR).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    AddHandler DirectCast(frm.oCleSpar, CLE__SPAR).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento <> "GRIAGG" Then lstMsg.Add(e.Message)
     frm.cbParstag.SelectedValue = "9681"
     Application.DoEvents()
     frm.cbPz_Op1.Text = strOp
+    frm.Validate()  ' the operator picked is confirmed, as leaving its box does, before the value is typed
     frm.edPz_Val1.Text = strVal
     frm.tlbElabora.PerformClick()
     Application.DoEvents()
