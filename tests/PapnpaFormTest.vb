@@ -18,6 +18,7 @@ Public Class PapnpaFormTest
     oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_codcauc) VALUES ('DEMO', 9158, 9158)")
     oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_contiva) VALUES ('DEMO', 9158, 'Parcella di prova', 9158003)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove) VALUES ('DEMO', 9158, 9158002)")
+    oCld.Execute("INSERT INTO tabesco (codditt, tb_codesco, tb_desesco) VALUES ('DEMO', " & Anno & ", 'Esercizio " & Anno & "')")
     Return oCld
   End Function
 
@@ -28,6 +29,7 @@ Public Class PapnpaFormTest
     oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9158, 9159)")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9158")
     oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9158")
+    oCld.Execute("DELETE FROM tabesco WHERE codditt = 'DEMO' AND tb_codesco = " & Anno)
     oCld.Execute("DELETE FROM moviva WHERE codditt = 'DEMO' AND mi_codiva = 9158")
     oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = 9158001")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9159")
