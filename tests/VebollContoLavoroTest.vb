@@ -3,7 +3,9 @@ Imports Xunit
 ''' <summary>
 ''' 141/500: subcontracting (conto lavoro) of a DDT through CLEVEBOLL on CLEMGDOCU: the balance of a load kept at a
 ''' subcontractor read by the screen's zoom and weighed by the save's quantity check (ApriSaldiClavEx), and the links
-''' of a worked return to the customer's loads (movcla) made again on save when kept by hand (ScriviMovCla).
+''' of a worked return to the customer's loads (movcla) made again on save when kept by hand (ScriviMovCla); the
+''' production loads of active subcontracting in the zoom (ApriSaldiClavProd), the open loads the line's detail FRMVECLAV
+''' takes for a material (LeggiCarichi).
 ''' </summary>
 Public Class VebollContoLavoroTest
   Private Const Serie As String = "CL"
@@ -211,6 +213,86 @@ Public Class VebollContoLavoroTest
       Assert.Contains(lstMsg, Function(m) m.Contains("non hanno sufficienti carichi di Conto Lavoro assegnati"))
       Assert.Equal(13D, CLN__STD.NTSCDec(oCle.dttMOVCLA.Compute("SUM(mc_inquant)", "mc_carscar = -1")))
       Assert.Equal(6D, CLN__STD.NTSCDec(Leggi("SELECT SUM(mc_inquant) AS q FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = -1 AND mc_ounum = " & lNum & " AND mc_ouserie = '" & Serie & "'").Rows(0)!q))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Active subcontracting: a production load (T 905, 1 February) put 10 worked VEB523P into the customer's goods warehouse
+  ''' 9523, an earlier worked return (B 906) took back 3 of it (both tied to the load by mm_cc*). FRMVEBOLL's zoom of the
+  ''' production loads for a worked-return row of VEB523P (saved, opened again) shows the load with the 7 left, its date and its line.
+  ''' </summary>
+  <Fact>
+  Public Sub ZoomDeiCarichiDiProduzione()
+    Prepara(False)
+    Try
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'T', " & Anno & ", '" & Serie & "', 905, '2026-02-01', " & Cliente & "), " &
+          "('DEMO', 'B', " & Anno & ", '" & Serie & "', 906, '2026-02-20', " & Cliente & ")")
+      For Each a As String() In {New String() {"T", "905", "1"}, New String() {"B", "906", "-1"}}
+        Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca, mm_lotto, mm_cctipo, mm_ccanno, mm_ccserie, mm_ccnum, mm_ccriga) " &
+            "VALUES ('DEMO', '" & a(0) & "', " & Anno & ", '" & Serie & "', " & a(1) & ", 1, 'VEB523P', 0, 9523, 9523, " & If(a(2) = "1", 10, 3) & ", 0, 0, 'T', " & Anno & ", '" & Serie & "', 905, 1)")
+        Sql("INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_magaz, km_fase, km_carscar, km_commeca) " &
+            "VALUES ('DEMO', '" & a(0) & "', " & Anno & ", '" & Serie & "', " & a(1) & ", 1, 'VEB523P', 9523, 0, " & a(2) & ", 0)")
+      Next
+      SalvaERiapri(Nuovo(9523, 9523, "VEB523P", 2), False)
+      Dim dttSaldi As New DataTable
+      Dim nMagaz As Integer = 0
+      Assert.True(oCle.CreaSalCPPerZoom(oCle.dttEC.Rows(0), dttSaldi, nMagaz), String.Join(" | ", lstMsg))
+      Assert.Equal(9523, nMagaz)
+      Assert.Equal(1, dttSaldi.Rows.Count)
+      Assert.Equal(7D, CLN__STD.NTSCDec(dttSaldi.Rows(0)!xx_saldo))
+      Assert.Equal(New Date(Anno, 2, 1), CLN__STD.NTSCDate(dttSaldi.Rows(0)!xx_datdoc))
+      Assert.Equal("T", CLN__STD.NTSCStr(dttSaldi.Rows(0)!mm_cltipo))
+      Assert.Equal(905, CLN__STD.NTSCInt(dttSaldi.Rows(0)!mm_clnum))
+      Assert.Equal(1, CLN__STD.NTSCInt(dttSaldi.Rows(0)!mm_clriga))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Subcontracting kept by hand, the line's detail (FRMVECLAV): the customer's material VEB523C came in three loads into
+  ''' 9523: 4 (1 already used by another document), 10, and 5 closed (mc_flevas S). The material picked for the worked
+  ''' return's row (FRMVECLAZ's articles, InserisciMovclaArti) takes each open load with what is left of it: 3 and 10;
+  ''' the closed one is not offered. The detail's articles grid shows the material with 13.
+  ''' </summary>
+  <Fact>
+  Public Sub DettaglioRigaCarichiDelMateriale()
+    Prepara(True)
+    Try
+      Sql("INSERT INTO movcla (codditt, mc_intipo, mc_inanno, mc_inserie, mc_innum, mc_inriga, mc_indatdoc, mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga, mc_carscar, mc_incodart, mc_inquant, mc_incodmaga, mc_flevas, mc_coefcons) VALUES " &
+          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'M', " & Anno & ", '" & Serie & "', 901, 1, 1, 'VEB523C', 4, 9523, 'N', 1), " &
+          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 902, 1, '2026-02-10', 'M', " & Anno & ", '" & Serie & "', 902, 1, 1, 'VEB523C', 10, 9523, 'N', 1), " &
+          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 904, 1, '2026-02-15', 'M', " & Anno & ", '" & Serie & "', 904, 1, 1, 'VEB523C', 5, 9523, 'S', 1), " &
+          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'B', " & Anno & ", '" & Serie & "', 903, 1, -1, 'VEB523C', 1, 9523, 'N', 2)")
+      Dim lNum As Integer = Nuovo(9523, 9523, "VEB523P", 3)
+      SalvaERiapri(lNum, True)
+      Dim frm As New FRMVECLAV
+      Dim oMenu As New CLE__MENU
+      oMenu.Init(NuovaApp())
+      Assert.True(frm.Init(oMenu, Nothing, "DEMO"))
+      frm.InitEntity(oCle, Nothing)
+      frm.dsBoll = oCle.dsShared
+      frm.dtrEc = oCle.dttEC.Rows(0)
+      Dim dttClaz As New DataTable
+      dttClaz.Columns.Add("xx_sel", GetType(String))
+      dttClaz.Columns.Add("mc_incodart", GetType(String))
+      dttClaz.Rows.Add("S", "VEB523C")
+      frm.InserisciMovclaArti(dttClaz)
+      Dim dtr() As DataRow = oCle.dttMOVCLA.Select("mc_carscar = -1", "mc_innum")
+      Assert.Equal(2, dtr.Length)
+      Assert.Equal(901, CLN__STD.NTSCInt(dtr(0)!mc_innum))
+      Assert.Equal(3D, CLN__STD.NTSCDec(dtr(0)!mc_inquant))
+      Assert.Equal(New Date(Anno, 1, 10), CLN__STD.NTSCDate(dtr(0)!mc_indatdoc))
+      Assert.Equal(902, CLN__STD.NTSCInt(dtr(1)!mc_innum))
+      Assert.Equal(10D, CLN__STD.NTSCDec(dtr(1)!mc_inquant))
+      Assert.Equal(1D, CLN__STD.NTSCDec(dtr(1)!mc_coefcons))
+      Assert.Equal(lNum, CLN__STD.NTSCInt(dtr(1)!mc_ounum))
+      Assert.Equal("VEB523P", CLN__STD.NTSCStr(dtr(1)!mc_oucodart))
+      Assert.Equal("VEB523C", CLN__STD.NTSCStr(frm.dttArti.Rows(0)!xx_codart))
+      Assert.Equal(13D, CLN__STD.NTSCDec(frm.dttArti.Rows(0)!xx_quant))
+      frm.Dispose()
     Finally
       Pulisci()
     End Try

@@ -6,13 +6,13 @@ Partial Public Class CLDMGDOCU
 
   ''' <summary>
   ''' The open loads of the customer's goods strCodart in warehouse nMagaz kept in movcla (links with mc_carscar 1, not
-  ''' closed, mc_flevas "S", unless by document strTipork/nAnno/strSerie/lNumdoc itself), oldest first, each with what is left of it (xx_inquant: the sum of
+  ''' closed, mc_flevas "S", unless by document strTipork/nAnno/strSerie/lNumdoc itself), oldest first, with its consumption (mc_coefcons), each with what is left of it (xx_inquant: the sum of
   ''' mc_inquant * mc_carscar of its links, as CLDVEBOLL.GetClavAltriScarichi counts it, leaving out the links of
   ''' document strTipork/nAnno/strSerie/lNumdoc, which the caller holds in memory).
   ''' </summary>
   Public Overridable Function ApriCarichiClav(ByVal strDitta As String, ByVal strCodart As String, ByVal nMagaz As Integer, ByVal strTipork As String,
                                               ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByRef dttOut As DataTable) As Boolean
-    dttOut = OpenRecordsetPar("SELECT l.mc_intipo, l.mc_inanno, l.mc_inserie, l.mc_innum, l.mc_inriga, l.mc_indatdoc, l.mc_incodart, l.mc_note," &
+    dttOut = OpenRecordsetPar("SELECT l.mc_intipo, l.mc_inanno, l.mc_inserie, l.mc_innum, l.mc_inriga, l.mc_indatdoc, l.mc_incodart, l.mc_note, l.mc_coefcons," &
       " (SELECT COALESCE(SUM(m.mc_inquant * m.mc_carscar), 0) FROM movcla m WHERE m.codditt = l.codditt AND m.mc_intipo = l.mc_intipo" &
       " AND m.mc_inanno = l.mc_inanno AND m.mc_inserie = l.mc_inserie AND m.mc_innum = l.mc_innum AND m.mc_inriga = l.mc_inriga" &
       " AND NOT (m.mc_outipo = @p3 AND m.mc_ouanno = @p4 AND m.mc_ouserie = @p5 AND m.mc_ounum = @p6)) AS xx_inquant" &

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Subcontracting (conto lavoro) of the document: the balances of the loads kept at a subcontractor or of a
-''' customer's goods (movmag by their mm_cl* load line) and the links of a worked return to the customer's loads
+''' customer's goods (movmag by their mm_cl* load line, a production load's by its mm_cc* line) and the links of a worked return to the customer's loads
 ''' it used up (movcla, dttMOVCLA).
 ''' </summary>
 Partial Public Class CLEMGDOCU
@@ -25,10 +25,7 @@ Partial Public Class CLEMGDOCU
       Dim dttSaldi As DataTable = Nothing
       If Not oCldDocu.ApriSaldiClav(strDittaCorrente, strCodart, bNew, nMagClav, NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie),
                                     NTSCInt(dtrT!et_numdoc), nFase, dttSaldi, lCommeca) Then Return False
-      dttSaldi.DefaultView.Sort = "Datdoc, mm_clanno, mm_clnum, mm_clriga"
-      dttOut = dttSaldi.DefaultView.ToTable(False, "mm_codart", "mm_magaz", "mm_cltipo", "mm_clanno", "mm_clserie", "mm_clnum", "mm_clriga", "Datdoc", "Somma", "NumIT", "mm_lotto")
-      dttOut.Columns("Somma").ColumnName = "Saldo"
-      dttOut.AcceptChanges()
+      dttOut = SaldiClav(dttSaldi)
       ' A production load (T) moves the materials with the rows of its unload (dttECIMP).
       Dim lsCorpi As New List(Of DataTable)({dttEC})
       If NTSCStr(dtrT!et_tipork) = "T" AndAlso dttECIMP IsNot Nothing Then lsCorpi.Add(dttECIMP)
@@ -56,6 +53,42 @@ Partial Public Class CLEMGDOCU
       If bSilenzioso Then Return False
       Return GestisciErrore(ex)
     End Try
+  End Function
+
+  ''' <summary>
+  ''' The balances of subcontracting of article strCodart/nFase in the customer's goods warehouse nMagClav by the production
+  ''' load line they come from (the data class's ApriSaldiClavProd, leaving out the open document unless new), with
+  ''' ApriSaldiClavEx's columns (the load line in mm_cl*, no lot: mm_lotto 0); with bSilenzioso a failure is not told (the
+  ''' caller skips the article).
+  ''' </summary>
+  Public Overridable Function ApriSaldiClavProd(ByVal dtrT As DataRow, ByVal strCodart As String, ByVal nFase As Integer, ByVal nMagClav As Integer, ByRef dttOut As DataTable,
+                                                Optional ByVal bSilenzioso As Boolean = False) As Boolean
+    Try
+      Dim dttSaldi As DataTable = Nothing
+      If Not oCldDocu.ApriSaldiClavProd(strDittaCorrente, strCodart, bNew, nMagClav, NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc), nFase, dttSaldi) Then Return False
+      dttOut = SaldiClav(dttSaldi)
+      Return True
+    Catch ex As Exception
+      If bSilenzioso Then Return False
+      Return GestisciErrore(ex)
+    End Try
+  End Function
+
+  ''' <summary>
+  ''' The data class's balances (ApriSaldiClav by load line mm_cl*, ApriSaldiClavProd by production load line mm_cc*
+  ''' without lot) as their callers read them: the load line in mm_cltipo, mm_clanno, mm_clserie, mm_clnum, mm_clriga, with
+  ''' mm_codart, mm_magaz, Datdoc, what is left (Saldo), NumIT and mm_lotto (0 without lot), oldest first.
+  ''' </summary>
+  Private Function SaldiClav(ByVal dttSaldi As DataTable) As DataTable
+    For Each strCol As String In New String() {"tipo", "anno", "serie", "num", "riga"}
+      If dttSaldi.Columns.Contains("mm_cc" & strCol) Then dttSaldi.Columns("mm_cc" & strCol).ColumnName = "mm_cl" & strCol
+    Next
+    If Not dttSaldi.Columns.Contains("mm_lotto") Then dttSaldi.Columns.Add(New DataColumn("mm_lotto", GetType(Integer)) With {.DefaultValue = 0})
+    dttSaldi.DefaultView.Sort = "Datdoc, mm_clanno, mm_clnum, mm_clriga"
+    Dim dttOut As DataTable = dttSaldi.DefaultView.ToTable(False, "mm_codart", "mm_magaz", "mm_cltipo", "mm_clanno", "mm_clserie", "mm_clnum", "mm_clriga", "Datdoc", "Somma", "NumIT", "mm_lotto")
+    dttOut.Columns("Somma").ColumnName = "Saldo"
+    dttOut.AcceptChanges()
+    Return dttOut
   End Function
 
   ''' <summary>

@@ -260,21 +260,6 @@ Partial Public Class CLEMGDOCU
   End Function
 
   ''' <summary>
-  ''' The balances of subcontracting of article strCodart/nFase in the subcontractor's warehouse nMagClav, by the
-  ''' production document they come from (the data class's ApriSaldiClavProd, leaving out the open document unless new);
-  ''' with bSilenzioso a failure is not told (the caller skips the article).
-  ''' </summary>
-  Public Overridable Function ApriSaldiClavProd(ByVal dtrT As DataRow, ByVal strCodart As String, ByVal nFase As Integer, ByVal nMagClav As Integer, ByRef dttOut As DataTable,
-                                                Optional ByVal bSilenzioso As Boolean = False) As Boolean
-    Try
-      Return oCldDocu.ApriSaldiClavProd(strDittaCorrente, strCodart, bNew, nMagClav, NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc), nFase, dttOut)
-    Catch ex As Exception
-      If bSilenzioso Then Return False
-      Return GestisciErrore(ex)
-    End Try
-  End Function
-
-  ''' <summary>
   ''' The date the first payment of a document of kind strTipork runs from (et_datapag, "data decorrenza primo
   ''' pagamento"): the departure date of the goods strDatpar when the document has one, else the document date strDatdoc.
   ''' </summary>

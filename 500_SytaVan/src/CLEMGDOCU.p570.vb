@@ -199,9 +199,18 @@ Partial Public Class CLEMGDOCU
     Return False
   End Function
 
-  ''' <summary>The loads (receipts) of article strCodart in warehouse nMagaz, newest first.</summary>
+  ''' <summary>
+  ''' The open subcontracting loads of the customer's goods strCodart in warehouse nMagaz (movcla, the data class's
+  ''' ApriCarichiClav for the open document), oldest first, each with what is left of it in mc_inquant (those used up left out).
+  ''' </summary>
   Public Overridable Function LeggiCarichi(ByVal strCodart As String, ByVal nMagaz As Integer) As DataTable
-    Return oCldDocu.OpenRecordsetPar("SELECT * FROM movmag WHERE codditt = @p0 AND mm_codart = @p1 AND mm_magaz = @p2 AND mm_carscar = 'C' ORDER BY mm_datreg DESC", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, nMagaz)
+    Dim dtrT As DataRow = dttET.Rows(0)
+    Dim dttCar As DataTable = Nothing
+    oCldDocu.ApriCarichiClav(strDittaCorrente, strCodart, nMagaz, NTSCStr(dtrT!et_tipork), NTSCInt(dtrT!et_anno), NTSCStr(dtrT!et_serie), NTSCInt(dtrT!et_numdoc), dttCar)
+    dttCar.DefaultView.RowFilter = "xx_inquant > 0"
+    dttCar = dttCar.DefaultView.ToTable
+    dttCar.Columns("xx_inquant").ColumnName = "mc_inquant"
+    Return dttCar
   End Function
 
   ''' <summary>The documents of the list (the search of the form, table SEDOC): heads of kind strTipork, with the account's name (xx_conto), of the company with the filters given.</summary>
