@@ -13,6 +13,9 @@ Public Class VebollChiusuraIpTest
   Private Const Anno As Integer = 2026
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
+  ' The company's options row (anaditac), added when the company has none: with it the save also reaches
+  ' TestPreSalvaTestmag_CheckEvasioneSaldoComp on the order rows closed at balance.
+  Private bAnaditac As Boolean
 
   Private Sub Sql(ByVal strSQL As String)
     oCle.oCldBoll.Execute(strSQL)
@@ -39,6 +42,7 @@ Public Class VebollChiusuraIpTest
     Sql("DELETE FROM tabcaum WHERE tb_codcaum IN (9594, 9595)")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9594")
     Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga = 9594")
+    If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
   End Sub
 
   Private Sub Prepara()
@@ -60,6 +64,8 @@ Public Class VebollChiusuraIpTest
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
     Pulisci()
+    bAnaditac = Leggi("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
+    If bAnaditac Then Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     For Each strArt As String In New String() {"VEBIPPF", "VEBIPC1"}
       Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_tipo) VALUES ('DEMO', '" & strArt & "', 'Articolo IP', 'PZ', 'N')")
     Next

@@ -292,7 +292,6 @@ Partial Public Class CLEVEBOLL
         Dim lRiga As Decimal
         Dim drwEC As DataRow() = Nothing
         Dim drwAppoEC As DataRow() = Nothing
-        Dim dttecimp As New DataTable
         Dim dQtaMagMaxEvadScomp As Decimal = 0
         Dim dQtaElimMaxEvadScomp As Decimal = 0
         Try
