@@ -34,7 +34,7 @@ Public Class VebollContoLavoroTest
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB523P', 'VEB523C')")
     Sql("DELETE FROM movdis WHERE codditt = 'DEMO' AND md_coddb = 'VEB523P'")
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga IN (9523, 9525)")
-    Sql("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum IN (9523, 9524, 9526)")
+    Sql("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum IN (9523, 9524, 9526, 9527)")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9523")
     Sql("DELETE FROM tabpepr WHERE codditt = 'DEMO'")
     Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga = 9523")
@@ -48,7 +48,8 @@ Public Class VebollContoLavoroTest
   ''' <summary>
   ''' The tables of the company, then the documents entity as the program makes it (it reads the warehouses and
   ''' the subcontracting kept by hand, tabpepr.tb_clavman, on Init): a warehouse of the customer's goods (9523, C)
-  ''' and one at a subcontractor (9525, F); causals of a worked return (E), of an unload from the subcontractor (S).
+  ''' and one at a subcontractor (9525, F); causals of a worked return (E), of an unload from the subcontractor (S), of a
+  ''' load of the customer's goods (K).
   ''' </summary>
   Private Sub Prepara(ByVal bClavMan As Boolean)
     oCle = Entita()
@@ -61,7 +62,7 @@ Public Class VebollContoLavoroTest
     Sql("INSERT INTO tabpepr (codditt, tb_clavman) VALUES ('DEMO', '" & If(bClavMan, "S", "N") & "')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_flclavo) VALUES ('DEMO', 9523, 'Merce del cliente', 'C'), ('DEMO', 9525, 'Presso il terzista', 'F')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES " &
-        "('DEMO', 9523, 'Reso lavorato', -1, 0, 0, 0, 'N', 'E'), ('DEMO', 9524, 'Reso lavorato bis', -1, 0, 0, 0, 'N', 'E'), ('DEMO', 9526, 'Scarico dal terzista', -1, 0, 0, 0, 'N', 'S')")
+        "('DEMO', 9523, 'Reso lavorato', -1, 0, 0, 0, 'N', 'E'), ('DEMO', 9524, 'Reso lavorato bis', -1, 0, 0, 0, 'N', 'E'), ('DEMO', 9526, 'Scarico dal terzista', -1, 0, 0, 0, 'N', 'S'), ('DEMO', 9527, 'Carico merce del cliente', 1, 0, 0, 0, 'N', 'K')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9523, 'DDT conto lavoro', 9523, 9523)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente conto lavoro')")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_tipo, ar_coddb) VALUES ('DEMO', 'VEB523P', 'Lavorato', 'PZ', 'N', 'VEB523P'), ('DEMO', 'VEB523C', 'Materiale del cliente', 'PZ', 'N', ' ')")
@@ -317,6 +318,36 @@ Public Class VebollContoLavoroTest
       Assert.Equal("VEB523C", CLN__STD.NTSCStr(frm.dttArti.Rows(0)!xx_codart))
       Assert.Equal(13D, CLN__STD.NTSCDec(frm.dttArti.Rows(0)!xx_quant))
       frm.Dispose()
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Subcontracting kept by hand: a DDT loading 10 of the customer's material VEB523C into 9523 (causal K), saved by the
+  ''' entity, writes its load link (movcla, mc_carscar 1) open (mc_flevas N); the loads' zoom of the line's detail
+  ''' (FRMVECLAZ, ZoomClavDocu) for a worked return of the same customer lists it with its 10.
+  ''' </summary>
+  <Fact>
+  Public Sub CaricoSalvatoNelloZoomDeiCarichi()
+    Prepara(True)
+    Try
+      Dim lCarico As Integer = Nuovo(9523, 9527, "VEB523C", 10)
+      SalvaERiapri(lCarico, True)
+      Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = Leggi("SELECT mc_flevas, mc_inquant FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = 1 AND mc_innum = " & lCarico & " AND mc_inserie = '" & Serie & "'")
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal("N", CLN__STD.NTSCStr(dtt.Rows(0)!mc_flevas))
+      ' The stock key of the load's row, as the database keeps it for movmag.
+      Sql("INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_magaz, km_fase, km_carscar, km_commeca, km_conto) " &
+          "VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', " & lCarico & ", 1, 'VEB523C', 9523, 0, 1, 0, " & Cliente & ")")
+      Nuovo(9523, 9523, "VEB523P", 1)
+      Dim dtrM As DataRow = oCle.dttMOVCLA.NewRow
+      dtrM!mc_incodart = "VEB523C"
+      Dim dttZoom As DataTable = oCle.ZoomClavDocu(oCle.dttEC.Rows(0), dtrM, "", "", "", 0, "", 0)
+      Assert.Equal(1, dttZoom.Rows.Count)
+      Assert.Equal(lCarico, CLN__STD.NTSCInt(dttZoom.Rows(0)!mc_innum))
+      Assert.Equal(10D, CLN__STD.NTSCDec(dttZoom.Rows(0)!mc_inquant))
     Finally
       Pulisci()
     End Try

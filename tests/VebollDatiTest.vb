@@ -29,6 +29,7 @@ Public Class VebollDatiTest
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB310A', 'VEB310C')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9531")
     Sql("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 95301")
+    Sql("DELETE FROM commess WHERE codditt = 'DEMO' AND co_comme = 95301")
     Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'T' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
@@ -181,6 +182,7 @@ Public Class VebollDatiTest
   <Fact>
   Public Sub CaricoProduzioneTaskDiProgetto()
     Prepara()
+    Sql("INSERT INTO commess (codditt, co_comme, co_descr1) VALUES ('DEMO', 95301, 'Commessa dei task')")
     Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_prevgrup, tsk_basecost, tsk_baseqta)" &
         " VALUES ('DEMO', 95301, 1, 0, 'Montaggio', 'D', '1', '2', 'N', 100, 10), ('DEMO', 95301, 2, 0, 'Collaudo', 'A', '1', '2', 'N', 100, 10)," &
         " ('DEMO', 95301, 3, 0, 'Trasporto', 'D', '2', '2', 'N', 100, 10)")
