@@ -31,15 +31,7 @@ Partial Public Class CLDMGDOCU
       If dtt.Rows.Count > 0 Then
         With dtt.Rows(0)
           If IsDBNull(!ar_codart) Then Throw New Exception("Articolo '" & NTSCStr(!mo_codart) & "' inesistente")
-          Dim dQta As Decimal = NTSCDec(!QtaResidua), dVal As Decimal = NTSCDec(!mo_valore)
-          ExecuteParConn("UPDATE artpro SET ap_impeg = ap_impeg - @p0, ap_vimpeg = ap_vimpeg - @p1 WHERE codditt = @p2 AND ap_codart = @p3" &
-                         " AND ap_magaz = @p4 AND ap_fase = @p5", dbConn, dQta, dVal, strDitta, NTSCStr(!mo_codart), NTSCInt(!mo_magaz), NTSCInt(!mo_fase))
-          ExecuteParConn("UPDATE artprox SET apx_impeg = apx_impeg - @p0, apx_vimpeg = apx_vimpeg - @p1 WHERE codditt = @p2 AND apx_codart = @p3" &
-                         " AND apx_fase = @p4", dbConn, dQta, dVal, strDitta, NTSCStr(!mo_codart), NTSCInt(!mo_fase))
-          ExecuteParConn("UPDATE lotcpro SET lp_impeg = lp_impeg - @p0, lp_vimpeg = lp_vimpeg - @p1 WHERE codditt = @p2 AND lp_codart = @p3" &
-                         " AND lp_magaz = @p4 AND lp_commeca = @p5 AND lp_lotto = @p6 AND lp_fase = @p7 AND lp_ubicaz = @p8", dbConn, dQta, dVal, strDitta,
-                         NTSCStr(!mo_codart), NTSCInt(!mo_magaz), If(NTSCStr(!ar_gescomm) = "S", NTSCInt(!mo_commeca), 0),
-                         If(NTSCStr(!ar_geslotti) = "S", NTSCInt(!mo_lotto), 0), NTSCInt(!mo_fase), NTSCStr(!mo_ubicaz))
+          TogliDaiProgressivi(dbConn, strDitta, dtt.Rows(0), "mo", "impeg", NTSCDec(!QtaResidua), NTSCDec(!mo_valore))
         End With
         ExecuteParConn("UPDATE movord SET mo_flevas = 'S', mo_valore = 0, mo_ultagg = @p6 WHERE codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2" &
                        " AND mo_serie = @p3 AND mo_numord = @p4 AND mo_riga = @p5", dbConn, strDitta, strTipork, nAnno, strSerie, lNumord, nRiga, Now)
@@ -75,15 +67,7 @@ Partial Public Class CLDMGDOCU
       If dtt.Rows.Count > 0 Then
         With dtt.Rows(0)
           If IsDBNull(!ar_codart) Then Throw New Exception("Articolo '" & NTSCStr(!mm_codart) & "' inesistente")
-          Dim dQta As Decimal = NTSCDec(!QtaResidua), dVal As Decimal = NTSCDec(!mm_nprvalore)
-          ExecuteParConn("UPDATE artpro SET ap_prenot = ap_prenot - @p0, ap_vprenot = ap_vprenot - @p1 WHERE codditt = @p2 AND ap_codart = @p3" &
-                         " AND ap_magaz = @p4 AND ap_fase = @p5", dbConn, dQta, dVal, strDitta, NTSCStr(!mm_codart), NTSCInt(!mm_magaz), NTSCInt(!mm_fase))
-          ExecuteParConn("UPDATE artprox SET apx_prenot = apx_prenot - @p0, apx_vprenot = apx_vprenot - @p1 WHERE codditt = @p2 AND apx_codart = @p3" &
-                         " AND apx_fase = @p4", dbConn, dQta, dVal, strDitta, NTSCStr(!mm_codart), NTSCInt(!mm_fase))
-          ExecuteParConn("UPDATE lotcpro SET lp_prenot = lp_prenot - @p0, lp_vprenot = lp_vprenot - @p1 WHERE codditt = @p2 AND lp_codart = @p3" &
-                         " AND lp_magaz = @p4 AND lp_commeca = @p5 AND lp_lotto = @p6 AND lp_fase = @p7 AND lp_ubicaz = @p8", dbConn, dQta, dVal, strDitta,
-                         NTSCStr(!mm_codart), NTSCInt(!mm_magaz), If(NTSCStr(!ar_gescomm) = "S", NTSCInt(!mm_commeca), 0),
-                         If(NTSCStr(!ar_geslotti) = "S", NTSCInt(!mm_lotto), 0), NTSCInt(!mm_fase), NTSCStr(!mm_ubicaz))
+          TogliDaiProgressivi(dbConn, strDitta, dtt.Rows(0), "mm", "prenot", NTSCDec(!QtaResidua), NTSCDec(!mm_nprvalore))
         End With
         ExecuteParConn("UPDATE movprb SET mm_nprflevas = 'S', mm_valore = 0, mm_ultagg = @p5 WHERE codditt = @p0 AND mm_tipork = 'W' AND mm_anno = @p1" &
                        " AND mm_serie = @p2 AND mm_numdoc = @p3 AND mm_riga = @p4", dbConn, strDitta, nAnno, strSerie, lNumdoc, nRiga, Now)
@@ -97,4 +81,23 @@ Partial Public Class CLDMGDOCU
       If dbConn IsNot Nothing Then dbConn.Close()
     End Try
   End Function
+
+  ''' <summary>
+  ''' Takes quantity dQta and value dVal of row dtr (its strPre_codart, _magaz, _fase, _commeca, _lotto, _ubicaz and the
+  ''' article's ar_gescomm, ar_geslotti) off the progressives strProg ("impeg" committed, "prenot" reserved) of artpro,
+  ''' artprox and lotcpro (job and lot only where the article keeps them), inside the transaction of dbConn.
+  ''' </summary>
+  Private Sub TogliDaiProgressivi(ByVal dbConn As DbConnection, ByVal strDitta As String, ByVal dtr As DataRow, ByVal strPre As String,
+                                  ByVal strProg As String, ByVal dQta As Decimal, ByVal dVal As Decimal)
+    Dim strCodart As String = NTSCStr(dtr(strPre & "_codart"))
+    Dim nMagaz As Integer = NTSCInt(dtr(strPre & "_magaz")), nFase As Integer = NTSCInt(dtr(strPre & "_fase"))
+    ExecuteParConn("UPDATE artpro SET ap_" & strProg & " = ap_" & strProg & " - @p0, ap_v" & strProg & " = ap_v" & strProg & " - @p1" &
+                   " WHERE codditt = @p2 AND ap_codart = @p3 AND ap_magaz = @p4 AND ap_fase = @p5", dbConn, dQta, dVal, strDitta, strCodart, nMagaz, nFase)
+    ExecuteParConn("UPDATE artprox SET apx_" & strProg & " = apx_" & strProg & " - @p0, apx_v" & strProg & " = apx_v" & strProg & " - @p1" &
+                   " WHERE codditt = @p2 AND apx_codart = @p3 AND apx_fase = @p4", dbConn, dQta, dVal, strDitta, strCodart, nFase)
+    ExecuteParConn("UPDATE lotcpro SET lp_" & strProg & " = lp_" & strProg & " - @p0, lp_v" & strProg & " = lp_v" & strProg & " - @p1" &
+                   " WHERE codditt = @p2 AND lp_codart = @p3 AND lp_magaz = @p4 AND lp_commeca = @p5 AND lp_lotto = @p6 AND lp_fase = @p7 AND lp_ubicaz = @p8",
+                   dbConn, dQta, dVal, strDitta, strCodart, nMagaz, If(NTSCStr(dtr!ar_gescomm) = "S", NTSCInt(dtr(strPre & "_commeca")), 0),
+                   If(NTSCStr(dtr!ar_geslotti) = "S", NTSCInt(dtr(strPre & "_lotto")), 0), nFase, NTSCStr(dtr(strPre & "_ubicaz")))
+  End Sub
 End Class
