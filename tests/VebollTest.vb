@@ -504,4 +504,55 @@ Public Class VebollTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A pick list (movlist) taken into a new DDT (ImportaDaLista, the screen's "from list" with the list chosen), the rows
+  ''' there deleted first: its lines become rows in their order, filled as typed articles, with their quantities; a line of
+  ''' an article that doesn't exist adds none.
+  ''' </summary>
+  <Fact>
+  Public Sub RigheDaLista()
+    Prepara()
+    Sql("INSERT INTO movlist (codditt, ml_numlist, ml_riga, ml_codart, ml_quant) VALUES ('DEMO', 95001, 1, 'VEB500B', 3), ('DEMO', 95001, 2, 'VEB500Z', 1), ('DEMO', 95001, 3, 'VEB500A', 2)")
+    Try
+      Nuovo()
+      Riga("VEB500A", 7)
+      Assert.True(oCle.ImportaDaLista(95001, True, False), String.Join(" | ", lstMsg))
+      Dim aRighe() As DataRow = oCle.dttEC.Select("", "ec_riga")
+      Assert.Equal(2, aRighe.Length)
+      Assert.Equal("VEB500B", CLN__STD.NTSCStr(aRighe(0)!ec_codart))
+      Assert.Equal(3D, CLN__STD.NTSCDec(aRighe(0)!ec_quant))
+      Assert.Equal(4D, CLN__STD.NTSCDec(aRighe(0)!ec_prezzo))
+      Assert.Equal("VEB500A", CLN__STD.NTSCStr(aRighe(1)!ec_codart))
+      Assert.Equal("Articolo A", CLN__STD.NTSCStr(aRighe(1)!ec_descr))
+      Assert.Equal(21D, CLN__STD.NTSCDec(aRighe(1)!ec_valore))
+    Finally
+      Sql("DELETE FROM movlist WHERE codditt = 'DEMO' AND ml_numlist = 95001")
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The availability box with the option DispImpegnNoICA takes the open customer commitments (GetImpIca: movord rows of
+  ''' type V, their quantity less the fulfilled, closed rows not counted) off the committed; the reload of the business
+  ''' registry (LeggiRegistro) reads the company's options again.
+  ''' </summary>
+  <Fact>
+  Public Sub ImpegniClienteApertiERegistro()
+    Prepara()
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_quant, mo_quaeva, mo_flevas) VALUES " &
+        "('DEMO', 'V', " & Anno & ", 'V', 95002, 1, 'VEB500A', 4, 1, 'C'), ('DEMO', 'V', " & Anno & ", 'V', 95002, 2, 'VEB500A', 9, 0, 'S'), ('DEMO', 'R', " & Anno & ", 'V', 95002, 1, 'VEB500A', 5, 0, 'C')")
+    Try
+      Dim dIca As Decimal = 0
+      oCle.GetImpIca(dIca, "VEB500A")
+      Assert.Equal(3D, dIca)
+      Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'OPZIONI', '.', '.', ' ', 'ControllaConcorrenzaOggetti', '1')")
+      oCle.LeggiRegistro()
+      Assert.Equal(1, oCle.nControllaConcorrenzaOggetti)
+    Finally
+      Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'OPZIONI' AND rd_nomprop = 'ControllaConcorrenzaOggetti'")
+      Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = 'V' AND mo_numord = 95002")
+      Pulisci()
+    End Try
+  End Sub
 End Class

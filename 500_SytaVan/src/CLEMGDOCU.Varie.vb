@@ -4,8 +4,7 @@ Option Explicit On
 ''' <summary>
 ''' Members of the document entity reached on side paths (checks of other modules, MES, contracts, promotions,
 ''' locks ...), written from their callers; those serving a module the company's key lacks (MES, PM, OSS/IOSS,
-''' workflow, cloud, CRM) answer as the module being off. Those still taking placeholder parameters (ByRef p1 As
-''' Object) are not written yet: a check of theirs passes, a lookup gives Nothing.
+''' workflow, cloud, CRM) answer as the module being off.
 ''' </summary>
 Partial Public Class CLEMGDOCU
   ''' <summary>The document type (B/F) the open document had when it was opened (Accconf_CheckVis): a change of it is checked on save too.</summary>
@@ -811,7 +810,7 @@ Partial Public Class CLEMGDOCU
 
   ''' <summary>
   ''' What the document entity reads of the company once (the screens call it after choosing the company): its module
-  ''' masks, its data (tabanaz), the cached tables, the document locks' option and the sales and purchase settings.
+  ''' masks, its data (tabanaz), the cached tables, its options (LeggiRegistro) and the sales and purchase settings.
   ''' </summary>
   Public Overridable Function InitExt() As Boolean
     ' The company's module masks, read as the orders' entity reads the first (CLEORGSOR.Init) and CLEVEBOLL asks them.
@@ -825,8 +824,7 @@ Partial Public Class CLEMGDOCU
     CaricaTabelleCache()
     ' Of the modules of the activation key: contracts and commercial conditions (33554432).
     bModCCC = (lModuliSupDittaDitt And 33554432) <> 0
-    ' The company's check of documents open by several operators (document locks, doclock).
-    nControllaConcorrenzaOggetti = NTSCInt(oCldDocu.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "ControllaConcorrenzaOggetti", "0", " ", "0"))
+    LeggiRegistro()
     ' The sales and purchase settings a new document starts from (the document screen reads them no other way).
     Return LeggePevePeac()
   End Function

@@ -409,11 +409,38 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function InvioAMes(ByVal strPar As String, ByVal strTipo As String, ByVal oRiga As Object) As Boolean
     Return InvioAMes(strPar, strTipo, oRiga, Nothing)
   End Function
+  ''' <summary>
+  ''' The quantity of article strCodart still committed by open customer commitments (ICA: movord rows of type V not
+  ''' fulfilled, their quantity less the fulfilled), which the availability box moves from committed to available under
+  ''' the option DispImpegnNoICA.
+  ''' </summary>
   Public Overridable Sub GetImpIca(ByRef dIca As Decimal, ByVal strCodart As String)
-    dIca = 0
+    dIca = NTSCDec(oCldDocu.OpenRecordsetPar("SELECT SUM(mo_quant - COALESCE(mo_quaeva, 0)) FROM movord WHERE codditt = @p0 AND mo_tipork = 'V'" &
+                                            " AND mo_codart = @p1 AND mo_flevas <> 'S'", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart).Rows(0)(0))
   End Sub
-  Public Overridable Function ImportaDaLista(ByVal nLista As Integer, ByVal bFlag As Boolean, Optional ByVal bFlag2 As Boolean = False) As Boolean
-    NonDisponibile("Importazione da lista") : Return False
+  ''' <summary>
+  ''' The lines of pick list nLista (movlist, in row order) as rows of the open document, each with its article (filled as a
+  ''' typed one) and quantity; a line whose article doesn't exist adds no row. bCancella deletes the document's rows first, as
+  ''' the point of sale's ImportaDaLista. The third argument, which FRMVEBOLL passes False, changes nothing here.
+  ''' </summary>
+  Public Overridable Function ImportaDaLista(ByVal nLista As Integer, ByVal bCancella As Boolean, Optional ByVal bPar3 As Boolean = False) As Boolean
+    Try
+      If bCancella Then
+        For n As Integer = dttEC.Rows.Count - 1 To 0 Step -1
+          If Not RecordSalva(n, True) Then Return False
+        Next
+      End If
+      For Each dtrL As DataRow In oCldDocu.OpenRecordsetPar("SELECT ml_codart, ml_quant FROM movlist WHERE codditt = @p0 AND ml_numlist = @p1 ORDER BY ml_riga",
+                                                            CLE__APP.DBTIPO.DBAZI, strDittaCorrente, nLista).Rows
+        If GetMemDttArti(dtrL!ml_codart).Rows.Count = 0 Then Continue For
+        If Not AggiungiRigaCorpo(True, NTSCStr(dtrL!ml_codart)) Then Return False
+        dttEC.Rows(dttEC.Rows.Count - 1)!ec_quant = NTSCDec(dtrL!ml_quant)
+        If Not RecordSalva(dttEC.Rows.Count - 1) Then Return False
+      Next
+      Return True
+    Catch ex As Exception
+      Return GestisciErrore(ex)
+    End Try
   End Function
   ''' <summary>
   ''' Adds the rows of the file of the import layout aBuf (the pipe-separated setting
@@ -462,7 +489,12 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function ImportaRigheDaOrdDoc(ByVal dtt As DataTable) As Boolean
     NonDisponibile("Importazione righe da ordini") : Return False
   End Function
+  ''' <summary>
+  ''' The company's options of the documents (InitExt reads them, the screens' reload of the business registry again): the
+  ''' check of documents open by several operators (ControllaConcorrenzaOggetti, document locks in doclock).
+  ''' </summary>
   Public Overridable Sub LeggiRegistro()
+    nControllaConcorrenzaOggetti = NTSCInt(oCldDocu.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "ControllaConcorrenzaOggetti", "0", " ", "0"))
   End Sub
   Public Overridable Sub Leggidisponibilita(ByVal strCodart As String, ByVal nMagaz As Integer, ByVal nFase As Integer, ByVal lCommeca As Integer,
                                             ByRef dDispon As Decimal, ByRef dDispNet As Decimal, ByRef dUltCost As Decimal, ByRef dOrdinato As Decimal,

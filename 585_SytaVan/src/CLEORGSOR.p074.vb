@@ -27,20 +27,19 @@ Partial Public Class CLEORGSOR
   ''' <summary>The year and season of a new size/colour order are remembered for the next one (option Bsorgsor/Opzioni/AttivaRecentTCO).</summary>
   Public bAttivaRecentTCO As Boolean = False
 
-  ''' <summary>The document base's settings, then the orders' own options of the company.</summary>
-  Public Overrides Function InitExt() As Boolean
-    If Not MyBase.InitExt() Then Return False
+  ''' <summary>The document base's options of the company (InitExt reads them, the screen's reload again), then the orders' own.</summary>
+  Public Overrides Sub LeggiRegistro()
+    MyBase.LeggiRegistro()
     Try
       nRiportaNoteDaAnaext = NTSCInt(Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "RiportaNoteDaAnaext", "0", " ", "0")))
       bPMSoloTaskRilasciatiOR = Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "PMSoloTaskRilasciati", "0", " ", "0")) <> 0
       strSoloConfermate = If(Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "SoloOfferteConfermate", "0", " ", "0")) <> 0, "S", "N")
       bAttivaRecentTCO = Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "AttivaRecentTCO", "0", " ", "0")) <> 0
       bConsentiCreazOrdiniCliFornBloccoFisso = Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "ConsentiCreazOrdiniCliFornBloccoFisso", "0", " ", "0")) <> 0
-      Return True
     Catch ex As Exception
-      Return GestisciErrore(ex)
+      GestisciErrore(ex)
     End Try
-  End Function
+  End Sub
 
   ''' <summary>
   ''' The options of order type strTipork (Bsorgsor/Opzioni/&lt;type&gt;), read once per type: the
