@@ -555,4 +555,34 @@ Public Class VebollTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' Rows taken from production commitments (ImportaRigheImpProd, the screen's pick of commitments): numbered on from the
+  ''' last row by the company's step (IncremContatoreRiga, 10 here), each with its commitment's link and quantity.
+  ''' </summary>
+  <Fact>
+  Public Sub RigheDaImpegniDiProduzione()
+    Prepara()
+    Try
+      Nuovo()
+      Riga("VEB500A", 1)
+      oCle.nIncremContatoreRiga = 10
+      Dim dttOrd As New DataTable
+      For Each strCol As String In {"mo_tipork", "mo_serie", "mo_codart", "mo_descr"}
+        dttOrd.Columns.Add(strCol, GetType(String))
+      Next
+      For Each strCol As String In {"mo_anno", "mo_numord", "mo_riga", "mo_fase", "xx_quadaass"}
+        dttOrd.Columns.Add(strCol, GetType(Decimal))
+      Next
+      dttOrd.Rows.Add("Y", "P", "VEB500A", "Articolo A", Anno, 7, 1, 0, 2)
+      dttOrd.Rows.Add("Y", "P", "VEB500B", "Articolo B", Anno, 7, 2, 0, 5)
+      Assert.True(oCle.ImportaRigheImpProd(dttOrd), String.Join(" | ", lstMsg))
+      Dim aRighe() As DataRow = oCle.dttEC.Select("", "ec_riga")
+      Assert.Equal(New Integer() {1, 11, 21}, aRighe.Select(Function(r) CLN__STD.NTSCInt(r!ec_riga)).ToArray)
+      Assert.Equal(2, CLN__STD.NTSCInt(aRighe(2)!ec_ipclriga))
+      Assert.Equal(5D, CLN__STD.NTSCDec(aRighe(2)!ec_quant))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

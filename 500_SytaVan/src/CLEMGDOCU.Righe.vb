@@ -8,15 +8,19 @@ Option Explicit On
 ''' </summary>
 Partial Public Class CLEMGDOCU
 
-  ''' <summary>Adds an empty row (next ec_riga, the key of the head) with article strCodart of phase nFase.</summary>
+  ''' <summary>
+  ''' Adds an empty row (the key of the head) with article strCodart of phase nFase: its number nRiga (0: the next one),
+  ''' its warehouse nMagaz (0: the head's). The fifth argument, 0 or left out in every call, changes nothing.
+  ''' </summary>
   Public Overridable Function AggiungiRigaCorpo(ByVal bSilent As Boolean, ByVal strCodart As String, Optional ByVal nFase As Integer = 0,
-                                                Optional ByVal p4 As Object = Nothing, Optional ByVal p5 As Object = Nothing, Optional ByVal p6 As Object = Nothing) As Boolean
+                                                Optional ByVal nRiga As Integer = 0, Optional ByVal p5 As Object = Nothing, Optional ByVal nMagaz As Integer = 0) As Boolean
     Try
       Dim dtr As DataRow = dttEC.NewRow
-      Dim nRiga As Integer = 0
+      Dim nUltima As Integer = 0
       For Each r As DataRow In dttEC.Rows
-        If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nRiga Then nRiga = NTSCInt(r!ec_riga)
+        If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nUltima Then nUltima = NTSCInt(r!ec_riga)
       Next
+      If nRiga = 0 Then nRiga = nUltima + 1
       nInSetFields += 1
       Try
         dtr!codditt = strDittaCorrente
@@ -24,14 +28,15 @@ Partial Public Class CLEMGDOCU
         dtr!ec_anno = dttET.Rows(0)!et_anno
         dtr!ec_serie = dttET.Rows(0)!et_serie
         dtr!ec_numdoc = dttET.Rows(0)!et_numdoc
-        dtr!ec_riga = nRiga + 1
+        dtr!ec_riga = nRiga
         dttEC.Rows.Add(dtr)
       Finally
         nInSetFields -= 1
       End Try
       ' A new row takes the head's warehouses and causal (their hooks fill the causal's columns of the row).
       If NTSCInt(dttET.Rows(0)!et_causale) <> 0 Then dtr!ec_causale = dttET.Rows(0)!et_causale
-      If NTSCInt(dttET.Rows(0)!et_magaz) <> 0 Then dtr!ec_magaz = dttET.Rows(0)!et_magaz
+      If nMagaz = 0 Then nMagaz = NTSCInt(dttET.Rows(0)!et_magaz)
+      If nMagaz <> 0 Then dtr!ec_magaz = nMagaz
       If dttET.Columns.Contains("et_magaz2") AndAlso NTSCInt(dttET.Rows(0)!et_magaz2) <> 0 Then dtr!ec_magaz2 = dttET.Rows(0)!et_magaz2
       If strCodart <> "" Then dtr!ec_codart = strCodart
       If nFase <> 0 AndAlso dttEC.Columns.Contains("ec_fase") Then dtr!ec_fase = nFase

@@ -562,6 +562,10 @@ Partial Public Class CLEMGDOCU
       bRicalcolaValoriRiga = False
     End Try
   End Function
+  ''' <summary>
+  ''' The handlers the entity keeps on the common entity, taken off when the screen closes (as 132's): the document base
+  ''' keeps none (its calls of the common entity, as the promotions', join and leave theirs), so nothing to take off.
+  ''' </summary>
   Public Overridable Sub RemoveHandlerEntity()
   End Sub
   Public Overridable Sub SeparatePathAndFileName(ByVal strFull As String, ByRef strDir As String, ByRef strFile As String)
