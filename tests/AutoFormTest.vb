@@ -3,8 +3,8 @@ Imports Xunit
 ''' <summary>
 ''' 097: the authorisation batches window FRMCGAUTO (BNCGAUTO) on CLECGAUTO (592, on 238 CLECGDIST)
 ''' and CLDCGAUTO (593), with its batch dialog FRMCGSED3 (594). A batch is opened (Apri, through
-''' the dialog), a due date taken out of it and the batch saved; a new batch needs the selection
-''' screen FRMCGSESC, which no part holds.
+''' the dialog), a due date taken out of it and the batch saved; a new batch takes the due dates
+''' picked in the selection window FRMCGSESC (681, BNCGSESC).
 ''' </summary>
 Public Class AutoFormTest
   Private Const Conto As Integer = 99097001
@@ -129,6 +129,51 @@ Public Class AutoFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Nuovo opens the selection window FRMCGSESC (BNCGSESC): the supplier's payables of type R.B. picked there (the
+  ''' batch's currency in dPar1) become the new batch, chosen in FRMCGSED3, all authorised; the due dates already in
+  ''' batch 97991 stay out of it.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbNuovo_ScadenzeDellaSelezione_NuovaDistinta()
+    Dim oCld As CLD__BASE = Dati()
+    For Each r As Integer In New Integer() {1, 2}
+      oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                   "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 98, " & r & ", '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0)")
+    Next
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97993), tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim fs As Object = f
+                                 fs.edConto.Text = Conto.ToString
+                                 fs.cbDarave.SelectedValue = "A"
+                                 fs.cbTippaga.SelectedValue = "2"
+                                 fs.cmdConferma.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = Apri(host)
+      Try
+        tmr.Start()
+        frm.tlbNuovo.PerformClick()
+        Dim dtt As DataTable = DirectCast(frm.dsAuto, DataSet).Tables("SCADEN")
+        Assert.Equal(2, dtt.Select("sc_numpar = 98 AND sc_fldis = 'S'").Length)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(97993, DirectCast(frm.oCleAuto, CLECGAUTO).lDistNum)
+        Assert.Equal(140D, NTSCDec(frm.edTotale.Text))
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>The batch's total shows as an amount (the due dates' amounts are money, two decimals), not "500.000000".</summary>
   <Fact>
   Public Sub TlbApri_Distinta_TotaleComeImporto()

@@ -68,6 +68,45 @@ Public Class ScadFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Apri opens the selection window FRMCGSESC (BNCGSESC); the account and year of the item chosen there come back as
+  ''' the filter that Apri takes, and the grid shows the two due dates posted under them, not the one of another year.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbApri_FiltroDellaSelezione_DueScadenzeInGriglia()
+    Dim oCld As CLD__BASE = Dati()
+    For Each r As Integer() In New Integer()() {New Integer() {2031, 1}, New Integer() {2031, 2}, New Integer() {2030, 1}}
+      oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis) " &
+                   "VALUES ('DEMO', " & Conto & ", " & r(0) & ", ' ', 19, " & r(1) & ", '2031-06-30', 'D', 40, 40, 3, 'N', 0, 'N', 'N')")
+    Next
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim fs As Object = f
+                                 fs.edConto.Text = Conto.ToString
+                                 fs.edAnnpar.Text = "2031"
+                                 fs.cmdConferma.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        tmr.Start()
+        frm.tlbApri.PerformClick()
+        Assert.Equal("sc_conto = " & Conto & "§sc_annpar = 2031§sc_flsaldato = 'N'", frm.strLastWhereOpen)
+        Dim lst As List(Of Integer) = DirectCast(frm.grScad, DataGridView).Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) NTSCInt(DirectCast(r.DataBoundItem, DataRowView)("sc_numrata"))).ToList
+        Assert.Equal(New List(Of Integer) From {1, 2}, lst)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub TlbJoinScad_DueRateSelezionate_UnaSolaConLaSomma()
     Dim oCld As CLD__BASE = Dati()
