@@ -7,8 +7,13 @@ Partial Public Class CLERECORE
     ''' its default).
     ''' </summary>
     Public Overridable Function LeggiPers(ByVal strNome As String, ByRef dttOut As DataTable) As Boolean
+        Return LeggiPersOperatore(OperatorePers(), strNome, dttOut)
+    End Function
+
+    ''' <summary>LeggiPers for operator strOpnome (the operator who authorizes a step at the till, FRMREERRO).</summary>
+    Public Overridable Function LeggiPersOperatore(ByVal strOpnome As String, ByVal strNome As String, ByRef dttOut As DataTable) As Boolean
         Try
-            If Not oCldRecore.LeggiPers(strDittaCorrente, oApp.User.Nome, strNome, dttOut) Then Return False
+            If Not oCldRecore.LeggiPers(strDittaCorrente, strOpnome, strNome, dttOut) Then Return False
             Return dttOut.Rows.Count > 0
         Catch ex As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))

@@ -35,6 +35,8 @@ Partial Public Class CLEREGSRE
             dr!et_opnome = If(strOperatore <> "", strOperatore, oApp.User.Nome)
             dttEt.Rows.Add(dr)
             dttEt.AcceptChanges()
+            NuovaTestac()
+            PagamentiTesta(dr)
             CaricaCliente(lClienteGenerico)
             strTipo = "C"
             bNew = True
@@ -90,6 +92,8 @@ Partial Public Class CLEREGSRE
             CopiaDaDb(dttT.Rows(0), strPreT, drT, "et_")
             dttEt.Rows.Add(drT)
             If strPreT = "tm_" Then drT!et_tipork = strTipoRk : drT!et_numdoc = lNum
+            NuovaTestac()
+            PagamentiTesta(drT)
             ' The saved lines come back as they were, not filled anew from their articles.
             bInCompilaRiga = True
             For Each drDb As DataRow In dttC.Rows
@@ -453,12 +457,12 @@ Partial Public Class CLEREGSRE
                 oTestata.dImponib(i - 1) = NTSCDec(drE("et_imponib_" & i))
                 oTestata.dImposta(i - 1) = NTSCDec(drE("et_imposta_" & i))
             Next
-            dttEtc = New DataTable
+            If dttEtc.Rows.Count = 0 Then dttEtc.Rows.Add(dttEtc.NewRow)
+            Dim drC As DataRow = dttEtc.Rows(0)
             For i As Integer = 1 To 20
-                dttEtc.Columns.Add("tm_ccontr_" & i, GetType(Integer)).DefaultValue = 0
-                dttEtc.Columns.Add("tm_impcont_" & i, GetType(Decimal)).DefaultValue = 0D
+                drC("tm_ccontr_" & i) = 0
+                drC("tm_impcont_" & i) = 0D
             Next
-            Dim drC As DataRow = dttEtc.NewRow
             Dim dicC As New SortedDictionary(Of Integer, Decimal)
             Dim dRighe As Decimal = 0
             For Each dr As DataRow In dttEc.Rows
@@ -477,7 +481,6 @@ Partial Public Class CLEREGSRE
                 oTestata.nCcontr(n - 1) = kv.Key
                 oTestata.dImpocont(n - 1) = kv.Value
             Next
-            dttEtc.Rows.Add(drC)
             oTestata.dTotimpocontr = dRighe
             oTestata.dTotimporighe = dRighe
             Return True
@@ -512,6 +515,47 @@ Partial Public Class CLEREGSRE
             Return 0
         End Try
     End Function
+#End Region
+
+#Region " Pagamenti "
+    ''' <summary>A payment or the second payment's currency changed (FRMREPAGA's choice): what it brings, and the totals' payment buttons told (AGGCODPAG).</summary>
+    Protected Overridable Sub AfterColUpdate_TESTA(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+        Try
+            If e.Column.ColumnName <> "et_codpaga" AndAlso e.Column.ColumnName <> "et_codpaga2" AndAlso e.Column.ColumnName <> "et_pagato2valu" Then Return
+            LeggiPagamento(e.Row, e.Column.ColumnName)
+            ThrowRemoteEvent(New NTSEventArgs("AGGCODPAG", ""))
+        Catch ex As Exception
+            Errore(ex)
+        End Try
+    End Sub
+
+    ''' <summary>The head dr's payments and currency as LeggiPagamento reads them.</summary>
+    Protected Sub PagamentiTesta(ByVal dr As DataRow)
+        For Each strCol As String In {"et_codpaga", "et_codpaga2", "et_pagato2valu"}
+            LeggiPagamento(dr, strCol)
+        Next
+    End Sub
+
+    '''<summary>
+    ''' Column strCol of head dr: of a payment (TABPAGA), its description (xx_codpaga, xx_codpaga2) and
+    ''' row (dttPaga1, dttPaga2; Nothing without one), for the first whether it is a bank receipt
+    ''' (tb_tippaga 2, bPaga1Riba); of the currency (TABVALU), its description (xx_pagato2valu).
+    '''</summary>
+    Protected Overridable Sub LeggiPagamento(ByVal dr As DataRow, ByVal strCol As String)
+        Dim strDescr As String = "", dtt As DataTable = Nothing
+        ocldBase.ValCodiceDb(NTSCInt(dr(strCol)).ToString, strDittaCorrente, If(strCol = "et_pagato2valu", "TABVALU", "TABPAGA"), "N", strDescr, dtt)
+        Select Case strCol
+            Case "et_codpaga"
+                dr!xx_codpaga = strDescr
+                dttPaga1 = If(dtt.Rows.Count > 0, dtt, Nothing)
+                bPaga1Riba = dtt.Rows.Count > 0 AndAlso NTSCInt(dtt.Rows(0)!tb_tippaga) = 2
+            Case "et_codpaga2"
+                dr!xx_codpaga2 = strDescr
+                dttPaga2 = If(dtt.Rows.Count > 0, dtt, Nothing)
+            Case Else
+                dr!xx_pagato2valu = strDescr
+        End Select
+    End Sub
 #End Region
 
 #Region " Salva / cancella / genera "

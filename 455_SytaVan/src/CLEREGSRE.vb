@@ -13,7 +13,7 @@ Public Class CLEREGSRE
 
 #Region " Colonne "
     Private Shared ReadOnly TESTA_S As String() = {"et_tipork", "et_serie", "et_scorpo", "et_flevas", "et_flfatt", "et_codrepc", "et_opnome", "et_andescr1", "et_andescr2", "et_ancodfis", "et_anprov", "et_ancitta", "et_ancap", "et_anindir", "et_orasco", "et_flstampato", "et_flacconto"}
-    Private Shared ReadOnly TESTA_I As String() = {"et_numcom", "et_anno", "et_numdoc", "et_conto", "et_coddest", "et_codpaga", "et_codpaga2", "et_tipobf", "et_magaz", "et_listino", "et_commeca", "et_subcommeca", "et_codagen", "et_codagen2", "et_numsco", "et_orpromo", "et_codiva_1", "et_codiva_2", "et_codiva_3", "et_codiva_4", "et_codiva_5", "et_codiva_6", "et_codiva_7", "et_codiva_8", "et_tippaga_1", "et_tippaga_2", "et_tippaga_3", "et_tippaga_4", "et_tippaga_5", "et_tippaga_6", "et_tippaga_7", "et_tippaga_8"}
+    Private Shared ReadOnly TESTA_I As String() = {"et_numcom", "et_anno", "et_numdoc", "et_conto", "et_coddest", "et_codpaga", "et_codpaga2", "et_tipobf", "et_magaz", "et_listino", "et_commeca", "et_subcommeca", "et_codagen", "et_codagen2", "et_numsco", "et_orpromo", "et_codiva_1", "et_codiva_2", "et_codiva_3", "et_codiva_4", "et_codiva_5", "et_codiva_6", "et_codiva_7", "et_codiva_8", "et_tippaga_1", "et_tippaga_2", "et_tippaga_3", "et_tippaga_4", "et_tippaga_5", "et_tippaga_6", "et_tippaga_7", "et_tippaga_8", "et_pagato2valu"}
     Private Shared ReadOnly TESTA_D As String() = {"et_pagato", "et_pagato2", "et_pagato2v", "et_pagato2cambio", "et_resto", "et_totdoc", "et_abbuono", "et_imponib_1", "et_imposta_1", "et_imponib_2", "et_imposta_2", "et_imponib_3", "et_imposta_3", "et_imponib_4", "et_imposta_4", "et_imponib_5", "et_imposta_5", "et_imponib_6", "et_imposta_6", "et_imponib_7", "et_imposta_7", "et_imponib_8", "et_imposta_8", "et_impsca_1", "et_impsca_2", "et_impsca_3", "et_impsca_4", "et_impsca_5", "et_impsca_6", "et_impsca_7", "et_impsca_8"}
     Private Shared ReadOnly TESTA_T As String() = {"et_datcom", "et_datdoc", "et_dtcomiva", "et_datsco", "et_datpromo", "et_datsca_1", "et_datsca_2", "et_datsca_3", "et_datsca_4", "et_datsca_5", "et_datsca_6", "et_datsca_7", "et_datsca_8"}
     Private Shared ReadOnly TESTAXX_S As String() = {"xx_coddest", "xx_codpaga", "xx_codpaga2", "xx_commeca", "xx_pagato2valu"}
@@ -35,7 +35,7 @@ Public Class CLEREGSRE
     Public dsGsre As DataSet
     Public dttEt As New DataTable("TESTA")
     Public dttEc As New DataTable("CORPO")
-    ''' <summary>Costs/contropartite of the document header (tm_ccontr_N).</summary>
+    ''' <summary>The head's extension (TESTAC, a row from the start): the receipt's number and printed flag (tm_numsco, tm_scostp), the ledger accounts' totals (tm_ccontr_N, tm_impcont_N).</summary>
     Public dttEtc As New DataTable
     Public dttClie As New DataTable
     Public dttPC As New DataTable
@@ -155,6 +155,13 @@ Public Class CLEREGSRE
         dttEc.Columns("xxo_reso").DefaultValue = "N"
         AddHandler dttEc.ColumnChanging, AddressOf BeforeColUpdate_CORPO
         AddHandler dttEc.ColumnChanged, AddressOf AfterColUpdate_CORPO
+        AddHandler dttEt.ColumnChanged, AddressOf AfterColUpdate_TESTA
+        dttEtc = New DataTable("TESTAC")
+        AggiungiColonne(dttEtc, {"tm_scostp"}, {"tm_numsco"}, {}, {})
+        dttEtc.Columns("tm_scostp").DefaultValue = "N"
+        For i As Integer = 1 To 20
+            AggiungiColonne(dttEtc, {}, {"tm_ccontr_" & i}, {"tm_impcont_" & i}, {})
+        Next
         dsGsre = New DataSet("GSRE")
         dsGsre.Tables.Add(dttEt)
         dsGsre.Tables.Add(dttEc)
@@ -181,6 +188,20 @@ Public Class CLEREGSRE
             If Not dtt.Columns.Contains(c) Then dtt.Columns.Add(c, GetType(Date))
         Next
     End Sub
+
+    ''' <summary>The head's TESTAC row anew, with the receipt number of the head (et_numsco).</summary>
+    Protected Sub NuovaTestac()
+        dttEtc.Clear()
+        Dim dr As DataRow = dttEtc.NewRow
+        dr!tm_numsco = NTSCInt(dttEt.Rows(0)!et_numsco)
+        dttEtc.Rows.Add(dr)
+    End Sub
+
+    ''' <summary>While an elevated user works the till (FRMRECAMU), his retail settings stand for the operator's.</summary>
+    Public Overrides Function OperatorePers() As String
+        If strElevaUtente.Trim <> "" Then Return strElevaUtente
+        Return MyBase.OperatorePers()
+    End Function
 
     Public Overridable Sub RemoveHandlerEntity()
         ' The screen is closing: nothing of the order stays pending on the entity.
