@@ -117,7 +117,7 @@ Partial Public Class RegsreFormTest
   ''' <summary>The boss operator (CAPO, password pw201) with the retail setting strTipo at -1 (the register's operator at 0).</summary>
   Private Sub CreaCapo(ByVal oCld As CLD__BASE, ByVal strTipo As String, ByVal bCrea As Boolean)
     oCld.ExecutePar("DELETE FROM operat WHERE opnome = @p0", CLE__APP.DBTIPO.DBAZI, CAPO)
-    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, strTipo)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo = @p1 AND re_opnome IN (@p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, strTipo, Operatore, CAPO)
     If Not bCrea Then Return
     oCld.ExecutePar("INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opcodling, opgruppo, opsulimiti, opsumail, opsutipouser) VALUES (@p0, 'pw201', 'S', @p1, 'sytavan', 0, 0, 'N', ' ', 'N')",
                     CLE__APP.DBTIPO.DBAZI, CAPO, New Date(2099, 12, 31))
