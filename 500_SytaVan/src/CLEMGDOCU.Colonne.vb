@@ -267,6 +267,15 @@ Partial Public Class CLEMGDOCU
         dtr!ec_desint = strDesint
         dtr!ec_note = strNote
       End If
+      ' With promotions on (option Abilita_Promozioni), a new row whose article has some in force on the document's
+      ' date asks the screen which (LeggiPromo, FRMMGPROA), as 132 CLECRGSOF's does; the price then follows it.
+      If bAbilitaPromozioni AndAlso dtr.RowState = DataRowState.Added AndAlso Not bInIncollaRiga AndAlso
+         oCldDocu.OpenRecordsetPar("SELECT lc_codart FROM listini WHERE codditt = @p0 AND lc_codart = @p1 AND COALESCE(lc_codtpro, 0) <> 0 AND @p2 BETWEEN lc_datagg AND lc_datscad",
+                                   CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCStr(dtr!ec_codart), NTSCDate(dttET.Rows(0)!et_datdoc)).Rows.Count > 0 Then
+        Dim ePromo As New NTSEventArgs("LeggiPromo:" & NTSCStr(dtr!ec_codart), "")
+        ThrowRemoteEvent(ePromo)
+        dtr!ec_codtpro = NTSCInt(ePromo.RetValue)
+      End If
       SettaCondCommerciali(True, True, True, dtr, NTSCInt(dtrA!ar_clascon), nClscan)
       ' dttArti is the row's article again for the hooks that follow.
       GetMemDttArti(dtr!ec_codart)
