@@ -36,6 +36,9 @@ Partial Public Class CLEORGSOR
       strSoloConfermate = If(Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "SoloOfferteConfermate", "0", " ", "0")) <> 0, "S", "N")
       bAttivaRecentTCO = Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "AttivaRecentTCO", "0", " ", "0")) <> 0
       bConsentiCreazOrdiniCliFornBloccoFisso = Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "Bsorgsor", "Opzioni", ".", "ConsentiCreazOrdiniCliFornBloccoFisso", "0", " ", "0")) <> 0
+      ' The company's promotions (as CLEVEBOLL reads them): on, a new row's article with some asks which (LeggiPromo, FRMMGPROA).
+      nAbilitaPromozioni = NTSCInt(Val(oCldGsor.GetSettingBusDitt(strDittaCorrente, "OPZIONI", ".", ".", "Abilita_Promozioni", "0", " ", "0")))
+      bAbilitaPromozioni = (nAbilitaPromozioni = -1 OrElse nAbilitaPromozioni = -2)
     Catch ex As Exception
       GestisciErrore(ex)
     End Try
