@@ -557,6 +557,8 @@ ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_tipoopz varchar(1);
 -- and the save (GetTimeStampTestmagOrdin) compares with the order row's, to tell a change made by someone else meanwhile.
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_orultagg timestamp;
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_npultagg timestamp;
+-- ... and the text of the row's lot (analotti alo_lottox), which the grid shows and the subcontracting zoom proposes.
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_lottox varchar(255);
 DROP FUNCTION IF EXISTS bussp_bsveboll_aprimovmag(integer, text, text, integer, text, integer, integer);
 CREATE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
 RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
@@ -583,7 +585,8 @@ RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
                         FROM tabcaum c WHERE c.tb_codcaum = (r.j->>'mm_causale2')::numeric), '{}'::jsonb)
          || jsonb_build_object(
               'xxo_flclavo', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz')::numeric),
-              'xxo_flclavo2', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz2')::numeric)))).*
+              'xxo_flclavo2', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz2')::numeric),
+              'xxo_lottox', (SELECT l.alo_lottox FROM analotti l WHERE l.codditt = p_ditta AND l.alo_codart = r.j->>'mm_codart' AND l.alo_lotto = (r.j->>'mm_lotto')::numeric)))).*
     FROM (
       SELECT to_jsonb(m) AS j FROM movmag m
        WHERE p_prb = 0 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
