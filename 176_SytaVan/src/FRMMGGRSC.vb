@@ -29,6 +29,7 @@ Public Class FRMMGGRSC
     Name = "FRMMGGRSC"
     Text = "Precedenti condizioni dell'articolo"
     StartPosition = FormStartPosition.CenterParent
+    ClientSize = New Size(780, 374)
     lbXx_articolo = New NTSLabel With {.Name = "lbXx_articolo", .AutoSize = False}
     lbXx_articolo.SetBounds(8, 8, 764, 20)
     grPrec = New NTSGrid With {.Name = "grPrec"}
@@ -51,7 +52,6 @@ Public Class FRMMGGRSC
     cmdConferma.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
     cmdAnnulla.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
     Controls.AddRange(New Control() {lbXx_articolo, grPrec, cmdConferma, cmdAnnulla})
-    ClientSize = New Size(780, 374)
   End Sub
 
   ''' <summary>The caller's keys (article, phase, warehouse, account); False without parameters or article.</summary>
@@ -79,6 +79,12 @@ Public Class FRMMGGRSC
                                       " WHERE movmag.codditt = @p0 AND mm_codart = @p1 AND mm_fase = @p2 AND tm_conto = @p3 AND (@p4 = 0 OR mm_magaz = @p4)" &
                                       " ORDER BY tm_datdoc DESC, tm_anno DESC, tm_numdoc DESC, mm_riga", CLE__APP.DBTIPO.DBAZI,
                                       DittaCorrente, oCallParams.strPar1, NTSCInt(oCallParams.dPar1), NTSCInt(oCallParams.dPar3), NTSCInt(oCallParams.dPar2))
+      For Each col As NTSGridColumn In grvPrec.Columns
+        If col.FieldName = "tm_datdoc" Then col.NTSSetParamDATA(oMenu, col.Caption)
+        If dttPrec.Columns(col.FieldName).DataType Is GetType(Decimal) Then
+          col.NTSSetParamNUM(oMenu, col.Caption, If(col.FieldName = "mm_quant", oApp.FormatQta, If(col.FieldName.StartsWith("mm_scont"), oApp.FormatSconti, oApp.FormatPrzUn)))
+        End If
+      Next
       grPrec.DataSource = dttPrec
       If dttPrec.Rows.Count = 0 Then oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000000102, "Nessun movimento precedente dell'articolo per il conto indicato."))
     Catch ex As Exception

@@ -37,6 +37,7 @@ Public Class FRMMGHLCL
     Name = "FRMMGHLCL"
     Text = "Carichi di conto lavoro aperti"
     StartPosition = FormStartPosition.CenterParent
+    ClientSize = New Size(780, 354)
     lbXx_articolo = New NTSLabel With {.Name = "lbXx_articolo", .AutoSize = False}
     lbXx_articolo.SetBounds(8, 8, 764, 20)
     grSaldi = New NTSGrid With {.Name = "grSaldi"}
@@ -60,7 +61,6 @@ Public Class FRMMGHLCL
       c.Anchor = AnchorStyles.Bottom Or If(TypeOf c Is NTSButton, AnchorStyles.Right, AnchorStyles.Left)
     Next
     Controls.AddRange(New Control() {lbXx_articolo, grSaldi, lbQuant, edQuant, cmdConferma, cmdAnnulla})
-    ClientSize = New Size(780, 354)
   End Sub
 
   ''' <summary>The balances the caller built (ctlPar1); False without them.</summary>
@@ -85,6 +85,10 @@ Public Class FRMMGHLCL
       edQuant.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000201, "Quantità da riportare"), oApp.FormatQta, 15, 0, 999999999)
       lbXx_articolo.Text = "Articolo " & NTSCStr(oCallParams.strPar1).Trim & If(NTSCInt(oCallParams.dPar1) <> 0, ", fase " & NTSCInt(oCallParams.dPar1), "") &
                            If(NTSCInt(oCallParams.dPar2) <> 0, " - magazzino " & NTSCInt(oCallParams.dPar2), "")
+      For Each col As NTSGridColumn In grvSaldi.Columns
+        If dttSaldi.Columns(col.FieldName).DataType Is GetType(Date) Then col.NTSSetParamDATA(oMenu, col.Caption)
+        If dttSaldi.Columns(col.FieldName).DataType Is GetType(Decimal) Then col.NTSSetParamNUM(oMenu, col.Caption, If(col.FieldName = "xx_saldo", oApp.FormatQta, oApp.FormatPrzUn))
+      Next
       grSaldi.DataSource = dttSaldi
       If dttSaldi.Rows.Count = 0 Then
         oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000000202, "Nessun carico aperto per l'articolo."))

@@ -40,6 +40,7 @@ Public Class FRMMGHLCV
     Name = "FRMMGHLCV"
     Text = "Merce in conto visione"
     StartPosition = FormStartPosition.CenterParent
+    ClientSize = New Size(800, 444)
     lbXx_documento = New NTSLabel With {.Name = "lbXx_documento", .AutoSize = False}
     lbXx_documento.SetBounds(8, 8, 784, 20)
     grSaldi = NuovaGriglia("grSaldi", grvSaldi)
@@ -61,7 +62,6 @@ Public Class FRMMGHLCV
       c.Anchor = AnchorStyles.Bottom Or If(TypeOf c Is NTSButton, AnchorStyles.Right, AnchorStyles.Left)
     Next
     Controls.AddRange(New Control() {lbXx_documento, grSaldi, lbMatricole, grMatr, cmdConferma, cmdAnnulla})
-    ClientSize = New Size(800, 444)
   End Sub
 
   Private Function NuovaGriglia(ByVal strNome As String, ByRef grv As NTSGridView) As NTSGrid
@@ -107,6 +107,10 @@ Public Class FRMMGHLCV
       grvMatr.Columns("xxx_quant").OptionsColumn.AllowEdit = False
       LeggiMatricole()
       dvMatr = New DataView(dttMatr)
+      For Each col As NTSGridColumn In grvSaldi.Columns
+        If col.FieldName Like "mm_q*" Then col.NTSSetParamNUM(oMenu, col.Caption, oApp.FormatQta)
+      Next
+      CType(grvMatr.Columns("xxx_quant"), NTSGridColumn).NTSSetParamNUM(oMenu, "Quantità", oApp.FormatQta)
       grSaldi.DataSource = dttSaldi
       grMatr.DataSource = dvMatr
       MostraMatricole()

@@ -31,6 +31,7 @@ Public Class FRMVEADRG
     Name = "FRMVEADRG"
     Text = "Integrazione righe da articolo kit"
     StartPosition = FormStartPosition.CenterParent
+    ClientSize = New Size(580, 346)
     lbAk_codart = New NTSLabel With {.Name = "lbAk_codart", .Text = "Articolo kit", .AutoSize = False}
     lbAk_codart.SetBounds(8, 10, 90, 20)
     edAk_codart = New NTSTextBoxStr With {.Name = "edAk_codart"}
@@ -64,7 +65,6 @@ Public Class FRMVEADRG
     cmdConferma.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
     cmdAnnulla.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
     Controls.AddRange(New Control() {lbAk_codart, edAk_codart, lbXx_codart, lbNumKit, edNumKit, cmdCarica, grRighe, cmdConferma, cmdAnnulla})
-    ClientSize = New Size(580, 346)
     dttAdrg = New DataTable("ADRG")
     dttAdrg.Columns.Add("ak_codart", GetType(String))
     dttAdrg.Columns.Add("xx_descr", GetType(String))
@@ -81,6 +81,9 @@ Public Class FRMVEADRG
       edAk_codart.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000401, "Articolo kit"), CodartMaxLen)
       edNumKit.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000402, "Numero di kit"), oApp.FormatQta, 15, 0, 999999999)
       grvRighe.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000403, "Righe da integrare"))
+      For Each strCol As String In New String() {"ak_colli", "ak_quant"}
+        CType(grvRighe.Columns(strCol), NTSGridColumn).NTSSetParamNUM(oMenu, grvRighe.Columns(strCol).Caption, oApp.FormatQta)
+      Next
       grRighe.DataSource = dttAdrg
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
