@@ -384,7 +384,7 @@ ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_codcale numeric(18,6);
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_codcent numeric(18,6);
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_codrepacen numeric(18,6);
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_cprzora numeric(18,6);
-ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_critico numeric(18,6);
+ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_critico varchar(1);
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_descenacen text;
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_descent text;
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS tb_descontrce text;
