@@ -5,7 +5,8 @@ Partial Public Class CLEMGDOCU
   Public dttPeac As DataTable = New DataTable
 
   ''' <summary>
-  ''' Reads the company's sales and purchase settings (tabpeve, tabpeac) into dttPeve / dttPeac: InitExt
+  ''' Reads the company's sales and purchase settings (tabpeve, tabpeac) into dttPeve / dttPeac (and the private
+  ''' customers' account, lConclpriv): InitExt
   ''' calls it, and the forms again to reload the settings.
   ''' </summary>
   Public Overridable Function LeggePevePeac() As Boolean
@@ -16,6 +17,8 @@ Partial Public Class CLEMGDOCU
       oCldDocu.LeggiTabellaSemplice(strDitta, "tabpeac", ds)
       dttPeve = ds.Tables("TABPEVE")
       dttPeac = ds.Tables("TABPEAC")
+      ' The account of the private customers, whose personal data the document keeps in its head (et_an*).
+      If dttPeve.Rows.Count > 0 Then lConclpriv = NTSCInt(dttPeve.Rows(0)!tb_conclpriv)
       Return True
     Catch ex As Exception
       GestErr(ex, Me, "")
