@@ -233,6 +233,12 @@ CREATE OR REPLACE FUNCTION object_id(name text) RETURNS integer
   LANGUAGE sql STABLE STRICT AS $$ SELECT to_regclass(lower(replace(replace(replace(name, 'dbo.', ''), '[', ''), ']', '')))::oid::int $$;
 CREATE OR REPLACE FUNCTION object_id(name text, kind text) RETURNS integer
   LANGUAGE sql STABLE STRICT AS $$ SELECT object_id(name) $$;
+-- sys.columns, as code asks whether a table has a column: SELECT 1 FROM sys.columns WHERE Name = 'col' AND Object_ID = Object_ID('table').
+CREATE SCHEMA IF NOT EXISTS sys;
+CREATE OR REPLACE VIEW sys.columns AS
+  SELECT a.attname::text AS name, a.attrelid::int AS object_id FROM pg_attribute a WHERE a.attnum > 0 AND NOT a.attisdropped;
+GRANT USAGE ON SCHEMA sys TO PUBLIC;
+GRANT SELECT ON sys.columns TO PUBLIC;
 
 -- Numbers.
 CREATE OR REPLACE FUNCTION round(double precision, integer) RETURNS double precision
