@@ -130,7 +130,7 @@ Public Class MgdocuDialog3Test
     End Using
   End Sub
 
-  ''' <summary>"Importa da lista selezionata" on a DDT's rows: FRMMGSELI shows the lists, the one picked brings its lines in as rows.</summary>
+  ''' <summary>"Importa da lista selezionata" on a DDT's rows: FRMMGSELI shows the lists and the lines of the one focused; the one picked brings its lines in as rows.</summary>
   <Fact>
   Public Sub DaLista_RigheDellaListaNelDdt()
     Prepara()
@@ -140,7 +140,7 @@ Public Class MgdocuDialog3Test
     Using op As New OperatoreCheRisponde
       Try
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-        Sql("INSERT INTO movlist (codditt, ml_numlist, ml_riga, ml_codart, ml_quant) VALUES (@p0, @p1, 1, 'MGD3B', 5), (@p0, @p1, 2, 'MGD3A', 2), (@p0, @p2, 1, 'MGD3A', 9)", Ditta, Cod, Cod + 1)
+        Sql("INSERT INTO movlist (codditt, ml_numlist, ml_riga, ml_codart, ml_quant) VALUES (@p0, @p1, 1, 'MGD3A', 9), (@p0, @p2, 1, 'MGD3B', 5), (@p0, @p2, 2, 'MGD3A', 2)", Ditta, Cod, Cod + 1)
         frm = ApriDietroLicenza(New FRMVEBOLL, host)
         frm.cbTipoDoc.SelectedValue = "B"
         frm.edAnnoDoc.Text = Anno.ToString
@@ -156,7 +156,7 @@ Public Class MgdocuDialog3Test
         Application.DoEvents()
         Using tmr As Timer = AlDialogo("FRMMGSELI", Sub(f)
                                                       Dim dtt As DataTable = f.dttListe
-                                                      f.grvListe.FocusedRowHandle = dtt.Rows.IndexOf(dtt.Select("ml_numlist = " & Cod)(0))
+                                                      f.grvListe.FocusedRowHandle = dtt.Rows.IndexOf(dtt.Select("ml_numlist = " & Cod + 1)(0))
                                                       nRigheMostrate = f.dttRighe.Rows.Count
                                                       f.cmdConferma.PerformClick()
                                                     End Sub)
