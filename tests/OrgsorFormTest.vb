@@ -26,6 +26,7 @@ Public Class OrgsorFormTest
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9742")
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9741", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9741")
+    Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9741", Ditta)
   End Sub
 
   Private Sub Prepara()
@@ -38,6 +39,7 @@ Public Class OrgsorFormTest
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'ORG074B', 'Articolo B', 'PZ', 9742, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9741, 'Magazzino 074')", Ditta)
     Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9741, 'Pagamento 074')", Ditta)
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf) VALUES (@p0, 9741, 'Tipo ordine 074')", Ditta)
   End Sub
 
   ''' <summary>The window behind the purchase check, on the home panel for commitments of year Anno, series Serie; New pressed.</summary>
@@ -359,6 +361,47 @@ Public Class OrgsorFormTest
         Assert.Equal(2D, CLN__STD.NTSCDec(dtt.Rows(0)!mo_quant))
         Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(1)!mo_codart))
         Assert.Equal(4D, CLN__STD.NTSCDec(dtt.Rows(1)!mo_prezzo))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The head's customer, kind of note, warehouse and payment typed on a new order show their descriptions beside them;
+  ''' an order reopened shows those of its codes.
+  ''' </summary>
+  <Fact>
+  Public Sub Testa_CodiciDigitatiERiaperti_MostranoLeDescrizioni()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        For Each c As Object() In New Object()() {New Object() {frm.edEt_conto, Cliente}, New Object() {frm.edEt_tipobf, 9741}, New Object() {frm.edEt_magaz, 9741}, New Object() {frm.edEt_codpaga, 9741}}
+          For i As Integer = 0 To frm.tsGsor.TabPages.Count - 1
+            If frm.tsGsor.TabPages(i).Contains(c(0)) Then frm.tsGsor.SelectedTabPageIndex = i
+          Next
+          Application.DoEvents()
+          Digita(c(0), c(1).ToString)
+        Next
+        frm.edEt_conto.Focus()
+        Application.DoEvents()
+        Dim fnDescr As Func(Of String()) = Function() New String() {frm.lbXx_conto.Text, frm.lbXx_tipobf.Text, frm.lbXx_magaz.Text, frm.lbXx_codpaga.Text}
+        Dim strAttese() As String = {"Cliente ordini 074", "Tipo ordine 074", "Magazzino 074", "Pagamento 074"}
+        Assert.Equal(strAttese, fnDescr())
+        ChiudiForm(frm, host)
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_tipobf, td_magaz, td_codpaga, td_valuta)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 9741, 9741, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "3"
+        frm.tlbApri.PerformClick()
+        Assert.Equal(strAttese, fnDescr())
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -19,7 +19,15 @@ Public Class CLDORGSOR
   Private Shared ReadOnly dicAliasTesta As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"et_numord", "et_numdoc"}, {"et_datord", "et_datdoc"}}
   Private Shared ReadOnly dicAliasCorpo As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"ec_numord", "ec_numdoc"}}
 
-  Private Const strSelTesta As String = "SELECT * FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4"
+  ' The head comes with the descriptions the screen shows beside its customer, kind of note, warehouse and payment (xx_, as the
+  ' documents' head gives them; the head's hooks fill them when a code is typed).
+  Private Const strSelTesta As String = "SELECT testord.*, LTRIM(RTRIM(ISNULL(anagra.an_descr1, '') + ' ' + ISNULL(anagra.an_descr2, ''))) AS xx_conto," &
+    " tabtpbf.tb_destpbf AS xx_tipobf, tabmaga.tb_desmaga AS xx_magaz, tabpaga.tb_despaga AS xx_codpaga FROM testord" &
+    " LEFT JOIN anagra ON anagra.codditt = testord.codditt AND anagra.an_conto = testord.td_conto" &
+    " LEFT JOIN tabtpbf ON tabtpbf.codditt = testord.codditt AND tabtpbf.tb_codtpbf = testord.td_tipobf" &
+    " LEFT JOIN tabmaga ON tabmaga.codditt = testord.codditt AND tabmaga.tb_codmaga = testord.td_magaz" &
+    " LEFT JOIN tabpaga ON tabpaga.tb_codpaga = testord.td_codpaga" &
+    " WHERE testord.codditt = @p0 AND testord.td_tipork = @p1 AND testord.td_anno = @p2 AND testord.td_serie = @p3 AND testord.td_numord = @p4"
   ' The rows come with the article's job and size-table flags (xxo_gescomm, xxo_codtagl) that the callers read,
   ' and the quantity to assign with its settle flag (xxo_qtadaass, xxo_flevasass: none, on account) the screen fills.
   Private Const strSelCorpo As String = "SELECT movord.*, artico.ar_gescomm AS xxo_gescomm, artico.ar_codtagl AS xxo_codtagl, CAST(0 AS decimal(18,6)) AS xxo_qtadaass, 'C' AS xxo_flevasass FROM movord" &
