@@ -32,16 +32,16 @@ Public Class ReclieFormTest
 
   ''' <summary>
   ''' Clicks "Nuovo" and, in the dialog FRMRENUOV that it opens, picks a company (not a private
-  ''' person), the ledger and the code nProgr and confirms.
+  ''' person, unless bPrivato), the ledger and the code nProgr and confirms.
   ''' </summary>
-  Private Sub NuovoCliente(ByVal frm As Object, ByVal nProgr As Integer)
+  Private Sub NuovoCliente(ByVal frm As Object, ByVal nProgr As Integer, Optional ByVal bPrivato As Boolean = False)
     Dim tmr As New Timer With {.Interval = 200}
     AddHandler tmr.Tick, Sub()
                            For Each f As Form In Application.OpenForms
                              If TypeOf f Is FRMRENUOV AndAlso f.Visible Then
                                tmr.Stop()
                                Dim dlg As FRMRENUOV = DirectCast(f, FRMRENUOV)
-                               dlg.opAn_privatoN.Checked = True
+                               If bPrivato Then dlg.opAn_privatoS.Checked = True Else dlg.opAn_privatoN.Checked = True
                                dlg.edMastro.Text = MASTRO.ToString
                                dlg.edMastro_Leave(dlg.edMastro, EventArgs.Empty)
                                dlg.edProgr.Text = nProgr.ToString
@@ -81,6 +81,33 @@ Public Class ReclieFormTest
         Assert.Equal("N", NTSCStr(dtt.Rows(0)!an_privato))
         Assert.Equal("C", NTSCStr(dtt.Rows(0)!an_tipo))
         Assert.Contains("Clienti retail 098", CStr(frm.lbXx_codmast.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A new private customer: its company name (disabled) is made of the surname and the name typed, and it is saved.</summary>
+  <Fact>
+  Public Sub Nuovo_Privato_RagioneSocialeDaCognomeENome()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host)
+      Try
+        NuovoCliente(frm, 6, True)
+        Assert.False(CBool(frm.edAn_descr1.Enabled))
+        Digita(frm.edAn_cognome, "Bianchi")
+        Digita(frm.edAn_nome, "Anna")
+        frm.edAn_indir.Focus()
+        Application.DoEvents()
+        frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1, an_cognome, an_privato FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 6)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Bianchi Anna", NTSCStr(dtt.Rows(0)!an_descr1))
+        Assert.Equal("S", NTSCStr(dtt.Rows(0)!an_privato))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

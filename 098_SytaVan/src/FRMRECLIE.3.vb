@@ -622,7 +622,8 @@ Partial Public Class FRMRECLIE
 
 #Region " Click Controls"
 
-    Public Overridable Sub opAn_privatoS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles opAn_privatoS.CheckedChanged
+    ' Also when the surname or the name of a private customer is left (its company name is disabled): the name follows them.
+    Public Overridable Sub opAn_privatoS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles opAn_privatoS.CheckedChanged, edAn_cognome.Validated, edAn_nome.Validated
         Dim strNuovoN_Rag As String
         Try
 
