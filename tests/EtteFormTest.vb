@@ -40,6 +40,7 @@ Public Class EtteFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_codart = '" & Art & "'")
+    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
   End Sub
 
@@ -128,6 +129,32 @@ Public Class EtteFormTest
         StampaEtichette(frm, Art)
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "' ORDER BY tt_matric")
         Assert.Equal({"8009073000017", "8009073000017", "8009073000024"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!tt_matric).Trim).ToArray)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>With "Stampa prezzi" the labels take the price of list 1 in the article's unit (its row carries PZ, the article's).</summary>
+  <Fact>
+  Public Sub TlbStampa_Prezzi_PrezzoNellUnitaDellArticolo()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas)" &
+                 " VALUES ('DEMO', '" & Art & "', 1, 0, 0, 0, 0, 0, 0, 'PZ', 0, 0, 2.5, 'N', 0, ' ')")
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.ckPrezzi.Checked = True
+        frm.edListino.Text = "1"
+        StampaEtichette(frm, Art)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_valore FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "'")
+        Assert.Equal(3, dtt.Rows.Count)
+        Assert.Equal(2.5D, NTSCDec(dtt.Rows(0)!tt_valore))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

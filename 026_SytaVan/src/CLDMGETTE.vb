@@ -271,7 +271,7 @@ Public Class CLDMGETTE
         Dim strSQL As String = ""
         Try
 
-            strSQL = "SELECT ar_gesfasi, ar_ultfase" &
+            strSQL = "SELECT ar_gesfasi, ar_ultfase, ar_unmis" &
                      " FROM artico" &
                      " WHERE ar_codart = " & CStrSQL(strCodartList)
             dttOut = OpenRecordset(strSQL)
@@ -431,7 +431,7 @@ Public Class CLDMGETTE
         Dim strSQL As String = ""
         Try
 
-            strSQL = "SELECT ar_gesfasi, ar_ultfase" &
+            strSQL = "SELECT ar_gesfasi, ar_ultfase, ar_unmis" &
                      " FROM artico" &
                      " WHERE ar_codart = " & CStrSQL(strCodartList)
             dttTmp = OpenRecordset(strSQL)

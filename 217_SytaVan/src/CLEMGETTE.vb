@@ -448,6 +448,8 @@ Public Class CLEMGETTE
                         If dttTmp.Rows.Count <> 0 AndAlso NTSCStr(dttTmp.Rows(0).Item("ar_gesfasi")) = "S" Then
                             lFase = NTSCInt(dttTmp.Rows(0).Item("ar_ultfase"))
                         End If
+                        ' The label's price is the article's, in its unit (a price-list row of another unit does not fit).
+                        oCentraline.Input.strUmp = If(dttTmp.Rows.Count = 0, "", NTSCStr(dttTmp.Rows(0).Item("ar_unmis")))
                         dttTmp = Nothing
                         ' SvuotaOutput runs before each lookup so that a price left over from the
                         ' previous lookup is never read.
@@ -656,6 +658,8 @@ Public Class CLEMGETTE
                             lFase = NTSCInt(dttTmp.Rows(0).Item("ar_ultfase"))
                         End If
                     End If
+                    ' The label's price is the article's, in its unit (a price-list row of another unit does not fit).
+                    oCentraline.Input.strUmp = If(dttTmp.Rows.Count = 0, "", NTSCStr(dttTmp.Rows(0).Item("ar_unmis")))
                     ' dtDatAgg ends up as the date of the last lookup performed: base price,
                     ' foreign-currency price or nBD_Listino price. bDatamod compares against that
                     ' date.
