@@ -16,6 +16,7 @@ Public Class EccrdbFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DROP VIEW IF EXISTS vendite")
+    oCld.Execute("DROP VIEW IF EXISTS listinig")
     For Each strTab As String In New String() {"confx", "confy", "releasex"}
       oCld.Execute("DROP TABLE IF EXISTS " & strTab)
     Next
@@ -80,6 +81,30 @@ Public Class EccrdbFormTest
         Assert.Equal(0, NTSCInt(dtt.Rows(0)!cf_libnum03))
         Assert.Equal("Progressivo", NTSCStr(dtt.Rows(0)!xx_descr))
         Assert.Equal(4, NTSCInt(oCld.OpenRecordset("SELECT rel_minor FROM releasex").Rows(0)!rel_minor))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>The view of the price lists (listinig), its script reading the lists' web flag tablist.tb_webvis, is created.</summary>
+  <Fact>
+  Public Sub TlbCrea_VistaListinig_Creata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
+      Try
+        Connetti(frm)
+        frm.tlbDeselViste.PerformClick()
+        ' Ticked in its row (far down the grid, where the grid stand-in's space bar doesn't reach it).
+        Dim dr As DataRow = Riga(frm, "listinig")
+        dr!xx_sel = "S"
+        frm.tlbCrea.PerformClick()
+        Assert.Equal("", NTSCStr(dr!xx_errore))
+        Assert.Equal("S", NTSCStr(dr!xx_exist))
+        Assert.Equal(1, oCld.OpenRecordset("SELECT table_name FROM information_schema.views WHERE table_name = 'listinig'").Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

@@ -17,6 +17,7 @@ CREATE OR REPLACE FUNCTION has_perms_by_name(s text, c text, p text) RETURNS int
               THEN (SELECT CASE WHEN rolcreatedb OR rolsuper THEN 1 ELSE 0 END FROM pg_roles WHERE rolname = current_user)
          END
 $$ LANGUAGE sql STABLE;
--- The flags "visible on the web" of articles and customers, which the views the screen makes (CLEECCRDB) filter on.
+-- The flags "visible on the web" of articles, customers and price lists, which the views the screen makes (CLEECCRDB) filter on.
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_webvis varchar(1);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_webvis varchar(1);
+ALTER TABLE tablist ADD COLUMN IF NOT EXISTS tb_webvis varchar(1);
