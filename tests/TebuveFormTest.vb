@@ -7,13 +7,16 @@ Imports Xunit
 Public Class TebuveFormTest
   Private Const ANNO As Integer = 2091
 
-  ''' <summary>Fills the selection dialog FRMTESEBV when it opens (a new budget by agent of year ANNO, of the type it proposes) and confirms it.</summary>
+  ''' <summary>Fills the selection dialog FRMTESEBV when it opens (a budget by agent of year ANNO, of the type it proposes) and confirms it.</summary>
   Private Class Selezione
     Implements IDisposable
     Private WithEvents tmr As New Timer
     Private exAzione As Exception
+    Private bApri As Boolean
 
-    Public Sub New()
+    ''' <summary>bApriBudget: the selection of Apri (the agent's filter ticked), not of Nuovo.</summary>
+    Public Sub New(Optional ByVal bApriBudget As Boolean = False)
+      bApri = bApriBudget
       tmr.Interval = 100
       tmr.Start()
     End Sub
@@ -29,7 +32,7 @@ Public Class TebuveFormTest
       Try
         ' The type is left as the dialog proposes it on its first showing (monthly).
         frm.edAnno.Text = ANNO.ToString
-        frm.ckNuovoCodage.Checked = True
+        If bApri Then frm.ckCodage.Checked = True Else frm.ckNuovoCodage.Checked = True
         frm.cmdOk.PerformClick()
       Catch ex As Exception
         exAzione = ex
@@ -130,6 +133,29 @@ Public Class TebuveFormTest
         Assert.Equal(250D, NTSCDec(dtt.Rows(0)!bv_valini))
         ' Saved, the window goes back to the selection.
         Assert.False(frm.pnForm.Visible)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A budget of budven opened (Apri, the selection confirmed): the window holds one grid, the one showing its row.</summary>
+  <Fact>
+  Public Sub TlbApri_BudgetInBudven_Mostrato()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO budven (codditt, bv_tipork, bv_anno, bv_mese, bv_settim, bv_magaz, bv_codage, bv_codcfam, bv_conto, bv_codgmer, bv_qtaini, bv_valini)" &
+                 " VALUES ('DEMO', 'M', " & ANNO & ", 3, 0, 0, 9871, ' ', 0, 0, 10, 250)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTEBUVE, host)
+      Try
+        Using sel As New Selezione(True)
+          frm.tlbApri.PerformClick()
+        End Using
+        Dim grid As DataGridView = Assert.Single(CType(frm, Form).Controls.Find("grBuve", True))
+        Assert.True(grid.Visible)
+        Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

@@ -51,6 +51,11 @@ Partial Public Class FRMTEBUVE
 #End Region
 
 #Region "Apertura"
+    ''' <summary>The designer's InitializeComponent runs in Init, not here (its controls are built once).</summary>
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
     ''' <summary>
     ''' Returns False when the entity cannot be created or initialised. The form must not be shown
     ''' in that case. Ditta overrides the application's current company when given.
