@@ -139,7 +139,7 @@ Public Module NTSZOOM
   Private Sub ImpostaParam(ByVal oParam As Object, ByVal strNome As String, ByVal oVal As Object)
     If oParam Is Nothing Then Return
     Dim fi As Reflection.FieldInfo = oParam.GetType.GetField(strNome)
-    If fi IsNot Nothing Then fi.SetValue(oParam, Convert.ChangeType(oVal, fi.FieldType))
+    If fi IsNot Nothing Then fi.SetValue(oParam, If(fi.FieldType Is GetType(Object), oVal, Convert.ChangeType(oVal, fi.FieldType)))
   End Sub
 
   ''' <summary>
@@ -182,7 +182,8 @@ Public Module NTSZOOM
   ''' (Enter, double click or OK) goes into strIn. oParam gets back CANCELZOOM, strOut (the code;
   ''' with no grid asked for, bVisGriglia False on a CLE__PATB, the condition on the table that
   ''' selects the rows picked), nAnnpar and dCambio (the row's year and its exchange rate or, for
-  ''' a declaration of intent, its amount). True when a row was picked; with Annulla strIn stays.
+  ''' a declaration of intent, its amount); the orders' zoom (ZOOMTESTORD) takes the caller's strDescr as its
+  ''' condition and gives back in oParam the orders picked, whole. True when a row was picked; with Annulla strIn stays.
   ''' </summary>
   Public Function ZoomStrIn(ByVal strZoom As String, ByVal strDitta As String, ByRef oParam As Object) As Boolean
     If oMenu Is Nothing Then Return False
@@ -192,6 +193,7 @@ Public Module NTSZOOM
     Dim strCodCol As String = ""
     Dim strAnno As String = ""
     Dim strCambio As String = ""
+    Dim dttOrdini As DataTable = Nothing
     Try
       Dim oCld As New CLD__BASE
       oCld.Init(oApp)
@@ -219,9 +221,14 @@ Public Module NTSZOOM
         lstWhere.Add(strCol & " = @p" & lstPar.Count)
         lstPar.Add(v)
       Next
-      Dim strSQL As String = "SELECT " & String.Join(", ", lstCol) & " FROM " & strTab
+      ' The orders' zoom (ZOOMTESTORD): its callers hand the orders they may take as a condition on testord in strDescr,
+      ' and read the orders picked back whole (their td_ columns) in oParam.
+      Dim strOrdine As String = " ORDER BY " & String.Join(", ", lstCol.GetRange(0, nChiave))
+      If strTab = "testord" AndAlso NTSCStr(ValoreParam(oParam, "strDescr")).Trim <> "" Then lstWhere.Add("(" & NTSCStr(ValoreParam(oParam, "strDescr")) & ")")
+      Dim strSQL As String = " FROM " & strTab
       If lstWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", lstWhere)
-      dtt = oCld.OpenRecordsetPar(strSQL & " ORDER BY " & String.Join(", ", lstCol.GetRange(0, nChiave)), CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+      If strTab = "testord" Then dttOrdini = oCld.OpenRecordsetPar("SELECT *" & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+      dtt = oCld.OpenRecordsetPar("SELECT " & String.Join(", ", lstCol) & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
     Catch ex As Exception
       oApp.MsgBoxErr("Zoom " & strZoom & " non disponibile: " & ex.Message)
       Return False
@@ -247,6 +254,13 @@ Public Module NTSZOOM
         End If
         If strAnno <> "" Then ImpostaParam(oParam, "nAnnpar", NTSCInt(r(strAnno)))
         If strCambio <> "" Then ImpostaParam(oParam, "dCambio", NTSCDec(r(strCambio)))
+        If dttOrdini IsNot Nothing Then
+          Dim dttScelti As DataTable = dttOrdini.Clone
+          For Each rs As DataRow In frm.lstScelti
+            dttScelti.ImportRow(dttOrdini.Rows(dtt.Rows.IndexOf(rs)))
+          Next
+          ImpostaParam(oParam, "oParam", dttScelti)
+        End If
         Return True
       End If
     End Using
