@@ -305,6 +305,9 @@ Partial Public Class NTSGridView
   Private bAllowDelete As Boolean = True
   Private bEnabled As Boolean = True
   Private bInNuovo As Boolean = False
+  ''' <summary>The row the last NTSNuovo started and its values then: while nothing changes it, it is the real grid's new-item row.</summary>
+  Private dtrNuova As DataRow = Nothing
+  Private aValoriNuova As Object() = Nothing
 
   Public oMenu As CLE__MENU
   Public strNome As String = ""
@@ -553,6 +556,9 @@ Partial Public Class NTSGridView
     If Not bAllowInsert OrElse Binding Is Nothing Then Return
     If Not PostEditor() Then Return
     Dim h As Integer = FocusedRowHandle
+    Dim drv As DataRowView = TryCast(Binding.Current, DataRowView)
+    ' Still on the untouched row a former NTSNuovo started: the real grid's new-item row has no row handle, it stays as it is.
+    If drv IsNot Nothing AndAlso drv.Row Is dtrNuova AndAlso dtrNuova.RowState = DataRowState.Added AndAlso dtrNuova.ItemArray.SequenceEqual(aValoriNuova) Then Return
     If h >= 0 AndAlso RigaModificata(Binding) Then
       Dim a As New RowAllowEventArgs(h, True)
       RaiseEvent NTSBeforeRowUpdate(Me, a)
@@ -565,6 +571,9 @@ Partial Public Class NTSGridView
       bInNuovo = False
     End Try
     RaiseEvent NTSNewRow(Me, EventArgs.Empty)
+    drv = TryCast(Binding.Current, DataRowView)
+    dtrNuova = If(drv Is Nothing, Nothing, drv.Row)
+    If dtrNuova IsNot Nothing Then aValoriNuova = dtrNuova.ItemArray
     Dim col As GridColumn = Nothing
     If strColonna <> "" Then col = NTSGetColumnByName(strColonna)
     If col Is Nothing Then col = PrimaColonnaEditabile()
