@@ -230,6 +230,8 @@ Public Class VebollFormTest
         Assert.Equal(8D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_prezzo))
         Assert.Equal(50D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_scont1))
         Assert.Equal(9572, CLN__STD.NTSCInt(oCle.dttEC.Rows(1)!ec_codiva))
+        ' The window's totals, from the entity's (33 and its VAT).
+        Assert.Equal(40.26D, CLN__STD.NTSCDec(frm.edTotale.Text))
         frm.tlbSalva.PerformClick()
         Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
         ' Without an activation key the licence's expiry check refuses the new document; behind it

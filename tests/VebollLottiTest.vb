@@ -28,7 +28,10 @@ Public Class VebollLottiTest
     Dim strErr As String = ""
     Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNVEBOLL", "BEVEBOLL", oEnt, strErr), strErr)
     oCle = DirectCast(oEnt, CLEVEBOLL)
-    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+    ' The window's totals (AggTotali.) are no message.
+    AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs)
+                                   If Not e.TipoEvento.StartsWith("AggTotali.") Then lstMsg.Add(e.Message)
+                                 End Sub
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))

@@ -109,8 +109,8 @@ Public Class VebollTest
   ''' A new DDT of two rows: the number from the numerator, the customer's payment terms, price list and
   ''' discount taken into the head, the rows typed by article code only and saved one by one (CLEVEBOLL's
   ''' row hooks over CLEMGDOCU's) taking description, price, VAT, counter-account and discount from the
-  ''' tables, the totals by VAT code in the head; saved, its number, totals, due dates and rows read back
-  ''' from testmag/movmag, opened again, then deleted.
+  ''' tables, the totals by VAT code in the head net of the head's and the payment's discounts; saved, its
+  ''' number, totals, due dates and rows read back from testmag/movmag, opened again, then deleted.
   ''' </summary>
   <Fact>
   Public Sub DdtDiDueRighe()
@@ -118,9 +118,9 @@ Public Class VebollTest
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9501, 'Magazzino documenti')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
-    ' Two instalments at 30 and 60 days.
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
-        "VALUES ('DEMO', 9501, 'Pagamento documenti', 2, 1, 2, 30, 0, 30, 0, 0, 0, '0', 'N', 'N', ' ')")
+    ' Two instalments at 30 and 60 days, a payment discount of 2%.
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend, tb_scopaga) " &
+        "VALUES ('DEMO', 9501, 'Pagamento documenti', 2, 1, 2, 30, 0, 30, 0, 0, 0, '0', 'N', 'N', ' ', 2)")
     Try
       Dim lNum As Integer = Nuovo()
       Assert.Equal(1, lNum)
@@ -131,6 +131,7 @@ Public Class VebollTest
       Assert.Equal(9501, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codpaga))
       Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_listino))
       Assert.Equal(3D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_scont1))
+      Assert.Equal(2D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_scopag))
       Riga("VEB500A", 2)
       Riga("VEB500B", 3)
       Dim dtrB As DataRow = oCle.dttEC.Rows(1)
@@ -143,11 +144,13 @@ Public Class VebollTest
       Assert.Equal(95000002, CLN__STD.NTSCInt(dtrB!ec_controp))
       Assert.Equal(10.5D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_prezzo))
       Assert.Equal(0D, CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_scont1))
+      ' The totals by VAT code net of the head's discount (3%) and the payment's (2%): 27 x 0.97 x 0.98.
       Assert.Equal(9522, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codiva_1))
-      Assert.Equal(5.94D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imposta_1))
+      Assert.Equal(25.67D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imponib_1))
+      Assert.Equal(5.65D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_imposta_1))
       ' A row deleted and added again: the totals follow.
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
-      Assert.Equal(25.62D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
+      Assert.Equal(24.35D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
       Riga("VEB500B", 3)
       Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
       ' Without an activation key the entity's save of a new document is refused by the licence's
@@ -164,13 +167,13 @@ Public Class VebollTest
       Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc, tm_datsca_1, tm_impsca_1, tm_datsca_2, tm_impsca_2, tm_tippaga_2 FROM testmag" & strChiave)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(lNum, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
-      Assert.Equal(27D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce))
-      Assert.Equal(32.94D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
+      Assert.Equal(25.67D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce))
+      Assert.Equal(31.32D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totdoc))
       ' The due dates of the payment terms are computed on saving and kept.
       Assert.Equal(New Date(Anno, 4, 10), CLN__STD.NTSCDate(dtt.Rows(0)!tm_datsca_1))
-      Assert.Equal(16.47D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_1))
+      Assert.Equal(15.66D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_1))
       Assert.Equal(New Date(Anno, 5, 10), CLN__STD.NTSCDate(dtt.Rows(0)!tm_datsca_2))
-      Assert.Equal(16.47D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_2))
+      Assert.Equal(15.66D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_2))
       Assert.Equal(2, CLN__STD.NTSCInt(dtt.Rows(0)!tm_tippaga_2))
       Assert.Equal(21D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movmag" & strChiave.Replace("tm_", "mm_") & " AND mm_codart = 'VEB500A'").Rows(0)!mm_valore))
       Assert.Equal(2, oCle.LegNuma("B", Serie, Anno))
@@ -419,7 +422,8 @@ Public Class VebollTest
       lstMsg.Clear()
       Assert.False(oCle.RecordSalva(1, False, Nothing))
       Assert.Contains(lstMsg, Function(m) m.Contains("indicare il codice articolo"))
-      Assert.Equal(10.5D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
+      ' The first row's 10.50 less the customer's head discount of 3%.
+      Assert.Equal(10.19D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
     Finally
       Pulisci()
     End Try

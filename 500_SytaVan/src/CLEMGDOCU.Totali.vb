@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' The totals of the document: the rows' values by VAT code into the head's castelletto
-''' (et_codiva_n, et_imponib_n, et_imposta_n, up to 8 codes), the goods total (et_totmerce), the
-''' expenses of the foot and the document total (et_totdoc).
+''' The totals of the document: the VAT lines of the head's castelletto (et_codiva_n, et_imponib_n,
+''' et_imposta_n, up to 8 codes), the goods total (et_totmerce), the expenses of the foot and the
+''' document total (et_totdoc), computed by the common entity's CalcolaDoc.
 ''' </summary>
 Partial Public Class CLEMGDOCU
 
@@ -36,53 +36,65 @@ Partial Public Class CLEMGDOCU
   End Function
 
   ''' <summary>
-  ''' Computes the totals into the head: goods (et_totmerce), the castelletto by VAT code, the
-  ''' expenses (et_speinc, et_speimb, et_spetra, et_speacc, taxed at the first code) and the total
-  ''' with VAT (et_totdoc). structTestata is not used.
+  ''' Computes the totals through the common calculation (267 CLELBMENU.CalcolaDoc, as 132 CLECRGSOF does): the rows by
+  ''' VAT code less the head's discounts and payment discount (et_scont1, et_scont2, et_scopag), the expenses, the stamp
+  ''' duty (with et_flboll "S"), in lire/euro and in currency. The head takes the VAT lines, expenses, stamp duty and
+  ''' totals (the columns it has); the window gets them by the event "AggTotali.", the caller in oTestata.
   ''' </summary>
-  Public Overridable Function CalcolaTotali(Optional ByVal structTestata As Object = Nothing) As Boolean
+  Public Overridable Function CalcolaTotali(Optional ByRef oTestata As CLELBMENU.OutTestata = Nothing) As Boolean
+    Dim strMsg As String = ""
     Try
       If bNoCalcolaTotali OrElse dttET Is Nothing OrElse dttET.Rows.Count = 0 OrElse dttEC Is Nothing Then Return True
       Dim dtrT As DataRow = dttET.Rows(0)
-      Dim dicImp As New Dictionary(Of Integer, Decimal)
-      Dim lstCod As New List(Of Integer)
-      Dim dMerce As Decimal = 0
-      For Each dtr As DataRow In dttEC.Rows
-        If dtr.RowState = DataRowState.Deleted Then Continue For
-        Dim dVal As Decimal = NTSCDec(dtr!ec_valore)
-        Dim nCod As Integer = NTSCInt(dtr!ec_codiva)
-        dMerce += dVal
-        If Not dicImp.ContainsKey(nCod) Then dicImp(nCod) = 0 : lstCod.Add(nCod)
-        dicImp(nCod) += dVal
-      Next
-      Dim dSpese As Decimal = 0
-      For Each strCol As String In New String() {"et_speinc", "et_speimb", "et_spetra", "et_speacc"}
-        If dttET.Columns.Contains(strCol) Then dSpese += NTSCDec(dtrT(strCol))
-      Next
-      If dSpese <> 0 Then
-        Dim nCodSpese As Integer = If(lstCod.Count > 0, lstCod(0), 0)
-        If Not dicImp.ContainsKey(nCodSpese) Then dicImp(nCodSpese) = 0 : lstCod.Add(nCodSpese)
-        dicImp(nCodSpese) += dSpese
-      End If
-      Dim dIva As Decimal = 0
+      oTestata = New CLELBMENU.OutTestata
+      ' The rows are not committed first (as 132 does): the save reads their states; CalcolaDoc leaves out the deleted.
+      Dim oCorpo(dttEC.Rows.Count) As CLELBMENU.OutCorpo
+      Dim oclPar As New CLELBMENU.Parametri
+      With oclPar
+        .strNomProg = "BSVEBOLL"
+        .bNew = bNew
+        .bDocEmesso = bDocEmesso
+        .bCalcolaBolli = (NTSCStr(dtrT!et_flboll) = "S")
+        .bCalcolaColli = bCalcolaColli
+        .bCalcolaColliPesiSuDocAperti = bCalcolaColliPesiSuDocAperti
+        .bCalcolaPesoLordo = bCalcolaPesoLordo
+        .bCalcolaPesoNetto = bCalcolaPesoNetto
+        .bCalcPesi = True
+        .strCalcolaSpeseTrasp = strCalcolaSpeseTrasp
+        .nCodese = NTSCInt(dtrT!et_codese)
+        .nPeacIva15 = nPeacIva15
+        .nPeveIva15 = nPeveIva15
+        ' The rates of VAT included by the document's date, as 132 takes them.
+        Dim dtDoc As Date = NTSCDate(dtrT!et_datdoc)
+        .nPeacIvainc = If(dtDoc < NTSCDate(strPeacIvaInc3Fine), nPeacIvaInc3, If(dtDoc < NTSCDate(strPeacIvaInc2Fine), nPeacIvaInc2, nPeacIvainc))
+        .nPeveIvaInc = If(dtDoc < NTSCDate(strPeveIvaInc3Fine), nPeveIvaInc3, If(dtDoc < NTSCDate(strPeveIvaInc2Fine), nPeveIvaInc2, nPeveIvaInc))
+        .bDeterminaBolliSuOperazEsenti = bDeterminaBolliSuOperazEsenti
+      End With
+      If Not CType(oCleComm, CLELBMENU).CalcolaDoc(strDittaCorrente, oclPar, dtrT, dttETC, dttEC, oTestata, oCorpo, strMsg) Then Return False
+      If strMsg <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsg))
       nInSetFields += 1
       Try
-        For i As Integer = 1 To 8
-          If Not dttET.Columns.Contains("et_codiva_" & i) Then Exit For
-          If i <= lstCod.Count Then
-            Dim dImposta As Decimal = Math.Round(dicImp(lstCod(i - 1)) * AliquotaIva(lstCod(i - 1)) / 100, 2, MidpointRounding.AwayFromZero)
-            dtrT("et_codiva_" & i) = lstCod(i - 1)
-            dtrT("et_imponib_" & i) = dicImp(lstCod(i - 1))
-            dtrT("et_imposta_" & i) = dImposta
-            dIva += dImposta
-          Else
-            dtrT("et_codiva_" & i) = 0
-            dtrT("et_imponib_" & i) = 0
-            dtrT("et_imposta_" & i) = 0
-          End If
-        Next
-        dtrT!et_totmerce = dMerce
-        dtrT!et_totdoc = dMerce + dSpese + dIva
+        With oTestata
+          For Each o As Object() In New Object()() {New Object() {"et_speinc", .dSpeinc}, New Object() {"et_speincv", .dSpeincv}, New Object() {"et_speacc", .dSpeacc},
+                                                    New Object() {"et_speaccv", .dSpeaccv}, New Object() {"et_bolli", .dBolli}, New Object() {"et_bolliv", .dBolliv},
+                                                    New Object() {"et_totlordo", .dTotlordo}, New Object() {"et_totlordov", .dTotlordov}, New Object() {"et_totmerce", .dTotMerce},
+                                                    New Object() {"et_totmercev", .dTotmercev}, New Object() {"et_totomag", .dTotomag}, New Object() {"et_totomagv", .dTotomagv},
+                                                    New Object() {"et_totdoc", .dTotdoc}, New Object() {"et_totdocv", .dTotdocv}, New Object() {"et_abbuono", .dAbbuono},
+                                                    New Object() {"et_abbuonov", .dAbbuonov}}
+            If dttET.Columns.Contains(CStr(o(0))) Then dtrT(CStr(o(0))) = o(1)
+          Next
+          For i As Integer = 1 To 8
+            If Not dttET.Columns.Contains("et_codiva_" & i) Then Exit For
+            dtrT("et_codiva_" & i) = .nCodiva(i - 1)
+            dtrT("et_imponib_" & i) = .dImponib(i - 1)
+            dtrT("et_imposta_" & i) = .dImposta(i - 1)
+            If dttET.Columns.Contains("et_imponibv_" & i) Then dtrT("et_imponibv_" & i) = .dImponibv(i - 1) : dtrT("et_impostav_" & i) = .dImpostav(i - 1)
+          Next
+          ' The window's totals, in the order its handler reads them (the last, the withholding's base).
+          ThrowRemoteEvent(New NTSEventArgs("AggTotali.:" & .dTotSpese.ToString & "§" & .dTotSpesev.ToString & "§" & .dTotImpon.ToString & "§" & .dTotImponv.ToString & "§" &
+                                            .dTotIva.ToString & "§" & .dTotIvav.ToString & "§" & (.dTotdoc - .dTotomag).ToString & "§" & (.dTotdocv - .dTotomagv).ToString & "§" &
+                                            .dRimanenza.ToString & "§" & .dRimanenzav.ToString & "§" & .dBaseRit.ToString, ""))
+        End With
       Finally
         nInSetFields -= 1
       End Try
