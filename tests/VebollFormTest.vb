@@ -233,6 +233,8 @@ Public Class VebollFormTest
         ' The window's totals, from the entity's (33 and its VAT).
         Assert.Equal(40.26D, CLN__STD.NTSCDec(frm.edTotale.Text))
         frm.tlbSalva.PerformClick()
+        ' A new DDT is no pro-forma: its save doesn't warn that the flag is taken off.
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("Proforma"))
         Dim strChiave As String = " WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2"
         ' Without an activation key the licence's expiry check refuses the new document; behind it
         ' (as CrgsofTest saves) the entity computes the instalments as its save does after the check,

@@ -378,6 +378,8 @@ Partial Public Class CLEVEBOLL
       dt.Columns("tm_opnome").DefaultValue = oApp.User.Nome
       dt.Columns("tm_codcfam").DefaultValue = " "
       dt.Columns("tm_flscdb").DefaultValue = "N"
+      ' No pro-forma: a new document starts with the flag off, as its box keeps it.
+      dt.Columns("tm_proforma").DefaultValue = "N"
       dt.Columns("tm_codport").DefaultValue = " "
       dt = Nothing
       oCldBoll.SetTableDefaultValueFromDB("TESTMAGC", ds)
