@@ -31,6 +31,8 @@ Public Class VebollFormTest
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9571")
     Sql("DELETE FROM listini WHERE codditt = @p0 AND lc_codart IN ('VEB570A', 'VEB570B')", Ditta)
     Sql("DELETE FROM sconti WHERE codditt = @p0 AND so_codart IN ('VEB570A', 'VEB570B')", Ditta)
+    Sql("DELETE FROM testord WHERE codditt = @p0 AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM movord WHERE codditt = @p0 AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
   End Sub
@@ -286,6 +288,50 @@ Public Class VebollFormTest
         Application.DoEvents()
         Assert.Equal(1, frm.oCleBoll.dttEC.Rows.Count)
         Assert.Equal(nPrima, If(IO.File.Exists(strLog), New IO.FileInfo(strLog).Length, 0L))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Seleziona Ordini on a new DDT: the orders' zoom (ZOOMTESTORD) lists the open orders of the DDT's customer only;
+  ''' the one picked comes in as the entity's ImportaOrdini makes its rows (article, quantity, price, the order's row),
+  ''' with no message.
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaOrdini_OrdineDelCliente_RigheNelDdt()
+    Prepara()
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_tipobf, td_magaz, td_codpaga)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 'C', 0, 'N', 9571, 9571, 9571), (@p0, 'R', @p1, @p2, 2, 95700009, @p4, 'C', 0, 'N', 9571, 9571, 9571)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 'PZ', 0, 9571, 4, 10.5, 42, 9572, 1, 0, 'C'), (@p0, 'R', @p1, @p2, 2, 1, 'VEB570B', 'Articolo B', 'PZ', 0, 9571, 3, 8, 24, 9572, 0, 0, 'C')", Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = Apri(host)
+        frm.tlbNuovo.PerformClick()
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        oCle.dttET.Rows(0)!et_conto = Cliente
+        oCle.dttET.Rows(0)!et_magaz = 9571
+        oCle.dttET.Rows(0)!et_causale = 9571
+        oCle.dttET.Rows(0)!et_tipobf = 9571
+        Using z As New SceltaDaZoom("td_numord", "1")
+          frm.tlbSelOrdini.PerformClick()
+          Assert.Equal(New String() {"1"}, z.lstCodici.ToArray)
+        End Using
+        ' The 3 left of the order's row, taking it.
+        Dim dtr As DataRow = oCle.dttEC.Rows(0)
+        Assert.Equal("VEB570A", CLN__STD.NTSCStr(dtr!ec_codart))
+        Assert.Equal(3D, CLN__STD.NTSCDec(dtr!ec_quant))
+        Assert.Equal(10.5D, CLN__STD.NTSCDec(dtr!ec_prezzo))
+        Assert.Equal("R", CLN__STD.NTSCStr(dtr!ec_ortipo))
+        Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_ornum))
+        Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_orriga))
+        Assert.Empty(op.lstTesti)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

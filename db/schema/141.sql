@@ -739,3 +739,5 @@ ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_tipoprzstpddte integer DEFAULT 0
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
 -- A warehouse that keeps passive subcontracting from production commitments (tb_gestipcl S/N): the save's check of a DDT's loading rows (CLEVEBOLL.16) and FRMVEBOLL read it.
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_gestipcl varchar(1) DEFAULT 'N';
+-- The shipment of an order row (movord.mo_codviag): a DDT that takes the row takes it into its head (CLEVEBOLL.ScriviRigaOrd).
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codviag integer;

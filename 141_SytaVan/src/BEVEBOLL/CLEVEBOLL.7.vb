@@ -378,8 +378,9 @@ Partial Public Class CLEVEBOLL
       dt.Columns("tm_opnome").DefaultValue = oApp.User.Nome
       dt.Columns("tm_codcfam").DefaultValue = " "
       dt.Columns("tm_flscdb").DefaultValue = "N"
-      ' No pro-forma: a new document starts with the flag off, as its box keeps it.
+      ' Neither pro-forma nor with VAT included: a new document starts with the flags off, as their boxes keep them.
       dt.Columns("tm_proforma").DefaultValue = "N"
+      dt.Columns("tm_scorpo").DefaultValue = "N"
       dt.Columns("tm_codport").DefaultValue = " "
       dt = Nothing
       oCldBoll.SetTableDefaultValueFromDB("TESTMAGC", ds)
