@@ -4,15 +4,26 @@ set -e
 cd "$(dirname "$0")/.."
 dotnet build SytaVan.sln -nologo -v q -clp:NoSummary
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+dll="$PWD/out/SytaVan.Tests.dll"
+# Runs the tests. After a native abort Mono's crash reporter may hang ("Telemetry Dumper"): a watchdog ends the
+# runner then, so that it counts as died by a signal.
+runtests() {
+  rm -f out/test-results.xml out/test-output.txt
+  ( until grep -q "Native Crash Reporting" out/test-output.txt 2>/dev/null; do sleep 5; done
+    sleep 30; pkill -9 -f "^mono .*xunit.console.exe $dll" ) &
+  local watchdog=$!
+  MONO_IOMAP=all xvfb-run -a mono "$runner" "$dll" -xml out/test-results.xml "$@" 2>&1 | tee out/test-output.txt
+  rc=${PIPESTATUS[0]}
+  kill $watchdog 2>/dev/null
+}
 set +e
-rm -f out/test-results.xml
-MONO_IOMAP=all xvfb-run -a mono "$runner" out/SytaVan.Tests.dll -xml out/test-results.xml "$@"
-rc=$?
+runtests "$@"
 # Mono now and then aborts in libgdiplus's native code (no managed stack): one more run then.
 if [ $rc -ge 128 ] && [ ! -s out/test-results.xml ]; then
   echo "The test runner died by signal $((rc - 128)); running the tests once more."
-  MONO_IOMAP=all xvfb-run -a mono "$runner" out/SytaVan.Tests.dll -xml out/test-results.xml "$@"
-  rc=$?
+  # The test cut short may have left its rows: the database is loaded anew first, where this user may (as CI's root).
+  [ "$(id -u)" = 0 ] && bash db/setup.sh >/dev/null
+  runtests "$@"
 fi
 set -e
 python3 - <<'PY'

@@ -34,7 +34,7 @@ Partial Public Class CLEMGDOCU
   Public bTermSilent As Boolean = False
   Public dsImpe As DataSet = New DataSet
   Public dsLavc As DataSet = Nothing
-  Public dtoRicalcolaDoc As Object = Nothing
+  Public dtoRicalcolaDoc As DTORicalcolaDoc = Nothing
   Public dttOmaggi As DataTable = New DataTable
   Public dttPromozioni As DataTable = New DataTable
   Public lCaclForn As Integer = 0

@@ -45,3 +45,14 @@ Public Interface CLESBLINK
   ''' <summary>Whether article strCodart is consumed by the shop-floor system (its stock moves come from there).</summary>
   Function IsArtConsumedMes(ByVal strDitta As String, ByVal strCodart As String, ByVal dbConn As System.Data.Common.DbConnection) As Boolean
 End Interface
+
+''' <summary>The recalculation chosen in FRMMGRICA (the document entity's dtoRicalcolaDoc).</summary>
+<Serializable()>
+Public Class DTORicalcolaDoc
+  Public bRileggiDaAnagrafica As Boolean = True
+  ''' <summary>C the current row, S the selected ones, T all.</summary>
+  Public strRigheElab As String = "T"
+  Public bRicalcPrezzi As Boolean = True
+  Public bRicalcPrezziListino As Boolean = True
+  Public bRicalcSconti As Boolean = True
+End Class
