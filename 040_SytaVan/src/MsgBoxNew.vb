@@ -25,7 +25,27 @@ Public Class MsgBoxNew
       Case 3, 5, 8, 10, 13 : def = MessageBoxDefaultButton.Button2
       Case 6, 12 : def = MessageBoxDefaultButton.Button3
     End Select
-    Return MessageBox.Show(strMsg, strTitle, btn, ico, def)
+    ' Mono hands the focus back to no control when the box closes (Windows gives it back to the one
+    ' that had it), so the keys typed next went nowhere: the box gives it back itself.
+    Dim ctlFocus As Control = Nothing
+    For Each f As Form In Application.OpenForms
+      If ctlFocus Is Nothing Then ctlFocus = Focalizzato(f)
+    Next
+    Dim res As DialogResult = MessageBox.Show(strMsg, strTitle, btn, ico, def)
+    While ctlFocus IsNot Nothing AndAlso Not ctlFocus.CanFocus
+      ctlFocus = ctlFocus.Parent
+    End While
+    If ctlFocus IsNot Nothing AndAlso Not ctlFocus.ContainsFocus Then ctlFocus.Focus()
+    Return res
+  End Function
+
+  Private Function Focalizzato(ByVal ctl As Control) As Control
+    If ctl.Focused Then Return ctl
+    For Each c As Control In ctl.Controls
+      Dim r As Control = Focalizzato(c)
+      If r IsNot Nothing Then Return r
+    Next
+    Return Nothing
   End Function
 End Class
 
