@@ -136,4 +136,43 @@ Public Class NumeFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' A year out of range, refused when a click on another row leaves the new one: after the message the grid still
+  ''' has the focus (Mono gave it back to no control, so the year cell took no more typing until another control was
+  ''' clicked), and the year typed again is the one saved.
+  ''' </summary>
+  <Fact>
+  Public Sub AnnoFuoriIntervallo_ClicSuAltraRiga_GrigliaTieneIlFuoco()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'Q', 'Z9', 2030, 12)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        frm.liTipo.SelectedValue = "Q"
+        Application.DoEvents()
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grDati
+        Dim nRiga As Integer = frm.grvDati.FocusedRowHandle
+        Assert.True(ScriviCella(grid, nRiga, "tb_numserie", "Z9"))
+        Assert.True(ScriviCella(grid, nRiga, "tb_numcodl", "1800"))
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("tb_numprog").Index, 1 - nRiga, False)
+        Dim lp As New IntPtr((rc.Top + rc.Height \ 2) << 16 Or (rc.Left + 5))
+        Dim wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        wp.Invoke(grid, New Object() {Message.Create(grid.Handle, &H201, New IntPtr(1), lp)})
+        wp.Invoke(grid, New Object() {Message.Create(grid.Handle, &H202, IntPtr.Zero, lp)})
+        Application.DoEvents()
+        Assert.Contains(op.lstTesti, Function(t) t.Contains("1900 e 2100"))
+        Assert.Equal(nRiga, CInt(frm.grvDati.FocusedRowHandle))
+        Assert.True(grid.ContainsFocus)
+        Assert.True(ScriviCella(grid, nRiga, "tb_numcodl", "2034"))
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9' AND tb_numcodl = 2034").Rows.Count)
+      Finally
+        frm.dsNume.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
 End Class
