@@ -20,15 +20,7 @@ Public Class GregFormTest
 
   ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar (with no value, stops at the new row).</summary>
   Private Sub NuovaProprieta(ByVal frm As Object, ByVal strNome As String, ByVal strValore As String)
-    Dim nodRoot As TreeNode = frm.nodReg
-    frm.ApriRamo(nodRoot)
-    Dim nod1 As TreeNode = nodRoot.Nodes("business|" & LIV1.ToLower)
-    frm.trGreg.SelectedNode = nod1
-    frm.treGreg_NodeClick(nod1)
-    Dim nod2 As TreeNode = nod1.Nodes("business|" & LIV1.ToLower & "|opz")
-    frm.trGreg.SelectedNode = nod2
-    frm.treGreg_NodeClick(nod2)
-    Assert.Equal("BUSINESS\" & LIV1 & "\Opz", CStr(frm.lbPath.Text))
+    ApriOpz(frm)
     ' The grid taking the focus turns on the row tools (Stato(1)).
     frm.grProp.Focus()
     Application.DoEvents()
@@ -40,6 +32,20 @@ Public Class GregFormTest
     drv("rp_valprop") = strValore
     frm.tlbRecordSalva.PerformClick()
   End Sub
+
+  ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it); gives the folder ZZTGREG.</summary>
+  Private Function ApriOpz(ByVal frm As Object) As TreeNode
+    Dim nodRoot As TreeNode = frm.nodReg
+    frm.ApriRamo(nodRoot)
+    Dim nod1 As TreeNode = nodRoot.Nodes("business|" & LIV1.ToLower)
+    frm.trGreg.SelectedNode = nod1
+    frm.treGreg_NodeClick(nod1)
+    Dim nod2 As TreeNode = nod1.Nodes("business|" & LIV1.ToLower & "|opz")
+    frm.trGreg.SelectedNode = nod2
+    frm.treGreg_NodeClick(nod2)
+    Assert.Equal("BUSINESS\" & LIV1 & "\Opz", CStr(frm.lbPath.Text))
+    Return nod1
+  End Function
 
   Private Function Messaggi(ByVal frm As Object) As List(Of String)
     Dim lstMsg As New List(Of String)
@@ -132,6 +138,35 @@ Public Class GregFormTest
         Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
       Finally
         frm.dsGreg.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' After the property grid has had the focus, the tree taking it back turns the folders' Nuovo on again; and a click on
+  ''' another folder asks nothing when no property was changed.
+  ''' </summary>
+  <Fact>
+  Public Sub Albero_DopoLaGriglia_NuovoCartellaAttivoENessunaDomanda()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES ('" & LIV1 & "', 'Opz', '.', ' ', ' ', ' ', 'ProvaGreg', 'x')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
+      Try
+        Dim nod1 As TreeNode = ApriOpz(frm)
+        frm.grProp.Focus()
+        Application.DoEvents()
+        Assert.False(CBool(frm.tlbNuovo.Enabled))
+        frm.trGreg.Focus()
+        Application.DoEvents()
+        Assert.True(CBool(frm.tlbNuovo.Enabled))
+        frm.trGreg_NodeMouseClick(frm.trGreg, New TreeNodeMouseClickEventArgs(nod1, MouseButtons.Left, 1, 0, 0))
+        Application.DoEvents()
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.StartsWith("Salvare"))
+      Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
       End Try

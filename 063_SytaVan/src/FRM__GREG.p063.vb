@@ -92,6 +92,11 @@ Partial Public Class FRM__GREG
     End Try
   End Sub
 
+  ''' <summary>The tree taking the focus turns the folder tools back on (Stato(0)), as the grid taking it turns on the row tools.</summary>
+  Public Overridable Sub trGreg_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles trGreg.GotFocus
+    Stato(0)
+  End Sub
+
   ''' <summary>A dependency box changed by the user: the folder keeps it (FileAggiorna writes regdir and reloads the grid).</summary>
   Public Overridable Sub ckDip_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckDip0.CheckedChanged, ckDip1.CheckedChanged, ckDip2.CheckedChanged
     Try

@@ -479,6 +479,8 @@ Partial Public Class FRM__GREG
             For i = 0 To dsGreg.Tables("REGPROP").Rows.Count - 1
                 dsGreg.Tables("REGPROP").Rows(i).Item("xx_seleziona") = "N"
             Next
+            ' The flag set on the rows read is no change of theirs (leaving the folder asked to save them).
+            dsGreg.Tables("REGPROP").AcceptChanges()
 
             ' The level columns stay in the data source but are not shown in the grid.
             grvProp.Columns("rp_liv1").Visible = False
