@@ -572,7 +572,9 @@ namespace SqlServerStandIn
         /// The FROM clause [from, to) of UPDATE/DELETE rewritten for PostgreSQL, where the target may not be in it again.
         /// An inner-joined target leaves the list and its ON condition goes to WHERE (all of them when the others name the
         /// target, as a list of inner joins may); otherwise (outer joins) the
-        /// target's entry is kept as __t and joined back to the target by ctid. Returns false if the target is not in the list.
+        /// target's entry is kept as __t and joined back to the target by ctid: __t gives only the ctid and the columns its
+        /// joins name, under names of their own, so the target's columns named bare stay the target's (not ambiguous with
+        /// __t's). Returns false if the target is not in the list.
         /// </summary>
         static bool RewriteJoin(List<Tok> t, int from, int to, string target, out string pgTarget, out string region, out string extraWhere)
         {
@@ -609,15 +611,23 @@ namespace SqlServerStandIn
                 extraWhere = ons.Count > 0 ? string.Join(" AND ", ons) : null;
                 return true;
             }
-            extraWhere = reference + ".ctid = __t.ctid";
+            extraWhere = reference + ".ctid = __t.__ctid";
             var sb = new StringBuilder();
+            var cols = new List<string>();
             for (int i = from; i < to; i++)
             {
-                if (i == m.Start) { sb.Append(m.NameText.Trim()).Append(" AS __t"); i = m.End - 1; continue; }
-                if (t[i].Ident && t[i].Name == reference && NextTok(t, i).Op(".") && !PrevTok(t, i).Op(".")) sb.Append("__t");
+                if (i == m.Start) { sb.Append("\u0001"); i = m.End - 1; continue; }
+                if (t[i].Ident && t[i].Name == reference && NextTok(t, i).Op(".") && !PrevTok(t, i).Op("."))
+                {
+                    int c = Next(t, Next(t, i));
+                    if (c < 0 || t[c].Kind != Kind.Word) { sb.Append("__t"); continue; }
+                    if (!cols.Contains(t[c].Lower)) cols.Add(t[c].Lower);
+                    sb.Append("__t.__t_" + t[c].Lower); i = c;
+                }
                 else sb.Append(t[i].Text);
             }
-            region = sb.ToString().Trim();
+            region = sb.ToString().Trim().Replace("\u0001", "(SELECT ctid AS __ctid" + string.Concat(cols.Select(x => ", " + x + " AS __t_" + x)) +
+                                                    " FROM " + m.NameText.Trim() + ") AS __t");
             return true;
         }
 
