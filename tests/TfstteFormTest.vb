@@ -129,4 +129,42 @@ Public Class TfstteFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' Stampa of "Proiezione saldi banche" (the default) and of "Posizione finanziaria netta", with the company's bills
+  ''' settings (tabpecg code 1, whose causal of the bills issued tb_cauemef the projection reads): both reports come out.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampa_ProiezioneSaldiEPosizioneFinanziaria_Stampate()
+    Dim oCld As CLD__BASE = Dati()
+    ' The company's records, as a company has them (made here if missing).
+    Dim bPecg As Boolean = oCld.OpenRecordset("SELECT tb_codpecg FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1").Rows.Count = 0
+    If bPecg Then oCld.Execute("INSERT INTO tabpecg (codditt, tb_codpecg) VALUES ('DEMO', 1)")
+    Dim bAnaditac As Boolean = oCld.OpenRecordset("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
+    If bAnaditac Then oCld.Execute("INSERT INTO anaditac (codditt, ac_gestefcc) VALUES ('DEMO', 'N')")
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    For Each strFile As String In New String() {"BSTFSTTE.RPT", "BSTFSTT4.RPT"}
+      IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", strFile), IO.Path.Combine(strRpt, strFile), True)
+    Next
+    Dim strPrint As String = IO.Path.Combine(strRpt, "Print")
+    If IO.Directory.Exists(strPrint) Then IO.Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMTFSTTE, host)
+      Try
+        Assert.True(CBool(frm.opSaldiTempo.Checked))
+        Periodo(frm, 30)
+        frm.tlbStampa.PerformClick()
+        frm.opPosFin.Checked = True
+        frm.tlbStampa.PerformClick()
+        Assert.True(op.lstTesti.Count = 0, String.Join("|", op.lstTesti))
+        Assert.Single(IO.Directory.GetFiles(strPrint, "BSTFSTTE*"))
+        Assert.Single(IO.Directory.GetFiles(strPrint, "BSTFSTT4*"))
+      Finally
+        ChiudiForm(frm, host)
+        If bPecg Then oCld.Execute("DELETE FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1")
+        If bAnaditac Then oCld.Execute("DELETE FROM anaditac WHERE codditt = 'DEMO'")
+      End Try
+    End Using
+  End Sub
 End Class

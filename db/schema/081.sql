@@ -57,7 +57,6 @@ ALTER TABLE scadenec ADD COLUMN IF NOT EXISTS sc_progr integer;
 CREATE TABLE IF NOT EXISTS tabanaz (codditt varchar(12), PRIMARY KEY (codditt));
 
 CREATE TABLE IF NOT EXISTS tabbanc (codditt varchar(12), tb_codbanc integer, PRIMARY KEY (codditt, tb_codbanc));
-ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_abi integer;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_cab integer;
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_conbanc integer;
@@ -73,13 +72,12 @@ CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, codditt varchar(12), PRI
 
 CREATE TABLE IF NOT EXISTS tabpecg (tb_codpecg integer, codditt varchar(12), PRIMARY KEY (tb_codpecg));
 ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_cauemef integer;
 
 CREATE TABLE IF NOT EXISTS tabvfde (tb_codvfde varchar(255), codditt varchar(12), PRIMARY KEY (tb_codvfde));
-ALTER TABLE tabvfde ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE tabvfde ADD COLUMN IF NOT EXISTS tb_codvfgrp varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabvfgr (tb_codvfgr varchar(255), codditt varchar(12), PRIMARY KEY (tb_codvfgr));
-ALTER TABLE tabvfgr ADD COLUMN IF NOT EXISTS instid integer;
 ALTER TABLE tabvfgr ADD COLUMN IF NOT EXISTS tb_flcashflow varchar(1);
 
 CREATE TABLE IF NOT EXISTS ttsttfte (codditt varchar(12));
