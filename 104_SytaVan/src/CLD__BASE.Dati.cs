@@ -234,7 +234,7 @@ namespace SytaVan
 		{
 			if ((strTipo == "N" && CLN__STD.NTSCDec(strCodice) == 0) || CLN__STD.NTSCStr(strCodice).Trim() == "")
 			{
-				dttOut = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
+				dttOut = OpenRecordset("SELECT * FROM " + (strTabella.ToLower() == "cab" ? "abicab" : strTabella) + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 				strDescr = "";
 				return true;
 			}
