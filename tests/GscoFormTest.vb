@@ -160,4 +160,28 @@ Public Class GscoFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' A saved contract (its bank left blank) reopened from the toolbar, its number given in the dialog: it loads with
+  ''' no error (the blank CAB's lookup read a table "cab" that isn't there: 42P01).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbApri_ContrattoSalvato_SiRiapre()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCSGSCO = Apri(host)
+      Try
+        NuovoContratto(frm, Conto, Tipo)
+        Using New Numeratore(Numcontr)
+          frm.tlbApri.PerformClick()
+        End Using
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("does not exist"))
+        Assert.Equal(Conto, NTSCInt(frm.dsGsco.Tables("NNCONTRAS").Rows(0)!nnc_conto))
+        Assert.True(frm.tlbSalva.Enabled)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
