@@ -2,7 +2,8 @@
 // by tb_desxxxx), the masters by their code (ANAGRA an_conto, ARTICO ar_codart, ORGANIG og_progr, ANAZIVA its year ai_aanno,
 // COMMESS co_comme, ANAGCA ac_conto), TABANAZ and ANADITAC by the company itself, ANALOTTI by the lot
 // (strTipo "N" its number alo_lotto, else its text alo_lottox) of the article strPar1, when given; ARTMAGA, an article's
-// data in a warehouse, by the warehouse am_codmaga of the article strPar1 and its phase strPar2.
+// data in a warehouse, by the warehouse am_codmaga of the article strPar1 and its phase strPar2; BARCODE by the code
+// bc_code (described by its article bc_codart).
 using System.Data;
 using System.Data.Common;
 using System.Globalization;
@@ -30,6 +31,7 @@ namespace SytaVan
 			else if (strTab == "abi") { strKey = "abiabi"; strDes = "abibanc"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "abicab") { strKey = "abccab"; strDes = "abccomune"; oVal = CLN__STD.NTSCInt(strCodice); }
 			else if (strTab == "artmaga") { strKey = "am_codmaga"; oVal = CLN__STD.NTSCInt(strCodice); }
+			else if (strTab == "barcode") { strKey = "bc_code"; strDes = "bc_codart"; oVal = strCodice; }
 			else if (strTab == "analotti") { strKey = strTipo == "N" ? "alo_lotto" : "alo_lottox"; strDes = "alo_descr"; oVal = strTipo == "N" ? (object)CLN__STD.NTSCInt(strCodice) : strCodice; }
 			else if (strTab.StartsWith("tab") && dttStru.Columns.Contains("tb_cod" + strTab.Substring(3)))
 			{
