@@ -119,4 +119,39 @@ Public Class RmmoviFormTest
       End Using
     Next
   End Sub
+  ''' <summary>
+  ''' Picking: the article's barcode (an EAN of its barcode table) scanned into the article field, then Enter: it finds
+  ''' the article, and the move takes it with the barcode and its unit.
+  ''' </summary>
+  <Fact>
+  Public Sub Prelievo_BarcodeDellArticolo_TrovaLArticolo()
+    Dim oCld As CLD__BASE = Dati(" ")
+    Pulisci(oCld)
+    oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9160")
+    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_gestubi, tb_gestmat, tb_gestlot) VALUES ('DEMO', 9160, 'Magazzino 160', 'N', 'N', 'N')")
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesubic, ar_gescomm, ar_gestmatr, ar_geslotti, ar_gesfasi, ar_codtagl) VALUES ('DEMO', '" & Art & "', 'Articolo 160', 'PZ', 'N', 'N', 'N', 'N', 'N', 0)")
+    oCld.Execute("INSERT INTO barcode (codditt, bc_code, bc_codart, bc_unmis, bc_fase, bc_tagl) VALUES ('DEMO', '8009160000013', '" & Art & "', 'PZ', 0, ' ')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
+      Try
+        frm.edMagapar.Text = "9160"
+        frm.edMagaDest.Text = "9160"
+        frm.cmdPrelievo.PerformClick()
+        frm.edArtico.Text = "8009160000013"
+        PremiTasto(frm.edArtico, Keys.Enter)
+        Assert.NotEqual(Color.Red, CType(frm.lbArtico.BackColor, Color))
+        Dim dtr As DataRow = CType(frm.dsMovi, DataSet).Tables("MOVUBIC").Select("mu_codart = '" & Art & "'").Single
+        Assert.Equal("8009160000013", NTSCStr(dtr!mu_barcode))
+        Assert.Equal("PZ", NTSCStr(dtr!mu_unmis))
+      Finally
+        frm.bPuoiUscire = True
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9160")
+        oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
+        oCld.Execute("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_codart = '" & Art & "'")
+      End Try
+    End Using
+  End Sub
 End Class
