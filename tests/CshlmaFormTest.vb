@@ -97,19 +97,16 @@ Public Class CshlmaFormTest
   End Sub
 
   ''' <summary>
-  ''' Estensioni: the extended fields window FRM__HLE3 lists anaext's fields; a colour typed for ax_descr1 with "="
-  ''' and OK, the search finds only the serial number whose extension has it.
+  ''' Estensioni, on two serial numbers' anaext rows: the extended fields window FRM__HLE3 is answered with the operator strOp and
+  ''' the value strVal typed for ax_descr1, then OK; gives the fields it listed, and in strPreso the operator the cell took.
   ''' </summary>
-  <Fact>
-  Public Sub Estensioni_FiltroSuUnCampo_SoloLaMatricolaCheLoHa()
-    Dim oCld As CLD__BASE = Dati()
+  Private Function Estensioni(ByVal oCld As CLD__BASE, ByVal frm As Object, ByVal strOp As String, ByVal strVal As String, ByRef strPreso As String) As List(Of String)
     oCld.Execute("DELETE FROM anaext WHERE codditt = 'DEMO' AND ax_codart = 'ART071'")
     oCld.Execute("INSERT INTO anaext (codditt, ax_codart, ax_matric, ax_descr1) VALUES ('DEMO', 'ART071', 'M071A', 'ROSSO')")
     oCld.Execute("INSERT INTO anaext (codditt, ax_codart, ax_matric, ax_descr1) VALUES ('DEMO', 'ART071', 'M071B', 'BLU')")
-    Dim host As Form = Nothing
-    Dim oPar As New CLE__PATB
     Dim lstCampi As New List(Of String)
-    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 150}
+    Dim strCella As String = Nothing
+    Using tmr As New Timer With {.Interval = 150}
       AddHandler tmr.Tick, Sub()
                              For Each f As Form In Application.OpenForms
                                If f.GetType.Name = "FRM__HLE3" AndAlso f.Visible Then
@@ -118,23 +115,62 @@ Public Class CshlmaFormTest
                                  Dim grid As DataGridView = h.grCampi
                                  For Each r As DataGridViewRow In grid.Rows : lstCampi.Add(NTSCStr(r.Cells("xx_campo").Value)) : Next
                                  Dim nRiga As Integer = lstCampi.IndexOf("ax_descr1")
-                                 ScriviCella(grid, nRiga, "xx_operatore", "=")
-                                 ScriviCella(grid, nRiga, "xx_valore", "ROSSO")
+                                 ScriviCella(grid, nRiga, "xx_operatore", strOp)
+                                 strCella = NTSCStr(grid.Rows(nRiga).Cells("xx_operatore").Value)
+                                 ScriviCella(grid, nRiga, "xx_valore", strVal)
                                  h.cmdOk.PerformClick()
                                  Exit For
                                End If
                              Next
                            End Sub
+      tmr.Start()
+      frm.cmdEstensioni.PerformClick()
+    End Using
+    strPreso = strCella
+    Return lstCampi
+  End Function
+
+  ''' <summary>A colour typed for ax_descr1 with "=" and OK: the search finds only the serial number whose extension has it.</summary>
+  <Fact>
+  Public Sub Estensioni_FiltroSuUnCampo_SoloLaMatricolaCheLoHa()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriZoom(oPar, host)
       Try
-        tmr.Start()
-        frm.cmdEstensioni.PerformClick()
+        Dim lstCampi As List(Of String) = Estensioni(oCld, frm, "=", "ROSSO", Nothing)
         Assert.Contains("ax_descr1", lstCampi)
         Assert.DoesNotContain("ax_matric", lstCampi)
         frm.cmdRicerca.PerformClick()
         Dim dtt As DataTable = frm.dsHlma.Tables("NNMATRICS")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("M071A", NTSCStr(dtt.Rows(0)!rl_matric))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM anaext WHERE codditt = 'DEMO' AND ax_codart = 'ART071'")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' An operator the window doesn't offer ("?") typed for ax_descr1 is not taken: the condition stays out and the search
+  ''' finds both serial numbers (taken, it made SQL that failed, with an empty grid and no message).
+  ''' </summary>
+  <Fact>
+  Public Sub Estensioni_OperatoreNonOfferto_NonPreso()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        Dim strPreso As String = Nothing
+        Estensioni(oCld, frm, "?", "ROSSO", strPreso)
+        Assert.Equal("", strPreso)
+        frm.cmdRicerca.PerformClick()
+        Assert.Equal(2, frm.dsHlma.Tables("NNMATRICS").Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

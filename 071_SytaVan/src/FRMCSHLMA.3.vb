@@ -91,7 +91,8 @@ Partial Public Class FRMCSHLMA
             grZoom.DataSource = dcHlma
             If grvZoom.RowCount > 0 Then grZoom.Focus()
         Catch ex As System.Exception
-            GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
+            ' A search that fails (a condition of the extended fields the database refuses) says why.
+            GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 

@@ -2,7 +2,7 @@ Imports SytaVan.CLN__STD
 
 ''' <summary>
 ''' The extended fields filter of the serial numbers (FRMCSHLMA's cmdEstensioni): the extended fields
-''' of anaext, each with an operator and a value; OK gives the caller's parameters bPar1 True and in
+''' of anaext, each with an operator (=, <>, >, >=, <, <=, LIKE) and a value; OK gives the caller's parameters bPar1 True and in
 ''' strPar1 the WHERE conditions on anaext (joined by AND, with the one closing character the caller
 ''' drops). Annulla leaves bPar1 False. FRM__HLE4 (072) is the same window for the print.
 ''' </summary>
@@ -47,6 +47,11 @@ Public Class FRM__HLE3
     Next
     grCampi.DataSource = dttCampi
     grCampi.Columns("xx_campo").ReadOnly = True
+    ' The operator is picked among those the filter offers (one typed at will, "?", made SQL that failed).
+    Dim nCol As Integer = grCampi.Columns("xx_operatore").Index
+    grCampi.Columns.RemoveAt(nCol)
+    grCampi.Columns.Insert(nCol, New DataGridViewComboBoxColumn With {.Name = "xx_operatore", .DataPropertyName = "xx_operatore", .HeaderText = "xx_operatore",
+                                                                       .DataSource = New String() {"", "=", "<>", ">", ">=", "<", "<=", "LIKE"}})
   End Sub
 
   ''' <summary>
