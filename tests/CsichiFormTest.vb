@@ -134,4 +134,21 @@ Public Class CsichiFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>The window's fields lie clear of the toolbar: no control of the window covers its buttons (the "N° n" label covered the first four).</summary>
+  <Fact>
+  Public Sub Layout_NessunCampoSullaBarra()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCSICHI = DirectCast(ApriDietroLicenza(New FRMCSICHI, host), FRMCSICHI)
+      Try
+        Dim rcBarra As Rectangle = frm.barDockControlTop.Bounds
+        Assert.True(rcBarra.Height > 0)
+        For Each ctl As Control In frm.Controls
+          If TypeOf ctl IsNot DevExpress.XtraBars.BarDockControl Then Assert.False(ctl.Bounds.IntersectsWith(rcBarra), ctl.Name & " on the toolbar")
+        Next
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

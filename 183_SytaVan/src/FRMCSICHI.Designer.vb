@@ -179,7 +179,8 @@ Partial Public Class FRMCSICHI
     Me.tlbStrumenti.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.tlbSelMatric), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbPropRespRepTec), New DevExpress.XtraBars.LinkPersistInfo(Me.tlbImpostaStampante)})
     Me.tlbPropRespRepTec.NTSIsCheckBox = True
     Me.lbTestata.Name = "lbTestata"
-    Me.lbTestata.Location = New System.Drawing.Point(8, 10)
+    ' Clear of the toolbar (25 high), in the right column the bottom panel's fields line up on.
+    Me.lbTestata.Location = New System.Drawing.Point(520, 38)
     Me.lbTestata.Size = New System.Drawing.Size(300, 20)
     Me.lbTestata.Text = "N°"
     Dim lb_edOp_codlead As New NTSLabel()
