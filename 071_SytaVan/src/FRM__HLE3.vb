@@ -45,13 +45,15 @@ Public Class FRM__HLE3
     For Each dc As DataColumn In dttStru.Columns
       If System.Text.RegularExpressions.Regex.IsMatch(dc.ColumnName.ToLower, "^ax_(check|combo|data|descr|desext|memo|num|tipo)\d+$") Then dttCampi.Rows.Add(dc.ColumnName.ToLower, "", "")
     Next
+    ' The window's own columns (generated from the table, they were made again when shown: the field took input, the
+    ' combo went first): the field, read only; the operator, picked among those the filter offers (one typed at will,
+    ' "?", made SQL that failed); the value.
+    grCampi.AutoGenerateColumns = False
+    grCampi.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "xx_campo", .DataPropertyName = "xx_campo", .HeaderText = "xx_campo", .ReadOnly = True})
+    grCampi.Columns.Add(New DataGridViewComboBoxColumn With {.Name = "xx_operatore", .DataPropertyName = "xx_operatore", .HeaderText = "xx_operatore",
+                                                            .DataSource = New String() {"", "=", "<>", ">", ">=", "<", "<=", "LIKE"}})
+    grCampi.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "xx_valore", .DataPropertyName = "xx_valore", .HeaderText = "xx_valore"})
     grCampi.DataSource = dttCampi
-    grCampi.Columns("xx_campo").ReadOnly = True
-    ' The operator is picked among those the filter offers (one typed at will, "?", made SQL that failed).
-    Dim nCol As Integer = grCampi.Columns("xx_operatore").Index
-    grCampi.Columns.RemoveAt(nCol)
-    grCampi.Columns.Insert(nCol, New DataGridViewComboBoxColumn With {.Name = "xx_operatore", .DataPropertyName = "xx_operatore", .HeaderText = "xx_operatore",
-                                                                       .DataSource = New String() {"", "=", "<>", ">", ">=", "<", "<=", "LIKE"}})
   End Sub
 
   ''' <summary>
