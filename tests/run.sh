@@ -18,13 +18,14 @@ runtests() {
 }
 set +e
 runtests "$@"
-# Mono now and then aborts in libgdiplus's native code (no managed stack): one more run then.
-if [ $rc -ge 128 ] && [ ! -s out/test-results.xml ]; then
+# Mono now and then aborts in libgdiplus's native code (no managed stack): the tests run again then, twice at most.
+for again in 1 2; do
+  [ $rc -ge 128 ] && [ ! -s out/test-results.xml ] || break
   echo "The test runner died by signal $((rc - 128)); running the tests once more."
   # The test cut short may have left its rows: the database is loaded anew first, where this user may (as CI's root).
   [ "$(id -u)" = 0 ] && bash db/setup.sh >/dev/null
   runtests "$@"
-fi
+done
 set -e
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
