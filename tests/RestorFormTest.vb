@@ -61,6 +61,14 @@ Public Class RestorFormTest
         Assert.Equal("Cassa 121", NTSCStr(dtt.Rows(0)!xx_desrepc))
         Assert.Equal("Reparto 121", NTSCStr(dtt.Rows(0)!xx_desrere))
         Assert.Contains("{movmag.mm_codart} = 'ST121'", CStr(frm.strQueryStampa))
+        ' Printed: the layout the code names BSRESTOR.rpt is the part's BSRESTOR.RPT.
+        Dim strRpt As String = NuovaApp().RptDir
+        IO.Directory.CreateDirectory(strRpt)
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSRESTOR.RPT"), IO.Path.Combine(strRpt, "BSRESTOR.RPT"), True)
+        Dim dInizio As Date = Now.AddSeconds(-1)
+        frm.cmdStampa.PerformClick()
+        Dim strStampa As String = IO.Path.Combine(strRpt, "Print")
+        Assert.Contains(If(IO.Directory.Exists(strStampa), IO.Directory.GetFiles(strStampa, "BSRESTOR-*.txt"), New String() {}), Function(f) IO.File.GetLastWriteTime(f) >= dInizio)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld, strPc)

@@ -48,6 +48,8 @@ Partial Public Class CLE__MENU
                                            ByVal strNomeRpt As String, Optional ByVal bOpenSubReport As Boolean = False, Optional ByVal strCaption As String = "", _
                                            Optional ByVal bLocale As Boolean = False) As Object
     Dim strFile As String = Path.Combine(oApp_P.RptDir, strNomeRpt.Trim)
+    ' The report file whatever the case of its name (the code names BSRESTOR.rpt, the part ships BSRESTOR.RPT).
+    If Not File.Exists(strFile) AndAlso Directory.Exists(Path.GetDirectoryName(strFile)) Then strFile = If(Directory.GetFiles(Path.GetDirectoryName(strFile)).FirstOrDefault(Function(f) String.Equals(Path.GetFileName(f), Path.GetFileName(strFile), StringComparison.OrdinalIgnoreCase)), strFile)
     If Not File.Exists(strFile) Then
       oApp_P.MsgBoxErr("Report '" & strFile & "' non trovato.")
       Return Nothing
