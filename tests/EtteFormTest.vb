@@ -47,7 +47,7 @@ Public Class EtteFormTest
   ''' Three labels on one track of article strArt, picked in the article zoom (cmdArtico; a code the
   ''' zoom can't list is set as the filter the zoom would give back), printed from the toolbar.
   ''' </summary>
-  Private Sub StampaEtichette(ByVal frm As Object, ByVal strArt As String, Optional ByVal bDalloZoom As Boolean = True)
+  Private Sub StampaEtichette(ByVal frm As Object, ByVal strArt As String, Optional ByVal bDalloZoom As Boolean = True, Optional ByVal bVideo As Boolean = False)
     frm.cbOrigine.SelectedValue = "A"
     frm.cbTipostp.SelectedValue = "0"
     If bDalloZoom Then
@@ -60,7 +60,7 @@ Public Class EtteFormTest
       frm.strWhereArtico = "artico.ar_codart = '" & strArt & "'"
     End If
     frm.edEtiche.Text = "3"
-    frm.tlbStampa.PerformClick()
+    If bVideo Then frm.tlbStampaVideo.PerformClick() Else frm.tlbStampa.PerformClick()
     Application.DoEvents()
   End Sub
 
@@ -99,6 +99,47 @@ Public Class EtteFormTest
   ''' An article with two barcodes and the option NEtichetteBarCode: the dialog FRMMGETBA asks the
   ''' labels of each (2 and 1, confirmed as the operator would) and the work table gets them.
   ''' </summary>
+  ''' <summary>
+  ''' Stampa on the preview (CRPE_NET's own button): the preview's job names no printer, which is the default one, as for the
+  ''' direct print; the printer dialog confirmed, the labels are printed and no error box shows.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampaVideo_StampaDallAnteprima_Stampate()
+    Dim oCld As CLD__BASE = Dati()
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
+    Dim strPrint As String = Path.Combine(strRpt, "Print")
+    If Directory.Exists(strPrint) Then Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Dim frmAnteprima As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                               If f.Modal AndAlso Not f.GetType.Name.Contains("MessageBox") Then f.DialogResult = DialogResult.OK
+                             Next
+                           End Sub
+      Dim frm As Object = Apri(host)
+      Try
+        StampaEtichette(frm, Art, bVideo:=True)
+        tmr.Start()
+        frmAnteprima = Application.OpenForms.Cast(Of Form).First(Function(f) f.Name = "frmPreview")
+        Dim lst As New List(Of Control) From {frmAnteprima}
+        For i As Integer = 0 To Integer.MaxValue
+          If i >= lst.Count Then Exit For
+          lst.AddRange(lst(i).Controls.Cast(Of Control))
+        Next
+        lst.OfType(Of ToolStrip).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(b) b.ToolTipText = "Stampa").PerformClick()
+        Assert.Empty(op.lstTesti)
+        Assert.Contains("Articolo etichette", File.ReadAllText(Assert.Single(Directory.GetFiles(strPrint))))
+      Finally
+        If frmAnteprima IsNot Nothing Then frmAnteprima.Close()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub TlbStampa_DueBarcode_EtichettePerBarcodeScelte()
     Dim oCld As CLD__BASE = Dati()

@@ -1841,8 +1841,8 @@ Exit_Function:
 
             prntSettings = New Printing.PrinterSettings
 
-            ' imposta le gestioni drv stampa
-            prntSettings.PrinterName = GetJob(nJob, "PrnPrinterName")
+            ' imposta le gestioni drv stampa (a job that names no printer, as a preview's, prints on the default one)
+            If GetJob(nJob, "PrnPrinterName") <> "" Then prntSettings.PrinterName = GetJob(nJob, "PrnPrinterName")
             ' The dialog starts from the job's printer settings, with the same -1 rules as Print.
             If GetJob(nJob, "PrnCopies") <> -1 Then
                 prntSettings.Copies = GetJob(nJob, "PrnCopies")
