@@ -112,6 +112,22 @@ Public Class CsstaaFormTest
     End Using
   End Sub
 
+  ''' <summary>The serial numbers' statistic chosen after the first: its page "6 - Matricole", turned off by the first, can be picked again.</summary>
+  <Fact>
+  Public Sub TipoMatricole_DopoLeChiamate_PaginaMatricoleSelezionabile()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.opTipoStampa6.Checked = True
+        frm.tsStaa.SelectedTabPage = frm.NtsTabPage7
+        Assert.Same(frm.NtsTabPage7, frm.tsStaa.SelectedTabPage)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' The serial numbers' extended fields filter (cmdRl_Estensioni, the window FRM__HLE4): a value typed for ax_descr1
   ''' with "=" and OK give the print its WHERE on anaext and the same as the report's selection.

@@ -38,7 +38,7 @@ namespace DevExpress.XtraTab
 
     public class XtraTabPage : TabPage
     {
-        bool pageEnabled = true, pageVisible = true;
+        bool pageVisible = true;
         internal XtraTabControl OwnerTab;
         internal int HiddenIndex = -1;
         public XtraTabPage() { }
@@ -48,8 +48,8 @@ namespace DevExpress.XtraTab
         public Image Image { get; set; }
         public DefaultBoolean ShowCloseButton { get; set; }
         public XtraTabControl TabControl { get { return OwnerTab ?? Parent as XtraTabControl; } }
-        /// <summary>A disabled page can't be picked.</summary>
-        public bool PageEnabled { get { return pageEnabled; } set { pageEnabled = value; Enabled = value; } }
+        /// <summary>A disabled page can't be picked; PageEnabled is the page's Enabled (the code sets either).</summary>
+        public bool PageEnabled { get { return Enabled; } set { Enabled = value; } }
         /// <summary>A hidden page leaves the tab strip and comes back at its place.</summary>
         public bool PageVisible
         {
