@@ -35,10 +35,10 @@ Public Class DbavexFormTest
   End Sub
 
   ''' <summary>Operator, row id (typed in its box and Enter, as the operator or the barcode reader does) and work centre validated as the screen does on leaving each field.</summary>
-  Private Sub Imposta(ByVal frm As Object, ByVal strIdRiga As String)
+  Private Sub Imposta(ByVal frm As Object, ByVal strIdRiga As String, Optional ByVal bShift As Boolean = False)
     frm.edCodcope.Text = Codcope.ToString
     frm.edCodcope_Validated(frm.edCodcope, EventArgs.Empty)
-    Digita(frm.edIdRiga, strIdRiga & vbCr)
+    If bShift Then DigitaConShift(frm.edIdRiga, strIdRiga & vbCr) Else Digita(frm.edIdRiga, strIdRiga & vbCr)
     frm.edCentro.Text = "9871"
     frm.edCentro_Validated(frm.edCentro, EventArgs.Empty)
     Application.DoEvents()
@@ -101,6 +101,39 @@ Public Class DbavexFormTest
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
         Assert.Equal(IdRiga, NTSCStr(oCld.OpenRecordset("SELECT lce_barcode FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope).Rows(0)!lce_barcode))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Types strText in ctl as Digita does, its capitals with Shift held: under Mono the key's value then carries the modifier.</summary>
+  Private Sub DigitaConShift(ByVal ctl As Control, ByVal strText As String)
+    ctl.Focus()
+    Application.DoEvents()
+    Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    For Each ch As Char In strText
+      Dim nKey As Integer = Asc(Char.ToUpper(ch)) Or If(Char.IsUpper(ch), Keys.Shift, 0)
+      For Each m As Message In {Message.Create(ctl.Handle, &H100, New IntPtr(nKey), IntPtr.Zero), Message.Create(ctl.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero), Message.Create(ctl.Handle, &H101, New IntPtr(nKey), IntPtr.Zero)}
+        mi.Invoke(ctl, New Object() {m})
+      Next
+      Application.DoEvents()
+    Next
+  End Sub
+
+  ''' <summary>The row id typed with Shift for its capitals (as a barcode reader types them): read by its key, it is taken, no error.</summary>
+  <Fact>
+  Public Sub EdIdRiga_MaiuscoleConShift_Accettato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Imposta(frm, IdRiga, True)
+        Assert.Empty(op.lstTesti)
+        Assert.Equal(IdRiga, CStr(frm.edIdRiga.Text))
+        Assert.True(CBool(frm.cmdElabora.Enabled))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

@@ -32,7 +32,7 @@ Partial Public Class FRMDBAVEX
             ' typing, not a command code. The keys go back into the focused text or memo box, and
             ' capture ends.
             If strTestoEnter.Length = 1 Then
-                If Chr(e.KeyValue) <> "1" Then
+                If Chr(CInt(e.KeyCode)) <> "1" Then
                     oFocus = NTSFindControlFocused(Me)
                     If Not oFocus Is Nothing Then
                         If oFocus.Enabled And (oFocus.GetType.ToString.IndexOf("NTSTextBox") > -1 Or _
@@ -40,20 +40,20 @@ Partial Public Class FRMDBAVEX
                                                ) Then
                             Select Case oFocus.Text.ToUpper
                                 Case "H"
-                                    Select Case e.KeyValue
+                                    Select Case CInt(e.KeyCode)
                                         ' Key codes 96 to 105 are the numeric keypad keys 0 to 9,
                                         ' where Chr would not give the digit. For example, keypad
                                         ' 7 is 103 and is appended as "7".
                                         Case 96 To 105
-                                            oFocus.Text &= (e.KeyValue - 96).ToString
+                                            oFocus.Text &= (CInt(e.KeyCode) - 96).ToString
                                         Case Else
-                                            oFocus.Text &= Chr(e.KeyValue)
+                                            oFocus.Text &= Chr(CInt(e.KeyCode))
                                     End Select
                                 ' The suppressed H never reached this box, so it is added back in
                                 ' front of the new key, in place of the box's selection (all of its
                                 ' text once the box is entered) as typing does.
                                 Case Else
-                                    CType(oFocus, DevExpress.XtraEditors.TextEdit).SelectedText = "H" & Chr(e.KeyValue)
+                                    CType(oFocus, DevExpress.XtraEditors.TextEdit).SelectedText = "H" & Chr(CInt(e.KeyCode))
                             End Select
                             If oFocus.GetType.ToString.IndexOf("NTSTextBox") > -1 Then
                                 CType(oFocus, NTSTextBox).SelectionStart = oFocus.Text.Length
@@ -175,7 +175,7 @@ Partial Public Class FRMDBAVEX
                 ' Chr of the key code is used, not the typed character, so the buffer holds the
                 ' key names as uppercase text. The form caption shows the buffer while capture is
                 ' on.
-                strTestoEnter = strTestoEnter & Chr(e.KeyValue)
+                strTestoEnter = strTestoEnter & Chr(CInt(e.KeyCode))
                 Me.Text = strTestoEnter
                 ' Only the first H may reach the control, and only when the row-code box is empty
                 ' and enabled and the previous key was not Shift. Every later key of the code is
