@@ -50,6 +50,42 @@ Public Class EccrdbFormTest
     Return CType(grid.Rows(nRiga).DataBoundItem, DataRowView).Row
   End Function
 
+  ''' <summary>The dark points of the "Sel." cell of row strNome as the grid paints it, the focus on the next row (a tick adds them).</summary>
+  Private Function PuntiScuri(ByVal frm As Object, ByVal strNome As String) As Integer
+    Dim grid As DataGridView = frm.grCrdb
+    Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCStr(CType(r.DataBoundItem, DataRowView)!xx_tabella) = strNome).Index
+    grid.CurrentCell = grid.Rows(nRiga + 1).Cells("xx_tabella")
+    grid.ClearSelection()
+    Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("xx_sel").Index, nRiga, False)
+    Using bmp As New Bitmap(grid.Width, grid.Height), g As Graphics = Graphics.FromImage(bmp)
+      GetType(Control).GetMethod("OnPaint", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New PaintEventArgs(g, grid.ClientRectangle)})
+      Return Enumerable.Range(rc.X, rc.Width).Sum(Function(x) Enumerable.Range(rc.Y, rc.Height).Count(Function(y) bmp.GetPixel(x, y).GetBrightness < 0.3))
+    End Using
+  End Function
+
+  ''' <summary>
+  ''' "Sel.": a row the screen selects ("S") shows its tick, drawn over the screen's colours of the row, and the space bar clears
+  ''' it ("N", no tick), so the object is left out of Crea.
+  ''' </summary>
+  <Fact>
+  Public Sub Sel_SpuntaDelProgramma_MostrataETolta()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
+      Try
+        Connetti(frm)
+        Dim nSpuntata As Integer = PuntiScuri(frm, "artico")
+        Dim dr As DataRow = Riga(frm, "artico", True)
+        Assert.True(PuntiScuri(frm, "artico") < nSpuntata)
+        Assert.Equal("N", NTSCStr(dr!xx_sel))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub TlbCrea_TabelleEVistaSpuntate_CreateConGliScriptDelProgramma()
     Dim oCld As CLD__BASE = Dati()

@@ -322,6 +322,18 @@ namespace DevExpress.XtraGrid.Columns
             }
             return base.GetFormattedValue(value, rowIndex, ref cellStyle, valueTypeConverter, formattedValueTypeConverter, context);
         }
+        /// <summary>Mono's toggle (space, click) starts from the raw value, which it takes for a tick only when it is a bool: a value
+        /// the column keeps ("S"/"N") is handed to it first as the tick it stands for.</summary>
+        void EditingFromValue()
+        {
+            var col = OwningColumn as DataGridViewCheckBoxColumn;
+            if (ReadOnly || EditingCellValueChanged || col == null || col.TrueValue == null || col.TrueValue is bool || Value is bool) return;
+            bool on = IsOn(Value);
+            EditingCellFormattedValue = FormattedValueType == typeof(CheckState) ? (object)(on ? CheckState.Checked : CheckState.Unchecked) : on;
+            EditingCellValueChanged = true;
+        }
+        protected override void OnKeyUp(KeyEventArgs e, int rowIndex) { if ((e.KeyData & Keys.Space) == Keys.Space) EditingFromValue(); base.OnKeyUp(e, rowIndex); }
+        protected override void OnContentClick(DataGridViewCellEventArgs e) { EditingFromValue(); base.OnContentClick(e); }
         public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, TypeConverter formattedValueTypeConverter, TypeConverter valueTypeConverter)
         {
             var col = OwningColumn as DataGridViewCheckBoxColumn;
@@ -1558,9 +1570,22 @@ namespace DevExpress.XtraGrid.Views.Base
 
         void Grid_CellPainting(object sender, DataGridViewCellPaintingEventArgs e)
         {
-            if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && grid.Rows[e.RowIndex].Cells[e.ColumnIndex] is ValueCheckBoxCell vc && CustomDrawCell == null)
+            var gc = e.RowIndex >= 0 && e.ColumnIndex >= 0 ? grid.Columns[e.ColumnIndex].Tag as GridColumn : null;
+            if (CustomDrawCell != null && gc != null && !grid.Rows[e.RowIndex].IsNewRow)
             {
-                // The check box is drawn here from the value (Mono's check box cell draws only true/false values).
+                var app = new AppearanceObject();
+                app.BackColor = e.CellStyle.BackColor; app.ForeColor = e.CellStyle.ForeColor; app.Font = e.CellStyle.Font;
+                var a = new RowCellCustomDrawEventArgs(e.Graphics, e.CellBounds, app, e.RowIndex, gc, e.Value, Convert.ToString(e.FormattedValue));
+                CustomDrawCell(this, a);
+                if (a.Handled) { e.Handled = true; return; }
+                if (!app.BackColor.IsEmpty && app.BackColor != e.CellStyle.BackColor) e.CellStyle.BackColor = app.BackColor;
+                if (!app.ForeColor.IsEmpty && app.ForeColor != e.CellStyle.ForeColor) e.CellStyle.ForeColor = app.ForeColor;
+                if (app.Font != null && app.Font != e.CellStyle.Font) e.CellStyle.Font = app.Font;
+            }
+            if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && grid.Rows[e.RowIndex].Cells[e.ColumnIndex] is ValueCheckBoxCell vc)
+            {
+                // The check box is drawn here from the value, after a screen's drawing of the cell (Mono's check box cell draws
+                // only true/false values).
                 e.PaintBackground(e.ClipBounds, (e.State & DataGridViewElementStates.Selected) != 0);
                 var col = (DataGridViewCheckBoxColumn)grid.Columns[e.ColumnIndex];
                 object v = grid.IsCurrentCellInEditMode && grid.CurrentCell == vc ? vc.EditedFormattedValue : e.Value;
@@ -1569,19 +1594,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 var r = new Rectangle(e.CellBounds.X + (e.CellBounds.Width - size) / 2, e.CellBounds.Y + (e.CellBounds.Height - size) / 2, size, size);
                 ControlPaint.DrawCheckBox(e.Graphics, r, (on ? ButtonState.Checked : ButtonState.Normal) | ButtonState.Flat);
                 e.Handled = true;
-                return;
             }
-            if (CustomDrawCell == null || e.RowIndex < 0 || e.ColumnIndex < 0) return;
-            var gc = grid.Columns[e.ColumnIndex].Tag as GridColumn;
-            if (gc == null || grid.Rows[e.RowIndex].IsNewRow) return;
-            var app = new AppearanceObject();
-            app.BackColor = e.CellStyle.BackColor; app.ForeColor = e.CellStyle.ForeColor; app.Font = e.CellStyle.Font;
-            var a = new RowCellCustomDrawEventArgs(e.Graphics, e.CellBounds, app, e.RowIndex, gc, e.Value, Convert.ToString(e.FormattedValue));
-            CustomDrawCell(this, a);
-            if (a.Handled) { e.Handled = true; return; }
-            if (!app.BackColor.IsEmpty && app.BackColor != e.CellStyle.BackColor) e.CellStyle.BackColor = app.BackColor;
-            if (!app.ForeColor.IsEmpty && app.ForeColor != e.CellStyle.ForeColor) e.CellStyle.ForeColor = app.ForeColor;
-            if (app.Font != null && app.Font != e.CellStyle.Font) e.CellStyle.Font = app.Font;
         }
     }
     public delegate void RowObjectEventHandler(object sender, RowObjectEventArgs e);
