@@ -164,10 +164,14 @@ Public Class MagaFormTest
     End Using
   End Sub
 
-  ''' <summary>The focus moved down to the grid's new-item line: the line reads as a row not yet keyed, its code column opens, no error.</summary>
+  ''' <summary>
+  ''' The focus moved down to the grid's new-item line, from the first of two stores (the list's position is the line's, which
+  ''' Mono's grid took for its last row and moved there): the line reads as a row not yet keyed, its code column opens, no error.
+  ''' </summary>
   <Fact>
   Public Sub Griglia_SullaRigaNuova_CodiceDaDigitare()
     Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9124, 'Magazzino uffici')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)

@@ -250,6 +250,14 @@ namespace DevExpress.XtraGrid
         // would AddNew as soon as the focus lands on it (twice, re-entering through the position change), and
         // the untouched rows ended up in the table and left the list's position past a list set anew.
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (!(mainView is ColumnView)) base.OnUserAddedRow(e); }
+        // Landing on the new-item line sets the list's position to the line's index, which Mono takes for the last row and, when
+        // that is not the row left, answers by moving the current cell there: the line is taken again, the position now unchanged.
+        protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
+        {
+            bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            return ok;
+        }
         protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e)
         {
             if (!(mainView is ColumnView view) || e.RowIndex < 0 || !Rows[e.RowIndex].IsNewRow) { base.OnCellBeginEdit(e); return; }
