@@ -153,6 +153,7 @@ Public Class CLEREGSRE
         AggiungiColonne(dttEc, CORPOXX_S, CORPOXX_I, CORPOXX_D, CORPOXX_T)
         dttEc.Columns("xxo_gift").DefaultValue = "N"
         dttEc.Columns("xxo_reso").DefaultValue = "N"
+        dttEc.Columns("ec_tiporiga").DefaultValue = "N"
         AddHandler dttEc.ColumnChanging, AddressOf BeforeColUpdate_CORPO
         AddHandler dttEc.ColumnChanged, AddressOf AfterColUpdate_CORPO
         dsGsre = New DataSet("GSRE")
