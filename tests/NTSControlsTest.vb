@@ -111,7 +111,7 @@ Public Class NTSControlsTest
   Public Sub ColumnsWithoutFieldNameBindByName()
     Using f As Finestra = Apri(3)
       Assert.Equal("tb_codciva", f.tb_codciva.FieldName)
-      Assert.Equal(3, f.grvCiva.RowCount)
+      Assert.Equal(3, f.grvCiva.DataRowCount)
       Assert.Equal(2, f.grvCiva.GetRowCellValue(1, f.tb_codciva))
       Assert.Equal("Codice 2", f.grvCiva.GetRowCellDisplayText(1, f.tb_desciva))
     End Using
@@ -206,12 +206,12 @@ Public Class NTSControlsTest
     Using f As Finestra = Apri(0)
       f.grvCiva.NTSNuovo("")
       Application.DoEvents()
-      Assert.Equal(1, f.grvCiva.RowCount)
+      Assert.Equal(1, f.grvCiva.DataRowCount)
       Assert.Equal(0, f.grvCiva.FocusedRowHandle)
       Assert.Contains("FocusedRowChanged 0", f.lstEventi)
       f.grvCiva.NTSAllowInsert = False
       f.grvCiva.NTSNuovo("")
-      Assert.Equal(1, f.grvCiva.RowCount)
+      Assert.Equal(1, f.grvCiva.DataRowCount)
     End Using
   End Sub
 
@@ -227,7 +227,7 @@ Public Class NTSControlsTest
       Assert.True(f.grvCiva.NTSDeleteRigaCorrente(f.dc, False, dr))
       Assert.Equal(DataRowState.Deleted, dr.RowState)
       Assert.Equal(2, dr("tb_codciva", DataRowVersion.Original))
-      Assert.Equal(2, f.grvCiva.RowCount)
+      Assert.Equal(2, f.grvCiva.DataRowCount)
     End Using
   End Sub
 

@@ -367,6 +367,29 @@ Public Class RegsreFormTest
     End Using
   End Sub
 
+  ''' <summary>A second article typed at the till is the focused row (the grid counts its new-item row in RowCount), so what is typed next goes to it.</summary>
+  <Fact>
+  Public Sub ArticoloDigitato_DueVolte_FuocoSullaSecondaRiga()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host, New List(Of String))
+        For i As Integer = 1 To 2
+          frm.edCodart.Text = ART
+          frm.edCodart_Validated(frm.edCodart, EventArgs.Empty)
+        Next
+        Assert.Equal(2, frm.dsGsre.Tables("CORPO").Rows.Count)
+        Assert.Equal(1, CInt(frm.grvRighe.FocusedRowHandle))
+        Assert.Same(frm.dsGsre.Tables("CORPO").Rows(1), frm.grvRighe.NTSGetCurrentDataRow)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' The sale's windows: the total adjusted (FRMVERTTD) to 20, the VAT summary of the totals
   ''' (FRMRECAST) with the article's VAT.

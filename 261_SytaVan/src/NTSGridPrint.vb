@@ -42,7 +42,7 @@ Partial Public Class NTSGridView
           g.DrawLine(Pens.Black, r.Left, y, r.Right, y)
           y += 2
           Dim yFine As Single = r.Bottom - If(strFooter <> "", h * 2, 0)
-          While nRiga < RowCount AndAlso y + h <= yFine
+          While nRiga < DataRowCount AndAlso y + h <= yFine
             x = r.Left
             For Each c As GridColumn In cols
               Dim w As Single = Math.Max(c.Width, 20) * scala
@@ -52,7 +52,7 @@ Partial Public Class NTSGridView
             y += h
             nRiga += 1
           End While
-          e.HasMorePages = nRiga < RowCount
+          e.HasMorePages = nRiga < DataRowCount
           If Not e.HasMorePages AndAlso strFooter <> "" Then
             g.DrawLine(Pens.Black, r.Left, y, r.Right, y)
             g.DrawString(strFooter, fntB, Brushes.Black, r.Left, y + 4)

@@ -1073,7 +1073,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 // there until Mono's grid adds its own), and when an empty list leaves no cell focused
                 if (cur != null)
                 {
-                    if (cur.RowIndex >= RowCount && cur.RowIndex < grid.Rows.Count && grid.Rows[cur.RowIndex].IsNewRow) return GridControl.NewItemRowHandle;
+                    if (cur.RowIndex >= DataRowCount && cur.RowIndex < grid.Rows.Count && grid.Rows[cur.RowIndex].IsNewRow) return GridControl.NewItemRowHandle;
                     return cur.RowIndex;
                 }
                 var bs = Binding;
@@ -1115,14 +1115,15 @@ namespace DevExpress.XtraGrid.Views.Base
                 RaiseFocusChanges();
             }
         }
-        public int RowCount { get { return Binding?.Count ?? 0; } }
-        public int DataRowCount { get { return RowCount; } }
+        /// <summary>The rows the view shows, its new-item row included when it shows, as DevExpress counts them (DataRowCount: the list's rows).</summary>
+        public int RowCount { get { return DataRowCount + (grid != null && grid.AllowUserToAddRows ? 1 : 0); } }
+        public int DataRowCount { get { return Binding?.Count ?? 0; } }
         public bool IsNewItemRow(int rowHandle) { return rowHandle == GridControl.NewItemRowHandle; }
-        public bool IsValidRowHandle(int rowHandle) { return rowHandle >= 0 && rowHandle < RowCount; }
+        public bool IsValidRowHandle(int rowHandle) { return rowHandle >= 0 && rowHandle < DataRowCount; }
         public bool IsDataRow(int rowHandle) { return IsValidRowHandle(rowHandle); }
         public bool IsGroupRow(int rowHandle) { return false; }
         public bool IsFirstRow { get { return FocusedRowHandle == 0; } }
-        public bool IsLastRow { get { return FocusedRowHandle == RowCount - 1; } }
+        public bool IsLastRow { get { return FocusedRowHandle == DataRowCount - 1; } }
         public int GetDataSourceRowIndex(int rowHandle) { return rowHandle; }
         public int GetRowHandle(int dataSourceIndex) { return dataSourceIndex; }
         public int GetVisibleIndex(int rowHandle) { return rowHandle; }
@@ -1310,12 +1311,12 @@ namespace DevExpress.XtraGrid.Views.Base
         public void ClearSelection() { grid?.ClearSelection(); }
         public void SelectRange(int startRowHandle, int endRowHandle) { for (int i = Math.Min(startRowHandle, endRowHandle); i <= Math.Max(startRowHandle, endRowHandle); i++) SelectRow(i); }
 
-        public void MoveFirst() { if (RowCount > 0) FocusedRowHandle = 0; }
-        public void MoveLast() { if (RowCount > 0) FocusedRowHandle = RowCount - 1; }
+        public void MoveFirst() { if (DataRowCount > 0) FocusedRowHandle = 0; }
+        public void MoveLast() { if (DataRowCount > 0) FocusedRowHandle = DataRowCount - 1; }
         public void MoveLastVisible() { MoveLast(); }
-        public void MoveNext() { int h = FocusedRowHandle; if (h >= 0 && h < RowCount - 1) FocusedRowHandle = h + 1; else if (h < 0 && RowCount > 0 && h != GridControl.NewItemRowHandle) FocusedRowHandle = 0; }
-        public void MovePrev() { int h = FocusedRowHandle; if (h > 0) FocusedRowHandle = h - 1; else if (h == GridControl.NewItemRowHandle && RowCount > 0) FocusedRowHandle = RowCount - 1; }
-        public void MoveBy(int delta) { int h = FocusedRowHandle + delta; if (h >= 0 && h < RowCount) FocusedRowHandle = h; }
+        public void MoveNext() { int h = FocusedRowHandle; if (h >= 0 && h < DataRowCount - 1) FocusedRowHandle = h + 1; else if (h < 0 && DataRowCount > 0 && h != GridControl.NewItemRowHandle) FocusedRowHandle = 0; }
+        public void MovePrev() { int h = FocusedRowHandle; if (h > 0) FocusedRowHandle = h - 1; else if (h == GridControl.NewItemRowHandle && DataRowCount > 0) FocusedRowHandle = DataRowCount - 1; }
+        public void MoveBy(int delta) { int h = FocusedRowHandle + delta; if (h >= 0 && h < DataRowCount) FocusedRowHandle = h; }
         public void MoveNextPage() { MoveBy(10); }
         public void MovePrevPage() { MoveBy(-10); }
         public void FocusInvalidRow() { if (grid != null) grid.CurrentCell = null; }
