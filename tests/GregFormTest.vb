@@ -137,4 +137,43 @@ Public Class GregFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' A folder with properties, then its sub-folder with none: the grid shows the empty list with no error box, and a property
+  ''' is typed in its new-item row (the grid had kept the position of the first list, past the end of the second).
+  ''' </summary>
+  <Fact>
+  Public Sub SottocartellaSenzaProprieta_ProprietaDigitata()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', '" & LIV1 & "', 'Opz', 'Sub', ' ', ' ', 'N', 'N', 'N')")
+    For Each strNome As String In New String() {"Prima", "Seconda"}
+      oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES ('" & LIV1 & "', 'Opz', '.', ' ', ' ', ' ', '" & strNome & "', '1')")
+    Next
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
+      Try
+        Dim nod1 As TreeNode = Nothing
+        For Each strNodo As String In New String() {"business|" & LIV1.ToLower, "business|" & LIV1.ToLower & "|opz", "business|" & LIV1.ToLower & "|opz|sub"}
+          If nod1 Is Nothing Then frm.ApriRamo(frm.nodReg)
+          nod1 = If(nod1 Is Nothing, CType(frm.nodReg, TreeNode), nod1).Nodes(strNodo)
+          frm.trGreg.SelectedNode = nod1
+          frm.treGreg_NodeClick(nod1)
+          If strNodo.EndsWith("opz") Then frm.grvProp.FocusedRowHandle = 1
+        Next
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("range") OrElse t.Contains("list position"))
+        ' A click in the new-item line's name and the name typed.
+        Dim grid As DataGridView = frm.grProp
+        grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("rp_nomprop")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "ProvaSub"
+        grid.NotifyCurrentCellDirty(True)
+        Assert.True(grid.EndEdit())
+        Assert.Equal("ProvaSub", NTSCStr(DirectCast(frm.dcGreg.Current, DataRowView)!rp_nomprop))
+      Finally
+        frm.dsGreg.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

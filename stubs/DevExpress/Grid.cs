@@ -206,6 +206,7 @@ namespace DevExpress.XtraGrid
             else if (dataSource != null) bs = new BindingSource(dataSource, dataMember);
             if (Binding != null) { Binding.DataSourceChanged -= Binding_DataSourceChanged; Binding.DataMemberChanged -= Binding_DataSourceChanged; Binding.ListChanged -= Binding_ListChanged; }
             if (bs != null) { bs.DataSourceChanged += Binding_DataSourceChanged; bs.DataMemberChanged += Binding_DataSourceChanged; bs.ListChanged += Binding_ListChanged; }
+            if (bs != Binding) { if (Binding != null) Binding.CurrencyManager.ListChanged -= Manager_ListChanged; if (bs != null) bs.CurrencyManager.ListChanged += Manager_ListChanged; }
             Binding = bs;
             var view = mainView as ColumnView;
             if (view != null && bs != null && view.Columns.Count == 0) view.PopulateColumns();
@@ -219,6 +220,15 @@ namespace DevExpress.XtraGrid
         void Binding_ListChanged(object sender, ListChangedEventArgs e)
         {
             if (e.ListChangedType == ListChangedType.ItemAdded && sender == Binding && Rows.Count - (NewRowIndex >= 0 ? 1 : 0) > Binding.Count) Binding.ResetBindings(false);
+        }
+        /// <summary>Mono's currency manager keeps its position when its list becomes a shorter one (a BindingSource given another
+        /// table), and the grid then moves to a row the list lacks, as Current and AddNew fail ('list position'): at the list's
+        /// change the position is brought within the list first (this handler is the manager's before the grid's).</summary>
+        static readonly System.Reflection.FieldInfo ListPosition = typeof(CurrencyManager).GetField("listposition", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+        void Manager_ListChanged(object sender, ListChangedEventArgs e)
+        {
+            var cm = (CurrencyManager)sender;
+            if (ListPosition != null && (int)ListPosition.GetValue(cm) >= cm.Count) ListPosition.SetValue(cm, cm.Count - 1);
         }
         public void RefreshDataSource() { Binding?.ResetBindings(false); Refresh(); }
         public void ForceInitialize() { Rebind(); }
