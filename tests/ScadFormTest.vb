@@ -254,4 +254,32 @@ Public Class ScadFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' A number typed in the grid's new-item line, then Tab and Enter: the focus moves on along the row and down, nothing fails (the
+  ''' value written makes the entity add its colour columns to the list, and Mono's grid built its rows again while moving).
+  ''' </summary>
+  <Fact>
+  Public Sub RigaNuova_DigitataETabEInvio_IlFuocoProsegue()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grScad
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("sc_conto")
+        grid.BeginEdit(True)
+        Digita(grid.EditingControl, Conto.ToString)
+        PremiTasto(grid, Keys.Tab)
+        Assert.Equal("sc_annpar", grid.Columns(grid.CurrentCell.ColumnIndex).Name)
+        PremiTasto(grid, Keys.Enter)
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("range") OrElse t.Contains("Index"))
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

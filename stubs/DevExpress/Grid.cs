@@ -262,8 +262,11 @@ namespace DevExpress.XtraGrid
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (!(mainView is ColumnView)) base.OnUserAddedRow(e); }
         // Landing on the new-item line sets the list's position to the line's index, which Mono takes for the last row and, when
         // that is not the row left, answers by moving the current cell there: the line is taken again, the position now unchanged.
+        // The edit of the cell left is ended first, while the grid stands still: a screen may add columns to the list as the value
+        // is written (FRMCGSCAD's row colours), for which Mono's grid builds its rows again, and it went on moving on the rows it had.
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
+            if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEdit() || rowIndex >= Rows.Count)) return false;
             bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
