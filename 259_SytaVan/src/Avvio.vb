@@ -46,7 +46,7 @@ Public NotInheritable Class Avvio
     oApp.InitParametri(strOp, strPwd, strDb, "", strProgr, False, strParam, bBatch)
     oApp.InitVarGlobali(strDir, "", Par(s, "Server"), strDir & "\Rpt", strDir, _
                         "", "", "", "", "", Par(s, "Tipo"), _
-                        "", "", "", "", "", "", _
+                        "", "", strDir, "", "", "", _
                         "", "", "", "", strConn, "", False, _
                         strDir, strDir, strDir, Par(s, "Database"))
     ' CLD__MENU.CheckOperatore reads the operators on the company side: until the login gives the
