@@ -59,6 +59,8 @@ Public Class GaccFormTest
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
       Try
+        ' The tree's images (open_treeview.gif, materia_prima.gif of BNImages) are loaded without an error box.
+        Assert.Empty(op.lstTesti)
         Dim nodo As TreeNode = Seleziona(frm, "ZZGACC")
         Assert.Equal("BN__ZZGACC", nodo.Tag)
         frm.cmdBloccaSbloccaOperat.PerformClick()

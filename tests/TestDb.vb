@@ -49,7 +49,7 @@ Public Module TestDb
     oApp.InitParametri(strOperatore, strPassword, s("DB_NAME"), "", "", False, "", True)
     oApp.InitVarGlobali(strTmp, "", s("DB_HOST"), Path.Combine(strTmp, "Rpt"), strTmp,
                         "", "", "", "", "", "SQLServer7",
-                        "", "", "", "", "", "",
+                        "", "", AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar), "", "", "",
                         "", "", "", "SQLOLEDB", strConn, "", False,
                         strTmp, strTmp, strTmp, s("DB_NAME"))
     oApp.InitDBAzienda(s("DB_NAME"), "SQLServer", strConn, s("DB_HOST"), s("DB_USER"), s("DB_PASSWORD"), False)

@@ -106,8 +106,8 @@ Public Class FRM__GACC
 
             ' The image order is fixed: index 0 is the open folder for submenus and index 1 is a
             ' program. trGacc_AfterSelect and CreaTreeview rely on these indexes.
-            ImageList1.Images.Add("", System.Drawing.Image.FromFile(oApp.ChildImageDir & "\open_treeview.gif"))
-            ImageList1.Images.Add("", System.Drawing.Image.FromFile(oApp.ChildImageDir & "\materia_prima.gif"))
+            ImageList1.Images.Add("", System.Drawing.Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & "\open_treeview.gif")))
+            ImageList1.Images.Add("", System.Drawing.Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & "\materia_prima.gif")))
             trGacc.ImageList = ImageList1
             ' With -1 the tree falls back to each node's own ImageIndex set in CreaTreeview.
             trGacc.ImageIndex = -1

@@ -118,9 +118,9 @@ Partial Public Class FRMCPIMCO
             Me.grvImco.NTSMenuContext = Me.tlbRiga
 
             'INIZIALIZZO I CONTROLLI COLLEGATI AI DATI
-            Me.ImageList1.Images.Add("Foglia", Image.FromFile(oApp.ChildImageDir & "\riganew.gif"))
-            Me.ImageList1.Images.Add("Ramo Aperto", Image.FromFile(oApp.ChildImageDir & "\Opennew.gif"))
-            Me.ImageList1.Images.Add("Ramo Chiuso", Image.FromFile(oApp.ChildImageDir & "\Closenew.gif"))
+            Me.ImageList1.Images.Add("Foglia", Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & "\riganew.gif")))
+            Me.ImageList1.Images.Add("Ramo Aperto", Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & "\Opennew.gif")))
+            Me.ImageList1.Images.Add("Ramo Chiuso", Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & "\Closenew.gif")))
             Me.trImco.ImageList = Me.ImageList1
 
             Me.edConfiguratore.NTSSetParam(oMenu, oApp.Tr(Me, 129845868922081159, "Cod. Configuratore"), 18)

@@ -328,7 +328,7 @@ Partial Public Class FRMRETOTA
             End If
             ' The image is loaded before the text is set, so if loading fails the caption keeps
             ' its previous value.
-            Me.cmdConferma.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & strIcon)
+            Me.cmdConferma.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & strIcon))
 
             Me.cmdConferma.Text = strTestoConferma
         Catch ex As Exception
@@ -378,7 +378,7 @@ Partial Public Class FRMRETOTA
                     End If
                 End If
             End If
-            Me.cmdGeneraReso.Image = System.Drawing.Image.FromFile(oApp.ChildImageDir & strIcon)
+            Me.cmdGeneraReso.Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(oApp.ChildImageDir & strIcon))
 
             Me.cmdGeneraReso.Text = strTestoConferma
         Catch ex As Exception
