@@ -121,9 +121,10 @@ Public Class EtteFormTest
                            End Sub
       Dim frm As Object = Apri(host)
       Try
+        Dim lstPrima As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
         StampaEtichette(frm, Art, bVideo:=True)
         tmr.Start()
-        frmAnteprima = Application.OpenForms.Cast(Of Form).First(Function(f) f.Name = "frmPreview")
+        frmAnteprima = Application.OpenForms.Cast(Of Form).First(Function(f) f.Name = "frmPreview" AndAlso Not lstPrima.Contains(f))
         Dim lst As New List(Of Control) From {frmAnteprima}
         For i As Integer = 0 To Integer.MaxValue
           If i >= lst.Count Then Exit For
@@ -131,7 +132,7 @@ Public Class EtteFormTest
         Next
         lst.OfType(Of ToolStrip).SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)).First(Function(b) b.ToolTipText = "Stampa").PerformClick()
         Assert.Empty(op.lstTesti)
-        Assert.Contains("Articolo etichette", File.ReadAllText(Assert.Single(Directory.GetFiles(strPrint))))
+        Assert.Contains("Articolo etichette", File.ReadAllText(Assert.Single(Directory.GetFiles(strPrint, "BSMGETTE-*"))))
       Finally
         If frmAnteprima IsNot Nothing Then frmAnteprima.Close()
         ChiudiForm(frm, host)

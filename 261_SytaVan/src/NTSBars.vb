@@ -51,8 +51,8 @@ Friend Module NTSGlyph
     Try
       Dim strFile As String = strPath.Replace("\", IO.Path.DirectorySeparatorChar)
       If Not IO.File.Exists(strFile) Then Return Nothing
-      Using fs As New IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.Read)
-        Return New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
+      Using fs As New IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.Read), img As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+        Return New System.Drawing.Bitmap(img)
       End Using
     Catch ex As Exception
       Return Nothing
