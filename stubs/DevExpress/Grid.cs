@@ -206,6 +206,7 @@ namespace DevExpress.XtraGrid
             else if (dataSource != null) bs = new BindingSource(dataSource, dataMember);
             if (Binding != null) { Binding.DataSourceChanged -= Binding_DataSourceChanged; Binding.DataMemberChanged -= Binding_DataSourceChanged; Binding.ListChanged -= Binding_ListChanged; }
             if (bs != null) { bs.DataSourceChanged += Binding_DataSourceChanged; bs.DataMemberChanged += Binding_DataSourceChanged; bs.ListChanged += Binding_ListChanged; }
+            if (bs != Binding) { if (Binding != null) Binding.CurrencyManager.ListChanged -= Manager_ListChanged; if (bs != null) bs.CurrencyManager.ListChanged += Manager_ListChanged; }
             Binding = bs;
             var view = mainView as ColumnView;
             if (view != null && bs != null && view.Columns.Count == 0) view.PopulateColumns();
@@ -219,6 +220,15 @@ namespace DevExpress.XtraGrid
         void Binding_ListChanged(object sender, ListChangedEventArgs e)
         {
             if (e.ListChangedType == ListChangedType.ItemAdded && sender == Binding && Rows.Count - (NewRowIndex >= 0 ? 1 : 0) > Binding.Count) Binding.ResetBindings(false);
+        }
+        /// <summary>Mono's currency manager keeps its position when its list becomes a shorter one (a BindingSource given another
+        /// table), and the grid then moves to a row the list lacks, as Current and AddNew fail ('list position'): at the list's
+        /// change the position is brought within the list first (this handler is the manager's before the grid's).</summary>
+        static readonly System.Reflection.FieldInfo ListPosition = typeof(CurrencyManager).GetField("listposition", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+        void Manager_ListChanged(object sender, ListChangedEventArgs e)
+        {
+            var cm = (CurrencyManager)sender;
+            if (ListPosition != null && (int)ListPosition.GetValue(cm) >= cm.Count) ListPosition.SetValue(cm, cm.Count - 1);
         }
         public void RefreshDataSource() { Binding?.ResetBindings(false); Refresh(); }
         public void ForceInitialize() { Rebind(); }
@@ -250,6 +260,17 @@ namespace DevExpress.XtraGrid
         // would AddNew as soon as the focus lands on it (twice, re-entering through the position change), and
         // the untouched rows ended up in the table and left the list's position past a list set anew.
         protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (!(mainView is ColumnView)) base.OnUserAddedRow(e); }
+        // Landing on the new-item line sets the list's position to the line's index, which Mono takes for the last row and, when
+        // that is not the row left, answers by moving the current cell there: the line is taken again, the position now unchanged.
+        // The edit of the cell left is ended first, while the grid stands still: a screen may add columns to the list as the value
+        // is written (FRMCGSCAD's row colours), for which Mono's grid builds its rows again, and it went on moving on the rows it had.
+        protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
+        {
+            if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEdit() || rowIndex >= Rows.Count)) return false;
+            bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            return ok;
+        }
         protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e)
         {
             if (!(mainView is ColumnView view) || e.RowIndex < 0 || !Rows[e.RowIndex].IsNewRow) { base.OnCellBeginEdit(e); return; }
@@ -322,6 +343,18 @@ namespace DevExpress.XtraGrid.Columns
             }
             return base.GetFormattedValue(value, rowIndex, ref cellStyle, valueTypeConverter, formattedValueTypeConverter, context);
         }
+        /// <summary>Mono's toggle (space, click) starts from the raw value, which it takes for a tick only when it is a bool: a value
+        /// the column keeps ("S"/"N") is handed to it first as the tick it stands for.</summary>
+        void EditingFromValue()
+        {
+            var col = OwningColumn as DataGridViewCheckBoxColumn;
+            if (ReadOnly || EditingCellValueChanged || col == null || col.TrueValue == null || col.TrueValue is bool || Value is bool) return;
+            bool on = IsOn(Value);
+            EditingCellFormattedValue = FormattedValueType == typeof(CheckState) ? (object)(on ? CheckState.Checked : CheckState.Unchecked) : on;
+            EditingCellValueChanged = true;
+        }
+        protected override void OnKeyUp(KeyEventArgs e, int rowIndex) { if ((e.KeyData & Keys.Space) == Keys.Space) EditingFromValue(); base.OnKeyUp(e, rowIndex); }
+        protected override void OnContentClick(DataGridViewCellEventArgs e) { EditingFromValue(); base.OnContentClick(e); }
         public override object ParseFormattedValue(object formattedValue, DataGridViewCellStyle cellStyle, TypeConverter formattedValueTypeConverter, TypeConverter valueTypeConverter)
         {
             var col = OwningColumn as DataGridViewCheckBoxColumn;
@@ -1053,7 +1086,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 // there until Mono's grid adds its own), and when an empty list leaves no cell focused
                 if (cur != null)
                 {
-                    if (cur.RowIndex >= RowCount && cur.RowIndex < grid.Rows.Count && grid.Rows[cur.RowIndex].IsNewRow) return GridControl.NewItemRowHandle;
+                    if (cur.RowIndex >= DataRowCount && cur.RowIndex < grid.Rows.Count && grid.Rows[cur.RowIndex].IsNewRow) return GridControl.NewItemRowHandle;
                     return cur.RowIndex;
                 }
                 var bs = Binding;
@@ -1095,14 +1128,15 @@ namespace DevExpress.XtraGrid.Views.Base
                 RaiseFocusChanges();
             }
         }
-        public int RowCount { get { return Binding?.Count ?? 0; } }
-        public int DataRowCount { get { return RowCount; } }
+        /// <summary>The rows the view shows, its new-item row included when it shows, as DevExpress counts them (DataRowCount: the list's rows).</summary>
+        public int RowCount { get { return DataRowCount + (grid != null && grid.AllowUserToAddRows ? 1 : 0); } }
+        public int DataRowCount { get { return Binding?.Count ?? 0; } }
         public bool IsNewItemRow(int rowHandle) { return rowHandle == GridControl.NewItemRowHandle; }
-        public bool IsValidRowHandle(int rowHandle) { return rowHandle >= 0 && rowHandle < RowCount; }
+        public bool IsValidRowHandle(int rowHandle) { return rowHandle >= 0 && rowHandle < DataRowCount; }
         public bool IsDataRow(int rowHandle) { return IsValidRowHandle(rowHandle); }
         public bool IsGroupRow(int rowHandle) { return false; }
         public bool IsFirstRow { get { return FocusedRowHandle == 0; } }
-        public bool IsLastRow { get { return FocusedRowHandle == RowCount - 1; } }
+        public bool IsLastRow { get { return FocusedRowHandle == DataRowCount - 1; } }
         public int GetDataSourceRowIndex(int rowHandle) { return rowHandle; }
         public int GetRowHandle(int dataSourceIndex) { return dataSourceIndex; }
         public int GetVisibleIndex(int rowHandle) { return rowHandle; }
@@ -1290,12 +1324,12 @@ namespace DevExpress.XtraGrid.Views.Base
         public void ClearSelection() { grid?.ClearSelection(); }
         public void SelectRange(int startRowHandle, int endRowHandle) { for (int i = Math.Min(startRowHandle, endRowHandle); i <= Math.Max(startRowHandle, endRowHandle); i++) SelectRow(i); }
 
-        public void MoveFirst() { if (RowCount > 0) FocusedRowHandle = 0; }
-        public void MoveLast() { if (RowCount > 0) FocusedRowHandle = RowCount - 1; }
+        public void MoveFirst() { if (DataRowCount > 0) FocusedRowHandle = 0; }
+        public void MoveLast() { if (DataRowCount > 0) FocusedRowHandle = DataRowCount - 1; }
         public void MoveLastVisible() { MoveLast(); }
-        public void MoveNext() { int h = FocusedRowHandle; if (h >= 0 && h < RowCount - 1) FocusedRowHandle = h + 1; else if (h < 0 && RowCount > 0 && h != GridControl.NewItemRowHandle) FocusedRowHandle = 0; }
-        public void MovePrev() { int h = FocusedRowHandle; if (h > 0) FocusedRowHandle = h - 1; else if (h == GridControl.NewItemRowHandle && RowCount > 0) FocusedRowHandle = RowCount - 1; }
-        public void MoveBy(int delta) { int h = FocusedRowHandle + delta; if (h >= 0 && h < RowCount) FocusedRowHandle = h; }
+        public void MoveNext() { int h = FocusedRowHandle; if (h >= 0 && h < DataRowCount - 1) FocusedRowHandle = h + 1; else if (h < 0 && DataRowCount > 0 && h != GridControl.NewItemRowHandle) FocusedRowHandle = 0; }
+        public void MovePrev() { int h = FocusedRowHandle; if (h > 0) FocusedRowHandle = h - 1; else if (h == GridControl.NewItemRowHandle && DataRowCount > 0) FocusedRowHandle = DataRowCount - 1; }
+        public void MoveBy(int delta) { int h = FocusedRowHandle + delta; if (h >= 0 && h < DataRowCount) FocusedRowHandle = h; }
         public void MoveNextPage() { MoveBy(10); }
         public void MovePrevPage() { MoveBy(-10); }
         public void FocusInvalidRow() { if (grid != null) grid.CurrentCell = null; }
@@ -1558,9 +1592,22 @@ namespace DevExpress.XtraGrid.Views.Base
 
         void Grid_CellPainting(object sender, DataGridViewCellPaintingEventArgs e)
         {
-            if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && grid.Rows[e.RowIndex].Cells[e.ColumnIndex] is ValueCheckBoxCell vc && CustomDrawCell == null)
+            var gc = e.RowIndex >= 0 && e.ColumnIndex >= 0 ? grid.Columns[e.ColumnIndex].Tag as GridColumn : null;
+            if (CustomDrawCell != null && gc != null && !grid.Rows[e.RowIndex].IsNewRow)
             {
-                // The check box is drawn here from the value (Mono's check box cell draws only true/false values).
+                var app = new AppearanceObject();
+                app.BackColor = e.CellStyle.BackColor; app.ForeColor = e.CellStyle.ForeColor; app.Font = e.CellStyle.Font;
+                var a = new RowCellCustomDrawEventArgs(e.Graphics, e.CellBounds, app, e.RowIndex, gc, e.Value, Convert.ToString(e.FormattedValue));
+                CustomDrawCell(this, a);
+                if (a.Handled) { e.Handled = true; return; }
+                if (!app.BackColor.IsEmpty && app.BackColor != e.CellStyle.BackColor) e.CellStyle.BackColor = app.BackColor;
+                if (!app.ForeColor.IsEmpty && app.ForeColor != e.CellStyle.ForeColor) e.CellStyle.ForeColor = app.ForeColor;
+                if (app.Font != null && app.Font != e.CellStyle.Font) e.CellStyle.Font = app.Font;
+            }
+            if (e.RowIndex >= 0 && e.ColumnIndex >= 0 && grid.Rows[e.RowIndex].Cells[e.ColumnIndex] is ValueCheckBoxCell vc)
+            {
+                // The check box is drawn here from the value, after a screen's drawing of the cell (Mono's check box cell draws
+                // only true/false values).
                 e.PaintBackground(e.ClipBounds, (e.State & DataGridViewElementStates.Selected) != 0);
                 var col = (DataGridViewCheckBoxColumn)grid.Columns[e.ColumnIndex];
                 object v = grid.IsCurrentCellInEditMode && grid.CurrentCell == vc ? vc.EditedFormattedValue : e.Value;
@@ -1569,19 +1616,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 var r = new Rectangle(e.CellBounds.X + (e.CellBounds.Width - size) / 2, e.CellBounds.Y + (e.CellBounds.Height - size) / 2, size, size);
                 ControlPaint.DrawCheckBox(e.Graphics, r, (on ? ButtonState.Checked : ButtonState.Normal) | ButtonState.Flat);
                 e.Handled = true;
-                return;
             }
-            if (CustomDrawCell == null || e.RowIndex < 0 || e.ColumnIndex < 0) return;
-            var gc = grid.Columns[e.ColumnIndex].Tag as GridColumn;
-            if (gc == null || grid.Rows[e.RowIndex].IsNewRow) return;
-            var app = new AppearanceObject();
-            app.BackColor = e.CellStyle.BackColor; app.ForeColor = e.CellStyle.ForeColor; app.Font = e.CellStyle.Font;
-            var a = new RowCellCustomDrawEventArgs(e.Graphics, e.CellBounds, app, e.RowIndex, gc, e.Value, Convert.ToString(e.FormattedValue));
-            CustomDrawCell(this, a);
-            if (a.Handled) { e.Handled = true; return; }
-            if (!app.BackColor.IsEmpty && app.BackColor != e.CellStyle.BackColor) e.CellStyle.BackColor = app.BackColor;
-            if (!app.ForeColor.IsEmpty && app.ForeColor != e.CellStyle.ForeColor) e.CellStyle.ForeColor = app.ForeColor;
-            if (app.Font != null && app.Font != e.CellStyle.Font) e.CellStyle.Font = app.Font;
         }
     }
     public delegate void RowObjectEventHandler(object sender, RowObjectEventArgs e);
