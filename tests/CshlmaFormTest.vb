@@ -182,6 +182,7 @@ Public Class CshlmaFormTest
   ''' <summary>
   ''' F5 on the parent article, a field set up with its table number (1, the articles): the
   ''' articles zoom opens (code and descriptions) and the code picked comes into the field.
+  ''' The text typed for another zoom before (a screen's own zoom window took it) does not filter this one.
   ''' </summary>
   <Fact>
   Public Sub Zoom_PadreConNumeroTabella_ScegliLArticolo()
@@ -196,6 +197,7 @@ Public Class CshlmaFormTest
         frm.ckPadre.Checked = True
         frm.edPadre.Focus()
         Application.DoEvents()
+        NTSZOOM.SetFastZoom("ZZ071", New CLE__PATB)
         frm.FRMCSHLMA_KeyDown(frm, New KeyEventArgs(Keys.F5))
         Assert.Equal("PAD071", NTSCStr(frm.edPadre.Text))
         Assert.Equal("ar_codart", z.lstColonne(0))

@@ -9,6 +9,8 @@ Public Module NTSZOOM
   Public strIn As String = ""
   ''' <summary>The text typed in the field before the zoom (SetFastZoom): the zoom opens filtered on it.</summary>
   Public strFastZoom As String = ""
+  ''' <summary>The parameters of the zoom strFastZoom was set for (SetFastZoom).</summary>
+  Private oFastZoomParam As Object
   ''' <summary>The menu the zoom reaches the database and the programs through; the forms set it (Init).</summary>
   Public oMenu As CLE__MENU
 
@@ -16,9 +18,10 @@ Public Module NTSZOOM
     If Menu IsNot Nothing Then oMenu = Menu
   End Sub
 
-  ''' <summary>The next zoom opens filtered on strTesto (what was typed in the field before F5).</summary>
+  ''' <summary>The next zoom, the one given oParam, opens filtered on strTesto (what was typed in the field before F5).</summary>
   Public Sub SetFastZoom(ByVal strTesto As String, ByRef oParam As Object)
     strFastZoom = If(strTesto, "").Trim
+    oFastZoomParam = oParam
   End Sub
 
   ''' <summary>The table a zoom lists: the name after "ZOOM", in lower case.</summary>
@@ -186,6 +189,10 @@ Public Module NTSZOOM
   ''' condition and gives back in oParam the orders picked, whole. True when a row was picked; with Annulla strIn stays.
   ''' </summary>
   Public Function ZoomStrIn(ByVal strZoom As String, ByVal strDitta As String, ByRef oParam As Object) As Boolean
+    ' The text typed before the zoom is for the zoom given the same parameters only, and for none after it, also when its query fails.
+    Dim strFiltro As String = If(oParam Is oFastZoomParam, strFastZoom, "")
+    strFastZoom = ""
+    oFastZoomParam = Nothing
     If oMenu Is Nothing Then Return False
     Dim oApp As CLE__APP = oMenu.App
     Dim strTab As String = TabellaZoom(strZoom)
@@ -235,8 +242,6 @@ Public Module NTSZOOM
     End Try
 
     Dim bFiltro As Boolean = oParam IsNot Nothing AndAlso oParam.GetType.Name = "CLE__PATB" AndAlso Not CBool(ValoreParam(oParam, "bVisGriglia"))
-    Dim strFiltro As String = strFastZoom
-    strFastZoom = ""
     ImpostaParam(oParam, "CANCELZOOM", True)
     Using frm As New FrmZoom(strZoom, dtt, strCodCol, strIn, strFiltro, bFiltro)
       If frm.ShowDialog() = DialogResult.OK AndAlso frm.lstScelti.Count > 0 Then
