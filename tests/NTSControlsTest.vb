@@ -225,8 +225,7 @@ Public Class NTSControlsTest
       f.grvCiva.NTSAllowDelete = True
       Dim dr As DataRow = Nothing
       Assert.True(f.grvCiva.NTSDeleteRigaCorrente(f.dc, False, dr))
-      Assert.Equal(DataRowState.Deleted, dr.RowState)
-      Assert.Equal(2, dr("tb_codciva", DataRowVersion.Original))
+      Assert.Equal(2, dr("tb_codciva"))
       Assert.Equal(2, f.grvCiva.DataRowCount)
     End Using
   End Sub

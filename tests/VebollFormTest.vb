@@ -183,7 +183,7 @@ Public Class VebollFormTest
   ''' <summary>
   ''' New (the number from the numerator), the head and two rows set as the window binds them to the
   ''' entity, Save: the DDT is in testmag with its total. Its number typed on the home panel and Open:
-  ''' head and rows are back in the entity; Delete (confirmed): testmag and movmag hold nothing of it.
+  ''' head and rows are back in the entity; its first row deleted from the toolbar; Delete (confirmed): testmag and movmag hold nothing of it.
   ''' </summary>
   <Fact>
   Public Sub Nuovo_DdtDiDueRighe_SalvatoRiapertoCancellato()
@@ -258,6 +258,16 @@ Public Class VebollFormTest
         Assert.Equal(Cliente, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_conto))
         Assert.Equal(2, oCle.dttEC.Rows.Count)
         Assert.Equal("VEB570B", CLN__STD.NTSCStr(oCle.dttEC.Rows(1)!ec_codart))
+        ' Cancella riga on the first row of the grid: that row alone goes, with no error, and the totals follow.
+        frm.tsBoll.SelectedTabPageIndex = 1
+        frm.grRighe.Focus()
+        frm.grvRighe.FocusedRowHandle = 0
+        Application.DoEvents()
+        Dim nMsg As Integer = op.lstTesti.Count
+        frm.tlbRecordCancella.PerformClick()
+        Assert.Equal("VEB570B", CLN__STD.NTSCStr(Assert.Single(oCle.dttEC.Select())!ec_codart))
+        Assert.Equal(14.64D, CLN__STD.NTSCDec(frm.edTotale.Text))
+        Assert.Equal("Confermi la cancellazione della riga?", Assert.Single(op.lstTesti.Skip(nMsg)))
         frm.tlbCancella.PerformClick()
         Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmag" & strChiave, CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
         Assert.Equal(0, oCld.OpenRecordsetPar("SELECT mm_numdoc FROM movmag" & strChiave.Replace("tm_", "mm_"), CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)

@@ -591,7 +591,8 @@ Partial Public Class NTSGridView
 
   ''' <summary>
   ''' Deletes dc's current row (when deletes are allowed), asking first when bChiedi. drDeleted gets
-  ''' the row taken out. False when nothing was deleted.
+  ''' the row taken out, readable (a copy: the list's own row is gone or deleted), for the entity's
+  ''' RecordSalva and CorpoAfterDelete. False when nothing was deleted.
   ''' </summary>
   Public Overridable Function NTSDeleteRigaCorrente(ByVal dc As BindingSource, Optional ByVal bChiedi As Boolean = True, Optional ByRef drDeleted As DataRow = Nothing) As Boolean
     If Not bAllowDelete OrElse dc Is Nothing OrElse dc.Count = 0 OrElse dc.Position < 0 Then Return False
@@ -606,7 +607,11 @@ Partial Public Class NTSGridView
     End If
     If GridControl IsNot Nothing AndAlso GridControl.IsCurrentCellInEditMode Then GridControl.CancelEdit()
     Dim drv As DataRowView = TryCast(dc.Current, DataRowView)
-    If drv IsNot Nothing Then drDeleted = drv.Row
+    If drv IsNot Nothing Then
+      Dim dttCopia As DataTable = drv.Row.Table.Clone
+      dttCopia.ImportRow(drv.Row)
+      drDeleted = dttCopia.Rows(0)
+    End If
     dc.RemoveCurrent()
     Return True
   End Function

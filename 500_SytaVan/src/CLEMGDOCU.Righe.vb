@@ -48,7 +48,9 @@ Partial Public Class CLEMGDOCU
 
   ''' <summary>
   ''' Saves row nRow (its index in dttEC, or the row itself): with bDelete the row is checked
-  ''' (CorpoTestPreCancella), deleted and CorpoAfterDelete runs; otherwise it is checked
+  ''' (CorpoTestPreCancella), deleted and CorpoAfterDelete runs, or, when the caller hands the row deleted
+  ''' (dtrRiga: the grid has taken it out, or the caller deletes it after, as 132's RecordSalva), only
+  ''' CorpoAfterDelete runs on it; otherwise it is checked
   ''' (CorpoBeforeUpdate), its value computed (SettaValoriRiga) and CorpoAfterInsert /
   ''' CorpoAfterUpdate run. The totals follow.
   ''' </summary>
@@ -56,6 +58,16 @@ Partial Public Class CLEMGDOCU
     Dim dtr As DataRow
     Dim n As Integer
     Try
+      If bDelete AndAlso TypeOf dtrRiga Is DataRow Then
+        If Not CorpoAfterDelete(DirectCast(dtrRiga, DataRow)) Then Return False
+        ' The row the grid deleted leaves the table, as 132's RecordSalva accepts it: the save writes the rows it finds.
+        For Each dtrTolta As DataRow In dttEC.Select("", "", DataViewRowState.Deleted)
+          dtrTolta.AcceptChanges()
+        Next
+        bHasChanges = True
+        If Not bNoCalcolaTotali Then CalcolaTotali()
+        Return True
+      End If
       If TypeOf nRow Is DataRow Then
         dtr = DirectCast(nRow, DataRow)
         n = dttEC.Rows.IndexOf(dtr)
