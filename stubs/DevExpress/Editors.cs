@@ -493,6 +493,9 @@ namespace DevExpress.XtraEditors
         public event ButtonPressedEventHandler ButtonClick;
         public event ButtonPressedEventHandler ButtonPressed;
 
+        /// <summary>The font of the small buttons, one for all (not one per button laid out, each left to the finalizer's GDI+ frees).</summary>
+        static readonly Font ButtonFont = new Font(FontFamily.GenericSansSerif, 6.5f);
+
         /// <summary>Shows one small button per visible EditorButton inside the right edge of the box.</summary>
         internal protected virtual void LayoutButtons()
         {
@@ -504,7 +507,7 @@ namespace DevExpress.XtraEditors
                 if (!eb.Visible || !ShowButton(eb)) continue;
                 var b = new Button { Text = eb.DisplayText, Image = eb.Image, Enabled = eb.Enabled, TabStop = false, FlatStyle = FlatStyle.Flat, Cursor = Cursors.Default, Tag = eb };
                 b.FlatAppearance.BorderSize = 0;
-                b.Font = new Font(FontFamily.GenericSansSerif, 6.5f);
+                b.Font = ButtonFont;
                 b.Width = eb.Width > 0 ? eb.Width : 17;
                 b.Dock = eb.IsLeft ? DockStyle.Left : DockStyle.Right;
                 b.Click += (s, e) => { PerformButtonClick((EditorButton)((Button)s).Tag); };
