@@ -188,14 +188,11 @@ Public Class GregFormTest
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
       Try
-        Dim nod1 As TreeNode = Nothing
-        For Each strNodo As String In New String() {"business|" & LIV1.ToLower, "business|" & LIV1.ToLower & "|opz", "business|" & LIV1.ToLower & "|opz|sub"}
-          If nod1 Is Nothing Then frm.ApriRamo(frm.nodReg)
-          nod1 = If(nod1 Is Nothing, CType(frm.nodReg, TreeNode), nod1).Nodes(strNodo)
-          frm.trGreg.SelectedNode = nod1
-          frm.treGreg_NodeClick(nod1)
-          If strNodo.EndsWith("opz") Then frm.grvProp.FocusedRowHandle = 1
-        Next
+        Dim nodOpz As TreeNode = ApriOpz(frm).Nodes("business|" & LIV1.ToLower & "|opz")
+        frm.grvProp.FocusedRowHandle = 1
+        Dim nodSub As TreeNode = nodOpz.Nodes("business|" & LIV1.ToLower & "|opz|sub")
+        frm.trGreg.SelectedNode = nodSub
+        frm.treGreg_NodeClick(nodSub)
         Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("range") OrElse t.Contains("list position"))
         ' A click in the new-item line's name and the name typed.
         Dim grid As DataGridView = frm.grProp

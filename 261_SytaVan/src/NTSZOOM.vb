@@ -234,8 +234,13 @@ Public Module NTSZOOM
       If strTab = "testord" AndAlso NTSCStr(ValoreParam(oParam, "strDescr")).Trim <> "" Then lstWhere.Add("(" & NTSCStr(ValoreParam(oParam, "strDescr")) & ")")
       Dim strSQL As String = " FROM " & strTab
       If lstWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", lstWhere)
-      If strTab = "testord" Then dttOrdini = oCld.OpenRecordsetPar("SELECT *" & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
-      dtt = oCld.OpenRecordsetPar("SELECT " & String.Join(", ", lstCol) & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+      If strTab = "testord" Then
+        ' The orders read once, whole; the list shows their key and descriptions.
+        dttOrdini = oCld.OpenRecordsetPar("SELECT *" & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+        dtt = dttOrdini.DefaultView.ToTable(False, lstCol.ToArray)
+      Else
+        dtt = oCld.OpenRecordsetPar("SELECT " & String.Join(", ", lstCol) & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+      End If
     Catch ex As Exception
       oApp.MsgBoxErr("Zoom " & strZoom & " non disponibile: " & ex.Message)
       Return False
