@@ -123,10 +123,22 @@ Public Class CLDCSSTAA
           ds.Tables.Add("TABELLA")
           Return True
       End Select
-      strSQL = "SELECT " & strCampi & " FROM " & FromGraa(nTipo, bCrm, lIITtsubqcrm) & " WHERE" & strWhere
+      Dim strJoin As String = JoinDescrGraa(nTipo, strCampi)
+      ' An extended-fields filter of the serial numbers (anaext.ax_...) reaches anaext through the serial.
+      If strWhere.Contains("anaext.") Then strJoin &= " LEFT JOIN anaext ON nnmatrics.codditt = anaext.codditt AND nnmatrics.rl_codart = anaext.ax_codart AND nnmatrics.rl_matric = anaext.ax_matric"
+      strSQL = "SELECT " & strCampi & " FROM " & FromGraa(nTipo, bCrm, lIITtsubqcrm) & strJoin & " WHERE" & strWhere
       If nTipo = 12 AndAlso strWhereNnricambi.Trim <> "" Then strSQL &= " AND " & strWhereNnricambi
       strSQL &= " ORDER BY " & strOrder
       ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABELLA", Nothing, Nothing)
+      ' The hours the grids show in hours and minutes (xx_ora...), from hours and hundredths.
+      For Each strOra As String() In New String()() {New String() {"xx_ora", If(nTipo = 1, "ap_oraprev", "op_orachia")}, New String() {"xx_orascad", "op_orascad"},
+                                                      New String() {"xx_orachiu", "op_orachiu"}, New String() {"xx_oraa", If(nTipo = 3 OrElse nTipo = 5, "ac_oraesec", "ap_oraprev")}}
+        If nTipo < 1 OrElse nTipo > 5 OrElse (nTipo = 1 AndAlso strOra(0) <> "xx_ora") Then Continue For
+        If Not ds.Tables("TABELLA").Columns.Contains(strOra(0)) Then ds.Tables("TABELLA").Columns.Add(strOra(0), GetType(String))
+        For Each dtr As DataRow In ds.Tables("TABELLA").Rows
+          If NTSCDec(dtr(strOra(1))) <> 0 Then dtr(strOra(0)) = NTSCStr(ConvOra100Ora60(CDbl(NTSCDec(dtr(strOra(1))))))
+        Next
+      Next
       ' The descriptions of the operators of the calls (organig).
       Dim dtt As DataTable = ds.Tables("TABELLA")
       If dtt.Columns.Contains("op_opinc") Then
@@ -146,6 +158,63 @@ Public Class CLDCSSTAA
     End Try
   End Function
 
+  ''' <summary>
+  ''' The joins of the descriptions that the result grid of statistic nTipo shows beside the codes (article, destination,
+  ''' call type, job, cost centre, activity type, contract type and SLA ...), their columns added to strCampi.
+  ''' </summary>
+  Public Overridable Function JoinDescrGraa(ByVal nTipo As Integer, ByRef strCampi As String) As String
+    Dim strAtt As String = If(nTipo = 3 OrElse nTipo = 5 OrElse nTipo = 9 OrElse nTipo = 12, "attconsc.ac_", "attprevc.ap_")
+    Dim strJoin As String = ""
+    Select Case nTipo
+      Case 1
+        strCampi &= ", tabtaco.tb_destaco"
+        strJoin = " LEFT JOIN tabtaco ON attprevc.codditt = tabtaco.codditt AND attprevc.ap_codtaco = tabtaco.tb_codtaco"
+      Case 2 To 5
+        strCampi &= ", artico.ar_descr, commess.co_descr1, tabcena.tb_descena, tabcfam.tb_descfam, tabmsos.tb_desmsos, tabperv.tb_desperv, tabprob.tb_desprob," &
+                    " tabtchi.tb_destchi, tabtaco.tb_destaco AS xx_codtaco, " & strAtt & "oggetto AS xx_oggetto, anagra_fat.an_descr1 AS xx_descontofat," &
+                    " anagra_fatf.an_descr1 AS xx_descontofatf"
+        strJoin = " LEFT JOIN artico ON nnchiam.codditt = artico.codditt AND nnchiam.op_codart = artico.ar_codart" &
+                  " LEFT JOIN tabcfam ON nnchiam.codditt = tabcfam.codditt AND nnchiam.op_codcfam = tabcfam.tb_codcfam" &
+                  " LEFT JOIN tabmsos ON nnchiam.codditt = tabmsos.codditt AND nnchiam.op_codmsos = tabmsos.tb_codmsos" &
+                  " LEFT JOIN tabperv ON nnchiam.codditt = tabperv.codditt AND nnchiam.op_codperv = tabperv.tb_codperv" &
+                  " LEFT JOIN tabprob ON nnchiam.codditt = tabprob.codditt AND nnchiam.op_codprob = tabprob.tb_codprob" &
+                  " LEFT JOIN tabtchi ON nnchiam.codditt = tabtchi.codditt AND nnchiam.op_codtchi = tabtchi.tb_codtchi" &
+                  " LEFT JOIN tabtaco ON nnchiam.codditt = tabtaco.codditt AND " & strAtt & "codtaco = tabtaco.tb_codtaco" &
+                  " LEFT JOIN anagra AS anagra_fat ON nnchiam.codditt = anagra_fat.codditt AND nnchiam.op_contofat = anagra_fat.an_conto" &
+                  " LEFT JOIN anagra AS anagra_fatf ON nnchiam.codditt = anagra_fatf.codditt AND nnchiam.op_contofatf = anagra_fatf.an_conto"
+      Case 6 To 9
+        strCampi &= ", artico.ar_descr, destdiv.dd_nomdest"
+        strJoin = " LEFT JOIN artico ON nnmatrics.codditt = artico.codditt AND nnmatrics.rl_codart = artico.ar_codart" &
+                  " LEFT JOIN destdiv ON nnmatrics.codditt = destdiv.codditt AND nnmatrics.rl_conto = destdiv.dd_conto AND nnmatrics.rl_coddest = destdiv.dd_coddest"
+        If nTipo = 9 Then
+          strCampi &= ", commess.co_descr1, tabcena.tb_descena, tabtchi.tb_destchi"
+          strJoin &= " LEFT JOIN tabtchi ON nnchiam.codditt = tabtchi.codditt AND nnchiam.op_codtchi = tabtchi.tb_codtchi"
+        Else
+          strCampi &= ", organig.og_descont + ' ' + organig.og_descont2 AS xx_incarass"
+          strJoin &= " LEFT JOIN organig ON nnmatrics.codditt = organig.codditt AND nnmatrics.rl_incarass = organig.og_progr"
+        End If
+      Case 10
+        strCampi &= ", tabnntc.tb_desnntc, tabnntc.tb_codtsla, tabtsla.tb_destsla, tabtsla.tb_ggore, tabtsla.tb_ngioorebas, tabtsla.tb_ngiooremed," &
+                    " tabtsla.tb_ngioorealt, tabtsla.tb_contfest, tabtsla.tb_dal1, tabtsla.tb_al1, tabtsla.tb_dal2, tabtsla.tb_al2"
+        strJoin = " LEFT JOIN tabnntc ON nncontras.codditt = tabnntc.codditt AND nncontras.nnc_codnntc = tabnntc.tb_codnntc" &
+                  " LEFT JOIN tabtsla ON tabnntc.codditt = tabtsla.codditt AND tabnntc.tb_codtsla = tabtsla.tb_codtsla"
+      Case 11
+        strCampi &= ", nnrinnovi.nnr_annocorr, nnrinnovi.nnr_percorr, nnrinnovi.nnr_datadec, nnrinnovi.nnr_datascad, artico.ar_descr"
+        strJoin = " LEFT JOIN nnrinnovi ON nnmovctra.codditt = nnrinnovi.codditt AND nnmovctra.nnr_numcontr = nnrinnovi.nnr_numcontr AND nnmovctra.nnr_rinnid = nnrinnovi.nnr_rinnid" &
+                  " LEFT JOIN artico ON nnmovctra.codditt = artico.codditt AND nnmovctra.nnr_codart = artico.ar_codart"
+      Case 12
+        strCampi &= ", artico.ar_descr, tabtaco.tb_destaco AS xx_codtaco"
+        strJoin = " LEFT JOIN artico ON nnricambi.codditt = artico.codditt AND nnricambi.ri_codart = artico.ar_codart" &
+                  " LEFT JOIN tabtaco ON attconsc.codditt = tabtaco.codditt AND attconsc.ac_codtaco = tabtaco.tb_codtaco"
+    End Select
+    If (nTipo >= 1 AndAlso nTipo <= 5) OrElse nTipo = 9 Then
+      If nTipo = 1 Then strCampi &= ", commess.co_descr1, tabcena.tb_descena"
+      strJoin &= " LEFT JOIN commess ON nnchiam.codditt = commess.codditt AND nnchiam.op_commeca = commess.co_comme" &
+                 " LEFT JOIN tabcena ON nnchiam.codditt = tabcena.codditt AND nnchiam.op_codcena = tabcena.tb_codcena"
+    End If
+    Return strJoin
+  End Function
+
   ''' <summary>The name of operator lProgr of the organisation chart, blank when 0 or not found.</summary>
   Public Overridable Function DescrOrganig(ByVal strDitta As String, ByVal lProgr As Integer) As String
     If lProgr = 0 Then Return ""
@@ -155,8 +224,8 @@ Public Class CLDCSSTAA
   End Function
 
   ''' <summary>
-  ''' The detail of one row of statistic nTipo in table TABELLA of ds: the planned activities of
-  ''' call lCodchia (2), its done activities (3, 9), its spare parts (4, 12; strWhereNnricambi).
+  ''' The detail of one row of statistic nTipo in table TABELLA of ds: the lines of the planned activities of
+  ''' call lCodchia (2), of its done activity lCodattc (3, 9), its spare parts (4; of the done activity 5, 12; strWhereNnricambi).
   ''' </summary>
   Public Overridable Function GetDataDett(ByVal strDitta As String, ByVal nTipo As Integer, ByVal lCodchia As Integer, ByVal lCodattc As Integer,
                                           ByVal strWhereNnricambi As String, ByRef ds As DataSet) As Boolean
@@ -164,13 +233,33 @@ Public Class CLDCSSTAA
     Try
       Select Case nTipo
         Case 2
-          strSQL = "SELECT attprevc.* FROM attprevc WHERE codditt = @p0 AND ap_codchia = @p1 ORDER BY ap_dataprev, ap_oraprev"
+          strSQL = "SELECT attprevcd.*, anagca.ac_descr1, tablavo.tb_deslavo, artico.ar_unmis, artico.ar_descr" &
+                   " FROM attprevc INNER JOIN attprevcd ON attprevc.codditt = attprevcd.codditt AND attprevc.ap_codattp = attprevcd.apd_codattp" &
+                   " LEFT JOIN anagca ON attprevcd.codditt = anagca.codditt AND attprevcd.apd_contoca = anagca.ac_conto" &
+                   " LEFT JOIN tablavo ON attprevcd.codditt = tablavo.codditt AND attprevcd.apd_codlavo = tablavo.tb_codlavo" &
+                   " LEFT JOIN artico ON attprevcd.codditt = artico.codditt AND attprevcd.apd_codart = artico.ar_codart" &
+                   " WHERE attprevc.codditt = @p0 AND attprevc.ap_codchia = @p1 ORDER BY apd_codattp, apd_riga"
         Case 3, 9
-          strSQL = "SELECT attconsc.* FROM attconsc WHERE codditt = @p0 AND ac_codchia = @p1 ORDER BY ac_dataesec, ac_oraesec"
-        Case 4, 12
-          strSQL = "SELECT nnricambi.*, attconsc.ac_descr1 FROM nnricambi LEFT JOIN attconsc ON nnricambi.codditt = attconsc.codditt AND nnricambi.ri_codattc = attconsc.ac_codattc" &
+          strSQL = "SELECT attconscd.*, anagca.ac_descr1, tablavo.tb_deslavo, artico.ar_unmis, artico.ar_descr" &
+                   " FROM attconscd LEFT JOIN anagca ON attconscd.codditt = anagca.codditt AND attconscd.acd_contoca = anagca.ac_conto" &
+                   " LEFT JOIN tablavo ON attconscd.codditt = tablavo.codditt AND attconscd.acd_codlavo = tablavo.tb_codlavo" &
+                   " LEFT JOIN artico ON attconscd.codditt = artico.codditt AND attconscd.acd_codart = artico.ar_codart" &
+                   " WHERE attconscd.codditt = @p0 AND attconscd.acd_codattc = @p2 ORDER BY acd_riga"
+        Case 4, 5, 12
+          ' The spare parts of the call (4), of its done activity (5, 12), with the descriptions of their codes.
+          strSQL = "SELECT nnricambi.*, tabciva.tb_desciva, tabcove.tb_descove, tabcaum.tb_descaum, tabmaga.tb_desmaga, tabcena.tb_descena, anagca.ac_descr1," &
+                   " tabcfam.tb_descfam, commess.co_descr1, CASE WHEN ri_monumord <> 0 THEN ri_motipork ELSE '' END AS xx_tipoimp," &
+                   " CASE WHEN ri_mmnumdoc <> 0 THEN ri_mmtipork ELSE '' END AS xx_tiposcar FROM nnricambi" &
+                   " LEFT JOIN tabciva ON nnricambi.ri_codiva = tabciva.tb_codciva" &
+                   " LEFT JOIN tabcove ON nnricambi.codditt = tabcove.codditt AND nnricambi.ri_controp = tabcove.tb_codcove" &
+                   " LEFT JOIN tabcaum ON nnricambi.ri_causale = tabcaum.tb_codcaum" &
+                   " LEFT JOIN tabmaga ON nnricambi.codditt = tabmaga.codditt AND nnricambi.ri_codmaga = tabmaga.tb_codmaga" &
+                   " LEFT JOIN tabcena ON nnricambi.codditt = tabcena.codditt AND nnricambi.ri_codcena = tabcena.tb_codcena" &
+                   " LEFT JOIN anagca ON nnricambi.codditt = anagca.codditt AND nnricambi.ri_contoca = anagca.ac_conto" &
+                   " LEFT JOIN tabcfam ON nnricambi.codditt = tabcfam.codditt AND nnricambi.ri_codcfam = tabcfam.tb_codcfam" &
+                   " LEFT JOIN commess ON nnricambi.codditt = commess.codditt AND nnricambi.ri_commeca = commess.co_comme" &
                    " WHERE nnricambi.codditt = @p0 AND nnricambi.ri_codchia = @p1"
-          If nTipo = 12 Then strSQL &= " AND nnricambi.ri_codattc = @p2"
+          If nTipo <> 4 Then strSQL &= " AND nnricambi.ri_codattc = @p2"
           If strWhereNnricambi.Trim <> "" Then strSQL &= " AND " & strWhereNnricambi
           strSQL &= " ORDER BY ri_codattc"
         Case Else
@@ -188,10 +277,27 @@ Public Class CLDCSSTAA
     End Try
   End Function
 
-  ''' <summary>The lead lCodlead in table LEADS of ds (no row when it does not exist).</summary>
+  ''' <summary>
+  ''' The lead lCodlead in table LEADS of ds (no row when it does not exist), with the descriptions FRMCSDALE shows:
+  ''' state, zone, category, agents, incoming operator, channel, partner, sales point, list and discount class.
+  ''' </summary>
   Public Overridable Function GetLeads(ByVal strDitta As String, ByVal lCodlead As Integer, ByRef ds As DataSet) As Boolean
     ds = New DataSet
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT * FROM leads WHERE codditt = @p0 AND le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lCodlead)
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT leads.*, tabstat.tb_desstat, tabzone.tb_deszone, tabcate.tb_descate, tabcage.tb_descage AS Descage1," &
+      " tabcage_1.tb_descage AS Descage2, organig.og_descont AS Desopinc, tabcana.tb_descana, anagra.an_descr1, tabperv.tb_desperv," &
+      " tablist.tb_deslist, tabcscl.tb_descscl FROM leads" &
+      " LEFT JOIN tabstat ON leads.le_stato = tabstat.tb_codstat" &
+      " LEFT JOIN tabzone ON leads.codditt = tabzone.codditt AND leads.le_zona = tabzone.tb_codzone" &
+      " LEFT JOIN tabcate ON leads.codditt = tabcate.codditt AND leads.le_categ = tabcate.tb_codcate" &
+      " LEFT JOIN tabcage ON leads.codditt = tabcage.codditt AND leads.le_agente = tabcage.tb_codcage" &
+      " LEFT JOIN tabcage AS tabcage_1 ON leads.codditt = tabcage_1.codditt AND leads.le_agente2 = tabcage_1.tb_codcage" &
+      " LEFT JOIN organig ON leads.codditt = organig.codditt AND leads.le_opinc = organig.og_progr" &
+      " LEFT JOIN tabcana ON leads.codditt = tabcana.codditt AND leads.le_codcana = tabcana.tb_codcana" &
+      " LEFT JOIN anagra ON leads.codditt = anagra.codditt AND leads.le_codpartn = anagra.an_conto" &
+      " LEFT JOIN tabperv ON leads.codditt = tabperv.codditt AND leads.le_codperv = tabperv.tb_codperv" &
+      " LEFT JOIN tablist ON leads.codditt = tablist.codditt AND leads.le_listino = tablist.tb_codlist" &
+      " LEFT JOIN tabcscl ON leads.codditt = tabcscl.codditt AND leads.le_clascon = tabcscl.tb_codcscl" &
+      " WHERE leads.codditt = @p0 AND leads.le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lCodlead)
     dtt.TableName = "LEADS"
     ds.Tables.Add(dtt)
     Return True

@@ -74,7 +74,7 @@ ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_libint1 numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_libstr1 numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_luogo numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_note varchar(255);
-ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_oggetto numeric(18,6);
+ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_oggetto varchar(255);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_opinc integer;
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_opnome numeric(18,6);
 ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_oraesec numeric(18,6);

@@ -282,7 +282,6 @@ ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_defe varchar(1);
 ALTER TABLE tabtaco ADD COLUMN IF NOT EXISTS tb_destaco text;
 
 CREATE TABLE IF NOT EXISTS tabtchi (codditt varchar(12), tb_codtchi numeric(18,6), PRIMARY KEY (codditt, tb_codtchi));
-ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS op_codtchi integer;
 ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_aggman1 varchar(1);
 ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_aggman2 varchar(1);
 ALTER TABLE tabtchi ADD COLUMN IF NOT EXISTS tb_destchi text;

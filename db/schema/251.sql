@@ -198,7 +198,6 @@ ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codcope numeric(18,6);
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont text;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_descont2 text;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_progr integer;
-ALTER TABLE organig ADD COLUMN IF NOT EXISTS rl_incarass integer;
 
 CREATE TABLE IF NOT EXISTS tabaext (codditt varchar(12));
 ALTER TABLE tabaext ADD COLUMN IF NOT EXISTS tb_tipork varchar(255);

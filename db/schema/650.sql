@@ -37,3 +37,21 @@ BEGIN
     EXECUTE format('ALTER TABLE attconsc ADD COLUMN IF NOT EXISTS ac_opinc%s integer', i);
   END LOOP;
 END $$;
+-- The spare parts' lines as FRMCSDET3 and FRMCSGR11 show them, and the SLA hours of the contract types (FRMCSGRA9).
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_descr varchar(255);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_desint varchar(255);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_note text;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_unmis varchar(3);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_quant numeric(18,6) DEFAULT 0;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_prezzo numeric(18,6) DEFAULT 0;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_valore numeric(18,6) DEFAULT 0;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_unmisfa varchar(3);
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_quantfa numeric(18,6) DEFAULT 0;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_prezzofa numeric(18,6) DEFAULT 0;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_matric varchar(255);
+ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_ggore varchar(1);
+ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_contfest varchar(1);
+ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_dal1 numeric(18,6) DEFAULT 0;
+ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_al1 numeric(18,6) DEFAULT 0;
+ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_dal2 numeric(18,6) DEFAULT 0;
+ALTER TABLE tabtsla ADD COLUMN IF NOT EXISTS tb_al2 numeric(18,6) DEFAULT 0;
