@@ -20,7 +20,7 @@ Public Class CscaopFormTest
     oCld.ExecutePar("INSERT INTO tabcope (codditt, tb_codcope, tb_descope, tb_flcs) VALUES (@p0, @p1, 'TECNICI 076', 'S')", CLE__APP.DBTIPO.DBAZI, Ditta, Cope)
     oCld.ExecutePar("INSERT INTO organig (codditt, og_progr, og_tipork, og_conto, og_codcope, og_descont, og_descont2) VALUES (@p0, @p1, 'I', 0, @p2, 'TECNICO', '076')", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio, Cope)
     ' The call, customer and kind of the activities.
-    oCld.ExecutePar("INSERT INTO nnchiam (codditt, op_codchia, op_orascad, op_codart, op_codtchi) VALUES (@p0, @p1, 0, '', 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
+    oCld.ExecutePar("INSERT INTO nnchiam (codditt, op_codchia, op_orascad, op_codart, op_codtchi, op_matric1) VALUES (@p0, @p1, 0, '', 0, 'M076')", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
     oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1, le_citta) VALUES (@p0, @p1, 'CLIENTE 076', 'PADOVA')", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
     oCld.ExecutePar("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_color) VALUES (@p0, @p1, 'MANUTENZIONE', 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Cope)
     Return oCld
@@ -152,6 +152,25 @@ Public Class CscaopFormTest
         Application.DoEvents()
         dtt = DirectCast(frmPiano.dsHlpg, DataSet).Tables("TTHLEA")
         Assert.NotEmpty(dtt.Select(strCol & " IS NOT NULL AND " & strCol & " <> ''"))
+        ' Dettaglio on the activity's cell: FRMCSDAAT shows its call, with the serial number.
+        frmPiano.grvHlpg.FocusedRowHandle = dtt.Rows.IndexOf(dtt.Select(strCol & " <> ''")(0))
+        frmPiano.grvHlpg.FocusedColumn = frmPiano.grvHlpg.Columns(strCol)
+        Dim strMatric As String = Nothing
+        Using tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                   If f.Name = "FRMCSDAAT" AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     strMatric = CObj(f).edOp_Matric.Text
+                                     f.Close()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          frmPiano.cmdDettaglio.PerformClick()
+        End Using
+        Assert.Equal("M076", strMatric)
       Finally
         If hostPiano IsNot Nothing Then hostPiano.Close() : hostPiano.Dispose()
         If host IsNot Nothing Then host.Close() : host.Dispose()

@@ -296,7 +296,7 @@ Partial Public Class FRMCSDAAT
             edOp_Note.NTSDbField = "nnchiam.op_note"
             lbXx_Commeca.NTSDbField = "nnchiam.xx_commeca"
             edOp_Commeca.NTSDbField = "nnchiam.op_commeca"
-            edOp_Matric.NTSDbField = "nnchiam.op_matric"
+            edOp_Matric.NTSDbField = "nnchiam.op_matric1"
             lbXx_Codart.NTSDbField = "nnchiam.xx_codart"
             edOp_Codart.NTSDbField = "nnchiam.op_codart"
             lbXx_Codtchi.NTSDbField = "nnchiam.xx_codtchi"
