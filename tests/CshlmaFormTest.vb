@@ -15,12 +15,15 @@ Public Class CshlmaFormTest
     oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071A', " & Conto & ", 0, ' ', 'P')")
     oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071B', " & Conto & ", 0, 'A', 'A')")
     oCld.Execute("INSERT INTO nnmatrcom (codditt, rlc_codart, rlc_matric, rlc_riga, rlc_codfigl, rlc_quant) VALUES ('DEMO', 'ART071', 'M071A', 1, 'FIG071', 2)")
+    ' M071A is on a contract's row.
+    oCld.Execute("INSERT INTO nnmovctra (codditt, nnr_numcontr, nnr_riga, nnr_rinnid, nnr_codart, nnr_matric) VALUES ('DEMO', 907101, 1, 1, 'ART071', 'M071A')")
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM nnmatrics WHERE codditt = 'DEMO' AND rl_codart = 'ART071'")
     oCld.Execute("DELETE FROM nnmatrcom WHERE codditt = 'DEMO' AND rlc_codart = 'ART071'")
+    oCld.Execute("DELETE FROM nnmovctra WHERE codditt = 'DEMO' AND nnr_numcontr = 907101")
   End Sub
 
   Private Function Mostra(ByVal frm As Object, ByVal pn As Panel) As Object
@@ -70,6 +73,7 @@ Public Class CshlmaFormTest
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("M071A", NTSCStr(dtt.Rows(0)!rl_matric))
         Assert.Equal("In uso", NTSCStr(dtt.Rows(0)!xx_status))
+        Assert.Equal("S", NTSCStr(dtt.Rows(0)!xx_esistecontr))
         ' Its components, in the window the zoom opens for them, on the same entity.
         Dim oCle As CLECSHLMA = frm.oCleHlma
         oCle.lHlcoConto = Conto

@@ -36,7 +36,6 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 
 CREATE TABLE IF NOT EXISTS nnrinnovi (codditt varchar(12));
-ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_codart varchar(50);
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_statusp varchar(255);
