@@ -99,6 +99,38 @@ Public Class ElarFormTest
     End Using
   End Sub
 
+  ''' <summary>Seleziona articoli: the article picked in the zoom (its condition artico.ar_codart IN (...)) is the one the run writes.</summary>
+  <Fact>
+  Public Sub TlbElabora_ArticoloDallaSelezione_Listino2()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is NTSZOOM.FrmZoom AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim z As NTSZOOM.FrmZoom = f
+                                 z.edCerca.Text = "ZZELAR1"
+                                 Application.DoEvents()
+                                 z.cmdOk.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As FRMMGELAR = Apri(host)
+      Try
+        tmr.Start()
+        frm.cmdSeleziona.PerformClick()
+        Assert.Equal("artico.ar_codart IN ('ZZELAR1')", frm.oCleElar.strWhereFiar)
+        Elabora(frm, 1, 0)
+        Assert.Equal(110D, NTSCDec(Lista2(oCld).Rows(0)!lc_prezzo))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Confirms the row dialog (FRMMGINEA) and the preview (FRMMGVRIS) of a run with pre-elaboration.</summary>
   Private Class Conferme
     Implements IDisposable

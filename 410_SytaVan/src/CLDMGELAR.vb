@@ -86,11 +86,17 @@ Public Class CLDMGELAR
 
     ' the caller's conditions name the columns of the result (lc_codart, lc_fase, ar_codart ...)
     Dim strWhere As String = ""
+    Dim strWhereArtico As String = ""
     If bSeleziona OrElse NTSCStr(strWhereFiar).Trim <> "" Then
       For Each strCond As String In NTSCStr(strWhereFiar).Split("§"c)
         strCond = strCond.Trim
         If strCond.ToUpper.StartsWith("AND ") Then strCond = strCond.Substring(4).Trim
-        If strCond <> "" Then strWhere &= " AND (" & strCond & ")"
+        ' the article zoom's conditions (artico.ar_...) apply within the rows' query, where artico is joined
+        If strCond <> "" AndAlso strCond.Contains("artico.") Then
+          strWhereArtico &= " AND (" & strCond & ")"
+        ElseIf strCond <> "" Then
+          strWhere &= " AND (" & strCond & ")"
+        End If
       Next
     End If
     If NTSCStr(strAdocQuery).Trim <> "" Then
@@ -98,7 +104,7 @@ Public Class CLDMGELAR
       If strCond.ToUpper.StartsWith("AND ") Then strCond = strCond.Substring(4).Trim
       strWhere &= " AND (" & strCond & ")"
     End If
-    strSQL = "SELECT * FROM (" & strSQL & ") x WHERE 1 = 1" & strWhere &
+    strSQL = "SELECT * FROM (" & strSQL & strWhereArtico & ") x WHERE 1 = 1" & strWhere &
       " ORDER BY lc_codart, lc_conto, lc_coddest, lc_fase, lc_unmis, lc_daquant, lc_datagg"
 
     Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, NTSCInt(stredValpar), NTSCInt(stredCodlavo), dtRif,
