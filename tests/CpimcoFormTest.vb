@@ -49,6 +49,7 @@ Public Class CpimcoFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "'")
+    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Codice & "'")
     oCld.Execute("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'")
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codice & "'")
   End Sub
@@ -159,6 +160,51 @@ Public Class CpimcoFormTest
         Assert.Equal(0, oCld.OpenRecordset("SELECT ac_codart FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'").Rows.Count)
       Finally
         DirectCast(frm.dsImco, DataSet).RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+  ''' <summary>Listini of a casella (FRMCPLISC): a new row dropped with Ripristina goes without an error; a price typed is the casella's, of the list type shown, and the configurator's save writes it.</summary>
+  <Fact>
+  Public Sub TlbListini_PrezzoDellaCasella_ScrittoConIlConfiguratore()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim nLog As Integer = 0
+    Dim strErrori As String = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaConfiguratore(Codice), tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is FRMCPLISC AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim ce As NTSXXLIST = DirectCast(f, FRMCPLISC).ceListini
+                                 ' A new row dropped with Ripristina leaves nothing behind, and no error.
+                                 Dim strLog As String = DirectCast(f, FRMCPLISC).oApp.ErrorLogFile
+                                 nLog = If(IO.File.Exists(strLog), IO.File.ReadAllText(strLog).Length, 0)
+                                 ce.dcList.AddNew()
+                                 ce.Ripristina()
+                                 strErrori = If(IO.File.Exists(strLog), IO.File.ReadAllText(strLog).Substring(nLog), "")
+                                 Dim drv As DataRowView = DirectCast(ce.dcList.AddNew, DataRowView)
+                                 drv("lc_listino") = 1
+                                 drv("lc_prezzo") = 25
+                                 drv.EndEdit()
+                                 f.Close()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        NuovaCasella(frm, "ZZC1", "Colore anta")
+        tmr.Start()
+        frm.tlbListini.PerformClick()
+        Assert.Equal("", strErrori)
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lc_codcas, lc_tipo, lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Codice & "'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("ZZC1|K|25", NTSCStr(dtt.Rows(0)!lc_codcas).Trim & "|" & NTSCStr(dtt.Rows(0)!lc_tipo) & "|" & NTSCDec(dtt.Rows(0)!lc_prezzo))
+      Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
       End Try

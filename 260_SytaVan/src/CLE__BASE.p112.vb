@@ -9,7 +9,9 @@ Partial Public Class CLE__BASE
 
   ''' <summary>Drops the unsaved edits of row nRow of those that strFilter selects.</summary>
   Public Overridable Function Ripristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
-    dsShared.Tables(strNomeTabella).Select(strFilter)(nRow).RejectChanges()
+    ' the row at nRow among those strFilter picks; a new row the grid dropped before it was added leaves none there to restore
+    Dim arrRighe() As DataRow = dsShared.Tables(strNomeTabella).Select(strFilter)
+    If nRow >= 0 AndAlso nRow < arrRighe.Length Then arrRighe(nRow).RejectChanges()
     bHasChanges = False
     Return True
   End Function

@@ -24,6 +24,9 @@ Public Class CLEXXLIST
   Public nCount As Integer = 0
   ''' <summary>The configurator's price rows (ApriListiniConfiguratore).</summary>
   Public dsListConf As DataSet = Nothing
+  ''' <summary>The configurator's box and list type (J customer, K other) whose prices the control shows (ApriListiniConf).</summary>
+  Public strCodcasConf As String = " "
+  Public strTipoConf As String = " "
   Public nCodvaluCorrente As Integer = 0
   Public bPromoCorrente As Boolean = False
 
@@ -64,6 +67,8 @@ Public Class CLEXXLIST
                                               ByVal bValAttiva As Boolean, ByVal nCodvalu As Integer, ByVal bPromo As Boolean, ByRef ds As DataSet) As Boolean
     Try
       strDittaCorrente = strDitta
+      strCodcasConf = strCodcas
+      strTipoConf = strTipo
       nCodvaluCorrente = If(bValAttiva, 0, nCodvalu)
       bPromoCorrente = bPromo
       If ds Is Nothing OrElse Not ds.Tables.Contains("LISTINI") Then Return False
@@ -97,7 +102,7 @@ Public Class CLEXXLIST
     Imposta(dtr, "lc_progr", lProgr + 1)
     Imposta(dtr, "lc_codart", If(strCodartRoot <> "", strCodartRoot, strCodart))
     Imposta(dtr, "lc_conto", If(strTipork = " ", 0, lConto))
-    Imposta(dtr, "lc_tipo", strTipork)
+    Imposta(dtr, "lc_tipo", If(dsListConf IsNot Nothing, strTipoConf, strTipork))
     Imposta(dtr, "lc_fase", nFase)
     Imposta(dtr, "lc_codlavo", 0)
     Imposta(dtr, "lc_coddest", 0)
@@ -113,7 +118,12 @@ Public Class CLEXXLIST
     Imposta(dtr, "lc_unmis", "")
     Imposta(dtr, "lc_netto", "N")
     Imposta(dtr, "lc_note", "")
-    Imposta(dtr, "lc_codcas", " ")
+    Imposta(dtr, "lc_codcas", If(dsListConf IsNot Nothing, strCodcasConf, " "))
+    ' a configurator's row is numbered among its rows (xx_progr), by which the save hands it back to them
+    If dsListConf IsNot Nothing Then
+      Imposta(dtr, "xx_progr", nCount)
+      nCount += 1
+    End If
     bHasChanges = True
   End Sub
 
@@ -191,7 +201,24 @@ Public Class CLEXXLIST
       For Each dtr As DataRow In dtt.Select(Nothing, Nothing, DataViewRowState.Added Or DataViewRowState.ModifiedCurrent)
         dtr!lc_ultagg = Now
       Next
-      If Not oCldList.Salva(strDittaCorrente, dtt, strActLogProg) Then Return False
+      If dsListConf IsNot Nothing Then
+        ' the configurator's prices are written with the configurator: the changes go back to its rows, by xx_progr
+        Dim dttConf As DataTable = dsListConf.Tables("LISTINI")
+        For Each dtr As DataRow In dtt.Select(Nothing, Nothing, DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted)
+          Dim nProgr As Integer = NTSCInt(If(dtr.RowState = DataRowState.Deleted, dtr("xx_progr", DataRowVersion.Original), dtr!xx_progr))
+          Dim dtrConf As DataRow = dttConf.Select("xx_progr = " & nProgr).FirstOrDefault
+          If dtr.RowState = DataRowState.Deleted Then
+            If dtrConf IsNot Nothing Then dtrConf.Delete()
+          ElseIf dtrConf Is Nothing Then
+            dttConf.ImportRow(dtr)
+          Else
+            dtrConf.ItemArray = dtr.ItemArray
+          End If
+        Next
+        dtt.AcceptChanges()
+      ElseIf Not oCldList.Salva(strDittaCorrente, dtt, strActLogProg) Then
+        Return False
+      End If
       bHasChanges = False
       Return True
     Catch ex As Exception

@@ -329,6 +329,8 @@ Public Class CLECPIMCO
             ds.Tables.Add(dtt)
             Dim dttList As DataTable = If(bSe2pNuovo AndAlso Not bCopia, oCldImco.LeggiListiniConf(strDittaCorrente, ""), oCldImco.LeggiListiniConf(strDittaCorrente, strDa))
             dttList.TableName = "LISTINI"
+            ' the progressive by which the price lists control hands its rows back (NTSXXLIST.ApriListiniConfiguratore)
+            dttList.Columns.Add("xx_progr", GetType(Integer))
             ds.Tables.Add(dttList)
             AggiungiColonneXX(dtt)
             For Each dtr As DataRow In dtt.Rows
