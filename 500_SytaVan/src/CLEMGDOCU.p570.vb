@@ -618,10 +618,12 @@ Partial Public Class CLEMGDOCU
             nInSetFields -= 1
           End Try
           If aTcOrig IsNot Nothing Then
-            dtrTc = dttECTC.NewRow
+            ' The sizes' row the new row came with (RigaAggiunta_CORPO) takes the copy.
+            Dim aTcNuova() As DataRow = dttECTC.Select("ec_riga = " & NTSCInt(dtrRiga!ec_riga))
+            dtrTc = If(aTcNuova.Length > 0, aTcNuova(0), dttECTC.NewRow)
             dtrTc.ItemArray = aTcOrig
             dtrTc!ec_riga = dtrRiga!ec_riga
-            dttECTC.Rows.Add(dtrTc)
+            If aTcNuova.Length = 0 Then dttECTC.Rows.Add(dtrTc)
           End If
         End If
         For Each dc As DataColumn In dtt.Columns

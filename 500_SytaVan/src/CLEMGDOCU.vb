@@ -133,6 +133,7 @@ Partial Public Class CLEMGDOCU
       AddHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
       AddHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
       AddHandler dttEC.TableNewRow, AddressOf NuovaRiga_CORPO
+      AddHandler dttEC.RowChanged, AddressOf RigaAggiunta_CORPO
       If dttET.Rows.Count > 0 AndAlso Not bNew Then CalcolaTotali()
       bHasChangesET = False
       bHasChanges = False
@@ -155,6 +156,7 @@ Partial Public Class CLEMGDOCU
       RemoveHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
       RemoveHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
       RemoveHandler dttEC.TableNewRow, AddressOf NuovaRiga_CORPO
+      RemoveHandler dttEC.RowChanged, AddressOf RigaAggiunta_CORPO
     End If
   End Sub
 
@@ -176,6 +178,17 @@ Partial Public Class CLEMGDOCU
     Finally
       nInSetFields -= 1
     End Try
+  End Sub
+
+  ''' <summary>With the sizes-and-colours module a row added has its row of quantities by size (CORPOTC, same key), which the screens fill.</summary>
+  Protected Overridable Sub RigaAggiunta_CORPO(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+    If e.Action <> DataRowAction.Add OrElse Not bModTCO OrElse dttECTC Is Nothing Then Exit Sub
+    If dttECTC.Select("ec_riga = " & NTSCInt(e.Row!ec_riga)).Length > 0 Then Exit Sub
+    Dim dtrTc As DataRow = dttECTC.NewRow
+    For Each strCol As String In New String() {"codditt", "ec_tipork", "ec_anno", "ec_serie", "ec_numdoc", "ec_riga"}
+      If dttECTC.Columns.Contains(strCol) Then dtrTc(strCol) = e.Row(strCol)
+    Next
+    dttECTC.Rows.Add(dtrTc)
   End Sub
 
   ''' <summary>

@@ -577,3 +577,30 @@ ALTER TABLE ttproesec ADD COLUMN IF NOT EXISTS pes_taskid integer;
 CREATE TABLE IF NOT EXISTS tttabcent (codditt varchar(12));
 ALTER TABLE tttabcent ADD COLUMN IF NOT EXISTS instid integer;
 
+
+-- GetDataDero: the captions of a size table's 24 sizes.
+CREATE TABLE IF NOT EXISTS tabtagl (codditt varchar(12), tb_codtagl numeric(18,6), PRIMARY KEY (codditt, tb_codtagl));
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest01 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest02 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest03 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest04 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest05 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest06 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest07 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest08 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest09 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest10 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest11 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest12 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest13 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest14 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest15 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest16 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest17 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest18 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest19 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest20 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest21 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest22 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest23 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest24 varchar(10);

@@ -744,3 +744,7 @@ ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_gestipcl varchar(1) DEFAULT 'N';
 -- The shipment of an order row (movord.mo_codviag): a DDT that takes the row takes it into its head (CLEVEBOLL.ScriviRigaOrd).
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codviag integer;
+
+-- CLEVEBOLL.NuovoDocumento with the sizes-and-colours module: the season year and code of the sales settings.
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_annotco integer;
+ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codstag integer;

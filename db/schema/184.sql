@@ -94,17 +94,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmagtc (codditt varchar(12));
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_anno integer;
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_codart varchar(255);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_colli numeric(18,6);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_descr text;
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_desint text;
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_lotto integer;
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_misura1 numeric(18,6);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_misura2 numeric(18,6);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_misura3 numeric(18,6);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_note text;
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_numdoc integer;
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_quant01 numeric(18,6);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_quant02 numeric(18,6);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_quant03 numeric(18,6);
@@ -132,8 +122,6 @@ ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_quant24 numeric(18,6);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_riga integer;
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_ump varchar(255);
-ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_unmis varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmatr (codditt varchar(12));
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_anno integer;

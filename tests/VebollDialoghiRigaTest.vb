@@ -1,0 +1,219 @@
+Imports Xunit
+
+''' <summary>
+''' 141 FRMVEBOLL (opened behind the purchase check) and the windows it opens for a row with RunChild, reading their answer
+''' back: the production cycle of a production load's row (176 FRMDBSECL, the zoom of column Ciclo), the serial numbers
+''' of a row (687 FRMMGMATR, the Matricole button) and the variants of a sizes-and-colours article (176 FRMMGDERO, on the
+''' entity's SelMatrTCO). A timer finds the window, makes a choice and confirms it while the caller's step runs.
+''' </summary>
+Public Class VebollDialoghiRigaTest
+  Private Const Serie As String = "DR"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 91764001
+  Private Const Cod As Integer = 9764
+  Private oCld As CLD__BASE
+
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCld.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
+  End Sub
+
+  Private Sub Pulisci()
+    For Each t As String() In New String()() {New String() {"testmag", "tm"}, New String() {"movmag", "mm"}, New String() {"movmatr", "mma"}}
+      Sql("DELETE FROM " & t(0) & " WHERE codditt = @p0 AND " & t(1) & "_anno = @p1 AND " & t(1) & "_serie = @p2", Ditta, Anno, Serie)
+    Next
+    Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart LIKE 'VDR%'", Ditta)
+    Sql("DELETE FROM cicli WHERE codditt = @p0 AND dd_coddb LIKE 'VDR%'", Ditta)
+    For Each t As String In New String() {"tabmaga WHERE tb_codmaga", "tabtpbf WHERE tb_codtpbf", "tabtagl WHERE tb_codtagl"}
+      Sql("DELETE FROM " & t & " = @p1 AND codditt = @p0", Ditta, Cod)
+    Next
+    For Each t As String In New String() {"tabciva WHERE tb_codciva", "tabpaga WHERE tb_codpaga", "tabcaum WHERE tb_codcaum"}
+      Sql("DELETE FROM " & t & " = @p0", Cod)
+    Next
+    Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+  End Sub
+
+  ''' <summary>A customer, a warehouse, a payment, a DDT's type and causal.</summary>
+  Private Sub Prepara()
+    oCld = New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci()
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, @p1, 22)", Ditta, Cod)
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente righe 176', 1, @p2)", Ditta, Cliente, Cod)
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Magazzino 176')", Ditta, Cod)
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, @p1, 'Rimessa 176')", Ditta, Cod)
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 176', -1, 1, 0, 0, 0, 'N', 'V')", Ditta, Cod)
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'DDT 176', @p1, @p1)", Ditta, Cod)
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+  End Sub
+
+  ''' <summary>FRMVEBOLL on a new document of type strTipo (a DDT with its head typed), before its rows.</summary>
+  Private Function NuovoDocumento(ByRef host As Form, ByVal strTipo As String, Optional ByVal bTco As Boolean = False) As Object
+    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+    frm.oApp.oGvar.CicliEsterni = True
+    If bTco Then frm.oCleBoll.bModTCO = True
+    frm.cbTipoDoc.SelectedValue = strTipo
+    frm.edAnnoDoc.Text = Anno.ToString
+    frm.edSerieDoc.Text = Serie
+    frm.edNumDoc.Text = "0"
+    frm.tlbNuovo.PerformClick()
+    Application.DoEvents()
+    If strTipo = "B" Then
+      Digita(frm.edEt_conto, Cliente.ToString)
+      For Each ed As Object In New Object() {frm.edEt_tipobf, frm.edEt_magaz, frm.edEt_causale}
+        Digita(ed, Cod.ToString)
+      Next
+    End If
+    frm.tsBoll.SelectedTabPage = frm.TabPage2
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  ''' <summary>A row of the article strCodart, quantity dQuant, saved and focused in the grid on column col.</summary>
+  Private Sub NuovaRiga(ByVal frm As Object, ByVal strCodart As String, ByVal dQuant As Decimal, ByVal col As Object)
+    Dim oCle As CLEVEBOLL = frm.oCleBoll
+    Assert.True(oCle.AggiungiRigaCorpo(False, strCodart, 0, 0, 0, 0))
+    Dim dtr As DataRow = oCle.dttEC.Rows(oCle.dttEC.Rows.Count - 1)
+    dtr!ec_quant = dQuant
+    Assert.True(oCle.RecordSalva(oCle.dttEC.Rows.Count - 1, False, Nothing))
+    Application.DoEvents()
+    frm.grRighe.Focus()
+    frm.grvRighe.FocusedRowHandle = oCle.dttEC.Rows.Count - 1
+    frm.grvRighe.FocusedColumn = col
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>Runs fn on the window strNome once it shows (while the caller's step runs); the timer to start before the step.</summary>
+  Private Function AlDialogo(ByVal strNome As String, ByVal fn As Action(Of Object)) As Timer
+    Dim tmr As New Timer With {.Interval = 100}
+    AddHandler tmr.Tick, Sub()
+                           For Each f As Form In Application.OpenForms
+                             If f.Name = strNome AndAlso f.Visible Then
+                               tmr.Stop()
+                               fn(f)
+                               Exit For
+                             End If
+                           Next
+                         End Sub
+    tmr.Start()
+    Return tmr
+  End Function
+
+  ''' <summary>
+  ''' The zoom of column Ciclo on a production load's row: FRMDBSECL lists the article's cycles (its bill's, and the one
+  ''' whose phases' filter takes it, not another's); the one picked is the row's cycle.
+  ''' </summary>
+  <Fact>
+  Public Sub Ciclo_SceltoNellaRigaDelCarico()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim strCicli As String = ""
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_coddb) VALUES (@p0, 'VDRA', 'Articolo cicli 176', 'PZ', @p1, 'N', 'VDRDB')", Ditta, Cod)
+        Sql("INSERT INTO cicli (codditt, dd_coddb, dd_riga, dd_fase) VALUES (@p0, 'VDRDB', 1, 1), (@p0, 'VDRDB', 2, 2), (@p0, 'VDRFAM', 1, 1), (@p0, 'VDRALTRO', 1, 1)", Ditta)
+        Sql("UPDATE cicli SET dd_filtart = 'VDRA%' WHERE codditt = @p0 AND dd_coddb = 'VDRFAM'", Ditta)
+        frm = NuovoDocumento(host, "T")
+        NuovaRiga(frm, "VDRA", 1, frm.ec_ciclo)
+        Using tmr As Timer = AlDialogo("FRMDBSECL", Sub(f)
+                                                      Dim dtt As DataTable = f.dsSecl.Tables("CICLI")
+                                                      For Each dtr As DataRow In dtt.Rows
+                                                        strCicli &= dtr!dd_coddb.ToString & ":" & dtr!xx_fasi.ToString & " "
+                                                      Next
+                                                      f.grvSecl.FocusedRowHandle = dtt.Rows.IndexOf(dtt.Select("dd_coddb = 'VDRFAM'")(0))
+                                                      f.cmdConferma.PerformClick()
+                                                    End Sub)
+          frm.tlbZoom.PerformClick()
+        End Using
+        Assert.Equal("VDRDB:2 VDRFAM:1 ", strCicli)
+        Assert.Equal("VDRFAM", CLN__STD.NTSCStr(frm.oCleBoll.dttEC.Rows(0)!ec_ciclo))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+  ''' <summary>
+  ''' The Matricole button on a DDT's row of 2 pieces of an article with serial numbers: FRMMGMATR takes two serial numbers
+  ''' typed; they go back into the document's serial numbers for that row and are saved with it.
+  ''' </summary>
+  <Fact>
+  Public Sub Matricole_NelDocumentoDellaRiga()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'VDRM', 'Articolo matricole 176', 'PZ', @p1, 'N', 'S')", Ditta, Cod)
+        frm = NuovoDocumento(host, "B")
+        NuovaRiga(frm, "VDRM", 2, frm.ec_codart)
+        Using tmr As Timer = AlDialogo("FRMMGMATR", Sub(f)
+                                                      For Each strMatric As String In New String() {"VDR-001", "VDR-002"}
+                                                        Dim dtr As DataRow = f.dttMatr.NewRow
+                                                        dtr!mma_matric = strMatric
+                                                        f.dttMatr.Rows.Add(dtr)
+                                                      Next
+                                                      f.cmdConferma.PerformClick()
+                                                    End Sub)
+          frm.tlbDetMatricole.PerformClick()
+        End Using
+        Dim nRiga As Integer = CLN__STD.NTSCInt(frm.oCleBoll.dttEC.Rows(0)!ec_riga)
+        Dim aMatr() As DataRow = frm.dsBoll.Tables("MOVMATR").Select("mma_riga = " & nRiga, "mma_rigaa")
+        Assert.Equal(2, aMatr.Length)
+        Assert.Equal("VDR-001", CLN__STD.NTSCStr(aMatr(0)!mma_matric))
+        Assert.Equal("VDR-002", CLN__STD.NTSCStr(aMatr(1)!mma_matric))
+        Assert.Equal(1D, CLN__STD.NTSCDec(aMatr(1)!mma_quant))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' A new row of a sizes-and-colours article (the sizes module taken as bought) and the entity's SelMatrTCO: FRMMGDERO lists
+  ''' its variants under the captions of its sizes; the quantities given by size come back as a row per variant.
+  ''' </summary>
+  <Fact>
+  Public Sub Varianti_RighePerLeQuantitaPerTaglia()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim strTaglie As String = ""
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO tabtagl (codditt, tb_codtagl, tb_dest01, tb_dest02) VALUES (@p0, @p1, 'S', 'M')", Ditta, Cod)
+        Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gesvar, ar_codtagl, ar_codroot) VALUES " &
+            "(@p0, 'VDRT', 'Maglia 176', 'PZ', @p1, 'N', 'S', @p1, ''), (@p0, 'VDRTBLU', 'Maglia 176 blu', 'PZ', @p1, 'N', 'S', @p1, 'VDRT'), " &
+            "(@p0, 'VDRTROS', 'Maglia 176 rossa', 'PZ', @p1, 'N', 'S', @p1, 'VDRT')", Ditta, Cod)
+        frm = NuovoDocumento(host, "B", True)
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.True(oCle.AggiungiRigaCorpo(False, "VDRT", 0, 0, 0, 0))
+        Application.DoEvents()
+        Using tmr As Timer = AlDialogo("FRMMGDERO", Sub(f)
+                                                      For Each col As Object In f.grvDero.Columns
+                                                        If col.FieldName.StartsWith("xx_quant") Then strTaglie &= col.Caption
+                                                      Next
+                                                      Dim dtt As DataTable = f.dttDero
+                                                      dtt.Select("ar_codart = 'VDRTROS'")(0)!xx_quant01 = 2D
+                                                      dtt.Select("ar_codart = 'VDRTROS'")(0)!xx_quant02 = 1D
+                                                      f.cmdConferma.PerformClick()
+                                                    End Sub)
+          oCle.strCodartNuovaSelezioneQtaTCO = "VDRT"
+          oCle.ThrowRemoteEvent(New NTSEventArgs("SelMatrTCO", ""))
+        End Using
+        Assert.Equal("SM", strTaglie)
+        Assert.Empty(op.lstTesti)
+        Dim aRighe() As DataRow = oCle.dttEC.Select("ec_codart = 'VDRTROS'")
+        Assert.Equal(1, aRighe.Length)
+        Assert.Equal(3D, CLN__STD.NTSCDec(aRighe(0)!ec_quant))
+        Assert.Equal(0, oCle.dttEC.Select("ec_codart = 'VDRTBLU'").Length)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+End Class
