@@ -340,7 +340,7 @@ Public Class FRMPMSEOM
 
     End Sub
 
-    Public Overridable Sub edComme_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Overridable Sub edComme_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edComme.Validated
 
         Dim strErrore As String
         Dim dtValCodice As System.Data.DataTable = Nothing
