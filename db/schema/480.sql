@@ -14,3 +14,6 @@ ALTER TABLE repers ADD PRIMARY KEY (codditt, re_tipo, re_opnome, re_riga);
 -- The customer's fields of the retail screen that no other part named.
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_privato varchar(1);
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_dtricdati timestamp;
+-- The retail customers' zoom of FRMRECLIE's Apri (ZOOMRETAILANAGRA): the customers, an_conto the code it gives back.
+CREATE OR REPLACE VIEW retailanagra AS SELECT codditt, an_conto, an_descr1, an_descr2, an_cognome, an_nome, an_indir, an_citta, an_pariva, an_codfis
+  FROM anagra WHERE an_tipo = 'C';
