@@ -8,20 +8,20 @@ Imports Xunit
 ''' The window is reached late bound, as RunChild reaches it.
 ''' </summary>
 Public Class RegsreFormTest
-  Private Const ART As String = "Z201ART"
-  Private Const IVA As Integer = 9201
-  Private Const REPARTO As Integer = 9201
+  Friend Const ART As String = "Z201ART"
+  Friend Const IVA As Integer = 9201
+  Friend Const REPARTO As Integer = 9201
   ''' <summary>The generic customer of the register, its bill type (with causal and warehouse) and payment.</summary>
-  Private Const CLIENTE As Integer = 92019001
-  Private Const TIPOBF As Integer = 9201
-  Private Const PAGA As Integer = 9201
-  Private Const TESSERA As Integer = 9201
+  Friend Const CLIENTE As Integer = 92019001
+  Friend Const TIPOBF As Integer = 9201
+  Friend Const PAGA As Integer = 9201
+  Friend Const TESSERA As Integer = 9201
 
-  Private Function PuntoCassa() As String
+  Friend Function PuntoCassa() As String
     Return Environment.MachineName.ToUpper
   End Function
 
-  Private Function Dati() As CLD__BASE
+  Friend Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
@@ -47,7 +47,7 @@ Public Class RegsreFormTest
     Return oCld
   End Function
 
-  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+  Friend Sub Pulisci(ByVal oCld As CLD__BASE)
     Dim strPc As String = PuntoCassa()
     oCld.ExecutePar("DELETE FROM movcom WHERE codditt = @p0 AND mc_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
     oCld.ExecutePar("DELETE FROM testcom WHERE codditt = @p0 AND tc_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, strPc)
@@ -78,7 +78,7 @@ Public Class RegsreFormTest
   End Function
 
   ''' <summary>Opens the register for this computer; lstMsg gets the entity's messages from then on.</summary>
-  Private Function Apri(ByRef host As Form, ByVal lstMsg As List(Of String)) As Object
+  Friend Function Apri(ByRef host As Form, ByVal lstMsg As List(Of String)) As Object
     Dim frm As Object = ApriDietroLicenza(NuovaFinestra(), host)
     For i As Integer = 1 To 10 : Application.DoEvents() : Next
     AddHandler DirectCast(frm.oCleGsre, CLEREGSRE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
@@ -265,7 +265,7 @@ Public Class RegsreFormTest
   End Sub
 
   ''' <summary>Runs ApriTotali with fai doing the operator's part in each window that opens (by its class name); the windows seen, in order.</summary>
-  Private Function Totali(ByVal frm As Object, ByVal fai As Action(Of Form)) As List(Of String)
+  Friend Function Totali(ByVal frm As Object, ByVal fai As Action(Of Form)) As List(Of String)
     Dim lstViste As New List(Of String)
     Dim setFatte As New HashSet(Of Form)
     Using tmr As New Timer With {.Interval = 150}
@@ -345,7 +345,7 @@ Public Class RegsreFormTest
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Dim lstMsg As New List(Of String)
-    Using op As New OperatoreCheRisponde
+    Using op As New OperatoreCheRisponde, dett As Timer = RegsreCassaTest.Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick(), True)
       Try
         frm = Apri(host, lstMsg)
         frm.edCodart.Text = ART
@@ -373,7 +373,7 @@ Public Class RegsreFormTest
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
-    Using op As New OperatoreCheRisponde
+    Using op As New OperatoreCheRisponde, dett As Timer = RegsreCassaTest.Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick(), True)
       Try
         frm = Apri(host, New List(Of String))
         For i As Integer = 1 To 2

@@ -447,11 +447,20 @@ Partial Public Class CLEREGSRE
             Dim strCodart As String = NTSCStr(drRiga!ec_codart)
             dsArti = New DataSet
             Dim dtt As DataTable
-            dtt = ocldBase.OpenRecordsetPar("SELECT ar_codart AS xx_codart, ar_descr AS xx_descr FROM artico WHERE codditt = @p0 AND ar_sostit = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart)
+            ' The columns as the detail (FRMREARTI) shows them: its substitutes (apa_tipo S) to tick (xx_sel),
+            ' the order's own warehouse (xx_proprio) and price list (xx_colorl) marked.
+            Dim drE As DataRow = dttEt.Rows(0)
+            dtt = ocldBase.OpenRecordsetPar("SELECT ar_codart AS apa_codartas, ar_descr AS xx_codartas, 'S' AS apa_tipo FROM artico WHERE codditt = @p0 AND ar_sostit = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart)
+            dtt.Columns.Add("xx_sel", GetType(String)).DefaultValue = "N"
+            For Each dr As DataRow In dtt.Rows
+                dr!xx_sel = "N"
+            Next
             dtt.TableName = "COLL" : dsArti.Tables.Add(dtt)
-            dtt = ocldBase.OpenRecordsetPar("SELECT ap_magaz, ap_fase, ap_esist, ap_ordin, ap_impeg, ap_prenot, ap_esist - ap_impeg AS xx_dispnetta, ap_esist + ap_ordin - ap_impeg AS xx_disp FROM artpro WHERE codditt = @p0 AND ap_codart = @p1 ORDER BY ap_magaz", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart)
+            dtt = ocldBase.OpenRecordsetPar("SELECT ap_magaz, ap_fase, ap_esist, ap_ordin, ap_impeg, ap_prenot, ap_esist - ap_impeg AS xx_dispnetta, ap_esist + ap_ordin - ap_impeg AS xx_disp," & _
+                                            " CASE WHEN ap_magaz = @p2 THEN 'S' ELSE 'N' END AS xx_proprio FROM artpro WHERE codditt = @p0 AND ap_codart = @p1 ORDER BY ap_magaz", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, NTSCInt(drE!et_magaz))
             dtt.TableName = "GIAC" : dsArti.Tables.Add(dtt)
-            dtt = ocldBase.OpenRecordsetPar("SELECT lc_listino, lc_prezzo, lc_unmis, lc_datscad FROM listini WHERE codditt = @p0 AND lc_codart = @p1 ORDER BY lc_listino", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart)
+            dtt = ocldBase.OpenRecordsetPar("SELECT lc_listino, lc_prezzo, lc_unmis, lc_datscad, CASE WHEN lc_listino = @p2 THEN 'S' ELSE 'N' END AS xx_colorl FROM listini WHERE codditt = @p0 AND lc_codart = @p1 ORDER BY lc_listino", _
+                                            CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, NTSCInt(drE!et_listino))
             dtt.TableName = "LIST" : dsArti.Tables.Add(dtt)
             dtt = dttPromo.Clone
             For Each drP As DataRow In dttPromo.Rows
@@ -459,8 +468,8 @@ Partial Public Class CLEREGSRE
             Next
             dtt.TableName = "PROM" : dsArti.Tables.Add(dtt)
             dtt = New DataTable("SCON")
-            AggiungiColonne(dtt, {"xx_descr"}, {}, {"ec_scont1", "ec_scont2", "ec_scont3"}, {})
-            dtt.Rows.Add("", NTSCDec(drRiga!ec_scont1), NTSCDec(drRiga!ec_scont2), NTSCDec(drRiga!ec_scont3))
+            AggiungiColonne(dtt, {"xx_descr", "xx_colors"}, {}, {"ec_scont1", "ec_scont2", "ec_scont3"}, {})
+            dtt.Rows.Add("", "N", NTSCDec(drRiga!ec_scont1), NTSCDec(drRiga!ec_scont2), NTSCDec(drRiga!ec_scont3))
             dsArti.Tables.Add(dtt)
             Return True
         Catch ex As Exception
@@ -502,11 +511,11 @@ Partial Public Class CLEREGSRE
 #End Region
 
 #Region " Evasione e importazioni "
-    ''' <summary>The customer's other saved orders (TESTCOM) into dtt, xx_sel to pick them.</summary>
+    ''' <summary>The customer's other saved orders (TESTCOM) into dtt, xxt_sel to pick them (FRMREIMPE's orders grid).</summary>
     Public Overridable Sub CercaComande(ByRef dtt As DataTable)
         Try
             dtt = oCldGsre.CercaComande(strDittaCorrente, NTSCInt(dttEt.Rows(0)!et_conto), New Date(1900, 1, 1), New Date(2099, 12, 31), "")
-            If Not dtt.Columns.Contains("xx_sel") Then dtt.Columns.Add("xx_sel", GetType(String)).DefaultValue = "N"
+            If Not dtt.Columns.Contains("xxt_sel") Then dtt.Columns.Add("xxt_sel", GetType(String)).DefaultValue = "N"
             For Each dr As DataRow In dtt.Select("tc_numcom = '" & NTSCStr(dttEt.Rows(0)!et_numcom) & "'")
                 dr.Delete()
             Next
@@ -569,6 +578,8 @@ Partial Public Class CLEREGSRE
                 If drS.RowState = DataRowState.Deleted Then Continue For
                 Select Case strTipoImp
                     Case "C"
+                        ' Only the orders ticked (xxt_sel) in the dialog.
+                        If dttSel.Columns.Contains("xxt_sel") AndAlso NTSCStr(drS!xxt_sel) <> "S" Then Continue For
                         For Each drM As DataRow In oCldGsre.LeggiMovCom(strDittaCorrente, NTSCInt(drS!tc_numcom)).Rows
                             If AggiungiArticolo(NTSCStr(drM!mc_codart), NTSCDec(drM!mc_quant)) Then dttEc.Rows(dttEc.Rows.Count - 1)!xxo_comanda = NTSCInt(drS!tc_numcom)
                         Next

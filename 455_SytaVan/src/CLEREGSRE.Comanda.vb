@@ -41,6 +41,8 @@ Partial Public Class CLEREGSRE
             strTipo = "C"
             bNew = True
             bHasChanges = False
+            ' A return, defect or gift mode still on: the screen switches it off (ANNULRESO).
+            If bReso OrElse bDifetto OrElse strOmaggio <> "" Then ThrowRemoteEvent(New NTSEventArgs("ANNULRESO", ""))
             bReso = False
             bDocNonModificabile = False
             bNoModifica = bNoAperturaCassa
@@ -170,6 +172,8 @@ Partial Public Class CLEREGSRE
             Dim dr As DataRow = dttEc.NewRow
             dr!ec_riga = ProssimaRiga()
             CompilaRigaDaArticolo(dr, drA, dQuant)
+            ' Added whole (not typed): not a new line the detail waits for.
+            dr!xxo_bnew = "N"
             dttEc.Rows.Add(dr)
             bHasChanges = True
             CalcolaTotali()
@@ -234,6 +238,7 @@ Partial Public Class CLEREGSRE
     End Sub
 
     Private bInCompilaRiga As Boolean = False
+    Private Shared ReadOnly COLONNE_IMPORTO As String() = {"ec_quant", "ec_prezzo", "ec_preziva", "ec_scont1", "ec_scont2", "ec_scont3", "ec_scont4", "ec_scont5", "ec_scont6", "ec_scontv"}
     Private drArticoloRifiutato As DataRow = Nothing
     Private drArticoloAccettato As DataRow = Nothing
 
@@ -251,9 +256,20 @@ Partial Public Class CLEREGSRE
         If NTSCStr(e.Row!ec_descr).Trim = "" Then drArticoloRifiutato = e.Row
     End Sub
 
-    ''' <summary>The article accepted fills its line (description, price of the price list, VAT; one piece when no quantity was given), then the totals.</summary>
+    ''' <summary>The article accepted fills its line (description, price of the price list, VAT; one piece when no quantity was given), then the totals; a quantity, price or discount changed gives the line's amounts and the totals again.</summary>
     Protected Overridable Sub AfterColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
-        If bInCompilaRiga OrElse e.Column.ColumnName <> "ec_codart" Then Return
+        If bInCompilaRiga Then Return
+        ' A quantity, price or discount changed on a line: its amounts and the totals again.
+        If Array.IndexOf(COLONNE_IMPORTO, e.Column.ColumnName) >= 0 AndAlso Not bInCalcoloPromo AndAlso e.Row.RowState <> DataRowState.Detached Then
+            bInCompilaRiga = True
+            Try
+                CalcolaRiga(e.Row)
+            Finally
+                bInCompilaRiga = False
+            End Try
+            CalcolaTotali()
+        End If
+        If e.Column.ColumnName <> "ec_codart" Then Return
         If drArticoloRifiutato Is e.Row Then
             drArticoloRifiutato = Nothing
             If e.Row.RowState <> DataRowState.Detached Then e.Row.Delete()
@@ -322,6 +338,13 @@ Partial Public Class CLEREGSRE
             End If
             bHasChanges = True
             CalcolaTotali()
+            ' A new line confirmed with its article (xxo_bnew S): the screen opens its detail and applies the
+            ' promotions (MODINSART), unless it is the screen's own new line (bNonValidare) or the detail is open.
+            If Not bDelete AndAlso drCur IsNot Nothing AndAlso drCur.RowState <> DataRowState.Deleted AndAlso drCur.RowState <> DataRowState.Detached AndAlso _
+               NTSCStr(drCur!xxo_bnew) = "S" AndAlso NTSCStr(drCur!ec_codart) <> "" AndAlso Not bNonValidare AndAlso Not bInDettaglioArticolo Then
+                drCur!xxo_bnew = "N"
+                ThrowRemoteEvent(New NTSEventArgs("MODINSART", ""))
+            End If
             Return True
         Catch ex As Exception
             Return Errore(ex)
@@ -433,7 +456,8 @@ Partial Public Class CLEREGSRE
             drE!et_totdoc = dImpon + dIva - NTSCDec(drE!et_abbuono)
             drE!xx_dapagare = NTSCDec(drE!et_totdoc)
             Dim dPagato As Decimal = NTSCDec(drE!et_pagato) + NTSCDec(drE!et_pagato2)
-            drE!et_resto = If(dPagato > NTSCDec(drE!et_totdoc), dPagato - NTSCDec(drE!et_totdoc), 0D)
+            ' Negative: what is still to pay.
+            drE!et_resto = dPagato - NTSCDec(drE!et_totdoc)
             drE!xx_calcqtatot = dQta
             drE!xx_calcresitot = dResi
             Return True
@@ -504,10 +528,10 @@ Partial Public Class CLEREGSRE
         End Try
     End Function
 
-    ''' <summary>The first cash payment code (TABPAGA tb_tippaga C), else the order's payment.</summary>
+    ''' <summary>The first cash payment code (TABPAGA tb_tipincecr C, cash at the till), else the order's payment.</summary>
     Public Overridable Function GetPagamentoContanti() As Integer
         Try
-            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT tb_codpaga FROM tabpaga WHERE codditt = @p0 AND tb_tippaga = 'C' ORDER BY tb_codpaga", CLE__APP.DBTIPO.DBAZI, strDittaCorrente)
+            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT tb_codpaga FROM tabpaga WHERE codditt = @p0 AND tb_tipincecr = 'C' ORDER BY tb_codpaga", CLE__APP.DBTIPO.DBAZI, strDittaCorrente)
             If dtt.Rows.Count > 0 Then Return NTSCInt(dtt.Rows(0)!tb_codpaga)
             Return NTSCInt(dttEt.Rows(0)!et_codpaga)
         Catch ex As Exception
@@ -518,9 +542,25 @@ Partial Public Class CLEREGSRE
 #End Region
 
 #Region " Pagamenti "
-    ''' <summary>A payment or the second payment's currency changed (FRMREPAGA's choice): what it brings, and the totals' payment buttons told (AGGCODPAG).</summary>
+    ''' <summary>A payment or the second payment's currency changed (FRMREPAGA's choice): what it brings, and the totals' payment buttons told (AGGCODPAG); an amount paid or the customer changed: below.</summary>
     Protected Overridable Sub AfterColUpdate_TESTA(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
         Try
+            Select Case e.Column.ColumnName
+                Case "et_pagato", "et_pagato2"
+                    ' An amount paid: the change again, and the totals told (AGGRESTO:); not for a head
+                    ' being filled (new order, reopened document), which its caller completes.
+                    If e.Row.RowState = DataRowState.Detached Then Return
+                    CalcolaTotali()
+                    ThrowRemoteEvent(New NTSEventArgs("AGGRESTO:", ""))
+                    Return
+                Case "et_conto"
+                    ' Another customer: loaded, and the screen told (DESCRCLIE).
+                    If e.Row.RowState = DataRowState.Detached Then Return
+                    If dttClie IsNot Nothing AndAlso dttClie.Rows.Count > 0 AndAlso NTSCInt(dttClie.Rows(0)!an_conto) = NTSCInt(e.Row!et_conto) Then Return
+                    CaricaCliente(NTSCInt(e.Row!et_conto))
+                    ThrowRemoteEvent(New NTSEventArgs("DESCRCLIE", ""))
+                    Return
+            End Select
             If e.Column.ColumnName <> "et_codpaga" AndAlso e.Column.ColumnName <> "et_codpaga2" AndAlso e.Column.ColumnName <> "et_pagato2valu" Then Return
             LeggiPagamento(e.Row, e.Column.ColumnName)
             ThrowRemoteEvent(New NTSEventArgs("AGGCODPAG", ""))
@@ -710,7 +750,7 @@ Partial Public Class CLEREGSRE
                 dttPr.AcceptChanges()
             End If
             ' The payment into the cash movements of this cash point (causale A, cash collected).
-            Dim dIncasso As Decimal = NTSCDec(drE!et_pagato) + NTSCDec(drE!et_pagato2) - NTSCDec(drE!et_resto)
+            Dim dIncasso As Decimal = NTSCDec(drE!et_pagato) + NTSCDec(drE!et_pagato2) - Math.Max(NTSCDec(drE!et_resto), 0D)
             If dIncasso <> 0 Then
                 Dim dM As New Dictionary(Of String, Object)
                 dM("codditt") = strDittaCorrente
@@ -783,7 +823,8 @@ Partial Public Class CLEREGSRE
             If bPreventivo Then strTipi &= "Q"
             If bRicFisc Then strTipi &= "T"
             dttZoom = New DataTable
-            AggiungiColonne(dttZoom, {"et_tipork", "et_serie", "an_descr1", "et_opnome", "et_codrepc"}, {"et_anno", "et_numdoc", "et_conto", "et_numsco"}, {"et_totdoc"}, {"et_datdoc"})
+            ' et_numcom: the order's number, or the document's (FRMREAPRI opens the one picked by it).
+            AggiungiColonne(dttZoom, {"et_tipork", "et_serie", "an_descr1", "et_opnome", "et_codrepc"}, {"et_anno", "et_numcom", "et_conto", "et_numsco"}, {"et_totdoc"}, {"et_datdoc"})
             Dim strOp As String = If(strOperatore <> "", strOperatore, oApp.User.Nome)
             Dim strPc As String = If(dttPC.Rows.Count > 0, NTSCStr(dttPC.Rows(0)!tb_codrepc), strNomePc)
             If bComanda Then

@@ -166,9 +166,14 @@ Public Class CLDREGSRE
                                 " WHERE refites.codditt = @p0 AND (refites.ret_barcode = @p1 OR refites.ret_codtes = @p2)", CLE__APP.DBTIPO.DBAZI, strDitta, strCodice, lCod)
     End Function
 
-    ''' <summary>The cards of customer lConto.</summary>
+    ''' <summary>The cards of customer lConto, each with DESCR (its code and description) for FRMRETESS's buttons.</summary>
     Public Overridable Function TessereCliente(ByVal strDitta As String, ByVal lConto As Integer) As DataTable
-        Return OpenRecordsetPar("SELECT * FROM refites WHERE codditt = @p0 AND ret_conto = @p1 ORDER BY ret_codtes", CLE__APP.DBTIPO.DBAZI, strDitta, lConto)
+        Dim dtt As DataTable = OpenRecordsetPar("SELECT * FROM refites WHERE codditt = @p0 AND ret_conto = @p1 ORDER BY ret_codtes", CLE__APP.DBTIPO.DBAZI, strDitta, lConto)
+        dtt.Columns.Add("DESCR", GetType(String))
+        For Each dr As DataRow In dtt.Rows
+            dr!DESCR = (NTSCStr(dr!ret_codtes) & " " & NTSCStr(dr!ret_destes)).Trim
+        Next
+        Return dtt
     End Function
 
     ''' <summary>The gift card credit of barcode strBarcode (sum of its MOVGIFT movements).</summary>
