@@ -10,12 +10,12 @@ Imports Xunit
 Public Class RegsreFormTest
   Friend Const ART As String = "Z201ART"
   Friend Const IVA As Integer = 9201
-  Friend Const REPARTO As Integer = 9201
+  Private Const REPARTO As Integer = 9201
   ''' <summary>The generic customer of the register, its bill type (with causal and warehouse) and payment.</summary>
   Friend Const CLIENTE As Integer = 92019001
-  Friend Const TIPOBF As Integer = 9201
+  Private Const TIPOBF As Integer = 9201
   Friend Const PAGA As Integer = 9201
-  Friend Const TESSERA As Integer = 9201
+  Private Const TESSERA As Integer = 9201
 
   Friend Function PuntoCassa() As String
     Return Environment.MachineName.ToUpper
@@ -338,7 +338,7 @@ Public Class RegsreFormTest
     f.cmdConferma_Click(f.cmdConferma, EventArgs.Empty)
   End Sub
 
-  ''' <summary>An article typed at the till gets its description and price; an unknown code is refused and leaves no line.</summary>
+  ''' <summary>An article typed at the till (its detail, FRMREARTI, confirmed) gets its description and price; an unknown code is refused and leaves no line.</summary>
   <Fact>
   Public Sub ArticoloDigitato_DescrizionePrezzo_CodiceIgnotoRifiutato()
     Dim oCld As CLD__BASE = Dati()
