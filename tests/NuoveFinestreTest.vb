@@ -74,7 +74,7 @@ Public Class NuoveFinestreTest
   End Sub
 
   ''' <summary>Runs fAzione on the window strNome when it shows (a timer, while the caller's click waits on it).</summary>
-  Private Class SuFinestra
+  Friend Class SuFinestra
     Implements IDisposable
     Private WithEvents tmr As New Timer With {.Interval = 100}
     Private ReadOnly strNome As String
@@ -319,7 +319,7 @@ Public Class NuoveFinestreTest
 
   ''' <summary>
   ''' An order of FRMORGSOR printed on Word: FRM__STW3 merges the order's head and row into the template chosen (an ODF
-  ''' template of the Office folder), and the order is marked printed.
+  ''' template of the Office folder); the order is marked printed only when the document is printed.
   ''' </summary>
   <Fact>
   Public Sub StampaWord_Ordine_DocumentoEStampato()
@@ -347,6 +347,7 @@ Public Class NuoveFinestreTest
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Dim strDoc As String = ""
+    Dim lstDoc As New List(Of String)
     Using op As New OperatoreCheRisponde
       Try
         Dim oMenu As New CLE__MENU
@@ -382,17 +383,23 @@ Public Class NuoveFinestreTest
         ' The new order saved behind the licence's expiry check (see OrgsorFormTest), then opened from the home panel.
         Dim strErr As String = ""
         Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
-        frm.SetStato(0, False)
-        frm.edNumDoc.Text = "1"
-        frm.tlbApri.PerformClick()
-        Using New SuFinestra("FRM__STW3", Sub(f)
-                                             f.liModelli.SelectedItem = "BNORGSOR_686.ott"
-                                             f.cmdGenera.PerformClick()
-                                             strDoc = f.oCallParams.strPar3
-                                           End Sub)
-          frm.tlbStampaWord.PerformClick()
-        End Using
-        Assert.Equal("S", NTSCStr(Leggi("SELECT td_flstam FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = 'SW' AND td_numord = 1", Ditta, Anno).Rows(0)(0)))
+        ' Made without "Stampa il documento", then printed: only the print marks the order printed.
+        For Each bStampa As Boolean In New Boolean() {False, True}
+          frm.SetStato(0, False)
+          frm.edNumDoc.Text = "1"
+          frm.tlbApri.PerformClick()
+          Using New SuFinestra("FRM__STW3", Sub(f)
+                                               f.liModelli.SelectedItem = "BNORGSOR_686.ott"
+                                               f.ckStampa.Checked = bStampa
+                                               f.cmdGenera.PerformClick()
+                                               lstDoc.Add(f.oCallParams.strPar3)
+                                             End Sub)
+            frm.tlbStampaWord.PerformClick()
+          End Using
+          Assert.Equal(bStampa, File.Exists(Path.ChangeExtension(lstDoc.Last, ".ps")))
+          Assert.Equal(bStampa, "S" = NTSCStr(Leggi("SELECT td_flstam FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = 'SW' AND td_numord = 1", Ditta, Anno).Rows(0)(0)))
+        Next
+        strDoc = lstDoc(0)
         Dim oWord As New Microsoft.Office.Interop.Word.ApplicationClass
         oWord.Documents.Open(strDoc).SaveAs(strDoc & ".txt", Microsoft.Office.Interop.Word.WdSaveFormat.wdFormatText)
         oWord.Quit()
@@ -401,7 +408,7 @@ Public Class NuoveFinestreTest
         Assert.Contains("GAC682A", arTesto(1))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
-        For Each f As String In New String() {strModello, strDoc, strDoc & ".txt"}
+        For Each f As String In lstDoc.SelectMany(Function(d) {d, d & ".txt", Path.ChangeExtension(d, ".ps")}).Concat({strModello})
           If f <> "" AndAlso File.Exists(f) Then File.Delete(f)
         Next
         Directory.Delete(strSrc, True)

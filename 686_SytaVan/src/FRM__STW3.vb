@@ -11,8 +11,8 @@ Imports System.Linq
 ''' program's, named after it, listed first); Genera merges the query's rows into it (047 CLE__WORD.StampaWord, the
 ''' merge of the OpenOffice route that the Word stand-in reads: head fields from the first row, the {InizioCorpo} ..
 ''' {FineCorpo} part once a row) into one document beside the template, prints it when asked (StampaSuStampanteWord)
-''' and gives back strPar3 the document made (FRMCSGSCO keeps it with the renewal) and bPar5 True (FRMORGSOR marks the
-''' order printed). Annulla leaves them as the caller set them.
+''' and gives back strPar3 the document made (FRMCSGSCO keeps it with the renewal) and, only when it printed it, bPar5
+''' True (FRMORGSOR marks the order printed). Annulla leaves them as the caller set them.
 ''' </summary>
 Public Class FRM__STW3
   Inherits FRM__CHIL
@@ -97,9 +97,8 @@ Public Class FRM__STW3
         oApp.MsgBoxErr(oApp.Tr(Me, 686000000000000003, "Il documento |" & strDoc & "| non è stato creato."))
         Return
       End If
-      If ckStampa.Checked Then oWord.StampaSuStampanteWord(strDoc)
+      If ckStampa.Checked Then oCallParams.bPar5 = oWord.StampaSuStampanteWord(strDoc)
       oCallParams.strPar3 = strDoc
-      oCallParams.bPar5 = True
       Close()
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
