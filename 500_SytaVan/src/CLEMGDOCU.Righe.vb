@@ -33,11 +33,7 @@ Partial Public Class CLEMGDOCU
       Finally
         nInSetFields -= 1
       End Try
-      ' A new row takes the head's warehouses and causal (their hooks fill the causal's columns of the row).
-      If NTSCInt(dttET.Rows(0)!et_causale) <> 0 Then dtr!ec_causale = dttET.Rows(0)!et_causale
-      If nMagaz = 0 Then nMagaz = NTSCInt(dttET.Rows(0)!et_magaz)
-      If nMagaz <> 0 Then dtr!ec_magaz = nMagaz
-      If dttET.Columns.Contains("et_magaz2") AndAlso NTSCInt(dttET.Rows(0)!et_magaz2) <> 0 Then dtr!ec_magaz2 = dttET.Rows(0)!et_magaz2
+      SettaDatiTestaRiga(dtr, nMagaz)
       If strCodart <> "" Then dtr!ec_codart = strCodart
       If nFase <> 0 AndAlso dttEC.Columns.Contains("ec_fase") Then dtr!ec_fase = nFase
       Return True
@@ -45,6 +41,23 @@ Partial Public Class CLEMGDOCU
       Return GestisciErrore(ex)
     End Try
   End Function
+
+  ''' <summary>
+  ''' A new row takes the head's warehouses and causal (their hooks fill the causal's columns of the row): warehouse nMagaz
+  ''' (0: the head's); only what the row has not got yet. An order's head has no causal.
+  ''' </summary>
+  Protected Sub SettaDatiTestaRiga(ByVal dtr As DataRow, ByVal nMagaz As Integer)
+    If dttET.Columns.Contains("et_causale") AndAlso NTSCInt(dttET.Rows(0)!et_causale) <> 0 AndAlso NTSCInt(dtr!ec_causale) = 0 Then dtr!ec_causale = dttET.Rows(0)!et_causale
+    If nMagaz = 0 Then nMagaz = NTSCInt(dttET.Rows(0)!et_magaz)
+    If nMagaz <> 0 AndAlso NTSCInt(dtr!ec_magaz) = 0 Then dtr!ec_magaz = nMagaz
+    If dttET.Columns.Contains("et_magaz2") AndAlso NTSCInt(dttET.Rows(0)!et_magaz2) <> 0 AndAlso NTSCInt(dtr!ec_magaz2) = 0 Then dtr!ec_magaz2 = dttET.Rows(0)!et_magaz2
+  End Sub
+
+  ''' <summary>A row added to the rows another way than AggiungiRigaCorpo (the grid's new row, a screen's Rows.Add) takes the head's causal and warehouses too.</summary>
+  Protected Overridable Sub RigaAggiunta_CORPO(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
+    If e.Action <> DataRowAction.Add OrElse nInSetFields > 0 OrElse dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Exit Sub
+    SettaDatiTestaRiga(e.Row, 0)
+  End Sub
 
   ''' <summary>
   ''' Saves row nRow (its index in dttEC, or the row itself): with bDelete the row is checked

@@ -133,6 +133,7 @@ Partial Public Class CLEMGDOCU
       AddHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
       AddHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
       AddHandler dttEC.TableNewRow, AddressOf NuovaRiga_CORPO
+      AddHandler dttEC.RowChanged, AddressOf RigaAggiunta_CORPO
       If dttET.Rows.Count > 0 AndAlso Not bNew Then CalcolaTotali()
       bHasChangesET = False
       bHasChanges = False
@@ -155,6 +156,7 @@ Partial Public Class CLEMGDOCU
       RemoveHandler dttEC.ColumnChanging, AddressOf BeforeColUpdate_CORPO
       RemoveHandler dttEC.ColumnChanged, AddressOf AfterColUpdate_CORPO
       RemoveHandler dttEC.TableNewRow, AddressOf NuovaRiga_CORPO
+      RemoveHandler dttEC.RowChanged, AddressOf RigaAggiunta_CORPO
     End If
   End Sub
 
