@@ -113,10 +113,12 @@ Partial Public Class FRMVEBOLL
   ''' Salva (FRMVEBOLL.45.vb) of FRMVEBOLL_T and FRMVEBOLL_F on the screen frm, its entity oCle, dataset ds and rows' binding
   ''' dcRighe: bRiapriDoc is its CheckRiapriDocSuSalva, fRiapriDoc and fRiapriFatt its RiapriDoc and RiapriFattDopoDDTSalvato;
   ''' fRicalcoloPromozioni (the promotions recomputed before saving) and edEt_codchia (the service call) Nothing where the window
-  ''' has none. bCreaCarProd and strLastPrezzoInbolla are the window's fields, set here.
+  ''' has none. bCreaCarProd and strLastPrezzoInbolla are the window's fields, set here. tsTestata is the window's tabs of
+  ''' the document (head and rows), hidden only on the home panel: FRMVEBOLL's account field stands above its tabs, these
+  ''' windows' on the head's tab, hidden while another tab is shown.
   ''' </summary>
   Public Shared Function SalvaVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal ds As DataSet, ByVal dcRighe As BindingSource,
-                                       ByVal edEt_conto As Control, ByVal tlbSalva As NTSBarButtonItem, ByVal ckXx_przbol As NTSCheckBox,
+                                       ByVal tsTestata As Control, ByVal tlbSalva As NTSBarButtonItem, ByVal ckXx_przbol As NTSCheckBox,
                                        ByVal cbTipoDoc As NTSComboBox, ByVal edAnnoDoc As Control, ByVal edNumDoc As Control, ByVal edEt_codchia As Control,
                                        ByVal bSalvaSilent As Boolean, ByVal bInClosing As Boolean, ByVal lNumRigQualit As Long,
                                        ByVal nCarProdInVendita As Integer, ByVal bRiapriDoc As Boolean, ByRef bCreaCarProd As Boolean,
@@ -135,9 +137,9 @@ Partial Public Class FRMVEBOLL
     Try
       bCreaCarProd = False
 
-      ' There is nothing to save when the header account field is hidden on a screen that
+      ' There is nothing to save when no document is shown (the home panel) on a screen that
       ' has a header, or while a restore is running. Both cases count as success.
-      If (Not edEt_conto.Visible AndAlso Not oCle.bInterfacciaNoIntestazione) OrElse oCle.bInUnload Then
+      If (Not tsTestata.Visible AndAlso Not oCle.bInterfacciaNoIntestazione) OrElse oCle.bInUnload Then
         Return True
       End If
 

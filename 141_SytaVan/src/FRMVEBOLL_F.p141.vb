@@ -41,7 +41,7 @@ Partial Public Class FRMVEBOLL_F
     ''' Salva il documento sulla base dati.
     ''' </summary>
     Public Overridable Function Salva(ByVal nStampa As Integer, bAllowCancel As Boolean) As Boolean
-        Return FRMVEBOLL.SalvaVersione(Me, oCleBoll, dsBoll, dcBollRighe, edEt_conto, tlbSalva, ckXx_przbol, cbTipoDoc, edAnnoDoc, edNumDoc,
+        Return FRMVEBOLL.SalvaVersione(Me, oCleBoll, dsBoll, dcBollRighe, tsBoll, tlbSalva, ckXx_przbol, cbTipoDoc, edAnnoDoc, edNumDoc,
                                        Nothing, bSalvaSilent, bInClosing, lNumRigQualit, nCarProdInVendita, CheckRiapriDocSuSalva(),
                                        bCreaCarProd, strLastPrezzoInbolla, Nothing, AddressOf RiapriDoc, AddressOf RiapriFattDopoDDTSalvato)
     End Function

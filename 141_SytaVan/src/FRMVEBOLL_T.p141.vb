@@ -42,7 +42,7 @@ Partial Public Class FRMVEBOLL_T
     ''' Salva il documento sulla base dati.
     ''' </summary>
     Public Overridable Function Salva(ByVal nStampa As Integer, bAllowCancel As Boolean) As Boolean
-        Return FRMVEBOLL.SalvaVersione(Me, oCleBoll, dsBoll, dcBollRighe, edEt_conto, tlbSalva, ckXx_przbol, cbTipoDoc, edAnnoDoc, edNumDoc,
+        Return FRMVEBOLL.SalvaVersione(Me, oCleBoll, dsBoll, dcBollRighe, tsBoll, tlbSalva, ckXx_przbol, cbTipoDoc, edAnnoDoc, edNumDoc,
                                        edEt_codchia, bSalvaSilent, bInClosing, lNumRigQualit, nCarProdInVendita, CheckRiapriDocSuSalva(),
                                        bCreaCarProd, strLastPrezzoInbolla, AddressOf RicalcoloPromozioni, AddressOf RiapriDoc,
                                        AddressOf RiapriFattDopoDDTSalvato)
