@@ -448,7 +448,7 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flstanz varchar(1);
 -- description. Their row type is testmag_apri: a table that INHERITS testmag (it follows testmag's columns) plus those; no rows.
 CREATE TABLE IF NOT EXISTS testmag_apri (xx_tipo varchar(1), xx_conto text, xx_causale text) INHERITS (testmag);
 -- ... and the decoded columns the document screen binds to its head (descriptions of the codes, the price-to-print flag, the
--- total quantity): the procedure gives the warehouses', payment's and price flag's; the entity's head hooks fill the others (CLDVEBOLL adds
+-- total quantity): the procedure gives the warehouses', payment's, kind of note's and price flag's; the entity's head hooks fill the others (CLDVEBOLL adds
 -- its own decoded columns itself).
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_causcap text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_caustra text;
@@ -500,6 +500,7 @@ RETURNS SETOF testmag_apri LANGUAGE sql STABLE AS $$
            'xx_magaz', COALESCE((SELECT m.tb_desmaga FROM tabmaga m WHERE m.codditt = p_ditta AND m.tb_codmaga = (r.j->>'tm_magaz')::numeric), ''),
            'xx_magaz2', COALESCE((SELECT m.tb_desmaga FROM tabmaga m WHERE m.codditt = p_ditta AND m.tb_codmaga = (r.j->>'tm_magaz2')::numeric), ''),
            'xx_codpaga', COALESCE((SELECT g.tb_despaga FROM tabpaga g WHERE g.tb_codpaga = (r.j->>'tm_codpaga')::numeric), ''),
+           'xx_tipobf', COALESCE((SELECT b.tb_destpbf FROM tabtpbf b WHERE b.codditt = p_ditta AND b.tb_codtpbf = (r.j->>'tm_tipobf')::numeric), ''),
            -- prices printed on the note: the head's choice (tm_przstp 0/2 no, 1/3 yes), else (4) the kind of note's
            'xx_przbol', CASE WHEN (r.j->>'tm_przstp')::numeric IN (0, 2) THEN 'N' WHEN (r.j->>'tm_przstp')::numeric IN (1, 3) THEN 'S'
                              ELSE COALESCE((SELECT CASE WHEN b.tb_przbol::text = 'S' THEN 'S' ELSE 'N' END FROM tabtpbf b
