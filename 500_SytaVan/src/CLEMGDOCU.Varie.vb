@@ -303,7 +303,8 @@ Partial Public Class CLEMGDOCU
   ''' the total less the rounding discount and the free goods, the dates run from the document date (et_datapag for a
   ''' payment of kind 4).
   ''' A zero balance clears them (False with a message when bVisMessageSaldo0); more than 8 instalments are refused
-  ''' with bVisMessageSaldo0.
+  ''' with bVisMessageSaldo0. Instalments changed by hand (bModifCastScad) stay, as 181 CLEPABOLL's do, while their sum is
+  ''' still the balance to pay; otherwise the operator is told and they are computed again.
   ''' </summary>
   Public Overridable Function CalcolaScadenzeStandard(ByVal bVisMessageSaldo0 As Boolean) As Boolean
     Dim i As Integer
@@ -317,6 +318,15 @@ Partial Public Class CLEMGDOCU
       Dim dtrT As DataRow = dttET.Rows(0)
       Dim dTotfat As Decimal = NTSCDec(dtrT("et_totdoc")) - NTSCDec(dtrT("et_abbuono")) - NTSCDec(dtrT("et_totomag"))
       Dim dTotfatval As Decimal = NTSCDec(dtrT("et_totdocv")) - NTSCDec(dtrT("et_abbuonov")) - NTSCDec(dtrT("et_totomagv"))
+      If bModifCastScad Then
+        Dim dRate As Decimal = 0
+        For i = 1 To 8
+          dRate += NTSCDec(dtrT("et_impsca_" & i))
+        Next
+        If dTotfat = CDec(ArrDbl(dRate, oCldDocu.TrovaNdec(0))) Then Return True
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000006101, "L'importo precedentemente ripartito sulle rate di scadenza è modificato pertanto le rate verranno ricalcolate.")))
+        bModifCastScad = False
+      End If
       ' All eight slots are cleared first: a shorter plan leaves no old instalment behind.
       For i = 1 To 8
         dtrT("et_tippaga_" & i) = 0
