@@ -132,6 +132,53 @@ Public Module NTSZOOM
   Private ReadOnly FiltriParam As String(,) = {{"lContoCF", "_conto"}, {"nMagaz", "_magaz"}, {"strCodart", "_codart"}, {"lCommessa", "_commeca"},
                                                {"nFase", "_fase"}, {"strCodPdc", "_codpcon"}, {"nMastro", "_codmast"}}
 
+  ''' <summary>
+  ''' The zooms that are windows of their own (zoom, part, class): the order rows to take, also by barcode (ZOOMMOVORD,
+  ''' ZOOMMOVORDBARCODE: 164 FRMORHLMO, which gives the rows picked back in oParam.oParam).
+  ''' </summary>
+  Private ReadOnly ZoomFinestra As String(,) = {{"ZOOMMOVORD", "BNORHLMO", "FRMORHLMO"}, {"ZOOMMOVORDBARCODE", "BNORHLMO", "FRMORHLMO"}}
+
+  ''' <summary>
+  ''' Opens the zoom window strClasse of part strAssembly on zoom strZoom, modal, as RunChild finds and creates a program:
+  ''' Init(Menu, NomeZoom, Param, Ditta), the caller's oParam given to it and read back after. True when the window
+  ''' opened and was not cancelled (CANCELZOOM, when oParam has it).
+  ''' </summary>
+  Private Function ApriZoomFinestra(ByVal strZoom As String, ByVal strAssembly As String, ByVal strClasse As String, ByVal strDitta As String, ByRef oParam As Object) As Boolean
+    Dim frm As Object = Nothing
+    Try
+      Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom(IO.Path.Combine(CLN__STD.DirParti(oMenu.App.NetDir, strAssembly), strAssembly & ".dll"))
+      Dim t As Type = asm.GetType("SytaVan." & strClasse, True, True)
+      frm = Activator.CreateInstance(t)
+      Dim mi As Reflection.MethodInfo = t.GetMethods.First(Function(m) m.Name = "Init" AndAlso m.GetParameters.Length = 5 AndAlso m.GetParameters(1).ParameterType Is GetType(String))
+      ' The window's own parameters (CLE__PATB); a caller that hands a CLE__CLDP gives and gets back the members of the same name.
+      Dim tPar As Type = mi.GetParameters(2).ParameterType.GetElementType
+      Dim oPar As Object = oParam
+      If oParam IsNot Nothing AndAlso Not tPar.IsInstanceOfType(oParam) Then
+        oPar = Activator.CreateInstance(tPar)
+        CopiaParam(oParam, oPar)
+      End If
+      Dim aArg() As Object = {oMenu, strZoom, oPar, If(strDitta = "", oMenu.App.Ditta, strDitta), Nothing}
+      If Not CBool(mi.Invoke(frm, aArg)) Then Return False
+      frm.ShowDialog()
+      If oPar IsNot oParam Then CopiaParam(oPar, oParam)
+      Return Not CBool(If(ValoreParam(oParam, "CANCELZOOM"), False))
+    Catch ex As Exception
+      Dim exMsg As Exception = If(TypeOf ex Is Reflection.TargetInvocationException AndAlso ex.InnerException IsNot Nothing, ex.InnerException, ex)
+      oMenu.App.MsgBoxErr("Zoom " & strZoom & " non disponibile: " & exMsg.Message)
+      Return False
+    Finally
+      If frm IsNot Nothing Then frm.Dispose()
+    End Try
+  End Function
+
+  ''' <summary>The members of oDa that oA has too, of the same name and a type they fit, copied into oA.</summary>
+  Private Sub CopiaParam(ByVal oDa As Object, ByVal oA As Object)
+    For Each fi As Reflection.FieldInfo In oDa.GetType.GetFields
+      Dim fiA As Reflection.FieldInfo = oA.GetType.GetField(fi.Name)
+      If fiA IsNot Nothing AndAlso fiA.FieldType.IsAssignableFrom(fi.FieldType) Then fiA.SetValue(oA, fi.GetValue(oDa))
+    Next
+  End Sub
+
   ''' <summary>The value of member strNome of oParam (Nothing when it has none).</summary>
   Private Function ValoreParam(ByVal oParam As Object, ByVal strNome As String) As Object
     If oParam Is Nothing Then Return Nothing
@@ -187,6 +234,7 @@ Public Module NTSZOOM
   ''' selects the rows picked), nAnnpar and dCambio (the row's year and its exchange rate or, for
   ''' a declaration of intent, its amount); the orders' zoom (ZOOMTESTORD) takes the caller's strDescr as its
   ''' condition and gives back in oParam the orders picked, whole. True when a row was picked; with Annulla strIn stays.
+  ''' The zooms that are windows of their own (ZoomFinestra) open that window instead.
   ''' </summary>
   Public Function ZoomStrIn(ByVal strZoom As String, ByVal strDitta As String, ByRef oParam As Object) As Boolean
     ' The text typed before the zoom is for the zoom given the same parameters only, and for none after it, also when its query fails.
@@ -194,6 +242,9 @@ Public Module NTSZOOM
     strFastZoom = ""
     oFastZoomParam = Nothing
     If oMenu Is Nothing Then Return False
+    For i As Integer = 0 To ZoomFinestra.GetUpperBound(0)
+      If NTSCStr(strZoom).Trim.ToUpper = ZoomFinestra(i, 0) Then Return ApriZoomFinestra(ZoomFinestra(i, 0), ZoomFinestra(i, 1), ZoomFinestra(i, 2), strDitta, oParam)
+    Next
     Dim oApp As CLE__APP = oMenu.App
     Dim strTab As String = TabellaZoom(strZoom)
     Dim dtt As DataTable = Nothing

@@ -10,10 +10,10 @@ Imports SytaVan.CLN__STD
 Public Class CLDORHLMO
   Inherits CLD__BASE
 
-  ''' <summary>The columns of a MOVORD line as the zoom shows it (residual, proposed quantity, descriptions).</summary>
+  ''' <summary>The columns of a MOVORD line as the zoom shows it (residual, proposed quantity, descriptions) and as the documents take it (the order's account and kind of note, xx_conto, xx_tipobf).</summary>
   Protected Overridable Function SelectRighe(ByVal strTipork As String) As String
     Dim strResiduo As String = If(strTipork = "W", "(movord.mo_quant - movord.mo_quaeva - movord.mo_quapre)", "(movord.mo_quant - movord.mo_quaeva)")
-    Dim strSQL As String = "SELECT movord.*, 'N' AS xx_seleziona, td_conto AS xx_conto, td_datord AS xx_datord, td_annpar AS xx_annpar," &
+    Dim strSQL As String = "SELECT movord.*, 'N' AS xx_seleziona, td_conto AS xx_conto, td_tipobf AS xx_tipobf, td_datord AS xx_datord, td_annpar AS xx_annpar," &
       " td_alfpar AS xx_alfpar, td_numpar AS xx_numpar, td_riferim AS xx_riferim, td_codagen AS xx_agente," &
       " ar_codappr AS xx_codappr, ar_codalt AS xx_codalt, an_descr1 AS xx_desconto, tb_descage AS xx_desagente, tb_desappr AS xx_desappr," &
       " tb_desmaga AS xx_magaz, co_descr1 AS xx_commeca, movord.mo_prezzo AS xx_prezzonetto," &
