@@ -19,6 +19,14 @@ Public Class FRMORDTSC
 #End Region
 
     ''' <summary>
+    ''' The controls are made by Init (InitializeComponent): a designer-generated class without a constructor of its own
+    ''' would make them here too, a second set that shows and that Load and Esci never reach.
+    ''' </summary>
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
     ''' Always returns True. It does not set ocleDocu; the caller has to do that separately before
     ''' showing the form.
     ''' </summary>

@@ -166,14 +166,17 @@ Partial Public Class CLEORGSOR
     End Try
   End Function
 
-  ''' <summary>The instalments of the open order can be changed only once it has a payment code.</summary>
+  ''' <summary>
+  ''' The instalments of the open order, shown once it has a payment code: computed from it as a document's are
+  ''' (CalcolaScadenzeStandard, as 141 CLEVEBOLL's ApriScadenze ends).
+  ''' </summary>
   Public Overridable Function ApriScadenze() As Boolean
     Try
       If NTSCInt(dttET.Rows(0)!et_codpaga) = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128669122852656250, "Inserire il codice pagamento prima di modificare le rate delle scadenze.")))
         Return False
       End If
-      Return True
+      Return CalcolaScadenzeStandard(True)
     Catch ex As Exception
       Return GestisciErrore(ex)
     End Try
