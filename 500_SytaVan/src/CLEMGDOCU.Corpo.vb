@@ -32,28 +32,6 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  ''' <summary>
-  ''' The packages typed in a row (ec_colli, in the row's unit ec_unmis): the quantity follows by the article's conversion
-  ''' (ConvQuantUMP; 0 when the unit can't be converted), as 132 CLECRGSOF's AfterColUpdate_CORPO_ec_colli. Rows of no
-  ''' article or unit stay as they are.
-  ''' </summary>
-  Public Overridable Function AfterColUpdate_CORPO_ec_colli(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Dim dQtaUMP As Decimal = 0
-    Dim strErr As String = ""
-    Try
-      If bInValidazQuant Then Return True
-      If NTSCStr(e.Row!ec_codart) = "" OrElse NTSCStr(e.Row!ec_unmis) = "" Then Return True
-      If GetMemDttArti(NTSCStr(e.Row!ec_codart)).Rows.Count = 0 Then Return True
-      e.Row!ec_quant = If(CType(oCleComm, CLELBMENU).ConvQuantUMP(strDittaCorrente, NTSCStr(e.Row!ec_codart), NTSCStr(e.Row!ec_unmis), NTSCDec(e.Row!ec_colli),
-                                                                  NTSCDec(e.Row!ec_misura1), NTSCDec(e.Row!ec_misura2), NTSCDec(e.Row!ec_misura3), dQtaUMP,
-                                                                  False, strErr, oApp.NDecQta), dQtaUMP, 0D)
-      If strErr <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strErr))
-      Return True
-    Catch ex As Exception
-      Return GestisciErrore(ex)
-    End Try
-  End Function
-
   ''' <summary>The warehouse typed in a row: its subcontracting flag (tabmaga tb_flclavo) and description, as the document's opening gives them.</summary>
   Public Overridable Function AfterColUpdate_CORPO_ec_magaz(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return SettaDatiMagazRiga(e.Row, NTSCInt(e.ProposedValue), "")
