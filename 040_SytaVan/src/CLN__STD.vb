@@ -207,7 +207,17 @@ Public Class CLN__STD
     Return True
   End Function
 
+  ''' <summary>
+  ''' An error caught by a window (or a control of one) is shown as GestError(..., True) shows it, with the
+  ''' application's error information and log, and the window goes on; one caught by an entity or a data
+  ''' class goes on to its caller as NTSException.
+  ''' </summary>
   Public Shared Sub GestErr(ByVal ex As Exception, ByRef obj As Object, Optional ByVal strAdd As String = "")
+    If TypeOf obj Is System.Windows.Forms.Control Then
+      Dim oApp As CLE__APP = AppDi(obj)
+      GestError(ex, obj, strAdd, If(oApp Is Nothing, "", oApp.InfoError), If(oApp Is Nothing, "", oApp.ErrorLogFile), True)
+      Return
+    End If
     If TypeOf ex Is NTSException Then Throw ex
     Throw New NTSException(GestError(ex, obj, strAdd, ""), ex)
   End Sub
