@@ -538,7 +538,8 @@ Partial Public Class NTSGridView
       If nc Is Nothing OrElse Not nc.NTSRichiesto Then Continue For
       If Not drv.Row.Table.Columns.Contains(nc.FieldName) Then Continue For
       Dim v As Object = drv(nc.FieldName)
-      Dim bVuoto As Boolean = v Is Nothing OrElse TypeOf v Is DBNull OrElse v.ToString.Trim = ""
+      ' A blank (' ', the series the program stores for none) is a value.
+      Dim bVuoto As Boolean = v Is Nothing OrElse TypeOf v Is DBNull OrElse v.ToString = ""
       If Not bVuoto AndAlso nc.NTSTipoColonna = "N" AndAlso nc.NTSTabe <> 0 AndAlso IsNumeric(v) AndAlso CDec(v) = 0 Then bVuoto = True
       If bVuoto Then Return "Il campo '" & nc.GetCaption & "' è obbligatorio."
       Dim strErr As String = nc.NTSCheckValueOk(v)

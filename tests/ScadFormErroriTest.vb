@@ -1,0 +1,65 @@
+Imports Xunit
+
+''' <summary>
+''' 192: the due-dates window FRMCGSCAD on CLECGSCAD (162) and CLDCGSCAD (590), opened behind CanExecute
+''' (ApriDietroLicenza): a blank series, a new row's defaults, the set-off of a debit and a credit, the
+''' entity's message while the cheque window FRMCGVIAS is open.
+''' </summary>
+Public Class ScadFormErroriTest
+  Private Const Conto As Integer = 99192021
+
+  Private Function Dati() As CLD__BASE
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', " & Conto & ", 'Cliente scadenze errori', 'C')")
+    Return oCld
+  End Function
+
+  Private Sub Pulisci(ByVal oCld As CLD__BASE)
+    oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc IN (9921, 9922, 9923)")
+  End Sub
+
+  ''' <summary>A due date of the account in the database: series strAlfpar, number nNumpar, rata nRata, amount dImporto on side strDarave.</summary>
+  Private Sub Scadenza(ByVal oCld As CLD__BASE, ByVal strAlfpar As String, ByVal nNumpar As Integer, ByVal nRata As Integer, ByVal dImporto As Decimal, ByVal strDarave As String, Optional ByVal nCausale As Integer = 0)
+    oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_tippaga, sc_integr, sc_codvalu," &
+                    " sc_flsaldato, sc_fldis, sc_insolu, sc_causale, sc_numreg, sc_datreg) VALUES ('DEMO', @p0, 2031, @p1, @p2, @p3, '2031-06-30', @p4, @p5, @p6, 3, 'N', 0, 'N', 'N', 'N', @p7, @p8, '2031-05-31')",
+                    CLE__APP.DBTIPO.DBAZI, Conto, strAlfpar, nNumpar, nRata, strDarave, dImporto, Math.Abs(dImporto), nCausale, If(nCausale = 0, 0, 700 + nNumpar))
+  End Sub
+
+  ''' <summary>The window opened on the account's due dates of 2031, as FRMTFSTTE opens it (APRI).</summary>
+  Private Function Apri(ByRef host As Form) As Object
+    Dim oPar As New CLE__CLDP With {.strParam = "APRI;BNTFSTTE;" & Conto & ";E;E;01/01/2031;31/12/2031;E"}
+    Return ApriDietroLicenza(New FRMCGSCAD, host, oPar)
+  End Function
+
+  ''' <summary>Two rate of series ' ' (no series) ticked in the grid and joined: the grid's required series takes the blank as a value.</summary>
+  <Fact>
+  Public Sub TlbJoinScad_SerieVuota_UnaSolaConLaSomma()
+    Dim oCld As CLD__BASE = Dati()
+    Scadenza(oCld, " ", 21, 1, 100D, "D")
+    Scadenza(oCld, " ", 21, 2, 150D, "D")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        For Each drv As DataRowView In frm.dcScad.List
+          drv("xx_selriga") = "S"
+          drv.EndEdit()
+        Next
+        frm.tlbJoinScad.PerformClick()
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("obbligatorio"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(250D, NTSCDec(dtt.Rows(0)!sc_importo))
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+End Class
