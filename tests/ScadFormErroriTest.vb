@@ -62,4 +62,46 @@ Public Class ScadFormErroriTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Compensa on an invoice of 300 and a credit note of -300 of the customer: one registration with the set-off
+  ''' causal of the accounting settings (tabpecg), both due dates settled.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbCompensa_DareEAvereUguali_RegistrazioneESaldate()
+    Dim oCld As CLD__BASE = Dati()
+    Dim dttPecg As DataTable = oCld.OpenRecordset("SELECT tb_caustriscse FROM tabpecg WHERE codditt = 'DEMO'")
+    If dttPecg.Rows.Count = 0 Then
+      oCld.Execute("INSERT INTO tabpecg (codditt, tb_codpecg, tb_caustriscse) VALUES ('DEMO', 1, 9921)")
+    Else
+      oCld.Execute("UPDATE tabpecg SET tb_caustriscse = 9921 WHERE codditt = 'DEMO'")
+    End If
+    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9921, 'Compensazione', 'X', 'N'), " &
+                 "('DEMO', 9922, 'Fattura', 'N', 'F'), ('DEMO', 9923, 'Nota di accredito', 'N', 'N')")
+    Scadenza(oCld, "Z", 23, 1, 300D, "D", 9922)
+    Scadenza(oCld, "Z", 24, 1, -300D, "A", 9923)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbRigheSel.PerformClick()
+        frm.tlbCompensa.PerformClick()
+        Assert.Equal(2, oCld.OpenRecordset("SELECT sc_numpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_flsaldato = 'S'").Rows.Count)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_causale, pn_dare, pn_avere FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto & " ORDER BY pn_riga")
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(9921, NTSCInt(dtt.Rows(0)!pn_causale))
+        Assert.Equal(300D, NTSCDec(dtt.Rows(0)!pn_avere) + NTSCDec(dtt.Rows(1)!pn_avere))
+        Assert.Equal(300D, NTSCDec(dtt.Rows(0)!pn_dare) + NTSCDec(dtt.Rows(1)!pn_dare))
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        If dttPecg.Rows.Count = 0 Then
+          oCld.Execute("DELETE FROM tabpecg WHERE codditt = 'DEMO'")
+        Else
+          oCld.ExecutePar("UPDATE tabpecg SET tb_caustriscse = @p0 WHERE codditt = 'DEMO'", CLE__APP.DBTIPO.DBAZI, dttPecg.Rows(0)!tb_caustriscse)
+        End If
+      End Try
+    End Using
+  End Sub
 End Class

@@ -347,11 +347,15 @@ namespace SytaVan
 			return true;
 		}
 
-		/// <summary>The empty structure of a table, with the database's column types.</summary>
+		/// <summary>
+		/// The empty structure of a table, with the database's column types, within a DataSet of its
+		/// own (the callers hand its DataSet to SetTableDefaultValueFromDB).
+		/// </summary>
 		public virtual bool GetTableStructure(string strTabella, bool bPar, ref DataTable dttOut, DbConnection dbConn = null)
 		{
 			dttOut = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			dttOut.TableName = strTabella.ToUpper();
+			if (dttOut.DataSet == null) new DataSet().Tables.Add(dttOut);
 			return true;
 		}
 

@@ -119,19 +119,6 @@ Public Class CLDEMGMAI
 #End Region
 
 #Region "Messaggi"
-  ''' <summary>
-  ''' The structure of strTabella, in a DataSet of its own: the receiver gives the table's DataSet to
-  ''' SetTableDefaultValueFromDB.
-  ''' </summary>
-  Public Overrides Function GetTableStructure(ByVal strTabella As String, ByVal bPar As Boolean, ByRef dttOut As DataTable, Optional ByVal dbConn As System.Data.Common.DbConnection = Nothing) As Boolean
-    If Not MyBase.GetTableStructure(strTabella, bPar, dttOut, dbConn) Then Return False
-    If dttOut.DataSet Is Nothing Then
-      Dim ds As New DataSet
-      ds.Tables.Add(dttOut)
-    End If
-    Return True
-  End Function
-
   ''' <summary>xx_id: the highest message id (0 when none).</summary>
   Public Overridable Function TrovaID(ByRef dttOut As DataTable) As Boolean
     dttOut = OpenRecordset("SELECT ISNULL(MAX(em_id), 0) AS xx_id FROM emails")

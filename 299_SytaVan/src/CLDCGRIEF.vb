@@ -43,6 +43,7 @@ Public Class CLDCGRIEF
     For Each strTab As String In New String() {"PRINOT", "SCADEN"}
       GetTableStructure(strTab, False, dtt)
       If ds.Tables.Contains(strTab) Then ds.Tables.Remove(strTab)
+      dtt.DataSet.Tables.Remove(dtt)
       ds.Tables.Add(dtt)
     Next
     Return True

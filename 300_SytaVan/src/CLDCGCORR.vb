@@ -62,6 +62,7 @@ Public Class CLDCGCORR
     For Each strTab As String In New String() {"PRINOT", "MOVIVA"}
       GetTableStructure(strTab, False, dtt)
       If ds.Tables.Contains(strTab) Then ds.Tables.Remove(strTab)
+      dtt.DataSet.Tables.Remove(dtt)
       ds.Tables.Add(dtt)
     Next
     Return True

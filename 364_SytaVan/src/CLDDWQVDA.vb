@@ -76,6 +76,7 @@ Public Class CLDDWQVDA
       Dim dtt As DataTable = Nothing
       GetTableStructure("TABDWIM", False, dtt)
       dtt.TableName = "DWQVDA"
+      dtt.DataSet.Tables.Remove(dtt)
       ds = New DataSet
       ds.Tables.Add(dtt)
       Return True
