@@ -63,6 +63,38 @@ Public Class ScadFormErroriTest
     End Using
   End Sub
 
+  ''' <summary>A due date written in the grid with only its key, date and amount is saved not settled, not authorised, not unpaid, on the debit side.</summary>
+  <Fact>
+  Public Sub TlbRecSalva_NuovaRiga_DefaultDelDatabase()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        frm.tlbRecNuovo.PerformClick()
+        Dim drv As DataRowView = DirectCast(frm.dcScad.Current, DataRowView)
+        drv("sc_conto") = Conto
+        drv("sc_annpar") = 2031
+        drv("sc_alfpar") = "Z"
+        drv("sc_numpar") = 22
+        drv("sc_numrata") = 1
+        drv("sc_datsca") = New Date(2031, 3, 31)
+        drv("sc_importo") = 80D
+        drv("sc_importoda") = 80D
+        drv.EndEdit()
+        frm.tlbRecSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT sc_flsaldato, sc_fldis, sc_insolu, sc_darave FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("N|N|N|D", String.Join("|", dtt.Rows(0).ItemArray.Select(Function(o) NTSCStr(o))))
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' Compensa on an invoice of 300 and a credit note of -300 of the customer: one registration with the set-off
   ''' causal of the accounting settings (tabpecg), both due dates settled.

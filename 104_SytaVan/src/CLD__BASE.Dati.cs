@@ -360,13 +360,72 @@ namespace SytaVan
 		}
 
 		/// <summary>
-		/// Gives the columns of the table strTabella of ds a default value of their type, so that a
-		/// new row holds no DBNull where the database wants a value.
+		/// Gives the columns of the table strTabella of ds the defaults that the database declares for
+		/// them, and the others a default value of their type, so that a new row holds no DBNull where
+		/// the database wants a value.
 		/// </summary>
 		public virtual bool SetTableDefaultValueFromDB(string strTabella, DataSet ds)
 		{
 			DataTable dtt = ds.Tables[strTabella];
 			if (dtt == null) return false;
+			DefaultDelDB(strTabella, dtt);
+			DefaultDelTipo(dtt);
+			return true;
+		}
+
+		/// <summary>
+		/// The defaults that the database declares for the columns of its table strTabellaDb
+		/// (information_schema.columns), given to the columns of dtt that have none yet; a default
+		/// computed on insert (the time, a sequence) gives none.
+		/// </summary>
+		protected void DefaultDelDB(string strTabellaDb, DataTable dtt)
+		{
+			DataTable dttDef = OpenRecordsetPar("SELECT column_name, column_default FROM information_schema.columns " +
+				"WHERE table_name = @p0 AND column_default IS NOT NULL", CLE__APP.DBTIPO.DBAZI, strTabellaDb.ToLower());
+			foreach (DataRow dtrDef in dttDef.Rows)
+			{
+				DataColumn dc = dtt.Columns[CLN__STD.NTSCStr(dtrDef["column_name"])];
+				if (dc == null || dc.DefaultValue != DBNull.Value || dc.AutoIncrement) continue;
+				object oVal = ValoreDefault(CLN__STD.NTSCStr(dtrDef["column_default"]));
+				if (oVal == null) continue;
+				try
+				{
+					dc.DefaultValue = Convert.ChangeType(oVal, dc.DataType, CultureInfo.InvariantCulture);
+				}
+				catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException)
+				{
+				}
+			}
+		}
+
+		/// <summary>
+		/// The value of a default as the database writes it: a literal ('N'::character varying, 0,
+		/// (-1), '0'::numeric, false); null for an expression (now(), nextval(...)).
+		/// </summary>
+		private static object ValoreDefault(string strDef)
+		{
+			strDef = strDef.Trim();
+			while (strDef.StartsWith("(") && strDef.EndsWith(")")) strDef = strDef.Substring(1, strDef.Length - 2).Trim();
+			if (strDef.StartsWith("'"))
+			{
+				// The literal runs to its last quote, its type may follow.
+				int nFine = strDef.LastIndexOf('\'');
+				string strResto = strDef.Substring(nFine + 1).Trim();
+				if (nFine < 1 || (strResto != "" && !strResto.StartsWith("::"))) return null;
+				return strDef.Substring(1, nFine - 1).Replace("''", "'");
+			}
+			if (strDef.Contains("::")) strDef = strDef.Substring(0, strDef.IndexOf("::")).Trim();
+			while (strDef.StartsWith("(") && strDef.EndsWith(")")) strDef = strDef.Substring(1, strDef.Length - 2).Trim();
+			decimal d;
+			if (decimal.TryParse(strDef, NumberStyles.Float, CultureInfo.InvariantCulture, out d)) return d;
+			bool b;
+			if (bool.TryParse(strDef, out b)) return b;
+			return null;
+		}
+
+		/// <summary>The columns of dtt that have no default yet get one of their type: '' (the company for codditt), 0, false.</summary>
+		private void DefaultDelTipo(DataTable dtt)
+		{
 			foreach (DataColumn dc in dtt.Columns)
 			{
 				if (dc.DefaultValue != DBNull.Value || dc.AutoIncrement) continue;
@@ -375,7 +434,6 @@ namespace SytaVan
 				else if (dc.DataType == typeof(bool)) dc.DefaultValue = false;
 				else if (dc.DataType.IsPrimitive || dc.DataType == typeof(decimal)) dc.DefaultValue = Convert.ChangeType(0, dc.DataType);
 			}
-			return true;
 		}
 	}
 }

@@ -13,8 +13,11 @@ namespace SytaVan
 		/// </summary>
 		public virtual bool SetTableDefaultValueFromDB(string strTabellaDb, string strTabellaDs, DataSet ds)
 		{
-			// The defaults come from the column types of the DataSet table, as in the two-argument form.
-			return SetTableDefaultValueFromDB(strTabellaDs, ds);
+			DataTable dtt = ds.Tables[strTabellaDs];
+			if (dtt == null) return false;
+			DefaultDelDB(strTabellaDb, dtt);
+			DefaultDelTipo(dtt);
+			return true;
 		}
 
 		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction); the rows it touched.</summary>
