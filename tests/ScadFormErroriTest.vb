@@ -136,4 +136,40 @@ Public Class ScadFormErroriTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>In the cheque window (Assegno) an ABI the database lacks is told by the entity's message, while the window is open over the screen.</summary>
+  <Fact>
+  Public Sub Vias_AbiInesistente_MessaggioDellEntita()
+    Dim oCld As CLD__BASE = Dati()
+    Scadenza(oCld, "Z", 25, 1, 40D, "D")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      Dim bAperta As Boolean = False
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Name = "FRMCGVIAS" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 bAperta = True
+                                 Dim fv As Object = f
+                                 fv.edAbi.Focus()
+                                 fv.edAbi.Text = "99989"
+                                 fv.edCab.Focus()
+                                 Application.DoEvents()
+                                 fv.cmdAnnulla.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = Apri(host)
+      Try
+        tmr.Start()
+        frm.tlbGetAssegno.PerformClick()
+        Assert.True(bAperta)
+        Assert.Contains(op.lstTesti, Function(t) t.Contains("ABI") AndAlso t.Contains("99989") AndAlso t.Contains("inesistente"))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -311,16 +311,52 @@ Partial Public Class FRM__CHIL
 
   ''' <summary>
   ''' Whether an entity event is meant for this form. Windows that share an entity (a screen and the
-  ''' dialog it opens on it) all hear its events: the event is the live window's on top, the last
-  ''' program window shown modally, or this one when none is.
+  ''' dialog it opens on it, both joined to its events) all hear its events: the event is the live
+  ''' window's on top, the last program window shown modally that hears an entity this one hears, or
+  ''' this one when none is. A dialog that calls the entity without hearing its events leaves them to
+  ''' the window that hears them, which shows them.
   ''' </summary>
   Public Overridable Function IsMyThrowRemoteEvent() As Boolean
     If IsDisposed Then Return False
     Dim frmTop As Form = Nothing
     For Each f As Form In Application.OpenForms
-      If f.Modal AndAlso TypeOf f Is FRM__CHIL AndAlso Not f.IsDisposed Then frmTop = f
+      If f.Modal AndAlso TypeOf f Is FRM__CHIL AndAlso Not f.IsDisposed AndAlso (f Is Me OrElse AscoltaUnaMiaEntita(f)) Then frmTop = f
     Next
     Return frmTop Is Nothing OrElse frmTop Is Me
+  End Function
+
+  ''' <summary>Whether frm holds an entity whose events both frm and this window hear.</summary>
+  Private Function AscoltaUnaMiaEntita(ByVal frm As Form) As Boolean
+    Const bf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly
+    Dim t As Type = frm.GetType
+    While t IsNot Nothing AndAlso t IsNot GetType(Form)
+      For Each fi As Reflection.FieldInfo In t.GetFields(bf)
+        If Not GetType(CLE__BASE).IsAssignableFrom(fi.FieldType) Then Continue For
+        Dim oCle As Object = fi.GetValue(frm)
+        If oCle Is Nothing Then Continue For
+        Dim lstAscolto As List(Of Object) = AscoltatoriDi(oCle)
+        If lstAscolto.Contains(frm) AndAlso lstAscolto.Contains(Me) Then Return True
+      Next
+      t = t.BaseType
+    End While
+    Return False
+  End Function
+
+  ''' <summary>The objects whose handlers the entity's RemoteEvent calls (its own and those of a class that shadows it).</summary>
+  Private Shared Function AscoltatoriDi(ByVal oCle As Object) As List(Of Object)
+    Dim lst As New List(Of Object)
+    Dim t As Type = oCle.GetType
+    While t IsNot Nothing
+      Dim fi As Reflection.FieldInfo = t.GetField("RemoteEventEvent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+      Dim d As [Delegate] = If(fi Is Nothing, Nothing, TryCast(fi.GetValue(oCle), [Delegate]))
+      If d IsNot Nothing Then
+        For Each h As [Delegate] In d.GetInvocationList
+          lst.Add(h.Target)
+        Next
+      End If
+      t = t.BaseType
+    End While
+    Return lst
   End Function
 
   ''' <summary>Focuses the control named strDove ("edConto", or "grRighe.ec_codart" for a grid column).</summary>
