@@ -53,10 +53,20 @@ Partial Public Class CLEMGDOCU
     If dttET.Columns.Contains("et_magaz2") AndAlso NTSCInt(dttET.Rows(0)!et_magaz2) <> 0 AndAlso NTSCInt(dtr!ec_magaz2) = 0 Then dtr!ec_magaz2 = dttET.Rows(0)!et_magaz2
   End Sub
 
-  ''' <summary>A row added to the rows another way than AggiungiRigaCorpo (the grid's new row, a screen's Rows.Add) takes the head's causal and warehouses too.</summary>
+  ''' <summary>
+  ''' A row added to the rows another way than AggiungiRigaCorpo (the grid's new row, a screen's Rows.Add) takes the head's
+  ''' causal and warehouses too; with the sizes-and-colours module every row added has its row of quantities by size
+  ''' (CORPOTC, same key), which the screens fill.
+  ''' </summary>
   Protected Overridable Sub RigaAggiunta_CORPO(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
-    If e.Action <> DataRowAction.Add OrElse nInSetFields > 0 OrElse dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Exit Sub
-    SettaDatiTestaRiga(e.Row, 0)
+    If e.Action <> DataRowAction.Add Then Exit Sub
+    If nInSetFields = 0 AndAlso dttET IsNot Nothing AndAlso dttET.Rows.Count > 0 Then SettaDatiTestaRiga(e.Row, 0)
+    If Not bModTCO OrElse dttECTC Is Nothing OrElse dttECTC.Select("ec_riga = " & NTSCInt(e.Row!ec_riga)).Length > 0 Then Exit Sub
+    Dim dtrTc As DataRow = dttECTC.NewRow
+    For Each strCol As String In New String() {"codditt", "ec_tipork", "ec_anno", "ec_serie", "ec_numdoc", "ec_riga"}
+      If dttECTC.Columns.Contains(strCol) Then dtrTc(strCol) = e.Row(strCol)
+    Next
+    dttECTC.Rows.Add(dtrTc)
   End Sub
 
   ''' <summary>

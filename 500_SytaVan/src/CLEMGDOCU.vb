@@ -180,17 +180,6 @@ Partial Public Class CLEMGDOCU
     End Try
   End Sub
 
-  ''' <summary>With the sizes-and-colours module a row added has its row of quantities by size (CORPOTC, same key), which the screens fill.</summary>
-  Protected Overridable Sub RigaAggiunta_CORPO(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
-    If e.Action <> DataRowAction.Add OrElse Not bModTCO OrElse dttECTC Is Nothing Then Exit Sub
-    If dttECTC.Select("ec_riga = " & NTSCInt(e.Row!ec_riga)).Length > 0 Then Exit Sub
-    Dim dtrTc As DataRow = dttECTC.NewRow
-    For Each strCol As String In New String() {"codditt", "ec_tipork", "ec_anno", "ec_serie", "ec_numdoc", "ec_riga"}
-      If dttECTC.Columns.Contains(strCol) Then dtrTc(strCol) = e.Row(strCol)
-    Next
-    dttECTC.Rows.Add(dtrTc)
-  End Sub
-
   ''' <summary>
   ''' A new document: in the DataSet the screen opened once (ApriDoc of a new document, bound to its
   ''' controls), emptied, or else in the empty tables the heir's ApriDoc (reached late bound: it is the
