@@ -26,7 +26,8 @@ Public Class NTSBinder
     fnMostra = fnMostraValore
     AddHandler dc.CurrentItemChanged, AddressOf Source_Changed
     AddHandler dc.ListChanged, AddressOf Source_ListChanged
-    If fnLeggi IsNot Nothing Then AddHandler ctl.Validated, AddressOf Control_Validated
+    ' Written as the control is validated, before the form's Validated handlers run (a dialog they open may change the row).
+    If fnLeggi IsNot Nothing Then AddHandler ctl.Validating, AddressOf Control_Validating
     AscoltaTabella()
     Mostra()
   End Sub
@@ -50,7 +51,7 @@ Public Class NTSBinder
   Public Sub Detach()
     RemoveHandler Source.CurrentItemChanged, AddressOf Source_Changed
     RemoveHandler Source.ListChanged, AddressOf Source_ListChanged
-    RemoveHandler Control.Validated, AddressOf Control_Validated
+    RemoveHandler Control.Validating, AddressOf Control_Validating
     If dttAscoltata IsNot Nothing Then RemoveHandler dttAscoltata.ColumnChanged, AddressOf Tabella_ColumnChanged
   End Sub
 
@@ -143,7 +144,7 @@ Public Class NTSBinder
     If e.ListChangedType = System.ComponentModel.ListChangedType.Reset AndAlso Not Control.IsDisposed Then AscoltaTabella() : Mostra()
   End Sub
 
-  Private Sub Control_Validated(ByVal sender As Object, ByVal e As EventArgs)
-    WriteValue()
+  Private Sub Control_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    If Not e.Cancel Then WriteValue()
   End Sub
 End Class

@@ -6,9 +6,10 @@ Option Explicit On
 ''' a new row whose article has promotions in force: FRMVEBOLL, _T, _F, FRMORGSOR, _T). The caller gives in its
 ''' CLE__CLDP: strPar1 the article, strPar2 the document's date, and FRMVEBOLL also lContoCF the account and nListino
 ''' the price list. The promotions are the price list rows of the article with a promotion code (listini.lc_codtpro,
-''' its description in tabtpro) in force on that date, of no account or of the account given, of the list given
-''' when one is. Conferma gives back in dPar1 the promotion chosen (the row's ec_codtpro, which its price follows);
-''' Annulla leaves dPar1 as the caller set it (0: none chosen).
+''' its description in tabtpro) in force on that date and, when the account is given, of no account or of that
+''' account and of the list given: those the entity found. Conferma gives back in dPar1 the promotion chosen (the
+''' row's ec_codtpro, which its price follows); Annulla leaves dPar1 as the caller set it (0: none chosen, the row
+''' takes the list price).
 ''' </summary>
 Public Class FRMMGPROA
   Inherits FRM__CHIL
@@ -68,8 +69,11 @@ Public Class FRMMGPROA
         " LEFT JOIN tabtpro ON listini.codditt = tabtpro.codditt AND listini.lc_codtpro = tabtpro.tb_codtpro" &
         " WHERE listini.codditt = @p0 AND lc_codart = @p1 AND COALESCE(lc_codtpro, 0) <> 0 AND @p2 BETWEEN lc_datagg AND lc_datscad"
       Dim lstVal As New List(Of Object)(New Object() {DittaCorrente, oCallParams.strPar1, dtData})
-      If oCallParams.lContoCF <> 0 Then strSQL &= " AND (lc_conto = 0 OR lc_conto = @p" & lstVal.Count & ")" : lstVal.Add(oCallParams.lContoCF)
-      If oCallParams.nListino <> 0 Then strSQL &= " AND lc_listino = @p" & lstVal.Count : lstVal.Add(oCallParams.nListino)
+      If oCallParams.lContoCF <> 0 Then
+        strSQL &= " AND (lc_conto = 0 OR lc_conto = @p3) AND lc_listino = @p4"
+        lstVal.Add(oCallParams.lContoCF)
+        lstVal.Add(oCallParams.nListino)
+      End If
       dttPromo = oMenu.oCldMenu.OpenRecordsetPar(strSQL & " ORDER BY lc_codtpro, lc_listino, lc_conto, lc_daquant", CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
       grPromo.DataSource = dttPromo
     Catch ex As Exception
