@@ -227,10 +227,10 @@ Public Class NuoveFinestreTest
 
   ''' <summary>
   ''' A DDT of the home panel's list printed to PDF from the toolbar: FRMPDGENP makes its PDF by the layout BSVEBOLL.RPT
-  ''' (its rows) in the Pdf folder and attaches it to the document.
+  ''' (its rows) in the Pdf folder.
   ''' </summary>
   <Fact>
-  Public Sub StampaPdf_DdtDellaLista_PdfAllegato()
+  Public Sub StampaPdf_DdtDellaLista_PdfGenerato()
     Prepara()
     Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_tipobf, tm_scorpo, tm_valuta, tm_przstp) VALUES (@p0, 'B', @p1, 'PD', 1, @p2, @p3, 20, 9682, 'N', 0, 1)",
         Ditta, Anno, Cliente, New Date(Anno, 3, 1))
@@ -260,8 +260,6 @@ Public Class NuoveFinestreTest
         Dim strPdf As String = Path.Combine(CStr(frm.oApp.AscDir), "Pdf", "BSVEBOLL_B_" & Anno & "_PD_1.pdf")
         Assert.True(File.Exists(strPdf))
         Assert.Contains("GAC682A", File.ReadAllText(strPdf))
-        Assert.Equal(1, Leggi("SELECT ao_progress FROM allole WHERE codditt = @p0 AND ao_tipo = 'O' AND ao_tipodoc = 'B' AND ao_annodoc = @p1 AND ao_seriedoc = 'PD' AND ao_numdoc = 1" &
-                              " AND ao_nomedoc = @p2", Ditta, Anno, Path.GetFileName(strPdf)).Rows.Count)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -136,6 +136,18 @@ Partial Public Class CLDMGDOCU
             Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
         End Try
     End Function
+    ''' <summary>A unit of TTARTICO (ar_codvar1/ar_codvar2): its serial number (ar_desint), or with bMateriali its quantity (ar_scomin, marked changed).</summary>
+    Public Overridable Function LomaUpdateTTArticoRiga(ByVal strDitta As String, ByVal lIITTartico As Integer, ByVal strCodvar1 As String, ByVal strCodvar2 As String,
+                                                       ByVal bMateriali As Boolean, ByVal strDesint As String, ByVal dScomin As Decimal) As Boolean
+        Dim StrSql As String = If(bMateriali, "UPDATE ttartico SET ar_scomin = @p4, ar_scosic = -1", "UPDATE ttartico SET ar_desint = @p4") &
+                               " WHERE codditt = @p0 AND instid = @p1 AND ar_codvar1 = @p2 AND ar_codvar2 = @p3"
+        Try
+            ExecutePar(StrSql, DBTIPO.DBAZI, strDitta, lIITTartico, strCodvar1, strCodvar2, If(bMateriali, CObj(dScomin), CObj(strDesint)))
+            Return True
+        Catch Err As Exception
+            Throw New NTSException(GestError(Err, Me, StrSql, oApp.InfoError, ""))
+        End Try
+    End Function
     Public Overridable Function GetDataHllo(ByVal strDitta As String, ByVal strHlloCodart As String, ByVal nHlloMagaz As Integer, ByVal nHlloFase As Integer, ByRef ds As DataSet) As Boolean
         Dim StrSql As String = ""
         Try

@@ -86,6 +86,7 @@ Public Class FRMDBLOMA
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
+    AddHandler oCleDocu.RemoteEvent, AddressOf GestisciEventiEntity
     bRemoting = Menu.Remoting("BNMGDOCU", strRemoteServer, strRemotePort)
     If Not oCleDocu.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then Return False
     lIITTartico = NTSCInt(Param.dPar1)
@@ -178,13 +179,10 @@ Public Class FRMDBLOMA
         If NTSCInt(dtr!ar_maxlotto) <> NTSCInt(dtr("ar_maxlotto", DataRowVersion.Original)) Then
           oCleDocu.oCldDocu.LomaUpdateTTArtico(DittaCorrente, lIITTartico, NTSCInt(dtr!ar_maxlotto), NTSCStr(dtr!ar_codvar1))
         End If
-        If NTSCStr(dtr!ar_desint) <> NTSCStr(dtr("ar_desint", DataRowVersion.Original)) AndAlso Not bModificaMateriali Then
-          oCleDocu.oCldDocu.ExecutePar("UPDATE ttartico SET ar_desint = @p0 WHERE codditt = @p1 AND instid = @p2 AND ar_codvar1 = @p3 AND ar_codvar2 = @p4",
-                                       CLE__APP.DBTIPO.DBAZI, NTSCStr(dtr!ar_desint), DittaCorrente, lIITTartico, NTSCStr(dtr!ar_codvar1), NTSCStr(dtr!ar_codvar2))
-        End If
-        If NTSCDec(dtr!ar_scomin) <> NTSCDec(dtr("ar_scomin", DataRowVersion.Original)) AndAlso bModificaMateriali Then
-          oCleDocu.oCldDocu.ExecutePar("UPDATE ttartico SET ar_scomin = @p0, ar_scosic = -1 WHERE codditt = @p1 AND instid = @p2 AND ar_codvar1 = @p3 AND ar_codvar2 = @p4",
-                                       CLE__APP.DBTIPO.DBAZI, NTSCDec(dtr!ar_scomin), DittaCorrente, lIITTartico, NTSCStr(dtr!ar_codvar1), NTSCStr(dtr!ar_codvar2))
+        If (NTSCStr(dtr!ar_desint) <> NTSCStr(dtr("ar_desint", DataRowVersion.Original)) AndAlso Not bModificaMateriali) OrElse
+           (NTSCDec(dtr!ar_scomin) <> NTSCDec(dtr("ar_scomin", DataRowVersion.Original)) AndAlso bModificaMateriali) Then
+          oCleDocu.oCldDocu.LomaUpdateTTArticoRiga(DittaCorrente, lIITTartico, NTSCStr(dtr!ar_codvar1), NTSCStr(dtr!ar_codvar2), bModificaMateriali,
+                                                   NTSCStr(dtr!ar_desint), NTSCDec(dtr!ar_scomin))
         End If
       Next
       oCallParams.bPar5 = False

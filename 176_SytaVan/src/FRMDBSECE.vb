@@ -53,6 +53,7 @@ Public Class FRMDBSECE
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
+    AddHandler oCleDocu.RemoteEvent, AddressOf GestisciEventiEntity
     bRemoting = Menu.Remoting("BNMGDOCU", strRemoteServer, strRemotePort)
     If Not oCleDocu.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then Return False
     ' Until a centre is confirmed the posting counts as cancelled.

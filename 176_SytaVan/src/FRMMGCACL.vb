@@ -55,6 +55,7 @@ Public Class FRMMGCACL
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
+    AddHandler oCleDocu.RemoteEvent, AddressOf GestisciEventiEntity
     bRemoting = Menu.Remoting("BNMGDOCU", strRemoteServer, strRemotePort)
     If Not oCleDocu.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then Return False
     ' Until a row is confirmed the choice counts as cancelled.

@@ -7,7 +7,7 @@ Option Explicit On
 ''' (CLEVEBOLL.CreaSalClPerZoom / CreaSalCPPerZoom: the load line mm_cltipo, mm_clanno, mm_clserie, mm_clnum, mm_clriga, its
 ''' date xx_datdoc, what is left xx_saldo, the partner's reference, lot, job, net price; SALCL also its account and the
 ''' line's description and notes), strPar1 the article, dPar1 its phase, dPar2 the warehouse the balances are of, strParam
-''' (FRMVEBOLL) the row's lot, whose load is proposed; with bPar1 set and a single load, that load is taken at once.
+''' (FRMVEBOLL) the row's lot, whose load is proposed.
 ''' Conferma gives back bPar1 True, the quantity to take in dPar1 (the load's balance proposed), the load line in strPar1
 ''' (type), dPar2 (year), strPar2 (series), dPar3 (number), dPar4 (line) and its description, internal description and
 ''' notes in strPar3, strPar4, strPar5; Annulla leaves bPar1 False.
@@ -23,9 +23,6 @@ Public Class FRMMGHLCL
   Public edQuant As NTSTextBoxNum
   Public WithEvents cmdConferma As NTSButton
   Public WithEvents cmdAnnulla As NTSButton
-
-  ''' <summary>Whether the caller asked to take a single load without showing it (bPar1 on entry).</summary>
-  Private bUnicoSubito As Boolean
 
   Private ReadOnly astrColonne() As String = {"mm_cltipo|Tipo", "mm_clanno|Anno", "mm_clserie|Serie", "mm_clnum|Numero", "mm_clriga|Riga",
                                                 "xx_datdoc|Data", "xx_saldo|Saldo", "xx_riferim|Riferimento", "xx_numpar|N. doc. partner",
@@ -68,7 +65,6 @@ Public Class FRMMGHLCL
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) Then Return False
     If Param Is Nothing OrElse TypeOf Param.ctlPar1 IsNot DataTable Then Return False
     dttSaldi = DirectCast(Param.ctlPar1, DataTable)
-    bUnicoSubito = Param.bPar1
     Param.bPar1 = False
     If NTSCStr(Param.strPar2) = "SALCP" Then Text = "Carichi di produzione aperti"
     Return True
@@ -82,7 +78,7 @@ Public Class FRMMGHLCL
         Dim a() As String = strCol.Split("|"c)
         If dttSaldi.Columns.Contains(a(0)) Then grvSaldi.Columns.Add(New NTSGridColumn With {.FieldName = a(0), .Name = a(0), .Caption = a(1), .Visible = True})
       Next
-      edQuant.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000201, "Quantità da riportare"), oApp.FormatQta, 15, 0, 999999999)
+      edQuant.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000001001, "Quantità da riportare"), oApp.FormatQta, 15, 0, 999999999)
       lbXx_articolo.Text = "Articolo " & NTSCStr(oCallParams.strPar1).Trim & If(NTSCInt(oCallParams.dPar1) <> 0, ", fase " & NTSCInt(oCallParams.dPar1), "") &
                            If(NTSCInt(oCallParams.dPar2) <> 0, " - magazzino " & NTSCInt(oCallParams.dPar2), "")
       For Each col As NTSGridColumn In grvSaldi.Columns
@@ -91,7 +87,7 @@ Public Class FRMMGHLCL
       Next
       grSaldi.DataSource = dttSaldi
       If dttSaldi.Rows.Count = 0 Then
-        oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000000202, "Nessun carico aperto per l'articolo."))
+        oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000001002, "Nessun carico aperto per l'articolo."))
         Return
       End If
       ' The load of the row's lot, when the caller gives one.
@@ -102,7 +98,6 @@ Public Class FRMMGHLCL
         Next
       End If
       ProponiQuantita()
-      If bUnicoSubito AndAlso dttSaldi.Rows.Count = 1 Then BeginInvoke(New MethodInvoker(Sub() cmdConferma_Click(cmdConferma, EventArgs.Empty)))
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
@@ -126,7 +121,7 @@ Public Class FRMMGHLCL
     Try
       Dim dtr As DataRow = grvSaldi.NTSGetCurrentDataRow
       If dtr Is Nothing Then
-        oApp.MsgBoxErr(oApp.Tr(Me, 176000000000000203, "Selezionare il carico a cui riferire la riga."))
+        oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001003, "Selezionare il carico a cui riferire la riga."))
         Return
       End If
       With oCallParams

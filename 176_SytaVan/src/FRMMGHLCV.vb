@@ -86,8 +86,8 @@ Public Class FRMMGHLCV
   Protected Overrides Sub OnLoad(ByVal e As EventArgs)
     MyBase.OnLoad(e)
     Try
-      grvSaldi.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000301, "Merce in conto visione"))
-      grvMatr.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000302, "Matricole"))
+      grvSaldi.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000001101, "Merce in conto visione"))
+      grvMatr.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000001102, "Matricole"))
       If NTSCStr(oCallParams.strTipo).Trim <> "" Then
         lbXx_documento.Text = "Documento " & oCallParams.strTipo & " " & oCallParams.nAnno & "/" & NTSCStr(oCallParams.strPar5).Trim & " n. " & oCallParams.lPreNum
       End If
@@ -114,7 +114,7 @@ Public Class FRMMGHLCV
       grSaldi.DataSource = dttSaldi
       grMatr.DataSource = dvMatr
       MostraMatricole()
-      If dttSaldi.Rows.Count = 0 Then oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000000303, "Nessuna merce in conto visione per il cliente."))
+      If dttSaldi.Rows.Count = 0 Then oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000001103, "Nessuna merce in conto visione per il cliente."))
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
@@ -197,7 +197,7 @@ Public Class FRMMGHLCV
         Next
       Next
       If dttSaldi.Select("xx_selez = 'S' AND mm_quadaeva <> 0").Length = 0 Then
-        oApp.MsgBoxErr(oApp.Tr(Me, 176000000000000304, "Selezionare la merce da riportare nel documento."))
+        oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001104, "Selezionare la merce da riportare nel documento."))
         Return
       End If
       oCallParams.ctlPar2 = dttOut

@@ -78,8 +78,8 @@ Public Class FRMMGOMGP
       dttProposta.Rows.Add(aVal.ToArray)
     Next
     dttProposta.AcceptChanges()
-    grvOmaggi.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000000401, "Omaggi proposti"))
-    DirectCast(grvOmaggi.Columns("xx_sel"), NTSGridColumn).NTSSetParamCHK(oMenu, oApp.Tr(Me, 176000000000000402, "Omaggio"), "S", "N")
+    grvOmaggi.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000001201, "Omaggi proposti"))
+    DirectCast(grvOmaggi.Columns("xx_sel"), NTSGridColumn).NTSSetParamCHK(oMenu, oApp.Tr(Me, 176000000000001202, "Omaggio"), "S", "N")
     For Each strCol As String In New String() {"xx_codart", "xx_descr", "xx_quant", "xx_codrepr"}
       DirectCast(grvOmaggi.Columns(strCol), NTSGridColumn).Enabled = False
     Next

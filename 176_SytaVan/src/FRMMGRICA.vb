@@ -85,15 +85,12 @@ Public Class FRMMGRICA
   ''' <summary>The choice kept for the next time and for the recalculation that follows, and given to the caller.</summary>
   Public Overridable Sub cmdConferma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConferma.Click
     Try
-      Dim dto As New DTORicalcolaDoc With {.bRileggiDaAnagrafica = ckRileggi.Checked, .bRicalcPrezzi = ckPrezzi.Checked,
-                                          .bRicalcPrezziListino = ckPrezziListino.Checked, .bRicalcSconti = ckSconti.Checked,
-                                          .strRigheElab = If(opRigaCorrente.Checked, "C", If(opRigheSel.Checked, "S", "T"))}
-      SalvaOpzione("RicalcRileggiDaAnangra", If(dto.bRileggiDaAnagrafica, "S", "N"))
-      SalvaOpzione("RicalcRigheElab", dto.strRigheElab)
-      SalvaOpzione("RicalcPrezzi", If(dto.bRicalcPrezzi, "S", "N"))
-      SalvaOpzione("RicalcPrezziListino", If(dto.bRicalcPrezziListino, "S", "N"))
-      SalvaOpzione("RicalcSconti", If(dto.bRicalcSconti, "S", "N"))
-      oCallParams.ctlPar1 = dto
+      SalvaOpzione("RicalcRileggiDaAnangra", If(ckRileggi.Checked, "S", "N"))
+      SalvaOpzione("RicalcRigheElab", If(opRigaCorrente.Checked, "C", If(opRigheSel.Checked, "S", "T")))
+      SalvaOpzione("RicalcPrezzi", If(ckPrezzi.Checked, "S", "N"))
+      SalvaOpzione("RicalcPrezziListino", If(ckPrezziListino.Checked, "S", "N"))
+      SalvaOpzione("RicalcSconti", If(ckSconti.Checked, "S", "N"))
+      oCallParams.ctlPar1 = New DTORicalcolaDoc With {.bRicalcPrezzi = ckPrezzi.Checked}
       oCallParams.bPar1 = True
       Close()
     Catch ex As Exception

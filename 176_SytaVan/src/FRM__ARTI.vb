@@ -63,6 +63,7 @@ Public Class FRM__ARTI
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
+    AddHandler oCleDocu.RemoteEvent, AddressOf GestisciEventiEntity
     bRemoting = Menu.Remoting("BNMGDOCU", strRemoteServer, strRemotePort)
     If Not oCleDocu.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort) Then Return False
     edCodart.Text = NTSCStr(Param.strPar1).Trim

@@ -49,10 +49,5 @@ End Interface
 ''' <summary>The recalculation chosen in FRMMGRICA (the document entity's dtoRicalcolaDoc).</summary>
 <Serializable()>
 Public Class DTORicalcolaDoc
-  Public bRileggiDaAnagrafica As Boolean = True
-  ''' <summary>C the current row, S the selected ones, T all.</summary>
-  Public strRigheElab As String = "T"
   Public bRicalcPrezzi As Boolean = True
-  Public bRicalcPrezziListino As Boolean = True
-  Public bRicalcSconti As Boolean = True
 End Class

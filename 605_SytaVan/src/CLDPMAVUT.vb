@@ -180,6 +180,18 @@ Public Class CLDPMAVUT
                " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, dQta, dValore)
   End Sub
 
+  ''' <summary>An authorised overrun (FRMPMAUTS): the task's budget cost and what remains of it grow by dSforamento.</summary>
+  Public Overridable Function AutorizzaSforamento(ByVal strDitta As String, ByVal lCommeca As Integer, ByVal lTaskid As Integer, ByVal dSforamento As Decimal) As Boolean
+    Dim strSQL As String = "UPDATE tasks SET tsk_basecost = COALESCE(tsk_basecost, 0) + @p3, tsk_remcost = COALESCE(tsk_remcost, 0) + @p3" &
+                           " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2"
+    Try
+      ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, dSforamento)
+      Return True
+    Catch ex As Exception
+      Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
+    End Try
+  End Function
+
   ''' <summary>
   ''' Saves the entry: the rows of dttDeleted leave priana (with their executions); each row of
   ''' ttprianax, instance lInst, that the entity checked (pa_lotto -1) replaces its priana row

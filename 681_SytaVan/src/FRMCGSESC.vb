@@ -106,15 +106,15 @@ Public Class FRMCGSESC
       edDatscaDa.NTSSetParam(oMenu, oApp.Tr(Me, 681000000000000007, "Scadenza dal"))
       edDatscaA.NTSSetParam(oMenu, oApp.Tr(Me, 681000000000000008, "Scadenza al"))
       ' The codes of FRMCGSCAD's columns: "D" the receivables (Attive), "A" the payables (Passive); payment types 1-5.
-      For Each cb As KeyValuePair(Of NTSComboBox, DataTable) In New KeyValuePair(Of NTSComboBox, DataTable)() {
-          New KeyValuePair(Of NTSComboBox, DataTable)(cbDarave, Tabella("", "Tutte", "D", "Attive", "A", "Passive")),
-          New KeyValuePair(Of NTSComboBox, DataTable)(cbTippaga, Tabella("", "Tutti", "1", "Tratta", "2", "R.B. o RIBA", "3", "Rim.Diretta", "4", "Contanti", "5", "Accr.Bancario")),
-          New KeyValuePair(Of NTSComboBox, DataTable)(cbFlsaldato, Tabella("N", "Non saldate", "S", "Saldate", "", "Tutte"))}
-        cb.Key.NTSSetParam(oMenu, cb.Key.Name)
-        cb.Key.DataSource = cb.Value
-        cb.Key.DisplayMember = "val"
-        cb.Key.ValueMember = "cod"
-        cb.Key.SelectedIndex = 0
+      For Each cb As Tuple(Of NTSComboBox, String, DataTable) In New Tuple(Of NTSComboBox, String, DataTable)() {
+          Tuple.Create(cbDarave, oApp.Tr(Me, 681000000000000020, "Scadenze"), Tabella("", "Tutte", "D", "Attive", "A", "Passive")),
+          Tuple.Create(cbTippaga, oApp.Tr(Me, 681000000000000021, "Tipo pagamento"), Tabella("", "Tutti", "1", "Tratta", "2", "R.B. o RIBA", "3", "Rim.Diretta", "4", "Contanti", "5", "Accr.Bancario")),
+          Tuple.Create(cbFlsaldato, oApp.Tr(Me, 681000000000000022, "Saldate"), Tabella("N", "Non saldate", "S", "Saldate", "", "Tutte"))}
+        cb.Item1.NTSSetParam(oMenu, cb.Item2)
+        cb.Item1.DataSource = cb.Item3
+        cb.Item1.DisplayMember = "val"
+        cb.Item1.ValueMember = "cod"
+        cb.Item1.SelectedIndex = 0
       Next
       ckNonAutorizzate.NTSSetParam(oMenu, oApp.Tr(Me, 681000000000000009, "Solo scadenze non autorizzate"), "S", "N")
       ' A batch takes the due dates no other batch holds, in its currency.

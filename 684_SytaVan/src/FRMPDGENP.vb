@@ -10,9 +10,9 @@ Imports System.Linq
 ''' query of the documents to print (their key as tipork/anno/serie/numero, or as the head's columns tm_ or td_ ...),
 ''' strParam the caption, ctlPar1 the calling window, ctlPar2 the values the layout's formulas take (name, str/num/data,
 ''' and the key tipork/anno/serie/numdoc of the document they belong to, empty for all). Genera prints each document
-''' to its PDF (the report engine's export, CRPE_NET) in the folder chosen (the company's documents' Pdf, AscDir),
-''' attaches it to the document when asked (allole, type "O", as the option GeneraAllole does) and gives back bPar5
-''' True (the documents are printed) and bPar4 True when the operator wants them on paper too (the caller prints).
+''' to its PDF (the report engine's export, CRPE_NET) in the folder chosen (the company's documents' Pdf, AscDir) and
+''' gives back bPar5 True (the documents are printed) and bPar4 True when the operator wants them on paper too (the
+''' caller prints).
 ''' Annulla leaves both False.
 ''' </summary>
 Public Class FRMPDGENP
@@ -24,7 +24,6 @@ Public Class FRMPDGENP
   Public grDoc As NTSGrid
   Public grvDoc As NTSGridView
   Public edCartella As NTSTextBoxStr
-  Public ckAllega As NTSCheckBox
   Public ckStampa As NTSCheckBox
   Public WithEvents cmdGenera As NTSButton
   Public WithEvents cmdAnnulla As NTSButton
@@ -54,16 +53,14 @@ Public Class FRMPDGENP
     lb.SetBounds(12, 192, 110, 20)
     edCartella = New NTSTextBoxStr With {.Name = "edCartella"}
     edCartella.SetBounds(126, 190, 422, 20)
-    ckAllega = New NTSCheckBox With {.Name = "ckAllega", .Text = "Allega il PDF al documento (oggetti associati)", .Checked = True}
-    ckAllega.SetBounds(12, 216, 400, 20)
     ckStampa = New NTSCheckBox With {.Name = "ckStampa", .Text = "Stampa anche su carta"}
-    ckStampa.SetBounds(12, 240, 400, 20)
+    ckStampa.SetBounds(12, 216, 400, 20)
     cmdGenera = New NTSButton With {.Name = "cmdGenera", .Text = "&Genera"}
     cmdAnnulla = New NTSButton With {.Name = "cmdAnnulla", .Text = "A&nnulla"}
-    cmdGenera.SetBounds(370, 268, 86, 26)
-    cmdAnnulla.SetBounds(462, 268, 86, 26)
-    Controls.AddRange(New Control() {lbXx_report, grDoc, lb, edCartella, ckAllega, ckStampa, cmdGenera, cmdAnnulla})
-    ClientSize = New Size(560, 304)
+    cmdGenera.SetBounds(370, 244, 86, 26)
+    cmdAnnulla.SetBounds(462, 244, 86, 26)
+    Controls.AddRange(New Control() {lbXx_report, grDoc, lb, edCartella, ckStampa, cmdGenera, cmdAnnulla})
+    ClientSize = New Size(560, 280)
   End Sub
 
   ''' <summary>False without the layout, its selection or the query of the documents.</summary>
@@ -141,8 +138,8 @@ Public Class FRMPDGENP
   End Sub
 
   ''' <summary>
-  ''' Each document printed by its layout to its PDF (the selection's placeholders taking its key), then attached to it
-  ''' when asked; the caller learns that the documents are printed.
+  ''' Each document printed by its layout to its PDF (the selection's placeholders taking its key); the caller learns
+  ''' that the documents are printed.
   ''' </summary>
   Public Overridable Sub cmdGenera_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdGenera.Click
     Try
@@ -173,7 +170,6 @@ Public Class FRMPDGENP
         Dim nPagine As Integer = 0
         oCrpe.ExportToDiskPdf(nJob, strFile, False, nPagine)
         dtr!xx_file = strFile
-        If ckAllega.Checked Then Allega(dtr, strFile)
       Next
       oCallParams.bPar5 = True
       oCallParams.bPar4 = ckStampa.Checked
@@ -181,20 +177,6 @@ Public Class FRMPDGENP
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
-  End Sub
-
-  ''' <summary>The PDF among the document's associated objects (allole, type "O"), in place of the one attached before.</summary>
-  Private Sub Allega(ByVal dtr As DataRow, ByVal strFile As String)
-    Dim strNome As String = Path.GetFileName(strFile)
-    Dim oCld As CLD__BASE = oMenu.oCldMenu
-    oCld.ExecutePar("DELETE FROM allole WHERE codditt = @p0 AND ao_tipo = 'O' AND ao_tipodoc = @p1 AND ao_annodoc = @p2 AND ao_seriedoc = @p3 AND ao_numdoc = @p4" &
-                    " AND COALESCE(ao_rigadoc, 0) = 0 AND ao_nomedoc = @p5", CLE__APP.DBTIPO.DBAZI,
-                    DittaCorrente, NTSCStr(dtr!tipork), NTSCInt(dtr!anno), NTSCStr(dtr!serie), NTSCInt(dtr!numero), strNome)
-    Dim nProgr As Integer = NTSCInt(oCld.OpenRecordsetPar("SELECT MAX(ao_progress) FROM allole WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, DittaCorrente).Rows(0)(0)) + 1
-    oCld.ExecutePar("INSERT INTO allole (codditt, ao_progress, ao_tipo, ao_tipodoc, ao_annodoc, ao_seriedoc, ao_numdoc, ao_rigadoc, ao_nomedoc, ao_cartella, ao_descr)" &
-                    " VALUES (@p0, @p1, 'O', @p2, @p3, @p4, @p5, 0, @p6, @p7, @p8)", CLE__APP.DBTIPO.DBAZI,
-                    DittaCorrente, nProgr, NTSCStr(dtr!tipork), NTSCInt(dtr!anno), NTSCStr(dtr!serie), NTSCInt(dtr!numero), strNome,
-                    Path.GetDirectoryName(strFile), "PDF " & If(oCallParams.strParam.Trim <> "", oCallParams.strParam, oCallParams.strPar1))
   End Sub
 
   Public Overridable Sub cmdAnnulla_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAnnulla.Click

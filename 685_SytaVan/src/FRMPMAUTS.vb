@@ -13,6 +13,8 @@ Option Explicit On
 Public Class FRMPMAUTS
   Inherits FRM__CHIL
 
+  Public oCleAvut As CLEPMAVUT
+
   Public lbXx_commessa As NTSLabel
   Public lbXx_task As NTSLabel
   Public lbXx_budget As NTSLabel
@@ -57,7 +59,16 @@ Public Class FRMPMAUTS
   ''' <summary>False without the job and the task.</summary>
   Public Overrides Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional ByVal Ditta As String = "", Optional ByRef SharedControls As CLE__EVNT = Nothing) As Boolean
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) Then Return False
-    Return Param IsNot Nothing AndAlso NTSCInt(Param.dPar1) <> 0 AndAlso NTSCInt(Param.dPar2) <> 0
+    If Param Is Nothing OrElse NTSCInt(Param.dPar1) = 0 OrElse NTSCInt(Param.dPar2) = 0 Then Return False
+    Dim strErr As String = "", oCle As Object = Nothing
+    If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNPMAUTS", "BEPMAVUT", oCle, strErr) Then
+      oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      Return False
+    End If
+    oCleAvut = DirectCast(oCle, CLEPMAVUT)
+    AddHandler oCleAvut.RemoteEvent, AddressOf GestisciEventiEntity
+    bRemoting = Menu.Remoting("BNPMAUTS", strRemoteServer, strRemotePort)
+    Return oCleAvut.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort)
   End Function
 
   Private Function Task() As DataTable
@@ -90,9 +101,7 @@ Public Class FRMPMAUTS
         oApp.MsgBoxErr(oApp.Tr(Me, 685000000000000001, "Task |" & NTSCInt(oCallParams.dPar2).ToString & "| della commessa |" & NTSCInt(oCallParams.dPar1).ToString & "| inesistente."))
         Return
       End If
-      oMenu.oCldMenu.ExecutePar("UPDATE tasks SET tsk_basecost = COALESCE(tsk_basecost, 0) + @p3, tsk_remcost = COALESCE(tsk_remcost, 0) + @p3" &
-                                " WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2", CLE__APP.DBTIPO.DBAZI,
-                                DittaCorrente, NTSCInt(oCallParams.dPar1), NTSCInt(oCallParams.dPar2), NTSCDec(oCallParams.dPar3))
+      oCleAvut.oCldAvut.AutorizzaSforamento(DittaCorrente, NTSCInt(oCallParams.dPar1), NTSCInt(oCallParams.dPar2), NTSCDec(oCallParams.dPar3))
       oCallParams.bPar1 = True
       Close()
     Catch ex As Exception
