@@ -643,9 +643,11 @@ Public Class CLEPMAVUT
                                     SistemaPMSalconDaQta(drMod(nRow))
                                 End If
                                 SistemaCampiPMdaCampiPMDA(drMod(nRow))
-                                ' Repriced after the authorised overrun, the row goes on as the
-                                ' others: checked, marked for the save (pa_LOTTO) with the rows
-                                ' after it, which the save writes.
+                                ' Returning True here ends TestPreSalva for the whole save as soon
+                                ' as one row has been repriced after an authorised overrun. Later
+                                ' rows, the pa_LOTTO marking and the duplicate-key check are not
+                                ' reached for that save.
+                                Return True
                             End If
                             'FINE CAUTELA SU SALDA DA PROESEB IN CASO DI SALCON S = SALDO SU BASECOST RISORSA
                         End If

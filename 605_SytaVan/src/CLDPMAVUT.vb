@@ -194,7 +194,7 @@ Public Class CLDPMAVUT
 
   ''' <summary>
   ''' Saves the entry: the rows of dttDeleted leave priana (with their executions); each row of
-  ''' ttprianax, instance lInst, that the entity checked (pa_lotto -1) replaces its priana row
+  ''' ttprianax, instance lInst, that the entity checked (pa_lotto -1) or repriced replaces its priana row
   ''' (pa_progr), and its quantity/value drawn from the task (pa_pmqtadis/pa_pmvaldis, positive on
   ''' Dare, negative on Avere) is posted to proeseb and to the task; a pa_pmsalcon "S" row closes
   ''' the task (tsk_flevas). strListaRkAperti gets the rows saved. strA changes nothing here.
@@ -212,7 +212,13 @@ Public Class CLDPMAVUT
           ExecutePar("DELETE FROM ttprianax WHERE codditt = @p0 AND instid = @p1 AND pa_progr = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lInst, lProgr)
         Next
       End If
-      Dim dtt As DataTable = OpenRecordsetPar("SELECT * FROM ttprianax WHERE codditt = @p0 AND instid = @p1 AND pa_lotto = -1 ORDER BY pa_progr", CLE__APP.DBTIPO.DBAZI, strDitta, lInst)
+      ' Besides the rows checked, the one repriced after an authorised overrun (the entity's check ends there, leaving it
+      ' unmarked): a row with hours or an amount that its priana row does not have.
+      Dim dtt As DataTable = OpenRecordsetPar("SELECT * FROM ttprianax t WHERE codditt = @p0 AND instid = @p1 AND (pa_lotto = -1 OR" &
+        " ((COALESCE(pa_quantda, 0) <> 0 OR COALESCE(pa_importoda, 0) <> 0) AND NOT EXISTS (SELECT 1 FROM priana p WHERE p.codditt = t.codditt" &
+        " AND p.pa_progr = t.pa_progr AND COALESCE(p.pa_quantda, 0) = COALESCE(t.pa_quantda, 0) AND COALESCE(p.pa_importoda, 0) = COALESCE(t.pa_importoda, 0)" &
+        " AND COALESCE(p.pa_pmqtadis, 0) = COALESCE(t.pa_pmqtadis, 0) AND COALESCE(p.pa_pmvaldis, 0) = COALESCE(t.pa_pmvaldis, 0)" &
+        " AND COALESCE(p.pa_pmsalcon, ' ') = COALESCE(t.pa_pmsalcon, ' ')))) ORDER BY pa_progr", CLE__APP.DBTIPO.DBAZI, strDitta, lInst)
       Dim lEsecid As Integer = NTSCInt(OpenRecordsetPar("SELECT MAX(pes_esecid) FROM proeseb WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)(0))
       For Each dtr As DataRow In dtt.Rows
         Dim lProgr As Integer = NTSCInt(dtr!pa_progr)
