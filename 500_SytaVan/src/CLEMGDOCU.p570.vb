@@ -5,8 +5,8 @@ Option Explicit On
 ''' Members of the document entity that the sales document forms (141 FRMVEBOLL and its dialogs)
 ''' set and call, written from their callers (part 570's helper). Settings and flags the form
 ''' hands over; the lookups run on the data class; the side jobs whose tables and exchange
-''' formats no part holds (terminal files, CRM access, MES, product
-''' configurator) say that they are not available here (NonDisponibile) and give False/Nothing.
+''' formats no part holds (terminal files, CRM access, product configurator) say that they are
+''' not available here (NonDisponibile) and give False/Nothing; the MES is read through its stand-in.
 ''' </summary>
 Partial Public Class CLEMGDOCU
 #Region " Flags and settings the form hands over "
@@ -194,9 +194,9 @@ Partial Public Class CLEMGDOCU
     Return Array.IndexOf(strSerieNeg.Split(";"c), strSerie) >= 0
   End Function
 
-  ''' <summary>The article strCodart is handled by the MES: the MES exchange isn't available here.</summary>
+  ''' <summary>The article strCodart is one whose work the shop-floor system (MES, stubs/MES) handles.</summary>
   Public Overridable Function GestitoMes(ByVal strCodart As String) As Boolean
-    Return False
+    Return MES.SistemaMes.ArticoloGestito(strDittaCorrente, strCodart)
   End Function
 
   ''' <summary>
@@ -397,13 +397,40 @@ Partial Public Class CLEMGDOCU
       Return GestisciErrore(ex)
     End Try
   End Function
-  ''' <summary>The MES progress rows of a work-centre row: the MES exchange isn't available here, so none (an empty table).</summary>
+  ''' <summary>
+  ''' What the shop-floor system (MES) recorded of the work on work row lRigaa of a document's row (FRMVELAVC's detail,
+  ''' FRMVEAVME): its events from the MES (stubs/MES), each with the machine's description (tabmacc) and the operator's
+  ''' (tabcope, the MES operator code being his), xx_tempo and xx_tottempo for the caller's hours and minutes.
+  ''' </summary>
   Public Overridable Function GetAVMES(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer, ByVal lRigaa As Integer) As DataTable
-    Return New DataTable("AVMES")
+    Dim dtt As DataTable = MES.SistemaMes.Avanzamenti(strDittaCorrente, strTipork, nAnno, strSerie, lNumdoc, lRiga, lRigaa)
+    dtt.Columns.Add("xx_codmacc", GetType(String))
+    dtt.Columns.Add("xx_codcope", GetType(String))
+    dtt.Columns.Add("xx_tempo", GetType(Decimal))
+    dtt.Columns.Add("xx_tottempo", GetType(Decimal))
+    For Each dtr As DataRow In dtt.Rows
+      Dim strDescr As String = ""
+      If ocldBase.ValCodiceDb(NTSCStr(dtr!lcd_codmacc), strDittaCorrente, "TABMACC", "S", strDescr) Then dtr!xx_codmacc = strDescr
+      strDescr = ""
+      If NTSCInt(dtr!lcd_codcopemes) <> 0 AndAlso ocldBase.ValCodiceDb(NTSCInt(dtr!lcd_codcopemes).ToString, strDittaCorrente, "TABCOPE", "N", strDescr) Then dtr!xx_codcope = strDescr
+    Next
+    Return dtt
   End Function
-  ''' <summary>The external progress times of a work-centre row: none kept here (Nothing, as the caller expects when there are none).</summary>
+  ''' <summary>
+  ''' The production progress booked on a document's row (avlavp, the rows FRMDBAVEX posted to it): one a record, its centre,
+  ''' phase, operator (and his hourly cost, tabcope), the time taken (base 100) as run or setup time (lce_flattrezz), all of it
+  ''' the man's as the machine's, of one operator, not apportioned (100%); Nothing when there is none.
+  ''' </summary>
   Public Overridable Function GetCacheDttAVEX(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer) As DataTable
-    Return Nothing
+    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT lce_progr AS progr, lce_codcent AS centro, lce_orfase AS fase, lce_codcope AS ope, 'N' AS nopresidio," &
+      " CASE WHEN lce_flattrezz = 'S' THEN 'S' ELSE 'N' END AS attrezz, CASE WHEN lce_flattrezz = 'S' THEN COALESCE(lce_tempese, 0) ELSE 0 END AS tempo100att," &
+      " CASE WHEN lce_flattrezz = 'S' THEN COALESCE(lce_tempese, 0) ELSE 0 END AS tempo100attU, CASE WHEN lce_flattrezz = 'S' THEN 1 ELSE 0 END AS operatt," &
+      " CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE COALESCE(lce_tempese, 0) END AS tempo100, CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE COALESCE(lce_tempese, 0) END AS tempo100U," &
+      " CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE 1 END AS oper, COALESCE(tb_ocosora, 0) AS opepagaora, 100 AS prc, 100 AS PrcU, 'N' AS ripartita" &
+      " FROM avlavp LEFT JOIN tabcope ON avlavp.codditt = tabcope.codditt AND avlavp.lce_codcope = tabcope.tb_codcope" &
+      " WHERE avlavp.codditt = @p0 AND lce_tipork = @p1 AND lce_anno = @p2 AND lce_serie = @p3 AND lce_numdoc = @p4 AND lce_riga = @p5 ORDER BY lce_progr",
+      CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strTipork, nAnno, strSerie, lNumdoc, lRiga)
+    Return If(dtt.Rows.Count = 0, Nothing, dtt)
   End Function
   ''' <summary>InvioAMes with no fourth argument (the forms' calls).</summary>
   Public Overridable Function InvioAMes(ByVal strPar As String, ByVal strTipo As String, ByVal oRiga As Object) As Boolean
