@@ -744,3 +744,6 @@ ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_gestipcl varchar(1) DEFAULT 'N';
 -- The shipment of an order row (movord.mo_codviag): a DDT that takes the row takes it into its head (CLEVEBOLL.ScriviRigaOrd).
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codviag integer;
+-- The subcontracting warehouse a new document's kind proposes (CLEVEBOLL.ProponiMagazzinoCLav): N none, S/M/O/P/Q which field.
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_magazcl varchar(1) DEFAULT 'N';
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;

@@ -352,6 +352,18 @@ Partial Public Class CLEVEBOLL
             If bNew AndAlso Not VerificaApplicaImportoSpeseIncasso() Then
                 e.Row("et_speinc") = 0
             End If
+            ' A new document's account and kind propose its subcontracting warehouse (the screen calls ProponiMagazzinoCLav).
+            If bNew Then MyBase.ThrowRemoteEvent(New NTSEventArgs("ProponiMagazzinoCLav", ""))
+            Return True
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        End Try
+    End Function
+
+    ''' <summary>The kind of a new document, as its account, proposes the subcontracting warehouse (ProponiMagazzinoCLav).</summary>
+    Public Overridable Function AfterColUpdate_TESTA_et_tipobf(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) As Boolean
+        Try
+            If bNew Then MyBase.ThrowRemoteEvent(New NTSEventArgs("ProponiMagazzinoCLav", ""))
             Return True
         Catch ex As Exception
             GestErr(ex, Me, "")
