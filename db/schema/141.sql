@@ -749,3 +749,6 @@ ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codviag integer;
 -- CLEVEBOLL.NuovoDocumento with the sizes-and-colours module: the season year and code of the sales settings.
 ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_annotco integer;
 ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codstag integer;
+-- The subcontracting warehouse a new document's kind proposes (CLEVEBOLL.ProponiMagazzinoCLav): N none, S/M/O/P/Q which field.
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_magazcl varchar(1) DEFAULT 'N';
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;
