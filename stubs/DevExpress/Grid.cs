@@ -1241,15 +1241,18 @@ namespace DevExpress.XtraGrid.Views.Base
         public void CloseEditor() { PostEditor(); if (grid != null && grid.IsCurrentCellInEditMode) grid.EndEdit(); }
         /// <summary>Writes the open cell editor's value into the row; an editor whose text was not
         /// changed is just closed (so the row is not marked modified). Mono doesn't always mark the
-        /// cell dirty while typing, so the editor's text is compared with the cell's too.</summary>
+        /// cell dirty while typing (nor a check cell ticked), so the editor's text is compared with the cell's too.</summary>
         public bool PostEditor()
         {
             if (grid == null || !grid.IsCurrentCellInEditMode) return true;
             if (!grid.IsCurrentCellDirty)
             {
                 var ed = grid.EditingControl as IDataGridViewEditingControl;
-                string strEditor = ed == null ? null : Convert.ToString(ed.GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Commit));
-                if (ed == null || strEditor == Convert.ToString(grid.CurrentCell.FormattedValue)) { grid.CancelEdit(); return grid.EndEdit(); }
+                // a check cell is its own editor (Mono's ticked one is not marked dirty either)
+                var edCell = grid.CurrentCell as IDataGridViewEditingCell;
+                string strEditor = ed != null ? Convert.ToString(ed.GetEditingControlFormattedValue(DataGridViewDataErrorContexts.Commit))
+                    : edCell != null ? Convert.ToString(edCell.GetEditingCellFormattedValue(DataGridViewDataErrorContexts.Commit)) : null;
+                if (strEditor == null || strEditor == Convert.ToString(grid.CurrentCell.FormattedValue)) { grid.CancelEdit(); return grid.EndEdit(); }
                 grid.NotifyCurrentCellDirty(true);
             }
             return grid.EndEdit();
