@@ -237,6 +237,9 @@ namespace DevExpress.XtraGrid
         public void BeginUpdate() { initCount++; }
         public void EndUpdate() { EndInit(); }
 
+        /// <summary>The grid counts as focused while its cell editor has the focus, as the platform's does.</summary>
+        public new bool Focused { get { return ContainsFocus; } }
+
         // Enter runs when the focus comes into the grid, not again when its own cell editor takes it (Mono raises it then
         // too, and a screen's Enter, that sets the column to start from, sent the next cell's typing back there).
         bool entered;

@@ -1,0 +1,111 @@
+Imports Xunit
+
+''' <summary>
+''' 141: the rows grid of the sales documents window FRMVEBOLL, opened behind the purchase check as RunChild does next:
+''' the keys pressed while a cell of it is edited.
+''' </summary>
+Public Class VebollGrigliaTest
+  Private Const Serie As String = "GQ"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 95744401
+  Private oCld As CLD__BASE
+
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCld.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
+  End Sub
+
+  Private Sub Pulisci()
+    Sql("DELETE FROM testmag WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = @p0 AND mm_tipork = 'B' AND mm_anno = @p1 AND mm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM testmagc WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = 'B' AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
+    Sql("DELETE FROM testord WHERE codditt = @p0 AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM movord WHERE codditt = @p0 AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'VEBGQA'", Ditta)
+    Sql("DELETE FROM tabciva WHERE tb_codciva = 9744")
+    Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9744", Ditta)
+    Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9744")
+    Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9744", Ditta)
+    Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+  End Sub
+
+  ''' <summary>A customer, an article, a warehouse, a causal and a kind of note; an open order of the customer for 4 of the article.</summary>
+  Private Sub Prepara()
+    oCld = New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci()
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9744, 22)", Ditta)
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente griglia 744')", Ditta, Cliente)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEBGQA', 'Articolo griglia', 'PZ', 9744, 'N')", Ditta)
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9744, 'Magazzino 744')", Ditta)
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9744, 'Vendita 744', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9744, 'DDT 744', 9744, 9744)", Ditta)
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_tipobf, td_magaz, td_codpaga)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 'C', 0, 'N', 9744, 9744, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, 1, 'VEBGQA', 'Articolo griglia', 'PZ', 0, 9744, 4, 10, 40, 9744, 0, 0, 'C')", Ditta, Anno, Serie)
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+  End Sub
+
+  ''' <summary>A new DDT of the series for the customer, its order picked through Seleziona Ordini.</summary>
+  Private Function NuovoDaOrdine(ByRef host As Form) As Object
+    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+    frm.cbTipoDoc.SelectedValue = "B"
+    frm.edAnnoDoc.Text = Anno.ToString
+    frm.edSerieDoc.Text = Serie
+    frm.edNumDoc.Text = "0"
+    frm.tlbNuovo.PerformClick()
+    Dim dtrET As DataRow = frm.oCleBoll.dttET.Rows(0)
+    dtrET!et_conto = Cliente
+    dtrET!et_magaz = 9744
+    dtrET!et_causale = 9744
+    dtrET!et_tipobf = 9744
+    Using z As New SceltaDaZoom("td_numord", "1")
+      frm.tlbSelOrdini.PerformClick()
+    End Using
+    Application.DoEvents()
+    Return frm
+  End Function
+
+  ''' <summary>
+  ''' F5 (Zoom) on the price cell of a row while its editor has the focus opens the price lists (FRMMGLIST): the grid counts
+  ''' as focused while its cell editor is, and the window does not ask to stand on a row of the grid.
+  ''' </summary>
+  <Fact>
+  Public Sub Zoom_CellaPrezzoInModifica_NonChiedeDiPosizionarsi()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDaOrdine(host)
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grRighe
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(0).Cells("ec_prezzo")
+        Assert.True(grid.BeginEdit(True))
+        grid.EditingControl.Focus()
+        Application.DoEvents()
+        Assert.True(grid.EditingControl.Focused)
+        ' The price lists' window (FRMMGLIST, modal) is closed as soon as it shows.
+        Dim strAperta As String = ""
+        Using tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.GetType.Name = "FRMMGLIST" AndAlso f.Visible Then strAperta = f.GetType.Name : f.Close()
+                                 Next
+                               End Sub
+          tmr.Start()
+          frm.tlbZoom.PerformClick()
+        End Using
+        Assert.DoesNotContain(op.lstTesti, Function(s) s.StartsWith("Posizionarsi prima"))
+        Assert.Equal("FRMMGLIST", strAperta)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+End Class
