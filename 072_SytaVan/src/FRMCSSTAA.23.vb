@@ -10,7 +10,8 @@ Partial Public Class FRMCSSTAA
   ''' <summary>
   ''' Sets up the toolbar, the filter grid (field combo on dttCampi, which Load reads first) and
   ''' every editor of the filter pages, each with the name the designer gave it as caption (its
-  ''' label for messages) and, for check boxes, the values "S"/"N" the designer sets.
+  ''' label for messages) and, for check boxes, the values "S"/"N" the designer sets; the list of the
+  ''' activities' confirmation (S, N or E for both).
   ''' </summary>
   Public Overridable Sub InitControls()
     Dim nonci As Exception
@@ -36,6 +37,16 @@ Partial Public Class FRMCSSTAA
       xx_valorea.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129457974292676503, "Valore a"), 0)
 
       InitEditori(Me)
+      ' Activities confirmed, not confirmed, or both ("E": the searches then take no ap_confermato filter).
+      Dim dttConfermato As New DataTable
+      dttConfermato.Columns.Add("cod", GetType(String))
+      dttConfermato.Columns.Add("val", GetType(String))
+      dttConfermato.Rows.Add(New Object() {"S", "Sì"})
+      dttConfermato.Rows.Add(New Object() {"N", "No"})
+      dttConfermato.Rows.Add(New Object() {"E", "Entrambe"})
+      cbAp_confermato.DataSource = dttConfermato
+      cbAp_confermato.ValueMember = "cod"
+      cbAp_confermato.DisplayMember = "val"
     Catch ex As Exception
       Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try

@@ -854,6 +854,9 @@ Public Class NTSComboBox
     End If
     Properties.Items.EndUpdate()
     If vPrima IsNot Nothing Then SelectedValue = vPrima
+    ' A combo given its list (its values known: not yet the rows themselves) shows its first item when none of the list is
+    ' picked, as the platform's does.
+    If SelectedIndex < 0 AndAlso lValori.Count > 0 AndAlso Not TypeOf lValori(0) Is DataRowView Then SelectedIndex = 0
   End Sub
 
   Private Shared Function Leggi(ByVal o As Object, ByVal strMember As String) As Object
