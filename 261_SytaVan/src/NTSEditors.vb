@@ -682,6 +682,8 @@ Public Class NTSRadioButton
   Public Sub New()
     MyBase.New()
     Properties.CheckStyle = CheckStyles.Radio
+    ' The button ticks itself (OnClick), so that a click on it raises Click without toggling it off.
+    AutoCheck = False
   End Sub
 
   Public Property NTSCheckValue As Object = ""
@@ -713,6 +715,7 @@ Public Class NTSRadioButton
   Protected Overrides Sub OnClick(ByVal e As EventArgs)
     If Properties.ReadOnly Then Return
     If Not Checked Then Checked = True
+    MyBase.OnClick(e)
   End Sub
 
   Protected Overrides Sub OnCheckedChanged(ByVal e As EventArgs)
