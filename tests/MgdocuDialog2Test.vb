@@ -94,7 +94,7 @@ Public Class MgdocuDialog2Test
     Return frm
   End Function
 
-  Private Sub FocusGriglia(ByVal frm As Object, ByVal ts As Object)
+  Private Sub FocusGriglia(ByVal frm As Object, ByVal ts As DevExpress.XtraTab.XtraTabControl)
     Dim grid As DataGridView = frm.grRighe
     For i As Integer = 0 To ts.TabPages.Count - 1
       If ts.TabPages(i).Contains(grid) Then ts.SelectedTabPageIndex = i

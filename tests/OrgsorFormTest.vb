@@ -337,8 +337,8 @@ Public Class OrgsorFormTest
         oCle.dttET.Rows(0)!et_magaz = 9741
         oCle.dttET.Rows(0)!et_codpaga = 9741
         Dim grid As DataGridView = frm.grRighe
-        For i As Integer = 0 To frm.tsGsor.TabPages.Count - 1
-          If frm.tsGsor.TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
+        For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+          If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
         Next
         Application.DoEvents()
         grid.Focus()
@@ -381,8 +381,8 @@ Public Class OrgsorFormTest
       Try
         frm = ApriNuovo(host)
         For Each c As Object() In New Object()() {New Object() {frm.edEt_conto, Cliente}, New Object() {frm.edEt_tipobf, 9741}, New Object() {frm.edEt_magaz, 9741}, New Object() {frm.edEt_codpaga, 9741}}
-          For i As Integer = 0 To frm.tsGsor.TabPages.Count - 1
-            If frm.tsGsor.TabPages(i).Contains(c(0)) Then frm.tsGsor.SelectedTabPageIndex = i
+          For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+            If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(c(0)) Then frm.tsGsor.SelectedTabPageIndex = i
           Next
           Application.DoEvents()
           Digita(c(0), c(1).ToString)

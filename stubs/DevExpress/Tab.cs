@@ -2,6 +2,8 @@
 // DevExpress.XtraTab: XtraTabControl on TabControl, XtraTabPage on TabPage; SelectedPageChanging
 // can refuse the switch, SelectedPageChanged reports it.
 using System;
+using System.Collections;
+using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
@@ -40,7 +42,6 @@ namespace DevExpress.XtraTab
     {
         bool pageVisible = true;
         internal XtraTabControl OwnerTab;
-        internal int HiddenIndex = -1;
         public XtraTabPage() { }
         public XtraTabPage(string text) : base(text) { }
         public PageAppearance Appearance { get; } = new PageAppearance();
@@ -50,7 +51,8 @@ namespace DevExpress.XtraTab
         public XtraTabControl TabControl { get { return OwnerTab ?? Parent as XtraTabControl; } }
         /// <summary>A disabled page can't be picked; PageEnabled is the page's Enabled (the code sets either).</summary>
         public bool PageEnabled { get { return Enabled; } set { Enabled = value; } }
-        /// <summary>A hidden page leaves the tab strip and comes back at its place.</summary>
+        /// <summary>A hidden page leaves the tab strip and comes back at its place; it stays in the control's TabPages,
+        /// at its index, as the platform's does.</summary>
         public bool PageVisible
         {
             get { return pageVisible; }
@@ -58,24 +60,64 @@ namespace DevExpress.XtraTab
             {
                 if (pageVisible == value) return;
                 pageVisible = value;
-                var tc = TabControl;
-                if (tc == null) return;
-                OwnerTab = tc;
-                if (!value) { HiddenIndex = tc.TabPages.IndexOf(this); tc.TabPages.Remove(this); }
-                else
-                {
-                    int at = Math.Min(HiddenIndex < 0 ? tc.TabPages.Count : HiddenIndex, tc.TabPages.Count);
-                    tc.TabPages.Insert(at, this);
-                }
+                TabControl?.ShowPage(this);
             }
         }
+        /// <summary>A page's Visible is its PageVisible (the code hides pages either way).</summary>
+        public new bool Visible { get { return PageVisible; } set { PageVisible = value; } }
+    }
+
+    /// <summary>The pages of an XtraTabControl, hidden ones included (TabControl's own pages are the shown ones).</summary>
+    public class XtraTabPageCollection : IEnumerable
+    {
+        readonly XtraTabControl owner;
+        internal readonly List<XtraTabPage> All = new List<XtraTabPage>();
+        internal XtraTabPageCollection(XtraTabControl owner) { this.owner = owner; }
+        public int Count { get { return All.Count; } }
+        public XtraTabPage this[int index] { get { return All[index]; } }
+        public void Add(XtraTabPage page) { Insert(All.Count, page); }
+        public XtraTabPage Add(string text) { var p = new XtraTabPage(text); Add(p); return p; }
+        public void AddRange(XtraTabPage[] pages) { foreach (var p in pages) Add(p); }
+        public void Insert(int index, XtraTabPage page)
+        {
+            if (page == null || All.Contains(page)) return;
+            All.Insert(Math.Min(Math.Max(index, 0), All.Count), page);
+            page.OwnerTab = owner;
+            owner.ShowPage(page);
+        }
+        public void Remove(XtraTabPage page) { if (All.Remove(page)) owner.HidePage(page); }
+        public void RemoveAt(int index) { Remove(All[index]); }
+        public void Clear() { foreach (var p in All.ToArray()) Remove(p); }
+        public bool Contains(XtraTabPage page) { return All.Contains(page); }
+        public int IndexOf(XtraTabPage page) { return All.IndexOf(page); }
+        public IEnumerator GetEnumerator() { return All.GetEnumerator(); }
     }
 
     public class XtraTabControl : TabControl, ISupportInitialize
     {
         TabPage lastPage;
         bool reverting;
-        public XtraTabControl() { }
+        bool moving;
+        public XtraTabControl() { TabPages = new XtraTabPageCollection(this); }
+        /// <summary>All the pages, hidden ones included, at the indexes the code gives them.</summary>
+        public new XtraTabPageCollection TabPages { get; private set; }
+        /// <summary>Puts page on the tab strip when it is visible (at its place among the pages shown), takes it off when not.</summary>
+        internal void ShowPage(XtraTabPage page)
+        {
+            var shown = base.TabPages;
+            if (!page.PageVisible || !TabPages.All.Contains(page)) { HidePage(page); return; }
+            if (shown.Contains(page)) return;
+            int at = 0;
+            foreach (var p in TabPages.All) { if (p == page) break; if (shown.Contains(p)) at++; }
+            moving = true;
+            try { shown.Insert(at, page); } finally { moving = false; }
+        }
+        internal void HidePage(XtraTabPage page)
+        {
+            if (!base.TabPages.Contains(page)) return;
+            moving = true;
+            try { base.TabPages.Remove(page); } finally { moving = false; }
+        }
         public PageAppearance AppearancePage { get; } = new PageAppearance();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
@@ -93,9 +135,9 @@ namespace DevExpress.XtraTab
         public XtraTabPage SelectedTabPage
         {
             get { return SelectedTab as XtraTabPage; }
-            set { if (value != null && TabPages.Contains(value)) SelectedTab = value; }
+            set { if (value != null && base.TabPages.Contains(value)) SelectedTab = value; }
         }
-        public int SelectedTabPageIndex { get { return SelectedIndex; } set { if (value >= 0 && value < TabPages.Count) SelectedIndex = value; } }
+        public int SelectedTabPageIndex { get { return TabPages.IndexOf(SelectedTabPage); } set { if (value >= 0 && value < TabPages.Count) SelectedTabPage = TabPages[value]; } }
 
         protected override void OnSelecting(TabControlCancelEventArgs e)
         {
@@ -118,8 +160,14 @@ namespace DevExpress.XtraTab
         protected override void OnControlAdded(ControlEventArgs e)
         {
             base.OnControlAdded(e);
-            if (e.Control is XtraTabPage p) p.OwnerTab = this;
+            // a page added to the controls directly joins the pages
+            if (e.Control is XtraTabPage p) { p.OwnerTab = this; if (!moving && !TabPages.Contains(p)) TabPages.All.Add(p); }
             if (lastPage == null) lastPage = SelectedTab;
+        }
+        protected override void OnControlRemoved(ControlEventArgs e)
+        {
+            base.OnControlRemoved(e);
+            if (!moving && e.Control is XtraTabPage p) TabPages.All.Remove(p);
         }
         public void BeginInit() { }
         public void EndInit() { lastPage = SelectedTab; }
