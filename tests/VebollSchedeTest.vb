@@ -25,4 +25,25 @@ Public Class VebollSchedeTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The list of document types, opened, shows every type, the first ones (invoice, DDT) too.</summary>
+  <Fact>
+  Public Sub TipoDocumento_ListaAperta_MostraTuttiITipi()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+      Try
+        Dim cb As DevExpress.XtraEditors.ComboBoxEdit = frm.cbTipoDoc
+        cb.ShowPopup()
+        Application.DoEvents()
+        Dim lb As ListBox = GetType(DevExpress.XtraEditors.ComboBoxEdit).GetField("list", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(cb)
+        Assert.Equal(15, lb.Items.Count)
+        Assert.Equal(0, lb.TopIndex)
+        Assert.True(lb.ClientSize.Height >= lb.Items.Count * lb.ItemHeight, lb.ClientSize.Height & " < " & lb.Items.Count & " x " & lb.ItemHeight)
+        cb.ClosePopup()
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

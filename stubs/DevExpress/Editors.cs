@@ -669,6 +669,12 @@ namespace DevExpress.XtraEditors
             var size = new Size(Math.Max(Width, 60), rows * list.ItemHeight + 4);
             list.Size = size; popup.Items[0].Size = size; popup.Size = size;
             popup.Show(this, new Point(0, Height));
+            // shown, the list's items take their font's height (Mono's list gave a lower one before): its size is made from it
+            if (rows * list.ItemHeight + 4 != size.Height)
+            {
+                size = new Size(size.Width, rows * list.ItemHeight + 4);
+                list.Size = size; popup.Items[0].Size = size; popup.Size = size;
+            }
             list.Focus();
             Popup?.Invoke(this, EventArgs.Empty);
         }
