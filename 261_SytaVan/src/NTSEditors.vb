@@ -682,6 +682,8 @@ Public Class NTSRadioButton
   Public Sub New()
     MyBase.New()
     Properties.CheckStyle = CheckStyles.Radio
+    ' The button ticks itself (OnClick), so that a click on it raises Click without toggling it off.
+    AutoCheck = False
   End Sub
 
   Public Property NTSCheckValue As Object = ""
@@ -713,6 +715,7 @@ Public Class NTSRadioButton
   Protected Overrides Sub OnClick(ByVal e As EventArgs)
     If Properties.ReadOnly Then Return
     If Not Checked Then Checked = True
+    MyBase.OnClick(e)
   End Sub
 
   Protected Overrides Sub OnCheckedChanged(ByVal e As EventArgs)
@@ -854,6 +857,9 @@ Public Class NTSComboBox
     End If
     Properties.Items.EndUpdate()
     If vPrima IsNot Nothing Then SelectedValue = vPrima
+    ' A combo given its list (its values known: not yet the rows themselves) shows its first item when none of the list is
+    ' picked, as the platform's does.
+    If SelectedIndex < 0 AndAlso lValori.Count > 0 AndAlso Not TypeOf lValori(0) Is DataRowView Then SelectedIndex = 0
   End Sub
 
   Private Shared Function Leggi(ByVal o As Object, ByVal strMember As String) As Object
