@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' Issue 37's dialogs of parts 682-686, each opened by its caller as the operator does and its answer taken up by the
+''' The dialogs of parts 682-686, each opened by its caller as the operator does and its answer taken up by the
 ''' caller's job: FRMMGGACC (BNMGGACC) by FRMVEBOLL's Acconti, FRMMGPROA (BNMGPROA) by an article with promotions typed
 ''' in a new row of FRMVEBOLL, FRMPDGENP (BNPDGENP) by FRMVEBOLL's Stampa PDF, FRMPMAUTS (BNPMAUTS) by FRMPMAVUT's save
 ''' of a row over its task's budget, FRM__STW3 (BN__STWO) by FRMORGSOR's Word print. The screens' modules are not in
