@@ -112,7 +112,8 @@ ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_tiporeg varchar(50);
 CREATE TABLE IF NOT EXISTS tabrear (codditt varchar(12), tb_codrear numeric(18,6), PRIMARY KEY (codditt, tb_codrear));
 ALTER TABLE tabrear ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS tabriel (tb_annoes varchar(50));
+CREATE TABLE IF NOT EXISTS tabriel (codditt varchar(12), tb_annoes varchar(50));
+ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_annoes varchar(50);
 ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_pcodiva integer;
 ALTER TABLE tabriel ADD COLUMN IF NOT EXISTS tb_tipork varchar(50);
@@ -132,7 +133,8 @@ ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codivaai numeric(18,6);
 ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codivac numeric(18,6);
 ALTER TABLE tabtpco ADD COLUMN IF NOT EXISTS tb_codtpco numeric(18,6);
 
-CREATE TABLE IF NOT EXISTS tabvpar (tb_codvpar numeric(18,6), PRIMARY KEY (tb_codvpar));
+CREATE TABLE IF NOT EXISTS tabvpar (codditt varchar(12), tb_codvpar numeric(18,6), PRIMARY KEY (codditt, tb_codvpar));
+ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_codvpar numeric(18,6);
 ALTER TABLE tabvpar ADD COLUMN IF NOT EXISTS tb_pcodiva integer;
 
