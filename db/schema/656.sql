@@ -8,7 +8,7 @@ ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_riga integer DEFAULT 0;
 ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_liv varchar(20);
 ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codfigli varchar(50);
 ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_unmis varchar(3);
-ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_quant integer DEFAULT 0;
+ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_quant numeric(18,6) DEFAULT 0;
 ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_ump varchar(3);
 ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_quantump numeric(18,6) DEFAULT 0;
 ALTER TABLE ttstdb ADD COLUMN IF NOT EXISTS tt_codmaga integer DEFAULT 0;
