@@ -95,7 +95,7 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_fatturato varchar(1);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_matric varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_note varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_numcontr integer;
-ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_opnome numeric(18,6);
+ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_opnome varchar(50);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_provv varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_provv2 varchar(255);
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_przcont1_1 numeric(18,6);
