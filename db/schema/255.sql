@@ -152,3 +152,7 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_conto integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_numord integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_serie varchar(255);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipork varchar(255);
+
+-- FRMDBTTA1 (the zoom on the work line) takes and frees its instance of this work table
+-- (GetTblInstId / ResetTblInstId read and empty it by instid).
+CREATE TABLE IF NOT EXISTS ttattzoom (codditt varchar(12), instid integer);
