@@ -837,6 +837,9 @@ Public Class NTSComboBox
   ''' <summary>Fills the items from DataSource (one per row: the DisplayMember text; the ValueMember kept apart).</summary>
   Private Sub Carica()
     If oDataSource Is Nothing Then Return
+    ' the first item shown by itself is shown again by itself while the list is built anew
+    Dim bPrimaVocePrima As Boolean = bPrimaVoce
+    bPrimaVoce = bSceltaPropria
     Dim vPrima As Object = SelectedValue
     lValori.Clear()
     Properties.Items.BeginUpdate()
@@ -858,8 +861,14 @@ Public Class NTSComboBox
     Properties.Items.EndUpdate()
     If vPrima IsNot Nothing Then SelectedValue = vPrima
     ' A combo given its list (its values known: not yet the rows themselves) shows its first item when none of the list is
-    ' picked, as the platform's does.
-    If SelectedIndex < 0 AndAlso lValori.Count > 0 AndAlso Not TypeOf lValori(0) Is DataRowView Then SelectedIndex = 0
+    ' picked, as the platform's does; the change events are for the operator's picks and the form's own settings, so the
+    ' form's handlers don't run on a window still being set up.
+    If SelectedIndex < 0 AndAlso lValori.Count > 0 AndAlso Not TypeOf lValori(0) Is DataRowView Then
+      bPrimaVoce = True
+      SelectedIndex = 0
+      bSceltaPropria = True
+    End If
+    bPrimaVoce = bPrimaVocePrima
   End Sub
 
   Private Shared Function Leggi(ByVal o As Object, ByVal strMember As String) As Object
@@ -906,7 +915,12 @@ Public Class NTSComboBox
     oBinder = Nothing
   End Sub
 
+  Private bPrimaVoce As Boolean
+  Private bSceltaPropria As Boolean
+
   Protected Overrides Sub OnSelectedIndexChanged()
+    If bPrimaVoce Then Return
+    bSceltaPropria = False
     MyBase.OnSelectedIndexChanged()
     If oBinder IsNot Nothing AndAlso Not oBinder.InMostra Then oBinder.WriteValue()
   End Sub
