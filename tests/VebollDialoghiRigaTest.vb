@@ -59,11 +59,13 @@ Public Class VebollDialoghiRigaTest
     frm.edNumDoc.Text = "0"
     frm.tlbNuovo.PerformClick()
     Application.DoEvents()
-    If strTipo = "B" Then
+    If strTipo = "B" OrElse strTipo = "T" Then
       Digita(frm.edEt_conto, Cliente.ToString)
       For Each ed As Object In New Object() {frm.edEt_tipobf, frm.edEt_magaz, frm.edEt_causale}
         Digita(ed, Cod.ToString)
       Next
+      ' A production load unloads its materials from the head's second warehouse.
+      If strTipo = "T" Then frm.oCleBoll.dttET.Rows(0)!et_magimp = Cod
     End If
     frm.tsBoll.SelectedTabPage = frm.TabPage2
     Application.DoEvents()

@@ -68,8 +68,9 @@ Public Class VebollErroreGestitoTest
         Assert.True(oCle.RecordSalva(0, False, Nothing))
         Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9441")
         Dim grid As DataGridView = frm.grRighe
-        For i As Integer = 0 To frm.tsBoll.TabPages.Count - 1
-          If frm.tsBoll.TabPages(i).Contains(grid) Then frm.tsBoll.SelectedTabPageIndex = i
+        Dim ts As DevExpress.XtraTab.XtraTabControl = frm.tsBoll
+        For i As Integer = 0 To ts.TabPages.Count - 1
+          If ts.TabPages(i).Contains(grid) Then ts.SelectedTabPageIndex = i
         Next
         Application.DoEvents()
         grid.Focus()
