@@ -71,15 +71,23 @@ Public Class CLDDBSTDB
     Return Tab("SELECT 1 FROM ttstdb WHERE codditt = @p0 AND instid = @p1", strDitta, nInstId).Rows.Count > 0
   End Function
 
-  ''' <summary>The first size (lowest tb_indtagl) of size table nCodTagl: its name and index. False when the table has none.</summary>
+  ''' <summary>
+  ''' The first size of size table nCodTagl (its one row, with the captions of its sizes in tb_dest01 to
+  ''' tb_dest24, goes into ds): the first caption not blank and its number (1 to 24). False when the
+  ''' table is missing or has no size.
+  ''' </summary>
   Public Overridable Function CercaPrimaTaglia(ByVal strDitta As String, ByVal strTabella As String, ByRef ds As DataSet, ByVal nCodTagl As Integer,
                                                ByRef strDescrTaglia As String, ByRef nIndiceTaglia As Integer) As Boolean
-    Dim dtt As DataTable = Tab("SELECT * FROM tabtagl WHERE codditt = @p0 AND tb_codtagl = @p1 ORDER BY tb_indtagl", strDitta, nCodTagl)
+    Dim dtt As DataTable = Tab("SELECT * FROM tabtagl WHERE codditt = @p0 AND tb_codtagl = @p1", strDitta, nCodTagl)
     InDs(ds, strTabella.ToUpper, dtt)
     If dtt.Rows.Count = 0 Then Return False
-    strDescrTaglia = NTSCStr(dtt.Rows(0)!tb_dest)
-    nIndiceTaglia = NTSCInt(dtt.Rows(0)!tb_indtagl)
-    Return True
+    For i As Integer = 1 To 24
+      If NTSCStr(dtt.Rows(0)("tb_dest" & i.ToString("00"))).Trim = "" Then Continue For
+      strDescrTaglia = NTSCStr(dtt.Rows(0)("tb_dest" & i.ToString("00")))
+      nIndiceTaglia = i
+      Return True
+    Next
+    Return False
   End Function
 
   ''' <summary>The first ("P") or last ("U") article code of the variants of root strCodroot, into strPrimoArticolo. False when none.</summary>

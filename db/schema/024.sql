@@ -604,3 +604,4 @@ ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest21 varchar(10);
 ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest22 varchar(10);
 ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest23 varchar(10);
 ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_dest24 varchar(10);
+ALTER TABLE tabtagl ADD COLUMN IF NOT EXISTS tb_destagl varchar(50);
