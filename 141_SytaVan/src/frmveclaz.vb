@@ -279,6 +279,9 @@ Partial Public Class FRMVECLAZ
           Try
               ' bSeleziona is set only here; Annulla, Esci and closing the window leave it False.
               bSeleziona = True
+              ' The tick of the focused row is still the grid's edit: ended here, so the caller's
+              ' select of xx_sel = 'S' finds it.
+              grvZoom.UpdateCurrentRow()
 
               Me.Close()
 
