@@ -80,6 +80,39 @@ Public Class DbstdbFormTest
     End Using
   End Sub
 
+  ''' <summary>Stampa su griglia (F11): FRMDBGRDB's grid shown in its window holds the exploded rows.</summary>
+  <Fact>
+  Public Sub TlbStampaGriglia_GrigliaConLeRigheDellEsplosione()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim nRighe As Integer = -1
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is FRMDBGRDB AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 ' the grid on the window, the one the operator sees
+                                 Dim grid As DataGridView = f.Controls.Find("grGrdb", True)(0)
+                                 nRighe = grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+                                 f.Close()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
+      Try
+        Articolo(frm, "ZZ136PF")
+        frm.edQuant.Text = "5"
+        tmr.Start()
+        frm.tlbStampaGriglia.PerformClick()
+        Assert.True(nRighe > 0)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>An article without a bill of materials: the entity finds nothing to explode and says so; nothing is printed.</summary>
   <Fact>
   Public Sub TlbStampa_ArticoloSenzaDistinta_Messaggio()

@@ -27,6 +27,14 @@ Imports System
 ''' </summary>
 Public Class FRMDBGRDB
 
+	''' <summary>
+	''' The controls are made by Init (InitializeComponent): a designer-generated class without a constructor of its own
+	''' would make them here too, a second set that shows and that Load never fills (the grid showed no rows).
+	''' </summary>
+	<System.Diagnostics.DebuggerNonUserCode()> _
+	Public Sub New()
+	End Sub
+
 #Region "propietà"
 
 	Private Moduli_P As Integer = 64
