@@ -69,6 +69,8 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_perenas varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_perrite varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_prioritario varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proanno integer;
+-- The proforma taken as previous document is marked fulfilled, S or N (CLDVEBOLL.SalvaDocumento_AggiornaTESTMAGtm_proevasa).
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_proevasa varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_pronum integer;
 -- The proforma's year and number are compared with numbers (CLDVEBOLL.FatturaProformaEvasa).
 ALTER TABLE testmag ALTER COLUMN tm_proanno TYPE integer USING NULLIF(tm_proanno::text, '')::integer;

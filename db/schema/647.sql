@@ -243,6 +243,7 @@ ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_perenas varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_perrite varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_prioritario varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_proanno integer;
+ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_proevasa varchar(1);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_pronum integer;
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_proserie varchar(255);
 ALTER TABLE testprb ADD COLUMN IF NOT EXISTS tm_protipo varchar(255);

@@ -1,0 +1,103 @@
+Imports Xunit
+
+''' <summary>
+''' 141 FRMVEBOLL (opened behind the purchase check, as RunChild does next): "Nuovo documento da precedente" (Ctrl+F2)
+''' on a saved DDT, its new number given in FRMVESEBO.
+''' </summary>
+Public Class VebollDaPrecedenteTest
+  Private Const Serie As String = "DP"
+  Private Const Anno As Integer = 2026
+  Private Const Cliente As Integer = 94700001
+  Private Const Cod As Integer = 9471
+  Private oCld As CLD__BASE
+
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCld.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
+  End Sub
+
+  Private Sub Pulisci()
+    For Each t As String() In New String()() {New String() {"testmag", "tm"}, New String() {"movmag", "mm"}, New String() {"testmagc", "tm"}}
+      Sql("DELETE FROM " & t(0) & " WHERE codditt = @p0 AND " & t(1) & "_anno = @p1 AND " & t(1) & "_serie = @p2", Ditta, Anno, Serie)
+    Next
+    Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'VB47P'", Ditta)
+    For Each t As String In New String() {"tabmaga WHERE tb_codmaga", "tabtpbf WHERE tb_codtpbf"}
+      Sql("DELETE FROM " & t & " = @p1 AND codditt = @p0", Ditta, Cod)
+    Next
+    For Each t As String In New String() {"tabciva WHERE tb_codciva", "tabpaga WHERE tb_codpaga", "tabcaum WHERE tb_codcaum"}
+      Sql("DELETE FROM " & t & " = @p0", Cod)
+    Next
+    Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+  End Sub
+
+  ''' <summary>A customer, an article, a warehouse, a DDT's causal, payment and kind of note; DDT 1 of one row in the tables.</summary>
+  Private Sub Prepara()
+    oCld = New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci()
+    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, @p1, 22)", Ditta, Cod)
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente precedente 47', @p2)", Ditta, Cliente, Cod)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VB47P', 'Articolo precedente 47', 'PZ', @p1, 'N')", Ditta, Cod)
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Magazzino 47')", Ditta, Cod)
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 47', -1, 1, 0, 0, 0, 'N', 'V')", Ditta, Cod)
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'DDT precedente 47', @p1, @p1)", Ditta, Cod)
+    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
+        "VALUES (@p0, @p1, 'Pagamento 47', 2, 1, 1, 30, 0, 0, 0, 0, 0, '0', 'N', 'N', ' ')", Ditta, Cod)
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_totdoc, tm_ccambiati, tm_flcont, tm_flprov)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, @p5, @p5, @p5, @p5, 'N', 0, 25.62, 1, 'N', 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_prezzo, mm_valore, mm_codiva, mm_stasino, mm_acanno, mm_acnum, mm_accodiva)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VB47P', 'Articolo precedente 47', 'PZ', @p3, @p3, 2, 10.5, 21, @p3, 'S', 0, 0, 0)", Ditta, Anno, Serie, Cod)
+  End Sub
+
+  ''' <summary>
+  ''' DDT 1 opened, Ctrl+F2 (Nuovo documento da precedente), number 2 given in FRMVESEBO and confirmed: the window holds
+  ''' DDT 2 with DDT 1's customer and row, and only the message that the duplication ended.
+  ''' </summary>
+  <Fact>
+  Public Sub DaPrecedente_NuovoDdtConLeRigheDelPrecedente()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim bDialogo As Boolean = False
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        Application.DoEvents()
+        Using tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Name = "FRMVESEBO" AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     bDialogo = True
+                                     CObj(f).edNumero.Text = "2"
+                                     CObj(f).cmdOk.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          frm.tlbNuovoDocDaPrec.PerformClick()
+        End Using
+        Application.DoEvents()
+        Assert.True(bDialogo)
+        Assert.Equal(New String() {"Duplicazione documento terminata"}, op.lstTesti.ToArray)
+        Dim dtrT As DataRow = frm.oCleBoll.dttET.Rows(0)
+        Assert.Equal(2, CLN__STD.NTSCInt(dtrT!et_numdoc))
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(dtrT!et_conto))
+        Dim dtr As DataRow = Assert.Single(frm.oCleBoll.dttEC.Select("ec_codart <> ''"))
+        Assert.Equal("VB47P", CLN__STD.NTSCStr(dtr!ec_codart))
+        Assert.Equal(2D, CLN__STD.NTSCDec(dtr!ec_quant))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+End Class
