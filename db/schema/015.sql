@@ -236,7 +236,8 @@ ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_totivsospacq numeric(18,6);
 ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_versazcr varchar(255);
 ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_versazie integer;
 ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_versdata timestamp;
-ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_versdipe integer;
+-- The payment's CAB is stored as text (CLECGLIQI.AggTablipe writes NTSCStr of the company's tb_azcodcab).
+ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_versdipe varchar(255);
 ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_versimpo numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabpriv (codditt varchar(12));

@@ -216,7 +216,8 @@ ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_siglacee varchar(255);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tdociva numeric(18,6);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipincecr varchar(255);
-ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipiva integer;
+-- The causal's VAT kind, 'C' cash basis, is text (CLDCGLIQI.IvaCassacheckCausaliEx compares it with ' ' and 'C').
+ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipiva varchar(1);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipreg2 varchar(255);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_ucodatti numeric(18,6);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_unumreg integer;

@@ -476,11 +476,6 @@ ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_concove integer;
 CREATE TABLE IF NOT EXISTS tabcovg (tb_codcovg integer, PRIMARY KEY (tb_codcovg));
 
 CREATE TABLE IF NOT EXISTS tabduri (codditt varchar(12));
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS mi_anno integer;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS mi_datreg timestamp;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS mi_nregiva integer;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS mi_numreg integer;
-ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS mi_tregiva varchar(255);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_ftfig varchar(1);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_ucodatti numeric(18,6);
