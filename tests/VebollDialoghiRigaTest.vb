@@ -64,8 +64,11 @@ Public Class VebollDialoghiRigaTest
       For Each ed As Object In New Object() {frm.edEt_tipobf, frm.edEt_magaz, frm.edEt_causale}
         Digita(ed, Cod.ToString)
       Next
-      ' A production load unloads its materials from the head's second warehouse.
-      If strTipo = "T" Then frm.oCleBoll.dttET.Rows(0)!et_magimp = Cod
+      ' A production load unloads its materials from the head's commitments warehouse, with its causal.
+      If strTipo = "T" Then
+        Digita(frm.edEt_magimp, Cod.ToString)
+        Digita(frm.edEt_causcap, Cod.ToString)
+      End If
     End If
     frm.tsBoll.SelectedTabPage = frm.TabPage2
     Application.DoEvents()
