@@ -10,4 +10,4 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_totomag numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_datpar timestamp;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_bolliv numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_speincv numeric(18,6);
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_ccambiati varchar(1);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_ccambiati integer;

@@ -13,7 +13,7 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_przstp numeric;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_scopagaf numeric;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_testonotacons text;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_testonotafat text;
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipoprzstp varchar(255);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_tipoprzstp integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_codappa varchar(255);
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_tcindtagl varchar(255);
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tprofor varchar(1) DEFAULT 'N';
