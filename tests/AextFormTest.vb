@@ -129,6 +129,8 @@ Public Class AextFormTest
           Assert.Equal(1, st.nRifiuti)
         End Using
         Assert.Contains(lstMsg, Function(s) s.Contains("già definite"))
+        ' shown to the operator by the screen, while FRM__AEMD is open
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("già definite"))
         Assert.Equal(0, CInt(frm.nEditMode))
         Assert.Equal("Esistente", NTSCStr(Descr1(oCld, "U").Rows(0)!tb_descr1))
       Finally
