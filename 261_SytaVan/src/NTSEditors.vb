@@ -898,6 +898,13 @@ Public Class NTSComboBox
           End If
         Next
       End If
+      If i < 0 AndAlso bSceltaPropria Then
+        ' a value the list lacks takes away the first item shown by itself as quietly as it came: nothing was picked
+        bPrimaVoce = True
+        SelectedIndex = i
+        bPrimaVoce = False
+        Return
+      End If
       SelectedIndex = i
     End Set
   End Property
