@@ -49,6 +49,7 @@ Public Module FormHost
     Dim pn As New Panel
     pn.Dock = DockStyle.Fill
     host.Controls.Add(pn)
+    PuntatoreInDisparte()
     host.Show()
     Assert.True(oMenu.RunChild("SytaVan", strClasse, "", Ditta, "", strAssembly, Nothing, "", False, True, 0, pn))
     Application.DoEvents()
@@ -70,6 +71,7 @@ Public Module FormHost
     host = New Form
     Dim pn As New Panel With {.Dock = DockStyle.Fill}
     host.Controls.Add(pn)
+    PuntatoreInDisparte()
     host.Show()
     frm.TopLevel = False
     frm.FormBorderStyle = FormBorderStyle.None
@@ -79,6 +81,14 @@ Public Module FormHost
     Application.DoEvents()
     Return frm
   End Function
+
+  ''' <summary>
+  ''' The mouse pointer goes to the screen's far corner, where no window opened by a test lies: a button under it
+  ''' that opens a modal window as the pointer enters it (the till's Strumenti) would stop the test.
+  ''' </summary>
+  Private Sub PuntatoreInDisparte()
+    Cursor.Position = New Point(Screen.PrimaryScreen.Bounds.Right - 1, Screen.PrimaryScreen.Bounds.Bottom - 1)
+  End Sub
 
   ''' <summary>
   ''' A key pressed in ctl as the message loop hands it on: first PreProcessMessage (the window's
@@ -101,8 +111,11 @@ Public Module FormHost
       host.Dispose()
       ' The closed window's fonts and images are freed now, while nothing draws: libgdiplus is not
       ' thread safe, and its finalizers running beside the next window's drawing corrupt memory.
+      ' Mono now and then leaves the waiter unwoken after the finalizers ran: the wait ends after 20 s.
       GC.Collect()
-      GC.WaitForPendingFinalizers()
+      Dim t As New Threading.Thread(AddressOf GC.WaitForPendingFinalizers) With {.IsBackground = True}
+      t.Start()
+      t.Join(20000)
     End Try
   End Sub
 

@@ -1363,14 +1363,14 @@ namespace DevExpress.XtraGrid.Views.Base
         // ---- events from the DataGridView ----
         bool focusPending;
         /// <summary>The focus changes the DataGridView makes are reported once it has settled (it passes
-        /// through passing states while it binds or adds rows).</summary>
+        /// through passing states while it binds or adds rows); one still queued when the grid is gone is dropped.</summary>
         void Grid_CurrentCellChanged(object sender, EventArgs e)
         {
             if (grid.Binding_InProgress) return;
             if (!grid.IsHandleCreated) { RaiseFocusChanges(); return; }
             if (focusPending) return;
             focusPending = true;
-            grid.BeginInvoke(new Action(() => { focusPending = false; RaiseFocusChanges(); }));
+            grid.BeginInvoke(new Action(() => { focusPending = false; if (grid != null && !grid.IsDisposed) RaiseFocusChanges(); }));
         }
         void RaiseFocusChanges()
         {
