@@ -308,7 +308,8 @@ Public Class VebollFormTest
   ''' <summary>
   ''' Seleziona Ordini on a new DDT: the orders' zoom (ZOOMTESTORD) lists the open orders of the DDT's customer only;
   ''' the one picked comes in as the entity's ImportaOrdini makes its rows (article, quantity, price, the order's row),
-  ''' with no message.
+  ''' with no message. The empty new row the screen starts then is no row: leaving it or Salva checks none, and the DDT
+  ''' keeps the order's row only.
   ''' </summary>
   <Fact>
   Public Sub SelezionaOrdini_OrdineDelCliente_RigheNelDdt()
@@ -329,6 +330,8 @@ Public Class VebollFormTest
         oCle.dttET.Rows(0)!et_magaz = 9571
         oCle.dttET.Rows(0)!et_causale = 9571
         oCle.dttET.Rows(0)!et_tipobf = 9571
+        frm.tsBoll.SelectedTabPageIndex = 1
+        frm.grRighe.Focus()
         Using z As New SceltaDaZoom("td_numord", "1")
           frm.tlbSelOrdini.PerformClick()
           Assert.Equal(New String() {"1"}, z.lstCodici.ToArray)
@@ -342,6 +345,15 @@ Public Class VebollFormTest
         Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_ornum))
         Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_orriga))
         Assert.Empty(op.lstTesti)
+        ' Leaving the empty new row the import left checks nothing: the row leaves the table.
+        frm.grvRighe.FocusedRowHandle = 0
+        Application.DoEvents()
+        Assert.Single(oCle.dttEC.Select())
+        frm.grvRighe.NTSNuovo("")
+        ' Salva goes on to the licence's expiry check, which refuses the new document without a key.
+        frm.tlbSalva.PerformClick()
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("indicare il codice articolo"))
+        Assert.Same(dtr, Assert.Single(oCle.dttEC.Select()))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -480,6 +480,25 @@ Partial Public Class NTSGridView
     Return TryCast(c, NTSGridColumn)
   End Function
 
+  ''' <summary>Whether dtr is the row the last NTSNuovo started, with nothing typed or set in it since.</summary>
+  Private Function RigaNuovaIntatta(ByVal dtr As DataRow) As Boolean
+    Return dtr IsNot Nothing AndAlso dtr Is dtrNuova AndAlso dtr.RowState = DataRowState.Added AndAlso dtr.ItemArray.SequenceEqual(aValoriNuova)
+  End Function
+
+  Protected Overrides Function IsUntouchedNewRow(ByVal drv As DataRowView) As Boolean
+    Return RigaNuovaIntatta(drv.Row)
+  End Function
+
+  ''' <summary>
+  ''' The untouched row the last NTSNuovo started leaves its table, as the real grid's new-item row is no row of it until
+  ''' something is typed in it: True when it did.
+  ''' </summary>
+  Public Function NTSScartaRigaNuova() As Boolean
+    If Not RigaNuovaIntatta(dtrNuova) Then Return False
+    dtrNuova.Delete()
+    Return True
+  End Function
+
   ''' <summary>Whether the row behind dc's current position has changes not yet saved.</summary>
   Private Shared Function RigaModificata(ByVal dc As BindingSource) As Boolean
     If dc Is Nothing OrElse dc.Count = 0 OrElse dc.Position < 0 Then Return False
@@ -494,6 +513,7 @@ Partial Public Class NTSGridView
   ''' </summary>
   Public Overridable Function NTSSalvaRigaCorrente(ByVal dc As BindingSource, ByVal bRecordIsChanged As Boolean, Optional ByVal bNoMessage As Boolean = False) As NTSTipoSave
     If Not PostEditor() Then Return NTSTipoSave.nts_NoSave
+    NTSScartaRigaNuova()
     Dim bRigaModificata As Boolean = RigaModificata(dc)
     If Not bRecordIsChanged AndAlso Not bRigaModificata Then
       ' Nothing to save: the row's open edit is closed without marking it changed.
@@ -559,7 +579,7 @@ Partial Public Class NTSGridView
     Dim h As Integer = FocusedRowHandle
     Dim drv As DataRowView = TryCast(Binding.Current, DataRowView)
     ' Still on the untouched row a former NTSNuovo started: the real grid's new-item row has no row handle, it stays as it is.
-    If drv IsNot Nothing AndAlso drv.Row Is dtrNuova AndAlso dtrNuova.RowState = DataRowState.Added AndAlso dtrNuova.ItemArray.SequenceEqual(aValoriNuova) Then Return
+    If drv IsNot Nothing AndAlso RigaNuovaIntatta(drv.Row) Then Return
     If h >= 0 AndAlso RigaModificata(Binding) Then
       Dim a As New RowAllowEventArgs(h, True)
       RaiseEvent NTSBeforeRowUpdate(Me, a)

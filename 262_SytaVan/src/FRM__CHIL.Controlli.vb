@@ -52,6 +52,8 @@ Partial Public Class FRM__CHIL
     If grid IsNot Nothing Then
       Dim vw As Object = grid.MainView
       If vw IsNot Nothing Then vw.PostEditor()
+      ' An untouched new row is no row of the table, as the real grid's new-item row.
+      If TypeOf vw Is NTSGridView Then DirectCast(vw, NTSGridView).NTSScartaRigaNuova()
     Else
       Me.Validate()
     End If

@@ -1390,6 +1390,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 }));
                 return;
             }
+            h = FocusedRowHandle; // a row dropped on leaving it moves the ones after it
             if (h != lastRowHandle)
             {
                 int prev = lastRowHandle;
@@ -1442,6 +1443,8 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             if (building || grid.Binding_InProgress) return true;
             var drv = GetRow(rowHandle) as DataRowView;
+            // a new row left untouched leaves the list, as the real grid drops it: nothing to check
+            if (drv != null && IsUntouchedNewRow(drv)) { drv.Delete(); return true; }
             if (drv == null || !RowHasChanges(drv)) return true;
             var a = new RowAllowEventArgs(rowHandle, true);
             OnBeforeLeaveRow(a);
@@ -1459,6 +1462,8 @@ namespace DevExpress.XtraGrid.Views.Base
                     if (!Equals(r[c, DataRowVersion.Proposed], r[c, DataRowVersion.Current])) return true;
             return false;
         }
+        /// <summary>Whether drv is a new row nothing was typed or set in (the view that added it tells).</summary>
+        protected virtual bool IsUntouchedNewRow(DataRowView drv) { return false; }
         void Grid_RowValidating(object sender, DataGridViewCellCancelEventArgs e) { }
         protected virtual void OnBeforeLeaveRow(RowAllowEventArgs e) { BeforeLeaveRow?.Invoke(this, e); }
 
