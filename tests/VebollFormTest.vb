@@ -330,8 +330,6 @@ Public Class VebollFormTest
         oCle.dttET.Rows(0)!et_magaz = 9571
         oCle.dttET.Rows(0)!et_causale = 9571
         oCle.dttET.Rows(0)!et_tipobf = 9571
-        frm.tsBoll.SelectedTabPageIndex = 1
-        frm.grRighe.Focus()
         Using z As New SceltaDaZoom("td_numord", "1")
           frm.tlbSelOrdini.PerformClick()
           Assert.Equal(New String() {"1"}, z.lstCodici.ToArray)
@@ -345,15 +343,17 @@ Public Class VebollFormTest
         Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_ornum))
         Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_orriga))
         Assert.Empty(op.lstTesti)
-        ' Leaving the empty new row the import left checks nothing: the row leaves the table.
+        ' Salva from the head checks no empty new row the import left (it goes on to the licence's expiry check, which
+        ' refuses the new document without a key); on the rows page leaving such a row checks nothing either.
+        frm.tlbSalva.PerformClick()
+        Assert.Same(dtr, Assert.Single(oCle.dttEC.Select()))
+        frm.tsBoll.SelectedTabPageIndex = 1
+        frm.grRighe.Focus()
+        frm.grvRighe.NTSNuovo("")
         frm.grvRighe.FocusedRowHandle = 0
         Application.DoEvents()
         Assert.Single(oCle.dttEC.Select())
-        frm.grvRighe.NTSNuovo("")
-        ' Salva goes on to the licence's expiry check, which refuses the new document without a key.
-        frm.tlbSalva.PerformClick()
         Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("indicare il codice articolo"))
-        Assert.Same(dtr, Assert.Single(oCle.dttEC.Select()))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

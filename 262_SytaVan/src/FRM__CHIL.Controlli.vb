@@ -47,16 +47,23 @@ Partial Public Class FRM__CHIL
   Public Overridable Sub ValidaLastControl()
     Dim ctl As Control = NTSFindControlFocused(Me)
     If ctl Is Nothing Then ctl = NTSLastControlFocussed
-    If ctl Is Nothing Then Return
-    Dim grid As DevExpress.XtraGrid.GridControl = GrigliaDi(ctl)
+    Dim grid As DevExpress.XtraGrid.GridControl = If(ctl Is Nothing, Nothing, GrigliaDi(ctl))
     If grid IsNot Nothing Then
       Dim vw As Object = grid.MainView
       If vw IsNot Nothing Then vw.PostEditor()
-      ' An untouched new row is no row of the table, as the real grid's new-item row.
-      If TypeOf vw Is NTSGridView Then DirectCast(vw, NTSGridView).NTSScartaRigaNuova()
-    Else
+    ElseIf ctl IsNot Nothing Then
       Me.Validate()
     End If
+    ' An untouched new row is no row of the table, as the real grid's new-item row: each grid of the window drops its own.
+    ScartaRigheNuove(Me)
+  End Sub
+
+  Private Shared Sub ScartaRigheNuove(ByVal ctlParent As Control)
+    For Each c As Control In ctlParent.Controls
+      Dim grid As DevExpress.XtraGrid.GridControl = TryCast(c, DevExpress.XtraGrid.GridControl)
+      If grid IsNot Nothing AndAlso TypeOf grid.MainView Is NTSGridView Then DirectCast(grid.MainView, NTSGridView).NTSScartaRigaNuova()
+      ScartaRigheNuove(c)
+    Next
   End Sub
 
   ''' <summary>The grid that holds ctl (its cell editor included), Nothing when ctl is not in a grid.</summary>
