@@ -17,8 +17,10 @@ runtests() {
   rc=${PIPESTATUS[0]}
   kill $watchdog 2>/dev/null
 }
-# Mono now and then aborts in libgdiplus's native code (no managed stack), more often the longer one runner goes on:
-# the test classes run in groups, a runner each, and a group whose runner died runs again, twice at most.
+# Mono now and then aborts in libgdiplus's native code (no managed stack), more often the longer one runner goes on
+# and the more often it collects: a larger nursery, and the test classes run in groups, a runner each; a group whose
+# runner died runs again, twice at most.
+export MONO_GC_PARAMS=nursery-size=64m
 if [ $# -gt 0 ]; then groups=("$*"); else
   mapfile -t classes < <(grep -l "<Fact" tests/*.vb | xargs sed -n 's/^\(Partial \)\?Public Class \([A-Za-z0-9_]*\).*/\2/p' | sort -u)
   groups=()
