@@ -491,13 +491,11 @@ Partial Public Class NTSGridView
 
   ''' <summary>
   ''' The untouched row the last NTSNuovo started leaves its table, as the real grid's new-item row is no row of it until
-  ''' something is typed in it: True when it did.
+  ''' something is typed in it.
   ''' </summary>
-  Public Function NTSScartaRigaNuova() As Boolean
-    If Not RigaNuovaIntatta(dtrNuova) Then Return False
-    dtrNuova.Delete()
-    Return True
-  End Function
+  Public Sub NTSScartaRigaNuova()
+    If RigaNuovaIntatta(dtrNuova) Then dtrNuova.Delete()
+  End Sub
 
   ''' <summary>Whether the row behind dc's current position has changes not yet saved.</summary>
   Private Shared Function RigaModificata(ByVal dc As BindingSource) As Boolean
