@@ -409,6 +409,55 @@ Public Class OrgsorFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Order 3 reopened, row 2's quantity typed from 1 to 3, Tab, a click on row 1: row 2, the row left, is the one saved into
+  ''' the order, with its new amount (3 at 4 = 12), before the focus moves to row 1.
+  ''' </summary>
+  <Fact>
+  Public Sub Riaperto_RigaCambiataELasciataColClic_ImportoRicalcolato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_magaz2, td_codpaga, td_valuta, td_scorpo)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 0, 9741, 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_stasino)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, 1, 'ORG074A', 'Articolo A', 9741, 5, 10, 50, 9742, 'S'), (@p0, 'R', @p1, @p2, 3, 2, 'ORG074B', 'Articolo B', 9741, 1, 4, 4, 9742, 'S')", Ditta, Anno, Serie)
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "3"
+        frm.tlbApri.PerformClick()
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Dim grid As DataGridView = frm.grRighe
+        For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+          If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
+        Next
+        Application.DoEvents()
+        grid.Focus()
+        Application.DoEvents()
+        DigitaCella(grid, 1, "ec_quant", "3")
+        PremiTasto(grid, Keys.Tab)
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.CurrentCell.ColumnIndex, 0, False)
+        Dim lp As New IntPtr((rc.Top + rc.Height \ 2) << 16 Or (rc.Left + rc.Width \ 2))
+        Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each m As Message In New Message() {Message.Create(grid.Handle, &H201, New IntPtr(1), lp), Message.Create(grid.Handle, &H202, IntPtr.Zero, lp)}
+          mi.Invoke(grid, New Object() {m})
+          Application.DoEvents()
+        Next
+        Assert.True(grid.CurrentCell.RowIndex = 0, String.Join("|", op.lstTesti) & "|" & CLN__STD.NTSCStr(oCle.dttEC.Select("ec_riga = 2")(0)!ec_valore) & "|" & rc.ToString)
+        Dim dtr As DataRow = oCle.dttEC.Select("ec_riga = 2")(0)
+        Assert.Equal(3D, CLN__STD.NTSCDec(dtr!ec_quant))
+        Assert.Equal(12D, CLN__STD.NTSCDec(dtr!ec_valore))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Types strTesto into the cell of column strCol of row nRiga (the new-item row when -1) as a user: a click on the cell, the typing.</summary>
   Private Sub DigitaCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strCol As String, ByVal strTesto As String)
     If nRiga < 0 Then nRiga = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.IsNewRow).Index

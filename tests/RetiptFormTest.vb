@@ -63,4 +63,49 @@ Public Class RetiptFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' F5 (Zoom) in the Promozione cell of the links grid's empty new row: the promotion picked in the zoom goes into a new
+  ''' row, as a code typed there does, and Salva writes the link.
+  ''' </summary>
+  <Fact>
+  Public Sub GrigliaPromozioni_ZoomSullaRigaNuova_ScriveIlCodice()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Dim Pulisci As Action = Sub()
+                              oCld.Execute("DELETE FROM relinkpt WHERE codditt = 'DEMO' AND rel_codrett = 9137")
+                              oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9137")
+                              oCld.Execute("DELETE FROM tabrepr WHERE codditt = 'DEMO' AND tb_codrepr = 9137")
+                            End Sub
+    Pulisci()
+    oCld.Execute("INSERT INTO tabrett (codditt, tb_codrett, tb_desrett, tb_tipo) VALUES ('DEMO', 9137, 'Tessera promo', 'S')")
+    oCld.Execute("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr) VALUES ('DEMO', 9137, 'Promo 9137', 'S')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim gridTipt As DataGridView = frm.grTipt
+        Dim nRiga As Integer = gridTipt.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCInt(r.Cells("tb_codrett").Value) = 9137).Index
+        gridTipt.Focus()
+        gridTipt.CurrentCell = gridTipt.Rows(nRiga).Cells("tb_desrett")
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grLink
+        Assert.True(grid.Enabled)
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells("rel_codrepr")
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("tb_codrepr", "9137")
+          frm.tlbZoom.PerformClick()
+        End Using
+        Application.DoEvents()
+        Assert.Equal(9137, NTSCInt(frm.grvLink.GetFocusedRowCellValue("rel_codrepr")))
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rel_codrepr FROM relinkpt WHERE codditt = 'DEMO' AND rel_codrett = 9137")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(9137, NTSCInt(dtt.Rows(0)!rel_codrepr))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -23,6 +23,7 @@ Public Class VebollGrigliaTest
     Sql("DELETE FROM movord WHERE codditt = @p0 AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
     Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
     Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'VEBGQA'", Ditta)
+    Sql("DELETE FROM listini WHERE codditt = @p0 AND lc_codart = 'VEBGQA'", Ditta)
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9744")
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9744", Ditta)
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9744")
@@ -30,7 +31,7 @@ Public Class VebollGrigliaTest
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
   End Sub
 
-  ''' <summary>A customer, an article, a warehouse, a causal and a kind of note; an open order of the customer for 4 of the article.</summary>
+  ''' <summary>A customer, an article (priced 11 in list 1), a warehouse, a causal and a kind of note; an open order of the customer for 4 of the article at 10.</summary>
   Private Sub Prepara()
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
@@ -38,6 +39,8 @@ Public Class VebollGrigliaTest
     Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9744, 22)", Ditta)
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente griglia 744')", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEBGQA', 'Articolo griglia', 'PZ', 9744, 'N')", Ditta)
+    Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
+        "(@p0, 'VEBGQA', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 11, 'N', 0, ' ')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9744, 'Magazzino 744')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9744, 'Vendita 744', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9744, 'DDT 744', 9744, 9744)", Ditta)
@@ -70,10 +73,11 @@ Public Class VebollGrigliaTest
 
   ''' <summary>
   ''' F5 (Zoom) on the price cell of a row while its editor has the focus opens the price lists (FRMMGLIST): the grid counts
-  ''' as focused while its cell editor is, and the window does not ask to stand on a row of the grid.
+  ''' as focused while its cell editor is, and the window does not ask to stand on a row of the grid; the price confirmed there
+  ''' stays in the row (the cell's editor, that still held the old price, does not write it back).
   ''' </summary>
   <Fact>
-  Public Sub Zoom_CellaPrezzoInModifica_NonChiedeDiPosizionarsi()
+  Public Sub Zoom_CellaPrezzoInModifica_IlPrezzoSceltoResta()
     Prepara()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
@@ -89,19 +93,22 @@ Public Class VebollGrigliaTest
         grid.EditingControl.Focus()
         Application.DoEvents()
         Assert.True(grid.EditingControl.Focused)
-        ' The price lists' window (FRMMGLIST, modal) is closed as soon as it shows.
+        ' In the price lists' window (FRMMGLIST, modal) the list's price is confirmed as soon as it shows.
         Dim strAperta As String = ""
         Using tmr As New Timer With {.Interval = 100}
           AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If f.GetType.Name = "FRMMGLIST" AndAlso f.Visible Then strAperta = f.GetType.Name : f.Close()
+                                   If f.GetType.Name = "FRMMGLIST" AndAlso f.Visible Then strAperta = f.GetType.Name : CObj(f).cmdConferma.PerformClick()
                                  Next
                                End Sub
           tmr.Start()
           frm.tlbZoom.PerformClick()
         End Using
+        Application.DoEvents()
         Assert.DoesNotContain(op.lstTesti, Function(s) s.StartsWith("Posizionarsi prima"))
         Assert.Equal("FRMMGLIST", strAperta)
+        Assert.False(grid.IsCurrentCellInEditMode AndAlso grid.CurrentCell.OwningColumn.Name = "ec_prezzo")
+        Assert.Equal(11D, CLN__STD.NTSCDec(frm.grvRighe.GetRowCellValue(0, "ec_prezzo")))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -269,14 +269,29 @@ namespace DevExpress.XtraGrid
         // is written (FRMCGSCAD's row colours), for which Mono's grid builds its rows again, and it went on moving on the rows it had.
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
+            if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && RowChangedUnderEditor()) CancelEdit();
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEdit() || rowIndex >= Rows.Count)) return false;
+            // the row left is ended (its update events, which may keep it) before the focus and the list's position move off it
+            int left = CurrentCellAddress.Y;
+            var view = mainView as ColumnView;
+            if (view != null && rowIndex >= 0 && left >= 0 && rowIndex != left && !view.LeaveRowBeforeMove(left)) return false;
             bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+            if (view != null && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
         }
+        /// <summary>The value of the cell when its editor opened: a value the code writes into the row while the cell is edited
+        /// is the one that stays, the editor's text is not written back over it.</summary>
+        object editStartValue;
+        internal bool RowChangedUnderEditor() { return IsCurrentCellInEditMode && CurrentCell != null && !Equals(CurrentCell.Value, editStartValue); }
         protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e)
         {
-            if (!(mainView is ColumnView view) || e.RowIndex < 0 || !Rows[e.RowIndex].IsNewRow) { base.OnCellBeginEdit(e); return; }
+            if (!(mainView is ColumnView view) || e.RowIndex < 0 || !Rows[e.RowIndex].IsNewRow)
+            {
+                base.OnCellBeginEdit(e);
+                if (!e.Cancel && e.RowIndex >= 0 && e.ColumnIndex >= 0) editStartValue = Rows[e.RowIndex].Cells[e.ColumnIndex].Value;
+                return;
+            }
             e.Cancel = true;
             view.AddNewRow();
             if (CurrentCell != null && !Rows[CurrentCell.RowIndex].IsNewRow) { CurrentCell = Rows[CurrentCell.RowIndex].Cells[e.ColumnIndex]; BeginEdit(true); }
@@ -1190,6 +1205,8 @@ namespace DevExpress.XtraGrid.Views.Base
         public void SetRowCellValue(int rowHandle, string fieldName, object value) { SetRowCellValue(rowHandle, fieldName, value, Columns.ColumnByFieldName(fieldName)); }
         void SetRowCellValue(int rowHandle, string fieldName, object value, GridColumn column)
         {
+            // a value set in the new-item row starts its row, as typing in it does
+            if (rowHandle == GridControl.NewItemRowHandle && grid != null && grid.AllowUserToAddRows && FocusedRowHandle == rowHandle) { AddNewRow(); rowHandle = FocusedRowHandle; }
             var r = GetRow(rowHandle) as DataRowView;
             if (r == null || !r.Row.Table.Columns.Contains(fieldName)) return;
             if (grid != null && grid.IsCurrentCellInEditMode && grid.CurrentCell?.RowIndex == rowHandle && (grid.Columns[grid.CurrentCell.ColumnIndex].Tag as GridColumn) == column)
@@ -1248,6 +1265,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool PostEditor()
         {
             if (grid == null || !grid.IsCurrentCellInEditMode) return true;
+            if (grid.RowChangedUnderEditor()) { grid.CancelEdit(); return grid.EndEdit(); }
             if (!grid.IsCurrentCellDirty)
             {
                 var ed = grid.EditingControl as IDataGridViewEditingControl;
@@ -1378,7 +1396,7 @@ namespace DevExpress.XtraGrid.Views.Base
             if (reverting) return;
             int h = FocusedRowHandle;
             var col = grid.CurrentCell == null ? lastColumn : grid.Columns[grid.CurrentCell.ColumnIndex].Tag as GridColumn;
-            if (h != lastRowHandle && lastRowHandle != GridControl.InvalidRowHandle && !LeaveRowAllowed(lastRowHandle))
+            if (h != lastRowHandle && lastRowHandle != GridControl.InvalidRowHandle && lastRowHandle != RowLeft && !LeaveRowAllowed(lastRowHandle))
             {
                 // The row left is kept: the focus goes back to it once the grid has finished moving.
                 int back = lastRowHandle;
@@ -1393,6 +1411,7 @@ namespace DevExpress.XtraGrid.Views.Base
             h = FocusedRowHandle; // a row dropped on leaving it moves the ones after it
             if (h != lastRowHandle)
             {
+                RowLeft = GridControl.InvalidRowHandle;
                 int prev = lastRowHandle;
                 lastRowHandle = h;
                 OnFocusedRowChanged(new FocusedRowChangedEventArgs(prev, h));
@@ -1450,6 +1469,20 @@ namespace DevExpress.XtraGrid.Views.Base
             OnBeforeLeaveRow(a);
             if (!a.Allow) return false;
             return ValidateRowNow(rowHandle);
+        }
+        /// <summary>The row whose leave the grid checked before its focus moved off it (not asked again as the move is reported).</summary>
+        internal int RowLeft = GridControl.InvalidRowHandle;
+        /// <summary>Asked by the grid before its focus moves off a row: a row with changes raises BeforeLeaveRow and ValidateRow
+        /// while it is still the focused row and the list's position, as the platform's grid does; an untouched new row is
+        /// dropped once the focus has moved.</summary>
+        internal bool LeaveRowBeforeMove(int rowHandle)
+        {
+            if (reverting || rowHandle != lastRowHandle) return true;
+            var drv = GetRow(rowHandle) as DataRowView;
+            if (drv == null || IsUntouchedNewRow(drv)) return true;
+            if (!LeaveRowAllowed(rowHandle)) return false;
+            RowLeft = rowHandle;
+            return true;
         }
         /// <summary>Whether a row has values that differ from the ones it had (a new row always has).</summary>
         public static bool RowHasChanges(DataRowView drv)
