@@ -343,6 +343,13 @@ Public Class VebollFormTest
         Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_ornum))
         Assert.Equal(1, CLN__STD.NTSCInt(dtr!ec_orriga))
         Assert.Empty(op.lstTesti)
+        ' A click on the "3 - Piede" tab, then on "1 - Testata", leaves the rows' page: its untouched new row goes first, and
+        ' the row saved is the imported one.
+        For Each nPagina As Integer In New Integer() {1, 2, 1, 0}
+          CliccaScheda(frm.tsBoll, nPagina)
+          Assert.Equal(nPagina, CInt(frm.tsBoll.SelectedTabPageIndex))
+        Next
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("indicare il codice articolo"))
         ' Salva from the head checks no empty new row the import left (it goes on to the licence's expiry check, which
         ' refuses the new document without a key); on the rows page leaving such a row checks nothing either.
         frm.tlbSalva.PerformClick()
@@ -359,5 +366,17 @@ Public Class VebollFormTest
         Pulisci()
       End Try
     End Using
+  End Sub
+
+  ''' <summary>Clicks the header of page nPagina (of all the control's pages) with the left button, as the window system sends it.</summary>
+  Private Sub CliccaScheda(ByVal tab As DevExpress.XtraTab.XtraTabControl, ByVal nPagina As Integer)
+    DirectCast(tab.TopLevelControl, Form).Activate()
+    Dim rc As Rectangle = DirectCast(tab, TabControl).GetTabRect(DirectCast(tab, TabControl).TabPages.IndexOf(tab.TabPages(nPagina)))
+    Dim lp As New IntPtr((rc.Top + rc.Height \ 2) << 16 Or (rc.Left + rc.Width \ 2))
+    Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    For Each m As Message In New Message() {Message.Create(tab.Handle, &H201, New IntPtr(1), lp), Message.Create(tab.Handle, &H202, IntPtr.Zero, lp)}
+      mi.Invoke(tab, New Object() {m})
+      Application.DoEvents()
+    Next
   End Sub
 End Class

@@ -1484,6 +1484,13 @@ namespace DevExpress.XtraGrid.Views.Base
             RowLeft = rowHandle;
             return true;
         }
+        /// <summary>The focused row, when it is a new row nothing was typed or set in, leaves the list (its grid's page is left).</summary>
+        internal void DropUntouchedNewRow()
+        {
+            if (grid == null || building || grid.Binding_InProgress) return;
+            var drv = GetRow(FocusedRowHandle) as DataRowView;
+            if (drv != null && IsUntouchedNewRow(drv)) drv.Delete();
+        }
         /// <summary>Whether a row has values that differ from the ones it had (a new row always has).</summary>
         public static bool RowHasChanges(DataRowView drv)
         {

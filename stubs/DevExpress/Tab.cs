@@ -155,7 +155,18 @@ namespace DevExpress.XtraTab
             if (reverting) return;
             var prev = lastPage as XtraTabPage;
             lastPage = SelectedTab;
+            if (prev != null) DropUntouchedNewRows(prev);
             SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(prev, SelectedTab as XtraTabPage));
+        }
+        /// <summary>The grids of the page left drop their untouched new row before the page change is reported, as leaving
+        /// the row does (the platform's new-item row is no row of the list).</summary>
+        static void DropUntouchedNewRows(Control parent)
+        {
+            foreach (Control c in parent.Controls)
+            {
+                if (c is XtraGrid.GridControl g) (g.MainView as XtraGrid.Views.Base.ColumnView)?.DropUntouchedNewRow();
+                DropUntouchedNewRows(c);
+            }
         }
         protected override void OnControlAdded(ControlEventArgs e)
         {
