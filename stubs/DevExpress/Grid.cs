@@ -1454,9 +1454,9 @@ namespace DevExpress.XtraGrid.Views.Base
 
         bool reverting;
         /// <summary>
-        /// Asked when the focus has left a row (the DataGridView of Mono raises no RowValidating, so this
-        /// runs from the focus change): a row with changes raises BeforeLeaveRow and ValidateRow, and
-        /// either may keep the focus on it.
+        /// Asked when the focus leaves a row (the DataGridView of Mono raises no RowValidating, so this runs
+        /// as its current cell moves, LeaveRowBeforeMove, or from the focus change): a row with changes raises
+        /// BeforeLeaveRow and ValidateRow, and either may keep the focus on it.
         /// </summary>
         bool LeaveRowAllowed(int rowHandle)
         {
