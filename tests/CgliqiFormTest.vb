@@ -168,4 +168,20 @@ Public Class CgliqiFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The window opens on the company's monthly settlement (the combo's first item) with the list of the months, not the quarters'.</summary>
+  <Fact>
+  Public Sub Apertura_PeriodicitaMensile_ElencoDeiMesi()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGLIQI, host)
+      Try
+        Assert.Equal("M", NTSCStr(frm.cbPeriodicita.SelectedValue))
+        Assert.True(frm.cbPeriodo.Visible)
+        Assert.False(frm.cbPeriodoT.Visible)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -215,4 +215,30 @@ Public Class MgschcFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>F5 on the reason: the one picked in the zoom is taken as one typed, its description shows once the field is left.</summary>
+  <Fact>
+  Public Sub EdCausa_SceltaConF5_MostraLaDescrizione()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum = 9176")
+    oCld.Execute("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_causec, tb_esist, tb_tipcaum, tb_testci, tb_codcacadd, tb_codcacalv) VALUES ('DEMO', 9176, 'Causale schede zoom', 0, -1, 'S', 'N', 0, 0)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMMGSCHC, host)
+      Try
+        Using z As New SceltaDaZoom("tb_codcaum", "9176")
+          Digita(frm.edCausa, "")
+          PremiTasto(frm.edCausa, Keys.F5)
+        End Using
+        Assert.Equal("9176", frm.edCausa.Text)
+        PremiTasto(frm.edCausa, Keys.Tab)
+        Assert.Equal("Causale schede zoom", frm.lbDescausa.Text)
+        Assert.Empty(op.lstRisposte)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum = 9176")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

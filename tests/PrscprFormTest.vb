@@ -122,4 +122,33 @@ Public Class PrscprFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A code in use typed into the code field and left: refused once, the field shows what its row holds (0), and moving
+  ''' through the fields again brings the message back no more.
+  ''' </summary>
+  <Fact>
+  Public Sub EdTbCodscpr_CodiceInUsoDigitato_IlCampoMostraLaRiga()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabscpr (codditt, tb_codscpr, tb_desscpr, tb_lisscpr) VALUES ('DEMO', 9872, 'Esistente', 0)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm)
+        frm.tlbNuovo.PerformClick()
+        Application.DoEvents()
+        Digita(frm.edTb_codscpr, "9872")
+        Digita(frm.edTb_desscpr, "Doppione")
+        Assert.Equal(0, NTSCInt(frm.edTb_codscpr.Text))
+        Assert.Equal(0, NTSCInt(DirectCast(frm.dcScpr.Current, DataRowView)("tb_codscpr")))
+        Digita(frm.edTb_codscpr, "")
+        Digita(frm.edTb_desscpr, "")
+        Assert.Equal(1, lstMsg.Where(Function(s) s.Contains("già esistente")).Count)
+      Finally
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabscpr WHERE tb_codscpr BETWEEN 9871 AND 9874")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -321,4 +321,45 @@ Public Class ScadFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' In the selection window of Apri, F5 on Conto opens the accounts' zoom: the account picked there comes into the field with
+  ''' its description, and Conferma filters on it.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbApri_F5SulConto_ContoDalloZoom()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim strConto As String = "", strDescr As String = ""
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim fs As Object = f
+                                 Using z As New SceltaDaZoom("an_conto", Conto.ToString)
+                                   Digita(fs.edConto, "")
+                                   PremiTasto(fs.edConto, Keys.F5)
+                                 End Using
+                                 PremiTasto(fs.edConto, Keys.Tab)
+                                 strConto = fs.edConto.Text
+                                 strDescr = fs.lbXx_conto.Text
+                                 fs.cmdConferma.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        tmr.Start()
+        frm.tlbApri.PerformClick()
+        Assert.Equal(Conto.ToString, strConto)
+        Assert.Equal("Cliente scadenze 192", strDescr)
+        Assert.StartsWith("sc_conto = " & Conto & "§", CStr(frm.strLastWhereOpen))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -125,4 +125,38 @@ Public Class VebotrFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The button F9 beside an exemption's VAT code opens the program of the VAT codes (FRM__CIVA), the field's zoom's, on it.</summary>
+  <Fact>
+  Public Sub EdTbCodesb1_F9_ApreLaGestioneDeiCodiciIva()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim strAperto As String = ""
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is FRM__CIVA AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 strAperto = NTSCStr(DirectCast(CType(f, Object).dcCiva.Current, DataRowView)("tb_codciva"))
+                                 f.Close()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOTR, host)
+      Try
+        Digita(frm.edTb_codesb_1, IVA.ToString)
+        Dim btF9 As Button = DirectCast(frm.edTb_codesb_1, Control).Controls.OfType(Of Button).Single(Function(b) b.Text = "F9")
+        tmr.Start()
+        Clicca(btF9, 4)
+        Assert.Equal(IVA.ToString, strAperto)
+        Assert.Equal(IVA.ToString, frm.edTb_codesb_1.Text)
+      Finally
+        frm.dsBotr.RejectChanges()
+        frm.oCleBotr.bHasChanges = False
+        ChiudiForm(frm, host)
+        Ripristina()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -97,7 +97,26 @@ Public Class NTSBinder
     Finally
       bScrive = False
     End Try
+    ' A value the row's checks refused or changed (put back while this control wrote) is not left on the control: it
+    ' shows what its row holds after the check.
+    If Not Uguali(drv(Column), v) Then
+      bRilettura = True
+      Try
+        Mostra()
+      Finally
+        bRilettura = False
+      End Try
+    End If
   End Sub
+
+  Private bRilettura As Boolean = False
+
+  ''' <summary>True while the control shows again what its row holds after the value it wrote was refused or changed.</summary>
+  Public ReadOnly Property InRilettura As Boolean
+    Get
+      Return bRilettura
+    End Get
+  End Property
 
   ''' <summary>A value in the type of column dc (empty becomes DBNull where allowed, else 0 or "").</summary>
   Public Shared Function Converti(ByVal v As Object, ByVal dc As DataColumn) As Object

@@ -123,13 +123,44 @@ Public Class NTSTextBox
   End Property
 
   Protected Overrides Function ShowButton(ByVal button As EditorButton) As Boolean
+    If button Is oBottoneGest Then Return (strZoom <> "" OrElse NTSTabe <> 0) AndAlso (NTSZoomGestEvent IsNot Nothing OrElse NTSZOOM.TabellaZoom(NomeZoom).StartsWith("tab"))
     Return bForzaVisZoom OrElse strZoom <> "" OrElse NTSTabe <> 0
   End Function
 
+  ''' <summary>The button F9 beside the zoom's: it opens the program that manages the box's code (NTSApriGestione).</summary>
+  Private ReadOnly oBottoneGest As New EditorButton(ButtonPredefines.Glyph) With {.Caption = "F9", .ToolTip = "Gestione"}
+
+  ''' <summary>A box given its zoom button by its designer gets the button F9 too.</summary>
+  Protected Overrides Sub OnCreateControl()
+    If Properties.Buttons.Count > 0 AndAlso Properties.Buttons.IndexOf(oBottoneGest) < 0 Then Properties.Buttons.Add(oBottoneGest)
+    MyBase.OnCreateControl()
+  End Sub
+
   Protected Overrides Sub OnClickButton(ByVal button As EditorButton)
     MyBase.OnClickButton(button)
+    If button Is oBottoneGest Then
+      NTSApriGestione()
+      Return
+    End If
     RaiseEvent NTSZoomRequested(Me, EventArgs.Empty)
     NTSCallZoom()
+  End Sub
+
+  ''' <summary>The zoom set, else the one of the box's table number ("" for none).</summary>
+  Private ReadOnly Property NomeZoom As String
+    Get
+      Return If(strZoom <> "", strZoom, NTSZOOM.ZoomDiTabe(NTSTabe))
+    End Get
+  End Property
+
+  ''' <summary>
+  ''' Opens the program that manages the box's code (the button F9): NTSZoomGest is raised, "OPEN" with a code in the box,
+  ''' "NEW" without; when no handler takes it (ZoomHandled), the program of the box's zoom (NTSZOOM.OpenChildGest).
+  ''' </summary>
+  Public Overridable Sub NTSApriGestione()
+    Dim bNuovo As Boolean = Text.Trim = "" OrElse (TypeOf Me Is NTSTextBoxNum AndAlso NTSTextBoxNum.ParseNum(Text) = 0)
+    If NTSZoomGestRaise(If(bNuovo, "NEW", "OPEN")) OrElse NomeZoom = "" Then Return
+    NTSZOOM.OpenChildGest(Me, NomeZoom, If(oMenu IsNot Nothing, oMenu.App.Ditta, ""), bNuovo, Nothing)
   End Sub
 
   ''' <summary>
@@ -137,7 +168,7 @@ Public Class NTSTextBox
   ''' to NTSZOOM.strIn and the code picked comes back. False when the box has no zoom.
   ''' </summary>
   Public Overridable Function NTSCallZoom() As Boolean
-    Dim strNomeZoom As String = If(strZoom <> "", strZoom, NTSZOOM.ZoomDiTabe(NTSTabe))
+    Dim strNomeZoom As String = NomeZoom
     If strNomeZoom = "" OrElse Properties.ReadOnly OrElse Not Enabled Then Return False
     NTSZOOM.strIn = NTSTextDB
     Dim strPrima As String = NTSZOOM.strIn
@@ -149,6 +180,8 @@ Public Class NTSTextBox
     If NTSZOOM.strIn <> strPrima Then
       NTSTextDB = NTSZOOM.strIn
       IsModified = True
+      ' the code picked is validated as a code typed (the form's Validated handlers give its description)
+      DoValidate()
     End If
     Return True
   End Function
@@ -237,7 +270,14 @@ Public Class NTSTextBox
 
   Public Overridable Sub NTSBind(ByVal dc As BindingSource, ByVal strColumn As String) Implements INTSDataControl.NTSBind
     NTSUnbind()
-    oBinder = New NTSBinder(Me, dc, strColumn, AddressOf ValoreDb, AddressOf MostraValore)
+    oBinder = New NTSBinder(Me, dc, strColumn, AddressOf ValoreDb, AddressOf MostraDaRiga)
+  End Sub
+
+  ''' <summary>Shows the column's value; the row's answer to a value typed (refused, changed) keeps the text the box had on entering.</summary>
+  Private Sub MostraDaRiga(ByVal v As Object)
+    Dim strEntrata As String = NTSOldValue
+    MostraValore(v)
+    If oBinder IsNot Nothing AndAlso oBinder.InRilettura Then NTSOldValue = strEntrata
   End Sub
 
   Public Overridable Sub NTSUnbind() Implements INTSDataControl.NTSUnbind
@@ -861,14 +901,40 @@ Public Class NTSComboBox
     Properties.Items.EndUpdate()
     If vPrima IsNot Nothing Then SelectedValue = vPrima
     ' A combo given its list (its values known: not yet the rows themselves) shows its first item when none of the list is
-    ' picked, as the platform's does; the change events are for the operator's picks and the form's own settings, so the
+    ' picked, as the platform's does; its change is raised once the form's set-up is done (AnnunciaPrimaVoce), so the
     ' form's handlers don't run on a window still being set up.
     If SelectedIndex < 0 AndAlso lValori.Count > 0 AndAlso Not TypeOf lValori(0) Is DataRowView Then
       bPrimaVoce = True
       SelectedIndex = 0
       bSceltaPropria = True
+      AccodaAnnuncio()
     End If
     bPrimaVoce = bPrimaVocePrima
+  End Sub
+
+  Private bAnnuncioInCoda As Boolean
+
+  ''' <summary>The change of the first item shown by itself is raised after what the window is doing now (its set-up).</summary>
+  Private Sub AccodaAnnuncio()
+    If bAnnuncioInCoda OrElse Not IsHandleCreated Then Return
+    bAnnuncioInCoda = True
+    BeginInvoke(New MethodInvoker(AddressOf AnnunciaPrimaVoce))
+  End Sub
+
+  Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+    MyBase.OnHandleCreated(e)
+    If bSceltaPropria Then AccodaAnnuncio()
+  End Sub
+
+  ''' <summary>
+  ''' The first item shown by itself and still shown once the form's set-up is done is selected for the form's handlers
+  ''' too, as the platform's combo; the bound row keeps its value.
+  ''' </summary>
+  Private Sub AnnunciaPrimaVoce()
+    bAnnuncioInCoda = False
+    If IsDisposed OrElse Not bSceltaPropria OrElse SelectedIndex < 0 Then Return
+    bSceltaPropria = False
+    MyBase.OnSelectedIndexChanged()
   End Sub
 
   Private Shared Function Leggi(ByVal o As Object, ByVal strMember As String) As Object
@@ -903,6 +969,11 @@ Public Class NTSComboBox
         bPrimaVoce = True
         SelectedIndex = i
         bPrimaVoce = False
+        Return
+      End If
+      If i >= 0 AndAlso i = SelectedIndex AndAlso bSceltaPropria AndAlso Not bPrimaVoce Then
+        ' the first value set on the item shown by itself raises its change, as any selection does
+        OnSelectedIndexChanged()
         Return
       End If
       SelectedIndex = i

@@ -127,6 +127,15 @@ Public Class FRMCGSESC
     End Try
   End Sub
 
+  ''' <summary>F5 opens the zoom of the field with the focus (the window has no toolbar whose Zoom would take it).</summary>
+  Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+    If e.KeyCode = Keys.F5 AndAlso e.Modifiers = Keys.None Then
+      NTSCallStandardZoom()
+      e.Handled = True
+    End If
+    MyBase.OnKeyDown(e)
+  End Sub
+
   Private Sub MostraConto()
     Dim strDescr As String = ""
     If NTSCInt(edConto.Text) <> 0 Then oMenu.ValCodiceDb(NTSCInt(edConto.Text).ToString, DittaCorrente, "ANAGRA", "N", strDescr)
