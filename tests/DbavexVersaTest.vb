@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' FRMDBAVEX's Versa (CTRL+F9): a completed final phase of a production order is posted as a load from production,
 ''' through mmtrans and mmlavce, up to the load document's save, which the licence's expiry check refuses without a key
-''' (the check stays; the run's log BNDBAVMG says so).
+''' (the check stays; the run's log, BNDBAVMG_<operator>.log as the end of the run tells, says so).
 ''' </summary>
 Public Class DbavexVersaTest
   Private Const Codcope As Integer = 9872
@@ -75,12 +75,19 @@ Public Class DbavexVersaTest
         frm.edTempoImpiegato.Text = "1"
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
-        ' Versa on the completed row (the operator answers Yes).
-        Dim strLog As String = IO.Path.Combine(NuovaApp().Dir, "BNDBAVMG.log")
-        If IO.File.Exists(strLog) Then IO.File.Delete(strLog)
+        ' Versa on the completed row (the operator answers Yes); the log is the file the end of the run names.
+        Dim strDir As String = NuovaApp().Dir
+        For Each strFile As String In IO.Directory.GetFiles(strDir, "BNDBAVMG*")
+          IO.File.Delete(strFile)
+        Next
         frm.cmdVersa.PerformClick()
         Application.DoEvents()
-        Assert.Contains("chiave di attivazione", If(IO.File.Exists(strLog), IO.File.ReadAllText(strLog), ""))
+        Dim strMsg As String = op.lstTesti.FirstOrDefault(Function(s) s.Contains("consultare file di log"))
+        Assert.NotNull(strMsg)
+        Dim strNome As String = System.Text.RegularExpressions.Regex.Match(strMsg, "\\([^\\']+)'").Groups(1).Value
+        Assert.Equal("BNDBAVMG_" & Operatore & ".LOG", strNome)
+        Dim strLog As String = IO.Directory.GetFiles(strDir).FirstOrDefault(Function(f) String.Equals(IO.Path.GetFileName(f), strNome, StringComparison.OrdinalIgnoreCase))
+        Assert.Contains("chiave di attivazione", If(strLog Is Nothing, "", IO.File.ReadAllText(strLog)))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

@@ -155,7 +155,7 @@ Public Class VebollChiusuraIpTest
       ' VEBIPC2 is not among the articles: its note's row can't be closed; told, logged, the commitments kept open.
       RiapriESalva(lNum)
       Assert.Contains(lstMsg, Function(m) m.Contains("Non è stato possibile chiudere tutte le note di prelievo"))
-      Dim strLog As String = File.ReadAllText(Path.Combine(oCle.oApp.Dir, "BNVEBOLL.log"))
+      Dim strLog As String = File.ReadAllText(Path.Combine(oCle.oApp.Dir, "BNVEBOLL_" & Operatore & ".log"))
       Assert.Contains("Impossibile forzare la chiusura della nota di prelievo anno 2026, serie 'Y', numero: 1, riga: 2", strLog)
       Assert.Contains("Impossibile forzare la chiusura dell'Impegno di produzione anno 2026, serie 'Y', numero: 1, riga: 1", strLog)
       Assert.Equal("S", Np(1))

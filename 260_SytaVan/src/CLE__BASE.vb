@@ -131,12 +131,12 @@ Public Class CLE__BASE
 
 #Region " Log "
   ''' <summary>
-  ''' Starts the run log strName.log in the application's folder with a header: a new file, or the
+  ''' Starts the run log strName_operator.log in the application's folder with a header: a new file, or the
   ''' existing one of that name continued when bAppend.
   ''' </summary>
   Public Overridable Function LogStart(ByVal strName As String, Optional ByVal strDescr As String = "", Optional ByVal bAppend As Boolean = False) As Boolean
     Try
-      LogFileName = Path.Combine(oApp.Dir, strName & ".log")
+      LogFileName = Path.Combine(oApp.Dir, strName & "_" & oApp.User.Nome & ".log")
       nCountLog = 0
       Using w As New StreamWriter(LogFileName, bAppend)
         w.WriteLine("--------------------------------------------------------------------")
