@@ -63,4 +63,39 @@ Public Class RetiptFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A type saved, then a second one with its code: Salva refuses it, and Ripristina (Yes) takes away the refused row the
+  ''' grid shows, not another: the table holds the saved type only and nothing is left to save.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbRipristina_DopoUnSalva_TogliLaRigaRifiutata()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9137")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim grid As DataGridView = frm.grTipt
+        For Each strDes As String In New String() {"Tessera salvata", "Tessera doppia"}
+          frm.tlbNuovo.PerformClick()
+          Dim nRiga As Integer = frm.grvTipt.FocusedRowHandle
+          Assert.True(ScriviCella(grid, nRiga, "tb_codrett", "9137"))
+          Assert.True(ScriviCella(grid, nRiga, "tb_desrett", strDes))
+          Assert.True(ScriviCella(grid, nRiga, "tb_tipo", "Card"))
+          frm.tlbSalva.PerformClick()
+        Next
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Esiste già un tipo tessera con lo stesso codice"))
+        frm.tlbRipristina.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = frm.dsTipt.Tables("TABRETT")
+        Assert.Equal(New String() {"Tessera salvata"}, dtt.Select("tb_codrett = 9137").Select(Function(r) NTSCStr(r!tb_desrett)).ToArray)
+        Assert.Null(dtt.GetChanges)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9137")
+      End Try
+    End Using
+  End Sub
 End Class

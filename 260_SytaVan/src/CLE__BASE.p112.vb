@@ -7,11 +7,13 @@ Partial Public Class CLE__BASE
     bHasChanges = True
   End Sub
 
-  ''' <summary>Drops the unsaved edits of row nRow of those that strFilter selects.</summary>
+  ''' <summary>Drops the unsaved edits of row nRow of those that strFilter selects, in the order the window shows them.</summary>
   Public Overridable Function Ripristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
-    ' the row at nRow among those strFilter picks; a new row the grid dropped before it was added leaves none there to restore
-    Dim arrRighe() As DataRow = dsShared.Tables(strNomeTabella).Select(strFilter)
-    If nRow >= 0 AndAlso nRow < arrRighe.Length Then arrRighe(nRow).RejectChanges()
+    ' the row at nRow of the table's view (the window's list, its filter and sort), else of one with strFilter and that sort;
+    ' a new row the grid dropped before it was added leaves none there to restore
+    Dim dv As DataView = dsShared.Tables(strNomeTabella).DefaultView
+    If NTSCStr(dv.RowFilter) <> NTSCStr(strFilter) Then dv = New DataView(dsShared.Tables(strNomeTabella), strFilter, dv.Sort, DataViewRowState.CurrentRows)
+    If nRow >= 0 AndAlso nRow < dv.Count Then dv(nRow).Row.RejectChanges()
     bHasChanges = False
     Return True
   End Function
