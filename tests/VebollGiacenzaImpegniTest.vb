@@ -107,6 +107,37 @@ Public Class VebollGiacenzaImpegniTest
   End Sub
 
   ''' <summary>
+  ''' Without the location modules (SupRme, LEX) the window's configuration (ApplicaConfUI, applied as the window is set up)
+  ''' hides Giacenza ubicazioni and takes its Alt+F5 away: the key on a DDT's row opens no FRMRMGIUB.
+  ''' </summary>
+  <Fact>
+  Public Sub Giacenza_SenzaModuloUbicazioni_AltF5NonApre()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDdt(host, "GU")
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
+        oCle.dttEC.Rows(0)!ec_magaz = 9688
+        Assert.False(CBool(frm.tlbGiub.Visible))
+        Using fin As New NuoveFinestreTest.SuFinestra("FRMRMGIUB", Sub(f) f.Close())
+          PremiTasto(frm, Keys.Alt Or Keys.F5)
+          For i As Integer = 1 To 5
+            Threading.Thread.Sleep(100)
+            Application.DoEvents()
+          Next
+          Assert.False(fin.bVista)
+        End Using
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' Seleziona righe impegni on a new DDT to the subcontractor of warehouse 9688 (tb_gestipcl): FRMORHLIP lists the
   ''' commitments' rows with what is left to assign (a DDT already sent 3 of the first); both ticked, the DDT takes a row
   ''' for each with that quantity and the commitment's link.

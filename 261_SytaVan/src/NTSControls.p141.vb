@@ -66,7 +66,7 @@ Partial Public Class NTSGridView
 
   ''' <summary>
   ''' Layout nLayout of the grid: the columns lsCol under the name strNome, listed in liLayout;
-  ''' choosing it in the list shows those columns only (the first item, "all", shows every column).
+  ''' choosing it in the list shows those columns only (the first item, "all", shows every column) and raises NTSLayoutChanged.
   ''' </summary>
   Public Overridable Sub NTSSetParamLayout(ByVal nLayout As Integer, ByVal strNome As String, ByVal liLayout As NTSListBox, ByVal lsCol As List(Of NTSGridColumn))
     dicLayout(nLayout) = New KeyValuePair(Of String, List(Of NTSGridColumn))(strNome, lsCol)
@@ -92,6 +92,7 @@ Partial Public Class NTSGridView
     For Each col As DevExpress.XtraGrid.Columns.GridColumn In Columns
       If TypeOf col Is NTSGridColumn Then col.Visible = (lsCol Is Nothing OrElse lsCol.Contains(DirectCast(col, NTSGridColumn)))
     Next
+    NTSLayoutChangedRaise()
   End Sub
 
   ''' <summary>Marks "S" in the multiple selection column of every row the grid shows.</summary>

@@ -758,6 +758,7 @@ Partial Public Class NTSGridView
     Return True
   End Function
 
+  ''' <summary>Raises NTSLayoutChanged: the grid's layout (its columns shown) was applied or changed.</summary>
   Public Sub NTSLayoutChangedRaise()
     RaiseEvent NTSLayoutChanged(Me, EventArgs.Empty)
   End Sub

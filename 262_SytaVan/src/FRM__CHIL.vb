@@ -100,6 +100,7 @@ Partial Public Class FRM__CHIL
 #End Region
 
 #Region " Eventi della form "
+  ''' <summary>After the Load handlers (the window's set-up), before it is shown: the company's configuration of the window (ApplicaConfUI, which a window with one overrides).</summary>
   Protected Overrides Sub OnLoad(ByVal e As EventArgs)
     NTSInFormLoad = True
     Try
@@ -107,6 +108,7 @@ Partial Public Class FRM__CHIL
     Finally
       NTSInFormLoad = False
     End Try
+    If Not bPreload Then ApplicaConfUI()
   End Sub
 
   Protected Overrides Sub OnActivated(ByVal e As EventArgs)
