@@ -28,6 +28,20 @@ VALUES ('DEMO', 'SytaVan demo', ' ', ' ', '01234567897', 2024, ' ', ' ');
 DELETE FROM tabinsg WHERE tb_codinsg = 1;
 INSERT INTO tabinsg (tb_codinsg) VALUES (1);
 
+-- The procedure's table configuration (dalconf, handed to CLE__APP at the start): for each table the lookups and the
+-- autocompletion of code fields ask for, its key (dl_campichiave), the key's type (dl_tipocampichiave, N number, S text)
+-- and its description (dl_descampo); 'TAB' stands for the seven-letter tables tabxxxx (tb_codxxxx, tb_desxxxx).
+DELETE FROM dalconf WHERE dl_nome IN ('ANAGRA', 'ARTICO', 'DISTBAS', 'LEADS', 'D7PERCIP', 'OPERAT', 'TABCOVE', 'TAB');
+INSERT INTO dalconf (dl_nome, dl_nometab, dl_perditta, dl_prefisso, dl_campichiave, dl_tipocampichiave, dl_descampo, dl_db)
+VALUES ('ANAGRA', 'anagra', 'S', 'an_', 'an_conto', 'N', 'an_descr1', 'AZI'),
+       ('ARTICO', 'artico', 'S', 'ar_', 'ar_codart', 'S', 'ar_descr', 'AZI'),
+       ('DISTBAS', 'distbas', 'S', 'db_', 'db_coddb', 'S', 'ar_descr', 'AZI'),
+       ('LEADS', 'leads', 'S', 'le_', 'le_codlead', 'N', 'le_descr1', 'AZI'),
+       ('D7PERCIP', 'd7percip', 'S', 'pe_', 'pe_7codperc', 'N', 'an_descr1', 'AZI'),
+       ('OPERAT', 'operat', 'N', 'op', 'opnome', 'S', 'opdescont', 'PRC'),
+       ('TABCOVE', 'tabcove', 'S', 'tb_', 'tb_codcove', 'N', 'tb_descove', 'AZI'),
+       ('TAB', 'tab', 'S', 'tb_', 'tb_cod', 'N', 'tb_des', 'AZI');
+
 -- The menu: Tabelle > Tabelle generali > three programs (MnProgr the assembly, MnParam the class;
 -- MnLungdescr 2 a Windows program, 0 a menu heading; headings have MnProgr '.').
 DELETE FROM menupop WHERE mnliv1 = 1;

@@ -54,6 +54,9 @@ Public Module TestDb
                         strTmp, strTmp, strTmp, s("DB_NAME"))
     oApp.InitDBAzienda(s("DB_NAME"), "SQLServer", strConn, s("DB_HOST"), s("DB_USER"), s("DB_PASSWORD"), False)
     oApp.SetDittaCorrente(Ditta)
+    Dim dttDalconf As New DataTable
+    NuovoMenu(oApp).GetDalConf(dttDalconf)
+    oApp.SetPrcDalConf(dttDalconf)
     Return oApp
   End Function
 

@@ -133,6 +133,39 @@ Public Class VebollSchermoTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' The customer's name typed where its code goes: the customers whose name holds it are listed under the field (the
+  ''' window's autocompletion, through the table configuration); Down and Enter put the code, whose name then shows.
+  ''' </summary>
+  <Fact>
+  Public Sub Testa_NomeDigitatoNelCodice_ProponeIlCliente()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = ApriNuovo(host)
+        Digita(frm.edEt_conto, "schermo 571")
+        Dim lb As ListBox = CType(frm, Form).Controls.Find("lbAutocompletamento", True).OfType(Of ListBox).FirstOrDefault
+        Assert.NotNull(lb)
+        Assert.True(lb.Visible)
+        Assert.Equal(New String() {Cliente & " - Cliente schermo 571"}, lb.Items.Cast(Of String).ToArray)
+        PremiTasto(frm.edEt_conto, Keys.Down)
+        PremiTasto(frm.edEt_conto, Keys.Enter)
+        Application.DoEvents()
+        Assert.False(lb.Visible)
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(frm.edEt_conto.Text))
+        frm.edEt_codpaga.Focus()
+        Application.DoEvents()
+        Assert.Equal("Cliente schermo 571", CStr(frm.lbXx_conto.Text))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>The transport by carrier typed in the head (kind "Vettore", the carrier's code).</summary>
   Private Sub DigitaVettore(ByVal frm As Object)
     frm.cbEt_acuradi.Focus()

@@ -83,6 +83,10 @@ Public NotInheritable Class Avvio
     End Select
     oApp.User.Gruppo = strGruppo
     oApp.User.Lingua = nLingua
+    ' The procedure's table configuration (dalconf), which the lookups and the autocompletion read.
+    Dim dttDalconf As New DataTable
+    oCldMenu.GetDalConf(dttDalconf)
+    oApp.SetPrcDalConf(dttDalconf)
 
     ' The company database: the one asked for, else the operator's, as the aziende table gives it.
     If strDb = "" Then strDb = If(strDbOp <> "", strDbOp, Par(s, "Database"))

@@ -368,8 +368,10 @@ Public Class NTSTextBoxNum
     MyBase.OnValidating(e)
   End Sub
 
+  ''' <summary>Only a number's characters are taken; a code's box (with a zoom) takes a description too (autocompletion).</summary>
   Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
-    If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso "-+.,".IndexOf(e.KeyChar) < 0 Then e.Handled = True
+    If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso "-+.,".IndexOf(e.KeyChar) < 0 AndAlso
+       (NTSTabellaAutocompletamento = "" OrElse Not (Char.IsLetter(e.KeyChar) OrElse e.KeyChar = " "c)) Then e.Handled = True
     MyBase.OnKeyPress(e)
   End Sub
 
