@@ -10,6 +10,8 @@ Public Class CsstaaDettagliTest
   Private Const Chiamata As Integer = 9072111
   Private Const Attivita As Integer = 9072112
   Private Const Articolo As String = "ART072D"
+  Private Const Conto As Integer = 907219
+  Private Const Contratto As Integer = 907219
   Private oCld As CLD__BASE
 
   ''' <summary>
@@ -104,6 +106,31 @@ Public Class CsstaaDettagliTest
     Sql("DELETE FROM nnricambi WHERE codditt = @p0 AND ri_codchia = @p1", Ditta, Chiamata)
     Sql("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_codart = @p1", Ditta, Articolo)
     Sql("DELETE FROM anaext WHERE codditt = @p0 AND ax_codart = @p1", Ditta, Articolo)
+    Sql("DELETE FROM commess WHERE codditt = @p0 AND co_comme = 9072", Ditta)
+    Sql("DELETE FROM tabcena WHERE codditt = @p0 AND tb_codcena = 72", Ditta)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Conto)
+    Sql("DELETE FROM nncontras WHERE codditt = @p0 AND nnc_numcontr = @p1", Ditta, Contratto)
+    Sql("DELETE FROM nnrinnovi WHERE codditt = @p0 AND nnr_numcontr = @p1", Ditta, Contratto)
+    Sql("DELETE FROM nnmovctra WHERE codditt = @p0 AND nnr_numcontr = @p1", Ditta, Contratto)
+  End Sub
+
+  ''' <summary>
+  ''' "Stampa su griglia" as the user runs it: a click on the statistic's option (strTipo), strCodice typed in the filter
+  ''' box strCampo, a click on the toolbar's button; an Osservatore keeps the rows of the grid it opens.
+  ''' </summary>
+  Private Sub StampaSuGrigliaDaTastiera(ByVal strTipo As String, ByVal strCampo As String, ByVal strCodice As String)
+    Dim host As Form = Nothing
+    Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+    Try
+      Dim op As Control = CType(CallByName(frm, strTipo, CallType.Get), Control)
+      Clicca(op, 5)
+      Assert.True(CBool(CallByName(op, "Checked", CallType.Get)), strTipo)
+      Digita(CType(CallByName(frm, strCampo, CallType.Get), Control), strCodice)
+      frm.tlbStampaGriglia.PerformClick()
+      Application.DoEvents()
+    Finally
+      ChiudiForm(frm, host)
+    End Try
   End Sub
 
   ''' <summary>Runs "Stampa su griglia" of option opTipo for the lead (or the customer lConto), with oss watching.</summary>
@@ -192,6 +219,49 @@ Public Class CsstaaDettagliTest
         Assert.Empty(oss.lstMessaggi)
         Assert.Equal(1, oss.dttGriglia.Rows.Count)
         Assert.Equal("Caldaia 072", NTSCStr(oss.dttGriglia.Rows(0)!ar_descr))
+      End Using
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The grids of "A Chiamate", "Contratti + righe" (FRMCSGR10) and "Ricambi" (FRMCSGR11), picked and run from the keyboard and
+  ''' mouse: the call's opening hour and the descriptions of its type, article, job, billing customer and cost centre; the
+  ''' renewal's canone for the whole and the current period (the sums of its rows, its own not being set); the model's
+  ''' description (the call's article).
+  ''' </summary>
+  <Fact>
+  Public Sub Griglie_ChiamateContrattiRicambi_DescrizioniECanoni()
+    Dati()
+    Try
+      Sql("INSERT INTO commess (codditt, co_comme, co_descr1) VALUES (@p0, 9072, 'Commessa 072')", Ditta)
+      Sql("INSERT INTO tabcena (codditt, tb_codcena, tb_descena) VALUES (@p0, 72, 'Centro 072')", Ditta)
+      Sql("INSERT INTO anagra (codditt, an_conto, an_descr1) VALUES (@p0, @p1, 'Cliente 072')", Ditta, Conto)
+      Sql("UPDATE nnchiam SET op_commeca = 9072, op_codcena = 72, op_contofat = @p1 WHERE codditt = @p0 AND op_codchia = @p2", Ditta, Conto, Chiamata)
+      Sql("INSERT INTO nncontras (codditt, nnc_numcontr, nnc_conto, nnc_coddest, nnc_status) VALUES (@p0, @p1, @p2, 0, 'C')", Ditta, Contratto, Conto)
+      Sql("INSERT INTO nnrinnovi (codditt, nnr_numcontr, nnr_rinnid, nnr_tpdetcan, nnr_canoneac, nnr_canonean, nnr_annocorr, nnr_percorr) VALUES (@p0, @p1, 1, 'N', 0, 0, 2036, 1)", Ditta, Contratto)
+      For Each v As Object() In New Object()() {New Object() {1, 100, 1200}, New Object() {2, 50, 600}}
+        Sql("INSERT INTO nnmovctra (codditt, nnr_numcontr, nnr_rinnid, nnr_riga, nnr_codart, nnr_matric, nnr_canone, nnr_canonean) VALUES (@p0, @p1, 1, @p2, @p3, 'M072D', @p4, @p5)",
+            Ditta, Contratto, v(0), Articolo, v(1), v(2))
+      Next
+      Using oss As New Osservatore("")
+        StampaSuGrigliaDaTastiera("opTipoStampa0", "edCodlead", CStr(Lead))
+        Assert.Empty(oss.lstMessaggi)
+        Dim dtr As DataRow = oss.dttGriglia.Rows(0)
+        Assert.Equal("9,3|Guasto 072|Caldaia 072|Commessa 072|Cliente 072|Centro 072",
+                     String.Join("|", New String() {NTSCStr(dtr!xx_ora), NTSCStr(dtr!tb_destchi), NTSCStr(dtr!ar_descr), NTSCStr(dtr!co_descr1), NTSCStr(dtr!xx_descontofat), NTSCStr(dtr!tb_descena)}))
+      End Using
+      Using oss As New Osservatore("")
+        StampaSuGrigliaDaTastiera("opTipoStampa11", "edConto", CStr(Conto))
+        Assert.Empty(oss.lstMessaggi)
+        Assert.Equal(2, oss.dttGriglia.Rows.Count)
+        Assert.Equal("1.800,00|150,00", NTSCStr(oss.dttGriglia.Rows(1)!xx_canoneint) & "|" & NTSCStr(oss.dttGriglia.Rows(1)!xx_canoneper))
+      End Using
+      Using oss As New Osservatore("")
+        StampaSuGrigliaDaTastiera("opTipoStampa12", "edCodlead", CStr(Lead))
+        Assert.Empty(oss.lstMessaggi)
+        Assert.Equal("Caldaia 072", NTSCStr(oss.dttGriglia.Rows(0)!Desmodello))
       End Using
     Finally
       Pulisci()

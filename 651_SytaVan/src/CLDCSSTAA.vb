@@ -133,14 +133,23 @@ Public Class CLDCSSTAA
       ' The hours the grids show in hours and minutes (xx_ora...), from hours and hundredths.
       For Each strOra As String() In New String()() {New String() {"xx_ora", If(nTipo = 1, "ap_oraprev", "op_orachia")}, New String() {"xx_orascad", "op_orascad"},
                                                       New String() {"xx_orachiu", "op_orachiu"}, New String() {"xx_oraa", If(nTipo = 3 OrElse nTipo = 5, "ac_oraesec", "ap_oraprev")}}
-        If nTipo < 1 OrElse nTipo > 5 OrElse (nTipo = 1 AndAlso strOra(0) <> "xx_ora") Then Continue For
+        If nTipo > 5 OrElse (nTipo <= 1 AndAlso strOra(0) = "xx_oraa") OrElse (nTipo = 1 AndAlso strOra(0) <> "xx_ora") Then Continue For
         If Not ds.Tables("TABELLA").Columns.Contains(strOra(0)) Then ds.Tables("TABELLA").Columns.Add(strOra(0), GetType(String))
         For Each dtr As DataRow In ds.Tables("TABELLA").Rows
           If NTSCDec(dtr(strOra(1))) <> 0 Then dtr(strOra(0)) = NTSCStr(ConvOra100Ora60(CDbl(NTSCDec(dtr(strOra(1))))))
         Next
       Next
-      ' The descriptions of the operators of the calls (organig).
+      ' The contracts' canoni as the grid shows them (xx_canoneint, xx_canoneper), as amounts.
       Dim dtt As DataTable = ds.Tables("TABELLA")
+      If nTipo = 11 Then
+        dtt.Columns.Add("xx_canoneint", GetType(String))
+        dtt.Columns.Add("xx_canoneper", GetType(String))
+        For Each dtr As DataRow In dtt.Rows
+          dtr!xx_canoneint = NTSCDec(dtr!xx_canonean).ToString(oApp.FormatImporti)
+          dtr!xx_canoneper = NTSCDec(dtr!xx_canoneac).ToString(oApp.FormatImporti)
+        Next
+      End If
+      ' The descriptions of the operators of the calls (organig).
       If dtt.Columns.Contains("op_opinc") Then
         For Each strCol As String In New String() {"op_opinc", "op_opresp", "op_opricc", "op_respcl", "ap_opinc", "ac_opinc"}
           If Not dtt.Columns.Contains(strCol) Then Continue For
@@ -169,19 +178,20 @@ Public Class CLDCSSTAA
       Case 1
         strCampi &= ", tabtaco.tb_destaco"
         strJoin = " LEFT JOIN tabtaco ON attprevc.codditt = tabtaco.codditt AND attprevc.ap_codtaco = tabtaco.tb_codtaco"
-      Case 2 To 5
+      Case 0, 2 To 5
+        ' The descriptions of the call's codes; of its activity's type and subject too from 2 on.
         strCampi &= ", artico.ar_descr, commess.co_descr1, tabcena.tb_descena, tabcfam.tb_descfam, tabmsos.tb_desmsos, tabperv.tb_desperv, tabprob.tb_desprob," &
-                    " tabtchi.tb_destchi, tabtaco.tb_destaco AS xx_codtaco, " & strAtt & "oggetto AS xx_oggetto, anagra_fat.an_descr1 AS xx_descontofat," &
-                    " anagra_fatf.an_descr1 AS xx_descontofatf"
+                    " tabtchi.tb_destchi, anagra_fat.an_descr1 AS xx_descontofat, anagra_fatf.an_descr1 AS xx_descontofatf"
+        If nTipo > 0 Then strCampi &= ", tabtaco.tb_destaco AS xx_codtaco, " & strAtt & "oggetto AS xx_oggetto"
         strJoin = " LEFT JOIN artico ON nnchiam.codditt = artico.codditt AND nnchiam.op_codart = artico.ar_codart" &
                   " LEFT JOIN tabcfam ON nnchiam.codditt = tabcfam.codditt AND nnchiam.op_codcfam = tabcfam.tb_codcfam" &
                   " LEFT JOIN tabmsos ON nnchiam.codditt = tabmsos.codditt AND nnchiam.op_codmsos = tabmsos.tb_codmsos" &
                   " LEFT JOIN tabperv ON nnchiam.codditt = tabperv.codditt AND nnchiam.op_codperv = tabperv.tb_codperv" &
                   " LEFT JOIN tabprob ON nnchiam.codditt = tabprob.codditt AND nnchiam.op_codprob = tabprob.tb_codprob" &
                   " LEFT JOIN tabtchi ON nnchiam.codditt = tabtchi.codditt AND nnchiam.op_codtchi = tabtchi.tb_codtchi" &
-                  " LEFT JOIN tabtaco ON nnchiam.codditt = tabtaco.codditt AND " & strAtt & "codtaco = tabtaco.tb_codtaco" &
                   " LEFT JOIN anagra AS anagra_fat ON nnchiam.codditt = anagra_fat.codditt AND nnchiam.op_contofat = anagra_fat.an_conto" &
                   " LEFT JOIN anagra AS anagra_fatf ON nnchiam.codditt = anagra_fatf.codditt AND nnchiam.op_contofatf = anagra_fatf.an_conto"
+        If nTipo > 0 Then strJoin &= " LEFT JOIN tabtaco ON nnchiam.codditt = tabtaco.codditt AND " & strAtt & "codtaco = tabtaco.tb_codtaco"
       Case 6 To 9
         strCampi &= ", artico.ar_descr, destdiv.dd_nomdest"
         strJoin = " LEFT JOIN artico ON nnmatrics.codditt = artico.codditt AND nnmatrics.rl_codart = artico.ar_codart" &
@@ -199,15 +209,24 @@ Public Class CLDCSSTAA
         strJoin = " LEFT JOIN tabnntc ON nncontras.codditt = tabnntc.codditt AND nncontras.nnc_codnntc = tabnntc.tb_codnntc" &
                   " LEFT JOIN tabtsla ON tabnntc.codditt = tabtsla.codditt AND tabnntc.tb_codtsla = tabtsla.tb_codtsla"
       Case 11
-        strCampi &= ", nnrinnovi.nnr_annocorr, nnrinnovi.nnr_percorr, nnrinnovi.nnr_datadec, nnrinnovi.nnr_datascad, artico.ar_descr"
+        ' The renewal's canone for its whole period and the current one, as the contracts' billing (CLECSFACA.DeterminaPrezzoPrimaRiga)
+        ' takes it: the renewal's own when it is set there (nnr_tpdetcan S), else the sum of the renewal's rows.
+        strCampi &= ", nnrinnovi.nnr_annocorr, nnrinnovi.nnr_percorr, nnrinnovi.nnr_datadec, nnrinnovi.nnr_datascad, artico.ar_descr," &
+                    " CASE WHEN nnrinnovi.nnr_tpdetcan = 'S' THEN nnrinnovi.nnr_canonean ELSE canoni.xx_canonean END AS xx_canonean," &
+                    " CASE WHEN nnrinnovi.nnr_tpdetcan = 'S' THEN nnrinnovi.nnr_canoneac ELSE canoni.xx_canoneac END AS xx_canoneac"
         strJoin = " LEFT JOIN nnrinnovi ON nnmovctra.codditt = nnrinnovi.codditt AND nnmovctra.nnr_numcontr = nnrinnovi.nnr_numcontr AND nnmovctra.nnr_rinnid = nnrinnovi.nnr_rinnid" &
-                  " LEFT JOIN artico ON nnmovctra.codditt = artico.codditt AND nnmovctra.nnr_codart = artico.ar_codart"
+                  " LEFT JOIN artico ON nnmovctra.codditt = artico.codditt AND nnmovctra.nnr_codart = artico.ar_codart" &
+                  " LEFT JOIN (SELECT codditt, nnr_numcontr, nnr_rinnid, SUM(nnr_canone) AS xx_canoneac, SUM(nnr_canonean) AS xx_canonean FROM nnmovctra" &
+                  " GROUP BY codditt, nnr_numcontr, nnr_rinnid) canoni ON nnmovctra.codditt = canoni.codditt AND nnmovctra.nnr_numcontr = canoni.nnr_numcontr" &
+                  " AND nnmovctra.nnr_rinnid = canoni.nnr_rinnid"
       Case 12
-        strCampi &= ", artico.ar_descr, tabtaco.tb_destaco AS xx_codtaco"
+        ' The model is the call's article.
+        strCampi &= ", artico.ar_descr, tabtaco.tb_destaco AS xx_codtaco, artico_mod.ar_descr AS Desmodello"
         strJoin = " LEFT JOIN artico ON nnricambi.codditt = artico.codditt AND nnricambi.ri_codart = artico.ar_codart" &
-                  " LEFT JOIN tabtaco ON attconsc.codditt = tabtaco.codditt AND attconsc.ac_codtaco = tabtaco.tb_codtaco"
+                  " LEFT JOIN tabtaco ON attconsc.codditt = tabtaco.codditt AND attconsc.ac_codtaco = tabtaco.tb_codtaco" &
+                  " LEFT JOIN artico AS artico_mod ON nnchiam.codditt = artico_mod.codditt AND nnchiam.op_codart = artico_mod.ar_codart"
     End Select
-    If (nTipo >= 1 AndAlso nTipo <= 5) OrElse nTipo = 9 Then
+    If nTipo <= 5 OrElse nTipo = 9 Then
       If nTipo = 1 Then strCampi &= ", commess.co_descr1, tabcena.tb_descena"
       strJoin &= " LEFT JOIN commess ON nnchiam.codditt = commess.codditt AND nnchiam.op_commeca = commess.co_comme" &
                  " LEFT JOIN tabcena ON nnchiam.codditt = tabcena.codditt AND nnchiam.op_codcena = tabcena.tb_codcena"
