@@ -85,4 +85,62 @@ Public Class PrcageFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Answers the message boxes: No to the first nNo, Yes to the others; their texts in lstTesti.</summary>
+  Private Class Operatore
+    Implements IDisposable
+    Private WithEvents tmr As New Timer With {.Interval = 100}
+    Public lstTesti As New List(Of String)
+    Private nNo As Integer
+
+    Public Sub New(ByVal nNo As Integer)
+      Me.nNo = nNo
+      tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
+      For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
+          Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+          lstTesti.Add(If(fi Is Nothing, "", CStr(fi.GetValue(f))))
+          f.DialogResult = If(lstTesti.Count <= nNo, DialogResult.No, DialogResult.Yes)
+        End If
+      Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      tmr.Dispose()
+    End Sub
+  End Class
+
+  ''' <summary>
+  ''' On an empty table (the window starts a blank agent), Nuovo and No to saving it (Ripristina starts another), agent 98
+  ''' typed and saved: the blank agents the window started are no rows, agent 98 alone is saved.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_TabellaVuota_SalvaIlSoloAgenteDigitato()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM perprov WHERE codditt = 'DEMO'")
+    oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO'")
+    Dim host As Form = Nothing
+    Using op As New Operatore(1)
+      Dim frm As Object = ApriForm("BNPRCAGE", "FRMPRCAGE", host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Assert.Equal(1, op.lstTesti.Count)
+        Assert.Contains("Salvo la tabella codici agenti?", op.lstTesti(0))
+        Digita(frm.edTb_codcage, "98")
+        Digita(frm.edTb_descage, "Agente 98")
+        frm.tlbSalva.PerformClick()
+        Assert.DoesNotContain(op.lstTesti, Function(s) s.Contains("compreso tra 1 e 9999"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codcage, tb_descage FROM tabcage WHERE codditt = 'DEMO'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("98|Agente 98", NTSCStr(dtt.Rows(0)!tb_codcage) & "|" & NTSCStr(dtt.Rows(0)!tb_descage).Trim)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = 98")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

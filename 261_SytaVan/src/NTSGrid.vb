@@ -482,7 +482,7 @@ Partial Public Class NTSGridView
 
   ''' <summary>Whether dtr is the row the last NTSNuovo started, with nothing typed or set in it since.</summary>
   Private Function RigaNuovaIntatta(ByVal dtr As DataRow) As Boolean
-    Return dtr IsNot Nothing AndAlso dtr Is dtrNuova AndAlso dtr.RowState = DataRowState.Added AndAlso dtr.ItemArray.SequenceEqual(aValoriNuova)
+    Return dtr Is dtrNuova AndAlso NTSRigaNuovaIntatta(dtr, aValoriNuova)
   End Function
 
   Protected Overrides Function IsUntouchedNewRow(ByVal drv As DataRowView) As Boolean
