@@ -82,7 +82,7 @@ Public Class FRMDBLOMA
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGDOCU", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001601, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
@@ -101,11 +101,11 @@ Public Class FRMDBLOMA
     MyBase.OnLoad(e)
     Try
       If bModificaMateriali Then
-        Text = oApp.Tr(Me, 0, "Materiali scaricati dal versamento")
-        lbXx_istruz.Text = oApp.Tr(Me, 0, "Cambiare le quantità dei materiali da scaricare (e i loro lotti); confermare per versare.")
+        Text = oApp.Tr(Me, 176000000000001602, "Materiali scaricati dal versamento")
+        lbXx_istruz.Text = oApp.Tr(Me, 176000000000001603, "Cambiare le quantità dei materiali da scaricare (e i loro lotti); confermare per versare.")
         grvLoma.Columns("ar_desint").Visible = False
       Else
-        lbXx_istruz.Text = oApp.Tr(Me, 0, "Indicare il lotto delle righe con lotti e la matricola di ogni unità degli articoli con matricole.")
+        lbXx_istruz.Text = oApp.Tr(Me, 176000000000001604, "Indicare il lotto delle righe con lotti e la matricola di ogni unità degli articoli con matricole.")
         grvLoma.Columns("ar_scomin").OptionsColumn.AllowEdit = False
       End If
       Dim dtt As DataTable = dsLoma.Tables("TTARTICO")
@@ -141,7 +141,7 @@ Public Class FRMDBLOMA
     Dim dtr As DataRow = grvLoma.GetFocusedDataRow
     Dim dtrLotto As DataRow = grvHllo.GetFocusedDataRow
     If dtr Is Nothing OrElse dtrLotto Is Nothing Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "Scegliere la riga e il lotto da assegnarle."))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001605, "Scegliere la riga e il lotto da assegnarle."))
       Return
     End If
     For Each dtrRiga As DataRow In dsLoma.Tables("TTARTICO").Select("ar_codvar1 = " & CStrSQL(NTSCStr(dtr!ar_codvar1)))
@@ -165,11 +165,11 @@ Public Class FRMDBLOMA
       If Not bModificaMateriali Then
         For Each dtr As DataRow In dtt.Rows
           If NTSCStr(dtr!ar_inesaur) = "S" AndAlso NTSCInt(dtr!ar_maxlotto) = 0 Then
-            oApp.MsgBoxErr(oApp.Tr(Me, 0, "Indicare il lotto dell'articolo '|" & NTSCStr(dtr!ar_codart) & "|'."))
+            oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001606, "Indicare il lotto dell'articolo '|" & NTSCStr(dtr!ar_codart) & "|'."))
             Return
           End If
           If NTSCStr(dtr!ar_ripriord) = "S" AndAlso NTSCStr(dtr!ar_desint).Trim = "" Then
-            oApp.MsgBoxErr(oApp.Tr(Me, 0, "Indicare la matricola di ogni unità dell'articolo '|" & NTSCStr(dtr!ar_codart) & "|'."))
+            oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001607, "Indicare la matricola di ogni unità dell'articolo '|" & NTSCStr(dtr!ar_codart) & "|'."))
             Return
           End If
         Next

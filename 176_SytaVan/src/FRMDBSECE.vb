@@ -49,7 +49,7 @@ Public Class FRMDBSECE
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGDOCU", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001701, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
@@ -79,7 +79,7 @@ Public Class FRMDBSECE
   Public Overridable Sub cmdConferma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConferma.Click
     Dim dtr As DataRow = grvSece.GetFocusedDataRow
     If dtr Is Nothing Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "Scegliere il centro di lavoro da versare."))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001702, "Scegliere il centro di lavoro da versare."))
       Return
     End If
     oCallParams.dPar2 = NTSCInt(dtr!tb_codcent)

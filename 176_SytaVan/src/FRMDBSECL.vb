@@ -48,7 +48,7 @@ Public Class FRMDBSECL
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGDOCU", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001101, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001301, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
@@ -65,7 +65,7 @@ Public Class FRMDBSECL
     Try
       Dim strDescr As String = ""
       oMenu.ValCodiceDb(oCallParams.strCodart, DittaCorrente, "ARTICO", "S", strDescr)
-      lbXx_articolo.Text = oApp.Tr(Me, 176000000000001102, "Cicli dell'articolo |" & oCallParams.strCodart & "| |" & strDescr & "|")
+      lbXx_articolo.Text = oApp.Tr(Me, 176000000000001302, "Cicli dell'articolo |" & oCallParams.strCodart & "| |" & strDescr & "|")
       grSecl.DataSource = dsSecl.Tables("CICLI")
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -75,7 +75,7 @@ Public Class FRMDBSECL
   Public Overridable Sub cmdConferma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConferma.Click
     Dim dtr As DataRow = grvSecl.GetFocusedDataRow
     If dtr Is Nothing Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001103, "Scegliere il ciclo di produzione."))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001303, "Scegliere il ciclo di produzione."))
       Return
     End If
     oCallParams.strOut = NTSCStr(dtr!dd_coddb)

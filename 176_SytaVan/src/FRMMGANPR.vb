@@ -71,7 +71,7 @@ Public Class FRMMGANPR
   ''' <summary>The data typed, back to the caller; the customer's name is needed.</summary>
   Public Overridable Sub cmdConferma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConferma.Click
     If edEt_andescr1.Text.Trim = "" Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "Indicare il nominativo del cliente privato."))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001801, "Indicare il nominativo del cliente privato."))
       edEt_andescr1.Focus()
       Return
     End If

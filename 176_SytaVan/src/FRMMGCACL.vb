@@ -51,7 +51,7 @@ Public Class FRMMGCACL
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGDOCU", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001901, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
@@ -63,7 +63,7 @@ Public Class FRMMGCACL
     Param.dPar1 = 0
     Param.dPar2 = 0
     oCleDocu.oCldDocu.GetDataCacl(DittaCorrente, Param.strPar1, dsCacl)
-    lbXx_codartf.Text = oApp.Tr(Me, 0, "Codice articolo del fornitore: ") & Param.strPar1
+    lbXx_codartf.Text = oApp.Tr(Me, 176000000000001902, "Codice articolo del fornitore: ") & Param.strPar1
     Return True
   End Function
 
@@ -79,7 +79,7 @@ Public Class FRMMGCACL
   Public Overridable Sub cmdConferma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConferma.Click
     Dim dtr As DataRow = grvCacl.GetFocusedDataRow
     If dtr Is Nothing Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "Nel catalogo fornitori non c'è una riga da scegliere per il codice indicato."))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001903, "Nel catalogo fornitori non c'è una riga da scegliere per il codice indicato."))
       Return
     End If
     oCallParams.dPar1 = NTSCInt(dtr!ae_forn)

@@ -57,7 +57,7 @@ Public Class FRMMGDERO
     Param.oParam = Nothing
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGDOCU", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001201, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001401, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
@@ -94,8 +94,8 @@ Public Class FRMMGDERO
     Try
       Dim strDescr As String = ""
       oMenu.ValCodiceDb(oCallParams.strCodart, DittaCorrente, "ARTICO", "S", strDescr)
-      lbXx_articolo.Text = oApp.Tr(Me, 176000000000001202, "Varianti dell'articolo |" & oCallParams.strCodart & "| |" & strDescr & "|")
-      grvDero.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000001203, "Varianti"))
+      lbXx_articolo.Text = oApp.Tr(Me, 176000000000001402, "Varianti dell'articolo |" & oCallParams.strCodart & "| |" & strDescr & "|")
+      grvDero.NTSSetParam(oMenu, oApp.Tr(Me, 176000000000001403, "Varianti"))
       For Each c As String() In New String()() {New String() {"ar_codart", "Articolo"}, New String() {"ar_descr", "Descrizione"}, New String() {"xx_giadoc", "Già nel documento"}}
         Dim col As New NTSGridColumn With {.FieldName = c(0), .Name = c(0), .Caption = c(1), .Visible = True}
         grvDero.Columns.Add(col)
@@ -112,7 +112,7 @@ Public Class FRMMGDERO
         col.NTSSetParamNUM(oMenu, strCaption, oApp.FormatQta)
       Next
       grDero.DataSource = dttDero
-      If dttDero.Rows.Count = 0 Then oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000001204, "Nessuna variante per l'articolo."))
+      If dttDero.Rows.Count = 0 Then oApp.MsgBoxInfo(oApp.Tr(Me, 176000000000001404, "Nessuna variante per l'articolo."))
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try

@@ -59,7 +59,7 @@ Public Class FRM__ARTI
     If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNMGDOCU", "BEMGDOCU", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001501, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleDocu = DirectCast(oCle, CLEMGDOCU)
@@ -90,7 +90,7 @@ Public Class FRM__ARTI
   Public Overridable Sub cmdConferma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConferma.Click
     Dim dtr As DataRow = grvArti.GetFocusedDataRow
     If dtr Is Nothing Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "Scegliere un articolo."))
+      oApp.MsgBoxErr(oApp.Tr(Me, 176000000000001502, "Scegliere un articolo."))
       Return
     End If
     oCallParams.strPar1 = NTSCStr(dtr!ar_codart)

@@ -62,7 +62,7 @@ Public Class FRMPMAUTS
     If Param Is Nothing OrElse NTSCInt(Param.dPar1) = 0 OrElse NTSCInt(Param.dPar2) = 0 Then Return False
     Dim strErr As String = "", oCle As Object = Nothing
     If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNPMAUTS", "BEPMAVUT", oCle, strErr) Then
-      oApp.MsgBoxErr(oApp.Tr(Me, 0, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      oApp.MsgBoxErr(oApp.Tr(Me, 685000000000000002, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
       Return False
     End If
     oCleAvut = DirectCast(oCle, CLEPMAVUT)

@@ -6,13 +6,13 @@ Option Explicit On
 ''' _F and of 160 FRMRMMOVI's destination; 109 FRMRMSIUB's Info opens it on a location). The caller gives in its
 ''' CLE__CLDP: dPar1 the warehouse, strPar1 a location (its levels given, the rest dashes) to list only the locations
 ''' under it ("" all), bPar1 to size the columns to their contents. The stock of each location of the warehouse by
-''' article and lot is read through CLDRMGIUB. Conferma gives back in strPar3 the location of the focused row;
+''' article and lot is read through its entity CLERMGIUB. Conferma gives back in strPar3 the location of the focused row;
 ''' Annulla leaves strPar3 as the caller set it.
 ''' </summary>
 Public Class FRMRMGIUB
   Inherits FRM__CHIL
 
-  Public oCldGiub As CLDRMGIUB
+  Public oCleGiub As CLERMGIUB
   Public dttGiub As DataTable
 
   Public lbXx_magaz As NTSLabel
@@ -50,10 +50,18 @@ Public Class FRMRMGIUB
     ClientSize = New Size(600, 316)
   End Sub
 
-  ''' <summary>False without the caller's parameters.</summary>
+  ''' <summary>False without the caller's parameters; the entity CLERMGIUB reads the stock.</summary>
   Public Overrides Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional ByVal Ditta As String = "", Optional ByRef SharedControls As CLE__EVNT = Nothing) As Boolean
-    If Not MyBase.Init(Menu, Param, Ditta, SharedControls) Then Return False
-    Return Param IsNot Nothing
+    If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
+    Dim strErr As String = "", oCle As Object = Nothing
+    If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNRMGIUB", "BERMGIUB", oCle, strErr) Then
+      oApp.MsgBoxErr(oApp.Tr(Me, 688000000000000002, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      Return False
+    End If
+    oCleGiub = DirectCast(oCle, CLERMGIUB)
+    AddHandler oCleGiub.RemoteEvent, AddressOf GestisciEventiEntity
+    bRemoting = Menu.Remoting("BNRMGIUB", strRemoteServer, strRemotePort)
+    Return oCleGiub.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort)
   End Function
 
   Protected Overrides Sub OnLoad(ByVal e As EventArgs)
@@ -63,9 +71,7 @@ Public Class FRMRMGIUB
       Dim strDescr As String = ""
       oMenu.ValCodiceDb(nMaga.ToString, DittaCorrente, "TABMAGA", "N", strDescr)
       lbXx_magaz.Text = "Magazzino " & nMaga & " " & strDescr & If(oCallParams.strPar1.Trim("-"c).Trim <> "", " - ubicazioni " & oCallParams.strPar1, "")
-      oCldGiub = New CLDRMGIUB
-      oCldGiub.Init(oApp)
-      oCldGiub.GiacenzaUbicazioni(DittaCorrente, nMaga, oCallParams.strPar1, dttGiub)
+      oCleGiub.GiacenzaUbicazioni(DittaCorrente, nMaga, oCallParams.strPar1, dttGiub)
       grGiub.DataSource = dttGiub
       If oCallParams.bPar1 Then grvGiub.BestFitColumns()
     Catch ex As Exception

@@ -9,13 +9,13 @@ Option Explicit On
 ''' document's job order (0: any), nTipologia -1 for the rows already assigned (what is left of them to bring back),
 ''' else the rows with a quantity still to assign; strCodart and dImporto, when the rows grid had the focus, the
 ''' focused row's article (the rows listed are narrowed to it, the box can change it) and quantity (the quantity proposed
-''' at most). The rows are read through CLDORHLIP. Conferma gives back in oParam a DataTable of the rows ticked (the
+''' at most). The rows are read through its entity CLEORHLIP. Conferma gives back in oParam a DataTable of the rows ticked (the
 ''' focused one when none is), each with its quantity to assign (xx_quadaass); Annulla leaves oParam Nothing.
 ''' </summary>
 Public Class FRMORHLIP
   Inherits FRM__CHIL
 
-  Public oCldHlip As CLDORHLIP
+  Public oCleHlip As CLEORHLIP
   Public dttImp As DataTable
   Public dcImp As New BindingSource
 
@@ -61,18 +61,24 @@ Public Class FRMORHLIP
     ClientSize = New Size(800, 318)
   End Sub
 
-  ''' <summary>False without the caller's parameters.</summary>
+  ''' <summary>False without the caller's parameters; the entity CLEORHLIP reads the rows.</summary>
   Public Overrides Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional ByVal Ditta As String = "", Optional ByRef SharedControls As CLE__EVNT = Nothing) As Boolean
-    If Not MyBase.Init(Menu, Param, Ditta, SharedControls) Then Return False
-    Return Param IsNot Nothing
+    If Not MyBase.Init(Menu, Param, Ditta, SharedControls) OrElse Param Is Nothing Then Return False
+    Dim strErr As String = "", oCle As Object = Nothing
+    If Not NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNORHLIP", "BEORHLIP", oCle, strErr) Then
+      oApp.MsgBoxErr(oApp.Tr(Me, 689000000000000005, "ERRORE in fase di creazione Entity:" & vbCrLf & "|" & strErr & "|"))
+      Return False
+    End If
+    oCleHlip = DirectCast(oCle, CLEORHLIP)
+    AddHandler oCleHlip.RemoteEvent, AddressOf GestisciEventiEntity
+    bRemoting = Menu.Remoting("BNORHLIP", strRemoteServer, strRemotePort)
+    Return oCleHlip.Init(oApp, NTSScript, oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort)
   End Function
 
   Protected Overrides Sub OnLoad(ByVal e As EventArgs)
     MyBase.OnLoad(e)
     Try
-      oCldHlip = New CLDORHLIP
-      oCldHlip.Init(oApp)
-      oCldHlip.RigheImpegni(DittaCorrente, oCallParams.nMagaz, oCallParams.lCommessa, oCallParams.nTipologia, oCallParams.strDescr, dttImp)
+      oCleHlip.RigheImpegni(DittaCorrente, oCallParams.nMagaz, oCallParams.lCommessa, oCallParams.nTipologia, oCallParams.strDescr, dttImp)
       If oCallParams.dImporto > 0 Then
         For Each dtr As DataRow In dttImp.Rows
           dtr!xx_quadaass = Math.Min(NTSCDec(dtr!xx_quadaass), oCallParams.dImporto)

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' The data of FRMORHLIP, the production-commitment rows to assign: the open rows of the commitments (MOVORD with its
+''' The data of FRMORHLIP (689) and its entity CLEORHLIP (692), the production-commitment rows to assign: the open rows of the commitments (MOVORD with its
 ''' head TESTORD) and the quantity already assigned to each by the DDTs and moves of the warehouse (the MOVMAG rows that
 ''' name it in mm_ipcl*, signed by KEYMAG's km_carscar, as CLDVEBOLL.IPCL_QtaAssegnata sums them).
 ''' </summary>

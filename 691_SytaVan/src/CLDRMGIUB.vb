@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' The data of FRMRMGIUB, the stock by location: the stock of lots by location (lotcpro) in the locations of a
+''' The data of FRMRMGIUB (688) and its entity CLERMGIUB (690), the stock by location: the stock of lots by location (lotcpro) in the locations of a
 ''' warehouse (anaubic), as CLDRMPICK.TrovaEsistUbic reads it for one article.
 ''' </summary>
 Public Class CLDRMGIUB
