@@ -151,4 +151,84 @@ Public Class CsichiFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Strumenti, Seleziona matricole: the serial numbers zoom (ZOOMMATRICOLE) is the window FRMCSHLMA, which opens on the
+  ''' serial numbers of the lead's customer; the one picked (Seleziona) gives the call its article and serial number.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSelMatric_FinestraMatricole_DaArticoloEMatricola()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("UPDATE leads SET le_conto = 918302 WHERE codditt = @p0 AND le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_codart = 'ART183'", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES (@p0, 'ART183', 'M183A', 918302, 0, ' ', 'P')", CLE__APP.DBTIPO.DBAZI, Ditta)
+    Dim host As Form = Nothing
+    Dim nRighe As Integer = -1
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRMCSHLMA" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim z As Object = f
+                                 nRighe = z.dsHlma.Tables("NNMATRICS").Rows.Count
+                                 z.cmdSeleziona.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As FRMCSICHI = DirectCast(ApriDietroLicenza(New FRMCSICHI, host), FRMCSICHI)
+      Try
+        Digita(frm, frm.edOp_codlead, Lead.ToString)
+        frm.tlbSelMatric.PerformClick()
+        Assert.Equal(1, nRighe)
+        Assert.Equal("ART183", frm.edOp_codart.Text)
+        Assert.Equal("M183A", frm.edOp_matric1.Text)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = @p0 AND rl_codart = 'ART183'", CLE__APP.DBTIPO.DBAZI, Ditta)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Apri, F5 on "ID Chiamata" of the selection: the calls' zoom (table number 318) lists the calls by their number,
+  ''' and the one picked is opened.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_ZoomIdChiamata_ApreLaChiamataScelta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO nnchiam (codditt, op_codchia, op_codlead, op_oggetto, op_status, op_codtchi) VALUES (@p0, 918398, @p1, 'Dal zoom', 'D', 9999)",
+                    CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    Dim host As Form = Nothing
+    Dim z As SceltaDaZoom = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               Dim dlg As FRMCSSELC = TryCast(f, FRMCSSELC)
+                               If dlg IsNot Nothing AndAlso dlg.Visible Then
+                                 tmr.Stop()
+                                 dlg.edCodchia.Focus()
+                                 z = New SceltaDaZoom("op_codchia", "918398")
+                                 PremiTasto(dlg.edCodchia, Keys.F5)
+                                 z.Dispose()
+                                 dlg.cmdOk.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As FRMCSICHI = DirectCast(ApriDietroLicenza(New FRMCSICHI, host), FRMCSICHI)
+      Try
+        frm.tlbApri.PerformClick()
+        Assert.Equal("op_codchia", z.lstColonne(0))
+        Assert.Equal("N° 918398", frm.lbTestata.Text)
+        Assert.Equal("Dal zoom", frm.edOp_oggetto.Text)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -220,4 +220,31 @@ Public Class CsstaaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>"ID Chiamata": a call's number typed shows the call's subject, a number no call has says "Chiamata inesistente.".</summary>
+  <Fact>
+  Public Sub EdCodchia_Digitato_OggettoOChiamataInesistente()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("UPDATE nnchiam SET op_oggetto = 'Chiamata 072' WHERE codditt = @p0 AND op_codchia = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead * 10 + 1)
+    Dim host As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.edCodchia.Focus()
+        frm.edCodchia.Text = CStr(Lead * 10 + 1)
+        frm.edCodlead.Focus()
+        Application.DoEvents()
+        Assert.Empty(oss.lstMessaggi)
+        Assert.Equal("Chiamata 072", frm.lbXx_codchia.Text)
+        frm.edCodchia.Focus()
+        frm.edCodchia.Text = "99999"
+        frm.edCodlead.Focus()
+        Application.DoEvents()
+        Assert.Equal({"Chiamata inesistente."}, oss.lstMessaggi.ToArray)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -137,4 +137,36 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 on "Contropartita vendite/acquisti" (table number 127) lists the counter-accounts (tabcove) and the one picked is
+  ''' taken, with its description: the field checks the same table.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbZoom_Contropartita_PresaConLaDescrizione()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 98731")
+    oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_descove, tb_concove) VALUES ('DEMO', 98731, 'Vendite 9873', 0)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        Dim lstMsg As New List(Of String)
+        Dim drv As DataRowView = NuovaRiga(frm, lstMsg)
+        frm.edTb_concassp.Focus()
+        Using z As New SceltaDaZoom("tb_codcove", "98731")
+          frm.tlbZoom.PerformClick()
+        End Using
+        frm.edTb_despaga.Focus()
+        Application.DoEvents()
+        Assert.DoesNotContain(lstMsg, Function(m) m.Contains("Contropartita inesistente"))
+        Assert.Equal(98731, NTSCInt(drv("tb_concassp")))
+        Assert.Equal("Vendite 9873", NTSCStr(drv("xx_concassp")))
+      Finally
+        frm.dsPaga.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 98731")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -163,4 +163,41 @@ Public Class SparFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 on a value whose column is a customer's (TESTMAG.TM_CONTO) and on one whose column is a supplier's
+  ''' (ARTICO.AR_FORN): the customers' and the suppliers' zooms (ZOOMANAGRAC, ZOOMANAGRAF) list the accounts of
+  ''' anagra but the subaccounts, and the account picked goes into the field.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbZoom_ContoClienteEFornitore_ContiSenzaSottoconti()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", False)
+    oCld.Execute("UPDATE parstag SET pz_descam1 = 'Cliente', pz_column1 = 'TESTMAG.TM_CONTO', pz_tipo1 = 7, pz_descam2 = 'Fornitore', pz_column2 = 'ARTICO.AR_FORN', pz_tipo2 = 7 WHERE pz_codform = '9681'")
+    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (96810001, 96810002, 96810003)")
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', 96810001, 'Cliente 9681', 'C'), ('DEMO', 96810002, 'Fornitore 9681', 'F'), ('DEMO', 96810003, 'Sottoconto 9681', 'S')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+      Try
+        frm.cbParstag.SelectedValue = "9681"
+        Application.DoEvents()
+        frm.edPz_Val1.Focus()
+        Using z As New SceltaDaZoom("an_conto", "96810001")
+          frm.tlbZoom.PerformClick()
+          Assert.Contains("96810002", z.lstCodici)
+          Assert.DoesNotContain("96810003", z.lstCodici)
+        End Using
+        Assert.Equal("96810001", NTSCStr(frm.edPz_Val1.Text))
+        frm.edPz_Val2.Focus()
+        Using z As New SceltaDaZoom("an_conto", "96810002")
+          frm.tlbZoom.PerformClick()
+        End Using
+        Assert.Equal("96810002", NTSCStr(frm.edPz_Val2.Text))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+        oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (96810001, 96810002, 96810003)")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -226,8 +226,9 @@ namespace SytaVan
 		}
 
 		/// <summary>
-		/// Checks that strCodice is in strTabella (its key by name, ValCodiceDbPerNome, else the first tb_cod column, of
-		/// the company when the table has codditt) and returns its row; strTipo "N" for a numeric
+		/// Checks that strCodice is in strTabella (its key by name, ValCodiceDbPerNome, else the last column of its
+		/// primary key, else the first tb_cod column, of the company when the table has codditt) and returns its row,
+		/// described by its tb_des column or its subject (_oggetto: a call's); strTipo "N" for a numeric
 		/// code. A code of 0 or blank is valid with no row.
 		/// </summary>
 		public virtual bool ValCodiceDb(string strCodice, string strDitta, string strTabella, string strTipo, [Optional, DefaultParameterValue("")] ref string strDescr, [Optional, DefaultParameterValue(null)] ref DataTable dttOut, string strPar1 = "", string strPar2 = "", string strPar3 = "", DbConnection dbConn = null)
@@ -242,11 +243,16 @@ namespace SytaVan
 			if (bPerNome.HasValue) return bPerNome.Value;
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
 			DataColumn dcKey = null, dcDes = null;
+			// The table's primary key, its last column but the company (as the zoom's ChiaveTabella: nnchiam op_codchia).
+			DataTable dttKey = OpenRecordsetPar("SELECT k.column_name FROM information_schema.table_constraints c INNER JOIN information_schema.key_column_usage k" +
+				" ON k.constraint_name = c.constraint_name AND k.table_name = c.table_name" +
+				" WHERE c.constraint_type = 'PRIMARY KEY' AND c.table_name = @p0 AND k.column_name <> 'codditt' ORDER BY k.ordinal_position DESC", CLE__APP.DBTIPO.DBAZI, strTabella.ToLower());
+			if (dttKey.Rows.Count > 0) dcKey = dttStru.Columns[CLN__STD.NTSCStr(dttKey.Rows[0][0])];
 			foreach (DataColumn dc in dttStru.Columns)
 			{
 				string n = dc.ColumnName.ToLower();
 				if (dcKey == null && n.StartsWith("tb_cod")) dcKey = dc;
-				else if (dcDes == null && n.StartsWith("tb_des")) dcDes = dc;
+				else if (dcDes == null && (n.StartsWith("tb_des") || n.EndsWith("_oggetto"))) dcDes = dc;
 			}
 			if (dcKey == null) dcKey = dttStru.Columns[dttStru.Columns.Contains("codditt") && dttStru.Columns.Count > 1 ? 1 : 0];
 			string strVal = strTipo == "N" ? CLN__STD.NTSCDec(strCodice).ToString(CultureInfo.InvariantCulture) : CLN__STD.CStrSQL(strCodice);

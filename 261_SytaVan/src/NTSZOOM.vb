@@ -136,7 +136,25 @@ Public Module NTSZOOM
   ''' The zooms that are windows of their own (zoom, part, class): the order rows to take, also by barcode (ZOOMMOVORD,
   ''' ZOOMMOVORDBARCODE: 164 FRMORHLMO, which gives the rows picked back in oParam.oParam).
   ''' </summary>
-  Private ReadOnly ZoomFinestra As String(,) = {{"ZOOMMOVORD", "BNORHLMO", "FRMORHLMO"}, {"ZOOMMOVORDBARCODE", "BNORHLMO", "FRMORHLMO"}}
+  Private ReadOnly ZoomFinestra As String(,) = {{"ZOOMMOVORD", "BNORHLMO", "FRMORHLMO"}, {"ZOOMMOVORDBARCODE", "BNORHLMO", "FRMORHLMO"},
+                                                {"ZOOMMATRICOLE", "BNCSHLMA", "FRMCSHLMA"}}
+
+  ''' <summary>
+  ''' The zooms whose name is no table (zoom, table, its key with the code last ("" for the table's own), the columns
+  ''' shown beside it, the condition on its rows, with {member} for the value of the caller's oParam member, and the
+  ''' member of oParam that holds the caller's own condition on the table): the customers' and suppliers' accounts
+  ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the first commit reads
+  ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab); the series of a
+  ''' document type (strDescr) in a year (lContoCF: tabnuma's tb_numcodl); the locations (anaubic) of the warehouse
+  ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects.
+  ''' </summary>
+  Private ReadOnly ZoomTabella As String(,) = {{"ZOOMANAGRAC", "anagra", "", "", "an_tipo <> 'S'", ""},
+                                               {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
+                                               {"ZOOMANAGRAS", "anagra", "", "", "an_tipo = 'S'", ""},
+                                               {"ZOOMCAB", "abicab", "abcabi,abccab", "abccomune", "", ""},
+                                               {"ZOOMSERIE", "tabnuma", "tb_numserie", "tb_numcodl", "tb_numtipo = {strDescr} AND tb_numcodl = {lContoCF}", ""},
+                                               {"ZOOMUBICAZ", "anaubic", "au_magaz,au_ubicaz", "au_zona", "", ""},
+                                               {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"}}
 
   ''' <summary>
   ''' Opens the zoom window strClasse of part strAssembly on zoom strZoom, modal, as RunChild finds and creates a program:
@@ -247,6 +265,13 @@ Public Module NTSZOOM
     Next
     Dim oApp As CLE__APP = oMenu.App
     Dim strTab As String = TabellaZoom(strZoom)
+    Dim nZoomTab As Integer = -1
+    For i As Integer = 0 To ZoomTabella.GetUpperBound(0)
+      If NTSCStr(strZoom).Trim.ToUpper = ZoomTabella(i, 0) Then
+        nZoomTab = i
+        strTab = ZoomTabella(i, 1)
+      End If
+    Next
     Dim dtt As DataTable = Nothing
     Dim strCodCol As String = ""
     Dim strAnno As String = ""
@@ -256,12 +281,13 @@ Public Module NTSZOOM
       Dim oCld As New CLD__BASE
       oCld.Init(oApp)
       Dim dttStru As DataTable = oCld.OpenRecordset("SELECT * FROM " & strTab & " WHERE 1 = 0")
-      Dim lstCol As List(Of String) = ChiaveTabella(oCld, strTab, dttStru)
+      Dim lstCol As List(Of String) = If(nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 2) <> "", New List(Of String)(ZoomTabella(nZoomTab, 2).Split(","c)), ChiaveTabella(oCld, strTab, dttStru))
       strCodCol = lstCol(lstCol.Count - 1)
       strAnno = ColonnaFine(dttStru, "_anno")
       strCambio = ColonnaFine(dttStru, "_cambio")
       If strCambio = "" Then strCambio = ColonnaFine(dttStru, "_impmaxplaf")
       Dim nChiave As Integer = lstCol.Count
+      If nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 3) <> "" Then lstCol.AddRange(ZoomTabella(nZoomTab, 3).Split(","c))
       For Each c As DataColumn In dttStru.Columns
         Dim n As String = c.ColumnName.ToLower
         If Not lstCol.Contains(n) AndAlso (n.Contains("des") OrElse n.Contains("nom") OrElse n = strAnno OrElse n = strCambio) Then lstCol.Add(n)
@@ -272,6 +298,15 @@ Public Module NTSZOOM
         lstWhere.Add("codditt = @p0")
         lstPar.Add(If(strDitta = "", oApp.Ditta, strDitta))
       End If
+      If nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 4) <> "" Then
+        Dim strCond As String = ZoomTabella(nZoomTab, 4)
+        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(ZoomTabella(nZoomTab, 4), "\{(\w+)\}")
+          strCond = strCond.Replace(m.Value, "@p" & lstPar.Count)
+          lstPar.Add(If(ValoreParam(oParam, m.Groups(1).Value), ""))
+        Next
+        lstWhere.Add("(" & strCond & ")")
+      End If
+      If nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 5) <> "" AndAlso NTSCStr(ValoreParam(oParam, ZoomTabella(nZoomTab, 5))).Trim <> "" Then lstWhere.Add("(" & NTSCStr(ValoreParam(oParam, ZoomTabella(nZoomTab, 5))) & ")")
       For i As Integer = 0 To FiltriParam.GetUpperBound(0)
         Dim v As Object = ValoreParam(oParam, FiltriParam(i, 0))
         Dim strCol As String = ColonnaFine(dttStru, FiltriParam(i, 1))

@@ -10,13 +10,13 @@ Public Class CLD__PAGA
 
   ''' <summary>
   ''' Fills dsOut with every payment term, ordered by code, in the table TABPAGA, with the
-  ''' descriptions of the linked codes as xx_ columns: contra account (anagra of the company),
+  ''' descriptions of the linked codes as xx_ columns: counter-account (tabcove of the company),
   ''' sub-type (tabstpg) and intrastat collection mode (tabmodi).
   ''' </summary>
   Public Overridable Function LeggiTabPaga(ByVal strDitta As String, ByRef dsOut As DataSet) As Boolean
-    Dim strSQL As String = "SELECT tabpaga.*, anagra.an_descr1 AS xx_concassp, tabstpg.tb_desstpg AS xx_codstpg, tabmodi.tb_desmodi AS xx_codmodi" &
+    Dim strSQL As String = "SELECT tabpaga.*, tabcove.tb_descove AS xx_concassp, tabstpg.tb_desstpg AS xx_codstpg, tabmodi.tb_desmodi AS xx_codmodi" &
       " FROM tabpaga" &
-      " LEFT JOIN anagra ON anagra.codditt = @p0 AND anagra.an_conto = tabpaga.tb_concassp" &
+      " LEFT JOIN tabcove ON tabcove.codditt = @p0 AND tabcove.tb_codcove = tabpaga.tb_concassp" &
       " LEFT JOIN tabstpg ON tabstpg.tb_codstpg = tabpaga.tb_codstpg" &
       " LEFT JOIN tabmodi ON tabmodi.tb_codmodi = tabpaga.tb_codmodi" &
       " ORDER BY tabpaga.tb_codpaga"

@@ -105,7 +105,7 @@ Public Class CLE__PAGA
     Dim strDescr As String = ""
     If NTSCInt(e.ProposedValue) = 0 Then
       e.Row("xx_concassp") = ""
-    ElseIf oCldPaga.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "ANAGRA", "N", strDescr, Nothing, "", "", "") Then
+    ElseIf oCldPaga.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "TABCOVE", "N", strDescr, Nothing, "", "", "") Then
       e.Row("xx_concassp") = strDescr
     Else
       e.ProposedValue = e.Row(e.Column.ColumnName)

@@ -752,3 +752,7 @@ ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codstag integer;
 -- The subcontracting warehouse a new document's kind proposes (CLEVEBOLL.ProponiMagazzinoCLav): N none, S/M/O/P/Q which field.
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_magazcl varchar(1) DEFAULT 'N';
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;
+
+-- The users' codes of a row (mm_codutcn, table number 432), described by tb_desutcn (CLDVEBOLL's ValCodiceDb "TABUTCN").
+CREATE TABLE IF NOT EXISTS tabutcn (codditt varchar(12), tb_codutcn integer, PRIMARY KEY (codditt, tb_codutcn));
+ALTER TABLE tabutcn ADD COLUMN IF NOT EXISTS tb_desutcn text;

@@ -14,3 +14,10 @@ DO $$ BEGIN
     ALTER TABLE nnchiam ALTER COLUMN op_persona TYPE varchar(255) USING op_persona::varchar;
   END IF;
 END $$;
+-- A call is keyed by its number within the company (the zoom of table number 318 and ValCodiceDb find it by op_codchia).
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_constraint WHERE conrelid = 'nnchiam'::regclass AND contype = 'p') THEN
+    ALTER TABLE nnchiam ADD PRIMARY KEY (codditt, op_codchia);
+  END IF;
+END $$;
