@@ -2,8 +2,10 @@ Imports Xunit
 
 ''' <summary>
 ''' The till FRMREGSRE (201) and its windows in use, opened behind the licence check on the rows of
-''' RegsreFormTest: the change in the totals, the total after a quantity, promotions and gifts of a
-''' typed article, a typed customer, a return, a saved order reopened or taken, the customer's cards.
+''' RegsreFormTest and driven as the operator drives them, by keys and clicks: the change in the totals,
+''' the total after a quantity, promotions and gifts of a typed article kept in the totals, a typed
+''' customer and the generic one after Cancella, a return, a saved order found (its customer's name and
+''' date shown), reopened or taken, the customer's cards.
 ''' </summary>
 Public Class RegsreCassaTest
   Private ReadOnly t As New RegsreFormTest
@@ -64,26 +66,68 @@ Public Class RegsreCassaTest
                     CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM, RegsreFormTest.ART, RegsreFormTest.IVA)
   End Sub
 
+  ''' <summary>Types strTesto in ctl and presses Enter, as the operator does at the till.</summary>
+  Private Shared Sub Batti(ByVal ctl As Control, ByVal strTesto As String)
+    Digita(ctl, strTesto)
+    PremiTasto(ctl, Keys.Enter)
+  End Sub
+
+  ''' <summary>The article typed at the till and Enter, its detail (FRMREARTI) confirmed.</summary>
+  Private Shared Sub BattiArticolo(ByVal frm As Object)
+    Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+      Batti(frm.edCodart, RegsreFormTest.ART)
+    End Using
+  End Sub
+
+  ''' <summary>The totals opened by their button (Totale), fai doing the operator's part in each window that opens (by its class name); the windows seen, in order.</summary>
+  Private Shared Function Totali(ByVal frm As Object, ByVal fai As Action(Of Form)) As List(Of String)
+    Dim lstViste As New List(Of String)
+    Dim setFatte As New HashSet(Of Form)
+    Using tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Visible AndAlso Not setFatte.Contains(f) AndAlso f.GetType.Name Like "FRM*" AndAlso f.GetType.Name <> "FRMREGSRE" AndAlso
+                                  (f.GetType.Name <> "FRMRETOTA" OrElse CBool(CObj(f).tcPaga.Visible)) Then
+                                 setFatte.Add(f)
+                                 lstViste.Add(f.GetType.Name)
+                                 Dim fr As Form = f
+                                 f.BeginInvoke(Sub() fai(fr))
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      frm.cmdTotale.PerformClick()
+    End Using
+    Return lstViste
+  End Function
+
+  ''' <summary>The totals' print boxes (strSuffisso: of the return) cleared, as before a confirmation.</summary>
+  Private Shared Sub SenzaStampe(ByVal w As Object, ByVal strSuffisso As String)
+    For Each strCk As String In {"ckPrnScontrino", "ckPrnDoc", "ckPrnScreen"}
+      DirectCast(CallByName(w, strCk & strSuffisso, CallType.Get), CheckBox).Checked = False
+    Next
+  End Sub
+
   ''' <summary>The totals: 30,00 paid of 24,40 shows 5,60 of change; 10,00 paid is refused with what is still to pay, before any save.</summary>
   <Fact>
   Public Sub Totali_PagatoDiPiuEDiMeno_RestoERestanti()
     Prova(Sub(frm, lstMsg, op, oCld)
-            frm.AggiungiArticolo(RegsreFormTest.ART, 2D)
+            BattiArticolo(frm)
+            Batti(frm.edQuant, "2")
             Dim strResto As String = ""
-            t.Totali(frm, Sub(f As Form)
-                            If f.GetType.Name <> "FRMRETOTA" Then Return
-                            Dim w As Object = f
-                            Dim drE As DataRow = w.oCleGsre.dttEt.Rows(0)
-                            drE!et_pagato = 30D
-                            strResto = CStr(w.edEt_resto.Text)
-                            drE!et_pagato = 10D
-                            w.ckPrnScontrino.Checked = False
-                            w.ckPrnDoc.Checked = False
-                            w.ckPrnScreen.Checked = False
-                            w.edOperat.Text = Operatore
-                            w.cmdConferma_Click(w.cmdConferma, EventArgs.Empty)
-                            f.Close()
-                          End Sub)
+            Totali(frm, Sub(f As Form)
+                          If f.GetType.Name <> "FRMRETOTA" Then Return
+                          Dim w As Object = f
+                          Digita(w.edEt_pagato, "30")
+                          Digita(w.edOperat, Operatore)
+                          strResto = CStr(w.edEt_resto.Text)
+                          Digita(w.edEt_pagato, "10")
+                          SenzaStampe(w, "")
+                          Digita(w.edOperat, Operatore)
+                          w.cmdConferma.PerformClick()
+                          f.Close()
+                        End Sub)
             Assert.Equal(5.6D, NTSCDec(strResto))
             Assert.Contains(op.lstTesti, Function(s) s.Contains("restanti") AndAlso s.Contains("14"))
             Assert.DoesNotContain(lstMsg, Function(s) s.Contains("La data del documento"))
@@ -94,12 +138,10 @@ Public Class RegsreCassaTest
   <Fact>
   Public Sub QuantitaESconto_TotaleSubito()
     Prova(Sub(frm, lstMsg, op, oCld)
-            frm.AggiungiArticolo(RegsreFormTest.ART, 1D)
-            frm.edQuant.Text = "3"
-            frm.edQuant_Validated(frm.edQuant, EventArgs.Empty)
+            BattiArticolo(frm)
+            Batti(frm.edQuant, "3")
             Assert.Equal(36.6D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
-            frm.edSconto.Text = "50"
-            frm.edSconto_Validated(frm.edSconto, EventArgs.Empty)
+            Batti(frm.edSconto, "50")
             Assert.Equal(18.3D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
           End Sub)
   End Sub
@@ -118,27 +160,83 @@ Public Class RegsreCassaTest
                                                        nDettagli += 1
                                                        d.cmdConferma.PerformClick()
                                                      End Sub)
-              frm.edCodart.Text = RegsreFormTest.ART
-              frm.edCodart_Validated(frm.edCodart, EventArgs.Empty)
+              Batti(frm.edCodart, RegsreFormTest.ART)
             End Using
             Assert.Equal(1, nDettagli)
             Assert.Empty(op.lstTesti)
             Assert.Equal(10D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_scont1))
             Assert.Equal(10.98D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
-            Dim lst As List(Of String) = t.Totali(frm, Sub(f As Form) f.Close())
+            Dim lst As List(Of String) = Totali(frm, Sub(f As Form) f.Close())
             Assert.Equal("FRMMGOMGP", lst(0))
           End Sub)
   End Sub
 
-  ''' <summary>A customer typed at the till is loaded: his name and address are shown.</summary>
+  ''' <summary>
+  ''' The totals keep the promotions of a new sale: they show its 10 % (10,98) with the promotions
+  ''' box clear, and the line keeps its discount after them.
+  ''' </summary>
   <Fact>
-  Public Sub ClienteDigitato_NomeEIndirizzo()
+  Public Sub Totali_PromozioniDellaVenditaNuovaTenute()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_scont1) VALUES (@p0, 9201, 'Sconto 201', 'S', @p1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            Dim strTotale As String = "", bBloccate As Boolean = True
+            Totali(frm, Sub(f As Form)
+                          If f.GetType.Name <> "FRMRETOTA" Then Return
+                          strTotale = CStr(CObj(f).edXx_dapagare.Text)
+                          bBloccate = CBool(CObj(f).ckPromoAbil.Checked)
+                          f.Close()
+                        End Sub)
+            Assert.False(bBloccate)
+            Assert.Equal(10.98D, NTSCDec(strTotale))
+            Assert.Equal(10D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_scont1))
+            Assert.Equal(10.98D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>The gift the promotion gives, confirmed in the gifts' window, is a free line: the totals show the article alone (12,20).</summary>
+  <Fact>
+  Public Sub Omaggio_RigaGratuitaNeiTotali()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_artomg, tb_artqta) VALUES (@p0, 9202, 'Omaggio 201', 'S', @p1, @p1, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            Dim strTotale As String = ""
+            Dim lst As List(Of String) = Totali(frm, Sub(f As Form)
+                                                       Select Case f.GetType.Name
+                                                         Case "FRMMGOMGP"
+                                                           CObj(f).cmdConferma.PerformClick()
+                                                         Case "FRMRETOTA"
+                                                           strTotale = CStr(CObj(f).edXx_dapagare.Text)
+                                                           f.Close()
+                                                       End Select
+                                                     End Sub)
+            Assert.Equal({"FRMMGOMGP", "FRMRETOTA"}, lst.ToArray)
+            Assert.Equal(12.2D, NTSCDec(strTotale))
+            Dim drO() As DataRow = frm.dsGsre.Tables("CORPO").Select("ec_stasino = 'O'")
+            Assert.Single(drO)
+            Assert.Equal(0D, NTSCDec(drO(0)!ec_prezzo))
+            Assert.Equal(0D, NTSCDec(drO(0)!xxo_valoreiva))
+          End Sub)
+  End Sub
+
+  ''' <summary>
+  ''' A customer typed at the till is loaded: his name and address are shown; after Cancella the
+  ''' generic customer's name is shown, and so when his code is typed again.
+  ''' </summary>
+  <Fact>
+  Public Sub ClienteDigitato_NomeEIndirizzo_DopoCancellaIlGenerico()
     Prova(Sub(frm, lstMsg, op, oCld)
             oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_indir, an_citta) VALUES (@p0, @p1, 'C', 'Cliente 201 Rossi', 'Via Roma 1', 'Milano')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
-            frm.edEt_conto.NTSTextDB = CLIENTE2.ToString
+            Batti(frm.edEt_conto, CLIENTE2.ToString)
             Assert.Equal("Cliente 201 Rossi", CStr(frm.lbDescClie.Text))
             Assert.Contains("Via Roma 1", CStr(frm.lbInfoClie.Text))
             Assert.Equal(CLIENTE2, NTSCInt(frm.oCleGsre.dttClie.Rows(0)!an_conto))
+            frm.cmdCancella.PerformClick()
+            Assert.Equal(RegsreFormTest.CLIENTE, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_conto))
+            Assert.Equal("Cliente banco 201", CStr(frm.lbDescClie.Text))
+            Batti(frm.edEt_conto, RegsreFormTest.CLIENTE.ToString)
+            Assert.Equal("Cliente banco 201", CStr(frm.lbDescClie.Text))
+            Assert.DoesNotContain("Via Roma 1", CStr(frm.lbInfoClie.Text))
           End Sub)
   End Sub
 
@@ -151,51 +249,59 @@ Public Class RegsreCassaTest
   Public Sub Reso_PraticaGeneraERipristina()
     Prova(Sub(frm, lstMsg, op, oCld)
             oCld.ExecutePar("UPDATE tabpaga SET tb_tipincecr = 'C' WHERE tb_codpaga = @p0", CLE__APP.DBTIPO.DBAZI, RegsreFormTest.PAGA)
-            frm.cmdReso_Click(frm.cmdReso, EventArgs.Empty)
-            frm.AggiungiArticolo(RegsreFormTest.ART, 1D)
+            frm.cmdReso.PerformClick()
+            BattiArticolo(frm)
             Dim dPratica As Decimal = 0, nPaga As Integer = -1
-            t.Totali(frm, Sub(f As Form)
-                            Dim w As Object = f
-                            Select Case f.GetType.Name
-                              Case "FRMRETOTA"
-                                dPratica = NTSCDec(w.oCleGsre.dsShared.Tables("REPRATRESI").Rows(0)!pr_totpratica)
-                                w.edResoOperat.Text = Operatore
-                                w.edPr_ragsoc.Text = "Cliente reso 201"
-                                w.edPr_codfis.Text = "RSSMRA80A01F205X"
-                                w.opContanti.Checked = True
-                                w.ckPrnScontrinoReso.Checked = False
-                                w.ckPrnDocReso.Checked = False
-                                w.ckPrnScreenReso.Checked = False
-                                w.edResoOperat.Text = Operatore
-                                w.cmdGeneraReso_Click(w.cmdGeneraReso, EventArgs.Empty)
-                                nPaga = NTSCInt(w.oCleGsre.dttEt.Rows(0)!et_codpaga)
-                                f.Close()
-                              Case "FRMREINRE"
-                                w.DialogResult = DialogResult.OK
-                            End Select
-                          End Sub)
+            Totali(frm, Sub(f As Form)
+                          Dim w As Object = f
+                          Select Case f.GetType.Name
+                            Case "FRMRETOTA"
+                              dPratica = NTSCDec(w.oCleGsre.dsShared.Tables("REPRATRESI").Rows(0)!pr_totpratica)
+                              Digita(w.edResoOperat, Operatore)
+                              Digita(w.edPr_ragsoc, "Cliente reso 201")
+                              Digita(w.edPr_codfis, "RSSMRA80A01F205X")
+                              w.opContanti.Checked = True
+                              SenzaStampe(w, "Reso")
+                              Digita(w.edResoOperat, Operatore)
+                              w.cmdGeneraReso.PerformClick()
+                              nPaga = NTSCInt(w.oCleGsre.dttEt.Rows(0)!et_codpaga)
+                              f.Close()
+                            Case "FRMREINRE"
+                              w.DialogResult = DialogResult.OK
+                          End Select
+                        End Sub)
             Assert.Equal(12.2D, dPratica)
             Assert.Equal(RegsreFormTest.PAGA, nPaga)
             Assert.Contains(lstMsg, Function(x) x.Contains("La data del documento, che si cerca di salvare"))
-            frm.cmdRipristina_Click(frm.cmdRipristina, EventArgs.Empty)
+            frm.cmdRipristina.PerformClick()
             Assert.False(CBool(frm.oCleGsre.bReso))
             Assert.Equal("Articolo", CStr(frm.lbArticolo.Text))
           End Sub)
   End Sub
 
-  ''' <summary>Apri (FRMREAPRI): the saved order found by its number and picked opens at the till with its line.</summary>
+  ''' <summary>
+  ''' Apri (FRMREAPRI): the saved order found by its number shows its customer's name and its date;
+  ''' picked, it opens at the till with its line.
+  ''' </summary>
   <Fact>
   Public Sub Apri_ComandaCercataEScelta()
     Prova(Sub(frm, lstMsg, op, oCld)
             ComandaSalvata(oCld)
+            Dim strCliente As String = "", strData As String = ""
             Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
                                                        d.ckComanda.Checked = True
-                                                       d.edNum.Text = NUMCOM.ToString
+                                                       Digita(d.edNum, NUMCOM.ToString)
                                                        d.cmdCerca.PerformClick()
+                                                       Dim gr As DataGridView = d.grZoom
+                                                       Dim riga As DataGridViewRow = gr.Rows(0)
+                                                       strCliente = NTSCStr(riga.Cells(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "xx_conto").Index).FormattedValue)
+                                                       strData = NTSCStr(riga.Cells(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "et_datcom").Index).FormattedValue)
                                                        d.cmdOk.PerformClick()
                                                      End Sub)
-              frm.cmdApri_Click(frm.cmdApri, EventArgs.Empty)
+              frm.cmdApri.PerformClick()
             End Using
+            Assert.Equal("Cliente banco 201", strCliente)
+            Assert.Equal(Date.Today, NTSCDate(strData).Date)
             Assert.Equal(NUMCOM, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom))
             Assert.Equal(2D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_quant))
           End Sub)
@@ -211,7 +317,7 @@ Public Class RegsreCassaTest
                                                        d.cmdSelTutti.PerformClick()
                                                        d.cmdOk.PerformClick()
                                                      End Sub)
-              frm.cmdEvadi_Click(frm.cmdEvadi, EventArgs.Empty)
+              frm.cmdEvadi.PerformClick()
             End Using
             Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("")
             Assert.Single(drC)
@@ -230,9 +336,9 @@ Public Class RegsreCassaTest
             Dim strTesto As String = ""
             Using tmr As Timer = Quando("FRMRETESS", Sub(d)
                                                        strTesto = DirectCast(d, Form).Controls.Find("cmdTess1", True)(0).Text
-                                                       d.cmdButton_Click(DirectCast(d, Form).Controls.Find("cmdTess2", True)(0), EventArgs.Empty)
+                                                       DirectCast(DirectCast(d, Form).Controls.Find("cmdTess2", True)(0), Button).PerformClick()
                                                      End Sub)
-              frm.cmdTessera_Click(frm.cmdTessera, EventArgs.Empty)
+              frm.cmdTessera.PerformClick()
             End Using
             Assert.Equal("9211 Tessera 9211", strTesto)
             Assert.Equal(9212, CInt(frm.oCleGsre.lTessera))

@@ -311,7 +311,10 @@ Partial Public Class CLEREGSRE
             For Each drO As DataRow In dttOmaggi.Rows
                 If Not AggiungiArticolo(NTSCStr(drO!ec_codart), NTSCDec(drO!ec_quant)) Then Continue For
                 Dim dr As DataRow = dttEc.Rows(dttEc.Rows.Count - 1)
+                ' Both prices at 0 before the line is computed: one set alone would give the other back.
+                bInCompilaRiga = True
                 dr!ec_prezzo = 0D : dr!ec_preziva = 0D : dr!ec_stasino = "O"
+                bInCompilaRiga = False
                 dr!ec_codrepr1 = NTSCStr(drO!xx_codrepr)
                 CalcolaRiga(dr)
             Next
@@ -450,17 +453,15 @@ Partial Public Class CLEREGSRE
             ' The columns as the detail (FRMREARTI) shows them: its substitutes (apa_tipo S) to tick (xx_sel),
             ' the order's own warehouse (xx_proprio) and price list (xx_colorl) marked.
             Dim drE As DataRow = dttEt.Rows(0)
-            dtt = ocldBase.OpenRecordsetPar("SELECT ar_codart AS apa_codartas, ar_descr AS xx_codartas, 'S' AS apa_tipo FROM artico WHERE codditt = @p0 AND ar_sostit = @p1", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart)
+            dtt = oCldGsre.LeggiSostituti(strDittaCorrente, strCodart)
             dtt.Columns.Add("xx_sel", GetType(String)).DefaultValue = "N"
             For Each dr As DataRow In dtt.Rows
                 dr!xx_sel = "N"
             Next
             dtt.TableName = "COLL" : dsArti.Tables.Add(dtt)
-            dtt = ocldBase.OpenRecordsetPar("SELECT ap_magaz, ap_fase, ap_esist, ap_ordin, ap_impeg, ap_prenot, ap_esist - ap_impeg AS xx_dispnetta, ap_esist + ap_ordin - ap_impeg AS xx_disp," & _
-                                            " CASE WHEN ap_magaz = @p2 THEN 'S' ELSE 'N' END AS xx_proprio FROM artpro WHERE codditt = @p0 AND ap_codart = @p1 ORDER BY ap_magaz", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, NTSCInt(drE!et_magaz))
+            dtt = oCldGsre.LeggiGiacenze(strDittaCorrente, strCodart, NTSCInt(drE!et_magaz))
             dtt.TableName = "GIAC" : dsArti.Tables.Add(dtt)
-            dtt = ocldBase.OpenRecordsetPar("SELECT lc_listino, lc_prezzo, lc_unmis, lc_datscad, CASE WHEN lc_listino = @p2 THEN 'S' ELSE 'N' END AS xx_colorl FROM listini WHERE codditt = @p0 AND lc_codart = @p1 ORDER BY lc_listino", _
-                                            CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strCodart, NTSCInt(drE!et_listino))
+            dtt = oCldGsre.LeggiListini(strDittaCorrente, strCodart, NTSCInt(drE!et_listino))
             dtt.TableName = "LIST" : dsArti.Tables.Add(dtt)
             dtt = dttPromo.Clone
             For Each drP As DataRow In dttPromo.Rows

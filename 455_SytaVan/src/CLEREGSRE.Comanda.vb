@@ -25,6 +25,10 @@ Partial Public Class CLEREGSRE
             dr!et_serie = Opzione("SerieComanda", "")
             dr!et_datcom = Date.Now
             dr!et_datdoc = Date.Today
+            ' The promotions of today at this hour (hours.minutes), as the offers give them; left
+            ' empty they read as 1-1-1900 hour 0, promotions blocked on the totals.
+            dr!et_datpromo = Date.Today
+            dr!et_orpromo = ((Now.Hour * 100) + Now.Minute) / 100
             dr!et_conto = lClienteGenerico
             dr!et_tipobf = If(LeggiPers("RetailDefTipobf", dtt), NTSCInt(dtt.Rows(0)!val), 0)
             dr!et_codpaga = If(LeggiPers("RetailDefPaga", dtt), NTSCInt(dtt.Rows(0)!val), 0)
@@ -47,6 +51,8 @@ Partial Public Class CLEREGSRE
             bDocNonModificabile = False
             bNoModifica = bNoAperturaCassa
             lTessera = 0
+            ' The generic customer shown again in the customer's panel.
+            ThrowRemoteEvent(New NTSEventArgs("DESCRCLIE", ""))
             CalcolaTotali()
             dttEt.AcceptChanges()
             ds = dsGsre
@@ -531,7 +537,7 @@ Partial Public Class CLEREGSRE
     ''' <summary>The first cash payment code (TABPAGA tb_tipincecr C, cash at the till), else the order's payment.</summary>
     Public Overridable Function GetPagamentoContanti() As Integer
         Try
-            Dim dtt As DataTable = ocldBase.OpenRecordsetPar("SELECT tb_codpaga FROM tabpaga WHERE codditt = @p0 AND tb_tipincecr = 'C' ORDER BY tb_codpaga", CLE__APP.DBTIPO.DBAZI, strDittaCorrente)
+            Dim dtt As DataTable = oCldGsre.LeggiPagamentiContanti(strDittaCorrente)
             If dtt.Rows.Count > 0 Then Return NTSCInt(dtt.Rows(0)!tb_codpaga)
             Return NTSCInt(dttEt.Rows(0)!et_codpaga)
         Catch ex As Exception
@@ -823,8 +829,9 @@ Partial Public Class CLEREGSRE
             If bPreventivo Then strTipi &= "Q"
             If bRicFisc Then strTipi &= "T"
             dttZoom = New DataTable
-            ' et_numcom: the order's number, or the document's (FRMREAPRI opens the one picked by it).
-            AggiungiColonne(dttZoom, {"et_tipork", "et_serie", "an_descr1", "et_opnome", "et_codrepc"}, {"et_anno", "et_numcom", "et_conto", "et_numsco"}, {"et_totdoc"}, {"et_datdoc"})
+            ' et_numcom: the order's number, or the document's (FRMREAPRI opens the one picked by it);
+            ' xx_conto: the customer's name; et_datcom: the order's or the document's date.
+            AggiungiColonne(dttZoom, {"et_tipork", "et_serie", "xx_conto", "et_opnome", "et_codrepc"}, {"et_anno", "et_numcom", "et_conto", "et_numsco"}, {"et_totdoc"}, {"et_datcom"})
             Dim strOp As String = If(strOperatore <> "", strOperatore, oApp.User.Nome)
             Dim strPc As String = If(dttPC.Rows.Count > 0, NTSCStr(dttPC.Rows(0)!tb_codrepc), strNomePc)
             If bComanda Then
@@ -832,7 +839,7 @@ Partial Public Class CLEREGSRE
                     If lNum <> 0 AndAlso NTSCInt(dr!tc_numcom) <> lNum Then Continue For
                     If bOperatCorr AndAlso NTSCStr(dr!tc_opnome) <> strOp Then Continue For
                     If bQuestoPc AndAlso NTSCStr(dr!tc_codrepc) <> strPc Then Continue For
-                    dttZoom.Rows.Add(" ", "", NTSCStr(dr!tc_andescr1), NTSCStr(dr!tc_opnome), NTSCStr(dr!tc_codrepc), 0, NTSCInt(dr!tc_numcom), NTSCInt(dr!tc_conto), 0, NTSCDec(dr!tc_totdoc), dr!tc_datcom)
+                    dttZoom.Rows.Add(" ", "", NTSCStr(dr!an_descr1), NTSCStr(dr!tc_opnome), NTSCStr(dr!tc_codrepc), 0, NTSCInt(dr!tc_numcom), NTSCInt(dr!tc_conto), 0, NTSCDec(dr!tc_totdoc), dr!tc_datcom)
                 Next
             End If
             For Each c As Char In strTipi

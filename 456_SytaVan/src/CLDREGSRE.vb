@@ -61,9 +61,10 @@ Public Class CLDREGSRE
         Return True
     End Function
 
-    ''' <summary>The orders of customer lConto (0: all) between two dates, newest first.</summary>
+    ''' <summary>The orders of customer lConto (0: all) between two dates, newest first, with the customer's name (an_descr1).</summary>
     Public Overridable Function CercaComande(ByVal strDitta As String, ByVal lConto As Integer, ByVal dtDa As Date, ByVal dtA As Date, ByVal strTipork As String) As DataTable
-        Dim strSQL As String = "SELECT * FROM testcom WHERE codditt = @p0 AND tc_datcom >= @p1 AND tc_datcom < @p2"
+        Dim strSQL As String = "SELECT testcom.*, an_descr1 FROM testcom LEFT JOIN anagra ON anagra.codditt = testcom.codditt AND anagra.an_conto = testcom.tc_conto" & _
+                               " WHERE testcom.codditt = @p0 AND tc_datcom >= @p1 AND tc_datcom < @p2"
         If lConto <> 0 Then strSQL &= " AND tc_conto = " & lConto.ToString
         If strTipork <> "" Then strSQL &= " AND tc_tipork = @p3"
         strSQL &= " ORDER BY tc_numcom DESC"
@@ -116,6 +117,23 @@ Public Class CLDREGSRE
     Public Overridable Function LeggiArtpro(ByVal strDitta As String, ByVal strCodart As String, ByVal nMagaz As Integer, ByVal nFase As Integer) As DataTable
         Return OpenRecordsetPar("SELECT SUM(ap_esist) AS esist, SUM(ap_ordin) AS ordin, SUM(ap_impeg) AS impeg, SUM(ap_prenot) AS prenot FROM artpro" & _
                                 " WHERE codditt = @p0 AND ap_codart = @p1 AND (ap_magaz = @p2 OR @p2 = 0) AND ap_fase = @p3", CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, nMagaz, nFase)
+    End Function
+
+    ''' <summary>The substitutes of strCodart (artico ar_sostit) as the article detail's accessories: apa_codartas, xx_codartas, apa_tipo S.</summary>
+    Public Overridable Function LeggiSostituti(ByVal strDitta As String, ByVal strCodart As String) As DataTable
+        Return OpenRecordsetPar("SELECT ar_codart AS apa_codartas, ar_descr AS xx_codartas, 'S' AS apa_tipo FROM artico WHERE codditt = @p0 AND ar_sostit = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, strCodart)
+    End Function
+
+    ''' <summary>The stock of strCodart by warehouse (ARTPRO) with its net and total availability; warehouse nMagaz marked (xx_proprio S).</summary>
+    Public Overridable Function LeggiGiacenze(ByVal strDitta As String, ByVal strCodart As String, ByVal nMagaz As Integer) As DataTable
+        Return OpenRecordsetPar("SELECT ap_magaz, ap_fase, ap_esist, ap_ordin, ap_impeg, ap_prenot, ap_esist - ap_impeg AS xx_dispnetta, ap_esist + ap_ordin - ap_impeg AS xx_disp," & _
+                                " CASE WHEN ap_magaz = @p2 THEN 'S' ELSE 'N' END AS xx_proprio FROM artpro WHERE codditt = @p0 AND ap_codart = @p1 ORDER BY ap_magaz", CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, nMagaz)
+    End Function
+
+    ''' <summary>The prices of strCodart in every price list (LISTINI); price list nListino marked (xx_colorl S).</summary>
+    Public Overridable Function LeggiListini(ByVal strDitta As String, ByVal strCodart As String, ByVal nListino As Integer) As DataTable
+        Return OpenRecordsetPar("SELECT lc_listino, lc_prezzo, lc_unmis, lc_datscad, CASE WHEN lc_listino = @p2 THEN 'S' ELSE 'N' END AS xx_colorl FROM listini WHERE codditt = @p0 AND lc_codart = @p1 ORDER BY lc_listino", _
+                                CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, nListino)
     End Function
 #End Region
 
@@ -186,6 +204,11 @@ Public Class CLDREGSRE
     ''' <summary>The customer lConto (ANAGRA).</summary>
     Public Overridable Function LeggiAnagra(ByVal strDitta As String, ByVal lConto As Integer) As DataTable
         Return OpenRecordsetPar("SELECT * FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, strDitta, lConto)
+    End Function
+
+    ''' <summary>The cash payment codes (TABPAGA tb_tipincecr C, cash at the till) in order.</summary>
+    Public Overridable Function LeggiPagamentiContanti(ByVal strDitta As String) As DataTable
+        Return OpenRecordsetPar("SELECT tb_codpaga FROM tabpaga WHERE codditt = @p0 AND tb_tipincecr = 'C' ORDER BY tb_codpaga", CLE__APP.DBTIPO.DBAZI, strDitta)
     End Function
 
     ''' <summary>The cash register of strCodreec (TABREEC).</summary>
