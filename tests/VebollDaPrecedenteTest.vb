@@ -100,4 +100,68 @@ Public Class VebollDaPrecedenteTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A DDT whose row was typed in the grid (its other columns as the new row gives them), saved and opened again: Ctrl+F2
+  ''' makes DDT 2 with its row, with only the message that the duplication ended.
+  ''' </summary>
+  <Fact>
+  Public Sub DaPrecedente_RigaDigitataNellaGriglia_NuovoDdt()
+    Prepara()
+    Sql("DELETE FROM movmag WHERE codditt = @p0 AND mm_anno = @p1 AND mm_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM testmag WHERE codditt = @p0 AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "0"
+        frm.tlbNuovo.PerformClick()
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        For Each c As Object() In New Object()() {New Object() {"et_conto", Cliente}, New Object() {"et_magaz", Cod}, New Object() {"et_causale", Cod}, New Object() {"et_tipobf", Cod}}
+          oCle.dttET.Rows(0)(CStr(c(0))) = c(1)
+        Next
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Dim grid As DataGridView = frm.grRighe
+        grid.Focus()
+        Application.DoEvents()
+        VebollFinestreTest.ScriviRigaNuova(grid, "ec_codart", "VB47P")
+        Assert.True(ScriviCella(grid, grid.CurrentCell.RowIndex, "ec_quant", "2"))
+        frm.tsBoll.SelectedTabPageIndex = 0
+        Application.DoEvents()
+        ' Saved behind the licence's expiry check (which refuses a new document without a key), as VebollFormTest saves.
+        Assert.True(oCle.CalcolaScadenzeStandard(False))
+        Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
+        frm.SetStato(0, False)
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        Application.DoEvents()
+        Dim nMsg As Integer = op.lstTesti.Count
+        Using tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Name = "FRMVESEBO" AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     CObj(f).edNumero.Text = "2"
+                                     CObj(f).cmdOk.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          PremiTasto(frm.grRighe, Keys.Control Or Keys.F2)
+        End Using
+        Application.DoEvents()
+        Assert.Equal(New String() {"Duplicazione documento terminata"}, op.lstTesti.Skip(nMsg).ToArray)
+        Assert.Equal(2, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_numdoc))
+        Assert.Equal("VB47P", CLN__STD.NTSCStr(Assert.Single(frm.oCleBoll.dttEC.Select("ec_codart <> ''"))!ec_codart))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -106,7 +106,7 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totriemrf numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totriemrfv numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_ydeanumdoc varchar(255);
 
-ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_accodiva varchar(255);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_accodiva integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_aliqoss varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_caption varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_causale2 integer;

@@ -496,7 +496,7 @@ ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_actipo varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_scontp numeric(18,6);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_umprz varchar(1);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_scontv numeric(18,6);
-ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_accodiva varchar(255);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_accodiva integer;
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_aliqoss varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_caption varchar(255);
 ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_cc varchar(255);
