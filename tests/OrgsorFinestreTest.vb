@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' 074 FRMORGSOR, its versions FRMORGSOR_T / _F and its sub-windows in use (opened behind the purchase check, as RunChild
 ''' does next): the rows of a pick list (FRMMGSELI), the packages typed in the smaller versions' grid, the instalments of
-''' an order (FRMORDTSC).
+''' an order (FRMORDTSC), the open rows of the customer's other orders (FRMORHLMO).
 ''' </summary>
 Public Class OrgsorFinestreTest
   Private Const Serie As String = "H8"
@@ -107,10 +107,11 @@ Public Class OrgsorFinestreTest
 
   ''' <summary>
   ''' FRMORGSOR_T and FRMORGSOR_F show the packages, not the quantity: 2 cases typed in the grid's row of an article sold
-  ''' in cases of 6 make its quantity 12 (and the row's value).
+  ''' in cases of 6 make its quantity 12 (and the row's value); its price 2 typed, the foot (3 - Piede) shows the order's
+  ''' totals, 24 and its VAT.
   ''' </summary>
   <Fact>
-  Public Sub AltreVersioni_ColliDigitati_DannoLaQuantita()
+  Public Sub AltreVersioni_ColliDigitati_DannoLaQuantitaEITotali()
     For Each fNuovo As Func(Of Form) In New Func(Of Form)() {Function() New FRMORGSOR_T, Function() New FRMORGSOR_F}
       Prepara()
       Dim host As Form = Nothing
@@ -126,6 +127,12 @@ Public Class OrgsorFinestreTest
           Dim dtr As DataRow = Assert.Single(frm.oCleGsor.dttEC.Select())
           Assert.Equal("CF", CLN__STD.NTSCStr(dtr!ec_unmis))
           Assert.Equal(12D, CLN__STD.NTSCDec(dtr!ec_quant))
+          Assert.True(ScriviCella(grid, grid.CurrentCell.RowIndex, "ec_prezzo", "2"))
+          frm.tsGsor.SelectedTabPage = frm.TabPage3
+          Application.DoEvents()
+          Assert.Equal(24D, CLN__STD.NTSCDec(frm.edTotImponib.Text))
+          Assert.Equal(5.28D, CLN__STD.NTSCDec(frm.edTotIva.Text))
+          Assert.Equal(29.28D, CLN__STD.NTSCDec(frm.edTotale.Text))
         Finally
           If frm IsNot Nothing Then ChiudiForm(frm, host)
           Pulisci()
@@ -166,6 +173,41 @@ Public Class OrgsorFinestreTest
         Assert.Equal(CLN__STD.NTSCDate(oCle.dttET.Rows(0)!et_datdoc).AddMonths(1), CLN__STD.NTSCDate(oCle.dttET.Rows(0)!et_datsca_1))
         Assert.Equal(25.62D, CLN__STD.NTSCDec(strRata))
         Assert.True(bChiusa)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Menu Riga > Mostra precedenti ordini (Ctrl+Shift+F3) on a new order: FRMORHLMO lists the open row of the customer's
+  ''' other order, with no error.
+  ''' </summary>
+  <Fact>
+  Public Sub PrecedentiOrdini_RigheAperteDelCliente()
+    Prepara()
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_magaz, td_codpaga)" &
+        " VALUES (@p0, 'R', @p1, @p2, 9, @p3, @p4, 'C', 0, 'N', @p5, @p5)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 9, 1, 'OR48A', 'Articolo ordini 48', 'PZ', 0, @p3, 4, 10.5, 42, @p3, 0, 0, 'C')", Ditta, Anno, Serie, Cod)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstOrdini As New List(Of Integer)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoOrdine(New FRMORGSOR, host)
+        Using tmr As Timer = AlDialogo("FRMORHLMO", Sub(f)
+                                                      Dim ds As DataSet = CObj(f).dsHlmo
+                                                      If ds IsNot Nothing AndAlso ds.Tables.Contains("MOVORD") Then
+                                                        lstOrdini.AddRange(ds.Tables("MOVORD").Select().Select(Function(r) CLN__STD.NTSCInt(r!mo_numord)))
+                                                      End If
+                                                      CObj(f).cmdAnnulla.PerformClick()
+                                                    End Sub)
+          frm.tlbPrecOrd.PerformClick()
+        End Using
+        Assert.Empty(op.lstTesti)
+        Assert.Equal(New Integer() {9}, lstOrdini.ToArray)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -205,10 +205,10 @@ Partial Public Class CLEORGSOR
     End Try
   End Function
 
-  ''' <summary>The filter of the order rows zoom: rows of other orders of the same account still open.</summary>
+  ''' <summary>The filter of the order rows zoom (a condition of its own, which FRMORHLMO's data class puts in AND ( ... )): rows of other orders of the same account still open.</summary>
   Public Overridable Function GetWhereHlmoOfa(ByVal bDaImpegni As Boolean) As String
     Dim dtrT As DataRow = dttET.Rows(0)
-    Return " AND movord.mo_flevas <> 'S' AND testord.td_conto = " & NTSCInt(dtrT!et_conto).ToString &
+    Return "movord.mo_flevas <> 'S' AND testord.td_conto = " & NTSCInt(dtrT!et_conto).ToString &
            " AND NOT (testord.td_tipork = " & CStrSQL(NTSCStr(dtrT!et_tipork)) & " AND testord.td_anno = " & NTSCInt(dtrT!et_anno).ToString &
            " AND testord.td_serie = " & CStrSQL(NTSCStr(dtrT!et_serie)) & " AND testord.td_numord = " & NTSCInt(dtrT!et_numdoc).ToString & ")"
   End Function
