@@ -752,3 +752,6 @@ ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codstag integer;
 -- The subcontracting warehouse a new document's kind proposes (CLEVEBOLL.ProponiMagazzinoCLav): N none, S/M/O/P/Q which field.
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_magazcl varchar(1) DEFAULT 'N';
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;
+-- The MES status of a production order row (movord.mo_statusopmes), that CLDVEBOLL.CheckCarDaMES reads: a production load
+-- from a row the MES has taken up locks the row's columns (FRMVEBOLL, MES module).
+ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_statusopmes varchar(10);
