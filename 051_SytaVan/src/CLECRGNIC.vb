@@ -428,7 +428,7 @@ Public Class CLECRGNIC
                 .Item("et_codagen2") = NTSCInt(dtrOf.Item("td_codagen2"))
                 '--------------------------------------------------------------
                 .Item("et_codpaga") = NTSCInt(IIf(NTSCInt(dtrOf.Item("td_codpaga")) <> 0, NTSCInt(dtrOf.Item("td_codpaga")), nCodpagaStd))
-                .Item("et_porto") = NTSCStr(dtrOf.Item("td_porto"))
+                .Item("et_porto") = NTSCInt(dtrOf.Item("td_porto"))
 
                 ' A zero exemption code is not written, so whatever the header already holds
                 ' stays.

@@ -987,7 +987,7 @@ Public Class CLEECIMPO
                 .Item("et_tipobf") = nBusTipoBF
                 .Item("et_acuradi") = NTSCStr(dtrTestordx("td_acuradi"))
                 .Item("et_codpaga") = nCodpaga
-                .Item("et_porto") = NTSCStr(dtrTestordx("td_porto"))
+                .Item("et_porto") = NTSCInt(dtrTestordx("td_porto"))
                 .Item("et_vettor") = NTSCInt(dtrTestordx("td_vettor"))
                 .Item("et_peso") = NTSCDec(dtrTestordx("td_peso"))
                 .Item("et_pesonetto") = NTSCDec(dtrTestordx("td_pesonetto"))

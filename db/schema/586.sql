@@ -27,8 +27,6 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_bolli numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_organig integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqriga integer;
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_oqsalcon varchar(1);
--- The port code of an order is a code (NTSCStr, as testoff.td_porto in 367.sql), not a number.
-ALTER TABLE testord ALTER COLUMN td_porto TYPE varchar(10) USING td_porto::varchar;
 -- An order's contracts (refites) and the date and hour of its promotions, that the contracts tab of FRMORGSOR
 -- binds (testa.et_codtes..6, et_datpromo, et_orpromo) and CLEMGDOCU.CaricaContrattiCliente fills.
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codtes integer;
