@@ -222,4 +222,34 @@ Public Class EtteFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' With "Stampa prezzi" and a promotion of list 1 in force (1.9 over the list's 2.5), the labels take the promotion's
+  ''' price, as the price search gives it to a caller that names no promotion.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbStampa_Prezzi_PromozioneInVigore()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas, lc_datagg, lc_datscad)" &
+                    " VALUES ('DEMO', @p0, 1, 0, 0, 0, 0, 0, 0, 'PZ', 0, 0, 2.5, 'N', 0, ' ', NULL, NULL), ('DEMO', @p0, 1, 0, 0, 0, 7301, 0, 0, 'PZ', 0, 0, 1.9, 'N', 0, ' ', @p1, @p2)",
+                    CLE__APP.DBTIPO.DBAZI, Art, Date.Today.AddDays(-30), Date.Today.AddDays(30))
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.ckPrezzi.Checked = True
+        frm.edListino.Text = "1"
+        StampaEtichette(frm, Art)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_valore FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "'")
+        Assert.Equal(3, dtt.Rows.Count)
+        Assert.Equal(1.9D, NTSCDec(dtt.Rows(0)!tt_valore))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -12,7 +12,7 @@ Partial Public Class CLELBMENU
   ''' The commercial conditions of a document row: with bCalcolaPrezzo the price (listini), with
   ''' bCalcolaSconti the six discounts (sconti), with bCalcolaProvvigioni the two agents'
   ''' commissions (perprov), each the most specific row valid on the document date for the
-  ''' quantity: of the promotion named first (nCodpromo, with bConspromo), then of the customer and its
+  ''' quantity: of the promotion first (with bConspromo), then of the customer and its
   ''' destination, the phase, the processing, the latest date, the highest quantity step.
   ''' A net price (strPrzNet "S") takes no discounts. Results in the Output members.
   ''' </summary>
@@ -43,11 +43,11 @@ Partial Public Class CLELBMENU
     End Try
   End Function
 
-  ''' <summary>Whether a row of a promotion nCodtproRiga fits the request (with bConspromo, the promotion nCodpromo the row names; none when it names none).</summary>
+  ''' <summary>Whether a row of a promotion nCodtproRiga fits the request (none without bConspromo; any or nCodpromo with it).</summary>
   Protected Overridable Function PromoValida(ByVal nCodtproRiga As Integer, ByVal oIn As NTSCondCommerciali.InputCond) As Boolean
     If nCodtproRiga = 0 Then Return True
     If Not oIn.bConspromo Then Return False
-    Return oIn.nCodpromo = nCodtproRiga
+    Return oIn.nCodpromo = 0 OrElse oIn.nCodpromo = nCodtproRiga
   End Function
 
   ''' <summary>Whether a quantity step daquant..aquant (0 no upper bound) holds dQuant.</summary>

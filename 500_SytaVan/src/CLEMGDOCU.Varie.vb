@@ -946,7 +946,8 @@ Partial Public Class CLEMGDOCU
         .bPrezziPerUnmis = NTSCStr(dtrEC!ec_umprz) = "S"
         .bConsideraPrezziUnmis = True
         .strTipoval = "P"
-        .bConspromo = True
+        ' The row takes the promotion it names (FRMMGPROA's choice) and no other: none chosen, the list price.
+        .bConspromo = NTSCInt(dtrEC!ec_codtpro) <> 0
         .nCodpromo = NTSCInt(dtrEC!ec_codtpro)
         .dtDatdoc = NTSCDate(dtrT!et_datdoc)
         .nCodvalu = NTSCInt(dtrT!et_valuta)
