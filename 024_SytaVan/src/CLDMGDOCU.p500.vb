@@ -85,4 +85,26 @@ Partial Public Class CLDMGDOCU
   Public Overridable Function RitornaQuantRigaDiOrigineLotto_Picking(ByVal dtrRiga As DataRow, ByVal nIdx As Integer, ByVal nSegno As Integer) As Decimal
     Return RitornaQuantRigaDiOrigine(False, dtrRiga, nIdx) * nSegno
   End Function
+
+  ''' <summary>Whether article strCodart has promotions in force on dtData (price list rows with a promotion code, lc_codtpro) of no account or of lConto, on list nListino.</summary>
+  Public Overridable Function EsistonoPromozioniArticolo(ByVal strDitta As String, ByVal strCodart As String, ByVal dtData As Date, ByVal lConto As Integer, ByVal nListino As Integer) As Boolean
+    Return OpenRecordsetPar("SELECT lc_codart FROM listini WHERE codditt = @p0 AND lc_codart = @p1 AND COALESCE(lc_codtpro, 0) <> 0 AND @p2 BETWEEN lc_datagg AND lc_datscad" &
+                            " AND (lc_conto = 0 OR lc_conto = @p3) AND lc_listino = @p4", CLE__APP.DBTIPO.DBAZI, strDitta, strCodart, dtData, lConto, nListino).Rows.Count > 0
+  End Function
+
+  ''' <summary>
+  ''' The production progress booked on a document's row (avlavp, the rows FRMDBAVEX posted to it), as CLEMGDOCU.GetCacheDttAVEX
+  ''' gives it: one a record, its centre, phase, operator (and his hourly cost, tabcope), the time taken as run or setup time.
+  ''' </summary>
+  Public Overridable Function GetAvanzamentiRiga(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String,
+                                                 ByVal lNumdoc As Integer, ByVal lRiga As Integer) As DataTable
+    Return OpenRecordsetPar("SELECT lce_progr AS progr, lce_codcent AS centro, lce_orfase AS fase, lce_codcope AS ope, 'N' AS nopresidio," &
+      " CASE WHEN lce_flattrezz = 'S' THEN 'S' ELSE 'N' END AS attrezz, CASE WHEN lce_flattrezz = 'S' THEN COALESCE(lce_tempese, 0) ELSE 0 END AS tempo100att," &
+      " CASE WHEN lce_flattrezz = 'S' THEN COALESCE(lce_tempese, 0) ELSE 0 END AS tempo100attU, CASE WHEN lce_flattrezz = 'S' THEN 1 ELSE 0 END AS operatt," &
+      " CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE COALESCE(lce_tempese, 0) END AS tempo100, CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE COALESCE(lce_tempese, 0) END AS tempo100U," &
+      " CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE 1 END AS oper, COALESCE(tb_ocosora, 0) AS opepagaora, 100 AS prc, 100 AS PrcU, 'N' AS ripartita" &
+      " FROM avlavp LEFT JOIN tabcope ON avlavp.codditt = tabcope.codditt AND avlavp.lce_codcope = tabcope.tb_codcope" &
+      " WHERE avlavp.codditt = @p0 AND lce_tipork = @p1 AND lce_anno = @p2 AND lce_serie = @p3 AND lce_numdoc = @p4 AND lce_riga = @p5 ORDER BY lce_progr",
+      CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc, lRiga)
+  End Function
 End Class

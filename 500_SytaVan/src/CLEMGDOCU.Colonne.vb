@@ -271,9 +271,8 @@ Partial Public Class CLEMGDOCU
       ' date, of no account or of the document's, on the document's list, asks the screen which (LeggiPromo, FRMMGPROA,
       ' which lists those), as 132 CLECRGSOF's does; the price then follows it.
       If bAbilitaPromozioni AndAlso dtr.RowState = DataRowState.Added AndAlso Not bInIncollaRiga AndAlso
-         oCldDocu.OpenRecordsetPar("SELECT lc_codart FROM listini WHERE codditt = @p0 AND lc_codart = @p1 AND COALESCE(lc_codtpro, 0) <> 0 AND @p2 BETWEEN lc_datagg AND lc_datscad" &
-                                   " AND (lc_conto = 0 OR lc_conto = @p3) AND lc_listino = @p4", CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCStr(dtr!ec_codart),
-                                   NTSCDate(dttET.Rows(0)!et_datdoc), NTSCInt(dttET.Rows(0)!et_conto), NTSCInt(dttET.Rows(0)!et_listino)).Rows.Count > 0 Then
+         oCldDocu.EsistonoPromozioniArticolo(strDittaCorrente, NTSCStr(dtr!ec_codart), NTSCDate(dttET.Rows(0)!et_datdoc), NTSCInt(dttET.Rows(0)!et_conto),
+                                             NTSCInt(dttET.Rows(0)!et_listino)) Then
         Dim ePromo As New NTSEventArgs("LeggiPromo:" & NTSCStr(dtr!ec_codart), "")
         ThrowRemoteEvent(ePromo)
         dtr!ec_codtpro = NTSCInt(ePromo.RetValue)

@@ -422,14 +422,7 @@ Partial Public Class CLEMGDOCU
   ''' the man's as the machine's, of one operator, not apportioned (100%); Nothing when there is none.
   ''' </summary>
   Public Overridable Function GetCacheDttAVEX(ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lRiga As Integer) As DataTable
-    Dim dtt As DataTable = oCldDocu.OpenRecordsetPar("SELECT lce_progr AS progr, lce_codcent AS centro, lce_orfase AS fase, lce_codcope AS ope, 'N' AS nopresidio," &
-      " CASE WHEN lce_flattrezz = 'S' THEN 'S' ELSE 'N' END AS attrezz, CASE WHEN lce_flattrezz = 'S' THEN COALESCE(lce_tempese, 0) ELSE 0 END AS tempo100att," &
-      " CASE WHEN lce_flattrezz = 'S' THEN COALESCE(lce_tempese, 0) ELSE 0 END AS tempo100attU, CASE WHEN lce_flattrezz = 'S' THEN 1 ELSE 0 END AS operatt," &
-      " CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE COALESCE(lce_tempese, 0) END AS tempo100, CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE COALESCE(lce_tempese, 0) END AS tempo100U," &
-      " CASE WHEN lce_flattrezz = 'S' THEN 0 ELSE 1 END AS oper, COALESCE(tb_ocosora, 0) AS opepagaora, 100 AS prc, 100 AS PrcU, 'N' AS ripartita" &
-      " FROM avlavp LEFT JOIN tabcope ON avlavp.codditt = tabcope.codditt AND avlavp.lce_codcope = tabcope.tb_codcope" &
-      " WHERE avlavp.codditt = @p0 AND lce_tipork = @p1 AND lce_anno = @p2 AND lce_serie = @p3 AND lce_numdoc = @p4 AND lce_riga = @p5 ORDER BY lce_progr",
-      CLE__APP.DBTIPO.DBAZI, strDittaCorrente, strTipork, nAnno, strSerie, lNumdoc, lRiga)
+    Dim dtt As DataTable = oCldDocu.GetAvanzamentiRiga(strDittaCorrente, strTipork, nAnno, strSerie, lNumdoc, lRiga)
     Return If(dtt.Rows.Count = 0, Nothing, dtt)
   End Function
   ''' <summary>InvioAMes with no fourth argument (the forms' calls).</summary>

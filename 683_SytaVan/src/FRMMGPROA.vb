@@ -65,16 +65,7 @@ Public Class FRMMGPROA
       Dim strDescr As String = ""
       oMenu.ValCodiceDb(oCallParams.strPar1, DittaCorrente, "ARTICO", "S", strDescr)
       lbXx_articolo.Text = "Articolo " & oCallParams.strPar1 & " " & strDescr & " - promozioni in vigore il " & dtData.ToShortDateString
-      Dim strSQL As String = "SELECT lc_codtpro, tb_destpro, lc_prezzo, lc_listino, lc_conto, lc_daquant, lc_datagg, lc_datscad FROM listini" &
-        " LEFT JOIN tabtpro ON listini.codditt = tabtpro.codditt AND listini.lc_codtpro = tabtpro.tb_codtpro" &
-        " WHERE listini.codditt = @p0 AND lc_codart = @p1 AND COALESCE(lc_codtpro, 0) <> 0 AND @p2 BETWEEN lc_datagg AND lc_datscad"
-      Dim lstVal As New List(Of Object)(New Object() {DittaCorrente, oCallParams.strPar1, dtData})
-      If oCallParams.lContoCF <> 0 Then
-        strSQL &= " AND (lc_conto = 0 OR lc_conto = @p3) AND lc_listino = @p4"
-        lstVal.Add(oCallParams.lContoCF)
-        lstVal.Add(oCallParams.nListino)
-      End If
-      dttPromo = oMenu.oCldMenu.OpenRecordsetPar(strSQL & " ORDER BY lc_codtpro, lc_listino, lc_conto, lc_daquant", CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
+      dttPromo = oMenu.oCldMenu.GetPromozioniArticolo(DittaCorrente, oCallParams.strPar1, dtData, oCallParams.lContoCF, oCallParams.nListino)
       grPromo.DataSource = dttPromo
     Catch ex As Exception
       GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
