@@ -139,11 +139,12 @@ Public Module FormHost
     Return grid.EndEdit()
   End Function
 
-  ''' <summary>Clicks ctl with the left button nX pixels from its left edge, halfway down, as the window system sends it.</summary>
-  Public Sub Clicca(ByVal ctl As Control, ByVal nX As Integer)
-    DirectCast(ctl.TopLevelControl, Form).Activate()
+  ''' <summary>Clicks ctl with the left button nX pixels from its left edge, halfway down (nY from its top when given), as the window system sends it.</summary>
+  Public Sub Clicca(ByVal ctl As Control, ByVal nX As Integer, Optional ByVal nY As Integer = -1)
+    Dim frmTop As Form = TryCast(ctl.TopLevelControl, Form)
+    If frmTop IsNot Nothing Then frmTop.Activate()
     Dim mi As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-    Dim lp As New IntPtr((ctl.ClientSize.Height \ 2) << 16 Or nX)
+    Dim lp As New IntPtr(If(nY < 0, ctl.ClientSize.Height \ 2, nY) << 16 Or nX)
     For Each m As Message In New Message() {Message.Create(ctl.Handle, &H201, New IntPtr(1), lp), Message.Create(ctl.Handle, &H202, IntPtr.Zero, lp)}
       mi.Invoke(ctl, New Object() {m})
       Application.DoEvents()

@@ -26,21 +26,32 @@ Public Class VebollSchedeTest
     End Using
   End Sub
 
-  ''' <summary>The list of document types, opened, shows every type, the first ones (invoice, DDT) too.</summary>
+  ''' <summary>
+  ''' The list of document types opened from the keyboard (F4) shows every type, the first ones (invoice, DDT) too: a click
+  ''' on "DDT emesso" picks it, and Nuovo makes a DDT.
+  ''' </summary>
   <Fact>
-  Public Sub TipoDocumento_ListaAperta_MostraTuttiITipi()
+  Public Sub TipoDocumento_ListaAperta_SceltoIlDdtNuovoDdt()
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
       Try
-        Dim cb As DevExpress.XtraEditors.ComboBoxEdit = frm.cbTipoDoc
-        cb.ShowPopup()
+        frm.cbTipoDoc.SelectedValue = "A"
+        frm.edAnnoDoc.Text = "2026"
+        frm.edSerieDoc.Text = "SK"
+        frm.edNumDoc.Text = "0"
+        Dim cb As Control = frm.cbTipoDoc
+        cb.Focus()
         Application.DoEvents()
+        PremiTasto(cb, Keys.F4)
+        ' The list the drop-down shows (where the user's eye finds the item to click).
         Dim lb As ListBox = GetType(DevExpress.XtraEditors.ComboBoxEdit).GetField("list", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(cb)
-        Assert.Equal(15, lb.Items.Count)
-        Assert.Equal(0, lb.TopIndex)
-        Assert.True(lb.ClientSize.Height >= lb.Items.Count * lb.ItemHeight, lb.ClientSize.Height & " < " & lb.Items.Count & " x " & lb.ItemHeight)
-        cb.ClosePopup()
+        Dim nDdt As Integer = lb.Items.Cast(Of Object).ToList.FindIndex(Function(o) lb.GetItemText(o) = "DDT emesso")
+        Dim rc As Rectangle = lb.GetItemRectangle(nDdt)
+        Clicca(lb, rc.Left + 5, rc.Top + rc.Height \ 2)
+        Assert.Equal("B", CStr(frm.cbTipoDoc.SelectedValue))
+        frm.tlbNuovo.PerformClick()
+        Assert.Equal("B", CLN__STD.NTSCStr(frm.oCleBoll.dttET.Rows(0)!et_tipork))
       Finally
         ChiudiForm(frm, host)
       End Try
