@@ -756,6 +756,7 @@ ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;
 -- The users' codes of a row (mm_codutcn, table number 432), described by tb_desutcn (CLDVEBOLL's ValCodiceDb "TABUTCN").
 CREATE TABLE IF NOT EXISTS tabutcn (codditt varchar(12), tb_codutcn integer, PRIMARY KEY (codditt, tb_codutcn));
 ALTER TABLE tabutcn ADD COLUMN IF NOT EXISTS tb_desutcn text;
+
 -- The MES status of a production order row (movord.mo_statusopmes), that CLDVEBOLL.CheckCarDaMES reads: a production load
 -- from a row the MES has taken up locks the row's columns (FRMVEBOLL, MES module).
 ALTER TABLE movord ADD COLUMN IF NOT EXISTS mo_statusopmes varchar(10);
