@@ -146,7 +146,7 @@ Public Class VebollSchermoTest
       Try
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
         frm = ApriNuovo(host)
-        Digita(frm.edEt_conto, "schermo 571")
+        Digita(frm.edEt_conto, "e schermo")
         Dim lb As ListBox = CType(frm, Form).Controls.Find("lbAutocompletamento", True).OfType(Of ListBox).FirstOrDefault
         Assert.NotNull(lb)
         Assert.True(lb.Visible)

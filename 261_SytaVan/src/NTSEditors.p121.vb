@@ -44,9 +44,10 @@ Partial Public Class NTSTextBox
     MyBase.OnKeyDown(e)
   End Sub
 
-  Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
-    MyBase.OnKeyUp(e)
-    If Text = strTestoAuto OrElse Properties.ReadOnly Then Return
+  ''' <summary>The text typed (the box has the focus) changed: the rows its description finds, if it is one.</summary>
+  Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+    MyBase.OnTextChanged(e)
+    If Not Focused OrElse Text = strTestoAuto OrElse Properties.ReadOnly Then Return
     strTestoAuto = Text
     If NTSTabellaAutocompletamento = "" OrElse Not NTSTestoEDescrizione(Text) Then
       ChiudiAutocompletamento()
@@ -55,11 +56,18 @@ Partial Public Class NTSTextBox
     Dim frm As Form = FindForm()
     If frm Is Nothing OrElse frm.GetType.GetMethod("NTSGetDataAutocompletamento") Is Nothing Then Return
     Dim ds As DataSet = New DataSet
-    If Not CBool(CallByName(frm, "NTSGetDataAutocompletamento", CallType.Method, NTSTabellaAutocompletamento, Text.Trim, False, ds)) _
-       OrElse ds Is Nothing OrElse ds.Tables.Count = 0 OrElse Not ds.Tables(0).Columns.Contains("tb_cod") Then
+    Dim oFrm As Object = frm
+    Try
+      If Not CBool(oFrm.NTSGetDataAutocompletamento(NTSTabellaAutocompletamento, Text.Trim, False, ds)) _
+         OrElse ds Is Nothing OrElse ds.Tables.Count = 0 OrElse Not ds.Tables(0).Columns.Contains("tb_cod") Then
+        ChiudiAutocompletamento()
+        Return
+      End If
+    Catch ex As Exception
       ChiudiAutocompletamento()
+      CLN__STD.GestErr(If(ex.InnerException, ex), frm, "")
       Return
-    End If
+    End Try
     MostraAutocompletamento(frm, ds.Tables(0))
   End Sub
 
