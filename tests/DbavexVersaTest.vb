@@ -49,12 +49,11 @@ Public Class DbavexVersaTest
   End Sub
 
   Private Sub Imposta(ByVal frm As Object)
-    frm.edCodcope.Text = Codcope.ToString
-    frm.edCodcope_Validated(frm.edCodcope, EventArgs.Empty)
+    Digita(frm.edCodcope, Codcope.ToString)
+    PremiTasto(frm.edCodcope, Keys.Tab)
     Digita(frm.edIdRiga, IdRiga & vbCr)
-    frm.edCentro.Text = "9872"
-    frm.edCentro_Validated(frm.edCentro, EventArgs.Empty)
-    Application.DoEvents()
+    Digita(frm.edCentro, "9872")
+    PremiTasto(frm.edCentro, Keys.Tab)
   End Sub
 
   <Fact>
@@ -69,10 +68,10 @@ Public Class DbavexVersaTest
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
         Imposta(frm)
-        frm.opAzione2.Checked = True
-        frm.edQtaBuona.Text = "10"
-        frm.edQtaBuona_Validated(frm.edQtaBuona, EventArgs.Empty)
-        frm.edTempoImpiegato.Text = "1"
+        Clicca(frm.opAzione2, 5)
+        Assert.True(frm.opAzione2.Checked)
+        Digita(frm.edQtaBuona, "10")
+        PremiTasto(frm.edQtaBuona, Keys.Tab)
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
         ' Versa on the completed row (the operator answers Yes).

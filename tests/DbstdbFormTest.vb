@@ -30,10 +30,10 @@ Public Class DbstdbFormTest
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart LIKE 'ZZ136%'")
   End Sub
 
-  ''' <summary>The article typed in the "from" field and validated as the operator leaving it.</summary>
+  ''' <summary>The article typed in the "from" field, which the operator leaves with Tab.</summary>
   Private Sub Articolo(ByVal frm As FRMDBSTDB, ByVal strCodart As String)
-    frm.edDaCodart.Text = strCodart
-    frm.edDaCodart_Validated(frm.edDaCodart, EventArgs.Empty)
+    Digita(frm.edDaCodart, strCodart)
+    PremiTasto(frm.edDaCodart, Keys.Tab)
   End Sub
 
   <Fact>
@@ -52,7 +52,7 @@ Public Class DbstdbFormTest
       Try
         Articolo(frm, "ZZ136PF")
         Assert.Equal("ZZ136PF", frm.edAcodart.Text)
-        frm.edQuant.Text = "5"
+        Digita(frm.edQuant, "5")
         frm.tlbStampa.PerformClick()
 
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_liv, tt_codfigli, tt_quant, tt_quantump, tt_codpadre FROM ttstdb WHERE codditt = 'DEMO' AND instid = " &
@@ -102,7 +102,7 @@ Public Class DbstdbFormTest
       Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
       Try
         Articolo(frm, "ZZ136PF")
-        frm.edQuant.Text = "5"
+        Digita(frm.edQuant, "5")
         tmr.Start()
         frm.tlbStampaGriglia.PerformClick()
         Assert.True(nRighe > 0)
@@ -136,7 +136,7 @@ Public Class DbstdbFormTest
 
   ''' <summary>
   ''' "U" beside the to-article: a variant article becomes the last variant of its root; an article
-  ''' without sizes and an unknown code are left as typed.
+  ''' without sizes is left as typed, an unknown code is refused as the field is left.
   ''' </summary>
   <Fact>
   Public Sub CmdUltimo_UltimaVarianteDellArticoloA()
@@ -162,15 +162,16 @@ Public Class DbstdbFormTest
         frm.Show()
         Application.DoEvents()
         Assert.True(frm.cmdUltimo.Enabled)
-        frm.edAcodart.Text = "ZZ136V01"
-        frm.cmdUltimo.PerformClick()
+        Digita(frm.edAcodart, "ZZ136V01")
+        Clicca(frm.cmdUltimo, 5)
         Assert.Equal("ZZ136V03", frm.edAcodart.Text)
-        frm.edAcodart.Text = "ZZ136PF"
-        frm.cmdUltimo.PerformClick()
+        Digita(frm.edAcodart, "ZZ136PF")
+        Clicca(frm.cmdUltimo, 5)
         Assert.Equal("ZZ136PF", frm.edAcodart.Text)
-        frm.edAcodart.Text = "ZZ136NONCE"
-        frm.cmdUltimo.PerformClick()
-        Assert.Equal("ZZ136NONCE", frm.edAcodart.Text)
+        Digita(frm.edAcodart, "ZZ136NONCE")
+        Clicca(frm.cmdUltimo, 5)
+        Assert.Contains("Codice articolo inesistente.", op.lstTesti)
+        Assert.Equal("", frm.edAcodart.Text)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

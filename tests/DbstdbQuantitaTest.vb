@@ -31,9 +31,8 @@ Public Class DbstdbQuantitaTest
     Using op As New OperatoreCheRisponde
       Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
       Try
-        frm.edDaCodart.Text = "ZZ136QPF"
-        frm.edDaCodart_Validated(frm.edDaCodart, EventArgs.Empty)
-        frm.edQuant.Text = "1"
+        Digita(frm.edDaCodart, "ZZ136QPF")
+        Digita(frm.edQuant, "1")
         frm.tlbStampa.PerformClick()
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_quant FROM ttstdb WHERE codditt = 'DEMO' AND instid = " & frm.oCleStdb.nIITTstdb & " AND tt_codfigli = 'ZZ136QKG'")
         Assert.Equal(2.5D, NTSCDec(dtt.Rows(0)!tt_quant))

@@ -27,7 +27,7 @@ Public Class DbstdbTaglieTest
                              For Each f As Form In Application.OpenForms
                                Dim dqta As FRMDBDQTA = TryCast(f, FRMDBDQTA)
                                If dqta IsNot Nothing AndAlso dqta.Visible AndAlso strVisto Is Nothing Then
-                                 strVisto = dqta.lbDest01.Text & dqta.lbDest02.Text & dqta.lbDest03.Text & "|" & dqta.edQuant01.Text & "|" &
+                                 strVisto = dqta.lbDest01.Text & dqta.lbDest02.Text & dqta.lbDest03.Text & "|" & CInt(NTSCDec(dqta.edQuant01.Text)) & "|" &
                                             dqta.lbDescr1.Text & "|" & dqta.edQuant04.Visible
                                  dqta.Close()
                                  Exit For
@@ -37,10 +37,9 @@ Public Class DbstdbTaglieTest
       tmr.Start()
       Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
       Try
-        frm.edDaCodart.Text = "ZZ136TG"
-        frm.edDaCodart_Validated(frm.edDaCodart, EventArgs.Empty)
-        frm.edQuant.Text = "5"
-        frm.cmdTaglie_Click(frm.cmdTaglie, EventArgs.Empty)
+        Digita(frm.edDaCodart, "ZZ136TG")
+        Digita(frm.edQuant, "5")
+        Clicca(frm.cmdTaglie, 5)
         Assert.Empty(op.lstTesti)
         Assert.Equal("SML|5|Scala taglie: 9136 - Scala ZZ|False", strVisto)
         Assert.Equal(5D, NTSCDec(frm.edQuant.Text))
