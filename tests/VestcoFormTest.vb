@@ -21,6 +21,8 @@ Public Class VestcoFormTest
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = 2091 AND tm_numdoc = 9182")
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = 2091 AND td_numord = 9183")
+    oCld.Execute("DELETE FROM tabport WHERE codditt = 'DEMO' AND tb_codport = 918")
   End Sub
 
   Private Function Apri(ByRef host As Form) As Object
@@ -97,6 +99,33 @@ Public Class VestcoFormTest
         frm.tlbStampa.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("Nessun documento"))
         Assert.Equal(0, oCld.OpenRecordset("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lInstID)).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>"Impegni" (customer commitments): the labels of a commitment of the account take its port's description.</summary>
+  <Fact>
+  Public Sub TlbStampa_Impegni_EtichettaColPorto()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabport (codditt, tb_codport, tb_desport) VALUES ('DEMO', 918, 'Porto franco 182')")
+    oCld.Execute("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_totcoll, td_peso, td_porto) VALUES ('DEMO', 'R', 2091, 'Z', 9183, " & Conto & ", '2091-05-06', 1, 3, 918)")
+    Dim strRpt As String = NuovaApp().RptDir
+    Directory.CreateDirectory(strRpt)
+    File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSVESTCO.RPT"), Path.Combine(strRpt, "BSVESTCO.RPT"), True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Intervalli(frm)
+        frm.opImpcli.Checked = True
+        frm.tlbStampa.PerformClick()
+        Assert.Empty(op.lstTesti)
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lInstID))
+        Assert.Equal(9183, NTSCInt(Assert.Single(dtt.Rows.Cast(Of DataRow))!tmt_numdoc))
+        Assert.Equal("Porto franco 182", NTSCStr(dtt.Rows(0)!tmt_desporto))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
