@@ -65,19 +65,23 @@ Public Class RetiptFormTest
   End Sub
 
   ''' <summary>
-  ''' A type saved, then a second one with its code: Salva refuses it, and Ripristina (Yes) takes away the refused row the
-  ''' grid shows, not another: the table holds the saved type only and nothing is left to save.
+  ''' A type changed and saved, a new one saved, then a second one with its code: Salva refuses it, and Ripristina (Yes)
+  ''' takes away the refused row the grid shows, not another: the table holds the saved type only, nothing left to save.
   ''' </summary>
   <Fact>
   Public Sub TlbRipristina_DopoUnSalva_TogliLaRigaRifiutata()
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
-    oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9137")
+    oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett IN (9137, 9138)")
+    oCld.Execute("INSERT INTO tabrett (codditt, tb_codrett, tb_desrett, tb_tipo, tb_prepagata, tb_sologpv) VALUES ('DEMO', 9138, 'Tessera esistente', 'S', 'N', 'S')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
       Try
         Dim grid As DataGridView = frm.grTipt
+        frm.dcTipt.Position = frm.dcTipt.Find("tb_codrett", 9138)
+        Assert.True(ScriviCella(grid, frm.dcTipt.Position, "tb_desrett", "Tessera esistente cambiata"))
+        frm.tlbSalva.PerformClick()
         For Each strDes As String In New String() {"Tessera salvata", "Tessera doppia"}
           frm.tlbNuovo.PerformClick()
           Dim nRiga As Integer = frm.grvTipt.FocusedRowHandle
@@ -87,14 +91,14 @@ Public Class RetiptFormTest
           frm.tlbSalva.PerformClick()
         Next
         Assert.Contains(op.lstTesti, Function(s) s.Contains("Esiste già un tipo tessera con lo stesso codice"))
+        Dim dtt As DataTable = frm.dsTipt.Tables("TABRETT")
         frm.tlbRipristina.PerformClick()
         Application.DoEvents()
-        Dim dtt As DataTable = frm.dsTipt.Tables("TABRETT")
         Assert.Equal(New String() {"Tessera salvata"}, dtt.Select("tb_codrett = 9137").Select(Function(r) NTSCStr(r!tb_desrett)).ToArray)
         Assert.Null(dtt.GetChanges)
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett = 9137")
+        oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO' AND tb_codrett IN (9137, 9138)")
       End Try
     End Using
   End Sub
