@@ -54,7 +54,7 @@ namespace SqlServerStandIn
         static readonly Dictionary<string, string> Renames = new Dictionary<string, string>
         {
             ["isnull"] = "coalesce", ["count_big"] = "count", ["stdev"] = "stddev_samp", ["stdevp"] = "stddev_pop",
-            ["var"] = "var_samp", ["varp"] = "var_pop",
+            ["var"] = "var_samp", ["varp"] = "var_pop", ["replace"] = "mssql_replace",
         };
 
         static HashSet<string> Set(string words) =>

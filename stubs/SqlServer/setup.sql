@@ -212,6 +212,12 @@ CREATE OR REPLACE FUNCTION charindex(needle text, haystack text, start integer) 
   LANGUAGE sql IMMUTABLE STRICT AS $$
   SELECT CASE WHEN charindex(needle, substr(haystack, greatest(start, 1))) = 0 THEN 0
               ELSE charindex(needle, substr(haystack, greatest(start, 1))) + greatest(start, 1) - 1 END $$;
+-- REPLACE finds its text without case, as SQL Server's default collation does (PostgreSQL's replace refuses the collation ci).
+CREATE OR REPLACE FUNCTION mssql_replace(s text, find text, repl text) RETURNS text
+  LANGUAGE sql IMMUTABLE STRICT AS $$
+  SELECT CASE WHEN find = '' THEN s
+              ELSE regexp_replace(s COLLATE "C", regexp_replace(find COLLATE "C", '([.^$*+?()\[\]{}|\\-])', '\\\1', 'g'),
+                                  replace(repl COLLATE "C", '\', '\\'), 'gi') END $$;
 CREATE OR REPLACE FUNCTION space(n integer) RETURNS text
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT repeat(' ', n) $$;
 CREATE OR REPLACE FUNCTION replicate(s text, n integer) RETURNS text
