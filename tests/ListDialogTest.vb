@@ -35,6 +35,8 @@ Public Class ListDialogTest
     ctl.LcConto = 0
     ctl.opValTutti.Checked = True
     Assert.True(ctl.ApriListini(), String.Join("|", lstDbg))
+    ' the window's messages run before the operator's first step, as on a window shown (the list type's combo announces its item)
+    Application.DoEvents()
     Return ctl
   End Function
 
