@@ -26,6 +26,11 @@ Public Class SceltaDaZoom
       For Each c As DataGridViewColumn In z.grid.Columns
         lstColonne.Add(c.Name.ToLower)
       Next
+      ' A zoom that lists no such column is left with Annulla (the test then sees its columns).
+      If Not z.grid.Columns.Contains(strColonna) Then
+        z.cmdAnnulla.PerformClick()
+        Exit For
+      End If
       Dim lstSel As New List(Of DataGridViewRow)
       For Each r As DataGridViewRow In z.grid.Rows
         Dim strCod As String = NTSCStr(r.Cells(strColonna).Value).Trim
