@@ -175,4 +175,91 @@ Public Class NumeFormTest
       End Try
     End Using
   End Sub
+  ''' <summary>
+  ''' In the window at its own size, a DDT numerator (type B) typed in the grid's new row and saved, then a click on another
+  ''' type: the grid takes that type's rows and the window stays (Tab had scrolled the grid to the right, and Mono's grid
+  ''' read the column it was scrolled to among the columns made anew for the new list: "Index was out of range", and the
+  ''' window was gone).
+  ''' </summary>
+  <Fact>
+  Public Sub DdtSalvato_AltroTipo_GrigliaSulNuovoTipo()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'B' AND tb_numserie = 'Z9'")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        host.ClientSize = New Size(792, 516)
+        Application.DoEvents()
+        Dim li As ListBox = frm.liTipo
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "B")))
+        Assert.Equal("B", frm.strTipoSelected)
+        Dim grid As DataGridView = frm.grDati
+        Clic(grid, grid.GetCellDisplayRectangle(grid.Columns("tb_numserie").Index, grid.NewRowIndex, False))
+        Tasti(host, "Z9")
+        Tasto(host, Keys.Tab)
+        Tasti(host, "2035")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE tb_numtipo = 'B' AND tb_numserie = 'Z9' AND tb_numcodl = 2035").Rows.Count)
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "M")))
+        Assert.False(DirectCast(frm, Form).IsDisposed)
+        Assert.Equal("M", frm.strTipoSelected)
+        Assert.Equal(DirectCast(frm.dcNume, BindingSource).Count, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'B' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
+
+  Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
+    Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
+    li.TopIndex = n
+    Return n
+  End Function
+
+  Private ReadOnly wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+  ''' <summary>A click of the left button inside rc of ctl, as the window system sends it.</summary>
+  Private Sub Clic(ByVal ctl As Control, ByVal rc As Rectangle)
+    Dim lp As New IntPtr((rc.Top + rc.Height \ 2) << 16 Or (rc.Left + 5))
+    wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H201, New IntPtr(1), lp)})
+    Application.DoEvents()
+    wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H202, IntPtr.Zero, lp)})
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>The control of host that has the focus (the grid, or its cell editor).</summary>
+  Private Function ConFuoco(ByVal host As Form) As Control
+    Dim c As Control = host
+    While TypeOf c Is ContainerControl AndAlso DirectCast(c, ContainerControl).ActiveControl IsNot Nothing
+      c = DirectCast(c, ContainerControl).ActiveControl
+    End While
+    Return c
+  End Function
+
+  ''' <summary>A key pressed where the focus is: its key-down (after the window's shortcuts) and, where the focus is then, its key-up.</summary>
+  Private Sub Tasto(ByVal host As Form, ByVal k As Keys)
+    Dim ctl As Control = ConFuoco(host)
+    Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(CInt(k)), IntPtr.Zero)
+    If Not ctl.PreProcessMessage(m) Then wp.Invoke(ctl, New Object() {m})
+    Application.DoEvents()
+    ctl = ConFuoco(host)
+    wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H101, New IntPtr(CInt(k)), IntPtr.Zero)})
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>strText typed where the focus is, each character as its key-down, character and key-up messages.</summary>
+  Private Sub Tasti(ByVal host As Form, ByVal strText As String)
+    For Each ch As Char In strText
+      Dim ctl As Control = ConFuoco(host)
+      Dim nKey As Integer = Asc(Char.ToUpper(ch))
+      For Each m As Message In New Message() {Message.Create(ctl.Handle, &H100, New IntPtr(nKey), IntPtr.Zero),
+                                               Message.Create(ctl.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero),
+                                               Message.Create(ctl.Handle, &H101, New IntPtr(nKey), IntPtr.Zero)}
+        wp.Invoke(ctl, New Object() {m})
+      Next
+      Application.DoEvents()
+    Next
+  End Sub
 End Class

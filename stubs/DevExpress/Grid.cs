@@ -230,6 +230,16 @@ namespace DevExpress.XtraGrid
             var cm = (CurrencyManager)sender;
             if (ListPosition != null && (int)ListPosition.GetValue(cm) >= cm.Count) ListPosition.SetValue(cm, cm.Count - 1);
         }
+        /// <summary>Mono's grid keeps the column it is scrolled to when its columns are cleared, and reads that column of the
+        /// new ones as they are added (a list bound anew while the grid was scrolled to the right: 'Index was out of range',
+        /// and the window was gone): columns made again are shown from the first.</summary>
+        static readonly System.Reflection.FieldInfo FirstColumnShown = typeof(DataGridView).GetField("first_col_index", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+        internal void ScrollToFirstColumn()
+        {
+            FirstColumnShown?.SetValue(this, 0);
+            HorizontalScrollingOffset = 0;
+            HorizontalScrollBar.Value = HorizontalScrollBar.Minimum;
+        }
         public void RefreshDataSource() { Binding?.ResetBindings(false); Refresh(); }
         public void ForceInitialize() { Rebind(); }
         public void BeginInit() { initCount++; }
@@ -932,6 +942,7 @@ namespace DevExpress.XtraGrid.Views.Base
             building = true;
             try
             {
+                grid.ScrollToFirstColumn();
                 grid.Columns.Clear();
                 foreach (GridColumn gc in Columns) { gc.UiColumn = null; }
                 var ordered = Columns.Cast<GridColumn>().OrderBy(c => c.VisibleIndex < 0 ? int.MaxValue : c.VisibleIndex).ToList();
