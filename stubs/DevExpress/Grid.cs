@@ -1132,7 +1132,8 @@ namespace DevExpress.XtraGrid.Views.Base
         }
         public GridColumn FocusedColumn
         {
-            get { return grid?.CurrentCell == null ? lastColumn : grid.Columns[grid.CurrentCell.ColumnIndex].Tag as GridColumn; }
+            // a grid with no row has its focused column too (the first shown until another is focused), as the platform's
+            get { return grid?.CurrentCell == null ? lastColumn ?? Columns.Cast<GridColumn>().Where(c => c.Visible).OrderBy(c => c.VisibleIndex).FirstOrDefault() : grid.Columns[grid.CurrentCell.ColumnIndex].Tag as GridColumn; }
             set
             {
                 if (grid == null || value?.UiColumn == null || !value.UiColumn.Visible) return;
