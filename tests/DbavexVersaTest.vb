@@ -86,7 +86,12 @@ Public Class DbavexVersaTest
         Dim strNome As String = System.Text.RegularExpressions.Regex.Match(strMsg, "\\([^\\']+)'").Groups(1).Value
         Assert.Equal("BNDBAVMG_" & Operatore & ".LOG", strNome)
         Dim strLog As String = IO.Directory.GetFiles(strDir).FirstOrDefault(Function(f) String.Equals(IO.Path.GetFileName(f), strNome, StringComparison.OrdinalIgnoreCase))
-        Assert.Contains("chiave di attivazione", If(strLog Is Nothing, "", IO.File.ReadAllText(strLog)))
+        Dim strTesto As String = If(strLog Is Nothing, "", IO.File.ReadAllText(strLog))
+        ' the load document was made from the phase and reached its save, which the key's check refused; the work rows
+        ' (mmtrans) went into the document and were cleared, the progress rows (avlavp) put back
+        Assert.Contains("chiave di attivazione", strTesto)
+        Assert.Contains("Documento di carico non salvato", strTesto)
+        Assert.Equal(0, oCld.OpenRecordset("SELECT mm_codart FROM mmtrans WHERE codditt = 'DEMO' AND mm_codart = 'Z192ART'").Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
