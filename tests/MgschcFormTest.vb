@@ -216,7 +216,7 @@ Public Class MgschcFormTest
     End Using
   End Sub
 
-  ''' <summary>F5 on the reason: the one picked in the zoom is taken as one typed, its description shows once the field is left.</summary>
+  ''' <summary>F5 on the reason: the one picked in the zoom is validated as one typed, so its description shows.</summary>
   <Fact>
   Public Sub EdCausa_SceltaConF5_MostraLaDescrizione()
     Dim oCld As CLD__BASE = Dati()
@@ -231,7 +231,6 @@ Public Class MgschcFormTest
           PremiTasto(frm.edCausa, Keys.F5)
         End Using
         Assert.Equal("9176", frm.edCausa.Text)
-        PremiTasto(frm.edCausa, Keys.Tab)
         Assert.Equal("Causale schede zoom", frm.lbDescausa.Text)
         Assert.Empty(op.lstRisposte)
       Finally

@@ -139,11 +139,11 @@ Public Class PrscprFormTest
         frm.tlbNuovo.PerformClick()
         Application.DoEvents()
         Digita(frm.edTb_codscpr, "9872")
-        Digita(frm.edTb_desscpr, "Doppione")
+        PremiTasto(frm.edTb_codscpr, Keys.Tab)
         Assert.Equal(0, NTSCInt(frm.edTb_codscpr.Text))
         Assert.Equal(0, NTSCInt(DirectCast(frm.dcScpr.Current, DataRowView)("tb_codscpr")))
         Digita(frm.edTb_codscpr, "")
-        Digita(frm.edTb_desscpr, "")
+        PremiTasto(frm.edTb_codscpr, Keys.Tab)
         Assert.Equal(1, lstMsg.Where(Function(s) s.Contains("già esistente")).Count)
       Finally
         Chiudi(frm, host)
