@@ -79,4 +79,30 @@ Public Class RminveFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Nuovo, the warehouse the combo shows by itself confirmed as it is: the list is made on that warehouse.</summary>
+  <Fact>
+  Public Sub Nuovo_MagazzinoMostratoDalCombo_ListaSuQuelMagazzino()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRMINVE, host)
+      Try
+        frm.cmdNuovo.PerformClick()
+        Application.DoEvents()
+        frm.edTitoloLista.Text = "Lista Z630"
+        Dim nMaga As Integer = NTSCInt(frm.cbMaga.SelectedValue)
+        Assert.NotEqual(0, nMaga)
+        frm.cmdConfermaNuovo.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codmagap FROM tablsar WHERE codditt = 'DEMO' AND tb_deslsar = 'Lista Z630'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(nMaga, NTSCInt(dtt.Rows(0)!tb_codmagap))
+        Assert.Empty(op.lstRisposte)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

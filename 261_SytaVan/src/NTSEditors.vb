@@ -901,14 +901,40 @@ Public Class NTSComboBox
     Properties.Items.EndUpdate()
     If vPrima IsNot Nothing Then SelectedValue = vPrima
     ' A combo given its list (its values known: not yet the rows themselves) shows its first item when none of the list is
-    ' picked, as the platform's does; the change events are for the operator's picks and the form's own settings, so the
+    ' picked, as the platform's does; its change is raised once the form's set-up is done (AnnunciaPrimaVoce), so the
     ' form's handlers don't run on a window still being set up.
     If SelectedIndex < 0 AndAlso lValori.Count > 0 AndAlso Not TypeOf lValori(0) Is DataRowView Then
       bPrimaVoce = True
       SelectedIndex = 0
       bSceltaPropria = True
+      AccodaAnnuncio()
     End If
     bPrimaVoce = bPrimaVocePrima
+  End Sub
+
+  Private bAnnuncioInCoda As Boolean
+
+  ''' <summary>The change of the first item shown by itself is raised after what the window is doing now (its set-up).</summary>
+  Private Sub AccodaAnnuncio()
+    If bAnnuncioInCoda OrElse Not IsHandleCreated Then Return
+    bAnnuncioInCoda = True
+    BeginInvoke(New MethodInvoker(AddressOf AnnunciaPrimaVoce))
+  End Sub
+
+  Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+    MyBase.OnHandleCreated(e)
+    If bSceltaPropria Then AccodaAnnuncio()
+  End Sub
+
+  ''' <summary>
+  ''' The first item shown by itself and still shown once the form's set-up is done is selected for the form's handlers
+  ''' too, as the platform's combo; the bound row keeps its value.
+  ''' </summary>
+  Private Sub AnnunciaPrimaVoce()
+    bAnnuncioInCoda = False
+    If IsDisposed OrElse Not bSceltaPropria OrElse SelectedIndex < 0 Then Return
+    bSceltaPropria = False
+    MyBase.OnSelectedIndexChanged()
   End Sub
 
   Private Shared Function Leggi(ByVal o As Object, ByVal strMember As String) As Object
