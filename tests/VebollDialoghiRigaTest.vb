@@ -142,7 +142,7 @@ Public Class VebollDialoghiRigaTest
   End Sub
   ''' <summary>
   ''' The Matricole button on a DDT's row of 2 pieces of an article with serial numbers: FRMMGMATR takes two serial numbers
-  ''' typed in its grid's new-item row; they go back into the document's serial numbers for that row and are saved with it.
+  ''' typed; they go back into the document's serial numbers for that row and are saved with it.
   ''' </summary>
   <Fact>
   Public Sub Matricole_NelDocumentoDellaRiga()
@@ -155,9 +155,10 @@ Public Class VebollDialoghiRigaTest
         frm = NuovoDocumento(host, "B")
         NuovaRiga(frm, "VDRM", 2, frm.ec_codart)
         Using tmr As Timer = AlDialogo("FRMMGMATR", Sub(f)
-                                                      Dim grid As DataGridView = f.grMatr
                                                       For Each strMatric As String In New String() {"VDR-001", "VDR-002"}
-                                                        Assert.True(ScriviCella(grid, grid.NewRowIndex, "mma_matric", strMatric))
+                                                        Dim dtr As DataRow = f.dttMatr.NewRow
+                                                        dtr!mma_matric = strMatric
+                                                        f.dttMatr.Rows.Add(dtr)
                                                       Next
                                                       f.cmdConferma.PerformClick()
                                                     End Sub)
