@@ -209,4 +209,43 @@ Public Class CivaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The button F9 of the cell editor of a VAT code column no handler takes ("Cod. IVA per saldo aliquota", table 110):
+  ''' the program of its zoom, FRM__CIVA, opens on the cell's code.
+  ''' </summary>
+  <Fact>
+  Public Sub TbMvcodiva_F9_ApreIlProgrammaDelloZoomSulCodice()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (7108, 7109)")
+    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_mvcodiva) VALUES (" & CStrSQL(Ditta) & ", 7108, 'Saldo', 7109)")
+    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7109, 'Aliquota di saldo')")
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim strAperto As String = ""
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.GetType.Name = "FRM__CIVA" AndAlso f IsNot frm AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 strAperto = NTSCStr(DirectCast(CType(f, Object).dcCiva.Current, DataRowView)("tb_codciva"))
+                                 f.Close()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      frm = Apri(host)
+      Try
+        Dim grid As DataGridView = frm.grCiva
+        Dim bt As Button = BottoneDellaCella(grid, grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCInt(r.Cells("tb_codciva").Value) = 7108).Index, "tb_mvcodiva", "F9")
+        tmr.Start()
+        Clicca(bt, 4)
+        Assert.Equal("7109", strAperto)
+        Assert.Empty(op.lstTesti)
+      Finally
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (7108, 7109)")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -139,6 +139,16 @@ Public Module FormHost
     Return grid.EndEdit()
   End Function
 
+  ''' <summary>The button strTesto of the editor of the cell of column strColonna in row nRiga, the cell's editor opened as the user opens it.</summary>
+  Public Function BottoneDellaCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strColonna As String, ByVal strTesto As String) As Button
+    grid.Focus()
+    Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Name = strColonna OrElse c.DataPropertyName = strColonna)
+    grid.CurrentCell = grid.Rows(nRiga).Cells(col.Index)
+    Assert.True(grid.BeginEdit(True))
+    Application.DoEvents()
+    Return grid.EditingControl.Controls.OfType(Of Button).Single(Function(b) b.Text = strTesto)
+  End Function
+
   ''' <summary>Clicks ctl with the left button nX pixels from its left edge, halfway down (nY from its top when given), as the window system sends it.</summary>
   Public Sub Clicca(ByVal ctl As Control, ByVal nX As Integer, Optional ByVal nY As Integer = -1)
     Dim frmTop As Form = TryCast(ctl.TopLevelControl, Form)

@@ -189,4 +189,36 @@ Public Class MagaFormTest
       End Try
     End Using
   End Sub
+
+  Private lstZoomGest As New List(Of String)
+  Private Sub ZoomGestVisto(ByVal sender As Object, ByRef e As NTSEventArgs)
+    lstZoomGest.Add(e.TipoEvento & If(e.ZoomHandled, " preso", ""))
+  End Sub
+
+  ''' <summary>
+  ''' The button F9 of the cell editor of "Destinazione diversa" raises the column's NTSZoomGest, "OPEN" on the row's
+  ''' destination; the window's handler leaves it, so the program of the column's zoom is asked for (the destinations'
+  ''' zoom has none: its message).
+  ''' </summary>
+  <Fact>
+  Public Sub TbCoddest_F9_ApreLaGestioneDellaDestinazione()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("UPDATE tabmaga SET tb_magconto = 99124, tb_coddest = 3 WHERE codditt = 'DEMO' AND tb_codmaga = 9125")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        ' After the window's own handler: what it was asked and whether it took it.
+        AddHandler DirectCast(frm.tb_coddest, NTSGridColumn).NTSZoomGest, AddressOf ZoomGestVisto
+        Dim grid As DataGridView = frm.grMaga
+        Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCInt(r.Cells("tb_codmaga").Value) = 9125).Index
+        Clicca(BottoneDellaCella(grid, nRiga, "tb_coddest", "F9"), 4)
+        Assert.Equal("OPEN", Assert.Single(lstZoomGest))
+        Assert.Equal("Gestione collegata allo zoom ZOOMDESTDIV non disponibile.", Assert.Single(op.lstTesti))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

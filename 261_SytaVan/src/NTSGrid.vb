@@ -173,12 +173,14 @@ Public Class NTSGridColumn
     NTSSetParamNUM(Menu, strCaption, "0", 9, 0, 999999999)
     NTSTabe = nTabe
     NTSNullable = bNullable
+    BottoneGest()
   End Sub
 
   ''' <summary>A text code of table nTabe.</summary>
   Public Overridable Sub NTSSetParamSTRTabe(ByVal Menu As CLE__MENU, ByVal strCaption As String, ByVal nTabe As Integer, Optional ByVal bNullable As Boolean = True)
     NTSSetParamSTR(Menu, strCaption, 0, bNullable)
     NTSTabe = nTabe
+    BottoneGest()
   End Sub
 
   ''' <summary>A date column; strTipo "D" is a date, "X" a date with its time; dMin/dMax bound it.</summary>
@@ -237,6 +239,39 @@ Public Class NTSGridColumn
   ''' <summary>The zoom (lookup window) that F5 opens on this column; "" for none.</summary>
   Public Overridable Sub NTSSetParamZoom(ByVal strNomeZoom As String)
     strZoom = strNomeZoom
+    BottoneGest()
+  End Sub
+
+  ''' <summary>The zoom set, else the one of the column's table number ("" for none).</summary>
+  Private ReadOnly Property NomeZoom As String
+    Get
+      Return If(strZoom <> "", strZoom, NTSZOOM.ZoomDiTabe(NTSTabe))
+    End Get
+  End Property
+
+  ''' <summary>The button F9 of the column's editor, as the text box's: it opens the program that manages the cell's code (NTSApriGestione).</summary>
+  Private ReadOnly oBottoneGest As New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Glyph) With {.Caption = "F9", .ToolTip = "Gestione"}
+
+  ''' <summary>The column's editor shows the button F9 when a handler takes NTSZoomGest or its zoom is a table's (ZOOMTABxxxx).</summary>
+  Private Sub BottoneGest()
+    If NTSRepositoryItemText Is Nothing Then Return
+    If NTSRepositoryItemText.Buttons.IndexOf(oBottoneGest) < 0 Then
+      NTSRepositoryItemText.Buttons.Add(oBottoneGest)
+      AddHandler NTSRepositoryItemText.ButtonClick, Sub(s, e) If e.Button Is oBottoneGest Then NTSApriGestione()
+    End If
+    oBottoneGest.Visible = NomeZoom <> "" AndAlso (NTSZoomGestEvent IsNot Nothing OrElse NTSZOOM.TabellaZoom(NomeZoom).StartsWith("tab"))
+  End Sub
+
+  ''' <summary>
+  ''' Opens the program that manages the focused cell's code (the button F9 of the column's editor), as the text box's
+  ''' NTSApriGestione: NTSZoomGest is raised, "OPEN" with a code in the cell, "NEW" without; when no handler takes it
+  ''' (ZoomHandled), the program of the column's zoom (NTSZOOM.OpenChildGest).
+  ''' </summary>
+  Public Overridable Sub NTSApriGestione()
+    Dim strCodice As String = If(View Is Nothing, "", NTSCStr(View.GetFocusedRowCellValue(Me)))
+    Dim bNuovo As Boolean = strCodice.Trim = "" OrElse (NTSTipoColonna = "N" AndAlso NTSTextBoxNum.ParseNum(strCodice) = 0)
+    If NTSZoomGestRaise(If(bNuovo, "NEW", "OPEN")) OrElse NomeZoom = "" Then Return
+    NTSZOOM.OpenChildGest(New Control With {.Text = strCodice}, NomeZoom, If(oMenu IsNot Nothing, oMenu.App.Ditta, ""), bNuovo, Nothing)
   End Sub
 
   ''' <summary>The designer's Name; a column whose FieldName the designer left empty binds by its Name.</summary>
