@@ -56,4 +56,43 @@ Public Class DbavexZoomTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 in "Responsabile lavorazione" while the grid has no rows: the window asks for the grid's focused column first
+  ''' (the sub-job's zoom), and the operators' zoom opens with no error; the one picked comes back. A zoom window still
+  ''' open after 20 s is closed, so that the test can't hang on it.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbZoom_ResponsabileConGrigliaVuota_ApreLoZoomDegliOperai()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', 9881, 'Operaio 988')")
+    Dim host As Form = Nothing
+    Dim nTick As Integer = 0
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             nTick += 1
+                             If nTick < 200 Then Return
+                             For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                               f.Close()
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Assert.Equal(0, CInt(frm.grvAvex.DataRowCount))
+        Using z As New SceltaDaZoom("tb_codcope", "9881")
+          Digita(frm.edCodcope, "")
+          PremiTasto(frm.edCodcope, Keys.F5)
+          Assert.NotEmpty(z.lstColonne)
+        End Using
+        Assert.Empty(op.lstTesti)
+        Assert.Equal("9881", CStr(frm.edCodcope.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
