@@ -89,6 +89,24 @@ Public Class VebollDialoghiRigaTest
     Application.DoEvents()
   End Sub
 
+  ''' <summary>strText typed where the focus of frm is (the grid, then its cell editor), each character as its key messages.</summary>
+  Private Sub Tasti(ByVal frm As Form, ByVal strText As String)
+    Dim wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    For Each ch As Char In strText
+      Dim ctl As Control = frm
+      While TypeOf ctl Is ContainerControl AndAlso DirectCast(ctl, ContainerControl).ActiveControl IsNot Nothing
+        ctl = DirectCast(ctl, ContainerControl).ActiveControl
+      End While
+      Dim nKey As Integer = Asc(Char.ToUpper(ch))
+      For Each m As Message In New Message() {Message.Create(ctl.Handle, &H100, New IntPtr(nKey), IntPtr.Zero),
+                                               Message.Create(ctl.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero),
+                                               Message.Create(ctl.Handle, &H101, New IntPtr(nKey), IntPtr.Zero)}
+        wp.Invoke(ctl, New Object() {m})
+      Next
+      Application.DoEvents()
+    Next
+  End Sub
+
   ''' <summary>Runs fn on the window strNome once it shows (while the caller's step runs); the timer to start before the step.</summary>
   Private Function AlDialogo(ByVal strNome As String, ByVal fn As Action(Of Object)) As Timer
     Dim tmr As New Timer With {.Interval = 100}
@@ -142,7 +160,8 @@ Public Class VebollDialoghiRigaTest
   End Sub
   ''' <summary>
   ''' The Matricole button on a DDT's row of 2 pieces of an article with serial numbers: FRMMGMATR takes two serial numbers
-  ''' typed; they go back into the document's serial numbers for that row and are saved with it.
+  ''' typed in its grid's new-item row (a click on the line, the keys), Conferma clicked; they go back into the document's
+  ''' serial numbers for that row and are saved with it.
   ''' </summary>
   <Fact>
   Public Sub Matricole_NelDocumentoDellaRiga()
@@ -155,20 +174,26 @@ Public Class VebollDialoghiRigaTest
         frm = NuovoDocumento(host, "B")
         NuovaRiga(frm, "VDRM", 2, frm.ec_codart)
         Using tmr As Timer = AlDialogo("FRMMGMATR", Sub(f)
-                                                      For Each strMatric As String In New String() {"VDR-001", "VDR-002"}
-                                                        Dim dtr As DataRow = f.dttMatr.NewRow
-                                                        dtr!mma_matric = strMatric
-                                                        f.dttMatr.Rows.Add(dtr)
-                                                      Next
-                                                      f.cmdConferma.PerformClick()
+                                                      Dim grid As DataGridView = f.grMatr
+                                                      Try
+                                                        For Each strMatric As String In New String() {"VDR001", "VDR002"}
+                                                          Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("mma_matric").Index, grid.NewRowIndex, False)
+                                                          Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+                                                          Tasti(f, strMatric)
+                                                        Next
+                                                        Clicca(f.cmdConferma, 10)
+                                                      Finally
+                                                        ' a window Conferma left open (or a step that failed) is closed, as Annulla
+                                                        If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                      End Try
                                                     End Sub)
           frm.tlbDetMatricole.PerformClick()
         End Using
         Dim nRiga As Integer = CLN__STD.NTSCInt(frm.oCleBoll.dttEC.Rows(0)!ec_riga)
         Dim aMatr() As DataRow = frm.dsBoll.Tables("MOVMATR").Select("mma_riga = " & nRiga, "mma_rigaa")
         Assert.Equal(2, aMatr.Length)
-        Assert.Equal("VDR-001", CLN__STD.NTSCStr(aMatr(0)!mma_matric))
-        Assert.Equal("VDR-002", CLN__STD.NTSCStr(aMatr(1)!mma_matric))
+        Assert.Equal("VDR001", CLN__STD.NTSCStr(aMatr(0)!mma_matric))
+        Assert.Equal("VDR002", CLN__STD.NTSCStr(aMatr(1)!mma_matric))
         Assert.Equal(1D, CLN__STD.NTSCDec(aMatr(1)!mma_quant))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)

@@ -37,6 +37,8 @@ Public Class FRMMGMATR
     grvMatr = New NTSGridView With {.Name = "grvMatr"}
     grMatr.MainView = grvMatr
     grvMatr.GridControl = grMatr
+    ' the serial numbers are typed in the grid's new-item row
+    grvMatr.OptionsView.NewItemRowPosition = DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom
     grMatr.SetBounds(12, 54, 496, 242)
     grMatr.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
     cmdConferma = New NTSButton With {.Name = "cmdConferma", .Text = "&Conferma"}
