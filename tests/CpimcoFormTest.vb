@@ -52,6 +52,7 @@ Public Class CpimcoFormTest
     oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Codice & "'")
     oCld.Execute("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'")
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codice & "'")
+    oCld.Execute("DELETE FROM confproc WHERE codditt = 'DEMO' AND pr_codice BETWEEN 91520 AND 91540")
   End Sub
 
   ''' <summary>
@@ -204,6 +205,40 @@ Public Class CpimcoFormTest
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT lc_codcas, lc_tipo, lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Codice & "'")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("ZZC1|K|25", NTSCStr(dtt.Rows(0)!lc_codcas).Trim & "|" & NTSCStr(dtt.Rows(0)!lc_tipo) & "|" & NTSCDec(dtt.Rows(0)!lc_prezzo))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' F5 on a casella's "Cod. Funz. di validazione" (ZOOMPROCEDCONFIG): the configurator's procedures (confproc) of the
+  ''' validation's context (4), functions only, not an expression nor another context's; the one picked is the casella's.
+  ''' </summary>
+  <Fact>
+  Public Sub F5_FunzioneDiValidazione_TraLeProcedureDelContesto()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO confproc (codditt, pr_codice, pr_nome, pr_tipo, pr_context) VALUES ('DEMO', 91520, 'Valida colore', 'F', '4')," &
+                 " ('DEMO', 91530, 'Espressione colore', 'E', '4'), ('DEMO', 91540, 'Genera codice', 'F', '1')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaConfiguratore(Codice)
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        NuovaCasella(frm, "ZZC1", "Colore anta")
+        Dim grid As DataGridView = frm.grImco
+        Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCStr(r.Cells("ca_codcas").Value) = "ZZC1").Index
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(nRiga).Cells("ca_fvalcas")
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("pr_codice", "91520")
+          frm.tlbRecordZoom.PerformClick()
+          Assert.Contains("91520", z.lstCodici)
+          Assert.DoesNotContain("91530", z.lstCodici)
+          Assert.DoesNotContain("91540", z.lstCodici)
+        End Using
+        Assert.Equal(91520, NTSCInt(DirectCast(frm.dsImco, DataSet).Tables("CASELLX").Select("ca_codcas = 'ZZC1'")(0)!ca_fvalcas))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

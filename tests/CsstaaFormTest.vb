@@ -247,4 +247,37 @@ Public Class CsstaaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 on "ID prepagato" of the calls' selection (ZOOMTESTATEPREPAGATI): the prepaid cards (nnprepag) of the lead's
+  ''' customer and destination, not another customer's; the one picked goes into the field.
+  ''' </summary>
+  <Fact>
+  Public Sub EdOpIdprepag_F5_PrepagatiDelClienteDelLead()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("UPDATE leads SET le_conto = 90720101 WHERE codditt = @p0 AND le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead)
+    oCld.ExecutePar("DELETE FROM nnprepag WHERE codditt = @p0 AND nnp_numprep BETWEEN 907211 AND 907213", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO nnprepag (codditt, nnp_numprep, nnp_conto, nnp_coddest) VALUES (@p0, 907211, 90720101, 0), (@p0, 907212, 90720101, 0), (@p0, 907213, 90720102, 0)",
+                    CLE__APP.DBTIPO.DBAZI, Ditta)
+    Dim host As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.edCodlead.Text = CStr(Lead)
+        frm.tsStaa.SelectedTabPage = frm.NtsTabPage3
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("nnp_numprep", "907212")
+          Digita(frm.edOp_Idprepag, "")
+          PremiTasto(frm.edOp_Idprepag, Keys.F5)
+          Assert.Equal({"907211", "907212"}, z.lstCodici.ToArray)
+        End Using
+        Assert.Empty(oss.lstMessaggi)
+        Assert.Equal("907212", frm.edOp_Idprepag.Text)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM nnprepag WHERE codditt = @p0 AND nnp_numprep BETWEEN 907211 AND 907213", CLE__APP.DBTIPO.DBAZI, Ditta)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -240,4 +240,35 @@ Public Class MgschcFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 on the "from" value of a head filter on a field that is no table's code (testmag.tm_serie): the zoom (ZOOMHLVL)
+  ''' lists the field's values, each once; the one picked is the filter's value.
+  ''' </summary>
+  <Fact>
+  Public Sub FiltroTestata_F5_ValoriDelCampo()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMMGSCHC, host)
+      Try
+        ' The filter's field, as the user picks it in the list of the head's fields.
+        DirectCast(frm.dsTestata, DataSet).Tables("FILTRI1").Rows(0)!xx_nome = NTSCStr(DirectCast(frm.dttCampi, DataTable).Select("cb_nomcampo = 'testmag.tm_serie'")(0)!cb_nomcampo)
+        frm.tsSchc.SelectedTabPage = frm.tsSchc2
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grTestata
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(0).Cells(grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Name = "xx_valoreda" OrElse c.DataPropertyName = "xx_valoreda").Index)
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("tm_serie", "Z")
+          frm.tlbZoom.PerformClick()
+          Assert.Equal(1, z.lstCodici.FindAll(Function(c) c = "Z").Count)
+        End Using
+        Assert.Equal("Z", NTSCStr(DirectCast(frm.dsTestata, DataSet).Tables("FILTRI1").Rows(0)!xx_valoreda))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

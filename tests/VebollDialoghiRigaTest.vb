@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' 141 FRMVEBOLL (opened behind the purchase check) and the windows it opens for a row with RunChild, reading their answer
 ''' back: the production cycle of a production load's row (176 FRMDBSECL, the zoom of column Ciclo), the serial numbers
-''' of a row (687 FRMMGMATR, the Matricole button) and the variants of a sizes-and-colours article (176 FRMMGDERO, on the
+''' of a row (687 FRMMGMATR, the Matricole button), the tasks of its job (the zoom of column Id Task) and the variants of a sizes-and-colours article (176 FRMMGDERO, on the
 ''' entity's SelMatrTCO). A timer finds the window, makes a choice and confirms it while the caller's step runs.
 ''' </summary>
 Public Class VebollDialoghiRigaTest
@@ -32,6 +32,8 @@ Public Class VebollDialoghiRigaTest
       Sql("DELETE FROM " & t & " = @p0", Cod)
     Next
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+    Sql("DELETE FROM tasks WHERE codditt = @p0 AND tsk_commeca IN (@p1, @p2)", Ditta, Cod, Cod + 1)
+    Sql("DELETE FROM commess WHERE codditt = @p0 AND co_comme IN (@p1, @p2)", Ditta, Cod, Cod + 1)
   End Sub
 
   ''' <summary>A customer, a warehouse, a payment, a DDT's type and causal.</summary>
@@ -215,6 +217,36 @@ Public Class VebollDialoghiRigaTest
         Assert.Equal(1, aRighe.Length)
         Assert.Equal(3D, CLN__STD.NTSCDec(aRighe(0)!ec_quant))
         Assert.Equal(0, oCle.dttEC.Select("ec_codart = 'VDRTBLU'").Length)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The zoom of column Id Task (ZOOMTASK): the tasks of the row's job, not another job's; the one picked is the row's task.
+  ''' </summary>
+  <Fact>
+  Public Sub IdTask_SceltoTraITaskDellaCommessa()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VDRK', 'Articolo task 176', 'PZ', @p1, 'N')", Ditta, Cod)
+        Sql("INSERT INTO commess (codditt, co_comme, co_descr1) VALUES (@p0, @p1, 'Commessa task 176'), (@p0, @p2, 'Altra commessa 176')", Ditta, Cod, Cod + 1)
+        Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_descr) VALUES (@p0, @p1, 10, 'Montaggio'), (@p0, @p1, 20, 'Collaudo'), (@p0, @p2, 30, 'Altrove')", Ditta, Cod, Cod + 1)
+        frm = NuovoDocumento(host, "B")
+        ' The column shows in the grid's Project Management layout, which the company's key (no PM module) leaves out.
+        frm.ec_pmtaskid.Visible = True
+        NuovaRiga(frm, "VDRK", 1, frm.ec_pmtaskid)
+        frm.oCleBoll.dttEC.Rows(0)!ec_commeca = Cod
+        Using z As New SceltaDaZoom("tsk_taskid", "20")
+          frm.tlbZoom.PerformClick()
+          Assert.Equal({"10", "20"}, z.lstCodici.ToArray)
+        End Using
+        Assert.Equal(20, CLN__STD.NTSCInt(frm.oCleBoll.dttEC.Rows(0)!ec_pmtaskid))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

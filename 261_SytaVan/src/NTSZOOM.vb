@@ -146,7 +146,10 @@ Public Module NTSZOOM
   ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the first commit reads
   ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab); the series of a
   ''' document type (strDescr) in a year (lContoCF: tabnuma's tb_numcodl); the locations (anaubic) of the warehouse
-  ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects.
+  ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects; the tasks of the job lCommessa; the configurator's
+  ''' procedures (confproc) of the context strTipoSezione, functions only (pr_tipo not E) unless strTipo is E, as the fields
+  ''' that take them check; the serial numbers (nnmatrics) of the article the caller's strTipo names (";article;"); the
+  ''' prepaid cards (nnprepag) the caller's strAlfpar selects.
   ''' </summary>
   Private ReadOnly ZoomTabella As String(,) = {{"ZOOMANAGRAC", "anagra", "", "", "an_tipo <> 'S'", ""},
                                                {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
@@ -154,7 +157,11 @@ Public Module NTSZOOM
                                                {"ZOOMCAB", "abicab", "abcabi,abccab", "abccomune", "", ""},
                                                {"ZOOMSERIE", "tabnuma", "tb_numserie", "tb_numcodl", "tb_numtipo = {strDescr} AND tb_numcodl = {lContoCF}", ""},
                                                {"ZOOMUBICAZ", "anaubic", "au_magaz,au_ubicaz", "au_zona", "", ""},
-                                               {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"}}
+                                               {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"},
+                                               {"ZOOMTASK", "tasks", "tsk_commeca,tsk_taskid", "", "", ""},
+                                               {"ZOOMPROCEDCONFIG", "confproc", "pr_codice", "pr_context,pr_tipo", "pr_context = {strTipoSezione} AND (COALESCE(pr_tipo, '') <> 'E' OR {strTipo} = 'E')", ""},
+                                               {"ZOOMSCHEDEARTMATR", "nnmatrics", "rl_codart,rl_matric", "rl_conto,rl_status", "CHARINDEX(';' + rl_codart + ';', {strTipo}) > 0", ""},
+                                               {"ZOOMTESTATEPREPAGATI", "nnprepag", "nnp_numprep", "nnp_conto,nnp_coddest,nnp_datastip,nnp_qtaore,nnp_chiuso", "", "strAlfpar"}}
 
   ''' <summary>
   ''' Opens the zoom window strClasse of part strAssembly on zoom strZoom, modal, as RunChild finds and creates a program:
@@ -272,6 +279,16 @@ Public Module NTSZOOM
         strTab = ZoomTabella(i, 1)
       End If
     Next
+    ' ZOOMHLVL: the values of the field its caller names in strDescr ("table.field" or "db.table.field", as
+    ' CLELBMENU.TrovaNomeZoomHlvl takes it), each once.
+    Dim strCampoHlvl As String = ""
+    If NTSCStr(strZoom).Trim.ToUpper = "ZOOMHLVL" Then
+      Dim arParti() As String = NTSCStr(ValoreParam(oParam, "strDescr")).Trim.ToLower.Split("."c)
+      If arParti.Length >= 2 Then
+        strTab = arParti(arParti.Length - 2).Trim
+        strCampoHlvl = arParti(arParti.Length - 1).Trim
+      End If
+    End If
     Dim dtt As DataTable = Nothing
     Dim strCodCol As String = ""
     Dim strAnno As String = ""
@@ -281,16 +298,19 @@ Public Module NTSZOOM
       Dim oCld As New CLD__BASE
       oCld.Init(oApp)
       Dim dttStru As DataTable = oCld.OpenRecordset("SELECT * FROM " & strTab & " WHERE 1 = 0")
-      Dim lstCol As List(Of String) = If(nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 2) <> "", New List(Of String)(ZoomTabella(nZoomTab, 2).Split(","c)), ChiaveTabella(oCld, strTab, dttStru))
+      If strCampoHlvl <> "" AndAlso Not dttStru.Columns.Contains(strCampoHlvl) Then Throw New ArgumentException("il campo " & strCampoHlvl & " non è della tabella " & strTab)
+      Dim lstCol As List(Of String) = If(strCampoHlvl <> "", New List(Of String)({strCampoHlvl}), Nothing)
+      If lstCol Is Nothing Then lstCol = If(nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 2) <> "", New List(Of String)(ZoomTabella(nZoomTab, 2).Split(","c)), ChiaveTabella(oCld, strTab, dttStru))
       strCodCol = lstCol(lstCol.Count - 1)
       strAnno = ColonnaFine(dttStru, "_anno")
       strCambio = ColonnaFine(dttStru, "_cambio")
       If strCambio = "" Then strCambio = ColonnaFine(dttStru, "_impmaxplaf")
+      If strCampoHlvl <> "" Then strAnno = "" : strCambio = ""
       Dim nChiave As Integer = lstCol.Count
       If nZoomTab >= 0 AndAlso ZoomTabella(nZoomTab, 3) <> "" Then lstCol.AddRange(ZoomTabella(nZoomTab, 3).Split(","c))
       For Each c As DataColumn In dttStru.Columns
         Dim n As String = c.ColumnName.ToLower
-        If Not lstCol.Contains(n) AndAlso (n.Contains("des") OrElse n.Contains("nom") OrElse n = strAnno OrElse n = strCambio) Then lstCol.Add(n)
+        If strCampoHlvl = "" AndAlso Not lstCol.Contains(n) AndAlso (n.Contains("des") OrElse n.Contains("nom") OrElse n = strAnno OrElse n = strCambio) Then lstCol.Add(n)
       Next
       Dim lstWhere As New List(Of String)
       Dim lstPar As New List(Of Object)
@@ -325,14 +345,15 @@ Public Module NTSZOOM
         dttOrdini = oCld.OpenRecordsetPar("SELECT *" & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
         dtt = dttOrdini.DefaultView.ToTable(False, lstCol.ToArray)
       Else
-        dtt = oCld.OpenRecordsetPar("SELECT " & String.Join(", ", lstCol) & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+        dtt = oCld.OpenRecordsetPar("SELECT " & If(strCampoHlvl <> "", "DISTINCT ", "") & String.Join(", ", lstCol) & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
       End If
     Catch ex As Exception
       oApp.MsgBoxErr("Zoom " & strZoom & " non disponibile: " & ex.Message)
       Return False
     End Try
 
-    Dim bFiltro As Boolean = oParam IsNot Nothing AndAlso oParam.GetType.Name = "CLE__PATB" AndAlso Not CBool(ValoreParam(oParam, "bVisGriglia"))
+    ' ZOOMSCHEDEARTMATR's callers read the serial number picked back as the first field of strOut, not a selection.
+    Dim bFiltro As Boolean = oParam IsNot Nothing AndAlso oParam.GetType.Name = "CLE__PATB" AndAlso Not CBool(ValoreParam(oParam, "bVisGriglia")) AndAlso NTSCStr(strZoom).Trim.ToUpper <> "ZOOMSCHEDEARTMATR"
     ImpostaParam(oParam, "CANCELZOOM", True)
     Using frm As New FrmZoom(strZoom, dtt, strCodCol, strIn, strFiltro, bFiltro)
       If frm.ShowDialog() = DialogResult.OK AndAlso frm.lstScelti.Count > 0 Then

@@ -376,13 +376,13 @@ Public Class CLDCSSTAA
     Return True
   End Function
 
-  ''' <summary>The query of the prepaid packages (nnprepag) for the zoom: all of them, or the customer's and destination's.</summary>
+  ''' <summary>The condition on the prepaid packages (nnprepag) for the zoom (ZOOMTESTATEPREPAGATI): all of them, or the customer's and destination's.</summary>
   Public Overridable Function GetQueryPrepag(ByVal strDitta As String, ByVal bTutti As Boolean, ByVal lConto As Integer, ByVal lCoddest As Integer) As String
-    Dim strSQL As String = "SELECT * FROM nnprepag WHERE codditt = " & CStrSQL(strDitta)
+    Dim strSQL As String = "nnprepag.codditt = " & CStrSQL(strDitta)
     If Not bTutti Then
       strSQL &= " AND nnp_conto = " & lConto & " AND nnp_coddest = " & lCoddest
     End If
-    Return strSQL & " ORDER BY nnp_numprep"
+    Return strSQL
   End Function
 
 End Class
