@@ -164,4 +164,38 @@ Public Class VebollDaPrecedenteTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 on the number of the document to open (ZOOMDOCUMENTI): the documents of the type, year and series given, not one of
+  ''' another type; the DDT picked opens.
+  ''' </summary>
+  <Fact>
+  Public Sub ZoomNumero_DdtDellaSerie_ApreQuelloScelto()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_totdoc, tm_ccambiati, tm_flcont, tm_flprov)" &
+        " SELECT codditt, tm_tipork, tm_anno, tm_serie, 2, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_totdoc, tm_ccambiati, tm_flcont, tm_flprov" &
+        " FROM testmag WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2 AND tm_numdoc = 1", Ditta, Anno, Serie)
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES (@p0, 'M', @p1, @p2, 3, @p3)", Ditta, Anno, Serie, New Date(Anno, 3, 2))
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        Using z As New SceltaDaZoom("tm_numdoc", "2")
+          Digita(frm.edNumDoc, "")
+          PremiTasto(frm.edNumDoc, Keys.F5)
+          Assert.Equal({"1", "2"}, z.lstCodici.ToArray)
+        End Using
+        Application.DoEvents()
+        Assert.Equal(2, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_numdoc))
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_conto))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -149,7 +149,8 @@ Public Module NTSZOOM
   ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects; the tasks of the job lCommessa; the configurator's
   ''' procedures (confproc) of the context strTipoSezione, functions only (pr_tipo not E) unless strTipo is E, as the fields
   ''' that take them check; the serial numbers (nnmatrics) of the article the caller's strTipo names (";article;"); the
-  ''' prepaid cards (nnprepag) the caller's strAlfpar selects.
+  ''' prepaid cards (nnprepag) the caller's strAlfpar selects; the documents (testmag) of the type strTipo, year nAnno and
+  ''' series strAlfpar, the number picked given back in lNumpar.
   ''' </summary>
   Private ReadOnly ZoomTabella As String(,) = {{"ZOOMANAGRAC", "anagra", "", "", "an_tipo <> 'S'", ""},
                                                {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
@@ -161,7 +162,8 @@ Public Module NTSZOOM
                                                {"ZOOMTASK", "tasks", "tsk_commeca,tsk_taskid", "", "", ""},
                                                {"ZOOMPROCEDCONFIG", "confproc", "pr_codice", "pr_context,pr_tipo", "pr_context = {strTipoSezione} AND (COALESCE(pr_tipo, '') <> 'E' OR {strTipo} = 'E')", ""},
                                                {"ZOOMSCHEDEARTMATR", "nnmatrics", "rl_codart,rl_matric", "rl_conto,rl_status", "CHARINDEX(';' + rl_codart + ';', {strTipo}) > 0", ""},
-                                               {"ZOOMTESTATEPREPAGATI", "nnprepag", "nnp_numprep", "nnp_conto,nnp_coddest,nnp_datastip,nnp_qtaore,nnp_chiuso", "", "strAlfpar"}}
+                                               {"ZOOMTESTATEPREPAGATI", "nnprepag", "nnp_numprep", "nnp_conto,nnp_coddest,nnp_datastip,nnp_qtaore,nnp_chiuso", "", "strAlfpar"},
+                                               {"ZOOMDOCUMENTI", "testmag", "tm_numdoc", "tm_serie,tm_conto,tm_datdoc", "tm_tipork = {strTipo} AND tm_anno = {nAnno} AND tm_serie = {strAlfpar}", ""}}
 
   ''' <summary>
   ''' Opens the zoom window strClasse of part strAssembly on zoom strZoom, modal, as RunChild finds and creates a program:
@@ -257,7 +259,7 @@ Public Module NTSZOOM
   ''' (Enter, double click or OK) goes into strIn. oParam gets back CANCELZOOM, strOut (the code;
   ''' with no grid asked for, bVisGriglia False on a CLE__PATB, the condition on the table that
   ''' selects the rows picked), nAnnpar and dCambio (the row's year and its exchange rate or, for
-  ''' a declaration of intent, its amount); the orders' zoom (ZOOMTESTORD) takes the caller's strDescr as its
+  ''' a declaration of intent, its amount), lNumpar (a document's number picked); the orders' zoom (ZOOMTESTORD) takes the caller's strDescr as its
   ''' condition and gives back in oParam the orders picked, whole. True when a row was picked; with Annulla strIn stays.
   ''' The zooms that are windows of their own (ZoomFinestra) open that window instead.
   ''' </summary>
@@ -370,6 +372,7 @@ Public Module NTSZOOM
           ImpostaParam(oParam, "strOut", strIn)
         End If
         If strAnno <> "" Then ImpostaParam(oParam, "nAnnpar", NTSCInt(r(strAnno)))
+        If strCodCol.EndsWith("_numdoc") Then ImpostaParam(oParam, "lNumpar", NTSCInt(r(strCodCol)))
         If strCambio <> "" Then ImpostaParam(oParam, "dCambio", NTSCDec(r(strCambio)))
         If dttOrdini IsNot Nothing Then
           Dim dttScelti As DataTable = dttOrdini.Clone
