@@ -69,6 +69,27 @@ Public Class RmsiubFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' The columns the window builds for the level shown are headed by their codes (the racks 01 and 02 of the
+  ''' warehouse's zones), as it gives them; the name NTSSetParamSTR passes them ("Colonna") does not replace them.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_ColonneIntestateConILoroCodici()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim grid As DataGridView = frm.grSiub
+        Dim astrIntestazioni As String() = grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.DataPropertyName <> "xx_nome").Select(Function(c) c.HeaderText.Trim).OrderBy(Function(s) s).ToArray
+        Assert.Equal(New String() {"01", "02"}, astrIntestazioni)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A location the warehouse does not have: the entity refuses it and the grid stays as it was.</summary>
   <Fact>
   Public Sub Ubicazione_Inesistente_Rifiutata()

@@ -99,6 +99,8 @@ Public Class NTSGridColumn
   Public strZoom As String = ""
   Public NTSCheckValue As Object = "S"
   Public NTSUnCheckValue As Object = "N"
+  ''' <summary>The caption NTSSetParam's name replaces: the one the column had when its view's set-up ended (the designer's), or the last name given; a caption the code gives it later stays.</summary>
+  Friend strCaptionBase As String = Nothing
 
   ''' <summary>Raised to open the program that manages the column's code (TipoEvento "OPEN" or "NEW").</summary>
   Public Event NTSZoomGest As NTSEventHandler
@@ -126,12 +128,14 @@ Public Class NTSGridColumn
     End Get
   End Property
 
-  ''' <summary>The column's FieldName, or its Name when the designer left FieldName empty.</summary>
+  ''' <summary>The column's FieldName, or its Name when the designer left FieldName empty; its caption strCaption, unless the code gave it one of its own after the view's set-up.</summary>
   Private Sub SetBase(ByVal Menu As CLE__MENU, ByVal strCaption As String)
     oMenu = Menu
     NTSZOOM.Init(Menu)
     If FieldName = "" Then FieldName = MyBase.Name
+    If Caption <> "" AndAlso Caption <> strCaptionBase Then Return
     Caption = strCaption
+    strCaptionBase = strCaption
   End Sub
 
   Public Overridable Sub NTSSetParamSTR(ByVal Menu As CLE__MENU, ByVal strCaption As String, Optional ByVal nMaxLen As Integer = 0, Optional ByVal bNullable As Boolean = True, Optional ByVal bMemo As Boolean = False)
@@ -455,6 +459,19 @@ Partial Public Class NTSGridView
     strNome = strCaption
     ViewCaption = strCaption
     AggancioColori()
+    FineImpostazione()
+  End Sub
+
+  Public Overrides Sub EndInit()
+    MyBase.EndInit()
+    FineImpostazione()
+  End Sub
+
+  ''' <summary>The view's set-up (the designer's, InitControls') ends: the captions its columns have now are theirs to be replaced by NTSSetParam's names.</summary>
+  Private Sub FineImpostazione()
+    For Each col As GridColumn In Columns
+      If TypeOf col Is NTSGridColumn Then DirectCast(col, NTSGridColumn).strCaptionBase = col.Caption
+    Next
   End Sub
 
   Private ReadOnly Property App As CLE__APP
