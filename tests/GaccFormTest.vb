@@ -98,4 +98,34 @@ Public Class GaccFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Per gruppo operatore/ruolo, F5 on Filtro: the roles' zoom (ZOOMORUOLIPERAT) lists the roles of RUOLI with their
+  ''' group, and the role picked goes into the filter, whose group's tree is built (the test's program in it).
+  ''' </summary>
+  <Fact>
+  Public Sub Filtro_F5PerRuolo_RuoloDalloZoom()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM ruoli WHERE ru_codruol = 'ZZRUOLO'")
+    oCld.Execute("INSERT INTO ruoli (ru_codruol, ru_gruppo) VALUES ('ZZRUOLO', 9061)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        frm.cbModo.SelectedValue = 2
+        Application.DoEvents()
+        frm.edFiltro.Focus()
+        Using z As New SceltaDaZoom("ru_codruol", "ZZRUOLO")
+          PremiTasto(frm.edFiltro, Keys.F5)
+          Assert.Contains("ZZRUOLO", z.lstCodici)
+        End Using
+        Assert.Equal("ZZRUOLO", NTSCStr(frm.edFiltro.Text))
+        Assert.Empty(op.lstTesti)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM ruoli WHERE ru_codruol = 'ZZRUOLO'")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

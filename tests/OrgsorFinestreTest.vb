@@ -214,4 +214,44 @@ Public Class OrgsorFinestreTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Menu Riga > Zoom righe di offerte per articolo on an order's row: the zoom (ZOOMARTRIGHEOFF) lists the rows of the
+  ''' article in the offers made out to the customer's lead, not those of another lead nor of another article.
+  ''' </summary>
+  <Fact>
+  Public Sub ZoomRigheOfferte_RigheDellArticoloNelleOfferteDelLead()
+    Prepara()
+    Sql("DELETE FROM leads WHERE codditt = @p0 AND le_codlead IN (9481, 9482)", Ditta)
+    Sql("DELETE FROM movoff WHERE codditt = @p0 AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM testoff WHERE codditt = @p0 AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
+    Sql("INSERT INTO leads (codditt, le_codlead, le_conto, le_coddest, le_descr1) VALUES (@p0, 9481, @p1, 0, 'Lead 48'), (@p0, 9482, 0, 0, 'Altro lead 48')", Ditta, Cliente)
+    For Each o As Object() In {New Object() {1, 9481, "OR48A"}, New Object() {2, 9482, "OR48A"}, New Object() {3, 9481, "OR48B"}}
+      Sql("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_codlead) VALUES (@p0, '!', @p1, @p2, @p3, 1, @p4)", Ditta, Anno, Serie, o(0), o(1))
+      Sql("INSERT INTO movoff (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga, mo_codart, mo_fase, mo_quant, mo_prezzo) VALUES (@p0, '!', @p1, @p2, @p3, 1, 1, @p4, 0, 5, 9)", Ditta, Anno, Serie, o(0), o(2))
+    Next
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoOrdine(New FRMORGSOR, host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Assert.True(oCle.AggiungiRigaCorpo(False, "OR48A", 0, 0, 0, 0))
+        Dim grid As DataGridView = frm.grRighe
+        grid.Focus()
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("mo_numord")
+          frm.tlbZoomRigheOff.PerformClick()
+          Assert.Equal({"1"}, z.lstCodici.ToArray)
+        End Using
+        Assert.Empty(op.lstTesti)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Sql("DELETE FROM movoff WHERE codditt = @p0 AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
+        Sql("DELETE FROM testoff WHERE codditt = @p0 AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
+        Sql("DELETE FROM leads WHERE codditt = @p0 AND le_codlead IN (9481, 9482)", Ditta)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -344,4 +344,43 @@ Public Class RegsreCassaTest
             Assert.Equal(9212, CInt(frm.oCleGsre.lTessera))
           End Sub)
   End Sub
+
+  ''' <summary>
+  ''' F5 on the article box after an article was typed: the retail articles' zoom (ZOOMRETAILARTICO) lists the articles,
+  ''' and the one picked comes into the sale.
+  ''' </summary>
+  <Fact>
+  Public Sub Articolo_F5_ArticoloDalloZoomNellaVendita()
+    Dim oCld As CLD__BASE = t.Dati()
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES (@p0, 'Z201AR2', 'Articolo zoom 201', 'PZ', @p1, 'N', 92010002)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.IVA)
+    oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_prezzo, lc_conto) VALUES (@p0, 'Z201AR2', 1, 10, 0)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    ' The details of the articles (FRMREARTI) are confirmed as they show.
+    Using op As New OperatoreCheRisponde, dett As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick(), True)
+      Try
+        frm = t.Apri(host, New List(Of String))
+        Batti(frm.edCodart, RegsreFormTest.ART)
+        frm.edCodart.Focus()
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("ar_codart", "Z201AR2")
+          PremiTasto(frm.edCodart, Keys.F5)
+          Assert.Contains(RegsreFormTest.ART, z.lstCodici)
+        End Using
+        Assert.Equal("Z201AR2", NTSZOOM.strIn)
+        Application.DoEvents()
+        Dim lst As New List(Of String)
+        For Each r As DataRow In frm.dsGsre.Tables("CORPO").Rows
+          lst.Add(NTSCStr(r!ec_codart))
+        Next
+        Assert.Contains("Z201AR2", lst)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM movcom WHERE codditt = @p0 AND mc_codart = 'Z201AR2'", CLE__APP.DBTIPO.DBAZI, Ditta)
+        oCld.ExecutePar("DELETE FROM listini WHERE codditt = @p0 AND lc_codart = 'Z201AR2'", CLE__APP.DBTIPO.DBAZI, Ditta)
+        oCld.ExecutePar("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'Z201AR2'", CLE__APP.DBTIPO.DBAZI, Ditta)
+        t.Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -200,4 +200,31 @@ Public Class SparFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>F5 on a value whose column is a master's class (TABMAST.TB_CLASMAST): the classes' zoom (ZOOMTABCLAS) lists tabclas, and the class picked goes into the field.</summary>
+  <Fact>
+  Public Sub TlbZoom_ClasseDelMastro_ClasseDalloZoom()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", False)
+    oCld.Execute("UPDATE parstag SET pz_descam1 = 'Classe', pz_column1 = 'TABMAST.TB_CLASMAST', pz_tipo1 = 7 WHERE pz_codform = '9681'")
+    oCld.Execute("DELETE FROM tabclas WHERE tb_codclas IN (9681, 9682)")
+    oCld.Execute("INSERT INTO tabclas (tb_codclas, tb_desclas) VALUES (9681, 'Classe 9681'), (9682, 'Classe 9682')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+      Try
+        frm.cbParstag.SelectedValue = "9681"
+        Application.DoEvents()
+        frm.edPz_Val1.Focus()
+        Using z As New SceltaDaZoom("tb_codclas", "9682")
+          frm.tlbZoom.PerformClick()
+          Assert.Contains("9681", z.lstCodici)
+        End Using
+        Assert.Equal("9682", NTSCStr(frm.edPz_Val1.Text))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+        oCld.Execute("DELETE FROM tabclas WHERE tb_codclas IN (9681, 9682)")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -115,4 +115,38 @@ Public Class VebollGrigliaTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 (Zoom) on the province of origin of a DDT's row (an issued document): the provinces' zoom (ZOOMTABPROV) lists
+  ''' the provinces of the towns (comuni), and the one picked goes into the cell.
+  ''' </summary>
+  <Fact>
+  Public Sub Zoom_ProvinciaDiOrigine_ProvinciaDeiComuni()
+    Prepara()
+    Sql("DELETE FROM comuni WHERE co_codcomu = 'Z97441'")
+    Sql("INSERT INTO comuni (co_codcomu, co_denom, co_prov) VALUES ('Z97441', 'Comune griglia 744', 'ZQ')")
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDaOrdine(host)
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grRighe
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(0).Cells("ec_proorig")
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("co_prov", "ZQ")
+          frm.tlbZoom.PerformClick()
+          Assert.Contains("ZQ", z.lstCodici)
+        End Using
+        Application.DoEvents()
+        Assert.Equal("ZQ", CLN__STD.NTSCStr(frm.grvRighe.GetRowCellValue(0, "ec_proorig")))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Sql("DELETE FROM comuni WHERE co_codcomu = 'Z97441'")
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -146,7 +146,10 @@ Public Module NTSZOOM
   ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the first commit reads
   ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab); the series of a
   ''' document type (strDescr) in a year (lContoCF: tabnuma's tb_numcodl); the locations (anaubic) of the warehouse
-  ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects.
+  ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects; the roles (ruoli) whose group the menu access
+  ''' screen filters by (ZOOMORUOLIPERAT); the articles of the retail screens (ZOOMRETAILARTICO); the provinces, by their
+  ''' towns (comuni's co_prov, as CLD__MENU.GetProvince reads them: ZOOMTABPROV); the offers' rows (movoff) of the article
+  ''' strCodartAcc in phase lCommessa made out to the lead lContoCF (ZOOMARTRIGHEOFF).
   ''' </summary>
   Private ReadOnly ZoomTabella As String(,) = {{"ZOOMANAGRAC", "anagra", "", "", "an_tipo <> 'S'", ""},
                                                {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
@@ -154,7 +157,13 @@ Public Module NTSZOOM
                                                {"ZOOMCAB", "abicab", "abcabi,abccab", "abccomune", "", ""},
                                                {"ZOOMSERIE", "tabnuma", "tb_numserie", "tb_numcodl", "tb_numtipo = {strDescr} AND tb_numcodl = {lContoCF}", ""},
                                                {"ZOOMUBICAZ", "anaubic", "au_magaz,au_ubicaz", "au_zona", "", ""},
-                                               {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"}}
+                                               {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"},
+                                               {"ZOOMORUOLIPERAT", "ruoli", "ru_codruol", "ru_gruppo", "", ""},
+                                               {"ZOOMRETAILARTICO", "artico", "", "", "", ""},
+                                               {"ZOOMTABPROV", "comuni", "co_prov", "", "", ""},
+                                               {"ZOOMARTRIGHEOFF", "movoff", "", "mo_codart,mo_quant,mo_prezzo", "mo_codart = {strCodartAcc} AND mo_fase = {lCommessa} AND EXISTS (SELECT 1 FROM testoff" &
+                                                " WHERE testoff.codditt = movoff.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                " AND td_vers = mo_vers AND td_codlead = {lContoCF})", ""}}
 
   ''' <summary>
   ''' Opens the zoom window strClasse of part strAssembly on zoom strZoom, modal, as RunChild finds and creates a program:

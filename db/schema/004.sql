@@ -430,3 +430,6 @@ ALTER TABLE tabtipa ADD COLUMN IF NOT EXISTS tb_dlldialdoc numeric(18,6);
 ALTER TABLE tabtipa ADD COLUMN IF NOT EXISTS tb_dllgesans numeric(18,6);
 ALTER TABLE tabtipa ADD COLUMN IF NOT EXISTS tb_dllzoom numeric(18,6);
 ALTER TABLE tabtipa ADD COLUMN IF NOT EXISTS tb_nomtabcs varchar(50);
+
+CREATE TABLE IF NOT EXISTS tabclas (tb_codclas integer, PRIMARY KEY (tb_codclas));
+ALTER TABLE tabclas ADD COLUMN IF NOT EXISTS tb_desclas varchar(50);
