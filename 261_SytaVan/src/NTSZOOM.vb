@@ -150,7 +150,10 @@ Public Module NTSZOOM
   ''' procedures (confproc) of the context strTipoSezione, functions only (pr_tipo not E) unless strTipo is E, as the fields
   ''' that take them check; the serial numbers (nnmatrics) of the article the caller's strTipo names (";article;"); the
   ''' prepaid cards (nnprepag) the caller's strAlfpar selects; the documents (testmag) of the type strTipo, year nAnno and
-  ''' series strAlfpar, the number picked given back in lNumpar.
+  ''' series strAlfpar, the number picked given back in lNumpar; the roles (ruoli) whose group the menu access screen
+  ''' filters by (ZOOMORUOLIPERAT); the articles of the retail screens (ZOOMRETAILARTICO); the provinces, by their
+  ''' towns (comuni's co_prov, as CLD__MENU.GetProvince reads them: ZOOMTABPROV); the offers' rows (movoff) of the article
+  ''' strCodartAcc in phase lCommessa made out to the lead lContoCF (ZOOMARTRIGHEOFF).
   ''' </summary>
   Private ReadOnly ZoomTabella As String(,) = {{"ZOOMANAGRAC", "anagra", "", "", "an_tipo <> 'S'", ""},
                                                {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
@@ -163,7 +166,13 @@ Public Module NTSZOOM
                                                {"ZOOMPROCEDCONFIG", "confproc", "pr_codice", "pr_context,pr_tipo", "pr_context = {strTipoSezione} AND (COALESCE(pr_tipo, '') <> 'E' OR {strTipo} = 'E')", ""},
                                                {"ZOOMSCHEDEARTMATR", "nnmatrics", "rl_codart,rl_matric", "rl_conto,rl_status", "CHARINDEX(';' + rl_codart + ';', {strTipo}) > 0", ""},
                                                {"ZOOMTESTATEPREPAGATI", "nnprepag", "nnp_numprep", "nnp_conto,nnp_coddest,nnp_datastip,nnp_qtaore,nnp_chiuso", "", "strAlfpar"},
-                                               {"ZOOMDOCUMENTI", "testmag", "tm_numdoc", "tm_serie,tm_conto,tm_datdoc", "tm_tipork = {strTipo} AND tm_anno = {nAnno} AND tm_serie = {strAlfpar}", ""}}
+                                               {"ZOOMDOCUMENTI", "testmag", "tm_numdoc", "tm_serie,tm_conto,tm_datdoc", "tm_tipork = {strTipo} AND tm_anno = {nAnno} AND tm_serie = {strAlfpar}", ""},
+                                               {"ZOOMORUOLIPERAT", "ruoli", "ru_codruol", "ru_gruppo", "", ""},
+                                               {"ZOOMRETAILARTICO", "artico", "", "", "", ""},
+                                               {"ZOOMTABPROV", "comuni", "co_prov", "", "", ""},
+                                               {"ZOOMARTRIGHEOFF", "movoff", "", "mo_codart,mo_quant,mo_prezzo", "mo_codart = {strCodartAcc} AND mo_fase = {lCommessa} AND EXISTS (SELECT 1 FROM testoff" &
+                                                " WHERE testoff.codditt = movoff.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                                                " AND td_vers = mo_vers AND td_codlead = {lContoCF})", ""}}
 
   ''' <summary>
   ''' Opens the zoom window strClasse of part strAssembly on zoom strZoom, modal, as RunChild finds and creates a program:
