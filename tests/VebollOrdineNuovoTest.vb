@@ -41,7 +41,6 @@ Public Class VebollOrdineNuovoTest
     dtr!td_datord = New Date(Anno, 3, 1) : dtr!td_flevas = "C" : dtr!td_scorpo = "N" : dtr!td_tipobf = 9581 : dtr!td_magaz = 9581
     ' The port as the order's customer gives it (an_porto), a code the order keeps as text.
     dtr!td_porto = "0"
-    dtr!td_cab = "0"
     Dim lstCol As New List(Of String), lstPar As New List(Of String), lstVal As New List(Of Object)
     For Each dc As DataColumn In dtt.Columns
       If dtr(dc) Is DBNull.Value Then Continue For

@@ -259,7 +259,7 @@ ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_aspetto varchar(255);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_banc1 varchar(255);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_banc2 varchar(255);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_blocco varchar(1);
-ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_cab varchar(255);
+ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_cab integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_cambio numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_caustra numeric(18,6);
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_cig varchar(255);
