@@ -19,10 +19,16 @@ VALUES ('sytavan', 'SytaVan', 0, 'sytavan', 'Access',
         'ODBC;Driver={SQL Server};Server=127.0.0.1;Database=sytavan;UID=sytavan;PWD=sytavan;', NULL, 'SQLServer7',
         'SQLOLEDB', 'Data Source=127.0.0.1;Initial Catalog=sytavan;User ID=sytavan;Password=sytavan', NULL);
 
--- The company.
+-- The company (tb_codanaz its code, by which FRMMGCMMA records the date of its last clean-up), its accounting data
+-- (anaditac, which FRMCGLIQI, FRMCGAUTO and FRMTFSTTE read on opening or printing) and its accounting settings
+-- (tabpecg code 1, FRMTFSTTE's bills accounts).
 DELETE FROM tabanaz WHERE codditt = 'DEMO';
-INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon, tb_azpiva, tb_escomp, tb_azcap, tb_codattx)
-VALUES ('DEMO', 'SytaVan demo', ' ', ' ', '01234567897', 2024, ' ', ' ');
+INSERT INTO tabanaz (codditt, tb_codanaz, tb_azrags1, tb_azrags2, tb_azcodpcon, tb_azpiva, tb_escomp, tb_azcap, tb_codattx)
+VALUES ('DEMO', 1, 'SytaVan demo', ' ', ' ', '01234567897', 2024, ' ', ' ');
+DELETE FROM anaditac WHERE codditt = 'DEMO';
+INSERT INTO anaditac (codditt) VALUES ('DEMO');
+DELETE FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1;
+INSERT INTO tabpecg (codditt, tb_codpecg) VALUES ('DEMO', 1);
 
 -- The general settings row that CLD__MENU.LegModuli reads.
 DELETE FROM tabinsg WHERE tb_codinsg = 1;

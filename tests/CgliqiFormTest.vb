@@ -169,7 +169,8 @@ Public Class CgliqiFormTest
     End Using
   End Sub
 
-  ''' <summary>The window opens on the company's monthly settlement (the combo's first item) with the list of the months, not the quarters'.</summary>
+  ''' <summary>The window opens on the company's monthly settlement (the combo's first item) with the list of the months, not the quarters',
+  ''' reading the company's accounting data (anaditac of db/rows.sql) without a message.</summary>
   <Fact>
   Public Sub Apertura_PeriodicitaMensile_ElencoDeiMesi()
     Dim host As Form = Nothing
@@ -179,6 +180,7 @@ Public Class CgliqiFormTest
         Assert.Equal("M", NTSCStr(frm.cbPeriodicita.SelectedValue))
         Assert.True(frm.cbPeriodo.Visible)
         Assert.False(frm.cbPeriodoT.Visible)
+        Assert.Empty(op.lstTesti)
       Finally
         ChiudiForm(frm, host)
       End Try

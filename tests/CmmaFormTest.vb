@@ -34,9 +34,9 @@ Public Class CmmaFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codanaz, tb_dtulap, tb_dtulst FROM tabanaz WHERE codditt = 'DEMO'")
+    Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_dtulap, tb_dtulst FROM tabanaz WHERE codditt = 'DEMO'")
     dtrAnaz = dtt.Rows(0).ItemArray
-    oCld.Execute("UPDATE tabanaz SET tb_codanaz = COALESCE(tb_codanaz, 'DEMO'), tb_dtulap = '2001-12-31', tb_dtulst = NULL WHERE codditt = 'DEMO'")
+    oCld.Execute("UPDATE tabanaz SET tb_dtulap = '2001-12-31', tb_dtulst = NULL WHERE codditt = 'DEMO'")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_gestmatr) VALUES ('DEMO', 'ZZCMMA1', 'N')")
     Dim strDate() As String = {"2001-01-15", "2001-01-16", "2001-02-15"}
     For n As Integer = 1 To 3
@@ -51,7 +51,7 @@ Public Class CmmaFormTest
     oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_serie = 'Q7' AND tm_anno = 2001")
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZCMMA1'")
     If dtrAnaz IsNot Nothing Then
-      oCld.ExecutePar("UPDATE tabanaz SET tb_codanaz = @p0, tb_dtulap = @p1, tb_dtulst = @p2 WHERE codditt = 'DEMO'", DBTIPO.DBAZI, dtrAnaz(0), dtrAnaz(1), dtrAnaz(2))
+      oCld.ExecutePar("UPDATE tabanaz SET tb_dtulap = @p0, tb_dtulst = @p1 WHERE codditt = 'DEMO'", DBTIPO.DBAZI, dtrAnaz(0), dtrAnaz(1))
     End If
   End Sub
 

@@ -30,8 +30,10 @@ Public Class RiefTest
     Pulisci()
     SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024",
             "INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31')")
-    SeManca("tabpecg", "codditt = 'DEMO' AND tb_codpecg = 1",
-            "INSERT INTO tabpecg (codditt, tb_codpecg, tb_cauraggef, tb_contreff, tb_coneff) VALUES ('DEMO', 1, 9301, 0, 93019999)")
+    ' The company's accounting settings (tabpecg 1 of db/rows.sql): the grouping's causal and the bills' account, put back after.
+    Dim dtrPecg As DataRow = oCle.oCldRief.OpenRecordset("SELECT tb_cauraggef, tb_contreff, tb_coneff FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1").Rows(0)
+    Sql("UPDATE tabpecg SET tb_cauraggef = 9301, tb_contreff = 0, tb_coneff = 93019999 WHERE codditt = 'DEMO' AND tb_codpecg = 1")
+    lstPulizia.Add("UPDATE tabpecg SET tb_cauraggef = " & NTSCInt(dtrPecg!tb_cauraggef) & ", tb_contreff = " & NTSCInt(dtrPecg!tb_contreff) & ", tb_coneff = " & NTSCInt(dtrPecg!tb_coneff) & " WHERE codditt = 'DEMO' AND tb_codpecg = 1")
     Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9301, 'Raggruppamento RB', 'X', ' ')")
     Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9302, 'Giroconto', 'G', ' ')")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden, an_codbanc, an_agente, an_abi, an_cab) " &

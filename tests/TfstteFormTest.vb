@@ -72,7 +72,8 @@ Public Class TfstteFormTest
   End Sub
   ''' <summary>
   ''' The balance projection reads the receivables presented to a bank (sc_dtdist &lt;&gt; ''): a date compared with '' is
-  ''' 1900-01-01, as on SQL Server, so the query runs and the program's error log gets no database error.
+  ''' 1900-01-01, as on SQL Server, so the query runs and the program's error log gets no database error; the company's
+  ''' accounting data and settings (anaditac, tabpecg 1 of db/rows.sql) are read without a message.
   ''' </summary>
   <Fact>
   Public Sub TlbStampaVideo_SaldiNelTempo_NessunErroreSulleDateInDistinta()
@@ -89,6 +90,7 @@ Public Class TfstteFormTest
         Dim bLog As Byte() = If(IO.File.Exists(strLog), IO.File.ReadAllBytes(strLog), New Byte() {})
         Dim strNuovo As String = Text.Encoding.UTF8.GetString(bLog, nPrima, bLog.Length - nPrima)
         Assert.DoesNotContain("22007", strNuovo)
+        Assert.Empty(op.lstTesti)
       Finally
         ChiudiForm(frm, host)
       End Try
@@ -131,16 +133,11 @@ Public Class TfstteFormTest
   End Sub
   ''' <summary>
   ''' Stampa of "Proiezione saldi banche" (the default) and of "Posizione finanziaria netta", with the company's bills
-  ''' settings (tabpecg code 1, whose causal of the bills issued tb_cauemef the projection reads): both reports come out.
+  ''' settings (tabpecg code 1 of db/rows.sql, whose causal of the bills issued tb_cauemef the projection reads): both reports come out.
   ''' </summary>
   <Fact>
   Public Sub TlbStampa_ProiezioneSaldiEPosizioneFinanziaria_Stampate()
     Dim oCld As CLD__BASE = Dati()
-    ' The company's records, as a company has them (made here if missing).
-    Dim bPecg As Boolean = oCld.OpenRecordset("SELECT tb_codpecg FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1").Rows.Count = 0
-    If bPecg Then oCld.Execute("INSERT INTO tabpecg (codditt, tb_codpecg) VALUES ('DEMO', 1)")
-    Dim bAnaditac As Boolean = oCld.OpenRecordset("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
-    If bAnaditac Then oCld.Execute("INSERT INTO anaditac (codditt, ac_gestefcc) VALUES ('DEMO', 'N')")
     Dim strRpt As String = NuovaApp().RptDir
     IO.Directory.CreateDirectory(strRpt)
     For Each strFile As String In New String() {"BSTFSTTE.RPT", "BSTFSTT4.RPT"}
@@ -162,8 +159,6 @@ Public Class TfstteFormTest
         Assert.Single(IO.Directory.GetFiles(strPrint, "BSTFSTT4*"))
       Finally
         ChiudiForm(frm, host)
-        If bPecg Then oCld.Execute("DELETE FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1")
-        If bAnaditac Then oCld.Execute("DELETE FROM anaditac WHERE codditt = 'DEMO'")
       End Try
     End Using
   End Sub

@@ -28,11 +28,6 @@ Public Class TfstteImportiTest
       oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_flsaldato, sc_integr, sc_importo, sc_impval, sc_codbanc, sc_darave, sc_tippaga) " &
                       "VALUES ('DEMO', @p0, 2026, ' ', 254, @p1, @p2, 'N', 'N', 100, 100, @p3, 'D', 1)", CLE__APP.DBTIPO.DBAZI, Cliente, n, Date.Today.AddDays(n), Banca)
     Next
-    ' The company's records the projection reads (made here if missing, as TfstteFormTest does).
-    Dim bPecg As Boolean = oCld.OpenRecordset("SELECT 1 FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1").Rows.Count = 0
-    If bPecg Then oCld.Execute("INSERT INTO tabpecg (codditt, tb_codpecg) VALUES ('DEMO', 1)")
-    Dim bAnaditac As Boolean = oCld.OpenRecordset("SELECT 1 FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
-    If bAnaditac Then oCld.Execute("INSERT INTO anaditac (codditt, ac_gestefcc) VALUES ('DEMO', 'N')")
     Dim strRpt As String = NuovaApp().RptDir
     IO.Directory.CreateDirectory(strRpt)
     IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSTFSTTE.RPT"), IO.Path.Combine(strRpt, "BSTFSTTE.RPT"), True)
@@ -58,8 +53,6 @@ Public Class TfstteImportiTest
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
-        If bPecg Then oCld.Execute("DELETE FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1")
-        If bAnaditac Then oCld.Execute("DELETE FROM anaditac WHERE codditt = 'DEMO'")
       End Try
     End Using
   End Sub

@@ -34,7 +34,3 @@ ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_contrivacor integer;
 ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_conivacor integer;
 ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_contrcorv integer;
 ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_concorv integer;
-
--- The company's accounting data (anaditac), which the settlement screen reads on opening: one row
--- per company.
-INSERT INTO anaditac (codditt) SELECT t.codditt FROM tabanaz t WHERE NOT EXISTS (SELECT 1 FROM anaditac a WHERE a.codditt = t.codditt);
