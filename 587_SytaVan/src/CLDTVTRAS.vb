@@ -201,7 +201,7 @@ Public Class CLDTVTRAS
                NTSCStr(Campo(drArt, "ar_unmis", "")), NTSCDec(Campo(drArt, "ar_perqta", 1)), dQuant,
                dPrezzo, NTSCStr(dPreziva), NTSCStr(dSc1), NTSCStr(dSc2), NTSCStr(dSc3), NTSCStr(dSc4), NTSCStr(dProvv1), NTSCStr(dProvv2), NTSCStr(nCodiva), strStatoRiga,
                dValore, dImpProvv1, dImpProvv2, lLotto, nCausale, If(bCorrisp, "S", "N"),
-               NTSCStr(NTSCInt(Campo(drAnagra, "an_valuta", 0))), NTSCStr(NTSCInt(Campo(drAnagra, "an_codese", 0))), NTSCStr(NTSCInt(Campo(drAnagra, "an_abi", 0))), NTSCStr(Campo(drAnagra, "an_cab", "")),
+               NTSCStr(NTSCInt(Campo(drAnagra, "an_valuta", 0))), NTSCStr(NTSCInt(Campo(drAnagra, "an_codese", 0))), NTSCStr(NTSCInt(Campo(drAnagra, "an_abi", 0))), NTSCStr(NTSCInt(Campo(drAnagra, "an_cab", 0))),
                NTSCStr(Campo(drAnagra, "an_banc1", "")), NTSCStr(Campo(drAnagra, "an_banc2", "")), NTSCInt(Campo(drAnagra, "an_listino", 0)),
                NTSCDec(Campo(drAnagra, "an_scont1", 0)), NTSCDec(Campo(drAnagra, "an_scont2", 0)), NTSCDec(Campo(drAnagra, "an_scopag", 0)), NTSCStr(NTSCInt(Campo(drAnagra, "an_tipobf", 0))),
                NTSCStr(NTSCInt(Campo(drArt, "ar_controp", 0))))
