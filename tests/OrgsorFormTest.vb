@@ -458,6 +458,35 @@ Public Class OrgsorFormTest
     End Using
   End Sub
 
+  ''' <summary>A row's code that is no article, 83NOPE, typed in the grid: the window says so and no row takes it.</summary>
+  <Fact>
+  Public Sub Riga_ArticoloInesistente_Rifiutato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        oCle.dttET.Rows(0)!et_conto = Cliente
+        Dim grid As DataGridView = frm.grRighe
+        For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+          If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
+        Next
+        Application.DoEvents()
+        DigitaCella(grid, -1, "ec_codart", "83NOPE")
+        DigitaCella(grid, grid.CurrentCell.RowIndex, "ec_quant", "2")
+        frm.edNumDoc.Focus()
+        Application.DoEvents()
+        Assert.Contains("Codice Articolo inserito non presente in archivio", op.lstTesti)
+        Assert.DoesNotContain(oCle.dttEC.Rows.Cast(Of DataRow), Function(r) CLN__STD.NTSCStr(r!ec_codart) = "83NOPE")
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Types strTesto into the cell of column strCol of row nRiga (the new-item row when -1) as a user: a click on the cell, the typing.</summary>
   Private Sub DigitaCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strCol As String, ByVal strTesto As String)
     If nRiga < 0 Then nRiga = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.IsNewRow).Index

@@ -1,8 +1,8 @@
 Imports SytaVan.CLN__STD
 
-Partial Public Class CLEVEBOLL
+Partial Public Class CLEMGDOCU
   ''' <summary>
-  ''' The code typed in a row that is no article: when the suppliers' catalogue has it, its entry becomes one
+  ''' The code typed in a row (of a document or an order) that is no article: when the suppliers' catalogue has it, its entry becomes one
   ''' (RicercaImportDaArtest); else the screen lets the operator choose an article beginning with it ("SELCODART:", FRM__ARTI;
   ''' its answer the event's RetValue). None: the row keeps its article, as 132 CLECRGSOF refuses it.
   ''' </summary>
@@ -14,7 +14,7 @@ Partial Public Class CLEVEBOLL
       If strCodice = "" OrElse bInIncollaRiga OrElse (ocldBase.ValCodiceDb(strCodice, strDittaCorrente, "ARTICO", "S", "", dttArt, "", "", "") AndAlso dttArt.Rows.Count > 0) Then Return True
       Dim strArt As String = ""
       Dim dttArtest As New DataTable
-      oCldBoll.GetArticoFromArttest(strDittaCorrente, strCodice, dttArtest)
+      oCldDocu.GetArticoFromArttest(strDittaCorrente, strCodice, dttArtest)
       If dttArtest.Rows.Count > 0 Then
         RicercaImportDaArtest(strCodice, strArt)
       Else
@@ -44,8 +44,8 @@ Partial Public Class CLEVEBOLL
     Dim strMsg As String = ""
     Dim strRet As String = ""
     Try
-      If Not oCldBoll.GetArticoFromArttest(strDittaCorrente, strCodArtf, dttArtest) OrElse dttArtest.Rows.Count = 0 Then Return False
-      If Not CBool(oCldBoll.GetSettingBusDitt(strDittaCorrente, "OPZIONIUT", ".", ".", "OperatoreAbilCreazArticoli", "-1", " ", "-1")) Then
+      If Not oCldDocu.GetArticoFromArttest(strDittaCorrente, strCodArtf, dttArtest) OrElse dttArtest.Rows.Count = 0 Then Return False
+      If Not CBool(oCldDocu.GetSettingBusDitt(strDittaCorrente, "OPZIONIUT", ".", ".", "OperatoreAbilCreazArticoli", "-1", " ", "-1")) Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129949556238458210, "Attenzione!" & vbCrLf & "L'utente '" & oApp.User.Nome & "'" & vbCrLf &
                                                       "non è abilitato all'mportazione/creazione degli articoli da catalogo fornitori." & vbCrLf & "Operazione annullata.")))
         Return False
