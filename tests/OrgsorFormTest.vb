@@ -22,6 +22,7 @@ Public Class OrgsorFormTest
     Sql("DELETE FROM keyord WHERE codditt = @p0 AND ko_tipork = 'R' AND ko_anno = @p1 AND ko_serie = @p2", Ditta, Anno, Serie)
     Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = 'R' AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
     Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1", Ditta, Cliente)
     Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('ORG074A', 'ORG074B')", Ditta)
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9742")
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9741", Ditta)
@@ -480,6 +481,40 @@ Public Class OrgsorFormTest
         Application.DoEvents()
         Assert.Contains("Codice Articolo inserito non presente in archivio", op.lstTesti)
         Assert.DoesNotContain(oCle.dttEC.Rows.Cast(Of DataRow), Function(r) CLN__STD.NTSCStr(r!ec_codart) = "83NOPE")
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Order 3 of destination 1 opened shows its name beside Destinaz.; destination 2 typed in the second box shows its own.</summary>
+  <Fact>
+  Public Sub Destinazioni_ApertaEDigitata_MostranoIlNome()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest, dd_inddest, dd_locdest) VALUES (@p0, @p1, 1, 'Sede 074', 'Via Roma 1', 'Milano')," &
+            " (@p0, @p1, 2, 'Magazzino 074', '', 'Lodi')", Ditta, Cliente)
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_codpaga, td_valuta, td_coddest, td_coddest2)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 9741, 0, 1, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "3"
+        frm.tlbApri.PerformClick()
+        Assert.Equal("Sede 074 - Via Roma 1 - Milano", CStr(frm.lbXx_coddest.Text))
+        For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+          If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(frm.edEt_coddest2) Then frm.tsGsor.SelectedTabPageIndex = i
+        Next
+        Application.DoEvents()
+        Digita(frm.edEt_coddest2, "2")
+        frm.edEt_coddest.Focus()
+        Application.DoEvents()
+        Assert.Equal("Magazzino 074 - Lodi", CStr(frm.lbXx_coddest2.Text))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -94,6 +94,16 @@ Public Class CLEORGSOR
     Return True
   End Function
 
+  ''' <summary>A destination typed or picked shows its name beside it (xx_coddest, xx_coddest2), as the order opened gives it.</summary>
+  Public Overridable Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    e.Row!xx_coddest = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), True)
+    Return True
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    e.Row!xx_coddest2 = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), False)
+    Return True
+  End Function
+
   ''' <summary>
   ''' Checks the head before rows go in or the order is saved: an account, an order date, the
   ''' exchange rate of a foreign currency, and for a new order a number not in use. The delivery
