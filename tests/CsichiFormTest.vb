@@ -110,6 +110,30 @@ Public Class CsichiFormTest
     End Using
   End Sub
 
+  ''' <summary>The lead typed shows its name; a lead that doesn't exist, saved, is refused with a message and nothing is written.</summary>
+  <Fact>
+  Public Sub Lead_NomeMostrato_InesistenteRifiutato()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("DELETE FROM leads WHERE codditt = @p0 AND le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead + 8)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCSICHI = DirectCast(ApriDietroLicenza(New FRMCSICHI, host), FRMCSICHI)
+      Try
+        Digita(frm, frm.edOp_codlead, Lead.ToString)
+        Assert.Equal("Lead chiamate", frm.lbXx_codlead.Text)
+        Digita(frm, frm.edOp_codlead, (Lead + 8).ToString)
+        Digita(frm, frm.edOp_oggetto, "Lead inesistente")
+        frm.tlbSalva.PerformClick()
+        Assert.Contains("Codice lead " & Lead + 8 & " inesistente", op.lstTesti)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT op_codchia FROM nnchiam WHERE codditt = @p0 AND op_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead + 8).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM nnchiam WHERE codditt = @p0 AND op_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead + 8)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A call with an activity planned is no longer editable: opened, its update buttons are off.</summary>
   <Fact>
   Public Sub Apri_ChiamataConAttivita_NonModificabile()

@@ -71,6 +71,15 @@ Public Class CLECSICHI
     bHasChanges = False
   End Sub
 
+  ''' <summary>A lead typed or picked shows its name beside it (xx_codlead, blank for no lead), as the call opened gives it.</summary>
+  Public Overrides Sub AfterColUpdate(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+    MyBase.AfterColUpdate(sender, e)
+    If e.Column.ColumnName <> "op_codlead" Then Return
+    Dim dtt As DataTable = Nothing
+    oCldIchi.ValCodiceDb(NTSCStr(e.Row!op_codlead), strDittaCorrente, "LEADS", "N", "", dtt)
+    e.Row!xx_codlead = If(dtt.Rows.Count > 0, NTSCStr(dtt.Rows(0)!le_descr1), "")
+  End Sub
+
   ''' <summary>
   ''' A new call into ds: the next number of counter "C3", the call type 9999 and the status "D" (to
   ''' check) with which the entry makes its calls, the date and time of now, normal priority, the
@@ -136,7 +145,7 @@ Public Class CLECSICHI
 
   ''' <summary>
   ''' Saves the call on screen (bDelete: deletes it instead). A new one takes its number for good
-  ''' (the counter's next when another took this one); the lead and the subject are required.
+  ''' (the counter's next when another took this one); a lead that exists and the subject are required.
   ''' </summary>
   Public Overrides Function Salva(ByVal bDelete As Boolean) As Boolean
     Try
@@ -150,6 +159,10 @@ Public Class CLECSICHI
       End If
       If NTSCInt(dtr!op_codlead) = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130678000000000001, "Indicare il lead della chiamata")))
+        Return False
+      End If
+      If Not oCldIchi.ValCodiceDb(NTSCStr(dtr!op_codlead), strDittaCorrente, "LEADS", "N") Then
+        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130678000000000003, "Codice lead |" & NTSCInt(dtr!op_codlead) & "| inesistente")))
         Return False
       End If
       If NTSCStr(dtr!op_oggetto).Trim = "" Then
