@@ -159,6 +159,40 @@ Public Class ReclieFormTest
     End Using
   End Sub
 
+  ''' <summary>A payment picked with F5 shows its description at once; a payment code that doesn't exist is refused by the save.</summary>
+  <Fact>
+  Public Sub Pagamento_SceltoConF5Descritto_InesistenteRifiutato()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim lConto As Integer = MASTRO * 10000 + 7
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9098, 9099)")
+    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9098, 'Pagamento 098')")
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_codpag) VALUES ('DEMO', " & lConto & ", 'Negozio 098', " & MASTRO & ", 'C', 'N', 0)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host, New CLE__CLDP With {.strParam = "APRI;C;" & lConto})
+      Try
+        frm.FRMRECLIE_ActivatedFirst(frm, EventArgs.Empty)
+        frm.edAn_codpag.Focus()
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("tb_codpaga", "9098")
+          PremiTasto(frm.edAn_codpag, Keys.F5)
+        End Using
+        Assert.Equal("Pagamento 098", CStr(frm.lbXx_codpag.Text))
+        Digita(frm.edAn_codpag, "9099")
+        frm.edAn_indir.Focus()
+        Application.DoEvents()
+        frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
+        Assert.Contains("Codice pagamento 9099 inesistente", op.lstTesti)
+        Assert.Equal(0, NTSCInt(oCld.OpenRecordset("SELECT an_codpag FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & lConto).Rows(0)!an_codpag))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9098")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub Salva_SenzaRagioneSociale_Rifiutato()
     Dim oCld As CLD__BASE = Db()

@@ -182,6 +182,11 @@ Partial Public Class FRMRECLIE
     End Try
   End Sub
 
+  ''' <summary>A payment typed or picked (F5) shows its description beside it.</summary>
+  Public Overridable Sub edAn_codpag_ValidatedAndChanged(ByVal sender As Object, ByVal e As EventArgs) Handles edAn_codpag.ValidatedAndChanged
+    If TypeOf dcClie.Current Is DataRowView Then CaricaColonneUnbound(DirectCast(dcClie.Current, DataRowView).Row)
+  End Sub
+
   ''' <summary>The descriptions beside the codes of the customer dtrClie: its ledger, payment and delivery address.</summary>
   Public Overridable Sub CaricaColonneUnbound(ByVal dtrClie As DataRow)
     Dim strDesMastro As String = "", strDesPaga As String = "", strDesDest As String = ""

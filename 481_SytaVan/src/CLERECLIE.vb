@@ -245,8 +245,8 @@ Public Class CLERECLIE
     End Function
 
     ''' <summary>
-    ''' Checks the customer before the save: a name (an_descr1), and a private person's surname; for a
-    ''' new customer, an account still free.
+    ''' Checks the customer before the save: a name (an_descr1), a private person's surname, a payment code
+    ''' that exists (or none); for a new customer, an account still free.
     ''' </summary>
     Public Overrides Function TestPreSalva() As Boolean
         Dim dtrClie As DataRow = dsShared.Tables("ANAGRA").Rows(nCurRow)
@@ -256,6 +256,10 @@ Public Class CLERECLIE
         End If
         If NTSCStr(dtrClie("an_descr1")).Trim = "" Then
             ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000106, "Indicare la ragione sociale del cliente.")))
+            Return False
+        End If
+        If Not oCldClie.ValCodiceDb(NTSCStr(NTSCInt(dtrClie("an_codpag"))), strDittaCorrente, "TABPAGA", "N") Then
+            ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000107, "Codice pagamento |" & NTSCInt(dtrClie("an_codpag")) & "| inesistente")))
             Return False
         End If
         If bNew Then
