@@ -42,7 +42,7 @@ Public Class CgdistTest
     SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024",
             "INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31')")
     Sql("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_abi, tb_cab, tb_csbf, tb_rifriba) VALUES ('DEMO', " & Banca & ", 'Banca distinte', 3069, 1600, '000012345678', 'A9381')")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9381, 'Presentazione effetti', 'X', ' ')")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9381, 'Presentazione effetti', 'X', ' ')")
     Dim c As Object()() = {New Object() {Cliente1, "Rossi Srl", "Via Roma 1", "20100", "Milano", "MI", "RSSMRA80A01F205X", 100.5D, "2024-04-30", 5034, 11100},
                            New Object() {Cliente2, "Bianchi Spa", "Corso Italia 2", "10100", "Torino", "TO", "01234567890", 200D, "2024-05-31", 2008, 1000}}
     For Each r As Object() In c
@@ -67,7 +67,7 @@ Public Class CgdistTest
     Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = " & NumReg)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (" & Cliente1 & ", " & Cliente2 & ")")
     Sql("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & Banca)
-    Sql("DELETE FROM tabcauc WHERE codditt = 'DEMO' AND tb_codcauc = 9381")
+    Sql("DELETE FROM tabcauc WHERE tb_codcauc = 9381")
     For Each s As String In lstPulizia
       Sql(s)
     Next

@@ -10,7 +10,7 @@ Public Class CivaCancellaTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7108")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7108, 'Da cancellare')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (7108, 'Da cancellare')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BN__CIVA", "FRM__CIVA", host)

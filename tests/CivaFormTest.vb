@@ -37,7 +37,7 @@ Public Class CivaFormTest
 
   Private Function CodiciInTabella(ByVal oCld As CLD__BASE) As List(Of Integer)
     Dim lst As New List(Of Integer)
-    For Each r As DataRow In oCld.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE codditt = " & CStrSQL(Ditta)).Rows
+    For Each r As DataRow In oCld.OpenRecordset("SELECT tb_codciva FROM tabciva").Rows
       lst.Add(NTSCInt(r!tb_codciva))
     Next
     lst.Sort()
@@ -54,7 +54,7 @@ Public Class CivaFormTest
   Public Sub RunChild_FRM__CIVA_MostraNellaGrigliaLeRigheDiTabciva()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7101")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7101, 'Griglia di prova')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (7101, 'Griglia di prova')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -90,7 +90,7 @@ Public Class CivaFormTest
 
         ' One question ("save the changes?"), answered Yes.
         Assert.Equal(1, op.lstRisposte.Count)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desciva FROM tabciva WHERE tb_codciva = 7103 AND codditt = " & CStrSQL(Ditta))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desciva FROM tabciva WHERE tb_codciva = 7103")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Salvata dalla form", NTSCStr(dtt.Rows(0)!tb_desciva))
         Assert.False(CBool(frm.oCleCiva.RecordIsChanged))
@@ -116,7 +116,7 @@ Public Class CivaFormTest
         Dim drv As DataRowView = DirectCast(frm.dcCiva.Current, DataRowView)
         drv("tb_codciva") = 7107
         drv("tb_desciva") = "Doppione"
-        oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7107, 'Altra postazione')")
+        oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (7107, 'Altra postazione')")
         frm.tlbSalva.PerformClick()
         ' "Save the changes?" answered Yes, then the error of the save.
         Assert.Equal(2, op.lstTesti.Count)
@@ -139,7 +139,7 @@ Public Class CivaFormTest
   Public Sub TlbStampa_ScriveLaStampaDelReportConLeRighe()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7105")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7105, 'Stampata')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (7105, 'Stampata')")
     Dim strRpt As String = NuovaApp().RptDir
     Directory.CreateDirectory(strRpt)
     For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt"), "BS--CIV*.RPT")
@@ -177,7 +177,7 @@ Public Class CivaFormTest
   Public Sub TlbStampaVideo_MostraLAnteprimaConLeRighe()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7106")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7106, 'A video')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (7106, 'A video')")
     Dim strRpt As String = NuovaApp().RptDir
     Directory.CreateDirectory(strRpt)
     For Each f As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt"), "BS--CIV*.RPT")
@@ -218,8 +218,8 @@ Public Class CivaFormTest
   Public Sub TbMvcodiva_F9_ApreIlProgrammaDelloZoomSulCodice()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (7108, 7109)")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_mvcodiva) VALUES (" & CStrSQL(Ditta) & ", 7108, 'Saldo', 7109)")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES (" & CStrSQL(Ditta) & ", 7109, 'Aliquota di saldo')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_mvcodiva) VALUES (7108, 'Saldo', 7109)")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (7109, 'Aliquota di saldo')")
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Dim strAperto As String = ""

@@ -28,10 +28,10 @@ Public Class CorrTest
     SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024",
             "INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31')")
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg, tb_contiva) VALUES ('DEMO', 9303, 'Corrispettivi', ' ', 'C', 93039999)")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg, tb_contiva) VALUES ('DEMO', 9304, 'Fattura', ' ', 'V', 93039999)")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg, tb_contiva) VALUES (9303, 'Corrispettivi', ' ', 'C', 93039999)")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg, tb_contiva) VALUES (9304, 'Fattura', ' ', 'V', 93039999)")
     Sql("INSERT INTO caucset (cs_codcauc, cs_riga, cs_darave, cs_cd, cs_order, cs_deleted) VALUES (9303, 1, 'D', " & Cassa & ", 1, 'N')")
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq, tb_inded) VALUES ('DEMO', 9322, 'Aliquota 22 di prova', 22, 0)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_inded) VALUES (9322, 'Aliquota 22 di prova', 22, 0)")
     For Each c As Integer In New Integer() {Cassa, Ricavi}
       Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden) VALUES ('DEMO', " & c & ", 'S', 'Conto " & c & "', 'N', 'N')")
     Next
@@ -41,7 +41,7 @@ Public Class CorrTest
     Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_causale = 9303")
     Sql("DELETE FROM moviva WHERE codditt = 'DEMO' AND mi_causale = 9303")
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (" & Cassa & ", " & Ricavi & ")")
-    Sql("DELETE FROM tabcauc WHERE codditt = 'DEMO' AND tb_codcauc IN (9303, 9304)")
+    Sql("DELETE FROM tabcauc WHERE tb_codcauc IN (9303, 9304)")
     Sql("DELETE FROM caucset WHERE cs_codcauc = 9303")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9322")
     For Each s As String In lstPulizia

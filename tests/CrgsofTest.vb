@@ -131,7 +131,7 @@ Public Class CrgsofTest
     Dim oCldB As New CLD__BASE
     oCldB.Init(NuovaApp())
     oCldB.Execute("DELETE FROM tabciva WHERE tb_codciva IN (91321, 91322)")
-    oCldB.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES ('DEMO', 91321, 'Esente bollo 132', 0), ('DEMO', 91322, 'Non imponibile 132', 0)")
+    oCldB.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (91321, 'Esente bollo 132', 0), (91322, 'Non imponibile 132', 0)")
     Dim oCle As CLECRGSOF = Entity()
     Dim oCld As CLDCRGSOF = oCle.oCldGsof
     Pulisci(oCld)

@@ -30,7 +30,7 @@ Public Class CrsoffFormTest
     oCld.Execute("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = " & Lead)
     oCld.Execute("DELETE FROM acccrm WHERE codditt = 'DEMO' AND opcr_alopnome = 'ZZ228'")
     oCld.Execute("DELETE FROM accdito WHERE codditt = 'DEMO' AND opdi_opnome = 'admin'")
-    oCld.Execute("DELETE FROM tabmast WHERE codditt = 'DEMO' AND tb_codmast IN (9228, 9229)")
+    oCld.Execute("DELETE FROM tabmast WHERE tb_codmast IN (9228, 9229)")
     oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9228")
     oCld.Execute("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSCRSOFF'")
   End Sub
@@ -38,8 +38,8 @@ Public Class CrsoffFormTest
   ''' <summary>A customer and a supplier mastro, a warehouse, a lead admin may see and (bOfferta) a released offer of serie K on it.</summary>
   Private Sub Dati(ByVal oCld As CLD__BASE, ByVal bOfferta As Boolean)
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabmast (codditt, tb_codmast, tb_desmast, tb_tipomast, tb_codpcon) VALUES ('DEMO', 9228, 'Clienti 228', 'C', ' ')")
-    oCld.Execute("INSERT INTO tabmast (codditt, tb_codmast, tb_desmast, tb_tipomast, tb_codpcon) VALUES ('DEMO', 9229, 'Fornitori 228', 'F', ' ')")
+    oCld.Execute("INSERT INTO tabmast (tb_codmast, tb_desmast, tb_tipomast, tb_codpcon) VALUES (9228, 'Clienti 228', 'C', ' ')")
+    oCld.Execute("INSERT INTO tabmast (tb_codmast, tb_desmast, tb_tipomast, tb_codpcon) VALUES (9229, 'Fornitori 228', 'F', ' ')")
     oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9228, 'Magazzino 228')")
     oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1) VALUES ('DEMO', " & Lead & ", 'Lead offerte 228')")
     oCld.Execute("INSERT INTO acclead (codditt, opcr_opnome, opcr_codlead, opcr_crmvis, opcr_crmmod) VALUES ('DEMO', 'ZZ228', " & Lead & ", 'S', 'S')")

@@ -61,8 +61,8 @@ Public Class CsfacaTest
 
   ''' <summary>A contract of the customer, yearly, billed by quarter line by line ("A"): two lines of 800 and 400 a year.</summary>
   Private Sub NuovoContratto(ByVal strPeriodfc As String, ByVal dCanonefatRinn As Decimal, ByVal dCanonefat1 As Decimal, ByVal dCanonefat2 As Decimal)
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq, tb_tipiva) VALUES ('DEMO', 9215, 22, 1)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_scopaga, tb_speinca) VALUES ('DEMO', 9215, 'Rimessa', 0, 0)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq, tb_tipiva) VALUES (9215, 22, 1)")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_scopaga, tb_speinca) VALUES (9215, 'Rimessa', 0, 0)")
     Sql("INSERT INTO tabcove (codditt, tb_codcove, tb_concove, tb_concova) VALUES ('DEMO', 9215, 9215001, 9215002)")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9215, 'Magazzino canoni')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9215, 'Canoni', 0, 0, 0, 0, 0, ' ', 'V')")

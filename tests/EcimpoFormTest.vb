@@ -122,7 +122,7 @@ Public Class EcimpoFormTest
     Try
       t.Dati(oCld, True, 0)
       oCld.Execute("DELETE FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & EcimpoTest.Numordx & "'")
-      oCld.Execute("INSERT INTO tabpcon (codditt, tb_codpcon, tb_struttura, tb_despcon) VALUES ('', 'Z98', 'S', 'Piano e-commerce')")
+      oCld.Execute("INSERT INTO tabpcon (tb_codpcon, tb_struttura, tb_despcon) VALUES ('Z98', 'S', 'Piano e-commerce')")
       oCld.Execute("UPDATE tabanaz SET tb_azcodpcon = 'Z98' WHERE codditt = 'DEMO'")
       oCld.Execute("INSERT INTO anagrax (codditt, an_contox, an_dtins, an_descr1, an_persfg, an_sesso, an_citta, an_impbus) VALUES ('DEMO', 'WEB-198-C', '" & EcimpoTest.Anno & "-06-03', 'Rossi Mario', 'F', 'M', 'Verona', 'N')")
       oCld.Execute("INSERT INTO destdivx (codditt, dd_contox, dd_coddestx, dd_dtins, dd_nomdest, dd_locdest, dd_impbus) VALUES ('DEMO', 'WEB-198-C', 'CASA', '" & EcimpoTest.Anno & "-06-03', 'Rossi Mario casa', 'Padova', 'N')")
@@ -150,7 +150,7 @@ Public Class EcimpoFormTest
         If h IsNot Nothing Then h.Close() : h.Dispose()
       Next
       oCld.Execute("UPDATE tabanaz SET tb_azcodpcon = " & CStrSQL(strPcon) & " WHERE codditt = 'DEMO'")
-      oCld.Execute("DELETE FROM tabpcon WHERE codditt = '' AND tb_codpcon = 'Z98'")
+      oCld.Execute("DELETE FROM tabpcon WHERE tb_codpcon = 'Z98'")
       oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = 96150001")
       oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 96150001")
       oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'CC' AND tb_numcodl = 9615")

@@ -58,10 +58,10 @@ Public Class EcimpoTest
         oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop, rp_idaz) VALUES ('BSECIMPO', 'OPZIONI', '.', ' ', '" & kv(0) & "', '" & kv(1) & "', 'DEMO')")
       Next
     End If
-    oCld.Execute("INSERT INTO tabmast (codditt, tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES ('', ' ', " & Mastro & ", 'C', 'Clienti e-commerce')")
+    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', " & Mastro & ", 'C', 'Clienti e-commerce')")
     oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tmagazz) VALUES ('DEMO', " & TipoBF & ", 'Impegni e-commerce', " & Magaz & ")")
     oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', " & Magaz & ", 'Magazzino e-commerce')")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', " & Paga & ", 'Carta di credito')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (" & Paga & ", 'Carta di credito')")
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente e-commerce 198', " & Paga & ")")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', '" & Codart & "', 'Articolo e-commerce 198', 'PZ', 0, 1, 0, 0, 'N')")
     oCld.Execute("INSERT INTO testordx (codditt, td_numordx, td_contox, td_coddestx, td_dtins, td_datord, td_codpaga, td_vettor, td_acuradi, td_scorpo, td_impbus) VALUES" &

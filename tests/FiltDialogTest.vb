@@ -12,7 +12,7 @@ Public Class FiltDialogTest
     oCld.Execute("INSERT INTO campi (cb_nomtab, cb_nomcampo, cb_descampo, cb_tipocampo, cb_size, cb_ordinalposition) VALUES ('tabciva', 'tb_codciva', 'ZZ Codice IVA', 4, 9, 1)")
     oCld.Execute("INSERT INTO tabelle (cb_nomtab, cb_destab) VALUES ('tabciva', 'ZZ Codici IVA')")
     For Each n As Integer In New Integer() {9901, 9902, 9903}
-      oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES ('DEMO', " & n & ", 'ZZ filt')")
+      oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (" & n & ", 'ZZ filt')")
     Next
     Return oCld
   End Function
@@ -52,7 +52,7 @@ Public Class FiltDialogTest
         dtr("xx_valore") = "9901"
         dtr("xx_valorea") = "9902"
         Dim strWhere As String = ctl.GeneraQuerySQL()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE codditt = 'DEMO' AND " & strWhere & " ORDER BY tb_codciva")
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE " & strWhere & " ORDER BY tb_codciva")
         Assert.Equal(2, dtt.Rows.Count)
         Assert.Equal(9902, NTSCInt(dtt.Rows(1)!tb_codciva))
         Assert.Equal("{tabciva.tb_codciva} in 9901 to 9902", ctl.GeneraQueryReport())

@@ -61,9 +61,9 @@ Public Class GscoRinnoviTest
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente rinnovi', 9085, 0)")
     oCld.Execute("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', " & Tipo & ", 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_controp) VALUES ('DEMO', 'Z085ART', 'Articolo contratto', 'PZ', 9085, 9085)")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES ('DEMO', 9085, 'IVA contratti', 22)")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9085, 'IVA contratti', 22)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_descove) VALUES ('DEMO', 9085, 'Ricavi contratti')")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9085, 'Pagamento rinnovi')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9085, 'Pagamento rinnovi')")
     ' The application with its report folder as the start gives it (the Word entity looks for its images beside it).
     Dim oApp As CLE__APP = NuovaApp()
     Dim t As String = IO.Path.Combine(IO.Path.GetTempPath, "sytavan")
@@ -131,9 +131,9 @@ Public Class GscoRinnoviTest
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente rinnovi', 9085, 0)")
     oCld.Execute("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', " & Tipo & ", 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_controp) VALUES ('DEMO', 'Z085ART', 'Articolo contratto', 'PZ', 9085, 9085)")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES ('DEMO', 9085, 'IVA contratti', 22)")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9085, 'IVA contratti', 22)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_descove) VALUES ('DEMO', 9085, 'Ricavi contratti')")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9085, 'Pagamento rinnovi')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9085, 'Pagamento rinnovi')")
     oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric) VALUES ('DEMO', 'Z085ART', 'M085A'), ('DEMO', 'Z085ART', 'M085B'), ('DEMO', 'Z085ALT', 'M085C')")
     Dim frm As FRMCSGSCO = Nothing
     Dim host As Form = Nothing

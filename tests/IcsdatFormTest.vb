@@ -16,7 +16,7 @@ Public Class IcsdatFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_stato, an_pariva) VALUES ('DEMO', " & Conto & ", 'Cliente Intrastat 207', 'C', 'DE', '123456789')")
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipreg) VALUES ('DEMO', " & Causale & ", 'Fattura CEE 207', 'V')")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipreg) VALUES (" & Causale & ", 'Fattura CEE 207', 'V')")
     Return oCld
   End Function
 

@@ -40,7 +40,7 @@ Public Class MgdocuDialog2Test
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9761, 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9761, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente 176', 9761)", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'MGD176A', 'Articolo A', 'PZ', 9761, 'N', 'N')," &
         " (@p0, 'MGD176B', 'Articolo B', 'PZ', 9761, 'N', 'N'), (@p0, 'MGD176K', 'Kit', 'PZ', 9761, 'N', 'N'), (@p0, 'MGD176S', 'Con matricole', 'PZ', 9761, 'N', 'S')", Ditta)
@@ -49,7 +49,7 @@ Public Class MgdocuDialog2Test
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES " &
         "(@p0, 9761, 'Scarico 176', -1, 0, 0, 0, 'N', 'U'), (@p0, 9762, 'Scarico dal terzista 176', -1, 0, 0, 0, 'N', 'S')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9761, 'DDT 176', 9761, 9761)", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9761, 'Pagamento 176')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9761, 'Pagamento 176')")
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
   End Sub
 

@@ -40,14 +40,14 @@ Public Class MgdocuDialog3Test
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, @p1, 22)", Ditta, Cod)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (@p0, 22)", Cod)
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente dialoghi 176', 1, @p2)", Ditta, Cliente, Cod)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'MGD3A', 'Articolo 176 A', 'PZ', @p1, 'N'), (@p0, 'MGD3B', 'Articolo 176 B', 'PZ', @p1, 'N')", Ditta, Cod)
     Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
         "(@p0, 'MGD3A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10, 'N', 0, ' '), (@p0, 'MGD3A', @p1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 12.5, 'S', 0, ' '), (@p0, 'MGD3B', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 4, 'N', 0, ' ')", Ditta, Cod)
     Sql("INSERT INTO tablist (codditt, tb_codlist, tb_deslist, tb_ivato) VALUES (@p0, @p1, 'Listino netto 176', 'N')", Ditta, Cod)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Magazzino 176')", Ditta, Cod)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, @p1, 'Rimessa 176')", Ditta, Cod)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (@p0, 'Rimessa 176')", Cod)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 176', -1, 1, 0, 0, 0, 'N', 'V')", Ditta, Cod)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'DDT 176', @p1, @p1)", Ditta, Cod)
   End Sub

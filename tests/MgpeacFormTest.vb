@@ -7,7 +7,7 @@ Public Class MgpeacFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9871")
-    oCld.ExecutePar("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc) VALUES (@p0, 9871, 'Ricevimento fatture di prova')", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9871, 'Ricevimento fatture di prova')", CLE__APP.DBTIPO.DBAZI)
     nCaurcft = NTSCInt(oCld.OpenRecordsetPar("SELECT tb_caurcft FROM tabpeac WHERE codditt = @p0 AND tb_codpeac = 1", CLE__APP.DBTIPO.DBAZI, Ditta).Rows(0)!tb_caurcft)
     Return oCld
   End Function

@@ -212,6 +212,32 @@ Public Class NumeFormTest
     End Using
   End Sub
 
+  ''' <summary>A click on "Clienti": the grid shows the customers' numerators, each with its ledger's description (tabmast, the installation's, beside the company's tabnuma).</summary>
+  <Fact>
+  Public Sub Clienti_NumeratoriConIlMastro()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'CC' AND tb_numserie = 'Z9'")
+    oCld.Execute("DELETE FROM tabmast WHERE tb_codpcon = ' ' AND tb_codmast = 958")
+    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', 958, 'C', 'Clienti 58')")
+    oCld.Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'CC', 'Z9', 958, 5)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim li As ListBox = frm.liTipo
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "CC")))
+        Assert.Equal("CC", frm.strTipoSelected)
+        Dim grid As DataGridView = frm.grDati
+        Dim riga As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow AndAlso NTSCStr(r.Cells("tb_numserie").Value) = "Z9")
+        Assert.Equal("Clienti 58", NTSCStr(DirectCast(riga.DataBoundItem, DataRowView)!xx_numcodl))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'CC' AND tb_numserie = 'Z9'")
+        oCld.Execute("DELETE FROM tabmast WHERE tb_codpcon = ' ' AND tb_codmast = 958")
+      End Try
+    End Using
+  End Sub
+
   Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
     Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
     li.TopIndex = n

@@ -63,13 +63,13 @@ Public Class NuoveFinestreTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES (@p0, 'N')", Ditta)
       bAnaditac = True
     End If
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES (@p0, 9682, 'IVA 682', 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9682, 'IVA 682', 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino) VALUES (@p0, @p1, 'C', 'Cliente 682', 9682, 1)", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'GAC682A', 'Articolo 682', 'PZ', 9682, 'N'), (@p0, 'PRO683A', 'Articolo 683', 'PZ', 9682, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9682, 'Magazzino 682')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9682, 'Vendita 682', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9682, 'DDT 682', 9682, 9682)", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9682, 'Rimessa 682')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9682, 'Rimessa 682')")
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
   End Sub
 

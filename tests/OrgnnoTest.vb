@@ -54,12 +54,12 @@ Public Class OrgnnoTest
     oCld = New CLD__BASE
     oCld.Init(oApp)
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9646, 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9646, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente nota 646')", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'GNN646A', 'Articolo nota', 'PZ', 9646, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9646, 'Magazzino 646')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9646, 'Prelievo 646', 0, 0, 0, 0, 0, 'N', 'V')", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9646, 'Pagamento 646')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9646, 'Pagamento 646')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9646, 'Nota di prelievo 646', 9646, 9646)", Ditta)
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_datord, td_conto, td_magaz, td_tipobf) VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 9646, 9646)",
         Ditta, Anno, Serie, New Date(Anno, 3, 2), Cliente)

@@ -41,11 +41,11 @@ Public Class OrgsorImportaFormTest
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9743, 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9743, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente import 074')", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'ORGIMPA', 'Articolo A', 'PZ', 9743, 'N'), (@p0, 'ORGIMPB', 'Articolo B', 'PZ', 9743, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9743, 'Magazzino import')", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9743, 'Pagamento import')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9743, 'Pagamento import')")
     ' Orders 11 and 12 of the customer; row 2 of order 12 is already fulfilled.
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_valuta, td_flevas)" &
         " VALUES (@p0, 'R', @p1, @p2, 11, @p3, @p4, 0, 'C'), (@p0, 'R', @p1, @p2, 12, @p3, @p4, 0, 'C')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))

@@ -16,7 +16,7 @@ Public Class PapnpaFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_codcauc) VALUES ('DEMO', 9158, 9158)")
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_contiva) VALUES ('DEMO', 9158, 'Parcella di prova', 9158003)")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_contiva) VALUES (9158, 'Parcella di prova', 9158003)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove) VALUES ('DEMO', 9158, 9158002)")
     oCld.Execute("INSERT INTO tabesco (codditt, tb_codesco, tb_desesco) VALUES ('DEMO', " & Anno & ", 'Esercizio " & Anno & "')")
     Return oCld
@@ -33,7 +33,7 @@ Public Class PapnpaFormTest
     oCld.Execute("DELETE FROM moviva WHERE codditt = 'DEMO' AND mi_codiva = 9158")
     oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = 9158001")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9159")
-    oCld.Execute("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga IN (9158, 9159)")
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9158, 9159)")
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 9158")
     oCld.Execute("DELETE FROM liqiva WHERE codditt = 'DEMO' AND li_codiva = 9158")
     For Each strTab As String In New String() {"tablipe WHERE codditt = 'DEMO' AND tb_lipeanno", "tabduri WHERE codditt = 'DEMO' AND tb_anno", "tabatti WHERE codditt = 'DEMO' AND tb_anno", "anaziva WHERE codditt = 'DEMO' AND ai_aanno"}
@@ -210,9 +210,9 @@ Public Class PapnpaFormTest
   Public Sub TlbElabora_ConIncassi_FatturaInContantiConIlSuoIncasso()
     Dim oCld As CLD__BASE = Dati()
     ' Payment 9158: cash on account 9158004 with receipt causal 9159; 9159: cash with no causal.
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc) VALUES ('DEMO', 9159, 'Incasso di prova')")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_concassp, tb_codcauc) VALUES ('DEMO', 9158, 'Contanti', 9158004, 9159)")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_concassp, tb_codcauc) VALUES ('DEMO', 9159, 'Contanti senza causale', 9158004, 0)")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9159, 'Incasso di prova')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_concassp, tb_codcauc) VALUES (9158, 'Contanti', 9158004, 9159)")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_concassp, tb_codcauc) VALUES (9159, 'Contanti senza causale', 9158004, 0)")
     Documento(oCld, "1", 7, 9158)
     Documento(oCld, "1", 8, 9158)
     Documento(oCld, "1", 9, 9158)

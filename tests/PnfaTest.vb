@@ -43,7 +43,7 @@ Public Class PnfaTest
     Dim oCld As CLD__BASE = oCle.oCldPnfa
     Pulisci(oCld)
     oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_codcauc) VALUES ('DEMO', 9515, 9515)")
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_contiva) VALUES ('DEMO', 9515, 'Fattura di prova', 9515003)")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_contiva) VALUES (9515, 'Fattura di prova', 9515003)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove) VALUES ('DEMO', 9515, 9515002)")
     Documento(oCld, 1, 9515)
     Try

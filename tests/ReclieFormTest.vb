@@ -18,7 +18,7 @@ Public Class ReclieFormTest
 
   Private Sub Prepara(ByVal oCld As CLD__BASE)
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast, codditt) VALUES (' ', " & MASTRO & ", 'C', 'Clienti retail 098', 'DEMO')")
+    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', " & MASTRO & ", 'C', 'Clienti retail 098')")
     For Each strPers As String In New String() {"ClieCreaAnagra", "ClieCreaAziende"}
       oCld.Execute("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES ('DEMO', '" & strPers & "', '" & Operatore & "', -1)")
     Next

@@ -25,7 +25,7 @@ Partial Public Class RegsreFormTest
     File.Delete(strIn) : File.Delete(strOut)
     oCld.ExecutePar("UPDATE tabpaga SET tb_tipincecr = 'C' WHERE tb_codpaga = @p0", CLE__APP.DBTIPO.DBAZI, PAGA)
     oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga IN (9203, @p0)", CLE__APP.DBTIPO.DBAZI, CARTA)
-    oCld.ExecutePar("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_tipincecr) VALUES (@p0, @p1, 'Bancomat 201', 3, 1, 'B'), (@p0, 9203, 'Tre rate 201', 3, 3, 'C')", CLE__APP.DBTIPO.DBAZI, Ditta, CARTA)
+    oCld.ExecutePar("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_tipincecr) VALUES (@p0, 'Bancomat 201', 3, 1, 'B'), (9203, 'Tre rate 201', 3, 3, 'C')", CLE__APP.DBTIPO.DBAZI, CARTA)
     oCld.ExecutePar("DELETE FROM tabcpos WHERE codditt = @p0 AND tb_codcpos = 9201", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("INSERT INTO tabcpos (codditt, tb_codcpos, tb_descpos, tb_filein, tb_fileout, tb_timeout, tb_bloccapaga, tb_cfgnum1) VALUES (@p0, 9201, 'POS 201', @p1, @p2, 1, 'S', @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, strIn, strOut, CARTA)
     oCld.ExecutePar("UPDATE tabrepc SET tb_codcpos = 9201 WHERE codditt = @p0 AND tb_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, PuntoCassa())

@@ -39,9 +39,9 @@ Public Class RegsreFormTest
     oCld.ExecutePar("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Negozio 201')", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
     oCld.ExecutePar("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita banco 201', -1, 1, 0, 0, 0, 'N', 'V')", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
     oCld.ExecutePar("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'Banco 201', @p1, @p1)", CLE__APP.DBTIPO.DBAZI, Ditta, TIPOBF)
-    oCld.ExecutePar("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_gioiniz, tb_gioperi) VALUES (@p0, @p1, 'Contanti 201', 1, 1, 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, PAGA)
+    oCld.ExecutePar("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_gioiniz, tb_gioperi) VALUES (@p0, 'Contanti 201', 1, 1, 0, 0)", CLE__APP.DBTIPO.DBAZI, PAGA)
     oCld.ExecutePar("INSERT INTO movcassa (codditt, mc_progr, mc_causale, mc_codrepc, mc_datmov, mc_idchiusura, mc_importo) VALUES (@p0, 920101, 'V', @p1, @p2, 0, 100)", CLE__APP.DBTIPO.DBAZI, Ditta, strPc, Date.Today)
-    oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, codditt) VALUES (@p0, 'IVA 201', 22, @p1)", CLE__APP.DBTIPO.DBAZI, IVA, Ditta)
+    oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (@p0, 'IVA 201', 22)", CLE__APP.DBTIPO.DBAZI, IVA)
     oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES (@p0, @p1, 'Articolo 201', 'PZ', @p2, 'N', 92010002)", CLE__APP.DBTIPO.DBAZI, Ditta, ART, IVA)
     oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_prezzo, lc_conto) VALUES (@p0, @p1, 1, 10, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, ART)
     Return oCld
@@ -538,7 +538,7 @@ Public Class RegsreFormTest
   Public Sub Scadenze_DalCodicePagamento()
     Dim oCld As CLD__BASE = Dati()
     oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = 9202", CLE__APP.DBTIPO.DBAZI)
-    oCld.ExecutePar("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_gioiniz, tb_gioperi, tb_decpaga) VALUES (@p0, 9202, 'Due rate 201', 1, 2, 30, 30, 1)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_numrate, tb_gioiniz, tb_gioperi, tb_decpaga) VALUES (9202, 'Due rate 201', 1, 2, 30, 30, 1)", CLE__APP.DBTIPO.DBAZI)
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Dim aRate(8) As Decimal, dtPrima As Object = Nothing

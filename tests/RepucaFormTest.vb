@@ -14,7 +14,7 @@ Public Class RepucaFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     oCld.Execute("INSERT INTO tabrere (codditt, tb_codrere, tb_desrere, tb_codstab) VALUES ('DEMO', 9206, 'Reparto 206', 0)")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tipincecr) VALUES ('DEMO', 9206, 'Contanti 206', 'C')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tipincecr) VALUES (9206, 'Contanti 206', 'C')")
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', 92060001, 'Cassa negozio 206', 'G')")
     Return oCld
   End Function

@@ -32,8 +32,8 @@ Public Class RiefTest
             "INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31')")
     SeManca("tabpecg", "codditt = 'DEMO' AND tb_codpecg = 1",
             "INSERT INTO tabpecg (codditt, tb_codpecg, tb_cauraggef, tb_contreff, tb_coneff) VALUES ('DEMO', 1, 9301, 0, 93019999)")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9301, 'Raggruppamento RB', 'X', ' ')")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9302, 'Giroconto', 'G', ' ')")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9301, 'Raggruppamento RB', 'X', ' ')")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9302, 'Giroconto', 'G', ' ')")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden, an_codbanc, an_agente, an_abi, an_cab) " &
         "VALUES ('DEMO', " & Conto & ", 'C', 'Cliente raggruppamento', 'S', 'S', 0, 0, 3069, 1600)")
     For Each r As Object() In New Object()() {New Object() {93011, 100, 10}, New Object() {93012, 50, 20}}
@@ -48,7 +48,7 @@ Public Class RiefTest
     Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
     Sql("DELETE FROM ttstrief WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    Sql("DELETE FROM tabcauc WHERE codditt = 'DEMO' AND tb_codcauc IN (9301, 9302)")
+    Sql("DELETE FROM tabcauc WHERE tb_codcauc IN (9301, 9302)")
     For Each s As String In lstPulizia
       Sql(s)
     Next

@@ -108,8 +108,8 @@ Public Class ScadFormErroriTest
     Else
       oCld.Execute("UPDATE tabpecg SET tb_caustriscse = 9921 WHERE codditt = 'DEMO'")
     End If
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9921, 'Compensazione', 'X', 'N'), " &
-                 "('DEMO', 9922, 'Fattura', 'N', 'F'), ('DEMO', 9923, 'Nota di accredito', 'N', 'N')")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9921, 'Compensazione', 'X', 'N'), " &
+                 "(9922, 'Fattura', 'N', 'F'), (9923, 'Nota di accredito', 'N', 'N')")
     Scadenza(oCld, "Z", 23, 1, 300D, "D", 9922)
     Scadenza(oCld, "Z", 24, 1, -300D, "A", 9923)
     Dim host As Form = Nothing

@@ -47,15 +47,15 @@ Public Class TvtrasTest
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = " & Codiva)
-    oCld.Execute("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga = " & Codpaga)
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = " & Codpaga)
   End Sub
 
   Private Sub Anagrafiche(ByVal oCld As CLD__BASE)
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente terminale 107', " & Codpaga & ")")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm, ar_geslotti) VALUES ('DEMO', '" & Codart &
                  "', 'Articolo terminale 107', 'PZ', " & Codiva & ", 1, 0, 0, 'N', 'N')")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES ('DEMO', " & Codiva & ", 'IVA 107', 22)")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', " & Codpaga & ", 'Pagamento 107')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (" & Codiva & ", 'IVA 107', 22)")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (" & Codpaga & ", 'Pagamento 107')")
   End Sub
 
   ''' <summary>strLine with strVal written from position nPos (1-based), as the terminal's fixed-width records are.</summary>

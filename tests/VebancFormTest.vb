@@ -41,7 +41,7 @@ Public Class VebancFormTest
   <Fact>
   Public Sub TlbSalva_NuovaBancaECondizione_InTabbancECondban()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, codditt, tb_descauc) VALUES (" & COD & ", 'DEMO', 'Causale 075')")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (" & COD & ", 'Causale 075')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)

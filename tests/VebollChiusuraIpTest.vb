@@ -41,7 +41,7 @@ Public Class VebollChiusuraIpTest
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga IN (9594, 9595)")
     Sql("DELETE FROM tabcaum WHERE tb_codcaum IN (9594, 9595)")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9594")
-    Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga = 9594")
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9594")
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
   End Sub
 
@@ -75,7 +75,7 @@ Public Class VebollChiusuraIpTest
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9595, 'Scarico a produzione', -1, 0, 0, 0, 0, 'N', 'S')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9594, 'Carico da produzione', 1, 0, 0, 0, 0, 'N', 'C')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9594, 'Carico produzione', 9594, 9594)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9594, 'Pagamento carichi')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9594, 'Pagamento carichi')")
     ' The production order: 2 of VEBIPPF, open. Its commitments: 4 of VEBIPC1 and 1 of VEBIPC2 (valued 8 and 3),
     ' both in a pick note (rows 1 and 2), all open; committed and reserved accordingly.
     Dim strOrd As String = "', " & Anno & ", '" & Serie & "', 1, '2026-03-01', 'C')"

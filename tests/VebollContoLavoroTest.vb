@@ -37,7 +37,7 @@ Public Class VebollContoLavoroTest
     Sql("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum IN (9523, 9524, 9526, 9527)")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9523")
     Sql("DELETE FROM tabpepr WHERE codditt = 'DEMO'")
-    Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga = 9523")
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9523")
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     bAnaditac = False
   End Sub
@@ -58,7 +58,7 @@ Public Class VebollContoLavoroTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
       bAnaditac = True
     End If
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9523, 'Pagamento conto lavoro')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9523, 'Pagamento conto lavoro')")
     Sql("INSERT INTO tabpepr (codditt, tb_clavman) VALUES ('DEMO', '" & If(bClavMan, "S", "N") & "')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_flclavo) VALUES ('DEMO', 9523, 'Merce del cliente', 'C'), ('DEMO', 9525, 'Presso il terzista', 'F')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES " &

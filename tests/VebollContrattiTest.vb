@@ -60,7 +60,7 @@ Public Class VebollContrattiTest
     Assert.False(oCle.bModCCC)
     oCle.bModCCC = True
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9517, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9517, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente contratti', 1), ('DEMO', " & Cliente + 1 & ", 'C', 'Altro cliente', 1)")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEB517A', 'Articolo in promozione', 'PZ', 9517, 'N'), ('DEMO', 'VEB517B', 'Articolo omaggio', 'PZ', 9517, 'N')")
     Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &

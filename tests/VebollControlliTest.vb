@@ -77,7 +77,7 @@ Public Class VebollControlliTest
     For i As Integer = 0 To aOpzioni.Length - 1 Step 2
       Opzione(aOpzioni(i), aOpzioni(i + 1))
     Next
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES ('DEMO', 9541, 'Ordinaria 22', 22, 1)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES (9541, 'Ordinaria 22', 22, 1)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente controlli', 1)")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEU5A', 'Articolo controlli', 'PZ', 9541, 'N', 95000002)")
     Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
@@ -85,7 +85,7 @@ Public Class VebollControlliTest
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9541, 'Magazzino controlli')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9541, 'Vendita controlli', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9541, 'DDT controlli', 9541, 9541)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9541, 'Pagamento controlli')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9541, 'Pagamento controlli')")
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
   End Sub
 

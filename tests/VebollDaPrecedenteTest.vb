@@ -36,14 +36,14 @@ Public Class VebollDaPrecedenteTest
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, @p1, 22)", Ditta, Cod)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (@p0, 22)", Cod)
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente precedente 47', @p2)", Ditta, Cliente, Cod)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VB47P', 'Articolo precedente 47', 'PZ', @p1, 'N')", Ditta, Cod)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Magazzino 47')", Ditta, Cod)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 47', -1, 1, 0, 0, 0, 'N', 'V')", Ditta, Cod)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'DDT precedente 47', @p1, @p1)", Ditta, Cod)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
-        "VALUES (@p0, @p1, 'Pagamento 47', 2, 1, 1, 30, 0, 0, 0, 0, 0, '0', 'N', 'N', ' ')", Ditta, Cod)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
+        "VALUES (@p0, 'Pagamento 47', 2, 1, 1, 30, 0, 0, 0, 0, 0, '0', 'N', 'N', ' ')", Cod)
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
     Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_totdoc, tm_ccambiati, tm_flcont, tm_flprov)" &
         " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, @p5, @p5, @p5, @p5, 'N', 0, 25.62, 1, 'N', 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)

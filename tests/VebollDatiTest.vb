@@ -43,7 +43,7 @@ Public Class VebollDatiTest
     ' The company's document settings (anaditac), which the document type's options are read with.
     bAnaditac = oCle.oCldBoll.OpenRecordset("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
     If bAnaditac Then Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9531, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9531, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_gescon) VALUES ('DEMO', @p0, 'C', 'Cliente CONAI', 'S')", Cliente)
     Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest, dd_stato) VALUES ('DEMO', @p0, 1, 'Deposito Lione', 'F'), ('DEMO', @p0, 2, 'Deposito Torino', 'I')", Cliente)
     For Each strArt As String In {"VEB310A", "VEB310C"}

@@ -41,10 +41,10 @@ Public Class VebollDialoghiRigaTest
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, @p1, 22)", Ditta, Cod)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (@p0, 22)", Cod)
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente righe 176', 1, @p2)", Ditta, Cliente, Cod)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Magazzino 176')", Ditta, Cod)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, @p1, 'Rimessa 176')", Ditta, Cod)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (@p0, 'Rimessa 176')", Cod)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 176', -1, 1, 0, 0, 0, 'N', 'V')", Ditta, Cod)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'DDT 176', @p1, @p1)", Ditta, Cod)
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")

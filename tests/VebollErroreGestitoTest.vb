@@ -37,13 +37,13 @@ Public Class VebollErroreGestitoTest
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9441, 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9441, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente errori', 9441)", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'VEE144A', 'Articolo A', 'PZ', 9441, 'N', 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_flclavo) VALUES (@p0, 9441, 'Magazzino errori', ' ')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9441, 'Scarico errori', -1, 0, 0, 0, 'N', 'U')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9441, 'DDT errori', 9441, 9441)", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9441, 'Pagamento errori')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9441, 'Pagamento errori')")
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
     Dim host As Form = Nothing
     Dim frm As Object = Nothing

@@ -65,7 +65,7 @@ Public Class VebollEvasioneTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
       bAnaditac = True
     End If
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9512, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9512, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente evasione')")
     For Each strArt As String In New String() {"VEBEVA1", "VEBEVA2"}
       Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', '" & strArt & "', 'Articolo evasione', 'PZ', 9512, 'N')")
@@ -73,7 +73,7 @@ Public Class VebollEvasioneTest
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9511, 'Magazzino evasione')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9511, 'Vendita evasione', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9511, 'DDT evasione', 9511, 9511)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9511, 'Pagamento evasione')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9511, 'Pagamento evasione')")
     ' The saved customer order: 10 of VEBEVA1 and 4 of VEBEVA2 (2 packages), both open; VEBEVA1 committed 10.
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas) VALUES ('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", '2026-03-01', 'C')")
     Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_magaz, mo_quant, mo_colli, mo_valore, mo_quaeva, mo_coleva, mo_flevas) VALUES " &

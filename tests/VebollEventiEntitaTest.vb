@@ -76,13 +76,13 @@ Public Class VebollEventiEntitaTest
       bAnaditac = True
     End If
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES (@p0, 9748, 'IVA 748', 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9748, 'IVA 748', 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente 748', 9748), (@p0, @p2, 'F', 'Fornitore 748 A', 9748), (@p0, @p3, 'F', 'Fornitore 748 B', 9748)",
         Ditta, Cliente, Cliente + 1, Cliente + 2)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_magconto, tb_flclavo) VALUES (@p0, 9748, 'Magazzino 748', 0, ' '), (@p0, 9749, 'Presso cliente 748', @p1, 'C')", Ditta, Cliente)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9748, 'Vendita 748', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz, tb_magazcl) VALUES (@p0, 9748, 'DDT 748', 9748, 9748, 'N'), (@p0, 9749, 'DDT presso cliente 748', 9748, 0, 'M')", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9748, 'Rimessa 748')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9748, 'Rimessa 748')")
     Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
     frm.cbTipoDoc.SelectedValue = "B"
     frm.edAnnoDoc.Text = "2026"

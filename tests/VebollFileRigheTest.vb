@@ -37,7 +37,7 @@ Public Class VebollFileRigheTest
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9532, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9532, 22)")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBFIL1', 'Articolo file 1', 'PZ', 9532, 'N'), ('DEMO', 'VEBFIL2', 'Articolo file 2', 'PZ', 9532, 'N')")
   End Sub
 

@@ -43,13 +43,13 @@ Public Class VebollGiacenzaImpegniTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES (@p0, 'N')", Ditta)
       bAnaditac = True
     End If
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq) VALUES (@p0, 9688, 'IVA 688', 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9688, 'IVA 688', 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino) VALUES (@p0, @p1, 'C', 'Terzista 688', 9688, 1)", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'GIU688A', 'Articolo 688 A', 'PZ', 9688, 'N'), (@p0, 'GIU688B', 'Articolo 688 B', 'PZ', 9688, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_gestipcl) VALUES (@p0, 9688, 'Terzista 688', 'S'), (@p0, 9689, 'Altro 689', 'N')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9688, 'Invio al terzista 688', 1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9688, 'DDT 688', 9688, 9688)", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9688, 'Rimessa 688')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9688, 'Rimessa 688')")
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
   End Sub
 

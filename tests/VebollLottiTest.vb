@@ -36,7 +36,7 @@ Public Class VebollLottiTest
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9582, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9582, 22)")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_geslotti) VALUES ('DEMO', 'VEBLOT1', 'Articolo a lotti', 'PZ', 9582, 'N', 'S')")
     Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, 1, ""), String.Join(" | ", lstMsg))
     Assert.True(oCle.AggiungiRigaCorpo(False, "VEBLOT1"), String.Join(" | ", lstMsg))

@@ -59,7 +59,7 @@ Public Class VebollOrdineNuovoTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES (@p0, 'N')", Ditta)
       bAnaditac = True
     End If
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9582, 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9582, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente ordine nuovo')", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEBONU1', 'Articolo ordine nuovo', 'PZ', 9582, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9581, 'Magazzino ordine nuovo')", Ditta)

@@ -38,7 +38,7 @@ Public Class VebollRegCassaTest
     Pulisci()
     Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "regcassa_" & Guid.NewGuid.ToString("N"), "SCONTRIN.TXT")
     Try
-      Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9552, 22)")
+      Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9552, 22)")
       Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBRCA1', 'Articolo cassa', 'PZ', 9552, 'N')")
       Assert.True(oCle.NuovoDocumento("DEMO", "B", 2026, "R", 1, ""), String.Join(" | ", lstMsg))
       Assert.True(oCle.AggiungiRigaCorpo(False, "VEBRCA1"))

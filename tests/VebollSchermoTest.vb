@@ -34,13 +34,13 @@ Public Class VebollSchermoTest
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES (@p0, 9573, 22)", Ditta)
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9573, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_indir, an_citta, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente schermo 571', 'Via Larga 3', 'Lodi', 9573)", Ditta, Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'VEB571A', 'Articolo schermo A', 'PZ', 9573, 'N'), (@p0, 'VEB571B', 'Articolo schermo B', 'PZ', 9573, 'N')", Ditta)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9573, 'Magazzino 571')", Ditta)
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9573, 'Vendita 571', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, 9573, 'DDT 571', 9573, 9573)", Ditta)
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9573, 'Rimessa 571')", Ditta)
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9573, 'Rimessa 571')")
     Sql("INSERT INTO tabvett (codditt, tb_codvett, tb_desvett) VALUES (@p0, 9573, 'Trasporti 571')", Ditta)
   End Sub
 

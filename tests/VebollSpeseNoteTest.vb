@@ -57,7 +57,7 @@ Public Class VebollSpeseNoteTest
     End If
     ' The option of the DDTs among the company's document options, as the user sets it.
     Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', 'B', 'CumulaSpeseTraspInEvasNote', '" & nCumula & "')")
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9581, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9581, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente note')")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBNOT1', 'Articolo note', 'PZ', 9581, 'N')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9581, 'Magazzino note')")

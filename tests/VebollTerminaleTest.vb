@@ -40,7 +40,7 @@ Public Class VebollTerminaleTest
     Pulisci()
     Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "terminale_" & Guid.NewGuid.ToString("N") & ".txt")
     Try
-      Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9542, 22)")
+      Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9542, 22)")
       Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBTER1', 'Articolo terminale 1', 'PZ', 9542, 'N'), ('DEMO', 'VEBTER2', 'Articolo terminale 2', 'PZ', 9542, 'N')")
       Sql("INSERT INTO barcode (codditt, bc_code, bc_codart, bc_fase) VALUES ('DEMO', '8009990001412', 'VEBTER2', 0)")
       ' The layout as FRMMGTERM saves it: a delimited file, the article (code or barcode) in column 1, the quantity in column 2.

@@ -76,7 +76,7 @@ Public Class VebollTest
 
   Private Sub Anagrafiche()
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_aliq) VALUES ('DEMO', 9522, 22)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9522, 22)")
     ' A customer with payment terms 9501, price list 1 and a head discount; two articles with their VAT and sales counter-account,
     ' priced in list 1, the second with a discount for the customer.
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino, an_scont1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente documenti', 9501, 1, 3)")
@@ -119,8 +119,8 @@ Public Class VebollTest
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
     ' Two instalments at 30 and 60 days, a payment discount of 2%.
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend, tb_scopaga) " &
-        "VALUES ('DEMO', 9501, 'Pagamento documenti', 2, 1, 2, 30, 0, 30, 0, 0, 0, '0', 'N', 'N', ' ', 2)")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend, tb_scopaga) " &
+        "VALUES (9501, 'Pagamento documenti', 2, 1, 2, 30, 0, 30, 0, 0, 0, '0', 'N', 'N', ' ', 2)")
     Try
       Dim lNum As Integer = Nuovo()
       Assert.Equal(1, lNum)
@@ -263,7 +263,7 @@ Public Class VebollTest
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9501, 'Magazzino documenti')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9501, 'Pagamento documenti')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9501, 'Pagamento documenti')")
     Sql("UPDATE anagra SET an_fido = 10 WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
     Try
       Dim lNum As Integer = Nuovo()

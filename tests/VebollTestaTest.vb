@@ -22,7 +22,7 @@ Public Class VebollTestaTest
   Private Sub Pulisci()
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
     Sql("DELETE FROM tabvalu WHERE tb_codvalu = " & Valuta)
-    Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga IN (9528, 9529)")
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga IN (9528, 9529)")
   End Sub
 
   ''' <summary>A new DDT as the screen makes it (the entity as the program makes it, NuovoDocumento), its head's row.</summary>
@@ -87,7 +87,7 @@ Public Class VebollTestaTest
   Public Sub SpeseIncassoDalPagamento()
     Try
       Dim dtrT As DataRow = Nuovo()
-      Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga, tb_tippaga, tb_speinca, tb_scopaga) VALUES ('DEMO', 9528, 'Pagamento testa', 2, 2.5, 1.5), ('DEMO', 9529, 'Pagamento testa 2', 2, 4, 0)")
+      Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_speinca, tb_scopaga) VALUES (9528, 'Pagamento testa', 2, 2.5, 1.5), (9529, 'Pagamento testa 2', 2, 4, 0)")
       oCle.bModifCastScad = True
       dtrT!et_flspinc = "S"
       dtrT!et_codpaga = 9528

@@ -66,13 +66,13 @@ Public Class VebollUbicazSerieTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
       lstPulizia.Add("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     End If
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES ('DEMO', 9571, 'Ordinaria 22', 22, 1)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES (9571, 'Ordinaria 22', 22, 1)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente ubicazioni')")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp, ar_gesubic, ar_ubicaz) VALUES ('DEMO', 'VEY7A', 'Articolo ubicazioni', 'PZ', 9571, 'N', 95000002, 'S', 'GEN01')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9571, 'Magazzino vendite'), ('DEMO', 9572, 'Magazzino deposito'), ('DEMO', 9573, 'Magazzino transito')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9571, 'Vendita ubicazioni', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9571, 'DDT ubicazioni', 9571, 9571), ('DEMO', 9572, 'DDT deposito', 9571, 9571)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9571, 'Pagamento ubicazioni')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9571, 'Pagamento ubicazioni')")
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
   End Sub
 

@@ -75,13 +75,13 @@ Public Class VebollVerificheTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
       lstPulizia.Add("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     End If
-    Sql("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES ('DEMO', 9531, 'Ordinaria 22', 22, 1), ('DEMO', 9532, 'Non imponibile art. 8', 0, 3)")
+    Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES (9531, 'Ordinaria 22', 22, 1), (9532, 'Non imponibile art. 8', 0, 3)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente verifiche')")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gesubic) VALUES ('DEMO', 'VEH2A', 'Articolo verifiche', 'PZ', " & nCodiva & ", 'N', 'N')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9531, 'Magazzino verifiche')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9531, 'Vendita verifiche', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9531, 'DDT verifiche', 9531, 9531)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9531, 'Pagamento verifiche')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9531, 'Pagamento verifiche')")
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
   End Sub
 

@@ -21,7 +21,7 @@ Public Class VebotrFormTest
     dttOpz = oCld.OpenRecordset(OPZIONI, CLE__APP.DBTIPO.DBPRC)
     oCld.Execute("DELETE FROM tabbotr")
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (" & IVA & ", " & IVA + 1 & ")")
-    oCld.Execute("INSERT INTO tabciva (codditt, tb_codciva, tb_desciva) VALUES ('DEMO', " & IVA & ", 'Esente art. 15 (075)')")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (" & IVA & ", 'Esente art. 15 (075)')")
   End Sub
 
   Private Sub Rimetti(ByVal strTabella As String, ByVal dtt As DataTable, ByVal dbTipo As CLE__APP.DBTIPO)

@@ -29,7 +29,7 @@ Public Class VeclazCaricoSelezionatoTest
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9581", Ditta)
     Sql("DELETE FROM tabcaum WHERE codditt = @p0 AND tb_codcaum = 9581", Ditta)
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9581", Ditta)
-    Sql("DELETE FROM tabpaga WHERE codditt = @p0 AND tb_codpaga = 9581", Ditta)
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9581")
     Sql("DELETE FROM tabpepr WHERE codditt = @p0", Ditta)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
@@ -74,7 +74,7 @@ Public Class VeclazCaricoSelezionatoTest
           bAnaditac = True
         End If
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-        Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES (@p0, 9581, 'Pagamento 580')", Ditta)
+        Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9581, 'Pagamento 580')")
         ' Subcontracting kept by hand.
         Sql("INSERT INTO tabpepr (codditt, tb_clavman) VALUES (@p0, 'S')", Ditta)
         Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_flclavo) VALUES (@p0, 9581, 'Merce del cliente 580', 'C')", Ditta)

@@ -35,7 +35,7 @@ Public Class VelavcTest
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga IN (9570, 9571)")
     Sql("DELETE FROM tabcaum WHERE tb_codcaum IN (9570, 9571)")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9570")
-    Sql("DELETE FROM tabpaga WHERE codditt = 'DEMO' AND tb_codpaga = 9570")
+    Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9570")
     Sql("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9570")
   End Sub
 
@@ -63,7 +63,7 @@ Public Class VelavcTest
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9571, 'Scarico a produzione', -1, 0, 0, 0, 0, 'N', 'S')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9570, 'Carico da produzione', 1, 0, 0, 0, 0, 'N', 'C')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9570, 'Carico produzione', 9570, 9570)")
-    Sql("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9570, 'Pagamento carichi')")
+    Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9570, 'Pagamento carichi')")
     Sql("INSERT INTO tabcove (codditt, tb_codcove, tb_descove) VALUES ('DEMO', 9570, 'Lavorazioni interne')")
   End Sub
 

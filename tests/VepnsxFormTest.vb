@@ -41,8 +41,8 @@ Public Class VepnsxFormTest
     For Each lConto As Integer In New Integer() {9148001, 9148002, 9148003, 9148010}
       oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & lConto & ", '" & If(lConto = 9148010, "C", "S") & "', 'Conto stanziamenti " & lConto & "')")
     Next
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc) VALUES ('DEMO', 9148, 'Stanziamenti')")
-    oCld.Execute("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc) VALUES ('DEMO', 9149, 'Storno stanziamenti')")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9148, 'Stanziamenti')")
+    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9149, 'Storno stanziamenti')")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove, tb_concova) VALUES ('DEMO', 9148, 9148003, 9148003)")
     oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_controp, tm_datdoc, tm_tipobf, tm_flfatt, tm_imponib_1) " &
                  "VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', " & Numero & ", 9148010, 9148, '" & Anno & "-06-30', 0, 'N', 250)")

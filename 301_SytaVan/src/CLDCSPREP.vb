@@ -47,9 +47,9 @@ Public Class CLDCSPREP
            " LEFT JOIN commess ON commess.codditt = nnprepag.codditt AND commess.co_comme = nnprepag.nnp_commeca" &
            " LEFT JOIN tabcage cage1 ON cage1.codditt = nnprepag.codditt AND cage1.tb_codcage = nnprepag.nnp_codcage" &
            " LEFT JOIN tabcage cage2 ON cage2.codditt = nnprepag.codditt AND cage2.tb_codcage = nnprepag.nnp_codcage2" &
-           " LEFT JOIN tabpaga ON tabpaga.codditt = nnprepag.codditt AND tabpaga.tb_codpaga = nnprepag.nnp_codpaga" &
+           " LEFT JOIN tabpaga ON tabpaga.tb_codpaga = nnprepag.nnp_codpaga" &
            " LEFT JOIN tabcove ON tabcove.codditt = nnprepag.codditt AND tabcove.tb_codcove = nnprepag.nnp_controp" &
-           " LEFT JOIN tabciva ON tabciva.codditt = nnprepag.codditt AND tabciva.tb_codciva = nnprepag.nnp_codiva" &
+           " LEFT JOIN tabciva ON tabciva.tb_codciva = nnprepag.nnp_codiva" &
            " WHERE " & strWhere
   End Function
 

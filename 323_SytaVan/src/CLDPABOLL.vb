@@ -516,7 +516,7 @@ Public Class CLDPABOLL
     Public Overridable Function CheckCausaleSplitPaymentFromTpbf(ByVal strDitta As String, ByVal nTipobf As Integer) As Boolean
         Dim strSQL As String = ""
         Try
-            strSQL = "SELECT tabtpbf.tb_codtpbf FROM tabtpbf INNER JOIN tabcauc ON tabtpbf.codditt = tabcauc.codditt AND tabtpbf.tb_codcauc = tabcauc.tb_codcauc" &
+            strSQL = "SELECT tabtpbf.tb_codtpbf FROM tabtpbf INNER JOIN tabcauc ON tabtpbf.tb_codcauc = tabcauc.tb_codcauc" &
                      " WHERE tabtpbf.codditt = @p0 AND tabtpbf.tb_codtpbf = @p1 AND tabcauc.tb_tipmov = 'P'"
             Return OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, nTipobf).Rows.Count > 0
         Catch ex As Exception

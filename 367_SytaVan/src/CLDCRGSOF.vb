@@ -476,7 +476,7 @@ Public Class CLDCRGSOF
 
   ''' <summary>Whether document type nTipobf posts with a split-payment causal (tabcauc.tb_tipmov "P").</summary>
   Public Overridable Function CheckCausaleSplitPaymentFromTpbf(ByVal strDitta As String, ByVal nTipobf As Integer) As Boolean
-    Dim strSQL As String = "SELECT tabtpbf.tb_codtpbf FROM tabtpbf INNER JOIN tabcauc ON tabtpbf.codditt = tabcauc.codditt AND tabtpbf.tb_codcauc = tabcauc.tb_codcauc" &
+    Dim strSQL As String = "SELECT tabtpbf.tb_codtpbf FROM tabtpbf INNER JOIN tabcauc ON tabtpbf.tb_codcauc = tabcauc.tb_codcauc" &
       " WHERE tabtpbf.codditt = @p0 AND tabtpbf.tb_codtpbf = @p1 AND tabcauc.tb_tipmov = 'P'"
     Try
       Return OpenRecordsetPar(strSQL, DBTIPO.DBAZI, strDitta, nTipobf).Rows.Count > 0

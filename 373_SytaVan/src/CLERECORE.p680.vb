@@ -7,16 +7,16 @@ Partial Public Class CLERECORE
     End Function
 
     ''' <summary>
-    ''' The payments of the company (TABPAGA) that a sale at the till can take as its first payment
+    ''' The payments (TABPAGA) that a sale at the till can take as its first payment
     ''' (bSecondo False: any), or as its second (bSecondo True: paid at once, so a single instalment
     ''' and a kind of takings at the till, tb_tipincecr), leaving out the code the other payment
     ''' has (nEscluso, 0 none).
     ''' </summary>
     Public Overridable Function GetPagamentiCassa(ByVal bSecondo As Boolean, ByVal nEscluso As Integer) As DataTable
         Try
-            Return ocldBase.OpenRecordsetPar("SELECT tb_codpaga, tb_despaga, tb_tipincecr, tb_tippaga, tb_numrate FROM tabpaga WHERE codditt = @p0 AND tb_codpaga <> @p1" & _
+            Return ocldBase.OpenRecordsetPar("SELECT tb_codpaga, tb_despaga, tb_tipincecr, tb_tippaga, tb_numrate FROM tabpaga WHERE tb_codpaga <> @p0" & _
                                              If(bSecondo, " AND ISNULL(tb_numrate, 0) <= 1 AND ISNULL(tb_tipincecr, ' ') <> ' '", "") & " ORDER BY tb_codpaga", _
-                                             CLE__APP.DBTIPO.DBAZI, strDittaCorrente, nEscluso)
+                                             CLE__APP.DBTIPO.DBAZI, nEscluso)
         Catch ex As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))

@@ -208,7 +208,7 @@ Public Class CLDREGSRE
 
     ''' <summary>The cash payment codes (TABPAGA tb_tipincecr C, cash at the till) in order.</summary>
     Public Overridable Function LeggiPagamentiContanti(ByVal strDitta As String) As DataTable
-        Return OpenRecordsetPar("SELECT tb_codpaga FROM tabpaga WHERE codditt = @p0 AND tb_tipincecr = 'C' ORDER BY tb_codpaga", CLE__APP.DBTIPO.DBAZI, strDitta)
+        Return OpenRecordsetPar("SELECT tb_codpaga FROM tabpaga WHERE tb_tipincecr = 'C' ORDER BY tb_codpaga", CLE__APP.DBTIPO.DBAZI)
     End Function
 
     ''' <summary>The cash register of strCodreec (TABREEC).</summary>

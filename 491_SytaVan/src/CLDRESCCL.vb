@@ -110,7 +110,7 @@ Public Class CLDRESCCL
                          " prinot.pn_numpar, prinot.pn_alfpar, prinot.pn_annpar, prinot.pn_impval, " & IMPPRINOT & " AS pn_importo," & _
                          " prinot.pn_numpro, prinot.pn_descr, prinot.pn_codvalu, tabvalu.tb_desvalu AS xx_codvalu, prinot.pn_cambio," & _
                          " prinot.pn_conto, anagra.an_descr1 AS xx_conto, prinot.pn_datdoc" & _
-                         " FROM prinot LEFT JOIN tabcauc ON tabcauc.codditt = prinot.codditt AND tabcauc.tb_codcauc = prinot.pn_causale" & _
+                         " FROM prinot LEFT JOIN tabcauc ON tabcauc.tb_codcauc = prinot.pn_causale" & _
                          " LEFT JOIN tabvalu ON tabvalu.tb_codvalu = prinot.pn_codvalu" & _
                          " LEFT JOIN anagra ON anagra.codditt = prinot.codditt AND anagra.an_conto = prinot.pn_conto" & _
                          " WHERE prinot.codditt = @p0 AND prinot.pn_conto = @p1" & _
@@ -153,7 +153,7 @@ Public Class CLDRESCCL
                      " AND movcassa.mc_datmov >= @p2 AND movcassa.mc_datmov <= @p3" & _
                      " UNION ALL SELECT 'P', prinot.pn_datreg, '§', CAST(prinot.pn_annpar AS integer), prinot.pn_alfpar, prinot.pn_numpar, prinot.pn_causale," & _
                      " CAST(tabcauc.tb_descauc AS varchar(255)), prinot.pn_opnome, ' ', " & IMPPRINOT & ", prinot.pn_numreg" & _
-                     " FROM prinot LEFT JOIN tabcauc ON tabcauc.codditt = prinot.codditt AND tabcauc.tb_codcauc = prinot.pn_causale" & _
+                     " FROM prinot LEFT JOIN tabcauc ON tabcauc.tb_codcauc = prinot.pn_causale" & _
                      " WHERE prinot.codditt = @p0 AND prinot.pn_conto = @p1 AND prinot.pn_datreg >= @p2 AND prinot.pn_datreg <= @p3" & _
                      ") t ORDER BY xx_datdoc, xx_tipo, xx_ordine"
             dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lConto, dtDa.Date, dtA.Date)

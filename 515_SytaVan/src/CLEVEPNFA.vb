@@ -98,7 +98,7 @@ Partial Public Class CLEVEPNFA
       ' payment term (tabpaga) is paid in cash: on its cash account, with its causal.
       Dim lContoCassa As Integer = 0, nCausaleInc As Integer = 0
       If bIncassi Then
-        Dim dttPaga As DataTable = oCldPnfa.OpenRecordsetPar("SELECT tb_concassp, tb_codcauc FROM tabpaga WHERE codditt = @p0 AND tb_codpaga = @p1", DBTIPO.DBAZI, strDittaCorrente, NTSCInt(dtrTm("tm_codpaga")))
+        Dim dttPaga As DataTable = oCldPnfa.OpenRecordsetPar("SELECT tb_concassp, tb_codcauc FROM tabpaga WHERE tb_codpaga = @p0", DBTIPO.DBAZI, NTSCInt(dtrTm("tm_codpaga")))
         If dttPaga.Rows.Count > 0 Then lContoCassa = NTSCInt(dttPaga.Rows(0)("tb_concassp")) : nCausaleInc = NTSCInt(dttPaga.Rows(0)("tb_codcauc"))
         If lContoCassa <> 0 AndAlso nCausaleInc = 0 Then
           Errore(oApp.Tr(Me, 134015000000000009, "Documento |" & strDoc & "|: il pagamento |" & NTSCInt(dtrTm("tm_codpaga")) & "| non ha la causale dell'incasso."))

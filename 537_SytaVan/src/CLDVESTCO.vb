@@ -27,7 +27,7 @@ Public Class CLDVESTCO
           " tabvett.tb_desvett, tabvett.tb_desvet2, tabport.tb_desport" &
           " FROM testord t LEFT JOIN tabvett ON t.codditt = tabvett.codditt AND t.td_vettor = tabvett.tb_codvett" &
           " LEFT JOIN tabport ON t.codditt = tabport.codditt AND t.td_porto = tabport.tb_codport" &
-          " LEFT JOIN tabpaga ON t.codditt = tabpaga.codditt AND t.td_codpaga = tabpaga.tb_codpaga" &
+          " LEFT JOIN tabpaga ON t.td_codpaga = tabpaga.tb_codpaga" &
           " WHERE t.codditt = @p0 AND t.td_tipork = @p1 AND t.td_anno = @p2 AND t.td_conto BETWEEN @p3 AND @p4 AND t.td_datord BETWEEN @p5 AND @p6" &
           " AND t.td_numord BETWEEN @p7 AND @p8 AND t.td_serie BETWEEN @p9 AND @p10 AND COALESCE(t.td_vettor, 0) BETWEEN @p11 AND @p12" &
           " ORDER BY t.td_serie, t.td_numord"

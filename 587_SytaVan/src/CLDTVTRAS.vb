@@ -31,7 +31,7 @@ Public Class CLDTVTRAS
 #Region " Verso il terminale "
   ''' <summary>The customer ledgers (tabmast, kind C) of chart strTpcon.</summary>
   Public Overridable Function ApriGetTabmast(ByVal strDitta As String, ByVal strTpcon As String, ByRef ds As DataSet) As Boolean
-    ds = Carica("SELECT * FROM tabmast WHERE codditt = @p0 AND tb_codpcon = @p1 AND tb_tipomast = 'C' ORDER BY tb_codmast", "TABMAST", strDitta, strTpcon)
+    ds = Carica("SELECT * FROM tabmast WHERE tb_codpcon = @p0 AND tb_tipomast = 'C' ORDER BY tb_codmast", "TABMAST", strTpcon)
     Return True
   End Function
 
@@ -119,7 +119,7 @@ Public Class CLDTVTRAS
 
   ''' <summary>The payment terms (TABPAGA).</summary>
   Public Overridable Function CaricaTerminalePocketPCGetTabpaga(ByVal strDitta As String, ByRef ds As DataSet) As Boolean
-    ds = Carica("SELECT * FROM tabpaga WHERE codditt = @p0 ORDER BY tb_codpaga", "TABPAGA", strDitta)
+    ds = Carica("SELECT * FROM tabpaga ORDER BY tb_codpaga", "TABPAGA")
     Return True
   End Function
 #End Region

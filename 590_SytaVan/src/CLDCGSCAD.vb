@@ -31,9 +31,9 @@ Public Class CLDCGSCAD
       " FROM scaden" & _
       " LEFT JOIN anagra an1 ON an1.codditt = scaden.codditt AND an1.an_conto = scaden.sc_conto" & _
       " LEFT JOIN anagra an2 ON an2.codditt = scaden.codditt AND an2.an_conto = scaden.sc_controp" & _
-      " LEFT JOIN tabcauc c1 ON c1.codditt = scaden.codditt AND c1.tb_codcauc = scaden.sc_causale" & _
-      " LEFT JOIN tabcauc c2 ON c2.codditt = scaden.codditt AND c2.tb_codcauc = scaden.sc_caubloc" & _
-      " LEFT JOIN tabpaga ON tabpaga.codditt = scaden.codditt AND tabpaga.tb_codpaga = scaden.sc_codpaga" & _
+      " LEFT JOIN tabcauc c1 ON c1.tb_codcauc = scaden.sc_causale" & _
+      " LEFT JOIN tabcauc c2 ON c2.tb_codcauc = scaden.sc_caubloc" & _
+      " LEFT JOIN tabpaga ON tabpaga.tb_codpaga = scaden.sc_codpaga" & _
       " LEFT JOIN tabbanc ON tabbanc.codditt = scaden.codditt AND tabbanc.tb_codbanc = scaden.sc_codbanc" & _
       " LEFT JOIN tabvalu ON tabvalu.codditt = scaden.codditt AND tabvalu.tb_codvalu = scaden.sc_codvalu" & _
       " LEFT JOIN tabcage ON tabcage.codditt = scaden.codditt AND tabcage.tb_codcage = scaden.sc_codcage" & _

@@ -25,7 +25,7 @@ Public Class CLDCGAUTO
       " FROM scaden" & _
       " LEFT JOIN anagra an1 ON an1.codditt = scaden.codditt AND an1.an_conto = scaden.sc_conto" & _
       " LEFT JOIN anagra an2 ON an2.codditt = scaden.codditt AND an2.an_conto = scaden.sc_controp" & _
-      " LEFT JOIN tabpaga ON tabpaga.codditt = scaden.codditt AND tabpaga.tb_codpaga = scaden.sc_codpaga" & _
+      " LEFT JOIN tabpaga ON tabpaga.tb_codpaga = scaden.sc_codpaga" & _
       " LEFT JOIN tabvalu ON tabvalu.codditt = scaden.codditt AND tabvalu.tb_codvalu = scaden.sc_codvalu" & _
       " LEFT JOIN commess ON commess.codditt = scaden.codditt AND commess.co_comme = scaden.sc_commeca" & _
       " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND scaden.sc_integr = " & CStrSQL(strPnint)

@@ -37,7 +37,7 @@ Public Class CLESUUSER
         " CASE WHEN COALESCE(o.og_conto, 0) > 0 THEN a.an_descr1 ELSE z.tb_azrags1 END AS xx_azienda, z.tb_azrags1 AS xx_desditt" & strIndirizzi &
         " FROM organig o LEFT JOIN anagra a ON a.codditt = o.codditt AND a.an_conto = o.og_conto" &
         " LEFT JOIN tabanaz z ON z.codditt = o.codditt" &
-        " LEFT JOIN tabruaz r ON r.codditt = o.codditt AND CAST(r.tb_codruaz AS varchar(20)) = o.og_codruaz" &
+        " LEFT JOIN tabruaz r ON CAST(r.tb_codruaz AS varchar(20)) = o.og_codruaz" &
         " WHERE o.og_coperat = @p0 ORDER BY o.codditt, o.og_progr"
       Dim dtt As DataTable = ocldBase.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, NTSCStr(strOpnome))
       If dtt.Rows.Count = 0 Then

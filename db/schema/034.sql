@@ -67,9 +67,9 @@ CREATE TABLE IF NOT EXISTS tabcage (codditt varchar(12), tb_codcage integer, PRI
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage text;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_tippro varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, codditt varchar(12), PRIMARY KEY (tb_codpaga));
+CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
 
-CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), codditt varchar(12), PRIMARY KEY (tb_codstat));
+CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), PRIMARY KEY (tb_codstat));
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_siglacee varchar(255);
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));

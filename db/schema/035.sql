@@ -41,7 +41,7 @@ ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxnumdoc integer;
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxserie varchar(255);
 ALTER TABLE mpallet ADD COLUMN IF NOT EXISTS mp_mxtipork varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, codditt varchar(12), PRIMARY KEY (tb_codciva));
+CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_chiuso varchar(255);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_opnomest varchar(255);

@@ -60,13 +60,13 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numrata integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg integer;
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_rgsaldato integer;
 
-CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, codditt varchar(12), PRIMARY KEY (tb_codcauc));
+CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, PRIMARY KEY (tb_codcauc));
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_descauc text;
 
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 
-CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, codditt varchar(12), PRIMARY KEY (tb_codpaga));
+CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga text;
 
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));

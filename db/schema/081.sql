@@ -68,16 +68,16 @@ ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_saldoanticipaz numeric(18,6);
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_saldovalulch numeric(18,6);
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_tiprap varchar(50);
 
-CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, codditt varchar(12), PRIMARY KEY (tb_codcauc));
+CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, PRIMARY KEY (tb_codcauc));
 
 CREATE TABLE IF NOT EXISTS tabpecg (tb_codpecg integer, codditt varchar(12), PRIMARY KEY (tb_codpecg));
 ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpecg ADD COLUMN IF NOT EXISTS tb_cauemef integer;
 
-CREATE TABLE IF NOT EXISTS tabvfde (tb_codvfde varchar(255), codditt varchar(12), PRIMARY KEY (tb_codvfde));
+CREATE TABLE IF NOT EXISTS tabvfde (tb_codvfde varchar(255), PRIMARY KEY (tb_codvfde));
 ALTER TABLE tabvfde ADD COLUMN IF NOT EXISTS tb_codvfgrp varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabvfgr (tb_codvfgr varchar(255), codditt varchar(12), PRIMARY KEY (tb_codvfgr));
+CREATE TABLE IF NOT EXISTS tabvfgr (tb_codvfgr varchar(255), PRIMARY KEY (tb_codvfgr));
 ALTER TABLE tabvfgr ADD COLUMN IF NOT EXISTS tb_flcashflow varchar(1);
 
 CREATE TABLE IF NOT EXISTS ttsttfte (codditt varchar(12));

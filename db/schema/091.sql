@@ -196,7 +196,6 @@ ALTER TABLE tabatti ADD COLUMN IF NOT EXISTS tb_codatti integer;
 ALTER TABLE tabatti ADD COLUMN IF NOT EXISTS tb_ucodatti numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, PRIMARY KEY (tb_codcauc));
-ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_cod770 integer;
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_cod770_1 varchar(255);
@@ -224,7 +223,6 @@ ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_unumreg integer;
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codciva integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_estrdat2 varchar(255);
@@ -267,7 +265,6 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_unumreg integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_cod770 integer;
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_cod770_1 varchar(255);
@@ -294,7 +291,6 @@ ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_unumreg integer;
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), PRIMARY KEY (tb_codstat));
-ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_cod770 integer;
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_cod770_1 varchar(255);

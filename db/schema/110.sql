@@ -259,7 +259,6 @@ ALTER TABLE tabcaus ADD COLUMN IF NOT EXISTS tb_codstat varchar(255);
 ALTER TABLE tabcaus ADD COLUMN IF NOT EXISTS tb_desstat varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), PRIMARY KEY (tb_codstat));
-ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_causa varchar(255);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_cod770 integer;

@@ -241,7 +241,6 @@ ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage text;
 ALTER TABLE tabcage ADD COLUMN IF NOT EXISTS tb_descage_1 varchar(50);
 
 CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codciva integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
@@ -283,7 +282,6 @@ ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_codmaga integer;
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codpaga integer;
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga text;
 
@@ -293,7 +291,6 @@ ALTER TABLE tabport ADD COLUMN IF NOT EXISTS tb_codport integer;
 ALTER TABLE tabport ADD COLUMN IF NOT EXISTS tb_desport text;
 
 CREATE TABLE IF NOT EXISTS tabruaz (tb_codruaz varchar(50), PRIMARY KEY (tb_codruaz));
-ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_codruaz varchar(50);
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_desruaz text;
 

@@ -28,7 +28,6 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numprot numeric(18,6);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_numreg integer;
 
 CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, PRIMARY KEY (tb_codcauc));
-ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_codcauc integer;
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_numregi2 integer;

@@ -90,7 +90,6 @@ ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_codcfam varchar(255);
 ALTER TABLE tabcfam ADD COLUMN IF NOT EXISTS tb_descfam text;
 
 CREATE TABLE IF NOT EXISTS tabciva (tb_codciva integer, PRIMARY KEY (tb_codciva));
-ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_codciva integer;
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
@@ -211,7 +210,6 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_unureg numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_alfpro varchar(255);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codbanc integer;

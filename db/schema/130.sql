@@ -223,7 +223,6 @@ ALTER TABLE movordtc ADD COLUMN IF NOT EXISTS mo_vprovv numeric(18,6);
 ALTER TABLE movordtc ADD COLUMN IF NOT EXISTS mo_vprovv2 numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codpaga integer;
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codtagl numeric(18,6);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codtpbf numeric(18,6);

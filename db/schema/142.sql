@@ -351,7 +351,6 @@ ALTER TABLE tabmaim ADD COLUMN IF NOT EXISTS tb_tipolc varchar(255);
 ALTER TABLE tabmaim ADD COLUMN IF NOT EXISTS tb_titolo numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabpaga (tb_codpaga integer, PRIMARY KEY (tb_codpaga));
-ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_codpaga integer;
 ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_despaga text;
 
@@ -362,12 +361,10 @@ ALTER TABLE tabperv ADD COLUMN IF NOT EXISTS tb_desperv text;
 ALTER TABLE tabperv ADD COLUMN IF NOT EXISTS tb_opcodperv numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabruaz (tb_codruaz varchar(50), PRIMARY KEY (tb_codruaz));
-ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_codruaz varchar(50);
 ALTER TABLE tabruaz ADD COLUMN IF NOT EXISTS tb_desruaz text;
 
 CREATE TABLE IF NOT EXISTS tabstat (tb_codstat varchar(3), PRIMARY KEY (tb_codstat));
-ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_codstat varchar(3);
 ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_desstat text;
 

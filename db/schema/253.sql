@@ -278,14 +278,12 @@ ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azcodpcon varchar(50);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_azgestscad varchar(1);
 ALTER TABLE tabanaz ADD COLUMN IF NOT EXISTS tb_ventil varchar(1);
 
-CREATE TABLE IF NOT EXISTS tabmast (tb_codpcon varchar(50), tb_codmast integer, codditt varchar(12), PRIMARY KEY (tb_codpcon, tb_codmast));
-ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS codditt varchar(12);
+CREATE TABLE IF NOT EXISTS tabmast (tb_codpcon varchar(50), tb_codmast integer, PRIMARY KEY (tb_codpcon, tb_codmast));
 
 CREATE TABLE IF NOT EXISTS tabnumg (tb_numtipog varchar(50), tb_numserieg varchar(50), tb_numcodlg integer, PRIMARY KEY (tb_numtipog, tb_numserieg, tb_numcodlg));
 ALTER TABLE tabnumg ADD COLUMN IF NOT EXISTS tb_numprogg integer;
 
 CREATE TABLE IF NOT EXISTS tabpcon (tb_codpcon varchar(50), PRIMARY KEY (tb_codpcon));
-ALTER TABLE tabpcon ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabpcon ADD COLUMN IF NOT EXISTS tb_azcodpcon varchar(3);
 ALTER TABLE tabpcon ADD COLUMN IF NOT EXISTS tb_struttura varchar(1);
 
