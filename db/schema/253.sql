@@ -284,7 +284,6 @@ CREATE TABLE IF NOT EXISTS tabnumg (tb_numtipog varchar(50), tb_numserieg varcha
 ALTER TABLE tabnumg ADD COLUMN IF NOT EXISTS tb_numprogg integer;
 
 CREATE TABLE IF NOT EXISTS tabpcon (tb_codpcon varchar(50), PRIMARY KEY (tb_codpcon));
-ALTER TABLE tabpcon ADD COLUMN IF NOT EXISTS tb_azcodpcon varchar(3);
 ALTER TABLE tabpcon ADD COLUMN IF NOT EXISTS tb_struttura varchar(1);
 
 CREATE TABLE IF NOT EXISTS testoff (codditt varchar(12), td_tipork varchar(255), td_anno integer, td_serie varchar(255), td_numord integer, td_vers integer, PRIMARY KEY (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers));
