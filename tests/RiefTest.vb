@@ -34,8 +34,8 @@ Public Class RiefTest
     Dim dtrPecg As DataRow = oCle.oCldRief.OpenRecordset("SELECT tb_cauraggef, tb_contreff, tb_coneff FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1").Rows(0)
     Sql("UPDATE tabpecg SET tb_cauraggef = 9301, tb_contreff = 0, tb_coneff = 93019999 WHERE codditt = 'DEMO' AND tb_codpecg = 1")
     lstPulizia.Add("UPDATE tabpecg SET tb_cauraggef = " & NTSCInt(dtrPecg!tb_cauraggef) & ", tb_contreff = " & NTSCInt(dtrPecg!tb_contreff) & ", tb_coneff = " & NTSCInt(dtrPecg!tb_coneff) & " WHERE codditt = 'DEMO' AND tb_codpecg = 1")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9301, 'Raggruppamento RB', 'X', ' ')")
-    Sql("INSERT INTO tabcauc (codditt, tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES ('DEMO', 9302, 'Giroconto', 'G', ' ')")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9301, 'Raggruppamento RB', 'X', ' ')")
+    Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9302, 'Giroconto', 'G', ' ')")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden, an_codbanc, an_agente, an_abi, an_cab) " &
         "VALUES ('DEMO', " & Conto & ", 'C', 'Cliente raggruppamento', 'S', 'S', 0, 0, 3069, 1600)")
     For Each r As Object() In New Object()() {New Object() {93011, 100, 10}, New Object() {93012, 50, 20}}
@@ -50,7 +50,7 @@ Public Class RiefTest
     Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
     Sql("DELETE FROM ttstrief WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    Sql("DELETE FROM tabcauc WHERE codditt = 'DEMO' AND tb_codcauc IN (9301, 9302)")
+    Sql("DELETE FROM tabcauc WHERE tb_codcauc IN (9301, 9302)")
     For Each s As String In lstPulizia
       Sql(s)
     Next
