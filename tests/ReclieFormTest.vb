@@ -166,7 +166,7 @@ Public Class ReclieFormTest
     Prepara(oCld)
     Dim lConto As Integer = MASTRO * 10000 + 7
     oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9098, 9099)")
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9098, 'Pagamento 098')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9098, 'Pagamento 098')")
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_codpag) VALUES ('DEMO', " & lConto & ", 'Negozio 098', " & MASTRO & ", 'C', 'N', 0)")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
