@@ -161,20 +161,37 @@ Public Class VebollDialoghiRigaTest
     End Using
   End Sub
   ''' <summary>
-  ''' The Matricole button on a DDT's row of 2 pieces of an article with serial numbers: FRMMGMATR takes two serial numbers
-  ''' typed in its grid's new-item row (a click on the line, the keys), Conferma clicked; they go back into the document's
-  ''' serial numbers for that row and are saved with it.
+  ''' The Matricole button on the row of 2 pieces of an article with serial numbers of a DDT opened: FRMMGMATR takes two serial
+  ''' numbers typed in its grid's new-item row (a click on the line, the keys), Conferma clicked; they go back into the
+  ''' document's serial numbers for that row and Salva writes them to movmatr with the row.
   ''' </summary>
   <Fact>
   Public Sub Matricole_NelDocumentoDellaRiga()
     Prepara()
+    Dim bAnaditac As Boolean = False
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
         Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'VDRM', 'Articolo matricole 176', 'PZ', @p1, 'N', 'S')", Ditta, Cod)
-        frm = NuovoDocumento(host, "B")
-        NuovaRiga(frm, "VDRM", 2, frm.ec_codart)
+        ' The save reads the company's document settings (anaditac).
+        bAnaditac = oCld.OpenRecordsetPar("SELECT codditt FROM anaditac WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta).Rows.Count = 0
+        If bAnaditac Then Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES (@p0, 'N')", Ditta)
+        Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, @p5, @p5, @p5, @p5, 'N', 0, 'N', 'N', 'N', 0, 'N')",
+            Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)
+        Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_codiva, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VDRM', 'Articolo matricole 176', 'PZ', @p3, @p3, 2, @p3, 'S')",
+            Ditta, Anno, Serie, Cod)
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        frm.tsBoll.SelectedTabPage = frm.TabPage2
+        Application.DoEvents()
+        frm.grRighe.Focus()
+        frm.grvRighe.FocusedRowHandle = 0
+        Application.DoEvents()
         Using tmr As Timer = AlDialogo("FRMMGMATR", Sub(f)
                                                       Dim grid As DataGridView = f.grMatr
                                                       Try
@@ -197,8 +214,13 @@ Public Class VebollDialoghiRigaTest
         Assert.Equal("VDR001", CLN__STD.NTSCStr(aMatr(0)!mma_matric))
         Assert.Equal("VDR002", CLN__STD.NTSCStr(aMatr(1)!mma_matric))
         Assert.Equal(1D, CLN__STD.NTSCDec(aMatr(1)!mma_quant))
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mma_matric, m.mm_quant FROM movmatr INNER JOIN movmag m ON m.mm_tipork = mma_tipork AND m.mm_anno = mma_anno AND m.mm_serie = mma_serie AND m.mm_numdoc = mma_numdoc AND m.mm_riga = mma_riga AND m.codditt = movmatr.codditt" &
+                                                     " WHERE movmatr.codditt = @p0 AND mma_anno = @p1 AND mma_serie = @p2 ORDER BY mma_matric", CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal("VDR001 2 VDR002 2", String.Join(" ", dtt.Rows.Cast(Of DataRow).Select(Function(r) r!mma_matric.ToString & " " & CLN__STD.NTSCDec(r!mm_quant).ToString)))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
+        If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta)
         Pulisci()
       End Try
     End Using

@@ -303,6 +303,7 @@ namespace SqlServerStandIn
             if (first.Is("update")) t = Update(t);
             else if (first.Is("delete")) t = Delete(t);
             else if (first.Is("insert") && !NextTok(t, t.IndexOf(first)).Is("into")) t.Insert(t.IndexOf(first) + 1, new Tok(Kind.Word, " INTO"));
+            Apply(t);
             Functions(t);
             Selects(t);
             OrderBy(t);
@@ -315,6 +316,28 @@ namespace SqlServerStandIn
                     t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() THEN 'dbo' ELSE table_schema END)");   // INFORMATION_SCHEMA: the current schema is SQL Server's dbo
             }
             return prefix + Emit(t);
+        }
+
+        /// <summary>OUTER APPLY x a -> LEFT JOIN LATERAL x a ON TRUE; CROSS APPLY x a -> CROSS JOIN LATERAL x a (x a subquery or a function).</summary>
+        static void Apply(List<Tok> t)
+        {
+            for (int i = t.Count - 1; i >= 0; i--)
+            {
+                int w = Prev(t, i);
+                if (!t[i].Is("apply") || w < 0 || !(t[w].Is("outer") || t[w].Is("cross"))) continue;
+                if (t[w].Is("outer"))
+                {
+                    int e = Next(t, i);                                                                // (subquery) or [schema.]function(..)
+                    while (e > 0 && t[e].Ident) e = NextTok(t, e).Op(".") ? Next(t, Next(t, e)) : Next(t, e);
+                    if (e < 0 || !t[e].Op("(")) continue;
+                    e = Close(t, e);
+                    int a = Next(t, e);
+                    if (a > 0 && t[a].Is("as")) a = Next(t, a);
+                    if (a > 0 && t[a].Ident && !t[a].IsAny(NotAlias)) e = a;                        // its alias
+                    t.InsertRange(e + 1, Tokenize(" ON TRUE"));
+                }
+                Splice(t, w, i, t[w].Is("outer") ? "LEFT JOIN LATERAL" : "CROSS JOIN LATERAL");
+            }
         }
 
         static bool Comparison(Tok k) => k.Kind == Kind.Op && (k.Text == "=" || k.Text == "<>" || k.Text == "!=" || k.Text == "<" || k.Text == ">" || k.Text == "<=" || k.Text == ">=");
