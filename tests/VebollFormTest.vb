@@ -142,6 +142,34 @@ Public Class VebollFormTest
   End Sub
 
   ''' <summary>
+  ''' Apri of a DDT of 100 rows made here: its rows (bussp_bsveboll_aprimovmag, which computes each row's record once) come
+  ''' back in a few seconds.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_DdtDiCentoRighe_InPochiSecondi()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_scorpo, tm_valuta) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 'N', 0)",
+        Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_quant, mm_prezzo, mm_valore, mm_stasino) SELECT @p0, 'B', @p1, @p2, 1, g, 'VEB570A', 'Articolo A', 1, 10.5, 10.5, 'S' FROM generate_series(1, 100) g",
+        Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        frm.edNumDoc.Text = "1"
+        Dim sw As Stopwatch = Stopwatch.StartNew()
+        frm.tlbApri.PerformClick()
+        Assert.Equal(100, frm.oCleBoll.dttEC.Rows.Count)
+        Assert.InRange(sw.Elapsed.TotalSeconds, 0, 10)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' Stampa a video of a DDT picked in the home panel's list: its layout BSVEBOLL.RPT prints the
   ''' document's rows with the customer's name.
   ''' </summary>

@@ -563,7 +563,16 @@ ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_lottox varchar(255);
 DROP FUNCTION IF EXISTS bussp_bsveboll_aprimovmag(integer, text, text, integer, text, integer, integer);
 CREATE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
 RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
-  SELECT (jsonb_populate_record(NULL::movmag_apri, r.j || jsonb_build_object(
+  SELECT x.*
+    FROM (
+      SELECT to_jsonb(m) AS j FROM movmag m
+       WHERE p_prb = 0 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
+      UNION ALL
+      SELECT to_jsonb(m) FROM movprb m
+       WHERE p_prb = 1 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
+    ) r
+    LEFT JOIN bussp_bsveboll_apritestmag(p_prb, p_ditta, p_tipork, p_anno, p_serie, p_numdoc) t ON true
+    CROSS JOIN LATERAL jsonb_populate_record(NULL::movmag_apri, r.j || jsonb_build_object(
            'xxo_pmqtadisda', 0, 'xxo_pmvaldisda', 0, 'xxo_pmqtares', 0, 'xxo_pmvalres', 0, 'xxo_pmqtarim', 0, 'xxo_pmvalrim', 0,
            'xxo_pmtaskid', COALESCE(r.j->>'mm_pmtaskid', ''), 'xxo_darave', '', 'xxo_prevgrup', 'N', 'xxo_gestcost', '1', 'xxo_codarfo', '',
            'xxo_valrigaic', CASE WHEN t.tm_scorpo = 'S' THEN round(round(
@@ -587,15 +596,7 @@ RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
          || jsonb_build_object(
               'xxo_flclavo', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz')::numeric),
               'xxo_flclavo2', (SELECT g.tb_flclavo FROM tabmaga g WHERE g.codditt = p_ditta AND g.tb_codmaga = (r.j->>'mm_magaz2')::numeric),
-              'xxo_lottox', (SELECT l.alo_lottox FROM analotti l WHERE l.codditt = p_ditta AND l.alo_codart = r.j->>'mm_codart' AND l.alo_lotto = (r.j->>'mm_lotto')::numeric)))).*
-    FROM (
-      SELECT to_jsonb(m) AS j FROM movmag m
-       WHERE p_prb = 0 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
-      UNION ALL
-      SELECT to_jsonb(m) FROM movprb m
-       WHERE p_prb = 1 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
-    ) r
-    LEFT JOIN bussp_bsveboll_apritestmag(p_prb, p_ditta, p_tipork, p_anno, p_serie, p_numdoc) t ON true
+              'xxo_lottox', (SELECT l.alo_lottox FROM analotti l WHERE l.codditt = p_ditta AND l.alo_codart = r.j->>'mm_codart' AND l.alo_lotto = (r.j->>'mm_lotto')::numeric))) x
    ORDER BY (r.j->>'mm_riga')::integer
 $$;
 -- Columns of existing tables that CLDVEBOLL.ApriDocumento reads (found running it).
