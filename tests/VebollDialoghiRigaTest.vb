@@ -168,15 +168,11 @@ Public Class VebollDialoghiRigaTest
   <Fact>
   Public Sub Matricole_NelDocumentoDellaRiga()
     Prepara()
-    Dim bAnaditac As Boolean = False
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
         Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'VDRM', 'Articolo matricole 176', 'PZ', @p1, 'N', 'S')", Ditta, Cod)
-        ' The save reads the company's document settings (anaditac).
-        bAnaditac = oCld.OpenRecordsetPar("SELECT codditt FROM anaditac WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta).Rows.Count = 0
-        If bAnaditac Then Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES (@p0, 'N')", Ditta)
         Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, @p5, @p5, @p5, @p5, 'N', 0, 'N', 'N', 'N', 0, 'N')",
             Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)
         Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_codiva, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VDRM', 'Articolo matricole 176', 'PZ', @p3, @p3, 2, @p3, 'S')",
@@ -220,7 +216,6 @@ Public Class VebollDialoghiRigaTest
         Assert.Equal("VDR001 2 VDR002 2", String.Join(" ", dtt.Rows.Cast(Of DataRow).Select(Function(r) r!mma_matric.ToString & " " & CLN__STD.NTSCDec(r!mm_quant).ToString)))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
-        If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta)
         Pulisci()
       End Try
     End Using
