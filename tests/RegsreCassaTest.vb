@@ -219,6 +219,23 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>The gift given once counts: the totals opened again offer it no more, the sale keeps one gift line.</summary>
+  <Fact>
+  Public Sub Omaggio_TotaliRiaperti_NonRidato()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_artomg, tb_artqta) VALUES (@p0, 9202, 'Omaggio 201', 'S', @p1, @p1, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            Dim lst As New List(Of String)
+            For i As Integer = 1 To 2
+              lst.AddRange(Totali(frm, Sub(f As Form)
+                                         If f.GetType.Name = "FRMMGOMGP" Then CObj(f).cmdConferma.PerformClick() Else f.Close()
+                                       End Sub))
+            Next
+            Assert.Equal({"FRMMGOMGP", "FRMRETOTA", "FRMRETOTA"}, lst.ToArray)
+            Assert.Single(frm.dsGsre.Tables("CORPO").Select("ec_stasino = 'O'"))
+          End Sub)
+  End Sub
+
   ''' <summary>
   ''' A customer typed at the till is loaded: his name and address are shown; after Cancella the
   ''' generic customer's name is shown, and so when his code is typed again.

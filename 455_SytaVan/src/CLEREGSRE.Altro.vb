@@ -282,7 +282,7 @@ Partial Public Class CLEREGSRE
         Return dPunti
     End Function
 
-    ''' <summary>The gift articles the promotions give (TABREPR tb_artomg, one for every tb_artqta sold of the articles each takes) into dttOmaggi.</summary>
+    ''' <summary>The gift articles the promotions give (TABREPR tb_artomg, one for every tb_artqta sold of the articles each takes, less those of it the sale already holds) into dttOmaggi.</summary>
     Public Overridable Function CalcolaOmaggiDaPromozioni() As Boolean
         Try
             dttOmaggi.Clear()
@@ -290,13 +290,17 @@ Partial Public Class CLEREGSRE
                 Dim strOmg As String = NTSCStr(drP!tb_artomg).Trim
                 If strOmg = "" OrElse NTSCDec(drP!tb_artqta) = 0 Then Continue For
                 If NTSCStr(drP!tb_tipopr).Trim.ToUpper = "P" Then Continue For
-                Dim dVenduta As Decimal = 0
+                Dim dVenduta As Decimal = 0, dDati As Decimal = 0
                 For Each dr As DataRow In dttEc.Rows
-                    If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" OrElse NTSCStr(dr!ec_stasino) = "O" Then Continue For
+                    If dr.RowState = DataRowState.Deleted OrElse NTSCStr(dr!ec_tiporiga) = "S" OrElse NTSCStr(dr!ec_codart) = "" Then Continue For
+                    If NTSCStr(dr!ec_stasino) = "O" Then
+                        If NTSCInt(dr!ec_codrepr1) = NTSCInt(drP!tb_codrepr) Then dDati += NTSCDec(dr!ec_quant)
+                        Continue For
+                    End If
                     Dim dttArt As DataTable = oCldGsre.LeggiArtico(strDittaCorrente, NTSCStr(dr!ec_codart))
                     If dttArt.Rows.Count > 0 AndAlso PromoSuArticolo(drP, dttArt.Rows(0)) Then dVenduta += NTSCDec(dr!ec_quant)
                 Next
-                Dim dOmg As Decimal = Math.Floor(dVenduta / NTSCDec(drP!tb_artqta))
+                Dim dOmg As Decimal = Math.Floor(dVenduta / NTSCDec(drP!tb_artqta)) - dDati
                 If dOmg > 0 Then dttOmaggi.Rows.Add(strOmg, NTSCStr(drP!tb_desrepr), "", NTSCStr(drP!tb_codrepr), dOmg)
             Next
             Return True
