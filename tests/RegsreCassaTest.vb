@@ -324,6 +324,26 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>Apri (FRMREAPRI): a saved order of another customer, picked, shows its customer on the panel.</summary>
+  <Fact>
+  Public Sub Apri_ComandaDiUnAltroCliente_IlSuoNome()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente 201 Rossi')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
+            ComandaSalvata(oCld)
+            oCld.ExecutePar("UPDATE testcom SET tc_conto = @p2 WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM, CLIENTE2)
+            Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
+                                                       d.ckComanda.Checked = True
+                                                       Digita(d.edNum, NUMCOM.ToString)
+                                                       d.cmdCerca.PerformClick()
+                                                       d.cmdOk.PerformClick()
+                                                     End Sub)
+              frm.cmdApri.PerformClick()
+            End Using
+            Assert.Equal(NUMCOM, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom))
+            Assert.Equal("Cliente 201 Rossi", CStr(frm.lbDescClie.Text))
+          End Sub)
+  End Sub
+
   ''' <summary>Evadi (FRMREIMPE), its orders: the customer's saved order ticked and confirmed comes into the till.</summary>
   <Fact>
   Public Sub Evadi_ComandaSpuntataNellaCassa()

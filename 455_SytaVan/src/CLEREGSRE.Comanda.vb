@@ -115,6 +115,8 @@ Partial Public Class CLEREGSRE
                 CalcolaRiga(drC)
             Next
             CaricaCliente(NTSCInt(drT!et_conto))
+            ' The sale's customer shown in the customer's panel.
+            ThrowRemoteEvent(New NTSEventArgs("DESCRCLIE", ""))
             strTipo = If(strPreT = "tc_", "C", "D")
             bNew = False
             bHasChanges = False
