@@ -236,6 +236,17 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>A customer code that is no account typed at the till is refused with a message: the customer before stays, in the sale and on the panel.</summary>
+  <Fact>
+  Public Sub ClienteInesistente_Rifiutato()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            Batti(frm.edEt_conto, "92019099")
+            Assert.Contains(lstMsg, Function(s) s.Contains("92019099") AndAlso s.Contains("inesistente"))
+            Assert.Equal(RegsreFormTest.CLIENTE, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_conto))
+            Assert.Equal("Cliente banco 201", CStr(frm.lbDescClie.Text))
+          End Sub)
+  End Sub
+
   ''' <summary>
   ''' A customer typed at the till is loaded: his name and address are shown; after Cancella the
   ''' generic customer's name is shown, and so when his code is typed again.

@@ -565,6 +565,13 @@ Partial Public Class CLEREGSRE
                     ' Another customer: loaded, and the screen told (DESCRCLIE).
                     If e.Row.RowState = DataRowState.Detached Then Return
                     If dttClie IsNot Nothing AndAlso dttClie.Rows.Count > 0 AndAlso NTSCInt(dttClie.Rows(0)!an_conto) = NTSCInt(e.Row!et_conto) Then Return
+                    ' A code that is no customer/supplier of the company is refused, as the documents refuse it: the customer before stays.
+                    Dim dtt As DataTable = Nothing
+                    If NTSCInt(e.Row!et_conto) <> 0 AndAlso (Not ocldBase.ValCodiceDb(NTSCInt(e.Row!et_conto).ToString, strDittaCorrente, "ANAGRACF", "N", "", dtt) OrElse dtt.Rows.Count = 0) Then
+                        Messaggio(oApp.Tr(Me, 130100000000020112, "Codice conto |" & NTSCInt(e.Row!et_conto).ToString & "| inesistente o non cliente/fornitore."))
+                        e.Row!et_conto = dttClie.Rows(0)!an_conto
+                        Return
+                    End If
                     CaricaCliente(NTSCInt(e.Row!et_conto))
                     ThrowRemoteEvent(New NTSEventArgs("DESCRCLIE", ""))
                     Return
