@@ -247,6 +247,21 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>The sale saved by Sospendi (Salva) keeps the hour of its promotions with the minutes it was begun at.</summary>
+  <Fact>
+  Public Sub Sospendi_OraPromozioneConIMinuti()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            Dim lNum As Integer = NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom)
+            BattiArticolo(frm)
+            Using tmr As Timer = Quando("FRMRESTCO", Sub(d) d.cmdSalva.PerformClick())
+              frm.cmdSospendi.PerformClick()
+            End Using
+            Dim dr As DataRow = oCld.OpenRecordsetPar("SELECT tc_datcom, tc_orpromo FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lNum).Rows(0)
+            Dim dt As Date = NTSCDate(dr!tc_datcom)
+            Assert.Equal(dt.Hour + dt.Minute / 100D, NTSCDec(dr!tc_orpromo))
+          End Sub)
+  End Sub
+
   ''' <summary>
   ''' A customer typed at the till is loaded: his name and address are shown; after Cancella the
   ''' generic customer's name is shown, and so when his code is typed again.
