@@ -219,6 +219,63 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>The gift given once counts: the totals opened again offer it no more, the sale keeps one gift line.</summary>
+  <Fact>
+  Public Sub Omaggio_TotaliRiaperti_NonRidato()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_artomg, tb_artqta) VALUES (@p0, 9202, 'Omaggio 201', 'S', @p1, @p1, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            Dim lst As New List(Of String)
+            For i As Integer = 1 To 2
+              lst.AddRange(Totali(frm, Sub(f As Form)
+                                         If f.GetType.Name = "FRMMGOMGP" Then CObj(f).cmdConferma.PerformClick() Else f.Close()
+                                       End Sub))
+            Next
+            Assert.Equal({"FRMMGOMGP", "FRMRETOTA", "FRMRETOTA"}, lst.ToArray)
+            Assert.Single(frm.dsGsre.Tables("CORPO").Select("ec_stasino = 'O'"))
+          End Sub)
+  End Sub
+
+  ''' <summary>A customer code that is no account typed at the till is refused with a message: the customer before stays, in the sale and on the panel.</summary>
+  <Fact>
+  Public Sub ClienteInesistente_Rifiutato()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            Batti(frm.edEt_conto, "92019099")
+            Assert.Contains(lstMsg, Function(s) s.Contains("92019099") AndAlso s.Contains("inesistente"))
+            Assert.Equal(RegsreFormTest.CLIENTE, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_conto))
+            Assert.Equal("Cliente banco 201", CStr(frm.lbDescClie.Text))
+          End Sub)
+  End Sub
+
+  ''' <summary>A return line of the article just sold, Cancella riga: that line alone goes, the sale keeps the one before.</summary>
+  <Fact>
+  Public Sub Reso_CancellaRiga_SoloLaRigaDelReso()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            frm.cmdReso.PerformClick()
+            BattiArticolo(frm)
+            frm.cmdAnnulla.PerformClick()
+            Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("")
+            Assert.Single(drC)
+            Assert.Equal(1D, NTSCDec(drC(0)!ec_quant))
+          End Sub)
+  End Sub
+
+  ''' <summary>The sale saved by Sospendi (Salva) keeps the hour of its promotions with the minutes it was begun at.</summary>
+  <Fact>
+  Public Sub Sospendi_OraPromozioneConIMinuti()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            Dim lNum As Integer = NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom)
+            BattiArticolo(frm)
+            Using tmr As Timer = Quando("FRMRESTCO", Sub(d) d.cmdSalva.PerformClick())
+              frm.cmdSospendi.PerformClick()
+            End Using
+            Dim dr As DataRow = oCld.OpenRecordsetPar("SELECT tc_datcom, tc_orpromo FROM testcom WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lNum).Rows(0)
+            Dim dt As Date = NTSCDate(dr!tc_datcom)
+            Assert.Equal(dt.Hour + dt.Minute / 100D, NTSCDec(dr!tc_orpromo))
+          End Sub)
+  End Sub
+
   ''' <summary>
   ''' A customer typed at the till is loaded: his name and address are shown; after Cancella the
   ''' generic customer's name is shown, and so when his code is typed again.
@@ -304,6 +361,26 @@ Public Class RegsreCassaTest
             Assert.Equal(Date.Today, NTSCDate(strData).Date)
             Assert.Equal(NUMCOM, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom))
             Assert.Equal(2D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_quant))
+          End Sub)
+  End Sub
+
+  ''' <summary>Apri (FRMREAPRI): a saved order of another customer, picked, shows its customer on the panel.</summary>
+  <Fact>
+  Public Sub Apri_ComandaDiUnAltroCliente_IlSuoNome()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente 201 Rossi')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
+            ComandaSalvata(oCld)
+            oCld.ExecutePar("UPDATE testcom SET tc_conto = @p2 WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM, CLIENTE2)
+            Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
+                                                       d.ckComanda.Checked = True
+                                                       Digita(d.edNum, NUMCOM.ToString)
+                                                       d.cmdCerca.PerformClick()
+                                                       d.cmdOk.PerformClick()
+                                                     End Sub)
+              frm.cmdApri.PerformClick()
+            End Using
+            Assert.Equal(NUMCOM, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom))
+            Assert.Equal("Cliente 201 Rossi", CStr(frm.lbDescClie.Text))
           End Sub)
   End Sub
 
