@@ -169,4 +169,27 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A payment in the table: a description typed in its field and saved reaches tabpaga (it stayed on the screen only).</summary>
+  <Fact>
+  Public Sub TlbSalva_DescrizioneDiUnPagamentoSalvato_InTabpaga()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9871, 'Test prima')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        frm.tlbUltimo.PerformClick()
+        Assert.Equal("9871", NTSCStr(frm.edTb_codpaga.Text).Trim)
+        Digita(frm.edTb_despaga, "Test dopo")
+        Dim strTesto As String = NTSCStr(frm.edTb_despaga.Text).Trim
+        frm.tlbSalva.PerformClick()
+        Assert.Contains("Test dopo", strTesto)
+        Assert.Equal(strTesto, NTSCStr(oCld.OpenRecordset("SELECT tb_despaga FROM tabpaga WHERE tb_codpaga = 9871").Rows(0)!tb_despaga).Trim)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -85,6 +85,8 @@ Public Class CLE__BASE
 
   Public Overridable Sub AfterColUpdate(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     bHasChanges = True
+    ' A control writes through the row's view, which leaves the row in an edit: it is ended, so the row is changed.
+    e.Row.EndEdit()
   End Sub
 
   Public Overridable Function TestPreSalva() As Boolean

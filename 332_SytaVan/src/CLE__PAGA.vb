@@ -145,7 +145,7 @@ Public Class CLE__PAGA
         strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.Length + 1)
         Exit Sub
       End If
-      bHasChanges = True
+      MyBase.AfterColUpdate(sender, e)
     Catch ex As Exception
       Errore(ex)
     End Try

@@ -92,7 +92,7 @@ Public Class CLE__CPOS
   Public Overrides Sub AfterColUpdate(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     Dim strDescr As String = ""
     Try
-      bHasChanges = True
+      MyBase.AfterColUpdate(sender, e)
       Select Case e.Column.ColumnName.ToLower
         Case "tb_cfgnum1", "tb_cfgnum2"
           oCldCpos.DescrPagamento(NTSCInt(e.Row(e.Column)), strDescr)

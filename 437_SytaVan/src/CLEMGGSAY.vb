@@ -132,7 +132,7 @@ Public Class CLEMGGSAY
         strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.Length + 1)
         Exit Sub
       End If
-      bHasChanges = True
+      MyBase.AfterColUpdate(sender, e)
     Catch ex As Exception
       If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
       ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))

@@ -53,7 +53,7 @@ Public Class CLEPRSCPR
   End Sub
 
   Public Overrides Sub AfterColUpdate(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
-    bHasChanges = True
+    MyBase.AfterColUpdate(sender, e)
     ' Choosing the last cost drops the price list.
     If e.Column.ColumnName.ToLower = "xx_ultcos" AndAlso NTSCStr(e.Row("xx_ultcos")) = "S" AndAlso NTSCInt(e.Row("tb_lisscpr")) <> 0 Then
       e.Row("tb_lisscpr") = 0
