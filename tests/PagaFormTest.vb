@@ -192,4 +192,34 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' On an empty table the window starts a blank payment: untouched, it is no change (Nuovo asks nothing, starts no second one),
+  ''' and the payment typed in it is saved. The table's rows are put back as they were.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_TabellaVuota_SalvaIlPagamentoDigitato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim dttPrima As DataTable = oCld.OpenRecordset("SELECT * FROM tabpaga")
+    oCld.Execute("DELETE FROM tabpaga")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Digita(frm.edTb_codpaga, "9871")
+        Digita(frm.edTb_despaga, "Test vuota")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(New String() {"Salvo la forma di pagamento?"}, op.lstTesti.ToArray)
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codpaga FROM tabpaga").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga")
+        Dim aCol As IEnumerable(Of DataColumn) = dttPrima.Columns.Cast(Of DataColumn)
+        For Each r As DataRow In dttPrima.Rows
+          oCld.ExecutePar("INSERT INTO tabpaga (" & String.Join(", ", aCol.Select(Function(c) c.ColumnName)) & ") VALUES (" & String.Join(", ", aCol.Select(Function(c) "@p" & c.Ordinal)) & ")", CLE__APP.DBTIPO.DBAZI, r.ItemArray)
+        Next
+      End Try
+    End Using
+  End Sub
 End Class

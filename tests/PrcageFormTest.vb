@@ -114,8 +114,8 @@ Public Class PrcageFormTest
   End Class
 
   ''' <summary>
-  ''' On an empty table (the window starts a blank agent), Nuovo and No to saving it (Ripristina starts another), agent 98
-  ''' typed and saved: the blank agents the window started are no rows, agent 98 alone is saved.
+  ''' On an empty table (the window starts a blank agent), Nuovo (the untouched agent is no change: no question), agent 98
+  ''' typed and saved: the blank agent the window started is no row, agent 98 alone is saved.
   ''' </summary>
   <Fact>
   Public Sub Nuovo_TabellaVuota_SalvaIlSoloAgenteDigitato()
@@ -123,12 +123,11 @@ Public Class PrcageFormTest
     oCld.Execute("DELETE FROM perprov WHERE codditt = 'DEMO'")
     oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO'")
     Dim host As Form = Nothing
-    Using op As New Operatore(1)
+    Using op As New Operatore(0)
       Dim frm As Object = ApriForm("BNPRCAGE", "FRMPRCAGE", host)
       Try
         frm.tlbNuovo.PerformClick()
-        Assert.Equal(1, op.lstTesti.Count)
-        Assert.Contains("Salvo la tabella codici agenti?", op.lstTesti(0))
+        Assert.Empty(op.lstTesti)
         Digita(frm.edTb_codcage, "98")
         Digita(frm.edTb_descage, "Agente 98")
         frm.tlbSalva.PerformClick()

@@ -222,4 +222,35 @@ Public Class VebancFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' On an empty table the window starts a blank bank: untouched, it is no change (Nuovo asks nothing, starts no second one),
+  ''' and the bank typed is saved. The company's banks are put back as they were.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_TabellaVuota_SalvaLaBancaDigitata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim dttPrima As DataTable = oCld.OpenRecordset("SELECT * FROM tabbanc WHERE codditt = 'DEMO'")
+    oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO'")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Digita(frm.edTb_codbanc, COD.ToString)
+        Digita(frm.edTb_desbanc, "Banca di prova 075")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(New String() {"Salvare le modifiche apportate alla Banca?"}, op.lstTesti.ToArray)
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codbanc FROM tabbanc WHERE codditt = 'DEMO'").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO'")
+        Dim aCol As IEnumerable(Of DataColumn) = dttPrima.Columns.Cast(Of DataColumn)
+        For Each r As DataRow In dttPrima.Rows
+          oCld.ExecutePar("INSERT INTO tabbanc (" & String.Join(", ", aCol.Select(Function(c) c.ColumnName)) & ") VALUES (" & String.Join(", ", aCol.Select(Function(c) "@p" & c.Ordinal)) & ")", CLE__APP.DBTIPO.DBAZI, r.ItemArray)
+        Next
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

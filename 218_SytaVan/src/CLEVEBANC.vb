@@ -172,6 +172,7 @@ Inherits CLE__BASN
 
         Try
 
+            TogliNuovaIntatta()
             If bDelete = False Then
                 If TestPreSalva() = False Then
                     Return False
@@ -212,7 +213,9 @@ Inherits CLE__BASN
 
         Try
 
+            If NuovaIntatta Then Exit Sub
             dsShared.Tables("TABBANC").Rows.Add(dsShared.Tables("TABBANC").NewRow)
+            SegnaNuova(dsShared.Tables("TABBANC"))
             bHasChanges = True
 
         Catch ex As Exception
@@ -245,7 +248,7 @@ Inherits CLE__BASN
 
     Public ReadOnly Property RecordIsChanged() As Boolean
         Get
-            RecordIsChanged = bHasChanges
+            RecordIsChanged = bHasChanges AndAlso Not NuovaIntatta
         End Get
     End Property
 

@@ -94,6 +94,7 @@ Public Class CLE__BASE
   End Function
 
   Public Overridable Function Salva(ByVal bDelete As Boolean) As Boolean
+    TogliNuovaIntatta()
     If Not bDelete AndAlso Not TestPreSalva() Then Return False
     If ocldBase.ScriviTabellaSemplice(strDittaCorrente, strNomeTabella, dsShared.Tables(strNomeTabella), strActLogProg, strActLogNomOggLog, strActLogDesLog) Then bHasChanges = False
     Return Not bHasChanges
@@ -106,9 +107,10 @@ Public Class CLE__BASE
     Return True
   End Function
 
+  ''' <summary>Whether there are edits to save: a new row untouched since Nuovo started it is none.</summary>
   Public Overridable ReadOnly Property RecordIsChanged() As Boolean
     Get
-      Return bHasChanges
+      Return bHasChanges AndAlso Not NuovaIntatta
     End Get
   End Property
 

@@ -172,6 +172,7 @@ Public Class CLE__PAGA
 
   Public Overrides Function Salva(ByVal bDelete As Boolean) As Boolean
     Try
+      TogliNuovaIntatta()
       If Not bDelete AndAlso Not TestPreSalva() Then Return False
       ' The language descriptions of the rows being deleted go with them.
       For Each dtr As DataRow In dsShared.Tables("TABPAGA").Select(Nothing, Nothing, DataViewRowState.Deleted)

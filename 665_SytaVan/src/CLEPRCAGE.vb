@@ -11,9 +11,6 @@ Public Class CLEPRCAGE
   Inherits CLE__BASE
 
   Public oCldCage As CLDPRCAGE
-  ''' <summary>The row the last Nuovo started and its values then: while nothing changes it, it is no row of the table, as a grid's new-item row.</summary>
-  Private dtrNuova As DataRow = Nothing
-  Private aValoriNuova As Object() = Nothing
 
   Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, ByVal strTabella As String, ByVal bRemoting As Boolean, ByVal strRemoteServer As String, ByVal strRemotePort As String) As Boolean
     If strNomeDal = "BD__BASE" Then strNomeDal = "BDPRCAGE"
@@ -38,25 +35,6 @@ Public Class CLEPRCAGE
       End If
     End Try
   End Sub
-
-  ''' <summary>
-  ''' A new agent, but none while the one the last Nuovo started is untouched (the window starts one as it opens on an empty
-  ''' table and as Ripristina empties it, then its Nuovo starts the agent the user types).
-  ''' </summary>
-  Public Overrides Sub Nuovo()
-    If NTSRigaNuovaIntatta(dtrNuova, aValoriNuova) Then Exit Sub
-    MyBase.Nuovo()
-    With dsShared.Tables(strNomeTabella)
-      dtrNuova = .Rows(.Rows.Count - 1)
-    End With
-    aValoriNuova = dtrNuova.ItemArray
-  End Sub
-
-  ''' <summary>An untouched new agent is no row: it leaves the table before the checks and the write.</summary>
-  Public Overrides Function Salva(ByVal bDelete As Boolean) As Boolean
-    If NTSRigaNuovaIntatta(dtrNuova, aValoriNuova) Then dtrNuova.Delete()
-    Return MyBase.Salva(bDelete)
-  End Function
 
   ''' <summary>
   ''' The new and changed agents: a code from 1 to 9999, not already used by another agent, and a
