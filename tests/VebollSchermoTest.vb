@@ -333,4 +333,27 @@ Public Class VebollSchermoTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The button F9 of Magazzino asks for the program the menu names for the warehouses (tabmaga), FRMMGMAGA of BNMGMAGA:
+  ''' its module is not in the licence, so the purchase check answers for it by its menu name.
+  ''' </summary>
+  <Fact>
+  Public Sub Magazzino_F9_ChiedeIlProgrammaDelMenu()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = ApriNuovo(host)
+        Digita(frm.edEt_magaz, "9573")
+        Clicca(DirectCast(frm.edEt_magaz, Control).Controls.OfType(Of Button).Single(Function(b) b.Text = "F9"), 4)
+        Assert.Contains("'Magazzini/depositi/terzisti'", Assert.Single(op.lstTesti))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -1,6 +1,6 @@
 ' The zoom: a window that lists the rows of the table a zoom names ("ZOOM" + table name, e.g.
 ' ZOOMTABCIVA lists tabciva) for the current company, and gives back the code picked in strIn.
-' OpenChildGest opens the program that manages a table zoom's rows (ZOOMTABxxxx -> BN__xxxx/FRM__xxxx).
+' OpenChildGest opens the program that manages a table zoom's rows (ZOOMTABxxxx -> the menu's program for tabxxxx, else BN__xxxx/FRM__xxxx).
 ' A module, as the forms name its members both as NTSZOOM.strIn and plain strIn / ZoomStrIn.
 Imports System.Drawing
 
@@ -397,7 +397,7 @@ Public Module NTSZOOM
   End Function
 
   ''' <summary>
-  ''' Opens the program that manages the rows of a table zoom (ZOOMTABxxxx: FRM__xxxx of BN__xxxx), with
+  ''' Opens the program that manages the rows of a table zoom (ZOOMTABxxxx: the one the menu names for tabxxxx, else FRM__xxxx of BN__xxxx), with
   ''' the code of ctl as parameter: "APRI;" + code to show it (bMod False), "NUOV;" to start a new one.
   ''' </summary>
   Public Function OpenChildGest(ByVal ctl As Control, ByVal strZoom As String, ByVal strDitta As String, ByVal bMod As Boolean, ByVal oParam As Object) As Boolean
@@ -410,7 +410,14 @@ Public Module NTSZOOM
     Dim strSig As String = strTab.Substring(3).ToUpper
     Dim strParam As String = ""
     If oParam Is Nothing Then strParam = If(bMod, "NUOV;", "APRI;") & If(ctl Is Nothing, "", ctl.Text)
-    Return oMenu.RunChild("BN__" & strSig, "FRM__" & strSig, "", strDitta, "", "BN__" & strSig, oParam, strParam, True)
+    Dim strAsm As String = "BN__" & strSig, strCls As String = "FRM__" & strSig
+    ' The program the menu names for the table (menupop's mnnomtabella: tabmaga is BNMGMAGA's FRMMGMAGA).
+    Dim oCld As New CLD__BASE
+    oCld.Init(oMenu.App)
+    Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mnprogr, mnparam FROM menupop WHERE UPPER(mnnomtabella) = @p0 AND mnparam IS NOT NULL" &
+                                                 " ORDER BY mnlivello, mnliv1, mnliv2, mnliv3", CLE__APP.DBTIPO.DBPRC, strTab.ToUpper)
+    If dtt.Rows.Count > 0 Then strAsm = NTSCStr(dtt.Rows(0)!mnprogr).Trim : strCls = NTSCStr(dtt.Rows(0)!mnparam).Trim
+    Return oMenu.RunChild(strAsm, strCls, "", strDitta, "", strAsm, oParam, strParam, True)
   End Function
 
   ''' <summary>
