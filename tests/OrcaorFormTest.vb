@@ -93,4 +93,22 @@ Public Class OrcaorFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The toolbar shows Esegui, Guida and Esci, each by its caption (their glyphs are blank placeholders, or none).</summary>
+  <Fact>
+  Public Sub Barra_MostraEseguiGuidaEsci()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMORCAOR_F, host)
+      Try
+        Dim lst As New List(Of String)
+        For Each it As ToolStripItem In DirectCast(frm.barDockControlTop, Control).Controls.OfType(Of ToolStrip).Single.Items
+          If Not TypeOf it Is ToolStripSeparator AndAlso it.Visible AndAlso (it.DisplayStyle And ToolStripItemDisplayStyle.Text) <> 0 Then lst.Add(it.Text)
+        Next
+        Assert.Equal(New String() {"Esegui", "Guida", "Esci"}, lst.ToArray)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

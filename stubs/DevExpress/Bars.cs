@@ -188,14 +188,24 @@ namespace DevExpress.XtraBars
         {
             ui.Text = caption;
             ui.Image = Glyph;
+            // a glyph with no pixel to show (a blank placeholder) counts as none: the item shows its caption
+            var glyph = IsBlank(Glyph) ? null : Glyph;
             ui.Visible = visible;
             ui.Enabled = enabled;
             ui.ToolTipText = string.IsNullOrEmpty(Hint) ? caption + (shortcut.IsExist ? " (" + shortcut + ")" : "") : Hint;
             var style = link != null && link.PaintStyle != BarItemPaintStyle.Standard ? link.PaintStyle : PaintStyle;
             if (inMenu) ui.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText;
-            else if (style == BarItemPaintStyle.CaptionGlyph || style == BarItemPaintStyle.Caption) ui.DisplayStyle = style == BarItemPaintStyle.Caption || Glyph == null ? ToolStripItemDisplayStyle.Text : ToolStripItemDisplayStyle.ImageAndText;
-            else ui.DisplayStyle = Glyph == null ? ToolStripItemDisplayStyle.Text : ToolStripItemDisplayStyle.Image;
+            else if (style == BarItemPaintStyle.CaptionGlyph || style == BarItemPaintStyle.Caption) ui.DisplayStyle = style == BarItemPaintStyle.Caption || glyph == null ? ToolStripItemDisplayStyle.Text : ToolStripItemDisplayStyle.ImageAndText;
+            else ui.DisplayStyle = glyph == null ? ToolStripItemDisplayStyle.Text : ToolStripItemDisplayStyle.Image;
             if (ui is ToolStripMenuItem mi && shortcut.IsExist) mi.ShortcutKeyDisplayString = shortcut.ToString();
+        }
+        /// <summary>A small bitmap whose pixels are all transparent.</summary>
+        static bool IsBlank(Image img)
+        {
+            var bmp = img as Bitmap;
+            if (bmp == null || bmp.Width * bmp.Height > 4096) return false;
+            for (int x = 0; x < bmp.Width; x++) for (int y = 0; y < bmp.Height; y++) if (bmp.GetPixel(x, y).A != 0) return false;
+            return true;
         }
         public void Refresh()
         {
