@@ -160,6 +160,43 @@ Public Class VebancFormTest
     End Using
   End Sub
 
+  ''' <summary>F5 on Cod. CAB of a new bank with its ABI: the zoom lists the CABs of the ABI, the one picked goes into the field, taken.</summary>
+  <Fact>
+  Public Sub EdTb_cab_F5_DaIlCab()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM abi WHERE abiabi = 98711")
+    oCld.Execute("DELETE FROM abicab WHERE abcabi = 98711")
+    oCld.Execute("INSERT INTO abi (abiabi, abibanc) VALUES (98711, 'Banca ABI 075')")
+    oCld.Execute("INSERT INTO abicab (codditt, abcabi, abccab, abccomune) VALUES ('DEMO', 98711, 1234, 'Comune 075')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        Dim lstMsg As List(Of String) = Messaggi(frm.oCleBanc)
+        frm.tlbNuovo.PerformClick()
+        Dim drv As DataRowView = DirectCast(frm.dcBanc.Current, DataRowView)
+        frm.edTb_abi.Focus()
+        frm.edTb_abi.Text = "98711"
+        frm.edTb_cab.Focus()
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("abccab", "1234", "1234,000000")
+          PremiTasto(frm.edTb_cab, Keys.F5)
+        End Using
+        frm.edTb_desbanc2.Focus()
+        Application.DoEvents()
+        Assert.Equal(1234, NTSCInt(drv("tb_cab")))
+        Assert.DoesNotContain("Cod. CAB inesistente.", lstMsg.Concat(op.lstTesti))
+      Finally
+        frm.dsBanc.RejectChanges()
+        frm.oCleBanc.bHasChanges = False
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM abi WHERE abiabi = 98711")
+        oCld.Execute("DELETE FROM abicab WHERE abcabi = 98711")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub TlbSalva_CodiceZero_NonSalva()
     Dim oCld As CLD__BASE = Dati()

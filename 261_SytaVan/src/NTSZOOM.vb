@@ -144,7 +144,7 @@ Public Module NTSZOOM
   ''' shown beside it, the condition on its rows, with {member} for the value of the caller's oParam member, and the
   ''' member of oParam that holds the caller's own condition on the table): the customers' and suppliers' accounts
   ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the first commit reads
-  ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab); the series of a
+  ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab; ZOOMABICAB: of the ABI in strDescr); the series of a
   ''' document type (strDescr) in a year (lContoCF: tabnuma's tb_numcodl); the locations (anaubic) of the warehouse
   ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects; the tasks of the job lCommessa; the configurator's
   ''' procedures (confproc) of the context strTipoSezione, functions only (pr_tipo not E) unless strTipo is E, as the fields
@@ -159,6 +159,7 @@ Public Module NTSZOOM
                                                {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
                                                {"ZOOMANAGRAS", "anagra", "", "", "an_tipo = 'S'", ""},
                                                {"ZOOMCAB", "abicab", "abcabi,abccab", "abccomune", "", ""},
+                                               {"ZOOMABICAB", "abicab", "abcabi,abccab", "abccomune", "abcabi = {strDescr}", ""},
                                                {"ZOOMSERIE", "tabnuma", "tb_numserie", "tb_numcodl", "tb_numtipo = {strDescr} AND tb_numcodl = {lContoCF}", ""},
                                                {"ZOOMUBICAZ", "anaubic", "au_magaz,au_ubicaz", "au_zona", "", ""},
                                                {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"},
