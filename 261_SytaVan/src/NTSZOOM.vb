@@ -1,6 +1,6 @@
 ' The zoom: a window that lists the rows of the table a zoom names ("ZOOM" + table name, e.g.
 ' ZOOMTABCIVA lists tabciva) for the current company, and gives back the code picked in strIn.
-' OpenChildGest opens the program that manages a table zoom's rows (ZOOMTABxxxx -> BN__xxxx/FRM__xxxx).
+' OpenChildGest opens the program that manages a table zoom's rows (ZOOMTABxxxx -> the menu's program for tabxxxx, else BN__xxxx/FRM__xxxx).
 ' A module, as the forms name its members both as NTSZOOM.strIn and plain strIn / ZoomStrIn.
 Imports System.Drawing
 
@@ -144,7 +144,7 @@ Public Module NTSZOOM
   ''' shown beside it, the condition on its rows, with {member} for the value of the caller's oParam member, and the
   ''' member of oParam that holds the caller's own condition on the table): the customers' and suppliers' accounts
   ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the first commit reads
-  ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab); the series of a
+  ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab; ZOOMABICAB: of the ABI in strDescr); the series of a
   ''' document type (strDescr) in a year (lContoCF: tabnuma's tb_numcodl); the locations (anaubic) of the warehouse
   ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects; the tasks of the job lCommessa; the configurator's
   ''' procedures (confproc) of the context strTipoSezione, functions only (pr_tipo not E) unless strTipo is E, as the fields
@@ -159,6 +159,7 @@ Public Module NTSZOOM
                                                {"ZOOMANAGRAF", "anagra", "", "", "an_tipo <> 'S'", ""},
                                                {"ZOOMANAGRAS", "anagra", "", "", "an_tipo = 'S'", ""},
                                                {"ZOOMCAB", "abicab", "abcabi,abccab", "abccomune", "", ""},
+                                               {"ZOOMABICAB", "abicab", "abcabi,abccab", "abccomune", "abcabi = {strDescr}", ""},
                                                {"ZOOMSERIE", "tabnuma", "tb_numserie", "tb_numcodl", "tb_numtipo = {strDescr} AND tb_numcodl = {lContoCF}", ""},
                                                {"ZOOMUBICAZ", "anaubic", "au_magaz,au_ubicaz", "au_zona", "", ""},
                                                {"ZOOMTESTATECONTRATTI", "nncontras", "nnc_numcontr", "nnc_conto,nnc_tipocon,nnc_status", "", "strAlfpar"},
@@ -397,7 +398,7 @@ Public Module NTSZOOM
   End Function
 
   ''' <summary>
-  ''' Opens the program that manages the rows of a table zoom (ZOOMTABxxxx: FRM__xxxx of BN__xxxx), with
+  ''' Opens the program that manages the rows of a table zoom (ZOOMTABxxxx: the one the menu names for tabxxxx, else FRM__xxxx of BN__xxxx), with
   ''' the code of ctl as parameter: "APRI;" + code to show it (bMod False), "NUOV;" to start a new one.
   ''' </summary>
   Public Function OpenChildGest(ByVal ctl As Control, ByVal strZoom As String, ByVal strDitta As String, ByVal bMod As Boolean, ByVal oParam As Object) As Boolean
@@ -410,7 +411,14 @@ Public Module NTSZOOM
     Dim strSig As String = strTab.Substring(3).ToUpper
     Dim strParam As String = ""
     If oParam Is Nothing Then strParam = If(bMod, "NUOV;", "APRI;") & If(ctl Is Nothing, "", ctl.Text)
-    Return oMenu.RunChild("BN__" & strSig, "FRM__" & strSig, "", strDitta, "", "BN__" & strSig, oParam, strParam, True)
+    Dim strAsm As String = "BN__" & strSig, strCls As String = "FRM__" & strSig
+    ' The program the menu names for the table (menupop's mnnomtabella: tabmaga is BNMGMAGA's FRMMGMAGA).
+    Dim oCld As New CLD__BASE
+    oCld.Init(oMenu.App)
+    Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mnprogr, mnparam FROM menupop WHERE UPPER(mnnomtabella) = @p0 AND mnparam IS NOT NULL" &
+                                                 " ORDER BY mnlivello, mnliv1, mnliv2, mnliv3", CLE__APP.DBTIPO.DBPRC, strTab.ToUpper)
+    If dtt.Rows.Count > 0 Then strAsm = NTSCStr(dtt.Rows(0)!mnprogr).Trim : strCls = NTSCStr(dtt.Rows(0)!mnparam).Trim
+    Return oMenu.RunChild(strAsm, strCls, "", strDitta, "", strAsm, oParam, strParam, True)
   End Function
 
   ''' <summary>
