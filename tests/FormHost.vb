@@ -12,6 +12,8 @@ Public Module FormHost
     Private WithEvents tmr As New Timer
     Public lstRisposte As New List(Of String)
     Public lstTesti As New List(Of String)
+    ''' <summary>The answer given (Yes unless a test says otherwise).</summary>
+    Public Risposta As DialogResult = DialogResult.Yes
 
     Public Sub New()
       tmr.Interval = 100
@@ -28,7 +30,7 @@ Public Module FormHost
           lstRisposte.Add(f.Text)
           Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
           lstTesti.Add(If(fi Is Nothing, "", CStr(fi.GetValue(f))))
-          f.DialogResult = DialogResult.Yes
+          f.DialogResult = Risposta
         End If
       Next
     End Sub

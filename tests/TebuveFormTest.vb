@@ -163,6 +163,34 @@ Public Class TebuveFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Agent 88 typed in the new-item line, Tab, Down: the save asked is refused (No), the row typed goes and the focus
+  ''' moves on to the new-item line (the move went to the index the row left had, past the grid's rows).
+  ''' </summary>
+  <Fact>
+  Public Sub RigaDigitata_GiuNonSalvata_RigaScartata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Risposta = DialogResult.No}
+      Dim frm As Object = ApriDietroLicenza(New FRMTEBUVE, host)
+      Try
+        Using sel As New Selezione
+          frm.tlbNuovo.PerformClick()
+        End Using
+        Dim grid As DataGridView = frm.grBuve
+        ScriviCella(grid, grid.NewRowIndex, "bv_codage", "88")
+        PremiTasto(grid, Keys.Tab)
+        PremiTasto(grid, Keys.Down)
+        Assert.Contains(op.lstTesti, Function(t) t.StartsWith("Salvare le modifiche"))
+        Assert.Equal(0, frm.dsBuve.Tables("BUDVEN").Rows.Count)
+        Assert.True(grid.Rows(grid.CurrentCell.RowIndex).IsNewRow)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   Private Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())

@@ -303,9 +303,12 @@ namespace DevExpress.XtraGrid
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && RowChangedUnderEditor()) CancelEdit();
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEdit() || rowIndex >= Rows.Count)) return false;
             // the row left is ended (its update events, which may keep it) before the focus and the list's position move off it
-            int left = CurrentCellAddress.Y;
+            int left = CurrentCellAddress.Y, n = Rows.Count;
             var view = mainView as ColumnView;
             if (view != null && rowIndex >= 0 && left >= 0 && rowIndex != left && !view.LeaveRowBeforeMove(left)) return false;
+            // a row left that its leave dropped (its save refused, the row restored) moves the rows after it up: the move goes to the
+            // row it was heading for, and Mono's own move, that would go on at the old index, stops
+            if (rowIndex > left && Rows.Count < n) { SetCurrentCellAddressCore(columnIndex, rowIndex - (n - Rows.Count), setAnchorCellAddress, validateCurrentCell, throughMouseClick); return false; }
             bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             if (view != null && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
