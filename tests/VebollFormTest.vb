@@ -313,23 +313,12 @@ Public Class VebollFormTest
   ''' </summary>
   <Fact>
   Public Sub SelezionaOrdini_OrdineDelCliente_RigheNelDdt()
-    Prepara()
-    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_tipobf, td_magaz, td_codpaga)" &
-        " VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 'C', 0, 'N', 9571, 9571, 9571), (@p0, 'R', @p1, @p2, 2, 95700009, @p4, 'C', 0, 'N', 9571, 9571, 9571)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
-    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
-        " VALUES (@p0, 'R', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 'PZ', 0, 9571, 4, 10.5, 42, 9572, 1, 0, 'C'), (@p0, 'R', @p1, @p2, 2, 1, 'VEB570B', 'Articolo B', 'PZ', 0, 9571, 3, 8, 24, 9572, 0, 0, 'C')", Ditta, Anno, Serie)
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-        frm = Apri(host)
-        frm.tlbNuovo.PerformClick()
+        frm = NuovoDdtConOrdini(host)
         Dim oCle As CLEVEBOLL = frm.oCleBoll
-        oCle.dttET.Rows(0)!et_conto = Cliente
-        oCle.dttET.Rows(0)!et_magaz = 9571
-        oCle.dttET.Rows(0)!et_causale = 9571
-        oCle.dttET.Rows(0)!et_tipobf = 9571
         Using z As New SceltaDaZoom("td_numord", "1")
           frm.tlbSelOrdini.PerformClick()
           Assert.Equal(New String() {"1"}, z.lstCodici.ToArray)
@@ -367,6 +356,53 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Seleziona Ordini (Ctrl+F3) on the rows' page: the order's row comes in and the screen starts an empty row in the grid,
+  ''' which has the focus; a click on "3 - Piede" changes the page with no message (the grid's leave saved the empty row:
+  ''' "indicare il codice articolo").
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaOrdini_DalCorpo_PiedeSenzaMessaggio()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDdtConOrdini(host)
+        CliccaScheda(frm.tsBoll, 1)
+        Using z As New SceltaDaZoom("td_numord", "1")
+          PremiTasto(CType(frm, Control), Keys.Control Or Keys.F3)
+        End Using
+        Assert.Equal(2, CInt(frm.oCleBoll.dttEC.Rows.Count))
+        Assert.True(CBool(frm.grRighe.Focused))
+        CliccaScheda(frm.tsBoll, 2)
+        Assert.Equal(2, CInt(frm.tsBoll.SelectedTabPageIndex))
+        Assert.Empty(op.lstTesti)
+        Assert.Equal("VEB570A", CLN__STD.NTSCStr(Assert.Single(DirectCast(frm.oCleBoll.dttEC, DataTable).Select())!ec_codart))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set, on the window without the wing.</summary>
+  Private Function NuovoDdtConOrdini(ByRef host As Form) As Object
+    Prepara()
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_tipobf, td_magaz, td_codpaga)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 'C', 0, 'N', 9571, 9571, 9571), (@p0, 'R', @p1, @p2, 2, 95700009, @p4, 'C', 0, 'N', 9571, 9571, 9571)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 'PZ', 0, 9571, 4, 10.5, 42, 9572, 1, 0, 'C'), (@p0, 'R', @p1, @p2, 2, 1, 'VEB570B', 'Articolo B', 'PZ', 0, 9571, 3, 8, 24, 9572, 0, 0, 'C')", Ditta, Anno, Serie)
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+    Dim frm As Object = Apri(host)
+    frm.tlbNuovo.PerformClick()
+    Dim oCle As CLEVEBOLL = frm.oCleBoll
+    oCle.dttET.Rows(0)!et_conto = Cliente
+    oCle.dttET.Rows(0)!et_magaz = 9571
+    oCle.dttET.Rows(0)!et_causale = 9571
+    oCle.dttET.Rows(0)!et_tipobf = 9571
+    Return frm
+  End Function
 
   ''' <summary>Clicks the header of page nPagina (of all the control's pages) with the left button, as the window system sends it.</summary>
   Private Sub CliccaScheda(ByVal tab As DevExpress.XtraTab.XtraTabControl, ByVal nPagina As Integer)

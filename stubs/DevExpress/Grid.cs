@@ -254,7 +254,8 @@ namespace DevExpress.XtraGrid
         // too, and a screen's Enter, that sets the column to start from, sent the next cell's typing back there).
         bool entered;
         protected override void OnEnter(EventArgs e) { if (entered) return; entered = true; base.OnEnter(e); }
-        protected override void OnLeave(EventArgs e) { entered = false; base.OnLeave(e); }
+        // The untouched new row of the view (no row of the list in the platform's grid) goes as the focus leaves the grid, before the leave is reported.
+        protected override void OnLeave(EventArgs e) { entered = false; if (!IsCurrentCellDirty) (mainView as ColumnView)?.DropUntouchedNewRow(); base.OnLeave(e); }
 
         protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
         {
