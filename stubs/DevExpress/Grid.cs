@@ -254,7 +254,8 @@ namespace DevExpress.XtraGrid
         // too, and a screen's Enter, that sets the column to start from, sent the next cell's typing back there).
         bool entered;
         protected override void OnEnter(EventArgs e) { if (entered) return; entered = true; base.OnEnter(e); }
-        protected override void OnLeave(EventArgs e) { entered = false; base.OnLeave(e); }
+        // The untouched new row of the view (no row of the list in the platform's grid) goes as the focus leaves the grid, before the leave is reported.
+        protected override void OnLeave(EventArgs e) { entered = false; if (!IsCurrentCellDirty) (mainView as ColumnView)?.DropUntouchedNewRow(); base.OnLeave(e); }
 
         protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
         {
@@ -303,9 +304,12 @@ namespace DevExpress.XtraGrid
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && RowChangedUnderEditor()) CancelEdit();
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEdit() || rowIndex >= Rows.Count)) return false;
             // the row left is ended (its update events, which may keep it) before the focus and the list's position move off it
-            int left = CurrentCellAddress.Y;
+            int left = CurrentCellAddress.Y, n = Rows.Count;
             var view = mainView as ColumnView;
             if (view != null && rowIndex >= 0 && left >= 0 && rowIndex != left && !view.LeaveRowBeforeMove(left)) return false;
+            // a row left that its leave dropped (its save refused, the row restored) moves the rows after it up: the move goes to the
+            // row it was heading for, and Mono's own move, that would go on at the old index, stops
+            if (rowIndex > left && Rows.Count < n) { SetCurrentCellAddressCore(columnIndex, rowIndex - (n - Rows.Count), setAnchorCellAddress, validateCurrentCell, throughMouseClick); return false; }
             bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             if (view != null && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
