@@ -174,7 +174,7 @@ Public Class PagaFormTest
   <Fact>
   Public Sub TlbSalva_DescrizioneDiUnPagamentoSalvato_InTabpaga()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabpaga (codditt, tb_codpaga, tb_despaga) VALUES ('DEMO', 9871, 'Test prima')")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9871, 'Test prima')")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
