@@ -154,8 +154,10 @@ Public Class NTSBinder
     Return String.Equals(Convert.ToString(a, CultureInfo.InvariantCulture), Convert.ToString(b, CultureInfo.InvariantCulture))
   End Function
 
+  ''' <summary>The current row changed: shown again, unless by this control's own write (an entity that ends the row's
+  ''' edit as it changes raises it then; what the row's checks did to the value is shown after the write).</summary>
   Private Sub Source_Changed(ByVal sender As Object, ByVal e As EventArgs)
-    If Control.IsDisposed Then Return
+    If Control.IsDisposed OrElse bScrive Then Return
     Mostra()
   End Sub
 
