@@ -151,6 +151,11 @@ Public Module FormHost
     Return grid.EditingControl.Controls.OfType(Of Button).Single(Function(b) b.Text = strTesto)
   End Function
 
+  ''' <summary>The buttons of box ed (a ButtonEdit), which stand in its parent in front of it.</summary>
+  Public Function BottoniDi(ByVal ed As Control) As IEnumerable(Of Button)
+    Return ed.Parent.Controls.OfType(Of Button).Where(Function(b) TypeOf b.Tag Is DevExpress.XtraEditors.Controls.EditorButton AndAlso DirectCast(ed, DevExpress.XtraEditors.ButtonEdit).Properties.Buttons.IndexOf(DirectCast(b.Tag, DevExpress.XtraEditors.Controls.EditorButton)) >= 0)
+  End Function
+
   ''' <summary>Clicks ctl with the left button nX pixels from its left edge, halfway down (nY from its top when given), as the window system sends it.</summary>
   Public Sub Clicca(ByVal ctl As Control, ByVal nX As Integer, Optional ByVal nY As Integer = -1)
     Dim frmTop As Form = TryCast(ctl.TopLevelControl, Form)

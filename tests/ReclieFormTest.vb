@@ -139,7 +139,7 @@ Public Class ReclieFormTest
                              Digita(dlg.edMastro, MASTRO.ToString)
                              Dim strUltima As String = dlg.edMastro.Text.Substring(dlg.edMastro.Text.Length - 1)
                              nFineTesto = dlg.edMastro.GetPositionFromCharIndex(dlg.edMastro.Text.Length - 1).X + TextRenderer.MeasureText(strUltima, dlg.edMastro.Font, Size.Empty, TextFormatFlags.NoPadding).Width
-                             nPulsante = dlg.edMastro.Controls.OfType(Of Button).Min(Function(b) b.Left)
+                             nPulsante = BottoniDi(dlg.edMastro).Min(Function(b) b.Left) - dlg.edMastro.Left
                              dlg.edProgr.Focus()
                              Application.DoEvents()
                              strDescr = dlg.lbMastro.Text

@@ -348,7 +348,7 @@ Public Class VebollSchermoTest
         Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
         frm = ApriNuovo(host)
         Digita(frm.edEt_magaz, "9573")
-        Clicca(DirectCast(frm.edEt_magaz, Control).Controls.OfType(Of Button).Single(Function(b) b.Text = "F9"), 4)
+        Clicca(BottoniDi(frm.edEt_magaz).Single(Function(b) b.Text = "F9"), 4)
         Assert.Contains("'Magazzini/depositi/terzisti'", Assert.Single(op.lstTesti))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)

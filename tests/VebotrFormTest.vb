@@ -126,6 +126,39 @@ Public Class VebotrFormTest
     End Using
   End Sub
 
+  ''' <summary>The zoom button and F9 of an exemption's VAT code are drawn on the screen with their glyphs, over the box's right end;
+  ''' a click on the zoom's button opens the zoom, one on the code's text does not.</summary>
+  <Fact>
+  Public Sub EdTbCodesb1_PulsantiDisegnati_ZoomDalPulsante()
+    Prepara()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOTR, host)
+      Try
+        Dim ed As Control = frm.edTb_codesb_1
+        Application.DoEvents()
+        ' what the window shows at the box's right end: its two buttons, in front of the box, with their glyphs
+        Dim lstBt As New List(Of Button)
+        For Each nX As Integer In {ed.Right - 10, ed.Right - 27}
+          lstBt.Add(TryCast(ed.Parent.GetChildAtPoint(New Point(nX, ed.Top + ed.Height \ 2)), Button))
+        Next
+        Assert.Equal({"F9", ChrW(&H2026).ToString}, lstBt.Select(Function(b) If(b?.Text, "")).OrderBy(Function(t) t.Length = 1))
+        Assert.All(lstBt, Sub(b) Assert.True(b.Visible AndAlso ed.Parent.ClientRectangle.Contains(b.Bounds)))
+        Using z As New SceltaDaZoom("tb_codciva")
+          Clicca(ed, 4)
+          Assert.Empty(z.lstColonne)
+          Clicca(lstBt.Single(Function(b) b.Text <> "F9"), 4)
+          Assert.NotEmpty(z.lstColonne)
+        End Using
+      Finally
+        frm.dsBotr.RejectChanges()
+        frm.oCleBotr.bHasChanges = False
+        ChiudiForm(frm, host)
+        Ripristina()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>The button F9 beside an exemption's VAT code opens the program of the VAT codes (FRM__CIVA), the field's zoom's, on it.</summary>
   <Fact>
   Public Sub EdTbCodesb1_F9_ApreLaGestioneDeiCodiciIva()
@@ -146,7 +179,7 @@ Public Class VebotrFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMVEBOTR, host)
       Try
         Digita(frm.edTb_codesb_1, IVA.ToString)
-        Dim btF9 As Button = DirectCast(frm.edTb_codesb_1, Control).Controls.OfType(Of Button).Single(Function(b) b.Text = "F9")
+        Dim btF9 As Button = BottoniDi(frm.edTb_codesb_1).Single(Function(b) b.Text = "F9")
         tmr.Start()
         Clicca(btF9, 4)
         Assert.Equal(IVA.ToString, strAperto)

@@ -499,7 +499,7 @@ namespace DevExpress.XtraEditors
         /// <summary>Shows one small button per visible EditorButton inside the right edge of the box.</summary>
         internal protected virtual void LayoutButtons()
         {
-            foreach (var b in buttonControls) { Controls.Remove(b); b.Dispose(); }
+            foreach (var b in buttonControls) { b.Parent?.Controls.Remove(b); b.Dispose(); }
             buttonControls.Clear();
             foreach (EditorButton eb in Properties.Buttons)
             {
@@ -509,11 +509,10 @@ namespace DevExpress.XtraEditors
                 b.FlatAppearance.BorderSize = 0;
                 b.Font = ButtonFont;
                 b.Width = eb.Width > 0 ? eb.Width : 17;
-                b.Dock = eb.IsLeft ? DockStyle.Left : DockStyle.Right;
                 b.Click += (s, e) => { PerformButtonClick((EditorButton)((Button)s).Tag); };
                 buttonControls.Add(b);
-                Controls.Add(b);
             }
+            PlaceButtons();
             // The text keeps clear of the buttons (a right-aligned number would run under them): Mono's text box
             // aligns its text to its document's right margin, which gets the buttons' width.
             const System.Reflection.BindingFlags inner = System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic;
@@ -526,6 +525,28 @@ namespace DevExpress.XtraEditors
             margin.SetValue(doc, (int)margin.GetValue(doc) + width);
             typeof(TextBoxBase).GetMethod("CalculateDocument", inner)?.Invoke(this, null);
         }
+        /// <summary>Under Mono a button inside the text box is never drawn: the buttons stand in the box's parent, in front of
+        /// the box over its edge, and follow its place, size, visibility and parent.</summary>
+        void PlaceButtons()
+        {
+            int border = (Height - ClientSize.Height) / 2, left = Left + border, right = Right - border;
+            foreach (var b in buttonControls)
+            {
+                if (b.Parent != Parent) { b.Parent?.Controls.Remove(b); Parent?.Controls.Add(b); }
+                b.SetBounds(((EditorButton)b.Tag).IsLeft ? left : right - b.Width, Top + border, b.Width, ClientSize.Height);
+                if (((EditorButton)b.Tag).IsLeft) left += b.Width; else right -= b.Width;
+                b.Visible = shown;
+                b.Enabled = ((EditorButton)b.Tag).Enabled && Enabled;
+                b.BringToFront();
+            }
+        }
+        bool shown = true;
+        protected override void SetVisibleCore(bool value) { shown = value; base.SetVisibleCore(value); PlaceButtons(); }
+        protected override void OnLocationChanged(EventArgs e) { base.OnLocationChanged(e); PlaceButtons(); }
+        protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); PlaceButtons(); }
+        protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); PlaceButtons(); }
+        protected override void OnEnabledChanged(EventArgs e) { base.OnEnabledChanged(e); PlaceButtons(); }
+        protected override void Dispose(bool disposing) { if (disposing) foreach (var b in buttonControls) b.Parent?.Controls.Remove(b); base.Dispose(disposing); }
         /// <summary>Whether a button is drawn; the NTS boxes show theirs only when a zoom is set.</summary>
         protected virtual bool ShowButton(EditorButton button) { return true; }
         public void PerformButtonClick(EditorButton button)
