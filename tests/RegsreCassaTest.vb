@@ -247,6 +247,22 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>A return line of the article just sold (Reso, no message), Cancella riga: that line alone goes, the sale keeps the one before.</summary>
+  <Fact>
+  Public Sub Reso_CancellaRiga_SoloLaRigaDelReso()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            frm.cmdReso.PerformClick()
+            BattiArticolo(frm)
+            Assert.Empty(op.lstTesti)
+            Assert.Equal(2, frm.dsGsre.Tables("CORPO").Rows.Count)
+            frm.cmdAnnulla.PerformClick()
+            Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("")
+            Assert.Single(drC)
+            Assert.Equal(1D, NTSCDec(drC(0)!ec_quant))
+          End Sub)
+  End Sub
+
   ''' <summary>The sale saved by Sospendi (Salva) keeps the hour of its promotions with the minutes it was begun at.</summary>
   <Fact>
   Public Sub Sospendi_OraPromozioneConIMinuti()

@@ -702,7 +702,7 @@ Partial Public Class NTSGridView
       If res <> DialogResult.Yes Then Return False
     End If
     If GridControl IsNot Nothing AndAlso GridControl.IsCurrentCellInEditMode Then GridControl.CancelEdit()
-    If dc IsNot Nothing Then dc.CancelEdit()
+    If dc IsNot Nothing AndAlso TypeOf dc.Current Is DataRowView Then DirectCast(dc.Current, DataRowView).CancelEdit()
     Return True
   End Function
 

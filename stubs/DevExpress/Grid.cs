@@ -1161,6 +1161,8 @@ namespace DevExpress.XtraGrid.Views.Base
                 if (col < 0) { if (Binding != null && value >= 0) Binding.Position = value; return; }
                 try { grid.CurrentCell = grid.Rows[row].Cells[col]; }
                 catch (InvalidOperationException) { }
+                // Mono's grid, once at the cell, may fail on a row index that the rows' rebinding left stale (the till's Reso)
+                catch (ArgumentOutOfRangeException) when (grid.CurrentCellAddress.Y == row) { }
                 RaiseFocusChanges();
             }
         }
@@ -1179,7 +1181,9 @@ namespace DevExpress.XtraGrid.Views.Base
                 if (grid == null || value?.UiColumn == null || !value.UiColumn.Visible) return;
                 int row = grid.CurrentCell?.RowIndex ?? (Binding != null ? Binding.Position : -1);
                 if (row < 0 || row >= grid.Rows.Count) { lastColumn = value; return; }
-                try { grid.CurrentCell = grid.Rows[row].Cells[value.UiColumn.Index]; } catch (InvalidOperationException) { }
+                try { grid.CurrentCell = grid.Rows[row].Cells[value.UiColumn.Index]; }
+                catch (InvalidOperationException) { }
+                catch (ArgumentOutOfRangeException) when (grid.CurrentCellAddress.X == value.UiColumn.Index) { }
                 RaiseFocusChanges();
             }
         }
