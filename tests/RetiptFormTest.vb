@@ -148,4 +148,32 @@ Public Class RetiptFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Esci on the window just opened on an empty table, as the menu opens it and as F9 on a card type's code does (NUOV;,
+  ''' an untouched blank row): no question, the window closes and nothing is written (issue 59 item 2).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbEsci_AppenaAperta_NessunaDomanda()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabrett WHERE codditt = 'DEMO'")
+    For Each strParam As String In New String() {"", "NUOV;"}
+      Dim host As Form = Nothing
+      Using op As New OperatoreCheRisponde
+        Dim frm As Object = ApriDietroLicenza(New FRMRETIPT, host, If(strParam = "", Nothing, New CLE__CLDP With {.strParam = strParam}))
+        Try
+          DirectCast(frm.grTipt, DataGridView).Focus()
+          Application.DoEvents()
+          frm.tlbEsci.PerformClick()
+          Application.DoEvents()
+          Assert.Empty(op.lstTesti)
+          Assert.True(DirectCast(frm, Form).IsDisposed OrElse Not DirectCast(frm, Form).Visible)
+          Assert.Equal(0, oCld.OpenRecordset("SELECT * FROM tabrett WHERE codditt = 'DEMO'").Rows.Count)
+        Finally
+          ChiudiForm(frm, host)
+        End Try
+      End Using
+    Next
+  End Sub
 End Class
