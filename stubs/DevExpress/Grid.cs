@@ -1159,12 +1159,17 @@ namespace DevExpress.XtraGrid.Views.Base
                 int col = grid.CurrentCell != null ? grid.CurrentCell.ColumnIndex : FirstVisibleColumnIndex();
                 if (col < 0 || !grid.Columns[col].Visible) col = FirstVisibleColumnIndex();
                 if (col < 0) { if (Binding != null && value >= 0) Binding.Position = value; return; }
-                try { grid.CurrentCell = grid.Rows[row].Cells[col]; }
-                catch (InvalidOperationException) { }
-                // Mono's grid, once at the cell, may fail on a row index that the rows' rebinding left stale (the till's Reso)
-                catch (ArgumentOutOfRangeException) when (grid.CurrentCellAddress.Y == row) { }
+                FocusCell(row, col);
                 RaiseFocusChanges();
             }
+        }
+        /// <summary>Moves the grid's focus to cell (row, col). A move Mono's grid refuses leaves the focus where it was; one that
+        /// reaches the cell and then fails on a row index the rows' rebinding left stale (the till's Reso) stands.</summary>
+        void FocusCell(int row, int col)
+        {
+            try { grid.CurrentCell = grid.Rows[row].Cells[col]; }
+            catch (InvalidOperationException) { }
+            catch (ArgumentOutOfRangeException) when (grid.CurrentCellAddress.X == col && grid.CurrentCellAddress.Y == row) { }
         }
         int FirstVisibleColumnIndex()
         {
@@ -1181,9 +1186,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 if (grid == null || value?.UiColumn == null || !value.UiColumn.Visible) return;
                 int row = grid.CurrentCell?.RowIndex ?? (Binding != null ? Binding.Position : -1);
                 if (row < 0 || row >= grid.Rows.Count) { lastColumn = value; return; }
-                try { grid.CurrentCell = grid.Rows[row].Cells[value.UiColumn.Index]; }
-                catch (InvalidOperationException) { }
-                catch (ArgumentOutOfRangeException) when (grid.CurrentCellAddress.X == value.UiColumn.Index) { }
+                FocusCell(row, value.UiColumn.Index);
                 RaiseFocusChanges();
             }
         }
