@@ -171,13 +171,13 @@ Public Class VebollFormTest
 
   ''' <summary>
   ''' Stampa a video of a DDT picked in the home panel's list: its layout BSVEBOLL.RPT prints the
-  ''' document's rows with the customer's name.
+  ''' document's rows with the customer's name and the document's date as the program writes it (dd/MM/yyyy).
   ''' </summary>
   <Fact>
-  Public Sub StampaVideo_DdtDellaLista_StampaLeRigheColCliente()
+  Public Sub StampaVideo_DdtDellaLista_StampaLeRigheColClienteELaData()
     Prepara()
     Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_tipobf, tm_scorpo, tm_valuta, tm_przstp) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 21, 9571, 'N', 0, 1)",
-        Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+        Ditta, Anno, Serie, Cliente, New Date(Anno, 11, 10))
     Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_quant, mm_prezzo, mm_valore, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 2, 10.5, 21, 'S')",
         Ditta, Anno, Serie)
     Dim strRpt As String = NuovaApp().RptDir
@@ -200,6 +200,7 @@ Public Class VebollFormTest
         Assert.Contains("Rows of movmag: 1", strTesto)
         Assert.Contains("1 | VEB570A | Articolo A", strTesto)
         Assert.Contains("Cliente documenti 570", strTesto)
+        Assert.Contains("10/11/" & Anno, strTesto)
       Finally
         If frmPreview IsNot Nothing Then frmPreview.Dispose()
         If frm IsNot Nothing Then ChiudiForm(frm, host)

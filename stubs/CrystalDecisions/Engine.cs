@@ -285,7 +285,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 			sb.AppendLine("Selection: " + RecordSelectionFormula);
 			if (DataDefinition.GroupSelectionFormula != "") sb.AppendLine("Group selection: " + DataDefinition.GroupSelectionFormula);
 			foreach (var f in DataDefinition.FormulaFields) sb.AppendLine("Formula " + f.Name + " = " + f.Text);
-			foreach (var p in DataDefinition.ParameterFields) sb.AppendLine("Parameter " + p.Name + " = " + Convert.ToString(p.CurrentValue, CultureInfo.InvariantCulture));
+			foreach (var p in DataDefinition.ParameterFields) sb.AppendLine("Parameter " + p.Name + " = " + Convert.ToString(p.CurrentValue, CultureInfo.CurrentCulture));
 			foreach (var s in DataDefinition.SortFields.Where(x => x.Field != null))
 				sb.AppendLine("Sort " + s.Field.FormulaName + (s.SortDirection == SortDirection.DescendingOrder ? " DESC" : ""));
 			if (Database.Tables.Count > 0)
@@ -294,7 +294,7 @@ namespace CrystalDecisions.CrystalReports.Engine
 				sb.AppendLine("Rows of " + Database.Tables[0].Name + ": " + rows.Rows.Count);
 				sb.AppendLine(string.Join(" | ", rows.Columns.Cast<DataColumn>().Select(c => c.ColumnName)));
 				foreach (DataRow r in rows.Rows)
-					sb.AppendLine(string.Join(" | ", r.ItemArray.Select(v => Convert.ToString(v, CultureInfo.InvariantCulture).Trim())));
+					sb.AppendLine(string.Join(" | ", r.ItemArray.Select(v => Convert.ToString(v, CultureInfo.CurrentCulture).Trim())));
 			}
 			LastRendered = sb.ToString();
 			return LastRendered;
