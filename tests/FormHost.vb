@@ -14,6 +14,9 @@ Public Module FormHost
     Public lstTesti As New List(Of String)
     ''' <summary>The answer given (Yes unless a test says otherwise).</summary>
     Public Risposta As DialogResult = DialogResult.Yes
+    ''' <summary>A letter the operator types into each box before answering it, as the keyboard sends it through the message loop (none when Nothing).</summary>
+    Public Lettera As String = Nothing
+    Private ReadOnly lstDigitati As New List(Of Form)
 
     Public Sub New()
       tmr.Interval = 100
@@ -27,6 +30,14 @@ Public Module FormHost
       Next
       For Each f As Form In lstForm
         If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
+          If Lettera IsNot Nothing AndAlso Not lstDigitati.Contains(f) Then
+            ' The character the window system queues for the box's focused button: the next tick answers the box.
+            lstDigitati.Add(f)
+            Dim tXplat As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+            tXplat.GetMethods(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).First(Function(m) m.Name = "PostMessage" AndAlso m.GetParameters.Length = 4).Invoke(Nothing,
+              New Object() {If(f.ActiveControl, f).Handle, [Enum].ToObject(tXplat.Assembly.GetType("System.Windows.Forms.Msg"), &H102), New IntPtr(AscW(Lettera)), IntPtr.Zero})
+            Continue For
+          End If
           lstRisposte.Add(f.Text)
           Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
           lstTesti.Add(If(fi Is Nothing, "", CStr(fi.GetValue(f))))

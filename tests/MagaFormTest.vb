@@ -165,6 +165,31 @@ Public Class MagaFormTest
   End Sub
 
   ''' <summary>
+  ''' The letter I typed while the boxes of Cancella are open (its question, then the error of the store with
+  ''' progressives): each box leaves it, as on Windows, and is answered; the program goes on, nothing in the error log.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbCancella_LetteraDigitataNeiMessaggi_Ignorata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Lettera = "i"}
+      Dim frm As Object = Apri(host)
+      Try
+        Dim strLog As String = NTSCStr(frm.oApp.ErrorLogFile)
+        Dim nPrima As Long = If(File.Exists(strLog), New FileInfo(strLog).Length, 0L)
+        frm.dcMaga.Position = frm.dcMaga.Find("tb_codmaga", 9125)
+        frm.tlbCancella.PerformClick()
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("ARTDEF"))
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codmaga FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9125").Rows.Count)
+        Assert.Equal(nPrima, If(File.Exists(strLog), New FileInfo(strLog).Length, 0L))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' The focus moved down to the grid's new-item line, from the first of two stores (the list's position is the line's, which
   ''' Mono's grid took for its last row and moved there): the line reads as a row not yet keyed, its code column opens, no error.
   ''' </summary>

@@ -31,13 +31,30 @@ Public Class MsgBoxNew
     For Each f As Form In Application.OpenForms
       If ctlFocus Is Nothing Then ctlFocus = Focalizzato(f)
     Next
-    Dim res As DialogResult = MessageBox.Show(strMsg, strTitle, btn, ico, def)
+    ' Mono's box takes the letter I for its third button (Ignore) whatever buttons it has: with fewer
+    ' than three it failed on the one missing and the program ended. The letter is left out, as Windows ignores it.
+    Dim flt As New SenzaLetteraI
+    If btn <> MessageBoxButtons.YesNoCancel AndAlso btn <> MessageBoxButtons.AbortRetryIgnore Then Application.AddMessageFilter(flt)
+    Dim res As DialogResult
+    Try
+      res = MessageBox.Show(strMsg, strTitle, btn, ico, def)
+    Finally
+      Application.RemoveMessageFilter(flt)
+    End Try
     While ctlFocus IsNot Nothing AndAlso Not ctlFocus.CanFocus
       ctlFocus = ctlFocus.Parent
     End While
     If ctlFocus IsNot Nothing AndAlso Not ctlFocus.ContainsFocus Then ctlFocus.Focus()
     Return res
   End Function
+
+  ''' <summary>Leaves out the letter I (WM_CHAR, WM_SYSCHAR) typed while a box without a third button is open.</summary>
+  Private Class SenzaLetteraI
+    Implements IMessageFilter
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+      Return (m.Msg = &H102 OrElse m.Msg = &H106) AndAlso Char.ToUpperInvariant(ChrW(m.WParam.ToInt32)) = "I"c
+    End Function
+  End Class
 
   Private Function Focalizzato(ByVal ctl As Control) As Control
     If ctl.Focused Then Return ctl
