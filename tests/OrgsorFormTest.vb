@@ -522,6 +522,48 @@ Public Class OrgsorFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Order 3 of destination 1 opened in each of the three order windows, F5 on Destinaz. and destination 2 picked in the
+  ''' zoom: it lands in Destinaz. (the window asks which box is focused once the zoom is closed), Destin. diversa 2 stays empty.
+  ''' </summary>
+  <Fact>
+  Public Sub Destinazione_SceltaConF5_NelCampoDelloZoom()
+    Prepara()
+    Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest, dd_inddest, dd_locdest) VALUES (@p0, @p1, 1, 'Sede 074', 'Via Roma 1', 'Milano')," &
+        " (@p0, @p1, 2, 'Magazzino 074', '', 'Lodi')", Ditta, Cliente)
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_codpaga, td_valuta, td_coddest, td_coddest2)" &
+        " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 9741, 0, 1, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+    Try
+      For Each frmNuovo As Object In New Object() {New FRMORGSOR, New FRMORGSOR_T, New FRMORGSOR_F}
+        Dim host As Form = Nothing
+        Dim frm As Object = Nothing
+        Using op As New OperatoreCheRisponde
+          Try
+            frm = ApriDietroLicenza(frmNuovo, host)
+            frm.cbTipoDoc.SelectedValue = "R"
+            frm.edAnnoDoc.Text = Anno.ToString
+            frm.edSerieDoc.Text = Serie
+            frm.edNumDoc.Text = "3"
+            frm.tlbApri.PerformClick()
+            frm.edEt_coddest.Focus()
+            Application.DoEvents()
+            Using z As New SceltaDaZoom("dd_coddest", "2")
+              PremiTasto(frm.edEt_coddest, Keys.F5)
+            End Using
+            Dim dtrTesta As DataRow = frm.oCleGsor.dttET.Rows(0)
+            Assert.Equal(2, CLN__STD.NTSCInt(dtrTesta!et_coddest))
+            Assert.Equal(0, CLN__STD.NTSCInt(dtrTesta!et_coddest2))
+            Assert.Equal("Magazzino 074 - Lodi", CStr(frm.lbXx_coddest.Text))
+          Finally
+            If frm IsNot Nothing Then ChiudiForm(frm, host)
+          End Try
+        End Using
+      Next
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
   ''' <summary>Types strTesto into the cell of column strCol of row nRiga (the new-item row when -1) as a user: a click on the cell, the typing.</summary>
   Private Sub DigitaCella(ByVal grid As DataGridView, ByVal nRiga As Integer, ByVal strCol As String, ByVal strTesto As String)
     If nRiga < 0 Then nRiga = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.IsNewRow).Index

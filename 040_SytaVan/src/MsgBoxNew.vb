@@ -25,22 +25,28 @@ Public Class MsgBoxNew
       Case 3, 5, 8, 10, 13 : def = MessageBoxDefaultButton.Button2
       Case 6, 12 : def = MessageBoxDefaultButton.Button3
     End Select
-    ' Mono hands the focus back to no control when the box closes (Windows gives it back to the one
-    ' that had it), so the keys typed next went nowhere: the box gives it back itself.
-    Dim ctlFocus As Control = Nothing
-    For Each f As Form In Application.OpenForms
-      If ctlFocus Is Nothing Then ctlFocus = Focalizzato(f)
-    Next
     ' Mono's box takes the letter I for its third button (Ignore) whatever buttons it has: with fewer
     ' than three it failed on the one missing and the program ended. The letter is left out, as Windows ignores it.
     Dim flt As New SenzaLetteraI
     If btn <> MessageBoxButtons.YesNoCancel AndAlso btn <> MessageBoxButtons.AbortRetryIgnore Then Application.AddMessageFilter(flt)
-    Dim res As DialogResult
     Try
-      res = MessageBox.Show(strMsg, strTitle, btn, ico, def)
+      Return Modale(Function() MessageBox.Show(strMsg, strTitle, btn, ico, def))
     Finally
       Application.RemoveMessageFilter(flt)
     End Try
+  End Function
+
+  ''' <summary>
+  ''' Shows a modal window (mostra: the box, a zoom) and gives the focus back to the control that had it: Mono hands it
+  ''' back to none when the window closes (Windows gives it back to the one that had it), so the keys typed next went
+  ''' nowhere and the caller's tests of which box is focused found none.
+  ''' </summary>
+  Public Shared Function Modale(ByVal mostra As Func(Of DialogResult)) As DialogResult
+    Dim ctlFocus As Control = Nothing
+    For Each f As Form In Application.OpenForms
+      If ctlFocus Is Nothing Then ctlFocus = Focalizzato(f)
+    Next
+    Dim res As DialogResult = mostra()
     While ctlFocus IsNot Nothing AndAlso Not ctlFocus.CanFocus
       ctlFocus = ctlFocus.Parent
     End While
@@ -56,7 +62,7 @@ Public Class MsgBoxNew
     End Function
   End Class
 
-  Private Function Focalizzato(ByVal ctl As Control) As Control
+  Private Shared Function Focalizzato(ByVal ctl As Control) As Control
     If ctl.Focused Then Return ctl
     For Each c As Control In ctl.Controls
       Dim r As Control = Focalizzato(c)

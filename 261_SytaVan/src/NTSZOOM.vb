@@ -196,7 +196,7 @@ Public Module NTSZOOM
       End If
       Dim aArg() As Object = {oMenu, strZoom, oPar, If(strDitta = "", oMenu.App.Ditta, strDitta), Nothing}
       If Not CBool(mi.Invoke(frm, aArg)) Then Return False
-      frm.ShowDialog()
+      MsgBoxNew.Modale(Function() frm.ShowDialog())
       If oPar IsNot oParam Then CopiaParam(oPar, oParam)
       Return Not CBool(If(ValoreParam(oParam, "CANCELZOOM"), False))
     Catch ex As Exception
@@ -368,7 +368,7 @@ Public Module NTSZOOM
     Dim bFiltro As Boolean = oParam IsNot Nothing AndAlso oParam.GetType.Name = "CLE__PATB" AndAlso Not CBool(ValoreParam(oParam, "bVisGriglia")) AndAlso NTSCStr(strZoom).Trim.ToUpper <> "ZOOMSCHEDEARTMATR"
     ImpostaParam(oParam, "CANCELZOOM", True)
     Using frm As New FrmZoom(strZoom, dtt, strCodCol, strIn, strFiltro, bFiltro)
-      If frm.ShowDialog() = DialogResult.OK AndAlso frm.lstScelti.Count > 0 Then
+      If MsgBoxNew.Modale(Function() frm.ShowDialog()) = DialogResult.OK AndAlso frm.lstScelti.Count > 0 Then
         Dim r As DataRow = frm.lstScelti(0)
         strIn = NTSCStr(r(strCodCol))
         ImpostaParam(oParam, "CANCELZOOM", False)
