@@ -8,7 +8,7 @@ Public Class DbstdbQuantitaTest
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('ZZ136QPF', 'ZZ136QKG')")
   End Sub
 
-  ''' <summary>A product made of 2.5 KG of a material: the work table and the print hold 2.5, not 3.</summary>
+  ''' <summary>A product made of 2.5 KG of a material: the work table holds 2.5, not 3, and the print 2,5 (the program's culture).</summary>
   <Fact>
   Public Sub TlbStampa_QuantitaDecimale_StampataComeNellaDistinta()
     Dim oCld As New CLD__BASE
@@ -37,7 +37,7 @@ Public Class DbstdbQuantitaTest
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_quant FROM ttstdb WHERE codditt = 'DEMO' AND instid = " & frm.oCleStdb.nIITTstdb & " AND tt_codfigli = 'ZZ136QKG'")
         Assert.Equal(2.5D, NTSCDec(dtt.Rows(0)!tt_quant))
         Dim strTesto As String = File.ReadAllText(Directory.GetFiles(strPrint).Single)
-        Assert.Contains("2.5", strTesto)
+        Assert.Contains("2,5", strTesto)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
