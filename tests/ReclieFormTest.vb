@@ -179,6 +179,9 @@ Public Class ReclieFormTest
           PremiTasto(frm.edAn_codpag, Keys.F5)
         End Using
         Assert.Equal("Pagamento 098", CStr(frm.lbXx_codpag.Text))
+        ' The focus is back in the box after the zoom: its code is selected and typed over.
+        Assert.True(CBool(frm.edAn_codpag.Focused))
+        frm.edAn_codpag.SelectAll()
         Digita(frm.edAn_codpag, "9099")
         frm.edAn_indir.Focus()
         Application.DoEvents()
