@@ -414,8 +414,44 @@ Public Class VebollFormTest
     End Using
   End Sub
 
-  ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set, on the window without the wing.</summary>
-  Private Function NuovoDdtConOrdini(ByRef host As Form) As Object
+  ''' <summary>
+  ''' Seleziona Ordini (Ctrl+F3) on a new DDT with nothing typed: every open order is listed; the one picked gives the head
+  ''' its customer and kind, the kind its causal and warehouse, and the order's row comes in with no message. On the next
+  ''' new DDT the kind typed in its box gives the head the kind's causal and warehouse.
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaOrdini_NuovoDdtSenzaTestata_CausaleDalTipo()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDdtConOrdini(host, False)
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Using z As New SceltaDaZoom("td_numord", "1")
+          PremiTasto(CType(frm, Control), Keys.Control Or Keys.F3)
+          Assert.Contains("2", z.lstCodici)
+        End Using
+        Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
+        Dim dtrT As DataRow = oCle.dttET.Rows(0)
+        Assert.Equal(New Integer() {Cliente, 9571, 9571}, New Integer() {CLN__STD.NTSCInt(dtrT!et_conto), CLN__STD.NTSCInt(dtrT!et_tipobf), CLN__STD.NTSCInt(dtrT!et_causale)})
+        Assert.Equal("VEB570A", CLN__STD.NTSCStr(oCle.dttEC.Rows(0)!ec_codart))
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_ornum))
+        frm.tlbRipristina.PerformClick()
+        frm.tlbNuovo.PerformClick()
+        dtrT = frm.oCleBoll.dttET.Rows(0)
+        Digita(frm.edEt_tipobf, "9571")
+        frm.edEt_conto.Focus()
+        Application.DoEvents()
+        Assert.Equal(New Integer() {9571, 9571, 9571}, New Integer() {CLN__STD.NTSCInt(dtrT!et_tipobf), CLN__STD.NTSCInt(dtrT!et_causale), CLN__STD.NTSCInt(dtrT!et_magaz)})
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set (unless not bTestata), on the window without the wing.</summary>
+  Private Function NuovoDdtConOrdini(ByRef host As Form, Optional ByVal bTestata As Boolean = True) As Object
     Prepara()
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_tipobf, td_magaz, td_codpaga)" &
         " VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 'C', 0, 'N', 9571, 9571, 9571), (@p0, 'R', @p1, @p2, 2, 95700009, @p4, 'C', 0, 'N', 9571, 9571, 9571)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
@@ -424,6 +460,7 @@ Public Class VebollFormTest
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
     Dim frm As Object = Apri(host)
     frm.tlbNuovo.PerformClick()
+    If Not bTestata Then Return frm
     Dim oCle As CLEVEBOLL = frm.oCleBoll
     oCle.dttET.Rows(0)!et_conto = Cliente
     oCle.dttET.Rows(0)!et_magaz = 9571
