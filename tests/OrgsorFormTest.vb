@@ -28,6 +28,8 @@ Public Class OrgsorFormTest
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9741", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9741")
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9741", Ditta)
+    Sql("DELETE FROM tabcage WHERE codditt = @p0 AND tb_codcage = 9741", Ditta)
+    Sql("DELETE FROM testprb WHERE codditt = @p0 AND tm_tipork = 'W' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
   End Sub
 
   Private Sub Prepara()
@@ -191,6 +193,36 @@ Public Class OrgsorFormTest
         Assert.Equal(0, oCld.OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = 'R' AND td_anno = @p1 AND td_serie = @p2",
                                               CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
         Assert.False(CBool(frm.edNumDoc.Enabled))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The window opened for a company with no agents and no pick notes hides the head's agent and commission fields and the
+  ''' rows' booked quantity, packages and flag; opened once the company has an agent (tabcage) and a pick note (testprb),
+  ''' it shows them.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_AgentiENotePrelievo_CampiSoloSeCiSono()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        For Each bCiSono As Boolean In New Boolean() {False, True}
+          If bCiSono Then
+            Sql("INSERT INTO tabcage (codditt, tb_codcage, tb_descage) VALUES (@p0, 9741, 'Agente 074')", Ditta)
+            Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc) VALUES (@p0, 'W', @p1, @p2, 1)", Ditta, Anno, Serie)
+          End If
+          frm = ApriNuovo(host)
+          Application.DoEvents()
+          Assert.Equal(New Boolean() {bCiSono, bCiSono, bCiSono}, New Boolean() {CBool(frm.edEt_codagen.Visible), CBool(frm.ec_provv.Visible), CBool(frm.ec_quapre.Visible)})
+          ChiudiForm(frm, host)
+          frm = Nothing
+        Next
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

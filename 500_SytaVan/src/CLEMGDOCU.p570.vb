@@ -172,10 +172,14 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
-  ''' <summary>Reads which side tables of the company are empty: the options of metal surcharge and lots are offered only when their tables hold rows.</summary>
-  Public Overridable Sub TabEmpty(ByVal strDitta As String, ByRef bAbilitaRiportaMet As Boolean, ByRef bAbilitaLotto As Boolean)
-    bAbilitaRiportaMet = ContaRighe("tabmetal", strDitta) > 0
-    bAbilitaLotto = ContaRighe("analotti", strDitta) > 0
+  ''' <summary>
+  ''' Reads which side tables of the company are empty, as the callers read the flags (True hides what the table serves):
+  ''' bAgentiVuota, the company has no agents (tabcage: the agent and commission fields); bNotePrelVuota, it has no pick
+  ''' notes (testprb, whose rows book the orders' rows: an order row's booked quantity, packages and flag).
+  ''' </summary>
+  Public Overridable Sub TabEmpty(ByVal strDitta As String, ByRef bAgentiVuota As Boolean, ByRef bNotePrelVuota As Boolean)
+    bAgentiVuota = ContaRighe("tabcage", strDitta) = 0
+    bNotePrelVuota = ContaRighe("testprb", strDitta) = 0
   End Sub
 
   Protected Function ContaRighe(ByVal strTabella As String, ByVal strDitta As String) As Integer
