@@ -230,6 +230,40 @@ Public Class OrgsorFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' An order opened (Apri) and Ripristina at once: nothing typed is no change, so the window goes back to its home panel
+  ''' without asking; opened again and its reference typed, Ripristina asks to drop the change.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_RipristinaSenzaModifiche_NonChiede()
+    Prepara()
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_tipobf, td_magaz, td_codpaga, td_valuta)" &
+        " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 9741, 9741, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        For Each bDigita As Boolean In New Boolean() {False, True}
+          frm.edNumDoc.Text = "3"
+          frm.tlbApri.PerformClick()
+          Assert.False(CBool(frm.edNumDoc.Enabled))
+          If bDigita Then Digita(frm.edEt_riferim, "Rif074")
+          frm.tlbRipristina.PerformClick()
+          Assert.True(CBool(frm.edNumDoc.Enabled))
+          Assert.Equal(If(bDigita, 1, 0), op.lstTesti.Count)
+        Next
+        Assert.Equal("Ripristinare le modifiche apportate al documento?", op.lstTesti(0))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A new order on the screen, its customer and one row set, as the screen's change of number leaves it for CambiaNumdoc.</summary>
   Private Function NuovoConUnaRiga(ByRef host As Form) As Object
     Dim frm As Object = ApriNuovo(host)

@@ -469,6 +469,53 @@ Public Class VebollFormTest
     Return frm
   End Function
 
+  ''' <summary>
+  ''' A DDT made by SQL, opened, and on its "3 - Piede" page Modifica scadenze and Castelletti opened and left with Annulla:
+  ''' nothing typed is no change, so Ripristina asks nothing.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_FinestreDelPiedeAnnullate_RipristinaNonChiede()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_causale, tm_magaz, tm_codpaga, tm_scorpo, tm_valuta, tm_totdoc, tm_flcont, tm_flprov)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 9571, 9571, 9571, 'N', 0, 21, 'N', 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_quant, mm_prezzo, mm_valore, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 2, 10.5, 21, 'S')",
+        Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = Apri(host)
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        CliccaScheda(frm.tsBoll, 2)
+        For Each c As Object() In New Object()() {New Object() {frm.cmdModifScad, "FRMVEDTSC"}, New Object() {frm.cmdCastelletti, "FRMVECAST"}}
+          Dim strVista As String = ""
+          Dim tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Name = CStr(c(1)) AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     strVista = f.Name
+                                     CObj(f).cmdAnnulla.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          Clicca(c(0), 10)
+          tmr.Dispose()
+          Assert.Equal(CStr(c(1)), strVista)
+        Next
+        frm.tlbRipristina.PerformClick()
+        Assert.Empty(op.lstTesti)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Clicks the header of page nPagina (of all the control's pages) with the left button, as the window system sends it.</summary>
   Private Sub CliccaScheda(ByVal tab As DevExpress.XtraTab.XtraTabControl, ByVal nPagina As Integer)
     DirectCast(tab.TopLevelControl, Form).Activate()

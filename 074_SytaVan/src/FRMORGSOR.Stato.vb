@@ -104,7 +104,7 @@ Partial Public Class FRMORGSOR
 
   ''' <summary>Asks for confirmation and discards unsaved changes (the copy of FRMORGSOR_T's). True when no order is open or after a Yes.</summary>
   Public Overridable Function RipristinaDocumento() As Boolean
-    Return RipristinaDocumentoVersione(Me, edNumDoc, AddressOf Ripristina)
+    Return RipristinaDocumentoVersione(Me, oCleGsor, edNumDoc, AddressOf Ripristina)
   End Function
 
   ''' <summary>

@@ -100,15 +100,16 @@ Partial Public Class FRMORGSOR
   End Function
 
   ''' <summary>
-  ''' RipristinaDocumento of FRMORGSOR and FRMORGSOR_F: with an order open (edNumDoc locked) asks and runs fRipristina, the
-  ''' screen's Ripristina. True when no order is open or after a Yes.
+  ''' RipristinaDocumento of FRMORGSOR and FRMORGSOR_F: with an order open (edNumDoc locked) asks (only when the entity
+  ''' oCle has changes, as FRMVEBOLL's) and runs fRipristina, the screen's Ripristina. True when no order is open or after a Yes.
   ''' </summary>
-  Public Shared Function RipristinaDocumentoVersione(ByVal frm As FRM__CHIL, ByVal edNumDoc As Control, ByVal fRipristina As Func(Of Boolean)) As Boolean
-    Dim ris As DialogResult
+  Public Shared Function RipristinaDocumentoVersione(ByVal frm As FRM__CHIL, ByVal oCle As CLEORGSOR, ByVal edNumDoc As Control, ByVal fRipristina As Func(Of Boolean)) As Boolean
+    Dim ris As DialogResult = DialogResult.Yes
     Try
       ' An editable number field means no document is open, so there is nothing to restore.
       If edNumDoc.Enabled Then Return True
-      ris = frm.oApp.MsgBoxInfoYesNo_DefYes(frm.oApp.Tr(frm, 127791958958281250, "Ripristinare le modifiche apportate al documento?"))
+      frm.ValidaLastControl()
+      If oCle.RecordIsChanged Then ris = frm.oApp.MsgBoxInfoYesNo_DefYes(frm.oApp.Tr(frm, 127791958958281250, "Ripristinare le modifiche apportate al documento?"))
       Select Case ris
         Case Windows.Forms.DialogResult.No
           Return False

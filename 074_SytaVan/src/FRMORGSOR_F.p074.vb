@@ -922,7 +922,7 @@ Partial Public Class FRMORGSOR_F
     ''' after a Yes, and False on No.
     ''' </summary>
   Public Overridable Function RipristinaDocumento() As Boolean
-    Return FRMORGSOR.RipristinaDocumentoVersione(Me, edNumDoc, AddressOf Ripristina)
+    Return FRMORGSOR.RipristinaDocumentoVersione(Me, oCleGsor, edNumDoc, AddressOf Ripristina)
   End Function
 
    Public Overridable Sub edEt_note_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles edEt_note.Enter

@@ -37,6 +37,9 @@ Partial Public Class FRMVEBOLL
 
         Try
             Cursor = Cursors.WaitCursor
+            ' The head and its change flags before the entity computes the instalments for the dialog.
+            Dim oTesta() As Object = oCleBoll.dttET.Rows(0).ItemArray
+            Dim bCambiata() As Boolean = {oCleBoll.bHasChangesET, oCleBoll.bHasChanges}
 
             If Not oCleBoll.ApriScadenze() Then
                 Return False
@@ -47,8 +50,14 @@ Partial Public Class FRMVEBOLL
             oFrm.Init(oMenu, Nothing, DittaCorrente, Nothing)
             oFrm.ocleDocu = oCleBoll
             oFrm.ShowDialog()
-            ' A cancelled dialog, or one with no changes, leaves the header untouched.
+            ' A cancelled dialog, or one with no changes, leaves the header untouched: the instalments computed for it go,
+            ' and the head is changed only if it was before.
             If Not oFrm.bOk OrElse Not oFrm.bHasChangesDTSC Then
+                For Each dc As DataColumn In oCleBoll.dttET.Columns
+                    If Not Object.Equals(oCleBoll.dttET.Rows(0)(dc), oTesta(dc.Ordinal)) Then oCleBoll.dttET.Rows(0)(dc) = oTesta(dc.Ordinal)
+                Next
+                oCleBoll.bHasChangesET = bCambiata(0)
+                oCleBoll.bHasChanges = bCambiata(1)
                 Return False
             End If
 

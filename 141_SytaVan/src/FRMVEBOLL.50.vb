@@ -231,8 +231,9 @@ Partial Public Class FRMVEBOLL
             fIVA.dDiffCorpoRighe = ArrDbl(oTES.dTotimpocontr - oTES.dTotimporighe, oMenu.TrovaNdec(0))
             fIVA.ShowDialog()
 
-            ' The values are copied back from the dialog tables whatever the dialog result, so the
-            ' header is always marked changed here.
+            ' Nothing changed in the dialog (its tables as they were handed over, the same VAT date) is no change. Otherwise
+            ' the values are copied back from the dialog tables whatever the dialog result, and the header marked changed.
+            If dtIVA.GetChanges Is Nothing AndAlso dtContro.GetChanges Is Nothing AndAlso NTSCDate(fIVA.edDtcomiva.Text) = NTSCDate(oCleBoll.dttET.Rows(0).Item("et_dtcomiva")) Then Exit Sub
             oCleBoll.SetHasChangesET = True
 
             oCleBoll.dttET.Rows(0).Item("et_dtcomiva") = NTSCDate(fIVA.edDtcomiva.Text)
