@@ -367,14 +367,18 @@ Partial Public Class CLEVEBOLL
     ''' </summary>
     Public Overrides Function BeforeColUpdate_TESTA_et_tipobf(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) As Boolean
         Dim dttTpbf As New DataTable
-        If Not MyBase.BeforeColUpdate_TESTA_et_tipobf(sender, e) Then Return False
-        If NTSCInt(e.ProposedValue) = NTSCInt(e.Row("et_tipobf")) OrElse
-           Not oCldBoll.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "TABTPBF", "N", "", dttTpbf) OrElse dttTpbf.Rows.Count = 0 Then Return True
-        If NTSCInt(dttTpbf.Rows(0)!tb_tcaumag) <> 0 AndAlso NTSCInt(dttTpbf.Rows(0)!tb_tcaumag) <> NTSCInt(e.Row("et_causale")) Then e.Row("et_causale") = NTSCInt(dttTpbf.Rows(0)!tb_tcaumag)
-        If NTSCInt(dttTpbf.Rows(0)!tb_tmagazz) <> 0 Then e.Row("et_magaz") = NTSCInt(dttTpbf.Rows(0)!tb_tmagazz)
-        If NTSCInt(dttTpbf.Rows(0)!tb_tmagazz2) <> 0 AndAlso NTSCInt(e.Row("et_causale")) <> 0 AndAlso dttTabucamTesta.Rows.Count > 0 AndAlso
-           NTSCInt(dttTabucamTesta.Rows(0)!tb_causec) <> 0 Then e.Row("et_magaz2") = NTSCInt(dttTpbf.Rows(0)!tb_tmagazz2)
-        Return True
+        Try
+            If Not MyBase.BeforeColUpdate_TESTA_et_tipobf(sender, e) Then Return False
+            If NTSCInt(e.ProposedValue) = NTSCInt(e.Row("et_tipobf")) OrElse
+               Not oCldBoll.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "TABTPBF", "N", "", dttTpbf) OrElse dttTpbf.Rows.Count = 0 Then Return True
+            If NTSCInt(dttTpbf.Rows(0)!tb_tcaumag) <> 0 AndAlso NTSCInt(dttTpbf.Rows(0)!tb_tcaumag) <> NTSCInt(e.Row("et_causale")) Then e.Row("et_causale") = NTSCInt(dttTpbf.Rows(0)!tb_tcaumag)
+            If NTSCInt(dttTpbf.Rows(0)!tb_tmagazz) <> 0 Then e.Row("et_magaz") = NTSCInt(dttTpbf.Rows(0)!tb_tmagazz)
+            If NTSCInt(dttTpbf.Rows(0)!tb_tmagazz2) <> 0 AndAlso NTSCInt(e.Row("et_causale")) <> 0 AndAlso dttTabucamTesta.Rows.Count > 0 AndAlso
+               NTSCInt(dttTabucamTesta.Rows(0)!tb_causec) <> 0 Then e.Row("et_magaz2") = NTSCInt(dttTpbf.Rows(0)!tb_tmagazz2)
+            Return True
+        Catch ex As Exception
+            GestErr(ex, Me, "")
+        End Try
     End Function
 
     ''' <summary>The kind of a new document, as its account, proposes the subcontracting warehouse (ProponiMagazzinoCLav).</summary>
