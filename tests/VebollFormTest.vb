@@ -415,8 +415,44 @@ Public Class VebollFormTest
     End Using
   End Sub
 
-  ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set, on the window without the wing.</summary>
-  Private Function NuovoDdtConOrdini(ByRef host As Form) As Object
+  ''' <summary>
+  ''' Seleziona Ordini (Ctrl+F3) on a new DDT with nothing typed: every open order is listed; the one picked gives the head
+  ''' its customer and kind, the kind its causal and warehouse, and the order's row comes in with no message. On the next
+  ''' new DDT the kind typed in its box gives the head the kind's causal and warehouse.
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaOrdini_NuovoDdtSenzaTestata_CausaleDalTipo()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDdtConOrdini(host, False)
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Using z As New SceltaDaZoom("td_numord", "1")
+          PremiTasto(CType(frm, Control), Keys.Control Or Keys.F3)
+          Assert.Contains("2", z.lstCodici)
+        End Using
+        Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
+        Dim dtrT As DataRow = oCle.dttET.Rows(0)
+        Assert.Equal(New Integer() {Cliente, 9571, 9571}, New Integer() {CLN__STD.NTSCInt(dtrT!et_conto), CLN__STD.NTSCInt(dtrT!et_tipobf), CLN__STD.NTSCInt(dtrT!et_causale)})
+        Assert.Equal("VEB570A", CLN__STD.NTSCStr(oCle.dttEC.Rows(0)!ec_codart))
+        Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_ornum))
+        frm.tlbRipristina.PerformClick()
+        frm.tlbNuovo.PerformClick()
+        dtrT = frm.oCleBoll.dttET.Rows(0)
+        Digita(frm.edEt_tipobf, "9571")
+        frm.edEt_conto.Focus()
+        Application.DoEvents()
+        Assert.Equal(New Integer() {9571, 9571, 9571}, New Integer() {CLN__STD.NTSCInt(dtrT!et_tipobf), CLN__STD.NTSCInt(dtrT!et_causale), CLN__STD.NTSCInt(dtrT!et_magaz)})
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set (unless not bTestata), on the window without the wing.</summary>
+  Private Function NuovoDdtConOrdini(ByRef host As Form, Optional ByVal bTestata As Boolean = True) As Object
     Prepara()
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas, td_valuta, td_scorpo, td_tipobf, td_magaz, td_codpaga)" &
         " VALUES (@p0, 'R', @p1, @p2, 1, @p3, @p4, 'C', 0, 'N', 9571, 9571, 9571), (@p0, 'R', @p1, @p2, 2, 95700009, @p4, 'C', 0, 'N', 9571, 9571, 9571)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
@@ -425,6 +461,7 @@ Public Class VebollFormTest
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
     Dim frm As Object = Apri(host)
     frm.tlbNuovo.PerformClick()
+    If Not bTestata Then Return frm
     Dim oCle As CLEVEBOLL = frm.oCleBoll
     oCle.dttET.Rows(0)!et_conto = Cliente
     oCle.dttET.Rows(0)!et_magaz = 9571
@@ -432,6 +469,53 @@ Public Class VebollFormTest
     oCle.dttET.Rows(0)!et_tipobf = 9571
     Return frm
   End Function
+
+  ''' <summary>
+  ''' A DDT made by SQL, opened, and on its "3 - Piede" page Modifica scadenze and Castelletti opened and left with Annulla:
+  ''' nothing typed is no change, so Ripristina asks nothing.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_FinestreDelPiedeAnnullate_RipristinaNonChiede()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_causale, tm_magaz, tm_codpaga, tm_scorpo, tm_valuta, tm_totdoc, tm_flcont, tm_flprov)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 9571, 9571, 9571, 'N', 0, 21, 'N', 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_quant, mm_prezzo, mm_valore, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 2, 10.5, 21, 'S')",
+        Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        frm = Apri(host)
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        CliccaScheda(frm.tsBoll, 2)
+        For Each c As Object() In New Object()() {New Object() {frm.cmdModifScad, "FRMVEDTSC"}, New Object() {frm.cmdCastelletti, "FRMVECAST"}}
+          Dim strVista As String = ""
+          Dim tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Name = CStr(c(1)) AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     strVista = f.Name
+                                     CObj(f).cmdAnnulla.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          Clicca(c(0), 10)
+          tmr.Dispose()
+          Assert.Equal(CStr(c(1)), strVista)
+        Next
+        frm.tlbRipristina.PerformClick()
+        Assert.Empty(op.lstTesti)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 
   ''' <summary>Clicks the header of page nPagina (of all the control's pages) with the left button, as the window system sends it.</summary>
   Private Sub CliccaScheda(ByVal tab As DevExpress.XtraTab.XtraTabControl, ByVal nPagina As Integer)
