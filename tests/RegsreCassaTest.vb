@@ -172,6 +172,36 @@ Public Class RegsreCassaTest
   End Sub
 
   ''' <summary>
+  ''' F5 in the article box of a new sale, the article with a 10 % promotion picked in the zoom: it comes in as
+  ''' one typed, its detail (FRMREARTI) opened at once, its 10 % taken (10,98), the quantity box showing its piece.
+  ''' </summary>
+  <Fact>
+  Public Sub ArticoloDalloZoom_DettaglioEPromozioneSubito()
+    Dim nDettagli As Integer = 0
+    ' The details (FRMREARTI) are confirmed as they show, up to the till's closing.
+    Using dett As Timer = Quando("FRMREARTI", Sub(d)
+                                                nDettagli += 1
+                                                d.cmdConferma.PerformClick()
+                                              End Sub, True)
+      Prova(Sub(frm, lstMsg, op, oCld)
+              oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_scont1) VALUES (@p0, 9201, 'Sconto 201', 'S', @p1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+              frm.edCodart.Focus()
+              Application.DoEvents()
+              Using z As New SceltaDaZoom("ar_codart", RegsreFormTest.ART)
+                PremiTasto(frm.edCodart, Keys.F5)
+              End Using
+              Application.DoEvents()
+              Assert.Equal(1, nDettagli)
+              Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("")
+              Assert.Single(drC)
+              Assert.Equal(10D, NTSCDec(drC(0)!ec_scont1))
+              Assert.Equal(10.98D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+              Assert.Equal(1D, NTSCDec(frm.edQuant.Text))
+            End Sub)
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' The totals keep the promotions of a new sale: they show its 10 % (10,98) with the promotions
   ''' box clear, and the line keeps its discount after them.
   ''' </summary>
@@ -339,14 +369,14 @@ Public Class RegsreCassaTest
   End Sub
 
   ''' <summary>
-  ''' Apri (FRMREAPRI): the saved order found by its number shows its customer's name and its date;
-  ''' picked, it opens at the till with its line.
+  ''' Apri (FRMREAPRI): the saved order found by its number shows its customer's name, its date and its
+  ''' cash point's description; picked, it opens at the till with its line.
   ''' </summary>
   <Fact>
   Public Sub Apri_ComandaCercataEScelta()
     Prova(Sub(frm, lstMsg, op, oCld)
             ComandaSalvata(oCld)
-            Dim strCliente As String = "", strData As String = ""
+            Dim strCliente As String = "", strData As String = "", strPostazione As String = ""
             Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
                                                        d.ckComanda.Checked = True
                                                        Digita(d.edNum, NUMCOM.ToString)
@@ -355,12 +385,14 @@ Public Class RegsreCassaTest
                                                        Dim riga As DataGridViewRow = gr.Rows(0)
                                                        strCliente = NTSCStr(riga.Cells(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "xx_conto").Index).FormattedValue)
                                                        strData = NTSCStr(riga.Cells(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "et_datcom").Index).FormattedValue)
+                                                       strPostazione = NTSCStr(riga.Cells(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "xx_codrepc").Index).FormattedValue)
                                                        d.cmdOk.PerformClick()
                                                      End Sub)
               frm.cmdApri.PerformClick()
             End Using
             Assert.Equal("Cliente banco 201", strCliente)
             Assert.Equal(Date.Today, NTSCDate(strData).Date)
+            Assert.Equal("Cassa 201", strPostazione)
             Assert.Equal(NUMCOM, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom))
             Assert.Equal(2D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_quant))
           End Sub)
@@ -386,18 +418,47 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>Evadi (FRMREIMPE), its orders: the customer's saved order ticked and confirmed comes into the till.</summary>
+  ''' <summary>The price box of the till shows its format: for an article typed in a new sale, and for the line of a saved order opened (Apri), whatever the database's scale.</summary>
+  <Fact>
+  Public Sub Apri_PrezzoNelFormatoDelBox()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            ComandaSalvata(oCld)
+            ' As the till saves it: prices with VAT, kept at the database's scale (12,200000).
+            oCld.ExecutePar("UPDATE testcom SET tc_scorpo = 'S' WHERE codditt = @p0 AND tc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM)
+            oCld.ExecutePar("UPDATE movcom SET mc_preziva = 12.2 WHERE codditt = @p0 AND mc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM)
+            BattiArticolo(frm)
+            Dim strNuova As String = CStr(frm.edPrezzo.Text)
+            frm.cmdCancella.PerformClick()
+            Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
+                                                       d.ckComanda.Checked = True
+                                                       Digita(d.edNum, NUMCOM.ToString)
+                                                       d.cmdCerca.PerformClick()
+                                                       d.cmdOk.PerformClick()
+                                                     End Sub)
+              frm.cmdApri.PerformClick()
+            End Using
+            Assert.Equal(NUMCOM, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom))
+            Assert.True(strNuova = CStr(frm.edPrezzo.Text), strNuova & " | " & CStr(frm.edPrezzo.Text))
+            Assert.Equal(NTSCDec(strNuova).ToString(CStr(frm.edPrezzo.NTSFormat)), strNuova)
+          End Sub)
+  End Sub
+
+  ''' <summary>Evadi (FRMREIMPE), its orders: the customer's saved order, listed with his name, ticked and confirmed comes into the till.</summary>
   <Fact>
   Public Sub Evadi_ComandaSpuntataNellaCassa()
     Prova(Sub(frm, lstMsg, op, oCld)
             ComandaSalvata(oCld)
+            Dim strCliente As String = ""
             Using tmr As Timer = Quando("FRMREIMPE", Sub(d)
                                                        d.opComande.Checked = True
+                                                       Dim gr As DataGridView = d.grComm
+                                                       strCliente = NTSCStr(gr.Rows(0).Cells(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "xxt_conto").Index).FormattedValue)
                                                        d.cmdSelTutti.PerformClick()
                                                        d.cmdOk.PerformClick()
                                                      End Sub)
               frm.cmdEvadi.PerformClick()
             End Using
+            Assert.Equal("Cliente banco 201", strCliente)
             Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("")
             Assert.Single(drC)
             Assert.Equal(RegsreFormTest.ART, NTSCStr(drC(0)!ec_codart))

@@ -186,6 +186,12 @@ Partial Public Class FRMREGSRE
                     ' This is emptied so the next zoom starts without the previous selection.
                     oPar.oParam.Clear()
                 End If
+            ElseIf Not ctlEditing Is Nothing Then
+                ' Picked from the article box: the code goes in as one typed there (its line priced,
+                ' its detail and its promotions).
+                edCodart.Text = NTSZOOM.strIn
+                edCodart_Validated(edCodart, EventArgs.Empty)
+                If Not oPar.strDescr.Trim = "" Then grvRighe.SetFocusedRowCellValue(ec_tctaglia, oPar.strDescr)
             ElseIf NTSZOOM.strIn <> NTSCStr(grvRighe.EditingValue) Then
                 'Torno dalla ricerca standard
                 If NTSCStr(grvRighe.GetFocusedValue).Trim = "" Or Not edCodart.Focused() Then

@@ -363,6 +363,17 @@ Public Class NTSTextBoxNum
     End Set
   End Property
 
+  ''' <summary>A number put in the box by code (not typed in it) shows in NTSFormat whatever its scale (6,100000 as 6,10), where the format keeps its value.</summary>
+  Public Overrides Property Text As String
+    Get
+      Return MyBase.Text
+    End Get
+    Set(ByVal value As String)
+      If Not Focused AndAlso IsNumeric(value) AndAlso ParseNum(ParseNum(value).ToString(strFormat)) = ParseNum(value) Then value = ParseNum(value).ToString(strFormat)
+      MyBase.Text = value
+    End Set
+  End Property
+
   Public Property TextInt As Integer
     Get
       Return CInt(Math.Truncate(ParseNum(Text)))

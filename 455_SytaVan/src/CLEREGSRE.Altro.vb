@@ -521,6 +521,7 @@ Partial Public Class CLEREGSRE
         Try
             dtt = oCldGsre.CercaComande(strDittaCorrente, NTSCInt(dttEt.Rows(0)!et_conto), New Date(1900, 1, 1), New Date(2099, 12, 31), "")
             If Not dtt.Columns.Contains("xxt_sel") Then dtt.Columns.Add("xxt_sel", GetType(String)).DefaultValue = "N"
+            If Not dtt.Columns.Contains("xxt_conto") Then dtt.Columns.Add("xxt_conto", GetType(String), "an_descr1")
             For Each dr As DataRow In dtt.Select("tc_numcom = '" & NTSCStr(dttEt.Rows(0)!et_numcom) & "'")
                 dr.Delete()
             Next

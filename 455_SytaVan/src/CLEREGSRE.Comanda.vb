@@ -839,8 +839,8 @@ Partial Public Class CLEREGSRE
             If bRicFisc Then strTipi &= "T"
             dttZoom = New DataTable
             ' et_numcom: the order's number, or the document's (FRMREAPRI opens the one picked by it);
-            ' xx_conto: the customer's name; et_datcom: the order's or the document's date.
-            AggiungiColonne(dttZoom, {"et_tipork", "et_serie", "xx_conto", "et_opnome", "et_codrepc"}, {"et_anno", "et_numcom", "et_conto", "et_numsco"}, {"et_totdoc"}, {"et_datcom"})
+            ' xx_conto: the customer's name; xx_codrepc: the cash point's; et_datcom: the order's or the document's date.
+            AggiungiColonne(dttZoom, {"et_tipork", "et_serie", "xx_conto", "et_opnome", "et_codrepc", "xx_codrepc", "et_flevas", "et_andescr1", "et_andescr2"}, {"et_anno", "et_numcom", "et_conto", "et_numsco"}, {"et_totdoc", "et_orasco"}, {"et_datcom", "et_datsco"})
             Dim strOp As String = If(strOperatore <> "", strOperatore, oApp.User.Nome)
             Dim strPc As String = If(dttPC.Rows.Count > 0, NTSCStr(dttPC.Rows(0)!tb_codrepc), strNomePc)
             If bComanda Then
@@ -848,7 +848,8 @@ Partial Public Class CLEREGSRE
                     If lNum <> 0 AndAlso NTSCInt(dr!tc_numcom) <> lNum Then Continue For
                     If bOperatCorr AndAlso NTSCStr(dr!tc_opnome) <> strOp Then Continue For
                     If bQuestoPc AndAlso NTSCStr(dr!tc_codrepc) <> strPc Then Continue For
-                    dttZoom.Rows.Add(" ", "", NTSCStr(dr!an_descr1), NTSCStr(dr!tc_opnome), NTSCStr(dr!tc_codrepc), 0, NTSCInt(dr!tc_numcom), NTSCInt(dr!tc_conto), 0, NTSCDec(dr!tc_totdoc), dr!tc_datcom)
+                    dttZoom.Rows.Add(" ", "", NTSCStr(dr!an_descr1), NTSCStr(dr!tc_opnome), NTSCStr(dr!tc_codrepc), NTSCStr(dr!tb_desrepc), NTSCStr(dr!tc_flevas), NTSCStr(dr!tc_andescr1), NTSCStr(dr!tc_andescr2), _
+                                     0, NTSCInt(dr!tc_numcom), NTSCInt(dr!tc_conto), NTSCInt(dr!tc_numsco), NTSCDec(dr!tc_totdoc), NTSCDec(dr!tc_orasco), dr!tc_datcom, dr!tc_datsco)
                 Next
             End If
             For Each c As Char In strTipi
@@ -857,7 +858,8 @@ Partial Public Class CLEREGSRE
                     If strSerie.Trim <> "" AndAlso NTSCStr(dr!tm_serie) <> strSerie Then Continue For
                     If lNum <> 0 AndAlso NTSCInt(dr!tm_numdoc) <> lNum Then Continue For
                     If bOperatCorr AndAlso NTSCStr(dr!tm_opnome) <> strOp Then Continue For
-                    dttZoom.Rows.Add(NTSCStr(dr!tm_tipork), NTSCStr(dr!tm_serie), NTSCStr(dr!an_descr1), NTSCStr(dr!tm_opnome), "", NTSCInt(dr!tm_anno), NTSCInt(dr!tm_numdoc), NTSCInt(dr!tm_conto), 0, NTSCDec(dr!tm_totdoc), dr!tm_datdoc)
+                    dttZoom.Rows.Add(NTSCStr(dr!tm_tipork), NTSCStr(dr!tm_serie), NTSCStr(dr!an_descr1), NTSCStr(dr!tm_opnome), NTSCStr(dr!tm_codrepc), NTSCStr(dr!tb_desrepc), NTSCStr(dr!tm_flevas), NTSCStr(dr!tm_andescr1), NTSCStr(dr!tm_andescr2), _
+                                     NTSCInt(dr!tm_anno), NTSCInt(dr!tm_numdoc), NTSCInt(dr!tm_conto), 0, NTSCDec(dr!tm_totdoc), 0D, dr!tm_datdoc, DBNull.Value)
                 Next
             Next
             If dttZoom.Rows.Count = 0 Then

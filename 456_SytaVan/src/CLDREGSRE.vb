@@ -61,9 +61,10 @@ Public Class CLDREGSRE
         Return True
     End Function
 
-    ''' <summary>The orders of customer lConto (0: all) between two dates, newest first, with the customer's name (an_descr1).</summary>
+    ''' <summary>The orders of customer lConto (0: all) between two dates, newest first, with the customer's name (an_descr1) and the cash point's (tb_desrepc).</summary>
     Public Overridable Function CercaComande(ByVal strDitta As String, ByVal lConto As Integer, ByVal dtDa As Date, ByVal dtA As Date, ByVal strTipork As String) As DataTable
-        Dim strSQL As String = "SELECT testcom.*, an_descr1 FROM testcom LEFT JOIN anagra ON anagra.codditt = testcom.codditt AND anagra.an_conto = testcom.tc_conto" & _
+        Dim strSQL As String = "SELECT testcom.*, an_descr1, tb_desrepc FROM testcom LEFT JOIN anagra ON anagra.codditt = testcom.codditt AND anagra.an_conto = testcom.tc_conto" & _
+                               " LEFT JOIN tabrepc ON tabrepc.codditt = testcom.codditt AND tabrepc.tb_codrepc = testcom.tc_codrepc" & _
                                " WHERE testcom.codditt = @p0 AND tc_datcom >= @p1 AND tc_datcom < @p2"
         If lConto <> 0 Then strSQL &= " AND tc_conto = " & lConto.ToString
         If strTipork <> "" Then strSQL &= " AND tc_tipork = @p3"
@@ -150,10 +151,11 @@ Public Class CLDREGSRE
                                 CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc)
     End Function
 
-    ''' <summary>The documents of customer lConto (0: all) dated between dtDa and dtA.</summary>
+    ''' <summary>The documents of customer lConto (0: all) dated between dtDa and dtA, with the customer's name (an_descr1) and the cash point's (tb_desrepc).</summary>
     Public Overridable Function CercaDoc(ByVal strDitta As String, ByVal lConto As Integer, ByVal dtDa As Date, ByVal dtA As Date, ByVal strTipork As String) As DataTable
-        Dim strSQL As String = "SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc, tm_opnome, an_descr1 FROM testmag" & _
+        Dim strSQL As String = "SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc, tm_opnome, tm_codrepc, tm_flevas, tm_andescr1, tm_andescr2, an_descr1, tb_desrepc FROM testmag" & _
                                " LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND anagra.an_conto = testmag.tm_conto" & _
+                               " LEFT JOIN tabrepc ON tabrepc.codditt = testmag.codditt AND tabrepc.tb_codrepc = testmag.tm_codrepc" & _
                                " WHERE testmag.codditt = @p0 AND tm_datdoc >= @p1 AND tm_datdoc < @p2"
         If lConto <> 0 Then strSQL &= " AND tm_conto = " & lConto.ToString
         If strTipork <> "" Then strSQL &= " AND tm_tipork = @p3"
