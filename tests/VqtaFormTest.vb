@@ -53,7 +53,7 @@ Public Class VqtaFormTest
     Application.DoEvents()
   End Sub
 
-  ''' <summary>A new quantity/price multiplier 100: the article takes it and its price list follows (2.5 each becomes 250 per 100).</summary>
+  ''' <summary>A new quantity/price multiplier 100: the article takes it and its price list follows (2.5 each becomes 250 per 100); the window says the run ended well.</summary>
   <Fact>
   Public Sub TlbElabora_Moltiplicatore_ArticoloEListino()
     Dim oCld As CLD__BASE = Dati()
@@ -68,6 +68,7 @@ Public Class VqtaFormTest
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT lc_prezzo, lc_perqta FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
         Assert.Equal(250D, NTSCDec(dtt.Rows(0)!lc_prezzo))
         Assert.Equal(100D, NTSCDec(dtt.Rows(0)!lc_perqta))
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Elaborazione terminata correttamente."))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -75,7 +76,7 @@ Public Class VqtaFormTest
     End Using
   End Sub
 
-  ''' <summary>Lot management N to S on an article already in an order: it is left out and listed in the log.</summary>
+  ''' <summary>Lot management N to S on an article already in an order: it is left out and listed in the log (after its title: two messages).</summary>
   <Fact>
   Public Sub TlbElabora_GestioneLotti_ArticoloInUsoNonCambia()
     Dim oCld As CLD__BASE = Dati()
@@ -88,7 +89,7 @@ Public Class VqtaFormTest
         frm.cbAr_geslottiIni.SelectedValue = "N"
         frm.cbAr_geslottiFin.SelectedValue = "S"
         Elabora(frm)
-        Assert.Equal(1, NTSCInt(frm.oCleVqta.nLogCount))
+        Assert.Equal(2, NTSCInt(frm.oCleVqta.nLogCount))
         Assert.Contains(Art, IO.File.ReadAllText(frm.oCleVqta.LogFileName))
         Assert.Equal("N", NTSCStr(oCld.OpenRecordset("SELECT ar_geslotti FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'").Rows(0)!ar_geslotti))
       Finally

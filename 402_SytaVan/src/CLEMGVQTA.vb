@@ -32,7 +32,8 @@ Public Class CLEMGVQTA
   ''' Changes, on the selected articles of strDitta, the fields whose option is set (bAr_perqta with
   ''' its new multiplier dAr_perqta; the flags from their Ini value to their Fin value). False, with
   ''' the reason raised as an event, when no article is selected, the multiplier isn't above zero
-  ''' or a flag would go to the value it has; nLogCount the articles left out (in the log).
+  ''' or a flag would go to the value it has; nLogCount the messages written in the log (its title and the
+  ''' articles left out), which the window reads as the run ended well.
   ''' </summary>
   Public Overridable Function Elabora(ByVal strDitta As String, ByVal bAr_perqta As Boolean, ByVal dAr_perqta As Decimal,
                                       ByVal bAr_gescomm As Boolean, ByVal strAr_gescommIni As String, ByVal strAr_gescommFin As String,
@@ -71,8 +72,10 @@ Public Class CLEMGVQTA
                               bAr_gestmatr, NTSCStr(strAr_gestmatrIni), NTSCStr(strAr_gestmatrFin),
                               bAr_gesubic, NTSCStr(strAr_gesubicIni), NTSCStr(strAr_gesubicFin), strLog) Then Return False
 
-      ' The articles left out, one message each (its first line " . Articolo ..." and the uses under it).
-      LogStart("BSMGVQTA", oApp.Tr(Me, 134024000000000005, "VARIAZIONE CAMPI PARTICOLARI ARTICOLI"))
+      ' The run's title, then the articles left out, one message each (its first line " . Articolo ..." and the
+      ' uses under it).
+      LogStart("BSMGVQTA")
+      LogWrite(oApp.Tr(Me, 134024000000000005, "VARIAZIONE CAMPI PARTICOLARI ARTICOLI"), True)
       For Each strRiga As String In strLog.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
         LogWrite(strRiga, strRiga.StartsWith(" . "))
       Next
