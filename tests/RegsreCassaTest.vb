@@ -263,6 +263,20 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>Reso and Difettoso say "Annulla" while their mode is on, and their own name again once it is off (by the other one, or by themselves).</summary>
+  <Fact>
+  Public Sub ResoEDifettoso_PulsantiTornanoAlLoroNome()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            frm.cmdReso.PerformClick()
+            Assert.Equal("Annulla", CStr(frm.cmdReso.Text))
+            frm.cmdDifetto.PerformClick()
+            Assert.Equal("Reso", CStr(frm.cmdReso.Text))
+            Assert.Equal("Annulla", CStr(frm.cmdDifetto.Text))
+            frm.cmdDifetto.PerformClick()
+            Assert.Equal("Difettoso", CStr(frm.cmdDifetto.Text))
+          End Sub)
+  End Sub
+
   ''' <summary>The sale saved by Sospendi (Salva) keeps the hour of its promotions with the minutes it was begun at.</summary>
   <Fact>
   Public Sub Sospendi_OraPromozioneConIMinuti()

@@ -1107,7 +1107,7 @@ Public Class NTSLabel
   End Sub
 End Class
 
-''' <summary>A push button; ImagePath loads its image from a file, ImageText is its text under the image.</summary>
+''' <summary>A push button; ImagePath loads its image from a file, ImageText is its text under the image (the caption last given, Text or ImageText, is shown).</summary>
 Public Class NTSButton
   Inherits SimpleButton
 
@@ -1133,7 +1133,7 @@ Public Class NTSButton
     End Get
     Set(ByVal value As String)
       strImageText = If(value, "")
-      If strImageText <> "" AndAlso Text = "" Then Text = strImageText
+      If strImageText <> "" Then Text = strImageText
     End Set
   End Property
 
