@@ -134,6 +134,42 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>The totals' captions Imponibile, Imposta, Da pagare and Resto (Rimanenza while unpaid) are drawn: their labels are as tall as their font.</summary>
+  <Fact>
+  Public Sub Totali_DidascalieDisegnate()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            Dim lstDisegnate As New List(Of String)
+            Totali(frm, Sub(f As Form)
+                          If f.GetType.Name <> "FRMRETOTA" Then Return
+                          Dim w As Object = f
+                          For Each lb As Control In New Control() {w.lbTotale, w.lbXx_totiva, w.lbDaPagare, w.lbResto}
+                            If lb.Visible AndAlso Disegnato(lb) Then lstDisegnate.Add(lb.Name)
+                          Next
+                          f.Close()
+                        End Sub)
+            Assert.Equal({"lbTotale", "lbXx_totiva", "lbDaPagare", "lbResto"}, lstDisegnate.ToArray)
+          End Sub)
+  End Sub
+
+  ''' <summary>Whether ctl draws its text: its picture with the text differs from the one without.</summary>
+  Private Shared Function Disegnato(ByVal ctl As Control) As Boolean
+    Dim strTesto As String = ctl.Text
+    Dim bmp(1) As Drawing.Bitmap
+    For i As Integer = 0 To 1
+      bmp(i) = New Drawing.Bitmap(ctl.Width, ctl.Height)
+      ctl.DrawToBitmap(bmp(i), New Drawing.Rectangle(0, 0, ctl.Width, ctl.Height))
+      ctl.Text = ""
+    Next
+    ctl.Text = strTesto
+    For x As Integer = 0 To ctl.Width - 1
+      For y As Integer = 0 To ctl.Height - 1
+        If bmp(0).GetPixel(x, y) <> bmp(1).GetPixel(x, y) Then Return True
+      Next
+    Next
+    Return False
+  End Function
+
   ''' <summary>The quantity and then the discount of the line typed at the till: the total follows each at once.</summary>
   <Fact>
   Public Sub QuantitaESconto_TotaleSubito()

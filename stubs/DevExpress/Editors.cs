@@ -773,6 +773,25 @@ namespace DevExpress.XtraEditors
             Appearance.ApplyTo(this);
             if (Appearance.Options.UseTextOptions) TextAlign = Appearance.TextOptions.ToContentAlignment();
         }
+        /// <summary>
+        /// Mono's Label draws no line its height can't hold whole (its format has LineLimit), so a label as tall as
+        /// its font (13 pixels at 8.25 pt, as the designers make them) showed nothing; DevExpress draws the text,
+        /// cut at the label's edge: so does this, when Mono has drawn none of it.
+        /// </summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            if (string.IsNullOrEmpty(Text)) return;
+            int nChars, nLines;
+            using (var sfMono = new StringFormat(StringFormatFlags.LineLimit))
+                e.Graphics.MeasureString(Text, Font, ClientSize, sfMono, out nChars, out nLines);
+            if (nLines > 0) return;
+            int h = (int)TextAlign, v = h >= 0x100 ? 2 : h >= 0x10 ? 1 : 0;
+            h = h >> (4 * v);
+            using (var sf = new StringFormat { Alignment = h == 1 ? StringAlignment.Near : h == 2 ? StringAlignment.Center : StringAlignment.Far, LineAlignment = (StringAlignment)v, HotkeyPrefix = UseMnemonic ? System.Drawing.Text.HotkeyPrefix.Show : System.Drawing.Text.HotkeyPrefix.None })
+            using (var br = new SolidBrush(Enabled ? ForeColor : SystemColors.GrayText))
+                e.Graphics.DrawString(Text, Font, br, ClientRectangle, sf);
+        }
     }
 
     /// <summary>Push button with a DevExpress appearance; ImageAlignment places its image.</summary>
