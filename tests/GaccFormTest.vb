@@ -7,7 +7,7 @@ Public Class GaccFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     oCld.Execute("INSERT INTO operat (opnome, opgruppo) VALUES ('ZZGACC', 9061)")
-    oCld.Execute("INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mnlungdescr) VALUES (2, 1, 1, 9061, 'Prova accessi', 'BN__ZZGACC', 'FRM__ZZGACC', 2)")
+    oCld.Execute("INSERT INTO menupop (mnlivello, mnliv1, mnliv2, mnliv3, mndescr, mnprogr, mnparam, mnlungdescr) VALUES (3, 1, 1, 9061, 'Prova accessi', 'BN__ZZGACC', 'FRM__ZZGACC', 2)")
     Return oCld
   End Function
 
@@ -41,16 +41,43 @@ Public Class GaccFormTest
     frm.edFiltro.Text = strOp
     frm.edFiltro_ValidatedAndChanged(frm.edFiltro, EventArgs.Empty)
     Dim tr As TreeView = frm.trGacc
-    For Each n1 As TreeNode In tr.Nodes
-      For Each n2 As TreeNode In n1.Nodes
-        If NTSCStr(n2.Tag) = "BN__ZZGACC" Then
-          tr.SelectedNode = n2
-          Return n2
-        End If
-      Next
+    Dim n As TreeNode = Nodo(tr.Nodes, "BN__ZZGACC")
+    If n IsNot Nothing Then tr.SelectedNode = n
+    Return n
+  End Function
+
+  ''' <summary>The node of program strProgr (its Tag) in the tree, at any level.</summary>
+  Private Function Nodo(ByVal nodi As TreeNodeCollection, ByVal strProgr As String) As TreeNode
+    For Each n As TreeNode In nodi
+      If NTSCStr(n.Tag) = strProgr Then Return n
+      Dim nFiglio As TreeNode = Nodo(n.Nodes, strProgr)
+      If nFiglio IsNot Nothing Then Return nFiglio
     Next
     Return Nothing
   End Function
+
+  ''' <summary>
+  ''' Issue 67 item 1: the tree that CreaTreeview builds from the menu's levels 1 to 3 (db/rows.sql) has each program under
+  ''' its own heading, Tabelle > Magazzino > the stores, not every one under Tabelle generali.
+  ''' </summary>
+  <Fact>
+  Public Sub Albero_OgniProgrammaSottoLaSuaVoce()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim tr As TreeView = frm.trGacc
+        Assert.Equal("Tabelle\Tabelle generali\Prova accessi", Seleziona(frm, "ZZGACC").FullPath)
+        Assert.Equal("Tabelle\Magazzino\Magazzini/depositi/terzisti", Nodo(tr.Nodes, "BNMGMAGA").FullPath)
+        Assert.Equal("Tabelle\CRM\Attività CRM", Nodo(tr.Nodes, "BNCRCRAC").FullPath)
+        Assert.Equal(1, tr.Nodes.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 
   <Fact>
   Public Sub BloccaSbloccaOperat_ScriveAccopeu()
