@@ -238,6 +238,36 @@ Public Class NumeFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 67 item 3: the CRM activities' counter (C7) that db/ makes, its last number changed in the grid and saved: the
+  ''' row is written (db/ left its other numeric columns NULL, which the save wrote as nothing: "42601: syntax error").
+  ''' </summary>
+  <Fact>
+  Public Sub ContatoreC7DelDb_Modificato_Salvato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim nProg As Integer = oCld.LegNuma(Ditta, "C7", " ", 0, False)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim li As ListBox = frm.liTipo
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "C7")))
+        Assert.Equal("C7", frm.strTipoSelected)
+        Dim grid As DataGridView = frm.grDati
+        Dim riga As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow AndAlso NTSCInt(r.Cells("tb_numcodl").Value) = 0)
+        Assert.True(ScriviCella(grid, riga.Index, "tb_numprog", CStr(nProg + 5)))
+        frm.tlbSalva.PerformClick()
+        Application.DoEvents()
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("42601"))
+        Assert.Equal(nProg + 5, oCld.LegNuma(Ditta, "C7", " ", 0, False))
+      Finally
+        frm.dsNume.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("UPDATE tabnuma SET tb_numprog = @p0 WHERE codditt = 'DEMO' AND tb_numtipo = 'C7' AND tb_numserie = ' ' AND tb_numcodl = 0", CLE__APP.DBTIPO.DBAZI, nProg)
+      End Try
+    End Using
+  End Sub
+
   Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
     Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
     li.TopIndex = n

@@ -85,5 +85,5 @@ ALTER TABLE sptestate ADD COLUMN IF NOT EXISTS spt_tipopbl varchar(255);
 
 -- The counter of the runs ("$$") of the demo company, which DuplicaElaborazione advances but does
 -- not create.
-INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog)
-  SELECT 'DEMO', '$$', ' ', 0, 0 WHERE NOT EXISTS (SELECT 1 FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = '$$' AND tb_numserie = ' ' AND tb_numcodl = 0);
+INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog, tb_numprog2, tb_numval, tb_numval2)
+  SELECT 'DEMO', '$$', ' ', 0, 0, 0, 0, 0 WHERE NOT EXISTS (SELECT 1 FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = '$$' AND tb_numserie = ' ' AND tb_numcodl = 0);
