@@ -221,6 +221,51 @@ Public Class CsstaaFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 67 item 4: "Chiamate" printed on screen by a CRM operator (a crmop row of his) who may see the test's lead: its
+  ''' report BSCSSTA1 links ttsubqcrm, which the selection names for him, and prints the calls of that lead alone
+  ''' (PostgreSQL answered "missing FROM-clause entry for table ttsubqcrm").
+  ''' </summary>
+  <Fact>
+  Public Sub StampaVideo_OperatoreCrm_ChiamateDeiLeadCheVede()
+    Dim oCld As CLD__BASE = Dati()
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCSSTA1.RPT"), IO.Path.Combine(strRpt, "BSCSSTA1.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frmPreview As Form = Nothing
+    Try
+      oCld.ExecutePar("INSERT INTO crmop (codditt, cop_opnome, cop_amm, cop_accvis) VALUES (@p0, @p1, 'N', 'T')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+      oCld.ExecutePar("INSERT INTO accdito (codditt, opdi_opnome, opdi_crmvis) VALUES (@p0, @p1, 'S')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+      oCld.ExecutePar("INSERT INTO acccrm (codditt, opcr_opnome, opcr_alopnome, opcr_crmvis) VALUES (@p0, @p1, @p1, 'S')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+      oCld.ExecutePar("INSERT INTO acclead (codditt, opcr_opnome, opcr_codlead, opcr_crmvis) VALUES (@p0, @p1, @p2, 'S')", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore, Lead)
+      Using oss As New Osservatore
+        Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+        Try
+          Assert.True(frm.oCleStaa.bIsCrmUser)
+          frm.tlbStampaVideo_ItemClick(frm.tlbStampaVideo, Nothing)
+          Application.DoEvents()
+          Assert.Empty(oss.lstMessaggi)
+          For Each f As Form In Application.OpenForms
+            If f.Name = "frmPreview" Then frmPreview = f
+          Next
+          Assert.NotNull(frmPreview)
+          Dim strTesto As String = CStr(CObj(frmPreview.Controls("oView")).PageText)
+          Assert.Contains("Rows of nnchiam: 2", strTesto)
+          Assert.Contains((Lead * 10 + 1) & " | " & Lead & " | Lead statistiche 072", strTesto)
+        Finally
+          If frmPreview IsNot Nothing Then frmPreview.Dispose()
+          ChiudiForm(frm, host)
+        End Try
+      End Using
+    Finally
+      For Each strTab As String In New String() {"crmop WHERE cop_opnome", "accdito WHERE opdi_opnome", "acccrm WHERE opcr_opnome", "acclead WHERE opcr_opnome"}
+        oCld.ExecutePar("DELETE FROM " & strTab & " = @p1 AND codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+      Next
+      Pulisci(oCld)
+    End Try
+  End Sub
+
   ''' <summary>"ID Chiamata": a call's number typed shows the call's subject, a number no call has says "Chiamata inesistente.".</summary>
   <Fact>
   Public Sub EdCodchia_Digitato_OggettoOChiamataInesistente()
