@@ -428,3 +428,19 @@ VALUES (3, 1, 8, 183, 'Inserimento chiamate', 'BNCSICHI', 'FRMCSICHI', ' ', 'Ins
 -- The call type 9999, with which the entry makes its calls (its window does not open without it).
 DELETE FROM tabtchi WHERE codditt = 'DEMO' AND tb_codtchi = 9999;
 INSERT INTO tabtchi (codditt, tb_codtchi, tb_destchi) VALUES ('DEMO', 9999, 'Chiamata da verificare');
+
+-- ordertbl: the company's tables (a codditt column, in the primary key where there is one), in the order in which
+-- 059 FRM__CEDI's import of all data ("Tutti i dati", 038 CLE__CEDI.Importa) copies them, and clears them backwards:
+-- a table before those whose key extends its key (anagra before destdiv, testmag before movmag), tables with no key
+-- last. The work tables (tt...) are ot_istmp 'S': the import leaves them, the deletion of "tabelle temporanee" empties them.
+DELETE FROM ordertbl;
+INSERT INTO ordertbl (ot_order, ot_nometab, ot_perditta, ot_istmp)
+SELECT ROW_NUMBER() OVER (ORDER BY COALESCE(k.nchiave, 99), t.table_name), t.table_name, 'S', CASE WHEN t.table_name LIKE 'tt%' THEN 'S' ELSE 'N' END
+  FROM information_schema.tables t
+  LEFT JOIN (SELECT u.table_name, COUNT(*) AS nchiave, BOOL_OR(u.column_name = 'codditt') AS bditta
+               FROM information_schema.table_constraints c
+              INNER JOIN information_schema.key_column_usage u ON u.constraint_schema = c.constraint_schema AND u.constraint_name = c.constraint_name
+              WHERE c.table_schema = current_schema() AND c.constraint_type = 'PRIMARY KEY'
+              GROUP BY u.table_name) k ON k.table_name = t.table_name
+ WHERE t.table_schema = current_schema() AND t.table_type = 'BASE TABLE' AND COALESCE(k.bditta, TRUE)
+   AND EXISTS (SELECT 1 FROM information_schema.columns c WHERE c.table_schema = t.table_schema AND c.table_name = t.table_name AND c.column_name = 'codditt');

@@ -198,4 +198,47 @@ Public Class CediFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 67 item 2: "Tutti i dati" imports the origin company into the one shown, table by table in the order of
+  ''' ordertbl (which db/ left empty: "Tabella 'OrderTbl' vuota"): the destination's rows give way to the origin's, and
+  ''' the origin keeps its own.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdImporta_TuttiIDati_DatiDellaDittaDiOrigine()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES ('" & Orig & "', 901, 'Zona prova')")
+    oCld.Execute("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES ('" & Dest & "', 902, 'Zona da sostituire')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim lstMsg As New List(Of String)
+        AddHandler DirectCast(frm.oCleCedi, CLE__CEDI).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Using dlg As New SuDialogo("FRM__IMPD", Sub(f)
+                                                   Assert.True(CBool(f.opImporta0.Checked))
+                                                   f.edCoddittOr.Focus()
+                                                   f.edCoddittOr.Text = Orig
+                                                   f.opImporta0.Focus()
+                                                   Application.DoEvents()
+                                                   Assert.Equal("Ditta prova " & Orig, CStr(f.lbDesdittOr.Text))
+                                                   f.cmdOk.PerformClick()
+                                                   f.cmdAnnulla.PerformClick()
+                                                 End Sub)
+          frm.cmdImporta.PerformClick()
+        End Using
+        Assert.DoesNotContain(lstMsg, Function(s) s.Contains("OrderTbl"))
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = '" & Dest & "'")
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(901, NTSCInt(dtt.Rows(0)!tb_codzone))
+        For Each t As String In New String() {"anacesp", "movcesp", "statven", "tabzone"}
+          Assert.Equal(1, Conta(oCld, t, Dest))
+          Assert.Equal(1, Conta(oCld, t, Orig))
+        Next
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

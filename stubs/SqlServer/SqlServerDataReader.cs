@@ -53,7 +53,18 @@ namespace SqlServerStandIn
         public override bool IsDBNull(int i) => r.IsDBNull(i);
         public override bool NextResult() => r.NextResult();
         public override bool Read() => r.Read();
-        public override DataTable GetSchemaTable() => r.GetSchemaTable();
+        /// <summary>
+        /// The columns' schema. SqlClient tells every column's AllowDBNull; Npgsql reads it from the catalog only with
+        /// CommandBehavior.KeyInfo and leaves it DBNull otherwise: then a column may hold NULL (True), as the result
+        /// column of an outer join or an expression may.
+        /// </summary>
+        public override DataTable GetSchemaTable()
+        {
+            DataTable t = r.GetSchemaTable();
+            if (t != null && t.Columns.Contains("AllowDBNull"))
+                foreach (DataRow c in t.Rows) if (c["AllowDBNull"] is DBNull) c["AllowDBNull"] = true;
+            return t;
+        }
         public override void Close() => r.Close();
         protected override void Dispose(bool disposing) { if (disposing) r.Dispose(); base.Dispose(disposing); }
     }
