@@ -21,10 +21,25 @@ VALUES ('sytavan', 'SytaVan', 0, 'sytavan', 'Access',
 
 -- The company (tb_codanaz its code, by which FRMMGCMMA records the date of its last clean-up), its accounting data
 -- (anaditac, which FRMCGLIQI, FRMCGAUTO and FRMTFSTTE read on opening or printing) and its accounting settings
--- (tabpecg code 1, FRMTFSTTE's bills accounts).
+-- (tabpecg code 1, FRMTFSTTE's bills accounts). The company's numbers that 002 CLD__CEDI.CopiaDatiTabanaz writes back
+-- as bare text when FRM__CEDI imports its data into another company ("Tutti i dati") hold 0 (NULL gave 'tb_mascli_1 = ,').
 DELETE FROM tabanaz WHERE codditt = 'DEMO';
-INSERT INTO tabanaz (codditt, tb_codanaz, tb_azrags1, tb_azrags2, tb_azcodpcon, tb_azpiva, tb_escomp, tb_azcap, tb_codattx)
-VALUES ('DEMO', 1, 'SytaVan demo', ' ', ' ', '01234567897', 2024, ' ', ' ');
+INSERT INTO tabanaz (codditt, tb_codanaz, tb_azrags1, tb_azrags2, tb_azcodpcon, tb_azpiva, tb_escomp, tb_azcap, tb_codattx,
+                     tb_mascli_1, tb_mascli_2, tb_mascli_3, tb_mascli_4, tb_mascli_5, tb_mascli_6, tb_mascli_7, tb_mascli_8,
+                     tb_mascli_9, tb_mascli_10, tb_masfor_1, tb_masfor_2, tb_masfor_3, tb_masfor_4, tb_masfor_5, tb_masfor_6,
+                     tb_masfor_7, tb_masfor_8, tb_masfor_9, tb_masfor_10, tb_mesech, tb_aztmacq_1, tb_aztmacq_2, tb_aztmacq_3,
+                     tb_aztmacq_4, tb_aztmacq_5, tb_aztmacq_6, tb_aztmacq_7, tb_aztmacq_8, tb_aztmacq_9, tb_rgullg, tb_riullg,
+                     tb_rgulel, tb_riulgm, tb_oratsw, tb_oravsw, tb_rgulrci, tb_rgulrcv, tb_natura, tb_subcdat, tb_azcodstud,
+                     tb_azcodgrua, tb_pgullg, tb_escompp, tb_rgullgp, tb_riullgp, tb_pgullgp, tb_aznranid, tb_aznranrf,
+                     tb_codstatos, tb_azcodabi, tb_azcodcab, tb_azcodcaf)
+VALUES ('DEMO', 1, 'SytaVan demo', ' ', ' ', '01234567897', 2024, ' ', ' ',
+        0, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 0, 0, 0, 0, 0, 0,
+        0, 0, 0, 0);
 DELETE FROM anaditac WHERE codditt = 'DEMO';
 INSERT INTO anaditac (codditt) VALUES ('DEMO');
 DELETE FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1;

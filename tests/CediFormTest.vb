@@ -8,6 +8,13 @@ Imports Xunit
 Public Class CediFormTest
   Private Const Dest As String = "ZZCEDI1"
   Private Const Orig As String = "ZZCEDI2"
+  ''' <summary>The company's numbers that "Tutti i dati" copies (CLD__CEDI.CopiaDatiTabanaz) as bare text: 0, as in DEMO's row.</summary>
+  Private Const NumeriAnaz As String = "tb_codanaz, tb_escomp, tb_mascli_1, tb_mascli_2, tb_mascli_3, tb_mascli_4, tb_mascli_5, tb_mascli_6, " &
+    "tb_mascli_7, tb_mascli_8, tb_mascli_9, tb_mascli_10, tb_masfor_1, tb_masfor_2, tb_masfor_3, tb_masfor_4, tb_masfor_5, tb_masfor_6, " &
+    "tb_masfor_7, tb_masfor_8, tb_masfor_9, tb_masfor_10, tb_mesech, tb_aztmacq_1, tb_aztmacq_2, tb_aztmacq_3, tb_aztmacq_4, tb_aztmacq_5, " &
+    "tb_aztmacq_6, tb_aztmacq_7, tb_aztmacq_8, tb_aztmacq_9, tb_rgullg, tb_riullg, tb_rgulel, tb_riulgm, tb_oratsw, tb_oravsw, tb_rgulrci, " &
+    "tb_rgulrcv, tb_natura, tb_subcdat, tb_azcodstud, tb_azcodgrua, tb_pgullg, tb_escompp, tb_rgullgp, tb_riullgp, tb_pgullgp, tb_aznranid, " &
+    "tb_aznranrf, tb_codstatos, tb_azcodabi, tb_azcodcab, tb_azcodcaf"
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     For Each t As String In New String() {"anacesp", "movcesp", "statven", "tabzone", "tabanaz"}
@@ -21,7 +28,8 @@ Public Class CediFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     For Each d As String In New String() {Dest, Orig}
-      oCld.Execute("INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon) VALUES ('" & d & "', 'Ditta prova " & d & "', ' ', ' ')")
+      oCld.Execute("INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon, " & NumeriAnaz & ") VALUES ('" & d & "', 'Ditta prova " & d & "', ' ', ' '" &
+                   String.Concat(Enumerable.Repeat(", 0", NumeriAnaz.Split(","c).Length)) & ")")
       oCld.Execute("INSERT INTO anacesp (codditt, ae_codcesp, ae_descr1) VALUES ('" & d & "', 1, 'Cespite prova')")
       oCld.Execute("INSERT INTO movcesp (codditt, me_codcesp, me_datreg, me_riga) VALUES ('" & d & "', 1, '2024-01-31', 1)")
       oCld.Execute("INSERT INTO statven (codditt) VALUES ('" & d & "')")
@@ -228,6 +236,8 @@ Public Class CediFormTest
           frm.cmdImporta.PerformClick()
         End Using
         Assert.DoesNotContain(lstMsg, Function(s) s.Contains("OrderTbl"))
+        ' After the two questions, the end and no error (tabanaz's settings are copied last).
+        Assert.Equal(New String() {"Operazione terminata."}, op.lstTesti.Skip(2).ToArray)
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = '" & Dest & "'")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(901, NTSCInt(dtt.Rows(0)!tb_codzone))
