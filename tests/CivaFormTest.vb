@@ -248,4 +248,41 @@ Public Class CivaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A new code typed on the grid's new-item line, then a click on the new-item line below it, "save the changes?" answered
+  ''' No: the row typed goes, the click ends on a row the grid has and the window stays (Mono's mouse-down went on with the
+  ''' line's old number, "Row index is out of range", and the program ended).
+  ''' </summary>
+  <Fact>
+  Public Sub Griglia_RigaDigitata_ClicSullaRigaNuova_No_RestaAperta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7110")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Risposta = DialogResult.No}
+      Dim frm As Object = Apri(host)
+      Try
+        Dim grid As DataGridView = frm.grCiva
+        Dim nRighe As Integer = grid.Rows.Count
+        Dim nCol As Integer = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "tb_codciva").Index
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(nCol, grid.NewRowIndex, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        Assert.Equal(grid.NewRowIndex, grid.CurrentCellAddress.Y)
+        ' the first key opens the cell's editor, which takes the rest
+        Digita(grid, "7")
+        Digita(grid.EditingControl, "110")
+        Assert.Equal(nRighe + 1, grid.Rows.Count)
+        rc = grid.GetCellDisplayRectangle(nCol, grid.NewRowIndex, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        Assert.Equal(1, op.lstRisposte.Count)
+        Assert.False(DirectCast(frm, Form).IsDisposed)
+        Assert.Equal(nRighe, grid.Rows.Count)
+        Assert.InRange(grid.CurrentCellAddress.Y, 0, grid.Rows.Count - 1)
+        Assert.Empty(DirectCast(frm.dsCiva, DataSet).Tables("TABCIVA").Select("tb_codciva = 7110"))
+      Finally
+        Chiudi(frm, host)
+        oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 7110")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -315,6 +315,17 @@ namespace DevExpress.XtraGrid
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
         }
+        // A click on a cell of another row makes its move first, as Mono's mouse-down makes it: the row left may change the rows as
+        // it goes (its save answered No: the row dropped, or the table loaded again), and Mono's went on with the row number it had
+        // hit ('Row index is out of range', the program ended). A move refused, or one that changed the rows, ends the click there.
+        protected override void OnMouseDown(MouseEventArgs e)
+        {
+            var hit = HitTest(e.X, e.Y);
+            int n = Rows.Count;
+            if (hit.Type == DataGridViewHitTestType.Cell && CurrentCellAddress.Y >= 0 && hit.RowIndex != CurrentCellAddress.Y
+                && (!SetCurrentCellAddressCore(hit.ColumnIndex, hit.RowIndex, false, true, true) || Rows.Count != n)) return;
+            base.OnMouseDown(e);
+        }
         /// <summary>The value of the cell when its editor opened: a value the code writes into the row while the cell is edited
         /// is the one that stays, the editor's text is not written back over it.</summary>
         object editStartValue;
