@@ -222,4 +222,59 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A new payment's code, 9871, typed in its box at the designer's 48 px: the whole code shows, clear of the box's buttons, and a
+  ''' click on its digits puts the caret there and opens nothing; the zoom's button and F9 draw their captions (the two buttons
+  ''' stood over the box's right end, blank: "1" showed, and a click on the digits opened F9's "Condizioni di pagamento" again).
+  ''' </summary>
+  <Fact>
+  Public Sub EdTbCodpaga_CodiceInteroEPulsantiConLaDidascalia()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        NuovaRiga(frm, New List(Of String))
+        Dim ed As TextBox = frm.edTb_codpaga
+        Digita(ed, "9871")
+        Digita(frm.edTb_despaga, "Test codice")
+        Assert.Equal("9871", ed.Text.Trim)
+        ' the digits, from the first one's left to the last one's right, in the box's parent
+        Dim nDa As Integer = ed.Left + ed.GetPositionFromCharIndex(ed.Text.IndexOf("9"c)).X
+        Dim nA As Integer = ed.Left + ed.GetPositionFromCharIndex(ed.Text.IndexOf("1"c)).X + TextRenderer.MeasureText("1", ed.Font, Size.Empty, TextFormatFlags.NoPadding).Width
+        Assert.InRange(nDa, ed.Left, nA)
+        Assert.InRange(nA, nDa, ed.Right)
+        For nX As Integer = nDa To nA
+          Assert.Same(ed, ed.Parent.GetChildAtPoint(New Point(nX, ed.Top + ed.Height \ 2)))
+        Next
+        Dim lstBt As List(Of Button) = BottoniDi(ed).ToList
+        Assert.Equal({ChrW(&H2026).ToString, "F9"}, lstBt.Select(Function(b) b.Text).OrderBy(Function(t) t.Length = 2))
+        For Each bt As Button In lstBt
+          Assert.True(bt.Visible)
+          ' the caption is drawn: inside its edge, the button's face has other pixels than its ground
+          Using bmp As New Bitmap(bt.Width, bt.Height)
+            bt.DrawToBitmap(bmp, New Rectangle(0, 0, bt.Width, bt.Height))
+            Dim cFondo As Color = bmp.GetPixel(bt.Width \ 2, 1)
+            Dim nTratti As Integer = 0
+            For x As Integer = 1 To bmp.Width - 2
+              For y As Integer = 1 To bmp.Height - 2
+                If bmp.GetPixel(x, y) <> cFondo Then nTratti += 1
+              Next
+            Next
+            Assert.True(nTratti > 0, "the button " & bt.Text & " shows no caption")
+          End Using
+        Next
+        Dim nForm As Integer = Application.OpenForms.Count
+        Clicca(ed, nDa - ed.Left + 2)
+        Assert.True(ed.Focused)
+        Assert.Equal(nForm, Application.OpenForms.Count)
+        Assert.Empty(op.lstTesti)
+      Finally
+        frm.dsPaga.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -63,6 +63,41 @@ namespace DevExpress.XtraEditors.Controls
         }
     }
 
+    /// <summary>The button an EditorButton shows at an editor's side (a code box's, a grid cell's): Mono draws no caption on a button
+    /// this small (its margins leave no room), so it draws its caption (or image) itself, centred, and is as wide as it, unless the
+    /// EditorButton gives a width.</summary>
+    internal sealed class EditorButtonControl : Button
+    {
+        /// <summary>One font for all (not one per button laid out, each left to the finalizer's GDI+ frees).</summary>
+        static readonly Font SmallFont = new Font(FontFamily.GenericSansSerif, 6.5f);
+        internal EditorButtonControl(EditorButton eb)
+        {
+            Text = eb.DisplayText; Image = eb.Image; Enabled = eb.Enabled; TabStop = false; FlatStyle = FlatStyle.Flat; Cursor = Cursors.Default; Tag = eb; Font = SmallFont;
+            FlatAppearance.BorderSize = 0;
+            Width = eb.Width > 0 ? eb.Width : Math.Max(Image?.Width ?? 0, TextRenderer.MeasureText(Text, SmallFont, Size.Empty, TextFormatFlags.NoPadding).Width) + 3;
+        }
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            e.Graphics.Clear(SystemColors.Control);
+            ControlPaint.DrawBorder(e.Graphics, ClientRectangle, SystemColors.ControlDark, ButtonBorderStyle.Solid);
+            if (Image != null) e.Graphics.DrawImage(Image, (Width - Image.Width) / 2, (Height - Image.Height) / 2, Image.Width, Image.Height);
+            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, Enabled ? SystemColors.ControlText : SystemColors.GrayText,
+                TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter | TextFormatFlags.NoPadding | TextFormatFlags.SingleLine);
+        }
+        /// <summary>The text of box keeps clear of width pixels at its right end (a right-aligned number ran under the buttons there):
+        /// Mono's text box aligns its text to its document's right margin, which gets them.</summary>
+        internal static void KeepTextClear(TextBoxBase box, int width)
+        {
+            const System.Reflection.BindingFlags inner = System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic;
+            var doc = typeof(TextBoxBase).GetField("document", inner)?.GetValue(box);
+            var margin = doc?.GetType().GetField("right_margin", inner);
+            if (margin == null) return;
+            doc.GetType().GetMethod("UpdateMargins", inner)?.Invoke(doc, null);
+            margin.SetValue(doc, (int)margin.GetValue(doc) + width);
+            typeof(TextBoxBase).GetMethod("CalculateDocument", inner)?.Invoke(box, null);
+        }
+    }
+
     public class EditorButtonCollection : CollectionBase
     {
         internal RepositoryItemButtonEdit Owner;
@@ -493,10 +528,7 @@ namespace DevExpress.XtraEditors
         public event ButtonPressedEventHandler ButtonClick;
         public event ButtonPressedEventHandler ButtonPressed;
 
-        /// <summary>The font of the small buttons, one for all (not one per button laid out, each left to the finalizer's GDI+ frees).</summary>
-        static readonly Font ButtonFont = new Font(FontFamily.GenericSansSerif, 6.5f);
-
-        /// <summary>Shows one small button per visible EditorButton inside the right edge of the box.</summary>
+        /// <summary>Shows one small button per visible EditorButton at the right end of the box.</summary>
         internal protected virtual void LayoutButtons()
         {
             foreach (var b in buttonControls) { b.Parent?.Controls.Remove(b); b.Dispose(); }
@@ -505,41 +537,40 @@ namespace DevExpress.XtraEditors
             {
                 eb.OwnerEdit = this;
                 if (!eb.Visible || !ShowButton(eb)) continue;
-                var b = new Button { Text = eb.DisplayText, Image = eb.Image, Enabled = eb.Enabled, TabStop = false, FlatStyle = FlatStyle.Flat, Cursor = Cursors.Default, Tag = eb };
-                b.FlatAppearance.BorderSize = 0;
-                b.Font = ButtonFont;
-                b.Width = eb.Width > 0 ? eb.Width : 17;
+                var b = new EditorButtonControl(eb);
                 b.Click += (s, e) => { PerformButtonClick((EditorButton)((Button)s).Tag); };
                 buttonControls.Add(b);
             }
+            textClearOf = -1;
             PlaceButtons();
-            // The text keeps clear of the buttons (a right-aligned number would run under them): Mono's text box
-            // aligns its text to its document's right margin, which gets the buttons' width.
-            const System.Reflection.BindingFlags inner = System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic;
-            var doc = typeof(TextBoxBase).GetField("document", inner)?.GetValue(this);
-            var margin = doc?.GetType().GetField("right_margin", inner);
-            if (margin == null) return;
-            doc.GetType().GetMethod("UpdateMargins", inner)?.Invoke(doc, null);
-            int width = 0;
-            foreach (var x in buttonControls) width += x.Width;
-            margin.SetValue(doc, (int)margin.GetValue(doc) + width);
-            typeof(TextBoxBase).GetMethod("CalculateDocument", inner)?.Invoke(this, null);
         }
-        /// <summary>Under Mono a button inside the text box is never drawn: the buttons stand in the box's parent, in front of
-        /// the box over its edge, and follow its place, size, visibility and parent.</summary>
+        /// <summary>Under Mono a button inside the text box is never drawn: the buttons stand in the box's parent and follow its place,
+        /// size, visibility and parent. Where the parent has the room free they stand beside the box's right end, and the box's text keeps
+        /// its whole width (a code box the designer sized for its code and one button showed a piece of the code beside the two); else
+        /// in front of the box over its edge (a combo's drop button always), the text kept clear of them.</summary>
         void PlaceButtons()
         {
-            int border = (Height - ClientSize.Height) / 2, left = Left + border, right = Right - border;
+            int border = (Height - ClientSize.Height) / 2, left = Left + border, right = Right - border, width = 0;
+            foreach (var b in buttonControls) if (!((EditorButton)b.Tag).IsLeft) width += b.Width;
+            var strip = new Rectangle(Right, Top, width, Height);
+            bool beside = width > 0 && !(this is ComboBoxEdit) && Parent != null && Parent.ClientRectangle.Contains(strip);
+            if (beside) foreach (Control c in Parent.Controls) if (c != this && !(c.Tag is EditorButton) && c.Bounds.IntersectsWith(strip)) beside = false;
+            if (beside) right = strip.Right;
             foreach (var b in buttonControls)
             {
                 if (b.Parent != Parent) { b.Parent?.Controls.Remove(b); Parent?.Controls.Add(b); }
-                b.SetBounds(((EditorButton)b.Tag).IsLeft ? left : right - b.Width, Top + border, b.Width, ClientSize.Height);
-                if (((EditorButton)b.Tag).IsLeft) left += b.Width; else right -= b.Width;
+                bool isLeft = ((EditorButton)b.Tag).IsLeft;
+                b.SetBounds(isLeft ? left : right - b.Width, beside && !isLeft ? Top : Top + border, b.Width, beside && !isLeft ? Height : ClientSize.Height);
+                if (isLeft) left += b.Width; else right -= b.Width;
                 b.Visible = shown;
                 b.Enabled = ((EditorButton)b.Tag).Enabled && Enabled;
                 b.BringToFront();
             }
+            if (beside) width = 0;
+            if (width != textClearOf) { textClearOf = width; EditorButtonControl.KeepTextClear(this, width); }
         }
+        /// <summary>The width of the buttons the text keeps clear of.</summary>
+        int textClearOf = -1;
         bool shown = true;
         protected override void SetVisibleCore(bool value) { shown = value; base.SetVisibleCore(value); PlaceButtons(); }
         protected override void OnLocationChanged(EventArgs e) { base.OnLocationChanged(e); PlaceButtons(); }

@@ -268,24 +268,23 @@ namespace DevExpress.XtraGrid
             (mainView as ColumnView)?.OnEditorShown(c);
         }
         /// <summary>The visible buttons of the column's editor (a RepositoryItemButtonEdit) are shown inside the cell's text editor, as the
-        /// platform's in-place editor shows them; a click raises the editor's ButtonClick.</summary>
+        /// platform's in-place editor shows them, the text kept clear of them; a click raises the editor's ButtonClick.</summary>
         readonly List<Button> editorButtons = new List<Button>();
-        static readonly Font EditorButtonFont = new Font(FontFamily.GenericSansSerif, 6.5f);
         void ShowEditorButtons(Control editor)
         {
             foreach (var b in editorButtons) { b.Parent?.Controls.Remove(b); b.Dispose(); }
             editorButtons.Clear();
             var edit = CurrentCell == null ? null : (Columns[CurrentCell.ColumnIndex].Tag as GridColumn)?.ColumnEdit as RepositoryItemButtonEdit;
-            if (edit == null || !(editor is TextBox)) return;
-            foreach (DevExpress.XtraEditors.Controls.EditorButton eb in edit.Buttons)
-            {
-                if (!eb.Visible) continue;
-                var b = new Button { Text = eb.DisplayText, Enabled = eb.Enabled, TabStop = false, FlatStyle = FlatStyle.Flat, Font = EditorButtonFont, Cursor = Cursors.Default, Tag = eb, Width = eb.Width > 0 ? eb.Width : 17, Dock = DockStyle.Right };
-                b.FlatAppearance.BorderSize = 0;
-                b.Click += (s, e) => edit.RaiseButtonClick(editor, (DevExpress.XtraEditors.Controls.EditorButton)((Button)s).Tag);
-                editorButtons.Add(b);
-                editor.Controls.Add(b);
-            }
+            if (edit != null && editor is TextBox)
+                foreach (DevExpress.XtraEditors.Controls.EditorButton eb in edit.Buttons)
+                {
+                    if (!eb.Visible) continue;
+                    var b = new DevExpress.XtraEditors.Controls.EditorButtonControl(eb) { Dock = DockStyle.Right };
+                    b.Click += (s, e) => edit.RaiseButtonClick(editor, (DevExpress.XtraEditors.Controls.EditorButton)((Button)s).Tag);
+                    editorButtons.Add(b);
+                    editor.Controls.Add(b);
+                }
+            if (editor is TextBoxBase box) DevExpress.XtraEditors.Controls.EditorButtonControl.KeepTextClear(box, editorButtons.Sum(b => b.Width));
         }
         void ForwardKeyDown(object s, KeyEventArgs e) { EditorKeyDown?.Invoke(this, e); }
         void ForwardKeyPress(object s, KeyPressEventArgs e) { EditorKeyPress?.Invoke(this, e); }
