@@ -222,4 +222,52 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Every item of the toolbar can be clicked, at its place in the bar or in its overflow list: the items that the bar, shown
+  ''' wider than it was made, takes back from its overflow stand at their own places (Precedente stood over Nuovo, where a
+  ''' click gave Nuovo); a click on Precedente shows the payment before the last.
+  ''' </summary>
+  <Fact>
+  Public Sub Barra_OgniVoceCliccabile_PrecedenteDalClic()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9873, 9874)")
+    For Each n As Integer In New Integer() {9873, 9874}
+      oCld.ExecutePar("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
+                      "VALUES (@p0, @p1, 2, 1, 1, 30, 0, 0, 0, 0, 0, '0', 'N', 'N', ' ')", CLE__APP.DBTIPO.DBAZI, n, "Pagamento " & n)
+    Next
+    Dim host As New Form
+    Using op As New OperatoreCheRisponde
+      ' Opened as the menu opens it, a window of its own at its size (its bar wider than when it was made).
+      Dim oApp As CLE__APP = NuovaApp()
+      oApp.Batch = False
+      Dim oMenu As New CLE__MENU
+      oMenu.Init(oApp)
+      Assert.True(oMenu.RunChild("SytaVan", "FRM__PAGA", "", Ditta, "", "BN__PAGA", Nothing, "", False, True))
+      Application.DoEvents()
+      Dim frm As Object = Application.OpenForms.Cast(Of Form).Single(Function(f) f.Name = "FRM__PAGA")
+      Try
+        Dim ts As ToolStrip = DirectCast(frm.barDockControlTop, Control).Controls.OfType(Of ToolStrip).Single
+        For Each it As ToolStripItem In ts.Items
+          If TypeOf it Is ToolStripSeparator OrElse Not it.Available Then Continue For
+          If it.Placement = ToolStripItemPlacement.Main Then
+            Assert.Same(it, ts.GetItemAt(New Point(it.Bounds.X + it.Bounds.Width \ 2, it.Bounds.Y + it.Bounds.Height \ 2)))
+          Else
+            Assert.Equal(ToolStripItemPlacement.Overflow, it.Placement)
+          End If
+        Next
+        frm.dcPaga.MoveLast()
+        Assert.Equal(9874, NTSCInt(DirectCast(frm.dcPaga.Current, DataRowView)!tb_codpaga))
+        ' The pointer goes on Precedente (the strip finds the item under it), then clicks.
+        Dim rc As Rectangle = ts.Items.Cast(Of ToolStripItem).Single(Function(it) it.Text = "Precedente").Bounds
+        Dim pt As New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ts, New Object() {Message.Create(ts.Handle, &H200, IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X))})
+        Clicca(ts, pt.X, pt.Y)
+        Assert.Equal(9873, NTSCInt(DirectCast(frm.dcPaga.Current, DataRowView)!tb_codpaga))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9873, 9874)")
+      End Try
+    End Using
+  End Sub
 End Class

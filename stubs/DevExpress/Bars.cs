@@ -368,7 +368,7 @@ namespace DevExpress.XtraBars
 
         internal ToolStrip BuildStrip()
         {
-            Strip = IsMainMenu ? new MenuStrip() : new ToolStrip();
+            Strip = IsMainMenu ? new MenuStrip() : new BarStrip();
             Strip.Text = text;
             Strip.GripStyle = ToolStripGripStyle.Hidden;
             Strip.Dock = System.Windows.Forms.DockStyle.Top;
@@ -390,6 +390,19 @@ namespace DevExpress.XtraBars
                 Strip.Items.Add(ui);
             }
             return Strip;
+        }
+    }
+
+    /// <summary>A bar's tool strip. Under Mono an item that the strip, grown, takes back from its overflow is placed on
+    /// the strip and then, as it leaves the overflow's drop-down, placed again by that drop-down, over the first items
+    /// (a click there finds those): the strip then lays its items out once more.</summary>
+    sealed class BarStrip : ToolStrip
+    {
+        protected override void OnLayout(LayoutEventArgs e)
+        {
+            var overflow = Items.Cast<ToolStripItem>().Where(i => i.Placement == ToolStripItemPlacement.Overflow).ToList();
+            base.OnLayout(e);
+            if (overflow.Any(i => i.Placement == ToolStripItemPlacement.Main)) base.OnLayout(e);
         }
     }
 
