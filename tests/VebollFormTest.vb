@@ -414,6 +414,25 @@ Public Class VebollFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' The toolbar of the window just opened: its items, whose pictures (BNImages) are blank placeholders, show their
+  ''' captions, as an item with no picture does (they were black squares with no caption).
+  ''' </summary>
+  <Fact>
+  Public Sub Barra_VociConLaDidascalia()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+      Try
+        Dim voci As List(Of ToolStripItem) = DirectCast(frm.barDockControlTop, Control).Controls.OfType(Of ToolStrip).Single.Items.Cast(Of ToolStripItem).Where(Function(it) Not TypeOf it Is ToolStripSeparator AndAlso it.Available).ToList
+        Assert.Contains(voci, Function(it) it.Text = "Nuovo")
+        Assert.Equal(voci.Select(Function(it) it.Text), voci.Where(Function(it) it.DisplayStyle = ToolStripItemDisplayStyle.Text).Select(Function(it) it.Text))
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set, on the window without the wing.</summary>
   Private Function NuovoDdtConOrdini(ByRef host As Form) As Object
     Prepara()

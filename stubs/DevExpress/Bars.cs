@@ -209,7 +209,8 @@ namespace DevExpress.XtraBars
         }
         public void Refresh()
         {
-            foreach (var l in links) if (l.UiItem != null) UpdateUiItem(l.UiItem, l, l.UiItem.IsOnDropDown);
+            // a menu's item (its owner a drop-down), not a bar's item that stands in the bar's overflow
+            foreach (var l in links) if (l.UiItem != null) UpdateUiItem(l.UiItem, l, l.UiItem.Owner is ToolStripDropDown);
         }
         public void Reset() { }
         internal BarItemLink NewLink(bool beginGroup) { var l = new BarItemLink(this, beginGroup); links.Add(l); return l; }
