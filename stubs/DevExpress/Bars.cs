@@ -209,7 +209,8 @@ namespace DevExpress.XtraBars
         }
         public void Refresh()
         {
-            foreach (var l in links) if (l.UiItem != null) UpdateUiItem(l.UiItem, l, l.UiItem.IsOnDropDown);
+            // a menu's item (its owner a drop-down), not a bar's item that stands in the bar's overflow
+            foreach (var l in links) if (l.UiItem != null) UpdateUiItem(l.UiItem, l, l.UiItem.Owner is ToolStripDropDown);
         }
         public void Reset() { }
         internal BarItemLink NewLink(bool beginGroup) { var l = new BarItemLink(this, beginGroup); links.Add(l); return l; }
@@ -368,7 +369,7 @@ namespace DevExpress.XtraBars
 
         internal ToolStrip BuildStrip()
         {
-            Strip = IsMainMenu ? new MenuStrip() : new ToolStrip();
+            Strip = IsMainMenu ? new MenuStrip() : new BarStrip();
             Strip.Text = text;
             Strip.GripStyle = ToolStripGripStyle.Hidden;
             Strip.Dock = System.Windows.Forms.DockStyle.Top;
@@ -390,6 +391,19 @@ namespace DevExpress.XtraBars
                 Strip.Items.Add(ui);
             }
             return Strip;
+        }
+    }
+
+    /// <summary>A bar's tool strip. Under Mono an item that the strip, grown, takes back from its overflow is placed on
+    /// the strip and then, as it leaves the overflow's drop-down, placed again by that drop-down, over the first items
+    /// (a click there finds those): the strip then lays its items out once more.</summary>
+    sealed class BarStrip : ToolStrip
+    {
+        protected override void OnLayout(LayoutEventArgs e)
+        {
+            var overflow = Items.Cast<ToolStripItem>().Where(i => i.Placement == ToolStripItemPlacement.Overflow).ToList();
+            base.OnLayout(e);
+            if (overflow.Any(i => i.Placement == ToolStripItemPlacement.Main)) base.OnLayout(e);
         }
     }
 
