@@ -161,9 +161,10 @@ Public Class VebollDialoghiRigaTest
     End Using
   End Sub
   ''' <summary>
-  ''' The Matricole button on the row of 2 pieces of an article with serial numbers of a DDT opened: FRMMGMATR takes two serial
-  ''' numbers typed in its grid's new-item row (a click on the line, the keys), Conferma clicked; they go back into the
-  ''' document's serial numbers for that row and Salva writes them to movmatr with the row.
+  ''' The Matricole button on the row of 3 pieces of an article with serial numbers of a DDT opened, which has one (VDR000):
+  ''' FRMMGMATR takes two serial numbers typed in its grid's new-item row (a click on the line, the keys), Conferma clicked;
+  ''' they go back into the document's serial numbers for that row and Salva writes the three to movmatr with the row, each
+  ''' once; Cancella documento deletes them with the document (issue 65 item 1).
   ''' </summary>
   <Fact>
   Public Sub Matricole_NelDocumentoDellaRiga()
@@ -175,8 +176,9 @@ Public Class VebollDialoghiRigaTest
         Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'VDRM', 'Articolo matricole 176', 'PZ', @p1, 'N', 'S')", Ditta, Cod)
         Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, @p5, @p5, @p5, @p5, 'N', 0, 'N', 'N', 'N', 0, 'N')",
             Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)
-        Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_codiva, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VDRM', 'Articolo matricole 176', 'PZ', @p3, @p3, 2, @p3, 'S')",
+        Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_codiva, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VDRM', 'Articolo matricole 176', 'PZ', @p3, @p3, 3, @p3, 'S')",
             Ditta, Anno, Serie, Cod)
+        Sql("INSERT INTO movmatr (codditt, mma_tipork, mma_anno, mma_serie, mma_numdoc, mma_riga, mma_rigaa, mma_matric, mma_quant) VALUES (@p0, 'B', @p1, @p2, 1, 1, 1, 'VDR000', 1)", Ditta, Anno, Serie)
         frm = ApriDietroLicenza(New FRMVEBOLL, host)
         frm.cbTipoDoc.SelectedValue = "B"
         frm.edAnnoDoc.Text = Anno.ToString
@@ -206,14 +208,17 @@ Public Class VebollDialoghiRigaTest
         End Using
         Dim nRiga As Integer = CLN__STD.NTSCInt(frm.oCleBoll.dttEC.Rows(0)!ec_riga)
         Dim aMatr() As DataRow = frm.dsBoll.Tables("MOVMATR").Select("mma_riga = " & nRiga, "mma_rigaa")
-        Assert.Equal(2, aMatr.Length)
-        Assert.Equal("VDR001", CLN__STD.NTSCStr(aMatr(0)!mma_matric))
-        Assert.Equal("VDR002", CLN__STD.NTSCStr(aMatr(1)!mma_matric))
-        Assert.Equal(1D, CLN__STD.NTSCDec(aMatr(1)!mma_quant))
+        Assert.Equal("VDR000 VDR001 VDR002", String.Join(" ", aMatr.Select(Function(r) CLN__STD.NTSCStr(r!mma_matric))))
+        Assert.Equal(1D, CLN__STD.NTSCDec(aMatr(2)!mma_quant))
         frm.tlbSalva.PerformClick()
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mma_matric, m.mm_quant FROM movmatr INNER JOIN movmag m ON m.mm_tipork = mma_tipork AND m.mm_anno = mma_anno AND m.mm_serie = mma_serie AND m.mm_numdoc = mma_numdoc AND m.mm_riga = mma_riga AND m.codditt = movmatr.codditt" &
                                                      " WHERE movmatr.codditt = @p0 AND mma_anno = @p1 AND mma_serie = @p2 ORDER BY mma_matric", CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
-        Assert.Equal("VDR001 2 VDR002 2", String.Join(" ", dtt.Rows.Cast(Of DataRow).Select(Function(r) r!mma_matric.ToString & " " & CLN__STD.NTSCDec(r!mm_quant).ToString)))
+        Assert.Equal("VDR000 3 VDR001 3 VDR002 3", String.Join(" ", dtt.Rows.Cast(Of DataRow).Select(Function(r) r!mma_matric.ToString & " " & CLN__STD.NTSCDec(r!mm_quant).ToString)))
+        ' Back on the home panel after the save: the DDT opened again and deleted.
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        frm.tlbCancella.PerformClick()
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT mma_matric FROM movmatr WHERE codditt = @p0 AND mma_anno = @p1 AND mma_serie = @p2", CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie).Rows.Count)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -236,11 +236,6 @@ ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
 ALTER TABLE movmagtc ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
 
 CREATE TABLE IF NOT EXISTS movmatr (codditt varchar(12));
-ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mm_anno integer;
-ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mm_numdoc integer;
-ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mm_riga integer;
-ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mm_serie varchar(255);
-ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mm_tipork varchar(255);
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_anno integer;
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_numdoc integer;
 ALTER TABLE movmatr ADD COLUMN IF NOT EXISTS mma_riga integer;

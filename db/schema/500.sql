@@ -395,7 +395,7 @@ CREATE OR REPLACE FUNCTION bussp_bsveboll9_fcancella(p_tipork text, p_anno numer
 RETURNS integer LANGUAGE plpgsql AS $$
 DECLARE n integer := 0; m integer;
 BEGIN
-  DELETE FROM movmatr WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
+  DELETE FROM movmatr WHERE codditt = p_ditta AND mma_tipork = p_tipork AND mma_anno = p_anno AND mma_serie = p_serie AND mma_numdoc = p_numdoc;
   DELETE FROM movcona WHERE codditt = p_ditta AND mma_tipork = p_tipork AND mma_anno = p_anno AND mma_serie = p_serie AND mma_numdoc = p_numdoc;
   DELETE FROM movcla WHERE codditt = p_ditta AND mc_outipo = p_tipork AND mc_ouanno = p_anno AND mc_ouserie = p_serie AND mc_ounum = p_numdoc;
   DELETE FROM lavcent WHERE codditt = p_ditta AND lce_tipork = p_tipork AND lce_anno = p_anno AND lce_serie = p_serie AND lce_numdoc = p_numdoc;
