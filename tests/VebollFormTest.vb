@@ -414,6 +414,46 @@ Public Class VebollFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' DDT 1 made here (row 1: 1 of VEB570A at 10,50; row 2: 1 of VEB570B at 8), opened: the quantity of row 1, the row
+  ''' focused as the grid fills, typed 2 in its cell and Salva clicked: the row is valued again (21,00) and saved so, with
+  ''' the goods total (29,00) (issue 65 item 2).
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_PrimaRigaCambiata_RivalutataESalvata()
+    Prepara()
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 9571, 9571, 9571, 'N', 0, 'N', 'N', 'N', 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_prezzo, mm_valore, mm_codiva, mm_stasino) VALUES " &
+        "(@p0, 'B', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 'PZ', 9571, 9571, 1, 10.5, 10.5, 9572, 'S'), (@p0, 'B', @p1, @p2, 1, 2, 'VEB570B', 'Articolo B', 'PZ', 9571, 9571, 1, 8, 8, 9572, 'S')",
+        Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        CliccaScheda(frm.tsBoll, 1)
+        Dim grid As DataGridView = frm.grRighe
+        Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_quant")
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(col.Index, 0, False)
+        Clicca(grid, rc.Left + rc.Width \ 2, rc.Top + rc.Height \ 2)
+        grid.BeginEdit(True)
+        Application.DoEvents()
+        Digita(grid.EditingControl, "2")
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mm_quant, mm_valore, tm_totmerce FROM movmag INNER JOIN testmag ON testmag.codditt = movmag.codditt AND tm_tipork = mm_tipork AND tm_anno = mm_anno AND tm_serie = mm_serie AND tm_numdoc = mm_numdoc" &
+                                                     " WHERE movmag.codditt = @p0 AND mm_tipork = 'B' AND mm_anno = @p1 AND mm_serie = @p2 AND mm_riga = 1", CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
+        Assert.Equal(New Decimal() {2D, 21D, 29D}, New Decimal() {CLN__STD.NTSCDec(dtt.Rows(0)!mm_quant), CLN__STD.NTSCDec(dtt.Rows(0)!mm_valore), CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce)})
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Two orders (the customer's, another's) and a new DDT of the customer, its head set, on the window without the wing.</summary>
   Private Function NuovoDdtConOrdini(ByRef host As Form) As Object
     Prepara()

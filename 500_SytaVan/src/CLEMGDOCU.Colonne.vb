@@ -63,6 +63,9 @@ Partial Public Class CLEMGDOCU
     If nInSetFields > 0 AndAlso e.Column.ColumnName = "ec_codart" Then GetMemDttArti(e.ProposedValue)
     If nInSetFields > 0 Then Exit Sub
     If e.Row.RowState = DataRowState.Detached Then Exit Sub
+    ' A control writes through the row's view, which may leave the row in an edit (as CLE__BASE's AfterColUpdate): it is
+    ' ended, so the row is changed when RecordSalva reads it.
+    e.Row.EndEdit()
     ChiamaHook("AfterColUpdate_CORPO_" & e.Column.ColumnName, sender, e)
   End Sub
 
