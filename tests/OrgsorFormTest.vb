@@ -488,6 +488,49 @@ Public Class OrgsorFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Order 3 opened in FRMORGSOR, FRMORGSOR_T and FRMORGSOR_F, its row of ORG074A at 7,25: ORG074NOPE, no article, typed
+  ''' over the code and the row left: the window says so and the row stays as it was, its article and its price
+  ''' (issue 65 item 3).
+  ''' </summary>
+  <Fact>
+  Public Sub Riaperto_ArticoloInesistente_RigaComEra()
+    For Each fNuova As Func(Of Object) In New Func(Of Object)() {Function() New FRMORGSOR, Function() New FRMORGSOR_T, Function() New FRMORGSOR_F}
+      Prepara()
+      Dim host As Form = Nothing
+      Dim frm As Object = Nothing
+      Using op As New OperatoreCheRisponde
+        Try
+          Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_magaz2, td_codpaga, td_valuta, td_scorpo)" &
+              " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 0, 9741, 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+          Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_stasino)" &
+              " VALUES (@p0, 'R', @p1, @p2, 3, 1, 'ORG074A', 'Articolo A', 9741, 2, 7.25, 14.5, 9742, 'S')", Ditta, Anno, Serie)
+          frm = ApriDietroLicenza(fNuova(), host)
+          frm.cbTipoDoc.SelectedValue = "R"
+          frm.edAnnoDoc.Text = Anno.ToString
+          frm.edSerieDoc.Text = Serie
+          frm.edNumDoc.Text = "3"
+          frm.tlbApri.PerformClick()
+          Dim oCle As CLEORGSOR = frm.oCleGsor
+          Dim grid As DataGridView = frm.grRighe
+          For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+            If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
+          Next
+          Application.DoEvents()
+          DigitaCella(grid, 0, "ec_codart", "ORG074NOPE")
+          PremiTasto(grid, Keys.Tab)
+          Assert.Contains("Codice Articolo inserito non presente in archivio", op.lstTesti)
+          Dim dtr As DataRow = Assert.Single(oCle.dttEC.Select())
+          Assert.Equal("ORG074A", CLN__STD.NTSCStr(dtr!ec_codart))
+          Assert.Equal(7.25D, CLN__STD.NTSCDec(dtr!ec_prezzo))
+        Finally
+          If frm IsNot Nothing Then ChiudiForm(frm, host)
+          Pulisci()
+        End Try
+      End Using
+    Next
+  End Sub
+
   ''' <summary>Order 3 of destination 1 opened shows its name beside Destinaz.; destination 2 typed in the second box shows its own.</summary>
   <Fact>
   Public Sub Destinazioni_ApertaEDigitata_MostranoIlNome()

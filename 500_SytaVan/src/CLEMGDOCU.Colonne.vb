@@ -5,13 +5,16 @@ Option Explicit On
 ''' The column hooks of the document: a change in a column of the head (TESTA, dttET) or of a row
 ''' (CORPO, dttEC) calls BeforeColUpdate_TESTA_&lt;column&gt; / AfterColUpdate_TESTA_&lt;column&gt;
 ''' (and the CORPO ones) when the entity has one; a Before hook that refuses a value puts the old
-''' one back in e.ProposedValue itself (its Boolean only tells of it, as the hooks of 132 and 141
-''' are written).
+''' one back in e.ProposedValue itself and gives False (as the hooks of 132 and 141 are written):
+''' a row's change so refused runs no After hook, the row stays as it was.
 ''' </summary>
 Partial Public Class CLEMGDOCU
 
   ''' <summary>Set while TESTA_InitSetFileds .. TESTA_EndSetFileds (and the CORPO ones) fill a row in bulk: the hooks are skipped.</summary>
   Public nInSetFields As Integer = 0
+
+  ''' <summary>The change of a row its Before hook refused, the old value put back: its After hook doesn't run.</summary>
+  Private eRifiutata As DataColumnChangeEventArgs = Nothing
 
   ''' <summary>Calls strNome(sender, e) of the entity when it has one (the heir's first); True when none.</summary>
   Protected Function ChiamaHook(ByVal strNome As String, ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
@@ -55,7 +58,7 @@ Partial Public Class CLEMGDOCU
   Public Overridable Sub BeforeColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     If nInSetFields > 0 Then Exit Sub
     If e.Row.RowState = DataRowState.Detached Then Exit Sub
-    ChiamaHook("BeforeColUpdate_CORPO_" & e.Column.ColumnName, sender, e)
+    If Not ChiamaHook("BeforeColUpdate_CORPO_" & e.Column.ColumnName, sender, e) AndAlso Object.Equals(e.ProposedValue, e.Row(e.Column)) Then eRifiutata = e
   End Sub
 
   Public Overridable Sub AfterColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
@@ -63,6 +66,10 @@ Partial Public Class CLEMGDOCU
     If nInSetFields > 0 AndAlso e.Column.ColumnName = "ec_codart" Then GetMemDttArti(e.ProposedValue)
     If nInSetFields > 0 Then Exit Sub
     If e.Row.RowState = DataRowState.Detached Then Exit Sub
+    If eRifiutata IsNot Nothing AndAlso eRifiutata.Row Is e.Row AndAlso eRifiutata.Column Is e.Column Then
+      eRifiutata = Nothing
+      Exit Sub
+    End If
     ' A control writes through the row's view, which may leave the row in an edit (as CLE__BASE's AfterColUpdate): it is
     ' ended, so the row is changed when RecordSalva reads it.
     e.Row.EndEdit()
