@@ -268,6 +268,35 @@ Public Class NumeFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 73 item 1: a numerator that a document's save creates (CLD__BASE.AggNuma, its last number only), its last
+  ''' number changed in the grid and saved: the row is written (the table left its other numbers NULL: "42601").
+  ''' </summary>
+  <Fact>
+  Public Sub NumeratoreDaAggNuma_Modificato_Salvato()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.AggNuma(Ditta, "Q", "Z9", 2036, 3, False, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim li As ListBox = frm.liTipo
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "Q")))
+        Dim grid As DataGridView = frm.grDati
+        Dim riga As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) Not r.IsNewRow AndAlso NTSCStr(r.Cells("tb_numserie").Value) = "Z9")
+        Assert.True(ScriviCella(grid, riga.Index, "tb_numprog", "8"))
+        frm.tlbSalva.PerformClick()
+        Application.DoEvents()
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("42601"))
+        Assert.Equal(8, oCld.LegNuma(Ditta, "Q", "Z9", 2036, False))
+      Finally
+        frm.dsNume.RejectChanges()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabnuma WHERE tb_numtipo = 'Q' AND tb_numserie = 'Z9'")
+      End Try
+    End Using
+  End Sub
+
   Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
     Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
     li.TopIndex = n

@@ -41,3 +41,9 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval2 numeric(18,6);
+-- A numerator inserted with some columns only (104 CLD__BASE.AggNuma, 197 CLDCGPRIN) takes 0 in the numeric others,
+-- which 007 CLD__NUME's save writes back as their text.
+ALTER TABLE tabnuma ALTER COLUMN tb_numprog SET DEFAULT 0;
+ALTER TABLE tabnuma ALTER COLUMN tb_numprog2 SET DEFAULT 0;
+ALTER TABLE tabnuma ALTER COLUMN tb_numval SET DEFAULT 0;
+ALTER TABLE tabnuma ALTER COLUMN tb_numval2 SET DEFAULT 0;
