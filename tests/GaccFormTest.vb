@@ -155,4 +155,43 @@ Public Class GaccFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 73 item 2: "Accesso per Operatore" on the test's program: the operator enabled shows ticked; his tick clicked
+  ''' off and Conferma writes "N" in accopeu (Mono's check column showed and wrote True/False: "Abilitazione True non ammessa").
+  ''' </summary>
+  <Fact>
+  Public Sub AccessoPerOperatore_TolgoLaSpunta_ScriveN()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim bSpuntato As Boolean = False
+    Dim tmr As New Timer With {.Interval = 150}
+    AddHandler tmr.Tick, Sub()
+                           Dim frmDlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f Is FRM__GMEM AndAlso f.Visible)
+                           If frmDlg Is Nothing Then Return
+                           tmr.Stop()
+                           Dim grid As DataGridView = frmDlg.Controls.OfType(Of DataGridView).Single
+                           Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) NTSCStr(r.Cells("codice").Value) = "ZZGACC").Index
+                           bSpuntato = CBool(grid.Rows(nRiga).Cells("xx_abilit").FormattedValue)
+                           Clicca(grid, grid.GetCellDisplayRectangle(1, nRiga, False).Left + 40, grid.GetCellDisplayRectangle(1, nRiga, False).Top + 10)
+                           Dim cmd As Button = frmDlg.Controls.OfType(Of FlowLayoutPanel).Single.Controls.OfType(Of Button).Single(Function(b) b.Text = "Conferma")
+                           Clicca(cmd, 10)
+                           If frmDlg.Visible Then frmDlg.Close()
+                         End Sub
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Seleziona(frm, "ZZGACC")
+        tmr.Start()
+        frm.cmdOperatore.PerformClick()
+        Assert.True(bSpuntato)
+        Assert.Empty(op.lstTesti)
+        Assert.Equal("N", NTSCStr(oCld.OpenRecordset("SELECT mnou_abilit FROM accopeu WHERE mnou_opnome = 'ZZGACC' AND mnou_nomprog = 'BN__ZZGACC'").Rows(0)(0)))
+      Finally
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -28,7 +28,7 @@ Public Class FRM__GMEM
     pnl.Controls.Add(cmdAnnulla)
     pnl.Controls.Add(cmdConferma)
     grAccessi.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "codice", .DataPropertyName = "codice", .ReadOnly = True, .Width = 200})
-    grAccessi.Columns.Add(New DataGridViewCheckBoxColumn With {.Name = "xx_abilit", .DataPropertyName = "xx_abilit", .TrueValue = "S", .FalseValue = "N", .Width = 80})
+    grAccessi.Columns.Add(New DataGridViewCheckBoxColumn With {.CellTemplate = New DevExpress.XtraGrid.Columns.ValueCheckBoxCell, .Name = "xx_abilit", .DataPropertyName = "xx_abilit", .TrueValue = "S", .FalseValue = "N", .Width = 80})
     Me.Controls.Add(grAccessi)
     Me.Controls.Add(lbProg)
     Me.Controls.Add(pnl)
