@@ -251,4 +251,36 @@ Public Class CediFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 73 item 3: "Alcuni dati", "Seleziona tutto": every table the list offers is imported, those after "Classi
+  ''' provvigioni clienti" too (tabcpcl was not in db/: 42P01, and the import stopped there).
+  ''' </summary>
+  <Fact>
+  Public Sub CmdImporta_SelezionaTutto_OgniTabellaImportata()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabcpar WHERE codditt IN ('" & Dest & "', '" & Orig & "')")
+    oCld.Execute("INSERT INTO tabcpar (codditt, tb_codcpar) VALUES ('" & Orig & "', 7)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SuDialogo("FRM__IMPD", Sub(f)
+                                                   f.opImporta1.Checked = True
+                                                   Digita(f, Orig)
+                                                   Clicca(f.cmdSelAll, 10)
+                                                   Clicca(f.cmdOk, 10)
+                                                   f.cmdAnnulla.PerformClick()
+                                                 End Sub)
+          frm.cmdImporta.PerformClick()
+        End Using
+        Assert.DoesNotContain(op.lstTesti, Function(s) s.Contains("does not exist"))
+        Assert.Equal(1, Conta(oCld, "tabcpar", Dest))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabcpar WHERE codditt IN ('" & Dest & "', '" & Orig & "')")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
