@@ -325,4 +325,44 @@ Public Class CsstaaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 73 item 4: "Chiamate" printed on screen by an operator who is not a CRM one, while two CRM windows have the
+  ''' test's lead in ttsubqcrm under their instances: each call of the lead is printed once (once per instance before).
+  ''' </summary>
+  <Fact>
+  Public Sub StampaVideo_NonCrmConIstanzeCrmAperte_OgniChiamataUnaVolta()
+    Dim oCld As CLD__BASE = Dati()
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCSSTA1.RPT"), IO.Path.Combine(strRpt, "BSCSSTA1.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frmPreview As Form = Nothing
+    Try
+      For Each nInst As Integer In New Integer() {907301, 907302}
+        oCld.ExecutePar("INSERT INTO ttsubqcrm (codditt, instid, sc_codlead, sc_conto, sc_coddest) VALUES (@p0, @p1, @p2, 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, nInst, Lead)
+      Next
+      Using oss As New Osservatore
+        Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+        Try
+          Assert.False(frm.oCleStaa.bIsCrmUser)
+          frm.edCodlead.Text = CStr(Lead)
+          frm.tlbStampaVideo.PerformClick()
+          Application.DoEvents()
+          Assert.Empty(oss.lstMessaggi)
+          For Each f As Form In Application.OpenForms
+            If f.Name = "frmPreview" Then frmPreview = f
+          Next
+          Assert.NotNull(frmPreview)
+          Assert.Contains("Rows of nnchiam: 2", CStr(CObj(frmPreview.Controls("oView")).PageText))
+        Finally
+          If frmPreview IsNot Nothing Then frmPreview.Dispose()
+          ChiudiForm(frm, host)
+        End Try
+      End Using
+    Finally
+      oCld.ExecutePar("DELETE FROM ttsubqcrm WHERE codditt = @p0 AND instid IN (907301, 907302)", CLE__APP.DBTIPO.DBAZI, Ditta)
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class

@@ -323,7 +323,11 @@ namespace CrystalDecisions.CrystalReports.Engine
 						.Where(s => s.Field is DatabaseFieldDefinition d && string.Equals(d.TableName, t.Name, StringComparison.OrdinalIgnoreCase))
 						.Select(s => s.Field.Name + (s.SortDirection == SortDirection.DescendingOrder ? " DESC" : "")));
 					string cols = t.Fields.Count == 0 ? "*" : string.Join(", ", t.Fields.Select(x => x.Name));
-					cmd.CommandText = "SELECT " + cols + " FROM " + t.Name + string.Concat(links.Select(l => " " + l)) + (where == "" ? "" : " WHERE " + where) + (order == "" ? "" : " ORDER BY " + order);
+					// A table linked LEFT that nothing of the report names (the fields, the selection, the formulas, the sort,
+					// another link) is left out of the query, as the engine leaves out a table the report does not use.
+					string named = cols + " " + where + " " + string.Join(" ", DataDefinition.FormulaFields.Select(x => x.Text)) + " " + string.Join(" ", DataDefinition.SortFields.Where(s => s.Field != null).Select(s => s.Field.FormulaName));
+					var used = links.Where(l => !l.StartsWith("LEFT JOIN ") || cols == "*" || Regex.IsMatch(named + " " + string.Join(" ", links.Where(o => o != l)), @"\b" + Regex.Escape(l.Substring(10).Split(' ')[0]) + @"\.", RegexOptions.IgnoreCase));
+					cmd.CommandText = "SELECT " + cols + " FROM " + t.Name + string.Concat(used.Select(l => " " + l)) + (where == "" ? "" : " WHERE " + where) + (order == "" ? "" : " ORDER BY " + order);
 					using (DbDataReader r = cmd.ExecuteReader()) dt.Load(r);
 				}
 			}
