@@ -119,4 +119,32 @@ Public Class VqtaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 73 item 5: after a run with messages, "Visualizzare il file?" Yes: the file the window opens, BSMGVQTA.log in
+  ''' the program's folder, is the log of this run (the run wrote BSMGVQTA_operator.log).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbElabora_LogVisualizzato_ELoDellaElaborazione()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart) VALUES ('DEMO', 'O', 2099, 'Z', 240, 1, '" & Art & "')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Dim strLog As String = CStr(frm.oApp.Dir) & "\BSMGVQTA.log"
+      Try
+        IO.File.Delete(strLog)
+        frm.opAr_geslotti.Checked = True
+        frm.cbAr_geslottiIni.SelectedValue = "N"
+        frm.cbAr_geslottiFin.SelectedValue = "S"
+        Elabora(frm)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Visualizzare il file?"))
+        Assert.Contains(Art, IO.File.ReadAllText(strLog))
+      Finally
+        ChiudiForm(frm, host)
+        IO.File.Delete(strLog)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -74,7 +74,10 @@ Public Class CLEMGVQTA
 
       ' The run's title, then the articles left out, one message each (its first line " . Articolo ..." and the
       ' uses under it).
-      LogStart("BSMGVQTA")
+      ' The log FRMMGVQTA opens: BSMGVQTA.log in the program's folder (LogStart's would carry the operator's name).
+      LogFileName = IO.Path.Combine(oApp.Dir, "BSMGVQTA.log")
+      IO.File.WriteAllText(LogFileName, "")
+      nCountLog = 0
       LogWrite(oApp.Tr(Me, 134024000000000005, "VARIAZIONE CAMPI PARTICOLARI ARTICOLI"), True)
       For Each strRiga As String In strLog.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
         LogWrite(strRiga, strRiga.StartsWith(" . "))
