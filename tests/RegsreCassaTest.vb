@@ -573,4 +573,60 @@ Public Class RegsreCassaTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Evadi (FRMREIMPE), its orders: the order's line comes into the sale as the order holds it, at its price (11,00) and its 5 % (20,90 for 2).</summary>
+  <Fact>
+  Public Sub Evadi_RigaComeNellaComanda()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            ComandaSalvata(oCld)
+            oCld.ExecutePar("UPDATE movcom SET mc_preziva = 11, mc_scont1 = 5 WHERE codditt = @p0 AND mc_numcom = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM)
+            Using tmr As Timer = Quando("FRMREIMPE", Sub(d)
+                                                       d.opComande.Checked = True
+                                                       d.cmdSelTutti.PerformClick()
+                                                       d.cmdOk.PerformClick()
+                                                     End Sub)
+              frm.cmdEvadi.PerformClick()
+            End Using
+            Assert.Equal(5D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_scont1))
+            Assert.Equal(20.9D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>
+  ''' Apri (FRMREAPRI), its filters on orders and receipts (Corrispettivo): "con questo PC" ticked lists this cash
+  ''' point's alone, not a receipt of another; a receipt number typed lists that receipt alone (TESTMAGC tm_numsco).
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_FiltriQuestoPcENumeroScontrino()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            ComandaSalvata(oCld)
+            For Each o As Object() In {New Object() {920192, t.PuntoCassa(), 0}, New Object() {920193, "CASSA201B", 77}}
+              oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_codrepc, tm_totdoc) VALUES (@p0, 'C', @p1, ' ', @p2, @p3, @p4, @p5, 10)", _
+                              CLE__APP.DBTIPO.DBAZI, Ditta, Date.Today.Year, o(0), Date.Today, RegsreFormTest.CLIENTE, o(1))
+              oCld.ExecutePar("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_numsco) VALUES (@p0, 'C', @p1, ' ', @p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, Date.Today.Year, o(0), o(2))
+            Next
+            Dim lstPc As New List(Of Integer), lstSco As New List(Of Integer)
+            Dim Numeri = Function(d As Object) CType(d.grZoom, DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) NTSCInt(CType(r.DataBoundItem, DataRowView)!et_numcom)).OrderBy(Function(n) n).ToList
+            Try
+              Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
+                                                         d.ckComanda.Checked = True
+                                                         d.ckCorrispettivo.Checked = True
+                                                         Clicca(d.ckQuestoPc, 5)
+                                                         d.cmdCerca.PerformClick()
+                                                         lstPc = Numeri(d)
+                                                         Clicca(d.ckQuestoPc, 5)
+                                                         Digita(d.edNumSco, "77")
+                                                         d.cmdCerca.PerformClick()
+                                                         lstSco = Numeri(d)
+                                                         d.ckCorrispettivo.Checked = False
+                                                       End Sub)
+                frm.cmdApri.PerformClick()
+              End Using
+            Finally
+              oCld.ExecutePar("DELETE FROM testmagc WHERE codditt = @p0 AND tm_tipork = 'C' AND tm_numdoc IN (920192, 920193)", CLE__APP.DBTIPO.DBAZI, Ditta)
+            End Try
+            Assert.Equal({NUMCOM, 920192}, lstPc.ToArray)
+            Assert.Equal({920193}, lstSco.ToArray)
+          End Sub)
+  End Sub
 End Class

@@ -587,7 +587,15 @@ Partial Public Class CLEREGSRE
                         ' Only the orders ticked (xxt_sel) in the dialog.
                         If dttSel.Columns.Contains("xxt_sel") AndAlso NTSCStr(drS!xxt_sel) <> "S" Then Continue For
                         For Each drM As DataRow In oCldGsre.LeggiMovCom(strDittaCorrente, NTSCInt(drS!tc_numcom)).Rows
-                            If AggiungiArticolo(NTSCStr(drM!mc_codart), NTSCDec(drM!mc_quant)) Then dttEc.Rows(dttEc.Rows.Count - 1)!xxo_comanda = NTSCInt(drS!tc_numcom)
+                            If Not AggiungiArticolo(NTSCStr(drM!mc_codart), NTSCDec(drM!mc_quant)) Then Continue For
+                            ' The line as the order holds it (its prices, discounts and promotions), numbered in this sale.
+                            Dim dr As DataRow = dttEc.Rows(dttEc.Rows.Count - 1), nRiga As Integer = NTSCInt(dr!ec_riga)
+                            bInCompilaRiga = True
+                            CopiaDaDb(drM, "mc_", dr, "ec_")
+                            dr!ec_riga = nRiga
+                            dr!xxo_comanda = NTSCInt(drS!tc_numcom)
+                            CalcolaRiga(dr)
+                            bInCompilaRiga = False
                         Next
                     Case "A"
                         Dim dr As DataRow = dttEc.NewRow
