@@ -848,16 +848,18 @@ Partial Public Class CLEREGSRE
                     If lNum <> 0 AndAlso NTSCInt(dr!tc_numcom) <> lNum Then Continue For
                     If bOperatCorr AndAlso NTSCStr(dr!tc_opnome) <> strOp Then Continue For
                     If bQuestoPc AndAlso NTSCStr(dr!tc_codrepc) <> strPc Then Continue For
+                    If lNumSco <> 0 AndAlso NTSCInt(dr!tc_numsco) <> lNumSco Then Continue For
                     dttZoom.Rows.Add(" ", "", NTSCStr(dr!an_descr1), NTSCStr(dr!tc_opnome), NTSCStr(dr!tc_codrepc), NTSCStr(dr!tb_desrepc), NTSCStr(dr!tc_flevas), NTSCStr(dr!tc_andescr1), NTSCStr(dr!tc_andescr2), _
                                      0, NTSCInt(dr!tc_numcom), NTSCInt(dr!tc_conto), NTSCInt(dr!tc_numsco), NTSCDec(dr!tc_totdoc), NTSCDec(dr!tc_orasco), dr!tc_datcom, dr!tc_datsco)
                 Next
             End If
             For Each c As Char In strTipi
-                For Each dr As DataRow In oCldGsre.CercaDoc(strDittaCorrente, lConto, dtDa, dtA, c.ToString).Rows
+                For Each dr As DataRow In oCldGsre.CercaDoc(strDittaCorrente, lConto, dtDa, dtA, c.ToString, lNumSco).Rows
                     If nAnno <> 0 AndAlso NTSCInt(dr!tm_anno) <> nAnno Then Continue For
                     If strSerie.Trim <> "" AndAlso NTSCStr(dr!tm_serie) <> strSerie Then Continue For
                     If lNum <> 0 AndAlso NTSCInt(dr!tm_numdoc) <> lNum Then Continue For
                     If bOperatCorr AndAlso NTSCStr(dr!tm_opnome) <> strOp Then Continue For
+                    If bQuestoPc AndAlso NTSCStr(dr!tm_codrepc) <> strPc Then Continue For
                     dttZoom.Rows.Add(NTSCStr(dr!tm_tipork), NTSCStr(dr!tm_serie), NTSCStr(dr!an_descr1), NTSCStr(dr!tm_opnome), NTSCStr(dr!tm_codrepc), NTSCStr(dr!tb_desrepc), NTSCStr(dr!tm_flevas), NTSCStr(dr!tm_andescr1), NTSCStr(dr!tm_andescr2), _
                                      NTSCInt(dr!tm_anno), NTSCInt(dr!tm_numdoc), NTSCInt(dr!tm_conto), 0, NTSCDec(dr!tm_totdoc), 0D, dr!tm_datdoc, DBNull.Value)
                 Next

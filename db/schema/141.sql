@@ -742,6 +742,8 @@ ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_przstpddte integer DEFAULT 0;
 ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_tipoprzstpddte integer DEFAULT 0;
 -- The extended number of a document (FRMVEBOLL's testac.tm_numdocex, cleared on a copy).
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
+-- The receipt's number of a document (FRMVEBOLL's testac.tm_numsco; CLDVEBOLL.EstremiCorrispettivo and the till's Apri read it).
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numsco integer;
 -- A warehouse that keeps passive subcontracting from production commitments (tb_gestipcl S/N): the save's check of a DDT's loading rows (CLEVEBOLL.16) and FRMVEBOLL read it.
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_gestipcl varchar(1) DEFAULT 'N';
 -- The shipment of an order row (movord.mo_codviag): a DDT that takes the row takes it into its head (CLEVEBOLL.ScriviRigaOrd).
