@@ -573,4 +573,46 @@ Public Class RegsreCassaTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' F5 in the grid's Cod. Art. cell of a new sale, the article with a 10 % promotion picked in the zoom: it comes in
+  ''' as one typed there, its detail (FRMREARTI) opened at once, its 10 % taken (10,98), the quantity box showing its piece.
+  ''' </summary>
+  <Fact>
+  Public Sub CellaArticolo_F5_DettaglioEPromozioneSubito()
+    Dim nDettagli As Integer = 0
+    Using dett As Timer = Quando("FRMREARTI", Sub(d)
+                                                nDettagli += 1
+                                                d.cmdConferma.PerformClick()
+                                              End Sub, True)
+      Prova(Sub(frm, lstMsg, op, oCld)
+              oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_scont1) VALUES (@p0, 9201, 'Sconto 201', 'S', @p1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+              Dim gr As DataGridView = frm.grRighe
+              Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_codart").Index, gr.NewRowIndex, False)
+              Clicca(gr, rc.X + 5, rc.Y + 5)
+              Using z As New SceltaDaZoom("ar_codart", RegsreFormTest.ART)
+                PremiTasto(If(gr.EditingControl, CType(gr, Control)), Keys.F5)
+              End Using
+              Application.DoEvents()
+              Assert.Equal(1, nDettagli)
+              Assert.Equal(10D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_scont1))
+              Assert.Equal(10.98D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+              Assert.Equal(1D, NTSCDec(frm.edQuant.Text))
+            End Sub)
+    End Using
+  End Sub
+
+  ''' <summary>Reso, the article (its detail confirmed), 2 typed in the quantity box: the line stays a return (-2, -24,40), the box showing its pieces as 1 and then 2.</summary>
+  <Fact>
+  Public Sub Reso_QuantitaDigitata_RestaUnReso()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            frm.cmdReso.PerformClick()
+            BattiArticolo(frm)
+            Assert.Equal(1D, NTSCDec(frm.edQuant.Text))
+            Batti(frm.edQuant, "2")
+            Assert.Equal(-2D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_quant))
+            Assert.Equal(-24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal(2D, NTSCDec(frm.edQuant.Text))
+          End Sub)
+  End Sub
 End Class

@@ -238,7 +238,7 @@ Partial Public Class CLEREGSRE
             dr!ec_prelist = dPrezzo
             dr!ec_prezzo = dPrezzo
             dr!ec_preziva = Math.Round(dPrezzo * (1D + NTSCDec(dr!xxo_aliq) / 100D), 2)
-            If bReso Then dr!ec_quant = -Math.Abs(dQuant) : dr!xxo_reso = "S"
+            If bReso Then dr!ec_quant = -Math.Abs(dQuant) : dr!xxo_reso = "R"
             CalcolaRiga(dr)
         Finally
             bInCompilaRiga = bPrima
@@ -255,6 +255,8 @@ Partial Public Class CLEREGSRE
     ''' checked as AggiungiArticolo checks it: an unknown or blocked one is refused with its message.
     ''' </summary>
     Protected Overridable Sub BeforeColUpdate_CORPO(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+        ' A return line (xxo_reso R, or D of a defective) keeps its sign whatever quantity is given.
+        If e.Column.ColumnName = "ec_quant" AndAlso (NTSCStr(e.Row!xxo_reso) = "R" OrElse NTSCStr(e.Row!xxo_reso) = "D") Then e.ProposedValue = -Math.Abs(NTSCDec(e.ProposedValue))
         If bInCompilaRiga OrElse e.Column.ColumnName <> "ec_codart" Then Return
         Dim strCod As String = NTSCStr(e.ProposedValue).Trim
         If strCod = "" OrElse strCod = NTSCStr(e.Row!ec_codart).Trim Then Return
