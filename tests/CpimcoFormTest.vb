@@ -245,4 +245,46 @@ Public Class CpimcoFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Nuovo, 88NO typed (no article) and Ok: the code is refused once and the box gets back its last good value (blank),
+  ''' not a code typed on the way (88N) that is refused in turn, without end.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbNuovo_CodiceInesistente_RiprendeIlValorePrecedente()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim strRipreso As String = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      Dim dlg As FRMCPSE2P = Nothing
+      AddHandler tmr.Tick, Sub()
+                             ' Boxes without end (each code put back refused in turn) are ended by Annulla.
+                             If dlg IsNot Nothing Then
+                               If op.lstTesti.Count > 3 Then tmr.Stop() : dlg.cmdAnnulla.PerformClick()
+                               Return
+                             End If
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is FRMCPSE2P AndAlso f.Visible Then
+                                 dlg = DirectCast(f, FRMCPSE2P)
+                                 Digita(dlg.edConfiguratore, "88NO")
+                                 Clicca(dlg.cmdOk, 5)
+                                 strRipreso = dlg.edConfiguratore.Text
+                                 tmr.Stop()
+                                 dlg.cmdAnnulla.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Assert.Equal(1, op.lstTesti.Where(Function(s) s.Contains("inesistente")).Count)
+        Assert.Equal("", strRipreso.Trim)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

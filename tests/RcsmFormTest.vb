@@ -185,4 +185,18 @@ Public Class RcsmFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The window opens with today's date in "Da data", without the time of day that Elabora would take into its filter.</summary>
+  <Fact>
+  Public Sub Apertura_DaDataOggiSenzaOra()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMMGRCSM = Apri(host)
+      Try
+        Assert.Equal(Date.Today.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), frm.edAammggIni.Text)
+      Finally
+        Chiudi(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

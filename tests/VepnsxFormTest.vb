@@ -148,7 +148,8 @@ Public Class VepnsxFormTest
         Dim lstMsg As New List(Of String)
         AddHandler DirectCast(frm.oClePnsx, CLE__BASE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
         Selezione(frm)
-        frm.edCodtpbf.Text = "9148"
+        frm.edCodtpbf.SelectAll()
+        frm.edCodtpbf.Paste("9148")
         frm.edCodtpbf_Validated(frm.edCodtpbf, EventArgs.Empty)
         Assert.Contains(lstMsg, Function(s) s.Contains("inesistente"))
         Assert.Equal("0", NTSCStr(frm.edCodtpbf.Text))

@@ -486,6 +486,18 @@ Public Class NTSTextBoxData
     End Set
   End Property
 
+  ''' <summary>A date put in the box by code (not typed in it) shows in its format (a date without its time), as when the box is left.</summary>
+  Public Overrides Property Text As String
+    Get
+      Return MyBase.Text
+    End Get
+    Set(ByVal value As String)
+      Dim dt As Date
+      If Not Focused AndAlso ParseData(value, dt) Then value = dt.ToString(strFormato, CultureInfo.InvariantCulture)
+      MyBase.Text = value
+    End Set
+  End Property
+
   Public Overrides Property NTSTextDB As String
     Get
       Dim dt As Date

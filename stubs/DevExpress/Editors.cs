@@ -476,8 +476,8 @@ namespace DevExpress.XtraEditors
                 EditValueChanging?.Invoke(this, e);
                 if (e.Cancel) return;
                 if (!fProperties.RaiseEditValueChanging(this, editValue, value)) return;
-                OldEditValue = editValue;
                 editValue = value;
+                if (!Focused) OldEditValue = value;
                 settingText = true;
                 try { base.Text = FormatEditValue(value); } finally { settingText = false; }
                 OnEditValueChanged();
@@ -496,19 +496,20 @@ namespace DevExpress.XtraEditors
         {
             base.OnTextChanged(e);
             if (settingText) return;
-            OldEditValue = editValue;
             editValue = ParseEditText(base.Text);
             bool first = !IsModified;
             IsModified = true;
             if (first && Focused) Modified?.Invoke(this, EventArgs.Empty);
             OnEditValueChanged();
         }
-        /// <summary>Text set while the user types (a TextChanged handler upper-casing it) leaves the caret at the end.</summary>
+        /// <summary>Text set while the user types (a TextChanged handler upper-casing it) leaves the caret at the end; set by code outside the box, it is the OldEditValue.</summary>
         public override string Text
         {
             get { return base.Text; }
-            set { bool typing = SelectionLength == 0 && SelectionStart > 0 && SelectionStart == TextLength; base.Text = value; if (typing) SelectionStart = TextLength; }
+            set { bool typing = SelectionLength == 0 && SelectionStart > 0 && SelectionStart == TextLength; base.Text = value; if (typing) SelectionStart = TextLength; if (!Focused) OldEditValue = editValue; }
         }
+        /// <summary>The value validated (or put back by the Validated handlers) is the one OldEditValue gives until the next.</summary>
+        protected override void OnValidated(EventArgs e) { base.OnValidated(e); OldEditValue = editValue; }
         public bool DoValidate() { var e = new CancelEventArgs(); OnValidating(e); if (!e.Cancel) OnValidated(EventArgs.Empty); return !e.Cancel; }
         public void Reset() { EditValue = null; }
         public void SendKey(Keys key) { }
