@@ -62,7 +62,7 @@ Public Class CrsoffFormTest
     frm.edSerie.Text = Serie
     frm.edNewMagazzino.Text = "9228"
     frm.edNewMagazzino_ValidatedAndChanged(frm.edNewMagazzino, EventArgs.Empty)
-    frm.edCodmast.Text = nMast.ToString
+    Digita(frm.edCodmast, nMast.ToString)
     frm.edCodmast_ValidatedAndChanged(frm.edCodmast, EventArgs.Empty)
     Return frm
   End Function

@@ -93,7 +93,7 @@ Public Class DbnmrpFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMDBNMRP, host)
       Try
         AddHandler DirectCast(frm.oCleNmrp, CLEDBNMRP).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
-        frm.edArticolo.Text = "ZZNMRPX"
+        Digita(frm.edArticolo, "ZZNMRPX")
         frm.edArticolo_ValidatedAndChanged(frm.edArticolo, EventArgs.Empty)
         Assert.Contains(lstMsg, Function(s) s.Contains("ZZNMRPX") AndAlso s.Contains("inesistente"))
         Assert.Equal("", NTSCStr(frm.edArticolo.Text).Trim)
