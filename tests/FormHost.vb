@@ -16,6 +16,8 @@ Public Module FormHost
     Public Risposta As DialogResult = DialogResult.Yes
     ''' <summary>A letter the operator types into each box before answering it, as the keyboard sends it through the message loop (none when Nothing).</summary>
     Public Lettera As String = Nothing
+    ''' <summary>A key the operator presses in each box before answering it (WM_KEYDOWN through the message loop), when no Lettera.</summary>
+    Public Tasto As Keys = Keys.None
     Private ReadOnly lstDigitati As New List(Of Form)
 
     Public Sub New()
@@ -30,12 +32,12 @@ Public Module FormHost
       Next
       For Each f As Form In lstForm
         If f.Modal AndAlso f.GetType.Name.Contains("MessageBox") Then
-          If Lettera IsNot Nothing AndAlso Not lstDigitati.Contains(f) Then
-            ' The character the window system queues for the box's focused button: the next tick answers the box.
+          If (Lettera IsNot Nothing OrElse Tasto <> Keys.None) AndAlso Not lstDigitati.Contains(f) Then
+            ' The character (or key) the window system queues for the box's focused button: the next tick answers the box.
             lstDigitati.Add(f)
             Dim tXplat As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
             tXplat.GetMethods(Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).First(Function(m) m.Name = "PostMessage" AndAlso m.GetParameters.Length = 4).Invoke(Nothing,
-              New Object() {If(f.ActiveControl, f).Handle, [Enum].ToObject(tXplat.Assembly.GetType("System.Windows.Forms.Msg"), &H102), New IntPtr(AscW(Lettera)), IntPtr.Zero})
+              New Object() {If(f.ActiveControl, f).Handle, [Enum].ToObject(tXplat.Assembly.GetType("System.Windows.Forms.Msg"), If(Lettera Is Nothing, &H100, &H102)), New IntPtr(If(Lettera Is Nothing, CInt(Tasto), AscW(Lettera))), IntPtr.Zero})
             Continue For
           End If
           lstRisposte.Add(f.Text)

@@ -111,4 +111,24 @@ Public Class OrcaorFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Esc on the question "procedere?" (Yes/No, No the default) does nothing: the box stays until answered, here No, and nothing is purged.</summary>
+  <Fact>
+  Public Sub TlbEsegui_EscSullaDomanda_NonCancella()
+    Dim oCld As CLD__BASE = Ordini()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Tasto = Keys.Escape, .Risposta = DialogResult.No}
+      Dim frm As Object = ApriDietroLicenza(New FRMORCAOR_F, host)
+      Try
+        Imposta(frm, True, "31/12/2001", 919300, 919309)
+        PremiTasto(frm.edSerie, Keys.Control Or Keys.F7)
+        Assert.Equal(1, op.lstTesti.Count)
+        Assert.Contains("procedere?", op.lstTesti(0))
+        Assert.Equal(1, Conta(oCld, "SELECT 1 FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'O' AND td_anno = 2001 AND td_serie = 'Z' AND td_numord = 919301"))
+      Finally
+        ChiudiForm(frm, host)
+        Db()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -27,7 +27,8 @@ Public Class MsgBoxNew
     End Select
     ' Mono's box takes the letter I for its third button (Ignore) whatever buttons it has: with fewer
     ' than three it failed on the one missing and the program ended. The letter is left out, as Windows ignores it.
-    Dim flt As New SenzaLetteraI
+    ' Esc on a Yes/No box does nothing, as on Windows (it has no Cancel): Mono's box closed with Cancel, which the callers took for Yes.
+    Dim flt As New SenzaLetteraI With {.bSenzaEsc = (btn = MessageBoxButtons.YesNo)}
     If btn <> MessageBoxButtons.YesNoCancel AndAlso btn <> MessageBoxButtons.AbortRetryIgnore Then Application.AddMessageFilter(flt)
     Try
       Return Modale(Function() MessageBox.Show(strMsg, strTitle, btn, ico, def))
@@ -54,10 +55,12 @@ Public Class MsgBoxNew
     Return res
   End Function
 
-  ''' <summary>Leaves out the letter I (WM_CHAR, WM_SYSCHAR) typed while a box without a third button is open.</summary>
+  ''' <summary>Leaves out the letter I (WM_CHAR, WM_SYSCHAR) typed while a box without a third button is open, and with bSenzaEsc the Esc key (WM_KEYDOWN).</summary>
   Private Class SenzaLetteraI
     Implements IMessageFilter
+    Public bSenzaEsc As Boolean
     Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+      If bSenzaEsc AndAlso m.Msg = &H100 AndAlso m.WParam.ToInt32 = Keys.Escape Then Return True
       Return (m.Msg = &H102 OrElse m.Msg = &H106) AndAlso Char.ToUpperInvariant(ChrW(m.WParam.ToInt32)) = "I"c
     End Function
   End Class
