@@ -252,4 +252,31 @@ Public Class EtteFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The choice of the barcodes (FRMMGETBA), larger than the window it is centred on, opens whole on the screen, as Windows Forms places it.</summary>
+  <Fact>
+  Public Sub TlbStampa_DueBarcode_SceltaSulloSchermo()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', '" & Art & "', '8009073000024', 'E', 'CF', 6, 0, ' ')")
+    Dim host As Form = Nothing
+    Dim rcScelta As Rectangle = Rectangle.Empty
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each fba As FRMMGETBA In Application.OpenForms.OfType(Of FRMMGETBA).Where(Function(f) f.Visible).ToList
+                               rcScelta = fba.Bounds
+                               fba.Close()
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As Object = Apri(host)
+      Try
+        frm.bNEtichetteBarCode = True
+        StampaEtichette(frm, Art, False)
+        Assert.True(rcScelta.Width > 0 AndAlso Screen.PrimaryScreen.WorkingArea.Contains(rcScelta), rcScelta.ToString)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

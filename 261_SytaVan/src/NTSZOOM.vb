@@ -426,7 +426,7 @@ Public Module NTSZOOM
   ''' (the caller asks for a selection) several rows may be picked.
   ''' </summary>
   Public Class FrmZoom
-    Inherits Form
+    Inherits NTSForm
 
     Public ReadOnly grid As New DataGridView
     Public ReadOnly edCerca As New TextBox

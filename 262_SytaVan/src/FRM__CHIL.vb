@@ -14,7 +14,7 @@ Imports System.ComponentModel
 ''' (FRM__CHIL.Stampa.vb). Partial: one file per area.
 ''' </summary>
 Partial Public Class FRM__CHIL
-  Inherits System.Windows.Forms.Form
+  Inherits NTSForm
 
 #Region " Variabili "
   Public oApp As CLE__APP = Nothing
