@@ -325,4 +325,47 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A code box with the description close at its right shows its whole code, and on the screen only the digits typed: its buttons,
+  ''' in front of its end, left room for three digits (8123 typed in Contropartita showed "8122": the first digit cut, and the last
+  ''' place kept the 2 drawn before; so too a code longer than the box).
+  ''' </summary>
+  <Fact>
+  Public Sub EdTbConcassp_CodiceInteroAccantoAllaDescrizione()
+    Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        host.Size = New Size(640, 480)
+        NuovaRiga(frm, New List(Of String))
+        Dim ed As TextBox = frm.edTb_concassp
+        Dim nCifra As Integer = TextRenderer.MeasureText("8", ed.Font, Size.Empty, TextFormatFlags.NoPadding).Width
+        ' the digits shown, up to the caret, as the screen has them
+        Dim Schermo As Func(Of String) = Function()
+                                            Using bmp As New Bitmap(ed.GetPositionFromCharIndex(ed.TextLength - 1).X + nCifra - 1, ed.ClientSize.Height)
+                                              Using g As Graphics = Graphics.FromImage(bmp)
+                                                g.CopyFromScreen(ed.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
+                                              End Using
+                                              Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
+                                            End Using
+                                          End Function
+        Digita(ed, "8123")
+        Assert.InRange(ed.GetPositionFromCharIndex(0).X, 0, ed.ClientSize.Width)
+        Assert.InRange(ed.GetPositionFromCharIndex(3).X + nCifra, 0, BottoniDi(ed).Min(Function(b) b.Left) - ed.Left - (ed.Width - ed.ClientSize.Width) \ 2)
+        Dim strVisto As String = Schermo()
+        ed.Refresh()
+        Assert.Equal(Schermo(), strVisto)
+        ' a code longer than the box
+        Digita(ed, "0001")
+        strVisto = Schermo()
+        ed.Refresh()
+        Assert.Equal(Schermo(), strVisto)
+      Finally
+        frm.dsPaga.RejectChanges()
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -64,24 +64,24 @@ namespace DevExpress.XtraEditors.Controls
     }
 
     /// <summary>The button an EditorButton shows at an editor's side (a code box's, a grid cell's): Mono draws no caption on a button
-    /// this small (its margins leave no room), so it draws its caption (or image) itself, centred, and is as wide as it, unless the
-    /// EditorButton gives a width.</summary>
+    /// this small (its margins leave no room), so it draws its caption (or image) itself, inside its edge, and is as wide as the two,
+    /// unless the EditorButton gives a width; a small font, so that a box sized for its code keeps the room for it.</summary>
     internal sealed class EditorButtonControl : Button
     {
         /// <summary>One font for all (not one per button laid out, each left to the finalizer's GDI+ frees).</summary>
-        static readonly Font SmallFont = new Font(FontFamily.GenericSansSerif, 6.5f);
+        static readonly Font SmallFont = new Font(FontFamily.GenericSansSerif, 5.5f);
         internal EditorButtonControl(EditorButton eb)
         {
             Text = eb.DisplayText; Image = eb.Image; Enabled = eb.Enabled; TabStop = false; FlatStyle = FlatStyle.Flat; Cursor = Cursors.Default; Tag = eb; Font = SmallFont;
             FlatAppearance.BorderSize = 0;
-            Width = eb.Width > 0 ? eb.Width : Math.Max(Image?.Width ?? 0, TextRenderer.MeasureText(Text, SmallFont, Size.Empty, TextFormatFlags.NoPadding).Width) + 3;
+            Width = eb.Width > 0 ? eb.Width : Math.Max(Image?.Width ?? 0, TextRenderer.MeasureText(Text, SmallFont, Size.Empty, TextFormatFlags.NoPadding).Width) + 2;
         }
         protected override void OnPaint(PaintEventArgs e)
         {
             e.Graphics.Clear(SystemColors.Control);
             ControlPaint.DrawBorder(e.Graphics, ClientRectangle, SystemColors.ControlDark, ButtonBorderStyle.Solid);
             if (Image != null) e.Graphics.DrawImage(Image, (Width - Image.Width) / 2, (Height - Image.Height) / 2, Image.Width, Image.Height);
-            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, Enabled ? SystemColors.ControlText : SystemColors.GrayText,
+            TextRenderer.DrawText(e.Graphics, Text, Font, Rectangle.Inflate(ClientRectangle, -1, 0), Enabled ? SystemColors.ControlText : SystemColors.GrayText,
                 TextFormatFlags.HorizontalCenter | TextFormatFlags.VerticalCenter | TextFormatFlags.NoPadding | TextFormatFlags.SingleLine);
         }
         /// <summary>The text of box keeps clear of width pixels at its right end (a right-aligned number ran under the buttons there):
@@ -495,6 +495,9 @@ namespace DevExpress.XtraEditors
         protected override void OnTextChanged(EventArgs e)
         {
             base.OnTextChanged(e);
+            // Mono repaints a changed right-aligned line short by as much as it starts left of the box: a text wider than the box
+            // kept its last places as drawn before (8123 typed showed 8122)
+            Invalidate();
             if (settingText) return;
             OldEditValue = editValue;
             editValue = ParseEditText(base.Text);
@@ -547,10 +550,10 @@ namespace DevExpress.XtraEditors
         /// <summary>Under Mono a button inside the text box is never drawn: the buttons stand in the box's parent and follow its place,
         /// size, visibility and parent. Where the parent has the room free they stand beside the box's right end, and the box's text keeps
         /// its whole width (a code box the designer sized for its code and one button showed a piece of the code beside the two); else
-        /// in front of the box over its edge (a combo's drop button always), the text kept clear of them.</summary>
+        /// in front of the box's end, its border included (a combo's drop button always), the text kept clear of them.</summary>
         void PlaceButtons()
         {
-            int border = (Height - ClientSize.Height) / 2, left = Left + border, right = Right - border, width = 0;
+            int border = (Height - ClientSize.Height) / 2, left = Left + border, right = Right, width = 0;
             foreach (var b in buttonControls) if (!((EditorButton)b.Tag).IsLeft) width += b.Width;
             var strip = new Rectangle(Right, Top, width, Height);
             bool beside = width > 0 && !(this is ComboBoxEdit) && Parent != null && Parent.ClientRectangle.Contains(strip);
@@ -560,13 +563,13 @@ namespace DevExpress.XtraEditors
             {
                 if (b.Parent != Parent) { b.Parent?.Controls.Remove(b); Parent?.Controls.Add(b); }
                 bool isLeft = ((EditorButton)b.Tag).IsLeft;
-                b.SetBounds(isLeft ? left : right - b.Width, beside && !isLeft ? Top : Top + border, b.Width, beside && !isLeft ? Height : ClientSize.Height);
+                b.SetBounds(isLeft ? left : right - b.Width, isLeft ? Top + border : Top, b.Width, isLeft ? ClientSize.Height : Height);
                 if (isLeft) left += b.Width; else right -= b.Width;
                 b.Visible = shown;
                 b.Enabled = ((EditorButton)b.Tag).Enabled && Enabled;
                 b.BringToFront();
             }
-            if (beside) width = 0;
+            width = beside ? 0 : Math.Max(0, width - 2 * border + 1); // the text and its caret end left of the buttons
             if (width != textClearOf) { textClearOf = width; EditorButtonControl.KeepTextClear(this, width); }
         }
         /// <summary>The width of the buttons the text keeps clear of.</summary>
