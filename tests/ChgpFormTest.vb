@@ -82,4 +82,34 @@ Public Class ChgpFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The buttons Cambia (F9) and Annulla (F8), 21 and 20 pixels high, show their captions (Mono drew none on a button this low).</summary>
+  <Fact>
+  Public Sub CmdCambiaCmdAnnulla_DidascaliaDisegnata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        For Each bt As Button In New Button() {frm.cmdCambia, frm.cmdAnnulla}
+          Assert.True(bt.Visible AndAlso bt.Height <= 21)
+          ' inside its edge, the button's face has other pixels than its ground (its caption's)
+          Using bmp As New Bitmap(bt.Width, bt.Height)
+            bt.DrawToBitmap(bmp, New Rectangle(0, 0, bt.Width, bt.Height))
+            Dim cFondo As Color = bmp.GetPixel(bt.Width \ 2, 3)
+            Dim nTratti As Integer = 0
+            For x As Integer = 3 To bmp.Width - 4
+              For y As Integer = 3 To bmp.Height - 4
+                If bmp.GetPixel(x, y) <> cFondo Then nTratti += 1
+              Next
+            Next
+            Assert.True(nTratti > 20, "the button " & bt.Text & " shows no caption")
+          End Using
+        Next
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

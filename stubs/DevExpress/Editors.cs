@@ -861,6 +861,19 @@ namespace DevExpress.XtraEditors
             }
         }
         public SimpleButtonImageOptions ImageOptions { get; } = new SimpleButtonImageOptions();
+        /// <summary>
+        /// Mono draws no caption on a button whose text area (4 pixels in from its edge) is no taller than its font's line
+        /// (the designers' buttons 20 or 21 pixels high); DevExpress draws it: so does this, where Mono draws none.
+        /// </summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            base.OnPaint(e);
+            var area = Rectangle.Inflate(ClientRectangle, -4, -4);
+            if (string.IsNullOrEmpty(Text) || area.Height > Font.Height) return;
+            using (var sf = new StringFormat(StringFormatFlags.NoWrap) { Alignment = StringAlignment.Center, LineAlignment = StringAlignment.Center, HotkeyPrefix = UseMnemonic ? System.Drawing.Text.HotkeyPrefix.Show : System.Drawing.Text.HotkeyPrefix.None })
+            using (var br = new SolidBrush(Enabled ? ForeColor : SystemColors.GrayText))
+                e.Graphics.DrawString(Text, Font, br, new Rectangle(area.X, 0, area.Width, ClientSize.Height), sf);
+        }
     }
     public class SimpleButtonImageOptions
     {
