@@ -833,7 +833,14 @@ namespace DevExpress.XtraEditors
     {
         HorzAlignment imageAlignment;
         ImageLocation imageLocation;
-        public SimpleButton() { Appearance.ChangedInternal += (s, e) => Appearance.ApplyTo(this); }
+        /// <summary>Mono draws only the lines of a caption its text area (4 pixels in from the edge) holds whole: none on the designers'
+        /// buttons 20 or 21 pixels high, the first of two on a 30 pixel one. DevExpress draws the caption, cut at the edge: so does this.</summary>
+        public SimpleButton()
+        {
+            Appearance.ChangedInternal += (s, e) => Appearance.ApplyTo(this);
+            var flags = typeof(ButtonBase).GetField("text_format_flags", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+            flags?.SetValue(this, (TextFormatFlags)flags.GetValue(this) & ~TextFormatFlags.TextBoxControl);
+        }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public bool AllowFocus { get { return GetStyle(ControlStyles.Selectable); } set { SetStyle(ControlStyles.Selectable, value); TabStop = value; } }
@@ -861,19 +868,6 @@ namespace DevExpress.XtraEditors
             }
         }
         public SimpleButtonImageOptions ImageOptions { get; } = new SimpleButtonImageOptions();
-        /// <summary>
-        /// Mono draws no caption on a button whose text area (4 pixels in from its edge) is no taller than its font's line
-        /// (the designers' buttons 20 or 21 pixels high); DevExpress draws it: so does this, where Mono draws none.
-        /// </summary>
-        protected override void OnPaint(PaintEventArgs e)
-        {
-            base.OnPaint(e);
-            var area = Rectangle.Inflate(ClientRectangle, -4, -4);
-            if (string.IsNullOrEmpty(Text) || area.Height > Font.Height) return;
-            using (var sf = new StringFormat(StringFormatFlags.NoWrap) { Alignment = StringAlignment.Center, LineAlignment = StringAlignment.Center, HotkeyPrefix = UseMnemonic ? System.Drawing.Text.HotkeyPrefix.Show : System.Drawing.Text.HotkeyPrefix.None })
-            using (var br = new SolidBrush(Enabled ? ForeColor : SystemColors.GrayText))
-                e.Graphics.DrawString(Text, Font, br, new Rectangle(area.X, 0, area.Width, ClientSize.Height), sf);
-        }
     }
     public class SimpleButtonImageOptions
     {
