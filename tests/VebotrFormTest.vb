@@ -139,7 +139,7 @@ Public Class VebotrFormTest
         Application.DoEvents()
         ' what the window shows at the box's right end: its two buttons, in front of the box, with their glyphs
         Dim lstBt As New List(Of Button)
-        For Each nX As Integer In {ed.Right - 10, ed.Right - 27}
+        For Each nX As Integer In {ed.Right - 4, ed.Right - 15}
           lstBt.Add(TryCast(ed.Parent.GetChildAtPoint(New Point(nX, ed.Top + ed.Height \ 2)), Button))
         Next
         Assert.Equal({"F9", ChrW(&H2026).ToString}, lstBt.Select(Function(b) If(b?.Text, "")).OrderBy(Function(t) t.Length = 1))
