@@ -25,10 +25,11 @@ Public Class OrgsorFormTest
     Sql("DELETE FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1", Ditta, Cliente)
     Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('ORG074A', 'ORG074B')", Ditta)
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9742")
-    Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9741", Ditta)
+    Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga IN (9741, 9743)", Ditta)
+    Sql("DELETE FROM tabvett WHERE codditt = @p0 AND tb_codvett = 9741", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9741")
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9741", Ditta)
-    Sql("DELETE FROM tabcage WHERE codditt = @p0 AND tb_codcage = 9741", Ditta)
+    Sql("DELETE FROM tabcage WHERE codditt = @p0 AND tb_codcage IN (9741, 831)", Ditta)
     Sql("DELETE FROM testprb WHERE codditt = @p0 AND tm_tipork = 'W' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
   End Sub
 
@@ -683,5 +684,135 @@ Public Class OrgsorFormTest
     Application.DoEvents()
     Assert.NotNull(grid.EditingControl)
     Digita(grid.EditingControl, strTesto)
+  End Sub
+
+  ''' <summary>The window's page holding ctl brought forward, as a click on its tab does.</summary>
+  Private Sub MostraPagina(ByVal frm As Object, ByVal ctl As Control)
+    For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+      If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(ctl) Then frm.tsGsor.SelectedTabPageIndex = i
+    Next
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>
+  ''' Order 832 of two rows (made by SQL, as the expiry check refuses a new one) opened, its reference typed and saved, then
+  ''' opened again and Stampa a video: the print has both rows (the save writes the rows' keys, keyord, that the layout links).
+  ''' </summary>
+  <Fact>
+  Public Sub Salvato_StampaVideo_StampaLeRighe()
+    Prepara()
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "Bsorgsor.rpt"), IO.Path.Combine(strRpt, "Bsorgsor.rpt"), True)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim frmPreview As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_magaz2, td_codpaga, td_valuta, td_scorpo)" &
+            " VALUES (@p0, 'R', @p1, @p2, 832, @p3, @p4, 9741, 0, 9741, 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_magaz, mo_quant, mo_prezzo, mo_codiva, mo_stasino)" &
+            " VALUES (@p0, 'R', @p1, @p2, 832, 1, 'ORG074A', 'Articolo A', 9741, 5, 10, 9742, 'S'), (@p0, 'R', @p1, @p2, 832, 2, 'ORG074B', 'Articolo B', 9741, 1, 4, 9742, 'S')", Ditta, Anno, Serie)
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "832"
+        frm.tlbApri.PerformClick()
+        Digita(frm.edEt_riferim, "Rif832")
+        frm.tlbSalva.PerformClick()
+        frm.edNumDoc.Text = "832"
+        frm.tlbApri.PerformClick()
+        frm.tlbStampaVideo.PerformClick()
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.NotNull(frmPreview)
+        Assert.Contains("Rows of movord: 2", CStr(CObj(frmPreview.Controls("oView")).PageText))
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Order 3 of a customer with destinations 1 and 2 opened in each of the three order windows: Destinaz. 7 and Destin. diversa
+  ''' 2 9 typed: each is refused ("Destinazione inesistente") and the order keeps 1 and 0.
+  ''' </summary>
+  <Fact>
+  Public Sub Destinazioni_Inesistenti_Rifiutate()
+    Prepara()
+    Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES (@p0, @p1, 1, 'Sede 074'), (@p0, @p1, 2, 'Magazzino 074')", Ditta, Cliente)
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_codpaga, td_valuta, td_coddest, td_coddest2)" &
+        " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 9741, 0, 1, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+    Try
+      For Each frmNuovo As Object In New Object() {New FRMORGSOR, New FRMORGSOR_T, New FRMORGSOR_F}
+        Dim host As Form = Nothing
+        Dim frm As Object = Nothing
+        Using op As New OperatoreCheRisponde
+          Try
+            frm = ApriDietroLicenza(frmNuovo, host)
+            frm.cbTipoDoc.SelectedValue = "R"
+            frm.edAnnoDoc.Text = Anno.ToString
+            frm.edSerieDoc.Text = Serie
+            frm.edNumDoc.Text = "3"
+            frm.tlbApri.PerformClick()
+            MostraPagina(frm, frm.edEt_coddest)
+            Digita(frm.edEt_coddest, "7")
+            PremiTasto(frm.edEt_coddest, Keys.Tab)
+            MostraPagina(frm, frm.edEt_coddest2)
+            Digita(frm.edEt_coddest2, "9")
+            PremiTasto(frm.edEt_coddest2, Keys.Tab)
+            Assert.Equal(2, op.lstTesti.Where(Function(m) m.Contains("Destinazione inesistente")).Count)
+            Dim dtrTesta As DataRow = frm.oCleGsor.dttET.Rows(0)
+            Assert.Equal(New Integer() {1, 0}, New Integer() {CLN__STD.NTSCInt(dtrTesta!et_coddest), CLN__STD.NTSCInt(dtrTesta!et_coddest2)})
+            Assert.Equal("1", CStr(frm.edEt_coddest.Text).Trim)
+          Finally
+            If frm IsNot Nothing Then ChiudiForm(frm, host)
+          End Try
+        End Using
+      Next
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A new order: agent 831, Magazzino 2 and Vettore typed show their descriptions beside them, and a row's article typed in the
+  ''' grid shows the description of its VAT code (Descr. IVA).
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_AgenteMagazzino2VettoreEIva_MostranoLeDescrizioni()
+    Prepara()
+    Sql("INSERT INTO tabcage (codditt, tb_codcage, tb_descage) VALUES (@p0, 831, 'Agente 83')", Ditta)
+    Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, 9743, 'Magazzino 2 074')", Ditta)
+    Sql("INSERT INTO tabvett (codditt, tb_codvett, tb_desvett) VALUES (@p0, 9741, 'Vettore 074')", Ditta)
+    Sql("UPDATE tabciva SET tb_desciva = 'Iva 22 074' WHERE tb_codciva = 9742")
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        For Each c As Object() In New Object()() {New Object() {frm.edEt_conto, Cliente}, New Object() {frm.edEt_codagen, 831}, New Object() {frm.edEt_magaz2, 9743}, New Object() {frm.edEt_vettor, 9741}}
+          MostraPagina(frm, c(0))
+          Digita(c(0), c(1).ToString)
+        Next
+        frm.edEt_conto.Focus()
+        Application.DoEvents()
+        Assert.Equal(New String() {"Agente 83", "Magazzino 2 074", "Vettore 074"}, New String() {frm.lbXx_codagen.Text, frm.lbXx_magaz2.Text, frm.lbXx_vettor.Text})
+        Dim grid As DataGridView = frm.grRighe
+        MostraPagina(frm, grid)
+        DigitaCella(grid, -1, "ec_codart", "ORG074A")
+        Dim nRiga As Integer = grid.CurrentCell.RowIndex
+        DigitaCella(grid, nRiga, "ec_quant", "2")
+        Dim col As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(cl) cl.DataPropertyName = "xxo_codiva")
+        Assert.Equal("Iva 22 074", CStr(grid.Rows(nRiga).Cells(col.Index).FormattedValue))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
   End Sub
 End Class

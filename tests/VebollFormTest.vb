@@ -29,6 +29,7 @@ Public Class VebollFormTest
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9571")
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf = 9571", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9571")
+    Sql("DELETE FROM tabcage WHERE codditt = @p0 AND tb_codcage = 8298", Ditta)
     Sql("DELETE FROM listini WHERE codditt = @p0 AND lc_codart IN ('VEB570A', 'VEB570B')", Ditta)
     Sql("DELETE FROM sconti WHERE codditt = @p0 AND so_codart IN ('VEB570A', 'VEB570B')", Ditta)
     Sql("DELETE FROM testord WHERE codditt = @p0 AND td_anno = @p1 AND td_serie = @p2", Ditta, Anno, Serie)
@@ -585,6 +586,62 @@ Public Class VebollFormTest
     For Each m As Message In New Message() {Message.Create(tab.Handle, &H201, New IntPtr(1), lp), Message.Create(tab.Handle, &H202, IntPtr.Zero, lp)}
       mi.Invoke(tab, New Object() {m})
       Application.DoEvents()
+    Next
+  End Sub
+
+  ''' <summary>DDT 1 of agent 8298 (made here, the side panel off) opened in window frmNuova: the window, its head's page of ctl brought forward.</summary>
+  Private Function ApriDdtDiAgente(ByRef host As Form, ByVal frmNuova As Form, ByVal strCtl As String) As Object
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+    Sql("INSERT INTO tabcage (codditt, tb_codcage, tb_descage) VALUES (@p0, 8298, 'Agente 8298')", Ditta)
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma, tm_codagen, tm_codagen2)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 9571, 9571, 9571, 'N', 0, 'N', 'N', 'N', 0, 'N', 8298, 0)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Dim frm As Object = Apri(host, frmNuova)
+    frm.edNumDoc.Text = "1"
+    frm.tlbApri.PerformClick()
+    Dim ctl As Control = frm.Controls.Find(strCtl, True)(0)
+    For i As Integer = 0 To DirectCast(frm.tsBoll, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+      If DirectCast(frm.tsBoll, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(ctl) Then CliccaScheda(frm.tsBoll, i)
+    Next
+    Return frm
+  End Function
+
+  ''' <summary>DDT 1 opened, Agente 2 8299 typed (no such agent): the window says so and the document keeps no second agent.</summary>
+  <Fact>
+  Public Sub Apri_AgenteInesistente_Rifiutato()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDdtDiAgente(host, New FRMVEBOLL, "edEt_codagen2")
+        Digita(frm.edEt_codagen2, "8299")
+        frm.edEt_codagen.Focus()
+        Application.DoEvents()
+        Assert.Contains(op.lstTesti, Function(m) m.Contains("8299"))
+        Assert.Equal(0, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_codagen2))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>DDT 1 of agent 8298 opened in FRMVEBOLL, FRMVEBOLL_T and FRMVEBOLL_F: the agent's name shows beside its code.</summary>
+  <Fact>
+  Public Sub Apri_AgenteColNome()
+    For Each fNuova As Func(Of Form) In New Func(Of Form)() {Function() New FRMVEBOLL, Function() New FRMVEBOLL_T, Function() New FRMVEBOLL_F}
+      Prepara()
+      Dim host As Form = Nothing
+      Dim frm As Object = Nothing
+      Using op As New OperatoreCheRisponde
+        Try
+          frm = ApriDdtDiAgente(host, fNuova(), "edEt_codagen")
+          Assert.Equal("Agente 8298", CStr(frm.lbXx_codagen.Text))
+        Finally
+          If frm IsNot Nothing Then ChiudiForm(frm, host)
+          Pulisci()
+        End Try
+      End Using
     Next
   End Sub
 End Class

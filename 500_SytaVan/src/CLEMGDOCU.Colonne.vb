@@ -131,11 +131,15 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  ' The codes of the head: the description of each, from its table, to the xx_ column the screen shows beside it (blank for a
-  ' code the table lacks).
+  ' The codes of the head: the description of each, from its table, to the xx_ column the screen shows beside it; a code the
+  ' table lacks is refused (a message, the column keeps its value), as 132 CLECRGSOF's ValCodice refuses one.
   Protected Function DescriviCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strTipo As String) As Boolean
     Dim strDescr As String = ""
-    ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr)
+    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr) Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000003, "Codice |" & NTSCStr(e.ProposedValue).Trim & "| inesistente")))
+      e.ProposedValue = e.Row(e.Column.ColumnName)
+      Return False
+    End If
     If e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = strDescr
     Return True
   End Function

@@ -26,6 +26,11 @@ Partial Public Class CLEMGDOCU
     End Try
   End Function
 
+  ''' <summary>The VAT code of a row, typed or the article's: it must exist (tabciva); its description goes to xxo_codiva. 0 clears it.</summary>
+  Public Overridable Function BeforeColUpdate_CORPO_ec_codiva(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return ValCodice(e, "CIVA", "xxo_codiva", oApp.Tr(Me, 500000000000000004, "Codice IVA |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N")
+  End Function
+
   ''' <summary>The job of a row changed: the row's update (CorpoAfterUpdate) carries it to the rows depending on it.</summary>
   Public Overridable Function AfterColUpdate_CORPO_ec_commeca(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     bCambioCommessa = True

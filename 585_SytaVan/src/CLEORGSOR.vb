@@ -94,13 +94,23 @@ Public Class CLEORGSOR
     Return True
   End Function
 
-  ''' <summary>A destination typed or picked shows its name beside it (xx_coddest, xx_coddest2), as the order opened gives it.</summary>
+  ''' <summary>
+  ''' A destination typed or picked shows its name beside it (xx_coddest, xx_coddest2), as the order opened gives it; one the
+  ''' customer lacks is refused (a message, the old code kept), as the other programs refuse it.
+  ''' </summary>
   Public Overridable Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    e.Row!xx_coddest = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), True)
-    Return True
+    Return Destinazione(e, "xx_coddest", True)
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    e.Row!xx_coddest2 = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), False)
+    Return Destinazione(e, "xx_coddest2", False)
+  End Function
+  Private Function Destinazione(ByVal e As DataColumnChangeEventArgs, ByVal strCampoDescr As String, ByVal bProvincia As Boolean) As Boolean
+    If NTSCInt(e.ProposedValue) <> 0 AndAlso Not oCldGsor.EsisteDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue)) Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 585000000000000009, "Destinazione inesistente")))
+      e.ProposedValue = e.Row(e.Column.ColumnName)
+      Return False
+    End If
+    e.Row(strCampoDescr) = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), bProvincia)
     Return True
   End Function
 

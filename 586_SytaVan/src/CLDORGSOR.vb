@@ -29,8 +29,10 @@ Public Class CLDORGSOR
     " LEFT JOIN tabpaga ON tabpaga.tb_codpaga = testord.td_codpaga" &
     " WHERE testord.codditt = @p0 AND testord.td_tipork = @p1 AND testord.td_anno = @p2 AND testord.td_serie = @p3 AND testord.td_numord = @p4"
   ' The rows come with the article's job and size-table flags (xxo_gescomm, xxo_codtagl) that the callers read,
-  ' and the quantity to assign with its settle flag (xxo_qtadaass, xxo_flevasass: none, on account) the screen fills.
-  Private Const strSelCorpo As String = "SELECT movord.*, artico.ar_gescomm AS xxo_gescomm, artico.ar_codtagl AS xxo_codtagl, CAST(0 AS decimal(18,6)) AS xxo_qtadaass, 'C' AS xxo_flevasass FROM movord" &
+  ' and the quantity to assign with its settle flag (xxo_qtadaass, xxo_flevasass: none, on account) the screen fills, and the
+  ' description of the VAT code (xxo_codiva).
+  Private Const strSelCorpo As String = "SELECT movord.*, artico.ar_gescomm AS xxo_gescomm, artico.ar_codtagl AS xxo_codtagl, CAST(0 AS decimal(18,6)) AS xxo_qtadaass, 'C' AS xxo_flevasass," &
+    " tabciva.tb_desciva AS xxo_codiva FROM movord LEFT JOIN tabciva ON tabciva.tb_codciva = movord.mo_codiva" &
     " LEFT JOIN artico ON artico.codditt = movord.codditt AND artico.ar_codart = movord.mo_codart" &
     " WHERE movord.codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2 AND mo_serie = @p3 AND mo_numord = @p4 ORDER BY mo_riga"
 
@@ -55,6 +57,22 @@ Public Class CLDORGSOR
       For Each dtr As DataRow In dttT.Rows
         dtr!xx_coddest = DescrDestinazione(strDitta, NTSCInt(dtr!et_conto), NTSCInt(dtr!et_coddest), True)
         dtr!xx_coddest2 = DescrDestinazione(strDitta, NTSCInt(dtr!et_conto), NTSCInt(dtr!et_coddest2), False)
+      Next
+      ' ... and those of its other codes that the screen shows (the head's hooks fill them when a code is typed).
+      Dim strDes As String = ""
+      For Each a As String() In New String()() {New String() {"xx_codagen", "et_codagen", "TABCAGE"}, New String() {"xx_codagen2", "et_codagen2", "TABCAGE"},
+                                                New String() {"xx_magaz2", "et_magaz2", "TABMAGA"}, New String() {"xx_magimp", "et_magimp", "TABMAGA"},
+                                                New String() {"xx_vettor", "et_vettor", "TABVETT"}, New String() {"xx_vettor2", "et_vettor2", "TABVETT"},
+                                                New String() {"xx_porto", "et_porto", "TABPORT"}, New String() {"xx_codbanc", "et_codbanc", "TABBANC"},
+                                                New String() {"xx_valuta", "et_valuta", "TABVALU"}, New String() {"xx_codese", "et_codese", "TABCIVA"},
+                                                New String() {"xx_codcena", "et_codcena", "TABCENA"}, New String() {"xx_codcfam", "et_codcfam", "TABCFAM"},
+                                                New String() {"xx_codstag", "et_codstag", "TABSTAG"}, New String() {"xx_controp", "et_controp", "TABCOVE"}}
+        dttT.Columns.Add(a(0), GetType(String))
+        For Each dtr As DataRow In dttT.Rows
+          strDes = ""
+          ValCodiceDb(NTSCStr(dtr(a(1))), strDitta, a(2), If(a(1) = "et_codcfam", "S", "N"), strDes)
+          dtr(a(0)) = strDes
+        Next
       Next
       ds.Tables.Add(dttT)
       ds.Tables.Add(New DataTable("TESTAC"))
@@ -121,6 +139,11 @@ Public Class CLDORGSOR
     Return String.Join(" - ", lst)
   End Function
 
+  ''' <summary>True when account lConto of strDitta has destination lCoddest (destdiv).</summary>
+  Public Overridable Function EsisteDestinazione(ByVal strDitta As String, ByVal lConto As Integer, ByVal lCoddest As Integer) As Boolean
+    Return OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, lCoddest).Rows.Count > 0
+  End Function
+
   ''' <summary>True when order strTipork/nAnno/strSerie/lNumord of strDitta is in testord.</summary>
   Public Overridable Function EsisteOrdine(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumord As Integer) As Boolean
     Return OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4",
@@ -128,7 +151,7 @@ Public Class CLDORGSOR
   End Function
 
   ''' <summary>
-  ''' Saves the order of ds in one transaction: its rows in testord/movord (and movordtc) are
+  ''' Saves the order of ds in one transaction: its rows in testord/movord (and movordtc, keyord) are
   ''' replaced by the head and the rows of ds; strState "D" deletes the order. The columns of ds
   ''' that the tables lack (decodes, xx_/xxo_) are not written. strErr gets the error.
   ''' </summary>
@@ -152,6 +175,7 @@ Public Class CLDORGSOR
       Const strWhereMo As String = " WHERE codditt = @p0 AND mo_tipork = @p1 AND mo_anno = @p2 AND mo_serie = @p3 AND mo_numord = @p4"
       ExecuteParConn("DELETE FROM movordtc" & strWhereMo, dbConn, oKey)
       ExecuteParConn("DELETE FROM movord" & strWhereMo, dbConn, oKey)
+      ExecuteParConn("DELETE FROM keyord WHERE codditt = @p0 AND ko_tipork = @p1 AND ko_anno = @p2 AND ko_serie = @p3 AND ko_numord = @p4", dbConn, oKey)
       ExecuteParConn("DELETE FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4", dbConn, oKey)
 
       If strState <> "D" Then
@@ -166,6 +190,15 @@ Public Class CLDORGSOR
             Inserisci("movordtc", "mo_", dtr, "ec_", dicAliasCorpo, dbConn)
           Next
         End If
+        ' The rows' keys (keyord, as the stock and the print read them): the row's article, warehouse, phase, job and lot of
+        ' its progressives, account, delivery date, and the factor that makes it ordered (O, H) or committed (R, Y) while open.
+        ExecuteParConn("INSERT INTO keyord (codditt, ko_tipork, ko_anno, ko_serie, ko_numord, ko_riga, ko_codart, ko_magaz, ko_fase, ko_conto, ko_datcons," &
+                       " ko_ordin, ko_impeg, ko_commecap, ko_lottop, ko_ubicaz) SELECT movord.codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga," &
+                       " mo_codart, mo_magaz, COALESCE(mo_fase, 0), td_conto, mo_datcons, CASE WHEN mo_tipork IN ('O', 'H') AND COALESCE(mo_flevas, ' ') <> 'S' THEN 1 ELSE 0 END," &
+                       " CASE WHEN mo_tipork IN ('R', 'Y') AND COALESCE(mo_flevas, ' ') <> 'S' THEN 1 ELSE 0 END, CASE WHEN ar_gescomm = 'S' THEN COALESCE(mo_commeca, 0) ELSE 0 END," &
+                       " CASE WHEN ar_geslotti = 'S' THEN COALESCE(mo_lotto, 0) ELSE 0 END, mo_ubicaz FROM movord INNER JOIN testord ON testord.codditt = movord.codditt" &
+                       " AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
+                       " LEFT JOIN artico ON artico.codditt = movord.codditt AND ar_codart = mo_codart" & strWhereMo.Replace(" codditt", " movord.codditt"), dbConn, oKey)
       End If
       ChiudiTrans()
       bTrans = False

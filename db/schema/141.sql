@@ -448,7 +448,7 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_flstanz varchar(1);
 -- description. Their row type is testmag_apri: a table that INHERITS testmag (it follows testmag's columns) plus those; no rows.
 CREATE TABLE IF NOT EXISTS testmag_apri (xx_tipo varchar(1), xx_conto text, xx_causale text) INHERITS (testmag);
 -- ... and the decoded columns the document screen binds to its head (descriptions of the codes, the price-to-print flag, the
--- total quantity): the procedure gives the warehouses', payment's, kind of note's and price flag's; the entity's head hooks fill the others (CLDVEBOLL adds
+-- total quantity): the procedure gives the codes' (as the entity's head hooks fill them when typed) and the price flag (CLDVEBOLL adds
 -- its own decoded columns itself).
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_causcap text;
 ALTER TABLE testmag_apri ADD COLUMN IF NOT EXISTS xx_caustra text;
@@ -492,7 +492,8 @@ SET check_function_bodies = off;
 DROP FUNCTION IF EXISTS bussp_bsveboll_apritestmag(integer, text, text, integer, text, integer);
 CREATE FUNCTION bussp_bsveboll_apritestmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer)
 RETURNS SETOF testmag_apri LANGUAGE sql STABLE AS $$
-  SELECT (jsonb_populate_record(NULL::testmag_apri, r.j || jsonb_build_object(
+  -- (the record made once per row, OFFSET 0, not once per column of (..).*)
+  SELECT (x).* FROM (SELECT jsonb_populate_record(NULL::testmag_apri, r.j || jsonb_build_object(
            'xx_tipo', COALESCE((SELECT a.an_tipo FROM anagra a WHERE a.codditt = p_ditta AND a.an_conto = (r.j->>'tm_conto')::numeric), ''),
            'xx_conto', COALESCE((SELECT trim(COALESCE(a.an_descr1, '') || ' ' || COALESCE(a.an_descr2, '')) FROM anagra a
                                   WHERE a.codditt = p_ditta AND a.an_conto = (r.j->>'tm_conto')::numeric), ''),
@@ -501,17 +502,30 @@ RETURNS SETOF testmag_apri LANGUAGE sql STABLE AS $$
            'xx_magaz2', COALESCE((SELECT m.tb_desmaga FROM tabmaga m WHERE m.codditt = p_ditta AND m.tb_codmaga = (r.j->>'tm_magaz2')::numeric), ''),
            'xx_codpaga', COALESCE((SELECT g.tb_despaga FROM tabpaga g WHERE g.tb_codpaga = (r.j->>'tm_codpaga')::numeric), ''),
            'xx_tipobf', COALESCE((SELECT b.tb_destpbf FROM tabtpbf b WHERE b.codditt = p_ditta AND b.tb_codtpbf = (r.j->>'tm_tipobf')::numeric), ''),
+           -- the agents', carriers', port's, bank's, currency's, exemption's, cost centre's, family's and season's, as their hooks give them when typed
+           'xx_codagen', COALESCE((SELECT a.tb_descage FROM tabcage a WHERE a.codditt = p_ditta AND a.tb_codcage = (r.j->>'tm_codagen')::numeric), ''),
+           'xx_codagen2', COALESCE((SELECT a.tb_descage FROM tabcage a WHERE a.codditt = p_ditta AND a.tb_codcage = (r.j->>'tm_codagen2')::numeric), ''),
+           'xx_magimp', COALESCE((SELECT m.tb_desmaga FROM tabmaga m WHERE m.codditt = p_ditta AND m.tb_codmaga = (r.j->>'tm_magimp')::numeric), ''),
+           'xx_vettor', COALESCE((SELECT v.tb_desvett FROM tabvett v WHERE v.codditt = p_ditta AND v.tb_codvett = (r.j->>'tm_vettor')::numeric), ''),
+           'xx_vettor2', COALESCE((SELECT v.tb_desvett FROM tabvett v WHERE v.codditt = p_ditta AND v.tb_codvett = (r.j->>'tm_vettor2')::numeric), ''),
+           'xx_porto', COALESCE((SELECT p.tb_desport FROM tabport p WHERE p.codditt = p_ditta AND p.tb_codport = (r.j->>'tm_porto')::numeric), ''),
+           'xx_codbanc', COALESCE((SELECT k.tb_desbanc FROM tabbanc k WHERE k.codditt = p_ditta AND k.tb_codbanc = (r.j->>'tm_codbanc')::numeric), ''),
+           'xx_valuta', COALESCE((SELECT u.tb_desvalu FROM tabvalu u WHERE u.tb_codvalu = (r.j->>'tm_valuta')::numeric), ''),
+           'xx_codese', COALESCE((SELECT i.tb_desciva FROM tabciva i WHERE i.tb_codciva = (r.j->>'tm_codese')::numeric), ''),
+           'xx_codcena', COALESCE((SELECT c.tb_descena FROM tabcena c WHERE c.codditt = p_ditta AND c.tb_codcena = (r.j->>'tm_codcena')::numeric), ''),
+           'xx_codcfam', COALESCE((SELECT f.tb_descfam FROM tabcfam f WHERE f.codditt = p_ditta AND f.tb_codcfam = r.j->>'tm_codcfam'), ''),
+           'xx_codstag', COALESCE((SELECT s.tb_desstag FROM tabstag s WHERE s.codditt = p_ditta AND s.tb_codstag = (r.j->>'tm_codstag')::numeric), ''),
            -- prices printed on the note: the head's choice (tm_przstp 0/2 no, 1/3 yes), else (4) the kind of note's
            'xx_przbol', CASE WHEN (r.j->>'tm_przstp')::numeric IN (0, 2) THEN 'N' WHEN (r.j->>'tm_przstp')::numeric IN (1, 3) THEN 'S'
                              ELSE COALESCE((SELECT CASE WHEN b.tb_przbol::text = 'S' THEN 'S' ELSE 'N' END FROM tabtpbf b
-                                            WHERE b.codditt = p_ditta AND b.tb_codtpbf = (r.j->>'tm_tipobf')::numeric), 'N') END))).*
+                                            WHERE b.codditt = p_ditta AND b.tb_codtpbf = (r.j->>'tm_tipobf')::numeric), 'N') END)) AS x
     FROM (
       SELECT to_jsonb(t) AS j FROM testmag t
        WHERE p_prb = 0 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc
       UNION ALL
       SELECT to_jsonb(t) FROM testprb t
        WHERE p_prb = 1 AND t.codditt = p_ditta AND t.tm_tipork = p_tipork AND t.tm_anno = p_anno AND t.tm_serie = p_serie AND t.tm_numdoc = p_numdoc
-    ) r
+    ) r OFFSET 0) s
 $$;
 
 -- The lines come with the computed columns the original procedure gives beside movmag's own (CLEVEBOLL.SetDefaultValueMovmag
