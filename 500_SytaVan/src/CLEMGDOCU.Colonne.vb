@@ -132,10 +132,12 @@ Partial Public Class CLEMGDOCU
   End Function
 
   ' The codes of the head: the description of each, from its table, to the xx_ column the screen shows beside it; a code the
-  ' table lacks is refused (a message, the column keeps its value), as 132 CLECRGSOF's ValCodice refuses one.
-  Protected Function DescriviCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strTipo As String) As Boolean
+  ' table lacks is refused (a message, the column keeps its value), as 132 CLECRGSOF's ValCodice refuses one (not a price list, bRifiuta
+  ' False: as 132's, its description is written whatever the lookup gives).
+  Protected Function DescriviCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strTipo As String,
+                                    Optional ByVal bRifiuta As Boolean = True) As Boolean
     Dim strDescr As String = ""
-    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr) Then
+    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr) AndAlso bRifiuta Then
       ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000003, "Codice |" & NTSCStr(e.ProposedValue).Trim & "| inesistente")))
       e.ProposedValue = e.Row(e.Column.ColumnName)
       Return False
@@ -159,7 +161,7 @@ Partial Public Class CLEMGDOCU
     Return DescriviCodice(e, "TABTPBF", "xx_tipobf", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_listino(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return DescriviCodice(e, "TABLIST", "xx_codlist", "N")
+    Return DescriviCodice(e, "TABLIST", "xx_codlist", "N", False)
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_vettor(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return DescriviCodice(e, "TABVETT", "xx_vettor", "N")
