@@ -43,10 +43,14 @@ Public Class CrgnicTest
     oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.Execute("DELETE FROM keyord WHERE codditt = 'DEMO' AND ko_anno = " & Anno & " AND ko_serie = '" & Serie & "'")
+    oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 1 AND tb_desmaga = 'Magazzino 051'")
   End Sub
 
-  ''' <summary>A customer, an article and quotation 1 (version 1) of the test's year with one row (abandoned or not).</summary>
+  ''' <summary>A customer, an article, warehouse 1 and quotation 1 (version 1) of the test's year with one row (abandoned or not).</summary>
   Private Function Offerta(ByVal oCld As CLD__BASE, ByVal strAbband As String) As DataRow
+    ' The warehouse of the commitments (nNewMagazzino), a code the orders entity takes only when it is a row.
+    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) SELECT 'DEMO', 1, 'Magazzino 051' WHERE NOT EXISTS (SELECT 1 FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 1)")
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente impegni 051', 1)")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', '" & Codart & "', 'Articolo impegni 051', 'PZ', 0, 1, 0, 0, 'N')")
     oCld.Execute("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_datord, td_codlead, td_valuta, td_scorpo, td_tipobf, td_codpaga) VALUES" &
