@@ -104,7 +104,7 @@ Public Class VebollSchermoTest
 
   ''' <summary>
   ''' The codes typed in the head show their descriptions beside them (customer, warehouse, causal, the customer's
-  ''' payment); a warehouse the table lacks shows none.
+  ''' payment); a warehouse the table lacks is refused: the head keeps its warehouse and its description.
   ''' </summary>
   <Fact>
   Public Sub Testa_CodiciDigitati_MostranoLeDescrizioni()
@@ -124,8 +124,8 @@ Public Class VebollSchermoTest
         Digita(frm.edEt_magaz, "9579")
         frm.edEt_codpaga.Focus()
         Application.DoEvents()
-        Assert.Equal(9579, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_magaz))
-        Assert.Equal("", CStr(frm.lbXx_magaz.Text))
+        Assert.Equal(9573, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_magaz))
+        Assert.Equal("Magazzino 571", CStr(frm.lbXx_magaz.Text))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

@@ -211,6 +211,7 @@ Public Class VebollTest
   Public Sub SalvaRifiutatoDalBloccoOperatore()
     Prepara()
     Sql("INSERT INTO accconf (codditt, ac_opnome, ac_tipo, ac_riga, ac_operaz, ac_serie, ac_tipobf, ac_codmaga, ac_caumag, ac_caucon) VALUES ('DEMO', '" & oCle.oApp.User.Nome & "', 'B', 9501, 'INS', ' ', 9501, 0, 0, 0)")
+    Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
     Try
       oCle.oApp.oGvar.bGestAccconf = True
       Nuovo()
@@ -222,6 +223,7 @@ Public Class VebollTest
     Finally
       oCle.oApp.oGvar.bGestAccconf = False
       Sql("DELETE FROM accconf WHERE codditt = 'DEMO' AND ac_riga = 9501")
+      Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9501")
       Pulisci()
     End Try
   End Sub
