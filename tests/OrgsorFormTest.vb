@@ -684,4 +684,49 @@ Public Class OrgsorFormTest
     Assert.NotNull(grid.EditingControl)
     Digita(grid.EditingControl, strTesto)
   End Sub
+
+  ''' <summary>
+  ''' Order 3 reopened, its row's quantity typed from 5 to 3, a click on the grid's new line and ORG074B typed there: the row
+  ''' changed is saved and the new row takes its article as any other, with no "indicare il codice articolo" (issue 70 item 4).
+  ''' </summary>
+  <Fact>
+  Public Sub Riaperto_RigaNuovaDopoUnaCambiata_Digitata()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_magaz, td_magaz2, td_codpaga, td_valuta, td_scorpo)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, @p3, @p4, 9741, 0, 9741, 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2))
+        Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_stasino)" &
+            " VALUES (@p0, 'R', @p1, @p2, 3, 1, 'ORG074A', 'Articolo A', 9741, 5, 10, 50, 9742, 'S')", Ditta, Anno, Serie)
+        frm = ApriDietroLicenza(New FRMORGSOR, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "3"
+        frm.tlbApri.PerformClick()
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Dim grid As DataGridView = frm.grRighe
+        For i As Integer = 0 To DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+          If DirectCast(frm.tsGsor, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(grid) Then frm.tsGsor.SelectedTabPageIndex = i
+        Next
+        Application.DoEvents()
+        grid.Focus()
+        Application.DoEvents()
+        DigitaCella(grid, 0, "ec_quant", "3")
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.CurrentCell.ColumnIndex, grid.NewRowIndex, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        DigitaCella(grid, grid.CurrentCell.RowIndex, "ec_codart", "ORG074B")
+        PremiTasto(grid, Keys.Tab)
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("indicare il codice articolo"))
+        Dim aRighe() As DataRow = oCle.dttEC.Select("", "ec_riga")
+        Assert.Equal("ORG074A ORG074B", String.Join(" ", aRighe.Select(Function(r) CLN__STD.NTSCStr(r!ec_codart))))
+        Assert.Equal(3D, CLN__STD.NTSCDec(aRighe(0)!ec_quant))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -310,7 +310,7 @@ namespace DevExpress.XtraGrid
             // row it was heading for, and Mono's own move, that would go on at the old index, stops
             if (rowIndex > left && Rows.Count < n) { SetCurrentCellAddressCore(columnIndex, rowIndex - (n - Rows.Count), setAnchorCellAddress, validateCurrentCell, throughMouseClick); return false; }
             bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
-            if (view != null && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
+            if (view != null && rowIndex != left && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
         }
