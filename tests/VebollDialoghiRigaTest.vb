@@ -300,4 +300,60 @@ Public Class VebollDialoghiRigaTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' FRMMGMATR on a DDT's row with serial VDR000: VDR009 typed in the grid's new line by mistake, its note cell clicked and
+  ''' Ctrl+Delete: the serial goes, and Conferma gives back the row's VDR000 alone (issue 70 item 8).
+  ''' </summary>
+  <Fact>
+  Public Sub Matricole_DigitataCancellataConCtrlCanc()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gestmatr) VALUES (@p0, 'VDRM', 'Articolo matricole 176', 'PZ', @p1, 'N', 'S')", Ditta, Cod)
+        Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, @p5, @p5, @p5, @p5, 'N', 0, 'N', 'N', 'N', 0, 'N')",
+            Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), Cod)
+        Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_codiva, mm_stasino) VALUES (@p0, 'B', @p1, @p2, 1, 1, 'VDRM', 'Articolo matricole 176', 'PZ', @p3, @p3, 3, @p3, 'S')",
+            Ditta, Anno, Serie, Cod)
+        Sql("INSERT INTO movmatr (codditt, mma_tipork, mma_anno, mma_serie, mma_numdoc, mma_riga, mma_rigaa, mma_matric, mma_quant) VALUES (@p0, 'B', @p1, @p2, 1, 1, 1, 'VDR000', 1)", Ditta, Anno, Serie)
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        frm.tsBoll.SelectedTabPage = frm.TabPage2
+        Application.DoEvents()
+        frm.grRighe.Focus()
+        frm.grvRighe.FocusedRowHandle = 0
+        Application.DoEvents()
+        Dim strMatricole As String = ""
+        Using tmr As Timer = AlDialogo("FRMMGMATR", Sub(f)
+                                                      Dim grid As DataGridView = f.grMatr
+                                                      Try
+                                                        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("mma_matric").Index, grid.NewRowIndex, False)
+                                                        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+                                                        Tasti(f, "VDR009")
+                                                        rc = grid.GetCellDisplayRectangle(grid.Columns("mma_note").Index, 1, False)
+                                                        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+                                                        PremiTasto(grid, Keys.Control Or Keys.Delete)
+                                                        strMatricole = String.Join(" ", DirectCast(f.dttMatr, DataTable).Select().Select(Function(r) CLN__STD.NTSCStr(r!mma_matric)))
+                                                        Clicca(f.cmdConferma, 10)
+                                                      Finally
+                                                        If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                      End Try
+                                                    End Sub)
+          frm.tlbDetMatricole.PerformClick()
+        End Using
+        Assert.Equal("VDR000", strMatricole)
+        Dim aMatr() As DataRow = frm.dsBoll.Tables("MOVMATR").Select("mma_riga = " & CLN__STD.NTSCInt(frm.oCleBoll.dttEC.Rows(0)!ec_riga))
+        Assert.Equal("VDR000", String.Join(" ", aMatr.Select(Function(r) CLN__STD.NTSCStr(r!mma_matric))))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

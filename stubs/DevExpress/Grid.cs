@@ -1622,6 +1622,8 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             RaiseKeyDown(e);
             if (e.Handled) return;
+            // Ctrl+Del deletes the focused row of a grid that takes edits, as the platform's does
+            if (e.KeyData == (Keys.Control | Keys.Delete) && OptionsBehavior.Editable && !OptionsBehavior.ReadOnly && OptionsBehavior.AllowDeleteRows != DefaultBoolean.False && FocusedRowHandle >= 0) { DeleteSelectedRows(); e.Handled = true; }
             if (e.KeyCode == Keys.Enter && OptionsNavigation.EnterMoveNextColumn && grid.CurrentCell != null)
             {
                 var next = grid.Columns.GetNextColumn(grid.Columns[grid.CurrentCell.ColumnIndex], DataGridViewElementStates.Visible, DataGridViewElementStates.None);
