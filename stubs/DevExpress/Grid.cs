@@ -310,7 +310,7 @@ namespace DevExpress.XtraGrid
             // row it was heading for, and Mono's own move, that would go on at the old index, stops
             if (rowIndex > left && Rows.Count < n) { SetCurrentCellAddressCore(columnIndex, rowIndex - (n - Rows.Count), setAnchorCellAddress, validateCurrentCell, throughMouseClick); return false; }
             bool ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
-            if (view != null && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
+            if (view != null && rowIndex != left && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
         }
@@ -1622,6 +1622,8 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             RaiseKeyDown(e);
             if (e.Handled) return;
+            // Ctrl+Del deletes the focused row of a grid that takes edits, as the platform's does
+            if (e.KeyData == (Keys.Control | Keys.Delete) && OptionsBehavior.Editable && !OptionsBehavior.ReadOnly && OptionsBehavior.AllowDeleteRows != DefaultBoolean.False && FocusedRowHandle >= 0) { DeleteSelectedRows(); e.Handled = true; }
             if (e.KeyCode == Keys.Enter && OptionsNavigation.EnterMoveNextColumn && grid.CurrentCell != null)
             {
                 var next = grid.Columns.GetNextColumn(grid.Columns[grid.CurrentCell.ColumnIndex], DataGridViewElementStates.Visible, DataGridViewElementStates.None);
