@@ -469,6 +469,7 @@ Partial Public Class NTSGridView
     End Get
     Set(ByVal value As Boolean)
       bAllowDelete = value
+      OptionsBehavior.AllowDeleteRows = If(value, DevExpress.Utils.DefaultBoolean.Default, DevExpress.Utils.DefaultBoolean.False)
     End Set
   End Property
 
