@@ -131,17 +131,14 @@ Partial Public Class CLEMGDOCU
     Return True
   End Function
 
-  ' The codes of the head: the description of each, from its table, to the xx_ column the screen shows beside it; a code the
-  ' table lacks is refused (a message, the column keeps its value), as 132 CLECRGSOF's ValCodice refuses one (not a price list, bRifiuta
-  ' False: as 132's, its description is written whatever the lookup gives).
+  ' The codes of the head: the description of each, from its table (TABxxxx), to the xx_ column the screen shows beside it; a
+  ' code the table lacks is refused by ValCodice (a message, the column keeps its value), as 132 CLECRGSOF's refuses one (not a
+  ' price list, bRifiuta False: as 132's, its description is written whatever the lookup gives).
   Protected Function DescriviCodice(ByVal e As DataColumnChangeEventArgs, ByVal strTabella As String, ByVal strCampoDescr As String, ByVal strTipo As String,
                                     Optional ByVal bRifiuta As Boolean = True) As Boolean
+    If bRifiuta Then Return ValCodice(e, strTabella.Substring(3), strCampoDescr, oApp.Tr(Me, 500000000000000003, "Codice |" & NTSCStr(e.ProposedValue).Trim & "| inesistente"), strTipo)
     Dim strDescr As String = ""
-    If Not ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr) AndAlso bRifiuta Then
-      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000003, "Codice |" & NTSCStr(e.ProposedValue).Trim & "| inesistente")))
-      e.ProposedValue = e.Row(e.Column.ColumnName)
-      Return False
-    End If
+    ocldBase.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, strTabella, strTipo, strDescr)
     If e.Row.Table.Columns.Contains(strCampoDescr) Then e.Row(strCampoDescr) = strDescr
     Return True
   End Function
