@@ -114,7 +114,8 @@ Public Module FormHost
     Dim wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
     Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(CInt(k)), IntPtr.Zero)
     If Not ctl.PreProcessMessage(m) Then wp.Invoke(ctl, New Object() {m})
-    wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H101, New IntPtr(CInt(k)), IntPtr.Zero)})
+    ' a cell's editor the key closed (its row deleted) is gone before the key comes up
+    If Not ctl.IsDisposed Then wp.Invoke(ctl, New Object() {Message.Create(ctl.Handle, &H101, New IntPtr(CInt(k)), IntPtr.Zero)})
     Application.DoEvents()
   End Sub
 

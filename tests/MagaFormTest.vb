@@ -164,6 +164,30 @@ Public Class MagaFormTest
     End Using
   End Sub
 
+  ''' <summary>Ctrl+Del on store 9125 (a progressive in it) in the grid, then Salva: Cancella's question and refusal, the store kept (issue 76 item 1).</summary>
+  <Fact>
+  Public Sub CtrlCanc_MagazzinoConProgressivi_NonCancellato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim grid As DataGridView = frm.grMaga
+        Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCInt(r.Cells("tb_codmaga").Value) = 9125).Index
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("tb_desmaga").Index, nRiga, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        PremiTasto(grid, Keys.Control Or Keys.Delete)
+        frm.tlbSalva.PerformClick()
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Confermi la cancellazione"))
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("ARTDEF"))
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codmaga FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9125").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' The letter I typed while the boxes of Cancella are open (its question, then the error of the store with
   ''' progressives): each box leaves it, as on Windows, and is answered; the program goes on, nothing in the error log.

@@ -658,6 +658,25 @@ Public Class RegsreCassaTest
     End Using
   End Sub
 
+  ''' <summary>A sale with a line, a click into the Cod. Art. cell of the grid's new row (its editor opens), F5 there: the zoom's article comes in as the second line (issue 76 item 3).</summary>
+  <Fact>
+  Public Sub CellaArticoloInModifica_F5_ZoomNellaCella()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            Dim gr As DataGridView = frm.grRighe
+            Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_codart").Index, gr.NewRowIndex, False)
+            Clicca(gr, rc.X + 5, rc.Y + 5)
+            Assert.NotNull(gr.EditingControl)
+            Using dett As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              Using z As New SceltaDaZoom("ar_codart", RegsreFormTest.ART)
+                PremiTasto(gr.EditingControl, Keys.F5)
+              End Using
+            End Using
+            Application.DoEvents()
+            Assert.Equal({RegsreFormTest.ART, RegsreFormTest.ART}, DirectCast(frm.dsGsre.Tables("CORPO"), DataTable).Select().Select(Function(r) NTSCStr(r!ec_codart)).ToArray)
+          End Sub)
+  End Sub
+
   ''' <summary>Reso, the article (its detail confirmed), 2 typed in the quantity box: the line stays a return (-2, -24,40), the box showing its pieces as 1 and then 2.</summary>
   <Fact>
   Public Sub Reso_QuantitaDigitata_RestaUnReso()

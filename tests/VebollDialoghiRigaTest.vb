@@ -356,4 +356,60 @@ Public Class VebollDialoghiRigaTest
       End Try
     End Using
   End Sub
+  ''' <summary>FRMMGMATR on row 1 of DDT 1 (article VDRM, quantity 4) with the serials given, opened as RunChild opens it.</summary>
+  Private Function Matricole(ByRef host As Form, ByVal ParamArray astrMatric As String()) As Object
+    Dim ds As New DataSet
+    Dim dtt As DataTable = ds.Tables.Add("MOVMATR")
+    For Each c As String In {"codditt", "mma_tipork", "mma_serie", "mma_matric", "mma_note"}
+      dtt.Columns.Add(c, GetType(String))
+    Next
+    For Each c As String In {"mma_anno", "mma_numdoc", "mma_riga", "mma_rigaa", "mma_quant"}
+      dtt.Columns.Add(c, If(c = "mma_quant", GetType(Decimal), GetType(Integer)))
+    Next
+    For i As Integer = 0 To astrMatric.Length - 1
+      dtt.Rows.Add(Ditta, "B", Serie, astrMatric(i), "", Anno, 1, 1, i + 1, 1D)
+    Next
+    dtt.AcceptChanges()
+    Return ApriDietroLicenza(New FRMMGMATR, host, New CLE__CLDP With {.strPar1 = "B", .dPar1 = Anno, .strPar2 = Serie, .dPar2 = 1, .dPar3 = 1, .dPar4 = 4, .strPar3 = "VDRM", .ctlPar1 = ds})
+  End Function
+
+  ''' <summary>The serials left in FRMMGMATR's table.</summary>
+  Private Shared Function Rimaste(ByVal f As Object) As String
+    Return String.Join(" ", DirectCast(f.dttMatr, DataTable).Select().Select(Function(r) CLN__STD.NTSCStr(r!mma_matric)))
+  End Function
+
+  ''' <summary>FRMMGMATR, the focus on 81S000, a click on 81S009's row indicator and Ctrl+Del: 81S009 goes (issue 76 item 2).</summary>
+  <Fact>
+  Public Sub Matricole_ClicSullIndicatore_CtrlCancLaSuaRiga()
+    Dim host As Form = Nothing
+    Dim f As Object = Matricole(host, "81S000", "81S001", "81S009", "81S010")
+    Try
+      Dim grid As DataGridView = f.grMatr
+      grid.Focus()
+      Dim rc As Rectangle = grid.GetCellDisplayRectangle(-1, 2, False)
+      Clicca(grid, rc.Left + rc.Width \ 2, rc.Top + rc.Height \ 2)
+      PremiTasto(grid, Keys.Control Or Keys.Delete)
+      Assert.Equal("81S000 81S001 81S010", Rimaste(f))
+    Finally
+      ChiudiForm(f, host)
+    End Try
+  End Sub
+
+  ''' <summary>FRMMGMATR, 81S001's note being typed in its cell's editor, Ctrl+Del there: 81S001 goes (issue 76 item 3).</summary>
+  <Fact>
+  Public Sub Matricole_CtrlCancNellEditorDellaCella()
+    Dim host As Form = Nothing
+    Dim f As Object = Matricole(host, "81S000", "81S001")
+    Try
+      Dim grid As DataGridView = f.grMatr
+      Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("mma_note").Index, 1, False)
+      Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+      PremiTasto(grid, Keys.F2)
+      Assert.NotNull(grid.EditingControl)
+      PremiTasto(grid.EditingControl, Keys.Control Or Keys.Delete)
+      Assert.Equal("81S000", Rimaste(f))
+    Finally
+      ChiudiForm(f, host)
+    End Try
+  End Sub
 End Class

@@ -768,6 +768,23 @@ Partial Public Class NTSGridView
     RaiseEvent NTSCellValueChanged(Me, e)
   End Sub
 
+  ''' <summary>
+  ''' Ctrl+Del, the grid's delete of the focused row, goes to the window's own delete of its rows where it has one (Cancella riga,
+  ''' else Cancella: its question and checks), pressed when enabled; the grid deletes by itself only in a window without.
+  ''' </summary>
+  Private Sub NTSGridView_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
+    If e.KeyData <> (Keys.Control Or Keys.Delete) OrElse GridControl Is Nothing OrElse Not OptionsBehavior.Editable OrElse OptionsBehavior.ReadOnly Then Return
+    Dim frm As Form = GridControl.FindForm()
+    For Each strNome As String In {"tlbRecordCancella", "tlbCancella"}
+      Dim p As Reflection.PropertyInfo = If(frm Is Nothing, Nothing, frm.GetType.GetProperty(strNome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic))
+      Dim item As DevExpress.XtraBars.BarItem = If(p Is Nothing, Nothing, TryCast(p.GetValue(frm, Nothing), DevExpress.XtraBars.BarItem))
+      If item Is Nothing Then Continue For
+      e.Handled = True
+      If bAllowDelete AndAlso item.Visible AndAlso item.Enabled Then item.PerformClick()
+      Return
+    Next
+  End Sub
+
   ''' <summary>Leaving a changed row raises NTSBeforeRowUpdate, which may keep the focus on it.</summary>
   Protected Overrides Sub OnBeforeLeaveRow(ByVal e As RowAllowEventArgs)
     MyBase.OnBeforeLeaveRow(e)

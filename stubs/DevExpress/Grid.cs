@@ -287,6 +287,18 @@ namespace DevExpress.XtraGrid
             if (editor is TextBoxBase box) DevExpress.XtraEditors.Controls.EditorButtonControl.KeepTextClear(box, editorButtons.Sum(b => b.Width));
         }
         void ForwardKeyDown(object s, KeyEventArgs e) { EditorKeyDown?.Invoke(this, e); }
+        /// <summary>A key that the cell's editor takes (any but the grid's moving keys) is seen by the window first (KeyPreview), as
+        /// from any other box: Mono's grid ended its preview there, and the window's keys (the till's F5) did nothing in an edited cell.</summary>
+        static readonly System.Reflection.MethodInfo ControlKeyPreview = typeof(Control).GetMethod("ProcessKeyPreview", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+        protected override bool ProcessKeyPreview(ref Message m)
+        {
+            if (base.ProcessKeyPreview(ref m)) return true;
+            if (m.Msg != 0x100 || Parent == null || !IsCurrentCellInEditMode || !(EditingControl is IDataGridViewEditingControl ec) || !ec.EditingControlWantsInputKey((Keys)m.WParam.ToInt32() | ModifierKeys, false)) return false;
+            var args = new object[] { m };
+            bool done = (bool)ControlKeyPreview.Invoke(Parent, args);
+            m = (Message)args[0];
+            return done;
+        }
         void ForwardKeyPress(object s, KeyPressEventArgs e) { EditorKeyPress?.Invoke(this, e); }
         void ForwardKeyUp(object s, KeyEventArgs e) { EditorKeyUp?.Invoke(this, e); }
 
@@ -323,6 +335,14 @@ namespace DevExpress.XtraGrid
             int n = Rows.Count;
             if (hit.Type == DataGridViewHitTestType.Cell && CurrentCellAddress.Y >= 0 && hit.RowIndex != CurrentCellAddress.Y
                 && (!SetCurrentCellAddressCore(hit.ColumnIndex, hit.RowIndex, false, true, true) || Rows.Count != n)) return;
+            // A click on a row's indicator makes that row the focused one (in the column in use), as the platform's does: Mono's grid,
+            // selecting cells, left the current cell where it was.
+            int col = CurrentCell?.ColumnIndex ?? Columns.GetFirstColumn(DataGridViewElementStates.Visible)?.Index ?? -1;
+            if (hit.Type == DataGridViewHitTestType.RowHeader && hit.RowIndex >= 0 && hit.RowIndex != CurrentCellAddress.Y && col >= 0)
+            {
+                if (!SetCurrentCellAddressCore(col, hit.RowIndex, true, true, true) || Rows.Count != n) return;
+                ClearSelection(); CurrentCell.Selected = true;
+            }
             base.OnMouseDown(e);
         }
         /// <summary>The value of the cell when its editor opened: a value the code writes into the row while the cell is edited
@@ -941,6 +961,7 @@ namespace DevExpress.XtraGrid.Views.Base
             grid.DoubleClick += (s, e) => RaiseDoubleClick(e);
             grid.Click += (s, e) => RaiseClick(e);
             grid.KeyDown += Grid_KeyDown;
+            grid.EditorKeyDown += Grid_KeyDown; // the keys typed in a cell's editor are the grid's too
             grid.KeyUp += (s, e) => RaiseKeyUp(e);
             grid.KeyPress += (s, e) => RaiseKeyPress(e);
             grid.MouseDown += (s, e) => RaiseMouseDown(e);
@@ -967,6 +988,7 @@ namespace DevExpress.XtraGrid.Views.Base
             grid.CellFormatting -= Grid_CellFormatting;
             grid.CellParsing -= Grid_CellParsing;
             grid.KeyDown -= Grid_KeyDown;
+            grid.EditorKeyDown -= Grid_KeyDown;
         }
 
         // ---- columns ----
