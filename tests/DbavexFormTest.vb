@@ -162,4 +162,21 @@ Public Class DbavexFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A responsible that is no row, left with Tab: refused once, the box back to 0.</summary>
+  <Fact>
+  Public Sub EdCodcope_Inesistente_UnSoloMessaggio()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Digita(frm.edCodcope, "8899")
+        PremiTasto(frm.edCodcope, Keys.Tab)
+        Assert.Single(op.lstTesti, Function(s) s.Contains("Codice responsabile lavorazione inesistente"))
+        Assert.Equal("0", CStr(frm.edCodcope.Text))
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -178,4 +178,21 @@ Public Class DbstdbFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A message box leaves the window's options as they were: "Escludi articoli fittizzi" stays ticked.</summary>
+  <Fact>
+  Public Sub TlbStampa_SenzaArticoli_OpzioniInvariate()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
+      Try
+        Assert.True(frm.ckEscludiArticoliFittizzi.Checked)
+        frm.tlbStampa.PerformClick()
+        Assert.Contains("Selezionare prima gli articoli da analizzare!", op.lstTesti)
+        Assert.True(frm.ckEscludiArticoliFittizzi.Checked)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -231,6 +231,8 @@ Public Class ReclieFormTest
         AddHandler DirectCast(frm.oCleClie, CLERECLIE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
         NuovoCliente(frm, 3)
         Assert.Contains(lstMsg, Function(s) s.Contains("esiste già"))
+        ' shown once, by the window: the closed dialog no longer answers
+        Assert.Single(op.lstTesti, Function(s) s.Contains("esiste già"))
         Assert.False(CBool(frm.pnTop.Visible))
         Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1 FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 3)
         Assert.Equal("Esistente 098", NTSCStr(dtt.Rows(0)!an_descr1))

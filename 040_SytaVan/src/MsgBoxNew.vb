@@ -47,7 +47,26 @@ Public Class MsgBoxNew
     For Each f As Form In Application.OpenForms
       If ctlFocus Is Nothing Then ctlFocus = Focalizzato(f)
     Next
-    Dim res As DialogResult = mostra()
+    ' Mono validates the box left by Tab while it still has the focus, its window naming the next control active already (on
+    ' Windows the focus is there first): the focus goes back to that one, not to the box left, whose return left the next one
+    ' unentered (FRMDBAVEX saved on the grid's Leave, and validated the refused code again).
+    Dim ctlAttivo As Control = If(ctlFocus Is Nothing, Nothing, ctlFocus.FindForm)
+    While TypeOf ctlAttivo Is ContainerControl AndAlso DirectCast(ctlAttivo, ContainerControl).ActiveControl IsNot Nothing
+      ctlAttivo = DirectCast(ctlAttivo, ContainerControl).ActiveControl
+    End While
+    If ctlAttivo IsNot Nothing AndAlso Not ctlAttivo.Contains(ctlFocus) AndAlso ctlAttivo IsNot ctlFocus Then ctlFocus = ctlAttivo
+    ' Mono's ShowDialog disables each open window through its Enabled, raising EnabledChanged on each of its controls
+    ' (FRMDBSTDB unticks its options on it); Windows disables them as a whole. Marked disabled here without the event,
+    ' Mono leaves them be; they are enabled again after.
+    Dim fiAbil As Reflection.FieldInfo = GetType(Control).GetField("is_enabled", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+    Dim lstAbil As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) fiAbil IsNot Nothing AndAlso f.Visible AndAlso f.Enabled).ToList
+    lstAbil.ForEach(Sub(f) fiAbil.SetValue(f, False))
+    Dim res As DialogResult
+    Try
+      res = mostra()
+    Finally
+      lstAbil.ForEach(Sub(f) fiAbil.SetValue(f, True))
+    End Try
     While ctlFocus IsNot Nothing AndAlso Not ctlFocus.CanFocus
       ctlFocus = ctlFocus.Parent
     End While

@@ -128,6 +128,7 @@ Partial Public Class FRM__CHIL
   ''' <summary>A window shown inside a container (RunChild's ctlContenitore) is never activated: its first showing, after Load, stands for that.</summary>
   Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
     MyBase.OnVisibleChanged(e)
+    If Visible Then bChiusa = False
     If Visible AndAlso Not TopLevel AndAlso Not NTSActiveFirstOccured Then OnActivated(e)
   End Sub
 
@@ -146,6 +147,14 @@ Partial Public Class FRM__CHIL
     If ctl Is Nothing OrElse GrigliaDi(ctl) IsNot Nothing OrElse TypeOf ctl Is ButtonBase Then Return
     If TypeOf ctl Is TextBoxBase AndAlso DirectCast(ctl, TextBoxBase).Multiline Then Return
     BeginInvoke(New Action(Of Control)(AddressOf InvioComeTab), ctl)
+  End Sub
+
+  ''' <summary>True from the window's closing until it is shown again: a closed dialog that its caller still holds answers its entity's events no more.</summary>
+  Private bChiusa As Boolean = False
+
+  Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+    MyBase.OnFormClosed(e)
+    bChiusa = True
   End Sub
 
   ''' <summary>True while the window handles its WM_CLOSE.</summary>
@@ -319,7 +328,7 @@ Partial Public Class FRM__CHIL
   ''' the window that hears them, which shows them.
   ''' </summary>
   Public Overridable Function IsMyThrowRemoteEvent() As Boolean
-    If IsDisposed Then Return False
+    If IsDisposed OrElse bChiusa Then Return False
     Dim frmTop As Form = Nothing
     For Each f As Form In Application.OpenForms
       If f.Modal AndAlso TypeOf f Is FRM__CHIL AndAlso Not f.IsDisposed AndAlso (f Is Me OrElse AscoltaUnaMiaEntita(f)) Then frmTop = f
