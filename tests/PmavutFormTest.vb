@@ -146,6 +146,7 @@ Public Class PmavutFormTest
         AddHandler DirectCast(frm.oCleAvut, CLEPMAVUT).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
         Nuova(frm, Ope + 1)
         Assert.Contains(lstMsg, Function(s) s.Contains("Nessuna attività da avanzare"))
+        Assert.Single(op.lstTesti, Function(s) s.Contains("Nessuna attività da avanzare"))
         Assert.Null(frm.grAvut.DataSource)
       Finally
         ChiudiForm(frm, host)
