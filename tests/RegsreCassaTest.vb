@@ -16,13 +16,17 @@ Public Class RegsreCassaTest
   Private Sub PulisciAltro(ByVal oCld As CLD__BASE)
     oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
     oCld.ExecutePar("DELETE FROM refites WHERE codditt = @p0 AND ret_codtes IN (9211, 9212)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM tabrett WHERE codditt = @p0 AND tb_codrett = 9211", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM relinkpt WHERE codditt = @p0 AND rel_codrett = 9211", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo = 'RetailBloccoVisPrezzi' AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
     oCld.ExecutePar("DELETE FROM repratresi WHERE codditt = @p0 AND pr_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.CLIENTE)
   End Sub
 
   ''' <summary>Opens the till on RegsreFormTest's rows and runs prova(till, entity messages, operator, db); then closes it and cleans up.</summary>
-  Private Sub Prova(ByVal prova As Action(Of Object, List(Of String), OperatoreCheRisponde, CLD__BASE))
+  Private Sub Prova(ByVal prova As Action(Of Object, List(Of String), OperatoreCheRisponde, CLD__BASE), Optional ByVal prima As Action(Of CLD__BASE) = Nothing)
     Dim oCld As CLD__BASE = t.Dati()
     PulisciAltro(oCld)
+    If prima IsNot Nothing Then prima(oCld)
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Dim lstMsg As New List(Of String)
@@ -670,5 +674,60 @@ Public Class RegsreCassaTest
             Assert.Equal(-24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
             Assert.Equal(2D, NTSCDec(frm.edQuant.Text))
           End Sub)
+  End Sub
+  ''' <summary>
+  ''' A 3 x 2 promotion on the article: the till lists it among those in force, and 3 typed in the quantity box of
+  ''' its line runs the promotions again, one piece of three given (24,40).
+  ''' </summary>
+  <Fact>
+  Public Sub Promozioni_MostrateERicalcolateSullaQuantita()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_quantm, tb_quantn) VALUES (@p0, 9201, 'Tre per due 201', 'S', @p1, 3, 2)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Contains("9201 - Tre per due 201", CStr(frm.edInfoPromoRich.Text))
+            Batti(frm.edQuant, "3")
+            Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>The article with a 10 % promotion typed twice: the second line, promoted after its detail, shows its 10 in the Sconto box.</summary>
+  <Fact>
+  Public Sub PromozioneSullaSecondaRiga_ScontoNelBox()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_scont1) VALUES (@p0, 9201, 'Sconto 201', 'S', @p1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            BattiArticolo(frm)
+            Assert.Equal(2, frm.dsGsre.Tables("CORPO").Rows.Count)
+            Assert.Equal(10D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(1)!ec_scont1))
+            Assert.Equal(10D, NTSCDec(frm.edSconto.Text))
+          End Sub)
+  End Sub
+
+  ''' <summary>A card typed in the Cliente box: its customer and the card are the sale's (the card's button shows it), and the promotion of its card type gives the article its 10 % (10,98).</summary>
+  <Fact>
+  Public Sub TesseraNelCliente_PromozioneDellaTessera()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente 201 Rossi')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
+            oCld.ExecutePar("INSERT INTO tabrett (codditt, tb_codrett, tb_desrett) VALUES (@p0, 9211, 'Oro 201')", CLE__APP.DBTIPO.DBAZI, Ditta)
+            oCld.ExecutePar("INSERT INTO refites (codditt, ret_codtes, ret_destes, ret_intest, ret_conto, ret_coddest, ret_codrett) VALUES (@p0, 9211, 'Tessera 9211', 'Rossi 201', @p1, 0, 9211)", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
+            oCld.ExecutePar("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_scont1) VALUES (@p0, 9201, 'Sconto oro 201', 'S', @p1, 10)", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.ART)
+            oCld.ExecutePar("INSERT INTO relinkpt (codditt, rel_codrett, rel_codrepr, rel_abilitato, rel_prior) VALUES (@p0, 9211, 9201, 'S', 1)", CLE__APP.DBTIPO.DBAZI, Ditta)
+            Batti(frm.edEt_conto, "9211")
+            Assert.Equal(CLIENTE2, NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_conto))
+            Assert.Equal("Rossi 201", CStr(frm.cmdTessera.Text))
+            BattiArticolo(frm)
+            Assert.Equal(10.98D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>With RetailBloccoVisPrezzi on for the operator, the till hides the prices of a sale: the grid's price and value, the price box and Da pagare.</summary>
+  <Fact>
+  Public Sub BloccoVisPrezzi_PrezziNascosti()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({False, False, False, False, True}, {CBool(frm.ec_preziva.Visible), CBool(frm.xxo_valoreiva.Visible), CBool(frm.edPrezzo.Visible), CBool(frm.lbXx_dapagare.Visible), CBool(frm.lbNotAvailable.Visible)})
+          End Sub, Sub(oCld) oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, 'RetailBloccoVisPrezzi', @p1, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore))
   End Sub
 End Class

@@ -198,9 +198,8 @@ Partial Public Class FRMREGSRE
                     grvRighe.SetFocusedRowCellValue(ec_codart, NTSZOOM.strIn)
                     If Not oPar.strDescr.Trim = "" Then grvRighe.SetFocusedRowCellValue(ec_tctaglia, oPar.strDescr)
                     ' Picked into the cell: the line is confirmed as one typed there (its detail and
-                    ' promotions), and its boxes show it.
+                    ' promotions).
                     oCleGsre.RecordSalva(dcCorpo.Position, False, grvRighe.NTSGetCurrentDataRow)
-                    AggiornaValoriCampi()
                 Else
                     ' The focused row already has a code and edCodart is in use, so the article is
                     ' appended instead of overwriting.

@@ -187,7 +187,7 @@ Partial Public Class CLEREGSRE
     ''' discounts 1-6 (tb_scont1..6; tb_sconto as the first when they are none), the discount in value
     ''' tb_scontv a piece and, for M x N (tb_quantm, tb_quantn), the pieces given every M as a
     ''' discount in value. The promotions given to a line go in ec_codrepr1..6; a link's stop flag
-    ''' ends the promotions of that line. Points promotions (V, Q) change no price. Then the totals.
+    ''' ends the promotions of that line. Points promotions (V, Q) change no price. Then the totals, and the screen told (AGGIPROMO, AGGICAMPI).
     ''' </summary>
     Public Overridable Sub CalcolaPromozioni(Optional ByVal bRicarica As Boolean = False, Optional ByVal bTotali As Boolean = True)
         Try
@@ -245,6 +245,9 @@ Partial Public Class CLEREGSRE
                 CalcolaRiga(dr)
             Next
             If bTotali Then CalcolaTotali()
+            ' The screen shows the promotions in force and the current line as they now are.
+            ThrowRemoteEvent(New NTSEventArgs("AGGIPROMO", ""))
+            ThrowRemoteEvent(New NTSEventArgs("AGGICAMPI", ""))
         Catch ex As Exception
             Errore(ex)
         Finally

@@ -53,9 +53,12 @@ Partial Public Class CLEREGSRE
             lTessera = 0
             ' The generic customer shown again in the customer's panel.
             ThrowRemoteEvent(New NTSEventArgs("DESCRCLIE", ""))
+            ds = dsGsre
+            ' The promotions are read again for the new sale (no card yet): the screen shows none of an earlier sale (AGGIPROMO).
+            dttPromo = New DataTable
+            ThrowRemoteEvent(New NTSEventArgs("AGGIPROMO", ""))
             CalcolaTotali()
             dttEt.AcceptChanges()
-            ds = dsGsre
             Return True
         Catch ex As Exception
             Return Errore(ex)
@@ -278,6 +281,8 @@ Partial Public Class CLEREGSRE
                 bInCompilaRiga = False
             End Try
             CalcolaTotali()
+            ' A quantity on a line already confirmed: its promotions again (M x N, minimum value).
+            If e.Column.ColumnName = "ec_quant" AndAlso NTSCStr(e.Row!ec_codart) <> "" AndAlso NTSCStr(e.Row!xxo_bnew) <> "S" Then CalcolaPromozioni()
         End If
         If e.Column.ColumnName <> "ec_codart" Then Return
         If drArticoloRifiutato Is e.Row Then
@@ -348,6 +353,8 @@ Partial Public Class CLEREGSRE
             End If
             bHasChanges = True
             CalcolaTotali()
+            ' Prices hidden for the operator (RetailBloccoVisPrezzi): the screen hides them again, the line's with them.
+            If bBloccoVisPrezzi Then ThrowRemoteEvent(New NTSEventArgs("BLCVISPRZ", ""))
             ' A new line confirmed with its article (xxo_bnew S): the screen opens its detail and applies the
             ' promotions (MODINSART), unless it is the screen's own new line (bNonValidare) or the detail is open.
             If Not bDelete AndAlso drCur IsNot Nothing AndAlso drCur.RowState <> DataRowState.Deleted AndAlso drCur.RowState <> DataRowState.Detached AndAlso _
@@ -566,7 +573,13 @@ Partial Public Class CLEREGSRE
                 Case "et_conto"
                     ' Another customer: loaded, and the screen told (DESCRCLIE).
                     If e.Row.RowState = DataRowState.Detached Then Return
-                    If dttClie IsNot Nothing AndAlso dttClie.Rows.Count > 0 AndAlso NTSCInt(dttClie.Rows(0)!an_conto) = NTSCInt(e.Row!et_conto) Then Return
+                    ' A card typed in the customer's box (lTesseraTmp) is the sale's: its button and its promotions (TESSERACL, CalcolaPromozioni).
+                    Dim bTessera As Boolean = lTesseraTmp <> 0
+                    If bTessera Then lTessera = lTesseraTmp : lTesseraTmp = 0
+                    If dttClie IsNot Nothing AndAlso dttClie.Rows.Count > 0 AndAlso NTSCInt(dttClie.Rows(0)!an_conto) = NTSCInt(e.Row!et_conto) Then
+                        If bTessera Then ThrowRemoteEvent(New NTSEventArgs("TESSERACL", "")) : CalcolaPromozioni(True)
+                        Return
+                    End If
                     ' A code that is no customer/supplier of the company is refused, as the documents refuse it: the customer before stays.
                     Dim dtt As DataTable = Nothing
                     If NTSCInt(e.Row!et_conto) <> 0 AndAlso (Not ocldBase.ValCodiceDb(NTSCInt(e.Row!et_conto).ToString, strDittaCorrente, "ANAGRACF", "N", "", dtt) OrElse dtt.Rows.Count = 0) Then
@@ -576,6 +589,7 @@ Partial Public Class CLEREGSRE
                     End If
                     CaricaCliente(NTSCInt(e.Row!et_conto))
                     ThrowRemoteEvent(New NTSEventArgs("DESCRCLIE", ""))
+                    If bTessera Then ThrowRemoteEvent(New NTSEventArgs("TESSERACL", "")) : CalcolaPromozioni(True)
                     Return
             End Select
             If e.Column.ColumnName <> "et_codpaga" AndAlso e.Column.ColumnName <> "et_codpaga2" AndAlso e.Column.ColumnName <> "et_pagato2valu" Then Return

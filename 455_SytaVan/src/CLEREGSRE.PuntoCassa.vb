@@ -72,7 +72,14 @@ Partial Public Class CLEREGSRE
             strTipoRkStampaScontrino = Opzione("TipoRkStampaScontrino", "BCTNZ")
             strTipiPagamentoRicaricaTessera = Opzione("TipiPagamentoRicaricaTessera", "C")
             If LeggiPers("RetailClieGenerico", dtt) Then lClienteGenerico = NTSCInt(dtt.Rows(0)!val)
+            Dim bBloccati As Boolean = bBloccoVisPrezzi
             If LeggiPers("RetailBloccoVisPrezzi", dtt) Then bBloccoVisPrezzi = NTSCInt(dtt.Rows(0)!val) <> 0
+            ' The screen hides the prices (BLCVISPRZ), or shows them again once they are no longer hidden (SBLVISPRZ).
+            If bBloccoVisPrezzi Then
+                ThrowRemoteEvent(New NTSEventArgs("BLCVISPRZ", ""))
+            ElseIf bBloccati Then
+                ThrowRemoteEvent(New NTSEventArgs("SBLVISPRZ", ""))
+            End If
         Catch ex As Exception
             Errore(ex)
         End Try
