@@ -691,6 +691,18 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>A subtotal of the sale is listed in the promotions' box (SCONTI); the new sale after Cancella lists it no more.</summary>
+  <Fact>
+  Public Sub Subtotale_NelBoxPromozioni_NonNellaVenditaDopo()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            frm.cmdSubtotale.PerformClick()
+            Assert.Contains("SUBTOTALE", CStr(frm.edInfoPromoRich.Text))
+            frm.cmdCancella.PerformClick()
+            Assert.DoesNotContain("SUBTOTALE", CStr(frm.edInfoPromoRich.Text))
+          End Sub)
+  End Sub
+
   ''' <summary>The article with a 10 % promotion typed twice: the second line, promoted after its detail, shows its 10 in the Sconto box.</summary>
   <Fact>
   Public Sub PromozioneSullaSecondaRiga_ScontoNelBox()

@@ -415,6 +415,8 @@ Partial Public Class CLEREGSRE
             drS!ec_descr = oApp.Tr(Me, 130100000000020107, "SUBTOTALE")
             drS!xxo_valoreiva = dTot
             dttEc.Rows.Add(drS)
+            ' The screen lists it with the promotions (AGGIPROMO).
+            ThrowRemoteEvent(New NTSEventArgs("AGGIPROMO", ""))
             Return True
         Catch ex As Exception
             Return Errore(ex)
