@@ -59,6 +59,7 @@ Public Class VebollEventiEntitaTest
     Sql("DELETE FROM tabtpbf WHERE codditt = @p0 AND tb_codtpbf IN (9748, 9749)", Ditta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9748")
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+    Sql("DELETE FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1", Ditta, Cliente)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
   End Sub
 
@@ -66,7 +67,7 @@ Public Class VebollEventiEntitaTest
   ''' FRMVEBOLL on a new DDT of series EV for the customer, whose goods lie in its own warehouse 9749; kind 9748 plain,
   ''' kind 9749 with the customer's warehouse as the document's (tb_magazcl M).
   ''' </summary>
-  Private Function NuovoDdt(ByRef host As Form) As Object
+  Private Function NuovoDdt(ByRef host As Form, Optional ByVal frmNuova As Form = Nothing) As Object
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
@@ -83,7 +84,7 @@ Public Class VebollEventiEntitaTest
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, 9748, 'Vendita 748', -1, 1, 0, 0, 0, 'N', 'V')", Ditta)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz, tb_magazcl) VALUES (@p0, 9748, 'DDT 748', 9748, 9748, 'N'), (@p0, 9749, 'DDT presso cliente 748', 9748, 0, 'M')", Ditta)
     Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9748, 'Rimessa 748')")
-    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+    Dim frm As Object = ApriDietroLicenza(If(frmNuova, New FRMVEBOLL), host)
     frm.cbTipoDoc.SelectedValue = "B"
     frm.edAnnoDoc.Text = "2026"
     frm.edSerieDoc.Text = "EV"
@@ -93,6 +94,42 @@ Public Class VebollEventiEntitaTest
     Digita(frm.edEt_conto, Cliente.ToString)
     Return frm
   End Function
+
+  ''' <summary>
+  ''' In FRMVEBOLL and FRMVEBOLL_F, for the customer with destinations 1 and 2: Destinazione 1 and Destin. diversa 2 2 are taken,
+  ''' then 7 and 9, which the customer lacks, are refused with a message and the fields keep 1 and 2.
+  ''' </summary>
+  <Fact>
+  Public Sub DestinazioniCheIlClienteNonHa_Rifiutate()
+    For Each fNuova As Func(Of Form) In New Func(Of Form)() {Function() New FRMVEBOLL, Function() New FRMVEBOLL_F}
+      Dim host As Form = Nothing
+      Dim frm As Object = Nothing
+      Using op As New OperatoreCheRisponde
+        Try
+          frm = NuovoDdt(host, fNuova())
+          Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES (@p0, @p1, 1, 'Deposito 1'), (@p0, @p1, 2, 'Deposito 2')", Ditta, Cliente)
+          For Each r As Object() In New Object()() {New Object() {frm.edEt_coddest, "et_coddest", "1", "7"}, New Object() {frm.edEt_coddest2, "et_coddest2", "2", "9"}}
+            Dim ts As DevExpress.XtraTab.XtraTabControl = frm.tsBoll
+            For i As Integer = 0 To ts.TabPages.Count - 1
+              If ts.TabPages(i).Contains(r(0)) Then ts.SelectedTabPageIndex = i
+            Next
+            ' FRMVEBOLL_F shows the footer's transport panel by its button.
+            If TypeOf frm Is FRMVEBOLL_F AndAlso r(1) = "et_coddest2" Then frm.cmdPiedeTrasporto.PerformClick()
+            For Each strCod As String In New String() {r(2), r(3)}
+              Digita(r(0), strCod)
+              PremiTasto(r(0), Keys.Tab)
+            Next
+            Assert.True(NTSCInt(r(2)) = NTSCInt(frm.oCleBoll.dttET.Rows(0)(r(1))), String.Join(" | ", op.lstTesti))
+            Assert.Equal(r(2), r(0).Text)
+          Next
+          Assert.Equal(2, op.lstTesti.Where(Function(t) t.Contains("Destinazione inesistente")).Count)
+        Finally
+          If frm IsNot Nothing Then ChiudiForm(frm, host)
+          Pulisci()
+        End Try
+      End Using
+    Next
+  End Sub
 
   ''' <summary>The kind of DDT that takes the customer's warehouse, typed after the account: the head's warehouse is the customer's.</summary>
   <Fact>

@@ -196,6 +196,20 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function BeforeColUpdate_TESTA_et_codagen2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return DescriviCodice(e, "TABCAGE", "xx_codagen2", "N")
   End Function
+  ' A destination the account lacks (destdiv) is refused as the order's (585 CLEORGSOR): a message, the column keeps its value.
+  Public Overridable Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return Destinazione(e)
+  End Function
+  Public Overridable Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    Return Destinazione(e)
+  End Function
+  Private Function Destinazione(ByVal e As DataColumnChangeEventArgs) As Boolean
+    If NTSCInt(e.ProposedValue) = 0 OrElse ocldBase.OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2",
+                                                                      CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue)).Rows.Count > 0 Then Return True
+    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000005, "Destinazione inesistente")))
+    e.ProposedValue = e.Row(e.Column.ColumnName)
+    Return False
+  End Function
 
   ''' <summary>
   ''' The account typed in the head of a new document (its row in dttEt_conto, read by the Before hook) gives the head

@@ -98,10 +98,10 @@ Public Class CLEORGSOR
   ''' A destination typed or picked shows its name beside it (xx_coddest, xx_coddest2), as the order opened gives it; one the
   ''' customer lacks is refused (a message, the old code kept), as the other programs refuse it.
   ''' </summary>
-  Public Overridable Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+  Public Overrides Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return Destinazione(e, "xx_coddest", True)
   End Function
-  Public Overridable Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+  Public Overrides Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return Destinazione(e, "xx_coddest2", False)
   End Function
   Private Function Destinazione(ByVal e As DataColumnChangeEventArgs, ByVal strCampoDescr As String, ByVal bProvincia As Boolean) As Boolean
