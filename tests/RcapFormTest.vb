@@ -118,7 +118,8 @@ Public Class RcapFormTest
   ''' <summary>
   ''' The order progressives come from the open order rows, residual quantity and value: ordered (O, H),
   ''' committed (R, Y), booked (V), to order ($); a fulfilled row counts for nothing; an article with
-  ''' orders only gets its row; keyord is made again with the open rows.
+  ''' orders only gets its row; keyord is made again as the order's save writes it (586 CLDORGSOR), every row with
+  ''' the factor 1 of an open row ordered or committed, else 0, which the first commit and the availability multiply by.
   ''' </summary>
   <Fact>
   Public Sub TlbElabora_ProgressiviOrdiniDaiMovimenti()
@@ -145,7 +146,8 @@ Public Class RcapFormTest
         Assert.Equal("ZZRCAP2", NTSCStr(dtt.Rows(1)!ap_codart))
         Assert.Equal(5D, NTSCDec(dtt.Rows(1)!ap_daordi))
         Assert.Equal(50D, NTSCDec(dtt.Rows(1)!ap_vdaordi))
-        Assert.Equal(5, oCld.OpenRecordset("SELECT ko_numord FROM keyord WHERE codditt = '" & DittaRcap & "'").Rows.Count)
+        dtt = oCld.OpenRecordset("SELECT ko_tipork, ko_numord, ko_ordin, ko_impeg FROM keyord WHERE codditt = '" & DittaRcap & "' ORDER BY ko_numord")
+        Assert.Equal("O1:1/0 H2:1/0 O3:0/0 R4:0/1 V5:0/0 $6:0/0", String.Join(" ", dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!ko_tipork) & NTSCInt(r!ko_numord) & ":" & NTSCInt(r!ko_ordin) & "/" & NTSCInt(r!ko_impeg))))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

@@ -134,21 +134,24 @@ Public Class CLDMGRCAP
   End Function
 
   ''' <summary>
-  ''' Makes the company's order keys (keyord) again from its open order rows (movord on testord):
-  ''' the residual quantity as ordered or committed by the kind of the order (ProgressiviOrdini).
+  ''' Makes the company's order keys (keyord) again from its order rows (movord on testord) as the order's save writes them
+  ''' (586 CLDORGSOR.SalvaOrdine): the factor 1 that makes an open row ordered or committed by the kind of the order
+  ''' (ProgressiviOrdini), else 0 (a fulfilled row, the other kinds); the job and lot of an article that keeps them.
   ''' </summary>
   Public Overridable Function RicreaKeyord(ByVal strDitta As String) As Integer
     ExecutePar("DELETE FROM keyord WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta)
     Return ExecutePar("INSERT INTO keyord (codditt, ko_tipork, ko_anno, ko_serie, ko_numord, ko_riga, ko_codart, ko_magaz, ko_fase, ko_conto, ko_datcons," & _
-                      " ko_ordin, ko_impeg, ko_commecap, ko_ubicaz)" & _
+                      " ko_ordin, ko_impeg, ko_commecap, ko_lottop, ko_ubicaz)" & _
                       " SELECT movord.codditt, movord.mo_tipork, movord.mo_anno, movord.mo_serie, movord.mo_numord, movord.mo_riga, movord.mo_codart, movord.mo_magaz," & _
                       " COALESCE(movord.mo_fase, 0), testord.td_conto, movord.mo_datcons," & _
-                      " CASE WHEN movord.mo_tipork IN (" & ProgressiviOrdini(0)(1) & ") THEN " & RESIDUO & " ELSE 0 END," & _
-                      " CASE WHEN movord.mo_tipork IN (" & ProgressiviOrdini(1)(1) & ") THEN " & RESIDUO & " ELSE 0 END," & _
-                      " movord.mo_commeca, movord.mo_ubicaz FROM movord" & _
+                      " CASE WHEN movord.mo_tipork IN (" & ProgressiviOrdini(0)(1) & ") AND COALESCE(movord.mo_flevas, ' ') <> 'S' THEN 1 ELSE 0 END," & _
+                      " CASE WHEN movord.mo_tipork IN (" & ProgressiviOrdini(1)(1) & ") AND COALESCE(movord.mo_flevas, ' ') <> 'S' THEN 1 ELSE 0 END," & _
+                      " CASE WHEN ar_gescomm = 'S' THEN COALESCE(movord.mo_commeca, 0) ELSE 0 END, CASE WHEN ar_geslotti = 'S' THEN COALESCE(movord.mo_lotto, 0) ELSE 0 END," & _
+                      " movord.mo_ubicaz FROM movord" & _
                       " INNER JOIN testord ON movord.codditt = testord.codditt AND movord.mo_tipork = testord.td_tipork AND movord.mo_anno = testord.td_anno" & _
                       " AND movord.mo_serie = testord.td_serie AND movord.mo_numord = testord.td_numord" & _
-                      " WHERE movord.codditt = @p0 AND COALESCE(movord.mo_flevas, ' ') <> 'S' AND movord.mo_codart IS NOT NULL", CLE__APP.DBTIPO.DBAZI, strDitta)
+                      " LEFT JOIN artico ON artico.codditt = movord.codditt AND ar_codart = movord.mo_codart" & _
+                      " WHERE movord.codditt = @p0 AND movord.mo_codart IS NOT NULL", CLE__APP.DBTIPO.DBAZI, strDitta)
   End Function
 
   ''' <summary>Makes the company's keys of the provisional movements (keyprb) again from them (movprb on testprb).</summary>
