@@ -3,7 +3,8 @@ Imports Xunit
 ''' <summary>
 ''' What FRMVEBOLL (behind the purchase check) does on its entity's events as a DDT is typed: the subcontracting
 ''' warehouse proposed by the account and kind (ProponiMagazzinoCLav), and a row's code that is no article, taken from
-''' the suppliers' catalogue (SelCatForn, FRMMGCACL) or chosen among the articles it begins (SELCODART:, FRM__ARTI).
+''' the suppliers' catalogue (SelCatForn, FRMMGCACL) or chosen among the articles it begins (SELCODART:, FRM__ARTI); a
+''' destination the customer lacks, refused (FRMVEBOLL_F too).
 ''' </summary>
 Public Class VebollEventiEntitaTest
   Private Const Cliente As Integer = 97480001
