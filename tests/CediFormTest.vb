@@ -123,6 +123,40 @@ Public Class CediFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 79 item 1: every area ticked, every area deleted to the end (the .PIK folder beside Rpt missing, and the
+  ''' budget tables and tasks.tsk_basedur missing from db/, stopped the run at Budget).
+  ''' </summary>
+  <Fact>
+  Public Sub CmdElimina_OgniArea_FinoAllaFine()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO budven (codditt, bv_tipork, bv_anno) VALUES ('" & Dest & "', 'V', 2024)")
+    oCld.Execute("INSERT INTO provvig (codditt) VALUES ('" & Dest & "')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SuDialogo("FRM__ELDA", Sub(f)
+                                                   ' Every area; "Mantieni i progressivi" is an option of Magazzino, not an area.
+                                                   For Each ck As CheckBox In DirectCast(f, Form).Controls.OfType(Of CheckBox)()
+                                                     ck.Checked = ck IsNot f.ckMantieni
+                                                   Next
+                                                   f.cmdConferma.PerformClick()
+                                                 End Sub)
+          frm.cmdElimina.PerformClick()
+        End Using
+        Assert.Contains("Eliminazione dati relativi alla ditta '" & Dest & "' terminata.", op.lstTesti)
+        Assert.Equal(0, Conta(oCld, "budven", Dest))
+        Assert.Equal(0, Conta(oCld, "provvig", Dest))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM budven WHERE codditt = '" & Dest & "'")
+        oCld.Execute("DELETE FROM provvig WHERE codditt = '" & Dest & "'")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub CmdElimina_NessunaSceltaPoiAnnulla_NonElimina()
     Dim oCld As CLD__BASE = Dati()

@@ -8,12 +8,14 @@ Imports Xunit
 Public Class CxbudgFormTest
   Private Const ESCOMPG As Integer = 91
   Private Const ESERCIZIO As Integer = 2091
+  Private Const CLIENTE As Integer = 99241001
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.ExecutePar("DELETE FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG)
-    oCld.ExecutePar("DELETE FROM caschebud WHERE pb_tipork = 'Y' AND pb_codgrua = 0 AND pb_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
-    oCld.ExecutePar("DELETE FROM caschebut WHERE pbt_tipork = 'Y' AND pbt_codgrua = 0 AND pbt_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
+    oCld.ExecutePar("DELETE FROM caschebud WHERE pb_tipork IN ('Y', 'K') AND pb_codgrua = 0 AND pb_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
+    oCld.ExecutePar("DELETE FROM caschebut WHERE pbt_tipork IN ('Y', 'K') AND pbt_codgrua = 0 AND pbt_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
     oCld.ExecutePar("DELETE FROM tabesco WHERE codditt = @p0 AND tb_codesco = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESERCIZIO)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
   End Sub
 
   ''' <summary>The fiscal year ESERCIZIO of the company and a schema of three rows: two input rows (Dare, Avere) and a progressive total.</summary>
@@ -23,12 +25,15 @@ Public Class CxbudgFormTest
     Pulisci(oCld)
     oCld.ExecutePar("INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser, tb_codescg, tb_desesco) VALUES (@p0, @p1, @p2, @p3, @p4, 'Test 241')",
                     CLE__APP.DBTIPO.DBAZI, Ditta, ESERCIZIO, New Date(ESERCIZIO, 1, 1), New Date(ESERCIZIO, 12, 31), ESCOMPG)
-    oCld.ExecutePar("INSERT INTO caschebut (pbt_codgrua, pbt_tipork, pbt_codtcdc, pbt_coddica, pbt_escompg, pbt_rev, pbt_descr) VALUES (0, 'Y', 0, '', @p0, 0, 'Schema test 241')",
-                    CLE__APP.DBTIPO.DBAZI, ESCOMPG)
-    For Each r As Object() In New Object() {New Object() {1, 10, "I", "D"}, New Object() {2, 20, "I", "A"}, New Object() {3, 30, "T", "D"}}
-      oCld.ExecutePar("INSERT INTO caschebud (pb_codgrua, pb_tipork, pb_codtcdc, pb_coddica, pb_escompg, pb_rev, pb_riga, pb_ordin, pb_codscbg, pb_codvoca, pb_tipovoc, pb_darave, pb_gestqtab, pb_coddriv) " &
-                      "VALUES (0, 'Y', 0, '', @p0, 0, @p1, @p2, '', '', @p3, @p4, 'S', '')", CLE__APP.DBTIPO.DBAZI, ESCOMPG, r(0), r(1), r(2), r(3))
+    For Each strTipo As String In New String() {"Y", "K"}
+      oCld.ExecutePar("INSERT INTO caschebut (pbt_codgrua, pbt_tipork, pbt_codtcdc, pbt_coddica, pbt_escompg, pbt_rev, pbt_descr) VALUES (0, @p1, 0, '', @p0, 0, @p2)",
+                      CLE__APP.DBTIPO.DBAZI, ESCOMPG, strTipo, "Schema test 241 " & strTipo)
+      For Each r As Object() In New Object() {New Object() {1, 10, "I", "D"}, New Object() {2, 20, "I", "A"}, New Object() {3, 30, "T", "D"}}
+        oCld.ExecutePar("INSERT INTO caschebud (pb_codgrua, pb_tipork, pb_codtcdc, pb_coddica, pb_escompg, pb_rev, pb_riga, pb_ordin, pb_codscbg, pb_codvoca, pb_tipovoc, pb_darave, pb_gestqtab, pb_coddriv) " &
+                        "VALUES (0, @p5, 0, '', @p0, 0, @p1, @p2, '', '', @p3, @p4, 'S', '')", CLE__APP.DBTIPO.DBAZI, ESCOMPG, r(0), r(1), r(2), r(3), strTipo)
+      Next
     Next
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Cliente 241')", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
     Return oCld
   End Function
 
@@ -71,6 +76,56 @@ Public Class CxbudgFormTest
         Assert.Equal(50D, NTSCDec(dtt.Rows(5)!bu_val))
         Assert.Equal(36, NTSCInt(oCld.OpenRecordsetPar("SELECT COUNT(*) FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG).Rows(0)(0)))
       Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Issue 79 item 4: Nuovo, the customer schema picked in FRMCXSESC, year and customer in FRMCXNUBU, Conferma: the
+  ''' customer's budget is made (anagra.an_codtcdc, its entity type, was missing from db/: a .NET error).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbNuovo_BudgetDelCliente_EInCabudget()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCXBUDG, host)
+      Dim lstAperte As New List(Of String)
+      Dim tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                               If Not f.Visible OrElse lstAperte.Contains(f.GetType.Name) Then Continue For
+                               Dim d As Object = f
+                               Select Case f.GetType.Name
+                                 Case "FRMCXSESC"
+                                   d.edPbt_escompg.Text = ESCOMPG.ToString
+                                   d.edPbt_descr.Text = "241 K"
+                                   d.cmdRicerca.PerformClick()
+                                 Case "FRMCXNUBU"
+                                   d.edEsercizio.Focus()
+                                   d.edEsercizio.Text = ESERCIZIO.ToString
+                                   d.edCodNum.Focus()
+                                   d.edCodNum.Text = CLIENTE.ToString
+                                   d.cmdAnnulla.Focus()
+                                 Case Else
+                                   Continue For
+                               End Select
+                               lstAperte.Add(f.GetType.Name)
+                               d.cmdConferma.PerformClick()
+                               If f.Visible Then f.Close()
+                             Next
+                           End Sub
+      Try
+        tmr.Start()
+        frm.tlbNuovo.PerformClick()
+        tmr.Stop()
+        Assert.Equal(New String() {"FRMCXSESC", "FRMCXNUBU"}, lstAperte.ToArray)
+        Assert.Equal(36, NTSCInt(oCld.OpenRecordsetPar("SELECT COUNT(*) FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1 AND bu_tipork = 'K' AND bu_codcli = @p2",
+                                                       CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG, CLIENTE).Rows(0)(0)))
+      Finally
+        tmr.Dispose()
         ChiudiForm(frm, host)
         Pulisci(oCld)
       End Try

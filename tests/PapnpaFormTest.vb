@@ -4,8 +4,8 @@ Imports Xunit
 ''' 158: the posting of the professional-billing documents FRMPAPNPA (BNPAPNPA, C#) on CLEVEPNFA
 ''' (515) and CLDVEPNFA (172). Its module (extended mask 128) is not in the demo licence, so it is
 ''' opened behind CLE__APP.CanExecute as RunChild does next: the selected types of the year are posted
-''' from the toolbar (Elabora) and the others left alone; a missing entry date stops the run, and a
-''' document whose type has no posting causal is left out with the reason in the run's log.
+''' from the toolbar (Elabora) and the others left alone; an empty entry date posts each document on its own
+''' date, and a document whose type has no posting causal is left out with the reason in the run's log.
 ''' </summary>
 Public Class PapnpaFormTest
   Private Const Anno As Integer = 2093
@@ -106,7 +106,7 @@ Public Class PapnpaFormTest
   End Sub
 
   <Fact>
-  Public Sub TlbElabora_SenzaDataOCausale_NonContabilizza()
+  Public Sub TlbElabora_SenzaCausale_NonContabilizza()
     Dim oCld As CLD__BASE = Dati()
     Documento(oCld, "1", 4, 9159)
     Dim host As Form = Nothing
@@ -114,17 +114,36 @@ Public Class PapnpaFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
       Try
         Dim oCle As CLEVEPNFA = CType(frm.oClePnfa, CLEVEPNFA)
-        Dim lstMsg As New List(Of String)
-        AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
-        Selezione(frm, "")
-        frm.tlbElabora.PerformClick()
-        Assert.Contains(lstMsg, Function(s) s.Contains("data di registrazione"))
-        ' With the date, the document whose type has no posting causal is refused to the log.
+        ' The document whose type has no posting causal is refused to the log.
         Selezione(frm, New Date(Anno, 3, 31).ToShortDateString)
         frm.tlbElabora.PerformClick()
         Assert.True(oCle.LogError)
         Assert.Contains("non ha una causale contabile", IO.File.ReadAllText(oCle.LogFileName))
         Assert.Equal(0, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Issue 79 item 3: the entry date left empty, each document is registered on its own date (it was refused).</summary>
+  <Fact>
+  Public Sub TlbElabora_SenzaData_OgniDocumentoAllaSuaData()
+    Dim oCld As CLD__BASE = Dati()
+    Documento(oCld, "1", 1, 9158)
+    Documento(oCld, "3", 2, 9158)
+    oCld.Execute("UPDATE testmag SET tm_datdoc = '" & Anno & "-04-20' WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc = 2")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
+      Try
+        Selezione(frm, "")
+        frm.tlbElabora.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT DISTINCT pn_tmnumdoc, pn_datreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " ORDER BY pn_tmnumdoc")
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(New Date(Anno, 3, 10), CDate(dtt.Rows(0)!pn_datreg).Date)
+        Assert.Equal(New Date(Anno, 4, 20), CDate(dtt.Rows(1)!pn_datreg).Date)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

@@ -91,7 +91,7 @@ Partial Public Class CLEVEPNFA
       Dim strErr As String = ""
       If lstTipork.Count = 0 Then
         strErr = oApp.Tr(Me, 134015000000000103, "Selezionare almeno un tipo di documento da elaborare")
-      ElseIf Not IsDate(strDatregForm) Then
+      ElseIf strDatregForm.Trim <> "" AndAlso Not IsDate(strDatregForm) Then
         strErr = oApp.Tr(Me, 134015000000000104, "Indicare una data di registrazione valida")
       ElseIf nAnnoDoc = 0 Then
         strErr = oApp.Tr(Me, 134015000000000105, "Indicare l'anno dei documenti da contabilizzare")

@@ -40,9 +40,9 @@ Partial Public Class CLEVEPNFA
 
   ''' <summary>
   ''' Posts document strTipork/nAnno/strSerie/lNumdoc of the current company with entry date
-  ''' strDatreg and year of competence nEscomp (0: the entry's year); bModifica: the document was
-  ''' posted before. strProg names the calling program in the log. True when posted; False, with
-  ''' LogError set and the reason in the log, when it can't be.
+  ''' strDatreg (blank: the document's date) and year of competence nEscomp (0: the entry's year);
+  ''' bModifica: the document was posted before. strProg names the calling program in the log. True
+  ''' when posted; False, with LogError set and the reason in the log, when it can't be.
   ''' </summary>
   Public Overridable Function ElaboraSingoloDoc(ByVal strProg As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String,
                                                 ByVal lNumdoc As Integer, ByVal strDatreg As String, ByVal nEscomp As Integer, ByVal bModifica As Boolean) As Boolean
@@ -106,7 +106,7 @@ Partial Public Class CLEVEPNFA
         End If
       End If
 
-      Dim dtDatreg As Date = NTSCDate(strDatreg)
+      Dim dtDatreg As Date = If(IsDate(strDatreg), NTSCDate(strDatreg), NTSCDate(dtrTm("tm_datdoc")))
       If nEscomp = 0 Then nEscomp = dtDatreg.Year
       dbConn = oCldPnfa.ApriDB()
       oCldPnfa.ApriTrans(dbConn)

@@ -116,6 +116,12 @@ ALTER TABLE attprevcd ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS avlavp (codditt varchar(12));
 ALTER TABLE avlavp ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
+CREATE TABLE IF NOT EXISTS budgetd (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS budgetdmen (codditt varchar(12));
+
+CREATE TABLE IF NOT EXISTS budgetmen (codditt varchar(12));
+
 CREATE TABLE IF NOT EXISTS cabudget (codditt varchar(12));
 ALTER TABLE cabudget ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
@@ -361,6 +367,7 @@ ALTER TABLE pnnote ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS prevent (codditt varchar(12));
 ALTER TABLE prevent ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE prevent ADD COLUMN IF NOT EXISTS pre_actcost integer;
+ALTER TABLE prevent ADD COLUMN IF NOT EXISTS pre_costotot numeric(18,6);
 ALTER TABLE prevent ADD COLUMN IF NOT EXISTS pre_diffcost integer;
 ALTER TABLE prevent ADD COLUMN IF NOT EXISTS pre_remcost numeric(18,6);
 ALTER TABLE prevent ADD COLUMN IF NOT EXISTS pre_totcost numeric(18,6);
@@ -798,6 +805,7 @@ ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actcost numeric(18,6);
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actdur integer;
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actqta numeric(18,6);
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_actwork integer;
+ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_basedur numeric(18,6);
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_cost numeric(18,6);
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_diffcost integer;
 ALTER TABLE tasks ADD COLUMN IF NOT EXISTS tsk_diffdur integer;
