@@ -124,8 +124,8 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 79 item 1: every area ticked, every area deleted to the end (the .PIK folder beside Rpt missing, and the
-  ''' budget tables and tasks.tsk_basedur missing from db/, stopped the run at Budget).
+  ''' Issue 79 item 1: everything ticked, every area deleted to the end (the .PIK folder beside Rpt missing stopped the
+  ''' run, and so did columns and tables missing from db/: the budget tables, tasks.tsk_basedur, the kept progressives).
   ''' </summary>
   <Fact>
   Public Sub CmdElimina_OgniArea_FinoAllaFine()
@@ -137,9 +137,8 @@ Public Class CediFormTest
       Dim frm As Object = Apri(host)
       Try
         Using dlg As New SuDialogo("FRM__ELDA", Sub(f)
-                                                   ' Every area; "Mantieni i progressivi" is an option of Magazzino, not an area.
                                                    For Each ck As CheckBox In DirectCast(f, Form).Controls.OfType(Of CheckBox)()
-                                                     ck.Checked = ck IsNot f.ckMantieni
+                                                     ck.Checked = True
                                                    Next
                                                    f.cmdConferma.PerformClick()
                                                  End Sub)
