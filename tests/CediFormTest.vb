@@ -123,6 +123,39 @@ Public Class CediFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 79 item 1: everything ticked, every area deleted to the end (the .PIK folder beside Rpt missing stopped the
+  ''' run, and so did columns and tables missing from db/: the budget tables, tasks.tsk_basedur, the kept progressives).
+  ''' </summary>
+  <Fact>
+  Public Sub CmdElimina_OgniArea_FinoAllaFine()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO budven (codditt, bv_tipork, bv_anno) VALUES ('" & Dest & "', 'V', 2024)")
+    oCld.Execute("INSERT INTO provvig (codditt) VALUES ('" & Dest & "')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SuDialogo("FRM__ELDA", Sub(f)
+                                                   For Each ck As CheckBox In DirectCast(f, Form).Controls.OfType(Of CheckBox)()
+                                                     ck.Checked = True
+                                                   Next
+                                                   f.cmdConferma.PerformClick()
+                                                 End Sub)
+          frm.cmdElimina.PerformClick()
+        End Using
+        Assert.Contains("Eliminazione dati relativi alla ditta '" & Dest & "' terminata.", op.lstTesti)
+        Assert.Equal(0, Conta(oCld, "budven", Dest))
+        Assert.Equal(0, Conta(oCld, "provvig", Dest))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM budven WHERE codditt = '" & Dest & "'")
+        oCld.Execute("DELETE FROM provvig WHERE codditt = '" & Dest & "'")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub CmdElimina_NessunaSceltaPoiAnnulla_NonElimina()
     Dim oCld As CLD__BASE = Dati()
