@@ -283,4 +283,29 @@ Public Class CediFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 76 item 4: "Importa dati da altra ditta", wider than its 24 pixel button, reads on one line: the caption marks one
+  ''' band of rows clear of the face's top (wrapped, the button showed the foot of one line and, below a gap, the head of the next).
+  ''' </summary>
+  <Fact>
+  Public Sub CmdImporta_DidascaliaSuUnaRiga()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim bt As Button = frm.cmdImporta
+        Using bmp As New Bitmap(bt.Width, bt.Height)
+          bt.DrawToBitmap(bmp, New Rectangle(0, 0, bt.Width, bt.Height))
+          Dim cFondo As Color = bmp.GetPixel(bt.Width \ 2, 3)
+          Dim righe As List(Of Integer) = Enumerable.Range(3, bt.Height - 6).Where(Function(y) Enumerable.Range(3, bt.Width - 6).Any(Function(x) bmp.GetPixel(x, y) <> cFondo)).ToList
+          Assert.True(righe.Count > 5 AndAlso righe.First > 3 AndAlso righe.Last - righe.First + 1 = righe.Count, "caption's rows: " & String.Join(",", righe))
+        End Using
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -159,6 +159,7 @@ Public Class GaccFormTest
   ''' <summary>
   ''' Issue 73 item 2: "Accesso per Operatore" on the test's program: the operator enabled shows ticked; his tick clicked
   ''' off and Conferma writes "N" in accopeu (Mono's check column showed and wrote True/False: "Abilitazione True non ammessa").
+  ''' Issue 76 item 5: the tick is drawn (Mono drew every "S" box blank), and gone once clicked off.
   ''' </summary>
   <Fact>
   Public Sub AccessoPerOperatore_TolgoLaSpunta_ScriveN()
@@ -172,8 +173,10 @@ Public Class GaccFormTest
                            tmr.Stop()
                            Dim grid As DataGridView = frmDlg.Controls.OfType(Of DataGridView).Single
                            Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) NTSCStr(r.Cells("codice").Value) = "ZZGACC").Index
-                           bSpuntato = CBool(grid.Rows(nRiga).Cells("xx_abilit").FormattedValue)
-                           Clicca(grid, grid.GetCellDisplayRectangle(1, nRiga, False).Left + 40, grid.GetCellDisplayRectangle(1, nRiga, False).Top + 10)
+                           Dim rc As Rectangle = grid.GetCellDisplayRectangle(1, nRiga, False)
+                           Dim nPrima As Integer = TrattiScuri(grid, rc)
+                           Clicca(grid, rc.Left + 40, rc.Top + 10)
+                           bSpuntato = CBool(grid.Rows(nRiga).Cells("xx_abilit").FormattedValue) AndAlso nPrima > TrattiScuri(grid, rc) + 3
                            Dim cmd As Button = frmDlg.Controls.OfType(Of FlowLayoutPanel).Single.Controls.OfType(Of Button).Single(Function(b) b.Text = "Conferma")
                            Clicca(cmd, 10)
                            If frmDlg.Visible Then frmDlg.Close()
@@ -194,4 +197,13 @@ Public Class GaccFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The dark pixels that grid draws inside the check box in the middle of cell rc (its tick's).</summary>
+  Private Function TrattiScuri(ByVal grid As DataGridView, ByVal rc As Rectangle) As Integer
+    Using bmp As New Bitmap(grid.Width, grid.Height)
+      grid.DrawToBitmap(bmp, New Rectangle(0, 0, grid.Width, grid.Height))
+      Dim xC As Integer = rc.Left + rc.Width \ 2, yC As Integer = rc.Top + rc.Height \ 2
+      Return Enumerable.Range(xC - 4, 9).Sum(Function(x) Enumerable.Range(yC - 4, 9).Count(Function(y) bmp.GetPixel(x, y).GetBrightness < 0.4))
+    End Using
+  End Function
 End Class

@@ -271,4 +271,33 @@ Public Class MgschcFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 76 item 6: "Dalla data" 870002, then Stampa a video: the box refuses the date ("Data non valida") and puts back its
+  ''' last valid one, which the print reads (it read the text: "String was not recognized as a valid DateTime.").
+  ''' </summary>
+  <Fact>
+  Public Sub DallaDataIllegibile_StampaAVideo_RiprendeLUltimaValida()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMMGSCHC, host)
+      Try
+        Selezione(frm, Cli1, Cli1)
+        frm.edDadata.Focus()
+        frm.edDadata.SelectAll()
+        Digita(frm.edDadata, "870002")
+        frm.tlbStampaVideo.PerformClick()
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Data non valida"))
+        Assert.DoesNotContain(op.lstTesti, Function(s) s.Contains("DateTime"))
+        Assert.Equal("01/01/2024", frm.edDadata.Text)
+      Finally
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Name = "frmPreview").ToList
+          f.Dispose()
+        Next
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

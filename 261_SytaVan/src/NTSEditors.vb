@@ -511,13 +511,14 @@ Public Class NTSTextBoxData
     End Set
   End Property
 
-  ''' <summary>When the box is left the date is written out in full; a date that can't be read is refused.</summary>
+  ''' <summary>When the box is left the date is written out in full; a date that can't be read is refused, and the last valid one put back.</summary>
   Protected Overrides Sub OnValidating(ByVal e As CancelEventArgs)
     Dim dt As Date
     If Text.Trim = "" Then
       If Not NTSNullable Then
         Dim strMsg As String = "Data obbligatoria" & If(strCaption <> "", ": " & strCaption, "")
         If oMenu IsNot Nothing Then oMenu.App.MsgBoxErr(strMsg) Else MessageBox.Show(strMsg)
+        Text = CStr(OldEditValue)
         e.Cancel = True
         Return
       End If
@@ -525,6 +526,7 @@ Public Class NTSTextBoxData
       If dt < NTSMinDate OrElse dt > NTSMaxDate Then
         Dim strMsg As String = "Data fuori dai limiti (" & NTSMinDate.ToString(FORMATO) & " - " & NTSMaxDate.ToString(FORMATO) & ")"
         If oMenu IsNot Nothing Then oMenu.App.MsgBoxErr(strMsg) Else MessageBox.Show(strMsg)
+        Text = CStr(OldEditValue)
         e.Cancel = True
         Return
       End If
@@ -533,6 +535,7 @@ Public Class NTSTextBoxData
     Else
       Dim strMsg As String = "Data non valida" & If(strCaption <> "", ": " & strCaption, "")
       If oMenu IsNot Nothing Then oMenu.App.MsgBoxErr(strMsg) Else MessageBox.Show(strMsg)
+      Text = CStr(OldEditValue)
       e.Cancel = True
       Return
     End If

@@ -839,9 +839,9 @@ namespace DevExpress.XtraEditors
         public SimpleButton()
         {
             Appearance.ChangedInternal += (s, e) => Appearance.ApplyTo(this);
-            var flags = typeof(ButtonBase).GetField("text_format_flags", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
-            flags?.SetValue(this, (TextFormatFlags)flags.GetValue(this) & ~TextFormatFlags.TextBoxControl);
+            textFlags?.SetValue(this, (TextFormatFlags)textFlags.GetValue(this) & ~TextFormatFlags.TextBoxControl);
         }
+        static readonly System.Reflection.FieldInfo textFlags = typeof(ButtonBase).GetField("text_format_flags", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public bool AllowFocus { get { return GetStyle(ControlStyles.Selectable); } set { SetStyle(ControlStyles.Selectable, value); TabStop = value; } }
@@ -869,6 +869,13 @@ namespace DevExpress.XtraEditors
             }
         }
         public SimpleButtonImageOptions ImageOptions { get; } = new SimpleButtonImageOptions();
+        /// <summary>A caption wider than a button whose text area holds one line stays on that line (wrapped, it showed half of each).</summary>
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            var f = (TextFormatFlags)textFlags.GetValue(this);
+            textFlags.SetValue(this, ClientSize.Height - 8 < 2 * Font.Height ? f | TextFormatFlags.SingleLine : f & ~TextFormatFlags.SingleLine);
+            base.OnPaint(e);
+        }
     }
     public class SimpleButtonImageOptions
     {

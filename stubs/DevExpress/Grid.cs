@@ -392,6 +392,14 @@ namespace DevExpress.XtraGrid.Columns
                 bool on = IsOn(value);
                 value = on;
                 formattedValue = FormattedValueType == typeof(CheckState) ? (object)(on ? CheckState.Checked : CheckState.Unchecked) : on;
+                // Mono draws the box from the cell's own Value ("S" is no tick) unless an edit changed it: the tick is handed over for the drawing
+                if (!EditingCellValueChanged)
+                {
+                    EditingCellFormattedValue = formattedValue; EditingCellValueChanged = true;
+                    try { base.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts); }
+                    finally { EditingCellValueChanged = false; }
+                    return;
+                }
             }
             base.Paint(graphics, clipBounds, cellBounds, rowIndex, elementState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts);
         }
