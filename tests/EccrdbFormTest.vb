@@ -170,6 +170,46 @@ Public Class EccrdbFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Connetti to a transit database not there yet (the server reached through master), Crea makes it (on the stand-in a
+  ''' schema of the company's database), then Crea makes every view and table of the program's scripts in it, the views
+  ''' reading the company's rows; the company's own tables stay as they are.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdCrea_DatabaseDiTransito_VisteSulleTabelleDellaDitta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DROP SCHEMA IF EXISTS ectransito CASCADE")
+    oCld.Execute("DELETE FROM tabmaga WHERE codditt = " & CStrSQL(Ditta) & " AND tb_codmaga = 9779")
+    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_webvis) VALUES (" & CStrSQL(Ditta) & ", 9779, 'WEB 79', 'S')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
+      Try
+        frm.edServerIstanza.Text = Settings()("DB_HOST")
+        frm.opAutenticazioneIDPassword.Checked = True
+        frm.edLogin.Text = Settings()("DB_USER")
+        frm.edPassword.Text = Settings()("DB_PASSWORD")
+        frm.edDatabase.Text = "EcTransito"
+        frm.cmdConnetti.PerformClick()
+        Assert.False(CBool(frm.bConnesso))
+        frm.cmdCrea.PerformClick()
+        Assert.True(CBool(frm.bConnesso))
+        frm.tsCrdb.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        frm.tlbCrea.PerformClick()
+        Assert.Contains("create tutte correttamente", op.lstTesti.Last())
+        Dim dtt As DataTable = frm.dttCrdb
+        Assert.Equal(dtt.Rows.Count, oCld.OpenRecordset("SELECT table_name FROM information_schema.tables WHERE table_schema = 'ectransito'").Rows.Count)
+        Assert.Equal("WEB 79", NTSCStr(oCld.OpenRecordset("SELECT tb_desmaga FROM ectransito.tabmaga WHERE tb_codmaga = 9779").Rows(0)!tb_desmaga))
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tablename FROM pg_tables WHERE schemaname = 'public' AND tablename = 'tabmaga'").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DROP SCHEMA IF EXISTS ectransito CASCADE")
+        oCld.Execute("DELETE FROM tabmaga WHERE codditt = " & CStrSQL(Ditta) & " AND tb_codmaga = 9779")
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub CmdConnetti_SenzaServer_NonConnette()
     Dim host As Form = Nothing

@@ -34,7 +34,28 @@ namespace SqlServerStandIn
             : (inner.FullState & ConnectionState.Open) != 0 ? ConnectionState.Open
             : (inner.FullState & ConnectionState.Connecting) != 0 ? ConnectionState.Connecting : ConnectionState.Closed;
 
-        public override void Open() => inner.Open();
+        // The server's databases: master is the home database's public schema (its catalog, db/schema/565.sql), and a
+        // database made here (CREATE DATABASE, a schema of the home database) is opened as that schema, public behind it.
+        // The home database is the first one opened by name (the company's, at login).
+        static string home;
+        public override void Open()
+        {
+            var b = new NpgsqlConnectionStringBuilder(inner.ConnectionString);
+            if (string.Equals(b.Database, "master", StringComparison.OrdinalIgnoreCase)) { b.Database = home ?? "postgres"; inner.ConnectionString = b.ConnectionString; }
+            try { inner.Open(); }
+            catch (PostgresException e) when (e.SqlState == "3D000" && home != null)
+            {
+                var schema = b.Database.ToLowerInvariant();
+                b.Database = home; b.SearchPath = "\"" + schema.Replace("\"", "\"\"") + "\",public"; inner.ConnectionString = b.ConnectionString;
+                inner.Open();
+                using (var c = new NpgsqlCommand("SELECT 1 FROM pg_namespace WHERE nspname = @s", inner))
+                {
+                    c.Parameters.AddWithValue("s", schema);
+                    if (c.ExecuteScalar() == null) { inner.Close(); throw e; }
+                }
+            }
+            if (home == null && b.SearchPath == null && !string.IsNullOrEmpty(inner.Database) && inner.Database != "postgres") home = inner.Database;
+        }
         public override void Close() { Transaction = null; inner.Close(); }
         public override void ChangeDatabase(string databaseName) => inner.ChangeDatabase(databaseName);
         public override DataTable GetSchema() => inner.GetSchema();

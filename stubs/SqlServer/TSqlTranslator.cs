@@ -247,14 +247,19 @@ namespace SqlServerStandIn
             }
             for (int i = 0; i < t.Count; i++)
             {
-                // dbo.x, db.dbo.x, server.db.dbo.x, db..x -> x
+                // dbo.x -> x; db.dbo.x, server.db.dbo.x, db..x -> public.x (the home database's own; a database made here is a schema of it)
                 if (t[i].Ident && t[i].Name == "dbo" && NextTok(t, i).Op("."))
                 {
-                    int dot = Next(t, i), p = Prev(t, i);
+                    int dot = Next(t, i), p = Prev(t, i), dbo = i;
                     while (p >= 0 && t[p].Op(".") && Prev(t, p) >= 0 && t[Prev(t, p)].Ident) { i = Prev(t, p); p = Prev(t, i); }   // server.db.dbo.x too
-                    t.RemoveRange(i, dot - i + 1); i--;
+                    t.RemoveRange(i, dot - i + 1);
+                    if (i < dbo) t.InsertRange(i, Tokenize("public."));
+                    i--;
                 }
-                else if (t[i].Ident && i + 2 < t.Count && t[i + 1].Op(".") && t[i + 2].Op(".")) { t.RemoveRange(i, 3); i--; }
+                else if (t[i].Ident && i + 2 < t.Count && t[i + 1].Op(".") && t[i + 2].Op(".")) { t.RemoveRange(i, 3); t.InsertRange(i, Tokenize("public.")); i--; }
+                // ODBC literals {ts '..'}, {d '..'}, {t '..'} -> CAST('..' AS timestamp / date / time)
+                else if (t[i].Op("{") && NextTok(t, i).IsAny(Set("ts d t")) && Next(t, Next(t, i)) is int v && v > 0 && t[v].Kind == Kind.Str && NextTok(t, v).Op("}"))
+                    Splice(t, i, Next(t, v), "CAST(" + t[v].Text + " AS " + (NextTok(t, i).Is("d") ? "date" : NextTok(t, i).Is("t") ? "time" : "timestamp") + ")");
                 // x + + 'text' (unary plus, which SQL Server takes on a string too): the second + goes
                 else if (t[i].Op("+") && Prev(t, i) >= 0 && t[Prev(t, i)].Op("+")) { t.RemoveAt(i); i--; }
                 // table hints: WITH (NOLOCK), (NOLOCK), WITH (ROWLOCK, UPDLOCK), WITH (INDEX(ix))
@@ -298,6 +303,7 @@ namespace SqlServerStandIn
             if (call != null) return prefix + call;
             for (int i = 0; i < t.Count; i++)    // BEGIN/COMMIT/ROLLBACK TRAN
                 if (t[i].Is("tran") && PrevTok(t, i).IsAny(Set("begin commit rollback"))) t[i] = new Tok(Kind.Word, "TRANSACTION");
+            if (sig.Count > 2 && first.Is("create") && sig[1].Is("database")) return prefix + "CREATE SCHEMA " + sig[2].Text;   // a database made here: a schema of the home database (SqlServerConnection)
             if (first.Is("create") || first.Is("alter")) Ddl(t);
             TempTables(t, first);
             if (first.Is("update")) t = Update(t);
@@ -314,6 +320,8 @@ namespace SqlServerStandIn
                     t[i] = new Tok(Kind.Str, "''::text");                                              // a date = '' is 1900-01-01 (setup.sql)
                 else if (t[i].Ident && t[i].Name == "table_schema" && !PrevTok(t, i).Op(".") && Comparison(NextTok(t, i)))
                     t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() THEN 'dbo' ELSE table_schema END)");   // INFORMATION_SCHEMA: the current schema is SQL Server's dbo
+                else if (t[i].Ident && t[i].Name == "table_catalog" && !PrevTok(t, i).Op(".") && Comparison(NextTok(t, i)))
+                    t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() AND table_schema <> 'public' THEN table_schema ELSE table_catalog END)");   // a database made here is its schema
             }
             return prefix + Emit(t);
         }
