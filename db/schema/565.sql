@@ -34,10 +34,6 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_dtorgif2 timestamp;
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codform numeric(18,6);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_coddire numeric(18,6);
 DO $$ BEGIN
-  FOR i IN 1..24 LOOP
-    EXECUTE format('ALTER TABLE artprotc ADD COLUMN IF NOT EXISTS apt_esist%1$s numeric(18,6), ADD COLUMN IF NOT EXISTS apt_impeg%1$s numeric(18,6),'
-                   ' ADD COLUMN IF NOT EXISTS apt_ordin%1$s numeric(18,6), ADD COLUMN IF NOT EXISTS apt_prenot%1$s numeric(18,6)', lpad(i::text, 2, '0'));
-  END LOOP;
   FOR i IN 1..5 LOOP
     EXECUTE format('ALTER TABLE artclas%1$s ADD COLUMN IF NOT EXISTS acl_gif%1$s varchar(255), ADD COLUMN IF NOT EXISTS acl_note%1$s text', i);
     EXECUTE format('CREATE TABLE IF NOT EXISTS artclas%1$slin (codditt varchar(12) NOT NULL, %2$s acx_codvalu integer NOT NULL,'
