@@ -17,6 +17,7 @@ Public Class RegsreCassaTest
     oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
     oCld.ExecutePar("DELETE FROM refites WHERE codditt = @p0 AND ret_codtes IN (9211, 9212)", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("DELETE FROM repratresi WHERE codditt = @p0 AND pr_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.CLIENTE)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'Z201AR2'", CLE__APP.DBTIPO.DBAZI, Ditta)
   End Sub
 
   ''' <summary>Opens the till on RegsreFormTest's rows and runs prova(till, entity messages, operator, db); then closes it and cleans up.</summary>
@@ -594,7 +595,7 @@ Public Class RegsreCassaTest
 
   ''' <summary>
   ''' Apri (FRMREAPRI), its filters on orders and receipts (Corrispettivo): "con questo PC" ticked lists this cash
-  ''' point's alone, not a receipt of another; a receipt number typed lists that receipt alone (TESTMAGC tm_numsco).
+  ''' point's alone, not a receipt of another; a receipt number typed lists that receipt alone (TESTMAGC tm_numsco), showing its number.
   ''' </summary>
   <Fact>
   Public Sub Apri_FiltriQuestoPcENumeroScontrino()
@@ -605,7 +606,7 @@ Public Class RegsreCassaTest
                               CLE__APP.DBTIPO.DBAZI, Ditta, Date.Today.Year, o(0), Date.Today, RegsreFormTest.CLIENTE, o(1))
               oCld.ExecutePar("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_numsco) VALUES (@p0, 'C', @p1, ' ', @p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, Date.Today.Year, o(0), o(2))
             Next
-            Dim lstPc As New List(Of Integer), lstSco As New List(Of Integer)
+            Dim lstPc As New List(Of Integer), lstSco As New List(Of Integer), strNumSco As String = ""
             Dim Numeri = Function(d As Object) CType(d.grZoom, DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) NTSCInt(CType(r.DataBoundItem, DataRowView)!et_numcom)).OrderBy(Function(n) n).ToList
             Try
               Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
@@ -618,6 +619,7 @@ Public Class RegsreCassaTest
                                                          Digita(d.edNumSco, "77")
                                                          d.cmdCerca.PerformClick()
                                                          lstSco = Numeri(d)
+                                                         strNumSco = NTSCStr(d.grZoom.Rows(0).Cells(CType(d.grZoom, DataGridView).Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "et_numsco").Index).FormattedValue)
                                                          d.ckCorrispettivo.Checked = False
                                                        End Sub)
                 frm.cmdApri.PerformClick()
@@ -627,6 +629,7 @@ Public Class RegsreCassaTest
             End Try
             Assert.Equal({NUMCOM, 920192}, lstPc.ToArray)
             Assert.Equal({920193}, lstSco.ToArray)
+            Assert.Equal("77", strNumSco)
           End Sub)
   End Sub
 
@@ -669,6 +672,58 @@ Public Class RegsreCassaTest
             Assert.Equal(-2D, NTSCDec(frm.dsGsre.Tables("CORPO").Rows(0)!ec_quant))
             Assert.Equal(-24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
             Assert.Equal(2D, NTSCDec(frm.edQuant.Text))
+          End Sub)
+  End Sub
+
+  ''' <summary>Clicks the grid's Cod. Art. cell of line nRiga (-1: the new line), types strCodice and presses Enter.</summary>
+  Private Shared Sub BattiNellaCella(ByVal frm As Object, ByVal nRiga As Integer, ByVal strCodice As String)
+    Dim gr As DataGridView = frm.grRighe
+    Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_codart").Index, If(nRiga < 0, gr.NewRowIndex, nRiga), False)
+    Clicca(gr, rc.X + 5, rc.Y + 5)
+    Digita(If(gr.EditingControl, CType(gr, Control)), strCodice)
+    PremiTasto(gr, Keys.Enter)
+  End Sub
+
+  ''' <summary>A code that is no article typed in the grid's Cod. Art. cell of a new sale, Enter: refused with its message, no line left, and the sale goes on.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnoto_RifiutatoLaVenditaProsegue()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiNellaCella(frm, -1, "Z201XX")
+            Assert.Contains(lstMsg, Function(s) s.Contains("Z201XX") AndAlso s.Contains("inesistente"))
+            Assert.Empty(frm.dsGsre.Tables("CORPO").Select(""))
+            BattiArticolo(frm)
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>Difettoso, the article (its detail confirmed): a return line marked D, -1 piece, -12,20 to pay.</summary>
+  <Fact>
+  Public Sub Difettoso_RigaDiResoMarcataD()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            frm.cmdDifetto.PerformClick()
+            BattiArticolo(frm)
+            Dim dr As DataRow = frm.dsGsre.Tables("CORPO").Rows(0)
+            Assert.Equal("D", NTSCStr(dr!xxo_reso))
+            Assert.Equal(-1D, NTSCDec(dr!ec_quant))
+            Assert.Equal(-12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>Two lines of the article, the first changed to another article in its Cod. Art. cell: the detail (FRMREARTI) opens for that line.</summary>
+  <Fact>
+  Public Sub CellaArticolo_RigaPrecedenteCambiata_SuoDettaglio()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES (@p0, 'Z201AR2', 'Articolo 201 due', 'PZ', @p1, 'N')", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.IVA)
+            BattiArticolo(frm)
+            BattiArticolo(frm)
+            Dim strDettaglio As String = ""
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d)
+                                                       strDettaglio = CStr(d.edEc_codart.Text)
+                                                       d.cmdConferma.PerformClick()
+                                                     End Sub)
+              BattiNellaCella(frm, 0, "Z201AR2")
+            End Using
+            Assert.Equal("Z201AR2", strDettaglio)
           End Sub)
   End Sub
 End Class

@@ -179,9 +179,8 @@ Partial Public Class FRMREGSRE
                 oCleGsre.bNonValidare = True
             End If
 
-            ' Always targets the last row. With bCreateNewRow False this reopens the detail of the
-            ' existing last row.
-            dcCorpo.Position = dsGsre.Tables("CORPO").Rows.Count - 1
+            ' The row just added; with bCreateNewRow False the line confirmed, the current one.
+            If bCreateNewRow OrElse dcCorpo.Position < 0 Then dcCorpo.Position = dsGsre.Tables("CORPO").Rows.Count - 1
             cmdDettaglio_Click(Me, Nothing)
 
             If bCreateNewRow Then

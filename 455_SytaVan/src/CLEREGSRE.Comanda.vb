@@ -238,7 +238,7 @@ Partial Public Class CLEREGSRE
             dr!ec_prelist = dPrezzo
             dr!ec_prezzo = dPrezzo
             dr!ec_preziva = Math.Round(dPrezzo * (1D + NTSCDec(dr!xxo_aliq) / 100D), 2)
-            If bReso Then dr!ec_quant = -Math.Abs(dQuant) : dr!xxo_reso = "R"
+            If bReso OrElse bDifetto Then dr!ec_quant = -Math.Abs(dQuant) : dr!xxo_reso = If(bReso, "R", "D")
             CalcolaRiga(dr)
         Finally
             bInCompilaRiga = bPrima
@@ -863,7 +863,7 @@ Partial Public Class CLEREGSRE
                     If bOperatCorr AndAlso NTSCStr(dr!tm_opnome) <> strOp Then Continue For
                     If bQuestoPc AndAlso NTSCStr(dr!tm_codrepc) <> strPc Then Continue For
                     dttZoom.Rows.Add(NTSCStr(dr!tm_tipork), NTSCStr(dr!tm_serie), NTSCStr(dr!an_descr1), NTSCStr(dr!tm_opnome), NTSCStr(dr!tm_codrepc), NTSCStr(dr!tb_desrepc), NTSCStr(dr!tm_flevas), NTSCStr(dr!tm_andescr1), NTSCStr(dr!tm_andescr2), _
-                                     NTSCInt(dr!tm_anno), NTSCInt(dr!tm_numdoc), NTSCInt(dr!tm_conto), 0, NTSCDec(dr!tm_totdoc), 0D, dr!tm_datdoc, DBNull.Value)
+                                     NTSCInt(dr!tm_anno), NTSCInt(dr!tm_numdoc), NTSCInt(dr!tm_conto), NTSCInt(dr!tm_numsco), NTSCDec(dr!tm_totdoc), 0D, dr!tm_datdoc, DBNull.Value)
                 Next
             Next
             If dttZoom.Rows.Count = 0 Then

@@ -151,18 +151,20 @@ Public Class CLDREGSRE
                                 CLE__APP.DBTIPO.DBAZI, strDitta, strTipork, nAnno, strSerie, lNumdoc)
     End Function
 
-    ''' <summary>The documents of customer lConto (0: all) dated between dtDa and dtA, of receipt lNumSco (TESTMAGC tm_numsco; 0: any), with the customer's name (an_descr1) and the cash point's (tb_desrepc).</summary>
+    ''' <summary>The documents of customer lConto (0: all) dated between dtDa and dtA, of receipt lNumSco (TESTMAGC tm_numsco; 0: any), with their receipt's number, the customer's name (an_descr1) and the cash point's (tb_desrepc).</summary>
     Public Overridable Function CercaDoc(ByVal strDitta As String, ByVal lConto As Integer, ByVal dtDa As Date, ByVal dtA As Date, ByVal strTipork As String, ByVal lNumSco As Integer) As DataTable
-        Dim strSQL As String = "SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc, tm_opnome, tm_codrepc, tm_flevas, tm_andescr1, tm_andescr2, an_descr1, tb_desrepc FROM testmag" & _
+        Dim strSQL As String = "SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc, tm_opnome, tm_codrepc, tm_flevas, tm_andescr1, tm_andescr2, an_descr1, tb_desrepc," & _
+                               " (SELECT MAX(c.tm_numsco) FROM testmagc c WHERE c.codditt = testmag.codditt AND c.tm_tipork = testmag.tm_tipork AND c.tm_anno = testmag.tm_anno" & _
+                               " AND c.tm_serie = testmag.tm_serie AND c.tm_numdoc = testmag.tm_numdoc) AS tm_numsco FROM testmag" & _
                                " LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND anagra.an_conto = testmag.tm_conto" & _
                                " LEFT JOIN tabrepc ON tabrepc.codditt = testmag.codditt AND tabrepc.tb_codrepc = testmag.tm_codrepc" & _
                                " WHERE testmag.codditt = @p0 AND tm_datdoc >= @p1 AND tm_datdoc < @p2"
-        If lConto <> 0 Then strSQL &= " AND tm_conto = " & lConto.ToString
+        If lConto <> 0 Then strSQL &= " AND tm_conto = @p5"
         If strTipork <> "" Then strSQL &= " AND tm_tipork = @p3"
         If lNumSco <> 0 Then strSQL &= " AND EXISTS (SELECT 1 FROM testmagc WHERE testmagc.codditt = testmag.codditt AND testmagc.tm_tipork = testmag.tm_tipork" & _
                                         " AND testmagc.tm_anno = testmag.tm_anno AND testmagc.tm_serie = testmag.tm_serie AND testmagc.tm_numdoc = testmag.tm_numdoc AND testmagc.tm_numsco = @p4)"
         strSQL &= " ORDER BY tm_datdoc DESC, tm_numdoc DESC"
-        Return OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, dtDa.Date, dtA.Date.AddDays(1), strTipork, lNumSco)
+        Return OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, dtDa.Date, dtA.Date.AddDays(1), strTipork, lNumSco, lConto)
     End Function
 #End Region
 

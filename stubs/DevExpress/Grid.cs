@@ -301,7 +301,8 @@ namespace DevExpress.XtraGrid
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && RowChangedUnderEditor()) CancelEdit();
-            if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEdit() || rowIndex >= Rows.Count)) return false;
+            if (committing && rowIndex < 0) { movedOff = true; return false; }
+            if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEditHoldingCell() || rowIndex >= Rows.Count)) return false;
             // the row left is ended (its update events, which may keep it) before the focus and the list's position move off it
             int left = CurrentCellAddress.Y, n = Rows.Count;
             var view = mainView as ColumnView;
@@ -313,6 +314,17 @@ namespace DevExpress.XtraGrid
             if (view != null && rowIndex != left && CurrentCellAddress.Y == left) view.RowLeft = GridControl.InvalidRowHandle;
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
+        }
+        // A commit that drops its own row (a screen refusing the value removes its line) moves the current cell off it while Mono's
+        // EndEdit still holds it, which went on with none (NullReferenceException, the program ended): that move waits for the edit's end.
+        bool committing, movedOff;
+        bool EndEditHoldingCell()
+        {
+            committing = true;
+            try { if (EndEdit() && !movedOff) return true; }
+            finally { committing = false; }
+            if (movedOff) { movedOff = false; base.SetCurrentCellAddressCore(-1, -1, false, false, false); }
+            return false;
         }
         // A click on a cell of another row makes its move first, as Mono's mouse-down makes it: the row left may change the rows as
         // it goes (its save answered No: the row dropped, or the table loaded again), and Mono's went on with the row number it had
