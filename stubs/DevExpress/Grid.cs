@@ -300,8 +300,8 @@ namespace DevExpress.XtraGrid
         // is written (FRMCGSCAD's row colours), for which Mono's grid builds its rows again, and it went on moving on the rows it had.
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
+            if (committing && rowIndex < 0 && Binding != null && CurrentCellAddress.Y >= Binding.Count) { movedOff = true; return false; }
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && RowChangedUnderEditor()) CancelEdit();
-            if (committing && rowIndex < 0) { movedOff = true; return false; }
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEditHoldingCell() || rowIndex >= Rows.Count)) return false;
             // the row left is ended (its update events, which may keep it) before the focus and the list's position move off it
             int left = CurrentCellAddress.Y, n = Rows.Count;
@@ -315,8 +315,8 @@ namespace DevExpress.XtraGrid
             if (ok && rowIndex >= 0 && rowIndex == NewRowIndex && CurrentCellAddress.Y != rowIndex) ok = base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
             return ok;
         }
-        // A commit that drops its own row (a screen refusing the value removes its line) moves the current cell off it while Mono's
-        // EndEdit still holds it, which went on with none (NullReferenceException, the program ended): that move waits for the edit's end.
+        // A commit that drops its own row from the list (a screen refusing the value removes its line) moves the current cell off it while
+        // Mono's EndEdit still holds it, which went on with none (NullReferenceException, the program ended): that move waits for the edit's end.
         bool committing, movedOff;
         bool EndEditHoldingCell()
         {
