@@ -765,7 +765,6 @@ Public Class RegsreCassaTest
           End Sub, Sub(oCld) oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, 'RetailBloccoVisPrezzi', @p1, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore))
   End Sub
 
-
   ''' <summary>Clicks the grid's Cod. Art. cell of line nRiga (-1: the new line), types strCodice and presses Enter.</summary>
   Private Shared Sub BattiNellaCella(ByVal frm As Object, ByVal nRiga As Integer, ByVal strCodice As String)
     Dim gr As DataGridView = frm.grRighe
