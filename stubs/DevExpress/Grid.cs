@@ -371,7 +371,8 @@ namespace DevExpress.XtraGrid
             }
             e.Cancel = true;
             view.AddNewRow();
-            if (CurrentCell != null && !Rows[CurrentCell.RowIndex].IsNewRow) { CurrentCell = Rows[CurrentCell.RowIndex].Cells[e.ColumnIndex]; BeginEdit(true); }
+            // the cell already current is not set again: Mono's move, on rows its list's reset has just rebuilt (the till's filter), failed
+            if (CurrentCell != null && !Rows[CurrentCell.RowIndex].IsNewRow) { if (CurrentCell.ColumnIndex != e.ColumnIndex) CurrentCell = Rows[CurrentCell.RowIndex].Cells[e.ColumnIndex]; BeginEdit(true); }
         }
 
         protected override void OnDataError(bool displayErrorDialogIfNoHandler, DataGridViewDataErrorEventArgs e)
