@@ -4,6 +4,11 @@ Option Explicit On
 ''' <summary>What 500 CLEMGDOCU and 141 CLEVEBOLL read of the article codes through the document data class.</summary>
 Partial Public Class CLDMGDOCU
 
+  ''' <summary>True when account lConto of strDitta has destination lCoddest (destdiv).</summary>
+  Public Overridable Function EsisteDestinazione(ByVal strDitta As String, ByVal lConto As Integer, ByVal lCoddest As Integer) As Boolean
+    Return OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, lCoddest).Rows.Count > 0
+  End Function
+
   ''' <summary>Takes lock dtDataLock of the current operator on a document (doclock).</summary>
   Public Overridable Function DocumentLockAdd(ByVal strDitta As String, ByVal dtDataLock As Date, ByVal strTipork As String, ByVal nAnno As Integer,
                                               ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lVers As Integer) As Boolean

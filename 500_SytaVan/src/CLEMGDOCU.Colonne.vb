@@ -204,8 +204,7 @@ Partial Public Class CLEMGDOCU
     Return Destinazione(e)
   End Function
   Private Function Destinazione(ByVal e As DataColumnChangeEventArgs) As Boolean
-    If NTSCInt(e.ProposedValue) = 0 OrElse ocldBase.OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2",
-                                                                      CLE__APP.DBTIPO.DBAZI, strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue)).Rows.Count > 0 Then Return True
+    If NTSCInt(e.ProposedValue) = 0 OrElse oCldDocu.EsisteDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue)) Then Return True
     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000005, "Destinazione inesistente")))
     e.ProposedValue = e.Row(e.Column.ColumnName)
     Return False

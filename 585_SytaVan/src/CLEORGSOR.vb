@@ -99,17 +99,12 @@ Public Class CLEORGSOR
   ''' customer lacks is refused (a message, the old code kept), as the other programs refuse it.
   ''' </summary>
   Public Overrides Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return Destinazione(e, "xx_coddest", True)
+    Return MyBase.BeforeColUpdate_TESTA_et_coddest(sender, e) AndAlso Destinazione(e, "xx_coddest", True)
   End Function
   Public Overrides Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return Destinazione(e, "xx_coddest2", False)
+    Return MyBase.BeforeColUpdate_TESTA_et_coddest2(sender, e) AndAlso Destinazione(e, "xx_coddest2", False)
   End Function
   Private Function Destinazione(ByVal e As DataColumnChangeEventArgs, ByVal strCampoDescr As String, ByVal bProvincia As Boolean) As Boolean
-    If NTSCInt(e.ProposedValue) <> 0 AndAlso Not oCldGsor.EsisteDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue)) Then
-      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 585000000000000009, "Destinazione inesistente")))
-      e.ProposedValue = e.Row(e.Column.ColumnName)
-      Return False
-    End If
     e.Row(strCampoDescr) = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), bProvincia)
     Return True
   End Function

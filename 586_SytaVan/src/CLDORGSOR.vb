@@ -139,11 +139,6 @@ Public Class CLDORGSOR
     Return String.Join(" - ", lst)
   End Function
 
-  ''' <summary>True when account lConto of strDitta has destination lCoddest (destdiv).</summary>
-  Public Overridable Function EsisteDestinazione(ByVal strDitta As String, ByVal lConto As Integer, ByVal lCoddest As Integer) As Boolean
-    Return OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, lCoddest).Rows.Count > 0
-  End Function
-
   ''' <summary>True when order strTipork/nAnno/strSerie/lNumord of strDitta is in testord.</summary>
   Public Overridable Function EsisteOrdine(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumord As Integer) As Boolean
     Return OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4",
