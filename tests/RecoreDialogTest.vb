@@ -150,6 +150,32 @@ Partial Public Class RegsreFormTest
     End Using
   End Sub
 
+  ''' <summary>RetailBloccoVisPrezzi on for the operator, none for the boss: the new sale's price box hidden, shown while the boss is taken by "Eleva utente", hidden again when the till goes back.</summary>
+  <Fact>
+  Public Sub ElevaUtente_BloccoVisPrezziDellOperatoreCheSta()
+    Dim oCld As CLD__BASE = Dati()
+    CreaCapo(oCld, "RetailBloccoVisPrezzi", True)
+    oCld.ExecutePar("UPDATE repers SET re_valnum = 1 WHERE codditt = @p0 AND re_tipo = 'RetailBloccoVisPrezzi' AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo = 'RetailBloccoVisPrezzi' AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CAPO)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde, tmr As Timer = CapoConPassword("FRMRECAMU")
+      Try
+        frm = Apri(host, New List(Of String))
+        Dim lstVisto As New List(Of Boolean) From {CBool(frm.edPrezzo.Visible)}
+        frm.cmdEleva()
+        lstVisto.Add(CBool(frm.edPrezzo.Visible))
+        frm.cmdEleva()
+        lstVisto.Add(CBool(frm.edPrezzo.Visible))
+        Assert.Equal({False, True, False}, lstVisto.ToArray)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        CreaCapo(oCld, "RetailBloccoVisPrezzi", False)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A step the operator's setting refuses (the entity's ERRORPERS): FRMREERRO shows it, the boss whose setting allows it authorizes it and the register answers OK.</summary>
   <Fact>
   Public Sub ErrorePersonalizzato_AutorizzatoDalCapo()

@@ -765,6 +765,21 @@ Public Class RegsreCassaTest
           End Sub, Sub(oCld) oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, 'RetailBloccoVisPrezzi', @p1, 1)", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore))
   End Sub
 
+  ''' <summary>Esci with a line sold, Annulla on "Salvare la comanda?": the till stays open with the sale as it was, its line in the grid.</summary>
+  <Fact>
+  Public Sub Esci_Annulla_LaVenditaResta()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            op.Risposta = DialogResult.Cancel
+            frm.cmdEsci.PerformClick()
+            op.Risposta = DialogResult.No
+            Assert.Contains(op.lstTesti, Function(s) s.Contains("Salvare la comanda?"))
+            Assert.True(CBool(frm.Visible))
+            Assert.Equal(1, CInt(frm.dcCorpo.Count))
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
   ''' <summary>Clicks the grid's Cod. Art. cell of line nRiga (-1: the new line), types strCodice and presses Enter.</summary>
   Private Shared Sub BattiNellaCella(ByVal frm As Object, ByVal nRiga As Integer, ByVal strCodice As String)
     Dim gr As DataGridView = frm.grRighe

@@ -375,7 +375,7 @@ Partial Public Class FRMREGSRE
             lbAbbuono.Visible = True
 
             edQuant.Visible = True
-            edPrezzo.Visible = True
+            edPrezzo.Visible = Not oCleGsre.bBloccoVisPrezzi
             edSconto.Visible = True
             edAbbuono.Visible = True
 

@@ -116,6 +116,8 @@ Partial Public Class FRMREGSRE
          ' The value is stored on the entity before the caption is built, so the entity must
          ' already exist.
          oCleGsre.strElevaUtente = Value
+         ' The settings of the operator who now stands are read again: his prices hidden or shown (BLCVISPRZ, SBLVISPRZ).
+         oCleGsre.LeggiOpzioniRegistro()
          If Value = "" Then
             ' Both captions read row 0 of dttPC, so this setter needs Init to have succeeded and
             ' dttPC to hold at least one row. An empty value leaves the permissions part out of

@@ -73,7 +73,7 @@ Partial Public Class CLEREGSRE
             strTipiPagamentoRicaricaTessera = Opzione("TipiPagamentoRicaricaTessera", "C")
             If LeggiPers("RetailClieGenerico", dtt) Then lClienteGenerico = NTSCInt(dtt.Rows(0)!val)
             Dim bBloccati As Boolean = bBloccoVisPrezzi
-            If LeggiPers("RetailBloccoVisPrezzi", dtt) Then bBloccoVisPrezzi = NTSCInt(dtt.Rows(0)!val) <> 0
+            bBloccoVisPrezzi = LeggiPers("RetailBloccoVisPrezzi", dtt) AndAlso NTSCInt(dtt.Rows(0)!val) <> 0
             ' The screen hides the prices (BLCVISPRZ), or shows them again once they are no longer hidden (SBLVISPRZ).
             If bBloccoVisPrezzi Then
                 ThrowRemoteEvent(New NTSEventArgs("BLCVISPRZ", ""))

@@ -204,10 +204,11 @@ Public Class CLEREGSRE
         Return MyBase.OperatorePers()
     End Function
 
+    ''' <summary>
+    ''' The handlers the entity keeps on the common entity, taken off when the screen closes (as 132's): the till's
+    ''' entity keeps none, so nothing to take off; the order stays as it is (the close may be cancelled).
+    ''' </summary>
     Public Overridable Sub RemoveHandlerEntity()
-        ' The screen is closing: nothing of the order stays pending on the entity.
-        dttEt.RejectChanges()
-        dttEc.RejectChanges()
     End Sub
 
     ''' <summary>Raises a message to the screen (its GestisciEventiEntity shows it).</summary>
