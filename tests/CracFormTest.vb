@@ -83,6 +83,30 @@ Public Class CracFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A saved activity, Ctrl+Del on its operator in the operators grid: Cancella riga's question (Yes), not the activity's; the activity stays (issue 82 item 1).</summary>
+  <Fact>
+  Public Sub GrigliaOperatori_CtrlCanc_CancellaRigaNonLAttivita()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCRCRAC = ApriDietroLicenza(New FRMCRCRAC, host)
+      Try
+        NuovaAttivita(frm, "Visita al cliente")
+        Dim grid As DataGridView = frm.grCractop
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("cap_opcrmincpr").Index, 0, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        PremiTasto(grid, Keys.Control Or Keys.Delete)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Confermi la cancellazione della riga"))
+        Assert.Equal(1, oCld.OpenRecordset("SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead).Rows.Count)
+      Finally
+        frm.dsCrac.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' Operator codes are upper-cased by the entity ("zz096lc" becomes "ZZ096LC") and looked up in operat, which
   ''' holds them as written: text compares without case, as on SQL Server, so the operator is found.

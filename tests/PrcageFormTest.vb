@@ -86,6 +86,34 @@ Public Class PrcageFormTest
     End Using
   End Sub
 
+  ''' <summary>A saved agent with a rule of 5%, Ctrl+Del on the rule in the commission grid: the rule goes, the agent stays (issue 82 item 1).</summary>
+  <Fact>
+  Public Sub GrigliaProvvigioni_CtrlCanc_CancellaLaRegolaNonLAgente()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNPRCAGE", "FRMPRCAGE", host)
+      Try
+        NuovoAgente(frm, "Agente di prova 211")
+        frm.tlbSalva.PerformClick()
+        frm.tsCage.SelectedTabPageIndex = 2
+        Application.DoEvents()
+        frm.ceProvv.tlbProvNuovo.PerformClick()
+        frm.ceProvv.dttProv.Rows(0)("per_provv") = 5
+        frm.tlbSalva.PerformClick()
+        Dim grid As DataGridView = frm.ceProvv.grProv
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("per_provv").Index, 0, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        PremiTasto(grid, Keys.Control Or Keys.Delete)
+        Assert.Empty(DirectCast(frm.ceProvv.dttProv, DataTable).Select())
+        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>Answers the message boxes: No to the first nNo, Yes to the others; their texts in lstTesti.</summary>
   Private Class Operatore
     Implements IDisposable

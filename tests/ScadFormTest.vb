@@ -177,6 +177,31 @@ Public Class ScadFormTest
     End Using
   End Sub
 
+  ''' <summary>A saved due date, Ctrl+Del on its row in the grid: Cancella riga's question (Yes), and the due date leaves scaden (issue 82 item 1).</summary>
+  <Fact>
+  Public Sub CtrlCanc_Scadenza_CancellaRiga()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        NuovaRiga(frm, 11, 1, 30D)
+        frm.tlbRecSalva.PerformClick()
+        Dim grid As DataGridView = frm.grScad
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("sc_importo").Index, 0, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        PremiTasto(grid, Keys.Control Or Keys.Delete)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Confermi la cancellazione della riga"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT sc_numpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto).Rows.Count)
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub Vias_CmdOk_SenzaAbi_NonConferma()
     Dim host As Form = Nothing

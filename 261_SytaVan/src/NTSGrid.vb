@@ -769,21 +769,40 @@ Partial Public Class NTSGridView
   End Sub
 
   ''' <summary>
-  ''' Ctrl+Del, the grid's delete of the focused row, goes to the window's own delete of its rows where it has one (Cancella riga,
-  ''' else Cancella: its question and checks), pressed when enabled; the grid deletes by itself only in a window without.
+  ''' Ctrl+Del, the grid's delete of the focused row, goes to the window's own delete of its rows where it has one (Cancella riga:
+  ''' Shift+F4, or so named; else Cancella, where the grid lists the window's records: its question and checks), pressed when
+  ''' enabled. A grid in a part of the window (a user control: NTSXXPROV's rules), or in a window with neither, deletes the row by itself.
   ''' </summary>
   Private Sub NTSGridView_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
     If e.KeyData <> (Keys.Control Or Keys.Delete) OrElse GridControl Is Nothing OrElse Not OptionsBehavior.Editable OrElse OptionsBehavior.ReadOnly Then Return
     Dim frm As Form = GridControl.FindForm()
+    Dim ctl As Control = GridControl.Parent
+    Do While ctl IsNot Nothing AndAlso ctl IsNot frm
+      If TypeOf ctl Is UserControl Then Return
+      ctl = ctl.Parent
+    Loop
+    Dim item As DevExpress.XtraBars.BarItem = CancellaRigaDi(frm)
     For Each strNome As String In {"tlbRecordCancella", "tlbCancella"}
+      If item IsNot Nothing Then Exit For
       Dim p As Reflection.PropertyInfo = If(frm Is Nothing, Nothing, frm.GetType.GetProperty(strNome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic))
-      Dim item As DevExpress.XtraBars.BarItem = If(p Is Nothing, Nothing, TryCast(p.GetValue(frm, Nothing), DevExpress.XtraBars.BarItem))
-      If item Is Nothing Then Continue For
-      e.Handled = True
-      If bAllowDelete AndAlso item.Visible AndAlso item.Enabled Then item.PerformClick()
-      Return
+      item = If(p Is Nothing, Nothing, TryCast(p.GetValue(frm, Nothing), DevExpress.XtraBars.BarItem))
     Next
+    If item Is Nothing Then Return
+    e.Handled = True
+    If bAllowDelete AndAlso item.Visible AndAlso item.Enabled Then item.PerformClick()
   End Sub
+
+  ''' <summary>The window's delete of its grid's rows, on the window's tool bars: the item of Shift+F4, or reading "Cancella riga".</summary>
+  Private Shared Function CancellaRigaDi(ByVal frm As Form) As DevExpress.XtraBars.BarItem
+    If frm Is Nothing Then Return Nothing
+    For Each dock As DevExpress.XtraBars.BarDockControl In frm.Controls.OfType(Of DevExpress.XtraBars.BarDockControl)()
+      If dock.Manager Is Nothing Then Continue For
+      For Each item As DevExpress.XtraBars.BarItem In dock.Manager.Items
+        If item.ItemShortcut.Key = (Keys.Shift Or Keys.F4) OrElse item.Caption = "Cancella riga" Then Return item
+      Next
+    Next
+    Return Nothing
+  End Function
 
   ''' <summary>Leaving a changed row raises NTSBeforeRowUpdate, which may keep the focus on it.</summary>
   Protected Overrides Sub OnBeforeLeaveRow(ByVal e As RowAllowEventArgs)
