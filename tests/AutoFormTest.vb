@@ -55,6 +55,7 @@ Public Class AutoFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+    oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = 9097")
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
   End Sub
 
@@ -186,6 +187,51 @@ Public Class AutoFormTest
         Assert.Equal(500D.ToString("0.00"), NTSCStr(frm.edTotale.Text))
         Assert.Equal("2031", NTSCStr(oCld.OpenRecordset("SELECT sc_annpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_numrata = 1").Rows(0)!sc_annpar))
       Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The bank typed in Banca for a new batch is saved with its due dates (sc_codbanc), and Apri shows it again.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSalva_NuovaDistintaConBanca_BancaSalvataERiletta()
+    Dim oCld As CLD__BASE = Dati()
+    ' The supplier's account is kept under due dates (an_scaden), as the window needs to stay open.
+    oCld.Execute("UPDATE anagra SET an_scaden = 'S' WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097')")
+    oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                 "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES ('DEMO', " & Conto & ", 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97994), tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim fs As Object = f
+                                 fs.edConto.Text = Conto.ToString
+                                 fs.cbDarave.SelectedValue = "A"
+                                 fs.cbTippaga.SelectedValue = "2"
+                                 fs.cmdConferma.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = Apri(host)
+      Try
+        tmr.Start()
+        frm.tlbNuovo.PerformClick()
+        Digita(frm.edBanca, "9097")
+        Digita(frm.edDtdist, "")
+        Assert.Equal("Banca autorizzazioni 097", NTSCStr(frm.lbBanca.Text))
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(9097, NTSCInt(oCld.OpenRecordset("SELECT sc_codbanc FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_numdist = 97994").Rows(0)!sc_codbanc))
+        frm.tlbApri.PerformClick()
+        Assert.Equal(9097, NTSCInt(frm.edBanca.Text))
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
         ChiudiForm(frm, host)
         Pulisci(oCld)
       End Try

@@ -229,4 +229,44 @@ Public Class EccrdbFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The views Crea made in a new transit database read, after Disconnetti and Connetti, as the program's own (not
+  ''' "pers./obsoleto"), and ticked again (Seleziona viste) are made again by Crea.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdConnetti_DiNuovo_VisteStandardRicreabili()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DROP SCHEMA IF EXISTS ectransito CASCADE")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
+      Try
+        frm.edServerIstanza.Text = Settings()("DB_HOST")
+        frm.opAutenticazioneIDPassword.Checked = True
+        frm.edLogin.Text = Settings()("DB_USER")
+        frm.edPassword.Text = Settings()("DB_PASSWORD")
+        frm.edDatabase.Text = "EcTransito"
+        frm.cmdConnetti.PerformClick()
+        frm.cmdCrea.PerformClick()
+        frm.tsCrdb.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        frm.tlbCrea.PerformClick()
+        Assert.Contains("create tutte correttamente", op.lstTesti.Last())
+        frm.cmdDisconetti.PerformClick()
+        frm.tsCrdb.SelectedTabPageIndex = 0
+        frm.cmdConnetti.PerformClick()
+        Assert.Equal(1, CInt(frm.tsCrdb.SelectedTabPageIndex))
+        Application.DoEvents()
+        Assert.Empty(CType(frm.dttCrdb, DataTable).Select("xx_vista = 'S' AND (xx_exist <> 'S' OR xx_pers = True)"))
+        frm.tlbSelezionaViste.PerformClick()
+        frm.tlbCrea.PerformClick()
+        Assert.Contains("create tutte correttamente", op.lstTesti.Last())
+        Assert.Empty(CType(frm.dttCrdb, DataTable).Select("xx_errore <> ''"))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DROP SCHEMA IF EXISTS ectransito CASCADE")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -45,6 +45,7 @@ Public Class CLECGAUTO
       End If
       strTipoScadenze = If(strWhere.ToUpper.IndexOf("SC_DARAVE = 'A'") > -1, "P", "A")
       nValuta = NTSCInt(dValuta)
+      nBanca = 0
       If nAnno = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000001, "Indicare l'anno della distinta")))
         Return False
@@ -94,6 +95,7 @@ Public Class CLECGAUTO
       nDistAnno = nAnno
       lDistNum = nNumero
       nValuta = NTSCInt(ds.Tables("SCADEN").Rows(0)("sc_codvalu"))
+      nBanca = NTSCInt(ds.Tables("SCADEN").Rows(0)("sc_codbanc"))
       strTipoScadenze = If(NTSCStr(ds.Tables("SCADEN").Rows(0)("sc_darave")) = "A", "P", "A")
       Collega(ds)
       bNew = False
@@ -130,7 +132,7 @@ Public Class CLECGAUTO
 
   ''' <summary>
   ''' Writes the batch: its authorised rows get its year, number, date (strDtdist, today when
-  ''' empty) and operator; the rows taken out lose them. A new batch records its number in the counter.
+  ''' empty), operator and bank; the rows taken out lose all but the bank. A new batch records its number in the counter.
   ''' </summary>
   Public Overridable Overloads Function Salva(ByVal strOperat As String, ByVal strDtdist As String, ByRef strMsgout As String) As Boolean
     Try
@@ -145,6 +147,7 @@ Public Class CLECGAUTO
           dtr("sc_numdist") = lDistNum
           dtr("sc_dtdist") = dtData
           dtr("sc_opdist") = strOperat
+          dtr("sc_codbanc") = nBanca
         Else
           dtr("sc_fldis") = "N"
           dtr("sc_anndist") = 0

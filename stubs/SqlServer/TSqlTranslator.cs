@@ -77,6 +77,9 @@ namespace SqlServerStandIn
                     var text = TranslateStatement(stmt);
                     if (!string.IsNullOrWhiteSpace(text)) parts.Add(text.Trim());
                 }
+                // CREATE VIEW: SQL Server keeps the text a view was made with (INFORMATION_SCHEMA.VIEWS.VIEW_DEFINITION), here its comment
+                var view = Regex.Match(parts.Count == 1 ? parts[0] : "", @"^CREATE\s+VIEW\s+(\S+)\s+AS\s", RegexOptions.IgnoreCase);
+                if (view.Success) parts.Add("COMMENT ON VIEW " + view.Groups[1].Value + " IS '" + s.Replace("'", "''") + "'");
                 return string.Join(";\n", parts);
             });
         }
@@ -320,8 +323,11 @@ namespace SqlServerStandIn
                     t[i] = new Tok(Kind.Str, "''::text");                                              // a date = '' is 1900-01-01 (setup.sql)
                 else if (t[i].Ident && t[i].Name == "table_schema" && !PrevTok(t, i).Op(".") && Comparison(NextTok(t, i)))
                     t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() THEN 'dbo' ELSE table_schema END)");   // INFORMATION_SCHEMA: the current schema is SQL Server's dbo
+                else if (t[i].Ident && t[i].Name == "view_definition" && !PrevTok(t, i).Op("."))                // INFORMATION_SCHEMA.VIEWS: the text the view was made with (its comment)
+                    t[i] = new Tok(Kind.Word, "coalesce(obj_description(format('%I.%I', table_schema, table_name)::regclass, 'pg_class'), view_definition)" +
+                                              ((PrevTok(t, i).Is("select") || PrevTok(t, i).Op(",")) && !NextTok(t, i).Is("as") ? " AS view_definition" : ""));
                 else if (t[i].Ident && t[i].Name == "table_catalog" && !PrevTok(t, i).Op(".") && Comparison(NextTok(t, i)))
-                    t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() AND table_schema <> 'public' THEN table_schema ELSE table_catalog END)");   // a database made here is its schema
+                    t[i] = new Tok(Kind.Word, "(CASE WHEN table_schema = current_schema() AND table_schema <> 'public' THEN table_schema ELSE table_catalog END) COLLATE ci");   // a database made here is its schema (its name without case, as SQL Server's)
             }
             return prefix + Emit(t);
         }
