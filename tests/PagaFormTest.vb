@@ -368,4 +368,35 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A payment made and saved in the session, its description then changed and dropped with F8 Ripristina: the box shows the
+  ''' description as stored, and a later save writes nothing dropped (the box kept the dropped text, which the next save wrote).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbRipristina_PagamentoAppenaSalvato_MostraEsalvaIlRecordMemorizzato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        NuovaRiga(frm, New List(Of String))
+        Digita(frm.edTb_codpaga, "9871")
+        Digita(frm.edTb_despaga, "Contanti r9871")
+        PremiTasto(frm.edTb_despaga, Keys.F9)
+        Assert.Equal("Contanti r9871", NTSCStr(oCld.OpenRecordset("SELECT tb_despaga FROM tabpaga WHERE tb_codpaga = 9871").Rows(0)!tb_despaga).Trim)
+        Digita(frm.edTb_despaga, "QQ")
+        PremiTasto(frm.edTb_despaga, Keys.Tab)
+        PremiTasto(frm.edTb_despaga, Keys.F8)
+        Assert.Equal("Contanti r9871", NTSCStr(frm.edTb_despaga.Text).Trim)
+        Digita(frm.edTb_despaga, "")
+        PremiTasto(frm.edTb_despaga, Keys.Tab)
+        PremiTasto(frm.edTb_despaga, Keys.F9)
+        Assert.Equal("Contanti r9871", NTSCStr(oCld.OpenRecordset("SELECT tb_despaga FROM tabpaga WHERE tb_codpaga = 9871").Rows(0)!tb_despaga).Trim)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
 End Class

@@ -142,4 +142,29 @@ Public Class PrcageFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A new agent with Codice anagrafico 88999999, which no account has: refused, the box shows 0, and F9 saves the 0 it shows
+  ''' (the refused code, left in the row, was saved).
+  ''' </summary>
+  <Fact>
+  Public Sub EdTbCodforn_CodiceInesistente_SalvaLoZeroMostrato()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNPRCAGE", "FRMPRCAGE", host)
+      Try
+        NuovoAgente(frm, "Agente 211 codforn")
+        Digita(frm.edTb_codforn, "88999999")
+        PremiTasto(frm.edTb_codforn, Keys.Tab)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Codice anagrafico inesistente"))
+        Assert.Equal("0", NTSCStr(frm.edTb_codforn.Text).Trim)
+        PremiTasto(frm.edTb_descage, Keys.F9)
+        Assert.Equal(0, NTSCInt(oCld.OpenRecordset("SELECT tb_codforn FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows(0)!tb_codforn))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

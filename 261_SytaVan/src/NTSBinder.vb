@@ -26,8 +26,10 @@ Public Class NTSBinder
     fnMostra = fnMostraValore
     AddHandler dc.CurrentItemChanged, AddressOf Source_Changed
     AddHandler dc.ListChanged, AddressOf Source_ListChanged
-    ' Written as the control is validated, before the form's Validated handlers run (a dialog they open may change the row).
+    ' Written as the control is validated, before the form's Validated handlers run (a dialog they open may change the row),
+    ' and again after them: what they put on the control (a refused code reset to 0) is what the row holds.
     If fnLeggi IsNot Nothing Then AddHandler ctl.Validating, AddressOf Control_Validating
+    If fnLeggi IsNot Nothing Then AddHandler ctl.Validated, AddressOf Control_Validated
     AscoltaTabella()
     Mostra()
   End Sub
@@ -52,6 +54,7 @@ Public Class NTSBinder
     RemoveHandler Source.CurrentItemChanged, AddressOf Source_Changed
     RemoveHandler Source.ListChanged, AddressOf Source_ListChanged
     RemoveHandler Control.Validating, AddressOf Control_Validating
+    RemoveHandler Control.Validated, AddressOf Control_Validated
     If dttAscoltata IsNot Nothing Then RemoveHandler dttAscoltata.ColumnChanged, AddressOf Tabella_ColumnChanged
   End Sub
 
@@ -163,9 +166,15 @@ Public Class NTSBinder
 
   Private Sub Source_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
     If e.ListChangedType = System.ComponentModel.ListChangedType.Reset AndAlso Not Control.IsDisposed Then AscoltaTabella() : Mostra()
+    ' the current row changed as a whole (its edits dropped by RejectChanges), which Mono's BindingSource does not always tell as CurrentItemChanged
+    If e.ListChangedType = System.ComponentModel.ListChangedType.ItemChanged AndAlso e.NewIndex = Source.Position AndAlso Not bScrive AndAlso Not Control.IsDisposed Then Mostra()
   End Sub
 
   Private Sub Control_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
     If Not e.Cancel Then WriteValue()
+  End Sub
+
+  Private Sub Control_Validated(ByVal sender As Object, ByVal e As EventArgs)
+    WriteValue()
   End Sub
 End Class
