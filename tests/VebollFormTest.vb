@@ -22,7 +22,8 @@ Public Class VebollFormTest
     Sql("DELETE FROM movmag WHERE codditt = @p0 AND mm_tipork = 'B' AND mm_anno = @p1 AND mm_serie = @p2", Ditta, Anno, Serie)
     Sql("DELETE FROM testmagc WHERE codditt = @p0 AND tm_tipork = 'B' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
     Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = 'B' AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
-    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+    Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto IN (@p1, @p2)", Ditta, Cliente, Cliente + 3)
+    Sql("DELETE FROM destdiv WHERE codditt = @p0 AND dd_conto IN (@p1, @p2)", Ditta, Cliente, Cliente + 3)
     Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('VEB570A', 'VEB570B')", Ditta)
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9572")
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9571", Ditta)
@@ -643,5 +644,79 @@ Public Class VebollFormTest
         End Try
       End Using
     Next
+  End Sub
+
+  ''' <summary>
+  ''' DDT 1 (made here, its destination account lContodest, its destination nCoddest; the customer has destinations 1 and 2,
+  ''' customer Cliente + 3 destination 5): the window on its home panel.
+  ''' </summary>
+  Private Function ApriDdtDestinazione(ByRef host As Form, ByVal lContodest As Integer, ByVal nCoddest As Integer) As Object
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES (@p0, @p1, 'C', 'Destinatario 570')", Ditta, Cliente + 3)
+    Sql("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES (@p0, @p1, 1, 'Deposito 1'), (@p0, @p1, 2, 'Deposito 2'), (@p0, @p2, 5, 'Deposito 5')",
+        Ditta, Cliente, Cliente + 3)
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma, tm_contodest, tm_coddest)" &
+        " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 9571, 9571, 9571, 'N', 0, 'N', 'N', 'N', 0, 'N', @p5, @p6)", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1), lContodest, nCoddest)
+    Return Apri(host)
+  End Function
+
+  ''' <summary>The DDT 1 of the home panel opened, the head's page of Destinazione brought forward.</summary>
+  Private Sub ApriDdt1(ByVal frm As Object)
+    frm.edNumDoc.Text = "1"
+    frm.tlbApri.PerformClick()
+    For i As Integer = 0 To DirectCast(frm.tsBoll, DevExpress.XtraTab.XtraTabControl).TabPages.Count - 1
+      If DirectCast(frm.tsBoll, DevExpress.XtraTab.XtraTabControl).TabPages(i).Contains(frm.edEt_coddest) Then CliccaScheda(frm.tsBoll, i)
+    Next
+  End Sub
+
+  ''' <summary>
+  ''' DDT 1 to customer Cliente + 3's goods (Conto destinazione), opened: Destinazione 5, one of that customer's (its zoom lists
+  ''' them), is taken; then 1, the document customer's only, is refused with a message and the field keeps 5.
+  ''' </summary>
+  <Fact>
+  Public Sub Destinazione_DelContoDestinazione_Presa()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDdtDestinazione(host, Cliente + 3, 0)
+        ApriDdt1(frm)
+        For Each strCod As String In New String() {"5", "1"}
+          Digita(frm.edEt_coddest, strCod)
+          PremiTasto(frm.edEt_coddest, Keys.Tab)
+        Next
+        Assert.True(5 = CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_coddest), String.Join(" | ", op.lstTesti))
+        Assert.Equal(1, op.lstTesti.Where(Function(t) t.Contains("Destinazione inesistente")).Count)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' DDT 1 to the customer's destination 1: the list of the home panel, searched by the customer typed, gives the destination's
+  ''' name (Descr. destin.); opened, Destinazione 2 typed shows its name beside it.
+  ''' </summary>
+  <Fact>
+  Public Sub Destinazione_NomeNellaListaEDigitata()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDdtDestinazione(host, Cliente, 1)
+        Digita(frm.edConto, Cliente.ToString)
+        PremiTasto(frm.edConto, Keys.Tab)
+        Assert.Equal("Deposito 1", CLN__STD.NTSCStr(Assert.Single(frm.dsSedo.Tables("SEDOC").Rows)!xx_destin))
+        ApriDdt1(frm)
+        Digita(frm.edEt_coddest, "2")
+        PremiTasto(frm.edEt_coddest, Keys.Tab)
+        Assert.Equal("Deposito 2", CStr(frm.lbXx_coddest.Text))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
   End Sub
 End Class

@@ -9,6 +9,22 @@ Partial Public Class CLDMGDOCU
     Return OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2", CLE__APP.DBTIPO.DBAZI, strDitta, lConto, lCoddest).Rows.Count > 0
   End Function
 
+  ''' <summary>
+  ''' The name of destination lCoddest of account lConto as the documents' head shows it: its name, address, town, province
+  ''' (bProvincia: the first destination's) and postcode, those not blank joined by " - "; blank when there is none.
+  ''' </summary>
+  Public Overridable Function DescrDestinazione(ByVal strDitta As String, ByVal lConto As Integer, ByVal lCoddest As Integer, ByVal bProvincia As Boolean) As String
+    If lCoddest = 0 Then Return ""
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT dd_nomdest, dd_inddest, dd_locdest, dd_prodest, dd_capdest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2",
+                                            CLE__APP.DBTIPO.DBAZI, strDitta, lConto, lCoddest)
+    If dtt.Rows.Count = 0 Then Return ""
+    Dim lst As New List(Of String)
+    For Each strCol As String In New String() {"dd_nomdest", "dd_inddest", "dd_locdest", "dd_prodest", "dd_capdest"}
+      If (bProvincia OrElse strCol <> "dd_prodest") AndAlso NTSCStr(dtt.Rows(0)(strCol)).Trim <> "" Then lst.Add(NTSCStr(dtt.Rows(0)(strCol)).Trim)
+    Next
+    Return String.Join(" - ", lst)
+  End Function
+
   ''' <summary>Takes lock dtDataLock of the current operator on a document (doclock).</summary>
   Public Overridable Function DocumentLockAdd(ByVal strDitta As String, ByVal dtDataLock As Date, ByVal strTipork As String, ByVal nAnno As Integer,
                                               ByVal strSerie As String, ByVal lNumdoc As Integer, ByVal lVers As Integer) As Boolean

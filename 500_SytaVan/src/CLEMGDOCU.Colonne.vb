@@ -196,18 +196,22 @@ Partial Public Class CLEMGDOCU
   Public Overridable Function BeforeColUpdate_TESTA_et_codagen2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return DescriviCodice(e, "TABCAGE", "xx_codagen2", "N")
   End Function
-  ' A destination the account lacks (destdiv) is refused as the order's (585 CLEORGSOR): a message, the column keeps its value.
+  ' A destination that the account its zoom lists (lContoCF, the document's) lacks (destdiv) is refused: a message, the column
+  ' keeps its value; one it has shows its name beside it (xx_coddest, xx_coddest2), as the document opened gives it.
   Public Overridable Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return Destinazione(e)
+    Return Destinazione(e, lContoCF, "xx_coddest", True)
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return Destinazione(e)
+    Return Destinazione(e, lContoCF, "xx_coddest2", False)
   End Function
-  Private Function Destinazione(ByVal e As DataColumnChangeEventArgs) As Boolean
-    If NTSCInt(e.ProposedValue) = 0 OrElse oCldDocu.EsisteDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue)) Then Return True
-    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000005, "Destinazione inesistente")))
-    e.ProposedValue = e.Row(e.Column.ColumnName)
-    Return False
+  Protected Function Destinazione(ByVal e As DataColumnChangeEventArgs, ByVal lConto As Integer, ByVal strCampoDescr As String, ByVal bProvincia As Boolean) As Boolean
+    If NTSCInt(e.ProposedValue) <> 0 AndAlso Not oCldDocu.EsisteDestinazione(strDittaCorrente, lConto, NTSCInt(e.ProposedValue)) Then
+      ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 500000000000000005, "Destinazione inesistente")))
+      e.ProposedValue = e.Row(e.Column.ColumnName)
+      Return False
+    End If
+    e.Row(strCampoDescr) = oCldDocu.DescrDestinazione(strDittaCorrente, lConto, NTSCInt(e.ProposedValue), bProvincia)
+    Return True
   End Function
 
   ''' <summary>

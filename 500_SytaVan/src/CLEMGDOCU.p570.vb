@@ -217,11 +217,12 @@ Partial Public Class CLEMGDOCU
     Return dttCar
   End Function
 
-  ''' <summary>The documents of the list (the search of the form, table SEDOC): heads of kind strTipork, with the account's name (xx_conto), of the company with the filters given.</summary>
+  ''' <summary>The documents of the list (the search of the form, table SEDOC): heads of kind strTipork, with the account's name (xx_conto) and the destination's (xx_destin), of the company with the filters given.</summary>
   Public Overridable Function ZoomSelezioneDocumenti(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lConto As Integer,
                                                      ByVal strDataDa As String, ByVal strDataA As String, ByVal nTipobf As Integer, ByVal strRiferim As String, ByVal lNumpar As Integer,
                                                      ByVal strCodart As String, ByVal strAltro As String, ByVal htCol As Object, ByVal nMaxRow As Integer, Optional ByVal strNumDocEsteso As String = "") As DataSet
-    Dim strSQL As String = "SELECT " & If(nMaxRow > 0, "TOP " & nMaxRow & " ", "") & "testmag.*, an_descr1 AS xx_conto FROM testmag LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND an_conto = tm_conto WHERE testmag.codditt = @p0 AND tm_tipork = @p1"
+    Dim strSQL As String = "SELECT " & If(nMaxRow > 0, "TOP " & nMaxRow & " ", "") & "testmag.*, an_descr1 AS xx_conto, dd_nomdest AS xx_destin FROM testmag LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND an_conto = tm_conto" &
+                           " LEFT JOIN destdiv ON destdiv.codditt = testmag.codditt AND dd_conto = tm_contodest AND dd_coddest = tm_coddest WHERE testmag.codditt = @p0 AND tm_tipork = @p1"
     Dim lsPar As New List(Of Object)({strDitta, strTipork})
     If nAnno <> 0 Then lsPar.Add(nAnno) : strSQL &= " AND tm_anno = @p" & (lsPar.Count - 1)
     If strSerie.Trim <> "" Then lsPar.Add(strSerie) : strSQL &= " AND tm_serie = @p" & (lsPar.Count - 1)

@@ -95,21 +95,6 @@ Public Class CLEORGSOR
   End Function
 
   ''' <summary>
-  ''' A destination typed or picked shows its name beside it (xx_coddest, xx_coddest2), as the order opened gives it; one the
-  ''' customer lacks is refused (a message, the old code kept), as the other programs refuse it.
-  ''' </summary>
-  Public Overrides Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return MyBase.BeforeColUpdate_TESTA_et_coddest(sender, e) AndAlso Destinazione(e, "xx_coddest", True)
-  End Function
-  Public Overrides Function BeforeColUpdate_TESTA_et_coddest2(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return MyBase.BeforeColUpdate_TESTA_et_coddest2(sender, e) AndAlso Destinazione(e, "xx_coddest2", False)
-  End Function
-  Private Function Destinazione(ByVal e As DataColumnChangeEventArgs, ByVal strCampoDescr As String, ByVal bProvincia As Boolean) As Boolean
-    e.Row(strCampoDescr) = oCldGsor.DescrDestinazione(strDittaCorrente, NTSCInt(e.Row!et_conto), NTSCInt(e.ProposedValue), bProvincia)
-    Return True
-  End Function
-
-  ''' <summary>
   ''' Checks the head before rows go in or the order is saved: an account, an order date, the
   ''' exchange rate of a foreign currency, and for a new order a number not in use. The delivery
   ''' date defaults to the order date.

@@ -123,22 +123,6 @@ Public Class CLDORGSOR
     Next
   End Sub
 
-  ''' <summary>
-  ''' The name of destination lCoddest of account lConto as the documents' head shows it: its name, address, town, province
-  ''' (bProvincia: the first destination's) and postcode, those not blank joined by " - "; blank when there is none.
-  ''' </summary>
-  Public Overridable Function DescrDestinazione(ByVal strDitta As String, ByVal lConto As Integer, ByVal lCoddest As Integer, ByVal bProvincia As Boolean) As String
-    If lCoddest = 0 Then Return ""
-    Dim dtt As DataTable = OpenRecordsetPar("SELECT dd_nomdest, dd_inddest, dd_locdest, dd_prodest, dd_capdest FROM destdiv WHERE codditt = @p0 AND dd_conto = @p1 AND dd_coddest = @p2",
-                                            CLE__APP.DBTIPO.DBAZI, strDitta, lConto, lCoddest)
-    If dtt.Rows.Count = 0 Then Return ""
-    Dim lst As New List(Of String)
-    For Each strCol As String In New String() {"dd_nomdest", "dd_inddest", "dd_locdest", "dd_prodest", "dd_capdest"}
-      If (bProvincia OrElse strCol <> "dd_prodest") AndAlso NTSCStr(dtt.Rows(0)(strCol)).Trim <> "" Then lst.Add(NTSCStr(dtt.Rows(0)(strCol)).Trim)
-    Next
-    Return String.Join(" - ", lst)
-  End Function
-
   ''' <summary>True when order strTipork/nAnno/strSerie/lNumord of strDitta is in testord.</summary>
   Public Overridable Function EsisteOrdine(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumord As Integer) As Boolean
     Return OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = @p0 AND td_tipork = @p1 AND td_anno = @p2 AND td_serie = @p3 AND td_numord = @p4",

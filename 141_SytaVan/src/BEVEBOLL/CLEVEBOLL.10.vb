@@ -477,4 +477,12 @@ Partial Public Class CLEVEBOLL
             dttTable.Clear()
         End Try
     End Function
+
+    ''' <summary>
+    ''' The first destination is one of the destination account's (et_contodest, whose destinations its zoom lists); while that
+    ''' is 0 it is the document account's, as the document saved takes it (TestPreSalvaTestmag).
+    ''' </summary>
+    Public Overrides Function BeforeColUpdate_TESTA_et_coddest(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) As Boolean
+        Return Destinazione(e, If(CLN__STD.NTSCInt(e.Row!et_contodest) <> 0, CLN__STD.NTSCInt(e.Row!et_contodest), lContoCF), "xx_coddest", True)
+    End Function
 End Class
