@@ -270,4 +270,35 @@ Public Class MagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A letter typed in a store's description (its editor opened by the click), then Esc, that closes the editor: the grid keeps
+  ''' the focus, and Up (as the keyboard sends it, to the control that has the focus) moves to the store above (issue 82 item 2).
+  ''' </summary>
+  <Fact>
+  Public Sub Griglia_EscNellaCella_LaGrigliaPrendeITasti()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9124, 'Magazzino uffici')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Dim grid As DataGridView = frm.grMaga
+        Dim nRiga As Integer = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) NTSCInt(r.Cells("tb_codmaga").Value) = 9125).Index
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("tb_desmaga").Index, nRiga, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        Digita(grid.EditingControl, "x")
+        PremiTasto(grid.EditingControl, Keys.Escape)
+        Assert.False(grid.IsCurrentCellInEditMode)
+        Dim tXplat As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+        Dim ctlFuoco As Control = Control.FromHandle(CType(tXplat.GetMethod("GetFocus", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(Nothing, Nothing), IntPtr))
+        Assert.Same(grid, ctlFuoco)
+        PremiTasto(ctlFuoco, Keys.Up)
+        Assert.Equal(nRiga - 1, grid.CurrentCell.RowIndex)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

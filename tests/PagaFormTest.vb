@@ -368,4 +368,50 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Esci chosen from the toolbar's overflow list (▾) on a changed payment: the list is closed before Esci runs, so it is
+  ''' not drawn under "Salvo la forma di pagamento?" (issue 82 item 3).
+  ''' </summary>
+  <Fact>
+  Public Sub Barra_EsciDallaListaDiOverflow_ListaChiusaPrimaDellaDomanda()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Risposta = DialogResult.No}
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        Dim drv As DataRowView = NuovaRiga(frm, New List(Of String))
+        drv("tb_codpaga") = 9871
+        drv("tb_despaga") = "Test overflow"
+        Dim ts As ToolStrip = DirectCast(frm.barDockControlTop, Control).Controls.OfType(Of ToolStrip).Single
+        ' The pointer goes on ▾, then on Esci in its list (each strip finds the item under it), and clicks.
+        Dim wp As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim rc As Rectangle = ts.OverflowButton.Bounds
+        Dim pt As New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2)
+        wp.Invoke(ts, New Object() {Message.Create(ts.Handle, &H200, IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X))})
+        Clicca(ts, pt.X, pt.Y)
+        Dim dd As ToolStripDropDown = ts.OverflowButton.DropDown
+        Assert.True(dd.Visible)
+        Dim it As ToolStripItem = ts.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Esci")
+        Assert.Equal(ToolStripItemPlacement.Overflow, it.Placement)
+        ' While the question is up: is the list still shown?
+        Dim lstListaAperta As New List(Of Boolean)
+        Using tmr As New Timer With {.Interval = 20}
+          AddHandler tmr.Tick, Sub()
+                                 If Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.GetType.Name.Contains("MessageBox")) Then lstListaAperta.Add(dd.Visible)
+                               End Sub
+          tmr.Start()
+          pt = New Point(it.Bounds.X + it.Bounds.Width \ 2, it.Bounds.Y + it.Bounds.Height \ 2)
+          wp.Invoke(dd, New Object() {Message.Create(dd.Handle, &H200, IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X))})
+          Clicca(dd, pt.X, pt.Y)
+        End Using
+        Assert.Contains("Salvo la forma di pagamento?", op.lstTesti)
+        Assert.NotEmpty(lstListaAperta)
+        Assert.DoesNotContain(True, lstListaAperta)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
 End Class

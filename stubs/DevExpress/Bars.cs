@@ -180,9 +180,16 @@ namespace DevExpress.XtraBars
         internal virtual ToolStripItem CreateUiItem(BarItemLink link, bool inMenu)
         {
             ToolStripItem ui = inMenu ? (ToolStripItem)new ToolStripMenuItem() : new ToolStripButton();
-            ui.Click += (s, e) => PerformClick(link);
+            ui.Click += (s, e) => { CloseOverflow(ui); PerformClick(link); };
             ui.DoubleClick += (s, e) => RaiseDoubleClick(link);
             return ui;
+        }
+        /// <summary>An item chosen from the bar's overflow list (its end arrow), or from a menu opened there, closes that list before it runs, as the
+        /// platform's does: Mono left it drawn under the window the item opened, and it took that window's keys.</summary>
+        static void CloseOverflow(ToolStripItem ui)
+        {
+            while (ui.Owner is ToolStripDropDown dd && dd.OwnerItem != null) ui = dd.OwnerItem;
+            if (ui.Placement == ToolStripItemPlacement.Overflow) ui.Owner?.OverflowButton.HideDropDown();
         }
         internal virtual void UpdateUiItem(ToolStripItem ui, BarItemLink link, bool inMenu)
         {

@@ -299,6 +299,15 @@ namespace DevExpress.XtraGrid
             m = (Message)args[0];
             return done;
         }
+        /// <summary>Esc closes the cell's editor and the grid keeps the focus, as the platform's does: Mono's CancelEdit dropped the
+        /// editor with the focus in it, and no key reached the grid until a click.</summary>
+        protected override bool ProcessDataGridViewKey(KeyEventArgs e)
+        {
+            bool refocus = e.KeyCode == Keys.Escape && IsCurrentCellInEditMode && EditingControl != null && EditingControl.ContainsFocus;
+            bool done = base.ProcessDataGridViewKey(e);
+            if (refocus && !IsCurrentCellInEditMode) Focus();
+            return done;
+        }
         void ForwardKeyPress(object s, KeyPressEventArgs e) { EditorKeyPress?.Invoke(this, e); }
         void ForwardKeyUp(object s, KeyEventArgs e) { EditorKeyUp?.Invoke(this, e); }
 
