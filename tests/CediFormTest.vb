@@ -126,12 +126,18 @@ Public Class CediFormTest
   ''' <summary>
   ''' Issue 79 item 1: everything ticked, every area deleted to the end (the .PIK folder beside Rpt missing stopped the
   ''' run, and so did columns and tables missing from db/: the budget tables, tasks.tsk_basedur, the kept progressives).
+  ''' Issue 84 item 6: the .PIK folder is there as the build ships it (out/asc), and its .PIK files are deleted.
   ''' </summary>
   <Fact>
   Public Sub CmdElimina_OgniArea_FinoAllaFine()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("INSERT INTO budven (codditt, bv_tipork, bv_anno) VALUES ('" & Dest & "', 'V', 2024)")
     oCld.Execute("INSERT INTO provvig (codditt) VALUES ('" & Dest & "')")
+    ' the test's installation folder (the reports' folder less "Rpt") takes the asc folder that the build ships beside Rpt
+    Assert.True(IO.Directory.Exists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "asc")))
+    Dim strAsc As String = IO.Path.Combine(IO.Path.GetDirectoryName(NuovaApp().RptDir), "asc")
+    IO.Directory.CreateDirectory(strAsc)
+    IO.File.WriteAllText(IO.Path.Combine(strAsc, "CEDI84.PIK"), "")
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -145,6 +151,8 @@ Public Class CediFormTest
           frm.cmdElimina.PerformClick()
         End Using
         Assert.Contains("Eliminazione dati relativi alla ditta '" & Dest & "' terminata.", op.lstTesti)
+        Assert.Contains("Procedere con la cancellazione dei file .PIK?", op.lstTesti)
+        Assert.False(IO.File.Exists(IO.Path.Combine(strAsc, "CEDI84.PIK")))
         Assert.Equal(0, Conta(oCld, "budven", Dest))
         Assert.Equal(0, Conta(oCld, "provvig", Dest))
       Finally

@@ -16,6 +16,8 @@ Public Class CxbudgFormTest
     oCld.ExecutePar("DELETE FROM caschebut WHERE pbt_tipork IN ('Y', 'K') AND pbt_codgrua = 0 AND pbt_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
     oCld.ExecutePar("DELETE FROM tabesco WHERE codditt = @p0 AND tb_codesco = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESERCIZIO)
     oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
+    oCld.ExecutePar("DELETE FROM artfasi WHERE codditt = @p0 AND af_codart = 'ART241'", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'ART241'", CLE__APP.DBTIPO.DBAZI, Ditta)
   End Sub
 
   ''' <summary>The fiscal year ESERCIZIO of the company and a schema of three rows: two input rows (Dare, Avere) and a progressive total.</summary>
@@ -124,6 +126,49 @@ Public Class CxbudgFormTest
         Assert.Equal(New String() {"FRMCXSESC", "FRMCXNUBU"}, lstAperte.ToArray)
         Assert.Equal(36, NTSCInt(oCld.OpenRecordsetPar("SELECT COUNT(*) FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1 AND bu_tipork = 'K' AND bu_codcli = @p2",
                                                        CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG, CLIENTE).Rows(0)(0)))
+      Finally
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Issue 84 item 5: Apri, in FRMCXSESC the type Articolo/Fase, an article and one of its phases: the entity type shown is
+  ''' the phase's (artfasi.af_codtcdc was missing from db/: a .NET error, and the article's stayed).
+  ''' </summary>
+  <Fact>
+  Public Sub TlbApri_FaseDellArticolo_SuoTipoEntita()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_codtcdc) VALUES (@p0, 'ART241', 'Articolo 241', 3)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO artfasi (codditt, af_codart, af_fase, af_descr, af_codtcdc) VALUES (@p0, 'ART241', 5, 'Fase 241', 7)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCXBUDG, host)
+      ' the type Articolo/Fase is offered with the budget module of the company's key
+      DirectCast(frm.oApp, CLE__APP).ActKey.ModuliSupAzienda = &H100
+      Dim strTipo As String = Nothing
+      Dim tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                               If Not f.Visible OrElse f.GetType.Name <> "FRMCXSESC" OrElse strTipo IsNot Nothing Then Continue For
+                               Dim d As Object = f
+                               d.cbPbt_tipork.SelectedValue = "A"
+                               d.edStr.Focus()
+                               d.edStr.Text = "ART241"
+                               d.edNum.Focus()
+                               d.edNum.Text = "5"
+                               d.cmdAnnulla.Focus()
+                               strTipo = d.edPbt_codtcdc.Text
+                               d.cmdAnnulla.PerformClick()
+                             Next
+                           End Sub
+      Try
+        tmr.Start()
+        frm.tlbApri.PerformClick()
+        tmr.Stop()
+        Assert.Equal("7", strTipo)
       Finally
         tmr.Dispose()
         ChiudiForm(frm, host)

@@ -84,4 +84,38 @@ Public Class PrcaprFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 82 item 4: Da agente above A agente, Tab: after the refusal's message the box, reset, is drawn as it is, enabled
+  ''' (reset while the message box disabled the window behind, it kept the greyed look until clicked).
+  ''' </summary>
+  <Fact>
+  Public Sub CodiceAgente_DopoIlMessaggio_DisegnatoAbilitato()
+    Dim host As Form = Nothing
+    ' the operator reads the message a while (a key typed before answering), as the window behind is painted meanwhile
+    Using op As New OperatoreCheRisponde With {.Lettera = "x"}
+      Dim frm As Object = ApriDietroLicenza(New FRMPRCAPR, host)
+      Try
+        Dim ed As TextBox = frm.edCodageda
+        ' the box as the screen shows it
+        Dim Schermo As Func(Of String) = Function()
+                                            Using bmp As New Bitmap(ed.ClientSize.Width, ed.ClientSize.Height)
+                                              Using g As Graphics = Graphics.FromImage(bmp)
+                                                g.CopyFromScreen(ed.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
+                                              End Using
+                                              Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
+                                            End Using
+                                          End Function
+        Digita(ed, "99999")
+        PremiTasto(ed, Keys.Tab)
+        Application.DoEvents()
+        Assert.Equal(1, op.lstRisposte.Count)
+        Dim strVisto As String = Schermo()
+        ed.Refresh()
+        Assert.Equal(Schermo(), strVisto)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

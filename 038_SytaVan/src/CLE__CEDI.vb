@@ -508,8 +508,8 @@ ERR_EXIT:
 
             Dim strDefault As String = strFiltro & "*.PIK"
             Dim strFiles As String()
-            ' A missing folder holds no .PIK file.
-            strFiles = If(System.IO.Directory.Exists(strFiltro), System.IO.Directory.GetFiles(strFiltro), New String() {})
+            ' A missing folder makes GetFiles throw, and the step ends through the error handling.
+            strFiles = System.IO.Directory.GetFiles(strFiltro)
 
             ' The question is asked when the folder holds any file at all. Deletion then happens
             ' only if some file name ends in ".PIK" with exactly that case.

@@ -57,7 +57,8 @@ Public Class MsgBoxNew
     If ctlAttivo IsNot Nothing AndAlso Not ctlAttivo.Contains(ctlFocus) AndAlso ctlAttivo IsNot ctlFocus Then ctlFocus = ctlAttivo
     ' Mono's ShowDialog disables each open window through its Enabled, raising EnabledChanged on each of its controls
     ' (FRMDBSTDB unticks its options on it); Windows disables them as a whole. Marked disabled here without the event,
-    ' Mono leaves them be; they are enabled again after.
+    ' Mono leaves them be; they are enabled again after, and drawn again: what Mono painted meanwhile (a box reset by the refusal,
+    ' the one that lost the focus to the box) was drawn disabled.
     Dim fiAbil As Reflection.FieldInfo = GetType(Control).GetField("is_enabled", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
     Dim lstAbil As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) fiAbil IsNot Nothing AndAlso f.Visible AndAlso f.Enabled).ToList
     lstAbil.ForEach(Sub(f) fiAbil.SetValue(f, False))
@@ -66,6 +67,7 @@ Public Class MsgBoxNew
       res = mostra()
     Finally
       lstAbil.ForEach(Sub(f) fiAbil.SetValue(f, True))
+      lstAbil.ForEach(Sub(f) f.Invalidate(True))
     End Try
     While ctlFocus IsNot Nothing AndAlso Not ctlFocus.CanFocus
       ctlFocus = ctlFocus.Parent
