@@ -816,4 +816,17 @@ Public Class RegsreCassaTest
             Assert.Equal("Z201AR2", strDettaglio)
           End Sub)
   End Sub
+
+  ''' <summary>A code that is no article typed in the grid's Cod. Art. cell of a new sale, Enter: refused; the article then typed in that row's cell is taken, and no other message comes.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnoto_LaCellaPrendeIlSeguente()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiNellaCella(frm, -1, "Z201XX")
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              BattiNellaCella(frm, 0, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
+          End Sub)
+  End Sub
 End Class

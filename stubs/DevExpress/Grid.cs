@@ -329,13 +329,15 @@ namespace DevExpress.XtraGrid
         }
         // A commit that drops its own row from the list (a screen refusing the value removes its line) moves the current cell off it while
         // Mono's EndEdit still holds it, which went on with none (NullReferenceException, the program ended): that move waits for the edit's end.
+        // The rows are then built again from the list (Mono's move onto the new-item line as the row went made that line a row bound to nothing),
+        // and the cell left is taken again on the new-item line, where the row was.
         bool committing, movedOff;
         bool EndEditHoldingCell()
         {
             committing = true;
             try { if (EndEdit() && !movedOff) return true; }
             finally { committing = false; }
-            if (movedOff) { movedOff = false; base.SetCurrentCellAddressCore(-1, -1, false, false, false); }
+            if (movedOff) { int col = CurrentCellAddress.X; movedOff = false; base.SetCurrentCellAddressCore(-1, -1, false, false, false); RefreshDataSource(); if (col >= 0 && NewRowIndex >= 0) base.SetCurrentCellAddressCore(col, NewRowIndex, true, false, false); }
             return false;
         }
         // A click on a cell of another row makes its move first, as Mono's mouse-down makes it: the row left may change the rows as
