@@ -44,7 +44,7 @@ Public Class AutoFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', " & Conto & ", 'Fornitore autorizzazioni 097', 'F')")
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_scaden) VALUES ('DEMO', " & Conto & ", 'Fornitore autorizzazioni 097', 'F', 'S')")
     For Each r As Object() In New Object()() {New Object() {1, 300}, New Object() {2, 200}}
       oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
                    "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_dtdist, sc_opdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 97, " &
@@ -199,8 +199,6 @@ Public Class AutoFormTest
   <Fact>
   Public Sub TlbSalva_NuovaDistintaConBanca_BancaSalvataERiletta()
     Dim oCld As CLD__BASE = Dati()
-    ' The supplier's account is kept under due dates (an_scaden), as the window needs to stay open.
-    oCld.Execute("UPDATE anagra SET an_scaden = 'S' WHERE codditt = 'DEMO' AND an_conto = " & Conto)
     oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097')")
     oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
                  "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES ('DEMO', " & Conto & ", 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0)")
