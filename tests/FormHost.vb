@@ -19,6 +19,8 @@ Public Module FormHost
     ''' <summary>A key the operator presses in each box before answering it (WM_KEYDOWN through the message loop), when no Lettera.</summary>
     Public Tasto As Keys = Keys.None
     Private ReadOnly lstDigitati As New List(Of Form)
+    ''' <summary>Run with each box just before it is answered, while it is still up (none when Nothing).</summary>
+    Public AllaDomanda As Action(Of Form) = Nothing
 
     Public Sub New()
       tmr.Interval = 100
@@ -40,6 +42,7 @@ Public Module FormHost
               New Object() {If(f.ActiveControl, f).Handle, [Enum].ToObject(tXplat.Assembly.GetType("System.Windows.Forms.Msg"), If(Lettera Is Nothing, &H100, &H102)), New IntPtr(If(Lettera Is Nothing, CInt(Tasto), AscW(Lettera))), IntPtr.Zero})
             Continue For
           End If
+          If AllaDomanda IsNot Nothing Then AllaDomanda(f)
           lstRisposte.Add(f.Text)
           Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
           lstTesti.Add(If(fi Is Nothing, "", CStr(fi.GetValue(f))))

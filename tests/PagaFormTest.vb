@@ -427,15 +427,10 @@ Public Class PagaFormTest
         Assert.Equal(ToolStripItemPlacement.Overflow, it.Placement)
         ' While the question is up: is the list still shown?
         Dim lstListaAperta As New List(Of Boolean)
-        Using tmr As New Timer With {.Interval = 20}
-          AddHandler tmr.Tick, Sub()
-                                 If Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.GetType.Name.Contains("MessageBox")) Then lstListaAperta.Add(dd.Visible)
-                               End Sub
-          tmr.Start()
-          pt = New Point(it.Bounds.X + it.Bounds.Width \ 2, it.Bounds.Y + it.Bounds.Height \ 2)
-          wp.Invoke(dd, New Object() {Message.Create(dd.Handle, &H200, IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X))})
-          Clicca(dd, pt.X, pt.Y)
-        End Using
+        op.AllaDomanda = Sub(f) lstListaAperta.Add(dd.Visible)
+        pt = New Point(it.Bounds.X + it.Bounds.Width \ 2, it.Bounds.Y + it.Bounds.Height \ 2)
+        wp.Invoke(dd, New Object() {Message.Create(dd.Handle, &H200, IntPtr.Zero, New IntPtr(pt.Y << 16 Or pt.X))})
+        Clicca(dd, pt.X, pt.Y)
         Assert.Contains("Salvo la forma di pagamento?", op.lstTesti)
         Assert.NotEmpty(lstListaAperta)
         Assert.DoesNotContain(True, lstListaAperta)
