@@ -719,4 +719,39 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' DDT 1 saved with no destination account (tm_contodest 0, so the customer's destination 1) and with a job, a model and a second
+  ''' warehouse: the list of the home panel, searched by the customer typed, shows the name of each code in its column.
+  ''' </summary>
+  <Fact>
+  Public Sub Ricerca_NomiDeiCodiciNellaLista()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim pulisciCodici As Action = Sub()
+                                    Sql("DELETE FROM commess WHERE codditt = @p0 AND co_comme = @p1", Ditta, 95701)
+                                    Sql("DELETE FROM modellidoc WHERE codditt = @p0 AND md_codice = @p1", Ditta, "MOD570")
+                                    Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = @p1", Ditta, 9573)
+                                  End Sub
+    Using op As New OperatoreCheRisponde
+      Try
+        pulisciCodici()
+        Sql("INSERT INTO commess (codditt, co_comme, co_descr1) VALUES (@p0, @p1, @p2)", Ditta, 95701, "Commessa 570")
+        Sql("INSERT INTO modellidoc (codditt, md_codice, md_descr) VALUES (@p0, @p1, @p2)", Ditta, "MOD570", "Modello 570")
+        Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, @p2)", Ditta, 9573, "Magazzino 2 570")
+        frm = ApriDdtDestinazione(host, 0, 1)
+        Sql("UPDATE testmag SET tm_commeca = @p3, tm_modellidoc = @p4, tm_magaz2 = @p5 WHERE codditt = @p0 AND tm_tipork = @p6 AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie, 95701, "MOD570", 9573, "B")
+        Digita(frm.edConto, Cliente.ToString)
+        PremiTasto(frm.edConto, Keys.Tab)
+        Assert.Equal(1, CInt(frm.grvSedoc.RowCount))
+        Assert.Equal({"Deposito 1", "Commessa 570", "Pagamento 570", "DDT 570", "Modello 570", "Magazzino 570", "Magazzino 2 570"},
+                     {"xx_destin", "xx_commeca", "xx_codpaga", "xx_tipobf", "xx_modellidoc", "xx_magaz", "xx_magaz2"}.Select(Function(c) CStr(frm.grvSedoc.GetRowCellDisplayText(0, c))).ToArray())
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        pulisciCodici()
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

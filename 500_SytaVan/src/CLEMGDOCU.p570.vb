@@ -217,12 +217,19 @@ Partial Public Class CLEMGDOCU
     Return dttCar
   End Function
 
-  ''' <summary>The documents of the list (the search of the form, table SEDOC): heads of kind strTipork, with the account's name (xx_conto) and the destination's (xx_destin), of the company with the filters given.</summary>
+  ''' <summary>The documents of the list (the search of the form, table SEDOC): heads of kind strTipork, with the account's name (xx_conto), the destination's (xx_destin:
+  ''' of the destination account, else of the document's, as CLEVEBOLL saves it) and the names of the job, payment, kind of document, model and warehouses
+  ''' (xx_commeca, xx_codpaga, xx_tipobf, xx_modellidoc, xx_magaz, xx_magaz2), of the company with the filters given.</summary>
   Public Overridable Function ZoomSelezioneDocumenti(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lConto As Integer,
                                                      ByVal strDataDa As String, ByVal strDataA As String, ByVal nTipobf As Integer, ByVal strRiferim As String, ByVal lNumpar As Integer,
                                                      ByVal strCodart As String, ByVal strAltro As String, ByVal htCol As Object, ByVal nMaxRow As Integer, Optional ByVal strNumDocEsteso As String = "") As DataSet
-    Dim strSQL As String = "SELECT " & If(nMaxRow > 0, "TOP " & nMaxRow & " ", "") & "testmag.*, an_descr1 AS xx_conto, dd_nomdest AS xx_destin FROM testmag LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND an_conto = tm_conto" &
-                           " LEFT JOIN destdiv ON destdiv.codditt = testmag.codditt AND dd_conto = tm_contodest AND dd_coddest = tm_coddest WHERE testmag.codditt = @p0 AND tm_tipork = @p1"
+    Dim strSQL As String = "SELECT " & If(nMaxRow > 0, "TOP " & nMaxRow & " ", "") & "testmag.*, an_descr1 AS xx_conto, dd_nomdest AS xx_destin, co_descr1 AS xx_commeca, tb_despaga AS xx_codpaga," &
+                           " tb_destpbf AS xx_tipobf, md_descr AS xx_modellidoc, tabmaga.tb_desmaga AS xx_magaz, tabmaga_2.tb_desmaga AS xx_magaz2 FROM testmag LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND an_conto = tm_conto" &
+                           " LEFT JOIN destdiv ON destdiv.codditt = testmag.codditt AND dd_conto = ISNULL(NULLIF(tm_contodest, 0), tm_conto) AND dd_coddest = tm_coddest" &
+                           " LEFT JOIN commess ON commess.codditt = testmag.codditt AND co_comme = tm_commeca LEFT JOIN tabpaga ON tabpaga.tb_codpaga = tm_codpaga" &
+                           " LEFT JOIN tabtpbf ON tabtpbf.codditt = testmag.codditt AND tabtpbf.tb_codtpbf = tm_tipobf LEFT JOIN modellidoc ON modellidoc.codditt = testmag.codditt AND md_codice = tm_modellidoc" &
+                           " LEFT JOIN tabmaga ON tabmaga.codditt = testmag.codditt AND tabmaga.tb_codmaga = tm_magaz LEFT JOIN tabmaga AS tabmaga_2 ON tabmaga_2.codditt = testmag.codditt AND tabmaga_2.tb_codmaga = tm_magaz2" &
+                           " WHERE testmag.codditt = @p0 AND tm_tipork = @p1"
     Dim lsPar As New List(Of Object)({strDitta, strTipork})
     If nAnno <> 0 Then lsPar.Add(nAnno) : strSQL &= " AND tm_anno = @p" & (lsPar.Count - 1)
     If strSerie.Trim <> "" Then lsPar.Add(strSerie) : strSQL &= " AND tm_serie = @p" & (lsPar.Count - 1)
