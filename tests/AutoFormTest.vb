@@ -44,7 +44,7 @@ Public Class AutoFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_scaden) VALUES ('DEMO', " & Conto & ", 'Fornitore autorizzazioni 097', 'F', 'S')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_scaden) VALUES (@p0, @p1, 'Fornitore autorizzazioni 097', 'F', 'S')", CLE__APP.DBTIPO.DBAZI, Ditta, Conto)
     For Each r As Object() In New Object()() {New Object() {1, 300}, New Object() {2, 200}}
       oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
                    "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_dtdist, sc_opdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 97, " &
@@ -200,8 +200,8 @@ Public Class AutoFormTest
   Public Sub TlbSalva_NuovaDistintaConBanca_BancaSalvataERiletta()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097')")
-    oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
-                 "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES ('DEMO', " & Conto & ", 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0)")
+    oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                 "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES (@p0, @p1, 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Conto)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97994), tmr As New Timer With {.Interval = 100}
       AddHandler tmr.Tick, Sub()
@@ -225,9 +225,52 @@ Public Class AutoFormTest
         Digita(frm.edDtdist, "")
         Assert.Equal("Banca autorizzazioni 097", NTSCStr(frm.lbBanca.Text))
         frm.tlbSalva.PerformClick()
-        Assert.Equal(9097, NTSCInt(oCld.OpenRecordset("SELECT sc_codbanc FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_numdist = 97994").Rows(0)!sc_codbanc))
+        Assert.Equal(9097, NTSCInt(oCld.OpenRecordsetPar("SELECT sc_codbanc FROM scaden WHERE codditt = @p0 AND sc_conto = @p1 AND sc_numdist = 97994", CLE__APP.DBTIPO.DBAZI, Ditta, Conto).Rows(0)!sc_codbanc))
         frm.tlbApri.PerformClick()
         Assert.Equal(9097, NTSCInt(frm.edBanca.Text))
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' A new batch saved with no bank typed leaves each due date's own bank (sc_codbanc, "Ns. banca" of FRMCGSCAD) as it was.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSalva_NuovaDistintaSenzaBanca_BancheDelleScadenzeRestano()
+    Dim oCld As CLD__BASE = Dati()
+    For Each r As Integer() In New Integer()() {New Integer() {1, 852}, New Integer() {2, 851}}
+      oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                      "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES (@p0, @p1, 2031, ' ', 98, @p2, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, @p3)",
+                      CLE__APP.DBTIPO.DBAZI, Ditta, Conto, r(0), r(1))
+    Next
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97995), tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
+                                 tmr.Stop()
+                                 Dim fs As Object = f
+                                 fs.edConto.Text = Conto.ToString
+                                 fs.cbDarave.SelectedValue = "A"
+                                 fs.cbTippaga.SelectedValue = "2"
+                                 fs.cmdConferma.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = Apri(host)
+      Try
+        tmr.Start()
+        frm.tlbNuovo.PerformClick()
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_codbanc FROM scaden WHERE codditt = @p0 AND sc_conto = @p1 AND sc_numdist = 97995 ORDER BY sc_numrata", CLE__APP.DBTIPO.DBAZI, Ditta, Conto)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(852, NTSCInt(dtt.Rows(0)!sc_codbanc))
+        Assert.Equal(851, NTSCInt(dtt.Rows(1)!sc_codbanc))
       Finally
         DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
         ChiudiForm(frm, host)

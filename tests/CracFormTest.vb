@@ -98,7 +98,7 @@ Public Class CracFormTest
         Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
         PremiTasto(grid, Keys.Control Or Keys.Delete)
         Assert.Contains(op.lstTesti, Function(s) s.Contains("Confermi la cancellazione della riga"))
-        Assert.Equal(1, oCld.OpenRecordset("SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead).Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT ca_codcrac FROM cract WHERE codditt = @p0 AND ca_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead).Rows.Count)
       Finally
         frm.dsCrac.RejectChanges()
         ChiudiForm(frm, host)

@@ -106,7 +106,7 @@ Public Class PrcageFormTest
         Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
         PremiTasto(grid, Keys.Control Or Keys.Delete)
         Assert.Empty(DirectCast(frm.ceProvv.dttProv, DataTable).Select())
-        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT tb_codcage FROM tabcage WHERE codditt = @p0 AND tb_codcage = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Codcage).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -188,7 +188,7 @@ Public Class PrcageFormTest
         Assert.Contains(op.lstTesti, Function(s) s.Contains("Codice anagrafico inesistente"))
         Assert.Equal("0", NTSCStr(frm.edTb_codforn.Text).Trim)
         PremiTasto(frm.edTb_descage, Keys.F9)
-        Assert.Equal(0, NTSCInt(oCld.OpenRecordset("SELECT tb_codforn FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows(0)!tb_codforn))
+        Assert.Equal(0, NTSCInt(oCld.OpenRecordsetPar("SELECT tb_codforn FROM tabcage WHERE codditt = @p0 AND tb_codcage = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Codcage).Rows(0)!tb_codforn))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

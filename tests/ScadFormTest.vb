@@ -193,7 +193,7 @@ Public Class ScadFormTest
         Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
         PremiTasto(grid, Keys.Control Or Keys.Delete)
         Assert.Contains(op.lstTesti, Function(s) s.Contains("Confermi la cancellazione della riga"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT sc_numpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT sc_numpar FROM scaden WHERE codditt = @p0 AND sc_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Conto).Rows.Count)
       Finally
         frm.dsScad.RejectChanges()
         ChiudiForm(frm, host)

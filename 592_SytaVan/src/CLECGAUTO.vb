@@ -132,7 +132,7 @@ Public Class CLECGAUTO
 
   ''' <summary>
   ''' Writes the batch: its authorised rows get its year, number, date (strDtdist, today when
-  ''' empty), operator and bank; the rows taken out lose all but the bank. A new batch records its number in the counter.
+  ''' empty), operator and bank (when it has one: a batch without a bank leaves each due date's own); the rows taken out lose all but the bank. A new batch records its number in the counter.
   ''' </summary>
   Public Overridable Overloads Function Salva(ByVal strOperat As String, ByVal strDtdist As String, ByRef strMsgout As String) As Boolean
     Try
@@ -147,7 +147,7 @@ Public Class CLECGAUTO
           dtr("sc_numdist") = lDistNum
           dtr("sc_dtdist") = dtData
           dtr("sc_opdist") = strOperat
-          dtr("sc_codbanc") = nBanca
+          If nBanca <> 0 Then dtr("sc_codbanc") = nBanca
         Else
           dtr("sc_fldis") = "N"
           dtr("sc_anndist") = 0
