@@ -719,4 +719,31 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' DDT 1 to customer Cliente + 3's goods (Conto destinazione), opened: the button beside Destinaz. diversa lists what F5 there
+  ''' lists, that account's destinations; 5 picked there is taken, with no message.
+  ''' </summary>
+  <Fact>
+  Public Sub Destinazione_BottoneZoom_ElencaQuelleDelContoDestinazione()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDdtDestinazione(host, Cliente + 3, 0)
+        ApriDdt1(frm)
+        Using z As New SceltaDaZoom("dd_coddest", "5")
+          Dim bt As Button = BottoniDi(frm.edEt_coddest).Single(Function(b) b.Text = ChrW(&H2026).ToString)
+          Clicca(bt, bt.Width \ 2)
+          Assert.Equal(New String() {"5"}, z.lstCodici.ToArray)
+        End Using
+        Assert.True(5 = CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_coddest), String.Join(" | ", op.lstTesti))
+        Assert.Empty(op.lstTesti)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -143,8 +143,21 @@ Public Class NTSTextBox
       Return
     End If
     RaiseEvent NTSZoomRequested(Me, EventArgs.Empty)
-    NTSCallZoom()
+    If Not PremiF5() Then NTSCallZoom()
   End Sub
+
+  ''' <summary>
+  ''' The button opens what F5 in the box opens: F5 goes the way a key typed in the box goes (the window's keys, its toolbar's
+  ''' Zoom, its KeyDown/KeyUp, the box's KeyDown). False when nothing took it: the button then runs the box's own zoom.
+  ''' </summary>
+  Private Function PremiF5() As Boolean
+    Dim bPreso As Boolean = False
+    For Each nMsg As Integer In New Integer() {&H100, &H101}
+      Dim m As Message = Message.Create(Handle, nMsg, New IntPtr(CInt(Keys.F5)), IntPtr.Zero)
+      bPreso = ProcessKeyMessage(m) OrElse bPreso
+    Next
+    Return bPreso
+  End Function
 
   ''' <summary>The zoom set, else the one of the box's table number ("" for none).</summary>
   Private ReadOnly Property NomeZoom As String
