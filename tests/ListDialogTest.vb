@@ -102,4 +102,26 @@ Public Class ListDialogTest
       If TypeOf c Is NTSXXLIST Then DirectCast(c, NTSXXLIST).dsList.RejectChanges()
     Next
   End Sub
+
+  ''' <summary>Ctrl+Del on a row of the list's grid: the list's own Cancella, its question (Yes) and its save; the row goes from listini (issue 87 item 4).</summary>
+  <Fact>
+  Public Sub GrigliaListini_CtrlCanc_ChiedeECancellaDalDb()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRM__CHIL = DirectCast(ApriForm("BN__CIVA", "FRM__CIVA", host), FRM__CHIL)
+      Try
+        Dim grid As DataGridView = Listini(frm).grList
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(grid.Columns("lc_prezzo").Index, 0, False)
+        Clicca(grid, rc.Left + 5, rc.Top + rc.Height \ 2)
+        PremiTasto(grid, Keys.Control Or Keys.Delete)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Confermi la cancellazione della riga"))
+        Assert.Equal(0, oCld.OpenRecordset("SELECT lc_progr FROM listini WHERE lc_codart = 'ZZLIST1'").Rows.Count)
+      Finally
+        ctl_Rifiuta(frm)
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -771,17 +771,23 @@ Partial Public Class NTSGridView
   ''' <summary>
   ''' Ctrl+Del, the grid's delete of the focused row, goes to the window's own delete of its rows where it has one (Cancella riga:
   ''' Shift+F4, or so named; else Cancella, where the grid lists the window's records: its question and checks), pressed when
-  ''' enabled. A grid in a part of the window (a user control: NTSXXPROV's rules), or in a window with neither, deletes the row by itself.
+  ''' enabled. A grid in a part of the window (a user control) goes to that part's own delete, on its own tool bar (Cancella riga, else
+  ''' Cancella: NTSXXLIST's, that asks and saves); in a part without one (NTSXXPROV's rules), or in a window with neither, it deletes the row by itself.
   ''' </summary>
   Private Sub NTSGridView_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
     If e.KeyData <> (Keys.Control Or Keys.Delete) OrElse GridControl Is Nothing OrElse Not OptionsBehavior.Editable OrElse OptionsBehavior.ReadOnly Then Return
     Dim frm As Form = GridControl.FindForm()
+    Dim item As DevExpress.XtraBars.BarItem = Nothing
     Dim ctl As Control = GridControl.Parent
     Do While ctl IsNot Nothing AndAlso ctl IsNot frm
-      If TypeOf ctl Is UserControl Then Return
+      If TypeOf ctl Is UserControl Then
+        item = If(CancellaRigaDi(ctl), CancellaRigaDi(ctl, "Cancella"))
+        If item Is Nothing Then Return
+        Exit Do
+      End If
       ctl = ctl.Parent
     Loop
-    Dim item As DevExpress.XtraBars.BarItem = CancellaRigaDi(frm)
+    If item Is Nothing Then item = CancellaRigaDi(frm)
     For Each strNome As String In {"tlbRecordCancella", "tlbCancella"}
       If item IsNot Nothing Then Exit For
       Dim p As Reflection.PropertyInfo = If(frm Is Nothing, Nothing, frm.GetType.GetProperty(strNome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic))
@@ -792,13 +798,13 @@ Partial Public Class NTSGridView
     If bAllowDelete AndAlso item.Visible AndAlso item.Enabled Then item.PerformClick()
   End Sub
 
-  ''' <summary>The window's delete of its grid's rows, on the window's tool bars: the item of Shift+F4, or reading "Cancella riga".</summary>
-  Private Shared Function CancellaRigaDi(ByVal frm As Form) As DevExpress.XtraBars.BarItem
+  ''' <summary>The window's (or user control's) delete of its grid's rows, on its own tool bars: the item of Shift+F4, or reading strCaption.</summary>
+  Private Shared Function CancellaRigaDi(ByVal frm As Control, Optional ByVal strCaption As String = "Cancella riga") As DevExpress.XtraBars.BarItem
     If frm Is Nothing Then Return Nothing
     For Each dock As DevExpress.XtraBars.BarDockControl In frm.Controls.OfType(Of DevExpress.XtraBars.BarDockControl)()
       If dock.Manager Is Nothing Then Continue For
       For Each item As DevExpress.XtraBars.BarItem In dock.Manager.Items
-        If item.ItemShortcut.Key = (Keys.Shift Or Keys.F4) OrElse item.Caption = "Cancella riga" Then Return item
+        If item.ItemShortcut.Key = (Keys.Shift Or Keys.F4) OrElse item.Caption = strCaption Then Return item
       Next
     Next
     Return Nothing
