@@ -719,4 +719,30 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' New DDT, Cliente/Fornitore a customer whose port is 0 (an_porto: none), Tab: the customer is taken with no box (the
+  ''' port 0 was looked up as the text code "0": "Codice 0 inesistente").
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_ClienteColPortoZero_NessunMessaggio()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+        Sql("UPDATE anagra SET an_porto = 0 WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
+        frm = Apri(host)
+        frm.tlbNuovo.PerformClick()
+        Digita(frm.edEt_conto, Cliente.ToString)
+        PremiTasto(frm.edEt_conto, Keys.Tab)
+        Assert.Equal(Cliente, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_conto))
+        Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("inesistente"))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

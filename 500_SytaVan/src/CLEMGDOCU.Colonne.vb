@@ -167,7 +167,7 @@ Partial Public Class CLEMGDOCU
     Return DescriviCodice(e, "TABVETT", "xx_vettor2", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_porto(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    Return DescriviCodice(e, "TABPORT", "xx_porto", "S")
+    Return DescriviCodice(e, "TABPORT", "xx_porto", "N")
   End Function
   Public Overridable Function BeforeColUpdate_TESTA_et_codbanc(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
     Return DescriviCodice(e, "TABBANC", "xx_codbanc", "N")
