@@ -46,4 +46,39 @@ Public Class CpconpTest
     Assert.Contains("divisione per zero", ex.Message)
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart LIKE 'ZZ016%'")
   End Sub
+
+  ''' <summary>
+  ''' A neutral article that manages phases (ar_gesfasi 'S') configured with one choice (Genera_ArtConf_DistChiuse, level 0,
+  ''' its code by the numerator): the new article gets the neutral one's phase (the copy names af_coddica, af_coddicv).
+  ''' </summary>
+  <Fact>
+  Public Sub GeneraArtConf_FasiDelNeutroCopiate()
+    Dim oComm As CLDLBMENU = Nothing
+    Dim oCld As CLDCPCONP = Dati(oComm)
+    Dim strNuovo As String = "016000001", nInst As Integer = 91601
+    Dim pulisci As Action = Sub()
+                              For Each strTab As String In New String() {"artfasi WHERE codditt = @p0 AND af_codart IN (@p1, @p2)", "artconf WHERE codditt = @p0 AND ac_codart IN (@p1, @p2)",
+                                  "composix WHERE codditt = @p0 AND co_codart IN (@p1, @p2)", "compcax WHERE codditt = @p0 AND cca_codart IN (@p1, @p2)",
+                                  "tabnuma WHERE codditt = @p0 AND tb_numtipo = 'AA' AND tb_numserie IN (@p1, @p2)", "artico WHERE codditt = @p0 AND ar_codart IN (@p1, @p2)"}
+                                oCld.ExecutePar("DELETE FROM " & strTab, CLE__APP.DBTIPO.DBAZI, "DEMO", "ZZ016N", strNuovo)
+                              Next
+                              oCld.ExecutePar("DELETE FROM ttcompcax WHERE instid = @p0", CLE__APP.DBTIPO.DBAZI, nInst)
+                            End Sub
+    pulisci()
+    Try
+      oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_ultfase, ar_gestser) VALUES (@p0, 'ZZ016N', 'Neutro a fasi', 'PZ', 'S', 10, 'A')", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO artfasi (codditt, af_codart, af_fase, af_descr) VALUES (@p0, 'ZZ016N', 10, 'Taglio')", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO artconf (codditt, ac_codart, ac_formgencod, ac_formgendes, ac_fpostcreaz) VALUES (@p0, 'ZZ016N', 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES (@p0, 'AA', 'ZZ016N', 0, 16000000)", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO ttcompcax (instid, codditt, cca_codconf, cca_casid, cca_selez, cca_misura) VALUES (@p0, @p1, 'ZZ016N', 1, 'S', 0)", CLE__APP.DBTIPO.DBAZI, nInst, "DEMO")
+      Dim strCodart As String = "", dPrezzo As Decimal, bRiciclato As Boolean, strLog As String = "", strMsg As String = ""
+      Assert.True(oCld.Genera_ArtConf_DistChiuse(Nothing, Nothing, oComm, 0, Nothing, "DEMO", nInst, 5, New String() {""}, False, False, False, 9, False, False, True, "ZZ016N", "",
+                  False, False, Today, New Date(2099, 12, 31), 0, 1, 0, 1D, 1D, Today, "Configurazione", "", 0, "", "", "", strCodart, dPrezzo, bRiciclato, strLog, strMsg), strLog)
+      Assert.Equal(strNuovo, strCodart)
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT af_fase, af_descr FROM artfasi WHERE codditt = @p0 AND af_codart = @p1", CLE__APP.DBTIPO.DBAZI, "DEMO", strNuovo)
+      Assert.Equal("Taglio", CLN__STD.NTSCStr(Assert.Single(dtt.Rows)!af_descr))
+    Finally
+      pulisci()
+    End Try
+  End Sub
 End Class

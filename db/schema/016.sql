@@ -131,3 +131,42 @@ ALTER TABLE proced ADD COLUMN IF NOT EXISTS pr_preload varchar(1);
 CREATE TABLE IF NOT EXISTS caseling (codditt varchar(12) NOT NULL, cal_codconf varchar(255) NOT NULL, cal_casid integer NOT NULL, cal_codling integer NOT NULL, PRIMARY KEY (codditt, cal_codconf, cal_casid, cal_codling));
 ALTER TABLE caseling ADD COLUMN IF NOT EXISTS cal_descase varchar(255);
 ALTER TABLE caseling ADD COLUMN IF NOT EXISTS cal_desridot varchar(255);
+
+-- The configurator's generation of an article (Genera_ArtConf_DistChiuse): the neutral article's columns it reads and copies
+-- to the new one (strCampiArtico; typed as 025 CLDMGELCT writes them), and the configuration's head (composix) it looks up
+-- (ArticoloEsistente) and writes (strCampiComposix).
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_contriva varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_areacm3 integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_nummisure integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_magvend integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_magnoconf integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ripriord varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gestser varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tipitemcp3 varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_scosic numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicpr varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicri varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_ubicus varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_staeti varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_staetip varchar(255);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_codgrlo integer;
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_indrot numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_scominpk numeric(18,6);
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_converp numeric(18,6);
+CREATE TABLE IF NOT EXISTS composix (codditt varchar(12));
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_speciale varchar(255);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_codest1 text;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_descomp varchar(255);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_dtinval timestamp;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_dtfival timestamp;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_confermato varchar(255);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_conto integer;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_listino integer;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_ultagg timestamp;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_quant numeric(18,6);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_codvalu integer;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_cambio numeric(18,6);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_codartp varchar(255);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_codcombin integer;
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_opnome varchar(255);
+ALTER TABLE composix ADD COLUMN IF NOT EXISTS co_note text;
