@@ -807,3 +807,4 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+End Class
