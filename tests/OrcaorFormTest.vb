@@ -131,4 +131,36 @@ Public Class OrcaorFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Anno refused (1800): after the message, the box in the frame fmAttenzione is drawn as it is (enabled), not as painted while the box was open.</summary>
+  <Fact>
+  Public Sub EdAnno_DopoIlMessaggio_DisegnatoAbilitato()
+    Dim host As Form = Nothing
+    ' the operator reads the message a while (a key typed before answering), as the window behind is painted meanwhile
+    Using op As New OperatoreCheRisponde With {.Lettera = "x"}
+      Dim frm As Object = ApriDietroLicenza(New FRMORCAOR_F, host)
+      Try
+        Dim ed As Control = frm.edAnno
+        Dim Schermo As Func(Of String) = Function()
+                                            Using bmp As New Bitmap(ed.ClientSize.Width, ed.ClientSize.Height)
+                                              Using g As Graphics = Graphics.FromImage(bmp)
+                                                g.CopyFromScreen(ed.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
+                                              End Using
+                                              Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
+                                            End Using
+                                          End Function
+        Assert.Same(frm.fmAttenzione, ed.Parent)
+        ed.Focus()
+        Digita(ed, "1800")
+        PremiTasto(ed, Keys.Tab)
+        Application.DoEvents()
+        Assert.Contains("1900 e 2099", Assert.Single(op.lstTesti))
+        Dim strVisto As String = Schermo()
+        ed.Refresh()
+        Assert.Equal(Schermo(), strVisto)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -58,7 +58,8 @@ Public Class MsgBoxNew
     ' Mono's ShowDialog disables each open window through its Enabled, raising EnabledChanged on each of its controls
     ' (FRMDBSTDB unticks its options on it); Windows disables them as a whole. Marked disabled here without the event,
     ' Mono leaves them be; they are enabled again after, and drawn again: what Mono painted meanwhile (a box reset by the refusal,
-    ' the one that lost the focus to the box) was drawn disabled.
+    ' the one that lost the focus to the box) was drawn disabled. Each control is drawn again, at any depth: Mono's Invalidate(True)
+    ' reaches only the window's direct children, and the boxes in a frame, panel or tab page stayed drawn disabled.
     Dim fiAbil As Reflection.FieldInfo = GetType(Control).GetField("is_enabled", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
     Dim lstAbil As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) fiAbil IsNot Nothing AndAlso f.Visible AndAlso f.Enabled).ToList
     lstAbil.ForEach(Sub(f) fiAbil.SetValue(f, False))
@@ -67,7 +68,7 @@ Public Class MsgBoxNew
       res = mostra()
     Finally
       lstAbil.ForEach(Sub(f) fiAbil.SetValue(f, True))
-      lstAbil.ForEach(Sub(f) f.Invalidate(True))
+      lstAbil.ForEach(Sub(f) Ridisegna(f))
     End Try
     While ctlFocus IsNot Nothing AndAlso Not ctlFocus.CanFocus
       ctlFocus = ctlFocus.Parent
@@ -85,6 +86,13 @@ Public Class MsgBoxNew
       Return (m.Msg = &H102 OrElse m.Msg = &H106) AndAlso Char.ToUpperInvariant(ChrW(m.WParam.ToInt32)) = "I"c
     End Function
   End Class
+
+  Private Shared Sub Ridisegna(ByVal ctl As Control)
+    ctl.Invalidate()
+    For Each c As Control In ctl.Controls
+      Ridisegna(c)
+    Next
+  End Sub
 
   Private Shared Function Focalizzato(ByVal ctl As Control) As Control
     If ctl.Focused Then Return ctl
