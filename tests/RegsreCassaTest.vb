@@ -780,13 +780,13 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>Clicks the grid's Cod. Art. cell of line nRiga (-1: the new line), types strCodice and presses Enter.</summary>
-  Private Shared Sub BattiNellaCella(ByVal frm As Object, ByVal nRiga As Integer, ByVal strCodice As String)
+  ''' <summary>Clicks the grid's Cod. Art. cell of line nRiga (-1: the new line), types strCodice and presses Enter (unless not bInvio).</summary>
+  Private Shared Sub BattiNellaCella(ByVal frm As Object, ByVal nRiga As Integer, ByVal strCodice As String, Optional ByVal bInvio As Boolean = True)
     Dim gr As DataGridView = frm.grRighe
     Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_codart").Index, If(nRiga < 0, gr.NewRowIndex, nRiga), False)
     Clicca(gr, rc.X + 5, rc.Y + 5)
     Digita(If(gr.EditingControl, CType(gr, Control)), strCodice)
-    PremiTasto(gr, Keys.Enter)
+    If bInvio Then PremiTasto(gr, Keys.Enter)
   End Sub
 
   ''' <summary>A code that is no article typed in the grid's Cod. Art. cell of a new sale, Enter: refused with its message, no line left, and the sale goes on.</summary>
@@ -837,6 +837,34 @@ Public Class RegsreCassaTest
   Public Sub CellaArticolo_CodiceIgnoto_LaCellaPrendeIlSeguente()
     Prova(Sub(frm, lstMsg, op, oCld)
             BattiNellaCella(frm, -1, "Z201XX")
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              BattiNellaCella(frm, 0, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
+          End Sub)
+  End Sub
+
+  ''' <summary>With a line sold, a code that is no article typed in the new line's Cod. Art. cell, Enter: refused, and the next code typed in the cell where it was is taken as the second line.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnotoDopoUnaRiga_LaCellaPrendeIlSeguente()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            BattiNellaCella(frm, -1, "Z201XX")
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              BattiNellaCella(frm, 1, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
+          End Sub)
+  End Sub
+
+  ''' <summary>A code that is no article typed in the Cod. Art. cell of a new sale, then a click on the Qta box: refused, the till stays, and the next code typed in the cell is taken.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnotoPoiClicSuQta_LaCassaResta()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiNellaCella(frm, -1, "Z201XX", False)
+            Clicca(frm.edQuant, 5)
             Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
               BattiNellaCella(frm, 0, RegsreFormTest.ART)
             End Using

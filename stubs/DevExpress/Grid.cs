@@ -255,7 +255,8 @@ namespace DevExpress.XtraGrid
         bool entered;
         protected override void OnEnter(EventArgs e) { if (entered) return; entered = true; base.OnEnter(e); }
         // The untouched new row of the view (no row of the list in the platform's grid) goes as the focus leaves the grid, before the leave is reported.
-        protected override void OnLeave(EventArgs e) { entered = false; if (!IsCurrentCellDirty) (mainView as ColumnView)?.DropUntouchedNewRow(); base.OnLeave(e); }
+        // Mono's leave ends the cell's edit: a commit that drops its own row is held there as in a move.
+        protected override void OnLeave(EventArgs e) { entered = false; if (!IsCurrentCellDirty) (mainView as ColumnView)?.DropUntouchedNewRow(); EndEditHoldingCell(() => { base.OnLeave(e); return true; }); }
 
         protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
         {
@@ -321,7 +322,7 @@ namespace DevExpress.XtraGrid
         // is written (FRMCGSCAD's row colours), for which Mono's grid builds its rows again, and it went on moving on the rows it had.
         protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
         {
-            if (committing && rowIndex < 0 && Binding != null && CurrentCellAddress.Y >= Binding.Count) { movedOff = true; return false; }
+            if (committing && Binding != null && CurrentCellAddress.Y >= Binding.Count) { movedOff = true; if (rowIndex < 0) return false; }
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && RowChangedUnderEditor()) CancelEdit();
             if (IsCurrentCellInEditMode && (columnIndex != CurrentCellAddress.X || rowIndex != CurrentCellAddress.Y) && (!EndEditHoldingCell() || rowIndex >= Rows.Count)) return false;
             // the row left is ended (its update events, which may keep it) before the focus and the list's position move off it
@@ -337,14 +338,18 @@ namespace DevExpress.XtraGrid
             return ok;
         }
         // A commit that drops its own row from the list (a screen refusing the value removes its line) moves the current cell off it while
-        // Mono's EndEdit still holds it, which went on with none (NullReferenceException, the program ended): that move waits for the edit's end.
-        // The rows are then built again from the list (Mono's move onto the new-item line as the row went made that line a row bound to nothing),
-        // and the cell left is taken again on the new-item line, where the row was.
+        // Mono's EndEdit still holds it: a move to no cell waits for the edit's end (Mono's EndEdit went on with none: NullReferenceException, the
+        // program ended); a move to the row below goes on, off the row gone. Either way the rows are then built again from the list (Mono's move
+        // onto the new-item line as the row went made that line a row bound to nothing, that took no code: with a line above it, the hold had
+        // not acted), and the cell left is taken again on the new-item line, where the row was. A message box the commit shows leaves the grid
+        // inside the commit: that leave is held by it.
         bool committing, movedOff;
-        bool EndEditHoldingCell()
+        bool EndEditHoldingCell(Func<bool> endEdit = null)
         {
+            if (endEdit == null) endEdit = EndEdit;
+            if (committing) return endEdit();
             committing = true;
-            try { if (EndEdit() && !movedOff) return true; }
+            try { if (endEdit() && !movedOff) return true; }
             finally { committing = false; }
             if (movedOff) { int col = CurrentCellAddress.X; movedOff = false; base.SetCurrentCellAddressCore(-1, -1, false, false, false); RefreshDataSource(); if (col >= 0 && NewRowIndex >= 0) base.SetCurrentCellAddressCore(col, NewRowIndex, true, false, false); }
             return false;
