@@ -168,6 +168,16 @@ Public Module FormHost
     Return grid.EditingControl.Controls.OfType(Of Button).Single(Function(b) b.Text = strTesto)
   End Function
 
+  ''' <summary>The pixels of ctl's client area as the screen shows them (nLargo wide from its left edge, else all of it), to compare with a fresh paint.</summary>
+  Public Function Schermata(ByVal ctl As Control, Optional ByVal nLargo As Integer = 0) As String
+    Using bmp As New Bitmap(If(nLargo > 0, nLargo, ctl.ClientSize.Width), ctl.ClientSize.Height)
+      Using g As Graphics = Graphics.FromImage(bmp)
+        g.CopyFromScreen(ctl.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
+      End Using
+      Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
+    End Using
+  End Function
+
   ''' <summary>The buttons of box ed (a ButtonEdit), which stand in its parent in front of it.</summary>
   Public Function BottoniDi(ByVal ed As Control) As IEnumerable(Of Button)
     Return ed.Parent.Controls.OfType(Of Button).Where(Function(b) TypeOf b.Tag Is DevExpress.XtraEditors.Controls.EditorButton AndAlso DirectCast(ed, DevExpress.XtraEditors.ButtonEdit).Properties.Buttons.IndexOf(DirectCast(b.Tag, DevExpress.XtraEditors.Controls.EditorButton)) >= 0)

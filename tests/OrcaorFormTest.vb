@@ -141,23 +141,15 @@ Public Class OrcaorFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMORCAOR_F, host)
       Try
         Dim ed As Control = frm.edAnno
-        Dim Schermo As Func(Of String) = Function()
-                                            Using bmp As New Bitmap(ed.ClientSize.Width, ed.ClientSize.Height)
-                                              Using g As Graphics = Graphics.FromImage(bmp)
-                                                g.CopyFromScreen(ed.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
-                                              End Using
-                                              Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
-                                            End Using
-                                          End Function
         Assert.Same(frm.fmAttenzione, ed.Parent)
         ed.Focus()
         Digita(ed, "1800")
         PremiTasto(ed, Keys.Tab)
         Application.DoEvents()
         Assert.Contains("1900 e 2099", Assert.Single(op.lstTesti))
-        Dim strVisto As String = Schermo()
+        Dim strVisto As String = Schermata(ed)
         ed.Refresh()
-        Assert.Equal(Schermo(), strVisto)
+        Assert.Equal(Schermata(ed), strVisto)
       Finally
         ChiudiForm(frm, host)
       End Try

@@ -343,14 +343,7 @@ Public Class PagaFormTest
         Dim ed As TextBox = frm.edTb_concassp
         Dim nCifra As Integer = TextRenderer.MeasureText("8", ed.Font, Size.Empty, TextFormatFlags.NoPadding).Width
         ' the digits shown, up to the caret, as the screen has them
-        Dim Schermo As Func(Of String) = Function()
-                                            Using bmp As New Bitmap(ed.GetPositionFromCharIndex(ed.TextLength - 1).X + nCifra - 1, ed.ClientSize.Height)
-                                              Using g As Graphics = Graphics.FromImage(bmp)
-                                                g.CopyFromScreen(ed.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
-                                              End Using
-                                              Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
-                                            End Using
-                                          End Function
+        Dim Schermo As Func(Of String) = Function() Schermata(ed, ed.GetPositionFromCharIndex(ed.TextLength - 1).X + nCifra - 1)
         Digita(ed, "8123")
         Assert.InRange(ed.GetPositionFromCharIndex(0).X, 0, ed.ClientSize.Width)
         Assert.InRange(ed.GetPositionFromCharIndex(3).X + nCifra, 0, BottoniDi(ed).Min(Function(b) b.Left) - ed.Left - (ed.Width - ed.ClientSize.Width) \ 2)

@@ -97,22 +97,13 @@ Public Class PrcaprFormTest
       Dim frm As Object = ApriDietroLicenza(New FRMPRCAPR, host)
       Try
         Dim ed As TextBox = frm.edCodageda
-        ' the box as the screen shows it
-        Dim Schermo As Func(Of String) = Function()
-                                            Using bmp As New Bitmap(ed.ClientSize.Width, ed.ClientSize.Height)
-                                              Using g As Graphics = Graphics.FromImage(bmp)
-                                                g.CopyFromScreen(ed.PointToScreen(Point.Empty), Point.Empty, bmp.Size)
-                                              End Using
-                                              Return String.Join(",", From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Select bmp.GetPixel(x, y).ToArgb)
-                                            End Using
-                                          End Function
         Digita(ed, "99999")
         PremiTasto(ed, Keys.Tab)
         Application.DoEvents()
         Assert.Equal(1, op.lstRisposte.Count)
-        Dim strVisto As String = Schermo()
+        Dim strVisto As String = Schermata(ed)
         ed.Refresh()
-        Assert.Equal(Schermo(), strVisto)
+        Assert.Equal(Schermata(ed), strVisto)
       Finally
         ChiudiForm(frm, host)
       End Try
