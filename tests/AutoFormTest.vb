@@ -40,6 +40,25 @@ Public Class AutoFormTest
     End Sub
   End Class
 
+  ''' <summary>A timer that, once started, answers the selection window FRMCGSESC with the supplier's payables of type R.B. (2).</summary>
+  Private Shared Function SelezioneDelFornitore() As Timer
+    Dim tmr As New Timer With {.Interval = 100}
+    AddHandler tmr.Tick, Sub()
+                           For Each f As Form In Application.OpenForms
+                             If f.Name = "FRMCGSESC" AndAlso f.Visible Then
+                               tmr.Stop()
+                               Dim fs As Object = f
+                               fs.edConto.Text = Conto.ToString
+                               fs.cbDarave.SelectedValue = "A"
+                               fs.cbTippaga.SelectedValue = "2"
+                               fs.cmdConferma.PerformClick()
+                               Exit For
+                             End If
+                           Next
+                         End Sub
+    Return tmr
+  End Function
+
   Private Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
@@ -144,20 +163,7 @@ Public Class AutoFormTest
                    "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 98, " & r & ", '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0)")
     Next
     Dim host As Form = Nothing
-    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97993), tmr As New Timer With {.Interval = 100}
-      AddHandler tmr.Tick, Sub()
-                             For Each f As Form In Application.OpenForms
-                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
-                                 tmr.Stop()
-                                 Dim fs As Object = f
-                                 fs.edConto.Text = Conto.ToString
-                                 fs.cbDarave.SelectedValue = "A"
-                                 fs.cbTippaga.SelectedValue = "2"
-                                 fs.cmdConferma.PerformClick()
-                                 Exit For
-                               End If
-                             Next
-                           End Sub
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97993), tmr As Timer = SelezioneDelFornitore()
       Dim frm As Object = Apri(host)
       Try
         tmr.Start()
@@ -203,20 +209,7 @@ Public Class AutoFormTest
     oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
                  "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES (@p0, @p1, 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Conto)
     Dim host As Form = Nothing
-    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97994), tmr As New Timer With {.Interval = 100}
-      AddHandler tmr.Tick, Sub()
-                             For Each f As Form In Application.OpenForms
-                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
-                                 tmr.Stop()
-                                 Dim fs As Object = f
-                                 fs.edConto.Text = Conto.ToString
-                                 fs.cbDarave.SelectedValue = "A"
-                                 fs.cbTippaga.SelectedValue = "2"
-                                 fs.cmdConferma.PerformClick()
-                                 Exit For
-                               End If
-                             Next
-                           End Sub
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97994), tmr As Timer = SelezioneDelFornitore()
       Dim frm As Object = Apri(host)
       Try
         tmr.Start()
@@ -248,20 +241,7 @@ Public Class AutoFormTest
                       CLE__APP.DBTIPO.DBAZI, Ditta, Conto, r(0), r(1))
     Next
     Dim host As Form = Nothing
-    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97995), tmr As New Timer With {.Interval = 100}
-      AddHandler tmr.Tick, Sub()
-                             For Each f As Form In Application.OpenForms
-                               If f.Name = "FRMCGSESC" AndAlso f.Visible Then
-                                 tmr.Stop()
-                                 Dim fs As Object = f
-                                 fs.edConto.Text = Conto.ToString
-                                 fs.cbDarave.SelectedValue = "A"
-                                 fs.cbTippaga.SelectedValue = "2"
-                                 fs.cmdConferma.PerformClick()
-                                 Exit For
-                               End If
-                             Next
-                           End Sub
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97995), tmr As Timer = SelezioneDelFornitore()
       Dim frm As Object = Apri(host)
       Try
         tmr.Start()
