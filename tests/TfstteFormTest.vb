@@ -77,6 +77,9 @@ Public Class TfstteFormTest
   ''' </summary>
   <Fact>
   Public Sub TlbStampaVideo_SaldiNelTempo_NessunErroreSulleDateInDistinta()
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSTFSTTE.RPT"), IO.Path.Combine(strRpt, "BSTFSTTE.RPT"), True)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMTFSTTE, host)
