@@ -41,14 +41,16 @@ Public Class CLDCGSCAD
       " LEFT JOIN commess ON commess.codditt = scaden.codditt AND commess.co_comme = scaden.sc_commeca" & _
       " LEFT JOIN tabstpg ON tabstpg.tb_codstpg = scaden.sc_codstpg" & _
       " LEFT JOIN tabnaut ON tabnaut.tb_codnaut = scaden.sc_codnaut" & _
-      " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND scaden.sc_integr = " & CStrSQL(strPnint)
+      " WHERE scaden.codditt = @p0 AND scaden.sc_integr = @p1"
     For Each strCond As String In strWhere.Split("§"c)
       If strCond.Trim <> "" Then strSQL &= " AND scaden." & strCond.Trim
     Next
     strSQL &= " ORDER BY scaden.sc_conto, scaden.sc_annpar, scaden.sc_alfpar, scaden.sc_numpar, scaden.sc_numrata"
     If ds Is Nothing Then ds = New DataSet
     If ds.Tables.Contains("SCADEN") Then ds.Tables.Remove("SCADEN")
-    ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "SCADEN", ds)
+    Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strPnint)
+    dtt.TableName = "SCADEN"
+    ds.Tables.Add(dtt)
     ' The descriptions are read only; the flag is the operator's selection.
     For Each dc As DataColumn In ds.Tables("SCADEN").Columns
       dc.ReadOnly = False

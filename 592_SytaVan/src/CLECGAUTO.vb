@@ -56,14 +56,14 @@ Public Class CLECGAUTO
         lDistNum = GenNewNumDist(strDistTipo, nDistAnno)
       Else
         Dim dsEsiste As DataSet = Nothing
-        oCldAuto.GetScadenAuto(strDittaCorrente, strPnint, "sc_tippaga = " & CDblSQL(strTippag) & "§sc_anndist = " & nAnno & "§sc_numdist = " & nNumero & "§sc_fldis = 'S'", dsEsiste)
+        oCldAuto.GetScadenAuto(strDittaCorrente, strPnint, "sc_tippaga = @p2§sc_anndist = @p3§sc_numdist = @p4§sc_fldis = 'S'", dsEsiste, NTSCInt(strTippag), nAnno, nNumero)
         If dsEsiste.Tables("SCADEN").Rows.Count > 0 Then
           ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000002, "Distinta |" & nAnno & "|/|" & nNumero & "| già esistente")))
           Return False
         End If
         lDistNum = nNumero
       End If
-      If Not oCldAuto.GetScadenAuto(strDittaCorrente, strPnint, strWhere & "§sc_fldis <> 'S'§sc_flsaldato = 'N'§sc_codvalu = " & nValuta, ds) Then Return False
+      If Not oCldAuto.GetScadenAuto(strDittaCorrente, strPnint, strWhere & "§sc_fldis <> 'S'§sc_flsaldato = 'N'§sc_codvalu = @p2", ds, nValuta) Then Return False
       If ds.Tables("SCADEN").Rows.Count = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128237768696816800, "Nessuna scadenza trovata!")))
         Return False
@@ -86,7 +86,7 @@ Public Class CLECGAUTO
   ''' <summary>The due dates of the batch strTippag / nAnno / nNumero.</summary>
   Public Overridable Overloads Function Apri(ByVal strTippag As String, ByVal nAnno As Integer, ByVal nNumero As Integer, ByRef ds As DataSet) As Boolean
     Try
-      If Not oCldAuto.GetScadenAuto(strDittaCorrente, strPnint, "sc_tippaga = " & CDblSQL(strTippag) & "§sc_anndist = " & nAnno & "§sc_numdist = " & nNumero & "§sc_fldis = 'S'", ds) Then Return False
+      If Not oCldAuto.GetScadenAuto(strDittaCorrente, strPnint, "sc_tippaga = @p2§sc_anndist = @p3§sc_numdist = @p4§sc_fldis = 'S'", ds, NTSCInt(strTippag), nAnno, nNumero) Then Return False
       If ds.Tables("SCADEN").Rows.Count = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000003, "Distinta |" & nAnno & "|/|" & nNumero & "| inesistente")))
         Return False

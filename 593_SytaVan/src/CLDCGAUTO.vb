@@ -13,9 +13,9 @@ Public Class CLDCGAUTO
 
   ''' <summary>
   ''' The due dates of strDitta (integrative flag strPnint) that strWhere picks (conditions joined
-  ''' by "§"), into the table SCADEN of ds, with the descriptions of their codes (xx_*).
+  ''' by "§"; @p2, @p3 ... in them take valori in order), into the table SCADEN of ds, with the descriptions of their codes (xx_*).
   ''' </summary>
-  Public Overridable Function GetScadenAuto(ByVal strDitta As String, ByVal strPnint As String, ByVal strWhere As String, ByRef ds As DataSet) As Boolean
+  Public Overridable Function GetScadenAuto(ByVal strDitta As String, ByVal strPnint As String, ByVal strWhere As String, ByRef ds As DataSet, ByVal ParamArray valori() As Object) As Boolean
     Dim strCol As String = ""
     For Each dc As DataColumn In OpenRecordset("SELECT * FROM scaden WHERE 1 = 0").Columns
       If dc.ColumnName.ToLower = "codditt" OrElse dc.ColumnName.ToLower.StartsWith("sc_") Then strCol &= "scaden." & dc.ColumnName & ", "
@@ -28,14 +28,18 @@ Public Class CLDCGAUTO
       " LEFT JOIN tabpaga ON tabpaga.tb_codpaga = scaden.sc_codpaga" & _
       " LEFT JOIN tabvalu ON tabvalu.codditt = scaden.codditt AND tabvalu.tb_codvalu = scaden.sc_codvalu" & _
       " LEFT JOIN commess ON commess.codditt = scaden.codditt AND commess.co_comme = scaden.sc_commeca" & _
-      " WHERE scaden.codditt = " & CStrSQL(strDitta) & " AND scaden.sc_integr = " & CStrSQL(strPnint)
+      " WHERE scaden.codditt = @p0 AND scaden.sc_integr = @p1"
     For Each strCond As String In strWhere.Split("§"c)
       If strCond.Trim <> "" Then strSQL &= " AND scaden." & strCond.Trim
     Next
     strSQL &= " ORDER BY scaden.sc_datsca, scaden.sc_conto, scaden.sc_annpar, scaden.sc_alfpar, scaden.sc_numpar, scaden.sc_numrata"
     If ds Is Nothing Then ds = New DataSet
     If ds.Tables.Contains("SCADEN") Then ds.Tables.Remove("SCADEN")
-    ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "SCADEN", ds)
+    Dim lstPar As New List(Of Object) From {strDitta, strPnint}
+    lstPar.AddRange(valori)
+    Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
+    dtt.TableName = "SCADEN"
+    ds.Tables.Add(dtt)
     For Each dc As DataColumn In ds.Tables("SCADEN").Columns
       dc.ReadOnly = False
       If dc.ColumnName.StartsWith("xx_") Then dc.AllowDBNull = True
