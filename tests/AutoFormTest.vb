@@ -65,17 +65,17 @@ Public Class AutoFormTest
     Pulisci(oCld)
     oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_scaden) VALUES (@p0, @p1, 'Fornitore autorizzazioni 097', 'F', 'S')", CLE__APP.DBTIPO.DBAZI, Ditta, Conto)
     For Each r As Object() In New Object()() {New Object() {1, 300}, New Object() {2, 200}}
-      oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
-                   "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_dtdist, sc_opdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 97, " &
-                   r(0).ToString & ", '2031-05-31', 'A', " & r(1).ToString & ", " & r(1).ToString & ", 0, 0, 2, 'N', 0, 'N', 'S', 2031, 97991, '2031-05-01', 'admin')")
+      oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                      "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_dtdist, sc_opdist) VALUES ('DEMO', @p0, 2031, ' ', 97, " &
+                      "@p1, '2031-05-31', 'A', @p2, @p3, 0, 0, 2, 'N', 0, 'N', 'S', 2031, 97991, '2031-05-01', 'admin')", CLE__APP.DBTIPO.DBAZI, Conto, r(0), r(1), r(1))
     Next
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = 9097")
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   Private Function Apri(ByRef host As Form) As Object
@@ -95,7 +95,7 @@ Public Class AutoFormTest
         Assert.Equal(500D, NTSCDec(frm.edTotale.Text))
         dtt.Select("sc_numrata = 2")(0)("sc_fldis") = "N"
         frm.tlbSalva.PerformClick()
-        Dim dttDb As DataTable = oCld.OpenRecordset("SELECT sc_numrata, sc_fldis, sc_numdist FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " ORDER BY sc_numrata")
+        Dim dttDb As DataTable = oCld.OpenRecordsetPar("SELECT sc_numrata, sc_fldis, sc_numdist FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 ORDER BY sc_numrata", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal("S", NTSCStr(dttDb.Rows(0)!sc_fldis))
         Assert.Equal(97991, NTSCInt(dttDb.Rows(0)!sc_numdist))
         Assert.Equal("N", NTSCStr(dttDb.Rows(1)!sc_fldis))
@@ -141,7 +141,7 @@ Public Class AutoFormTest
         Next
         frm.tlbSalva.PerformClick()
         Assert.Contains(lst, Function(s) s.Contains("Nessuna scadenza autorizzata"))
-        Assert.Equal(2, oCld.OpenRecordset("SELECT sc_numrata FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_fldis = 'S' AND sc_numdist = 97991").Rows.Count)
+        Assert.Equal(2, oCld.OpenRecordsetPar("SELECT sc_numrata FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 AND sc_fldis = 'S' AND sc_numdist = 97991", CLE__APP.DBTIPO.DBAZI, Conto).Rows.Count)
       Finally
         DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
         ChiudiForm(frm, host)
@@ -159,8 +159,9 @@ Public Class AutoFormTest
   Public Sub TlbNuovo_ScadenzeDellaSelezione_NuovaDistinta()
     Dim oCld As CLD__BASE = Dati()
     For Each r As Integer In New Integer() {1, 2}
-      oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
-                   "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist) VALUES ('DEMO', " & Conto & ", 2031, ' ', 98, " & r & ", '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0)")
+      oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                      "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist) VALUES ('DEMO', @p0, 2031, ' ', 98, @p1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0)",
+                      CLE__APP.DBTIPO.DBAZI, Conto, r)
     Next
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97993), tmr As Timer = SelezioneDelFornitore()
@@ -191,7 +192,7 @@ Public Class AutoFormTest
       Try
         frm.tlbApri.PerformClick()
         Assert.Equal(500D.ToString("0.00"), NTSCStr(frm.edTotale.Text))
-        Assert.Equal("2031", NTSCStr(oCld.OpenRecordset("SELECT sc_annpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_numrata = 1").Rows(0)!sc_annpar))
+        Assert.Equal("2031", NTSCStr(oCld.OpenRecordsetPar("SELECT sc_annpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 AND sc_numrata = 1", CLE__APP.DBTIPO.DBAZI, Conto).Rows(0)!sc_annpar))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

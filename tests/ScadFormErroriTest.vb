@@ -12,14 +12,14 @@ Public Class ScadFormErroriTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', " & Conto & ", 'Cliente scadenze errori', 'C')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', @p0, 'Cliente scadenze errori', 'C')", CLE__APP.DBTIPO.DBAZI, Conto)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc IN (9921, 9922, 9923)")
   End Sub
 
@@ -52,7 +52,7 @@ Public Class ScadFormErroriTest
         Next
         frm.tlbJoinScad.PerformClick()
         Assert.DoesNotContain(op.lstTesti, Function(t) t.Contains("obbligatorio"))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(250D, NTSCDec(dtt.Rows(0)!sc_importo))
       Finally
@@ -84,7 +84,7 @@ Public Class ScadFormErroriTest
         drv("sc_importoda") = 80D
         drv.EndEdit()
         frm.tlbRecSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT sc_flsaldato, sc_fldis, sc_insolu, sc_darave FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_flsaldato, sc_fldis, sc_insolu, sc_darave FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("N|N|N|D", String.Join("|", dtt.Rows(0).ItemArray.Select(Function(o) NTSCStr(o))))
       Finally
@@ -118,8 +118,8 @@ Public Class ScadFormErroriTest
       Try
         frm.tlbRigheSel.PerformClick()
         frm.tlbCompensa.PerformClick()
-        Assert.Equal(2, oCld.OpenRecordset("SELECT sc_numpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " AND sc_flsaldato = 'S'").Rows.Count)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_causale, pn_dare, pn_avere FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto & " ORDER BY pn_riga")
+        Assert.Equal(2, oCld.OpenRecordsetPar("SELECT sc_numpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 AND sc_flsaldato = 'S'", CLE__APP.DBTIPO.DBAZI, Conto).Rows.Count)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT pn_causale, pn_dare, pn_avere FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0 ORDER BY pn_riga", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal(2, dtt.Rows.Count)
         Assert.Equal(9921, NTSCInt(dtt.Rows(0)!pn_causale))
         Assert.Equal(300D, NTSCDec(dtt.Rows(0)!pn_avere) + NTSCDec(dtt.Rows(1)!pn_avere))

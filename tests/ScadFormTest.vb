@@ -11,13 +11,13 @@ Public Class ScadFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', " & Conto & ", 'Cliente scadenze 192', 'C')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', @p0, 'Cliente scadenze 192', 'C')", CLE__APP.DBTIPO.DBAZI, Conto)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   ''' <summary>A new row in the grid (Nuovo, then a row) with its key, date, type and amount.</summary>
@@ -53,7 +53,7 @@ Public Class ScadFormTest
         frm.tlbNuovo.PerformClick()
         NuovaRiga(frm, 7, 1, 1250D)
         frm.tlbRecSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT * FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(7, NTSCInt(dtt.Rows(0)!sc_numpar))
         Assert.Equal(1250D, NTSCDec(dtt.Rows(0)!sc_importo))
@@ -76,8 +76,8 @@ Public Class ScadFormTest
   Public Sub TlbApri_FiltroDellaSelezione_DueScadenzeInGriglia()
     Dim oCld As CLD__BASE = Dati()
     For Each r As Integer() In New Integer()() {New Integer() {2031, 1}, New Integer() {2031, 2}, New Integer() {2030, 1}}
-      oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis) " &
-                   "VALUES ('DEMO', " & Conto & ", " & r(0) & ", ' ', 19, " & r(1) & ", '2031-06-30', 'D', 40, 40, 3, 'N', 0, 'N', 'N')")
+      oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis) " &
+                   "VALUES ('DEMO', @p0, @p1, ' ', 19, @p2, '2031-06-30', 'D', 40, 40, 3, 'N', 0, 'N', 'N')", CLE__APP.DBTIPO.DBAZI, Conto, r(0), r(1))
     Next
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
@@ -121,7 +121,7 @@ Public Class ScadFormTest
         frm.tlbRigheSel.PerformClick()
         Assert.Equal(250D, NTSCDec(frm.edTotSel.Text))
         frm.tlbJoinScad.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT sc_numrata, sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_numrata, sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(1, NTSCInt(dtt.Rows(0)!sc_numrata))
         Assert.Equal(250D, NTSCDec(dtt.Rows(0)!sc_importo))
@@ -144,7 +144,7 @@ Public Class ScadFormTest
         NuovaRiga(frm, 9, 0, 10D)
         frm.tlbRecSalva.PerformClick()
         Assert.Contains(lst, Function(s) s.Contains("numero di rata è obbligatorio"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT sc_numrata FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT sc_numrata FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto).Rows.Count)
       Finally
         frm.dsScad.RejectChanges()
         ChiudiForm(frm, host)
@@ -156,7 +156,7 @@ Public Class ScadFormTest
   <Fact>
   Public Sub TlbRecSalva_ScadenzaGiaEsistente_NonSalva()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_integr, sc_importo) VALUES ('DEMO', " & Conto & ", 2031, 'Z', 10, 1, 'N', 5)")
+    oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_integr, sc_importo) VALUES ('DEMO', @p0, 2031, 'Z', 10, 1, 'N', 5)", CLE__APP.DBTIPO.DBAZI, Conto)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
@@ -166,7 +166,7 @@ Public Class ScadFormTest
         NuovaRiga(frm, 10, 1, 20D)
         frm.tlbRecSalva.PerformClick()
         Assert.Contains(lst, Function(s) s.Contains("Esiste già una scadenza"))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(5D, NTSCDec(dtt.Rows(0)!sc_importo))
       Finally
