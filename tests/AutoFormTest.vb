@@ -259,4 +259,64 @@ Public Class AutoFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A batch whose due dates have banks of their own (852, 851), opened again: the head shows no bank, and saved after a
+  ''' due date is taken out, the others keep their own banks.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSalva_DistintaRiapertaSenzaBanca_BancheDelleScadenzeRestano()
+    Dim oCld As CLD__BASE = Dati()
+    For Each r As Integer() In New Integer()() {New Integer() {1, 852}, New Integer() {2, 851}, New Integer() {3, 851}}
+      oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                      "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES ('DEMO', @p0, 2031, ' ', 98, @p1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'S', 2031, 97996, @p2)",
+                      CLE__APP.DBTIPO.DBAZI, Conto, r(0), r(1))
+    Next
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97996)
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbApri.PerformClick()
+        Assert.Equal(0, NTSCInt(frm.edBanca.Text))
+        DirectCast(frm.dsAuto, DataSet).Tables("SCADEN").Select("sc_numrata = 3")(0)("sc_fldis") = "N"
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_codbanc FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 AND sc_numpar = 98 ORDER BY sc_numrata", CLE__APP.DBTIPO.DBAZI, Conto)
+        Assert.Equal(852, NTSCInt(dtt.Rows(0)!sc_codbanc))
+        Assert.Equal(851, NTSCInt(dtt.Rows(1)!sc_codbanc))
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A batch on bank 850, opened again, its bank cleared and saved: its due dates lose the bank, and Apri shows none.</summary>
+  <Fact>
+  Public Sub TlbSalva_DistintaRiapertaBancaTolta_ScadenzeSenzaBanca()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("UPDATE scaden SET sc_codbanc = 850 WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97991)
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbApri.PerformClick()
+        Assert.Equal(850, NTSCInt(frm.edBanca.Text))
+        Digita(frm.edBanca, "")
+        frm.edBanca.SelectAll()
+        PremiTasto(frm.edBanca, Keys.Delete)
+        Digita(frm.edDtdist, "")
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_codbanc FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 ORDER BY sc_numrata", CLE__APP.DBTIPO.DBAZI, Conto)
+        Assert.Equal(0, NTSCInt(dtt.Rows(0)!sc_codbanc))
+        Assert.Equal(0, NTSCInt(dtt.Rows(1)!sc_codbanc))
+        frm.tlbApri.PerformClick()
+        Assert.Equal(0, NTSCInt(frm.edBanca.Text))
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -147,13 +147,14 @@ Partial Public Class FRMCGAUTO
         Exit Sub
       End If
 
-      ' Header fields come from the first row only. This assumes Apri leaves at least one row in
-      ' SCADEN and that all rows share currency, date, operator and bank.
+      ' Header fields come from the first row only, the bank from Apri (none when the rows' banks
+      ' differ). This assumes Apri leaves at least one row in SCADEN and that all rows share
+      ' currency, date and operator.
       edValuta.Text = dsAuto.Tables("SCADEN").Rows(0).Item("sc_codvalu").ToString
       lbValuta.Text = dsAuto.Tables("SCADEN").Rows(0).Item("xx_codvalu").ToString
       edDtdist.Text = NTSCStr(dsAuto.Tables("SCADEN").Rows(0).Item("sc_dtdist")).Trim
       edOperat.Text = dsAuto.Tables("SCADEN").Rows(0).Item("sc_opdist").ToString
-      edBanca.Text = dsAuto.Tables("SCADEN").Rows(0).Item("sc_codbanc").ToString
+      edBanca.Text = oCleAuto.nBanca.ToString
 
       ' Same column rule as in tlbNuovo, here taken from the first loaded row rather than from the
       ' selection filter.

@@ -14,6 +14,8 @@ Public Class CLECGAUTO
   Public oCldAuto As CLDCGAUTO
   ''' <summary>The currency reason proposed on foreign transfers (option CausaleValutariaPredef).</summary>
   Public strCausaleValutariaPredef As String = ""
+  ''' <summary>The batch's bank as Nuovo or Apri gave it (or Salva last wrote it): Salva writes nBanca on the rows only when it differs.</summary>
+  Private nBancaLetta As Integer = 0
 
   Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, strTabella As String, _
                                  bRemoting As Boolean, strRemoteServer As String, strRemotePort As String) As Boolean
@@ -46,6 +48,7 @@ Public Class CLECGAUTO
       strTipoScadenze = If(strWhere.ToUpper.IndexOf("SC_DARAVE = 'A'") > -1, "P", "A")
       nValuta = NTSCInt(dValuta)
       nBanca = 0
+      nBancaLetta = 0
       If nAnno = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000001, "Indicare l'anno della distinta")))
         Return False
@@ -95,7 +98,12 @@ Public Class CLECGAUTO
       nDistAnno = nAnno
       lDistNum = nNumero
       nValuta = NTSCInt(ds.Tables("SCADEN").Rows(0)("sc_codvalu"))
+      ' The batch's bank is the one its rows share; none when their banks differ.
       nBanca = NTSCInt(ds.Tables("SCADEN").Rows(0)("sc_codbanc"))
+      For Each dtr As DataRow In ds.Tables("SCADEN").Rows
+        If NTSCInt(dtr("sc_codbanc")) <> nBanca Then nBanca = 0
+      Next
+      nBancaLetta = nBanca
       strTipoScadenze = If(NTSCStr(ds.Tables("SCADEN").Rows(0)("sc_darave")) = "A", "P", "A")
       Collega(ds)
       bNew = False
@@ -132,7 +140,7 @@ Public Class CLECGAUTO
 
   ''' <summary>
   ''' Writes the batch: its authorised rows get its year, number, date (strDtdist, today when
-  ''' empty), operator and bank (when it has one: a batch without a bank leaves each due date's own); the rows taken out lose all but the bank. A new batch records its number in the counter.
+  ''' empty), operator and bank (when the bank was typed or changed since Nuovo or Apri, cleared to none included; otherwise each due date keeps its own); the rows taken out lose all but the bank. A new batch records its number in the counter.
   ''' </summary>
   Public Overridable Overloads Function Salva(ByVal strOperat As String, ByVal strDtdist As String, ByRef strMsgout As String) As Boolean
     Try
@@ -147,7 +155,7 @@ Public Class CLECGAUTO
           dtr("sc_numdist") = lDistNum
           dtr("sc_dtdist") = dtData
           dtr("sc_opdist") = strOperat
-          If nBanca <> 0 Then dtr("sc_codbanc") = nBanca
+          If nBanca <> nBancaLetta Then dtr("sc_codbanc") = nBanca
         Else
           dtr("sc_fldis") = "N"
           dtr("sc_anndist") = 0
@@ -158,6 +166,7 @@ Public Class CLECGAUTO
         If dtr.RowState = DataRowState.Unchanged Then dtr.SetModified()
       Next
       If Not oCldAuto.ScriviScadenAuto(dtt) Then Return False
+      nBancaLetta = nBanca
       If bNew Then
         Dim strErr As String = ""
         oCldAuto.AggNuma(strDittaCorrente, "DA", strDistTipo, nDistAnno, lDistNum, True, True, strErr)
