@@ -72,7 +72,7 @@ Public Class AextFormTest
   End Function
 
   Private Function Descr1(ByVal oCld As CLD__BASE, ByVal strTipo As String) As DataTable
-    Return oCld.OpenRecordset("SELECT tb_descr1 FROM tabaext WHERE codditt = 'DEMO' AND tb_tipork = " & CStrSQL(strTipo))
+    Return oCld.OpenRecordsetPar("SELECT tb_descr1 FROM tabaext WHERE codditt = 'DEMO' AND tb_tipork = @p0", CLE__APP.DBTIPO.DBAZI, strTipo)
   End Function
 
   ''' <summary>A new definition of the locations (U) is saved and gives the location of the test its extra-field row; then changed and deleted.</summary>

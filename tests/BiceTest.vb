@@ -55,7 +55,7 @@ Public Class BiceTest
     oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto IN (90480001, 90480002)")
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (90480001, 90480002)")
     oCld.Execute("DELETE FROM vociric WHERE vr_codtric = -1 AND vr_codvoce IN (904801, 904802, 904803)")
-    oCld.Execute("DELETE FROM tsaldi WHERE codditt = 'DEMO' AND instid = " & Inst)
+    oCld.ExecutePar("DELETE FROM tsaldi WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, Inst)
   End Sub
 
   <Fact>
@@ -142,7 +142,7 @@ Public Class BiceTest
       Assert.False(oCle.Elabora(-1, Anno, "01/01/2048", "31/12/2048", False, 0, 0, 0, "", 2, False, False, strFile, "nonce048.xlsx", True, Inst, "", dttSaldi))
       Assert.Contains(lstMsg, Function(s) s.Contains("non trovato"))
     Finally
-      oCle.oCldBice.Execute("DELETE FROM tsaldi WHERE codditt = 'DEMO' AND instid = " & Inst)
+      oCle.oCldBice.ExecutePar("DELETE FROM tsaldi WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, Inst)
       File.Delete(strFile)
       File.Delete(Path.Combine(oCle.oApp.OfficeDir, strModel))
     End Try

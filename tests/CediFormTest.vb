@@ -18,9 +18,9 @@ Public Class CediFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     For Each t As String In New String() {"anacesp", "movcesp", "statven", "tabzone", "tabanaz"}
-      oCld.Execute("DELETE FROM " & t & " WHERE codditt IN ('" & Dest & "', '" & Orig & "')")
+      oCld.ExecutePar("DELETE FROM " & t & " WHERE codditt IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Dest, Orig)
     Next
-    oCld.Execute("DELETE FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE '%" & Dest & "%'")
+    oCld.ExecutePar("DELETE FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE @p0", CLE__APP.DBTIPO.DBAZI, "%" & Dest & "%")
   End Sub
 
   Private Function Dati() As CLD__BASE
@@ -28,17 +28,17 @@ Public Class CediFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     For Each d As String In New String() {Dest, Orig}
-      oCld.Execute("INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon, " & NumeriAnaz & ") VALUES ('" & d & "', 'Ditta prova " & d & "', ' ', ' '" &
-                   String.Concat(Enumerable.Repeat(", 0", NumeriAnaz.Split(","c).Length)) & ")")
-      oCld.Execute("INSERT INTO anacesp (codditt, ae_codcesp, ae_descr1) VALUES ('" & d & "', 1, 'Cespite prova')")
-      oCld.Execute("INSERT INTO movcesp (codditt, me_codcesp, me_datreg, me_riga) VALUES ('" & d & "', 1, '2024-01-31', 1)")
-      oCld.Execute("INSERT INTO statven (codditt) VALUES ('" & d & "')")
+      oCld.ExecutePar("INSERT INTO tabanaz (codditt, tb_azrags1, tb_azrags2, tb_azcodpcon, " & NumeriAnaz & ") VALUES (@p0, @p1, ' ', ' '" &
+                   String.Concat(Enumerable.Repeat(", 0", NumeriAnaz.Split(","c).Length)) & ")", CLE__APP.DBTIPO.DBAZI, d, "Ditta prova " & d)
+      oCld.ExecutePar("INSERT INTO anacesp (codditt, ae_codcesp, ae_descr1) VALUES (@p0, 1, 'Cespite prova')", CLE__APP.DBTIPO.DBAZI, d)
+      oCld.ExecutePar("INSERT INTO movcesp (codditt, me_codcesp, me_datreg, me_riga) VALUES (@p0, 1, '2024-01-31', 1)", CLE__APP.DBTIPO.DBAZI, d)
+      oCld.ExecutePar("INSERT INTO statven (codditt) VALUES (@p0)", CLE__APP.DBTIPO.DBAZI, d)
     Next
     Return oCld
   End Function
 
   Private Function Conta(ByVal oCld As CLD__BASE, ByVal strTab As String, ByVal strDitta As String) As Integer
-    Return NTSCInt(oCld.OpenRecordset("SELECT COUNT(*) FROM " & strTab & " WHERE codditt = '" & strDitta & "'").Rows(0)(0))
+    Return NTSCInt(oCld.OpenRecordsetPar("SELECT COUNT(*) FROM " & strTab & " WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, strDitta).Rows(0)(0))
   End Function
 
   ''' <summary>The screen on the destination company (as after its zoom: posizionaAfterApri).</summary>
@@ -111,7 +111,7 @@ Public Class CediFormTest
           Assert.Equal(0, Conta(oCld, t, Dest))
           Assert.Equal(1, Conta(oCld, t, Orig))
         Next
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT al_descr FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE '%" & Dest & "%'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT al_descr FROM actlog WHERE al_prog = 'BS--CEDI' AND al_descr LIKE @p0", CLE__APP.DBTIPO.DBAZI, "%" & Dest & "%")
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Contains("Statistiche di vendita", NTSCStr(dtt.Rows(0)!al_descr))
         ' Each question and message once: the dialog sharing the entity answers while it is open.
@@ -131,8 +131,8 @@ Public Class CediFormTest
   <Fact>
   Public Sub CmdElimina_OgniArea_FinoAllaFine()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO budven (codditt, bv_tipork, bv_anno) VALUES ('" & Dest & "', 'V', 2024)")
-    oCld.Execute("INSERT INTO provvig (codditt) VALUES ('" & Dest & "')")
+    oCld.ExecutePar("INSERT INTO budven (codditt, bv_tipork, bv_anno) VALUES (@p0, 'V', 2024)", CLE__APP.DBTIPO.DBAZI, Dest)
+    oCld.ExecutePar("INSERT INTO provvig (codditt) VALUES (@p0)", CLE__APP.DBTIPO.DBAZI, Dest)
     ' the test's installation folder (the reports' folder less "Rpt") takes the asc folder that the build ships beside Rpt
     Assert.True(IO.Directory.Exists(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "asc")))
     Dim strAsc As String = IO.Path.Combine(IO.Path.GetDirectoryName(NuovaApp().RptDir), "asc")
@@ -157,8 +157,8 @@ Public Class CediFormTest
         Assert.Equal(0, Conta(oCld, "provvig", Dest))
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM budven WHERE codditt = '" & Dest & "'")
-        oCld.Execute("DELETE FROM provvig WHERE codditt = '" & Dest & "'")
+        oCld.ExecutePar("DELETE FROM budven WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Dest)
+        oCld.ExecutePar("DELETE FROM provvig WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Dest)
         Pulisci(oCld)
       End Try
     End Using
@@ -200,7 +200,7 @@ Public Class CediFormTest
   <Fact>
   Public Sub CmdImporta_AlcuniDati_ZoneDallaDittaDiOrigine()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES ('" & Orig & "', 901, 'Zona prova')")
+    oCld.ExecutePar("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES (@p0, 901, 'Zona prova')", CLE__APP.DBTIPO.DBAZI, Orig)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -237,7 +237,7 @@ Public Class CediFormTest
         End Using
         Assert.Contains(lstMsg, Function(s) s.Contains("Procedere con l'importazione dei dati dalla ditta '" & Orig & "'"))
         Assert.Equal(5, op.lstRisposte.Count)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = '" & Dest & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Dest)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(901, NTSCInt(dtt.Rows(0)!tb_codzone))
         Assert.Equal("Zona prova", NTSCStr(dtt.Rows(0)!tb_deszone))
@@ -256,8 +256,8 @@ Public Class CediFormTest
   <Fact>
   Public Sub CmdImporta_TuttiIDati_DatiDellaDittaDiOrigine()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES ('" & Orig & "', 901, 'Zona prova')")
-    oCld.Execute("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES ('" & Dest & "', 902, 'Zona da sostituire')")
+    oCld.ExecutePar("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES (@p0, 901, 'Zona prova')", CLE__APP.DBTIPO.DBAZI, Orig)
+    oCld.ExecutePar("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES (@p0, 902, 'Zona da sostituire')", CLE__APP.DBTIPO.DBAZI, Dest)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -279,7 +279,7 @@ Public Class CediFormTest
         Assert.DoesNotContain(lstMsg, Function(s) s.Contains("OrderTbl"))
         ' After the two questions, the end and no error (tabanaz's settings are copied last).
         Assert.Equal(New String() {"Operazione terminata."}, op.lstTesti.Skip(2).ToArray)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = '" & Dest & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_codzone, tb_deszone FROM tabzone WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Dest)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(901, NTSCInt(dtt.Rows(0)!tb_codzone))
         For Each t As String In New String() {"anacesp", "movcesp", "statven", "tabzone"}
@@ -300,8 +300,8 @@ Public Class CediFormTest
   <Fact>
   Public Sub CmdImporta_SelezionaTutto_OgniTabellaImportata()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("DELETE FROM tabcpar WHERE codditt IN ('" & Dest & "', '" & Orig & "')")
-    oCld.Execute("INSERT INTO tabcpar (codditt, tb_codcpar) VALUES ('" & Orig & "', 7)")
+    oCld.ExecutePar("DELETE FROM tabcpar WHERE codditt IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Dest, Orig)
+    oCld.ExecutePar("INSERT INTO tabcpar (codditt, tb_codcpar) VALUES (@p0, 7)", CLE__APP.DBTIPO.DBAZI, Orig)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -319,7 +319,7 @@ Public Class CediFormTest
         Assert.Equal(1, Conta(oCld, "tabcpar", Dest))
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM tabcpar WHERE codditt IN ('" & Dest & "', '" & Orig & "')")
+        oCld.ExecutePar("DELETE FROM tabcpar WHERE codditt IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Dest, Orig)
         Pulisci(oCld)
       End Try
     End Using

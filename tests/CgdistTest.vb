@@ -17,8 +17,8 @@ Public Class CgdistTest
   Private lstPulizia As New List(Of String)
   Private strDir As String = Path.Combine(Path.GetTempPath, "sytavan_cgdist")
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldDist.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldDist.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   ''' <summary>Inserts a settings row only where none stands, and removes it after the test.</summary>
@@ -41,32 +41,32 @@ Public Class CgdistTest
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024",
             "INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31')")
-    Sql("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_abi, tb_cab, tb_csbf, tb_rifriba) VALUES ('DEMO', " & Banca & ", 'Banca distinte', 3069, 1600, '000012345678', 'A9381')")
+    Sql("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_abi, tb_cab, tb_csbf, tb_rifriba) VALUES ('DEMO', @p0, 'Banca distinte', 3069, 1600, '000012345678', 'A9381')", Banca)
     Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9381, 'Presentazione effetti', 'X', ' ')")
-    Dim c As Object()() = {New Object() {Cliente1, "Rossi Srl", "Via Roma 1", "20100", "Milano", "MI", "RSSMRA80A01F205X", 100.5D, "2024-04-30", 5034, 11100},
-                           New Object() {Cliente2, "Bianchi Spa", "Corso Italia 2", "10100", "Torino", "TO", "01234567890", 200D, "2024-05-31", 2008, 1000}}
+    Dim c As Object()() = {New Object() {Cliente1, "Rossi Srl", "Via Roma 1", "20100", "Milano", "MI", "RSSMRA80A01F205X", 100.5D, New Date(2024, 4, 30), 5034, 11100},
+                           New Object() {Cliente2, "Bianchi Spa", "Corso Italia 2", "10100", "Torino", "TO", "01234567890", 200D, New Date(2024, 5, 31), 2008, 1000}}
     For Each r As Object() In c
       Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_indir, an_cap, an_citta, an_prov, an_codfis, an_partite, an_scaden) VALUES ('DEMO', " &
-          r(0).ToString & ", 'C', '" & r(1).ToString & "', '" & r(2).ToString & "', '" & r(3).ToString & "', '" & r(4).ToString & "', '" & r(5).ToString & "', '" & r(6).ToString & "', 'S', 'S')")
+          "@p0, 'C', @p1, @p2, @p3, @p4, @p5, @p6, 'S', 'S')", r(0), r(1), r(2), r(3), r(4), r(5), r(6))
       Sql("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
           "sc_tippaga, sc_codpaga, sc_integr, sc_datreg, sc_numreg, sc_codvalu, sc_cambio, sc_flsaldato, sc_fldis, sc_dtsaldato, sc_rgsaldato, sc_anndist, sc_numdist, " &
-          "sc_codbanc, sc_abi, sc_cab, sc_controp, sc_numdoc, sc_alfdoc, sc_datdoc) VALUES ('DEMO', " & r(0).ToString & ", 2024, ' ', 9381, 1, '" & r(8).ToString & "', 'D', " &
-          CLN__STD.CDblSQL(r(7)) & ", 0, 0, 0, 2, 0, 'N', '2024-03-01', 1, 0, 0, 'S', 'S', '2024-03-31', " & NumReg & ", 2024, " & NumDist & ", " & Banca & ", " &
-          r(9).ToString & ", " & r(10).ToString & ", 0, 9381, ' ', '2024-03-01')")
+          "sc_codbanc, sc_abi, sc_cab, sc_controp, sc_numdoc, sc_alfdoc, sc_datdoc) VALUES ('DEMO', @p0, 2024, ' ', 9381, 1, @p1, 'D', " &
+          "@p2, 0, 0, 0, 2, 0, 'N', '2024-03-01', 1, 0, 0, 'S', 'S', '2024-03-31', @p3, 2024, @p4, @p5, " &
+          "@p6, @p7, 0, 9381, ' ', '2024-03-01')", r(0), r(8), r(7), NumReg, NumDist, Banca, r(9), r(10))
     Next
     ' The batch's journal entry: the contra row (pn_riga 1) with the causale of the batch.
     Sql("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_causale, pn_darave, pn_dare, pn_avere, pn_datdoc, pn_descr, pn_scadenz, pn_escomp, pn_numdoc) " &
-        "VALUES ('DEMO', '2024-03-31', " & NumReg & ", 1, 0, 9381, 'D', 300.5, 0, '2024-03-31', 'Distinta RB', 'N', 2024, 0)")
+        "VALUES ('DEMO', '2024-03-31', @p0, 1, 0, 9381, 'D', 300.5, 0, '2024-03-31', 'Distinta RB', 'N', 2024, 0)", NumReg)
     Assert.True(oCle.LeggiDatiDitta(Ditta), String.Join(" | ", lstMsg))
     If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
     oCle.strPathFileAbi = strDir
   End Sub
 
   Private Sub Pulisci()
-    Sql("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto IN (" & Cliente1 & ", " & Cliente2 & ")")
-    Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = " & NumReg)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (" & Cliente1 & ", " & Cliente2 & ")")
-    Sql("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & Banca)
+    Sql("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto IN (@p0, @p1)", Cliente1, Cliente2)
+    Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = @p0", NumReg)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (@p0, @p1)", Cliente1, Cliente2)
+    Sql("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = @p0", Banca)
     Sql("DELETE FROM tabcauc WHERE tb_codcauc = 9381")
     For Each s As String In lstPulizia
       Sql(s)
@@ -128,13 +128,13 @@ Public Class CgdistTest
       ApriDistinta()
       Dim strFile As String = ""
       ' A receipt without the debtor's bank: no file.
-      Sql("UPDATE scaden SET sc_abi = 0 WHERE codditt = 'DEMO' AND sc_conto = " & Cliente2)
+      Sql("UPDATE scaden SET sc_abi = 0 WHERE codditt = 'DEMO' AND sc_conto = @p0", Cliente2)
       Assert.False(oCle.GenAbiBonifRiba(Operatore, New Date(2024, 3, 31).ToShortDateString, "", strFile))
       Assert.Contains(lstMsg, Function(s) s.Contains("senza ABI/CAB") AndAlso s.Contains(Cliente2.ToString))
       Assert.False(Directory.Exists(strDir) AndAlso Directory.GetFiles(strDir).Length > 0)
       ' Nor without the SIA code of the bank or the company.
-      Sql("UPDATE scaden SET sc_abi = 2008 WHERE codditt = 'DEMO' AND sc_conto = " & Cliente2)
-      Sql("UPDATE tabbanc SET tb_rifriba = NULL WHERE codditt = 'DEMO' AND tb_codbanc = " & Banca)
+      Sql("UPDATE scaden SET sc_abi = 2008 WHERE codditt = 'DEMO' AND sc_conto = @p0", Cliente2)
+      Sql("UPDATE tabbanc SET tb_rifriba = NULL WHERE codditt = 'DEMO' AND tb_codbanc = @p0", Banca)
       If CLN__STD.NTSCStr(oCle.oCldDist.OpenRecordset("SELECT tb_azcodsia FROM tabanaz WHERE codditt = 'DEMO'").Rows(0)!tb_azcodsia).Trim = "" Then
         Assert.False(oCle.GenAbiBonifRiba(Operatore, New Date(2024, 3, 31).ToShortDateString, "", strFile))
         Assert.Contains(lstMsg, Function(s) s.Contains("codice SIA"))

@@ -15,21 +15,21 @@ Public Class CghlpaFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', " & Conto & ", 'CLIENTE 105', '" & strPartite & "', 'N')")
-    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_numregi) VALUES (" & Causale & ", 'INCASSO 105', 'N', 0)")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', @p0, 'CLIENTE 105', @p1, 'N')", CLE__APP.DBTIPO.DBAZI, Conto, strPartite)
+    oCld.ExecutePar("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_numregi) VALUES (@p0, 'INCASSO 105', 'N', 0)", CLE__APP.DBTIPO.DBAZI, Causale)
     ' Item Z/1 is settled (100 - 100), item Z/2 is open for 250.
     Dim arr(,) As Object = {{1, 1, 100D}, {2, 1, -100D}, {3, 2, 250D}}
     For i As Integer = 0 To 2
-      oCld.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_escomp, pn_integr, pn_causale, pn_annpar, pn_alfpar, pn_numpar, pn_importo, pn_impval, pn_codvalu, pn_cambio, pn_descr, pn_controp) " &
-                   "VALUES ('DEMO', '2091-0" & (i + 1) & "-10', " & (99100 + arr(i, 0)) & ", 1, " & Conto & ", 2091, 'N', " & Causale & ", 2091, 'Z', " & arr(i, 1) & ", " & arr(i, 2) & ", 0, 0, 0, 'RIGA " & i & "', " & Controp & ")")
+      oCld.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_escomp, pn_integr, pn_causale, pn_annpar, pn_alfpar, pn_numpar, pn_importo, pn_impval, pn_codvalu, pn_cambio, pn_descr, pn_controp) " &
+                   "VALUES ('DEMO', @p0, @p1, 1, @p2, 2091, 'N', @p3, 2091, 'Z', @p4, @p5, 0, 0, 0, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, New Date(2091, i + 1, 10), 99100 + arr(i, 0), Conto, Causale, arr(i, 1), arr(i, 2), "RIGA " & i, Controp)
     Next
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
-    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = " & Causale)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM tabcauc WHERE tb_codcauc = @p0", CLE__APP.DBTIPO.DBAZI, Causale)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   Private Function ApriZoom(ByVal oPar As CLE__PATB, ByRef host As Form) As Object
@@ -92,7 +92,7 @@ Public Class CghlpaFormTest
     Dim oCld As CLD__BASE = Dati("S")
     Dim host As Form = Nothing
     Dim oPar As New CLE__PATB With {.lContoCF = Controp, .bStanziamenti = True, .bFlag1 = True}
-    oCld.Execute("UPDATE prinot SET pn_importo = 40 WHERE codditt = 'DEMO' AND pn_conto = " & Conto & " AND pn_numreg = 99102")
+    oCld.ExecutePar("UPDATE prinot SET pn_importo = 40 WHERE codditt = 'DEMO' AND pn_conto = @p0 AND pn_numreg = 99102", CLE__APP.DBTIPO.DBAZI, Conto)
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriZoom(oPar, host)
       Try

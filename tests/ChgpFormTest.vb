@@ -8,13 +8,13 @@ Public Class ChgpFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opruolo, opcodling, opgruppo, opsulimiti, opsumail, opsutipouser, opdescont) " &
-                 "VALUES ('" & OpProva & "', 'Vecchia1', 'S', '2099-12-31', 'sytavan', ' ', 0, 1, 'N', ' ', 'N', 'Prova 163')")
+    oCld.ExecutePar("INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opruolo, opcodling, opgruppo, opsulimiti, opsumail, opsutipouser, opdescont) " &
+                 "VALUES (@p0, 'Vecchia1', 'S', '2099-12-31', 'sytavan', ' ', 0, 1, 'N', ' ', 'N', 'Prova 163')", CLE__APP.DBTIPO.DBAZI, OpProva)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM operat WHERE opnome = '" & OpProva & "'")
+    oCld.ExecutePar("DELETE FROM operat WHERE opnome = @p0", CLE__APP.DBTIPO.DBAZI, OpProva)
   End Sub
 
   ''' <summary>As FormHost.ApriForm, with the test operator logged in (the window changes the password of the one logged in).</summary>
@@ -42,7 +42,7 @@ Public Class ChgpFormTest
   End Sub
 
   Private Function Pwd(ByVal oCld As CLD__BASE) As String
-    Return NTSCStr(oCld.OpenRecordset("SELECT oppasswd FROM operat WHERE opnome = '" & OpProva & "'").Rows(0)!oppasswd)
+    Return NTSCStr(oCld.OpenRecordsetPar("SELECT oppasswd FROM operat WHERE opnome = @p0", CLE__APP.DBTIPO.DBAZI, OpProva).Rows(0)!oppasswd)
   End Function
 
   <Fact>

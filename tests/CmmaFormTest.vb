@@ -38,10 +38,10 @@ Public Class CmmaFormTest
     dtrAnaz = dtt.Rows(0).ItemArray
     oCld.Execute("UPDATE tabanaz SET tb_dtulap = '2001-12-31', tb_dtulst = NULL WHERE codditt = 'DEMO'")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_gestmatr) VALUES ('DEMO', 'ZZCMMA1', 'N')")
-    Dim strDate() As String = {"2001-01-15", "2001-01-16", "2001-02-15"}
+    Dim dtDate() As Date = {New Date(2001, 1, 15), New Date(2001, 1, 16), New Date(2001, 2, 15)}
     For n As Integer = 1 To 3
-      oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES ('DEMO', 'Z', 2001, 'Q7', " & n & ", '" & strDate(n - 1) & "')")
-      oCld.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant, mm_clnum, mm_cvnum) VALUES ('DEMO', 'Z', 2001, 'Q7', " & n & ", 1, 'ZZCMMA1', 4, " & If(n = 2, 5, 0) & ", 0)")
+      oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES ('DEMO', 'Z', 2001, 'Q7', @p0, @p1)", CLE__APP.DBTIPO.DBAZI, n, dtDate(n - 1))
+      oCld.ExecutePar("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant, mm_clnum, mm_cvnum) VALUES ('DEMO', 'Z', 2001, 'Q7', @p0, 1, 'ZZCMMA1', 4, @p1, 0)", CLE__APP.DBTIPO.DBAZI, n, If(n = 2, 5, 0))
     Next
     Return oCld
   End Function

@@ -8,8 +8,8 @@ Public Class CorrTest
   Private oCle As CLECGCORR
   Private lstPulizia As New List(Of String)
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldCorr.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldCorr.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   ''' <summary>Inserts a settings row only where none stands, and removes it after the test.</summary>
@@ -30,17 +30,17 @@ Public Class CorrTest
     SeManca("anaditac", "codditt = 'DEMO'", "INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg, tb_contiva) VALUES (9303, 'Corrispettivi', ' ', 'C', 93039999)")
     Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg, tb_contiva) VALUES (9304, 'Fattura', ' ', 'V', 93039999)")
-    Sql("INSERT INTO caucset (cs_codcauc, cs_riga, cs_darave, cs_cd, cs_order, cs_deleted) VALUES (9303, 1, 'D', " & Cassa & ", 1, 'N')")
+    Sql("INSERT INTO caucset (cs_codcauc, cs_riga, cs_darave, cs_cd, cs_order, cs_deleted) VALUES (9303, 1, 'D', @p0, 1, 'N')", Cassa)
     Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_inded) VALUES (9322, 'Aliquota 22 di prova', 22, 0)")
     For Each c As Integer In New Integer() {Cassa, Ricavi}
-      Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden) VALUES ('DEMO', " & c & ", 'S', 'Conto " & c & "', 'N', 'N')")
+      Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden) VALUES ('DEMO', @p0, 'S', @p1, 'N', 'N')", c, "Conto " & c)
     Next
   End Sub
 
   Private Sub Pulisci()
     Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_causale = 9303")
     Sql("DELETE FROM moviva WHERE codditt = 'DEMO' AND mi_causale = 9303")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (" & Cassa & ", " & Ricavi & ")")
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (@p0, @p1)", Cassa, Ricavi)
     Sql("DELETE FROM tabcauc WHERE tb_codcauc IN (9303, 9304)")
     Sql("DELETE FROM caucset WHERE cs_codcauc = 9303")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9322")

@@ -43,15 +43,15 @@ Public Class CpimcoFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', '" & Codice & "', 'Armadio configurabile 152')")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', @p0, 'Armadio configurabile 152')", CLE__APP.DBTIPO.DBAZI, Codice)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "'")
-    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Codice & "'")
-    oCld.Execute("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'")
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codice & "'")
+    oCld.ExecutePar("DELETE FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
+    oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
+    oCld.ExecutePar("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
     oCld.Execute("DELETE FROM confproc WHERE codditt = 'DEMO' AND pr_codice BETWEEN 91520 AND 91540")
   End Sub
 
@@ -90,10 +90,10 @@ Public Class CpimcoFormTest
         NuovaCasella(frm, "ZZC1", "Colore anta")
         Assert.Equal(1, DirectCast(frm.dsImco, DataSet).Tables("CASELLX").Select("ca_codcas = 'ZZC1' AND ca_casid > 0").Length)
         frm.tlbSalva.PerformClick()
-        Dim dttConf As DataTable = oCld.OpenRecordset("SELECT ac_insobbcas, ac_opnome FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'")
+        Dim dttConf As DataTable = oCld.OpenRecordsetPar("SELECT ac_insobbcas, ac_opnome FROM artconf WHERE codditt = 'DEMO' AND ac_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
         Assert.Equal(1, dttConf.Rows.Count)
         Assert.Equal("O", NTSCStr(dttConf.Rows(0)!ac_insobbcas))
-        Dim dttCas As DataTable = oCld.OpenRecordset("SELECT ca_casid, ca_livello, ca_uidpadre, ca_descase, ca_summary FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "' AND ca_codcas = 'ZZC1'")
+        Dim dttCas As DataTable = oCld.OpenRecordsetPar("SELECT ca_casid, ca_livello, ca_uidpadre, ca_descase, ca_summary FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = @p0 AND ca_codcas = 'ZZC1'", CLE__APP.DBTIPO.DBAZI, Codice)
         Assert.Equal(1, dttCas.Rows.Count)
         Assert.Equal(1, NTSCInt(dttCas.Rows(0)!ca_casid))
         Assert.Equal(0, NTSCInt(dttCas.Rows(0)!ca_livello))
@@ -134,7 +134,7 @@ Public Class CpimcoFormTest
         Assert.True(ScriviCella(grid, nRiga, "ca_descase", "Maniglia"))
         frm.tlbRecordSalva.PerformClick()
         frm.tlbSalva.PerformClick()
-        Dim dttCas As DataTable = oCld.OpenRecordset("SELECT ca_descase FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = '" & Codice & "' AND ca_codcas = 'ZZC2'")
+        Dim dttCas As DataTable = oCld.OpenRecordsetPar("SELECT ca_descase FROM casellx WHERE codditt = 'DEMO' AND ca_codconf = @p0 AND ca_codcas = 'ZZC2'", CLE__APP.DBTIPO.DBAZI, Codice)
         Assert.Equal(1, dttCas.Rows.Count)
         Assert.Equal("Maniglia", NTSCStr(dttCas.Rows(0)!ca_descase))
       Finally
@@ -158,7 +158,7 @@ Public Class CpimcoFormTest
         NuovaCasella(frm, "ZZC1", "Colore maniglia")
         Assert.Contains(lstMsg, Function(s) s.Contains("non è univoco"))
         frm.tlbSalva.PerformClick()
-        Assert.Equal(0, oCld.OpenRecordset("SELECT ac_codart FROM artconf WHERE codditt = 'DEMO' AND ac_codart = '" & Codice & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT ac_codart FROM artconf WHERE codditt = 'DEMO' AND ac_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice).Rows.Count)
       Finally
         DirectCast(frm.dsImco, DataSet).RejectChanges()
         ChiudiForm(frm, host)
@@ -202,7 +202,7 @@ Public Class CpimcoFormTest
         frm.tlbListini.PerformClick()
         Assert.Equal("", strErrori)
         frm.tlbSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lc_codcas, lc_tipo, lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Codice & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT lc_codcas, lc_tipo, lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("ZZC1|K|25", NTSCStr(dtt.Rows(0)!lc_codcas).Trim & "|" & NTSCStr(dtt.Rows(0)!lc_tipo) & "|" & NTSCDec(dtt.Rows(0)!lc_prezzo))
       Finally

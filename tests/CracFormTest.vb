@@ -14,17 +14,17 @@ Public Class CracFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     oCld.Execute("INSERT INTO crmop (codditt, cop_opnome, cop_amm) VALUES ('DEMO', 'admin', 'S')")
-    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1) VALUES ('DEMO', " & Lead & ", 'Lead della finestra 096')")
-    oCld.Execute("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_tipolc, tb_prevcons) VALUES ('DEMO', " & Lead & ", 'Visita', ' ', 'S')")
+    oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1) VALUES ('DEMO', @p0, 'Lead della finestra 096')", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_tipolc, tb_prevcons) VALUES ('DEMO', @p0, 'Visita', ' ', 'S')", CLE__APP.DBTIPO.DBAZI, Lead)
     oCld.Execute("INSERT INTO operat (opnome, opdescont, opdescont2) VALUES ('ZZ096OP', 'Operatore', 'della finestra')")
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM cractopp WHERE codditt = 'DEMO' AND cap_codcrac IN (SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead & ")")
-    oCld.Execute("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead)
-    oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & Lead)
-    oCld.Execute("DELETE FROM tabtaco WHERE codditt = 'DEMO' AND tb_codtaco = " & Lead)
+    oCld.ExecutePar("DELETE FROM cractopp WHERE codditt = 'DEMO' AND cap_codcrac IN (SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0)", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("DELETE FROM tabtaco WHERE codditt = 'DEMO' AND tb_codtaco = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
     oCld.Execute("DELETE FROM crmop WHERE codditt = 'DEMO' AND cop_opnome = 'admin'")
     oCld.Execute("DELETE FROM operat WHERE opnome = 'ZZ096OP'")
   End Sub
@@ -52,7 +52,7 @@ Public Class CracFormTest
         AddHandler frm.oCleCrac.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
         NuovaAttivita(frm, "Visita al cliente")
         Assert.True(lstMsg.Count = 0, String.Join("|", lstMsg))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ca_oggetto, ca_codtaco FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT ca_oggetto, ca_codtaco FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Visita al cliente", dtt.Rows(0)!ca_oggetto.ToString)
         Assert.Equal(Lead, NTSCInt(dtt.Rows(0)!ca_codtaco))
@@ -75,7 +75,7 @@ Public Class CracFormTest
         AddHandler frm.oCleCrac.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
         NuovaAttivita(frm, "")
         Assert.Contains(lstMsg, Function(s) s.Contains("L'oggetto è un campo obbligatorio"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & Lead).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead).Rows.Count)
       Finally
         frm.dsCrac.RejectChanges()
         ChiudiForm(frm, host)

@@ -48,11 +48,11 @@ Public Class CrcracTest
       ds.Tables("CRACTOPP").Rows(0)!cap_opcrmincpr = "zz086op"
       Assert.Equal("Operatore di prova", ds.Tables("CRACTOPP").Rows(0)!xxo_nomeoperatore.ToString)
       Assert.True(oCle.Salva(False))
-      Dim dtt As DataTable = oCle.oCldCrac.OpenRecordset("SELECT ca_oggetto, ca_status FROM cract WHERE codditt = 'DEMO' AND ca_codcrac = " & lCodcrac)
+      Dim dtt As DataTable = oCle.oCldCrac.OpenRecordsetPar("SELECT ca_oggetto, ca_status FROM cract WHERE codditt = 'DEMO' AND ca_codcrac = @p0", CLE__APP.DBTIPO.DBAZI, lCodcrac)
       Assert.Equal("Richiamare il cliente", dtt.Rows(0)!ca_oggetto.ToString)
       Assert.Equal("D", dtt.Rows(0)!ca_status.ToString)
       ' The operator in charge is the one row of the involved operators.
-      dtt = oCle.oCldCrac.OpenRecordset("SELECT cap_opcrmincpr, cap_status FROM cractopp WHERE codditt = 'DEMO' AND cap_codcrac = " & lCodcrac)
+      dtt = oCle.oCldCrac.OpenRecordsetPar("SELECT cap_opcrmincpr, cap_status FROM cractopp WHERE codditt = 'DEMO' AND cap_codcrac = @p0", CLE__APP.DBTIPO.DBAZI, lCodcrac)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal("ZZ086OP", dtt.Rows(0)!cap_opcrmincpr.ToString)
     Finally

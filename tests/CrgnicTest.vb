@@ -36,14 +36,14 @@ Public Class CrgnicTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM movoff WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    oCld.Execute("DELETE FROM keyord WHERE codditt = 'DEMO' AND ko_anno = " & Anno & " AND ko_serie = '" & Serie & "'")
+    oCld.ExecutePar("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM movoff WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = @p0 AND tb_numcodl = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Anno)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM keyord WHERE codditt = 'DEMO' AND ko_anno = @p0 AND ko_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
     oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 1 AND tb_desmaga = 'Magazzino 051'")
   End Sub
 
@@ -51,13 +51,13 @@ Public Class CrgnicTest
   Private Function Offerta(ByVal oCld As CLD__BASE, ByVal strAbband As String) As DataRow
     ' The warehouse of the commitments (nNewMagazzino), a code the orders entity takes only when it is a row.
     oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) SELECT 'DEMO', 1, 'Magazzino 051' WHERE NOT EXISTS (SELECT 1 FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 1)")
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente impegni 051', 1)")
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', '" & Codart & "', 'Articolo impegni 051', 'PZ', 0, 1, 0, 0, 'N')")
-    oCld.Execute("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_datord, td_codlead, td_valuta, td_scorpo, td_tipobf, td_codpaga) VALUES" &
-                 " ('DEMO', '!', " & Anno & ", '" & Serie & "', 1, 1, '" & Anno & "-03-01', " & Lead & ", 0, 'N', 0, 0)")
-    oCld.Execute("INSERT INTO movoff (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga, mo_codart, mo_descr, mo_unmis, mo_quant, mo_prezzo, mo_perqta, mo_codiva," &
-                 " mo_abband, mo_flkit, mo_ktriga, mo_consggconf) VALUES ('DEMO', '!', " & Anno & ", '" & Serie & "', 1, 1, 1, '" & Codart & "', 'Articolo impegni 051', 'PZ', 2, 10, 1, 0, '" & strAbband & "', ' ', 0, 0)")
-    Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', @p0, 'C', 'Cliente impegni 051', 1)", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', @p0, 'Articolo impegni 051', 'PZ', 0, 1, 0, 0, 'N')", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_datord, td_codlead, td_valuta, td_scorpo, td_tipobf, td_codpaga) VALUES" &
+                 " ('DEMO', '!', @p0, @p1, 1, 1, @p2, @p3, 0, 'N', 0, 0)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, New Date(Anno, 3, 1), Lead)
+    oCld.ExecutePar("INSERT INTO movoff (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_vers, mo_riga, mo_codart, mo_descr, mo_unmis, mo_quant, mo_prezzo, mo_perqta, mo_codiva," &
+                 " mo_abband, mo_flkit, mo_ktriga, mo_consggconf) VALUES ('DEMO', '!', @p0, @p1, 1, 1, 1, @p2, 'Articolo impegni 051', 'PZ', 2, 10, 1, 0, @p3, ' ', 0, 0)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, Codart, strAbband)
+    Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT * FROM testoff WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
     Return dtt.Rows(0)
   End Function
 
@@ -77,9 +77,9 @@ Public Class CrgnicTest
       Assert.True(oGsor.oCldGsor.SalvaOrdine(oGsor.dsShared, "N", strErr), strErr)
       nOrdine = NTSCInt(oGsor.dttET.Rows(0)!et_numdoc)
       Assert.NotEqual(0, nOrdine)
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_conto, td_datord, td_totmerce, mo_codart, mo_quant, mo_valore, mo_oqtipo, mo_oqnum, mo_oqriga, mo_magaz FROM testord" &
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_conto, td_datord, td_totmerce, mo_codart, mo_quant, mo_valore, mo_oqtipo, mo_oqnum, mo_oqriga, mo_magaz FROM testord" &
                                                 " INNER JOIN movord ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
-                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "' AND td_numord = " & nOrdine)
+                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = @p0 AND td_serie = @p1 AND td_numord = @p2", CLE__APP.DBTIPO.DBAZI, Anno, Serie, nOrdine)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(Conto, CInt(dtt.Rows(0)!td_conto))
       Assert.Equal(New Date(Anno, 4, 1), CDate(dtt.Rows(0)!td_datord))
@@ -105,7 +105,7 @@ Public Class CrgnicTest
       Dim strLog As String = "", nOrdine As Integer = 0
       Assert.False(oCle.GeneraDoc(strLog, Conto, dtrOf, nOrdine))
       Assert.Contains(lstMsg, Function(m) m.Contains("L'Offerta è stata scartata"))
-      Assert.Equal(0, oCld.OpenRecordset("SELECT td_numord FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'").Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try

@@ -35,11 +35,11 @@ Public Class CrgsofTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLDCRGSOF)
-    oCld.Execute("DELETE FROM movoff WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = '!' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
-    oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & Lead)
+    oCld.ExecutePar("DELETE FROM movoff WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = '!' AND tb_numserie = @p0 AND tb_numcodl = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Anno)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
   End Sub
 
   ''' <summary>A new quotation for the current operator (its number the counter's next one), ready for its header and rows.</summary>
@@ -57,9 +57,9 @@ Public Class CrgsofTest
     Dim oCle As CLECRGSOF = Entity()
     Dim oCld As CLDCRGSOF = oCle.oCldGsof
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
-                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', '" & Codart & "', 'Articolo offerta 132', 'PZ', 0, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')")
-    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', " & Lead & ", 'Lead offerta 132', 0, 0, 0, 0, 0)")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
+                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', @p0, 'Articolo offerta 132', 'PZ', 0, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', @p0, 'Lead offerta 132', 0, 0, 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Lead)
     Try
       ' A new quotation with a row, made through the entity's column handlers as the form makes it.
       Dim ds As DataSet = Nothing
@@ -88,9 +88,9 @@ Public Class CrgsofTest
       oCle2.dttEC.Rows(0)!ec_quant = 5D
       Assert.True(oCle2.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
       Assert.True(oCle2.SalvaOfferta("N"), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_totmerce, mo_quant, mo_valore FROM testoff INNER JOIN movoff ON testoff.codditt = movoff.codditt" &
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_totmerce, mo_quant, mo_valore FROM testoff INNER JOIN movoff ON testoff.codditt = movoff.codditt" &
                                                 " AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord AND td_vers = mo_vers" &
-                                                " WHERE testoff.codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "' AND td_numord = " & lNumdoc)
+                                                " WHERE testoff.codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1 AND td_numord = @p2", CLE__APP.DBTIPO.DBAZI, Anno, Serie, lNumdoc)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(5D, CDec(dtt.Rows(0)!mo_quant))
       Assert.Equal(50D, CDec(dtt.Rows(0)!mo_valore))
@@ -111,7 +111,7 @@ Public Class CrgsofTest
       ' A new quotation dated past the licence's expiry is not saved.
       Assert.False(oCle.SalvaOfferta("N"))
       Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
-      Assert.Equal(0, oCld.OpenRecordset("SELECT td_numord FROM testoff WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'").Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT td_numord FROM testoff WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie).Rows.Count)
       ' A number already taken can't be opened as a new quotation.
       Assert.True(oCld.SalvaOfferta(oCle.dsShared, "N", False, "", False, False, False, True, False, 0, 0, 0, "", 0, 0))
       Assert.False(oCle.NuovoOfferta(Ditta, "!", Anno, Serie, lNumdoc, 0))
@@ -138,9 +138,9 @@ Public Class CrgsofTest
     Dim dttBotr As DataTable = oCld.OpenRecordset("SELECT * FROM tabbotr")
     oCld.Execute("DELETE FROM tabbotr")
     oCld.Execute("INSERT INTO tabbotr (tb_codbotr, tb_arrot, tb_impftes, tb_impboes, tb_codesb_1) VALUES (1, 1, 50, 2.5, 91321)")
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
-                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', '" & Codart & "', 'Articolo esente 132', 'PZ', 91321, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')")
-    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', " & Lead & ", 'Lead offerta 132', 0, 0, 0, 0, 0)")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
+                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', @p0, 'Articolo esente 132', 'PZ', 91321, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', @p0, 'Lead offerta 132', 0, 0, 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Lead)
     Try
       Dim ds As DataSet = Nothing
       NuovaOfferta(oCle, ds)

@@ -39,19 +39,19 @@ Public Class CrleadTest
     Try
       Assert.True(oCle.SalvaLead(False, Operatore, Nothing))
       Assert.False(oCle.RecordIsChanged)
-      Assert.Equal("Lead di prova 083", oCld.OpenRecordset("SELECT le_descr1 FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & lCodlead).Rows(0)!le_descr1.ToString)
+      Assert.Equal("Lead di prova 083", oCld.OpenRecordsetPar("SELECT le_descr1 FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead).Rows(0)!le_descr1.ToString)
       ' The operator who made it may see and change it; entering the status made its activity.
       Assert.True(oCld.AccleadGiaEsistente(Ditta, Operatore, lCodlead))
-      Dim dttAtt As DataTable = oCld.OpenRecordset("SELECT ca_codtaco, ca_status FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & lCodlead)
+      Dim dttAtt As DataTable = oCld.OpenRecordsetPar("SELECT ca_codtaco, ca_status FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
       Assert.Equal(1, dttAtt.Rows.Count)
       Assert.Equal(7801, CInt(dttAtt.Rows(0)!ca_codtaco))
       ' The next new lead takes the next number.
       Dim dsLead2 As DataSet = Nothing
       Assert.Equal(lCodlead + 1, Entity(dsLead2).lCodlead)
     Finally
-      oCld.Execute("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = " & lCodlead)
-      oCld.Execute("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = " & lCodlead)
-      oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & lCodlead)
+      oCld.ExecutePar("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
+      oCld.ExecutePar("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
+      oCld.ExecutePar("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
       oCld.Execute("DELETE FROM tabstco WHERE codditt = 'DEMO' AND tb_codstco = 7801")
     End Try
   End Sub
@@ -65,6 +65,6 @@ Public Class CrleadTest
     Assert.False(oCle.SalvaLead(False, "ZZ083NESSUNO", Nothing))
     Assert.False(oCle.SalvaLead(False, Operatore, Nothing))
     Assert.Contains(lstMsg, Function(s) s.Contains("'Ragione sociale (1a parte)' è obbligatorio"))
-    Assert.Equal(0, oCle.oCldLead.OpenRecordset("SELECT le_codlead FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & oCle.lCodlead).Rows.Count)
+    Assert.Equal(0, oCle.oCldLead.OpenRecordsetPar("SELECT le_codlead FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, oCle.lCodlead).Rows.Count)
   End Sub
 End Class

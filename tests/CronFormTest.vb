@@ -14,11 +14,11 @@ Public Class CronFormTest
     oCld.Execute("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_tipolc) VALUES ('DEMO', 7249, 'Telefonata', 'T')")
     oCld.Execute("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_tipolc) VALUES ('DEMO', 7250, 'Appuntamento', 'A')")
     Dim dtOggi As Date = Date.Today
-    oCld.Execute("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes, ca_oraes) VALUES ('DEMO', 724901, 7249, 7249, 'Prima chiamata', '" & dtOggi.AddDays(-20).ToString("yyyy-MM-dd") & "', 930)")
-    oCld.Execute("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes, ca_oraes) VALUES ('DEMO', 724902, 7249, 7249, 'Richiamata', '" & dtOggi.AddDays(-5).ToString("yyyy-MM-dd") & "', 1415)")
-    oCld.Execute("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes, ca_dataprev) VALUES ('DEMO', 724903, 7249, 7250, 'Visita', '1900-01-01', '" & dtOggi.AddDays(-10).ToString("yyyy-MM-dd") & "')")
+    oCld.ExecutePar("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes, ca_oraes) VALUES ('DEMO', 724901, 7249, 7249, 'Prima chiamata', @p0, 930)", CLE__APP.DBTIPO.DBAZI, dtOggi.AddDays(-20))
+    oCld.ExecutePar("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes, ca_oraes) VALUES ('DEMO', 724902, 7249, 7249, 'Richiamata', @p0, 1415)", CLE__APP.DBTIPO.DBAZI, dtOggi.AddDays(-5))
+    oCld.ExecutePar("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes, ca_dataprev) VALUES ('DEMO', 724903, 7249, 7250, 'Visita', '1900-01-01', @p0)", CLE__APP.DBTIPO.DBAZI, dtOggi.AddDays(-10))
     ' Out of the default range (the last 6 months): not shown.
-    oCld.Execute("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes) VALUES ('DEMO', 724904, 7249, 7249, 'Vecchia', '" & dtOggi.AddYears(-2).ToString("yyyy-MM-dd") & "')")
+    oCld.ExecutePar("INSERT INTO cract (codditt, ca_codcrac, ca_codlead, ca_codtaco, ca_oggetto, ca_dataes) VALUES ('DEMO', 724904, 7249, 7249, 'Vecchia', @p0)", CLE__APP.DBTIPO.DBAZI, dtOggi.AddYears(-2))
     Return oCld
   End Function
 

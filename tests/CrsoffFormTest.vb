@@ -25,9 +25,9 @@ Public Class CrsoffFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_codlead = " & Lead)
-    oCld.Execute("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = " & Lead)
-    oCld.Execute("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = " & Lead)
+    oCld.ExecutePar("DELETE FROM testoff WHERE codditt = 'DEMO' AND td_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = @p0", CLE__APP.DBTIPO.DBAZI, Lead)
     oCld.Execute("DELETE FROM acccrm WHERE codditt = 'DEMO' AND opcr_alopnome = 'ZZ228'")
     oCld.Execute("DELETE FROM accdito WHERE codditt = 'DEMO' AND opdi_opnome = 'admin'")
     oCld.Execute("DELETE FROM tabmast WHERE tb_codmast IN (9228, 9229)")
@@ -41,13 +41,13 @@ Public Class CrsoffFormTest
     oCld.Execute("INSERT INTO tabmast (tb_codmast, tb_desmast, tb_tipomast, tb_codpcon) VALUES (9228, 'Clienti 228', 'C', ' ')")
     oCld.Execute("INSERT INTO tabmast (tb_codmast, tb_desmast, tb_tipomast, tb_codpcon) VALUES (9229, 'Fornitori 228', 'F', ' ')")
     oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9228, 'Magazzino 228')")
-    oCld.Execute("INSERT INTO leads (codditt, le_codlead, le_descr1) VALUES ('DEMO', " & Lead & ", 'Lead offerte 228')")
-    oCld.Execute("INSERT INTO acclead (codditt, opcr_opnome, opcr_codlead, opcr_crmvis, opcr_crmmod) VALUES ('DEMO', 'ZZ228', " & Lead & ", 'S', 'S')")
+    oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1) VALUES ('DEMO', @p0, 'Lead offerte 228')", CLE__APP.DBTIPO.DBAZI, Lead)
+    oCld.ExecutePar("INSERT INTO acclead (codditt, opcr_opnome, opcr_codlead, opcr_crmvis, opcr_crmmod) VALUES ('DEMO', 'ZZ228', @p0, 'S', 'S')", CLE__APP.DBTIPO.DBAZI, Lead)
     oCld.Execute("INSERT INTO acccrm (codditt, opcr_opnome, opcr_alopnome, opcr_crmvis, opcr_crmmod) VALUES ('DEMO', 'admin', 'ZZ228', 'S', 'S')")
     oCld.Execute("INSERT INTO accdito (codditt, opdi_opnome, opdi_crmvis, opdi_crmmod) VALUES ('DEMO', 'admin', 'S', 'S')")
     If bOfferta Then
-      oCld.Execute("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_datord, td_codlead, td_valuta, td_scorpo, td_tipobf, td_codpaga," &
-                   " td_rilasciato, td_annull, td_flevas, td_abband) VALUES ('DEMO', '!', 2094, '" & Serie & "', 1, 1, '2094-03-01', " & Lead & ", 0, 'N', 0, 0, 'S', 'N', 'N', 'N')")
+      oCld.ExecutePar("INSERT INTO testoff (codditt, td_tipork, td_anno, td_serie, td_numord, td_vers, td_datord, td_codlead, td_valuta, td_scorpo, td_tipobf, td_codpaga," &
+                   " td_rilasciato, td_annull, td_flevas, td_abband) VALUES ('DEMO', '!', 2094, @p0, 1, 1, '2094-03-01', @p1, 0, 'N', 0, 0, 'S', 'N', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, Serie, Lead)
     End If
   End Sub
 
