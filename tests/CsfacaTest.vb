@@ -15,12 +15,12 @@ Public Class CsfacaTest
   Private lstMsg As New List(Of String)
   Private oCle As CLECSFACA
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldFaca.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldFaca.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldFaca.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldFaca.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Function Entity() As CLECSFACA
@@ -40,14 +40,14 @@ Public Class CsfacaTest
   End Function
 
   Private Sub Pulisci()
-    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'A' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'A' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
     Sql("DELETE FROM gefadi WHERE codditt = 'DEMO' AND instid = 9215")
-    Sql("DELETE FROM nnmovctra WHERE codditt = 'DEMO' AND nnr_numcontr = " & Contratto)
-    Sql("DELETE FROM nnrinnovi WHERE codditt = 'DEMO' AND nnr_numcontr = " & Contratto)
-    Sql("DELETE FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = " & Contratto)
+    Sql("DELETE FROM nnmovctra WHERE codditt = 'DEMO' AND nnr_numcontr = @p0", Contratto)
+    Sql("DELETE FROM nnrinnovi WHERE codditt = 'DEMO' AND nnr_numcontr = @p0", Contratto)
+    Sql("DELETE FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = @p0", Contratto)
     Sql("DELETE FROM tabnntc WHERE codditt = 'DEMO' AND tb_codnntc = 9215")
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9215")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9215")
@@ -55,7 +55,7 @@ Public Class CsfacaTest
     Sql("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9215")
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9215")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9215")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'CSFACA1'")
   End Sub
 
@@ -67,17 +67,17 @@ Public Class CsfacaTest
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9215, 'Magazzino canoni')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9215, 'Canoni', 0, 0, 0, 0, 0, ' ', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tscorpo, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9215, 'Fattura canoni', 'N', 9215, 9215)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_spinc) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente contratti', 9215, 'N')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_spinc) VALUES ('DEMO', @p0, 'C', 'Cliente contratti', 9215, 'N')", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gesfasi, ar_gestmatr) VALUES ('DEMO', 'CSFACA1', 'Canone assistenza', 'NR', 9215, 'N', 'N', 'N')")
     Sql("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_gescontat) VALUES ('DEMO', 9215, 'Assistenza', 'N')")
     Sql("INSERT INTO nncontras (codditt, nnc_numcontr, nnc_conto, nnc_clifor, nnc_status, nnc_codnntc, nnc_durata, nnc_fatratei, nnc_cartcanas, nnc_codiva, nnc_datadec1, nnc_datascan, nnc_vprovv, nnc_vprovv2, nnc_contocontr, nnc_controp, nnc_commeca, nnc_codcena, nnc_coddest) " &
-        "VALUES ('DEMO', " & Contratto & ", " & Cliente & ", 'C', 'C', 9215, 'A', 'N', 'CSFACA1', 9215, '" & Anno & "-01-01', '" & Anno & "-12-31', 0, 0, 0, 9215, 0, 0, 0)")
+        "VALUES ('DEMO', @p0, @p1, 'C', 'C', 9215, 'A', 'N', 'CSFACA1', 9215, @p2, @p3, 0, 0, 0, 9215, 0, 0, 0)", Contratto, Cliente, New Date(Anno, 1, 1), New Date(Anno, 12, 31))
     Sql("INSERT INTO nnrinnovi (codditt, nnr_numcontr, nnr_rinnid, nnr_tpdetcan, nnr_periodfc, nnr_datadec, nnr_datascad, nnr_canoneac, nnr_canonean, nnr_canonefat, nnr_codpaga, nnr_statusp, nnr_fatturato, nnr_dtfcultf) " &
-        "VALUES ('DEMO', " & Contratto & ", 1, 'A', '" & strPeriodfc & "', '" & Anno & "-01-01', '" & Anno & "-12-31', 1200, 1200, " & dCanonefatRinn.ToString(Globalization.CultureInfo.InvariantCulture) & ", 9215, 'C', 'N', '" & (Anno - 1) & "-12-31')")
+        "VALUES ('DEMO', @p0, 1, 'A', @p1, @p2, @p3, 1200, 1200, @p4, 9215, 'C', 'N', @p5)", Contratto, strPeriodfc, New Date(Anno, 1, 1), New Date(Anno, 12, 31), dCanonefatRinn, New Date(Anno - 1, 12, 31))
     Sql("INSERT INTO nnmovctra (codditt, nnr_numcontr, nnr_rinnid, nnr_riga, nnr_codart, nnr_cartcanas, nnr_canone, nnr_canonean, nnr_canonefat, nnr_codiva, nnr_quant, nnr_matric, nnr_contocontr, nnr_controp) " &
-        "VALUES ('DEMO', " & Contratto & ", 1, 1, 'CSFACA1', 'CSFACA1', 800, 800, " & dCanonefat1.ToString(Globalization.CultureInfo.InvariantCulture) & ", 9215, 1, ' ', 0, 9215)")
+        "VALUES ('DEMO', @p0, 1, 1, 'CSFACA1', 'CSFACA1', 800, 800, @p1, 9215, 1, ' ', 0, 9215)", Contratto, dCanonefat1)
     Sql("INSERT INTO nnmovctra (codditt, nnr_numcontr, nnr_rinnid, nnr_riga, nnr_codart, nnr_cartcanas, nnr_canone, nnr_canonean, nnr_canonefat, nnr_codiva, nnr_quant, nnr_matric, nnr_contocontr, nnr_controp) " &
-        "VALUES ('DEMO', " & Contratto & ", 1, 2, 'CSFACA1', 'CSFACA1', 400, 400, " & dCanonefat2.ToString(Globalization.CultureInfo.InvariantCulture) & ", 9215, 1, ' ', 0, 9215)")
+        "VALUES ('DEMO', @p0, 1, 2, 'CSFACA1', 'CSFACA1', 400, 400, @p1, 9215, 1, ' ', 0, 9215)", Contratto, dCanonefat2)
   End Sub
 
   ''' <summary>The window's choices: invoices "A" of the series, the quarter to 31/03, definitive (print type 1).</summary>
@@ -181,8 +181,8 @@ Public Class CsfacaTest
       Finestra()
       Assert.Equal(1, Elabora())
       Assert.Equal(0, oCle.lGiaFat)
-      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'").Rows.Count)
-      Assert.Equal(1199D, CLN__STD.NTSCDec(Leggi("SELECT nnr_canonefat FROM nnrinnovi WHERE codditt = 'DEMO' AND nnr_numcontr = " & Contratto).Rows(0)!nnr_canonefat))
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie).Rows.Count)
+      Assert.Equal(1199D, CLN__STD.NTSCDec(Leggi("SELECT nnr_canonefat FROM nnrinnovi WHERE codditt = 'DEMO' AND nnr_numcontr = @p0", Contratto).Rows(0)!nnr_canonefat))
     Finally
       Pulisci()
     End Try

@@ -12,8 +12,8 @@ Public Class CshlmaFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071A', " & Conto & ", 0, ' ', 'P')")
-    oCld.Execute("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071B', " & Conto & ", 0, 'A', 'A')")
+    oCld.ExecutePar("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071A', @p0, 0, ' ', 'P')", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr) VALUES ('DEMO', 'ART071', 'M071B', @p0, 0, 'A', 'A')", CLE__APP.DBTIPO.DBAZI, Conto)
     oCld.Execute("INSERT INTO nnmatrcom (codditt, rlc_codart, rlc_matric, rlc_riga, rlc_codfigl, rlc_quant) VALUES ('DEMO', 'ART071', 'M071A', 1, 'FIG071', 2)")
     ' M071A is on a contract's row.
     oCld.Execute("INSERT INTO nnmovctra (codditt, nnr_numcontr, nnr_riga, nnr_rinnid, nnr_codart, nnr_matric) VALUES ('DEMO', 907101, 1, 1, 'ART071', 'M071A')")
@@ -224,8 +224,8 @@ Public Class CshlmaFormTest
   <Fact>
   Public Sub Zoom_Destinazione_SoloDelClienteEDaIlSuoCodice()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto IN (" & Conto & ", " & Conto + 1 & ")")
-    oCld.Execute("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES ('DEMO', " & Conto & ", 1, 'Sede'), ('DEMO', " & Conto & ", 2, 'Magazzino'), ('DEMO', " & Conto + 1 & ", 3, 'Altro cliente')")
+    oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Conto, Conto + 1)
+    oCld.ExecutePar("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES ('DEMO', @p0, 1, 'Sede'), ('DEMO', @p1, 2, 'Magazzino'), ('DEMO', @p2, 3, 'Altro cliente')", CLE__APP.DBTIPO.DBAZI, Conto, Conto, Conto + 1)
     Dim host As Form = Nothing
     Dim oPar As New CLE__PATB
     Using op As New OperatoreCheRisponde, z As New SceltaDaZoom("dd_coddest", "2")
@@ -240,7 +240,7 @@ Public Class CshlmaFormTest
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
-        oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto IN (" & Conto & ", " & Conto + 1 & ")")
+        oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Conto, Conto + 1)
       End Try
     End Using
   End Sub

@@ -13,8 +13,8 @@ Public Class CsselcDialogTest
     oApp.Batch = False
     oCld = New CLD__BASE
     oCld.Init(oApp)
-    oCld.Execute("DELETE FROM nnchiam WHERE codditt = 'DEMO' AND op_codchia = " & IDCHIA)
-    oCld.Execute("INSERT INTO nnchiam (codditt, op_codchia, op_oggetto) VALUES ('DEMO', " & IDCHIA & ", 'Stampante guasta')")
+    oCld.ExecutePar("DELETE FROM nnchiam WHERE codditt = 'DEMO' AND op_codchia = @p0", CLE__APP.DBTIPO.DBAZI, IDCHIA)
+    oCld.ExecutePar("INSERT INTO nnchiam (codditt, op_codchia, op_oggetto) VALUES ('DEMO', @p0, 'Stampante guasta')", CLE__APP.DBTIPO.DBAZI, IDCHIA)
     Dim oMenu As New CLE__MENU
     oMenu.Init(oApp)
     Dim obj As Object = Nothing
@@ -45,7 +45,7 @@ Public Class CsselcDialogTest
         Assert.Equal(IDCHIA, oCle.lSelcCodchia)
       Finally
         frm.Dispose()
-        oCld.Execute("DELETE FROM nnchiam WHERE codditt = 'DEMO' AND op_codchia = " & IDCHIA)
+        oCld.ExecutePar("DELETE FROM nnchiam WHERE codditt = 'DEMO' AND op_codchia = @p0", CLE__APP.DBTIPO.DBAZI, IDCHIA)
       End Try
     End Using
   End Sub
@@ -66,7 +66,7 @@ Public Class CsselcDialogTest
         Assert.True(oCle.bSelcAnnullato)
       Finally
         frm.Dispose()
-        oCld.Execute("DELETE FROM nnchiam WHERE codditt = 'DEMO' AND op_codchia = " & IDCHIA)
+        oCld.ExecutePar("DELETE FROM nnchiam WHERE codditt = 'DEMO' AND op_codchia = @p0", CLE__APP.DBTIPO.DBAZI, IDCHIA)
       End Try
     End Using
   End Sub

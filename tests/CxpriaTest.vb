@@ -4,17 +4,17 @@ Imports Xunit
 Public Class CxpriaTest
   Private lstMsg As New List(Of String)
   Private oCle As CLECXPRIA
-  Private lstUndo As New List(Of String)
+  Private lstUndo As New List(Of Action)
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldPria.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldPria.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   ''' <summary>Adds a row unless one matches strWhere; what it adds goes again at the end.</summary>
   Private Sub Riga(ByVal strTabella As String, ByVal strWhere As String, ByVal strInsert As String)
     If oCle.oCldPria.OpenRecordset("SELECT * FROM " & strTabella & " WHERE " & strWhere).Rows.Count > 0 Then Exit Sub
     Sql("INSERT INTO " & strTabella & " " & strInsert)
-    lstUndo.Add("DELETE FROM " & strTabella & " WHERE " & strWhere)
+    lstUndo.Add(Sub() Sql("DELETE FROM " & strTabella & " WHERE " & strWhere))
   End Sub
 
   ''' <summary>The entity as the program drives it: Init, the company's data and its fiscal year 2024 (rows the test makes).</summary>
@@ -24,11 +24,15 @@ Public Class CxpriaTest
     AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
     Dim oPcca As Object = oCle.oCldPria.OpenRecordset("SELECT tb_azcodpcca FROM tabanaz WHERE codditt = 'DEMO'").Rows(0)(0)
     Sql("UPDATE tabanaz SET tb_azcodpcca = 'T186' WHERE codditt = 'DEMO'")
-    lstUndo.Add("UPDATE tabanaz SET tb_azcodpcca = " & If(IsDBNull(oPcca), "NULL", CLN__STD.CStrSQL(oPcca)) & " WHERE codditt = 'DEMO'")
+    lstUndo.Add(Sub() Sql("UPDATE tabanaz SET tb_azcodpcca = @p0 WHERE codditt = 'DEMO'", oPcca))
     ' The entries' counter (PX) goes back as it was.
     Dim dttPx As DataTable = oCle.oCldPria.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PX' AND tb_numserie = ' ' AND tb_numcodl = 0")
-    lstUndo.Add(If(dttPx.Rows.Count = 0, "DELETE FROM tabnuma", "UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dttPx.Rows(0)(0))) &
-                " WHERE codditt = 'DEMO' AND tb_numtipo = 'PX' AND tb_numserie = ' ' AND tb_numcodl = 0")
+    If dttPx.Rows.Count = 0 Then
+      lstUndo.Add(Sub() Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PX' AND tb_numserie = ' ' AND tb_numcodl = 0"))
+    Else
+      Dim nPx As Integer = CLN__STD.NTSCInt(dttPx.Rows(0)(0))
+      lstUndo.Add(Sub() Sql("UPDATE tabnuma SET tb_numprog = @p0 WHERE codditt = 'DEMO' AND tb_numtipo = 'PX' AND tb_numserie = ' ' AND tb_numcodl = 0", nPx))
+    End If
     Riga("tabpeca", "tb_codpeca = 1", "(tb_codpeca) VALUES (1)")
     Riga("tabpecx", "codditt = 'DEMO'", "(codditt, tb_dcontocoll, tb_acontocoll) VALUES ('DEMO', 91861, 91862)")
     Riga("tabesco", "codditt = 'DEMO' AND tb_codesco = 2024", "(codditt, tb_codesco, tb_dtineser, tb_dtfieser, tb_gestcadp) VALUES ('DEMO', 2024, '2024-01-01', '2024-12-31', 'S')")
@@ -39,7 +43,8 @@ Public Class CxpriaTest
     Dim dttGpr As DataTable = oCle.oCldPria.OpenRecordset("SELECT ac_gprincomp FROM anaditac WHERE codditt = 'DEMO'")
     If dttGpr.Rows.Count > 0 Then
       Sql("UPDATE anaditac SET ac_gprincomp = 'S' WHERE codditt = 'DEMO'")
-      lstUndo.Add("UPDATE anaditac SET ac_gprincomp = " & If(IsDBNull(dttGpr.Rows(0)(0)), "NULL", CLN__STD.CStrSQL(dttGpr.Rows(0)(0))) & " WHERE codditt = 'DEMO'")
+      Dim oGpr As Object = dttGpr.Rows(0)(0)
+      lstUndo.Add(Sub() Sql("UPDATE anaditac SET ac_gprincomp = @p0 WHERE codditt = 'DEMO'", oGpr))
     End If
     Assert.True(oCle.LeggiDatiDitta(Ditta, New DataTable, New DataTable), String.Join(" | ", lstMsg))
     oCle.oCldPria.ValCodiceDb("2024", Ditta, "TABESCO", "N", "", oCle.dttTabesco)
@@ -49,7 +54,7 @@ Public Class CxpriaTest
   Private Sub Pulisci()
     Sql("DELETE FROM priana2 WHERE pa2_codcaca = 9186")
     For i As Integer = lstUndo.Count - 1 To 0 Step -1
-      Sql(lstUndo(i))
+      lstUndo(i)()
     Next
   End Sub
 

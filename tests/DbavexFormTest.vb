@@ -13,7 +13,7 @@ Public Class DbavexFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', " & Codcope & ", 'Operaio di prova 191')")
+    oCld.ExecutePar("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', @p0, 'Operaio di prova 191')", CLE__APP.DBTIPO.DBAZI, Codcope)
     oCld.Execute("INSERT INTO tabcent (codditt, tb_codcent, tb_descent) VALUES ('DEMO', 9871, 'Centro di prova 191')")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis) VALUES ('DEMO', 'Z191ART', 'Articolo di prova 191', 'PZ')")
     oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_ump, mo_quant, mo_commeca, mo_subcommeca, mo_datcons) " &
@@ -25,8 +25,8 @@ Public Class DbavexFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
-    oCld.Execute("DELETE FROM tabcope WHERE codditt = 'DEMO' AND tb_codcope = " & Codcope)
+    oCld.ExecutePar("DELETE FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
+    oCld.ExecutePar("DELETE FROM tabcope WHERE codditt = 'DEMO' AND tb_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
     oCld.Execute("DELETE FROM tabcent WHERE codditt = 'DEMO' AND tb_codcent = 9871")
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'Z191ART'")
     oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'H' AND mo_anno = 2026 AND mo_serie = 'Q' AND mo_numord = 987")
@@ -54,7 +54,7 @@ Public Class DbavexFormTest
         Imposta(frm, IdRiga)
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lce_stato, lce_barcode, lce_codcent, lce_orfase FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT lce_stato, lce_barcode, lce_codcent, lce_orfase FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("A", NTSCStr(dtt.Rows(0)!lce_stato))
         Assert.Equal(IdRiga, NTSCStr(dtt.Rows(0)!lce_barcode))
@@ -70,7 +70,7 @@ Public Class DbavexFormTest
         frm.edTempoImpiegato.Text = "1"
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
-        dtt = oCld.OpenRecordset("SELECT lce_stato, lce_qtaes FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
+        dtt = oCld.OpenRecordsetPar("SELECT lce_stato, lce_qtaes FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("C", NTSCStr(dtt.Rows(0)!lce_stato))
         Assert.Equal(10D, NTSCDec(dtt.Rows(0)!lce_qtaes))
@@ -100,7 +100,7 @@ Public Class DbavexFormTest
         Assert.Equal(IdRiga, CStr(frm.edIdRiga.Text))
         frm.cmdElabora.PerformClick()
         Application.DoEvents()
-        Assert.Equal(IdRiga, NTSCStr(oCld.OpenRecordset("SELECT lce_barcode FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope).Rows(0)!lce_barcode))
+        Assert.Equal(IdRiga, NTSCStr(oCld.OpenRecordsetPar("SELECT lce_barcode FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope).Rows(0)!lce_barcode))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -155,7 +155,7 @@ Public Class DbavexFormTest
         Assert.Contains(lstMsg, Function(s) s.Contains("Non esistono dati relativi all'identificativo riga di lavorazione"))
         Assert.Equal("", CStr(frm.edIdRiga.Text))
         Assert.False(CBool(frm.cmdElabora.Enabled))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT lce_progr FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT lce_progr FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)

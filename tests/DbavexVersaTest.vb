@@ -13,7 +13,7 @@ Public Class DbavexVersaTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', " & Codcope & ", 'Operaio di prova versa')")
+    oCld.ExecutePar("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', @p0, 'Operaio di prova versa')", CLE__APP.DBTIPO.DBAZI, Codcope)
     oCld.Execute("INSERT INTO tabcent (codditt, tb_codcent, tb_descent, tb_magterz) VALUES ('DEMO', 9872, 'Centro di prova versa', 9872)")
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis) VALUES ('DEMO', 'Z192ART', 'Articolo di prova versa', 'PZ')")
     oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_ump, mo_quant, mo_commeca, mo_subcommeca, mo_datcons, mo_perqta, mo_magaz) " &
@@ -34,8 +34,8 @@ Public Class DbavexVersaTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM mmtrans WHERE codditt = 'DEMO' AND mm_codart = 'Z192ART'")
-    oCld.Execute("DELETE FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = " & Codcope)
-    oCld.Execute("DELETE FROM tabcope WHERE codditt = 'DEMO' AND tb_codcope = " & Codcope)
+    oCld.ExecutePar("DELETE FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
+    oCld.ExecutePar("DELETE FROM tabcope WHERE codditt = 'DEMO' AND tb_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
     oCld.Execute("DELETE FROM tabcent WHERE codditt = 'DEMO' AND tb_codcent = 9872")
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'Z192ART'")
     oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'H' AND mo_anno = 2026 AND mo_serie = 'Q' AND mo_numord = 988")

@@ -19,8 +19,8 @@ Public Class DbdibaTest
     oCle.strDittaCorrente = Ditta
   End Sub
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldDiba.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldDiba.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   Private Sub Pulisci()
@@ -30,8 +30,8 @@ Public Class DbdibaTest
   End Sub
 
   Private Sub Articolo(ByVal strCodart As String, ByVal strDescr As String)
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesvar, ar_tipoopz, ar_codtagl, ar_prevar, ar_codroot, ar_tipo, ar_gesfasi, ar_ultfase) VALUES ('DEMO', '" &
-        strCodart & "', '" & strDescr & "', 'NR', 'N', ' ', 0, 'N', '', 'P', 'N', 0)")
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesvar, ar_tipoopz, ar_codtagl, ar_prevar, ar_codroot, ar_tipo, ar_gesfasi, ar_ultfase) VALUES ('DEMO', " &
+        "@p0, @p1, 'NR', 'N', ' ', 0, 'N', '', 'P', 'N', 0)", strCodart, strDescr)
   End Sub
 
   <Fact>

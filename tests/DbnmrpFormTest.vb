@@ -75,7 +75,7 @@ Public Class DbnmrpFormTest
           If TypeOf ctl Is NTSXXNODO Then lstNodi.Add(DirectCast(ctl, NTSXXNODO).strTipork & ":" & DirectCast(ctl, NTSXXNODO).nLivello)
         Next
         Assert.Equal("OP:0,IP:1,OF:2", String.Join(",", lstNodi))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tts_tipork FROM ttstnmrp WHERE codditt = 'DEMO' AND instid = " & CInt(frm.oCleNmrp.lIITTstnmrp) & " ORDER BY tts_id")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tts_tipork FROM ttstnmrp WHERE codditt = 'DEMO' AND instid = @p0 ORDER BY tts_id", CLE__APP.DBTIPO.DBAZI, CInt(frm.oCleNmrp.lIITTstnmrp))
         Assert.Equal(3, dtt.Rows.Count)
       Finally
         ChiudiForm(frm, host)

@@ -13,14 +13,14 @@ Public Class DbstdbFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     For Each strCod As String In New String() {"ZZ136PF", "ZZ136SL", "ZZ136MP1", "ZZ136MP2"}
-      oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', '" &
-                   strCod & "', 'Articolo " & strCod & "', 'PZ', 'N', 0, 1, ' ', 0)")
+      oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', " &
+                   "@p0, @p1, 'PZ', 'N', 0, 1, ' ', 0)", CLE__APP.DBTIPO.DBAZI, strCod, "Articolo " & strCod)
     Next
     ' ZZ136PF: 2 ZZ136SL and 3 ZZ136MP1 each; ZZ136SL: 4 ZZ136MP2 each.
     For Each r As String() In New String()() {New String() {"ZZ136PF", "1", "ZZ136SL", "2"}, New String() {"ZZ136PF", "2", "ZZ136MP1", "3"},
                                               New String() {"ZZ136SL", "1", "ZZ136MP2", "4"}}
-      oCld.Execute("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant, md_unmis, md_quantump, md_ump, md_interr, md_proven) VALUES ('DEMO', '" &
-                   r(0) & "', " & r(1) & ", '" & r(2) & "', " & r(3) & ", 'PZ', " & r(3) & ", 'PZ', 'N', 'C')")
+      oCld.ExecutePar("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant, md_unmis, md_quantump, md_ump, md_interr, md_proven) VALUES ('DEMO', " &
+                   "@p0, @p1, @p2, @p3, 'PZ', @p4, 'PZ', 'N', 'C')", CLE__APP.DBTIPO.DBAZI, r(0), CInt(r(1)), r(2), CDec(r(3)), CDec(r(3)))
     Next
     Return oCld
   End Function
@@ -55,8 +55,8 @@ Public Class DbstdbFormTest
         Digita(frm.edQuant, "5")
         frm.tlbStampa.PerformClick()
 
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_liv, tt_codfigli, tt_quant, tt_quantump, tt_codpadre FROM ttstdb WHERE codditt = 'DEMO' AND instid = " &
-                                                  frm.oCleStdb.nIITTstdb & " AND tt_codart = 'ZZ136PF' ORDER BY tt_progr")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_liv, tt_codfigli, tt_quant, tt_quantump, tt_codpadre FROM ttstdb WHERE codditt = 'DEMO' AND instid = @p0" &
+                                                  " AND tt_codart = 'ZZ136PF' ORDER BY tt_progr", CLE__APP.DBTIPO.DBAZI, frm.oCleStdb.nIITTstdb)
         Assert.Equal(3, dtt.Rows.Count)
         ' In explosion order: the semi-finished part, its material one level down, the other material.
         Assert.Equal("ZZ136SL", NTSCStr(dtt.Rows(0)!tt_codfigli).Trim)
@@ -126,7 +126,7 @@ Public Class DbstdbFormTest
         Articolo(frm, "ZZ136MP1")
         frm.tlbStampa.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("Non è stato trovato alcun articolo da elaborare"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT 1 FROM ttstdb WHERE codditt = 'DEMO' AND instid = " & frm.oCleStdb.nIITTstdb).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT 1 FROM ttstdb WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, frm.oCleStdb.nIITTstdb).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -142,8 +142,8 @@ Public Class DbstdbFormTest
   Public Sub CmdUltimo_UltimaVarianteDellArticoloA()
     Dim oCld As CLD__BASE = Dati()
     For Each strCod As String In New String() {"ZZ136V01", "ZZ136V03", "ZZ136V02"}
-      oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_codroot, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', '" &
-                   strCod & "', 'Variante', 'PZ', 'N', 1, 'ZZ136V', 1, ' ', 0)")
+      oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_codroot, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', " &
+                   "@p0, 'Variante', 'PZ', 'N', 1, 'ZZ136V', 1, ' ', 0)", CLE__APP.DBTIPO.DBAZI, strCod)
     Next
     ' The arrows work for the sizes and colours module (MLxIN); without it they stay disabled.
     Dim oApp As CLE__APP = NuovaApp()

@@ -15,8 +15,8 @@ Public Class DbstdbQuantitaTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     For Each r As String() In {New String() {"ZZ136QPF", "PZ"}, New String() {"ZZ136QKG", "KG"}}
-      oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', '" &
-                   r(0) & "', 'Articolo " & r(0) & "', '" & r(1) & "', 'N', 0, 1, ' ', 0)")
+      oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_codtagl, ar_perqta, ar_tipoopz, ar_ultfase) VALUES ('DEMO', " &
+                   "@p0, @p1, @p2, 'N', 0, 1, ' ', 0)", CLE__APP.DBTIPO.DBAZI, r(0), "Articolo " & r(0), r(1))
     Next
     oCld.Execute("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant, md_unmis, md_quantump, md_ump, md_interr, md_proven) " &
                  "VALUES ('DEMO', 'ZZ136QPF', 1, 'ZZ136QKG', 2.5, 'KG', 2.5, 'KG', 'N', 'C')")
@@ -34,7 +34,7 @@ Public Class DbstdbQuantitaTest
         Digita(frm.edDaCodart, "ZZ136QPF")
         Digita(frm.edQuant, "1")
         frm.tlbStampa.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_quant FROM ttstdb WHERE codditt = 'DEMO' AND instid = " & frm.oCleStdb.nIITTstdb & " AND tt_codfigli = 'ZZ136QKG'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_quant FROM ttstdb WHERE codditt = 'DEMO' AND instid = @p0 AND tt_codfigli = 'ZZ136QKG'", CLE__APP.DBTIPO.DBAZI, frm.oCleStdb.nIITTstdb)
         Assert.Equal(2.5D, NTSCDec(dtt.Rows(0)!tt_quant))
         Dim strTesto As String = File.ReadAllText(Directory.GetFiles(strPrint).Single)
         Assert.Contains("2,5", strTesto)

@@ -17,14 +17,14 @@ Public Class DigediTest
     oCle.strSediStatoinvio = "" : oCle.nSediIdinvio = 0 : oCle.strSediIntegr = ""
   End Sub
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldGedi.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldGedi.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   Private Sub Pulisci()
     Sql("DELETE FROM dichint WHERE di_anno = 2091")
     Sql("DELETE FROM prinot WHERE pn_dianno = 2091")
-    Sql("DELETE FROM anagra WHERE an_conto = " & CONTO)
+    Sql("DELETE FROM anagra WHERE an_conto = @p0", CONTO)
   End Sub
 
   Private Function Apri() As DataSet
@@ -38,7 +38,7 @@ Public Class DigediTest
     Try
       Entity()
       Pulisci()
-      Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & CONTO & ", 'F', 'Fornitore prova')")
+      Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'F', 'Fornitore prova')", CONTO)
       Dim bMsg As Boolean = False
       Assert.True(oCle.GeneraDichint(False, 0, False, CONTO, "1", New Date(2091, 1, 10), New Date(2091, 1, 10), New Date(2091, 12, 31),
                                      "Acquisti senza IVA", 5000D, "", "", bMsg, True, False, 0, "Materie prime"))
@@ -47,13 +47,13 @@ Public Class DigediTest
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal("Fornitore prova", dtt.Rows(0)!xx_descr1.ToString)
       Assert.Equal(1, CLN__STD.NTSCInt(dtt.Rows(0)!di_numero))
-      Dim dtrAn As DataRow = oCle.oCldGedi.OpenRecordset("SELECT an_numdic, an_maxdic FROM anagra WHERE an_conto = " & CONTO).Rows(0)
+      Dim dtrAn As DataRow = oCle.oCldGedi.OpenRecordsetPar("SELECT an_numdic, an_maxdic FROM anagra WHERE an_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO).Rows(0)
       Assert.Equal("0001/91", dtrAn!an_numdic.ToString)
       Assert.Equal(5000D, CLN__STD.NTSCDec(dtrAn!an_maxdic))
       ' A new maximum saved on the declaration goes to the supplier too.
       dtt.Rows(0)!di_impmaxplaf = 6500D
       Assert.True(oCle.Salva(False, 0))
-      Assert.Equal(6500D, CLN__STD.NTSCDec(oCle.oCldGedi.OpenRecordset("SELECT an_maxdic FROM anagra WHERE an_conto = " & CONTO).Rows(0)(0)))
+      Assert.Equal(6500D, CLN__STD.NTSCDec(oCle.oCldGedi.OpenRecordsetPar("SELECT an_maxdic FROM anagra WHERE an_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO).Rows(0)(0)))
     Finally
       Pulisci()
     End Try
@@ -64,7 +64,7 @@ Public Class DigediTest
     Try
       Entity()
       Pulisci()
-      Sql("INSERT INTO dichint (codditt, di_tipo, di_anno, di_numero, di_conto, di_tipodich, di_impmaxplaf, di_revocata) VALUES ('DEMO', 'F', 2091, 1, " & CONTO & ", '1', 1000, 'N')")
+      Sql("INSERT INTO dichint (codditt, di_tipo, di_anno, di_numero, di_conto, di_tipodich, di_impmaxplaf, di_revocata) VALUES ('DEMO', 'F', 2091, 1, @p0, '1', 1000, 'N')", CONTO)
       Dim dtt As DataTable = Apri().Tables("DICHINT")
       ' A declaration of kind 1 needs its maximum amount.
       dtt.Rows(0)!di_impmaxplaf = 0

@@ -179,8 +179,8 @@ Public Class EccrdbFormTest
   Public Sub CmdCrea_DatabaseDiTransito_VisteSulleTabelleDellaDitta()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DROP SCHEMA IF EXISTS ectransito CASCADE")
-    oCld.Execute("DELETE FROM tabmaga WHERE codditt = " & CStrSQL(Ditta) & " AND tb_codmaga = 9779")
-    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_webvis) VALUES (" & CStrSQL(Ditta) & ", 9779, 'WEB 79', 'S')")
+    oCld.ExecutePar("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9779", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_webvis) VALUES (@p0, 9779, 'WEB 79', 'S')", CLE__APP.DBTIPO.DBAZI, Ditta)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMECCRDB, host)
@@ -205,7 +205,7 @@ Public Class EccrdbFormTest
       Finally
         ChiudiForm(frm, host)
         oCld.Execute("DROP SCHEMA IF EXISTS ectransito CASCADE")
-        oCld.Execute("DELETE FROM tabmaga WHERE codditt = " & CStrSQL(Ditta) & " AND tb_codmaga = 9779")
+        oCld.ExecutePar("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9779", CLE__APP.DBTIPO.DBAZI, Ditta)
       End Try
     End Using
   End Sub

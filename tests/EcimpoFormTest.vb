@@ -60,8 +60,8 @@ Public Class EcimpoFormTest
       ' import's next step marks the external order imported with the commitment's key.
       Dim strErr As String = ""
       Assert.True(oCle.oCleGsor.oCldGsor.SalvaOrdine(oCle.oCleGsor.dsShared, "N", strErr), strErr)
-      Dim dttOrd As DataTable = oCld.OpenRecordset("SELECT td_numord, td_riferim FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & EcimpoTest.Anno &
-                                                   " AND td_serie = '" & EcimpoTest.Serie & "'")
+      Dim dttOrd As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, td_riferim FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = @p0" &
+                                                   " AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, EcimpoTest.Anno, EcimpoTest.Serie)
       Assert.Equal(1, dttOrd.Rows.Count)
       Assert.True(oCle.oCldImpo.SetRifBusPerImpegnoEsterno(Connessione(), "DEMO", EcimpoTest.Numordx, EcimpoTest.Serie, EcimpoTest.Anno, CInt(dttOrd.Rows(0)!td_numord)))
       dtt = Cerca(frm, frm.opImportato)
@@ -121,11 +121,11 @@ Public Class EcimpoFormTest
     Dim hostC As Form = Nothing, hostD As Form = Nothing
     Try
       t.Dati(oCld, True, 0)
-      oCld.Execute("DELETE FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & EcimpoTest.Numordx & "'")
+      oCld.ExecutePar("DELETE FROM testordx WHERE codditt = 'DEMO' AND td_numordx = @p0", CLE__APP.DBTIPO.DBAZI, EcimpoTest.Numordx)
       oCld.Execute("INSERT INTO tabpcon (tb_codpcon, tb_struttura, tb_despcon) VALUES ('Z98', 'S', 'Piano e-commerce')")
       oCld.Execute("UPDATE tabanaz SET tb_azcodpcon = 'Z98' WHERE codditt = 'DEMO'")
-      oCld.Execute("INSERT INTO anagrax (codditt, an_contox, an_dtins, an_descr1, an_persfg, an_sesso, an_citta, an_impbus) VALUES ('DEMO', 'WEB-198-C', '" & EcimpoTest.Anno & "-06-03', 'Rossi Mario', 'F', 'M', 'Verona', 'N')")
-      oCld.Execute("INSERT INTO destdivx (codditt, dd_contox, dd_coddestx, dd_dtins, dd_nomdest, dd_locdest, dd_impbus) VALUES ('DEMO', 'WEB-198-C', 'CASA', '" & EcimpoTest.Anno & "-06-03', 'Rossi Mario casa', 'Padova', 'N')")
+      oCld.ExecutePar("INSERT INTO anagrax (codditt, an_contox, an_dtins, an_descr1, an_persfg, an_sesso, an_citta, an_impbus) VALUES ('DEMO', 'WEB-198-C', @p0, 'Rossi Mario', 'F', 'M', 'Verona', 'N')", CLE__APP.DBTIPO.DBAZI, New Date(EcimpoTest.Anno, 6, 3))
+      oCld.ExecutePar("INSERT INTO destdivx (codditt, dd_contox, dd_coddestx, dd_dtins, dd_nomdest, dd_locdest, dd_impbus) VALUES ('DEMO', 'WEB-198-C', 'CASA', @p0, 'Rossi Mario casa', 'Padova', 'N')", CLE__APP.DBTIPO.DBAZI, New Date(EcimpoTest.Anno, 6, 3))
       Dim frmC As Object = Apri(oCle, hostC, New FRMECCLIE)
       Dim frmD As Object = Apri(oCle, hostD, New FRMECDEST)
       Assert.Equal(1, Cerca(frmC, frmC.opDaImportare, 6).Select("an_contox = 'WEB-198-C'").Length)
@@ -137,19 +137,19 @@ Public Class EcimpoFormTest
       Dim dtrC As DataRow = dttC.Select("an_contox = 'WEB-198-C'")(0)
       Dim lConto As Integer = NTSCInt(dtrC!an_conto)
       Assert.Equal(96150001, lConto)
-      Dim dttAn As DataTable = oCld.OpenRecordset("SELECT an_descr1, an_webuid, an_codmast FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & lConto)
+      Dim dttAn As DataTable = oCld.OpenRecordsetPar("SELECT an_descr1, an_webuid, an_codmast FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto)
       Assert.Equal("Rossi Mario", dttAn.Rows(0)!an_descr1.ToString)
       Assert.Equal("WEB-198-C", dttAn.Rows(0)!an_webuid.ToString)
       Dim dtrD As DataRow = Cerca(frmD, frmD.opImportato, 6).Select("dd_coddestx = 'CASA'")(0)
       Assert.Equal(lConto, NTSCInt(dtrD!dd_conto))
       Assert.Equal(1, NTSCInt(dtrD!dd_coddest))
-      Assert.Equal("CASA", oCld.OpenRecordset("SELECT dd_turno FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto & " AND dd_coddest = 1").Rows(0)!dd_turno.ToString)
+      Assert.Equal("CASA", oCld.OpenRecordsetPar("SELECT dd_turno FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0 AND dd_coddest = 1", CLE__APP.DBTIPO.DBAZI, lConto).Rows(0)!dd_turno.ToString)
       frmC.Close() : frmD.Close()
     Finally
       For Each h As Form In {hostC, hostD}
         If h IsNot Nothing Then h.Close() : h.Dispose()
       Next
-      oCld.Execute("UPDATE tabanaz SET tb_azcodpcon = " & CStrSQL(strPcon) & " WHERE codditt = 'DEMO'")
+      oCld.ExecutePar("UPDATE tabanaz SET tb_azcodpcon = @p0 WHERE codditt = 'DEMO'", CLE__APP.DBTIPO.DBAZI, strPcon)
       oCld.Execute("DELETE FROM tabpcon WHERE tb_codpcon = 'Z98'")
       oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = 96150001")
       oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 96150001")

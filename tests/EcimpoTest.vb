@@ -39,36 +39,36 @@ Public Class EcimpoTest
   Friend Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM movordx WHERE codditt = 'DEMO' AND mo_numordx LIKE 'WEB-198-%'")
     oCld.Execute("DELETE FROM testordx WHERE codditt = 'DEMO' AND td_numordx LIKE 'WEB-198-%'")
-    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    oCld.ExecutePar("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = @p0 AND tb_numcodl = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Anno)
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSECIMPO' AND rp_idaz = 'DEMO'")
-    oCld.Execute("DELETE FROM tabmast WHERE tb_codmast = " & Mastro)
-    oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = " & TipoBF)
-    oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = " & Magaz)
-    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = " & Paga)
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM tabmast WHERE tb_codmast = @p0", CLE__APP.DBTIPO.DBAZI, Mastro)
+    oCld.ExecutePar("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = @p0", CLE__APP.DBTIPO.DBAZI, TipoBF)
+    oCld.ExecutePar("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = @p0", CLE__APP.DBTIPO.DBAZI, Magaz)
+    oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = @p0", CLE__APP.DBTIPO.DBAZI, Paga)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   ''' <summary>The company's import options, its tables, a customer and an article; external order Numordx of the customer, with nRighe rows.</summary>
   Friend Sub Dati(ByVal oCld As CLD__BASE, ByVal bOpzioni As Boolean, ByVal nRighe As Integer)
     If bOpzioni Then
       For Each kv As String() In {New String() {"MastroCliente", Mastro.ToString}, New String() {"SerieImpegno", Serie}, New String() {"TipoBFImpegno", TipoBF.ToString}}
-        oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop, rp_idaz) VALUES ('BSECIMPO', 'OPZIONI', '.', ' ', '" & kv(0) & "', '" & kv(1) & "', 'DEMO')")
+        oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop, rp_idaz) VALUES ('BSECIMPO', 'OPZIONI', '.', ' ', @p0, @p1, 'DEMO')", CLE__APP.DBTIPO.DBAZI, kv(0), kv(1))
       Next
     End If
-    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', " & Mastro & ", 'C', 'Clienti e-commerce')")
-    oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tmagazz) VALUES ('DEMO', " & TipoBF & ", 'Impegni e-commerce', " & Magaz & ")")
-    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', " & Magaz & ", 'Magazzino e-commerce')")
-    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (" & Paga & ", 'Carta di credito')")
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente e-commerce 198', " & Paga & ")")
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', '" & Codart & "', 'Articolo e-commerce 198', 'PZ', 0, 1, 0, 0, 'N')")
-    oCld.Execute("INSERT INTO testordx (codditt, td_numordx, td_contox, td_coddestx, td_dtins, td_datord, td_codpaga, td_vettor, td_acuradi, td_scorpo, td_impbus) VALUES" &
-                 " ('DEMO', '" & Numordx & "', '" & Conto & "', '', '" & Anno & "-05-02', '" & Anno & "-05-02', 0, 0, 'D', 'N', 'N')")
+    oCld.ExecutePar("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', @p0, 'C', 'Clienti e-commerce')", CLE__APP.DBTIPO.DBAZI, Mastro)
+    oCld.ExecutePar("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tmagazz) VALUES ('DEMO', @p0, 'Impegni e-commerce', @p1)", CLE__APP.DBTIPO.DBAZI, TipoBF, Magaz)
+    oCld.ExecutePar("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', @p0, 'Magazzino e-commerce')", CLE__APP.DBTIPO.DBAZI, Magaz)
+    oCld.ExecutePar("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (@p0, 'Carta di credito')", CLE__APP.DBTIPO.DBAZI, Paga)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', @p0, 'C', 'Cliente e-commerce 198', @p1)", CLE__APP.DBTIPO.DBAZI, Conto, Paga)
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm) VALUES ('DEMO', @p0, 'Articolo e-commerce 198', 'PZ', 0, 1, 0, 0, 'N')", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO testordx (codditt, td_numordx, td_contox, td_coddestx, td_dtins, td_datord, td_codpaga, td_vettor, td_acuradi, td_scorpo, td_impbus) VALUES" &
+                 " ('DEMO', @p0, @p1, '', @p2, @p3, 0, 0, 'D', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, Numordx, CStr(Conto), New Date(Anno, 5, 2), New Date(Anno, 5, 2))
     For i As Integer = 1 To nRighe
-      oCld.Execute("INSERT INTO movordx (codditt, mo_numordx, mo_rigax, mo_dtins, mo_datcons, mo_codart, mo_quant, mo_prezzo, mo_tctaglia, mo_magaz) VALUES" &
-                   " ('DEMO', '" & Numordx & "', " & i & ", '" & Anno & "-05-02', '" & Anno & "-05-10', '" & Codart & "', 3, 12.5, '', " & Magaz & ")")
+      oCld.ExecutePar("INSERT INTO movordx (codditt, mo_numordx, mo_rigax, mo_dtins, mo_datcons, mo_codart, mo_quant, mo_prezzo, mo_tctaglia, mo_magaz) VALUES" &
+                   " ('DEMO', @p0, @p1, @p2, @p3, @p4, 3, 12.5, '', @p5)", CLE__APP.DBTIPO.DBAZI, Numordx, i, New Date(Anno, 5, 2), New Date(Anno, 5, 10), Codart, Magaz)
     Next
   End Sub
 
@@ -86,12 +86,12 @@ Public Class EcimpoTest
       ' licence's expiry check), the import counts it discarded and leaves the external order to
       ' import; behind that check the orders entity's data class writes it as the import made it.
       Assert.Contains("importato 0 righe", strbMess.ToString)
-      Assert.NotEqual("S", oCld.OpenRecordset("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & Numordx & "'").Rows(0)!td_impbus.ToString)
+      Assert.NotEqual("S", oCld.OpenRecordsetPar("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = @p0", CLE__APP.DBTIPO.DBAZI, Numordx).Rows(0)!td_impbus.ToString)
       Dim strErr As String = ""
       Assert.True(oCle.oCleGsor.oCldGsor.SalvaOrdine(oCle.oCleGsor.dsShared, "N", strErr), strErr)
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_numord, td_conto, td_riferim, td_datord, td_magaz, mo_codart, mo_quant, mo_prezzo, mo_magaz FROM testord" &
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_numord, td_conto, td_riferim, td_datord, td_magaz, mo_codart, mo_quant, mo_prezzo, mo_magaz FROM testord" &
                                                 " INNER JOIN movord ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
-                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
+                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
       Assert.True(1 = dtt.Rows.Count, strbMess.ToString & " | " & String.Join(" | ", lstMsg) & " | " & If(bLog, IO.File.ReadAllText(IO.Path.Combine(oCle.LOG_FILE_DIR, strLog)), ""))
       Assert.Equal(Conto, CInt(dtt.Rows(0)!td_conto))
       Assert.Equal(Numordx, dtt.Rows(0)!td_riferim.ToString)
@@ -116,8 +116,8 @@ Public Class EcimpoTest
       Assert.True(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess), String.Join(" | ", lstMsg))
       Assert.True(bLog)
       Assert.Contains("non ci sono le righe del corpo", IO.File.ReadAllText(IO.Path.Combine(oCle.LOG_FILE_DIR, strLog)))
-      Assert.Equal("E", oCld.OpenRecordset("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & Numordx & "'").Rows(0)!td_impbus.ToString)
-      Assert.Equal(0, oCld.OpenRecordset("SELECT td_numord FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'").Rows.Count)
+      Assert.Equal("E", oCld.OpenRecordsetPar("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = @p0", CLE__APP.DBTIPO.DBAZI, Numordx).Rows(0)!td_impbus.ToString)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT td_numord FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try
@@ -135,7 +135,7 @@ Public Class EcimpoTest
       Dim bLog As Boolean = False, strLog As String = "", strbMess As StringBuilder = Nothing
       Assert.False(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess))
       Assert.Contains("non sono state impostate le opzioni", IO.File.ReadAllText(IO.Path.Combine(oCle.LOG_FILE_DIR, strLog)))
-      Assert.Equal("N", oCld.OpenRecordset("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = '" & Numordx & "'").Rows(0)!td_impbus.ToString)
+      Assert.Equal("N", oCld.OpenRecordsetPar("SELECT td_impbus FROM testordx WHERE codditt = 'DEMO' AND td_numordx = @p0", CLE__APP.DBTIPO.DBAZI, Numordx).Rows(0)!td_impbus.ToString)
     Finally
       Pulisci(oCld)
     End Try

@@ -33,7 +33,7 @@ Public Class EfspesTest
       Dim strDescr As String = ""
       Assert.True(oCle.CheckEsistenzaDati(oCle.lApspIdelab, strDescr))
       Assert.Equal("T256 copia", strDescr)
-      Assert.Equal(1, oCle.oCldSpes.OpenRecordset("SELECT sp_progr FROM sprighe WHERE codditt = 'DEMO' AND sp_idelab = " & oCle.lApspIdelab).Rows.Count)
+      Assert.Equal(1, oCle.oCldSpes.OpenRecordsetPar("SELECT sp_progr FROM sprighe WHERE codditt = 'DEMO' AND sp_idelab = @p0", CLE__APP.DBTIPO.DBAZI, oCle.lApspIdelab).Rows.Count)
     Finally
       oCle.oCldSpes.Execute("DELETE FROM sprighe WHERE codditt = 'DEMO' AND sp_idelab IN (SELECT spt_idelab FROM sptestate" & strPulisci & ")")
       oCle.oCldSpes.Execute("DELETE FROM sptestate" & strPulisci)

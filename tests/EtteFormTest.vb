@@ -33,15 +33,15 @@ Public Class EtteFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codtagl) VALUES ('DEMO', '" & Art & "', 'Articolo etichette', 'PZ', 0)")
-    oCld.Execute("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', '" & Art & "', '8009073000017', 'E', 'PZ', 1, 0, ' ')")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codtagl) VALUES ('DEMO', @p0, 'Articolo etichette', 'PZ', 0)", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', @p0, '8009073000017', 'E', 'PZ', 1, 0, ' ')", CLE__APP.DBTIPO.DBAZI, Art)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_codart = '" & Art & "'")
-    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
+    oCld.ExecutePar("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
   End Sub
 
   ''' <summary>
@@ -83,7 +83,7 @@ Public Class EtteFormTest
       Dim frm As Object = Apri(host)
       Try
         StampaEtichette(frm, Art)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0 AND tt_codart = @p1", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lIIstMats), Art)
         Assert.Equal(3, dtt.Rows.Count)
         Assert.Equal("8009073000017", NTSCStr(dtt.Rows(0)!tt_matric).Trim)
         Dim strTesto As String = File.ReadAllText(Assert.Single(Directory.GetFiles(strPrint)))
@@ -145,7 +145,7 @@ Public Class EtteFormTest
   <Fact>
   Public Sub TlbStampa_DueBarcode_EtichettePerBarcodeScelte()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', '" & Art & "', '8009073000024', 'E', 'CF', 6, 0, ' ')")
+    oCld.ExecutePar("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', @p0, '8009073000024', 'E', 'CF', 6, 0, ' ')", CLE__APP.DBTIPO.DBAZI, Art)
     Dim strRpt As String = NuovaApp().RptDir
     Directory.CreateDirectory(strRpt)
     File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
@@ -169,7 +169,7 @@ Public Class EtteFormTest
       Try
         frm.bNEtichetteBarCode = True
         StampaEtichette(frm, Art)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "' ORDER BY tt_matric")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0 AND tt_codart = @p1 ORDER BY tt_matric", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lIIstMats), Art)
         Assert.Equal({"8009073000017", "8009073000017", "8009073000024"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!tt_matric).Trim).ToArray)
       Finally
         ChiudiForm(frm, host)
@@ -182,8 +182,8 @@ Public Class EtteFormTest
   <Fact>
   Public Sub TlbStampa_Prezzi_PrezzoNellUnitaDellArticolo()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas)" &
-                 " VALUES ('DEMO', '" & Art & "', 1, 0, 0, 0, 0, 0, 0, 'PZ', 0, 0, 2.5, 'N', 0, ' ')")
+    oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas)" &
+                 " VALUES ('DEMO', @p0, 1, 0, 0, 0, 0, 0, 0, 'PZ', 0, 0, 2.5, 'N', 0, ' ')", CLE__APP.DBTIPO.DBAZI, Art)
     Dim strRpt As String = NuovaApp().RptDir
     Directory.CreateDirectory(strRpt)
     File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSMGETTE.RPT"), Path.Combine(strRpt, "BSMGETTE.RPT"), True)
@@ -194,7 +194,7 @@ Public Class EtteFormTest
         frm.ckPrezzi.Checked = True
         frm.edListino.Text = "1"
         StampaEtichette(frm, Art)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_valore FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_valore FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0 AND tt_codart = @p1", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lIIstMats), Art)
         Assert.Equal(3, dtt.Rows.Count)
         Assert.Equal(2.5D, NTSCDec(dtt.Rows(0)!tt_valore))
       Finally
@@ -215,7 +215,7 @@ Public Class EtteFormTest
         AddHandler DirectCast(frm.oCleEtte, CLEMGETTE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
         StampaEtichette(frm, Art & "X", False)
         Assert.Contains(lstMsg, Function(s) s.Contains("Nessun articolo selezionato"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats)).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lIIstMats)).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -243,7 +243,7 @@ Public Class EtteFormTest
         frm.ckPrezzi.Checked = True
         frm.edListino.Text = "1"
         StampaEtichette(frm, Art)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tt_valore FROM ttstmats WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lIIstMats) & " AND tt_codart = '" & Art & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_valore FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0 AND tt_codart = @p1", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lIIstMats), Art)
         Assert.Equal(3, dtt.Rows.Count)
         Assert.Equal(1.9D, NTSCDec(dtt.Rows(0)!tt_valore))
       Finally
@@ -257,7 +257,7 @@ Public Class EtteFormTest
   <Fact>
   Public Sub TlbStampa_DueBarcode_SceltaSulloSchermo()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', '" & Art & "', '8009073000024', 'E', 'CF', 6, 0, ' ')")
+    oCld.ExecutePar("INSERT INTO barcode (codditt, bc_codart, bc_code, bc_tipo, bc_unmis, bc_quant, bc_fase, bc_tagl) VALUES ('DEMO', @p0, '8009073000024', 'E', 'CF', 6, 0, ' ')", CLE__APP.DBTIPO.DBAZI, Art)
     Dim host As Form = Nothing
     Dim rcScelta As Rectangle = Rectangle.Empty
     Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}

@@ -15,16 +15,18 @@ Public Class F4gestTest
 
   Private Const NUMA As String = " WHERE codditt = 'DEMO' AND tb_numtipo = 'F4' AND tb_numserie = ' ' AND tb_numcodl = 0"
   Private strNuma As String
+  Private nNuma As Integer
 
   ''' <summary>Removes the forms of ANNO; the forms' counter (F4) goes back as it was at the first call.</summary>
   Private Sub Pulisci(ByVal oCle As CLEF4GEST)
-    oCle.oCldGest.Execute("DELETE FROM movf24 WHERE mf_anno = " & ANNO)
-    oCle.oCldGest.Execute("DELETE FROM testf24 WHERE tf_anno = " & ANNO)
+    oCle.oCldGest.ExecutePar("DELETE FROM movf24 WHERE mf_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO)
+    oCle.oCldGest.ExecutePar("DELETE FROM testf24 WHERE tf_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO)
     If strNuma Is Nothing Then
       Dim dtt As DataTable = oCle.oCldGest.OpenRecordset("SELECT tb_numprog FROM tabnuma" & NUMA)
-      strNuma = If(dtt.Rows.Count = 0, "DELETE FROM tabnuma", "UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dtt.Rows(0)(0))) & NUMA
+      strNuma = If(dtt.Rows.Count = 0, "DELETE FROM tabnuma", "UPDATE tabnuma SET tb_numprog = @p0") & NUMA
+      If dtt.Rows.Count > 0 Then nNuma = CLN__STD.NTSCInt(dtt.Rows(0)(0))
     Else
-      oCle.oCldGest.Execute(strNuma)
+      oCle.oCldGest.ExecutePar(strNuma, CLE__APP.DBTIPO.DBAZI, nNuma)
     End If
   End Sub
 

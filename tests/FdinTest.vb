@@ -24,8 +24,8 @@ Public Class FdinTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
   End Sub
 
   <Fact>
@@ -35,25 +35,25 @@ Public Class FdinTest
     Dim oCld As CLD__BASE = oCle.oCldFdin
     Pulisci(oCld)
     Dim strPag As String = ", tm_datapag, tm_abi, tm_cab, tm_banc1, tm_banc2, tm_codbanc, tm_codpaga2, tm_codpaga, tm_tipobf, tm_flspinc"
-    Dim strPagVal As String = ", '" & Anno & "-03-31', 0, 0, ' ', ' ', 0, 0, 1, 1, 'N'"
+    Dim strPagVal As String = ", @p0, 0, 0, ' ', ' ', 0, 0, 1, 1, 'N'"
     ' Invoice D 7 of 200 (150 of its note plus 50 of its own), invoicing note B 3 of 150.
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc" & strPag & ")" &
-                 " VALUES ('DEMO', 'D', " & Anno & ", '" & Serie & "', 7, '" & Anno & "-03-31', 0, 200" & strPagVal & ")")
-    oCld.Execute("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc) VALUES ('DEMO', 'D', " & Anno & ", '" & Serie & "', 7)")
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc, tm_flfatt, tm_tiporkfat, tm_annfat, tm_alffat, tm_numfat" & strPag & ")" &
-                 " VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 3, '" & Anno & "-03-10', 0, 150, 'S', 'D', " & Anno & ", '" & Serie & "', 7" & strPagVal & ")")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc" & strPag & ")" &
+                 " VALUES ('DEMO', 'D', @p1, @p2, 7, @p3, 0, 200" & strPagVal & ")", CLE__APP.DBTIPO.DBAZI, New Date(Anno, 3, 31), Anno, Serie, New Date(Anno, 3, 31))
+    oCld.ExecutePar("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc) VALUES ('DEMO', 'D', @p0, @p1, 7)", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_totdoc, tm_flfatt, tm_tiporkfat, tm_annfat, tm_alffat, tm_numfat" & strPag & ")" &
+                 " VALUES ('DEMO', 'B', @p1, @p2, 3, @p3, 0, 150, 'S', 'D', @p4, @p5, 7" & strPagVal & ")", CLE__APP.DBTIPO.DBAZI, New Date(Anno, 3, 31), Anno, Serie, New Date(Anno, 3, 10), Anno, Serie)
     Try
       Dim dsFatt As DataSet = Nothing
       Assert.True(oCle.ApriDoc(Ditta, False, "D", Anno, Serie, 7, dsFatt), String.Join(" | ", lstMsg))
       Assert.Equal(1, dsFatt.Tables("ELENCODDT").Rows.Count)
       ' The note as the sales document hands it back: its header read again, with a new reference.
-      Dim dttNota As DataTable = oCld.OpenRecordset("SELECT * FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc = 3")
+      Dim dttNota As DataTable = oCld.OpenRecordsetPar("SELECT * FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = 3", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
       dttNota.Rows(0)!tm_riferim = "Rif. 510"
       Assert.True(oCle.DDTScollega(dsFatt.Tables("ELENCODDT").Select("tm_tipork = 'B' AND tm_numdoc = 3")(0), False))
       Assert.True(oCle.DDTAggiungi(dttNota))
       Assert.Equal(200D, CLN__STD.NTSCDec(dsFatt.Tables("TESTMAG").Rows(0)!tm_totdoc))
       Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT tm_tipork, tm_numfat, tm_flfatt, tm_totdoc FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_tipork")
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_tipork, tm_numfat, tm_flfatt, tm_totdoc FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1 ORDER BY tm_tipork", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
       Assert.Equal(2, dtt.Rows.Count)
       Assert.Equal(7, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numfat))
       Assert.Equal("S", dtt.Rows(0)!tm_flfatt.ToString)
