@@ -12,7 +12,7 @@ Public Class FiltDialogTest
     oCld.Execute("INSERT INTO campi (cb_nomtab, cb_nomcampo, cb_descampo, cb_tipocampo, cb_size, cb_ordinalposition) VALUES ('tabciva', 'tb_codciva', 'ZZ Codice IVA', 4, 9, 1)")
     oCld.Execute("INSERT INTO tabelle (cb_nomtab, cb_destab) VALUES ('tabciva', 'ZZ Codici IVA')")
     For Each n As Integer In New Integer() {9901, 9902, 9903}
-      oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (" & n & ", 'ZZ filt')")
+      oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (@p0, 'ZZ filt')", CLE__APP.DBTIPO.DBAZI, n)
     Next
     Return oCld
   End Function

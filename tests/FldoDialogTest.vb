@@ -62,7 +62,7 @@ Public Class FldoDialogTest
         Assert.Contains("92002", lst(1).lbTesto.Text)
         ' one link between them, from the order's node to the delivery note's
         Assert.Equal(1, ctl.dttLink.Rows.Count)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ttn_tipoogg FROM ttfldonod WHERE codditt = 'DEMO' AND instid = " & ctl.oCleFldo.lIITTFldonod & " ORDER BY ttn_nodoid")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT ttn_tipoogg FROM ttfldonod WHERE codditt = 'DEMO' AND instid = @p0 ORDER BY ttn_nodoid", CLE__APP.DBTIPO.DBAZI, ctl.oCleFldo.lIITTFldonod)
         Assert.Equal("1,2", String.Join(",", dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCInt(r(0)).ToString)))
       Finally
         ChiudiForm(frm, host)

@@ -20,8 +20,8 @@ Public Class GencTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   ''' <summary>With no installed items (matricole) matching, there is nothing to generate.</summary>
@@ -41,9 +41,9 @@ Public Class GencTest
     Dim oCld As CLD__BASE = oCle.oCldGenc
     Pulisci(oCld)
     Try
-      oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_fido) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente fido', 100)")
-      oCld.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_importo, pn_darave, pn_integr, pn_escomp) " &
-                   "VALUES ('DEMO', '2024-01-10', 930501, 1, " & Conto & ", 150, 'D', 'N', 2024)")
+      oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_fido) VALUES ('DEMO', @p0, 'C', 'Cliente fido', 100)", CLE__APP.DBTIPO.DBAZI, Conto)
+      oCld.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_importo, pn_darave, pn_integr, pn_escomp) " &
+                   "VALUES ('DEMO', '2024-01-10', 930501, 1, @p0, 150, 'D', 'N', 2024)", CLE__APP.DBTIPO.DBAZI, Conto)
       Assert.True(oCle.LogStart("BSCSGENC_TEST"))
       Assert.True(oCle.CheckFidoInsol(Conto), String.Join(" | ", lstMsg))
       oCle.LogStop()
@@ -66,9 +66,9 @@ Public Class GencTest
     AddHandler oDcst.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
     Pulisci(oDcst.oCldDcst)
     Try
-      oDcst.oCldDcst.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_fido) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente fido', 100)")
-      oDcst.oCldDcst.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_importo, pn_darave, pn_integr, pn_escomp) " &
-                             "VALUES ('DEMO', '2024-01-10', 930501, 1, " & Conto & ", 60, 'D', 'N', 2024)")
+      oDcst.oCldDcst.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_fido) VALUES ('DEMO', @p0, 'C', 'Cliente fido', 100)", CLE__APP.DBTIPO.DBAZI, Conto)
+      oDcst.oCldDcst.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_importo, pn_darave, pn_integr, pn_escomp) " &
+                             "VALUES ('DEMO', '2024-01-10', 930501, 1, @p0, 60, 'D', 'N', 2024)", CLE__APP.DBTIPO.DBAZI, Conto)
       With oDcst.oDcst
         .lConto = Conto
         .nEscomp = 2024

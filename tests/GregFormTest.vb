@@ -9,13 +9,13 @@ Public Class GregFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     ' The folder BUSINESS\ZZTGREG\Opz, with no dependencies.
-    oCld.Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', '" & LIV1 & "', 'Opz', '.', ' ', ' ', 'N', 'N', 'N')")
+    oCld.ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', @p0, 'Opz', '.', ' ', ' ', 'N', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, LIV1)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = '" & LIV1 & "'")
-    oCld.Execute("DELETE FROM regdir WHERE rd_liv1 = '" & LIV1 & "'")
+    oCld.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, LIV1)
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, LIV1)
   End Sub
 
   ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar (with no value, stops at the new row).</summary>
@@ -61,7 +61,7 @@ Public Class GregFormTest
       Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
       Try
         NuovaProprieta(frm, "ProvaGreg", "42")
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "' AND rp_liv2 = 'Opz' AND rp_nomprop = 'ProvaGreg'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = 'Opz' AND rp_nomprop = 'ProvaGreg'", CLE__APP.DBTIPO.DBAZI, LIV1)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(".", NTSCStr(dtt.Rows(0)!rp_liv3))
         Assert.Equal(" ", NTSCStr(dtt.Rows(0)!rp_idut))
@@ -77,7 +77,7 @@ Public Class GregFormTest
   <Fact>
   Public Sub TlbRecordSalva_ProprietaGiaEsistente_NonSalva()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES ('" & LIV1 & "', 'Opz', '.', ' ', ' ', ' ', 'ProvaGreg', 'vecchio')")
+    oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, 'Opz', '.', ' ', ' ', ' ', 'ProvaGreg', 'vecchio')", CLE__APP.DBTIPO.DBAZI, LIV1)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
@@ -85,7 +85,7 @@ Public Class GregFormTest
         Dim lstMsg As List(Of String) = Messaggi(frm)
         NuovaProprieta(frm, "ProvaGreg", "nuovo")
         Assert.Contains(lstMsg, Function(s) s.Contains("già esistente"))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT rp_valprop FROM regprop WHERE rp_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, LIV1)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("vecchio", NTSCStr(dtt.Rows(0)!rp_valprop))
       Finally
@@ -106,7 +106,7 @@ Public Class GregFormTest
         Dim lstMsg As List(Of String) = Messaggi(frm)
         NuovaProprieta(frm, "", "senza nome")
         Assert.Contains(lstMsg, Function(s) s.Contains("non può essere vuoto"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT rp_valprop FROM regprop WHERE rp_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, LIV1).Rows.Count)
       Finally
         frm.dsGreg.RejectChanges()
         ChiudiForm(frm, host)
@@ -132,7 +132,7 @@ Public Class GregFormTest
         frm.tlbRecordSalva.PerformClick()
         Application.DoEvents()
         Assert.DoesNotContain(lstMsg, Function(s) s.Contains("non può essere vuoto"))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rp_valprop FROM regprop WHERE rp_liv1 = '" & LIV1 & "' AND rp_nomprop = 'ProvaGreg'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_nomprop = 'ProvaGreg'", CLE__APP.DBTIPO.DBAZI, LIV1)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("42", NTSCStr(dtt.Rows(0)!rp_valprop))
         Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
@@ -151,7 +151,7 @@ Public Class GregFormTest
   <Fact>
   Public Sub Albero_DopoLaGriglia_NuovoCartellaAttivoENessunaDomanda()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES ('" & LIV1 & "', 'Opz', '.', ' ', ' ', ' ', 'ProvaGreg', 'x')")
+    oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, 'Opz', '.', ' ', ' ', ' ', 'ProvaGreg', 'x')", CLE__APP.DBTIPO.DBAZI, LIV1)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BN__GREG", "FRM__GREG", host)
@@ -180,9 +180,9 @@ Public Class GregFormTest
   <Fact>
   Public Sub SottocartellaSenzaProprieta_ProprietaDigitata()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', '" & LIV1 & "', 'Opz', 'Sub', ' ', ' ', 'N', 'N', 'N')")
+    oCld.ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', @p0, 'Opz', 'Sub', ' ', ' ', 'N', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, LIV1)
     For Each strNome As String In New String() {"Prima", "Seconda"}
-      oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES ('" & LIV1 & "', 'Opz', '.', ' ', ' ', ' ', '" & strNome & "', '1')")
+      oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, 'Opz', '.', ' ', ' ', ' ', @p1, '1')", CLE__APP.DBTIPO.DBAZI, LIV1, strNome)
     Next
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde

@@ -66,15 +66,15 @@ Public Class GsalFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_gesfasi) VALUES ('DEMO', '" & Articolo & "', 'Articolo storico LIFO', 'N')")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_gesfasi) VALUES ('DEMO', @p0, 'Articolo storico LIFO', 'N')", CLE__APP.DBTIPO.DBAZI, Articolo)
     oCld.Execute("INSERT INTO tabesco (codditt, tb_codesco, tb_desesco) VALUES ('DEMO', 2091, 'Esercizio 2091')")
     oCld.Execute("INSERT INTO tabesco (codditt, tb_codesco, tb_desesco) VALUES ('DEMO', 2092, 'Esercizio 2092')")
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM artlif WHERE al_codart = '" & Articolo & "'")
-    oCld.Execute("DELETE FROM artico WHERE ar_codart = '" & Articolo & "'")
+    oCld.ExecutePar("DELETE FROM artlif WHERE al_codart = @p0", CLE__APP.DBTIPO.DBAZI, Articolo)
+    oCld.ExecutePar("DELETE FROM artico WHERE ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Articolo)
     oCld.Execute("DELETE FROM tabesco WHERE codditt = 'DEMO' AND tb_codesco IN (2091, 2092)")
   End Sub
 
@@ -101,7 +101,7 @@ Public Class GsalFormTest
         Riga(frm, 2091, 10D, 100D)
         frm.grvGsal.NTSNuovo("")
         Riga(frm, 2092, 15D, 160D)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT al_anno, al_qtadelta, al_valdelta FROM artlif WHERE codditt = 'DEMO' AND al_codart = '" & Articolo & "' AND al_fase = 0 ORDER BY al_anno")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT al_anno, al_qtadelta, al_valdelta FROM artlif WHERE codditt = 'DEMO' AND al_codart = @p0 AND al_fase = 0 ORDER BY al_anno", CLE__APP.DBTIPO.DBAZI, Articolo)
         Assert.Equal(2, dtt.Rows.Count)
         ' Each year's layer is its change of stock and value from the year before.
         Assert.Equal(10D, NTSCDec(dtt.Rows(0)!al_qtadelta))
@@ -127,7 +127,7 @@ Public Class GsalFormTest
         frm.tlbNuovo.PerformClick()
         Riga(frm, 2093, 10D, 100D)
         Assert.Contains(lstMsg, Function(s) s.Contains("2093") AndAlso s.Contains("inesistente"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT al_anno FROM artlif WHERE al_codart = '" & Articolo & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT al_anno FROM artlif WHERE al_codart = @p0", CLE__APP.DBTIPO.DBAZI, Articolo).Rows.Count)
       Finally
         frm.dsGsal.RejectChanges()
         ChiudiForm(frm, host)
@@ -139,7 +139,7 @@ Public Class GsalFormTest
   <Fact>
   Public Sub TlbNuovo_StoricoGiaPresente_Rifiutato()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO artlif (codditt, al_codart, al_fase, al_anno, al_esist, al_valore, al_qtadelta, al_valdelta, al_tipval) VALUES ('DEMO', '" & Articolo & "', 0, 2091, 1, 1, 1, 1, 'L')")
+    oCld.ExecutePar("INSERT INTO artlif (codditt, al_codart, al_fase, al_anno, al_esist, al_valore, al_qtadelta, al_valdelta, al_tipval) VALUES ('DEMO', @p0, 0, 2091, 1, 1, 1, 1, 'L')", CLE__APP.DBTIPO.DBAZI, Articolo)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde, dlg As New SceltaArticolo
       Dim frm As Object = ApriGsal(host)

@@ -46,15 +46,15 @@ Public Class GscoFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente contratti')")
-    oCld.Execute("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', " & Tipo & ", 'Assistenza prova', 'C', 'N', 'A', 'N', 'S')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente contratti')", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', @p0, 'Assistenza prova', 'C', 'N', 'A', 'N', 'S')", CLE__APP.DBTIPO.DBAZI, Tipo)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = " & Numcontr)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    oCld.Execute("DELETE FROM tabnntc WHERE codditt = 'DEMO' AND tb_codnntc = " & Tipo)
+    oCld.ExecutePar("DELETE FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = @p0", CLE__APP.DBTIPO.DBAZI, Numcontr)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM tabnntc WHERE codditt = 'DEMO' AND tb_codnntc = @p0", CLE__APP.DBTIPO.DBAZI, Tipo)
   End Sub
 
   ''' <summary>Answers the number dialog (FRMCSSECO) that a new contract opens: the number nNum, then Ok.</summary>
@@ -105,7 +105,7 @@ Public Class GscoFormTest
         AddHandler frm.oCleGsco.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
         NuovoContratto(frm, Conto, Tipo)
         Assert.True(lstMsg.Count = 0, String.Join("|", lstMsg))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT nnc_conto, nnc_codnntc, nnc_clifor, nnc_ncontrpr FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = " & Numcontr)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT nnc_conto, nnc_codnntc, nnc_clifor, nnc_ncontrpr FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = @p0", CLE__APP.DBTIPO.DBAZI, Numcontr)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(Conto, NTSCInt(dtt.Rows(0)!nnc_conto))
         Assert.Equal(Tipo, NTSCInt(dtt.Rows(0)!nnc_codnntc))
@@ -130,7 +130,7 @@ Public Class GscoFormTest
         AddHandler frm.oCleGsco.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
         NuovoContratto(frm, 0, Tipo)
         Assert.Contains("Conto obbligatorio", lstMsg)
-        Assert.Equal(0, oCld.OpenRecordset("SELECT nnc_numcontr FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = " & Numcontr).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT nnc_numcontr FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = @p0", CLE__APP.DBTIPO.DBAZI, Numcontr).Rows.Count)
       Finally
         frm.dsGsco.RejectChanges()
         ChiudiForm(frm, host)
@@ -143,7 +143,7 @@ Public Class GscoFormTest
   <Fact>
   Public Sub TlbSalva_TipoFornitoriSuCliente_NonSalva()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("UPDATE tabnntc SET tb_clifor = 'F' WHERE codditt = 'DEMO' AND tb_codnntc = " & Tipo)
+    oCld.ExecutePar("UPDATE tabnntc SET tb_clifor = 'F' WHERE codditt = 'DEMO' AND tb_codnntc = @p0", CLE__APP.DBTIPO.DBAZI, Tipo)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As FRMCSGSCO = Apri(host)
@@ -152,7 +152,7 @@ Public Class GscoFormTest
         AddHandler frm.oCleGsco.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
         NuovoContratto(frm, Conto, Tipo)
         Assert.Contains(lstMsg, Function(m) m.Contains("'Clienti'") AndAlso m.Contains("'Fornitori'"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT nnc_numcontr FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = " & Numcontr).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT nnc_numcontr FROM nncontras WHERE codditt = 'DEMO' AND nnc_numcontr = @p0", CLE__APP.DBTIPO.DBAZI, Numcontr).Rows.Count)
       Finally
         frm.dsGsco.RejectChanges()
         ChiudiForm(frm, host)

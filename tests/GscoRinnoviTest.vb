@@ -11,10 +11,10 @@ Public Class GscoRinnoviTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     For Each strTab As String In {"nncontras WHERE nnc_numcontr", "nnrinnovi WHERE nnr_numcontr", "nnmovctra WHERE nnr_numcontr"}
-      oCld.Execute("DELETE FROM " & strTab & " = " & Numcontr & " AND codditt = 'DEMO'")
+      oCld.ExecutePar("DELETE FROM " & strTab & " = @p0 AND codditt = 'DEMO'", CLE__APP.DBTIPO.DBAZI, Numcontr)
     Next
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    oCld.Execute("DELETE FROM tabnntc WHERE codditt = 'DEMO' AND tb_codnntc = " & Tipo)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM tabnntc WHERE codditt = 'DEMO' AND tb_codnntc = @p0", CLE__APP.DBTIPO.DBAZI, Tipo)
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'Z085ART'")
     oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9085")
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 9085")
@@ -58,8 +58,8 @@ Public Class GscoRinnoviTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente rinnovi', 9085, 0)")
-    oCld.Execute("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', " & Tipo & ", 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', @p0, 'C', 'Cliente rinnovi', 9085, 0)", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', @p0, 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')", CLE__APP.DBTIPO.DBAZI, Tipo)
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_controp) VALUES ('DEMO', 'Z085ART', 'Articolo contratto', 'PZ', 9085, 9085)")
     oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9085, 'IVA contratti', 22)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_descove) VALUES ('DEMO', 9085, 'Ricavi contratti')")
@@ -108,7 +108,7 @@ Public Class GscoRinnoviTest
         frm.tlbSalva.PerformClick()
         ' Only the questions ("save the detail lines?", "save the contract?"), answered Yes.
         Assert.True(lstMsg.Count = 0 AndAlso op.lstTesti.All(Function(s) s.EndsWith("?")), String.Join("|", lstMsg) & "|" & String.Join("|", op.lstTesti))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT nnr_codart, nnr_opnome FROM nnmovctra WHERE codditt = 'DEMO' AND nnr_numcontr = " & Numcontr)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT nnr_codart, nnr_opnome FROM nnmovctra WHERE codditt = 'DEMO' AND nnr_numcontr = @p0", CLE__APP.DBTIPO.DBAZI, Numcontr)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Z085ART", NTSCStr(dtt.Rows(0)!nnr_codart))
         Assert.Equal(NTSCStr(frm.oApp.User.Nome), NTSCStr(dtt.Rows(0)!nnr_opnome))
@@ -128,8 +128,8 @@ Public Class GscoRinnoviTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente rinnovi', 9085, 0)")
-    oCld.Execute("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', " & Tipo & ", 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', @p0, 'C', 'Cliente rinnovi', 9085, 0)", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', @p0, 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')", CLE__APP.DBTIPO.DBAZI, Tipo)
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_controp) VALUES ('DEMO', 'Z085ART', 'Articolo contratto', 'PZ', 9085, 9085)")
     oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (9085, 'IVA contratti', 22)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_descove) VALUES ('DEMO', 9085, 'Ricavi contratti')")

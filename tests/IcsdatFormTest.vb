@@ -15,15 +15,15 @@ Public Class IcsdatFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_stato, an_pariva) VALUES ('DEMO', " & Conto & ", 'Cliente Intrastat 207', 'C', 'DE', '123456789')")
-    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipreg) VALUES (" & Causale & ", 'Fattura CEE 207', 'V')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_stato, an_pariva) VALUES ('DEMO', @p0, 'Cliente Intrastat 207', 'C', 'DE', '123456789')", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipreg) VALUES (@p0, 'Fattura CEE 207', 'V')", CLE__APP.DBTIPO.DBAZI, Causale)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM intrac WHERE codditt = 'DEMO' AND ik_pnnumreg = " & Numreg)
-    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = " & Causale)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM intrac WHERE codditt = 'DEMO' AND ik_pnnumreg = @p0", CLE__APP.DBTIPO.DBAZI, Numreg)
+    oCld.ExecutePar("DELETE FROM tabcauc WHERE tb_codcauc = @p0", CLE__APP.DBTIPO.DBAZI, Causale)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   ''' <summary>The window as the journal calls it for a sale of 1500 registered on 15/03/2031.</summary>
@@ -47,7 +47,7 @@ Public Class IcsdatFormTest
         dtt.Rows(0)("ik_codnomc") = "84713000"
         dtt.Rows(0)("ik_massakg") = 12
         frm.tlbRecordSalva.PerformClick()
-        Dim dttDb As DataTable = oCld.OpenRecordset("SELECT ik_progr, ik_conto, ik_tipork, ik_importo, ik_annopres, ik_codnomc, ik_massakg, ik_numpar FROM intrac WHERE codditt = 'DEMO' AND ik_pnnumreg = " & Numreg)
+        Dim dttDb As DataTable = oCld.OpenRecordsetPar("SELECT ik_progr, ik_conto, ik_tipork, ik_importo, ik_annopres, ik_codnomc, ik_massakg, ik_numpar FROM intrac WHERE codditt = 'DEMO' AND ik_pnnumreg = @p0", CLE__APP.DBTIPO.DBAZI, Numreg)
         Assert.Equal(1, dttDb.Rows.Count)
         Assert.True(NTSCInt(dttDb.Rows(0)!ik_progr) > 0)
         Assert.Equal(Conto, NTSCInt(dttDb.Rows(0)!ik_conto))
@@ -84,7 +84,7 @@ Public Class IcsdatFormTest
         dtt.Rows(0)("ik_conto") = 0
         frm.tlbRecordSalva.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("Indicare il cliente/fornitore"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT ik_progr FROM intrac WHERE codditt = 'DEMO' AND ik_pnnumreg = " & Numreg).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT ik_progr FROM intrac WHERE codditt = 'DEMO' AND ik_pnnumreg = @p0", CLE__APP.DBTIPO.DBAZI, Numreg).Rows.Count)
       Finally
         DirectCast(frm.dsSdat, DataSet).RejectChanges()
         ChiudiForm(frm, host)

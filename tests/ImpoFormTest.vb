@@ -13,11 +13,11 @@ Public Class ImpoFormTest
   Private Function Dati() As CLD__BASE
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
-    oCld.Execute("DELETE FROM aziende WHERE azcodaz = " & CStrSQL(AZIENDA))
-    oCld.Execute("INSERT INTO aziende (azcodaz, azdescr, azopgrup, azext, azdatatype, azconnect, azsubdatatype, az_adoprovider, az_adoconnect)" &
-                 " VALUES (" & CStrSQL(AZIENDA) & ", 'Azienda di prova 078', 0, " & CStrSQL(AZIENDA) & ", 'Access'," &
+    oCld.ExecutePar("DELETE FROM aziende WHERE azcodaz = @p0", CLE__APP.DBTIPO.DBAZI, AZIENDA)
+    oCld.ExecutePar("INSERT INTO aziende (azcodaz, azdescr, azopgrup, azext, azdatatype, azconnect, azsubdatatype, az_adoprovider, az_adoconnect)" &
+                 " VALUES (@p0, 'Azienda di prova 078', 0, @p1, 'Access'," &
                  " 'ODBC;Driver={SQL Server};Server=127.0.0.1;Database=zzimpo078;UID=sytavan;PWD=sytavan;', 'SQLServer7', 'SQLOLEDB'," &
-                 " 'Data Source=127.0.0.1;Initial Catalog=zzimpo078;User ID=sytavan;Password=sytavan;Connect Timeout=3')")
+                 " 'Data Source=127.0.0.1;Initial Catalog=zzimpo078;User ID=sytavan;Password=sytavan;Connect Timeout=3')", CLE__APP.DBTIPO.DBAZI, AZIENDA, AZIENDA)
     Return oCld
   End Function
 
@@ -81,7 +81,7 @@ Public Class ImpoFormTest
         Assert.Equal(nCiva, ContaCiva(oCld))
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM aziende WHERE azcodaz = " & CStrSQL(AZIENDA))
+        oCld.ExecutePar("DELETE FROM aziende WHERE azcodaz = @p0", CLE__APP.DBTIPO.DBAZI, AZIENDA)
       End Try
     End Using
   End Sub
@@ -101,7 +101,7 @@ Public Class ImpoFormTest
         Assert.Equal("", frm.oCleDupa.strCodOrig)
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM aziende WHERE azcodaz = " & CStrSQL(AZIENDA))
+        oCld.ExecutePar("DELETE FROM aziende WHERE azcodaz = @p0", CLE__APP.DBTIPO.DBAZI, AZIENDA)
       End Try
     End Using
   End Sub
@@ -122,7 +122,7 @@ Public Class ImpoFormTest
         Assert.Equal("", frm.oCleDupa.strCodOrig)
       Finally
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM aziende WHERE azcodaz = " & CStrSQL(AZIENDA))
+        oCld.ExecutePar("DELETE FROM aziende WHERE azcodaz = @p0", CLE__APP.DBTIPO.DBAZI, AZIENDA)
       End Try
     End Using
   End Sub

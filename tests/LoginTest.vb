@@ -23,8 +23,8 @@ Public Class LoginTest
     Dim oMenu As CLD__MENU = NuovoMenu(NuovaApp())
     Dim strElenco As String = "('t006_disab', 't006_scad', 't006_quasi', 't006_ok')"
     Dim Inserisci = Sub(strOp As String, strAbil As String, dtScad As Date)
-                      oMenu.Execute("INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opcodling, opgruppo, opsulimiti, opsumail, opsutipouser) VALUES (" &
-                                    CStrSQL(strOp) & ", 'pw', " & CStrSQL(strAbil) & ", " & CDataSQL(dtScad) & ", 'sytavan', 0, 0, 'N', ' ', 'N')")
+                      oMenu.ExecutePar("INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opcodling, opgruppo, opsulimiti, opsumail, opsutipouser) VALUES (" &
+                                    "@p0, 'pw', @p1, @p2, 'sytavan', 0, 0, 'N', ' ', 'N')", CLE__APP.DBTIPO.DBAZI, strOp, strAbil, dtScad)
                     End Sub
     Try
       oMenu.Execute("DELETE FROM operat WHERE opnome IN " & strElenco)

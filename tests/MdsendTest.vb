@@ -23,9 +23,9 @@ Public Class MdsendTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = " & Anno)
-    oCld.Execute("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+    oCld.ExecutePar("DELETE FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
+    oCld.ExecutePar("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('ZZ517MGA', 'ZZ517NO')")
   End Sub
 
@@ -39,23 +39,23 @@ Public Class MdsendTest
     Dim oCld As CLD__BASE = CType(oCle, CLEMDSEND).oCldMdSend
     Pulisci(oCld)
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_mgainvia) VALUES ('DEMO', 'ZZ517MGA', 'S'), ('DEMO', 'ZZ517NO', 'N')")
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 5, 9517001, '" & Anno & "-02-01')")
-    oCld.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant) VALUES " &
-                 "('DEMO', 'B', " & Anno & ", '" & Serie & "', 5, 1, 'ZZ517MGA', 6), ('DEMO', 'B', " & Anno & ", '" & Serie & "', 5, 2, 'ZZ517NO', 1)")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc) VALUES ('DEMO', 'B', @p0, @p1, 5, 9517001, @p2)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, New Date(Anno, 2, 1))
+    oCld.ExecutePar("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant) VALUES " &
+                 "('DEMO', 'B', @p0, @p1, 5, 1, 'ZZ517MGA', 6), ('DEMO', 'B', @p2, @p3, 5, 2, 'ZZ517NO', 1)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, Anno, Serie)
     Try
       Dim dt As Date = New Date(Anno, 2, 1)
       Assert.True(Chiama(oCle, "InviaDocumenti", New Object() {"B", Anno, 9517001, 9517001, dt, dt, Serie, 5, 5, False, Nothing}), String.Join(" | ", lstMsg))
       Assert.Contains(lstMsg, Function(s) s.Contains("Documenti inviati al magazzino automatico: 1"))
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT mx_operaz, mx_riga, mx_codart, mx_quant FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = " & Anno & " ORDER BY mx_id")
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mx_operaz, mx_riga, mx_codart, mx_quant FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = @p0 ORDER BY mx_id", CLE__APP.DBTIPO.DBAZI, Anno)
       Assert.Equal(2, dtt.Rows.Count)
       Assert.Equal("ZZ517MGA", dtt.Rows(1)!mx_codart.ToString)
       Assert.Equal(6D, CLN__STD.NTSCDec(dtt.Rows(1)!mx_quant))
-      Dim strStato As String = "SELECT tm_mgastato FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc = 5"
-      Assert.Equal("T", oCld.OpenRecordset(strStato).Rows(0)(0).ToString)
+      Dim strStato As String = "SELECT tm_mgastato FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = 5"
+      Assert.Equal("T", oCld.OpenRecordsetPar(strStato, CLE__APP.DBTIPO.DBAZI, Anno, Serie).Rows(0)(0).ToString)
       ' Deleted by the sales documents: the warehouse is told, the state cleared.
       Assert.True(Chiama(oCle, "Cancella", New Object() {New NTSDoc(Ditta, "B", Anno, Serie, 5)}))
-      Assert.Equal("", oCld.OpenRecordset(strStato).Rows(0)(0).ToString.Trim)
-      Assert.Equal("DE", oCld.OpenRecordset("SELECT mx_operaz FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = " & Anno & " ORDER BY mx_id DESC").Rows(0)(0).ToString)
+      Assert.Equal("", oCld.OpenRecordsetPar(strStato, CLE__APP.DBTIPO.DBAZI, Anno, Serie).Rows(0)(0).ToString.Trim)
+      Assert.Equal("DE", oCld.OpenRecordsetPar("SELECT mx_operaz FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = @p0 ORDER BY mx_id DESC", CLE__APP.DBTIPO.DBAZI, Anno).Rows(0)(0).ToString)
     Finally
       Pulisci(oCld)
     End Try
@@ -66,11 +66,11 @@ Public Class MdsendTest
     Dim oCle As CLE__BASE = Entity(NuovaApp())
     Dim oCld As CLD__BASE = CType(oCle, CLEMDSEND).oCldMdSend
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_mgastato) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 6, 'C')")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_mgastato) VALUES ('DEMO', 'B', @p0, @p1, 6, 'C')", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
     Try
       Assert.False(Chiama(oCle, "Cancella", New Object() {New NTSDoc(Ditta, "B", Anno, Serie, 6)}))
       Assert.Contains(lstMsg, Function(s) s.Contains("non è possibile annullarlo"))
-      Assert.Equal(0, oCld.OpenRecordset("SELECT mx_id FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = " & Anno).Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT mx_id FROM mgaexp WHERE codditt = 'DEMO' AND mx_anno = @p0", CLE__APP.DBTIPO.DBAZI, Anno).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try

@@ -34,13 +34,13 @@ Public Class MganloFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_sotgru) VALUES (" & CStrSQL(Ditta) & ", '" & Art & "', 'Farina lotti', 0)")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_sotgru) VALUES (@p0, @p1, 'Farina lotti', 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Art)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM analotti WHERE alo_codart = '" & Art & "'")
-    oCld.Execute("DELETE FROM artico WHERE ar_codart = '" & Art & "'")
+    oCld.ExecutePar("DELETE FROM analotti WHERE alo_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM artico WHERE ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
   End Sub
 
   ''' <summary>Works the dialog strClasse once, when the screen opens it (ShowDialog), and closes it if the action left it open.</summary>
@@ -116,7 +116,7 @@ Public Class MganloFormTest
       Dim frm As Object = Apri(host)
       Try
         NuovoLotto(frm, "17", "Lotto di prova")
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT alo_lotto, alo_lottox, alo_descr, alo_dtscad FROM analotti WHERE codditt = 'DEMO' AND alo_codart = '" & Art & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT alo_lotto, alo_lottox, alo_descr, alo_dtscad FROM analotti WHERE codditt = 'DEMO' AND alo_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(17, NTSCInt(dtt.Rows(0)!alo_lotto))
         Assert.Equal("000000017", NTSCStr(dtt.Rows(0)!alo_lottox))
@@ -169,7 +169,7 @@ Public Class MganloFormTest
         Assert.Contains(lstMsg, Function(s) s.Contains("Parametro qualità lotto inesistente"))
         Assert.Equal(0, NTSCInt(drv("alo_codpqua")))
         frm.tlbSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT alo_codpqua FROM analotti WHERE alo_codart = '" & Art & "' AND alo_lotto = 18")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT alo_codpqua FROM analotti WHERE alo_codart = @p0 AND alo_lotto = 18", CLE__APP.DBTIPO.DBAZI, Art)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(0, NTSCInt(dtt.Rows(0)!alo_codpqua))
       Finally
@@ -183,7 +183,7 @@ Public Class MganloFormTest
   <Fact>
   Public Sub TlbNuovo_LottoEsistenteOArticoloInesistente_Rifiutati()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO analotti (codditt, alo_codart, alo_lotto, alo_lottox, alo_descr) VALUES ('DEMO', '" & Art & "', 19, '000000019', 'Esistente')")
+    oCld.ExecutePar("INSERT INTO analotti (codditt, alo_codart, alo_lotto, alo_lottox, alo_descr) VALUES ('DEMO', @p0, 19, '000000019', 'Esistente')", CLE__APP.DBTIPO.DBAZI, Art)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -202,7 +202,7 @@ Public Class MganloFormTest
           frm.tlbNuovo.PerformClick()
         End Using
         Assert.False(CBool(frm.pnGriglia.Visible))
-        Assert.Equal(1, oCld.OpenRecordset("SELECT alo_lotto FROM analotti WHERE alo_codart = '" & Art & "'").Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT alo_lotto FROM analotti WHERE alo_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
