@@ -12,7 +12,7 @@ Public Class OrhlmoFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_riferim) VALUES ('DEMO', 'R', 2091, 'Z', 9164, " & Conto & ", '2091-03-01', 'RIF164')")
+    oCld.ExecutePar("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_riferim) VALUES ('DEMO', 'R', 2091, 'Z', 9164, @p0, '2091-03-01', 'RIF164')", CLE__APP.DBTIPO.DBAZI, Conto)
     oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_quant, mo_quaeva, mo_quapre, mo_prezzo, mo_scont1, mo_flevas, mo_datcons) VALUES ('DEMO', 'R', 2091, 'Z', 9164, 1, 'ART164A', 0, 10, 4, 0, 100, 10, 'C', '2091-03-10')")
     oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_quant, mo_quaeva, mo_quapre, mo_prezzo, mo_scont1, mo_flevas, mo_datcons) VALUES ('DEMO', 'R', 2091, 'Z', 9164, 2, 'ART164B', 0, 5, 5, 0, 20, 0, 'S', '2091-03-11')")
     Return oCld

@@ -11,8 +11,8 @@ Public Class OrseosFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'O' AND tb_numserie = 'W'")
-    oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = " & TPBF)
-    oCld.Execute("DELETE FROM tabstag WHERE codditt = 'DEMO' AND tb_codstag = " & STAG)
+    oCld.ExecutePar("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = @p0", CLE__APP.DBTIPO.DBAZI, TPBF)
+    oCld.ExecutePar("DELETE FROM tabstag WHERE codditt = 'DEMO' AND tb_codstag = @p0", CLE__APP.DBTIPO.DBAZI, STAG)
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 IN ('Bsorgsor', 'Bsorgnor', 'BSORGNOR') AND rp_liv2 = 'Recent'")
   End Sub
 
@@ -38,9 +38,9 @@ Public Class OrseosFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'O', 'W', " & Now.Year & ", 41)")
-    oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf) VALUES ('DEMO', " & TPBF & ", 'Tipo 246')")
-    oCld.Execute("INSERT INTO tabstag (codditt, tb_codstag, tb_desstag) VALUES ('DEMO', " & STAG & ", 'Stagione 246')")
+    oCld.ExecutePar("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'O', 'W', @p0, 41)", CLE__APP.DBTIPO.DBAZI, Now.Year)
+    oCld.ExecutePar("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf) VALUES ('DEMO', @p0, 'Tipo 246')", CLE__APP.DBTIPO.DBAZI, TPBF)
+    oCld.ExecutePar("INSERT INTO tabstag (codditt, tb_codstag, tb_desstag) VALUES ('DEMO', @p0, 'Stagione 246')", CLE__APP.DBTIPO.DBAZI, STAG)
     oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES ('Bsorgsor', 'Recent', '.', ' ', 'SerieOrdineNuovo', 'W')")
     Dim oCle As CLEORGNOR = Entita(oCld)
     Dim host As Form = Nothing

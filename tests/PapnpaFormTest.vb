@@ -18,18 +18,18 @@ Public Class PapnpaFormTest
     oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_codcauc) VALUES ('DEMO', 9158, 9158)")
     oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_contiva) VALUES (9158, 'Parcella di prova', 9158003)")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove) VALUES ('DEMO', 9158, 9158002)")
-    oCld.Execute("INSERT INTO tabesco (codditt, tb_codesco, tb_desesco) VALUES ('DEMO', " & Anno & ", 'Esercizio " & Anno & "')")
+    oCld.ExecutePar("INSERT INTO tabesco (codditt, tb_codesco, tb_desesco) VALUES ('DEMO', @p0, @p1)", CLE__APP.DBTIPO.DBAZI, Anno, "Esercizio " & Anno)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno)
-    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = " & Anno)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
     oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9158, 9159)")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9158")
     oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9158")
-    oCld.Execute("DELETE FROM tabesco WHERE codditt = 'DEMO' AND tb_codesco = " & Anno)
+    oCld.ExecutePar("DELETE FROM tabesco WHERE codditt = 'DEMO' AND tb_codesco = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
     oCld.Execute("DELETE FROM moviva WHERE codditt = 'DEMO' AND mi_codiva = 9158")
     oCld.Execute("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = 9158001")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9159")
@@ -37,7 +37,7 @@ Public Class PapnpaFormTest
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 9158")
     oCld.Execute("DELETE FROM liqiva WHERE codditt = 'DEMO' AND li_codiva = 9158")
     For Each strTab As String In New String() {"tablipe WHERE codditt = 'DEMO' AND tb_lipeanno", "tabduri WHERE codditt = 'DEMO' AND tb_anno", "tabatti WHERE codditt = 'DEMO' AND tb_anno", "anaziva WHERE codditt = 'DEMO' AND ai_aanno"}
-      oCld.Execute("DELETE FROM " & strTab & " = " & Anno)
+      oCld.ExecutePar("DELETE FROM " & strTab & " = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
     Next
   End Sub
 
@@ -45,17 +45,17 @@ Public Class PapnpaFormTest
   Private Sub Iva(ByVal oCld As CLD__BASE)
     oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva, tb_inded, tb_codagr, tb_art73t, tb_nocalcint) VALUES (9158, 'IVA 22 PNPA', 22, 0, 0, 0, '0', 'N')")
     oCld.Execute("UPDATE tabcauc SET tb_tipreg = 'V', tb_numregi = 58 WHERE tb_codcauc = 9158")
-    oCld.Execute("UPDATE testmag SET tm_codiva_1 = 9158 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    oCld.Execute("INSERT INTO tabatti (codditt, tb_codatti, tb_anno, tb_atmentri, tb_prorata, tb_ventilcorr, tb_agricsem, tb_beniusat, tb_aliqesen, tb_desatti) VALUES ('DEMO', 58, " & Anno & ", 'M', 'N', 'N', 'N', 'N', 0, 'PNPA')")
-    oCld.Execute("INSERT INTO anaziva (codditt, ai_aanno, ai_codditcg, ai_pgulrir) VALUES ('DEMO', " & Anno & ", '', 0)")
+    oCld.ExecutePar("UPDATE testmag SET tm_codiva_1 = 9158 WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("INSERT INTO tabatti (codditt, tb_codatti, tb_anno, tb_atmentri, tb_prorata, tb_ventilcorr, tb_agricsem, tb_beniusat, tb_aliqesen, tb_desatti) VALUES ('DEMO', 58, @p0, 'M', 'N', 'N', 'N', 'N', 0, 'PNPA')", CLE__APP.DBTIPO.DBAZI, Anno)
+    oCld.ExecutePar("INSERT INTO anaziva (codditt, ai_aanno, ai_codditcg, ai_pgulrir) VALUES ('DEMO', @p0, '', 0)", CLE__APP.DBTIPO.DBAZI, Anno)
     For Each strTipo As String In New String() {"A", "V"}
-      oCld.Execute("INSERT INTO tabduri (codditt, tb_anno, tb_ucodatti, tb_utipreg, tb_unumreg) VALUES ('DEMO', " & Anno & ", 58, '" & strTipo & "', 58)")
+      oCld.ExecutePar("INSERT INTO tabduri (codditt, tb_anno, tb_ucodatti, tb_utipreg, tb_unumreg) VALUES ('DEMO', @p0, 58, @p1, 58)", CLE__APP.DBTIPO.DBAZI, Anno, strTipo)
     Next
   End Sub
 
   Private Sub Documento(ByVal oCld As CLD__BASE, ByVal strTipork As String, ByVal lNumdoc As Integer, ByVal nTipobf As Integer)
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_tipobf, tm_controp, tm_imponib_1, tm_imposta_1, tm_totdoc)" &
-                 " VALUES ('DEMO', '" & strTipork & "', " & Anno & ", '" & Serie & "', " & lNumdoc & ", '" & Anno & "-03-10', 9158001, " & nTipobf & ", 9158, 200, 44, 244)")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_tipobf, tm_controp, tm_imponib_1, tm_imposta_1, tm_totdoc)" &
+                 " VALUES ('DEMO', @p0, @p1, @p2, @p3, @p4, 9158001, @p5, 9158, 200, 44, 244)", CLE__APP.DBTIPO.DBAZI, strTipork, Anno, Serie, lNumdoc, New Date(Anno, 3, 10), nTipobf)
   End Sub
 
   ''' <summary>Fills the selection as the user does: invoices and fee notices of the year, series Q, entry date strDatreg.</summary>
@@ -86,17 +86,17 @@ Public Class PapnpaFormTest
       Try
         Selezione(frm, New Date(Anno, 3, 31).ToShortDateString)
         frm.tlbElabora.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tm_numdoc, tm_flcont, tm_numregef FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_numdoc")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_numdoc, tm_flcont, tm_numregef FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1 ORDER BY tm_numdoc", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
         Assert.Equal("S", dtt.Rows(0)!tm_flcont.ToString)
         Assert.Equal("S", dtt.Rows(1)!tm_flcont.ToString)
         Assert.NotEqual("S", dtt.Rows(2)!tm_flcont.ToString)
-        Dim dttPn As DataTable = oCld.OpenRecordset("SELECT pn_tmnumdoc, pn_darave, pn_importo, pn_escomp, pn_datreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " ORDER BY pn_numreg, pn_riga")
+        Dim dttPn As DataTable = oCld.OpenRecordsetPar("SELECT pn_tmnumdoc, pn_darave, pn_importo, pn_escomp, pn_datreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0 ORDER BY pn_numreg, pn_riga", CLE__APP.DBTIPO.DBAZI, Anno)
         Assert.Equal(6, dttPn.Rows.Count)
         Assert.Equal(244D, NTSCDec(dttPn.Rows(0)!pn_importo))
         Assert.Equal("D", dttPn.Rows(0)!pn_darave.ToString)
         Assert.Equal(Anno, NTSCInt(dttPn.Rows(0)!pn_escomp))
         Assert.Equal(New Date(Anno, 3, 31), CDate(dttPn.Rows(0)!pn_datreg).Date)
-        Assert.Equal(0, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " AND pn_tmnumdoc = 3").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0 AND pn_tmnumdoc = 3", CLE__APP.DBTIPO.DBAZI, Anno).Rows.Count)
         Assert.False(CType(frm.oClePnfa, CLEVEPNFA).LogError)
       Finally
         ChiudiForm(frm, host)
@@ -119,7 +119,7 @@ Public Class PapnpaFormTest
         frm.tlbElabora.PerformClick()
         Assert.True(oCle.LogError)
         Assert.Contains("non ha una causale contabile", IO.File.ReadAllText(oCle.LogFileName))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0", CLE__APP.DBTIPO.DBAZI, Anno).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -133,14 +133,14 @@ Public Class PapnpaFormTest
     Dim oCld As CLD__BASE = Dati()
     Documento(oCld, "1", 1, 9158)
     Documento(oCld, "3", 2, 9158)
-    oCld.Execute("UPDATE testmag SET tm_datdoc = '" & Anno & "-04-20' WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc = 2")
+    oCld.ExecutePar("UPDATE testmag SET tm_datdoc = @p0 WHERE codditt = 'DEMO' AND tm_anno = @p1 AND tm_serie = @p2 AND tm_numdoc = 2", CLE__APP.DBTIPO.DBAZI, New Date(Anno, 4, 20), Anno, Serie)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
       Try
         Selezione(frm, "")
         frm.tlbElabora.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT DISTINCT pn_tmnumdoc, pn_datreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " ORDER BY pn_tmnumdoc")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT DISTINCT pn_tmnumdoc, pn_datreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0 ORDER BY pn_tmnumdoc", CLE__APP.DBTIPO.DBAZI, Anno)
         Assert.Equal(2, dtt.Rows.Count)
         Assert.Equal(New Date(Anno, 3, 10), CDate(dtt.Rows(0)!pn_datreg).Date)
         Assert.Equal(New Date(Anno, 4, 20), CDate(dtt.Rows(1)!pn_datreg).Date)
@@ -158,7 +158,7 @@ Public Class PapnpaFormTest
     Documento(oCld, "1", 6, 9158)
     Iva(oCld)
     ' The second invoice is paid in two instalments.
-    oCld.Execute("UPDATE testmag SET tm_datsca_1 = '" & Anno & "-04-30', tm_impsca_1 = 144, tm_datsca_2 = '" & Anno & "-05-31', tm_impsca_2 = 100 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_numdoc = 6")
+    oCld.ExecutePar("UPDATE testmag SET tm_datsca_1 = @p0, tm_impsca_1 = 144, tm_datsca_2 = @p1, tm_impsca_2 = 100 WHERE codditt = 'DEMO' AND tm_anno = @p2 AND tm_numdoc = 6", CLE__APP.DBTIPO.DBAZI, New Date(Anno, 4, 30), New Date(Anno, 5, 31), Anno)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
@@ -171,8 +171,8 @@ Public Class PapnpaFormTest
       End Try
       Try
         ' Each entry's VAT line with its code, rate, taxable and register, and its line of the VAT book.
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_tmnumdoc, pn_conto, pn_importo, pn_codiva, pn_aliqiva, pn_imponib, pn_tregiva, pn_nregiva FROM prinot" &
-                                                  " WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " AND pn_codiva <> 0 ORDER BY pn_tmnumdoc")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT pn_tmnumdoc, pn_conto, pn_importo, pn_codiva, pn_aliqiva, pn_imponib, pn_tregiva, pn_nregiva FROM prinot" &
+                                                  " WHERE codditt = 'DEMO' AND pn_tmanno = @p0 AND pn_codiva <> 0 ORDER BY pn_tmnumdoc", CLE__APP.DBTIPO.DBAZI, Anno)
         Assert.Equal(2, dtt.Rows.Count)
         Assert.Equal(9158003, NTSCInt(dtt.Rows(1)!pn_conto))
         Assert.Equal(44D, NTSCDec(dtt.Rows(1)!pn_importo))
@@ -212,7 +212,7 @@ Public Class PapnpaFormTest
           Assert.True(oCle.CalcolaLiquidazione("P", 3, IntSetDate("01/03/" & Anno), IntSetDate("31/03/" & Anno), "", "A", False, "R", strDataLiqIni, strDataLiqFin,
                                                nMese, nAnnoLiq, "M", False, "S", strTest, 0, dVers, strVersData, strVersAzcr, lDipe, lAzie,
                                                False, Anno, False, "M", 0, strReg, False, False, True, False, nRc, lCountLog))
-          dtt = oCld.OpenRecordset("SELECT li_imponve, li_imposve FROM liqiva WHERE codditt = 'DEMO' AND instid = " & CInt(frmLiqi.lIILiqiva) & " AND li_codatti = 58 AND li_codiva = 9158")
+          dtt = oCld.OpenRecordsetPar("SELECT li_imponve, li_imposve FROM liqiva WHERE codditt = 'DEMO' AND instid = @p0 AND li_codatti = 58 AND li_codiva = 9158", CLE__APP.DBTIPO.DBAZI, CInt(frmLiqi.lIILiqiva))
           Assert.Equal(1, dtt.Rows.Count)
           Assert.Equal(400D, NTSCDec(dtt.Rows(0)!li_imponve))
           Assert.Equal(88D, NTSCDec(dtt.Rows(0)!li_imposve))
@@ -235,8 +235,8 @@ Public Class PapnpaFormTest
     Documento(oCld, "1", 7, 9158)
     Documento(oCld, "1", 8, 9158)
     Documento(oCld, "1", 9, 9158)
-    oCld.Execute("UPDATE testmag SET tm_codpaga = 9158 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_numdoc = 7")
-    oCld.Execute("UPDATE testmag SET tm_codpaga = 9159 WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_numdoc = 9")
+    oCld.ExecutePar("UPDATE testmag SET tm_codpaga = 9158 WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_numdoc = 7", CLE__APP.DBTIPO.DBAZI, Anno)
+    oCld.ExecutePar("UPDATE testmag SET tm_codpaga = 9159 WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_numdoc = 9", CLE__APP.DBTIPO.DBAZI, Anno)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMPAPNPA, host)
@@ -244,12 +244,12 @@ Public Class PapnpaFormTest
         Selezione(frm, New Date(Anno, 3, 31).ToShortDateString)
         frm.ckContinc.Checked = True
         frm.tlbElabora.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tm_numdoc, tm_flcont, tm_numregef, tm_numrgin FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_numdoc")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tm_numdoc, tm_flcont, tm_numregef, tm_numrgin FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1 ORDER BY tm_numdoc", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
         ' The cash invoice has its receipt entry: the cash account in debit, the customer's item in credit, its due date settled by it.
         Dim lNumrgin As Integer = NTSCInt(dtt.Rows(0)!tm_numrgin)
         Assert.NotEqual(0, lNumrgin)
         Assert.NotEqual(NTSCInt(dtt.Rows(0)!tm_numregef), lNumrgin)
-        Dim dttInc As DataTable = oCld.OpenRecordset("SELECT pn_conto, pn_darave, pn_importo, pn_causale FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " AND pn_numreg = " & lNumrgin & " ORDER BY pn_riga")
+        Dim dttInc As DataTable = oCld.OpenRecordsetPar("SELECT pn_conto, pn_darave, pn_importo, pn_causale FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0 AND pn_numreg = @p1 ORDER BY pn_riga", CLE__APP.DBTIPO.DBAZI, Anno, lNumrgin)
         Assert.Equal(2, dttInc.Rows.Count)
         Assert.Equal(9158004, NTSCInt(dttInc.Rows(0)!pn_conto))
         Assert.Equal("D", NTSCStr(dttInc.Rows(0)!pn_darave))

@@ -10,17 +10,17 @@ Public Class Pem770Test
     Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
     Assert.NotNull(oCle.oCleSend)
     Assert.True(oCle.LeggiDatiDitta(Ditta146))
-    oCle.oCldM770.Execute("DELETE FROM curighe WHERE codditt = '" & Ditta146 & "'")
+    oCle.oCldM770.ExecutePar("DELETE FROM curighe WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta146)
     Return oCle
   End Function
 
   Private Sub Riga(ByVal oCle As CLEPEM770, ByVal lIdelab As Integer, ByVal nRiga As Integer, ByVal dAltriNonSogg As Decimal)
-    oCle.oCldM770.Execute("INSERT INTO curighe (codditt, cu_idelab, cu_riga, cu_anno, cu_descriz, cu_dprogr, cu_dconto, cu_dflag, cu_hcodice, cu_haltrinonsogg)" &
-                          " VALUES ('" & Ditta146 & "', " & lIdelab & ", " & nRiga & ", 2025, 'CU di prova', " & nRiga & ", 91460, 0, 0, " & dAltriNonSogg & ")")
+    oCle.oCldM770.ExecutePar("INSERT INTO curighe (codditt, cu_idelab, cu_riga, cu_anno, cu_descriz, cu_dprogr, cu_dconto, cu_dflag, cu_hcodice, cu_haltrinonsogg)" &
+                          " VALUES (@p0, @p1, @p2, 2025, 'CU di prova', @p3, 91460, 0, 0, @p4)", CLE__APP.DBTIPO.DBAZI, Ditta146, lIdelab, nRiga, nRiga, dAltriNonSogg)
   End Sub
 
   Private Function Righe(ByVal oCle As CLEPEM770, ByVal lIdelab As Integer) As Integer
-    Return oCle.oCldM770.OpenRecordset("SELECT cu_riga FROM curighe WHERE codditt = '" & Ditta146 & "' AND cu_idelab = " & lIdelab).Rows.Count
+    Return oCle.oCldM770.OpenRecordsetPar("SELECT cu_riga FROM curighe WHERE codditt = @p0 AND cu_idelab = @p1", CLE__APP.DBTIPO.DBAZI, Ditta146, lIdelab).Rows.Count
   End Function
 
   <Fact>
@@ -39,7 +39,7 @@ Public Class Pem770Test
       Assert.Equal(0, Righe(oCle, 6))
       Assert.Equal(2, Righe(oCle, 5))
     Finally
-      oCle.oCldM770.Execute("DELETE FROM curighe WHERE codditt = '" & Ditta146 & "'")
+      oCle.oCldM770.ExecutePar("DELETE FROM curighe WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta146)
     End Try
   End Sub
 
@@ -55,7 +55,7 @@ Public Class Pem770Test
       Assert.Contains("Altri non soggetti", strLog)
       Assert.Contains("91460", strLog)
     Finally
-      oCle.oCldM770.Execute("DELETE FROM curighe WHERE codditt = '" & Ditta146 & "'")
+      oCle.oCldM770.ExecutePar("DELETE FROM curighe WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta146)
     End Try
   End Sub
 End Class

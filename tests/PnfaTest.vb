@@ -24,17 +24,17 @@ Public Class PnfaTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno)
-    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = " & Anno)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
     oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9515, 9516)")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = 9515")
     oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9515")
   End Sub
 
   Private Sub Documento(ByVal oCld As CLD__BASE, ByVal lNumdoc As Integer, ByVal nTipobf As Integer)
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_tipobf, tm_controp, tm_imponib_1, tm_imposta_1, tm_totdoc)" &
-                 " VALUES ('DEMO', 'A', " & Anno & ", '" & Serie & "', " & lNumdoc & ", '" & Anno & "-05-15', 9515001, " & nTipobf & ", 9515, 100, 22, 122)")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto, tm_tipobf, tm_controp, tm_imponib_1, tm_imposta_1, tm_totdoc)" &
+                 " VALUES ('DEMO', 'A', @p0, @p1, @p2, @p3, 9515001, @p4, 9515, 100, 22, 122)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, lNumdoc, New Date(Anno, 5, 15), nTipobf)
   End Sub
 
   <Fact>
@@ -50,19 +50,19 @@ Public Class PnfaTest
       Dim strDatreg As String = New Date(Anno, 5, 15).ToShortDateString
       Assert.True(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 1, strDatreg, Anno, False), String.Join(" | ", lstMsg))
       Assert.False(oCle.LogError)
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_conto, pn_darave, pn_importo, pn_numreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " ORDER BY pn_riga")
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT pn_conto, pn_darave, pn_importo, pn_numreg FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0 ORDER BY pn_riga", CLE__APP.DBTIPO.DBAZI, Anno)
       Assert.Equal(3, dtt.Rows.Count)
       Assert.Equal(9515001, CLN__STD.NTSCInt(dtt.Rows(0)!pn_conto))
       Assert.Equal("D", dtt.Rows(0)!pn_darave.ToString)
       Assert.Equal(122D, CLN__STD.NTSCDec(dtt.Rows(0)!pn_importo))
       Assert.Equal(100D, CLN__STD.NTSCDec(dtt.Rows(1)!pn_importo))
       Assert.Equal(9515003, CLN__STD.NTSCInt(dtt.Rows(2)!pn_conto))
-      Dim dttTm As DataTable = oCld.OpenRecordset("SELECT tm_flcont, tm_numregef FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc = 1")
+      Dim dttTm As DataTable = oCld.OpenRecordsetPar("SELECT tm_flcont, tm_numregef FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = 1", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
       Assert.Equal("S", dttTm.Rows(0)!tm_flcont.ToString)
       Assert.Equal(CLN__STD.NTSCInt(dtt.Rows(0)!pn_numreg), CLN__STD.NTSCInt(dttTm.Rows(0)!tm_numregef))
       ' Posted again after a change: the old entry goes, the new one takes its place.
       Assert.True(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 1, strDatreg, Anno, True))
-      Assert.Equal(3, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+      Assert.Equal(3, oCld.OpenRecordsetPar("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0", CLE__APP.DBTIPO.DBAZI, Anno).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try
@@ -81,7 +81,7 @@ Public Class PnfaTest
       Assert.Contains("non ha una causale contabile", IO.File.ReadAllText(oCle.LogFileName))
       Assert.False(oCle.ElaboraSingoloDoc("BSVEBOLL", "A", Anno, Serie, 3, strDatreg, Anno, False))
       Assert.Contains("inesistente", IO.File.ReadAllText(oCle.LogFileName))
-      Assert.Equal(0, oCld.OpenRecordset("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno).Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0", CLE__APP.DBTIPO.DBAZI, Anno).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try

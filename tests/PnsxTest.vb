@@ -33,8 +33,8 @@ Public Class PnsxTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno)
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = " & Anno)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'PN' AND tb_numcodl = @p0", CLE__APP.DBTIPO.DBAZI, Anno)
     oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9516")
   End Sub
 
@@ -66,7 +66,7 @@ Public Class PnsxTest
       End Try
       Assert.Equal(2, nStanz)
       Assert.Equal("9516003", strConto)
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT pn_conto, pn_darave, pn_importo, pn_flstanz FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = " & Anno & " ORDER BY pn_riga")
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT pn_conto, pn_darave, pn_importo, pn_flstanz FROM prinot WHERE codditt = 'DEMO' AND pn_tmanno = @p0 ORDER BY pn_riga", CLE__APP.DBTIPO.DBAZI, Anno)
       Assert.Equal(2, dtt.Rows.Count)
       Assert.Equal(9516003, CLN__STD.NTSCInt(dtt.Rows(0)!pn_conto))
       Assert.Equal("D", dtt.Rows(0)!pn_darave.ToString)

@@ -15,8 +15,8 @@ Public Class PrcageFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM perprov WHERE codditt = 'DEMO' AND per_codcage = " & Codcage)
-    oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage)
+    oCld.ExecutePar("DELETE FROM perprov WHERE codditt = 'DEMO' AND per_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage)
+    oCld.ExecutePar("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage)
   End Sub
 
   ''' <summary>A new agent from the toolbar, its code and name typed into the bound row.</summary>
@@ -37,7 +37,7 @@ Public Class PrcageFormTest
       Try
         NuovoAgente(frm, "Agente di prova 211")
         frm.tlbSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_descage, tb_tippro FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_descage, tb_tippro FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Agente di prova 211", NTSCStr(dtt.Rows(0)!tb_descage))
         Assert.Equal("F", NTSCStr(dtt.Rows(0)!tb_tippro))
@@ -50,14 +50,14 @@ Public Class PrcageFormTest
         frm.ceProvv.tlbProvNuovo.PerformClick()
         dttProv.Rows(0)("per_provv") = 5
         frm.tlbSalva.PerformClick()
-        dtt = oCld.OpenRecordset("SELECT per_provv FROM perprov WHERE codditt = 'DEMO' AND per_codcage = " & Codcage)
+        dtt = oCld.OpenRecordsetPar("SELECT per_provv FROM perprov WHERE codditt = 'DEMO' AND per_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(5D, NTSCDec(dtt.Rows(0)!per_provv))
 
         ' Deleting the agent takes its rules away too.
         frm.tlbCancella.PerformClick()
-        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows.Count)
-        Assert.Equal(0, oCld.OpenRecordset("SELECT per_provv FROM perprov WHERE codditt = 'DEMO' AND per_codcage = " & Codcage).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT per_provv FROM perprov WHERE codditt = 'DEMO' AND per_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -77,7 +77,7 @@ Public Class PrcageFormTest
         NuovoAgente(frm, " ")
         frm.tlbSalva.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("Nominativo agente obbligatorio"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = " & Codcage).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT tb_codcage FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage = @p0", CLE__APP.DBTIPO.DBAZI, Codcage).Rows.Count)
       Finally
         frm.dsCage.RejectChanges()
         ChiudiForm(frm, host)

@@ -28,8 +28,8 @@ Public Class PrepTest
   Public Sub Salva_NuovoPrepagato_RilettoInOreEMinuti()
     Dim oCle As CLECSPREP = Entity()
     Dim oCld As CLDCSPREP = oCle.oCldPrep
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente prepagato', 0)")
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', @p0, 'C', 'Cliente prepagato', 0)", CLE__APP.DBTIPO.DBAZI, Conto)
     oCle.lSepmNumprep = NTSCInt(oCle.LegNumaProgr())
     Try
       Dim ds As New DataSet
@@ -42,7 +42,7 @@ Public Class PrepTest
       dtr!nnp_qtaore = 10.3D
       Assert.True(oCle.Salva(False), String.Join(" | ", lstMsg))
       ' The table holds hundredths of an hour.
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT nnp_conto, nnp_qtaore FROM nnprepag WHERE codditt = 'DEMO' AND nnp_numprep = " & oCle.lSepmNumprep)
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT nnp_conto, nnp_qtaore FROM nnprepag WHERE codditt = 'DEMO' AND nnp_numprep = @p0", CLE__APP.DBTIPO.DBAZI, oCle.lSepmNumprep)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(10.5D, NTSCDec(dtt.Rows(0)!nnp_qtaore))
       ' Opened again, it shows hours and minutes and its customer.
@@ -54,7 +54,7 @@ Public Class PrepTest
     Finally
       oCle.CancellaPrepagato()
       oCld.DelNuma(Ditta, "GP", " ", 0, oCle.lSepmNumprep)
-      oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+      oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     End Try
   End Sub
 
@@ -62,8 +62,8 @@ Public Class PrepTest
   Public Sub Salva_RifiutaSenzaClienteOSenzaValoreTicket()
     Dim oCle As CLECSPREP = Entity()
     Dim oCld As CLDCSPREP = oCle.oCldPrep
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente prepagato', 0)")
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', @p0, 'C', 'Cliente prepagato', 0)", CLE__APP.DBTIPO.DBAZI, Conto)
     oCle.lSepmNumprep = 0
     Try
       Dim ds As New DataSet
@@ -75,9 +75,9 @@ Public Class PrepTest
       ds.Tables("NNPREPAG").Rows(0)!nnp_fattantic = "T"
       Assert.False(oCle.Salva(False))
       Assert.Contains(lstMsg, Function(s) s.Contains("il valore ticket non può essere zero"))
-      Assert.Equal(0, oCld.OpenRecordset("SELECT * FROM nnprepag WHERE codditt = 'DEMO' AND nnp_conto = " & Conto).Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT * FROM nnprepag WHERE codditt = 'DEMO' AND nnp_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto).Rows.Count)
     Finally
-      oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+      oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     End Try
   End Sub
 End Class

@@ -26,12 +26,12 @@ Public Class ProgressoCommessaTest
   End Function
 
   Private Function Task1(ByVal oCld As CLD__BASE) As DataRow
-    Return oCld.OpenRecordset("SELECT tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = " & Commessa).Rows(0)
+    Return oCld.OpenRecordsetPar("SELECT tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = @p0", CLE__APP.DBTIPO.DBAZI, Commessa).Rows(0)
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = " & Commessa)
-    oCld.Execute("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = " & Commessa)
+    oCld.ExecutePar("DELETE FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = @p0", CLE__APP.DBTIPO.DBAZI, Commessa)
+    oCld.ExecutePar("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = @p0", CLE__APP.DBTIPO.DBAZI, Commessa)
   End Sub
 
   <Fact>
@@ -39,9 +39,9 @@ Public Class ProgressoCommessaTest
     Dim oCld As New CLDCGDIST
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_rilasciato," &
+    oCld.ExecutePar("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_rilasciato," &
                  " tsk_basecost, tsk_baseqta, tsk_actqta, tsk_actcost, tsk_remqta, tsk_remcost)" &
-                 " VALUES ('DEMO', " & Commessa & ", " & Task & ", 'T', '1', '2', 'S', 1000, 10, 0, 0, 10, 1000)")
+                 " VALUES ('DEMO', @p0, @p1, 'T', '1', '2', 'S', 1000, 10, 0, 0, 10, 1000)", CLE__APP.DBTIPO.DBAZI, Commessa, Task)
     Try
       ' Two entries draw 4 and 3 of the 10 planned (400 and 300 of 1000).
       Assert.True(oCld.AggProeseb("BNCGDIST", Nothing, "DEMO", "10/01/2026", 9001, Righe(New Object() {90131, "D", 4, 400}), "N"))
@@ -78,7 +78,7 @@ Public Class ProgressoCommessaTest
       Assert.True(oCld.AggProeseb("BNCGDIST", Nothing, "DEMO", "11/01/2026", 9002, dttB, "D"))
       Assert.Equal(6D, CLN__STD.NTSCDec(Task1(oCld)!tsk_remqta))
       Assert.Equal(400D, CLN__STD.NTSCDec(Task1(oCld)!tsk_actcost))
-      Assert.Equal(1, oCld.OpenRecordset("SELECT pes_esecid FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = " & Commessa).Rows.Count)
+      Assert.Equal(1, oCld.OpenRecordsetPar("SELECT pes_esecid FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = @p0", CLE__APP.DBTIPO.DBAZI, Commessa).Rows.Count)
     Finally
       Pulisci(oCld)
     End Try
