@@ -50,8 +50,8 @@ Public Class RcsmFormTest
     Dim n As Integer = 0
     For Each v As Object() In New Object()() {New Object() {"2026-03-03", 30}, New Object() {"2026-03-09", 20}, New Object() {"2026-04-01", 100}}
       n += 1
-      oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_magaz) VALUES ('DEMO', 'B', 2026, 'Z', " & (98600 + n) & ", '" & CStr(v(0)) & "', 9861)")
-      oCld.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_causale, mm_magaz, mm_fase, mm_quant) VALUES ('DEMO', 'B', 2026, 'Z', " & (98600 + n) & ", 1, 'ZZRCSM1', 9861, 9861, 0, " & CInt(v(1)) & ")")
+      oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_magaz) VALUES ('DEMO', 'B', 2026, 'Z', @p0, @p1, 9861)", CLE__APP.DBTIPO.DBAZI, (98600 + n), CStr(v(0)))
+      oCld.ExecutePar("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_causale, mm_magaz, mm_fase, mm_quant) VALUES ('DEMO', 'B', 2026, 'Z', @p0, 1, 'ZZRCSM1', 9861, 9861, 0, @p1)", CLE__APP.DBTIPO.DBAZI, (98600 + n), CInt(v(1)))
     Next
     Return oCld
   End Function
@@ -66,7 +66,7 @@ Public Class RcsmFormTest
   End Sub
 
   Private Function Scomin(ByVal oCld As CLD__BASE, ByVal strCodart As String) As Decimal
-    Return NTSCDec(oCld.OpenRecordset("SELECT ar_scomin FROM artico WHERE codditt = 'DEMO' AND ar_codart = " & CStrSQL(strCodart)).Rows(0)!ar_scomin)
+    Return NTSCDec(oCld.OpenRecordsetPar("SELECT ar_scomin FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, strCodart).Rows(0)!ar_scomin)
   End Function
 
   ''' <summary>The run's settings: 2-11 March 2026 (10 days), sales unloads, 10 days of cover, rounding 1, the two articles picked.</summary>
@@ -103,7 +103,7 @@ Public Class RcsmFormTest
         frm.tlbElabora.PerformClick()
         Assert.Equal(50D, Scomin(oCld, "ZZRCSM1"))
         Assert.Equal(7D, Scomin(oCld, "ZZRCSM2"))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT ar_conver, ar_qtacon2, ar_scomin FROM ttartinvf WHERE codditt = 'DEMO' AND instid = " & frm.oCleRcsm.lIITTArticox)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT ar_conver, ar_qtacon2, ar_scomin FROM ttartinvf WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, frm.oCleRcsm.lIITTArticox)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(50D, NTSCDec(dtt.Rows(0)!ar_conver))
         Assert.Equal(5D, NTSCDec(dtt.Rows(0)!ar_qtacon2))

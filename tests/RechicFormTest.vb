@@ -13,7 +13,7 @@ Public Class RechicFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec) VALUES ('DEMO', '" & PC & "', 'Cassa 149', " & CStrSQL(Environment.MachineName.ToUpper) & ", 9149, 0)")
+    oCld.ExecutePar("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec) VALUES ('DEMO', @p0, 'Cassa 149', @p1, 9149, 0)", CLE__APP.DBTIPO.DBAZI, PC, Environment.MachineName.ToUpper)
     oCld.Execute("INSERT INTO tabrere (codditt, tb_codrere, tb_codstab) VALUES ('DEMO', 9149, 9149)")
     oCld.Execute("INSERT INTO tabstab (codditt, tb_codstab, tb_desstab, tb_seriedef) VALUES ('DEMO', 9149, 'Negozio 149', 'B')")
     oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tipincecr) VALUES (9149, 'Carta 149', 'V')")
@@ -24,26 +24,26 @@ Public Class RechicFormTest
   End Function
 
   Private Sub Documento(ByVal oCld As CLD__BASE, ByVal lNum As Integer, ByVal strTipo As String, ByVal dTot As Decimal, ByVal dPagato As Decimal, ByVal dResto As Decimal, ByVal nCodpaga As Integer)
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_pagato, tm_resto, tm_codpaga, tm_codiva_1, tm_imponib_1, tm_imposta_1) VALUES ('DEMO', '" &
-                 strTipo & "', 2026, 'Y', " & lNum & ", " & CDataSQL(Today) & ", " & CDblSQL(dTot) & ", " & CDblSQL(dPagato) & ", " & CDblSQL(dResto) & ", " & nCodpaga & ", 9149, " & CDblSQL(dTot / 1.22D) & ", " & CDblSQL(dTot - dTot / 1.22D) & ")")
-    oCld.Execute("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_codrepc, tm_progchiu, tm_flscontr) VALUES ('DEMO', '" & strTipo & "', 2026, 'Y', " & lNum & ", '" & PC & "', 0, 'S')")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_pagato, tm_resto, tm_codpaga, tm_codiva_1, tm_imponib_1, tm_imposta_1) VALUES ('DEMO', " &
+                 "@p0, 2026, 'Y', @p1, @p2, @p3, @p4, @p5, @p6, 9149, @p7, @p8)", CLE__APP.DBTIPO.DBAZI, strTipo, lNum, Today, dTot, dPagato, dResto, nCodpaga, dTot / 1.22D, dTot - dTot / 1.22D)
+    oCld.ExecutePar("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_codrepc, tm_progchiu, tm_flscontr) VALUES ('DEMO', @p0, 2026, 'Y', @p1, @p2, 0, 'S')", CLE__APP.DBTIPO.DBAZI, strTipo, lNum, PC)
   End Sub
 
   ''' <summary>A cash movement of the open period: cause, amount, means of payment.</summary>
   Private Sub Movimento(ByVal oCld As CLD__BASE, ByVal lProgr As Integer, ByVal strCausale As String, ByVal dImporto As Decimal, ByVal strTipo As String)
-    oCld.Execute("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_tipincecr, mc_idchiusura) VALUES ('DEMO', " &
-                 lProgr & ", '" & PC & "', " & CDataSQL(Today) & ", " & (800 + lProgr Mod 100) & ", '" & strCausale & "', " & CDblSQL(dImporto) & ", '" & strTipo & "', 0)")
+    oCld.ExecutePar("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_tipincecr, mc_idchiusura) VALUES ('DEMO', " &
+                 "@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0)", CLE__APP.DBTIPO.DBAZI, lProgr, PC, Today, (800 + lProgr Mod 100), strCausale, dImporto, strTipo)
   End Sub
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     For Each strTab As String In New String() {"rechiuscd WHERE cd_progr", "rechiuscdoc WHERE cd_progr", "rechiusciva WHERE ci_progr"}
-      oCld.Execute("DELETE FROM " & strTab & " IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "') AND codditt = 'DEMO'")
+      oCld.ExecutePar("DELETE FROM " & strTab & " IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0) AND codditt = 'DEMO'", CLE__APP.DBTIPO.DBAZI, PC)
     Next
-    oCld.Execute("DELETE FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'")
-    oCld.Execute("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = '" & PC & "'")
+    oCld.ExecutePar("DELETE FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
+    oCld.ExecutePar("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
     oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_numdoc IN (914901, 914902)")
     oCld.Execute("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_numdoc IN (914901, 914902)")
-    oCld.Execute("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = '" & PC & "'")
+    oCld.ExecutePar("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
     oCld.Execute("DELETE FROM tabrere WHERE codditt = 'DEMO' AND tb_codrere = 9149")
     oCld.Execute("DELETE FROM tabstab WHERE codditt = 'DEMO' AND tb_codstab = 9149")
     oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9149")
@@ -95,16 +95,16 @@ Public Class RechicFormTest
         Assert.Equal(0D, NTSCDec(dttChic.Select("cd_causale = 'T'")(0)!cd_contanti))
         frm.cmdStampa.PerformClick()
 
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT cc_progr, cc_serie FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT cc_progr, cc_serie FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
         Assert.Equal(1, dtt.Rows.Count)
         Dim lProgr As Integer = NTSCInt(dtt.Rows(0)!cc_progr)
         Assert.Equal(2, NTSCInt(dtt.Rows(0)!cc_serie))
-        dtt = oCld.OpenRecordset("SELECT cd_contanti, cd_cartecredito, cd_totale FROM rechiuscd WHERE codditt = 'DEMO' AND cd_progr = " & lProgr & " AND cd_causale = 'F'")
+        dtt = oCld.OpenRecordsetPar("SELECT cd_contanti, cd_cartecredito, cd_totale FROM rechiuscd WHERE codditt = 'DEMO' AND cd_progr = @p0 AND cd_causale = 'F'", CLE__APP.DBTIPO.DBAZI, lProgr)
         Assert.Equal(202D, NTSCDec(dtt.Rows(0)!cd_contanti))
         Assert.Equal(61D, NTSCDec(dtt.Rows(0)!cd_cartecredito))
         Assert.Equal(263D, NTSCDec(dtt.Rows(0)!cd_totale))
-        Assert.Equal(2, oCld.OpenRecordset("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_progchiu = " & lProgr).Rows.Count)
-        Assert.Equal(1, oCld.OpenRecordset("SELECT mc_progr FROM movcassa WHERE codditt = 'DEMO' AND mc_causale = 'V' AND mc_idchiusura = " & lProgr & " AND mc_codrepc = '" & PC & "'").Rows.Count)
+        Assert.Equal(2, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_progchiu = @p0", CLE__APP.DBTIPO.DBAZI, lProgr).Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT mc_progr FROM movcassa WHERE codditt = 'DEMO' AND mc_causale = 'V' AND mc_idchiusura = @p0 AND mc_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, lProgr, PC).Rows.Count)
         Dim strChiusura As String = File.ReadAllText(Directory.GetFiles(strPrint, "BSRECHIC*").Single)
         Assert.Contains("Rows of rechiusc: 10", strChiusura)
         Dim strCorr As String = File.ReadAllText(Directory.GetFiles(strPrint, "BSRECHI1*").Single)
@@ -131,7 +131,7 @@ Public Class RechicFormTest
         Assert.Equal(-30D, NTSCDec(CType(frm.dttChic, DataTable).Select("cd_causale = 'T'")(0)!cd_assegni))
         frm.cmdSalva.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("non possono essere minori di 0"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC).Rows.Count)
         Assert.Equal(0, oCld.OpenRecordset("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Y' AND tm_progchiu <> 0").Rows.Count)
       Finally
         Chiudi(frm, host)
@@ -155,10 +155,10 @@ Public Class RechicFormTest
         frm.cmdPreleva.PerformClick()
         oCld.Execute("ALTER TABLE rechiusc ADD CONSTRAINT zz149_prova CHECK (cc_codrepc <> '" & PC & "') NOT VALID")
         frm.cmdSalva.PerformClick()
-        Assert.Equal(0, oCld.OpenRecordset("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC).Rows.Count)
         oCld.Execute("ALTER TABLE rechiusc DROP CONSTRAINT zz149_prova")
         frm.cmdSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT cd_contanti, cd_cartecredito, cd_totale FROM rechiuscd WHERE codditt = 'DEMO' AND cd_causale = 'F' AND cd_progr IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "')")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT cd_contanti, cd_cartecredito, cd_totale FROM rechiuscd WHERE codditt = 'DEMO' AND cd_causale = 'F' AND cd_progr IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0)", CLE__APP.DBTIPO.DBAZI, PC)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(222D, NTSCDec(dtt.Rows(0)!cd_contanti))
         Assert.Equal(61D, NTSCDec(dtt.Rows(0)!cd_cartecredito))
@@ -173,8 +173,8 @@ Public Class RechicFormTest
 
   ''' <summary>A past closing of the cash point (header and its withdrawal and total rows).</summary>
   Private Sub Chiusura(ByVal oCld As CLD__BASE, ByVal lProgr As Integer, ByVal dContanti As Decimal)
-    oCld.Execute("INSERT INTO rechiusc (codditt, cc_progr, cc_codrepc, cc_dachiu, cc_orachiu, cc_codvaluta1) VALUES ('DEMO', " & lProgr & ", '" & PC & "', " & CDataSQL(Today) & ", " & (lProgr Mod 100) * 100 & ", 0)")
-    oCld.Execute("INSERT INTO rechiuscd (codditt, cd_progr, cd_riga, cd_causale, cd_contanti, cd_totale) VALUES ('DEMO', " & lProgr & ", 1, 'F', 100, 100), ('DEMO', " & lProgr & ", 2, 'T', " & CDblSQL(dContanti) & ", " & CDblSQL(dContanti) & ")")
+    oCld.ExecutePar("INSERT INTO rechiusc (codditt, cc_progr, cc_codrepc, cc_dachiu, cc_orachiu, cc_codvaluta1) VALUES ('DEMO', @p0, @p1, @p2, @p3, 0)", CLE__APP.DBTIPO.DBAZI, lProgr, PC, Today, (lProgr Mod 100) * 100)
+    oCld.ExecutePar("INSERT INTO rechiuscd (codditt, cd_progr, cd_riga, cd_causale, cd_contanti, cd_totale) VALUES ('DEMO', @p0, 1, 'F', 100, 100), ('DEMO', @p1, 2, 'T', @p2, @p3)", CLE__APP.DBTIPO.DBAZI, lProgr, lProgr, dContanti, dContanti)
   End Sub
 
   ''' <summary>

@@ -15,7 +15,7 @@ Public Class RechicTest
     AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
     Dim oCld As CLDRECHIC = oCle.oCldChic
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec) VALUES ('DEMO', '" & PC & "', 'Cassa 054', " & CStrSQL(Environment.MachineName.ToUpper) & ", 9054, 0)")
+    oCld.ExecutePar("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec) VALUES ('DEMO', @p0, 'Cassa 054', @p1, 9054, 0)", CLE__APP.DBTIPO.DBAZI, PC, Environment.MachineName.ToUpper)
     oCld.Execute("INSERT INTO tabrere (codditt, tb_codrere, tb_codstab) VALUES ('DEMO', 9054, 9054)")
     oCld.Execute("INSERT INTO tabstab (codditt, tb_codstab, tb_desstab, tb_seriedef) VALUES ('DEMO', 9054, 'Negozio 054', 'B')")
     Documento(oCld, 905401, "C", "S", 100D, 22D, 150D, 28D)
@@ -25,24 +25,24 @@ Public Class RechicTest
   End Function
 
   Private Sub Documento(ByVal oCld As CLDRECHIC, ByVal lNum As Integer, ByVal strTipo As String, ByVal strScontr As String, ByVal dImp As Decimal, ByVal dIva As Decimal, ByVal dPagato As Decimal, ByVal dResto As Decimal)
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_abbuono, tm_pagato, tm_pagato2, tm_resto, tm_codiva_1, tm_imponib_1, tm_imposta_1) VALUES ('DEMO', '" &
-                 strTipo & "', 2026, 'Z', " & lNum & ", " & CDataSQL(Today) & ", " & CDblSQL(dImp + dIva) & ", 0, " & CDblSQL(dPagato) & ", 0, " & CDblSQL(dResto) & ", 9054, " & CDblSQL(dImp) & ", " & CDblSQL(dIva) & ")")
-    oCld.Execute("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_codrepc, tm_progchiu, tm_flscontr) VALUES ('DEMO', '" & strTipo & "', 2026, 'Z', " & lNum & ", '" & PC & "', 0, '" & strScontr & "')")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_totdoc, tm_abbuono, tm_pagato, tm_pagato2, tm_resto, tm_codiva_1, tm_imponib_1, tm_imposta_1) VALUES ('DEMO', " &
+                 "@p0, 2026, 'Z', @p1, @p2, @p3, 0, @p4, 0, @p5, 9054, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, strTipo, lNum, Today, dImp + dIva, dPagato, dResto, dImp, dIva)
+    oCld.ExecutePar("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_codrepc, tm_progchiu, tm_flscontr) VALUES ('DEMO', @p0, 2026, 'Z', @p1, @p2, 0, @p3)", CLE__APP.DBTIPO.DBAZI, strTipo, lNum, PC, strScontr)
   End Sub
 
   Private Sub Apertura(ByVal oCld As CLDRECHIC)
-    oCld.Execute("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_idchiusura) VALUES ('DEMO', 905401, '" & PC & "', " & CDataSQL(Today) & ", 800, 'V', 100, 0)")
+    oCld.ExecutePar("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_idchiusura) VALUES ('DEMO', 905401, @p0, @p1, 800, 'V', 100, 0)", CLE__APP.DBTIPO.DBAZI, PC, Today)
   End Sub
 
   Private Sub Pulisci(ByVal oCld As CLDRECHIC)
     For Each strTab As String In New String() {"rechiuscd WHERE cd_progr", "rechiuscdoc WHERE cd_progr", "rechiusciva WHERE ci_progr"}
-      oCld.Execute("DELETE FROM " & strTab & " IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "') AND codditt = 'DEMO'")
+      oCld.ExecutePar("DELETE FROM " & strTab & " IN (SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0) AND codditt = 'DEMO'", CLE__APP.DBTIPO.DBAZI, PC)
     Next
-    oCld.Execute("DELETE FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'")
-    oCld.Execute("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = '" & PC & "'")
+    oCld.ExecutePar("DELETE FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
+    oCld.ExecutePar("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
     oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_serie = 'Z' AND tm_numdoc IN (905401, 905402)")
     oCld.Execute("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Z' AND tm_numdoc IN (905401, 905402)")
-    oCld.Execute("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = '" & PC & "'")
+    oCld.ExecutePar("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
     oCld.Execute("DELETE FROM tabrere WHERE codditt = 'DEMO' AND tb_codrere = 9054")
     oCld.Execute("DELETE FROM tabstab WHERE codditt = 'DEMO' AND tb_codstab = 9054")
   End Sub
@@ -89,12 +89,12 @@ Public Class RechicTest
       Dim lChiusura As Integer = oCle.lChiusura
       Assert.True(lChiusura > 0)
 
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT cc_serie, cc_euro10 FROM rechiusc WHERE codditt = 'DEMO' AND cc_progr = " & lChiusura & " AND cc_codrepc = '" & PC & "'")
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT cc_serie, cc_euro10 FROM rechiusc WHERE codditt = 'DEMO' AND cc_progr = @p0 AND cc_codrepc = @p1", CLE__APP.DBTIPO.DBAZI, lChiusura, PC)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(2, CInt(dtt.Rows(0)!cc_serie))   ' the plant's default series B
       Assert.Equal(2, CInt(dtt.Rows(0)!cc_euro10))
-      Assert.Equal(2, oCld.OpenRecordset("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Z' AND tm_progchiu = " & lChiusura).Rows.Count)
-      Assert.Equal(1, oCld.OpenRecordset("SELECT mc_progr FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = '" & PC & "' AND mc_causale = 'F' AND mc_idchiusura = " & lChiusura).Rows.Count)
+      Assert.Equal(2, oCld.OpenRecordsetPar("SELECT tm_numdoc FROM testmagc WHERE codditt = 'DEMO' AND tm_serie = 'Z' AND tm_progchiu = @p0", CLE__APP.DBTIPO.DBAZI, lChiusura).Rows.Count)
+      Assert.Equal(1, oCld.OpenRecordsetPar("SELECT mc_progr FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = @p0 AND mc_causale = 'F' AND mc_idchiusura = @p1", CLE__APP.DBTIPO.DBAZI, PC, lChiusura).Rows.Count)
       Assert.False(oCle.VerificaApertura(New DataTable))
 
       ' Opened again: the card totals moved into the withdrawal row, the total row keeps the cash.
@@ -119,7 +119,7 @@ Public Class RechicTest
       dttTesta.Rows.Add()
       Assert.False(oCle.SalvaChiusura(Griglia(oCle, 0D), dttTesta, Nothing, Nothing))
       Assert.Contains(lstMsg, Function(s) s.Contains("necessario aver eseguito l'apertura di cassa"))
-      Assert.Equal(0, oCle.oCldChic.OpenRecordset("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = '" & PC & "'").Rows.Count)
+      Assert.Equal(0, oCle.oCldChic.OpenRecordsetPar("SELECT cc_progr FROM rechiusc WHERE codditt = 'DEMO' AND cc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC).Rows.Count)
     Finally
       Pulisci(oCle.oCldChic)
     End Try

@@ -18,16 +18,16 @@ Public Class ReclieFormTest
 
   Private Sub Prepara(ByVal oCld As CLD__BASE)
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', " & MASTRO & ", 'C', 'Clienti retail 098')")
+    oCld.ExecutePar("INSERT INTO tabmast (tb_codpcon, tb_codmast, tb_tipomast, tb_desmast) VALUES (' ', @p0, 'C', 'Clienti retail 098')", CLE__APP.DBTIPO.DBAZI, MASTRO)
     For Each strPers As String In New String() {"ClieCreaAnagra", "ClieCreaAziende"}
-      oCld.Execute("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES ('DEMO', '" & strPers & "', '" & Operatore & "', -1)")
+      oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES ('DEMO', @p0, @p1, -1)", CLE__APP.DBTIPO.DBAZI, strPers, Operatore)
     Next
   End Sub
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto BETWEEN " & MASTRO * 10000 & " AND " & MASTRO * 10000 + 9999)
-    oCld.Execute("DELETE FROM tabmast WHERE tb_codpcon = ' ' AND tb_codmast = " & MASTRO)
-    oCld.Execute("DELETE FROM repers WHERE codditt = 'DEMO' AND re_opnome = '" & Operatore & "' AND re_tipo IN ('ClieCreaAnagra', 'ClieCreaAziende')")
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto BETWEEN @p0 AND @p1", CLE__APP.DBTIPO.DBAZI, MASTRO * 10000, MASTRO * 10000 + 9999)
+    oCld.ExecutePar("DELETE FROM tabmast WHERE tb_codpcon = ' ' AND tb_codmast = @p0", CLE__APP.DBTIPO.DBAZI, MASTRO)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = 'DEMO' AND re_opnome = @p0 AND re_tipo IN ('ClieCreaAnagra', 'ClieCreaAziende')", CLE__APP.DBTIPO.DBAZI, Operatore)
   End Sub
 
   ''' <summary>
@@ -73,7 +73,7 @@ Public Class ReclieFormTest
         frm.edAn_indir.NTSTextDB = "Via Roma 1"
         frm.edAn_citta.NTSTextDB = "Milano"
         frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1, an_indir, an_codmast, an_privato, an_tipo FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 1)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT an_descr1, an_indir, an_codmast, an_privato, an_tipo FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, MASTRO * 10000 + 1)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Negozio 098 srl", NTSCStr(dtt.Rows(0)!an_descr1))
         Assert.Equal("Via Roma 1", NTSCStr(dtt.Rows(0)!an_indir))
@@ -104,7 +104,7 @@ Public Class ReclieFormTest
         frm.edAn_indir.Focus()
         Application.DoEvents()
         frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1, an_cognome, an_privato FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 6)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT an_descr1, an_cognome, an_privato FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, MASTRO * 10000 + 6)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Bianchi Anna", NTSCStr(dtt.Rows(0)!an_descr1))
         Assert.Equal("S", NTSCStr(dtt.Rows(0)!an_privato))
@@ -167,7 +167,7 @@ Public Class ReclieFormTest
     Dim lConto As Integer = MASTRO * 10000 + 7
     oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9098, 9099)")
     oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9098, 'Pagamento 098')")
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_codpag) VALUES ('DEMO', " & lConto & ", 'Negozio 098', " & MASTRO & ", 'C', 'N', 0)")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_codpag) VALUES ('DEMO', @p0, 'Negozio 098', @p1, 'C', 'N', 0)", CLE__APP.DBTIPO.DBAZI, lConto, MASTRO)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host, New CLE__CLDP With {.strParam = "APRI;C;" & lConto})
@@ -187,7 +187,7 @@ Public Class ReclieFormTest
         Application.DoEvents()
         frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
         Assert.Contains("Codice pagamento 9099 inesistente", op.lstTesti)
-        Assert.Equal(0, NTSCInt(oCld.OpenRecordset("SELECT an_codpag FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & lConto).Rows(0)!an_codpag))
+        Assert.Equal(0, NTSCInt(oCld.OpenRecordsetPar("SELECT an_codpag FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto).Rows(0)!an_codpag))
       Finally
         ChiudiForm(frm, host)
         oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9098")
@@ -209,7 +209,7 @@ Public Class ReclieFormTest
         NuovoCliente(frm, 2)
         frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
         Assert.Contains(lstMsg, Function(s) s.Contains("ragione sociale"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT an_conto FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 2).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT an_conto FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, MASTRO * 10000 + 2).Rows.Count)
         frm.cmdRipristina_Click(Nothing, EventArgs.Empty)
       Finally
         ChiudiForm(frm, host)
@@ -222,7 +222,7 @@ Public Class ReclieFormTest
   Public Sub Nuovo_CodiceGiaInUso_Rifiutato()
     Dim oCld As CLD__BASE = Db()
     Prepara(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo) VALUES ('DEMO', " & MASTRO * 10000 + 3 & ", 'Esistente 098', " & MASTRO & ", 'C')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo) VALUES ('DEMO', @p0, 'Esistente 098', @p1, 'C')", CLE__APP.DBTIPO.DBAZI, MASTRO * 10000 + 3, MASTRO)
     Dim host As Form = Nothing
     Dim lstMsg As New List(Of String)
     Using op As New OperatoreCheRisponde
@@ -234,7 +234,7 @@ Public Class ReclieFormTest
         ' shown once, by the window: the closed dialog no longer answers
         Assert.Single(op.lstTesti, Function(s) s.Contains("esiste già"))
         Assert.False(CBool(frm.pnTop.Visible))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_descr1 FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & MASTRO * 10000 + 3)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT an_descr1 FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, MASTRO * 10000 + 3)
         Assert.Equal("Esistente 098", NTSCStr(dtt.Rows(0)!an_descr1))
       Finally
         ChiudiForm(frm, host)
@@ -247,8 +247,8 @@ Public Class ReclieFormTest
     Dim oCld As CLD__BASE = Db()
     Prepara(oCld)
     Dim lConto As Integer = MASTRO * 10000 + 4
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_cognome, an_nome, an_sesso, an_datnasc, an_codcomn)" & _
-                 " VALUES ('DEMO', " & lConto & ", 'Rossi Mario', " & MASTRO & ", 'C', 'S', 'Rossi', 'Mario', 'M', '1980-01-01', 'H501')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato, an_cognome, an_nome, an_sesso, an_datnasc, an_codcomn)" & _
+                 " VALUES ('DEMO', @p0, 'Rossi Mario', @p1, 'C', 'S', 'Rossi', 'Mario', 'M', '1980-01-01', 'H501')", CLE__APP.DBTIPO.DBAZI, lConto, MASTRO)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host, New CLE__CLDP With {.strParam = "APRI;C;" & lConto})
@@ -275,7 +275,7 @@ Public Class ReclieFormTest
         frm.cmdStrumenti_Click(frm.cmdStrumenti, EventArgs.Empty)
         Assert.Equal("RSSMRA80A01H501U", CStr(frm.edAn_codfis.Text))
         frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT an_codfis FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & lConto)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT an_codfis FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto)
         Assert.Equal("RSSMRA80A01H501U", NTSCStr(dtt.Rows(0)!an_codfis))
       Finally
         tmr.Stop()
@@ -290,9 +290,9 @@ Public Class ReclieFormTest
     Dim oCld As CLD__BASE = Db()
     Prepara(oCld)
     Dim lConto As Integer = MASTRO * 10000 + 5
-    oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato) VALUES ('DEMO', " & lConto & ", 'Negozio 098', " & MASTRO & ", 'C', 'N')")
-    oCld.Execute("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES ('DEMO', " & lConto & ", 1, 'Sede')")
+    oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_codmast, an_tipo, an_privato) VALUES ('DEMO', @p0, 'Negozio 098', @p1, 'C', 'N')", CLE__APP.DBTIPO.DBAZI, lConto, MASTRO)
+    oCld.ExecutePar("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest) VALUES ('DEMO', @p0, 1, 'Sede')", CLE__APP.DBTIPO.DBAZI, lConto)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host, New CLE__CLDP With {.strParam = "APRI;C;" & lConto})
@@ -315,7 +315,7 @@ Public Class ReclieFormTest
         tmr.Start()
         frm.cmdDestDiv()
         frm.cmdSalva_Click(frm.cmdSalva, EventArgs.Empty)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT dd_coddest, dd_nomdest FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto & " ORDER BY dd_coddest")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT dd_coddest, dd_nomdest FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0 ORDER BY dd_coddest", CLE__APP.DBTIPO.DBAZI, lConto)
         Assert.Equal(2, dtt.Rows.Count)
         Assert.Equal("Sede", NTSCStr(dtt.Rows(0)!dd_nomdest))
         Assert.Equal(2, NTSCInt(dtt.Rows(1)!dd_coddest))
@@ -324,7 +324,7 @@ Public Class ReclieFormTest
         tmr.Stop()
         tmr.Dispose()
         ChiudiForm(frm, host)
-        oCld.Execute("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = " & lConto)
+        oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto)
         Pulisci(oCld)
       End Try
     End Using

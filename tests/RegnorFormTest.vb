@@ -23,22 +23,22 @@ Public Class RegnorFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_codart = '" & ART & "'")
-    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'X' AND td_serie = 'Q' AND td_magaz2 = " & NEG)
-    oCld.Execute("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = '" & ART & "'")
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & ART & "'")
-    oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = " & NEG)
-    oCld.Execute("DELETE FROM tabstab WHERE codditt = 'DEMO' AND tb_codstab = " & NEG)
-    oCld.Execute("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = " & NEG)
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'X' AND tb_numserie = 'Q' AND tb_numcodl = " & Now.Year)
+    oCld.ExecutePar("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_codart = @p0", CLE__APP.DBTIPO.DBAZI, ART)
+    oCld.ExecutePar("DELETE FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'X' AND td_serie = 'Q' AND td_magaz2 = @p0", CLE__APP.DBTIPO.DBAZI, NEG)
+    oCld.ExecutePar("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = @p0", CLE__APP.DBTIPO.DBAZI, ART)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, ART)
+    oCld.ExecutePar("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = @p0", CLE__APP.DBTIPO.DBAZI, NEG)
+    oCld.ExecutePar("DELETE FROM tabstab WHERE codditt = 'DEMO' AND tb_codstab = @p0", CLE__APP.DBTIPO.DBAZI, NEG)
+    oCld.ExecutePar("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = @p0", CLE__APP.DBTIPO.DBAZI, NEG)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'X' AND tb_numserie = 'Q' AND tb_numcodl = @p0", CLE__APP.DBTIPO.DBAZI, Now.Year)
   End Sub
 
   Private Sub Righe(ByVal oCld As CLD__BASE)
-    oCld.Execute("INSERT INTO tabstab (codditt, tb_codstab, tb_desstab, tb_seriedef, tb_tipoappr) VALUES ('DEMO', " & NEG & ", 'Negozio 245', 'Q', 'T')")
-    oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_codstab) VALUES ('DEMO', " & NEG & ", 'Magazzino 245', " & NEG & ")")
-    oCld.Execute("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf) VALUES ('DEMO', " & NEG & ", 'Tipo 245')")
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_scomin, ar_minord, ar_forn) VALUES ('DEMO', '" & ART & "', 'Articolo 245', 10, 0, 0)")
-    oCld.Execute("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_esist, ap_ordin, ap_impeg, ap_prenot) VALUES ('DEMO', '" & ART & "', " & NEG & ", 0, 3, 0, 0, 0)")
+    oCld.ExecutePar("INSERT INTO tabstab (codditt, tb_codstab, tb_desstab, tb_seriedef, tb_tipoappr) VALUES ('DEMO', @p0, 'Negozio 245', 'Q', 'T')", CLE__APP.DBTIPO.DBAZI, NEG)
+    oCld.ExecutePar("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_codstab) VALUES ('DEMO', @p0, 'Magazzino 245', @p1)", CLE__APP.DBTIPO.DBAZI, NEG, NEG)
+    oCld.ExecutePar("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf) VALUES ('DEMO', @p0, 'Tipo 245')", CLE__APP.DBTIPO.DBAZI, NEG)
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_scomin, ar_minord, ar_forn) VALUES ('DEMO', @p0, 'Articolo 245', 10, 0, 0)", CLE__APP.DBTIPO.DBAZI, ART)
+    oCld.ExecutePar("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_esist, ap_ordin, ap_impeg, ap_prenot) VALUES ('DEMO', @p0, @p1, 0, 3, 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, ART, NEG)
   End Sub
 
   ''' <summary>The dialog FRMREDATI on oCle, for shop NEG restocked from the head office, shown behind the licence check.</summary>
@@ -71,7 +71,7 @@ Public Class RegnorFormTest
     oCld.Init(NuovaApp())
     Pulisci(oCld)
     Righe(oCld)
-    oCld.Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'X', 'Q', " & Now.Year & ", 500)")
+    oCld.ExecutePar("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES ('DEMO', 'X', 'Q', @p0, 500)", CLE__APP.DBTIPO.DBAZI, Now.Year)
     Dim host As Form = Nothing
     Dim oCle As CLEREGNOR = NuovaEntity()
     Using op As New OperatoreCheRisponde
@@ -96,14 +96,14 @@ Public Class RegnorFormTest
         Assert.Equal(501, oCle.lDatiNumord)
         Assert.True(oCle.GeneraAssortimento("S", "X", dttAsso.Copy))
 
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT testord.td_numord, testord.td_magaz2, movord.mo_quant FROM testord INNER JOIN movord ON movord.codditt = testord.codditt" & _
-          " AND mo_tipork = testord.td_tipork AND mo_anno = testord.td_anno AND mo_serie = testord.td_serie AND mo_numord = testord.td_numord WHERE testord.codditt = 'DEMO' AND mo_codart = '" & ART & "'")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT testord.td_numord, testord.td_magaz2, movord.mo_quant FROM testord INNER JOIN movord ON movord.codditt = testord.codditt" & _
+          " AND mo_tipork = testord.td_tipork AND mo_anno = testord.td_anno AND mo_serie = testord.td_serie AND mo_numord = testord.td_numord WHERE testord.codditt = 'DEMO' AND mo_codart = @p0", CLE__APP.DBTIPO.DBAZI, ART)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(501, NTSCInt(dtt.Rows(0)!td_numord))
         Assert.Equal(NEG, NTSCInt(dtt.Rows(0)!td_magaz2))
         Assert.Equal(7D, NTSCDec(dtt.Rows(0)!mo_quant))
-        Assert.Equal(7D, NTSCDec(oCld.OpenRecordset("SELECT ap_ordin FROM artpro WHERE codditt = 'DEMO' AND ap_codart = '" & ART & "' AND ap_magaz = " & NEG).Rows(0)(0)))
-        Assert.Equal(501, NTSCInt(oCld.OpenRecordset("SELECT tb_numprog FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'X' AND tb_numserie = 'Q' AND tb_numcodl = " & Now.Year).Rows(0)(0)))
+        Assert.Equal(7D, NTSCDec(oCld.OpenRecordsetPar("SELECT ap_ordin FROM artpro WHERE codditt = 'DEMO' AND ap_codart = @p0 AND ap_magaz = @p1", CLE__APP.DBTIPO.DBAZI, ART, NEG).Rows(0)(0)))
+        Assert.Equal(501, NTSCInt(oCld.OpenRecordsetPar("SELECT tb_numprog FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'X' AND tb_numserie = 'Q' AND tb_numcodl = @p0", CLE__APP.DBTIPO.DBAZI, Now.Year).Rows(0)(0)))
         ' Searched again, the shop's stock with what is on order is at its minimum: nothing left to restock.
         Assert.True(oCle.GetArticoli(NEG, "S", "S", Now.AddDays(-7), Now, dttAsso, False, False, False))
         Assert.Equal(0, dttAsso.Rows.Count)

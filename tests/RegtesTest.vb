@@ -17,7 +17,7 @@ Public Class RegtesTest
     Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "REFITES", False, "", ""))
     AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
     Pulisci(oCle.oCldGtes)
-    oCle.oCldGtes.Execute("INSERT INTO tabrett (codditt, tb_codrett, tb_desrett, tb_tipo, tb_prepagata, tb_sologpv, tb_dtscad) VALUES ('DEMO', 9099, 'Tessera 099', 'S', 'N', 'E', " & CDataSQL(New Date(2099, 12, 31)) & ")")
+    oCle.oCldGtes.ExecutePar("INSERT INTO tabrett (codditt, tb_codrett, tb_desrett, tb_tipo, tb_prepagata, tb_sologpv, tb_dtscad) VALUES ('DEMO', 9099, 'Tessera 099', 'S', 'N', 'E', @p0)", CLE__APP.DBTIPO.DBAZI, New Date(2099, 12, 31))
     Return oCle
   End Function
 
@@ -78,7 +78,7 @@ Public Class RegtesTest
     Dim tcp As New TcpListener(IPAddress.Loopback, 0)
     tcp.Start()
     Try
-      oCle.oCldGtes.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES ('BSREGSRE', 'OPZIONI', '.', ' ', 'ServerGPV', '127.0.0.1:" & CType(tcp.LocalEndpoint, IPEndPoint).Port & "')")
+      oCle.oCldGtes.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES ('BSREGSRE', 'OPZIONI', '.', ' ', 'ServerGPV', @p0)", CLE__APP.DBTIPO.DBAZI, "127.0.0.1:" & CType(tcp.LocalEndpoint, IPEndPoint).Port)
       Dim strRicevuto As String = ""
       Dim tServer As New Threading.Thread(Sub()
                                             Using c As TcpClient = tcp.AcceptTcpClient()

@@ -18,8 +18,8 @@ Public Class RemovgFormTest
     oCld.Init(NuovaApp())
     oCld.Execute("DELETE FROM movgift WHERE codditt = 'DEMO' AND mg_barcode = 'ZZ196GIFT'")
     For Each n As Integer In {919601, 919602}
-      oCld.Execute("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', " &
-                   n & ", 'ZZ196GIFT', 'GIFT50', " & If(n = 919601, "50", "-20") & ", 0, " & CDataSQL(Today) & ", " & CDataSQL(Today.AddYears(1)) & ", " & CDataOraSQL(Now) & ", 'C')")
+      oCld.ExecutePar("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', " &
+                   "@p0, 'ZZ196GIFT', 'GIFT50', @p1, 0, @p2, @p3, @p4, 'C')", CLE__APP.DBTIPO.DBAZI, n, If(n = 919601, 50, -20), Today, Today.AddYears(1), Now)
     Next
     Dim strRpt As String = NuovaApp().RptDir
     Directory.CreateDirectory(strRpt)
@@ -50,8 +50,8 @@ Public Class RemovgFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     oCld.Execute("DELETE FROM movgift WHERE codditt = 'DEMO' AND mg_barcode = 'ZZ196INVIO'")
-    oCld.Execute("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', 919611, 'ZZ196INVIO', 'GIFT50', 50, 0, " &
-                 CDataSQL(Today) & ", " & CDataSQL(Today.AddYears(1)) & ", " & CDataOraSQL(Now) & ", 'C')")
+    oCld.ExecutePar("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', 919611, 'ZZ196INVIO', 'GIFT50', 50, 0, " &
+                 "@p0, @p1, @p2, 'C')", CLE__APP.DBTIPO.DBAZI, Today, Today.AddYears(1), Now)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)

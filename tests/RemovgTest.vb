@@ -20,8 +20,8 @@ Public Class RemovgTest
   End Sub
 
   Private Sub Carica(ByVal oCld As CLDREMOVG, ByVal lNum As Integer, ByVal dValore As Decimal, ByVal dtScad As Date)
-    oCld.Execute("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', " &
-                 lNum & ", 'ZZ143GIFT', 'GIFT50', " & CDblSQL(dValore) & ", " & CDblSQL(dValore * 1.22D) & ", " & CDataSQL(Today) & ", " & CDataSQL(dtScad) & ", " & CDataOraSQL(Now.AddMinutes(lNum Mod 10)) & ", 'C')")
+    oCld.ExecutePar("INSERT INTO movgift (codditt, mg_nummov, mg_barcode, mg_codart, mg_valore, mg_valoreivato, mg_dtinizio, mg_dtscad, mg_dtmov, mg_fltipo) VALUES ('DEMO', " &
+                 "@p0, 'ZZ143GIFT', 'GIFT50', @p1, @p2, @p3, @p4, @p5, 'C')", CLE__APP.DBTIPO.DBAZI, lNum, dValore, dValore * 1.22D, Today, dtScad, Now.AddMinutes(lNum Mod 10))
   End Sub
 
   <Fact>

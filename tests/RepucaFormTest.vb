@@ -20,16 +20,16 @@ Public Class RepucaFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc IN ('" & PC & "', 'ZZ206BIS')")
-    oCld.Execute("DELETE FROM repcpaga WHERE codditt = 'DEMO' AND pp_codrepc = '" & PC & "'")
-    oCld.Execute("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = '" & PC & "'")
+    oCld.ExecutePar("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc IN (@p0, 'ZZ206BIS')", CLE__APP.DBTIPO.DBAZI, PC)
+    oCld.ExecutePar("DELETE FROM repcpaga WHERE codditt = 'DEMO' AND pp_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
+    oCld.ExecutePar("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
     oCld.Execute("DELETE FROM tabrere WHERE codditt = 'DEMO' AND tb_codrere = 9206")
     oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9206")
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 92060001")
   End Sub
 
   Private Sub PuntoCassa(ByVal oCld As CLD__BASE)
-    oCld.Execute("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec, tb_fittizio) VALUES ('DEMO', '" & PC & "', 'Cassa 206', 'ZZ206PC', 9206, 0, 'N')")
+    oCld.ExecutePar("INSERT INTO tabrepc (codditt, tb_codrepc, tb_desrepc, tb_nomepc, tb_codrere, tb_codreec, tb_fittizio) VALUES ('DEMO', @p0, 'Cassa 206', 'ZZ206PC', 9206, 0, 'N')", CLE__APP.DBTIPO.DBAZI, PC)
   End Sub
 
   Private Function Messaggi(ByVal oCle As CLEREPUCA) As List(Of String)
@@ -60,7 +60,7 @@ Public Class RepucaFormTest
         dtr!tb_codrere = 9206
         Assert.Equal("Reparto 206", NTSCStr(dtr!xx_codrere))
         frm.tlbSalva.PerformClick()
-        Dim dttDb As DataTable = oCld.OpenRecordset("SELECT tb_nomepc, tb_codrere, tb_fittizio FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = '" & PC & "'")
+        Dim dttDb As DataTable = oCld.OpenRecordsetPar("SELECT tb_nomepc, tb_codrere, tb_fittizio FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC)
         Assert.Equal(1, dttDb.Rows.Count)
         Assert.Equal(Environment.MachineName.ToUpper, NTSCStr(dttDb.Rows(0)!tb_nomepc))
         Assert.Equal(9206, NTSCInt(dttDb.Rows(0)!tb_codrere))
@@ -98,7 +98,7 @@ Public Class RepucaFormTest
         frm.tlbSalva.PerformClick()
         Dim dtt As DataTable = CType(frm.dsPuca, DataSet).Tables("TABREPC")
         Assert.Contains(lstMsg, Function(s) s.Contains("Esiste già un punto cassa"))
-        Assert.Equal("ZZ206PC", NTSCStr(oCld.OpenRecordset("SELECT tb_nomepc FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = '" & PC & "'").Rows(0)!tb_nomepc))
+        Assert.Equal("ZZ206PC", NTSCStr(oCld.OpenRecordsetPar("SELECT tb_nomepc FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC).Rows(0)!tb_nomepc))
         dtt.RejectChanges()
       Finally
         ChiudiForm(frm, host)
@@ -112,7 +112,7 @@ Public Class RepucaFormTest
   Public Sub TlbCancella_PuntoCassaUsato_NonCancella()
     Dim oCld As CLD__BASE = Dati()
     PuntoCassa(oCld)
-    oCld.Execute("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_idchiusura) VALUES ('DEMO', 920601, '" & PC & "', " & CDataSQL(Today) & ", 900, 'V', 50, 0)")
+    oCld.ExecutePar("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_datmov, mc_oramovi, mc_causale, mc_importo, mc_idchiusura) VALUES ('DEMO', 920601, @p0, @p1, 900, 'V', 50, 0)", CLE__APP.DBTIPO.DBAZI, PC, Today)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMREPUCA, host)
@@ -125,7 +125,7 @@ Public Class RepucaFormTest
         Assert.Equal(PC, NTSCStr(frm.grvPuca.NTSGetCurrentDataRow()!tb_codrepc))
         frm.tlbCancella.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("è utilizzato"))
-        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codrepc FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = '" & PC & "'").Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT tb_codrepc FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -174,7 +174,7 @@ Public Class RepucaFormTest
         Assert.Equal("Contanti 206", NTSCStr(dtr!xx_codpaga))
         Assert.Equal("Cassa negozio 206", NTSCStr(dtr!xx_contrinc))
         frm.tlbSalva.PerformClick()
-        Dim dttDb As DataTable = oCld.OpenRecordset("SELECT pp_contrinc FROM repcpaga WHERE codditt = 'DEMO' AND pp_codrepc = '" & PC & "' AND pp_codpaga = 9206")
+        Dim dttDb As DataTable = oCld.OpenRecordsetPar("SELECT pp_contrinc FROM repcpaga WHERE codditt = 'DEMO' AND pp_codrepc = @p0 AND pp_codpaga = 9206", CLE__APP.DBTIPO.DBAZI, PC)
         Assert.Equal(1, dttDb.Rows.Count)
         Assert.Equal(92060001, NTSCInt(dttDb.Rows(0)!pp_contrinc))
       Finally
@@ -201,7 +201,7 @@ Public Class RepucaFormTest
         dtr!pp_codpaga = 9206
         frm.tlbSalva.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("contropartita di incasso"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT pp_codpaga FROM repcpaga WHERE codditt = 'DEMO' AND pp_codrepc = '" & PC & "'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT pp_codpaga FROM repcpaga WHERE codditt = 'DEMO' AND pp_codrepc = @p0", CLE__APP.DBTIPO.DBAZI, PC).Rows.Count)
         dtt.RejectChanges()
         oCle.bHasChangesFilp = False
       Finally

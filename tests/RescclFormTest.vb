@@ -30,10 +30,10 @@ Public Class RescclFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & CONTO)
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & CONTO)
-    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_conto = " & CONTO)
-    oCld.Execute("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_conto = " & CONTO)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("DELETE FROM movcassa WHERE codditt = 'DEMO' AND mc_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO)
   End Sub
 
   <Fact>
@@ -41,12 +41,12 @@ Public Class RescclFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', " & CONTO & ", 'Cliente 168', 'N', 'N')")
-    oCld.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_darave, pn_importo, pn_causale) VALUES ('DEMO', '2026-10-01', 916801, 1, " & CONTO & ", 'D', 100, 0)")
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_pagato, tm_pagato2, tm_resto, tm_flcont)" & _
-                 " VALUES ('DEMO', 'C', 2026, 'R', 916801, " & CONTO & ", '2026-10-05', 50, 30, 0, 0, 'N')")
-    oCld.Execute("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_causale, mc_datmov, mc_oramovi, mc_importo, mc_conto, mc_numreg)" & _
-                 " VALUES ('DEMO', 916801, 'ZZ168', 'I', '2026-10-10', 1000, 5, " & CONTO & ", 0)")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', @p0, 'Cliente 168', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_darave, pn_importo, pn_causale) VALUES ('DEMO', '2026-10-01', 916801, 1, @p0, 'D', 100, 0)", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_pagato, tm_pagato2, tm_resto, tm_flcont)" & _
+                 " VALUES ('DEMO', 'C', 2026, 'R', 916801, @p0, '2026-10-05', 50, 30, 0, 0, 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("INSERT INTO movcassa (codditt, mc_progr, mc_codrepc, mc_causale, mc_datmov, mc_oramovi, mc_importo, mc_conto, mc_numreg)" & _
+                 " VALUES ('DEMO', 916801, 'ZZ168', 'I', '2026-10-10', 1000, 5, @p0, 0)", CLE__APP.DBTIPO.DBAZI, CONTO)
     Dim host As Form = Nothing
     Dim lstMsg As New List(Of String)
     Using op As New OperatoreCheRisponde

@@ -32,7 +32,7 @@ Public Class RestorFormTest
   Private Sub Pulisci(ByVal oCld As CLD__BASE, ByVal strPc As String)
     oCld.Execute("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'C' AND mm_serie = 'R' AND mm_numdoc = 912101")
     oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'C' AND tm_serie = 'R' AND tm_numdoc = 912101")
-    oCld.Execute("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = " & CStrSQL(strPc) & " AND tb_desrepc = 'Cassa 121'")
+    oCld.ExecutePar("DELETE FROM tabrepc WHERE codditt = 'DEMO' AND tb_codrepc = @p0 AND tb_desrepc = 'Cassa 121'", CLE__APP.DBTIPO.DBAZI, strPc)
     oCld.Execute("DELETE FROM tabrere WHERE codditt = 'DEMO' AND tb_codrere = 9121")
   End Sub
 
@@ -43,9 +43,9 @@ Public Class RestorFormTest
     Dim strPc As String = Environment.MachineName.ToUpper
     Pulisci(oCld, strPc)
     oCld.Execute("INSERT INTO tabrere (codditt, tb_codrere, tb_codstab, tb_desrere) VALUES ('DEMO', 9121, 0, 'Reparto 121')")
-    oCld.Execute("INSERT INTO tabrepc (codditt, tb_codrepc, tb_codrere, tb_desrepc, tb_nomepc) VALUES ('DEMO', " & CStrSQL(strPc) & ", 9121, 'Cassa 121', " & CStrSQL(strPc) & ")")
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_codstab, tm_codrepc, tm_opnome)" & _
-                 " VALUES ('DEMO', 'C', 2026, 'R', 912101, 0, '2026-11-02', 0, " & CStrSQL(strPc) & ", 'admin')")
+    oCld.ExecutePar("INSERT INTO tabrepc (codditt, tb_codrepc, tb_codrere, tb_desrepc, tb_nomepc) VALUES ('DEMO', @p0, 9121, 'Cassa 121', @p1)", CLE__APP.DBTIPO.DBAZI, strPc, strPc)
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_codstab, tm_codrepc, tm_opnome)" & _
+                 " VALUES ('DEMO', 'C', 2026, 'R', 912101, 0, '2026-11-02', 0, @p0, 'admin')", CLE__APP.DBTIPO.DBAZI, strPc)
     oCld.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_quant, mm_prezzo)" & _
                  " VALUES ('DEMO', 'C', 2026, 'R', 912101, 1, 'ST121', 'Storico 121', 2, 10)")
     Dim host As Form = Nothing

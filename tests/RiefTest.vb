@@ -5,21 +5,21 @@ Public Class RiefTest
   Private Const Conto As Integer = 93010001
   Private lstMsg As New List(Of String)
   Private oCle As CLECGRIEF
-  Private lstPulizia As New List(Of String)
+  Private lstPulizia As New List(Of Action)
 
   Private Function D(ByVal nAnno As Integer, ByVal nMese As Integer, ByVal nGiorno As Integer) As String
     Return New Date(nAnno, nMese, nGiorno).ToShortDateString
   End Function
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldRief.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldRief.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   ''' <summary>Inserts a settings row only where none stands, and removes it after the test.</summary>
   Private Sub SeManca(ByVal strTab As String, ByVal strWhere As String, ByVal strInsert As String)
     If oCle.oCldRief.OpenRecordset("SELECT * FROM " & strTab & " WHERE " & strWhere).Rows.Count = 0 Then
       Sql(strInsert)
-      lstPulizia.Add("DELETE FROM " & strTab & " WHERE " & strWhere)
+      lstPulizia.Add(Sub() Sql("DELETE FROM " & strTab & " WHERE " & strWhere))
     End If
   End Sub
 
@@ -33,26 +33,27 @@ Public Class RiefTest
     ' The company's accounting settings (tabpecg 1 of db/rows.sql): the grouping's causal and the bills' account, put back after.
     Dim dtrPecg As DataRow = oCle.oCldRief.OpenRecordset("SELECT tb_cauraggef, tb_contreff, tb_coneff FROM tabpecg WHERE codditt = 'DEMO' AND tb_codpecg = 1").Rows(0)
     Sql("UPDATE tabpecg SET tb_cauraggef = 9301, tb_contreff = 0, tb_coneff = 93019999 WHERE codditt = 'DEMO' AND tb_codpecg = 1")
-    lstPulizia.Add("UPDATE tabpecg SET tb_cauraggef = " & NTSCInt(dtrPecg!tb_cauraggef) & ", tb_contreff = " & NTSCInt(dtrPecg!tb_contreff) & ", tb_coneff = " & NTSCInt(dtrPecg!tb_coneff) & " WHERE codditt = 'DEMO' AND tb_codpecg = 1")
+    lstPulizia.Add(Sub() Sql("UPDATE tabpecg SET tb_cauraggef = @p0, tb_contreff = @p1, tb_coneff = @p2 WHERE codditt = 'DEMO' AND tb_codpecg = 1",
+                             NTSCInt(dtrPecg!tb_cauraggef), NTSCInt(dtrPecg!tb_contreff), NTSCInt(dtrPecg!tb_coneff)))
     Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9301, 'Raggruppamento RB', 'X', ' ')")
     Sql("INSERT INTO tabcauc (tb_codcauc, tb_descauc, tb_tipmov, tb_tipreg) VALUES (9302, 'Giroconto', 'G', ' ')")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite, an_scaden, an_codbanc, an_agente, an_abi, an_cab) " &
-        "VALUES ('DEMO', " & Conto & ", 'C', 'Cliente raggruppamento', 'S', 'S', 0, 0, 3069, 1600)")
+        "VALUES ('DEMO', @p0, 'C', 'Cliente raggruppamento', 'S', 'S', 0, 0, 3069, 1600)", Conto)
     For Each r As Object() In New Object()() {New Object() {93011, 100, 10}, New Object() {93012, 50, 20}}
       Sql("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
-          "sc_tippaga, sc_codpaga, sc_integr, sc_datreg, sc_numreg, sc_codvalu, sc_cambio, sc_flsaldato, sc_abi, sc_cab, sc_controp) VALUES ('DEMO', " & Conto & ", 2024, ' ', " &
-          r(0).ToString & ", 1, '2024-03-" & r(2).ToString & "', 'D', " & r(1).ToString & ", " & r(1).ToString & ", 0, 0, 2, 0, 'N', '2024-01-15', 1, 0, 0, 'N', 0, 0, 0)")
+          "sc_tippaga, sc_codpaga, sc_integr, sc_datreg, sc_numreg, sc_codvalu, sc_cambio, sc_flsaldato, sc_abi, sc_cab, sc_controp) VALUES ('DEMO', @p0, 2024, ' ', " &
+          "@p1, 1, @p2, 'D', @p3, @p4, 0, 0, 2, 0, 'N', '2024-01-15', 1, 0, 0, 'N', 0, 0, 0)", Conto, r(0), New Date(2024, 3, CInt(r(2))), r(1), r(1))
     Next
   End Sub
 
   Private Sub Pulisci()
-    Sql("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
-    Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto)
-    Sql("DELETE FROM ttstrief WHERE codditt = 'DEMO' AND sc_conto = " & Conto)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    Sql("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0", Conto)
+    Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0", Conto)
+    Sql("DELETE FROM ttstrief WHERE codditt = 'DEMO' AND sc_conto = @p0", Conto)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Conto)
     Sql("DELETE FROM tabcauc WHERE tb_codcauc IN (9301, 9302)")
-    For Each s As String In lstPulizia
-      Sql(s)
+    For Each a As Action In lstPulizia
+      a()
     Next
     lstPulizia.Clear()
   End Sub
@@ -70,7 +71,7 @@ Public Class RiefTest
       Dim nCausale As Integer = 0
       Assert.True(oCle.LeggiDatiDitta(Ditta, nCausale))
       Assert.True(Elabora(9301, Conto), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = oCle.oCldRief.OpenRecordset("SELECT sc_numpar, sc_importo, sc_darave, sc_flsaldato, sc_alfpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = " & Conto & " ORDER BY sc_numpar")
+      Dim dtt As DataTable = oCle.oCldRief.OpenRecordsetPar("SELECT sc_numpar, sc_importo, sc_darave, sc_flsaldato, sc_alfpar FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 ORDER BY sc_numpar", CLE__APP.DBTIPO.DBAZI, Conto)
       Assert.Equal(3, dtt.Rows.Count)
       ' The two instalments are closed, the new one (partita 2024/Z/93001) carries their total.
       Assert.Equal(93001, NTSCInt(dtt.Rows(0)!sc_numpar))
@@ -80,7 +81,7 @@ Public Class RiefTest
       Assert.Equal("S", dtt.Rows(1)!sc_flsaldato.ToString)
       Assert.Equal("S", dtt.Rows(2)!sc_flsaldato.ToString)
       ' Its registration: two closing rows on the A side and the total row on D.
-      Dim dttPn As DataTable = oCle.oCldRief.OpenRecordset("SELECT pn_riga, pn_darave, pn_importo FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto & " ORDER BY pn_riga")
+      Dim dttPn As DataTable = oCle.oCldRief.OpenRecordsetPar("SELECT pn_riga, pn_darave, pn_importo FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0 ORDER BY pn_riga", CLE__APP.DBTIPO.DBAZI, Conto)
       Assert.Equal(3, dttPn.Rows.Count)
       Assert.Equal("A", dttPn.Rows(0)!pn_darave.ToString)
       Assert.Equal(-100D, NTSCDec(dttPn.Rows(0)!pn_importo))
@@ -104,7 +105,7 @@ Public Class RiefTest
       Assert.Contains(lstMsg, Function(s) s.Contains("Causale non di tipo Saldo scadenze"))
       Assert.False(Elabora(9301, Conto - 1))
       Assert.Contains(lstMsg, Function(s) s.Contains("Il codice conto DA deve essere inferiore al codice conto A"))
-      Assert.Equal(0, oCle.oCldRief.OpenRecordset("SELECT * FROM prinot WHERE codditt = 'DEMO' AND pn_conto = " & Conto).Rows.Count)
+      Assert.Equal(0, oCle.oCldRief.OpenRecordsetPar("SELECT * FROM prinot WHERE codditt = 'DEMO' AND pn_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto).Rows.Count)
     Finally
       Pulisci()
     End Try

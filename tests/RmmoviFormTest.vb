@@ -129,8 +129,8 @@ Public Class RmmoviFormTest
     Pulisci(oCld)
     oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9160")
     oCld.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_gestubi, tb_gestmat, tb_gestlot) VALUES ('DEMO', 9160, 'Magazzino 160', 'N', 'N', 'N')")
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesubic, ar_gescomm, ar_gestmatr, ar_geslotti, ar_gesfasi, ar_codtagl) VALUES ('DEMO', '" & Art & "', 'Articolo 160', 'PZ', 'N', 'N', 'N', 'N', 'N', 0)")
-    oCld.Execute("INSERT INTO barcode (codditt, bc_code, bc_codart, bc_unmis, bc_fase, bc_tagl) VALUES ('DEMO', '8009160000013', '" & Art & "', 'PZ', 0, ' ')")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesubic, ar_gescomm, ar_gestmatr, ar_geslotti, ar_gesfasi, ar_codtagl) VALUES ('DEMO', @p0, 'Articolo 160', 'PZ', 'N', 'N', 'N', 'N', 'N', 0)", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("INSERT INTO barcode (codditt, bc_code, bc_codart, bc_unmis, bc_fase, bc_tagl) VALUES ('DEMO', '8009160000013', @p0, 'PZ', 0, ' ')", CLE__APP.DBTIPO.DBAZI, Art)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
@@ -149,8 +149,8 @@ Public Class RmmoviFormTest
         ChiudiForm(frm, host)
         Pulisci(oCld)
         oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9160")
-        oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
-        oCld.Execute("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_codart = '" & Art & "'")
+        oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+        oCld.ExecutePar("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
       End Try
     End Using
   End Sub

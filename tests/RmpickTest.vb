@@ -14,9 +14,9 @@ Public Class RmpickTest
   Private c As CLD__BASE
 
   Private Sub Pulisci()
-    c.Execute("DELETE FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = " & IdPick)
-    c.Execute("DELETE FROM testpic WHERE codditt = 'DEMO' AND tp_idpick = " & IdPick)
-    c.Execute("DELETE FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = " & IdPick)
+    c.ExecutePar("DELETE FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
+    c.ExecutePar("DELETE FROM testpic WHERE codditt = 'DEMO' AND tp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
+    c.ExecutePar("DELETE FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
     c.Execute("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = 2091 AND tm_serie = 'P' AND tm_numdoc = 55")
     c.Execute("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = 2091 AND mm_serie = 'P' AND mm_numdoc = 55")
     c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ART055'")
@@ -39,13 +39,13 @@ Public Class RmpickTest
     c = oCle.oCldPick
     Pulisci()
     c.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesubic) VALUES ('DEMO', 'ART055', 'Articolo picking', 'PZ', 'N')")
-    c.Execute("INSERT INTO tabpick (codditt, tb_codpick, tb_chiuso, tb_opnomest) VALUES ('DEMO', " & IdPick & ", 'G', ' ')")
+    c.ExecutePar("INSERT INTO tabpick (codditt, tb_codpick, tb_chiuso, tb_opnomest) VALUES ('DEMO', @p0, 'G', ' ')", CLE__APP.DBTIPO.DBAZI, IdPick)
     c.Execute("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_magaz, tm_vistato) VALUES ('DEMO', 'W', 2091, 'P', 55, 0, 1, ' ')")
     c.Execute("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant, mm_magaz, mm_descr) VALUES ('DEMO', 'W', 2091, 'P', 55, 1, 'ART055', 5, 1, 'Articolo picking')")
-    c.Execute("INSERT INTO testpic (codditt, tp_idpick, tp_rigapick, tp_mxtipork, tp_mxanno, tp_mxserie, tp_mxnumdoc, tp_flchiusa, tp_tiporkp, tp_conto) VALUES ('DEMO', " & IdPick & ", 1, 'W', 2091, 'P', 55, 'S', 'P', 0)")
-    c.Execute("INSERT INTO movpic (codditt, mp_idpick, mp_rigapick, mp_riga, mp_codart, mp_unmis, mp_quant, mp_quantriscr, mp_colli, mp_colliriscr, mp_idpall, mp_rigapall," &
+    c.ExecutePar("INSERT INTO testpic (codditt, tp_idpick, tp_rigapick, tp_mxtipork, tp_mxanno, tp_mxserie, tp_mxnumdoc, tp_flchiusa, tp_tiporkp, tp_conto) VALUES ('DEMO', @p0, 1, 'W', 2091, 'P', 55, 'S', 'P', 0)", CLE__APP.DBTIPO.DBAZI, IdPick)
+    c.ExecutePar("INSERT INTO movpic (codditt, mp_idpick, mp_rigapick, mp_riga, mp_codart, mp_unmis, mp_quant, mp_quantriscr, mp_colli, mp_colliriscr, mp_idpall, mp_rigapall," &
               " mp_mxtipork, mp_mxanno, mp_mxserie, mp_mxnumdoc, mp_mxriga, mp_fase, mp_commeca, mp_lotto, mp_matric, mp_tctaglia, mp_ubicaz)" &
-              " VALUES ('DEMO', " & IdPick & ", 1, 1, 'ART055', 'PZ', 5, 0, 1, 0, '" & Udc & "', 1, 'W', 2091, 'P', 55, 1, 0, 0, 0, ' ', ' ', ' ')")
+              " VALUES ('DEMO', @p0, 1, 1, 'ART055', 'PZ', 5, 0, 1, 0, @p1, 1, 'W', 2091, 'P', 55, 1, 0, 0, 0, ' ', ' ', ' ')", CLE__APP.DBTIPO.DBAZI, IdPick, Udc)
   End Sub
 
   ''' <summary>
@@ -64,7 +64,7 @@ Public Class RmpickTest
       Assert.True(oCle.ApriPick(IdPick, "", Udc, ds), String.Join(" | ", lstMsg))
       Assert.Equal(1, ds.Tables("MOVPIC").Rows.Count)
       Assert.Equal("G", ds.Tables("MOVPIC").Rows(0)!xx_status.ToString)
-      Assert.Equal("N", c.OpenRecordset("SELECT tb_chiuso FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = " & IdPick).Rows(0)(0).ToString)
+      Assert.Equal("N", c.OpenRecordsetPar("SELECT tb_chiuso FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick).Rows(0)(0).ToString)
 
       ' A picking of nothing checked can't be completed.
       Assert.False(oCle.Completa())
@@ -77,10 +77,10 @@ Public Class RmpickTest
       Assert.True(oCle.DaDatiAPick(ds.Tables("MOVPIC").Rows(0), Udc, 0, dttDati), String.Join(" | ", lstMsg))
       Assert.True(oCle.Sospendi(), String.Join(" | ", lstMsg))
 
-      Dim dttMov As DataTable = c.OpenRecordset("SELECT mp_quantriscr, mp_colliriscr FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = " & IdPick)
+      Dim dttMov As DataTable = c.OpenRecordsetPar("SELECT mp_quantriscr, mp_colliriscr FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
       Assert.Equal(3D, CLN__STD.NTSCDec(dttMov.Rows(0)!mp_quantriscr))
       Assert.Equal(0.6D, CLN__STD.NTSCDec(dttMov.Rows(0)!mp_colliriscr))
-      Dim dttPick As DataTable = c.OpenRecordset("SELECT tb_chiuso, tb_opnomest FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = " & IdPick)
+      Dim dttPick As DataTable = c.OpenRecordsetPar("SELECT tb_chiuso, tb_opnomest FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
       Assert.Equal("P", dttPick.Rows(0)!tb_chiuso.ToString)
       Assert.Equal(Operatore, dttPick.Rows(0)!tb_opnomest.ToString)
       Assert.Equal("P", c.OpenRecordset("SELECT tm_vistato FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = 2091 AND tm_serie = 'P' AND tm_numdoc = 55").Rows(0)(0).ToString)

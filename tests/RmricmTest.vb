@@ -24,7 +24,7 @@ Public Class RmricmTest
     c.Execute("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = 2091 AND mm_serie = 'R'")
     c.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = 2091 AND tm_serie = 'R'")
     c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ART235'")
-    c.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Fornitore)
+    c.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Fornitore)
   End Sub
 
   ''' <summary>The entity as its screen makes it, and a delivery note received (M) of 10 ART235 in 2 packages.</summary>
@@ -44,15 +44,15 @@ Public Class RmricmTest
     c = oCle.oCldRicm
     dttNuma = c.OpenRecordset("SELECT tb_numprog" & Numa)
     Pulisci()
-    c.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Fornitore & ", 'F', 'Fornitore ricevimento')")
+    c.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'F', 'Fornitore ricevimento')", CLE__APP.DBTIPO.DBAZI, Fornitore)
     c.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesubic) VALUES ('DEMO', 'ART235', 'Articolo ricevuto', 'PZ', 'N')")
-    c.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_magaz, tm_vistato) VALUES ('DEMO', 'M', 2091, 'R', 235, " & Fornitore & ", '2091-05-02', 1, 'E')")
+    c.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_magaz, tm_vistato) VALUES ('DEMO', 'M', 2091, 'R', 235, @p0, '2091-05-02', 1, 'E')", CLE__APP.DBTIPO.DBAZI, Fornitore)
     c.Execute("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_unmis, mm_quant, mm_colli, mm_magaz) VALUES ('DEMO', 'M', 2091, 'R', 235, 1, 'ART235', 'PZ', 10, 2, 1)")
   End Sub
 
   Private Sub Chiudi()
     Pulisci()
-    If dttNuma.Rows.Count = 0 Then c.Execute("DELETE" & Numa) Else c.Execute("UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dttNuma.Rows(0)(0)) & Numa.Substring(" FROM tabnuma".Length))
+    If dttNuma.Rows.Count = 0 Then c.Execute("DELETE" & Numa) Else c.ExecutePar("UPDATE tabnuma SET tb_numprog = @p0" & Numa.Substring(" FROM tabnuma".Length), CLE__APP.DBTIPO.DBAZI, CLN__STD.NTSCInt(dttNuma.Rows(0)(0)))
   End Sub
 
   ''' <summary>
@@ -89,8 +89,8 @@ Public Class RmricmTest
       Assert.True(oCle.SospendiRicm(dtt.Rows(0)), String.Join(" | ", lstMsg))
 
       Dim lIdPick As Integer = CLN__STD.NTSCInt(dtrRiga!mp_idpick)
-      Assert.Equal(4D, CLN__STD.NTSCDec(c.OpenRecordset("SELECT mp_quantriscr FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = " & lIdPick).Rows(0)(0)))
-      Assert.Equal("P", c.OpenRecordset("SELECT tb_chiuso FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = " & lIdPick).Rows(0)(0).ToString)
+      Assert.Equal(4D, CLN__STD.NTSCDec(c.OpenRecordsetPar("SELECT mp_quantriscr FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, lIdPick).Rows(0)(0)))
+      Assert.Equal("P", c.OpenRecordsetPar("SELECT tb_chiuso FROM tabpick WHERE codditt = 'DEMO' AND tb_codpick = @p0", CLE__APP.DBTIPO.DBAZI, lIdPick).Rows(0)(0).ToString)
       Assert.Equal("P", c.OpenRecordset("SELECT tm_vistato FROM testmag" & strChiave).Rows(0)(0).ToString)
       Dim dttRisc As DataTable = Nothing
       Assert.True(oCle.Riscontro(dtt.Rows(0), dttRisc))

@@ -40,7 +40,7 @@ Public Class RmstucTest
       Assert.Equal(dttUdc.Rows(0)!mp_idpall.ToString, dttUdc.Rows(1)!mp_idpall.ToString)
       Assert.StartsWith("8", dttUdc.Rows(0)!mp_idpall.ToString)
       Assert.Equal(3.5D, CLN__STD.NTSCDec(dttUdc.Rows(1)!mp_quant))
-      Assert.Equal(1, c.OpenRecordset("SELECT tp_idpall FROM tpallet WHERE tp_idpall = '" & dttUdc.Rows(0)!mp_idpall.ToString & "' AND tp_tipo = 'V'").Rows.Count)
+      Assert.Equal(1, c.OpenRecordsetPar("SELECT tp_idpall FROM tpallet WHERE tp_idpall = @p0 AND tp_tipo = 'V'", CLE__APP.DBTIPO.DBAZI, dttUdc.Rows(0)!mp_idpall.ToString).Rows.Count)
       ' Done again, the document keeps its unit and is reported.
       Assert.True(oCle.InserDati(Ditta, Filtro(320), dtt, strMess, strDup))
       Assert.Equal("M/2091/Z/320", strDup)
@@ -50,7 +50,7 @@ Public Class RmstucTest
       Assert.Contains(lstMsg, Function(s) s.Contains("Nessun documento"))
     Finally
       For Each s As String In strPulisci : c.Execute(s) : Next
-      If dttNuma.Rows.Count = 0 Then c.Execute("DELETE" & strNuma) Else c.Execute("UPDATE tabnuma SET tb_numprog = " & CLN__STD.NTSCInt(dttNuma.Rows(0)(0)) & strNuma.Substring(" FROM tabnuma".Length))
+      If dttNuma.Rows.Count = 0 Then c.Execute("DELETE" & strNuma) Else c.ExecutePar("UPDATE tabnuma SET tb_numprog = @p0" & strNuma.Substring(" FROM tabnuma".Length), CLE__APP.DBTIPO.DBAZI, CLN__STD.NTSCInt(dttNuma.Rows(0)(0)))
     End Try
   End Sub
 End Class
