@@ -23,9 +23,9 @@ Public Class SbdocuTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM mesoutb WHERE codditt = 'DEMO' AND mob_numdoc = " & Numdoc)
-    oCld.Execute("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = " & Anno & " AND mm_numdoc = " & Numdoc)
-    oCld.Execute("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = " & Anno & " AND tm_numdoc = " & Numdoc)
+    oCld.ExecutePar("DELETE FROM mesoutb WHERE codditt = 'DEMO' AND mob_numdoc = @p0", CLE__APP.DBTIPO.DBAZI, Numdoc)
+    oCld.ExecutePar("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = @p0 AND mm_numdoc = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Numdoc)
+    oCld.ExecutePar("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = @p0 AND tm_numdoc = @p1", CLE__APP.DBTIPO.DBAZI, Anno, Numdoc)
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('ZZ510MES', 'ZZ510NOMES')")
   End Sub
 
@@ -36,9 +36,9 @@ Public Class SbdocuTest
     Dim oCld As CLD__BASE = oCle.oCldSbDocu
     Pulisci(oCld)
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_gesmes, ar_consmes) VALUES ('DEMO', 'ZZ510MES', 'S', 'S'), ('DEMO', 'ZZ510NOMES', 'N', 'S')")
-    oCld.Execute("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc) VALUES ('DEMO', 'W', " & Anno & ", 'A', " & Numdoc & ")")
-    oCld.Execute("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant, mm_lotto) VALUES " &
-                 "('DEMO', 'W', " & Anno & ", 'A', " & Numdoc & ", 1, 'ZZ510MES', 4, 0), ('DEMO', 'W', " & Anno & ", 'A', " & Numdoc & ", 2, 'ZZ510NOMES', 3, 0)")
+    oCld.ExecutePar("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc) VALUES ('DEMO', 'W', @p0, 'A', @p1)", CLE__APP.DBTIPO.DBAZI, Anno, Numdoc)
+    oCld.ExecutePar("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant, mm_lotto) VALUES " &
+                 "('DEMO', 'W', @p0, 'A', @p1, 1, 'ZZ510MES', 4, 0), ('DEMO', 'W', @p2, 'A', @p3, 2, 'ZZ510NOMES', 3, 0)", CLE__APP.DBTIPO.DBAZI, Anno, Numdoc, Anno, Numdoc)
     Try
       ' The sales document reads the note as CLEVEBOLL does before it hands it on.
       Dim oCldBoll As New CLDVEBOLL
@@ -47,7 +47,7 @@ Public Class SbdocuTest
       Dim dttEc As New DataTable, dttEt As New DataTable
       oCldBoll.GetNoteDiPrelievoDaDocumento(Ditta, dto, dttEc, dttEt)
       Assert.True(oCle.SendOutBound(dttEt, dttEc, False, "DE"), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT mob_operaz, mob_riga, mob_codart, mob_quant FROM mesoutb WHERE codditt = 'DEMO' AND mob_numdoc = " & Numdoc & " ORDER BY mob_riga")
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mob_operaz, mob_riga, mob_codart, mob_quant FROM mesoutb WHERE codditt = 'DEMO' AND mob_numdoc = @p0 ORDER BY mob_riga", CLE__APP.DBTIPO.DBAZI, Numdoc)
       Assert.Equal(2, dtt.Rows.Count)
       Assert.Equal("DE", dtt.Rows(0)!mob_operaz.ToString)
       Assert.Equal(0, CLN__STD.NTSCInt(dtt.Rows(0)!mob_riga))
@@ -78,6 +78,6 @@ Public Class SbdocuTest
     Assert.Contains(lstMsg, Function(s) s.Contains("XX"))
     Assert.False(oCle.SendOutBound(dtt, Nothing, False, "DE"))
     Assert.Contains(lstMsg, Function(s) s.Contains("senza estremi"))
-    Assert.Equal(0, oCle.oCldSbDocu.OpenRecordset("SELECT mob_id FROM mesoutb WHERE codditt = 'DEMO' AND mob_anno = " & Anno).Rows.Count)
+    Assert.Equal(0, oCle.oCldSbDocu.OpenRecordsetPar("SELECT mob_id FROM mesoutb WHERE codditt = 'DEMO' AND mob_anno = @p0", CLE__APP.DBTIPO.DBAZI, Anno).Rows.Count)
   End Sub
 End Class

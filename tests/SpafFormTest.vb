@@ -7,8 +7,8 @@ Public Class SpafFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO parstaf (pf_codform, pf_titstam, pf_codquery, pf_order, pf_statot, pf_contoini, pf_contofin) VALUES (9871, 'Prova 9871', 1, 'anagra.an_conto', 'S', 987100001, " & lContofin & ")")
-    oCld.Execute("INSERT INTO parstca (pfc_codform, pfc_riga, pfc_nomcampo, pfc_size, pfc_tipcampo) VALUES (9871, 1, 'anagra.an_conto', 9, 4), (9871, 2, " & CStrSQL(strCampo2) & ", 20, 8), (9871, 3, '#dsaldocontabile', 12, 6)")
+    oCld.ExecutePar("INSERT INTO parstaf (pf_codform, pf_titstam, pf_codquery, pf_order, pf_statot, pf_contoini, pf_contofin) VALUES (9871, 'Prova 9871', 1, 'anagra.an_conto', 'S', 987100001, @p0)", CLE__APP.DBTIPO.DBAZI, lContofin)
+    oCld.ExecutePar("INSERT INTO parstca (pfc_codform, pfc_riga, pfc_nomcampo, pfc_size, pfc_tipcampo) VALUES (9871, 1, 'anagra.an_conto', 9, 4), (9871, 2, @p0, 20, 8), (9871, 3, '#dsaldocontabile', 12, 6)", CLE__APP.DBTIPO.DBAZI, strCampo2)
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo) VALUES ('DEMO', 987100001, 'Cliente Uno', 'C'), ('DEMO', 987100002, 'Cliente Due', 'C')")
     oCld.Execute("INSERT INTO prinot (codditt, pn_conto, pn_datreg, pn_dare, pn_avere) VALUES ('DEMO', 987100001, '2026-01-10', 100, 0), ('DEMO', 987100001, '2026-02-10', 0, 30), ('DEMO', 987100002, '2026-03-10', 5, 0)")
     Return oCld
@@ -31,7 +31,7 @@ Public Class SpafFormTest
     frm.tlbStampa.PerformClick()
     Application.DoEvents()
     Dim lst As New List(Of String)
-    For Each dtr As DataRow In oCld.OpenRecordset("SELECT tt_desstampa FROM ttstaf WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.oCleSpaf.lIITTstaf) & " ORDER BY tt_riga").Rows
+    For Each dtr As DataRow In oCld.OpenRecordsetPar("SELECT tt_desstampa FROM ttstaf WHERE codditt = 'DEMO' AND instid = @p0 ORDER BY tt_riga", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.oCleSpaf.lIITTstaf)).Rows
       lst.Add(NTSCStr(dtr!tt_desstampa))
     Next
     Return lst

@@ -7,7 +7,7 @@ Public Class SparFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
-    oCld.Execute("INSERT INTO parstag (pz_codform, pz_titstam, pz_nomrpt, pz_sqlsql, pz_descam1, pz_column1, pz_tipo1) VALUES ('9681', 'Prova 9681', ' ', " & CStrSQL(strSql) & ", " & If(bFiltro, "'Importo', 'pz_tipo2', 7", "NULL, NULL, NULL") & ")")
+    oCld.ExecutePar("INSERT INTO parstag (pz_codform, pz_titstam, pz_nomrpt, pz_sqlsql, pz_descam1, pz_column1, pz_tipo1) VALUES ('9681', 'Prova 9681', ' ', @p0, " & If(bFiltro, "'Importo', 'pz_tipo2', 7", "NULL, NULL, NULL") & ")", CLE__APP.DBTIPO.DBAZI, strSql)
     Return oCld
   End Function
 

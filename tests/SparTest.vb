@@ -15,7 +15,7 @@ Public Class SparTest
 
   ''' <summary>Writes setup 9451 exporting to strFile/Foglio1, opens the setups, and the grid of a query of two rows.</summary>
   Private Function ApriGriglia(ByVal oCle As CLE__SPAR, ByVal strFile As String) As DataSet
-    oCle.oCldSpar.Execute("INSERT INTO parstag (pz_codform, pz_titstam, pz_xlsfile, pz_xlsfoglio) VALUES ('9451', 'Prova export', " & CStrSQL(strFile) & ", 'Foglio1')")
+    oCle.oCldSpar.ExecutePar("INSERT INTO parstag (pz_codform, pz_titstam, pz_xlsfile, pz_xlsfoglio) VALUES ('9451', 'Prova export', @p0, 'Foglio1')", CLE__APP.DBTIPO.DBAZI, strFile)
     Assert.True(oCle.Apri(Ditta, New DataSet))
     oCle.nCurrentCodForm = 9451
     oCle.strGrspSQL = "SELECT 'A1' AS codice, 12 AS quanti UNION ALL SELECT 'B2', 7 ORDER BY 1"

@@ -127,7 +127,7 @@ Public Class TebuveFormTest
         Assert.True(ScriviCella(grid, nRiga, "bv_qtaini", "10"))
         Assert.True(ScriviCella(grid, nRiga, "bv_valini", "250"))
         frm.tlbSalva.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT bv_tipork, bv_valini FROM budven WHERE codditt = 'DEMO' AND bv_anno = " & ANNO & " AND bv_mese = 3 AND bv_codage = 9871")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT bv_tipork, bv_valini FROM budven WHERE codditt = 'DEMO' AND bv_anno = @p0 AND bv_mese = 3 AND bv_codage = 9871", CLE__APP.DBTIPO.DBAZI, ANNO)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("M", NTSCStr(dtt.Rows(0)!bv_tipork))
         Assert.Equal(250D, NTSCDec(dtt.Rows(0)!bv_valini))
@@ -144,8 +144,8 @@ Public Class TebuveFormTest
   <Fact>
   Public Sub TlbApri_BudgetInBudven_Mostrato()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO budven (codditt, bv_tipork, bv_anno, bv_mese, bv_settim, bv_magaz, bv_codage, bv_codcfam, bv_conto, bv_codgmer, bv_qtaini, bv_valini)" &
-                 " VALUES ('DEMO', 'M', " & ANNO & ", 3, 0, 0, 9871, ' ', 0, 0, 10, 250)")
+    oCld.ExecutePar("INSERT INTO budven (codditt, bv_tipork, bv_anno, bv_mese, bv_settim, bv_magaz, bv_codage, bv_codcfam, bv_conto, bv_codgmer, bv_qtaini, bv_valini)" &
+                 " VALUES ('DEMO', 'M', @p0, 3, 0, 0, 9871, ' ', 0, 0, 10, 250)", CLE__APP.DBTIPO.DBAZI, ANNO)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriDietroLicenza(New FRMTEBUVE, host)
@@ -200,7 +200,7 @@ Public Class TebuveFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM budven WHERE codditt = 'DEMO' AND bv_anno = " & ANNO)
+    oCld.ExecutePar("DELETE FROM budven WHERE codditt = 'DEMO' AND bv_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO)
     oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage IN (9871, 9872)")
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSTEBUVE'")
   End Sub
@@ -233,7 +233,7 @@ Public Class TebuveFormTest
         AddHandler DirectCast(frm.oCleBuve, CLETEBUVE).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
         NuovaRiga(frm, 9872)
         Assert.Contains(lstMsg, Function(s) s.Contains("9872") AndAlso s.Contains("inesistente"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT bv_anno FROM budven WHERE codditt = 'DEMO' AND bv_anno = " & ANNO).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT bv_anno FROM budven WHERE codditt = 'DEMO' AND bv_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO).Rows.Count)
         Assert.True(frm.pnForm.Visible)
       Finally
         frm.dsBuve.RejectChanges()

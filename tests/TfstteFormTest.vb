@@ -103,9 +103,9 @@ Public Class TfstteFormTest
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = 9252")
     oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = 925201")
-    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_conbanc) VALUES ('DEMO', 9252, 'Banca 252', " & CONTO & ")")
-    oCld.Execute("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_dare, pn_avere, pn_integr, pn_codvalu) VALUES ('DEMO', " &
-                 CDataSQL(Date.Today.AddDays(5)) & ", 925201, 1, " & CONTO & ", 150, 0, 'N', 0)")
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_conbanc) VALUES ('DEMO', 9252, 'Banca 252', @p0)", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_dare, pn_avere, pn_integr, pn_codvalu) VALUES ('DEMO', " &
+                 "@p0, 925201, 1, @p1, 150, 0, 'N', 0)", CLE__APP.DBTIPO.DBAZI, Date.Today.AddDays(5), CONTO)
     Dim strRpt As String = NuovaApp().RptDir
     IO.Directory.CreateDirectory(strRpt)
     IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSTFSTT2.RPT"), IO.Path.Combine(strRpt, "BSTFSTT2.RPT"), True)

@@ -39,23 +39,23 @@ Public Class TvtrasTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & AnnoOr & " AND mo_serie = '" & SerieOr & "'")
-    oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & AnnoOr & " AND td_serie = '" & SerieOr & "'")
-    oCld.Execute("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & SerieOr & "' AND tb_numcodl = " & AnnoOr)
-    oCld.Execute("DELETE FROM gefadi WHERE codditt = 'DEMO' AND fd_anno = " & AnnoOr & " AND fd_numdoc = " & Numdoc)
-    oCld.Execute("DELETE FROM ttmopernp WHERE codditt = 'DEMO' AND mn_anno = " & AnnoOr & " AND mn_numord = " & Numdoc)
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Codart & "'")
-    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = " & Codiva)
-    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = " & Codpaga)
+    oCld.ExecutePar("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", CLE__APP.DBTIPO.DBAZI, AnnoOr, SerieOr)
+    oCld.ExecutePar("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", CLE__APP.DBTIPO.DBAZI, AnnoOr, SerieOr)
+    oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = @p0 AND tb_numcodl = @p1", CLE__APP.DBTIPO.DBAZI, SerieOr, AnnoOr)
+    oCld.ExecutePar("DELETE FROM gefadi WHERE codditt = 'DEMO' AND fd_anno = @p0 AND fd_numdoc = @p1", CLE__APP.DBTIPO.DBAZI, AnnoOr, Numdoc)
+    oCld.ExecutePar("DELETE FROM ttmopernp WHERE codditt = 'DEMO' AND mn_anno = @p0 AND mn_numord = @p1", CLE__APP.DBTIPO.DBAZI, AnnoOr, Numdoc)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("DELETE FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, Codiva)
+    oCld.ExecutePar("DELETE FROM tabpaga WHERE tb_codpaga = @p0", CLE__APP.DBTIPO.DBAZI, Codpaga)
   End Sub
 
   Private Sub Anagrafiche(ByVal oCld As CLD__BASE)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', " & Conto & ", 'C', 'Cliente terminale 107', " & Codpaga & ")")
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm, ar_geslotti) VALUES ('DEMO', '" & Codart &
-                 "', 'Articolo terminale 107', 'PZ', " & Codiva & ", 1, 0, 0, 'N', 'N')")
-    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (" & Codiva & ", 'IVA 107', 22)")
-    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (" & Codpaga & ", 'Pagamento 107')")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES ('DEMO', @p0, 'C', 'Cliente terminale 107', @p1)", CLE__APP.DBTIPO.DBAZI, Conto, Codpaga)
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_controp, ar_codtagl, ar_gescomm, ar_geslotti) VALUES ('DEMO', @p0" &
+                 ", 'Articolo terminale 107', 'PZ', @p1, 1, 0, 0, 'N', 'N')", CLE__APP.DBTIPO.DBAZI, Codart, Codiva)
+    oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (@p0, 'IVA 107', 22)", CLE__APP.DBTIPO.DBAZI, Codiva)
+    oCld.ExecutePar("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (@p0, 'Pagamento 107')", CLE__APP.DBTIPO.DBAZI, Codpaga)
   End Sub
 
   ''' <summary>strLine with strVal written from position nPos (1-based), as the terminal's fixed-width records are.</summary>
@@ -112,9 +112,9 @@ Public Class TvtrasTest
       Assert.Equal(0, lDocOK)
       Dim strErr As String = ""
       Assert.True(oCle.oCleGsor.oCldGsor.SalvaOrdine(oCle.oCleGsor.dsShared, "N", strErr), strErr)
-      Dim dtt As DataTable = oCld.OpenRecordset("SELECT td_conto, td_datord, td_codpaga, td_totmerce, mo_codart, mo_quant, mo_prezzo, mo_valore FROM testord" &
+      Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT td_conto, td_datord, td_codpaga, td_totmerce, mo_codart, mo_quant, mo_prezzo, mo_valore FROM testord" &
                                                 " INNER JOIN movord ON testord.codditt = movord.codditt AND td_tipork = mo_tipork AND td_anno = mo_anno AND td_serie = mo_serie AND td_numord = mo_numord" &
-                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & AnnoOr & " AND td_serie = '" & SerieOr & "' AND td_numord = " & Numdoc)
+                                                " WHERE testord.codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = @p0 AND td_serie = @p1 AND td_numord = @p2", CLE__APP.DBTIPO.DBAZI, AnnoOr, SerieOr, Numdoc)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(Conto, CInt(dtt.Rows(0)!td_conto))
       Assert.Equal(New Date(AnnoOr, 5, 15), CDate(dtt.Rows(0)!td_datord))
@@ -142,15 +142,15 @@ Public Class TvtrasTest
       Dim lCoddest As Integer = 0
       Assert.True(oCle.TrattaTestataPocketPC(0, Vettore, 1, 0, " ", False, Testata(Conto Mod 10000 + 1), False, "", lCoddest, True, AnnoOr, SerieOr))
       Assert.Contains(lstMsg, Function(m) m.Contains("inesistente. Documento scartato"))
-      Assert.Equal(0, oCld.OpenRecordset("SELECT fd_numdoc FROM gefadi WHERE codditt = 'DEMO' AND fd_anno = " & AnnoOr & " AND fd_numdoc = " & Numdoc).Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT fd_numdoc FROM gefadi WHERE codditt = 'DEMO' AND fd_anno = @p0 AND fd_numdoc = @p1", CLE__APP.DBTIPO.DBAZI, AnnoOr, Numdoc).Rows.Count)
       ' An order the company already has under that number is not made again.
-      oCld.Execute("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto) VALUES ('DEMO', 'R', " & AnnoOr & ", '" & SerieOr & "', " & Numdoc & ", " & Conto & ")")
+      oCld.ExecutePar("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto) VALUES ('DEMO', 'R', @p0, @p1, @p2, @p3)", CLE__APP.DBTIPO.DBAZI, AnnoOr, SerieOr, Numdoc, Conto)
       Assert.True(oCle.TrattaTestataPocketPC(0, Vettore, 1, 0, " ", False, Testata(Conto Mod 10000), False, "", lCoddest, True, AnnoOr, SerieOr), String.Join(" | ", lstMsg))
       Assert.True(oCle.TrattaRigaPocketPC(0, Vettore, 1, 0, " ", False, Riga(), 1, lCoddest, True, AnnoOr, SerieOr), String.Join(" | ", lstMsg))
       Dim lDocOK As Integer = 0, lCount As Integer = 1, nVett As Integer = Vettore
       Assert.True(oCle.ScaricaElaboraOrdini(lDocOK, lCount, nVett))
       Assert.Equal(0, lDocOK)
-      Assert.Equal(0, oCld.OpenRecordset("SELECT mo_riga FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & AnnoOr & " AND mo_serie = '" & SerieOr & "'").Rows.Count)
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT mo_riga FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", CLE__APP.DBTIPO.DBAZI, AnnoOr, SerieOr).Rows.Count)
     Finally
       oCle.SvuotaTmpTable()
       Pulisci(oCld)
