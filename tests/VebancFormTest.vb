@@ -15,10 +15,10 @@ Public Class VebancFormTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = " & COD)
-    oCld.Execute("DELETE FROM tassi WHERE codditt = 'DEMO' AND tx_codbanc = " & COD)
-    oCld.Execute("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND (tb_codbanc = " & COD & " OR tb_desbanc = 'Banca di prova 075')")
-    oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc = " & COD)
+    oCld.ExecutePar("DELETE FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD)
+    oCld.ExecutePar("DELETE FROM tassi WHERE codditt = 'DEMO' AND tx_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD)
+    oCld.ExecutePar("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND (tb_codbanc = @p0 OR tb_desbanc = 'Banca di prova 075')", CLE__APP.DBTIPO.DBAZI, COD)
+    oCld.ExecutePar("DELETE FROM tabcauc WHERE tb_codcauc = @p0", CLE__APP.DBTIPO.DBAZI, COD)
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 98710001")
   End Sub
 
@@ -41,13 +41,13 @@ Public Class VebancFormTest
   <Fact>
   Public Sub TlbSalva_NuovaBancaECondizione_InTabbancECondban()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (" & COD & ", 'Causale 075')")
+    oCld.ExecutePar("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (@p0, 'Causale 075')", CLE__APP.DBTIPO.DBAZI, COD)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
       Try
         NuovaBanca(frm, COD)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desbanc, tb_fido, tb_accinat FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & COD)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_desbanc, tb_fido, tb_accinat FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("Banca di prova 075", NTSCStr(dtt.Rows(0)!tb_desbanc))
         Assert.Equal(25000D, NTSCDec(dtt.Rows(0)!tb_fido))
@@ -65,7 +65,7 @@ Public Class VebancFormTest
           drv("cb_ggvalu") = 3
           drv("cb_avaind") = "-"
           dlg.tlbSalva.PerformClick()
-          Dim dttCb As DataTable = oCld.OpenRecordset("SELECT cb_ggvalu, cb_avaind, cb_valfiss FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = " & COD & " AND cb_causale = " & COD)
+          Dim dttCb As DataTable = oCld.OpenRecordsetPar("SELECT cb_ggvalu, cb_avaind, cb_valfiss FROM condban WHERE codditt = 'DEMO' AND cb_codbanc = @p0 AND cb_causale = @p0", CLE__APP.DBTIPO.DBAZI, COD)
           Assert.Equal(1, dttCb.Rows.Count)
           Assert.Equal(3, NTSCInt(dttCb.Rows(0)!cb_ggvalu))
           Assert.Equal("-", NTSCStr(dttCb.Rows(0)!cb_avaind))
@@ -85,7 +85,7 @@ Public Class VebancFormTest
   <Fact>
   Public Sub Tassi_NuovaDataValidita_InTassi_DoppiaRifiutata()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', " & COD & ", 'Banca di prova 075')")
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', @p0, 'Banca di prova 075')", CLE__APP.DBTIPO.DBAZI, COD)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
@@ -104,7 +104,7 @@ Public Class VebancFormTest
             dlg.tlbSalva.PerformClick()
           Next
           Assert.Contains(lstMsg, Function(s) s.Contains("Data validità già esistente"))
-          Dim dtt As DataTable = oCld.OpenRecordset("SELECT tx_dtvalid FROM tassi WHERE codditt = 'DEMO' AND tx_codbanc = " & COD)
+          Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tx_dtvalid FROM tassi WHERE codditt = 'DEMO' AND tx_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD)
           Assert.Equal(1, dtt.Rows.Count)
           Assert.Equal(New Date(2026, 3, 1), NTSCDate(dtt.Rows(0)!tx_dtvalid))
         Finally
@@ -220,8 +220,8 @@ Public Class VebancFormTest
   <Fact>
   Public Sub TlbCancella_BancaDiUnCliente_NonCancella()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', " & COD & ", 'Banca di prova 075')")
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_codbanc) VALUES ('DEMO', 98710001, 'Cliente 075', 'C', " & COD & ")")
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', @p0, 'Banca di prova 075')", CLE__APP.DBTIPO.DBAZI, COD)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_tipo, an_codbanc) VALUES ('DEMO', 98710001, 'Cliente 075', 'C', @p0)", CLE__APP.DBTIPO.DBAZI, COD)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
@@ -234,7 +234,7 @@ Public Class VebancFormTest
         Next
         Assert.Equal(COD.ToString, NTSCStr(frm.edTb_codbanc.Text))
         frm.tlbCancella.PerformClick()
-        Assert.Equal(1, oCld.OpenRecordset("SELECT tb_codbanc FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & COD).Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT tb_codbanc FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -250,7 +250,7 @@ Public Class VebancFormTest
       Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC_F", host)
       Try
         NuovaBanca(frm, COD)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT tb_desbanc, tb_fido FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = " & COD)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_desbanc, tb_fido FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(25000D, NTSCDec(dtt.Rows(0)!tb_fido))
       Finally

@@ -17,24 +17,24 @@ Public Class VebollChiusuraIpTest
   ' TestPreSalvaTestmag_CheckEvasioneSaldoComp on the order rows closed at balance.
   Private bAnaditac As Boolean
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
     For Each strTab As String In New String() {"testmag", "testmagc"}
-      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork IN ('T', 'U') AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork IN ('T', 'U') AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
     Next
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork IN ('T', 'U') AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    Sql("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork IN ('T', 'U') AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEBIPPF', 'VEBIPC1', 'VEBIPC2')")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEBIPPF', 'VEBIPC1', 'VEBIPC2')")
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 95940001")
@@ -67,7 +67,7 @@ Public Class VebollChiusuraIpTest
     bAnaditac = Leggi("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0
     If bAnaditac Then Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
     For Each strArt As String In New String() {"VEBIPPF", "VEBIPC1"}
-      Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_tipo) VALUES ('DEMO', '" & strArt & "', 'Articolo IP', 'PZ', 'N')")
+      Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_tipo) VALUES ('DEMO', @p0, 'Articolo IP', 'PZ', 'N')", strArt)
     Next
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', 95940001, 'C', 'Conto dei carichi')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9594, 'Magazzino prodotti')")
@@ -78,38 +78,37 @@ Public Class VebollChiusuraIpTest
     Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9594, 'Pagamento carichi')")
     ' The production order: 2 of VEBIPPF, open. Its commitments: 4 of VEBIPC1 and 1 of VEBIPC2 (valued 8 and 3),
     ' both in a pick note (rows 1 and 2), all open; committed and reserved accordingly.
-    Dim strOrd As String = "', " & Anno & ", '" & Serie & "', 1, '2026-03-01', 'C')"
-    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_datord, td_flevas) VALUES ('DEMO', 'H" & strOrd)
-    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_datord, td_flevas) VALUES ('DEMO', 'Y" & strOrd)
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_datord, td_flevas) VALUES ('DEMO', 'H', @p0, @p1, 1, '2026-03-01', 'C')", Anno, Serie)
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_datord, td_flevas) VALUES ('DEMO', 'Y', @p0, @p1, 1, '2026-03-01', 'C')", Anno, Serie)
     Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_magaz, mo_quant, mo_quaeva, mo_valore, mo_flevas) VALUES " &
-        "('DEMO', 'H', " & Anno & ", '" & Serie & "', 1, 1, 'VEBIPPF', 0, 9594, 2, 0, 0, 'C')")
+        "('DEMO', 'H', @p0, @p1, 1, 1, 'VEBIPPF', 0, 9594, 2, 0, 0, 'C')", Anno, Serie)
     For nRiga As Integer = 1 To 2
       Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_magaz, mo_quant, mo_quaeva, mo_valore, mo_flevas, " &
-          "mo_quapre, mo_flevapre, mo_tiporkor, mo_annoor, mo_serieor, mo_numordor, mo_rigaor) VALUES ('DEMO', 'Y', " & Anno & ", '" & Serie & "', 1, " & nRiga &
-          ", 'VEBIPC" & nRiga & "', 0, 9595, " & If(nRiga = 1, "4, 0, 8", "1, 0, 3") & ", 'C', " & If(nRiga = 1, 4, 1) & ", 'S', 'H', " & Anno & ", '" & Serie & "', 1, 1)")
+          "mo_quapre, mo_flevapre, mo_tiporkor, mo_annoor, mo_serieor, mo_numordor, mo_rigaor) VALUES ('DEMO', 'Y', @p0, @p1, 1, @p2" &
+          ", @p3, 0, 9595, @p4, 0, @p5, 'C', @p4, 'S', 'H', @p0, @p1, 1, 1)", Anno, Serie, nRiga, "VEBIPC" & nRiga, If(nRiga = 1, 4, 1), If(nRiga = 1, 8, 3))
       Sql("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_quant, mm_nprquaeva, mm_nprvalore, mm_valore, " &
-          "mm_nprflevas, mm_ortipo, mm_oranno, mm_orserie, mm_ornum, mm_orriga) VALUES ('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, " & nRiga & ", 'VEBIPC" & nRiga &
-          "', 0, 9595, " & If(nRiga = 1, "4, 0, 0, 8", "1, 0, 0, 3") & ", 'C', 'Y', " & Anno & ", '" & Serie & "', 1, " & nRiga & ")")
-      Sql("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_impeg, ap_vimpeg, ap_prenot, ap_vprenot) VALUES ('DEMO', 'VEBIPC" & nRiga & "', 9595, 0, " &
-          If(nRiga = 1, "4, 8, 4, 0", "1, 3, 1, 0") & ")")
+          "mm_nprflevas, mm_ortipo, mm_oranno, mm_orserie, mm_ornum, mm_orriga) VALUES ('DEMO', 'W', @p0, @p1, 1, @p2, @p3" &
+          ", 0, 9595, @p4, 0, 0, @p5, 'C', 'Y', @p0, @p1, 1, @p2)", Anno, Serie, nRiga, "VEBIPC" & nRiga, If(nRiga = 1, 4, 1), If(nRiga = 1, 8, 3))
+      Sql("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_impeg, ap_vimpeg, ap_prenot, ap_vprenot) VALUES ('DEMO', @p0, 9595, 0, " &
+          "@p1, @p2, @p1, 0)", "VEBIPC" & nRiga, If(nRiga = 1, 4, 1), If(nRiga = 1, 8, 3))
     Next
-    Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_flevas) VALUES ('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, '2026-03-01', 'C')")
+    Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_flevas) VALUES ('DEMO', 'W', @p0, @p1, 1, '2026-03-01', 'C')", Anno, Serie)
   End Sub
 
-  Private Function Flag(ByVal strSQL As String) As String
-    Return CLN__STD.NTSCStr(Leggi(strSQL).Rows(0)(0))
+  Private Function Flag(ByVal strSQL As String, ByVal ParamArray par() As Object) As String
+    Return CLN__STD.NTSCStr(Leggi(strSQL, par).Rows(0)(0))
   End Function
 
   Private Function Ip(ByVal nRiga As Integer) As String
-    Return Flag("SELECT mo_flevas FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'Y' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "' AND mo_numord = 1 AND mo_riga = " & nRiga)
+    Return Flag("SELECT mo_flevas FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'Y' AND mo_anno = @p0 AND mo_serie = @p1 AND mo_numord = 1 AND mo_riga = @p2", Anno, Serie, nRiga)
   End Function
 
   Private Function Np(ByVal nRiga As Integer) As String
-    Return Flag("SELECT mm_nprflevas FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_numdoc = 1 AND mm_riga = " & nRiga)
+    Return Flag("SELECT mm_nprflevas FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = @p0 AND mm_serie = @p1 AND mm_numdoc = 1 AND mm_riga = @p2", Anno, Serie, nRiga)
   End Function
 
   Private Function Artpro(ByVal strCodart As String) As DataRow
-    Return Leggi("SELECT ap_impeg, ap_vimpeg, ap_prenot FROM artpro WHERE codditt = 'DEMO' AND ap_codart = '" & strCodart & "' AND ap_magaz = 9595 AND ap_fase = 0").Rows(0)
+    Return Leggi("SELECT ap_impeg, ap_vimpeg, ap_prenot FROM artpro WHERE codditt = 'DEMO' AND ap_codart = @p0 AND ap_magaz = 9595 AND ap_fase = 0", strCodart).Rows(0)
   End Function
 
   ''' <summary>The load opened again (no longer new, as the screen opens it) and saved through the entity.</summary>
@@ -150,7 +149,7 @@ Public Class VebollChiusuraIpTest
       End With
       Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
       Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
-      Assert.Equal("S", Flag("SELECT mo_flevas FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'H' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'"))
+      Assert.Equal("S", Flag("SELECT mo_flevas FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'H' AND mo_anno = @p0 AND mo_serie = @p1", Anno, Serie))
 
       ' VEBIPC2 is not among the articles: its note's row can't be closed; told, logged, the commitments kept open.
       RiapriESalva(lNum)

@@ -14,22 +14,22 @@ Public Class VebollContoLavoroTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
     For Each strTab As String In New String() {"testmag|tm", "movmag|mm", "testmagc|tm", "keymag|km"}
       Dim a() As String = strTab.Split("|"c)
-      Sql("DELETE FROM " & a(0) & " WHERE codditt = 'DEMO' AND " & a(1) & "_anno = " & Anno & " AND " & a(1) & "_serie = '" & Serie & "'")
+      Sql("DELETE FROM " & a(0) & " WHERE codditt = 'DEMO' AND " & a(1) & "_anno = @p0 AND " & a(1) & "_serie = @p1", Anno, Serie)
     Next
-    Sql("DELETE FROM movcla WHERE codditt = 'DEMO' AND (mc_ouserie = '" & Serie & "' OR mc_inserie = '" & Serie & "')")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM movcla WHERE codditt = 'DEMO' AND (mc_ouserie = @p0 OR mc_inserie = @p0)", Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB523P', 'VEB523C')")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB523P', 'VEB523C')")
     Sql("DELETE FROM movdis WHERE codditt = 'DEMO' AND md_coddb = 'VEB523P'")
@@ -59,12 +59,12 @@ Public Class VebollContoLavoroTest
       bAnaditac = True
     End If
     Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9523, 'Pagamento conto lavoro')")
-    Sql("INSERT INTO tabpepr (codditt, tb_clavman) VALUES ('DEMO', '" & If(bClavMan, "S", "N") & "')")
+    Sql("INSERT INTO tabpepr (codditt, tb_clavman) VALUES ('DEMO', @p0)", If(bClavMan, "S", "N"))
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_flclavo) VALUES ('DEMO', 9523, 'Merce del cliente', 'C'), ('DEMO', 9525, 'Presso il terzista', 'F')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES " &
         "('DEMO', 9523, 'Reso lavorato', -1, 0, 0, 0, 'N', 'E'), ('DEMO', 9524, 'Reso lavorato bis', -1, 0, 0, 0, 'N', 'E'), ('DEMO', 9526, 'Scarico dal terzista', -1, 0, 0, 0, 'N', 'S'), ('DEMO', 9527, 'Carico merce del cliente', 1, 0, 0, 0, 'N', 'K')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9523, 'DDT conto lavoro', 9523, 9523)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente conto lavoro')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente conto lavoro')", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_tipo, ar_coddb) VALUES ('DEMO', 'VEB523P', 'Lavorato', 'PZ', 'N', 'VEB523P'), ('DEMO', 'VEB523C', 'Materiale del cliente', 'PZ', 'N', ' ')")
     ' The worked article takes 2 of the customer's material each.
     Sql("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant) VALUES ('DEMO', 'VEB523P', 1, 'VEB523C', 2)")
@@ -128,7 +128,7 @@ Public Class VebollContoLavoroTest
     Prepara(True)
     Try
       Sql("INSERT INTO movcla (codditt, mc_intipo, mc_inanno, mc_inserie, mc_innum, mc_inriga, mc_indatdoc, mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga, mc_carscar, mc_incodart, mc_inquant, mc_incodmaga, mc_flevas) VALUES " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'M', " & Anno & ", '" & Serie & "', 901, 1, 1, 'VEB523C', 10, 9523, 'N')")
+          "('DEMO', 'M', @p0, @p1, 901, 1, '2026-01-10', 'M', @p0, @p1, 901, 1, 1, 'VEB523C', 10, 9523, 'N')", Anno, Serie)
       Nuovo(9523, 9523, "VEB523P", 3)
       Dim dtrEc As DataRow = oCle.dttEC.Rows(0)
       Assert.Equal("C", CLN__STD.NTSCStr(dtrEc!xxo_flclavo))
@@ -152,11 +152,11 @@ Public Class VebollContoLavoroTest
   Public Sub SaldoDelCaricoAlTerzista()
     Prepara(False)
     Try
-      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, '2026-02-05', " & Cliente & ")")
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', @p0, @p1, 900, '2026-02-05', @p2)", Anno, Serie, Cliente)
       Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca, mm_lotto, mm_cltipo, mm_clanno, mm_clserie, mm_clnum, mm_clriga) " &
-          "VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, 1, 'VEB523C', 0, 9525, 9526, 10, 0, 0, 'B', " & Anno & ", '" & Serie & "', 900, 1)")
+          "VALUES ('DEMO', 'B', @p0, @p1, 900, 1, 'VEB523C', 0, 9525, 9526, 10, 0, 0, 'B', @p0, @p1, 900, 1)", Anno, Serie)
       Sql("INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_magaz, km_fase, km_carscar, km_commeca) " &
-          "VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, 1, 'VEB523C', 9525, 0, 1, 0)")
+          "VALUES ('DEMO', 'B', @p0, @p1, 900, 1, 'VEB523C', 9525, 0, 1, 0)", Anno, Serie)
       Dim lNum As Integer = Nuovo(9525, 9526, "VEB523C", 4)
       Dim dtrEc As DataRow = oCle.dttEC.Rows(0)
       Dim dttSaldi As New DataTable
@@ -207,9 +207,9 @@ Public Class VebollContoLavoroTest
     Prepara(True)
     Try
       Sql("INSERT INTO movcla (codditt, mc_intipo, mc_inanno, mc_inserie, mc_innum, mc_inriga, mc_indatdoc, mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga, mc_carscar, mc_incodart, mc_inquant, mc_incodmaga, mc_flevas) VALUES " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'M', " & Anno & ", '" & Serie & "', 901, 1, 1, 'VEB523C', 4, 9523, 'N'), " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 902, 1, '2026-02-10', 'M', " & Anno & ", '" & Serie & "', 902, 1, 1, 'VEB523C', 10, 9523, 'N'), " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'B', " & Anno & ", '" & Serie & "', 903, 1, -1, 'VEB523C', 1, 9523, 'N')")
+          "('DEMO', 'M', @p0, @p1, 901, 1, '2026-01-10', 'M', @p0, @p1, 901, 1, 1, 'VEB523C', 4, 9523, 'N'), " &
+          "('DEMO', 'M', @p0, @p1, 902, 1, '2026-02-10', 'M', @p0, @p1, 902, 1, 1, 'VEB523C', 10, 9523, 'N'), " &
+          "('DEMO', 'M', @p0, @p1, 901, 1, '2026-01-10', 'B', @p0, @p1, 903, 1, -1, 'VEB523C', 1, 9523, 'N')", Anno, Serie)
       Dim lNum As Integer = Nuovo(9523, 9523, "VEB523P", 3)
       SalvaERiapri(lNum, True)
       lstMsg.Clear()
@@ -217,7 +217,7 @@ Public Class VebollContoLavoroTest
       ' An existing document is saved by the entity (the licence's expiry check stops new ones only).
       Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
       Assert.Contains(lstMsg, Function(m) m.Contains("ricalcolo dei riferimenti al c/to lavoro"))
-      Dim dtt As DataTable = Leggi("SELECT mc_innum, mc_inquant, mc_ouquant, mc_coefcons, mc_oucodart, mc_ouriga FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = -1 AND mc_outipo = 'B' AND mc_ounum = " & lNum & " AND mc_ouserie = '" & Serie & "' ORDER BY mc_innum")
+      Dim dtt As DataTable = Leggi("SELECT mc_innum, mc_inquant, mc_ouquant, mc_coefcons, mc_oucodart, mc_ouriga FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = -1 AND mc_outipo = 'B' AND mc_ounum = @p0 AND mc_ouserie = @p1 ORDER BY mc_innum", lNum, Serie)
       Assert.Equal(2, dtt.Rows.Count)
       Assert.Equal(901, CLN__STD.NTSCInt(dtt.Rows(0)!mc_innum))
       Assert.Equal(3D, CLN__STD.NTSCDec(dtt.Rows(0)!mc_inquant))
@@ -237,7 +237,7 @@ Public Class VebollContoLavoroTest
       Assert.Contains(lstMsg, Function(m) m.Contains("non ci sono sufficienti carichi di conto lavorazione") AndAlso m.Contains("VEB523C") AndAlso m.Contains("Quantità mancante 7"))
       Assert.Contains(lstMsg, Function(m) m.Contains("non hanno sufficienti carichi di Conto Lavoro assegnati"))
       Assert.Equal(13D, CLN__STD.NTSCDec(oCle.dttMOVCLA.Compute("SUM(mc_inquant)", "mc_carscar = -1")))
-      Assert.Equal(6D, CLN__STD.NTSCDec(Leggi("SELECT SUM(mc_inquant) AS q FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = -1 AND mc_ounum = " & lNum & " AND mc_ouserie = '" & Serie & "'").Rows(0)!q))
+      Assert.Equal(6D, CLN__STD.NTSCDec(Leggi("SELECT SUM(mc_inquant) AS q FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = -1 AND mc_ounum = @p0 AND mc_ouserie = @p1", lNum, Serie).Rows(0)!q))
     Finally
       Pulisci()
     End Try
@@ -252,13 +252,13 @@ Public Class VebollContoLavoroTest
   Public Sub ZoomDeiCarichiDiProduzione()
     Prepara(False)
     Try
-      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'T', " & Anno & ", '" & Serie & "', 905, '2026-02-01', " & Cliente & "), " &
-          "('DEMO', 'B', " & Anno & ", '" & Serie & "', 906, '2026-02-20', " & Cliente & ")")
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'T', @p0, @p1, 905, '2026-02-01', @p2), " &
+          "('DEMO', 'B', @p0, @p1, 906, '2026-02-20', @p2)", Anno, Serie, Cliente)
       For Each a As String() In {New String() {"T", "905", "1"}, New String() {"B", "906", "-1"}}
         Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca, mm_lotto, mm_cctipo, mm_ccanno, mm_ccserie, mm_ccnum, mm_ccriga) " &
-            "VALUES ('DEMO', '" & a(0) & "', " & Anno & ", '" & Serie & "', " & a(1) & ", 1, 'VEB523P', 0, 9523, 9523, " & If(a(2) = "1", 10, 3) & ", 0, 0, 'T', " & Anno & ", '" & Serie & "', 905, 1)")
+            "VALUES ('DEMO', @p0, @p1, @p2, @p3, 1, 'VEB523P', 0, 9523, 9523, @p4, 0, 0, 'T', @p1, @p2, 905, 1)", a(0), Anno, Serie, CInt(a(1)), If(a(2) = "1", 10, 3))
         Sql("INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_magaz, km_fase, km_carscar, km_commeca) " &
-            "VALUES ('DEMO', '" & a(0) & "', " & Anno & ", '" & Serie & "', " & a(1) & ", 1, 'VEB523P', 9523, 0, " & a(2) & ", 0)")
+            "VALUES ('DEMO', @p0, @p1, @p2, @p3, 1, 'VEB523P', 9523, 0, @p4, 0)", a(0), Anno, Serie, CInt(a(1)), CInt(a(2)))
       Next
       SalvaERiapri(Nuovo(9523, 9523, "VEB523P", 2), False)
       Dim dttSaldi As New DataTable
@@ -287,10 +287,10 @@ Public Class VebollContoLavoroTest
     Prepara(True)
     Try
       Sql("INSERT INTO movcla (codditt, mc_intipo, mc_inanno, mc_inserie, mc_innum, mc_inriga, mc_indatdoc, mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga, mc_carscar, mc_incodart, mc_inquant, mc_incodmaga, mc_flevas, mc_coefcons) VALUES " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'M', " & Anno & ", '" & Serie & "', 901, 1, 1, 'VEB523C', 4, 9523, 'N', 1), " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 902, 1, '2026-02-10', 'M', " & Anno & ", '" & Serie & "', 902, 1, 1, 'VEB523C', 10, 9523, 'N', 1), " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 904, 1, '2026-02-15', 'M', " & Anno & ", '" & Serie & "', 904, 1, 1, 'VEB523C', 5, 9523, 'S', 1), " &
-          "('DEMO', 'M', " & Anno & ", '" & Serie & "', 901, 1, '2026-01-10', 'B', " & Anno & ", '" & Serie & "', 903, 1, -1, 'VEB523C', 1, 9523, 'N', 2)")
+          "('DEMO', 'M', @p0, @p1, 901, 1, '2026-01-10', 'M', @p0, @p1, 901, 1, 1, 'VEB523C', 4, 9523, 'N', 1), " &
+          "('DEMO', 'M', @p0, @p1, 902, 1, '2026-02-10', 'M', @p0, @p1, 902, 1, 1, 'VEB523C', 10, 9523, 'N', 1), " &
+          "('DEMO', 'M', @p0, @p1, 904, 1, '2026-02-15', 'M', @p0, @p1, 904, 1, 1, 'VEB523C', 5, 9523, 'S', 1), " &
+          "('DEMO', 'M', @p0, @p1, 901, 1, '2026-01-10', 'B', @p0, @p1, 903, 1, -1, 'VEB523C', 1, 9523, 'N', 2)", Anno, Serie)
       Dim lNum As Integer = Nuovo(9523, 9523, "VEB523P", 3)
       SalvaERiapri(lNum, True)
       Dim frm As New FRMVECLAV
@@ -335,12 +335,12 @@ Public Class VebollContoLavoroTest
       Dim lCarico As Integer = Nuovo(9523, 9527, "VEB523C", 10)
       SalvaERiapri(lCarico, True)
       Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = Leggi("SELECT mc_flevas, mc_inquant FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = 1 AND mc_innum = " & lCarico & " AND mc_inserie = '" & Serie & "'")
+      Dim dtt As DataTable = Leggi("SELECT mc_flevas, mc_inquant FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = 1 AND mc_innum = @p0 AND mc_inserie = @p1", lCarico, Serie)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal("N", CLN__STD.NTSCStr(dtt.Rows(0)!mc_flevas))
       ' The stock key of the load's row, as the database keeps it for movmag.
       Sql("INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_magaz, km_fase, km_carscar, km_commeca, km_conto) " &
-          "VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', " & lCarico & ", 1, 'VEB523C', 9523, 0, 1, 0, " & Cliente & ")")
+          "VALUES ('DEMO', 'B', @p0, @p1, @p2, 1, 'VEB523C', 9523, 0, 1, 0, @p3)", Anno, Serie, lCarico, Cliente)
       Nuovo(9523, 9523, "VEB523P", 1)
       Dim dtrM As DataRow = oCle.dttMOVCLA.NewRow
       dtrM!mc_incodart = "VEB523C"

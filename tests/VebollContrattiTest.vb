@@ -16,20 +16,20 @@ Public Class VebollContrattiTest
   Private strRisposta As String = "NO"
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
-    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (" & Cliente & ", " & Cliente + 1 & ")")
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (@p0, @p1)", Cliente, Cliente + 1)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB517A', 'VEB517B')")
     Sql("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart IN ('VEB517A', 'VEB517B')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9517")
@@ -61,12 +61,12 @@ Public Class VebollContrattiTest
     oCle.bModCCC = True
     Pulisci()
     Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9517, 22)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente contratti', 1), ('DEMO', " & Cliente + 1 & ", 'C', 'Altro cliente', 1)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', @p0, 'C', 'Cliente contratti', 1), ('DEMO', @p1, 'C', 'Altro cliente', 1)", Cliente, Cliente + 1)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEB517A', 'Articolo in promozione', 'PZ', 9517, 'N'), ('DEMO', 'VEB517B', 'Articolo omaggio', 'PZ', 9517, 'N')")
     Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
         "('DEMO', 'VEB517A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10, 'N', 0, ' '), ('DEMO', 'VEB517B', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 4, 'N', 0, ' ')")
-    Sql("INSERT INTO refites (codditt, ret_codtes, ret_destes, ret_conto, ret_coddest, ret_dtscad) VALUES ('DEMO', 9517, 'Contratto 517', " & Cliente & ", 0, NULL)," &
-        " ('DEMO', 9518, 'Contratto altro cliente', " & Cliente + 1 & ", 0, NULL), ('DEMO', 9519, 'Contratto scaduto', " & Cliente & ", 0, '2025-12-31')")
+    Sql("INSERT INTO refites (codditt, ret_codtes, ret_destes, ret_conto, ret_coddest, ret_dtscad) VALUES ('DEMO', 9517, 'Contratto 517', @p0, 0, NULL)," &
+        " ('DEMO', 9518, 'Contratto altro cliente', @p1, 0, NULL), ('DEMO', 9519, 'Contratto scaduto', @p0, 0, '2025-12-31')", Cliente, Cliente + 1)
     Sql("INSERT INTO tabrepr (codditt, tb_codrepr, tb_desrepr, tb_tipopr, tb_codart, tb_quantm, tb_scont1, tb_artomg, tb_quantn) VALUES ('DEMO', 9517, 'Promo 517', 'S', 'VEB517A', 2, 10, 'VEB517B', 1)")
   End Sub
 
@@ -111,11 +111,11 @@ Public Class VebollContrattiTest
       Assert.Equal(30D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totmerce))
       Assert.Equal(Drawing.Color.MistyRose.ToArgb, CLN__STD.NTSCInt(oCle.dttPromozioni.Rows(0)!backcolor_row))
       Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = Leggi("SELECT mm_scont1, mm_codrepr1, mm_valore FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_codart = 'VEB517A'")
+      Dim dtt As DataTable = Leggi("SELECT mm_scont1, mm_codrepr1, mm_valore FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1 AND mm_codart = 'VEB517A'", Anno, Serie)
       Assert.Equal(10D, CLN__STD.NTSCDec(dtt.Rows(0)!mm_scont1))
       Assert.Equal(9517, CLN__STD.NTSCInt(dtt.Rows(0)!mm_codrepr1))
       Assert.Equal(18D, CLN__STD.NTSCDec(dtt.Rows(0)!mm_valore))
-      Assert.Equal(9517, CLN__STD.NTSCInt(Leggi("SELECT tm_codtes FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'").Rows(0)!tm_codtes))
+      Assert.Equal(9517, CLN__STD.NTSCInt(Leggi("SELECT tm_codtes FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie).Rows(0)!tm_codtes))
     Finally
       Pulisci()
     End Try

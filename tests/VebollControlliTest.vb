@@ -10,36 +10,36 @@ Public Class VebollControlliTest
   Private Const Cliente As Integer = 95000031
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
-  Private lstPulizia As New List(Of String)
+  Private lstPulizia As New List(Of Action)
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   ''' <summary>A company option of the documents (regdir), removed after the test.</summary>
   Private Sub Opzione(ByVal strNome As String, ByVal strValore As String)
-    Dim strWhere As String = "codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.' AND rd_nomprop = '" & strNome & "'"
-    Sql("DELETE FROM regdir WHERE " & strWhere)
-    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', ' ', '" & strNome & "', '" & strValore & "')")
-    lstPulizia.Add("DELETE FROM regdir WHERE " & strWhere)
+    Dim strWhere As String = "codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.' AND rd_nomprop = @p0"
+    Sql("DELETE FROM regdir WHERE " & strWhere, strNome)
+    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', ' ', @p0, @p1)", strNome, strValore)
+    lstPulizia.Add(Sub() Sql("DELETE FROM regdir WHERE " & strWhere, strNome))
   End Sub
 
   Private Sub Pulisci()
-    For Each strSQL As String In lstPulizia
-      Sql(strSQL)
+    For Each a As Action In lstPulizia
+      a()
     Next
     lstPulizia.Clear()
-    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEU5A'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEU5A'")
     Sql("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = 'VEU5A'")
@@ -72,13 +72,13 @@ Public Class VebollControlliTest
     Pulisci()
     If Leggi("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0 Then
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
-      lstPulizia.Add("DELETE FROM anaditac WHERE codditt = 'DEMO'")
+      lstPulizia.Add(Sub() Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'"))
     End If
     For i As Integer = 0 To aOpzioni.Length - 1 Step 2
       Opzione(aOpzioni(i), aOpzioni(i + 1))
     Next
     Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES (9541, 'Ordinaria 22', 22, 1)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente controlli', 1)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_listino) VALUES ('DEMO', @p0, 'C', 'Cliente controlli', 1)", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEU5A', 'Articolo controlli', 'PZ', 9541, 'N', 95000002)")
     Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
         "('DEMO', 'VEU5A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10, 'N', 0, ' '), ('DEMO', 'VEU5A', 9, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 8, 'N', 0, ' ')")
@@ -123,7 +123,7 @@ Public Class VebollControlliTest
   End Sub
 
   Private Function Movmag(ByVal strCol As String) As Decimal
-    Return CLN__STD.NTSCDec(Leggi("SELECT " & strCol & " FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_riga = 1").Rows(0)(0))
+    Return CLN__STD.NTSCDec(Leggi("SELECT " & strCol & " FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1 AND mm_riga = 1", Anno, Serie).Rows(0)(0))
   End Function
 
   ''' <summary>
@@ -175,7 +175,7 @@ Public Class VebollControlliTest
       Assert.True(Riga(2), String.Join(" | ", lstMsg))
       oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
       ' A document on approval (B 901) of another customer.
-      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 901, '" & Anno & "-01-05', 95000032)")
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', @p0, @p1, 901, @p2, 95000032)", Anno, Serie, New Date(Anno, 1, 5))
       Riapri(lNum)
       oCle.dttET.Rows(0)!et_flscdb = "S"
       oCle.dttETC.Rows(0)!tm_ccontr_1 = 95000002
@@ -194,7 +194,7 @@ Public Class VebollControlliTest
       lstMsg.Clear()
       Assert.False(oCle.SalvaDocumento("U"))
       Assert.Contains(lstMsg, Function(m) m.Contains("si riferisce al documento di conto visione") AndAlso m.Contains("non è intestato al conto"))
-      Sql("UPDATE testmag SET tm_conto = " & Cliente & " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_numdoc = 901 AND tm_serie = '" & Serie & "'")
+      Sql("UPDATE testmag SET tm_conto = @p0 WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_numdoc = 901 AND tm_serie = @p1", Cliente, Serie)
       lstMsg.Clear()
       Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
     Finally
@@ -213,8 +213,8 @@ Public Class VebollControlliTest
     Try
       ' A stock of 5 loaded by a received DDT (the progressives follow the movements).
       Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist) VALUES ('DEMO', 9542, 'Carico controlli', 1)")
-      Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant) VALUES ('DEMO', 'M', " & Anno & ", '" & Serie & "', 900, 1, 'VEU5A', 0, 9541, 9542, 5)")
-      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES ('DEMO', 'M', " & Anno & ", '" & Serie & "', 900, '" & Anno & "-01-05')")
+      Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant) VALUES ('DEMO', 'M', @p0, @p1, 900, 1, 'VEU5A', 0, 9541, 9542, 5)", Anno, Serie)
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc) VALUES ('DEMO', 'M', @p0, @p1, 900, @p2)", Anno, Serie, New Date(Anno, 1, 5))
       Sql("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_esist, ap_impeg, ap_ordin, ap_prenot) VALUES ('DEMO', 'VEU5A', 9541, 0, 5, 0, 0, 0)")
       Dim lNum As Integer = Nuovo()
       Assert.True(Riga(3), String.Join(" | ", lstMsg))
@@ -253,9 +253,9 @@ Public Class VebollControlliTest
     Prepara("VariazioneScorporoInEvasione", "-1")
     Try
       Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_scorpo) VALUES " &
-          "('DEMO', 'R', " & Anno & ", '" & Serie & "', 95401, " & Cliente & ", '" & Anno & "-03-01', 'N'), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 95402, " & Cliente & ", '" & Anno & "-03-01', 'N')")
+          "('DEMO', 'R', @p0, @p1, 95401, @p2, @p3, 'N'), ('DEMO', 'R', @p0, @p1, 95402, @p2, @p3, 'N')", Anno, Serie, Cliente, New Date(Anno, 3, 1))
       Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_quant, mo_quaeva, mo_prezzo, mo_codiva) VALUES " &
-          "('DEMO', 'R', " & Anno & ", '" & Serie & "', 95401, 1, 'VEU5A', 4, 0, 10, 9541), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 95402, 1, 'VEU5A', 4, 1, 10, 9541)")
+          "('DEMO', 'R', @p0, @p1, 95401, 1, 'VEU5A', 4, 0, 10, 9541), ('DEMO', 'R', @p0, @p1, 95402, 1, 'VEU5A', 4, 1, 10, 9541)", Anno, Serie)
       Nuovo()
       oCle.dttET.Rows(0)!et_scorpo = "S"
       Dim dttOrd As New DataTable
@@ -265,18 +265,18 @@ Public Class VebollControlliTest
       For Each lNumord As Integer In New Integer() {95401, 95402}
         dttOrd.Rows.Add("R", Anno, Serie, lNumord)
       Next
-      Dim strKey As String = " WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "' AND td_numord = "
+      Dim strKey As String = " WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = @p0 AND td_serie = @p1 AND td_numord = "
       lstMsg.Clear()
-      Assert.Equal("T", oCle.ImportaOrdini_VariazioneIndicazioneScorporo(Leggi("SELECT * FROM testord" & strKey & "95401"), dttOrd.Rows(0)))
+      Assert.Equal("T", oCle.ImportaOrdini_VariazioneIndicazioneScorporo(Leggi("SELECT * FROM testord" & strKey & "95401", Anno, Serie), dttOrd.Rows(0)))
       Assert.Contains(lstMsg, Function(m) m.Contains("reso correttamente con scorporo"))
-      Assert.Equal("S", CLN__STD.NTSCStr(Leggi("SELECT td_scorpo FROM testord" & strKey & "95401").Rows(0)(0)))
-      Dim dtrRiga As DataRow = Leggi("SELECT mo_prezzo, mo_preziva FROM movord WHERE codditt = 'DEMO' AND mo_serie = '" & Serie & "' AND mo_numord = 95401").Rows(0)
+      Assert.Equal("S", CLN__STD.NTSCStr(Leggi("SELECT td_scorpo FROM testord" & strKey & "95401", Anno, Serie).Rows(0)(0)))
+      Dim dtrRiga As DataRow = Leggi("SELECT mo_prezzo, mo_preziva FROM movord WHERE codditt = 'DEMO' AND mo_serie = @p0 AND mo_numord = 95401", Serie).Rows(0)
       Assert.Equal(10D, CLN__STD.NTSCDec(dtrRiga!mo_prezzo))
       Assert.Equal(12.2D, CLN__STD.NTSCDec(dtrRiga!mo_preziva))
       lstMsg.Clear()
-      Assert.Equal("S", oCle.ImportaOrdini_VariazioneIndicazioneScorporo(Leggi("SELECT * FROM testord" & strKey & "95402"), dttOrd.Rows(1)))
+      Assert.Equal("S", oCle.ImportaOrdini_VariazioneIndicazioneScorporo(Leggi("SELECT * FROM testord" & strKey & "95402", Anno, Serie), dttOrd.Rows(1)))
       Assert.Contains(lstMsg, Function(m) m.Contains("già stato evaso in parte") AndAlso m.Contains("La riga sarà scartata"))
-      Assert.Equal("N", CLN__STD.NTSCStr(Leggi("SELECT td_scorpo FROM testord" & strKey & "95402").Rows(0)(0)))
+      Assert.Equal("N", CLN__STD.NTSCStr(Leggi("SELECT td_scorpo FROM testord" & strKey & "95402", Anno, Serie).Rows(0)(0)))
     Finally
       Pulisci()
     End Try
@@ -303,7 +303,7 @@ Public Class VebollControlliTest
       oCle.nPeveIvaInc = 9541
       lstMsg.Clear()
       Assert.True(oCle.SalvaDocumento("U"), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = Leggi("SELECT mm_valstat FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' ORDER BY mm_riga")
+      Dim dtt As DataTable = Leggi("SELECT mm_valstat FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1 ORDER BY mm_riga", Anno, Serie)
       Assert.Equal(24D, CLN__STD.NTSCDec(dtt.Rows(0)!mm_valstat))
       Assert.Equal(33D, CLN__STD.NTSCDec(dtt.Rows(1)!mm_valstat))
     Finally

@@ -14,23 +14,23 @@ Public Class VebollEvasioneTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
     For Each strTab As String In New String() {"testmag", "testmagc"}
-      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
     Next
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEBEVA1', 'VEBEVA2')")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEBEVA1', 'VEBEVA2')")
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9511")
@@ -66,19 +66,19 @@ Public Class VebollEvasioneTest
       bAnaditac = True
     End If
     Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9512, 22)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente evasione')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente evasione')", Cliente)
     For Each strArt As String In New String() {"VEBEVA1", "VEBEVA2"}
-      Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', '" & strArt & "', 'Articolo evasione', 'PZ', 9512, 'N')")
+      Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', @p0, 'Articolo evasione', 'PZ', 9512, 'N')", strArt)
     Next
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9511, 'Magazzino evasione')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9511, 'Vendita evasione', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9511, 'DDT evasione', 9511, 9511)")
     Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9511, 'Pagamento evasione')")
     ' The saved customer order: 10 of VEBEVA1 and 4 of VEBEVA2 (2 packages), both open; VEBEVA1 committed 10.
-    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas) VALUES ('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", '2026-03-01', 'C')")
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_flevas) VALUES ('DEMO', 'R', @p0, @p1, 1, @p2, '2026-03-01', 'C')", Anno, Serie, Cliente)
     Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_magaz, mo_quant, mo_colli, mo_valore, mo_quaeva, mo_coleva, mo_flevas) VALUES " &
-        "('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, 1, 'VEBEVA1', 0, 9511, 10, 0, 50, 0, 0, 'C'), " &
-        "('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, 2, 'VEBEVA2', 0, 9511, 4, 2, 20, 0, 0, 'C')")
+        "('DEMO', 'R', @p0, @p1, 1, 1, 'VEBEVA1', 0, 9511, 10, 0, 50, 0, 0, 'C'), " &
+        "('DEMO', 'R', @p0, @p1, 1, 2, 'VEBEVA2', 0, 9511, 4, 2, 20, 0, 0, 'C')", Anno, Serie)
     Sql("INSERT INTO artpro (codditt, ap_codart, ap_magaz, ap_fase, ap_impeg, ap_vimpeg) VALUES ('DEMO', 'VEBEVA1', 9511, 0, 10, 50)")
   End Sub
 
@@ -100,8 +100,8 @@ Public Class VebollEvasioneTest
   End Sub
 
   Private Function RigaOrdine(ByVal nRiga As Integer) As DataRow
-    Return Leggi("SELECT mo_quaeva, mo_coleva, mo_flevas FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'R' AND mo_anno = " & Anno &
-                 " AND mo_serie = '" & Serie & "' AND mo_numord = 1 AND mo_riga = " & nRiga).Rows(0)
+    Return Leggi("SELECT mo_quaeva, mo_coleva, mo_flevas FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'R' AND mo_anno = @p0" &
+                 " AND mo_serie = @p1 AND mo_numord = 1 AND mo_riga = @p2", Anno, Serie, nRiga).Rows(0)
   End Function
 
   ''' <summary>
@@ -142,7 +142,7 @@ Public Class VebollEvasioneTest
       Assert.Equal(2, oCle.dttEC.Rows.Count)
       Assert.Equal(1, CLN__STD.NTSCInt(oCle.dttEC.Rows(0)!ec_ornum))
       Assert.True(oCle.SalvaDocumento("D"), String.Join(" | ", lstMsg))
-      Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'").Rows.Count)
+      Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie).Rows.Count)
       For nRiga As Integer = 1 To 2
         Assert.Equal(0D, CLN__STD.NTSCDec(RigaOrdine(nRiga)!mo_quaeva))
         Assert.Equal(0D, CLN__STD.NTSCDec(RigaOrdine(nRiga)!mo_coleva))

@@ -14,16 +14,16 @@ Public Class VebollSpeseNoteTest
   Private oCle As CLEVEBOLL
   Private bAnaditac As Boolean = False
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   Private Sub Pulisci()
-    Sql("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = " & Anno & " AND td_serie = '" & Serie & "'")
-    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = '" & Serie & "'")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testord WHERE codditt = 'DEMO' AND td_anno = @p0 AND td_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBNOT1'")
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9581")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9581")
@@ -56,24 +56,24 @@ Public Class VebollSpeseNoteTest
       bAnaditac = True
     End If
     ' The option of the DDTs among the company's document options, as the user sets it.
-    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', 'B', 'CumulaSpeseTraspInEvasNote', '" & nCumula & "')")
+    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', 'B', 'CumulaSpeseTraspInEvasNote', @p0)", CStr(nCumula))
     Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9581, 22)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente note')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente note')", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBNOT1', 'Articolo note', 'PZ', 9581, 'N')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9581, 'Magazzino note')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9581, 'Vendita note', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tprofor, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9581, 'DDT note', 'N', 9581, 9581)")
     ' Two orders with transport charges 7.00 and 5.00.
     Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_speacc, td_speaccv) VALUES " &
-        "('DEMO', 'R', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", 7, 0), ('DEMO', 'R', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", 5, 0)")
+        "('DEMO', 'R', @p0, @p1, 1, @p2, 7, 0), ('DEMO', 'R', @p0, @p1, 2, @p2, 5, 0)", Anno, Serie, Cliente)
     ' Two picking notes with charges 3.00 and 4.00: the first takes order 1, the second orders 1 and 2.
     Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_magaz, tm_tipobf, tm_valuta, tm_scorpo, tm_speacc, tm_speaccv) VALUES " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, " & Cliente & ", '2026-03-01', 9581, 9581, 0, 'N', 3, 0), " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, " & Cliente & ", '2026-03-02', 9581, 9581, 0, 'N', 4, 0)")
+        "('DEMO', 'W', @p0, @p1, 1, @p2, '2026-03-01', 9581, 9581, 0, 'N', 3, 0), " &
+        "('DEMO', 'W', @p0, @p1, 2, @p2, '2026-03-02', 9581, 9581, 0, 'N', 4, 0)", Anno, Serie, Cliente)
     Sql("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_magaz, mm_quant, mm_prezzo, mm_codiva, mm_ortipo, mm_oranno, mm_orserie, mm_ornum, mm_orriga, mm_nprflevas) VALUES " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 1, 1, 'VEBNOT1', 9581, 1, 10, 9581, 'R', " & Anno & ", '" & Serie & "', 1, 1, 'N'), " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 1, 'VEBNOT1', 9581, 2, 10, 9581, 'R', " & Anno & ", '" & Serie & "', 1, 2, 'N'), " &
-        "('DEMO', 'W', " & Anno & ", '" & Serie & "', 2, 2, 'VEBNOT1', 9581, 3, 10, 9581, 'R', " & Anno & ", '" & Serie & "', 2, 1, 'N')")
+        "('DEMO', 'W', @p0, @p1, 1, 1, 'VEBNOT1', 9581, 1, 10, 9581, 'R', @p0, @p1, 1, 1, 'N'), " &
+        "('DEMO', 'W', @p0, @p1, 2, 1, 'VEBNOT1', 9581, 2, 10, 9581, 'R', @p0, @p1, 1, 2, 'N'), " &
+        "('DEMO', 'W', @p0, @p1, 2, 2, 'VEBNOT1', 9581, 3, 10, 9581, 'R', @p0, @p1, 2, 1, 'N')", Anno, Serie)
   End Sub
 
   ''' <summary>A new DDT for the customer that imports the two notes picked; its transport charges.</summary>
@@ -83,7 +83,7 @@ Public Class VebollSpeseNoteTest
     oCle.dttET.Rows(0)!et_tipobf = 9581
     oCle.dttET.Rows(0)!et_magaz = 9581
     oCle.dttET.Rows(0)!et_causale = 9581
-    Dim dttNote As DataTable = oCle.oCldBoll.OpenRecordset("SELECT * FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' ORDER BY tm_numdoc")
+    Dim dttNote As DataTable = oCle.oCldBoll.OpenRecordsetPar("SELECT * FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = @p0 AND tm_serie = @p1 ORDER BY tm_numdoc", CLE__APP.DBTIPO.DBAZI, Anno, Serie)
     Assert.Equal(2, dttNote.Rows.Count)
     Assert.True(oCle.ImportaNote(dttNote), String.Join(" | ", lstMsg))
     Assert.Equal(3, oCle.dttEC.Rows.Count)

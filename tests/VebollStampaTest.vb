@@ -12,21 +12,21 @@ Public Class VebollStampaTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
     Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_nomprop LIKE 'QueryStampa%'")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
-    Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_serie = '" & Serie & "'")
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
+    Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_serie = @p0", Serie)
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9303, 9304, 9305)")
     Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga IN (9303, 9304)")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
   End Sub
 
   ''' <summary>The entity as the document screen makes it; a customer whose own document type is 9303; two warehouses of plants 1 and 2.</summary>
@@ -45,7 +45,7 @@ Public Class VebollStampaTest
     Assert.True(oCle.Init(oApp, Nothing, oComm, "", False, "", ""), String.Join(" | ", lstMsg))
     oCle.strDittaCorrente = oApp.Ditta
     Pulisci()
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_descr2, an_codtpbf) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente stampa', ' ', 9303)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_descr2, an_codtpbf) VALUES ('DEMO', @p0, 'C', 'Cliente stampa', ' ', 9303)", Cliente)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf) VALUES ('DEMO', 9303, 'Tipo del cliente'), ('DEMO', 9304, 'Tipo del cliente in serie'), ('DEMO', 9305, 'Tipo della serie')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_codstab) VALUES ('DEMO', 9303, 'Magazzino stabilimento 1', 1), ('DEMO', 9304, 'Magazzino stabilimento 2', 2)")
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
@@ -61,9 +61,9 @@ Public Class VebollStampaTest
     Try
       Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES " &
           "('DEMO', 'BSVEBOLL', 'Opzioni', '.', ' ', 'QueryStampa1', 'UPDATE tabellainesistente SET x = 1'), " &
-          "('DEMO', 'BSVEBOLL', 'Opzioni', '.', ' ', 'QueryStampa2', 'UPDATE anagra SET an_descr2 = ''Stampato'' WHERE codditt = ''DEMO'' AND an_conto = " & Cliente & "')")
+          "('DEMO', 'BSVEBOLL', 'Opzioni', '.', ' ', 'QueryStampa2', @p0)", "UPDATE anagra SET an_descr2 = 'Stampato' WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
       Assert.True(oCle.RunQueryBeforePrint("BSVEBOLL"), String.Join(" | ", lstMsg))
-      Assert.Equal("Stampato", CLN__STD.NTSCStr(Leggi("SELECT an_descr2 FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente).Rows(0)(0)))
+      Assert.Equal("Stampato", CLN__STD.NTSCStr(Leggi("SELECT an_descr2 FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente).Rows(0)(0)))
     Finally
       Pulisci()
     End Try
@@ -77,14 +77,14 @@ Public Class VebollStampaTest
   Public Sub Duplica_TipoBFDaContoESerie()
     Prepara()
     Try
-      Sql("INSERT INTO trktpbf (codditt, tkt_tipork, tkt_conto, tkt_serie, tkt_tipobf) VALUES ('DEMO', 'B', " & Cliente & ", '" & Serie & "', 9304), ('DEMO', 'B', 0, '" & Serie & "', 9305)")
+      Sql("INSERT INTO trktpbf (codditt, tkt_tipork, tkt_conto, tkt_serie, tkt_tipobf) VALUES ('DEMO', 'B', @p0, @p1, 9304), ('DEMO', 'B', 0, @p1, 9305)", Cliente, Serie)
       Dim strTipobf As String = "1", strSerie As String = Serie
       Assert.True(oCle.Duplica_CalcolaTipoBF(Cliente, "DEMO", "B", strTipobf, strSerie))
       Assert.Equal("9304", strTipobf)
-      Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_conto <> 0 AND tkt_serie = '" & Serie & "'")
+      Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_conto <> 0 AND tkt_serie = @p0", Serie)
       Assert.True(oCle.Duplica_CalcolaTipoBF(Cliente, "DEMO", "B", strTipobf, strSerie))
       Assert.Equal("9303", strTipobf)
-      Sql("UPDATE anagra SET an_codtpbf = 0 WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+      Sql("UPDATE anagra SET an_codtpbf = 0 WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
       Assert.True(oCle.Duplica_CalcolaTipoBF(Cliente, "DEMO", "B", strTipobf, strSerie))
       Assert.Equal("9305", strTipobf)
       strTipobf = "1"

@@ -10,12 +10,12 @@ Public Class VebollTerminaleTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   Private Sub Pulisci()
-    Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_liv2 = '" & Layout & "'")
+    Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_liv2 = @p0", Layout)
     Sql("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_code = '8009990001412'")
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEBTER1', 'VEBTER2')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9542")

@@ -13,12 +13,12 @@ Public Class VebollTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private lstPulizia As New List(Of String)
@@ -36,11 +36,11 @@ Public Class VebollTest
       Sql(strSQL)
     Next
     lstPulizia.Clear()
-    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEB500A', 'VEB500B', 'VEB500K')")
     Sql("DELETE FROM artkit WHERE codditt = 'DEMO' AND ak_codart = 'VEB500K'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart IN ('VEB500A', 'VEB500B')")
@@ -79,13 +79,13 @@ Public Class VebollTest
     Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9522, 22)")
     ' A customer with payment terms 9501, price list 1 and a head discount; two articles with their VAT and sales counter-account,
     ' priced in list 1, the second with a discount for the customer.
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino, an_scont1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente documenti', 9501, 1, 3)")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_listino, an_scont1) VALUES ('DEMO', @p0, 'C', 'Cliente documenti', 9501, 1, 3)", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEB500A', 'Articolo A', 'PZ', 9522, 'N', 95000002)")
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp) VALUES ('DEMO', 'VEB500B', 'Articolo B', 'PZ', 9522, 'N', 95000002)")
     Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas) VALUES " &
         "('DEMO', 'VEB500A', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 10.5, 'N', 0, ' '), ('DEMO', 'VEB500B', 1, 0, 0, 0, 0, 0, 0, ' ', 0, 0, 4, 'N', 0, ' ')")
     Sql("INSERT INTO sconti (codditt, so_codart, so_clscar, so_conto, so_clscan, so_coddest, so_codtpro, so_fase, so_unmis, so_daquant, so_aquant, so_scont1, so_scont2, so_scont3, so_scont4, so_scont5, so_scont6) VALUES " &
-        "('DEMO', 'VEB500B', 0, " & Cliente & ", 0, 0, 0, 0, ' ', 0, 0, 50, 0, 0, 0, 0, 0)")
+        "('DEMO', 'VEB500B', 0, @p0, 0, 0, 0, 0, ' ', 0, 0, 50, 0, 0, 0, 0, 0)", Cliente)
   End Sub
 
   ''' <summary>A row as the grid gives it: the article code typed in a new row, then the quantity; saved.</summary>
@@ -152,19 +152,19 @@ Public Class VebollTest
       Assert.True(oCle.RecordSalva(1, True, Nothing), String.Join(" | ", lstMsg))
       Assert.Equal(24.35D, CLN__STD.NTSCDec(oCle.dttET.Rows(0)!et_totdoc))
       Riga("VEB500B", 3)
-      Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
+      Dim strChiave As String = " WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1"
       ' Without an activation key the entity's save of a new document is refused by the licence's
       ' expiry check (TestPreSalvaSTD, CheckExpireDate); nothing is written.
       lstMsg.Clear()
       Assert.False(oCle.SalvaDocumento("N"))
       Assert.Contains(lstMsg, Function(m) m.Contains("scadenza della chiave di attivazione"))
-      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave, Anno, Serie).Rows.Count)
       ' Behind that check (as CrgsofTest saves): the instalments computed by the entity as its save
       ' does after the check (CLEVEBOLL.SalvaDocumento), then the data class writes the document as
       ' the entity handed it over; opened again, it is saved and deleted by the entity.
       Assert.True(oCle.CalcolaScadenzeStandard(False), String.Join(" | ", lstMsg))
       Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc, tm_datsca_1, tm_impsca_1, tm_datsca_2, tm_impsca_2, tm_tippaga_2 FROM testmag" & strChiave)
+      Dim dtt As DataTable = Leggi("SELECT tm_numdoc, tm_totmerce, tm_totdoc, tm_datsca_1, tm_impsca_1, tm_datsca_2, tm_impsca_2, tm_tippaga_2 FROM testmag" & strChiave, Anno, Serie)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(lNum, CLN__STD.NTSCInt(dtt.Rows(0)!tm_numdoc))
       Assert.Equal(25.67D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_totmerce))
@@ -175,7 +175,7 @@ Public Class VebollTest
       Assert.Equal(New Date(Anno, 5, 10), CLN__STD.NTSCDate(dtt.Rows(0)!tm_datsca_2))
       Assert.Equal(15.66D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_impsca_2))
       Assert.Equal(2, CLN__STD.NTSCInt(dtt.Rows(0)!tm_tippaga_2))
-      Assert.Equal(21D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movmag" & strChiave.Replace("tm_", "mm_") & " AND mm_codart = 'VEB500A'").Rows(0)!mm_valore))
+      Assert.Equal(21D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movmag" & strChiave.Replace("tm_", "mm_") & " AND mm_codart = 'VEB500A'", Anno, Serie).Rows(0)!mm_valore))
       Assert.Equal(2, oCle.LegNuma("B", Serie, Anno))
       ' The stock of the article in the warehouse follows the sale (its causal unloads to a customer).
       Dim strArtpro As String = "SELECT ap_esist, ap_scacli FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEB500A' AND ap_magaz = 9501"
@@ -191,8 +191,8 @@ Public Class VebollTest
       Assert.Equal("N", CLN__STD.NTSCStr(oCle.dttET.Rows(0)!et_flcont))
       Assert.Equal("N", CLN__STD.NTSCStr(oCle.dttET.Rows(0)!et_flprov))
       Assert.True(oCle.SalvaDocumento("D"), String.Join(" | ", lstMsg))
-      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave).Rows.Count)
-      Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag" & strChiave.Replace("tm_", "mm_")).Rows.Count)
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag" & strChiave, Anno, Serie).Rows.Count)
+      Assert.Equal(0, Leggi("SELECT mm_riga FROM movmag" & strChiave.Replace("tm_", "mm_"), Anno, Serie).Rows.Count)
       Assert.Equal(0D, CLN__STD.NTSCDec(Leggi(strArtpro).Rows(0)!ap_esist))
     Finally
       Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9501")
@@ -210,7 +210,7 @@ Public Class VebollTest
   <Fact>
   Public Sub SalvaRifiutatoDalBloccoOperatore()
     Prepara()
-    Sql("INSERT INTO accconf (codditt, ac_opnome, ac_tipo, ac_riga, ac_operaz, ac_serie, ac_tipobf, ac_codmaga, ac_caumag, ac_caucon) VALUES ('DEMO', '" & oCle.oApp.User.Nome & "', 'B', 9501, 'INS', ' ', 9501, 0, 0, 0)")
+    Sql("INSERT INTO accconf (codditt, ac_opnome, ac_tipo, ac_riga, ac_operaz, ac_serie, ac_tipobf, ac_codmaga, ac_caumag, ac_caucon) VALUES ('DEMO', @p0, 'B', 9501, 'INS', ' ', 9501, 0, 0, 0)", oCle.oApp.User.Nome)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
     Try
       oCle.oApp.oGvar.bGestAccconf = True
@@ -266,7 +266,7 @@ Public Class VebollTest
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9501, 'Vendita documenti', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9501, 'DDT documenti', 9501, 9501)")
     Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9501, 'Pagamento documenti')")
-    Sql("UPDATE anagra SET an_fido = 10 WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("UPDATE anagra SET an_fido = 10 WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Try
       Dim lNum As Integer = Nuovo()
       oCle.dttET.Rows(0)!et_magaz = 9501
@@ -288,7 +288,7 @@ Public Class VebollTest
       Assert.False(oCle.SalvaDocumento("U"))
       Assert.Contains(lstMsg, Function(m) m.Contains("superiore al fido"))
       Assert.Contains(lstMsg, Function(m) m.Contains("A causa dello sforamento FIDO non è possibile salvare il documento."))
-      Assert.Equal(2D, CLN__STD.NTSCDec(Leggi("SELECT mm_quant FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'").Rows(0)!mm_quant))
+      Assert.Equal(2D, CLN__STD.NTSCDec(Leggi("SELECT mm_quant FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie).Rows(0)!mm_quant))
     Finally
       Sql("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9501")
       Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9501")
@@ -315,7 +315,7 @@ Public Class VebollTest
       oPrimo.nControllaConcorrenzaOggetti = 1
       Dim ds As New DataSet
       Assert.True(oPrimo.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
-      Assert.Equal(1, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_anno = " & Anno & " AND dl_serie = '" & Serie & "' AND dl_numdoc = " & lNum).Rows.Count)
+      Assert.Equal(1, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_anno = @p0 AND dl_serie = @p1 AND dl_numdoc = @p2", Anno, Serie, lNum).Rows.Count)
       ' The same document opened by a second screen.
       Dim oSecondo As CLEVEBOLL = Entita()
       oSecondo.nControllaConcorrenzaOggetti = 1
@@ -328,9 +328,9 @@ Public Class VebollTest
       Assert.False(oSecondo.SalvaDocumento("U"))
       Assert.Contains(lstMsg, Function(m) m.Contains("un altro operatore lo aveva già"))
       Assert.True(oPrimo.DocumentLockRemove())
-      Assert.Equal(0, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_numdoc = " & lNum & " AND dl_serie = '" & Serie & "'").Rows.Count)
+      Assert.Equal(0, Leggi("SELECT dl_opnome FROM doclock WHERE codditt = 'DEMO' AND dl_numdoc = @p0 AND dl_serie = @p1", lNum, Serie).Rows.Count)
     Finally
-      Sql("DELETE FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_serie = '" & Serie & "'")
+      Sql("DELETE FROM doclock WHERE codditt = 'DEMO' AND dl_tipork = 'B' AND dl_serie = @p0", Serie)
       Pulisci()
     End Try
   End Sub
@@ -370,7 +370,7 @@ Public Class VebollTest
       Riga("VEB500A", 2)
       Riga("VEB500B", 3)
       Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
-      Sql("UPDATE movmag SET mm_inarquaeva = 2 WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' AND mm_riga = 1")
+      Sql("UPDATE movmag SET mm_inarquaeva = 2 WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1 AND mm_riga = 1", Anno, Serie)
       Dim ds As New DataSet
       Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
       Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
@@ -440,7 +440,7 @@ Public Class VebollTest
       lstMsg.Clear()
       Assert.False(oCle.SalvaDocumento("N"))
       Assert.Contains(lstMsg, Function(m) m.Contains("Impostare prima il conto cliente/fornitore"))
-      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'").Rows.Count)
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie).Rows.Count)
     Finally
       Pulisci()
     End Try
@@ -493,9 +493,9 @@ Public Class VebollTest
   Public Sub DisponibilitaPerCommessa()
     Prepara()
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist) VALUES ('DEMO', 9502, 'Carico commessa', 1)")
-    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, 1, 'VEB500A', 0, 9502, 9502, 10, 95001)")
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca) VALUES ('DEMO', 'B', @p0, @p1, 900, 1, 'VEB500A', 0, 9502, 9502, 10, 95001)", Anno, Serie)
     Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_fase, mo_magaz, mo_quant, mo_quaeva, mo_flevas, mo_commeca) VALUES " &
-        "('DEMO', 'R', " & Anno & ", 'V', 95001, 1, 'VEB500A', 0, 9502, 4, 1, 'C', 95001), ('DEMO', 'O', " & Anno & ", 'V', 95001, 1, 'VEB500A', 0, 9502, 6, 0, 'C', 95001)")
+        "('DEMO', 'R', @p0, 'V', 95001, 1, 'VEB500A', 0, 9502, 4, 1, 'C', 95001), ('DEMO', 'O', @p0, 'V', 95001, 1, 'VEB500A', 0, 9502, 6, 0, 'C', 95001)", Anno)
     Try
       lstMsg.Clear()
       Assert.True(oCle.GetDisponibilitaCommessa("VEB500A", 0, 9502, 95001), String.Join(" | ", lstMsg))
@@ -505,7 +505,7 @@ Public Class VebollTest
       Assert.Contains("Impegnato: 3", strMsg)
       Assert.Contains("Disponibilità: 13", strMsg)
     Finally
-      Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = 'V' AND mo_numord = 95001")
+      Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = 'V' AND mo_numord = 95001", Anno)
       Sql("DELETE FROM tabcaum WHERE codditt = 'DEMO' AND tb_codcaum = 9502")
       Pulisci()
     End Try
@@ -547,7 +547,7 @@ Public Class VebollTest
   Public Sub ImpegniClienteApertiERegistro()
     Prepara()
     Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_quant, mo_quaeva, mo_flevas) VALUES " &
-        "('DEMO', 'V', " & Anno & ", 'V', 95002, 1, 'VEB500A', 4, 1, 'C'), ('DEMO', 'V', " & Anno & ", 'V', 95002, 2, 'VEB500A', 9, 0, 'S'), ('DEMO', 'R', " & Anno & ", 'V', 95002, 1, 'VEB500A', 5, 0, 'C')")
+        "('DEMO', 'V', @p0, 'V', 95002, 1, 'VEB500A', 4, 1, 'C'), ('DEMO', 'V', @p0, 'V', 95002, 2, 'VEB500A', 9, 0, 'S'), ('DEMO', 'R', @p0, 'V', 95002, 1, 'VEB500A', 5, 0, 'C')", Anno)
     Try
       Dim dIca As Decimal = 0
       oCle.GetImpIca(dIca, "VEB500A")
@@ -557,7 +557,7 @@ Public Class VebollTest
       Assert.Equal(1, oCle.nControllaConcorrenzaOggetti)
     Finally
       Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'OPZIONI' AND rd_nomprop = 'ControllaConcorrenzaOggetti'")
-      Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = " & Anno & " AND mo_serie = 'V' AND mo_numord = 95002")
+      Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = 'V' AND mo_numord = 95002", Anno)
       Pulisci()
     End Try
   End Sub

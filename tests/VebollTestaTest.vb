@@ -15,13 +15,13 @@ Public Class VebollTestaTest
   Private oApp As CLE__APP
   Private oComm As CLELBMENU
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
   Private Sub Pulisci()
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM tabvalu WHERE tb_codvalu = " & Valuta)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM tabvalu WHERE tb_codvalu = @p0", Valuta)
     Sql("DELETE FROM tabpaga WHERE tb_codpaga IN (9528, 9529)")
   End Sub
 
@@ -39,7 +39,7 @@ Public Class VebollTestaTest
     oCle.strDittaCorrente = oApp.Ditta
     Assert.True(oCle.InitExt(), String.Join(" | ", lstMsg))
     Pulisci()
-    Sql("INSERT INTO tabvalu (codditt, tb_codvalu, tb_desvalu, tb_moltdiv, tb_ndec) VALUES ('DEMO', " & Valuta & ", 'Valuta testa', 'D', 2)")
+    Sql("INSERT INTO tabvalu (codditt, tb_codvalu, tb_desvalu, tb_moltdiv, tb_ndec) VALUES ('DEMO', @p0, 'Valuta testa', 'D', 2)", Valuta)
     Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, oCle.LegNuma("B", Serie, Anno), ""), String.Join(" | ", lstMsg))
     Return oCle.dttET.Rows(0)
   End Function

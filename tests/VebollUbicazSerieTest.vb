@@ -13,12 +13,12 @@ Public Class VebollUbicazSerieTest
   Private oCle As CLEVEBOLL
   Private lstPulizia As New List(Of String)
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
@@ -27,14 +27,14 @@ Public Class VebollUbicazSerieTest
     Next
     lstPulizia.Clear()
     For Each strSerie As String In {Serie, SerieCopia}
-      Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & strSerie & "'")
-      Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & strSerie & "'")
-      Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & strSerie & "'")
-      Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & strSerie & "' AND tb_numcodl = " & Anno)
+      Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", Anno, strSerie)
+      Sql("DELETE FROM testmagc WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1", Anno, strSerie)
+      Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", Anno, strSerie)
+      Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", strSerie, Anno)
     Next
     Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.' AND rd_nomprop = 'CoerenzaSerieTipobf'")
     Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_tipobf IN (9571, 9572)")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEY7A'")
     Sql("DELETE FROM artmaga WHERE codditt = 'DEMO' AND am_codart = 'VEY7A'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEY7A'")
@@ -67,7 +67,7 @@ Public Class VebollUbicazSerieTest
       lstPulizia.Add("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     End If
     Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES (9571, 'Ordinaria 22', 22, 1)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente ubicazioni')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente ubicazioni')", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_controp, ar_gesubic, ar_ubicaz) VALUES ('DEMO', 'VEY7A', 'Articolo ubicazioni', 'PZ', 9571, 'N', 95000002, 'S', 'GEN01')")
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9571, 'Magazzino vendite'), ('DEMO', 9572, 'Magazzino deposito'), ('DEMO', 9573, 'Magazzino transito')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9571, 'Vendita ubicazioni', -1, 1, 0, 0, 0, 'N', 'V')")
@@ -122,7 +122,7 @@ Public Class VebollUbicazSerieTest
       Riga(9573)
       Assert.True(oCle.TestPreSalvaTestmag_CheckUbicaz(), String.Join(" | ", lstMsg))
       oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
-      Dim dtt As DataTable = Leggi("SELECT mm_magaz2, mm_ubicaz2 FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "' ORDER BY mm_riga")
+      Dim dtt As DataTable = Leggi("SELECT mm_magaz2, mm_ubicaz2 FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'B' AND mm_anno = @p0 AND mm_serie = @p1 ORDER BY mm_riga", Anno, Serie)
       Assert.Equal(2, dtt.Rows.Count)
       Assert.Equal("B2", CLN__STD.NTSCStr(dtt.Rows(0)!mm_ubicaz2).Trim)
       Assert.Equal("GEN01", CLN__STD.NTSCStr(dtt.Rows(1)!mm_ubicaz2).Trim)
@@ -140,7 +140,7 @@ Public Class VebollUbicazSerieTest
     Prepara()
     Try
       Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', ' ', 'CoerenzaSerieTipobf', '-1')")
-      Sql("INSERT INTO trktpbf (codditt, tkt_tipork, tkt_serie, tkt_conto, tkt_tipobf) VALUES ('DEMO', 'B', '" & SerieCopia & "', 0, 9572)")
+      Sql("INSERT INTO trktpbf (codditt, tkt_tipork, tkt_serie, tkt_conto, tkt_tipobf) VALUES ('DEMO', 'B', @p0, 0, 9572)", SerieCopia)
       Dim lNum As Integer = Nuovo()
       Riga(0)
       oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
@@ -152,7 +152,7 @@ Public Class VebollUbicazSerieTest
       Assert.True(oCle.DuplicaDoc("B", Anno, SerieCopia, lCopia, 0, 0), String.Join(" | ", lstMsg))
       Assert.Equal(9572, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_tipobf))
       oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False)
-      Dim dtt As DataTable = Leggi("SELECT tm_tipobf FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & SerieCopia & "' AND tm_numdoc = " & lCopia)
+      Dim dtt As DataTable = Leggi("SELECT tm_tipobf FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = @p2", Anno, SerieCopia, lCopia)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(9572, CLN__STD.NTSCInt(dtt.Rows(0)!tm_tipobf))
     Finally

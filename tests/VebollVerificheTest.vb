@@ -12,36 +12,36 @@ Public Class VebollVerificheTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
   Private oComm As CLELBMENU
-  Private lstPulizia As New List(Of String)
+  Private lstPulizia As New List(Of Action)
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   ''' <summary>A company option of the document type B (regdir), removed after the test.</summary>
   Private Sub Opzione(ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String, ByVal strNome As String, ByVal strValore As String)
-    Dim strWhere As String = "codditt = 'DEMO' AND rd_liv1 = '" & strLiv1 & "' AND rd_liv2 = '" & strLiv2 & "' AND rd_liv3 = '" & strLiv3 & "' AND rd_nomprop = '" & strNome & "'"
-    Sql("DELETE FROM regdir WHERE " & strWhere)
-    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', '" & strLiv1 & "', '" & strLiv2 & "', '" & strLiv3 & "', ' ', '" & strNome & "', '" & strValore & "')")
-    lstPulizia.Add("DELETE FROM regdir WHERE " & strWhere)
+    Dim strWhere As String = "codditt = 'DEMO' AND rd_liv1 = @p0 AND rd_liv2 = @p1 AND rd_liv3 = @p2 AND rd_nomprop = @p3"
+    Sql("DELETE FROM regdir WHERE " & strWhere, strLiv1, strLiv2, strLiv3, strNome)
+    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', @p0, @p1, @p2, ' ', @p3, @p4)", strLiv1, strLiv2, strLiv3, strNome, strValore)
+    lstPulizia.Add(Sub() Sql("DELETE FROM regdir WHERE " & strWhere, strLiv1, strLiv2, strLiv3, strNome))
   End Sub
 
   Private Sub Pulisci()
-    For Each strSQL As String In lstPulizia
-      Sql(strSQL)
+    For Each a As Action In lstPulizia
+      a()
     Next
     lstPulizia.Clear()
-    Dim strDoc As String = " WHERE codditt = 'DEMO' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'"
-    Sql("DELETE FROM testmag" & strDoc)
-    Sql("DELETE FROM testmagc" & strDoc)
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
-    Sql("DELETE FROM allole WHERE codditt = 'DEMO' AND ao_annodoc = " & Anno & " AND ao_seriedoc = '" & Serie & "'")
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
+    Dim strDoc As String = " WHERE codditt = 'DEMO' AND tm_anno = @p0 AND tm_serie = @p1"
+    Sql("DELETE FROM testmag" & strDoc, Anno, Serie)
+    Sql("DELETE FROM testmagc" & strDoc, Anno, Serie)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM allole WHERE codditt = 'DEMO' AND ao_annodoc = @p0 AND ao_seriedoc = @p1", Anno, Serie)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEH2A'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEH2A'")
     Sql("DELETE FROM lotcpro WHERE codditt = 'DEMO' AND lp_codart = 'VEH2A'")
@@ -51,7 +51,7 @@ Public Class VebollVerificheTest
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9531")
     Sql("DELETE FROM tabpaga WHERE tb_codpaga = 9531")
     Sql("DELETE FROM tabappa WHERE codditt = 'DEMO' AND tb_codappa IN (9531, 9532)")
-    Sql("DELETE FROM dichint WHERE codditt = 'DEMO' AND di_anno = " & Anno & " AND di_numero = 9531")
+    Sql("DELETE FROM dichint WHERE codditt = 'DEMO' AND di_anno = @p0 AND di_numero = 9531", Anno)
   End Sub
 
   ''' <summary>The entity as the document screen makes it, and a customer, an article, a warehouse, a causal that unloads, a kind of note and a payment.</summary>
@@ -73,11 +73,11 @@ Public Class VebollVerificheTest
     Pulisci()
     If Leggi("SELECT codditt FROM anaditac WHERE codditt = 'DEMO'").Rows.Count = 0 Then
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
-      lstPulizia.Add("DELETE FROM anaditac WHERE codditt = 'DEMO'")
+      lstPulizia.Add(Sub() Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'"))
     End If
     Sql("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq, tb_tipiva) VALUES (9531, 'Ordinaria 22', 22, 1), (9532, 'Non imponibile art. 8', 0, 3)")
-    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & Cliente & ", 'C', 'Cliente verifiche')")
-    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gesubic) VALUES ('DEMO', 'VEH2A', 'Articolo verifiche', 'PZ', " & nCodiva & ", 'N', 'N')")
+    Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente verifiche')", Cliente)
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gesubic) VALUES ('DEMO', 'VEH2A', 'Articolo verifiche', 'PZ', @p0, 'N', 'N')", nCodiva)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES ('DEMO', 9531, 'Magazzino verifiche')")
     Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES ('DEMO', 9531, 'Vendita verifiche', -1, 1, 0, 0, 0, 'N', 'V')")
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES ('DEMO', 9531, 'DDT verifiche', 9531, 9531)")
@@ -132,7 +132,7 @@ Public Class VebollVerificheTest
   End Sub
 
   Private Function Salvati() As Integer
-    Return Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'").Rows.Count
+    Return Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie).Rows.Count
   End Function
 
   ''' <summary>
@@ -144,8 +144,8 @@ Public Class VebollVerificheTest
     Prepara(9531)
     Try
       Sql("INSERT INTO tabappa (codditt, tb_codappa, tb_desappa, tb_conto, tb_idcig, tb_idcup, tb_riford, tb_datainival, tb_datafinval, tb_chiuso) VALUES " &
-          "('DEMO', 9531, 'Appalto scuole', " & Cliente & ", 'CIG9531', 'CUP9531', 'Ord. 12', '2020-01-01', '2099-12-31', 'N'), " &
-          "('DEMO', 9532, 'Appalto chiuso', " & Cliente & ", 'CIG9532', 'CUP9532', 'Ord. 13', '2020-01-01', '2099-12-31', 'S')")
+          "('DEMO', 9531, 'Appalto scuole', @p0, 'CIG9531', 'CUP9531', 'Ord. 12', '2020-01-01', '2099-12-31', 'N'), " &
+          "('DEMO', 9532, 'Appalto chiuso', @p0, 'CIG9532', 'CUP9532', 'Ord. 13', '2020-01-01', '2099-12-31', 'S')", Cliente)
       Nuovo()
       oCle.dttET.Rows(0)!et_codappa = 9531
       Assert.Equal(9531, CLN__STD.NTSCInt(oCle.dttET.Rows(0)!et_codappa))
@@ -207,10 +207,10 @@ Public Class VebollVerificheTest
       Sql("UPDATE anaditac SET ac_di2dich = 'S' WHERE codditt = 'DEMO'")
       Opzione("BSDIGEDI", "OPZIONI", ".", "CollegaMGDI", "-1")
       Sql("INSERT INTO dichint (codditt, di_tipo, di_anno, di_numero, di_conto, di_tipodich, di_impmaxplaf, di_datainval, di_datascad) VALUES " &
-          "('DEMO', 'C', " & Anno & ", 9531, " & Cliente & ", '1', 1000, '2026-01-01', '2026-12-31')")
+          "('DEMO', 'C', @p0, 9531, @p1, '1', 1000, '2026-01-01', '2026-12-31')", Anno, Cliente)
       ' An earlier DDT of the customer took 500 of it.
-      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, " & Cliente & ")")
-      Sql("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_dianno, tm_dinumero, tm_diimporto) VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', 900, " & Anno & ", 9531, 500)")
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto) VALUES ('DEMO', 'B', @p0, @p1, 900, @p2)", Anno, Serie, Cliente)
+      Sql("INSERT INTO testmagc (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_dianno, tm_dinumero, tm_diimporto) VALUES ('DEMO', 'B', @p0, @p1, 900, @p0, 9531, 500)", Anno, Serie)
       ' The declarations of intent are a module of the company's key (bit 2097152 of its masks), as a licensed company's entity holds it.
       oCle.lModuliSupDittaDitt = 2097152
       Nuovo()
@@ -230,17 +230,17 @@ Public Class VebollVerificheTest
       lstMsg.Clear()
       Assert.False(oCle.TestPreSalvaTestmag_CheckDichint(strTipo))
       Assert.Contains(lstMsg, Function(m) m.Contains("SFORAMENTO") AndAlso m.Contains("1300") AndAlso m.Contains("Impossibile salvare"))
-      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc <> 900").Rows.Count)
+      Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc <> 900", Anno, Serie).Rows.Count)
       ' When the earlier DDT took 100, the 800 fit: the DDT is saved with its share of the declaration.
-      Sql("UPDATE testmagc SET tm_diimporto = 100 WHERE codditt = 'DEMO' AND tm_serie = '" & Serie & "' AND tm_numdoc = 900")
+      Sql("UPDATE testmagc SET tm_diimporto = 100 WHERE codditt = 'DEMO' AND tm_serie = @p0 AND tm_numdoc = 900", Serie)
       Assert.True(oCle.TestPreSalvaTestmag_CheckDichint(strTipo), String.Join(" | ", lstMsg))
       ScriviDocumento()
-      Dim dtt As DataTable = Leggi("SELECT tm_dinumero, tm_diimporto FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "' AND tm_numdoc <> 900")
+      Dim dtt As DataTable = Leggi("SELECT tm_dinumero, tm_diimporto FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc <> 900", Anno, Serie)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(9531, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dinumero))
       Assert.Equal(800D, CLN__STD.NTSCDec(dtt.Rows(0)!tm_diimporto))
     Finally
-      Sql("UPDATE anaditac SET ac_di2dich = '" & strDi2 & "' WHERE codditt = 'DEMO'")
+      Sql("UPDATE anaditac SET ac_di2dich = @p0 WHERE codditt = 'DEMO'", strDi2)
       Pulisci()
     End Try
   End Sub
@@ -265,7 +265,7 @@ Public Class VebollVerificheTest
       ScriviDocumento()
       Assert.False(oComm.CreazionePDFDocumento("DEMO", "B", Anno, Serie, lNum, 0, False))
       Assert.Contains(lstMsg, Function(m) m.Contains("BSVEBOLL.RPT") AndAlso m.Contains("non trovato"))
-      Assert.Equal(0, Leggi("SELECT ao_nomedoc FROM allole WHERE codditt = 'DEMO' AND ao_annodoc = " & Anno & " AND ao_seriedoc = '" & Serie & "'").Rows.Count)
+      Assert.Equal(0, Leggi("SELECT ao_nomedoc FROM allole WHERE codditt = 'DEMO' AND ao_annodoc = @p0 AND ao_seriedoc = @p1", Anno, Serie).Rows.Count)
       ' With the layout: the PDF is written and attached.
       IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strRpt))
       IO.File.WriteAllText(strRpt, "TABLE testmag tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_totdoc" & vbLf)
@@ -273,8 +273,8 @@ Public Class VebollVerificheTest
       Riga(3, 10D, 9531)
       ScriviDocumento()
       Assert.True(oComm.CreazionePDFDocumento("DEMO", "B", Anno, Serie, lNum, 0, False), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = Leggi("SELECT ao_nomedoc, ao_cartella FROM allole WHERE codditt = 'DEMO' AND ao_tipo = 'O' AND ao_tipodoc = 'B' AND ao_annodoc = " & Anno &
-                                   " AND ao_seriedoc = '" & Serie & "' AND ao_numdoc = " & lNum)
+      Dim dtt As DataTable = Leggi("SELECT ao_nomedoc, ao_cartella FROM allole WHERE codditt = 'DEMO' AND ao_tipo = 'O' AND ao_tipodoc = 'B' AND ao_annodoc = @p0" &
+                                   " AND ao_seriedoc = @p1 AND ao_numdoc = @p2", Anno, Serie, lNum)
       Assert.Equal(1, dtt.Rows.Count)
       Dim strPdf As String = IO.Path.Combine(CLN__STD.NTSCStr(dtt.Rows(0)!ao_cartella), CLN__STD.NTSCStr(dtt.Rows(0)!ao_nomedoc))
       Assert.True(IO.File.Exists(strPdf), strPdf)
@@ -297,8 +297,8 @@ Public Class VebollVerificheTest
       Opzione("BSDIGEDI", "OPZIONI", ".", "CollegaMGDI", "-1")
       Opzione("OPZIONI", ".", ".", "Sel_Dichiarazione_Autom", "-1")
       Sql("INSERT INTO dichint (codditt, di_tipo, di_anno, di_numero, di_conto, di_tipodich, di_impmaxplaf, di_datainval, di_datascad, di_revocata) VALUES " &
-          "('DEMO', 'C', " & Anno & ", 9531, " & Cliente & ", '1', 1000, '2026-01-01', '2026-12-31', 'N'), " &
-          "('DEMO', 'C', " & Anno - 1 & ", 9531, " & Cliente & ", '1', 1000, '2025-01-01', '2025-12-31', 'N')")
+          "('DEMO', 'C', @p0, 9531, @p1, '1', 1000, '2026-01-01', '2026-12-31', 'N'), " &
+          "('DEMO', 'C', @p2, 9531, @p1, '1', 1000, '2025-01-01', '2025-12-31', 'N')", Anno, Cliente, Anno - 1)
       oCle.lModuliSupDittaDitt = 2097152
       Nuovo()
       oCle.dttET.Rows(0)!et_datdoc = New Date(Anno, 6, 10)
@@ -308,11 +308,11 @@ Public Class VebollVerificheTest
       SalvaRifiutatoDallaScadenza()
       Assert.True(oCle.TestPreSalvaTestmag_CheckDichint("F"), String.Join(" | ", lstMsg))
       ScriviDocumento()
-      Dim dtt As DataTable = Leggi("SELECT tm_dianno, tm_dinumero FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+      Dim dtt As DataTable = Leggi("SELECT tm_dianno, tm_dinumero FROM testmagc WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
       Assert.Equal(Anno, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dianno))
       Assert.Equal(9531, CLN__STD.NTSCInt(dtt.Rows(0)!tm_dinumero))
     Finally
-      Sql("DELETE FROM dichint WHERE codditt = 'DEMO' AND di_anno = " & Anno - 1 & " AND di_numero = 9531")
+      Sql("DELETE FROM dichint WHERE codditt = 'DEMO' AND di_anno = @p0 AND di_numero = 9531", Anno - 1)
       Pulisci()
     End Try
   End Sub

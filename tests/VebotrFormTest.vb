@@ -20,8 +20,8 @@ Public Class VebotrFormTest
     dttBotr = oCld.OpenRecordset("SELECT * FROM tabbotr")
     dttOpz = oCld.OpenRecordset(OPZIONI, CLE__APP.DBTIPO.DBPRC)
     oCld.Execute("DELETE FROM tabbotr")
-    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (" & IVA & ", " & IVA + 1 & ")")
-    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (" & IVA & ", 'Esente art. 15 (075)')")
+    oCld.ExecutePar("DELETE FROM tabciva WHERE tb_codciva IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, IVA, IVA + 1)
+    oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (@p0, 'Esente art. 15 (075)')", CLE__APP.DBTIPO.DBAZI, IVA)
   End Sub
 
   Private Sub Rimetti(ByVal strTabella As String, ByVal dtt As DataTable, ByVal dbTipo As CLE__APP.DBTIPO)
@@ -40,7 +40,7 @@ Public Class VebotrFormTest
     Rimetti("tabbotr", dttBotr, CLE__APP.DBTIPO.DBAZI)
     oCld.Execute(OPZIONI.Replace("SELECT *", "DELETE"), CLE__APP.DBTIPO.DBPRC)
     Rimetti("regprop", dttOpz, CLE__APP.DBTIPO.DBPRC)
-    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = " & IVA)
+    oCld.ExecutePar("DELETE FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, IVA)
   End Sub
 
   Private Function Messaggi(ByVal frm As Object) As List(Of String)

@@ -49,8 +49,8 @@ Public Class VecopaTest
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_conto = " & Conto)
-    oCld.Execute("DELETE FROM sconti WHERE codditt = 'DEMO' AND so_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("DELETE FROM sconti WHERE codditt = 'DEMO' AND so_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
   End Sub
 
   <Fact>
@@ -61,11 +61,11 @@ Public Class VecopaTest
       Assert.True(oCle.InitEx(Riga(Codart, 12.5D, 10D)))
       oCle.nNoMsgConfermaAggCond = 1
       Assert.True(oCle.Elabora(), String.Join(" | ", lstMsg))
-      Dim dtt As DataTable = oCle.oCldVecopa.OpenRecordset("SELECT lc_prezzo, lc_listino, lc_unmis FROM listini WHERE codditt = 'DEMO' AND lc_conto = " & Conto & " AND lc_codart = '" & Codart & "'")
+      Dim dtt As DataTable = oCle.oCldVecopa.OpenRecordsetPar("SELECT lc_prezzo, lc_listino, lc_unmis FROM listini WHERE codditt = 'DEMO' AND lc_conto = @p0 AND lc_codart = @p1", CLE__APP.DBTIPO.DBAZI, Conto, Codart)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal(12.5D, CLN__STD.NTSCDec(dtt.Rows(0)!lc_prezzo))
       Assert.Equal(0, CLN__STD.NTSCInt(dtt.Rows(0)!lc_listino))
-      dtt = oCle.oCldVecopa.OpenRecordset("SELECT so_scont1 FROM sconti WHERE codditt = 'DEMO' AND so_conto = " & Conto & " AND so_codart = '" & Codart & "'")
+      dtt = oCle.oCldVecopa.OpenRecordsetPar("SELECT so_scont1 FROM sconti WHERE codditt = 'DEMO' AND so_conto = @p0 AND so_codart = @p1", CLE__APP.DBTIPO.DBAZI, Conto, Codart)
       Assert.Equal(10D, CLN__STD.NTSCDec(dtt.Rows(0)!so_scont1))
       ' Another price, with the question asked and answered No: the customer's price stays.
       oCle.nNoMsgConfermaAggCond = 0
@@ -73,7 +73,7 @@ Public Class VecopaTest
       Assert.True(oCle.InitEx(Riga(Codart, 14D, 10D)))
       Assert.True(oCle.Elabora())
       Assert.Contains(lstMsg, Function(s) s.Contains("Aggiornare il prezzo particolare"))
-      Assert.Equal(12.5D, CLN__STD.NTSCDec(oCle.oCldVecopa.OpenRecordset("SELECT lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_conto = " & Conto).Rows(0)!lc_prezzo))
+      Assert.Equal(12.5D, CLN__STD.NTSCDec(oCle.oCldVecopa.OpenRecordsetPar("SELECT lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto).Rows(0)!lc_prezzo))
     Finally
       Pulisci(oCle.oCldVecopa)
     End Try
@@ -87,6 +87,6 @@ Public Class VecopaTest
     Assert.True(oCle.InitEx(Riga("", 5D, 0D)))
     Assert.False(oCle.Elabora())
     Assert.Contains(lstMsg, Function(s) s.Contains("articolo non indicato"))
-    Assert.Equal(0, oCle.oCldVecopa.OpenRecordset("SELECT lc_conto FROM listini WHERE codditt = 'DEMO' AND lc_conto = " & Conto).Rows.Count)
+    Assert.Equal(0, oCle.oCldVecopa.OpenRecordsetPar("SELECT lc_conto FROM listini WHERE codditt = 'DEMO' AND lc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto).Rows.Count)
   End Sub
 End Class

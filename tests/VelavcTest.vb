@@ -13,21 +13,21 @@ Public Class VelavcTest
   Private lstMsg As New List(Of String)
   Private oCle As CLEVEBOLL
 
-  Private Sub Sql(ByVal strSQL As String)
-    oCle.oCldBoll.Execute(strSQL)
+  Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
+    oCle.oCldBoll.ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Sub
 
-  Private Function Leggi(ByVal strSQL As String) As DataTable
-    Return oCle.oCldBoll.OpenRecordset(strSQL)
+  Private Function Leggi(ByVal strSQL As String, ByVal ParamArray par() As Object) As DataTable
+    Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
   Private Sub Pulisci()
     For Each strTab As String In New String() {"testmag", "testmagc"}
-      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork IN ('T', 'U') AND tm_anno = " & Anno & " AND tm_serie = '" & Serie & "'")
+      Sql("DELETE FROM " & strTab & " WHERE codditt = 'DEMO' AND tm_tipork IN ('T', 'U') AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
     Next
-    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork IN ('T', 'U') AND mm_anno = " & Anno & " AND mm_serie = '" & Serie & "'")
-    Sql("DELETE FROM lavcent WHERE codditt = 'DEMO' AND lce_anno = " & Anno & " AND lce_serie = '" & Serie & "'")
-    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = '" & Serie & "' AND tb_numcodl = " & Anno)
+    Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork IN ('T', 'U') AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM lavcent WHERE codditt = 'DEMO' AND lce_anno = @p0 AND lce_serie = @p1", Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEL570A'")
     Sql("DELETE FROM artpro WHERE codditt = 'DEMO' AND ap_codart = 'VEL570A'")
     Sql("DELETE FROM tabcent WHERE codditt = 'DEMO' AND tb_codcent = 9570")
@@ -119,8 +119,8 @@ Public Class VelavcTest
       ' CrgsofTest saves) the data class writes it, its works with it, as the entity handed it over.
       Assert.False(oCle.SalvaDocumento("N"))
       Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False), String.Join(" | ", lstMsg))
-      Dim strChiave As String = " FROM lavcent WHERE codditt = 'DEMO' AND lce_tipork = 'T' AND lce_anno = " & Anno & " AND lce_serie = '" & Serie & "' AND lce_numdoc = " & lNum
-      Dim dttDb As DataTable = Leggi("SELECT lce_riga, lce_rigaa, lce_codcent, lce_codart, lce_qtaes" & strChiave)
+      Dim strChiave As String = " FROM lavcent WHERE codditt = 'DEMO' AND lce_tipork = 'T' AND lce_anno = @p0 AND lce_serie = @p1 AND lce_numdoc = @p2"
+      Dim dttDb As DataTable = Leggi("SELECT lce_riga, lce_rigaa, lce_codcent, lce_codart, lce_qtaes" & strChiave, Anno, Serie, lNum)
       Assert.Equal(1, dttDb.Rows.Count)
       Assert.Equal(1, CLN__STD.NTSCInt(dttDb.Rows(0)!lce_riga))
       Assert.Equal(1, CLN__STD.NTSCInt(dttDb.Rows(0)!lce_rigaa))
@@ -132,7 +132,7 @@ Public Class VelavcTest
       Assert.True(oCle.ApriDocumento(dsDoc), String.Join(" | ", lstMsg))
       Assert.Equal(1, oCle.dttLAVCENT.Rows.Count)
       Assert.True(oCle.SalvaDocumento("D"), String.Join(" | ", lstMsg))
-      Assert.Equal(0, Leggi("SELECT lce_riga" & strChiave).Rows.Count)
+      Assert.Equal(0, Leggi("SELECT lce_riga" & strChiave, Anno, Serie, lNum).Rows.Count)
     Finally
       Pulisci()
     End Try

@@ -12,18 +12,18 @@ Public Class VepnsxFormTest
   Private Const Serie As String = "P"
   Private Const Numero As Integer = 91481
   Private oCld As CLD__BASE
-  Private lstPulizia As New List(Of String)
+  Private lstPulizia As New List(Of Action)
 
-  Private Sub SeManca(ByVal strTab As String, ByVal strWhere As String, ByVal strInsert As String)
-    If oCld.OpenRecordset("SELECT * FROM " & strTab & " WHERE " & strWhere).Rows.Count = 0 Then
-      oCld.Execute(strInsert)
-      lstPulizia.Add("DELETE FROM " & strTab & " WHERE " & strWhere)
+  Private Sub SeManca(ByVal strTab As String, ByVal strWhere As String, ByVal strInsert As String, ByVal ParamArray par() As Object)
+    If oCld.OpenRecordsetPar("SELECT * FROM " & strTab & " WHERE " & strWhere, CLE__APP.DBTIPO.DBAZI, par).Rows.Count = 0 Then
+      oCld.ExecutePar(strInsert, CLE__APP.DBTIPO.DBAZI, par)
+      lstPulizia.Add(Sub() oCld.ExecutePar("DELETE FROM " & strTab & " WHERE " & strWhere, CLE__APP.DBTIPO.DBAZI, par))
     End If
   End Sub
 
   Private Sub Opzione(ByVal strNome As String, ByVal strValore As String)
-    oCld.Execute("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEPNSX' AND rd_nomprop = '" & strNome & "'")
-    oCld.Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEPNSX', 'OPZIONI', '.', ' ', '" & strNome & "', '" & strValore & "')")
+    oCld.ExecutePar("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEPNSX' AND rd_nomprop = @p0", CLE__APP.DBTIPO.DBAZI, strNome)
+    oCld.ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEPNSX', 'OPZIONI', '.', ' ', @p0, @p1)", CLE__APP.DBTIPO.DBAZI, strNome, strValore)
   End Sub
 
   ''' <summary>The options and tables the window needs, and an issued delivery note of 250 not yet invoiced.</summary>
@@ -37,32 +37,33 @@ Public Class VepnsxFormTest
     Opzione("CausaleStanziamenti", "9148")
     Opzione("CausaleStornoStanziamenti", "9149")
     SeManca("tabpecg", "codditt = 'DEMO'", "INSERT INTO tabpecg (codditt, tb_codpecg) VALUES ('DEMO', 1)")
-    SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = " & Anno, "INSERT INTO tabesco (codditt, tb_codesco, tb_desesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', " & Anno & ", 'Esercizio " & Anno & "', '" & Anno & "-01-01', '" & Anno & "-12-31')")
+    SeManca("tabesco", "codditt = 'DEMO' AND tb_codesco = @p0", "INSERT INTO tabesco (codditt, tb_codesco, tb_desesco, tb_dtineser, tb_dtfieser) VALUES ('DEMO', @p0, @p1, @p2, @p3)",
+            Anno, "Esercizio " & Anno, New Date(Anno, 1, 1), New Date(Anno, 12, 31))
     For Each lConto As Integer In New Integer() {9148001, 9148002, 9148003, 9148010}
-      oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', " & lConto & ", '" & If(lConto = 9148010, "C", "S") & "', 'Conto stanziamenti " & lConto & "')")
+      oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, @p1, @p2)", CLE__APP.DBTIPO.DBAZI, lConto, If(lConto = 9148010, "C", "S"), "Conto stanziamenti " & lConto)
     Next
     oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9148, 'Stanziamenti')")
     oCld.Execute("INSERT INTO tabcauc (tb_codcauc, tb_descauc) VALUES (9149, 'Storno stanziamenti')")
     oCld.Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_concove, tb_concova) VALUES ('DEMO', 9148, 9148003, 9148003)")
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_controp, tm_datdoc, tm_tipobf, tm_flfatt, tm_imponib_1) " &
-                 "VALUES ('DEMO', 'B', " & Anno & ", '" & Serie & "', " & Numero & ", 9148010, 9148, '" & Anno & "-06-30', 0, 'N', 250)")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_controp, tm_datdoc, tm_tipobf, tm_flfatt, tm_imponib_1) " &
+                 "VALUES ('DEMO', 'B', @p0, @p1, @p2, 9148010, 9148, @p3, 0, 'N', 250)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, Numero, New Date(Anno, 6, 30))
   End Sub
 
   Private Sub Pulisci()
-    For Each strSQL As String In lstPulizia
-      oCld.Execute(strSQL)
+    For Each a As Action In lstPulizia
+      a()
     Next
     lstPulizia.Clear()
     oCld.Execute("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEPNSX'")
-    oCld.Execute("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmtipork = 'B' AND pn_tmserie = '" & Serie & "' AND pn_tmnumdoc = " & Numero)
-    oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_serie = '" & Serie & "' AND tm_numdoc = " & Numero)
+    oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmtipork = 'B' AND pn_tmserie = @p0 AND pn_tmnumdoc = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Numero)
+    oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_serie = @p0 AND tm_numdoc = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Numero)
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (9148001, 9148002, 9148003, 9148010)")
     oCld.Execute("DELETE FROM tabcauc WHERE tb_codcauc IN (9148, 9149)")
     oCld.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 9148")
   End Sub
 
   Private Function Stanziamenti() As DataTable
-    Return oCld.OpenRecordset("SELECT pn_conto, pn_darave, pn_importo, pn_flstanz, pn_escomp, pn_causale FROM prinot WHERE codditt = 'DEMO' AND pn_tmtipork = 'B' AND pn_tmserie = '" & Serie & "' AND pn_tmnumdoc = " & Numero & " ORDER BY pn_numreg, pn_riga")
+    Return oCld.OpenRecordsetPar("SELECT pn_conto, pn_darave, pn_importo, pn_flstanz, pn_escomp, pn_causale FROM prinot WHERE codditt = 'DEMO' AND pn_tmtipork = 'B' AND pn_tmserie = @p0 AND pn_tmnumdoc = @p1 ORDER BY pn_numreg, pn_riga", CLE__APP.DBTIPO.DBAZI, Serie, Numero)
   End Function
 
   ''' <summary>

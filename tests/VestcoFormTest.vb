@@ -13,14 +13,14 @@ Public Class VestcoFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_indir, an_cap, an_citta, an_prov) VALUES ('DEMO', " & Conto & ", 'Cliente 182', 'Via Colli 1', '40100', 'Bologna', 'BO')")
-    oCld.Execute("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totcoll, tm_peso, tm_totdoc) VALUES ('DEMO', 'B', 2091, 'Z', 9182, " & Conto & ", '2091-05-05', 2, 12.5, 300)")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_indir, an_cap, an_citta, an_prov) VALUES ('DEMO', @p0, 'Cliente 182', 'Via Colli 1', '40100', 'Bologna', 'BO')", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totcoll, tm_peso, tm_totdoc) VALUES ('DEMO', 'B', 2091, 'Z', 9182, @p0, '2091-05-05', 2, 12.5, 300)", CLE__APP.DBTIPO.DBAZI, Conto)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.Execute("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = 2091 AND tm_numdoc = 9182")
-    oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = " & Conto)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     oCld.Execute("DELETE FROM testord WHERE codditt = 'DEMO' AND td_tipork = 'R' AND td_anno = 2091 AND td_numord = 9183")
     oCld.Execute("DELETE FROM tabport WHERE codditt = 'DEMO' AND tb_codport = 918")
   End Sub
@@ -55,7 +55,7 @@ Public Class VestcoFormTest
       Try
         Intervalli(frm)
         frm.tlbStampa.PerformClick()
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lInstID) & " ORDER BY tmt_numcollo")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = @p0 ORDER BY tmt_numcollo", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lInstID))
         Assert.Equal(2, dtt.Rows.Count)
         Assert.Equal(2, NTSCInt(dtt.Rows(1)!tmt_numcollo))
         Assert.Equal(2, NTSCInt(dtt.Rows(0)!tmt_totcolli))
@@ -98,7 +98,7 @@ Public Class VestcoFormTest
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSVESTCO.RPT"), Path.Combine(strRpt, "BSVESTCO.RPT"), True)
         frm.tlbStampa.PerformClick()
         Assert.Contains(lstMsg, Function(s) s.Contains("Nessun documento"))
-        Assert.Equal(0, oCld.OpenRecordset("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lInstID)).Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lInstID)).Rows.Count)
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -111,7 +111,7 @@ Public Class VestcoFormTest
   Public Sub TlbStampa_Impegni_EtichettaColPorto()
     Dim oCld As CLD__BASE = Dati()
     oCld.Execute("INSERT INTO tabport (codditt, tb_codport, tb_desport) VALUES ('DEMO', 918, 'Porto franco 182')")
-    oCld.Execute("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_totcoll, td_peso, td_porto) VALUES ('DEMO', 'R', 2091, 'Z', 9183, " & Conto & ", '2091-05-06', 1, 3, 918)")
+    oCld.ExecutePar("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_totcoll, td_peso, td_porto) VALUES ('DEMO', 'R', 2091, 'Z', 9183, @p0, '2091-05-06', 1, 3, 918)", CLE__APP.DBTIPO.DBAZI, Conto)
     Dim strRpt As String = NuovaApp().RptDir
     Directory.CreateDirectory(strRpt)
     File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSVESTCO.RPT"), Path.Combine(strRpt, "BSVESTCO.RPT"), True)
@@ -123,7 +123,7 @@ Public Class VestcoFormTest
         frm.opImpcli.Checked = True
         frm.tlbStampa.PerformClick()
         Assert.Empty(op.lstTesti)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = " & NTSCInt(frm.lInstID))
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT * FROM ttstco WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, NTSCInt(frm.lInstID))
         Assert.Equal(9183, NTSCInt(Assert.Single(dtt.Rows.Cast(Of DataRow))!tmt_numdoc))
         Assert.Equal("Porto franco 182", NTSCStr(dtt.Rows(0)!tmt_desporto))
       Finally

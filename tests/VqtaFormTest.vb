@@ -32,15 +32,15 @@ Public Class VqtaFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_perqta, ar_gescomm, ar_geslotti, ar_gestmatr, ar_gesubic) VALUES ('DEMO', '" & Art & "', 'Articolo variazioni', 'PZ', 1, 'N', 'N', 'N', 'N')")
-    oCld.Execute("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_prezzo, lc_perqta) VALUES ('DEMO', '" & Art & "', 1, 0, 0, 2.5, 1)")
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_perqta, ar_gescomm, ar_geslotti, ar_gestmatr, ar_gesubic) VALUES ('DEMO', @p0, 'Articolo variazioni', 'PZ', 1, 'N', 'N', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_prezzo, lc_perqta) VALUES ('DEMO', @p0, 1, 0, 0, 2.5, 1)", CLE__APP.DBTIPO.DBAZI, Art)
     Return oCld
   End Function
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.Execute("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
-    oCld.Execute("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_codart = '" & Art & "'")
-    oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'")
+    oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
   End Sub
 
   ''' <summary>The test article picked in the article zoom (cmdSeleziona), then Elabora from the toolbar.</summary>
@@ -64,8 +64,8 @@ Public Class VqtaFormTest
         frm.opAr_perqta.Checked = True
         frm.edAr_perqta.Text = "100"
         Elabora(frm)
-        Assert.Equal(100D, NTSCDec(oCld.OpenRecordset("SELECT ar_perqta FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'").Rows(0)!ar_perqta))
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lc_prezzo, lc_perqta FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'")
+        Assert.Equal(100D, NTSCDec(oCld.OpenRecordsetPar("SELECT ar_perqta FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows(0)!ar_perqta))
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT lc_prezzo, lc_perqta FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
         Assert.Equal(250D, NTSCDec(dtt.Rows(0)!lc_prezzo))
         Assert.Equal(100D, NTSCDec(dtt.Rows(0)!lc_perqta))
         Assert.Contains(op.lstTesti, Function(s) s.Contains("Elaborazione terminata correttamente."))
@@ -80,7 +80,7 @@ Public Class VqtaFormTest
   <Fact>
   Public Sub TlbElabora_GestioneLotti_ArticoloInUsoNonCambia()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart) VALUES ('DEMO', 'O', 2099, 'Z', 240, 1, '" & Art & "')")
+    oCld.ExecutePar("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart) VALUES ('DEMO', 'O', 2099, 'Z', 240, 1, @p0)", CLE__APP.DBTIPO.DBAZI, Art)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
@@ -91,7 +91,7 @@ Public Class VqtaFormTest
         Elabora(frm)
         Assert.Equal(2, NTSCInt(frm.oCleVqta.nLogCount))
         Assert.Contains(Art, IO.File.ReadAllText(frm.oCleVqta.LogFileName))
-        Assert.Equal("N", NTSCStr(oCld.OpenRecordset("SELECT ar_geslotti FROM artico WHERE codditt = 'DEMO' AND ar_codart = '" & Art & "'").Rows(0)!ar_geslotti))
+        Assert.Equal("N", NTSCStr(oCld.OpenRecordsetPar("SELECT ar_geslotti FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows(0)!ar_geslotti))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -112,7 +112,7 @@ Public Class VqtaFormTest
         frm.edAr_perqta.Text = "0"
         Elabora(frm)
         Assert.Contains(lstMsg, Function(s) s.Contains("maggiore di zero"))
-        Assert.Equal(2.5D, NTSCDec(oCld.OpenRecordset("SELECT lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = '" & Art & "'").Rows(0)!lc_prezzo))
+        Assert.Equal(2.5D, NTSCDec(oCld.OpenRecordsetPar("SELECT lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows(0)!lc_prezzo))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
@@ -127,7 +127,7 @@ Public Class VqtaFormTest
   <Fact>
   Public Sub TlbElabora_LogVisualizzato_ELoDellaElaborazione()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart) VALUES ('DEMO', 'O', 2099, 'Z', 240, 1, '" & Art & "')")
+    oCld.ExecutePar("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart) VALUES ('DEMO', 'O', 2099, 'Z', 240, 1, @p0)", CLE__APP.DBTIPO.DBAZI, Art)
     Dim host As Form = Nothing
     Using op As New OperatoreCheRisponde
       Dim frm As Object = Apri(host)
