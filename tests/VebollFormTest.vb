@@ -783,6 +783,39 @@ Public Class VebollFormTest
   End Sub
 
   ''' <summary>
+  ''' The same button clicked with Shift held (Mono's keyboard state, which Control.ModifierKeys reads): it lists what F5 there
+  ''' lists, not the customer's banks (Shift+F5, Zoom banche); 5 picked is taken, with no message.
+  ''' </summary>
+  <Fact>
+  Public Sub Destinazione_BottoneZoomConShift_ElencaQuelleDelContoDestinazione()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim abStato() As Byte = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDdtDestinazione(host, Cliente + 3, 0)
+        ApriDdt1(frm)
+        Dim oTastiera As Object = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        abStato = oTastiera.GetType.GetField("key_state_table", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(oTastiera)
+        Using z As New SceltaDaZoom("dd_coddest", "5")
+          Dim bt As Button = BottoniDi(frm.edEt_coddest).Single(Function(b) b.Text = ChrW(&H2026).ToString)
+          abStato(Keys.ShiftKey) = &H80
+          Assert.Equal(Keys.Shift, Control.ModifierKeys)
+          Clicca(bt, bt.Width \ 2)
+          Assert.Equal(New String() {"5"}, z.lstCodici.ToArray)
+        End Using
+        Assert.True(5 = CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_coddest), String.Join(" | ", op.lstTesti))
+        Assert.Empty(op.lstTesti)
+      Finally
+        If abStato IsNot Nothing Then abStato(Keys.ShiftKey) = 0
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' New DDT, Cliente/Fornitore a customer whose port is 0 (an_porto: none), Tab: the customer is taken with no box (the
   ''' port 0 was looked up as the text code "0": "Codice 0 inesistente").
   ''' </summary>

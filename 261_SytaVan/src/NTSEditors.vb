@@ -149,9 +149,18 @@ Public Class NTSTextBox
   ''' <summary>
   ''' The button opens what F5 in the box opens: F5 goes the way a key typed in the box goes (the window's keys, its toolbar's
   ''' Zoom, its KeyDown/KeyUp, the box's KeyDown). False when nothing took it: the button then runs the box's own zoom.
+  ''' F5 alone: the keys held at the click (Shift, Ctrl, Alt), which Control.ModifierKeys adds to the key, are let go first
+  ''' (under Mono, in its X11 keyboard's key states), else Shift+F5 or Ctrl+F5 would run another of the window's commands.
   ''' </summary>
   Private Function PremiF5() As Boolean
     Dim bPreso As Boolean = False
+    Dim oTastiera As Object = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11")?.GetField("Keyboard", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)?.GetValue(Nothing)
+    If oTastiera IsNot Nothing Then
+      Dim abStato() As Byte = oTastiera.GetType.GetField("key_state_table", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(oTastiera)
+      For nTasto As Integer = Keys.ShiftKey To Keys.Menu
+        abStato(nTasto) = CByte(abStato(nTasto) And &H7F)
+      Next
+    End If
     For Each nMsg As Integer In New Integer() {&H100, &H101}
       Dim m As Message = Message.Create(Handle, nMsg, New IntPtr(CInt(Keys.F5)), IntPtr.Zero)
       bPreso = ProcessKeyMessage(m) OrElse bPreso
