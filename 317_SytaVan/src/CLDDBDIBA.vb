@@ -31,18 +31,19 @@ Public Class CLDDBDIBA
     Return ds
   End Function
 
-  ''' <summary>The filters on materials and phases: validity at a date, job, customer (a row with none applies to all).</summary>
+  ''' <summary>The filters on materials and phases: validity at a date, job, customer (a row with none applies to all); their values go on at the end of valori.</summary>
   Private Shared Function FiltriRighe(ByVal strPref As String, ByVal strDataValid As String, ByVal bUsaFiltroCommessa As Boolean, ByVal strComm As String,
-                                      ByVal strClienti As String) As String
+                                      ByVal strClienti As String, ByVal valori As List(Of Object)) As String
     Dim strIni As String = If(strPref = "md_", "md_dtinval", "dd_dtinval")
     Dim strFin As String = If(strPref = "md_", "md_dtfival", "dd_dtfival")
     Dim strSQL As String = ""
     If NTSCStr(strDataValid).Trim <> "" Then
-      strSQL &= " AND (" & strIni & " IS NULL OR " & strIni & " <= " & CDataSQL(NTSCDate(strDataValid)) & ")" &
-                " AND (" & strFin & " IS NULL OR " & strFin & " >= " & CDataSQL(NTSCDate(strDataValid)) & ")"
+      strSQL &= " AND (" & strIni & " IS NULL OR " & strIni & " <= @p" & valori.Count & ")" &
+                " AND (" & strFin & " IS NULL OR " & strFin & " >= @p" & valori.Count & ")"
+      valori.Add(NTSCDate(strDataValid).Date)
     End If
-    If bUsaFiltroCommessa Then strSQL &= " AND COALESCE(" & strPref & "commeca, 0) = " & NTSCInt(strComm)
-    If NTSCInt(strClienti) <> 0 Then strSQL &= " AND COALESCE(" & strPref & "coclie, 0) IN (0, " & NTSCInt(strClienti) & ")"
+    If bUsaFiltroCommessa Then strSQL &= " AND COALESCE(" & strPref & "commeca, 0) = @p" & valori.Count : valori.Add(NTSCInt(strComm))
+    If NTSCInt(strClienti) <> 0 Then strSQL &= " AND COALESCE(" & strPref & "coclie, 0) IN (0, @p" & valori.Count & ")" : valori.Add(NTSCInt(strClienti))
     Return strSQL
   End Function
 
@@ -205,12 +206,14 @@ Public Class CLDDBDIBA
     Else
       CreaDistbas(strDitta, strDest)
     End If
-    Dim strValid As String = If(bAll, "", FiltriRighe("md_", strDataValid, False, "", ""))
-    For Each dtr As DataRow In Tab("SELECT * FROM movdis WHERE codditt = @p0 AND md_coddb = @p1" & strValid, strDitta, strOrig).Rows
+    Dim lstVal As New List(Of Object) From {strDitta, strOrig}
+    Dim strValid As String = If(bAll, "", FiltriRighe("md_", strDataValid, False, "", "", lstVal))
+    For Each dtr As DataRow In Tab("SELECT * FROM movdis WHERE codditt = @p0 AND md_coddb = @p1" & strValid, lstVal.ToArray).Rows
       Copia(dtr, "movdis", New Dictionary(Of String, Object) From {{"md_coddb", strDest}})
     Next
-    strValid = If(bAll, "", FiltriRighe("dd_", strDataValid, False, "", ""))
-    For Each dtr As DataRow In Tab("SELECT * FROM cicli WHERE codditt = @p0 AND dd_coddb = @p1" & strValid, strDitta, strOrig).Rows
+    lstVal = New List(Of Object) From {strDitta, strOrig}
+    strValid = If(bAll, "", FiltriRighe("dd_", strDataValid, False, "", "", lstVal))
+    For Each dtr As DataRow In Tab("SELECT * FROM cicli WHERE codditt = @p0 AND dd_coddb = @p1" & strValid, lstVal.ToArray).Rows
       Copia(dtr, "cicli", New Dictionary(Of String, Object) From {{"dd_coddb", strDest}})
     Next
     UpdateArtico(strDitta, strTipoOpz, strCodroot, strDest)
@@ -239,6 +242,7 @@ Public Class CLDDBDIBA
                                     ByVal bUsaFiltroPadre As Boolean, ByVal strTipoOpz As String, ByVal strCodart As String, ByVal strFilLotto As String, ByVal strFilCodClienti As String,
                                     ByVal bUsaFiltroCommessa As Boolean, ByVal strFilComm As String, ByVal strCoddb As String, ByVal strFilCodArtPadRif As String, ByVal strOrd As String,
                                     ByRef ds As DataSet)
+    Dim lstVal As New List(Of Object) From {strDitta, NTSCStr(If(NTSCStr(strCoddb).Trim <> "", strCoddb, strCodLiv))}
     Dim strSQL As String = "SELECT movdis.*, figlio.ar_descr AS xx_codfigli, figlio.ar_desint AS xx_desint, figlio.ar_codalt AS xx_codalt, figlio.ar_coddb AS xx_coddb," &
       " COALESCE(tabmaga.tb_desmaga, 'Predefinito') AS xx_codmaga, CASE WHEN movdis.md_ultmaga = -1 THEN 'Fornitore' ELSE ultmaga.tb_desmaga END AS xx_ultmaga," &
       " anagra.an_descr1 AS xx_coclie, commess.co_descr1 AS xx_commeca, CAST(NULL AS varchar(50)) AS xx_tccodvarp, CAST(NULL AS varchar(50)) AS xx_tccodvarf," &
@@ -249,18 +253,18 @@ Public Class CLDDBDIBA
       " LEFT JOIN tabmaga ultmaga ON ultmaga.codditt = movdis.codditt AND ultmaga.tb_codmaga = movdis.md_ultmaga" &
       " LEFT JOIN anagra ON anagra.codditt = movdis.codditt AND anagra.an_conto = movdis.md_coclie" &
       " LEFT JOIN commess ON commess.codditt = movdis.codditt AND commess.co_comme = movdis.md_commeca" &
-      " WHERE movdis.codditt = " & CStrSQL(strDitta) & " AND movdis.md_coddb = " & CStrSQL(If(NTSCStr(strCoddb).Trim <> "", strCoddb, strCodLiv)) &
-      FiltriRighe("md_", strDataValid, bUsaFiltroCommessa, strFilComm, strFilCodClienti)
+      " WHERE movdis.codditt = @p0 AND movdis.md_coddb = @p1" &
+      FiltriRighe("md_", strDataValid, bUsaFiltroCommessa, strFilComm, strFilCodClienti, lstVal)
     If bUsaFiltroPadre AndAlso NTSCStr(strFilCodArtPad).Trim <> "" Then
       ' A row whose article filter (md_filtart, "_" for any character) doesn't match the parent is left out.
-      strSQL &= " AND " & CStrSQL(NTSCStr(strCodart).Trim) & " LIKE RTRIM(COALESCE(movdis.md_filtart, '%'))"
+      strSQL &= " AND @p" & lstVal.Count & " LIKE RTRIM(COALESCE(movdis.md_filtart, '%'))" : lstVal.Add(NTSCStr(strCodart).Trim)
     End If
     Select Case NTSCStr(strOrd).Trim.ToUpper
       Case "A" : strSQL &= " ORDER BY movdis.md_codfigli, movdis.md_riga"
       Case "D" : strSQL &= " ORDER BY figlio.ar_descr, movdis.md_riga"
       Case Else : strSQL &= " ORDER BY movdis.md_riga"
     End Select
-    InDs(ds, "MOVDIS", OpenRecordset(strSQL))
+    InDs(ds, "MOVDIS", Tab(strSQL, lstVal.ToArray))
   End Sub
 
   ''' <summary>The highest material row of bill strCoddb (xx_maxriga), in table MOVDIS.</summary>
@@ -324,8 +328,9 @@ Public Class CLDDBDIBA
   ''' strDataValid), numbered from dRiga by 1; False when that bill has none.
   ''' </summary>
   Public Overridable Function InserisciRigheDaDistinta(ByVal strDitta As String, ByVal strCoddb As String, ByVal strDataValid As String, ByVal strCodfigli As String, ByVal dRiga As Decimal) As Boolean
-    Dim dtt As DataTable = Tab("SELECT * FROM movdis WHERE codditt = @p0 AND md_coddb = @p1" & FiltriRighe("md_", strDataValid, False, "", "") & " ORDER BY md_riga",
-                               strDitta, TrovaCoddb(strDitta, strCodfigli))
+    Dim lstVal As New List(Of Object) From {strDitta, TrovaCoddb(strDitta, strCodfigli)}
+    Dim dtt As DataTable = Tab("SELECT * FROM movdis WHERE codditt = @p0 AND md_coddb = @p1" & FiltriRighe("md_", strDataValid, False, "", "", lstVal) & " ORDER BY md_riga",
+                               lstVal.ToArray)
     If dtt.Rows.Count = 0 Then Return False
     For Each dtr As DataRow In dtt.Rows
       Copia(dtr, "movdis", New Dictionary(Of String, Object) From {{"md_coddb", strCoddb}, {"md_riga", dRiga}, {"md_opnome", oApp.User.Nome}, {"md_ultagg", Now}})
@@ -371,6 +376,7 @@ Public Class CLDDBDIBA
   Public Overridable Sub CicliApri(ByVal strDitta As String, ByVal strCodLiv As String, ByVal strFilCodArtPad As String, ByVal strDataValid As String, ByVal strGesvar As String,
                                    ByVal bUsaFiltroPadre As Boolean, ByVal strTipoOpz As String, ByVal strCodart As String, ByVal strFilLotto As String, ByVal strFilCodClienti As String,
                                    ByVal bUsaFiltroCommessa As Boolean, ByVal strFilComm As String, ByVal strCoddb As String, ByRef ds As DataSet)
+    Dim lstVal As New List(Of Object) From {strDitta, NTSCStr(If(NTSCStr(strCoddb).Trim <> "", strCoddb, strCodLiv))}
     Dim strSQL As String = "SELECT cicli.*, tabcent.tb_descent AS xx_codcent, tablavo.tb_deslavo AS xx_codlavo, terz.an_descr1 AS xx_codterz," &
       " cli.an_descr1 AS xx_ddcoclie, commess.co_descr1 AS xx_ddcommeca, CAST(NULL AS varchar(50)) AS xx_magcent, CAST(NULL AS varchar(50)) AS xx_magtran," &
       " CAST(NULL AS varchar(255)) AS xx_valchia FROM cicli" &
@@ -379,12 +385,12 @@ Public Class CLDDBDIBA
       " LEFT JOIN anagra terz ON terz.codditt = cicli.codditt AND terz.an_conto = cicli.dd_terzista" &
       " LEFT JOIN anagra cli ON cli.codditt = cicli.codditt AND cli.an_conto = cicli.dd_coclie" &
       " LEFT JOIN commess ON commess.codditt = cicli.codditt AND commess.co_comme = cicli.dd_commeca" &
-      " WHERE cicli.codditt = " & CStrSQL(strDitta) & " AND cicli.dd_coddb = " & CStrSQL(If(NTSCStr(strCoddb).Trim <> "", strCoddb, strCodLiv)) &
-      FiltriRighe("dd_", strDataValid, bUsaFiltroCommessa, strFilComm, strFilCodClienti)
+      " WHERE cicli.codditt = @p0 AND cicli.dd_coddb = @p1" &
+      FiltriRighe("dd_", strDataValid, bUsaFiltroCommessa, strFilComm, strFilCodClienti, lstVal)
     If bUsaFiltroPadre AndAlso NTSCStr(strFilCodArtPad).Trim <> "" Then
-      strSQL &= " AND " & CStrSQL(NTSCStr(strCodart).Trim) & " LIKE RTRIM(COALESCE(cicli.dd_filtart, '%'))"
+      strSQL &= " AND @p" & lstVal.Count & " LIKE RTRIM(COALESCE(cicli.dd_filtart, '%'))" : lstVal.Add(NTSCStr(strCodart).Trim)
     End If
-    InDs(ds, "CICLI", OpenRecordset(strSQL & " ORDER BY cicli.dd_riga"))
+    InDs(ds, "CICLI", Tab(strSQL & " ORDER BY cicli.dd_riga", lstVal.ToArray))
   End Sub
 
   Public Overridable Sub GetMaxCicli(ByVal strDitta As String, ByVal strCoddb As String, ByRef ds As DataSet)
