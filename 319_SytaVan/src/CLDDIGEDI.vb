@@ -54,17 +54,19 @@ Public Class CLDDIGEDI
     Return True
   End Function
 
-  ''' <summary>Writes strSet (" SET ...") on the accounts that strWhere (" AND ...") picks; nRec: how many.</summary>
-  Public Overridable Function AggiornaAnagra(ByVal strDitta As String, ByVal strSet As String, ByVal strWhere As String, ByRef nRec As Integer) As Boolean
-    nRec = Execute("UPDATE anagra" & strSet & " WHERE codditt = " & CStrSQL(strDitta) & strWhere)
+  ''' <summary>Writes strSet (" SET ...") on the accounts that strWhere (" AND ...") picks (their values, if any, as @p1, @p2 ... in valori); nRec: how many.</summary>
+  Public Overridable Function AggiornaAnagra(ByVal strDitta As String, ByVal strSet As String, ByVal strWhere As String, ByRef nRec As Integer, ByVal ParamArray valori() As Object) As Boolean
+    Dim lstVal As New List(Of Object) From {strDitta}
+    lstVal.AddRange(valori)
+    nRec = ExecutePar("UPDATE anagra" & strSet & " WHERE codditt = @p0" & strWhere, CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
     Return True
   End Function
 
   ''' <summary>Clears the declaration data of the accounts that strWhere picks (and their VAT exemption code with bAzzeraCodese); nRec: how many.</summary>
   Public Overridable Function ResettaAnagra(ByVal strDitta As String, ByVal strWhere As String, ByRef nRec As Integer, ByVal bAzzeraCodese As Boolean) As Boolean
-    Dim strSet As String = " SET an_ultagg = " & CDataOraSQL(Now) & ", an_numdic = '', an_datdic = NULL, an_scaddic = NULL, an_maxdic = 0, an_numdicp = '', an_datdicp = NULL"
+    Dim strSet As String = " SET an_ultagg = @p1, an_numdic = '', an_datdic = NULL, an_scaddic = NULL, an_maxdic = 0, an_numdicp = '', an_datdicp = NULL"
     If bAzzeraCodese Then strSet &= ", an_codese = 0"
-    Return AggiornaAnagra(strDitta, strSet, strWhere, nRec)
+    Return AggiornaAnagra(strDitta, strSet, strWhere, nRec, Now)
   End Function
 
   ''' <summary>False when journal lines (or, with bCollega, documents) use the declaration, so it can't be deleted.</summary>
@@ -134,15 +136,18 @@ Public Class CLDDIGEDI
                  NTSCStr(strDescr), dImporto, NTSCStr(strNumCliente), If(NTSCStr(strDatcliente).Trim = "", CObj(DBNull.Value), CObj(NTSCDate(strDatcliente))), NTSCStr(strDesmerce))
       If bAggDatidich Then
         Dim strNumdic As String = Right("0000" & nNumero.ToString, 4) & "/" & Right(nAnno.ToString, 2)
-        Dim strSet As String = " SET an_ultagg = " & CDataOraSQL(Now) & ", an_scaddic = " & CDataSQL(dtDatascad) & ", an_maxdic = " & CDblSQL(dImporto)
+        Dim lstVal As New List(Of Object) From {Now, dtDatascad.Date, dImporto}
+        Dim strSet As String = " SET an_ultagg = @p1, an_scaddic = @p2, an_maxdic = @p3"
         If strTipo = "C" Then
-          strSet &= ", an_numdic = " & CStrSQL(strNumCliente) & ", an_datdic = " & If(NTSCStr(strDatcliente).Trim = "", "NULL", CDataSQL(strDatcliente)) &
-                    ", an_numdicp = " & CStrSQL(strNumdic) & ", an_datdicp = " & CDataSQL(dtDataemis)
+          strSet &= ", an_numdic = @p4, an_datdic = @p5, an_numdicp = @p6, an_datdicp = @p7"
+          lstVal.AddRange(New Object() {NTSCStr(strNumCliente), If(NTSCStr(strDatcliente).Trim = "", CObj(DBNull.Value), CObj(NTSCDate(strDatcliente).Date)), strNumdic, dtDataemis.Date})
         Else
-          strSet &= ", an_numdic = " & CStrSQL(strNumdic) & ", an_datdic = " & CDataSQL(dtDataemis)
+          strSet &= ", an_numdic = @p4, an_datdic = @p5"
+          lstVal.AddRange(New Object() {strNumdic, dtDataemis.Date})
         End If
-        If bAggCodese Then strSet &= ", an_codese = " & nCodese
-        AggiornaAnagra(strDitta, strSet, " AND an_conto = " & lConto, 0)
+        If bAggCodese Then strSet &= ", an_codese = @p" & (lstVal.Count + 1) : lstVal.Add(nCodese)
+        lstVal.Add(lConto)
+        AggiornaAnagra(strDitta, strSet, " AND an_conto = @p" & lstVal.Count, 0, lstVal.ToArray)
       End If
     Next
     Return True
@@ -175,8 +180,8 @@ Public Class CLDDIGEDI
       ExecutePar("UPDATE dichint SET di_revocata = 'S', di_datarevoca = @p4, di_datascad = @p4, di_datastrev = @p5 WHERE codditt = @p0 AND di_tipo = @p1 AND di_anno = @p2 AND di_numero = @p3",
                  CLE__APP.DBTIPO.DBAZI, strDitta, strTipo, nAnno, nNumero, dtDatarevoca, dtDatastampa)
       Dim strNumdic As String = Right("0000" & nNumero.ToString, 4) & "/" & Right(nAnno.ToString, 2)
-      AggiornaAnagra(strDitta, " SET an_ultagg = " & CDataOraSQL(Now) & ", an_scaddic = " & CDataSQL(dtDatarevoca),
-                     " AND an_tipo = " & CStrSQL(strTipo) & If(strTipo = "C", " AND an_numdicp = ", " AND an_numdic = ") & CStrSQL(strNumdic), 0)
+      AggiornaAnagra(strDitta, " SET an_ultagg = @p1, an_scaddic = @p2",
+                     " AND an_tipo = @p3" & If(strTipo = "C", " AND an_numdicp = @p4", " AND an_numdic = @p4"), 0, Now, dtDatarevoca.Date, NTSCStr(strTipo), strNumdic)
     Next
     Return True
   End Function
