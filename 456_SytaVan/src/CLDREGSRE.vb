@@ -66,10 +66,10 @@ Public Class CLDREGSRE
         Dim strSQL As String = "SELECT testcom.*, an_descr1, tb_desrepc FROM testcom LEFT JOIN anagra ON anagra.codditt = testcom.codditt AND anagra.an_conto = testcom.tc_conto" & _
                                " LEFT JOIN tabrepc ON tabrepc.codditt = testcom.codditt AND tabrepc.tb_codrepc = testcom.tc_codrepc" & _
                                " WHERE testcom.codditt = @p0 AND tc_datcom >= @p1 AND tc_datcom < @p2"
-        If lConto <> 0 Then strSQL &= " AND tc_conto = " & lConto.ToString
+        If lConto <> 0 Then strSQL &= " AND tc_conto = @p4"
         If strTipork <> "" Then strSQL &= " AND tc_tipork = @p3"
         strSQL &= " ORDER BY tc_numcom DESC"
-        Return OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, dtDa.Date, dtA.Date.AddDays(1), strTipork)
+        Return OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, dtDa.Date, dtA.Date.AddDays(1), strTipork, lConto)
     End Function
 
     ''' <summary>Inserts a row (column name -> value) into strTabella.</summary>

@@ -127,10 +127,10 @@ Partial Public Class CLEVEPNSX
       Dim strDitta As String = strDittaCorrente
       Dim strSQL As String = "SELECT * FROM testmag WHERE codditt = @p0 AND tm_tipork IN ('B', 'M') AND COALESCE(tm_flfatt, 'N') <> 'S'" &
                              " AND tm_datdoc >= @p1 AND tm_datdoc <= @p2 AND tm_serie >= @p3 AND tm_serie <= @p4 AND tm_numdoc >= @p5 AND tm_numdoc <= @p6"
-      If nAnno <> 0 Then strSQL &= " AND tm_anno = " & nAnno
-      If nCodtpbf <> 0 Then strSQL &= " AND tm_tipobf = " & nCodtpbf
+      If nAnno <> 0 Then strSQL &= " AND tm_anno = @p7"
+      If nCodtpbf <> 0 Then strSQL &= " AND tm_tipobf = @p8"
       strSQL &= " ORDER BY tm_tipork, tm_anno, tm_serie, tm_numdoc"
-      Dim dttDoc As DataTable = oCldPnsx.OpenRecordsetPar(strSQL, DBTIPO.DBAZI, strDitta, NTSCDate(strDatini), NTSCDate(strDatfin), strSerieini, strSeriefin, lNumini, lNumfin)
+      Dim dttDoc As DataTable = oCldPnsx.OpenRecordsetPar(strSQL, DBTIPO.DBAZI, strDitta, NTSCDate(strDatini), NTSCDate(strDatfin), strSerieini, strSeriefin, lNumini, lNumfin, nAnno, nCodtpbf)
       Dim dttDest As DataTable = oCldPnsx.OpenRecordset("SELECT * FROM prinot WHERE 1 = 0")
 
       For Each dtrDoc As DataRow In dttDoc.Rows
@@ -209,8 +209,13 @@ Partial Public Class CLEVEPNSX
 
   Private Sub Scrivi(ByVal dtt As DataTable, ByVal dttDest As DataTable)
     For Each dtr As DataRow In dtt.Rows
-      oCldPnsx.Execute("INSERT INTO prinot " & oCldPnsx.GetQueryInsertField(dtt, "pn_", , , dttDest) & " VALUES " &
-                       oCldPnsx.GetQueryInsertValue(dtt, dtr, "pn_", , , dttDest))
+      Dim lstCol As New List(Of String), lstPar As New List(Of String), lstVal As New List(Of Object)
+      For Each dc As DataColumn In dtt.Columns
+        Dim n As String = dc.ColumnName.ToLower
+        If dc.Expression <> "" OrElse Not (n.StartsWith("pn_") OrElse n = "codditt" OrElse n = "instid") OrElse Not dttDest.Columns.Contains(n) Then Continue For
+        lstCol.Add(n) : lstPar.Add("@p" & lstVal.Count) : lstVal.Add(dtr(dc))
+      Next
+      oCldPnsx.ExecutePar("INSERT INTO prinot (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")", DBTIPO.DBAZI, lstVal.ToArray)
     Next
   End Sub
 End Class
