@@ -114,9 +114,13 @@ Public Class CLDRECLIE
                 ' An existing account is updated by its key (not on every column's old value, which
                 ' the numeric and date columns don't give back alike).
                 If dtr.RowState = DataRowState.Modified Then
-                    strSQL = "UPDATE anagra SET " & GetQueryUpdate(dttAnagra, dtr, "an_", "an_conto") & _
-                             " WHERE codditt = " & CStrSQL(strDitta) & " AND an_conto = " & NTSCInt(dtr("an_conto"))
-                    Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
+                    Dim lstSet As New List(Of String), lstVal As New List(Of Object) From {strDitta, NTSCInt(dtr("an_conto"))}
+                    For Each dc As DataColumn In dttAnagra.Columns
+                        If dc.Expression <> "" OrElse Not dc.ColumnName.ToLower.StartsWith("an_") OrElse dc.ColumnName.ToLower = "an_conto" Then Continue For
+                        lstSet.Add(dc.ColumnName.ToLower & " = @p" & lstVal.Count) : lstVal.Add(dtr(dc))
+                    Next
+                    strSQL = "UPDATE anagra SET " & String.Join(", ", lstSet) & " WHERE codditt = @p0 AND an_conto = @p1"
+                    ExecuteParConn(strSQL, dbConn, lstVal.ToArray)
                     dtr.AcceptChanges()
                 End If
             Next

@@ -45,20 +45,36 @@ Public Class CLDRMMOVI
             Next
             For Each dtr As DataRow In dttMovi.Select("", "", DataViewRowState.ModifiedCurrent)
                 dtr("mu_ultagg") = Now
-                strSQL = "UPDATE movubic SET " & GetQueryUpdate(dttMovi, dtr, "mu_") &
-                         " WHERE codditt = " & CStrSQL(strDitta) & " AND mu_idmovub = " & NTSCInt(dtr("mu_idmovub", DataRowVersion.Original))
-                Execute(strSQL)
+                Dim lstSet As New List(Of String), lstVal As New List(Of Object) From {strDitta, NTSCInt(dtr("mu_idmovub", DataRowVersion.Original))}
+                For Each dc As DataColumn In dttMovi.Columns
+                    If dc.Expression <> "" OrElse Not dc.ColumnName.ToLower.StartsWith("mu_") Then Continue For
+                    lstSet.Add(dc.ColumnName.ToLower & " = @p" & lstVal.Count) : lstVal.Add(dtr(dc))
+                Next
+                strSQL = "UPDATE movubic SET " & String.Join(", ", lstSet) & " WHERE codditt = @p0 AND mu_idmovub = @p1"
+                ExecutePar(strSQL, DBTIPO.DBAZI, lstVal.ToArray)
             Next
             For Each dtr As DataRow In dttMovi.Select("", "", DataViewRowState.Added)
                 dtr("codditt") = strDitta
                 dtr("mu_ultagg") = Now
-                strSQL = "INSERT INTO movubic " & GetQueryInsertField(dttMovi, "mu_") & " VALUES " & GetQueryInsertValue(dttMovi, dtr, "mu_")
-                Execute(strSQL)
+                Dim lstVal As New List(Of Object)
+                strSQL = SqlInsertMovubic(dtr, lstVal)
+                ExecutePar(strSQL, DBTIPO.DBAZI, lstVal.ToArray)
             Next
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
+    End Function
+
+    ''' <summary>The INSERT of row dtr into movubic (its mu_ columns, codditt and instid), its values put into lstVal.</summary>
+    Private Shared Function SqlInsertMovubic(ByVal dtr As DataRow, ByVal lstVal As List(Of Object)) As String
+        Dim lstCol As New List(Of String), lstPar As New List(Of String)
+        For Each dc As DataColumn In dtr.Table.Columns
+            Dim n As String = dc.ColumnName.ToLower
+            If dc.Expression <> "" OrElse Not (n.StartsWith("mu_") OrElse n = "codditt" OrElse n = "instid") Then Continue For
+            lstCol.Add(n) : lstPar.Add("@p" & lstVal.Count) : lstVal.Add(dtr(dc))
+        Next
+        Return "INSERT INTO movubic (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")"
     End Function
 
     Public Overridable Function CancellaMovi(ByVal strDitta As String, ByVal strUser As String) As Boolean
@@ -143,8 +159,9 @@ Public Class CLDRMMOVI
             dtt.Rows(0)("mu_quant") = dQta
             dtt.Rows(0)("mu_colli") = dColliNuovi
             dtt.Rows(0)("mu_ultagg") = Now
-            strSQL = "INSERT INTO movubic " & GetQueryInsertField(dtt, "mu_") & " VALUES " & GetQueryInsertValue(dtt, dtt.Rows(0), "mu_")
-            ExecuteParConn(strSQL, dbConn)
+            Dim lstVal As New List(Of Object)
+            strSQL = SqlInsertMovubic(dtt.Rows(0), lstVal)
+            ExecuteParConn(strSQL, dbConn, lstVal.ToArray)
 
             ChiudiTrans()
             Return True

@@ -62,12 +62,19 @@ Public Class CLDCSICHI
     Dim strSQL As String = ""
     Try
       Dim dtt As DataTable = dtr.Table
+      Dim lstCol As New List(Of String), lstPar As New List(Of String), lstVal As New List(Of Object)
+      For Each dc As DataColumn In dtt.Columns
+        Dim n As String = dc.ColumnName.ToLower
+        If dc.Expression <> "" OrElse Not (n.StartsWith("op_") OrElse (bNew AndAlso (n = "codditt" OrElse n = "instid"))) Then Continue For
+        lstCol.Add(n) : lstPar.Add(If(bNew, "", n & " = ") & "@p" & lstVal.Count) : lstVal.Add(dtr(dc))
+      Next
       If bNew Then
-        strSQL = "INSERT INTO nnchiam " & GetQueryInsertField(dtt, "op_") & " VALUES " & GetQueryInsertValue(dtt, dtr, "op_")
+        strSQL = "INSERT INTO nnchiam (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")"
       Else
-        strSQL = "UPDATE nnchiam SET " & GetQueryUpdate(dtt, dtr, "op_") & " WHERE codditt = " & CStrSQL(strDitta) & " AND op_codchia = " & NTSCInt(dtr!op_codchia)
+        strSQL = "UPDATE nnchiam SET " & String.Join(", ", lstPar) & " WHERE codditt = @p" & lstVal.Count & " AND op_codchia = @p" & (lstVal.Count + 1)
+        lstVal.Add(strDitta) : lstVal.Add(NTSCInt(dtr!op_codchia))
       End If
-      Execute(strSQL, CLE__APP.DBTIPO.DBAZI)
+      ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
       Return True
     Catch ex As Exception
       Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, , False))
