@@ -164,9 +164,10 @@ Public Class CLEDBNMRP
   ''' The S documents tied to the T line of row dr (columns strPre + tta_...): in direction "O" the
   ''' production (H) or transfer (X) order that a commitment Y/X belongs to (a proposal of ordlist:
   ''' its ol_olprogr, a transfer proposal the same progr); in "I" the commitments Y/X of such an
-  ''' order. "" when the line has none (customer commitments, stock, supplier orders).
+  ''' order. "" when the line has none (customer commitments, stock, supplier orders). Its values go into
+  ''' valori, as @p1, @p2 ... of LeggiAllocazioni.
   ''' </summary>
-  Public Overridable Function CondCollegati(ByVal dr As DataRow, ByVal strPre As String) As String
+  Public Overridable Function CondCollegati(ByVal dr As DataRow, ByVal strPre As String, ByVal valori As List(Of Object)) As String
     Dim t As String = LatoT(), s As String = LatoS()
     Dim strTipork As String = NTSCStr(dr(strPre & "tta_" & t & "tipork")).Trim
     Dim lNumord As Integer = NTSCInt(dr(strPre & "tta_" & t & "numord"))
@@ -185,21 +186,22 @@ Public Class CLEDBNMRP
         Case Else : Return ""
       End Select
     End If
-    Dim str As String = "a.tta_" & s & "tipork = " & CStrSQL(strTipoS)
+    Dim str As String = "a.tta_" & s & "tipork = @p1"
+    valori.Add(strTipoS)
     If lNumord <> 0 Then
-      Return str & " AND a.tta_" & s & "anno = " & NTSCInt(dr(strPre & "tta_" & t & "anno")) & _
-                   " AND a.tta_" & s & "serie = " & CStrSQL(NTSCStr(dr(strPre & "tta_" & t & "serie"))) & _
-                   " AND a.tta_" & s & "numord = " & lNumord
+      valori.AddRange(New Object() {NTSCInt(dr(strPre & "tta_" & t & "anno")), NTSCStr(dr(strPre & "tta_" & t & "serie")), lNumord})
+      Return str & " AND a.tta_" & s & "anno = @p2 AND a.tta_" & s & "serie = @p3 AND a.tta_" & s & "numord = @p4"
     End If
     If lProgrol = 0 Then Return ""
     str &= " AND a.tta_" & s & "numord = 0"
-    If strTipork = "X" Then Return str & " AND a.tta_" & s & "progrol = " & lProgrol
+    If strTipork = "X" Then valori.Add(lProgrol) : Return str & " AND a.tta_" & s & "progrol = @p2"
     If t = "fa" Then
       Dim lPadre As Integer = oCldNmrp.GetOlprogr(strDittaCorrente, lProgrol)
       If lPadre = 0 Then Return ""
-      Return str & " AND a.tta_dsprogrol = " & lPadre
+      valori.Add(lPadre) : Return str & " AND a.tta_dsprogrol = @p2"
     End If
-    Return str & " AND a.tta_faprogrol IN (SELECT ol_progr FROM ordlist WHERE codditt = " & CStrSQL(strDittaCorrente) & " AND ol_olprogr = " & lProgrol & ")"
+    valori.Add(lProgrol)
+    Return str & " AND a.tta_faprogrol IN (SELECT ol_progr FROM ordlist WHERE codditt = @p0 AND ol_olprogr = @p2)"
   End Function
 
   ''' <summary>The rows of dtt grouped by their line of side s (the first row of each, tta_quant summed).</summary>
@@ -448,12 +450,13 @@ Public Class CLEDBNMRP
 
   ''' <summary>The S lines tied to the T line of drRif (a row of IMPEGNI), grouped; empty when it has none.</summary>
   Private Function RigheOrdini(ByVal drRif As DataRow, ByVal strPre As String, ByRef dtt As DataTable) As List(Of KeyValuePair(Of DataRow, Decimal))
-    Dim strCond As String = CondCollegati(drRif, strPre)
+    Dim lstVal As New List(Of Object)
+    Dim strCond As String = CondCollegati(drRif, strPre, lstVal)
     If strCond = "" Then
       dtt = oCldNmrp.LeggiAllocazioni(strDittaCorrente, "1 = 0", "")
       Return New List(Of KeyValuePair(Of DataRow, Decimal))
     End If
-    dtt = oCldNmrp.LeggiAllocazioni(strDittaCorrente, strCond, "")
+    dtt = oCldNmrp.LeggiAllocazioni(strDittaCorrente, strCond, "", lstVal.ToArray)
     Dim s As String = LatoS()
     Dim lst As List(Of KeyValuePair(Of DataRow, Decimal)) = Raggruppa(dtt, s)
     If bEscludiSaldate Then lst.RemoveAll(Function(kv As KeyValuePair(Of DataRow, Decimal)) NTSCStr(kv.Key(s & "_flevas")) = "S")

@@ -857,8 +857,8 @@ Public Class CLECPIMCO
                         bTrovato = True
                     Case 2
                         If nAlliLivello = -1 Then
-                            oCldImco.Execute("UPDATE artconf SET ac_codcas = " & CStrSQL(strSe2pCodins) & ", ac_insobbcas = " & CStrSQL(strSe2pTipins) &
-                                             " WHERE codditt = " & CStrSQL(strDittaCorrente) & " AND ac_codart = " & CStrSQL(strConf))
+                            oCldImco.ExecutePar("UPDATE artconf SET ac_codcas = @p0, ac_insobbcas = @p1 WHERE codditt = @p2 AND ac_codart = @p3", CLE__APP.DBTIPO.DBAZI,
+                                                NTSCStr(strSe2pCodins), NTSCStr(strSe2pTipins), strDittaCorrente, strConf)
                             strLog &= "Configuratore " & strConf & ": aggiornati i dati della domanda iniziale" & vbCrLf
                             bTrovato = True
                             Continue For
