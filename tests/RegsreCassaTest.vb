@@ -872,4 +872,36 @@ Public Class RegsreCassaTest
             Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
           End Sub)
   End Sub
+
+  ''' <summary>With a line sold, a code that is no article typed in the new line's Cod. Art. cell, then a click on the column's header: refused, no blank line left, and the next code typed in the cell is taken as the second line.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnotoDopoUnaRigaPoiClicSullIntestazione_LaCellaPrendeIlSeguente()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            BattiNellaCella(frm, -1, "Z201XX", False)
+            Dim gr As DataGridView = frm.grRighe
+            Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.CurrentCell.ColumnIndex, -1, False)
+            Clicca(gr, rc.X + 5, rc.Y + 5)
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              BattiNellaCella(frm, 1, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
+          End Sub)
+  End Sub
+
+  ''' <summary>A code that is no article typed in the Cod. Art. cell of a new sale, then a click on the grid's empty area below the rows: refused, the till stays, and the next code typed in the cell is taken.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnotoPoiClicSottoLeRighe_LaCassaResta()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiNellaCella(frm, -1, "Z201XX", False)
+            Dim gr As DataGridView = frm.grRighe
+            Clicca(gr, 50, gr.ClientSize.Height - 10)
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              BattiNellaCella(frm, 0, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
+          End Sub)
+  End Sub
 End Class

@@ -371,6 +371,9 @@ namespace DevExpress.XtraGrid
                 if (!SetCurrentCellAddressCore(col, hit.RowIndex, true, true, true) || Rows.Count != n) return;
                 ClearSelection(); CurrentCell.Selected = true;
             }
+            // Any other click (a column's header, the area below the rows) has Mono's mouse-down end the edit first: it is ended inside the
+            // hold, and a commit that drops its own row ends the click there.
+            if (IsCurrentCellInEditMode && !EndEditHoldingCell()) return;
             base.OnMouseDown(e);
         }
         /// <summary>The value of the cell when its editor opened: a value the code writes into the row while the cell is edited
