@@ -904,4 +904,46 @@ Public Class RegsreCassaTest
             Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
           End Sub)
   End Sub
+
+  Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal strNome As IntPtr) As IntPtr
+  Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal dpy As IntPtr) As Integer
+  Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal dpy As IntPtr, ByVal nSchermo As Integer, ByVal nX As Integer, ByVal nY As Integer, ByVal nRitardo As ULong) As Integer
+  Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal dpy As IntPtr, ByVal nTasto As UInteger, ByVal bPremuto As Boolean, ByVal nRitardo As ULong) As Integer
+
+  ''' <summary>Clicks ctl at (nX, nY) with the window system's mouse: its press and release reach the window that holds the mouse, if one does, as a user's click does; then the till handles them.</summary>
+  Private Shared Sub CliccaColMouse(ByVal ctl As Control, ByVal nX As Integer, ByVal nY As Integer)
+    Dim pt As Drawing.Point = ctl.PointToScreen(New Drawing.Point(nX, nY))
+    Dim dpy As IntPtr = XOpenDisplay(IntPtr.Zero)
+    XTestFakeMotionEvent(dpy, -1, pt.X, pt.Y, 0)
+    XTestFakeButtonEvent(dpy, 1, True, 0)
+    XTestFakeButtonEvent(dpy, 1, False, 0)
+    XCloseDisplay(dpy)
+    For i As Integer = 1 To 20
+      Application.DoEvents()
+      Threading.Thread.Sleep(25)
+    Next
+  End Sub
+
+  ''' <summary>A code that is no article typed in the Cod. Art. cell of a new sale, then a click with the mouse on the Qta box, the refusal answered: the first click back in the cell takes the focus there, and the code then typed is taken.</summary>
+  <Fact>
+  Public Sub CellaArticolo_CodiceIgnotoPoiClicSuQta_IlPrimoClicTornaNellaCella()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiNellaCella(frm, -1, "Z201XX", False)
+            Dim gr As DataGridView = frm.grRighe
+            Dim nCol As Integer = gr.CurrentCell.ColumnIndex
+            ' the till large enough to show its boxes where the mouse clicks them
+            CType(frm, Control).TopLevelControl.Size = New Drawing.Size(800, 600)
+            Application.DoEvents()
+            CliccaColMouse(frm.edQuant, 5, 5)
+            Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(nCol, gr.NewRowIndex, False)
+            CliccaColMouse(gr, rc.X + 5, rc.Y + 5)
+            Dim tXplat As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+            Dim ctlFuoco As Control = Control.FromHandle(CType(tXplat.GetMethod("GetFocus", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(Nothing, Nothing), IntPtr))
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdConferma.PerformClick())
+              Batti(ctlFuoco, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
+          End Sub)
+  End Sub
 End Class

@@ -255,8 +255,16 @@ namespace DevExpress.XtraGrid
         bool entered;
         protected override void OnEnter(EventArgs e) { if (entered) return; entered = true; base.OnEnter(e); }
         // The untouched new row of the view (no row of the list in the platform's grid) goes as the focus leaves the grid, before the leave is reported.
-        // Mono's leave ends the cell's edit: a commit that drops its own row is held there as in a move.
-        protected override void OnLeave(EventArgs e) { entered = false; if (!IsCurrentCellDirty) (mainView as ColumnView)?.DropUntouchedNewRow(); EndEditHoldingCell(() => { base.OnLeave(e); return true; }); }
+        // Mono's leave ends the cell's edit: a commit that drops its own row is held there as in a move. A window the commit opened (the
+        // till's refusal) took the release of the click that left the grid, and the control clicked took the mouse after it (Mono's click
+        // takes the mouse once the focus moved), keeping the next click, in the cell too: that hold on the mouse is let go after the click.
+        protected override void OnLeave(EventArgs e)
+        {
+            var pressed = MouseButtons;
+            entered = false; if (!IsCurrentCellDirty) (mainView as ColumnView)?.DropUntouchedNewRow(); EndEditHoldingCell(() => { base.OnLeave(e); return true; });
+            if (pressed != MouseButtons.None && MouseButtons == MouseButtons.None) BeginInvoke(new Action(() => LetGoMouse(TopLevelControl)));
+        }
+        static void LetGoMouse(Control c) { if (c == null) return; if (c.Capture) c.Capture = false; foreach (Control k in c.Controls) LetGoMouse(k); }
 
         protected override void OnEditingControlShowing(DataGridViewEditingControlShowingEventArgs e)
         {
