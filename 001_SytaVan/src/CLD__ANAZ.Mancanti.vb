@@ -34,15 +34,15 @@ Partial Public Class CLD__ANAZ
                    & "anagra.an_faxtlx = anagen.ag_faxtlx, " _
                    & "anagra.an_email = anagen.ag_email, " _
                    & "anagra.an_website = anagen.ag_website, " _
-                   & "anagra.an_ultagg = " & CLN__STD.CDataOraSQL(Now) & ", " _
-                   & "anagra.an_opnome = " & CLN__STD.CStrSQL(oApp.User.Nome) _
+                   & "anagra.an_ultagg = @p0, " _
+                   & "anagra.an_opnome = @p1" _
                    & " FROM anagra, anagen " _
                    & " WHERE anagra.an_codanag = anagen.ag_codanag " _
-                   & " AND anagen.ag_codanag = " & lCodanag.ToString
+                   & " AND anagen.ag_codanag = @p2"
             If strTabOrig.ToUpper = "ANAGRA" Then
-                strSQL = strSQL & " AND NOT (anagra.codditt = " & strDittaSQL & " AND anagra.an_conto = " & lContoOrig.ToString & ")"
+                strSQL = strSQL & " AND NOT (anagra.codditt = " & strDittaSQL & " AND anagra.an_conto = @p3)"
             End If
-            Execute(strSQL, , dbConn)
+            ExecuteParConn(strSQL, dbConn, Now, oApp.User.Nome, lCodanag, lContoOrig)
 
             strSQL = " UPDATE tabanaz " _
                    & " SET tabanaz.tb_azrags1 = anagen.ag_descr1, " _
@@ -60,11 +60,11 @@ Partial Public Class CLD__ANAZ
                    & "tabanaz.tb_azwebsite = anagen.ag_website " _
                    & " FROM tabanaz, anagen " _
                    & " WHERE tabanaz.tb_azcodanag = anagen.ag_codanag " _
-                   & " AND anagen.ag_codanag = " & lCodanag.ToString
+                   & " AND anagen.ag_codanag = @p0"
             If strTabOrig.ToUpper = "TABANAZ" Then
                 strSQL = strSQL & " AND tabanaz.codditt <> " & strDittaSQL
             End If
-            Execute(strSQL, , dbConn)
+            ExecuteParConn(strSQL, dbConn, lCodanag)
 
             Return True
 

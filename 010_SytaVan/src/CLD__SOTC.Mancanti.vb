@@ -14,10 +14,10 @@ Partial Public Class CLD__SOTC
 
     Try
       strMsg = ""
-      ssql = "SELECT an_conto FROM anagra WHERE codditt = " & CStrSQL(strDitta) & " AND an_pcconto = " & lPcconto.ToString & _
+      ssql = "SELECT an_conto FROM anagra WHERE codditt = @p0 AND an_pcconto = @p1" & _
              " AND (EXISTS (SELECT pn_conto FROM prinot WHERE prinot.codditt = anagra.codditt AND prinot.pn_conto = anagra.an_conto)" & _
              " OR EXISTS (SELECT sc_conto FROM scaden WHERE scaden.codditt = anagra.codditt AND scaden.sc_conto = anagra.an_conto))"
-      dtt = OpenRecordset(ssql)
+      dtt = OpenRecordsetPar(ssql, CLE__APP.DBTIPO.DBAZI, strDitta, lPcconto)
       If dtt.Rows.Count > 0 Then
         strMsg = NTSCStr(dtt.Rows(0)("an_conto"))
         Return False

@@ -24,28 +24,30 @@ Partial Public Class CLDCXRIBA
         Dim dicQtaSez As New Dictionary(Of String, Decimal)
         Dim dSegno As Decimal = 0
         Dim strSez As String = ""
+        Dim oDest As Object = Nothing
 
         Try
-            strWHERE = " WHERE cabudget.bu_tipork = " & CStrSQL(strTipork) & _
-                       " AND cabudget.bu_codgrua = " & nCodgrua.ToString & _
-                       " AND cabudget.bu_escompg = " & nEscompg.ToString & _
-                       " AND cabudget.bu_rev = " & nRev.ToString & _
-                       " AND cabudget.bu_codtcdc = " & nCodtcdc.ToString & _
-                       " AND cabudget.bu_coddica = " & CStrSQL(strCoddica)
-            If strDitta <> "" Then strWHERE &= " AND cabudget.codditt = " & CStrSQL(strDitta)
+            strWHERE = " WHERE cabudget.bu_tipork = @p0" & _
+                       " AND cabudget.bu_codgrua = @p1" & _
+                       " AND cabudget.bu_escompg = @p2" & _
+                       " AND cabudget.bu_rev = @p3" & _
+                       " AND cabudget.bu_codtcdc = @p4" & _
+                       " AND cabudget.bu_coddica = @p5"
+            If strDitta <> "" Then strWHERE &= " AND cabudget.codditt = @p6"
 
             ' The destination, in the column of its type (as AggCaBudget passes it)
             Select Case strTipork
-                Case "E" : strWHERE &= " AND cabudget.bu_codcena = " & NTSCInt(strCodTipConsDest).ToString
-                Case "L" : strWHERE &= " AND cabudget.bu_codcfam = " & CStrSQL(strCodTipConsDest)
-                Case "C" : strWHERE &= " AND cabudget.bu_commeca = " & NTSCInt(strCodTipConsDest).ToString
-                Case "D" : strWHERE &= " AND cabudget.bu_coddivi = " & NTSCInt(strCodTipConsDest).ToString
-                Case "S" : strWHERE &= " AND cabudget.bu_codstab = " & NTSCInt(strCodTipConsDest).ToString
-                Case "A" : strWHERE &= " AND cabudget.bu_codart = " & CStrSQL(strCodTipConsDest)
-                Case "K" : strWHERE &= " AND cabudget.bu_codcli = " & NTSCInt(strCodTipConsDest).ToString
-                Case "Y" : strWHERE &= " AND cabudget.codditt = " & CStrSQL(strCodTipConsDest)
-                Case "Z" : strWHERE &= " AND cabudget.bu_coddicv = " & CStrSQL(strCodTipConsDest)
+                Case "E" : strWHERE &= " AND cabudget.bu_codcena = @p7" : oDest = NTSCInt(strCodTipConsDest)
+                Case "L" : strWHERE &= " AND cabudget.bu_codcfam = @p7" : oDest = strCodTipConsDest
+                Case "C" : strWHERE &= " AND cabudget.bu_commeca = @p7" : oDest = NTSCInt(strCodTipConsDest)
+                Case "D" : strWHERE &= " AND cabudget.bu_coddivi = @p7" : oDest = NTSCInt(strCodTipConsDest)
+                Case "S" : strWHERE &= " AND cabudget.bu_codstab = @p7" : oDest = NTSCInt(strCodTipConsDest)
+                Case "A" : strWHERE &= " AND cabudget.bu_codart = @p7" : oDest = strCodTipConsDest
+                Case "K" : strWHERE &= " AND cabudget.bu_codcli = @p7" : oDest = NTSCInt(strCodTipConsDest)
+                Case "Y" : strWHERE &= " AND cabudget.codditt = @p7" : oDest = strCodTipConsDest
+                Case "Z" : strWHERE &= " AND cabudget.bu_coddicv = @p7" : oDest = strCodTipConsDest
             End Select
+            Dim oChiave() As Object = {strTipork, nCodgrua, nEscompg, nRev, nCodtcdc, strCoddica, strDitta, oDest}
 
             strSQL = "SELECT cabudget.codditt, bu_riga, bu_anno, bu_mese, bu_val, bu_qta, pb_tipovoc, pb_codscbg, pb_darave, pb_ordin " & _
                      " FROM cabudget INNER JOIN caschebud ON cabudget.bu_riga = caschebud.pb_riga " & _
@@ -54,7 +56,7 @@ Partial Public Class CLDCXRIBA
                      " AND cabudget.bu_tipork = caschebud.pb_tipork AND cabudget.bu_codgrua = caschebud.pb_codgrua " & _
                      strWHERE & _
                      " ORDER BY cabudget.codditt, bu_anno, bu_mese, pb_ordin, bu_riga"
-            dttBudg = OpenRecordset(strSQL)
+            dttBudg = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, oChiave)
 
             For Each drwBudg As DataRow In dttBudg.Rows
                 ' A new company or month starts the totals again
@@ -74,15 +76,17 @@ Partial Public Class CLDCXRIBA
                         dicValSez(strSez) += NTSCDec(drwBudg!bu_val) * dSegno
                         dicQtaSez(strSez) += NTSCDec(drwBudg!bu_qta) * dSegno
                     Case "T", "S"
-                        strSQL = "UPDATE cabudget SET bu_val = " & CDblSQL(If(NTSCStr(drwBudg!pb_tipovoc) = "T", dValProg, dicValSez(strSez))) & _
-                                 ", bu_qta = " & CDblSQL(If(NTSCStr(drwBudg!pb_tipovoc) = "T", dQtaProg, dicQtaSez(strSez))) & _
-                                 ", bu_dtoracalrp = " & CDataOraSQL(Date.Now) & _
+                        strSQL = "UPDATE cabudget SET bu_val = @p8" & _
+                                 ", bu_qta = @p9" & _
+                                 ", bu_dtoracalrp = @p10" & _
                                  strWHERE & _
-                                 " AND cabudget.codditt = " & CStrSQL(drwBudg!codditt) & _
-                                 " AND cabudget.bu_riga = " & NTSCInt(drwBudg!bu_riga).ToString & _
-                                 " AND cabudget.bu_anno = " & NTSCInt(drwBudg!bu_anno).ToString & _
-                                 " AND cabudget.bu_mese = " & NTSCInt(drwBudg!bu_mese).ToString
-                        Execute(strSQL)
+                                 " AND cabudget.codditt = @p11" & _
+                                 " AND cabudget.bu_riga = @p12" & _
+                                 " AND cabudget.bu_anno = @p13" & _
+                                 " AND cabudget.bu_mese = @p14"
+                        ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, oChiave.Concat(New Object() {If(NTSCStr(drwBudg!pb_tipovoc) = "T", dValProg, dicValSez(strSez)), _
+                                   If(NTSCStr(drwBudg!pb_tipovoc) = "T", dQtaProg, dicQtaSez(strSez)), Date.Now, NTSCStr(drwBudg!codditt), _
+                                   NTSCInt(drwBudg!bu_riga), NTSCInt(drwBudg!bu_anno), NTSCInt(drwBudg!bu_mese)}).ToArray)
                 End Select
             Next
 
