@@ -35,6 +35,28 @@ Public Class RgcoreTest
     End Try
   End Sub
 
+  ''' <summary>The update number of AggNumber.txt in the update folder goes on the store's installation row, a character a part.</summary>
+  <Fact>
+  Public Sub UpdateCurrentAggNumber_ScriveIlNumeroSullInstallazione()
+    Dim oCle As CLERGCORE = Entity()
+    Dim strSql As String = "DELETE FROM reoffline WHERE codditt = @p0 AND ro_tipoinst = 'Z'"
+    oCle.oCldCore.ExecutePar(strSql, CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCle.oCldCore.ExecutePar("INSERT INTO reoffline (codditt, ro_tipoinst, ro_codstab) VALUES (@p0, 'Z', 159)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCle.strAggDir = Path.Combine(Path.GetTempPath, "sytavan_agg159") & "/"
+    Directory.CreateDirectory(oCle.strAggDir)
+    File.WriteAllText(oCle.strAggDir & "AggNumber.txt", "4271" & vbLf)
+    Try
+      oCle.strDittaCorrente = Ditta
+      Assert.True(oCle.UpdateCurrentAggNumber(159))
+      Dim dtr As DataRow = oCle.oCldCore.OpenRecordsetPar("SELECT ro_numagg1, ro_numagg2, ro_numagg3, ro_numagg4 FROM reoffline WHERE codditt = @p0 AND ro_tipoinst = 'Z'",
+                                                          CLE__APP.DBTIPO.DBAZI, Ditta).Rows(0)
+      Assert.Equal("4271", dtr!ro_numagg1.ToString & dtr!ro_numagg2.ToString & dtr!ro_numagg3.ToString & dtr!ro_numagg4.ToString)
+    Finally
+      oCle.oCldCore.ExecutePar(strSql, CLE__APP.DBTIPO.DBAZI, Ditta)
+      Directory.Delete(oCle.strAggDir, True)
+    End Try
+  End Sub
+
   <Fact>
   Public Sub TrascodificaSerie_SerieSconosciuta()
     Dim oCle As CLERGCORE = Entity()

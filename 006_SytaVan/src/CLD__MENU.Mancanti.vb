@@ -46,7 +46,7 @@ Partial Public Class CLD__MENU
       dttStru = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
       strSQL = "SELECT * FROM " & strNomeTabella
-      If dttStru.Columns.Contains("codditt") Then strSQL = strSQL & " WHERE codditt = " & CStrSQL(strDitta)
+      If dttStru.Columns.Contains("codditt") Then strSQL = strSQL & " WHERE codditt = @p0"
 
       'la condizione resta tra parentesi, cosi' un suo OR non esce dal filtro della ditta
       strCond = System.Text.RegularExpressions.Regex.Replace(NTSCStr(strWhere).Trim, "^(WHERE|AND)\s+", "", _
@@ -62,7 +62,10 @@ Partial Public Class CLD__MENU
         Next
       End If
 
-      dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strNomeTabella.ToUpper, dsOut, Nothing)
+      Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta)
+      dtt.TableName = strNomeTabella.ToUpper
+      If dsOut Is Nothing Then dsOut = New DataSet
+      If dsOut.Tables.Contains(dtt.TableName) Then dsOut.Tables(dtt.TableName).Merge(dtt) Else dsOut.Tables.Add(dtt)
       Return True
 
     Catch ex As Exception

@@ -90,8 +90,8 @@ Partial Public Class CLD__SPAF
     Public Overridable Function Svuotazzdcst(ByVal strDitta As String) As Boolean
         Dim strSQL As String = ""
         Try
-            strSQL = "DELETE FROM zzdcst WHERE codditt = " & CStrSQL(strDitta)
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
+            strSQL = "DELETE FROM zzdcst WHERE codditt = @p0"
+            ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))

@@ -94,8 +94,8 @@ Partial Public Class CLDCGLIQI
                   " INNER JOIN tabatti ON tabduri.codditt = tabatti.codditt AND tabduri.tb_ucodatti = tabatti.tb_codatti AND tabduri.tb_anno = tabatti.tb_anno" &
                   " WHERE moviva.codditt = @p0 AND tabduri.tb_anno = @p1 AND tabduri.tb_ucodatti = @p2 AND mi_tregiva = 'C' AND tb_ventilcorr = 'S'" &
                   " AND mi_datreg3 >= @p3 AND mi_datreg3 <= @p4 AND COALESCE(mi_integr, 'N') = @p5" &
-                  IIf(bSemplificata, " AND mi_codiva = " & nCodivaSemp, "").ToString & " GROUP BY mi_nregiva ORDER BY mi_nregiva",
-                  strDitta, nAnno, nLcodatti, NTSCDate(strDatini), NTSCDate(strDatfin), IIf(strPnint = "", "N", strPnint))
+                  IIf(bSemplificata, " AND mi_codiva = @p6", "").ToString & " GROUP BY mi_nregiva ORDER BY mi_nregiva",
+                  strDitta, nAnno, nLcodatti, NTSCDate(strDatini), NTSCDate(strDatfin), IIf(strPnint = "", "N", strPnint), nCodivaSemp)
     Return dttTmp.Rows.Count > 0
   End Function
 

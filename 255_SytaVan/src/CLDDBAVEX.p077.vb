@@ -35,13 +35,14 @@ Partial Public Class CLDDBAVEX
                " WHERE avlavp.codditt = @p0 AND lce_stato <> 'V'"
       If Not bVisualizzaSospensioni Then strSQL &= " AND lce_stato <> 'S'"
       Dim lstCentri As New List(Of String)
+      Dim lstPar As New List(Of Object) From {strDitta}
       For Each strCentro As String In NTSCStr(strElencoCentri).Split(","c)
-        If strCentro.Trim <> "" Then lstCentri.Add(NTSCInt(strCentro.Trim).ToString)
+        If strCentro.Trim <> "" Then lstCentri.Add("@p" & lstPar.Count) : lstPar.Add(NTSCInt(strCentro.Trim))
       Next
       If lstCentri.Count > 0 Then strSQL &= " AND lce_codcent IN (" & String.Join(", ", lstCentri) & ")"
       strSQL &= " ORDER BY avlavp.codditt, lce_progr"
 
-      Dim dtt As DataTable = OpenRecordsetPar(strSQL, DBTIPO.DBAZI, strDitta)
+      Dim dtt As DataTable = OpenRecordsetPar(strSQL, DBTIPO.DBAZI, lstPar.ToArray)
       dtt.TableName = "AVLAVP"
       ds = New DataSet
       ds.Tables.Add(dtt)

@@ -62,10 +62,10 @@ Public Class CLDRGCORE
         Dim strSQL As String = ""
         Try
             strSQL = "SELECT DISTINCT rp_valprop AS report FROM regprop" & _
-                     " WHERE UPPER(rp_liv1) = " & CStrSQL(strProg.ToUpper) & _
-                     " AND UPPER(rp_liv2) = " & CStrSQL(strFolder.ToUpper) & _
+                     " WHERE UPPER(rp_liv1) = @p0" & _
+                     " AND UPPER(rp_liv2) = @p1" & _
                      " AND UPPER(rp_valprop) LIKE '%.RPT'"
-            dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC)
+            dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strProg.ToUpper, strFolder.ToUpper)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
@@ -80,10 +80,10 @@ Public Class CLDRGCORE
                                                 ByVal cNum3 As Char, ByVal cNum4 As Char) As Boolean
         Dim strSQL As String = ""
         Try
-            strSQL = "UPDATE reoffline SET ro_numagg1 = " & CStrSQL(cNum1) & ", ro_numagg2 = " & CStrSQL(cNum2) & _
-                     ", ro_numagg3 = " & CStrSQL(cNum3) & ", ro_numagg4 = " & CStrSQL(cNum4) & ", ro_ultagg = " & CDataOraSQL(Now) & _
-                     " WHERE codditt = " & CStrSQL(strDitta) & " AND ro_codstab = " & lStab
-            Execute(strSQL)
+            strSQL = "UPDATE reoffline SET ro_numagg1 = @p0, ro_numagg2 = @p1" & _
+                     ", ro_numagg3 = @p2, ro_numagg4 = @p3, ro_ultagg = @p4" & _
+                     " WHERE codditt = @p5 AND ro_codstab = @p6"
+            ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, CStr(cNum1), CStr(cNum2), CStr(cNum3), CStr(cNum4), Now, strDitta, lStab)
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))

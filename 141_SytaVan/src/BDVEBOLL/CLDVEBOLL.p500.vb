@@ -57,10 +57,10 @@ Partial Public Class CLDVEBOLL
 
   ''' <summary>The documents of strWhere (testmag), page nNumPag of 100 (0: all).</summary>
   Public Overridable Function GetElencoDocumenti(ByVal strDitta As String, ByVal strWhere As String, ByVal nNumPag As Integer) As DataSet
-    Dim strSQL As String = "SELECT * FROM testmag WHERE codditt = " & CStrSQL(strDitta) & If(strWhere.Trim <> "", " AND " & strWhere, "") &
+    Dim strSQL As String = "SELECT * FROM testmag WHERE codditt = @p0" & If(strWhere.Trim <> "", " AND " & strWhere, "") &
                            " ORDER BY tm_tipork, tm_anno, tm_serie, tm_numdoc"
     Dim ds As New DataSet
-    Dim dtt As DataTable = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI)
+    Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta)
     If nNumPag > 0 Then
       Dim dttPag As DataTable = dtt.Clone
       For i As Integer = (nNumPag - 1) * 100 To Math.Min(nNumPag * 100, dtt.Rows.Count) - 1
