@@ -56,6 +56,40 @@ Public Class CrleadTest
     End Try
   End Sub
 
+  ''' <summary>A lead saved with its extended data, then deleted: the lead, its operator's row and its extended data go; its contacts pass to the placeholder lead -1.</summary>
+  <Fact>
+  Public Sub CancellaLead_ConDatiEstesiEContatti()
+    Dim dsLead As DataSet = Nothing
+    Dim oCle As CLECRLEAD = Entity(dsLead)
+    Dim oCld As CLDCRLEAD = oCle.oCldLead
+    Dim lCodlead As Integer = oCle.lCodlead
+    dsLead.Tables("LEADS").Rows(0)!le_descr1 = "Lead da cancellare 083"
+    Dim dttExt As DataTable = oCle.dsSharedAnaext.Tables("ANAEXT")
+    Dim dtrExt As DataRow = dttExt.NewRow
+    dtrExt!ax_codlead = lCodlead
+    dtrExt!ax_descr1 = "Esteso 083"
+    dttExt.Rows.Add(dtrExt)
+    Try
+      Assert.True(oCle.SalvaLead(False, Operatore, oCle.dsSharedAnaext), String.Join(" | ", lstMsg))
+      Assert.Equal("Esteso 083", oCld.OpenRecordsetPar("SELECT ax_descr1 FROM anaext WHERE codditt = @p0 AND ax_tipork = 'L' AND ax_codlead = @p1",
+                                                       CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead).Rows(0)!ax_descr1.ToString)
+      oCld.ExecutePar("INSERT INTO organig (codditt, og_progr, og_codlead, og_tipork) VALUES (@p0, 908301, @p1, 'L')", CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead)
+      Assert.True(oCle.CancellaLead(lCodlead))
+      For Each strSQL As String In New String() {"SELECT le_codlead FROM leads WHERE codditt = @p0 AND le_codlead = @p1",
+                                                 "SELECT opcr_codlead FROM acclead WHERE codditt = @p0 AND opcr_codlead = @p1",
+                                                 "SELECT ax_codlead FROM anaext WHERE codditt = @p0 AND ax_codlead = @p1"}
+        Assert.Equal(0, oCld.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead).Rows.Count)
+      Next
+      Assert.Equal(-1, CInt(oCld.OpenRecordsetPar("SELECT og_codlead FROM organig WHERE codditt = @p0 AND og_progr = 908301", CLE__APP.DBTIPO.DBAZI, Ditta).Rows(0)!og_codlead))
+    Finally
+      oCld.ExecutePar("DELETE FROM organig WHERE codditt = @p0 AND og_progr = 908301", CLE__APP.DBTIPO.DBAZI, Ditta)
+      oCld.ExecutePar("DELETE FROM anaext WHERE codditt = @p0 AND ax_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead)
+      oCld.ExecutePar("DELETE FROM cract WHERE codditt = @p0 AND ca_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead)
+      oCld.ExecutePar("DELETE FROM acclead WHERE codditt = @p0 AND opcr_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead)
+      oCld.ExecutePar("DELETE FROM leads WHERE codditt = @p0 AND le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, lCodlead)
+    End Try
+  End Sub
+
   <Fact>
   Public Sub SalvaLead_RifiutaSenzaOperatoreORagioneSociale()
     Dim dsLead As DataSet = Nothing

@@ -53,6 +53,12 @@ Public Class CxpriaTest
     Next
   End Sub
 
+  ''' <summary>Actual and remaining quantity and cost of task 91861/1.</summary>
+  Private Function Task() As String
+    Dim dtr As DataRow = oCle.oCldPria.OpenRecordset("SELECT tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 91861 AND tsk_taskid = 1").Rows(0)
+    Return String.Join(" ", dtr.ItemArray.Select(Function(o) CLN__STD.NTSCDec(o).ToString("0")))
+  End Function
+
   <Fact>
   Public Sub Salva_NuovaRegistrazioneScriveDareEAvere()
     Try
@@ -86,6 +92,56 @@ Public Class CxpriaTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' With project management (bModPM): a saved entry changed and saved again keeps its two rows with the new amount,
+  ''' and the executions of the work table go to proeseb with the task's figures; deleted, both rows go and the task's
+  ''' figures are as before.
+  ''' </summary>
+  <Fact>
+  Public Sub Salva_ModificaPoiCancellaRegistrazione()
+    Try
+      Entity()
+      oCle.bModPM = True
+      Dim ds As New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      oCle.strDatregNewRow = New Date(2024, 6, 15).ToShortDateString
+      Dim dtr As DataRow = ds.Tables("PRIANA2").NewRow
+      ds.Tables("PRIANA2").Rows.Add(dtr)
+      dtr!pa2_datreg = New Date(2024, 6, 15)
+      dtr!pa2_codcaca = 9186
+      dtr!pa2_conto = 91861
+      dtr!xx2_conto = 91862
+      dtr!pa2_importoda = 120D
+      dtr!xx2_importoda = 120D
+      Assert.True(oCle.Salva(False), String.Join(" | ", lstMsg))
+      ds = New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      dtr = ds.Tables("PRIANA2").Rows(0)
+      Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost) VALUES ('DEMO', 91861, 1, 0, 5, 0, 100)")
+      lstUndo.Add("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 91861")
+      oCle.oCldPria.ExecutePar("INSERT INTO ttproesec (codditt, instid, pes_esecid, pes_commeca, pes_taskid, pes_datreg, pes_qta, pes_valore, pes_prog, pes_padatreg, pes_panumreg, pes_paprogr)" &
+                               " VALUES ('DEMO', @p0, 918601, 91861, 1, '2024-06-15', 2, 10, 'BSCXPRIA', '2024-06-15', 0, @p1)", CLE__APP.DBTIPO.DBAZI, oCle.lIITtproesebappo, dtr!pa2_progr)
+      lstUndo.Add("DELETE FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = 91861")
+      lstUndo.Add("DELETE FROM ttproesec WHERE codditt = 'DEMO' AND pes_commeca = 91861")
+      dtr!pa2_importoda = 80D
+      dtr!xx2_importoda = 80D
+      Assert.True(oCle.Salva(False), String.Join(" | ", lstMsg))
+      Assert.Equal("2 3 10 90", Task())
+      Dim dttDb As DataTable = oCle.oCldPria.OpenRecordsetPar("SELECT pa2_importoda FROM priana2 WHERE codditt = @p0 AND pa2_codcaca = 9186", CLE__APP.DBTIPO.DBAZI, Ditta)
+      Assert.Equal(2, dttDb.Rows.Count)
+      Assert.All(dttDb.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(80D, CLN__STD.NTSCDec(r!pa2_importoda)))
+      ds = New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      ds.Tables("PRIANA2").Rows(0).Delete()
+      Assert.True(oCle.Salva(True), String.Join(" | ", lstMsg))
+      Assert.Equal("0 5 0 100", Task())
+      Assert.Equal(0, oCle.oCldPria.OpenRecordsetPar("SELECT pa2_progr FROM priana2 WHERE codditt = @p0 AND pa2_codcaca = 9186", CLE__APP.DBTIPO.DBAZI, Ditta).Rows.Count)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
   <Fact>
   Public Sub Salva_RifiutaRegistrazioneSenzaContoAvere()
     Try

@@ -95,6 +95,30 @@ Public Class RiefTest
     End Try
   End Sub
 
+  ''' <summary>
+  ''' With the other side's instalments (bAltrepartite), by due date, for bills (bRBTratte): the customer's instalment
+  ''' of a date is grouped with the period's credit note; the other one, with no credit note left, stays open.
+  ''' </summary>
+  <Fact>
+  Public Sub Elabora_AltrePartite_RaggruppaConLaNotaDiCredito()
+    Prepara()
+    Try
+      oCle.oCldRief.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                               "sc_tippaga, sc_codpaga, sc_integr, sc_datreg, sc_numreg, sc_codvalu, sc_cambio, sc_flsaldato, sc_abi, sc_cab, sc_controp) VALUES ('DEMO', @p0, 2024, ' ', " &
+                               "93013, 1, '2024-03-25', 'A', -30, -30, 0, 0, 2, 0, 'N', '2024-01-15', 1, 0, 0, 'N', 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Conto)
+      Assert.True(oCle.LeggiDatiDitta(Ditta, 0))
+      Dim lNumpar As Integer = 93001
+      Assert.True(oCle.Elabora(9301, D(2024, 3, 31), D(2024, 3, 31), lNumpar, "Z", Conto, Conto, 0, 999, 0D, True, False, True, "C", "2",
+                               D(2024, 3, 1), D(2024, 3, 31), True, "N", "Raggruppamento RB"), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = oCle.oCldRief.OpenRecordsetPar("SELECT sc_numpar, sc_importo, sc_flsaldato FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 ORDER BY sc_numpar",
+                                                            CLE__APP.DBTIPO.DBAZI, Conto)
+      Assert.Equal({"93001 70 N", "93011 100 S", "93012 50 N", "93013 -30 S"},
+                   dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCInt(r!sc_numpar) & " " & NTSCDec(r!sc_importo).ToString("0") & " " & r!sc_flsaldato.ToString).ToArray)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
   <Fact>
   Public Sub Elabora_RifiutaCausaleEContiFuoriOrdine()
     Prepara()

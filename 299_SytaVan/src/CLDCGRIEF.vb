@@ -50,15 +50,15 @@ Public Class CLDCGRIEF
   End Function
 
   ''' <summary>
-  ''' The filter on open instalments shared by the queries below, values from @p(nPrimo): company,
-  ''' account type, payment codes from/to, integrative flag, registered by strDatreg. The side
+  ''' The filter on open instalments shared by the queries below, values @p0-@p6 (ValoriAperte): company,
+  ''' account type, payment codes from/to, integrative flag, registered by strDatreg, payment type. The side
   ''' of the account kind (D for customers, A for suppliers) with the requested payment type;
   ''' with bAltrepartite also the other instalments of the account (credit notes, other types),
   ''' of the same payment type only when bStornaSoloStessoTipo.
   ''' </summary>
   Private Function FiltroAperte(ByVal strTipoConto As String, ByVal bAltrepartite As Boolean, ByVal bStornaSoloStessoTipo As Boolean, ByVal strTipPaga As String) As String
     Dim strLato As String = If(strTipoConto = "C", "'D'", "'A'")
-    Dim strTipo As String = "scaden.sc_tippaga = " & NTSCInt(strTipPaga).ToString
+    Dim strTipo As String = "scaden.sc_tippaga = @p6"
     Dim strSQL As String = " scaden.codditt = @p0 AND anagra.an_tipo = @p1 AND scaden.sc_codpaga BETWEEN @p2 AND @p3" &
                            " AND scaden.sc_integr = @p4 AND scaden.sc_datreg <= @p5 AND COALESCE(scaden.sc_flsaldato, 'N') <> 'S'"
     If Not bAltrepartite Then
@@ -70,8 +70,8 @@ Public Class CLDCGRIEF
   End Function
 
   Private Function ValoriAperte(ByVal strDitta As String, ByVal strTipoConto As String, ByVal nPagaDa As Integer, ByVal nPagaA As Integer,
-                                ByVal strPnInt As String, ByVal strDatreg As String) As List(Of Object)
-    Return New List(Of Object) From {strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, NTSCDate(strDatreg)}
+                                ByVal strPnInt As String, ByVal strDatreg As String, ByVal strTipPaga As String) As List(Of Object)
+    Return New List(Of Object) From {strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, NTSCDate(strDatreg), NTSCInt(strTipPaga)}
   End Function
 
   ''' <summary>
@@ -102,8 +102,8 @@ Public Class CLDCGRIEF
                            ", COUNT(*) AS NREC, SUM(scaden.sc_importo) AS Importo, SUM(scaden.sc_impval) AS Impval, MIN(scaden.sc_darave) AS darave" &
                            " FROM scaden INNER JOIN anagra ON anagra.codditt = scaden.codditt AND anagra.an_conto = scaden.sc_conto" &
                            " WHERE" & FiltroAperte(strTipoConto, bAltrepartite And Not bDatScad, bStornaSoloStessoTipo, strTipPaga) &
-                           " AND scaden.sc_conto BETWEEN @p6 AND @p7 AND scaden.sc_datsca BETWEEN @p8 AND @p9"
-    Dim lst As List(Of Object) = ValoriAperte(strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, strDatreg)
+                           " AND scaden.sc_conto BETWEEN @p7 AND @p8 AND scaden.sc_datsca BETWEEN @p9 AND @p10"
+    Dim lst As List(Of Object) = ValoriAperte(strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, strDatreg, strTipPaga)
     lst.AddRange(New Object() {lContoDa, lContoA, NTSCDate(strDatscadDa), NTSCDate(strDatscadA)})
     strSQL &= " GROUP BY " & strGruppo & " ORDER BY " & strGruppo
     dttScaden = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lst.ToArray)
@@ -117,8 +117,8 @@ Public Class CLDCGRIEF
                                                      ByVal bStornaSoloStessoTipo As Boolean, ByVal strDatreg As String, ByVal strAlfpar As String) As Integer
     Dim strSQL As String = "SELECT COUNT(*) FROM scaden INNER JOIN anagra ON anagra.codditt = scaden.codditt AND anagra.an_conto = scaden.sc_conto" &
                            " WHERE" & FiltroAperte(strTipoConto, True, bStornaSoloStessoTipo, strTipPaga) &
-                           " AND scaden.sc_conto = @p6 AND scaden.sc_datsca BETWEEN @p7 AND @p8 AND scaden.sc_darave = " & If(strTipoConto = "C", "'A'", "'D'")
-    Dim lst As List(Of Object) = ValoriAperte(strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, strDatreg)
+                           " AND scaden.sc_conto = @p7 AND scaden.sc_datsca BETWEEN @p8 AND @p9 AND scaden.sc_darave = " & If(strTipoConto = "C", "'A'", "'D'")
+    Dim lst As List(Of Object) = ValoriAperte(strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, strDatreg, strTipPaga)
     lst.AddRange(New Object() {lConto, NTSCDate(strDatscadDa), NTSCDate(strDatscadA)})
     Return NTSCInt(OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lst.ToArray).Rows(0)(0))
   End Function
@@ -138,16 +138,16 @@ Public Class CLDCGRIEF
     Dim strLato As String = If(strTipoConto = "C", "'D'", "'A'")
     Dim strSQL As String = "SELECT scaden.* FROM scaden INNER JOIN anagra ON anagra.codditt = scaden.codditt AND anagra.an_conto = scaden.sc_conto" &
                            " WHERE" & FiltroAperte(strTipoConto, bAltrepartite, bStornaSoloStessoTipo, strTipPaga) &
-                           " AND scaden.sc_conto = @p6 AND scaden.sc_codvalu = @p7 AND scaden.sc_cambio = @p8" &
-                           " AND COALESCE(scaden.sc_cup, '') = @p9 AND COALESCE(scaden.sc_cig, '') = @p10 AND COALESCE(scaden.sc_riferimpa, '') = @p11" &
-                           " AND ((scaden.sc_datsca BETWEEN @p12 AND @p13" & If(bAltrepartite, " AND scaden.sc_darave = " & strLato, "") & ")"
-    If bAltrepartite Then strSQL &= " OR (scaden.sc_datsca BETWEEN @p14 AND @p15 AND scaden.sc_darave <> " & strLato & ")"
+                           " AND scaden.sc_conto = @p7 AND scaden.sc_codvalu = @p8 AND scaden.sc_cambio = @p9" &
+                           " AND COALESCE(scaden.sc_cup, '') = @p10 AND COALESCE(scaden.sc_cig, '') = @p11 AND COALESCE(scaden.sc_riferimpa, '') = @p12" &
+                           " AND ((scaden.sc_datsca BETWEEN @p13 AND @p14" & If(bAltrepartite, " AND scaden.sc_darave = " & strLato, "") & ")"
+    If bAltrepartite Then strSQL &= " OR (scaden.sc_datsca BETWEEN @p15 AND @p16 AND scaden.sc_darave <> " & strLato & ")"
     strSQL &= ")"
-    Dim lst As List(Of Object) = ValoriAperte(strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, strDatreg)
+    Dim lst As List(Of Object) = ValoriAperte(strDitta, strTipoConto, nPagaDa, nPagaA, strPnInt, strDatreg, strTipPaga)
     lst.AddRange(New Object() {lConto, nCodvalu, dCambio, strCup, strCig, strRiferimpa, NTSCDate(strDatscadXIF), NTSCDate(strDatscadCODIF),
                                NTSCDate(strDatscadDa), NTSCDate(strDatscadA)})
     If bAbicabScaden Then
-      strSQL &= " AND scaden.sc_abi = @p16 AND scaden.sc_cab = @p17"
+      strSQL &= " AND scaden.sc_abi = @p17 AND scaden.sc_cab = @p18"
       lst.AddRange(New Object() {nAbi, nCab})
     End If
     strSQL &= " ORDER BY scaden.sc_annpar, scaden.sc_alfpar, scaden.sc_numpar, scaden.sc_numrata"
@@ -169,12 +169,12 @@ Public Class CLDCGRIEF
                            " FROM scaden WHERE scaden.codditt = @p0 AND scaden.sc_conto = @p1 AND scaden.sc_datreg >= @p2" &
                            " AND scaden.sc_datsca BETWEEN @p3 AND @p4 AND scaden.sc_integr = @p5 AND COALESCE(scaden.sc_flsaldato, 'N') <> 'S'" &
                            " AND COALESCE(scaden.sc_numdist, 0) = 0" &
-                           If(bAltrepartite And Not bStornaSoloStessoTipo, "", " AND scaden.sc_tippaga = " & NTSCInt(strTipPaga).ToString) &
+                           If(bAltrepartite And Not bStornaSoloStessoTipo, "", " AND scaden.sc_tippaga = @p9") &
                            " AND EXISTS (SELECT 1 FROM prinot INNER JOIN anagra ON anagra.codditt = prinot.codditt AND anagra.an_conto = prinot.pn_conto" &
                            " WHERE prinot.codditt = scaden.codditt AND prinot.pn_datreg = scaden.sc_datreg AND prinot.pn_numreg = scaden.sc_numreg" &
                            " AND prinot.pn_conto BETWEEN @p6 AND @p7 AND anagra.an_tipo = @p8)"
     RBTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lContoEffetti, NTSCDate(strDatregRB), NTSCDate(strDatscadDa), NTSCDate(strDatscadA),
-                               strPnInt, lContoDa, lContoA, strTipoConto)
+                               strPnInt, lContoDa, lContoA, strTipoConto, NTSCInt(strTipPaga))
     Return True
   End Function
 

@@ -127,7 +127,7 @@ Public Class CLDCRLEAD
     Try
       dbConn = ApriDB(DBTIPO.DBAZI)
       ApriTrans(dbConn)
-      Execute("DELETE FROM anaext WHERE codditt = " & CStrSQL(oApp.Ditta) & " AND ax_tipork = 'L' AND ax_codlead = " & lCodlead, DBTIPO.DBAZI, dbConn)
+      ExecuteParConn("DELETE FROM anaext WHERE codditt = @p0 AND ax_tipork = 'L' AND ax_codlead = @p1", dbConn, oApp.Ditta, lCodlead)
       For Each dtr As DataRow In dtt.Rows
         If dtr.RowState = DataRowState.Deleted Then Continue For
         dtr!ax_tipork = "L"
@@ -176,11 +176,11 @@ Public Class CLDCRLEAD
     Try
       dbConn = ApriDB(DBTIPO.DBAZI)
       ApriTrans(dbConn)
-      Dim strChiave As String = " WHERE codditt = " & CStrSQL(strDitta)
-      Execute("UPDATE organig SET og_codlead = -1" & strChiave & " AND og_codlead = " & lCodlead, DBTIPO.DBAZI, dbConn)
-      Execute("DELETE FROM anaext" & strChiave & " AND ax_tipork = 'L' AND ax_codlead = " & lCodlead, DBTIPO.DBAZI, dbConn)
-      Execute("DELETE FROM acclead" & strChiave & " AND opcr_codlead = " & lCodlead, DBTIPO.DBAZI, dbConn)
-      Execute("DELETE FROM leads" & strChiave & " AND le_codlead = " & lCodlead, DBTIPO.DBAZI, dbConn)
+      Dim strChiave As String = " WHERE codditt = @p0"
+      ExecuteParConn("UPDATE organig SET og_codlead = -1" & strChiave & " AND og_codlead = @p1", dbConn, strDitta, lCodlead)
+      ExecuteParConn("DELETE FROM anaext" & strChiave & " AND ax_tipork = 'L' AND ax_codlead = @p1", dbConn, strDitta, lCodlead)
+      ExecuteParConn("DELETE FROM acclead" & strChiave & " AND opcr_codlead = @p1", dbConn, strDitta, lCodlead)
+      ExecuteParConn("DELETE FROM leads" & strChiave & " AND le_codlead = @p1", dbConn, strDitta, lCodlead)
       ChiudiTrans()
       Return True
     Catch ex As Exception

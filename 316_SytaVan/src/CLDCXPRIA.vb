@@ -100,12 +100,14 @@ Public Class CLDCXPRIA
       " LEFT JOIN artfasi ON artfasi.codditt = priana2.codditt AND artfasi.af_codart = priana2.pa2_codart AND artfasi.af_fase = priana2.pa2_fase" &
       " LEFT JOIN tabvalu ON tabvalu.tb_codvalu = priana2.pa2_codvalu" &
       " LEFT JOIN tasks ON tasks.codditt = priana2.codditt AND tasks.tsk_commeca = priana2.pa2_commeca AND tasks.tsk_taskid = priana2.pa2_idwbs" &
-      " WHERE priana2.codditt = " & CStrSQL(strDitta)
+      " WHERE priana2.codditt = @p0"
     TraduciWhere(strWhere, strSQL)
     strSQL &= " ORDER BY priana2.pa2_progr, priana2.pa2_rigarg"
     If ds Is Nothing Then ds = New DataSet
     If ds.Tables.Contains("PRIANA2") Then ds.Tables.Remove("PRIANA2")
-    ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "PRIANA2", ds)
+    Dim dtt As DataTable = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta)
+    dtt.TableName = "PRIANA2"
+    ds.Tables.Add(dtt)
     For Each dc As DataColumn In ds.Tables("PRIANA2").Columns
       dc.ReadOnly = False
       dc.AllowDBNull = True
@@ -146,15 +148,15 @@ Public Class CLDCXPRIA
         Select Case dtr.RowState
           Case DataRowState.Deleted
             Dim lProgr As Integer = NTSCInt(dtr("pa2_progr", DataRowVersion.Original))
-            strSQL = "DELETE FROM priana2 WHERE codditt = " & CStrSQL(strDitta) & " AND pa2_progr = " & lProgr
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
+            strSQL = "DELETE FROM priana2 WHERE codditt = @p0 AND pa2_progr = @p1"
+            ExecuteParConn(strSQL, dbConn, strDitta, lProgr)
             If bModPM Then AggProesebDaTT(strDitta, lProgr, dbConn)
           Case DataRowState.Added, DataRowState.Modified
             Dim lProgr As Integer = NTSCInt(dtr!pa2_progr)
             If dtr.RowState = DataRowState.Modified Then
               Dim lOld As Integer = NTSCInt(dtr("pa2_progr", DataRowVersion.Original))
-              strSQL = "DELETE FROM priana2 WHERE codditt = " & CStrSQL(strDitta) & " AND pa2_progr = " & lOld
-              Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
+              strSQL = "DELETE FROM priana2 WHERE codditt = @p0 AND pa2_progr = @p1"
+              ExecuteParConn(strSQL, dbConn, strDitta, lOld)
             End If
             ' The values written are set on a copy, so that the entity's column handlers don't run.
             Dim dttW As DataTable = dtt.Clone
@@ -192,21 +194,21 @@ Public Class CLDCXPRIA
 
   ''' <summary>Adds dQta/dValore to the actual figures of a task and takes them from its remaining ones.</summary>
   Private Sub AggTask(ByVal strDitta As String, ByVal lCommeca As Integer, ByVal lTaskid As Integer, ByVal dQta As Decimal, ByVal dValore As Decimal, ByVal dbConn As DbConnection)
-    Execute("UPDATE tasks SET tsk_actqta = ISNULL(tsk_actqta, 0) + " & CDblSQL(dQta) & ", tsk_remqta = ISNULL(tsk_remqta, 0) - " & CDblSQL(dQta) &
-            ", tsk_actcost = ISNULL(tsk_actcost, 0) + " & CDblSQL(dValore) & ", tsk_remcost = ISNULL(tsk_remcost, 0) - " & CDblSQL(dValore) &
-            " WHERE codditt = " & CStrSQL(strDitta) & " AND tsk_commeca = " & lCommeca & " AND tsk_taskid = " & lTaskid, CLE__APP.DBTIPO.DBAZI, dbConn)
+    ExecuteParConn("UPDATE tasks SET tsk_actqta = ISNULL(tsk_actqta, 0) + @p0, tsk_remqta = ISNULL(tsk_remqta, 0) - @p0" &
+            ", tsk_actcost = ISNULL(tsk_actcost, 0) + @p1, tsk_remcost = ISNULL(tsk_remcost, 0) - @p1" &
+            " WHERE codditt = @p2 AND tsk_commeca = @p3 AND tsk_taskid = @p4", dbConn, dQta, dValore, strDitta, lCommeca, lTaskid)
   End Sub
 
   ''' <summary>The executions of entry lProgr in proeseb become those of the work table (ttproesec, instance of GetData); the tasks follow.</summary>
   Private Sub AggProesebDaTT(ByVal strDitta As String, ByVal lProgr As Integer, ByVal dbConn As DbConnection)
-    Dim strWhere As String = " WHERE codditt = " & CStrSQL(strDitta) & " AND pes_paprogr = " & lProgr & " AND pes_prog = " & CStrSQL(PROG)
-    For Each dtr As DataRow In OpenRecordset("SELECT pes_commeca, pes_taskid, pes_qta, pes_valore FROM proeseb" & strWhere, CLE__APP.DBTIPO.DBAZI, dbConn).Rows
+    Dim strWhere As String = " WHERE codditt = @p0 AND pes_paprogr = @p1 AND pes_prog = @p2"
+    For Each dtr As DataRow In OpenRecordsetParConn("SELECT pes_commeca, pes_taskid, pes_qta, pes_valore FROM proeseb" & strWhere, dbConn, strDitta, lProgr, PROG).Rows
       AggTask(strDitta, NTSCInt(dtr!pes_commeca), NTSCInt(dtr!pes_taskid), -NTSCDec(dtr!pes_qta), -NTSCDec(dtr!pes_valore), dbConn)
     Next
-    Execute("DELETE FROM proeseb" & strWhere, CLE__APP.DBTIPO.DBAZI, dbConn)
+    ExecuteParConn("DELETE FROM proeseb" & strWhere, dbConn, strDitta, lProgr, PROG)
     Dim strCampi As String = "pes_esecid, pes_commeca, pes_taskid, pes_datreg, pes_qta, pes_valore, pes_prog, pes_padatreg, pes_panumreg, pes_paprogr"
-    Execute("INSERT INTO proeseb (codditt, " & strCampi & ") SELECT codditt, " & strCampi & " FROM ttproesec" & strWhere & " AND instid = " & lInstEsec, CLE__APP.DBTIPO.DBAZI, dbConn)
-    For Each dtr As DataRow In OpenRecordset("SELECT pes_commeca, pes_taskid, pes_qta, pes_valore FROM proeseb" & strWhere, CLE__APP.DBTIPO.DBAZI, dbConn).Rows
+    ExecuteParConn("INSERT INTO proeseb (codditt, " & strCampi & ") SELECT codditt, " & strCampi & " FROM ttproesec" & strWhere & " AND instid = @p3", dbConn, strDitta, lProgr, PROG, lInstEsec)
+    For Each dtr As DataRow In OpenRecordsetParConn("SELECT pes_commeca, pes_taskid, pes_qta, pes_valore FROM proeseb" & strWhere, dbConn, strDitta, lProgr, PROG).Rows
       AggTask(strDitta, NTSCInt(dtr!pes_commeca), NTSCInt(dtr!pes_taskid), NTSCDec(dtr!pes_qta), NTSCDec(dtr!pes_valore), dbConn)
     Next
   End Sub
