@@ -124,11 +124,11 @@ Public Class CxpriaTest
       Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
       dtr = ds.Tables("PRIANA2").Rows(0)
       Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost) VALUES ('DEMO', 91861, 1, 0, 5, 0, 100)")
-      lstUndo.Add("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 91861")
+      lstUndo.Add(Sub() Sql("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 91861"))
       oCle.oCldPria.ExecutePar("INSERT INTO ttproesec (codditt, instid, pes_esecid, pes_commeca, pes_taskid, pes_datreg, pes_qta, pes_valore, pes_prog, pes_padatreg, pes_panumreg, pes_paprogr)" &
                                " VALUES ('DEMO', @p0, 918601, 91861, 1, '2024-06-15', 2, 10, 'BSCXPRIA', '2024-06-15', 0, @p1)", CLE__APP.DBTIPO.DBAZI, oCle.lIITtproesebappo, dtr!pa2_progr)
-      lstUndo.Add("DELETE FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = 91861")
-      lstUndo.Add("DELETE FROM ttproesec WHERE codditt = 'DEMO' AND pes_commeca = 91861")
+      lstUndo.Add(Sub() Sql("DELETE FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = 91861"))
+      lstUndo.Add(Sub() Sql("DELETE FROM ttproesec WHERE codditt = 'DEMO' AND pes_commeca = 91861"))
       dtr!pa2_importoda = 80D
       dtr!xx2_importoda = 80D
       Assert.True(oCle.Salva(False), String.Join(" | ", lstMsg))
