@@ -213,6 +213,24 @@ namespace SytaVan
 			return sb.ToString();
 		}
 
+		/// <summary>GetQueryInsertField and GetQueryInsertValue as one, the values as parameters: "(col, ...) VALUES (@pN, ...)", each value added to valori.</summary>
+		public virtual string GetQueryInsertPar(DataTable dtt, DataRow dtr, string strPrefix, System.Collections.Generic.List<object> valori, string strEscludi = "", DataTable dttDest = null)
+		{
+			var lstCol = new System.Collections.Generic.List<string>();
+			var lstPar = new System.Collections.Generic.List<string>();
+			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, "", dttDest)) { lstCol.Add(c.Key); lstPar.Add("@p" + valori.Count); valori.Add(dtr[c.Value]); }
+			return "(" + string.Join(", ", lstCol) + ") VALUES (" + string.Join(", ", lstPar) + ")";
+		}
+
+		/// <summary>GetQueryUpdate with the values as parameters: "col = @pN, ...", each value added to valori.</summary>
+		public virtual string GetQueryUpdatePar(DataTable dtt, DataRow dtr, string strPrefix, System.Collections.Generic.List<object> valori, string strEscludi = "")
+		{
+			var lstSet = new System.Collections.Generic.List<string>();
+			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, "", null))
+				if (c.Key != "codditt" && c.Key != "instid") { lstSet.Add(c.Key + " = @p" + valori.Count); valori.Add(dtr[c.Value]); }
+			return string.Join(", ", lstSet);
+		}
+
 		/// <summary>
 		/// Adds the filter strWhere to strSQL: after its WHERE with AND, or as its WHERE; a piece of
 		/// a WHERE clause (no SELECT in it) gets AND.

@@ -114,12 +114,8 @@ Public Class CLDRECLIE
                 ' An existing account is updated by its key (not on every column's old value, which
                 ' the numeric and date columns don't give back alike).
                 If dtr.RowState = DataRowState.Modified Then
-                    Dim lstSet As New List(Of String), lstVal As New List(Of Object) From {strDitta, NTSCInt(dtr("an_conto"))}
-                    For Each dc As DataColumn In dttAnagra.Columns
-                        If dc.Expression <> "" OrElse Not dc.ColumnName.ToLower.StartsWith("an_") OrElse dc.ColumnName.ToLower = "an_conto" Then Continue For
-                        lstSet.Add(dc.ColumnName.ToLower & " = @p" & lstVal.Count) : lstVal.Add(dtr(dc))
-                    Next
-                    strSQL = "UPDATE anagra SET " & String.Join(", ", lstSet) & " WHERE codditt = @p0 AND an_conto = @p1"
+                    Dim lstVal As New List(Of Object) From {strDitta, NTSCInt(dtr("an_conto"))}
+                    strSQL = "UPDATE anagra SET " & GetQueryUpdatePar(dttAnagra, dtr, "an_", lstVal, "an_conto") & " WHERE codditt = @p0 AND an_conto = @p1"
                     ExecuteParConn(strSQL, dbConn, lstVal.ToArray)
                     dtr.AcceptChanges()
                 End If

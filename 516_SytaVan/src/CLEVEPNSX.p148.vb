@@ -209,13 +209,8 @@ Partial Public Class CLEVEPNSX
 
   Private Sub Scrivi(ByVal dtt As DataTable, ByVal dttDest As DataTable)
     For Each dtr As DataRow In dtt.Rows
-      Dim lstCol As New List(Of String), lstPar As New List(Of String), lstVal As New List(Of Object)
-      For Each dc As DataColumn In dtt.Columns
-        Dim n As String = dc.ColumnName.ToLower
-        If dc.Expression <> "" OrElse Not (n.StartsWith("pn_") OrElse n = "codditt" OrElse n = "instid") OrElse Not dttDest.Columns.Contains(n) Then Continue For
-        lstCol.Add(n) : lstPar.Add("@p" & lstVal.Count) : lstVal.Add(dtr(dc))
-      Next
-      oCldPnsx.ExecutePar("INSERT INTO prinot (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")", DBTIPO.DBAZI, lstVal.ToArray)
+      Dim lstVal As New List(Of Object)
+      oCldPnsx.ExecutePar("INSERT INTO prinot " & oCldPnsx.GetQueryInsertPar(dtt, dtr, "pn_", lstVal, , dttDest), DBTIPO.DBAZI, lstVal.ToArray)
     Next
   End Sub
 End Class

@@ -45,36 +45,21 @@ Public Class CLDRMMOVI
             Next
             For Each dtr As DataRow In dttMovi.Select("", "", DataViewRowState.ModifiedCurrent)
                 dtr("mu_ultagg") = Now
-                Dim lstSet As New List(Of String), lstVal As New List(Of Object) From {strDitta, NTSCInt(dtr("mu_idmovub", DataRowVersion.Original))}
-                For Each dc As DataColumn In dttMovi.Columns
-                    If dc.Expression <> "" OrElse Not dc.ColumnName.ToLower.StartsWith("mu_") Then Continue For
-                    lstSet.Add(dc.ColumnName.ToLower & " = @p" & lstVal.Count) : lstVal.Add(dtr(dc))
-                Next
-                strSQL = "UPDATE movubic SET " & String.Join(", ", lstSet) & " WHERE codditt = @p0 AND mu_idmovub = @p1"
+                Dim lstVal As New List(Of Object) From {strDitta, NTSCInt(dtr("mu_idmovub", DataRowVersion.Original))}
+                strSQL = "UPDATE movubic SET " & GetQueryUpdatePar(dttMovi, dtr, "mu_", lstVal) & " WHERE codditt = @p0 AND mu_idmovub = @p1"
                 ExecutePar(strSQL, DBTIPO.DBAZI, lstVal.ToArray)
             Next
             For Each dtr As DataRow In dttMovi.Select("", "", DataViewRowState.Added)
                 dtr("codditt") = strDitta
                 dtr("mu_ultagg") = Now
                 Dim lstVal As New List(Of Object)
-                strSQL = SqlInsertMovubic(dtr, lstVal)
+                strSQL = "INSERT INTO movubic " & GetQueryInsertPar(dttMovi, dtr, "mu_", lstVal)
                 ExecutePar(strSQL, DBTIPO.DBAZI, lstVal.ToArray)
             Next
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
-    End Function
-
-    ''' <summary>The INSERT of row dtr into movubic (its mu_ columns, codditt and instid), its values put into lstVal.</summary>
-    Private Shared Function SqlInsertMovubic(ByVal dtr As DataRow, ByVal lstVal As List(Of Object)) As String
-        Dim lstCol As New List(Of String), lstPar As New List(Of String)
-        For Each dc As DataColumn In dtr.Table.Columns
-            Dim n As String = dc.ColumnName.ToLower
-            If dc.Expression <> "" OrElse Not (n.StartsWith("mu_") OrElse n = "codditt" OrElse n = "instid") Then Continue For
-            lstCol.Add(n) : lstPar.Add("@p" & lstVal.Count) : lstVal.Add(dtr(dc))
-        Next
-        Return "INSERT INTO movubic (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")"
     End Function
 
     Public Overridable Function CancellaMovi(ByVal strDitta As String, ByVal strUser As String) As Boolean
@@ -160,7 +145,7 @@ Public Class CLDRMMOVI
             dtt.Rows(0)("mu_colli") = dColliNuovi
             dtt.Rows(0)("mu_ultagg") = Now
             Dim lstVal As New List(Of Object)
-            strSQL = SqlInsertMovubic(dtt.Rows(0), lstVal)
+            strSQL = "INSERT INTO movubic " & GetQueryInsertPar(dtt, dtt.Rows(0), "mu_", lstVal)
             ExecuteParConn(strSQL, dbConn, lstVal.ToArray)
 
             ChiudiTrans()

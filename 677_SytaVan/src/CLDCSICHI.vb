@@ -62,17 +62,12 @@ Public Class CLDCSICHI
     Dim strSQL As String = ""
     Try
       Dim dtt As DataTable = dtr.Table
-      Dim lstCol As New List(Of String), lstPar As New List(Of String), lstVal As New List(Of Object)
-      For Each dc As DataColumn In dtt.Columns
-        Dim n As String = dc.ColumnName.ToLower
-        If dc.Expression <> "" OrElse Not (n.StartsWith("op_") OrElse (bNew AndAlso (n = "codditt" OrElse n = "instid"))) Then Continue For
-        lstCol.Add(n) : lstPar.Add(If(bNew, "", n & " = ") & "@p" & lstVal.Count) : lstVal.Add(dtr(dc))
-      Next
+      Dim lstVal As New List(Of Object)
       If bNew Then
-        strSQL = "INSERT INTO nnchiam (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")"
+        strSQL = "INSERT INTO nnchiam " & GetQueryInsertPar(dtt, dtr, "op_", lstVal)
       Else
-        strSQL = "UPDATE nnchiam SET " & String.Join(", ", lstPar) & " WHERE codditt = @p" & lstVal.Count & " AND op_codchia = @p" & (lstVal.Count + 1)
         lstVal.Add(strDitta) : lstVal.Add(NTSCInt(dtr!op_codchia))
+        strSQL = "UPDATE nnchiam SET " & GetQueryUpdatePar(dtt, dtr, "op_", lstVal) & " WHERE codditt = @p0 AND op_codchia = @p1"
       End If
       ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
       Return True
