@@ -338,14 +338,12 @@ Partial Public Class CLEREGSRE
     End Sub
 
     ''' <summary>
-    ''' Confirms the line being edited (bDelete: removes it) at position nPos of the lines: its
-    ''' amounts and the order's totals are computed again.
+    ''' Confirms the line being edited (bDelete: a line the grid has already removed, drCur the one now current) at
+    ''' position nPos of the lines: its amounts and the order's totals are computed again.
     ''' </summary>
     Public Overridable Function RecordSalva(ByVal nPos As Integer, ByVal bDelete As Boolean, ByVal drCur As DataRow) As Boolean
         Try
-            If bDelete Then
-                If drCur IsNot Nothing AndAlso drCur.RowState <> DataRowState.Deleted AndAlso drCur.RowState <> DataRowState.Detached Then drCur.Delete()
-            Else
+            If Not bDelete Then
                 For Each dr As DataRow In dttEc.Rows
                     If dr.RowState = DataRowState.Added OrElse dr.RowState = DataRowState.Modified Then CalcolaRiga(dr)
                 Next
