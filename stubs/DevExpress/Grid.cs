@@ -1593,6 +1593,9 @@ namespace DevExpress.XtraGrid.Views.Base
             if (reverting || rowHandle != lastRowHandle) return true;
             var drv = GetRow(rowHandle) as DataRowView;
             if (drv == null || IsUntouchedNewRow(drv)) return true;
+            // a row the list has already lost (the code deleted it, or restored a new one away), that Mono moves off as it takes the
+            // row out: no row is left, the one now at its place is not
+            if (grid.Rows.Count - (grid.NewRowIndex >= 0 ? 1 : 0) > Binding.Count) return true;
             if (!LeaveRowAllowed(rowHandle)) return false;
             RowLeft = rowHandle;
             return true;
