@@ -872,4 +872,65 @@ Public Class RegsreCassaTest
             Assert.Equal({"Articolo Z201XX inesistente."}, op.lstTesti.ToArray)
           End Sub)
   End Sub
+
+  ''' <summary>The lines of the sale on screen: the quantity of each line the grid shows.</summary>
+  Private Shared Function QuantitaNellaGriglia(ByVal frm As Object) As Decimal()
+    Dim gr As DataGridView = frm.grRighe
+    Dim nCol As Integer = gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_quant").Index
+    Return gr.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) NTSCDec(r.Cells(nCol).Value)).ToArray
+  End Function
+
+  ''' <summary>A saved order of three lines (2, 3 and 4 pieces) opened by Apri, a click on the second line, Cancella riga, Yes: that line alone goes, on screen (73,20 to pay) and in MOVCOM after Sospendi, Salva (issue 91 item 3).</summary>
+  <Fact>
+  Public Sub Apri_CancellaRiga_SoloQuellaRigaAncheDopoSalva()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            ' The till as big as a screen: in the host's small window its grid has no room for a row.
+            DirectCast(frm, Control).TopLevelControl.Size = New Drawing.Size(1024, 768)
+            ComandaSalvata(oCld)
+            For n As Integer = 2 To 3
+              oCld.ExecutePar("INSERT INTO movcom (codditt, mc_numcom, mc_riga, mc_codart, mc_descr, mc_quant, mc_prezzo, mc_codiva) VALUES (@p0, @p1, @p2, @p3, 'Articolo 201', @p4, 10, @p5)", _
+                              CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM, n, RegsreFormTest.ART, n + 1, RegsreFormTest.IVA)
+            Next
+            Using tmr As Timer = Quando("FRMREAPRI", Sub(d)
+                                                       d.ckComanda.Checked = True
+                                                       Digita(d.edNum, NUMCOM.ToString)
+                                                       d.cmdCerca.PerformClick()
+                                                       d.cmdOk.PerformClick()
+                                                     End Sub)
+              frm.cmdApri.PerformClick()
+            End Using
+            Dim gr As DataGridView = frm.grRighe
+            Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_codart").Index, 1, False)
+            Clicca(gr, rc.X + 5, rc.Y + 5)
+            frm.cmdAnnulla.PerformClick()
+            Application.DoEvents()
+            Assert.Equal({2D, 4D}, QuantitaNellaGriglia(frm))
+            Assert.Equal(73.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Using tmr As Timer = Quando("FRMRESTCO", Sub(d) d.cmdSalva.PerformClick())
+              frm.cmdSospendi.PerformClick()
+            End Using
+            Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mc_quant FROM movcom WHERE codditt = @p0 AND mc_numcom = @p1 ORDER BY mc_riga", CLE__APP.DBTIPO.DBAZI, Ditta, NUMCOM)
+            Assert.Equal({2D, 4D}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCDec(r!mc_quant)).ToArray)
+          End Sub)
+  End Sub
+
+  ''' <summary>A new sale of three lines of the article, a click on the second line, Cancella riga, Yes: no error box, the line goes and the total is of the two left (issue 91 item 4).</summary>
+  <Fact>
+  Public Sub VenditaNuova_CancellaRiga_NessunErrore()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            DirectCast(frm, Control).TopLevelControl.Size = New Drawing.Size(1024, 768)
+            For i As Integer = 1 To 3
+              BattiArticolo(frm)
+            Next
+            Dim gr As DataGridView = frm.grRighe
+            Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(gr.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "ec_codart").Index, 1, False)
+            Clicca(gr, rc.X + 5, rc.Y + 5)
+            op.lstTesti.Clear()
+            frm.cmdAnnulla.PerformClick()
+            Application.DoEvents()
+            Assert.Equal({"Annullare le modifiche apportate alla riga?"}, op.lstTesti.ToArray)
+            Assert.Equal({1D, 1D}, QuantitaNellaGriglia(frm))
+            Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
 End Class
