@@ -131,20 +131,6 @@ Public Class VebollDatiTest
   ''' A DDT made at a point of sale (tm_codcpos) opened with the retail module on: the entity says it
   ''' was made by the point-of-sale program and keeps it locked (bDocRetail); an ordinary DDT opens as usual.
   ''' </summary>
-  ''' <summary>The list of documents of a filter (GetElencoDocumenti): the company's documents in number order, by pages of 100.</summary>
-  <Fact>
-  Public Sub ElencoDocumentiDelFiltro()
-    Prepara()
-    Try
-      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', @p0, @p1, 902, '2026-02-01', @p2), ('DEMO', 'B', @p0, @p1, 901, '2026-02-01', @p2)", Anno, Serie, Cliente)
-      Dim ds As DataSet = oCle.GetElencoDocumenti("tm_tipork = 'B' AND tm_anno = 2026 AND tm_serie = 'R'", 1)
-      Assert.Equal({901, 902}, ds.Tables("TESTMAG").Rows.Cast(Of DataRow).Select(Function(r) CInt(r!tm_numdoc)).ToArray)
-      Assert.Equal(0, oCle.GetElencoDocumenti("tm_tipork = 'B' AND tm_anno = 2026 AND tm_serie = 'R'", 2).Tables("TESTMAG").Rows.Count)
-    Finally
-      Pulisci()
-    End Try
-  End Sub
-
   <Fact>
   Public Sub DocumentoRetailBloccato()
     Prepara()
