@@ -139,6 +139,25 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>The totals: 10,00 paid of 12,20, a click on Salda adds the 2,20 still owed to that payment, no message.</summary>
+  <Fact>
+  Public Sub Totali_Salda_IlPagamentoPrendeIlDovuto()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            Dim decPagato As Decimal
+            Totali(frm, Sub(f As Form)
+                          If f.GetType.Name <> "FRMRETOTA" Then Return
+                          Dim w As Object = f
+                          Digita(w.edEt_pagato, "10")
+                          Clicca(w.cmdSalda, 5)
+                          decPagato = NTSCDec(w.oCleGsre.dttEt.Rows(0)!et_pagato)
+                          f.Close()
+                        End Sub)
+            Assert.Equal(12.2D, decPagato)
+            Assert.Empty(op.lstTesti)
+          End Sub)
+  End Sub
+
   ''' <summary>The totals' captions Imponibile, Imposta, Da pagare and Resto (Rimanenza while unpaid) are drawn: their labels are as tall as their font.</summary>
   <Fact>
   Public Sub Totali_DidascalieDisegnate()

@@ -270,11 +270,12 @@ Partial Public Class FRM__CHIL
   Private Sub ControlloEntrato(ByVal sender As Object, ByVal e As EventArgs)
     Dim ctl As Control = DirectCast(sender, Control)
     ' Containers are entered on the way to their child: the innermost control is kept, and for a
-    ' grid's cell editor the grid.
+    ' grid's cell editor the grid. A button (clicked, it takes the focus) is not kept: its click
+    ' works on the control focused before it.
     Dim grid As DevExpress.XtraGrid.GridControl = GrigliaDi(ctl)
     If grid IsNot Nothing Then
       NTSLastControlFocussed = grid
-    ElseIf ctl.Controls.Count = 0 Then
+    ElseIf ctl.Controls.Count = 0 AndAlso Not TypeOf ctl Is Button Then
       NTSLastControlFocussed = ctl
     End If
   End Sub
