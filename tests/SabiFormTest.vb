@@ -8,6 +8,7 @@ Public Class SabiFormTest
     oCld.Init(oApp)
     oCld.Execute("DELETE FROM abicab WHERE abcabi IN (99391, 99392)")
     oCld.Execute("DELETE FROM tababi WHERE tb_codabi IN (99391, 99392)")
+    oCld.Execute("DELETE FROM abi WHERE abiabi = 99391")
     Return oCld
   End Function
 
@@ -60,6 +61,25 @@ Public Class SabiFormTest
       frm.Dispose()
       Db(oApp)
       CLN__STD.LogDir = strDir
+    End Try
+  End Sub
+
+  ''' <summary>The Zoom button clicked from the Abi box (the button takes the focus) opens the Abi zoom, and the code picked comes back into the box.</summary>
+  <Fact>
+  Public Sub CmdZoom_DallAbi_ZoomDelleBanche()
+    Dim oApp As CLE__APP = NuovaApp()
+    Dim frm As FRM__SABI = Apri(oApp, False)
+    Try
+      Db(oApp).ExecutePar("INSERT INTO abi (codditt, abiabi, abibanc) VALUES (@p0, @p1, @p2)", CLE__APP.DBTIPO.DBAZI, Ditta, 99391, "Banca prova 117")
+      frm.edAbcabi.Focus()
+      Application.DoEvents()
+      Using z As New SceltaDaZoom("abiabi", "99391")
+        Clicca(frm.cmdZoom, 5)
+      End Using
+      Assert.Equal("99391", frm.edAbcabi.Text)
+    Finally
+      frm.Dispose()
+      Db(oApp)
     End Try
   End Sub
 

@@ -40,13 +40,13 @@ Partial Public Class FRM__CHIL
 
 #Region " Controllo corrente "
   ''' <summary>
-  ''' Commits the value still being typed in the focused control (or the last one focused): a grid
+  ''' Commits the value still being typed in the focused control (or, none or a button focused, the last one focused): a grid
   ''' posts its editor into the row, any other control is validated, which writes it to its data
   ''' binding.
   ''' </summary>
   Public Overridable Sub ValidaLastControl()
     Dim ctl As Control = NTSFindControlFocused(Me)
-    If ctl Is Nothing Then ctl = NTSLastControlFocussed
+    If ctl Is Nothing OrElse TypeOf ctl Is Button Then ctl = NTSLastControlFocussed
     Dim grid As DevExpress.XtraGrid.GridControl = If(ctl Is Nothing, Nothing, GrigliaDi(ctl))
     If grid IsNot Nothing Then
       Dim vw As Object = grid.MainView
@@ -106,10 +106,10 @@ Partial Public Class FRM__CHIL
 #End Region
 
 #Region " Zoom "
-  ''' <summary>The control the zoom (F5, the Zoom button) works on: the focused one, else the last one focused.</summary>
+  ''' <summary>The control the zoom (F5, the Zoom button) works on: the focused one, else (nothing or a button focused) the last one focused.</summary>
   Public Overridable Function NTSFindControlForZoom() As Control
     Dim ctl As Control = NTSFindControlFocused(Me)
-    If ctl Is Nothing Then ctl = NTSLastControlFocussed
+    If ctl Is Nothing OrElse TypeOf ctl Is Button Then ctl = NTSLastControlFocussed
     Return ctl
   End Function
 
