@@ -43,11 +43,17 @@ Public Class GsayFormTest
     oCld.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZGSAY1'")
   End Sub
 
-  ''' <summary>A new progressive from the toolbar with article strCodart and its quantities, then Salva; returns the entity's messages.</summary>
-  Private Function NuovoESalva(ByVal frm As Object, ByVal strCodart As String) As List(Of String)
+  ''' <summary>A new progressive from the toolbar (the box ctlEntrato, if any, entered and left for the article's), with article strCodart and its quantities, then Salva; returns the entity's messages.</summary>
+  Private Function NuovoESalva(ByVal frm As Object, ByVal strCodart As String, Optional ByVal ctlEntrato As Control = Nothing) As List(Of String)
     Dim lstMsg As New List(Of String)
     AddHandler DirectCast(frm.oCleGsay, CLEMGGSAY).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
     frm.tlbNuovo.PerformClick()
+    If ctlEntrato IsNot Nothing Then
+      ctlEntrato.Focus()
+      frm.edAdx_codart.Focus()
+      Application.DoEvents()
+      Assert.True(frm.edAdx_codart.Focused)
+    End If
     Dim drv As DataRowView = DirectCast(frm.dcGsay.Current, DataRowView)
     If strCodart <> "" Then drv("adx_codart") = strCodart
     drv("adx_fase") = 0
@@ -109,6 +115,34 @@ Public Class GsayFormTest
         Dim lstMsg As List(Of String) = NuovoESalva(frm, "ZZGSAY1")
         Assert.Contains(lstMsg, Function(s) s.Contains("già esistente"))
         Assert.Equal(5D, NTSCDec(oCld.OpenRecordset("SELECT adx_esist FROM artdefx WHERE codditt = 'DEMO' AND adx_codart = 'ZZGSAY1'").Rows(0)!adx_esist))
+        frm.dsGsay.RejectChanges()
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Issue 95 item 4: after Nuovo the empty required "Data ultimo carico" entered and left held the focus ("Data
+  ''' obbligatoria", its blank put back); now the article's box takes it and the progressive saves with no date. A date
+  ''' box that had a date and is emptied gets it back.
+  ''' </summary>
+  <Fact>
+  Public Sub DataObbligatoriaVuota_Lasciata_SalvaSenzaData()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        NuovoESalva(frm, "ZZGSAY1", frm.edAdx_dtulcar)
+        Assert.True(IsDBNull(oCld.OpenRecordsetPar("SELECT adx_dtulcar FROM artdefx WHERE codditt = @p0 AND adx_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, "ZZGSAY1").Rows(0)!adx_dtulcar))
+        frm.edAdx_dtulsca.Text = "05/03/2026"
+        frm.edAdx_dtulsca.Focus()
+        frm.edAdx_dtulsca.Text = ""
+        frm.edAdx_esist.Focus()
+        Assert.Equal("05/03/2026", frm.edAdx_dtulsca.Text)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Data obbligatoria"))
         frm.dsGsay.RejectChanges()
       Finally
         ChiudiForm(frm, host)

@@ -533,11 +533,11 @@ Public Class NTSTextBoxData
     End Set
   End Property
 
-  ''' <summary>When the box is left the date is written out in full; a date that can't be read is refused, and the last valid one put back.</summary>
+  ''' <summary>When the box is left the date is written out in full; a date that can't be read is refused, and the last valid one put back (a required box left empty only when it had a date to put back).</summary>
   Protected Overrides Sub OnValidating(ByVal e As CancelEventArgs)
     Dim dt As Date
     If Text.Trim = "" Then
-      If Not NTSNullable Then
+      If Not NTSNullable AndAlso ParseData(CStr(OldEditValue), dt) Then
         Dim strMsg As String = "Data obbligatoria" & If(strCaption <> "", ": " & strCaption, "")
         If oMenu IsNot Nothing Then oMenu.App.MsgBoxErr(strMsg) Else MessageBox.Show(strMsg)
         Text = CStr(OldEditValue)
