@@ -319,4 +319,64 @@ Public Class AutoFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A batch on bank 850, opened again (the head shows 850), a due date added with the toolbar's new row and authorised,
+  ''' saved with the bank untouched: every due date of the batch has bank 850.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSalva_DistintaRiapertaScadenzaAggiunta_PrendeLaBanca()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("UPDATE scaden SET sc_codbanc = 850 WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                    "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc, sc_numreg) VALUES ('DEMO', @p0, 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0, 1)",
+                    CLE__APP.DBTIPO.DBAZI, Conto)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97991), tmr As Timer = SelezioneDelFornitore()
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbApri.PerformClick()
+        Assert.Equal(850, NTSCInt(frm.edBanca.Text))
+        tmr.Start()
+        frm.tlbRecordNuovo.PerformClick()
+        DirectCast(frm.dsAuto, DataSet).Tables("SCADEN").Select("sc_numpar = 98")(0)("sc_fldis") = "S"
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT sc_codbanc FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 AND sc_numdist = 97991", CLE__APP.DBTIPO.DBAZI, Conto)
+        Assert.Equal(3, dtt.Rows.Count)
+        Assert.All(dtt.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(850, NTSCInt(r!sc_codbanc)))
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Stampa of a batch on a bank: its report BSCGAUTO prints the batch's two due dates, no error box.</summary>
+  <Fact>
+  Public Sub TlbStampa_Distinta_StampaLeScadenze()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097')")
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCGAUTO.RPT"), IO.Path.Combine(strRpt, "BSCGAUTO.RPT"), True)
+    Dim strPrint As String = IO.Path.Combine(strRpt, "Print")
+    If IO.Directory.Exists(strPrint) Then IO.Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaDistinta("2", 2031, 97991)
+      Dim frm As Object = Apri(host)
+      Try
+        frm.tlbApri.PerformClick()
+        Digita(frm.edBanca, "9097")
+        frm.tlbStampa.PerformClick()
+        Assert.Equal("Confermi il salvataggio?", String.Join("|", op.lstTesti))
+        Dim strTesto As String = IO.File.ReadAllText(Assert.Single(IO.Directory.GetFiles(strPrint, "BSCGAUTO*")))
+        Assert.Contains("Rows of ttscaden2: 2", strTesto)
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

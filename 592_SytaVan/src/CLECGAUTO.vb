@@ -14,7 +14,7 @@ Public Class CLECGAUTO
   Public oCldAuto As CLDCGAUTO
   ''' <summary>The currency reason proposed on foreign transfers (option CausaleValutariaPredef).</summary>
   Public strCausaleValutariaPredef As String = ""
-  ''' <summary>The batch's bank as Nuovo or Apri gave it (or Salva last wrote it): Salva writes nBanca on the rows only when it differs.</summary>
+  ''' <summary>The batch's bank as Nuovo or Apri gave it (or Salva last wrote it): Salva writes no bank (nBanca 0) on the rows only when this differs.</summary>
   Private nBancaLetta As Integer = 0
 
   Public Overrides Function Init(ByRef App As CLE__APP, ByRef oScriptEngine As INT__SCRIPT, ByRef oCleLbmenu As Object, strTabella As String, _
@@ -140,7 +140,7 @@ Public Class CLECGAUTO
 
   ''' <summary>
   ''' Writes the batch: its authorised rows get its year, number, date (strDtdist, today when
-  ''' empty), operator and bank (when the bank was typed or changed since Nuovo or Apri, cleared to none included; otherwise each due date keeps its own); the rows taken out lose all but the bank. A new batch records its number in the counter.
+  ''' empty), operator and bank (the batch's bank, when it has one; without one, a bank cleared since Nuovo or Apri is cleared on them, otherwise each due date keeps its own); the rows taken out lose all but the bank. A new batch records its number in the counter.
   ''' </summary>
   Public Overridable Overloads Function Salva(ByVal strOperat As String, ByVal strDtdist As String, ByRef strMsgout As String) As Boolean
     Try
@@ -155,7 +155,7 @@ Public Class CLECGAUTO
           dtr("sc_numdist") = lDistNum
           dtr("sc_dtdist") = dtData
           dtr("sc_opdist") = strOperat
-          If nBanca <> nBancaLetta Then dtr("sc_codbanc") = nBanca
+          If nBanca <> 0 OrElse nBanca <> nBancaLetta Then dtr("sc_codbanc") = nBanca
         Else
           dtr("sc_fldis") = "N"
           dtr("sc_anndist") = 0
@@ -222,4 +222,15 @@ Public Class CLECGAUTO
   Public Overridable Sub AfterColUpdate_sc_fldis(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
     bHasChanged = True
   End Sub
+
+  ''' <summary>Fills the print work table (instance lIITTscaden2) with the authorised due dates of the saved batch.</summary>
+  Public Overrides Function RiempiTTScaden2(lIITTscaden2 As Integer) As Boolean
+    Try
+      Return oCldAuto.RiempiTTScaden2Auto(strDittaCorrente, strPnint, NTSCInt(strDistTipo), nDistAnno, lDistNum, lIITTscaden2)
+    Catch ex As Exception
+      If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+      ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
+      Return False
+    End Try
+  End Function
 End Class

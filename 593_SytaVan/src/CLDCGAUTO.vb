@@ -82,4 +82,25 @@ Public Class CLDCGAUTO
       dbConn.Close()
     End Try
   End Function
+
+  ''' <summary>
+  ''' Copies into the print work table ttscaden2, under instance lIITTscaden2, the authorised due dates of the batch
+  ''' nTippag / nAnno / nNumero with the name and address of their account, the columns CLDCGDIST.RiempiTTScaden2 writes
+  ''' for a bank batch (which finds its due dates by the registration that settled them; an authorisation has none).
+  ''' </summary>
+  Public Overridable Function RiempiTTScaden2Auto(ByVal strDitta As String, ByVal strPnint As String, ByVal nTippag As Integer, ByVal nAnno As Integer, _
+                                                  ByVal nNumero As Integer, ByVal lIITTscaden2 As Integer) As Boolean
+    Dim strCol As String = "sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_causale, sc_descr, sc_darave, sc_importo, sc_importoda, " & _
+      "sc_datdoc, sc_alfdoc, sc_numdoc, sc_insolu, sc_codpaga, sc_tippaga, sc_codbanc, sc_sollec, sc_codvalu, sc_impval, sc_impvalda, sc_codcage, " & _
+      "sc_abi, sc_cab, sc_numcc, sc_cin, sc_prefiban, sc_iban, sc_controp, sc_cambio, sc_impfat, sc_salcon, sc_banc1, sc_banc2, sc_flsta, sc_fldis, " & _
+      "sc_flsaldato, sc_dtdist, sc_opdist, sc_dtsaldato, sc_coddest, sc_bolli, sc_speins, sc_anneff, sc_numeff, sc_anndist, sc_numdist, sc_datreg, " & _
+      "sc_numreg, sc_rgsaldato, sc_integr, an_descr1, an_descr2, an_indir, an_cap, an_citta, an_prov, an_stato, sc_numprot, sc_ultagg, sc_caubloc, " & _
+      "sc_opnome, sc_commeca, sc_subcommeca, sc_alfpro, sc_cauval, sc_tipcvs"
+    ExecutePar("INSERT INTO ttscaden2 (codditt, instid, " & strCol & ") SELECT scaden.codditt, @p0, " & strCol & " FROM scaden" & _
+      " LEFT JOIN anagra ON scaden.codditt = anagra.codditt" & _
+      " AND CASE WHEN (scaden.sc_tippaga = 2 OR scaden.sc_tippaga = 1) AND scaden.sc_darave = 'D' THEN scaden.sc_controp ELSE scaden.sc_conto END = anagra.an_conto" & _
+      " WHERE scaden.codditt = @p1 AND scaden.sc_integr = @p2 AND scaden.sc_tippaga = @p3 AND scaden.sc_anndist = @p4 AND scaden.sc_numdist = @p5" & _
+      " AND scaden.sc_fldis = 'S'", CLE__APP.DBTIPO.DBPRC, lIITTscaden2, strDitta, strPnint, nTippag, nAnno, nNumero)
+    Return True
+  End Function
 End Class

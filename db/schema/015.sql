@@ -321,7 +321,7 @@ ALTER TABLE ttprovent ADD COLUMN IF NOT EXISTS tt_totmacq numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS ttscaden2 (codditt varchar(12));
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS instid numeric(18,6);
-ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_alfdoc varchar(1);
+ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_alfdoc varchar(10);
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_alfpar varchar(255);
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_annpar integer;
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_bolli numeric(18,6);
