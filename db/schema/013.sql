@@ -115,7 +115,7 @@ ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_swift varchar(20);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_tiporid varchar(10);
 ALTER TABLE scaden ADD COLUMN IF NOT EXISTS sc_tiposeqrid varchar(10);
 
--- ttscaden2: the print work table that RiempiTTScaden2 and RiempiTTScaden2NoSalva fill (FRMCGAUTO's prints), its
+-- ttscaden2: the print work table that CLDCGDIST.RiempiTTScaden2 (and NoSalva) and CLDCGAUTO.RiempiTTScaden2Auto (FRMCGAUTO's prints) fill, its
 -- other columns as in scaden and anagra (the rest in 015.sql and 091.sql).
 CREATE TABLE IF NOT EXISTS ttscaden2 (codditt varchar(12));
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS an_cap varchar(255);
