@@ -253,6 +253,9 @@ Public Class CsstaaFormTest
           Dim strTesto As String = CStr(CObj(frmPreview.Controls("oView")).PageText)
           Assert.Contains("Rows of nnchiam: 2", strTesto)
           Assert.Contains((Lead * 10 + 1) & " | " & Lead & " | Lead statistiche 072", strTesto)
+          ' On the grid too: the calls of the leads he sees (ttsubqcrm of his instance).
+          StampaSuGriglia(frm, Lead)
+          Assert.Equal(2, oss.dttRighe.Rows.Count)
         Finally
           If frmPreview IsNot Nothing Then frmPreview.Dispose()
           ChiudiForm(frm, host)

@@ -8,16 +8,13 @@ namespace SytaVan
 
 	public partial class CLDCRGNIC
 	{
-		private string WhereNumg(string strTipo, string strSerie, int nCodl)
-		{
-			return " WHERE tb_numtipog = " + CLN__STD.CStrSQL(strTipo) + " AND tb_numserieg = " + CLN__STD.CStrSQL(strSerie) +
-				" AND tb_numcodlg = " + nCodl.ToString();
-		}
+		// The counter's key, its values (type, series, code) being @p0, @p1, @p2.
+		private const string WhereNumg = " WHERE tb_numtipog = @p0 AND tb_numserieg = @p1 AND tb_numcodlg = @p2";
 
 		/// <summary>The counter of tabnumg: the last number given, or the next one when bProssimo.</summary>
 		public virtual int LegNumg(string strTipo, string strSerie, int nCodl, bool bProssimo, ref DbConnection dbConn)
 		{
-			DataTable dtt = OpenRecordset("SELECT tb_numprogg FROM tabnumg" + WhereNumg(strTipo, strSerie, nCodl), CLE__APP.DBTIPO.DBAZI, dbConn);
+			DataTable dtt = OpenRecordsetParConn("SELECT tb_numprogg FROM tabnumg" + WhereNumg, dbConn, strTipo, strSerie, nCodl);
 			int nUltimo = dtt.Rows.Count > 0 ? CLN__STD.NTSCInt(dtt.Rows[0][0]) : 0;
 			return bProssimo ? nUltimo + 1 : nUltimo;
 		}
@@ -30,14 +27,13 @@ namespace SytaVan
 		public virtual int AggNumg(string strTipo, string strSerie, int nCodl, int lNumero, bool bSoloSeMaggiore, bool bCrea, ref string strErr, DbConnection dbConn)
 		{
 			strErr = "";
-			DataTable dtt = OpenRecordset("SELECT tb_numprogg FROM tabnumg" + WhereNumg(strTipo, strSerie, nCodl), CLE__APP.DBTIPO.DBAZI, dbConn);
+			DataTable dtt = OpenRecordsetParConn("SELECT tb_numprogg FROM tabnumg" + WhereNumg, dbConn, strTipo, strSerie, nCodl);
 			int nUltimo = dtt.Rows.Count > 0 ? CLN__STD.NTSCInt(dtt.Rows[0][0]) : 0;
 			if (bSoloSeMaggiore && lNumero <= nUltimo) return nUltimo;
 			if (dtt.Rows.Count > 0)
-				Execute("UPDATE tabnumg SET tb_numprogg = " + lNumero.ToString() + WhereNumg(strTipo, strSerie, nCodl), CLE__APP.DBTIPO.DBAZI, dbConn);
+				ExecuteParConn("UPDATE tabnumg SET tb_numprogg = @p3" + WhereNumg, dbConn, strTipo, strSerie, nCodl, lNumero);
 			else if (bCrea)
-				Execute("INSERT INTO tabnumg (tb_numtipog, tb_numserieg, tb_numcodlg, tb_numprogg) VALUES (" + CLN__STD.CStrSQL(strTipo) + ", " +
-					CLN__STD.CStrSQL(strSerie) + ", " + nCodl.ToString() + ", " + lNumero.ToString() + ")", CLE__APP.DBTIPO.DBAZI, dbConn);
+				ExecuteParConn("INSERT INTO tabnumg (tb_numtipog, tb_numserieg, tb_numcodlg, tb_numprogg) VALUES (@p0, @p1, @p2, @p3)", dbConn, strTipo, strSerie, nCodl, lNumero);
 			else
 			{
 				strErr = "tabnumg: " + strTipo + "/" + strSerie + "/" + nCodl.ToString();

@@ -132,8 +132,9 @@ Public Class CLDCRLEAD
         If dtr.RowState = DataRowState.Deleted Then Continue For
         dtr!ax_tipork = "L"
         dtr!ax_codlead = lCodlead
-        strSQL = "INSERT INTO anaext " & GetQueryInsertField(dtt, "ax_") & " VALUES " & GetQueryInsertValue(dtt, dtr, "ax_")
-        Execute(strSQL, DBTIPO.DBAZI, dbConn)
+        Dim lstVal As New List(Of Object)
+        strSQL = "INSERT INTO anaext " & GetQueryInsertPar(dtt, dtr, "ax_", lstVal)
+        ExecuteParConn(strSQL, dbConn, lstVal.ToArray)
       Next
       ChiudiTrans()
       dtt.AcceptChanges()

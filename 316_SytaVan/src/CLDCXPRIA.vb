@@ -120,15 +120,20 @@ Public Class CLDCXPRIA
     Return True
   End Function
 
-  ''' <summary>The row of side nRigarg of an entry, for priana2: the pa2_ columns, or the xx2_ ones (the Avere side the entity joined in) written as pa2_.</summary>
-  Private Function Lato(ByVal dtt As DataTable, ByVal dtr As DataRow, ByVal nRigarg As Integer) As String
+  ''' <summary>The row of side nRigarg of an entry, for priana2: the pa2_ columns, or the xx2_ ones (the Avere side the entity joined in) written as pa2_; the values go into valori as @p0, @p1 ...</summary>
+  Private Function Lato(ByVal dtt As DataTable, ByVal dtr As DataRow, ByVal nRigarg As Integer, ByVal valori As List(Of Object)) As String
     Dim strOrig As String = If(nRigarg = 1, "pa2_", "xx2_")
     Dim strEscludi As String = ""
     ' Only the columns priana2 has are written (the joined table carries pa2_ and xx2_ twins of each).
     Dim dttDest As DataTable = OpenRecordset("SELECT * FROM priana2 WHERE 1 = 0")
     Dim strCampi As String = GetQueryInsertField(dtt, "pa2_", strEscludi, strOrig, dttDest)
-    Dim strValori As String = GetQueryInsertValue(dtt, dtr, "pa2_", strEscludi, strOrig, dttDest)
-    Return "INSERT INTO priana2 " & strCampi & " VALUES " & strValori
+    ' Each column takes the value of its twin of side nRigarg (codditt and instid their own).
+    Dim lstPar As New List(Of String)
+    For Each strCol As String In strCampi.Trim("("c, ")"c).Split(","c)
+      strCol = strCol.Trim
+      lstPar.Add("@p" & valori.Count) : valori.Add(dtr(If(strCol.StartsWith("pa2_"), strOrig & strCol.Substring(4), strCol)))
+    Next
+    Return "INSERT INTO priana2 " & strCampi & " VALUES (" & String.Join(", ", lstPar) & ")"
   End Function
 
   ''' <summary>
@@ -174,10 +179,11 @@ Public Class CLDCXPRIA
             Next
             dtrW!pa2_opnome = oApp.User.Nome : dtrW!xx2_opnome = oApp.User.Nome
             dtrW!pa2_ultagg = Now : dtrW!xx2_ultagg = Now
-            strSQL = Lato(dttW, dtrW, 1)
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
-            strSQL = Lato(dttW, dtrW, 2)
-            Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn)
+            For nRigarg As Integer = 1 To 2
+              Dim lstVal As New List(Of Object)
+              strSQL = Lato(dttW, dtrW, nRigarg, lstVal)
+              ExecuteParConn(strSQL, dbConn, lstVal.ToArray)
+            Next
             If bModPM Then AggProesebDaTT(strDitta, lProgr, dbConn)
         End Select
       Next

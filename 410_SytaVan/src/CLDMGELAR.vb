@@ -237,21 +237,30 @@ Public Class CLDMGELAR
                                             ByVal stredSerieini As String, ByVal stredSeriefin As String, ByVal stredNumdocini As String,
                                             ByVal stredNumdocfin As String, ByVal strTestata As String, ByVal strRighe As String,
                                             ByRef ds As DataSet) As Boolean
-    Dim dtt As DataTable = OpenRecordset("SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc FROM " & strTestata & " WHERE " &
-      CondizioneDocumenti(strDitta, strcbTipork, stredAnno, stredSerieini, stredSeriefin, stredNumdocini, stredNumdocfin, "tm") &
-      " ORDER BY tm_anno, tm_serie, tm_numdoc", CLE__APP.DBTIPO.DBAZI)
+    Dim lstVal As New List(Of Object)
+    Dim dtt As DataTable = OpenRecordsetPar("SELECT tm_tipork, tm_anno, tm_serie, tm_numdoc FROM " & strTestata & " WHERE " &
+      CondizioneDocumenti(strDitta, strcbTipork, stredAnno, stredSerieini, stredSeriefin, stredNumdocini, stredNumdocfin, "tm", lstVal) &
+      " ORDER BY tm_anno, tm_serie, tm_numdoc", CLE__APP.DBTIPO.DBAZI, lstVal.ToArray)
     ds = InDataSet(dtt, "TESTMAG")
     Return True
   End Function
 
   Private Function CondizioneDocumenti(ByVal strDitta As String, ByVal strTipork As String, ByVal strAnno As String, ByVal strSerieini As String,
-                                       ByVal strSeriefin As String, ByVal strNumini As String, ByVal strNumfin As String, ByVal p As String) As String
-    Dim s As String = "codditt = " & CStrSQL(strDitta) & " AND " & p & "_tipork = " & CStrSQL(strTipork) & " AND " & p & "_anno = " & NTSCInt(strAnno)
-    If NTSCStr(strSerieini).Trim <> "" Then s &= " AND " & p & "_serie >= " & CStrSQL(strSerieini)
-    If NTSCStr(strSeriefin).Trim <> "" Then s &= " AND " & p & "_serie <= " & CStrSQL(strSeriefin)
-    If NTSCInt(strNumini) <> 0 Then s &= " AND " & p & "_numdoc >= " & NTSCInt(strNumini)
-    If NTSCInt(strNumfin) <> 0 Then s &= " AND " & p & "_numdoc <= " & NTSCInt(strNumfin)
+                                       ByVal strSeriefin As String, ByVal strNumini As String, ByVal strNumfin As String, ByVal p As String,
+                                       Optional ByVal lstVal As List(Of Object) = Nothing) As String
+    Dim s As String = "codditt = " & Valore(strDitta, lstVal) & " AND " & p & "_tipork = " & Valore(strTipork, lstVal) & " AND " & p & "_anno = " & Valore(NTSCInt(strAnno), lstVal)
+    If NTSCStr(strSerieini).Trim <> "" Then s &= " AND " & p & "_serie >= " & Valore(strSerieini, lstVal)
+    If NTSCStr(strSeriefin).Trim <> "" Then s &= " AND " & p & "_serie <= " & Valore(strSeriefin, lstVal)
+    If NTSCInt(strNumini) <> 0 Then s &= " AND " & p & "_numdoc >= " & Valore(NTSCInt(strNumini), lstVal)
+    If NTSCInt(strNumfin) <> 0 Then s &= " AND " & p & "_numdoc <= " & Valore(NTSCInt(strNumfin), lstVal)
     Return s
+  End Function
+
+  ''' <summary>o as the next parameter of lstVal (@p0, @p1 ...), or without lstVal as an SQL literal (the condition ComponiQueryMovmag gives back as text).</summary>
+  Private Function Valore(ByVal o As Object, ByVal lstVal As List(Of Object)) As String
+    If lstVal Is Nothing Then Return If(TypeOf o Is String, CStrSQL(o), CStr(o))
+    lstVal.Add(o)
+    Return "@p" & (lstVal.Count - 1)
   End Function
 
   ''' <summary>The article's stock by warehouse (ARTPRO, largest first) and its cost progressives (ARTPROX).</summary>

@@ -141,19 +141,30 @@ Public Class CLEDBNMRP
     Return dr(strCol)
   End Function
 
-  ''' <summary>The condition (on ttallmrp, alias a) that picks the line of side s of row dr.</summary>
-  Public Overridable Function ChiaveRiga(ByVal s As String, ByVal dr As DataRow, Optional ByVal strPre As String = "") As String
-    Dim str As String = "a.tta_" & s & "tipork = " & CStrSQL(NTSCStr(dr(strPre & "tta_" & s & "tipork"))) & _
-                        " AND a.tta_" & s & "anno = " & NTSCInt(dr(strPre & "tta_" & s & "anno")) & _
-                        " AND a.tta_" & s & "serie = " & CStrSQL(NTSCStr(dr(strPre & "tta_" & s & "serie"))) & _
-                        " AND a.tta_" & s & "numord = " & NTSCInt(dr(strPre & "tta_" & s & "numord")) & _
-                        " AND a.tta_" & s & "riga = " & NTSCInt(dr(strPre & "tta_" & s & "riga")) & _
-                        " AND a.tta_" & s & "progrol = " & NTSCInt(dr(strPre & "tta_" & s & "progrol")) & _
-                        " AND a.tta_codart = " & CStrSQL(NTSCStr(dr(strPre & "tta_codart"))) & _
-                        " AND a.tta_fase = " & NTSCInt(dr(strPre & "tta_fase")) & _
-                        " AND a.tta_codmaga = " & NTSCInt(dr(strPre & "tta_codmaga"))
-    If s = "fa" Then str &= " AND a.tta_fataskid = " & NTSCInt(dr(strPre & "tta_fataskid"))
+  ''' <summary>
+  ''' The condition (on ttallmrp, alias a) that picks the line of side s of row dr; with valori its
+  ''' values go into valori, as @p1, @p2 ... of LeggiAllocazioni, else into the text (the condition
+  ''' the history and the drawing's nodes keep).
+  ''' </summary>
+  Public Overridable Function ChiaveRiga(ByVal s As String, ByVal dr As DataRow, Optional ByVal strPre As String = "", Optional ByVal valori As List(Of Object) = Nothing) As String
+    Dim str As String = "a.tta_" & s & "tipork = " & Valore(NTSCStr(dr(strPre & "tta_" & s & "tipork")), valori) & _
+                        " AND a.tta_" & s & "anno = " & Valore(NTSCInt(dr(strPre & "tta_" & s & "anno")), valori) & _
+                        " AND a.tta_" & s & "serie = " & Valore(NTSCStr(dr(strPre & "tta_" & s & "serie")), valori) & _
+                        " AND a.tta_" & s & "numord = " & Valore(NTSCInt(dr(strPre & "tta_" & s & "numord")), valori) & _
+                        " AND a.tta_" & s & "riga = " & Valore(NTSCInt(dr(strPre & "tta_" & s & "riga")), valori) & _
+                        " AND a.tta_" & s & "progrol = " & Valore(NTSCInt(dr(strPre & "tta_" & s & "progrol")), valori) & _
+                        " AND a.tta_codart = " & Valore(NTSCStr(dr(strPre & "tta_codart")), valori) & _
+                        " AND a.tta_fase = " & Valore(NTSCInt(dr(strPre & "tta_fase")), valori) & _
+                        " AND a.tta_codmaga = " & Valore(NTSCInt(dr(strPre & "tta_codmaga")), valori)
+    If s = "fa" Then str &= " AND a.tta_fataskid = " & Valore(NTSCInt(dr(strPre & "tta_fataskid")), valori)
     Return str
+  End Function
+
+  ''' <summary>o as the next of valori (@p1, @p2 ...), or without valori as an SQL literal.</summary>
+  Private Function Valore(ByVal o As Object, ByVal valori As List(Of Object)) As String
+    If valori Is Nothing Then Return If(TypeOf o Is String, CStrSQL(o), CStr(o))
+    valori.Add(o)
+    Return "@p" & valori.Count
   End Function
 
   Private Function IdRiga(ByVal s As String, ByVal dr As DataRow) As String
@@ -384,8 +395,8 @@ Public Class CLEDBNMRP
     End Try
   End Function
 
-  ''' <summary>The condition and the caption of the commitments grid of row lProgr (its line of side S); False when no such row.</summary>
-  Private Function QueryDaProgr(ByVal lProgr As Integer, ByRef strQuery As String, ByRef strLabel As String) As Boolean
+  ''' <summary>The condition and the caption of the commitments grid of row lProgr (its line of side S, in dr); False when no such row.</summary>
+  Private Function QueryDaProgr(ByVal lProgr As Integer, ByRef strQuery As String, ByRef strLabel As String, Optional ByRef dr As DataRow = Nothing) As Boolean
     Dim dtt As DataTable = oCldNmrp.LeggiAllocazioni(strDittaCorrente, "a.tta_progr = @p1", "", lProgr)
     If dtt.Rows.Count = 0 Then
       ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130000000000520007, "Riga |" & lProgr & "| dell'elaborazione MRP inesistente")))
@@ -394,14 +405,20 @@ Public Class CLEDBNMRP
     Dim s As String = LatoS()
     Dim d As Dictionary(Of String, Object) = DatiRiga(s, dtt.Rows(0), NTSCDec(dtt.Rows(0)("tta_quant")))
     strQuery = ChiaveRiga(s, dtt.Rows(0))
+    dr = dtt.Rows(0)
     strLabel = NTSCStr(d("tipo")) & " " & NTSCStr(d("ident")) & " | " & oApp.Tr(Me, 130000000000520008, "Articolo ") & NTSCStr(d("codart")) & _
                " " & NTSCStr(d("ardescr")) & oApp.Tr(Me, 130000000000520009, " fase ") & NTSCStr(d("fase")) & oApp.Tr(Me, 130000000000520010, " - Q.tà ord. ") & NTSCDec(d("qtaord")).ToString("0.###")
     Return True
   End Function
 
-  ''' <summary>The lines of side T that the line of side S of the query give quantities to (grouped), with the rows read.</summary>
-  Private Function RigheImpegni(ByVal strQuery As String, ByRef dtt As DataTable) As List(Of KeyValuePair(Of DataRow, Decimal))
-    dtt = oCldNmrp.LeggiAllocazioni(strDittaCorrente, strQuery, "")
+  ''' <summary>
+  ''' The lines of side T that the line of side S of row dr gives quantities to (grouped), with the
+  ''' rows read; without dr, those of the condition strQuery (a drawing's node or the history).
+  ''' </summary>
+  Private Function RigheImpegni(ByVal strQuery As String, ByRef dtt As DataTable, Optional ByVal dr As DataRow = Nothing) As List(Of KeyValuePair(Of DataRow, Decimal))
+    Dim valori As New List(Of Object)
+    If dr IsNot Nothing Then strQuery = ChiaveRiga(LatoS(), dr, "", valori)
+    dtt = oCldNmrp.LeggiAllocazioni(strDittaCorrente, strQuery, "", valori.ToArray)
     Return Raggruppa(dtt, LatoT())
   End Function
 
@@ -415,6 +432,7 @@ Public Class CLEDBNMRP
     Try
       strDirezione = If(NTSCStr(strDir) = "I", "I", "O")
       Dim strQuery As String = "", strLabel As String = ""
+      Dim drS As DataRow = Nothing
       If strQueryNodo <> "" Then
         strQuery = strQueryNodo
         If lProgr <> 0 Then
@@ -432,14 +450,14 @@ Public Class CLEDBNMRP
         strQuery = NTSCStr(drLiv(0)("query"))
         strLabel = NTSCStr(drLiv(0)("label"))
       Else
-        If Not QueryDaProgr(lProgr, strQuery, strLabel) Then Return False
+        If Not QueryDaProgr(lProgr, strQuery, strLabel, drS) Then Return False
       End If
       For Each dr As DataRow In dttQueryHistory.Select("liv >= " & nLivello)
         dttQueryHistory.Rows.Remove(dr)
       Next
       dttQueryHistory.Rows.Add(nLivello, strQuery, strLabel)
       Dim dtt As DataTable = Nothing
-      Dim lst As List(Of KeyValuePair(Of DataRow, Decimal)) = RigheImpegni(strQuery, dtt)
+      Dim lst As List(Of KeyValuePair(Of DataRow, Decimal)) = RigheImpegni(strQuery, dtt, drS)
       CreaGriglia("IMPEGNI", "i", LatoT(), lst, dtt, ds)
       Return True
     Catch ex As Exception
@@ -518,7 +536,8 @@ Public Class CLEDBNMRP
     Try
       strDirezione = If(NTSCStr(strDir) = "I", "I", "O")
       Dim strQuery As String = "", strLabel As String = ""
-      If Not QueryDaProgr(lProgr, strQuery, strLabel) Then Return False
+      Dim drS As DataRow = Nothing
+      If Not QueryDaProgr(lProgr, strQuery, strLabel, drS) Then Return False
       Dim dtt As New DataTable("TTSTNMRP")
       For Each strCol As String In New String() {"xx_id", "xx_idparent", "tts_liv", "xx_numprogr"}
         dtt.Columns.Add(strCol, GetType(Integer))
@@ -529,7 +548,7 @@ Public Class CLEDBNMRP
       dtt.Columns.Add("xx_quant", GetType(Decimal))
       Dim hsVisti As New HashSet(Of String)
       hsVisti.Add(strQuery)
-      Espandi(lProgr, strQuery, 0, 0, dtt, hsVisti)
+      Espandi(lProgr, strQuery, drS, 0, 0, dtt, hsVisti)
       If lIITTstnmrp = 0 Then lIITTstnmrp = oCldNmrp.GetTblInstId("TTSTNMRP")
       oCldNmrp.ScriviTtstnmrp(strDittaCorrente, lIITTstnmrp, dtt)
       dttFlusso = oCldNmrp.LeggiTtstnmrp(strDittaCorrente, lIITTstnmrp)
@@ -550,10 +569,10 @@ Public Class CLEDBNMRP
     Return lId
   End Function
 
-  Private Sub Espandi(ByVal lProgr As Integer, ByVal strQuery As String, ByVal lParent As Integer, ByVal nLivello As Integer, ByVal dtt As DataTable, ByVal hsVisti As HashSet(Of String))
+  Private Sub Espandi(ByVal lProgr As Integer, ByVal strQuery As String, ByVal drS As DataRow, ByVal lParent As Integer, ByVal nLivello As Integer, ByVal dtt As DataTable, ByVal hsVisti As HashSet(Of String))
     If nLivello > MAXLIVFLUSSO Then Exit Sub
     Dim dttImp As DataTable = Nothing
-    For Each kvI As KeyValuePair(Of DataRow, Decimal) In RigheImpegni(strQuery, dttImp)
+    For Each kvI As KeyValuePair(Of DataRow, Decimal) In RigheImpegni(strQuery, dttImp, drS)
       Dim dImp As Dictionary(Of String, Object) = DatiRiga(LatoT(), kvI.Key, kvI.Value)
       Dim lIdImp As Integer = NuovoNodo(dtt, lParent, nLivello, NTSCInt(dImp("progr")).ToString("000000000") & "_000000000", lProgr, dImp, strQuery)
       Dim dttOrd As DataTable = Nothing
@@ -562,7 +581,7 @@ Public Class CLEDBNMRP
         Dim lSec As Integer = If(NTSCInt(dOrd("numord")) = 0, NTSCInt(dOrd("progrol")), NTSCInt(dOrd("riga")))
         Dim lIdOrd As Integer = NuovoNodo(dtt, lIdImp, nLivello + 1, NTSCInt(dOrd("progr")).ToString("000000000") & "_" & lSec.ToString("000000000"), NTSCInt(dOrd("progr")), dOrd, "")
         Dim strQ As String = ChiaveRiga(LatoS(), kvO.Key)
-        If hsVisti.Add(strQ) Then Espandi(NTSCInt(dOrd("progr")), strQ, lIdOrd, nLivello + 2, dtt, hsVisti)
+        If hsVisti.Add(strQ) Then Espandi(NTSCInt(dOrd("progr")), strQ, kvO.Key, lIdOrd, nLivello + 2, dtt, hsVisti)
       Next
     Next
   End Sub

@@ -29,9 +29,9 @@ Public Class CLDCSSTAA
 
   ''' <summary>
   ''' The FROM part of statistic nTipo: its main table with the ones its filters and grid name.
-  ''' With bCrm the leads of the operator's view (ttsubqcrm of instid lIITtsubqcrm) are joined.
+  ''' With bCrm the leads of the operator's view (ttsubqcrm of the instid given as @p0) are joined.
   ''' </summary>
-  Public Overridable Function FromGraa(ByVal nTipo As Integer, ByVal bCrm As Boolean, ByVal lIITtsubqcrm As Integer) As String
+  Public Overridable Function FromGraa(ByVal nTipo As Integer, ByVal bCrm As Boolean) As String
     Const LEADCHIAM As String = " LEFT JOIN leads ON nnchiam.codditt = leads.codditt AND nnchiam.op_codlead = leads.le_codlead"
     Dim strFrom As String = ""
     Select Case nTipo
@@ -72,7 +72,7 @@ Public Class CLDCSSTAA
       End If
     End If
     If bCrm Then
-      strFrom &= " INNER JOIN ttsubqcrm ON leads.codditt = ttsubqcrm.codditt AND leads.le_codlead = ttsubqcrm.sc_codlead AND ttsubqcrm.instid = " & lIITtsubqcrm
+      strFrom &= " INNER JOIN ttsubqcrm ON leads.codditt = ttsubqcrm.codditt AND leads.le_codlead = ttsubqcrm.sc_codlead AND ttsubqcrm.instid = @p0"
     End If
     Return strFrom
   End Function
@@ -126,10 +126,12 @@ Public Class CLDCSSTAA
       Dim strJoin As String = JoinDescrGraa(nTipo, strCampi)
       ' An extended-fields filter of the serial numbers (anaext.ax_...) reaches anaext through the serial.
       If strWhere.Contains("anaext.") Then strJoin &= " LEFT JOIN anaext ON nnmatrics.codditt = anaext.codditt AND nnmatrics.rl_codart = anaext.ax_codart AND nnmatrics.rl_matric = anaext.ax_matric"
-      strSQL = "SELECT " & strCampi & " FROM " & FromGraa(nTipo, bCrm, lIITtsubqcrm) & strJoin & " WHERE" & strWhere
+      strSQL = "SELECT " & strCampi & " FROM " & FromGraa(nTipo, bCrm) & strJoin & " WHERE" & strWhere
       If nTipo = 12 AndAlso strWhereNnricambi.Trim <> "" Then strSQL &= " AND " & strWhereNnricambi
       strSQL &= " ORDER BY " & strOrder
-      ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABELLA", Nothing, Nothing)
+      ds = New DataSet
+      ds.Tables.Add(OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, lIITtsubqcrm))
+      ds.Tables(0).TableName = "TABELLA"
       ' The hours the grids show in hours and minutes (xx_ora...), from hours and hundredths.
       For Each strOra As String() In New String()() {New String() {"xx_ora", If(nTipo = 1, "ap_oraprev", "op_orachia")}, New String() {"xx_orascad", "op_orascad"},
                                                       New String() {"xx_orachiu", "op_orachiu"}, New String() {"xx_oraa", If(nTipo = 3 OrElse nTipo = 5, "ac_oraesec", "ap_oraprev")}}
