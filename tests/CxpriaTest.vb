@@ -123,16 +123,21 @@ Public Class CxpriaTest
       ds = New DataSet
       Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
       dtr = ds.Tables("PRIANA2").Rows(0)
-      Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost) VALUES ('DEMO', 91861, 1, 0, 5, 0, 100)")
+      Sql("INSERT INTO commess (codditt, co_comme) VALUES (@p0, 91861)", Ditta)
+      lstUndo.Add(Sub() Sql("DELETE FROM commess WHERE codditt = @p0 AND co_comme = 91861", Ditta))
+      Sql("INSERT INTO tasks (codditt, tsk_commeca, tsk_taskid, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_baseqta, tsk_basecost, tsk_actqta, tsk_remqta, tsk_actcost, tsk_remcost)" &
+          " VALUES (@p0, 91861, 1, 'D', 'A', '2', 5, 100, 0, 5, 0, 100)", Ditta)
       lstUndo.Add(Sub() Sql("DELETE FROM tasks WHERE codditt = 'DEMO' AND tsk_commeca = 91861"))
-      oCle.oCldPria.ExecutePar("INSERT INTO ttproesec (codditt, instid, pes_esecid, pes_commeca, pes_taskid, pes_datreg, pes_qta, pes_valore, pes_prog, pes_padatreg, pes_panumreg, pes_paprogr)" &
-                               " VALUES ('DEMO', @p0, 918601, 91861, 1, '2024-06-15', 2, 10, 'BSCXPRIA', '2024-06-15', 0, @p1)", CLE__APP.DBTIPO.DBAZI, oCle.lIITtproesebappo, dtr!pa2_progr)
+      ' The row's job and task as the grid sets them: the task loads its executions into the work table
+      ' (Caricattproesebappo, none yet), and Salva adds the row's own there.
+      dtr!pa2_commeca = 91861
+      dtr!pa2_idwbs = 1
       lstUndo.Add(Sub() Sql("DELETE FROM proeseb WHERE codditt = 'DEMO' AND pes_commeca = 91861"))
       lstUndo.Add(Sub() Sql("DELETE FROM ttproesec WHERE codditt = 'DEMO' AND pes_commeca = 91861"))
       dtr!pa2_importoda = 80D
       dtr!xx2_importoda = 80D
       Assert.True(oCle.Salva(False), String.Join(" | ", lstMsg))
-      Assert.Equal("2 3 10 90", Task())
+      Assert.Equal("0 5 80 20", Task())
       Dim dttDb As DataTable = oCle.oCldPria.OpenRecordsetPar("SELECT pa2_importoda FROM priana2 WHERE codditt = @p0 AND pa2_codcaca = 9186", CLE__APP.DBTIPO.DBAZI, Ditta)
       Assert.Equal(2, dttDb.Rows.Count)
       Assert.All(dttDb.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(80D, CLN__STD.NTSCDec(r!pa2_importoda)))
