@@ -54,12 +54,12 @@ namespace SytaVan
 			}
 		}
 
-		private void Riempi(string strSQL, CLE__APP.DBTIPO tipoDb, DbConnection dbConn, DataTable dtt)
+		private void Riempi(string strSQL, CLE__APP.DBTIPO tipoDb, DbConnection dbConn, DataTable dtt, params object[] valori)
 		{
 			SuConnessione(tipoDb, dbConn, conn =>
 			{
 				DbDataAdapter da = GetFactory(tipoDb).CreateDataAdapter();
-				da.SelectCommand = NuovoComando(strSQL, conn);
+				da.SelectCommand = ComandoPar(strSQL, conn, valori);
 				return da.Fill(dtt);
 			});
 		}
@@ -95,8 +95,11 @@ namespace SytaVan
 		{
 			string strSQL = "SELECT * FROM " + strNomeTabella;
 			if (OpenRecordset(strSQL + " WHERE 1 = 0").Columns.Contains("codditt"))
-				strSQL += " WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-			dsOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, strNomeTabella.ToUpper(), dsOut);
+				strSQL += " WHERE codditt = @p0";
+			// As the DataSet form of OpenRecordset, with the company as parameter.
+			string strTabella = strNomeTabella.ToUpper();
+			if (dsOut == null) dsOut = new DataSet();
+			Riempi(strSQL, CLE__APP.DBTIPO.DBAZI, null, dsOut.Tables.Contains(strTabella) ? dsOut.Tables[strTabella] : dsOut.Tables.Add(strTabella), strDitta);
 			return true;
 		}
 
@@ -273,10 +276,10 @@ namespace SytaVan
 				else if (dcDes == null && (n.StartsWith("tb_des") || n.EndsWith("_oggetto"))) dcDes = dc;
 			}
 			if (dcKey == null) dcKey = dttStru.Columns[dttStru.Columns.Contains("codditt") && dttStru.Columns.Count > 1 ? 1 : 0];
-			string strVal = strTipo == "N" ? CLN__STD.NTSCDec(strCodice).ToString(CultureInfo.InvariantCulture) : CLN__STD.CStrSQL(strCodice);
-			string strSQL = "SELECT * FROM " + strTabella + " WHERE " + dcKey.ColumnName + " = " + strVal;
-			if (dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = " + CLN__STD.CStrSQL(strDitta);
-			dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+			object oVal = strTipo == "N" ? (object)CLN__STD.NTSCDec(strCodice) : strCodice;
+			string strSQL = "SELECT * FROM " + strTabella + " WHERE " + dcKey.ColumnName + " = @p0";
+			if (dttStru.Columns.Contains("codditt")) strSQL += " AND codditt = @p1";
+			dttOut = OpenRecordsetParConn(strSQL, dbConn, oVal, strDitta);
 			strDescr = dttOut.Rows.Count > 0 && dcDes != null ? CLN__STD.NTSCStr(dttOut.Rows[0][dcDes.ColumnName]) : "";
 			return dttOut.Rows.Count > 0;
 		}
@@ -287,20 +290,20 @@ namespace SytaVan
 		/// </summary>
 		public virtual string GetSettingBus(string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
-			string strSQL = "SELECT rp_idut, rp_valprop FROM regprop WHERE rp_liv1 = " + CLN__STD.CStrSQL(strLiv1) + " AND rp_liv2 = " + CLN__STD.CStrSQL(strLiv2) +
-				" AND rp_liv3 = " + CLN__STD.CStrSQL(strLiv3) + " AND rp_nomprop = " + CLN__STD.CStrSQL(strNomprop) +
-				" AND rp_idut IN (" + CLN__STD.CStrSQL(strIdut) + ", ' ') ORDER BY rp_idut DESC";
-			DataTable dtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBPRC);
+			string strSQL = "SELECT rp_idut, rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1" +
+				" AND rp_liv3 = @p2 AND rp_nomprop = @p3" +
+				" AND rp_idut IN (@p4, ' ') ORDER BY rp_idut DESC";
+			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strNomprop, strIdut);
 			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
 		}
 
 		/// <summary>A company option from regdir, else strDefault.</summary>
 		public virtual string GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
-			string strSQL = "SELECT rd_idut, rd_valprop FROM regdir WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND rd_liv1 = " + CLN__STD.CStrSQL(strLiv1) +
-				" AND rd_liv2 = " + CLN__STD.CStrSQL(strLiv2) + " AND rd_liv3 = " + CLN__STD.CStrSQL(strLiv3) + " AND rd_nomprop = " + CLN__STD.CStrSQL(strNomprop) +
-				" AND rd_idut IN (" + CLN__STD.CStrSQL(strIdut) + ", ' ') ORDER BY rd_idut DESC";
-			DataTable dtt = OpenRecordset(strSQL);
+			string strSQL = "SELECT rd_idut, rd_valprop FROM regdir WHERE codditt = @p0 AND rd_liv1 = @p1" +
+				" AND rd_liv2 = @p2 AND rd_liv3 = @p3 AND rd_nomprop = @p4" +
+				" AND rd_idut IN (@p5, ' ') ORDER BY rd_idut DESC";
+			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strLiv1, strLiv2, strLiv3, strNomprop, strIdut);
 			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rd_valprop"]) : strDefault;
 		}
 
@@ -323,20 +326,18 @@ namespace SytaVan
 		/// <summary>Empties the rows of instance lInstId of the work table strTabella.</summary>
 		public virtual bool ResetTblInstId(string strTabella, bool bPar = false, int lInstId = 0, DbConnection dbConn = null)
 		{
-			Execute("DELETE FROM " + strTabella + " WHERE instid = " + lInstId, CLE__APP.DBTIPO.DBAZI, dbConn);
+			ExecuteParConn("DELETE FROM " + strTabella + " WHERE instid = @p0", dbConn, lInstId);
 			return true;
 		}
 
-		private string WhereNuma(string strDitta, string strTipo, string strSerie, int nAnno)
-		{
-			return " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tb_numtipo = " + CLN__STD.CStrSQL(strTipo) +
-				" AND tb_numserie = " + CLN__STD.CStrSQL(strSerie) + " AND tb_numcodl = " + nAnno;
-		}
+		/// <summary>The counter's row: company, type, series and year as @p0 to @p3.</summary>
+		private const string WhereNuma = " WHERE codditt = @p0 AND tb_numtipo = @p1" +
+			" AND tb_numserie = @p2 AND tb_numcodl = @p3";
 
 		/// <summary>The counter of tabnuma: the last number given, or the next one when bProssimo.</summary>
 		public virtual int LegNuma(string strDitta, string strTipo, string strSerie, int nAnno, bool bProssimo = true, DbConnection dbConn = null)
 		{
-			DataTable dtt = OpenRecordset("SELECT tb_numprog FROM tabnuma" + WhereNuma(strDitta, strTipo, strSerie, nAnno), CLE__APP.DBTIPO.DBAZI, dbConn);
+			DataTable dtt = OpenRecordsetParConn("SELECT tb_numprog FROM tabnuma" + WhereNuma, dbConn, strDitta, strTipo, strSerie, nAnno);
 			int nUltimo = dtt.Rows.Count > 0 ? CLN__STD.NTSCInt(dtt.Rows[0][0]) : 0;
 			return bProssimo ? nUltimo + 1 : nUltimo;
 		}
@@ -349,13 +350,13 @@ namespace SytaVan
 		{
 			strErr = "";
 			int nUltimo = LegNuma(strDitta, strTipo, strSerie, nAnno, false, dbConn);
-			bool bEsiste = OpenRecordset("SELECT tb_numprog FROM tabnuma" + WhereNuma(strDitta, strTipo, strSerie, nAnno), CLE__APP.DBTIPO.DBAZI, dbConn).Rows.Count > 0;
+			bool bEsiste = OpenRecordsetParConn("SELECT tb_numprog FROM tabnuma" + WhereNuma, dbConn, strDitta, strTipo, strSerie, nAnno).Rows.Count > 0;
 			if (bSoloSeMaggiore && lNumero <= nUltimo) return nUltimo;
 			if (bEsiste)
-				Execute("UPDATE tabnuma SET tb_numprog = " + lNumero + WhereNuma(strDitta, strTipo, strSerie, nAnno), CLE__APP.DBTIPO.DBAZI, dbConn);
+				ExecuteParConn("UPDATE tabnuma SET tb_numprog = @p4" + WhereNuma, dbConn, strDitta, strTipo, strSerie, nAnno, lNumero);
 			else if (bCrea)
-				Execute("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES (" + CLN__STD.CStrSQL(strDitta) + ", " +
-					CLN__STD.CStrSQL(strTipo) + ", " + CLN__STD.CStrSQL(strSerie) + ", " + nAnno + ", " + lNumero + ")", CLE__APP.DBTIPO.DBAZI, dbConn);
+				ExecuteParConn("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES (@p0, @p1, @p2, @p3, @p4)",
+					dbConn, strDitta, strTipo, strSerie, nAnno, lNumero);
 			else
 			{
 				strErr = "tabnuma: " + strTipo + "/" + strSerie + "/" + nAnno;
@@ -367,7 +368,7 @@ namespace SytaVan
 		/// <summary>Gives back number lNumero when it is the last one given.</summary>
 		public virtual bool DelNuma(string strDitta, string strTipo, string strSerie, int nAnno, int lNumero, DbConnection dbConn = null)
 		{
-			Execute("UPDATE tabnuma SET tb_numprog = tb_numprog - 1" + WhereNuma(strDitta, strTipo, strSerie, nAnno) + " AND tb_numprog = " + lNumero, CLE__APP.DBTIPO.DBAZI, dbConn);
+			ExecuteParConn("UPDATE tabnuma SET tb_numprog = tb_numprog - 1" + WhereNuma + " AND tb_numprog = @p4", dbConn, strDitta, strTipo, strSerie, nAnno, lNumero);
 			return true;
 		}
 

@@ -14,8 +14,8 @@ namespace SytaVan
 			string strSQL = "SELECT COUNT(DISTINCT codditt) FROM tabanaz";
 			if (!string.IsNullOrEmpty(strDitta))
 			{
-				strSQL += " WHERE codditt <> " + CLN__STD.CStrSQL(strDitta);
-				return CLN__STD.NTSCInt(OpenRecordset(strSQL).Rows[0][0]) > 0;
+				strSQL += " WHERE codditt <> @p0";
+				return CLN__STD.NTSCInt(OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta).Rows[0][0]) > 0;
 			}
 			return CLN__STD.NTSCInt(OpenRecordset(strSQL).Rows[0][0]) > 1;
 		}

@@ -38,21 +38,20 @@ namespace SytaVan
 			string strData = "CASE WHEN ca_status = 'D' THEN ca_dataprev ELSE ca_dataes END";
 			string strSQL = "SELECT cract.*, tabtaco.tb_color, " + strData + " AS xx_data" +
 				" FROM cract LEFT JOIN tabtaco ON cract.codditt = tabtaco.codditt AND cract.ca_codtaco = tabtaco.tb_codtaco" +
-				" WHERE cract.codditt = " + CLN__STD.CStrSQL(strDitta) +
-				" AND " + strData + " >= " + CLN__STD.CDataSQL(strDataStart) +
-				" AND " + strData + " <= " + CLN__STD.CDataSQL(strDataEnd) +
+				" WHERE cract.codditt = @p0" +
+				" AND " + strData + " >= @p1" +
+				" AND " + strData + " <= @p2" +
 				(strStati == "" ? " AND 1 = 0" : " AND ca_status IN (" + strStati.Substring(2) + ")");
 			if (CLN__STD.NTSCStr(strBusUser).Trim() != "")
 			{
-				string strUser = CLN__STD.CStrSQL(strBusUser);
-				strSQL += " AND (ca_opnome = " + strUser + " OR ca_opnomeinc = " + strUser;
+				strSQL += " AND (ca_opnome = @p3 OR ca_opnomeinc = @p3";
 				if (bAgenda)
 					strSQL += " OR ca_codcrac IN (SELECT cap_codcrac FROM cractopp WHERE cractopp.codditt = cract.codditt" +
-						" AND cap_opcrmincpr = " + strUser + ")";
+						" AND cap_opcrmincpr = @p3)";
 				strSQL += ")";
 			}
 			strSQL += " ORDER BY xx_data, ca_oraprev";
-			dttOut = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, (DbConnection)null);
+			dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, CLN__STD.NTSCDate(strDataStart).Date, CLN__STD.NTSCDate(strDataEnd).Date, strBusUser);
 			return true;
 		}
 	}

@@ -23,13 +23,13 @@ namespace SytaVan
 			{
 				string strCampi = "pes_esecid, pes_commeca, pes_taskid, pes_datreg, pes_qta, pes_valore, pes_prog," +
 					" pes_padatreg, pes_panumreg, pes_paprogr, pes_mmtipork, pes_mmanno, pes_mmserie, pes_mmnum, pes_mmriga";
-				string strWhere = " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) +
-					" AND pes_commeca = " + lCommeca + " AND pes_taskid = " + lTaskid;
-				strSQL = "DELETE FROM ttproesec" + strWhere + " AND instid = " + lInstId;
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+				string strWhere = " WHERE codditt = @p0" +
+					" AND pes_commeca = @p1 AND pes_taskid = @p2";
+				strSQL = "DELETE FROM ttproesec" + strWhere + " AND instid = @p3";
+				ExecuteParConn(strSQL, dbConn, strDitta, lCommeca, lTaskid, lInstId);
 				strSQL = "INSERT INTO ttproesec (codditt, instid, " + strCampi + ")" +
-					" SELECT codditt, " + lInstId + ", " + strCampi + " FROM proeseb" + strWhere;
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+					" SELECT codditt, @p3, " + strCampi + " FROM proeseb" + strWhere;
+				ExecuteParConn(strSQL, dbConn, strDitta, lCommeca, lTaskid, lInstId);
 				return true;
 			}
 			catch (Exception ex)
@@ -49,9 +49,9 @@ namespace SytaVan
 			try
 			{
 				strSQL = "SELECT pes_esecid FROM " + strTabella +
-					" WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + lInstId +
-					" AND pes_commeca = " + lCommeca + " AND pes_paprogr = " + lProgr;
-				DataTable dtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, (DbConnection)null);
+					" WHERE codditt = @p0 AND instid = @p1" +
+					" AND pes_commeca = @p2 AND pes_paprogr = @p3";
+				DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lInstId, lCommeca, lProgr);
 				return dtt.Rows.Count > 0 ? CLN__STD.NTSCInt(dtt.Rows[0]["pes_esecid"]) : 0;
 			}
 			catch (Exception ex)
@@ -77,19 +77,19 @@ namespace SytaVan
 			string strSQL = "";
 			try
 			{
-				string strWhereTask = " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) +
-					" AND tsk_commeca = " + lCommeca + " AND tsk_taskid = " + lTaskid;
+				string strWhereTask = " WHERE codditt = @p0" +
+					" AND tsk_commeca = @p1 AND tsk_taskid = @p2";
 				strSQL = "SELECT tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask, tsk_gestcost, tsk_prevgrup, tsk_rilasciato," +
 					" tsk_basecost, tsk_basecostun, tsk_basework, tsk_baseqta FROM tasks" + strWhereTask;
-				DataTable dttTask = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, (DbConnection)null);
+				DataTable dttTask = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid);
 				if (dttTask.Rows.Count == 0) return false;
 				DataRow dtrTask = dttTask.Rows[0];
 
 				strSQL = "SELECT SUM(pes_qta) AS qta, SUM(pes_valore) AS valore FROM " + strTabEsec +
-					" WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + lInstEsec +
-					" AND pes_commeca = " + lCommeca + " AND pes_taskid = " + lTaskid +
-					" AND pes_esecid <> " + nEsecIdEscluso + " AND pes_datreg <= " + CLN__STD.CDataSQL(dtData);
-				DataTable dttEsec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, (DbConnection)null);
+					" WHERE codditt = @p0 AND instid = @p3" +
+					" AND pes_commeca = @p1 AND pes_taskid = @p2" +
+					" AND pes_esecid <> @p4 AND pes_datreg <= @p5";
+				DataTable dttEsec = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, lInstEsec, nEsecIdEscluso, dtData.Date);
 
 				strTaskid = CLN__STD.NTSCStr(dtrTask["tsk_taskid"]);
 				strDarave = CLN__STD.NTSCStr(dtrTask["tsk_darave"]);
@@ -106,14 +106,14 @@ namespace SytaVan
 				decQtaRes2 = decQtaRes;
 				decValRes = decBasecost - CLN__STD.NTSCDec(dttEsec.Rows[0]["valore"]);
 
-				strSQL = "DELETE FROM tttasks" + strWhereTask + " AND instid = " + lInstTasks;
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, null);
+				strSQL = "DELETE FROM tttasks" + strWhereTask + " AND instid = @p3";
+				ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, lInstTasks);
 				strSQL = "INSERT INTO tttasks (codditt, instid, tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask," +
 					" tsk_gestcost, tsk_prevgrup, tsk_rilasciato, tsk_basecost, tsk_basecostun, tsk_basework, tsk_baseqta, tsk_remqta, tsk_remcost)" +
-					" SELECT codditt, " + lInstTasks + ", tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask," +
+					" SELECT codditt, @p3, tsk_commeca, tsk_taskid, tsk_uidpadre, tsk_descr, tsk_darave, tsk_tipotask," +
 					" tsk_gestcost, tsk_prevgrup, tsk_rilasciato, tsk_basecost, tsk_basecostun, tsk_basework, tsk_baseqta, " +
-					CLN__STD.CDblSQL(decQtaRes) + ", " + CLN__STD.CDblSQL(decValRes) + " FROM tasks" + strWhereTask;
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, null);
+					"@p4, @p5 FROM tasks" + strWhereTask;
+				ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, lCommeca, lTaskid, lInstTasks, decQtaRes, decValRes);
 				return true;
 			}
 			catch (Exception ex)
@@ -139,23 +139,23 @@ namespace SytaVan
 			{
 				if (strState == "U" || strState == "D")
 				{
-					string strWhereReg = " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) +
-						" AND pes_padatreg = " + CLN__STD.CDataSQL(strDatreg) + " AND pes_panumreg = " + lNumreg;
+					string strWhereReg = " WHERE codditt = @p0" +
+						" AND pes_padatreg = @p1 AND pes_panumreg = @p2";
 					strSQL = "SELECT pes_commeca, pes_taskid, pes_qta, pes_valore FROM proeseb" + strWhereReg;
-					DataTable dttOld = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+					DataTable dttOld = OpenRecordsetParConn(strSQL, dbConn, strDitta, CLN__STD.NTSCDate(strDatreg).Date, lNumreg);
 					foreach (DataRow dtrOld in dttOld.Rows)
 					{
-						strSQL = QueryAggTask(strDitta, CLN__STD.NTSCInt(dtrOld["pes_commeca"]), CLN__STD.NTSCInt(dtrOld["pes_taskid"]),
+						strSQL = QueryAggTask;
+						ExecuteParConn(strSQL, dbConn, strDitta, CLN__STD.NTSCInt(dtrOld["pes_commeca"]), CLN__STD.NTSCInt(dtrOld["pes_taskid"]),
 							-CLN__STD.NTSCDec(dtrOld["pes_qta"]), -CLN__STD.NTSCDec(dtrOld["pes_valore"]));
-						Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
 					}
 					strSQL = "DELETE FROM proeseb" + strWhereReg;
-					Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+					ExecuteParConn(strSQL, dbConn, strDitta, CLN__STD.NTSCDate(strDatreg).Date, lNumreg);
 				}
 				if (strState == "N" || strState == "U")
 				{
-					strSQL = "SELECT MAX(pes_esecid) FROM proeseb WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
-					int lEsecid = CLN__STD.NTSCInt(OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn).Rows[0][0]);
+					strSQL = "SELECT MAX(pes_esecid) FROM proeseb WHERE codditt = @p0";
+					int lEsecid = CLN__STD.NTSCInt(OpenRecordsetParConn(strSQL, dbConn, strDitta).Rows[0][0]);
 					foreach (DataRow dtr in dttPriana.Rows)
 					{
 						if (dtr.RowState == DataRowState.Deleted) continue;
@@ -167,13 +167,11 @@ namespace SytaVan
 						decimal dValore = CLN__STD.NTSCDec(dtr["pa_pmvaldis"]) * dSegno;
 						lEsecid++;
 						strSQL = "INSERT INTO proeseb (codditt, pes_esecid, pes_commeca, pes_taskid, pes_datreg, pes_qta, pes_valore, pes_prog," +
-							" pes_padatreg, pes_panumreg, pes_paprogr) VALUES (" + CLN__STD.CStrSQL(strDitta) + ", " + lEsecid + ", " +
-							lCommeca + ", " + lTaskid + ", " + CLN__STD.CDataSQL(strDatreg) + ", " + CLN__STD.CDblSQL(dQta) + ", " +
-							CLN__STD.CDblSQL(dValore) + ", " + CLN__STD.CStrSQL(strProg) + ", " + CLN__STD.CDataSQL(strDatreg) + ", " +
-							lNumreg + ", " + CLN__STD.NTSCInt(dtr["pa_progr"]) + ")";
-						Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
-						strSQL = QueryAggTask(strDitta, lCommeca, lTaskid, dQta, dValore);
-						Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+							" pes_padatreg, pes_panumreg, pes_paprogr) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p4, @p8, @p9)";
+						ExecuteParConn(strSQL, dbConn, strDitta, lEsecid, lCommeca, lTaskid, CLN__STD.NTSCDate(strDatreg).Date, dQta, dValore, strProg,
+							lNumreg, CLN__STD.NTSCInt(dtr["pa_progr"]));
+						strSQL = QueryAggTask;
+						ExecuteParConn(strSQL, dbConn, strDitta, lCommeca, lTaskid, dQta, dValore);
 					}
 				}
 				return true;
@@ -185,15 +183,12 @@ namespace SytaVan
 			}
 		}
 
-		/// <summary>Adds an execution of dQta/dValore to the actual figures of a task and takes it from the remaining ones.</summary>
-		private string QueryAggTask(string strDitta, int lCommeca, int lTaskid, decimal dQta, decimal dValore)
-		{
-			return "UPDATE tasks SET tsk_actqta = ISNULL(tsk_actqta, 0) + " + CLN__STD.CDblSQL(dQta) +
-				", tsk_remqta = ISNULL(tsk_remqta, 0) - " + CLN__STD.CDblSQL(dQta) +
-				", tsk_actcost = ISNULL(tsk_actcost, 0) + " + CLN__STD.CDblSQL(dValore) +
-				", tsk_remcost = ISNULL(tsk_remcost, 0) - " + CLN__STD.CDblSQL(dValore) +
-				" WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tsk_commeca = " + lCommeca + " AND tsk_taskid = " + lTaskid;
-		}
+		/// <summary>Adds an execution of dQta/dValore (@p3/@p4) to the actual figures of a task (company, job, task: @p0 to @p2) and takes it from the remaining ones.</summary>
+		private const string QueryAggTask = "UPDATE tasks SET tsk_actqta = ISNULL(tsk_actqta, 0) + @p3" +
+			", tsk_remqta = ISNULL(tsk_remqta, 0) - @p3" +
+			", tsk_actcost = ISNULL(tsk_actcost, 0) + @p4" +
+			", tsk_remcost = ISNULL(tsk_remcost, 0) - @p4" +
+			" WHERE codditt = @p0 AND tsk_commeca = @p1 AND tsk_taskid = @p2";
 
 		/// <summary>
 		/// Reads task strTaskid of job strCommeca from strTabella (tasks, or the work copy tttasks of

@@ -13,8 +13,8 @@ namespace SytaVan
 		/// </summary>
 		public virtual int TrovaContoDaCodcontr(string strDitta, int lControp, DbConnection dbConn = null)
 		{
-			DataTable dtt = OpenRecordset("SELECT tb_concove FROM tabcove WHERE codditt = " + CLN__STD.CStrSQL(strDitta) +
-				" AND tb_codcove = " + lControp, CLE__APP.DBTIPO.DBAZI, dbConn);
+			DataTable dtt = OpenRecordsetParConn("SELECT tb_concove FROM tabcove WHERE codditt = @p0" +
+				" AND tb_codcove = @p1", dbConn, strDitta, lControp);
 			return dtt.Rows.Count > 0 ? CLN__STD.NTSCInt(dtt.Rows[0]["tb_concove"]) : 0;
 		}
 
@@ -27,9 +27,9 @@ namespace SytaVan
 		{
 			string strNome = strTabella.ToUpper();
 			if (this.oApp_P.DSShared.Tables.Contains(strNome)) this.oApp_P.DSShared.Tables.Remove(strNome);
-			string strWhere = " WHERE dbc_tabella = " + CLN__STD.CStrSQL(strNome);
-			if (Execute("UPDATE dbcache SET dbc_data = " + CLN__STD.CDataOraSQL(DateTime.Now) + strWhere, CLE__APP.DBTIPO.DBAZI, dbConn) <= 0)
-				Execute("INSERT INTO dbcache (dbc_tabella, dbc_data) VALUES (" + CLN__STD.CStrSQL(strNome) + ", " + CLN__STD.CDataOraSQL(DateTime.Now) + ")", CLE__APP.DBTIPO.DBAZI, dbConn);
+			string strWhere = " WHERE dbc_tabella = @p0";
+			if (ExecuteParConn("UPDATE dbcache SET dbc_data = @p1" + strWhere, dbConn, strNome, DateTime.Now) <= 0)
+				ExecuteParConn("INSERT INTO dbcache (dbc_tabella, dbc_data) VALUES (@p0, @p1)", dbConn, strNome, DateTime.Now);
 			return true;
 		}
 	}

@@ -26,35 +26,35 @@ namespace SytaVan
 			string strSQL = "";
 			try
 			{
-				string strTipi = "pa2_mmtipork = " + CLN__STD.CStrSQL(strTipork) + (strTipork == "T" ? " OR pa2_mmtipork = 'U'" : "");
-				string strWherePa2 = " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND pa2_numreg = 0 AND (" + strTipi + ")" +
-					" AND pa2_mmanno = " + nAnno + " AND pa2_mmserie = " + CLN__STD.CStrSQL(strSerie) + " AND pa2_mmnumdoc = " + lNumdoc;
+				string strTipi = "pa2_mmtipork = @p1" + (strTipork == "T" ? " OR pa2_mmtipork = 'U'" : "");
+				string strWherePa2 = " WHERE codditt = @p0 AND pa2_numreg = 0 AND (" + strTipi + ")" +
+					" AND pa2_mmanno = @p2 AND pa2_mmserie = @p3 AND pa2_mmnumdoc = @p4";
 
-				strSQL = "DELETE FROM pria2comp WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND pac_progr IN (SELECT pa2_progr FROM priana2" + strWherePa2 + ")";
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+				strSQL = "DELETE FROM pria2comp WHERE codditt = @p0 AND pac_progr IN (SELECT pa2_progr FROM priana2" + strWherePa2 + ")";
+				ExecuteParConn(strSQL, dbConn, strDitta, strTipork, nAnno, strSerie, lNumdoc);
 				strSQL = "DELETE FROM priana2" + strWherePa2;
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+				ExecuteParConn(strSQL, dbConn, strDitta, strTipork, nAnno, strSerie, lNumdoc);
 
 				if (bFatturato) return true;
 
 				strSQL = "SELECT movmag.*, testmag.tm_conto FROM " + strJoinTestmagMovmag +
-					" WHERE testmag.codditt = " + CLN__STD.CStrSQL(strDitta) +
-					" AND (testmag.tm_tipork = " + CLN__STD.CStrSQL(strTipork) + (strTipork == "T" ? " OR testmag.tm_tipork = 'U'" : "") + ")" +
-					" AND testmag.tm_anno = " + nAnno + " AND testmag.tm_serie = " + CLN__STD.CStrSQL(strSerie) + " AND testmag.tm_numdoc = " + lNumdoc +
+					" WHERE testmag.codditt = @p0" +
+					" AND (testmag.tm_tipork = @p1" + (strTipork == "T" ? " OR testmag.tm_tipork = 'U'" : "") + ")" +
+					" AND testmag.tm_anno = @p2 AND testmag.tm_serie = @p3 AND testmag.tm_numdoc = @p4" +
 					" AND movmag.mm_controp <> 0 ORDER BY movmag.mm_tipork, movmag.mm_riga";
-				DataTable dttRighe = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+				DataTable dttRighe = OpenRecordsetParConn(strSQL, dbConn, strDitta, strTipork, nAnno, strSerie, lNumdoc);
 				if (dttRighe.Rows.Count == 0) return true;
 
 				string strData = CLN__STD.NTSCStr(strDatreg) != "" ? strDatreg : strDatdoc;
 				int nDec = TrovaNdec(0);
-				int lProgr = CLN__STD.NTSCInt(OpenRecordset("SELECT MAX(pa2_progr) FROM priana2 WHERE codditt = " + CLN__STD.CStrSQL(strDitta), CLE__APP.DBTIPO.DBAZI, dbConn).Rows[0][0]);
+				int lProgr = CLN__STD.NTSCInt(OpenRecordsetParConn("SELECT MAX(pa2_progr) FROM priana2 WHERE codditt = @p0", dbConn, strDitta).Rows[0][0]);
 				int nRiga = 0;
 
 				foreach (DataRow dtrMm in dttRighe.Rows)
 				{
 					int lContoCg = CLN__STD.NTSCInt(dtrMm["mm_controp"]);
-					strSQL = "SELECT * FROM anacent2 WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND anc2_conto = " + lContoCg;
-					DataTable dttAnc2 = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+					strSQL = "SELECT * FROM anacent2 WHERE codditt = @p0 AND anc2_conto = @p1";
+					DataTable dttAnc2 = OpenRecordsetParConn(strSQL, dbConn, strDitta, lContoCg);
 					foreach (DataRow dtrAnc2 in dttAnc2.Rows)
 					{
 						decimal dPerc = CLN__STD.NTSCDec(dtrAnc2["anc2_perc"]);

@@ -19,11 +19,11 @@ namespace SytaVan
 			try
 			{
 				DateTime dtReg = CLN__STD.NTSCDate(strDatreg);
-				strSQL = "UPDATE tablipe SET tb_dataliq = " + CLN__STD.CDataSQL(CLN__STD.IntSetDate("01/01/1900")) +
-					" WHERE codditt = " + CLN__STD.CStrSQL(strDitta) +
+				strSQL = "UPDATE tablipe SET tb_dataliq = @p0" +
+					" WHERE codditt = @p1" +
 					" AND tb_prodef <> 'D' AND tb_lipemese < 13" +
-					" AND (tb_lipeanno * 100) + tb_lipemese >= " + (dtReg.Year * 100 + dtReg.Month);
-				Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+					" AND (tb_lipeanno * 100) + tb_lipemese >= @p2";
+				ExecuteParConn(strSQL, dbConn, CLN__STD.IntSetDate("01/01/1900"), strDitta, dtReg.Year * 100 + dtReg.Month);
 				return true;
 			}
 			catch (Exception ex)

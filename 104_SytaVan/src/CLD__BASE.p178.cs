@@ -29,10 +29,10 @@ namespace SytaVan
 			string strSQL = "";
 			try
 			{
-				strSQL = "SELECT tb_codesco FROM tabesco WHERE codditt = " + CLN__STD.CStrSQL(strDitta) +
-					" AND tb_dtineser <= " + CLN__STD.CDataSQL(dtData) + " AND tb_dtfieser >= " + CLN__STD.CDataSQL(dtData) +
+				strSQL = "SELECT tb_codesco FROM tabesco WHERE codditt = @p0" +
+					" AND tb_dtineser <= @p1 AND tb_dtfieser >= @p1" +
 					" ORDER BY tb_codesco";
-				DataTable dtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+				DataTable dtt = OpenRecordsetParConn(strSQL, dbConn, strDitta, dtData.Date);
 				if (dtt.Rows.Count == 0) return false;
 				nEscomp = CLN__STD.NTSCInt(dtt.Rows[0]["tb_codesco"]);
 				return true;

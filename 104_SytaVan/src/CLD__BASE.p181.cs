@@ -20,15 +20,17 @@ namespace SytaVan
 			return true;
 		}
 
-		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction); the rows it touched.</summary>
+		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction), else on a connection of its own; the rows it touched.</summary>
 		public virtual int ExecuteParConn(string strSQL, DbConnection dbConn, params object[] valori)
 		{
+			if (dbConn == null) return ExecutePar(strSQL, CLE__APP.DBTIPO.DBAZI, valori);
 			return ComandoPar(strSQL, dbConn, valori).ExecuteNonQuery();
 		}
 
-		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction), into a new DataTable.</summary>
+		/// <summary>strSQL with @p0, @p1 ... taking valori, on dbConn (in its open transaction), else on a connection of its own, into a new DataTable.</summary>
 		public virtual DataTable OpenRecordsetParConn(string strSQL, DbConnection dbConn, params object[] valori)
 		{
+			if (dbConn == null) return OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, valori);
 			DataTable dtt = new DataTable();
 			DbDataAdapter da = GetFactory(CLE__APP.DBTIPO.DBAZI).CreateDataAdapter();
 			da.SelectCommand = ComandoPar(strSQL, dbConn, valori);

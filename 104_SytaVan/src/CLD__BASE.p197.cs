@@ -20,8 +20,8 @@ namespace SytaVan
 				strSQL = "SELECT tabmast.tb_tipomast FROM anagra" +
 					" INNER JOIN tabanaz ON anagra.codditt = tabanaz.codditt" +
 					" INNER JOIN tabmast ON tabmast.tb_codpcon = tabanaz.tb_azcodpcon AND tabmast.tb_codmast = anagra.an_codmast" +
-					" WHERE anagra.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND anagra.an_conto = " + lConto;
-				DataTable dtt = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+					" WHERE anagra.codditt = @p0 AND anagra.an_conto = @p1";
+				DataTable dtt = OpenRecordsetParConn(strSQL, dbConn, strDitta, lConto);
 				return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["tb_tipomast"]) : "";
 			}
 			catch (Exception ex)

@@ -17,10 +17,10 @@ namespace SytaVan
 			string strIdut = " ", object oAttr1 = null, object oAttr2 = null, object oAttr3 = null)
 		{
 			string strIdutDb = CLN__STD.NTSCStr(strIdut) == "" ? " " : strIdut;
-			string strWhere = " WHERE rp_liv1 = " + CLN__STD.CStrSQL(strLiv1) + " AND rp_liv2 = " + CLN__STD.CStrSQL(strLiv2) +
-				" AND rp_liv3 = " + CLN__STD.CStrSQL(strLiv3) + " AND rp_idut = " + CLN__STD.CStrSQL(strIdutDb) +
-				" AND rp_nomprop = " + CLN__STD.CStrSQL(strNomprop);
-			Execute("DELETE FROM regprop" + strWhere, CLE__APP.DBTIPO.DBPRC);
+			string strWhere = " WHERE rp_liv1 = @p0 AND rp_liv2 = @p1" +
+				" AND rp_liv3 = @p2 AND rp_idut = @p3" +
+				" AND rp_nomprop = @p4";
+			ExecutePar("DELETE FROM regprop" + strWhere, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strIdutDb, strNomprop);
 			Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (" +
 				CLN__STD.CStrSQL(strLiv1) + ", " + CLN__STD.CStrSQL(strLiv2) + ", " + CLN__STD.CStrSQL(strLiv3) + ", " +
 				CLN__STD.CStrSQL(strIdutDb) + ", " + CLN__STD.CStrSQL(strNomprop) + ", " + CLN__STD.CStrSQL(strValprop) + ")", CLE__APP.DBTIPO.DBPRC);
@@ -35,10 +35,10 @@ namespace SytaVan
 			string strIdut = " ", object oAttr1 = null, object oAttr2 = null, object oAttr3 = null)
 		{
 			string strIdutDb = CLN__STD.NTSCStr(strIdut) == "" ? " " : strIdut;
-			string strWhere = " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND rd_liv1 = " + CLN__STD.CStrSQL(strLiv1) +
-				" AND rd_liv2 = " + CLN__STD.CStrSQL(strLiv2) + " AND rd_liv3 = " + CLN__STD.CStrSQL(strLiv3) +
-				" AND rd_idut = " + CLN__STD.CStrSQL(strIdutDb) + " AND rd_nomprop = " + CLN__STD.CStrSQL(strNomprop);
-			Execute("DELETE FROM regdir" + strWhere, CLE__APP.DBTIPO.DBAZI);
+			string strWhere = " WHERE codditt = @p0 AND rd_liv1 = @p1" +
+				" AND rd_liv2 = @p2 AND rd_liv3 = @p3" +
+				" AND rd_idut = @p4 AND rd_nomprop = @p5";
+			ExecutePar("DELETE FROM regdir" + strWhere, CLE__APP.DBTIPO.DBAZI, strDitta, strLiv1, strLiv2, strLiv3, strIdutDb, strNomprop);
 			Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES (" +
 				CLN__STD.CStrSQL(strDitta) + ", " + CLN__STD.CStrSQL(strLiv1) + ", " + CLN__STD.CStrSQL(strLiv2) + ", " +
 				CLN__STD.CStrSQL(strLiv3) + ", " + CLN__STD.CStrSQL(strIdutDb) + ", " + CLN__STD.CStrSQL(strNomprop) + ", " +
