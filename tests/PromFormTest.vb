@@ -179,4 +179,37 @@ Public Class PromFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' In a new promotion's Data inizio validità cell a date that can't be read is refused with its message, and then digits
+  ''' are read as the date box reads them when Tab leaves the cell.
+  ''' </summary>
+  <Fact>
+  Public Sub GrigliaDataInizio_DataInCifre_LettaAlTab()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMMGPROM = Apri(host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim grid As DataGridView = frm.grProm
+        grid.CurrentCell = grid.CurrentRow.Cells(grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "tb_datagg").Index)
+        grid.BeginEdit(True)
+        Digita(grid.EditingControl, "32012026")
+        PremiTasto(grid.EditingControl, Keys.Tab)
+        Assert.Contains("Data non valida", op.lstTesti)
+        grid.EditingControl.Text = ""
+        Digita(grid.EditingControl, "01012026")
+        PremiTasto(grid.EditingControl, Keys.Tab)
+        Assert.False(grid.IsCurrentCellInEditMode)
+        Assert.Equal(New Date(2026, 1, 1), DirectCast(frm.dcProm.Current, DataRowView)("tb_datagg"))
+      Finally
+        frm.dsProm.RejectChanges()
+        frm.Close()
+        host.Close()
+        host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -828,6 +828,9 @@ Partial Public Class NTSGridView
         e.ErrorText = strErr
         Return
       End If
+      ' A date typed as the date box reads it (digits alone too) goes on as that date.
+      Dim dt As Date
+      If nc.NTSTipoColonna = "D" AndAlso TypeOf e.Value Is String AndAlso NTSTextBoxData.ParseData(CStr(e.Value), dt) Then e.Value = dt
     End If
     MyBase.OnValidatingEditor(e)
   End Sub

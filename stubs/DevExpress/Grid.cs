@@ -354,10 +354,12 @@ namespace DevExpress.XtraGrid
         bool committing, movedOff;
         bool EndEditHoldingCell(Func<bool> endEdit = null)
         {
+            bool leave = endEdit != null;
             if (endEdit == null) endEdit = EndEdit;
             if (committing) return endEdit();
             committing = true;
-            try { if (endEdit() && !movedOff) return true; }
+            // a text editor's text goes to the view's validation first (Mono's commit parses it before its CellValidating); a leave goes on either way
+            try { if ((!(EditingControl is TextBox tb) || !(mainView is ColumnView view) || view.ValidateEditor(tb.Text) || leave) && endEdit() && !movedOff) return true; }
             finally { committing = false; }
             if (movedOff) { int col = CurrentCellAddress.X; movedOff = false; base.SetCurrentCellAddressCore(-1, -1, false, false, false); RefreshDataSource(); if (col >= 0 && NewRowIndex >= 0) base.SetCurrentCellAddressCore(col, NewRowIndex, true, false, false); }
             return false;
@@ -1400,7 +1402,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 if (strEditor == null || strEditor == Convert.ToString(grid.CurrentCell.FormattedValue)) { grid.CancelEdit(); return grid.EndEdit(); }
                 grid.NotifyCurrentCellDirty(true);
             }
-            return grid.EndEdit();
+            return (!(grid.EditingControl is TextBox tb) || ValidateEditor(tb.Text)) && grid.EndEdit();
         }
         public void RefreshEditor(bool updateEditorValue) { grid?.RefreshEdit(); }
 
@@ -1659,17 +1661,20 @@ namespace DevExpress.XtraGrid.Views.Base
             return a.ExceptionMode == ExceptionMode.Ignore;
         }
 
-        void Grid_CellValidating(object sender, DataGridViewCellValidatingEventArgs e)
+        void Grid_CellValidating(object sender, DataGridViewCellValidatingEventArgs e) { if (!ValidateEditor(e.FormattedValue)) e.Cancel = true; }
+        /// <summary>The view's ValidatingEditor on the open editor's value: a value it changes goes back into the editor; one it refuses keeps
+        /// the editor open and its ErrorText is shown, as the real grid shows it (a cell's error icon does not show while it is edited).
+        /// Mono's commit parses the editor's text before its CellValidating, so the grid's moves and PostEditor ask this first with a text
+        /// editor's text (a date typed as digits, that the view reads).</summary>
+        internal bool ValidateEditor(object value)
         {
-            if (building || !grid.IsCurrentCellInEditMode) return;
-            var v = new BaseContainerValidateEditorEventArgs(e.FormattedValue);
+            if (building || !grid.IsCurrentCellInEditMode) return true;
+            var v = new BaseContainerValidateEditorEventArgs(value);
             OnValidatingEditor(v);
-            if (!v.Valid) { e.Cancel = true; grid.Rows[e.RowIndex].Cells[e.ColumnIndex].ErrorText = v.ErrorText; }
-            else
-            {
-                grid.Rows[e.RowIndex].Cells[e.ColumnIndex].ErrorText = "";
-                if (!Equals(v.Value, e.FormattedValue) && grid.EditingControl is TextBox tb) tb.Text = Convert.ToString(v.Value);
-            }
+            grid.CurrentCell.ErrorText = v.Valid ? "" : v.ErrorText;
+            if (!v.Valid) MessageBox.Show(v.ErrorText);
+            else if (!Equals(v.Value, value) && grid.EditingControl is TextBox tb) tb.Text = Convert.ToString(v.Value);
+            return v.Valid;
         }
         protected virtual void OnValidatingEditor(BaseContainerValidateEditorEventArgs e) { ValidatingEditor?.Invoke(this, e); }
 
