@@ -1007,4 +1007,36 @@ Public Class RegsreCassaTest
             Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
           End Sub)
   End Sub
+
+  ''' <summary>Two lines typed, a code refused on the new line (the cell left on it, untouched), Cancella riga: no line goes, the total stays 24,40 (issue 95 item 1).</summary>
+  <Fact>
+  Public Sub RigaNuovaIntatta_CancellaRiga_NessunaRigaTolta()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            DirectCast(frm, Control).TopLevelControl.Size = New Drawing.Size(1024, 768)
+            BattiArticolo(frm)
+            BattiArticolo(frm)
+            BattiNellaCella(frm, -1, "Z201XX")
+            frm.cmdAnnulla.PerformClick()
+            Application.DoEvents()
+            Assert.Equal({1D, 1D}, QuantitaNellaGriglia(frm))
+            Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
+
+  ''' <summary>A line sold, the article typed again and Esci in its detail (FRMREARTI): no error box, that line alone given up (12,20), and the next article is a second line (issue 95 item 2).</summary>
+  <Fact>
+  Public Sub Dettaglio_Esci_SoloQuellaRigaLasciata()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdEsci.PerformClick())
+              Batti(frm.edCodart, RegsreFormTest.ART)
+            End Using
+            Assert.Empty(op.lstTesti)
+            Assert.Equal({1D}, QuantitaNellaGriglia(frm))
+            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            BattiArticolo(frm)
+            Assert.Equal({1D, 1D}, QuantitaNellaGriglia(frm))
+            Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+          End Sub)
+  End Sub
 End Class

@@ -217,9 +217,9 @@ Partial Public Class FRMREARTI
                 dtrArti.Delete()
                 dttArti.AcceptChanges()
             Else
-                ' RejectChanges undoes every pending change in the table, and the saved values are
-                ' then written back, which leaves this row modified.
-                dttArti.RejectChanges()
+                ' RejectChanges undoes the pending changes of this row (a line added since the last
+                ' save leaves the table), and the saved values are then written back.
+                dtrArti.RejectChanges()
                 dtrArti.ItemArray = oItemArray
             End If
 

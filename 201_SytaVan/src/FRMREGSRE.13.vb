@@ -108,7 +108,8 @@ Partial Public Class FRMREGSRE
     Public Overridable Sub cmdAnnulla_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAnnulla.Click
         Dim nRiga As Integer
         Try
-            If grvRighe.NTSGetCurrentDataRow Is Nothing = True Then Exit Sub
+            ' The untouched new-item row (*) is no line: nothing to cancel.
+            If grvRighe.NTSGetCurrentDataRow Is Nothing = True OrElse grvRighe.IsNewItemRow(grvRighe.FocusedRowHandle) Then Exit Sub
 
             ' The line number is read before the line is restored or deleted, because
             ' CancellaSubTotale needs it afterwards and the row may be gone by then.
