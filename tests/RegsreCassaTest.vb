@@ -1023,13 +1023,13 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>A line sold, the article typed again and Esci in its detail (FRMREARTI): no error box, that line alone given up (12,20), and the next article is a second line (issue 95 item 2).</summary>
+  ''' <summary>A line sold, the article typed again in the grid's Cod. Art. cell and Esci in its detail (FRMREARTI): no error box, that line alone given up (12,20), and the next article is a second line (issue 95 item 2).</summary>
   <Fact>
-  Public Sub Dettaglio_Esci_SoloQuellaRigaLasciata()
+  Public Sub CellaArticolo_DettaglioEsci_SoloQuellaRigaLasciata()
     Prova(Sub(frm, lstMsg, op, oCld)
             BattiArticolo(frm)
             Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdEsci.PerformClick())
-              Batti(frm.edCodart, RegsreFormTest.ART)
+              BattiNellaCella(frm, -1, RegsreFormTest.ART)
             End Using
             Assert.Empty(op.lstTesti)
             Assert.Equal({1D}, QuantitaNellaGriglia(frm))

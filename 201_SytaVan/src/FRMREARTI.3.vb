@@ -198,10 +198,9 @@ Partial Public Class FRMREARTI
                         dtrArti.Delete()
                         dttArti.AcceptChanges()
                     Else
-                        ' RejectChanges rolls back every uncommitted change in the whole table,
-                        ' not just this row. The saved snapshot is then written back, which leaves
-                        ' the row modified again.
-                        dttArti.RejectChanges()
+                        ' RejectChanges rolls back the uncommitted changes of this row (a line added
+                        ' since the last save leaves the table). The saved snapshot is then written back.
+                        dtrArti.RejectChanges()
                         dtrArti.ItemArray = oItemArray
                     End If
             End Select
