@@ -217,11 +217,11 @@ namespace SytaVan
 		}
 
 		/// <summary>GetQueryInsertField and GetQueryInsertValue as one, the values as parameters: "(col, ...) VALUES (@pN, ...)", each value added to valori.</summary>
-		public virtual string GetQueryInsertPar(DataTable dtt, DataRow dtr, string strPrefix, System.Collections.Generic.List<object> valori, string strEscludi = "", DataTable dttDest = null)
+		public virtual string GetQueryInsertPar(DataTable dtt, DataRow dtr, string strPrefix, System.Collections.Generic.List<object> valori, string strEscludi = "", DataTable dttDest = null, string strPrefixOrig = "")
 		{
 			var lstCol = new System.Collections.Generic.List<string>();
 			var lstPar = new System.Collections.Generic.List<string>();
-			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, "", dttDest)) { lstCol.Add(c.Key); lstPar.Add("@p" + valori.Count); valori.Add(dtr[c.Value]); }
+			foreach (var c in ColonneScrivibili(dtt, strPrefix, strEscludi, strPrefixOrig, dttDest)) { lstCol.Add(c.Key); lstPar.Add("@p" + valori.Count); valori.Add(dtr[c.Value]); }
 			return "(" + string.Join(", ", lstCol) + ") VALUES (" + string.Join(", ", lstPar) + ")";
 		}
 

@@ -126,14 +126,7 @@ Public Class CLDCXPRIA
     Dim strEscludi As String = ""
     ' Only the columns priana2 has are written (the joined table carries pa2_ and xx2_ twins of each).
     Dim dttDest As DataTable = OpenRecordset("SELECT * FROM priana2 WHERE 1 = 0")
-    Dim strCampi As String = GetQueryInsertField(dtt, "pa2_", strEscludi, strOrig, dttDest)
-    ' Each column takes the value of its twin of side nRigarg (codditt and instid their own).
-    Dim lstPar As New List(Of String)
-    For Each strCol As String In strCampi.Trim("("c, ")"c).Split(","c)
-      strCol = strCol.Trim
-      lstPar.Add("@p" & valori.Count) : valori.Add(dtr(If(strCol.StartsWith("pa2_"), strOrig & strCol.Substring(4), strCol)))
-    Next
-    Return "INSERT INTO priana2 " & strCampi & " VALUES (" & String.Join(", ", lstPar) & ")"
+    Return "INSERT INTO priana2 " & GetQueryInsertPar(dtt, dtr, "pa2_", valori, strEscludi, dttDest, strOrig)
   End Function
 
   ''' <summary>
