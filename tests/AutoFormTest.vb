@@ -352,11 +352,12 @@ Public Class AutoFormTest
     End Using
   End Sub
 
-  ''' <summary>Stampa of a batch on a bank: its report BSCGAUTO prints the batch's two due dates, no error box.</summary>
+  ''' <summary>Apri of a batch on a bank, then Stampa with the bank box untouched: its report BSCGAUTO prints the batch's two due dates with its bank's name and IBAN, no error box.</summary>
   <Fact>
   Public Sub TlbStampa_Distinta_StampaLeScadenze()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097')")
+    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_prefiban, tb_cin, tb_abi, tb_cab, tb_csbf) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097', 'IT60', 'X', 5428, 11101, '123456')")
+    oCld.ExecutePar("UPDATE scaden SET sc_codbanc = 9097 WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     Dim strRpt As String = NuovaApp().RptDir
     IO.Directory.CreateDirectory(strRpt)
     IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCGAUTO.RPT"), IO.Path.Combine(strRpt, "BSCGAUTO.RPT"), True)
@@ -367,11 +368,12 @@ Public Class AutoFormTest
       Dim frm As Object = Apri(host)
       Try
         frm.tlbApri.PerformClick()
-        Digita(frm.edBanca, "9097")
         frm.tlbStampa.PerformClick()
-        Assert.Equal("Confermi il salvataggio?", String.Join("|", op.lstTesti))
+        Assert.Empty(op.lstTesti)
         Dim strTesto As String = IO.File.ReadAllText(Assert.Single(IO.Directory.GetFiles(strPrint, "BSCGAUTO*")))
         Assert.Contains("Rows of ttscaden2: 2", strTesto)
+        Assert.Contains("Formula DESBANC = ""Banca autorizzazioni 097""", strTesto)
+        Assert.Contains("Formula CODIBAN = ""IT60X0542811101000123456""", strTesto)
       Finally
         DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
         ChiudiForm(frm, host)

@@ -155,6 +155,7 @@ Partial Public Class FRMCGAUTO
       edDtdist.Text = NTSCStr(dsAuto.Tables("SCADEN").Rows(0).Item("sc_dtdist")).Trim
       edOperat.Text = dsAuto.Tables("SCADEN").Rows(0).Item("sc_opdist").ToString
       edBanca.Text = oCleAuto.nBanca.ToString
+      edBanca_Validated(edBanca, EventArgs.Empty)
 
       ' Same column rule as in tlbNuovo, here taken from the first loaded row rather than from the
       ' selection filter.

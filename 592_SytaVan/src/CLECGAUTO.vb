@@ -104,6 +104,8 @@ Public Class CLECGAUTO
         If NTSCInt(dtr("sc_codbanc")) <> nBanca Then nBanca = 0
       Next
       nBancaLetta = nBanca
+      ' No bank's row until the head's bank is validated (edBanca_Validated), as a bank typed.
+      dttTabbanc.Clear()
       strTipoScadenze = If(NTSCStr(ds.Tables("SCADEN").Rows(0)("sc_darave")) = "A", "P", "A")
       Collega(ds)
       bNew = False
@@ -212,6 +214,7 @@ Public Class CLECGAUTO
   ''' <summary>Drops the batch's unsaved edits.</summary>
   Public Overrides Function Ripristina() As Boolean
     If Not dsShared Is Nothing AndAlso dsShared.Tables.Contains("SCADEN") Then dsShared.Tables("SCADEN").Clear()
+    dttTabbanc.Clear()
     bNew = False
     bOpen = False
     bHasChanged = False
