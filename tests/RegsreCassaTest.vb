@@ -1042,20 +1042,30 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>A line sold, the article typed again in the grid's Cod. Art. cell and Esci in its detail (FRMREARTI): no error box, that line alone given up (12,20), and the next article is a second line (issue 95 item 2).</summary>
+  ''' <summary>Two lines sold, Dettaglio (the current row on *: the last line), its quantity changed and Esci: no error box, the line stays as it was (1 piece), the total counts it (24,40), and Salva writes both lines, tc_totdoc 24,40 (issue 99 item 1).</summary>
   <Fact>
-  Public Sub CellaArticolo_DettaglioEsci_SoloQuellaRigaLasciata()
+  Public Sub Dettaglio_Esci_LaRigaRestaComeEra()
     Prova(Sub(frm, lstMsg, op, oCld)
+            Dim lNum As Integer = NTSCInt(frm.dsGsre.Tables("TESTA").Rows(0)!et_numcom)
             BattiArticolo(frm)
-            Using tmr As Timer = Quando("FRMREARTI", Sub(d) d.cmdEsci.PerformClick())
-              BattiNellaCella(frm, -1, RegsreFormTest.ART)
+            BattiArticolo(frm)
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d)
+                                                      Digita(d.edEc_quant, "5")
+                                                      PremiTasto(d.edEc_quant, Keys.Tab)
+                                                      d.cmdEsci.PerformClick()
+                                                    End Sub)
+              frm.cmdDettaglio.PerformClick()
             End Using
             Assert.Empty(op.lstTesti)
-            Assert.Equal({1D}, QuantitaNellaGriglia(frm))
-            Assert.Equal(12.2D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
-            BattiArticolo(frm)
             Assert.Equal({1D, 1D}, QuantitaNellaGriglia(frm))
             Assert.Equal(24.4D, NTSCDec(frm.dsGsre.Tables("TESTA").Rows(0)!xx_dapagare))
+            Using tmr As Timer = Quando("FRMRESTCO", Sub(d) d.cmdSalva.PerformClick())
+              frm.cmdSospendi.PerformClick()
+            End Using
+            Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tc_totdoc, mc_quant FROM testcom INNER JOIN movcom ON movcom.codditt = testcom.codditt AND movcom.mc_numcom = testcom.tc_numcom" & _
+                                                         " WHERE testcom.codditt = @p0 AND testcom.tc_numcom = @p1 ORDER BY mc_riga", CLE__APP.DBTIPO.DBAZI, Ditta, lNum)
+            Assert.Equal({1D, 1D}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCDec(r!mc_quant)).ToArray)
+            Assert.Equal(24.4D, NTSCDec(dtt.Rows(0)!tc_totdoc))
           End Sub)
   End Sub
 End Class

@@ -198,9 +198,8 @@ Partial Public Class FRMREARTI
                         dtrArti.Delete()
                         dttArti.AcceptChanges()
                     Else
-                        ' RejectChanges rolls back the uncommitted changes of this row (a line added
-                        ' since the last save leaves the table). The saved snapshot is then written back.
-                        dtrArti.RejectChanges()
+                        ' The line had a code when the form opened: the saved snapshot is written
+                        ' back and the line stays, also one added since the last save.
                         dtrArti.ItemArray = oItemArray
                     End If
             End Select

@@ -217,9 +217,8 @@ Partial Public Class FRMREARTI
                 dtrArti.Delete()
                 dttArti.AcceptChanges()
             Else
-                ' RejectChanges undoes the pending changes of this row (a line added since the last
-                ' save leaves the table), and the saved values are then written back.
-                dtrArti.RejectChanges()
+                ' The line had a code when the form opened: the saved values are written back and
+                ' the line stays, also one added since the last save.
                 dtrArti.ItemArray = oItemArray
             End If
 
