@@ -90,7 +90,8 @@ Public Class RmmoviFormTest
   ''' <summary>
   ''' The locations are worked only with the company's "Logistica estesa" module (ModuliExt 32768):
   ''' with it the location field is open and located articles are accepted; with the "Easy" bit 4096
-  ''' alone they are not.
+  ''' alone they are not, and the field, closed after Load gave it the focus, passes the focus on
+  ''' (a key typed there went to FRMRMMOVI_KeyDown, which sent it back to the field without end).
   ''' </summary>
   <Fact>
   Public Sub Load_UbicazioniSoloColModuloLogisticaEstesa()
@@ -112,6 +113,7 @@ Public Class RmmoviFormTest
           Application.DoEvents()
           Assert.Equal(nModuli = 32768, frm.oCleMovi.bExtended)
           Assert.Equal(nModuli = 32768, frm.edUbicaz.Enabled)
+          Assert.Equal(nModuli = 32768, frm.edUbicaz.Focused)
         Finally
           frm.bPuoiUscire = True
           ChiudiForm(frm, host)

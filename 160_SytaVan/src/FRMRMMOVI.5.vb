@@ -552,8 +552,8 @@ Partial Public Class FRMRMMOVI
 
       If pnInizio.Visible And pnInizio.Enabled Then
         ' On the start panel, keys are redirected to the location field only in combo-box
-        ' warehouse mode.
-        If Not edUbicaz.Focused And ckMaga.Checked Then
+        ' warehouse mode, and only when it is open: a closed one takes no focus, so the key came back here.
+        If Not edUbicaz.Focused And ckMaga.Checked And edUbicaz.Enabled Then
           edUbicaz.Focus()
           If e.KeyCode.ToString.Length = 1 Then
             NTSSendKeys.SendWait(0, e.KeyCode.ToString)

@@ -520,6 +520,8 @@ namespace DevExpress.XtraEditors
         public virtual void BeginInit() { fProperties.BeginInit(); }
         public virtual void EndInit() { fProperties.EndInit(); }
         public void SelectAll2() { SelectAll(); }
+        /// <summary>A box disabled while it has the focus passes it to the next control, as on Windows: Mono left it there, taking keys.</summary>
+        protected override void OnEnabledChanged(EventArgs e) { base.OnEnabledChanged(e); if (!Enabled && Focused) Parent?.SelectNextControl(this, true, true, true, true); }
     }
 
     /// <summary>A text editor with buttons at its side (the NTS text boxes show their zoom button here).</summary>
