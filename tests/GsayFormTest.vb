@@ -150,4 +150,30 @@ Public Class GsayFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Issue 99 item 3: a progressive saved with its "Data ultimo carico", the focus left in that box, Nuovo: the new record's box is empty, with no message.</summary>
+  <Fact>
+  Public Sub Nuovo_FocusNellaData_NuovoSenzaData()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        NuovoESalva(frm, "ZZGSAY1")
+        frm.edAdx_dtulcar.Focus()
+        frm.edAdx_dtulcar.Text = "15/03/2026"
+        frm.tlbSalva.PerformClick()
+        frm.tlbNuovo.PerformClick()
+        Application.DoEvents()
+        Assert.Equal(#3/15/2026#, oCld.OpenRecordsetPar("SELECT adx_dtulcar FROM artdefx WHERE codditt = @p0 AND adx_codart = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, "ZZGSAY1").Rows(0)!adx_dtulcar)
+        Assert.DoesNotContain(op.lstTesti, Function(s) s.Contains("Data obbligatoria"))
+        Assert.Equal("", frm.edAdx_dtulcar.Text)
+        Assert.True(IsDBNull(DirectCast(frm.dcGsay.Current, DataRowView)("adx_dtulcar")))
+        frm.dsGsay.RejectChanges()
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

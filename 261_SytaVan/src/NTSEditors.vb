@@ -564,13 +564,14 @@ Public Class NTSTextBoxData
     MyBase.OnValidating(e)
   End Sub
 
+  ''' <summary>The row's date is put through EditValue, so it is the one put back (OldEditValue) also in a box with the focus (Nuovo).</summary>
   Protected Overrides Sub MostraValore(ByVal v As Object)
     If TypeOf v Is Date Then
-      Text = CDate(v).ToString(strFormato, CultureInfo.InvariantCulture)
+      EditValue = CDate(v).ToString(strFormato, CultureInfo.InvariantCulture)
     ElseIf v Is Nothing OrElse TypeOf v Is DBNull Then
-      Text = ""
+      EditValue = ""
     Else
-      Text = v.ToString
+      EditValue = v.ToString
     End If
     NTSOldValue = Text
     IsModified = False

@@ -466,6 +466,7 @@ namespace DevExpress.XtraEditors
         /// <summary>Raised when the user first changes the value (IsModified turns on).</summary>
         public event EventHandler Modified;
 
+        /// <summary>A value put here (by code or a binding, the box focused or not) is the OldEditValue, as the library does.</summary>
         public virtual object EditValue
         {
             get { return editValue; }
@@ -477,7 +478,7 @@ namespace DevExpress.XtraEditors
                 if (e.Cancel) return;
                 if (!fProperties.RaiseEditValueChanging(this, editValue, value)) return;
                 editValue = value;
-                if (!Focused) OldEditValue = value;
+                OldEditValue = value;
                 settingText = true;
                 try { base.Text = FormatEditValue(value); } finally { settingText = false; }
                 OnEditValueChanged();
