@@ -387,4 +387,31 @@ Public Class ScadFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Issue 99 item 4: a date past the column's limits typed in a cell, then a click outside the grid: its message once, the cell kept in edit.</summary>
+  <Fact>
+  Public Sub GrigliaDataFuoriLimiti_ClicFuori_UnMessaggio()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        NuovaRiga(frm, 7, 1, 1250D)
+        Dim grid As DataGridView = frm.grScad
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(frm.grvScad.FocusedRowHandle).Cells("sc_datsca")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = ""
+        Digita(grid.EditingControl, "01/01/2200")
+        Clicca(frm.edTotSel, 5)
+        Assert.Equal(1, op.lstTesti.Where(Function(s) s.Contains("fuori dai limiti")).Count)
+        Assert.True(grid.IsCurrentCellInEditMode AndAlso grid.ContainsFocus)
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

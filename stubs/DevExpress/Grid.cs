@@ -359,7 +359,7 @@ namespace DevExpress.XtraGrid
             if (committing) return endEdit();
             committing = true;
             // a text editor's text goes to the view's validation first (Mono's commit parses it before its CellValidating); a leave goes on either way
-            try { if ((!(EditingControl is TextBox tb) || !(mainView is ColumnView view) || view.ValidateEditor(tb.Text) || leave) && endEdit() && !movedOff) return true; }
+            try { if ((!(EditingControl is TextBox tb) || !(mainView is ColumnView view) || view.ValidateEditor(tb.Text) || leave && view.LeaveRefused()) && endEdit() && !movedOff) return true; }
             finally { committing = false; }
             if (movedOff) { int col = CurrentCellAddress.X; movedOff = false; base.SetCurrentCellAddressCore(-1, -1, false, false, false); RefreshDataSource(); if (col >= 0 && NewRowIndex >= 0) base.SetCurrentCellAddressCore(col, NewRowIndex, true, false, false); }
             return false;
@@ -1669,6 +1669,7 @@ namespace DevExpress.XtraGrid.Views.Base
         internal bool ValidateEditor(object value)
         {
             if (building || !grid.IsCurrentCellInEditMode) return true;
+            if (leaveRefused) return false;
             var v = new BaseContainerValidateEditorEventArgs(value);
             OnValidatingEditor(v);
             grid.CurrentCell.ErrorText = v.Valid ? "" : v.ErrorText;
@@ -1677,6 +1678,15 @@ namespace DevExpress.XtraGrid.Views.Base
             return v.Valid;
         }
         protected virtual void OnValidatingEditor(BaseContainerValidateEditorEventArgs e) { ValidatingEditor?.Invoke(this, e); }
+        /// <summary>A leave whose text was refused (its message shown) stays refused, without the message again, until the messages waiting
+        /// are handled: Mono's commit of the leave validates it again, and a click into a text box leaves the grid twice (its focus, then its
+        /// mouse-down's select, the message box having given the focus back to the grid). Then the cell's editor, kept open, has the focus.</summary>
+        bool leaveRefused;
+        internal bool LeaveRefused()
+        {
+            if (!leaveRefused) { leaveRefused = true; grid.BeginInvoke(new Action(() => { leaveRefused = false; if (grid.IsCurrentCellInEditMode && !grid.ContainsFocus) grid.EditingControl.Focus(); })); }
+            return true;
+        }
 
         void Grid_CellBeginEdit(object sender, DataGridViewCellCancelEventArgs e)
         {
