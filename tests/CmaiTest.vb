@@ -62,4 +62,20 @@ Public Class CmaiTest
       Pulisci(oCle.oCldCmai)
     End Try
   End Sub
+
+  ''' <summary>The agenda of an operator (GetDataAgenda): its activities of March 2097, to be done by the planned date and done by the date done; April's left out.</summary>
+  <Fact>
+  Public Sub GetDataAgenda_AttivitaDelPeriodo()
+    Dim oCle As CLEXXCMAI = Entity()
+    Dim Sql = Sub(s As String) oCle.oCldCmai.ExecutePar(s, CLE__APP.DBTIPO.DBAZI, Ditta, Id, Id + 1, Id + 2, "cmai9703", New Date(2097, 3, 5), New Date(2097, 4, 5))
+    Sql("DELETE FROM cract WHERE codditt = @p0 AND ca_codcrac IN (@p1, @p2, @p3)")
+    Try
+      Sql("INSERT INTO cract (codditt, ca_codcrac, ca_opnome, ca_status, ca_dataprev, ca_dataes) VALUES (@p0, @p1, @p4, 'D', @p5, NULL), (@p0, @p2, @p4, 'E', @p6, @p5), (@p0, @p3, @p4, 'D', @p6, NULL)")
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCle.GetDataAgenda(Ditta, "01/03/2097", "31/03/2097", "cmai9703", True, True, False, dtt), String.Join(" | ", lstMsg))
+      Assert.Equal({Id, Id + 1}, dtt.Rows.Cast(Of DataRow).Select(Function(r) CInt(r!ca_codcrac)).OrderBy(Function(n) n))
+    Finally
+      Sql("DELETE FROM cract WHERE codditt = @p0 AND ca_codcrac IN (@p1, @p2, @p3)")
+    End Try
+  End Sub
 End Class

@@ -122,6 +122,22 @@ Public Class VebollFormTest
     Assert.Empty(lstErrori)
   End Sub
 
+  ''' <summary>The type chosen is the one the window shows when opened again (saved on closing as a common option, read back per company).</summary>
+  <Fact>
+  Public Sub Riapri_MostraLUltimoTipoScelto()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      ChiudiForm(Apri(host), host)
+      Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+      Try
+        Assert.Equal("B", frm.cbTipoDoc.SelectedValue)
+      Finally
+        ChiudiForm(frm, host)
+        NuovoMenu(NuovaApp()).ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1", CLE__APP.DBTIPO.DBPRC, "BNVEBOLL", "Recent")
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A search from a date after the end date is refused: the dates go back to the whole year and nothing is searched.</summary>
   <Fact>
   Public Sub Ricerca_DataInizialeOltreLaFinale_Rifiutata()

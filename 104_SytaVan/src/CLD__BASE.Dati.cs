@@ -297,23 +297,24 @@ namespace SytaVan
 			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
 		}
 
-		/// <summary>A company option from regdir, else strDefault.</summary>
+		/// <summary>A company option from regdir, else the option as GetSettingBus reads it (regprop, else strDefault).</summary>
 		public virtual string GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
 			string strSQL = "SELECT rd_idut, rd_valprop FROM regdir WHERE codditt = @p0 AND rd_liv1 = @p1" +
 				" AND rd_liv2 = @p2 AND rd_liv3 = @p3 AND rd_nomprop = @p4" +
 				" AND rd_idut IN (@p5, ' ') ORDER BY rd_idut DESC";
 			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strLiv1, strLiv2, strLiv3, strNomprop, strIdut);
-			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rd_valprop"]) : strDefault;
+			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rd_valprop"]) : GetSettingBus(strLiv1, strLiv2, strLiv3, strNomprop, strDefault, strIdut, strDefaultUt);
 		}
 
 		/// <summary>Writes one line of the activity log (actlog).</summary>
 		public virtual bool ScriviActLog(string strDitta, string strProg, string strNomOgg, string strTabella, string strChiave, string strTipo, string strOper, string strDescr, bool bPar = false, DbConnection dbConn = null)
 		{
-			Execute("INSERT INTO actlog (codditt, al_data, al_opnome, al_prog, al_nomogg, al_tabella, al_chiave, al_tipo, al_oper, al_descr) VALUES (" +
-				CLN__STD.CStrSQL(strDitta) + ", " + CLN__STD.CDataOraSQL(DateTime.Now) + ", " + CLN__STD.CStrSQL(this.oApp_P.User.Nome) + ", " + CLN__STD.CStrSQL(strProg) + ", " +
-				CLN__STD.CStrSQL(strNomOgg) + ", " + CLN__STD.CStrSQL(strTabella) + ", " + CLN__STD.CStrSQL(strChiave) + ", " + CLN__STD.CStrSQL(strTipo) + ", " +
-				CLN__STD.CStrSQL(strOper) + ", " + CLN__STD.CStrSQL(strDescr) + ")", bPar ? CLE__APP.DBTIPO.DBPRC : CLE__APP.DBTIPO.DBAZI, dbConn);
+			string strSQL = "INSERT INTO actlog (codditt, al_data, al_opnome, al_prog, al_nomogg, al_tabella, al_chiave, al_tipo, al_oper, al_descr)" +
+				" VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9)";
+			object[] valori = { CLN__STD.NTSCStr(strDitta), DateTime.Now, CLN__STD.NTSCStr(this.oApp_P.User.Nome), CLN__STD.NTSCStr(strProg), CLN__STD.NTSCStr(strNomOgg),
+				CLN__STD.NTSCStr(strTabella), CLN__STD.NTSCStr(strChiave), CLN__STD.NTSCStr(strTipo), CLN__STD.NTSCStr(strOper), CLN__STD.NTSCStr(strDescr) };
+			SuConnessione(bPar ? CLE__APP.DBTIPO.DBPRC : CLE__APP.DBTIPO.DBAZI, dbConn, conn => ComandoPar(strSQL, conn, valori).ExecuteNonQuery());
 			return true;
 		}
 

@@ -35,22 +35,22 @@ namespace SytaVan
 			ref bool bDaeseguire, ref bool bEseguito, ref bool bAnnullato, ref DataTable dttOut)
 		{
 			string strStati = (bDaeseguire ? ", 'D'" : "") + (bEseguito ? ", 'E'" : "") + (bAnnullato ? ", 'A'" : "");
-			string strData = "CASE WHEN ca_status = 'D' THEN ca_dataprev ELSE ca_dataes END";
+			string strData = "CASE WHEN cract.ca_status = 'D' THEN cract.ca_dataprev ELSE cract.ca_dataes END";
 			string strSQL = "SELECT cract.*, tabtaco.tb_color, " + strData + " AS xx_data" +
 				" FROM cract LEFT JOIN tabtaco ON cract.codditt = tabtaco.codditt AND cract.ca_codtaco = tabtaco.tb_codtaco" +
 				" WHERE cract.codditt = @p0" +
 				" AND " + strData + " >= @p1" +
 				" AND " + strData + " <= @p2" +
-				(strStati == "" ? " AND 1 = 0" : " AND ca_status IN (" + strStati.Substring(2) + ")");
+				(strStati == "" ? " AND 1 = 0" : " AND cract.ca_status IN (" + strStati.Substring(2) + ")");
 			if (CLN__STD.NTSCStr(strBusUser).Trim() != "")
 			{
-				strSQL += " AND (ca_opnome = @p3 OR ca_opnomeinc = @p3";
+				strSQL += " AND (cract.ca_opnome = @p3 OR cract.ca_opnomeinc = @p3";
 				if (bAgenda)
-					strSQL += " OR ca_codcrac IN (SELECT cap_codcrac FROM cractopp WHERE cractopp.codditt = cract.codditt" +
-						" AND cap_opcrmincpr = @p3)";
+					strSQL += " OR cract.ca_codcrac IN (SELECT cractopp.cap_codcrac FROM cractopp WHERE cractopp.codditt = cract.codditt" +
+						" AND cractopp.cap_opcrmincpr = @p3)";
 				strSQL += ")";
 			}
-			strSQL += " ORDER BY xx_data, ca_oraprev";
+			strSQL += " ORDER BY xx_data, cract.ca_oraprev";
 			dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, CLN__STD.NTSCDate(strDataStart).Date, CLN__STD.NTSCDate(strDataEnd).Date, strBusUser);
 			return true;
 		}

@@ -63,19 +63,19 @@ namespace SytaVan
 						strSQL = "INSERT INTO priana2 (codditt, pa2_progr, pa2_riga, pa2_datreg, pa2_numreg, pa2_conto, pa2_contocg, pa2_codcena, pa2_codcfam," +
 							" pa2_coddivi, pa2_codstab, pa2_commeca, pa2_subcommeca, pa2_codart, pa2_fase, pa2_codcli, pa2_darave, pa2_importoda, pa2_impvalda," +
 							" pa2_quantda, pa2_datini, pa2_datfin, pa2_datdoc, pa2_mmtipork, pa2_mmanno, pa2_mmserie, pa2_mmnumdoc, pa2_opnome, pa2_ultagg) VALUES (" +
-							CLN__STD.CStrSQL(strDitta) + ", " + lProgr + ", " + nRiga + ", " + CLN__STD.CDataSQL(strData) + ", " + lNumreg + ", " +
-							CLN__STD.NTSCInt(dtrAnc2["anc2_contoca"]) + ", " + lContoCg + ", " +
-							Pa2Primo(dtrMm, "mm_codcena", dtrAnc2, "anc2_codcena") + ", " + Pa2Primo(dtrMm, "mm_codcfam", dtrAnc2, "anc2_codcfam") + ", " +
-							CLN__STD.NTSCInt(dtrAnc2["anc2_coddivi"]) + ", " + CLN__STD.NTSCInt(dtrAnc2["anc2_codstab"]) + ", " +
-							CLN__STD.NTSCInt(dtrMm["mm_commeca"]) + ", " + CLN__STD.NTSCInt(Pa2Colonna(dtrMm, "mm_subcommeca")) + ", " +
-							CLN__STD.CStrSQL(dtrMm["mm_codart"]) + ", " + CLN__STD.NTSCInt(dtrMm["mm_fase"]) + ", " + CLN__STD.NTSCInt(dtrMm["tm_conto"]) + ", 'D', " +
-							CLN__STD.CDblSQL(CLN__STD.ArrDbl((double)(CLN__STD.NTSCDec(dtrMm["mm_valore"]) * dPerc / 100), nDec)) + ", " +
-							CLN__STD.CDblSQL(CLN__STD.ArrDbl((double)(CLN__STD.NTSCDec(Pa2Colonna(dtrMm, "mm_valorev")) * dPerc / 100), nDec)) + ", " +
-							CLN__STD.CDblSQL(CLN__STD.ArrDbl((double)(CLN__STD.NTSCDec(dtrMm["mm_quant"]) * dPerc / 100), this.oApp_P.NDecQta)) + ", " +
-							Pa2DataONull(Pa2Colonna(dtrMm, "mm_datini")) + ", " + Pa2DataONull(Pa2Colonna(dtrMm, "mm_datfin")) + ", " + CLN__STD.CDataSQL(strDatdoc) + ", " +
-							CLN__STD.CStrSQL(dtrMm["mm_tipork"]) + ", " + nAnno + ", " + CLN__STD.CStrSQL(strSerie) + ", " + lNumdoc + ", " +
-							CLN__STD.CStrSQL(this.oApp_P.User.Nome) + ", " + CLN__STD.CDataOraSQL(DateTime.Now) + ")";
-						Execute(strSQL, CLE__APP.DBTIPO.DBAZI, dbConn);
+							"@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, 'D', @p16, @p17, @p18, @p19, @p20, @p21, @p22, @p23, @p24, @p25, @p26, @p27)";
+						ExecuteParConn(strSQL, dbConn, CLN__STD.NTSCStr(strDitta), lProgr, nRiga, CLN__STD.NTSCDate(strData).Date, lNumreg,
+							CLN__STD.NTSCInt(dtrAnc2["anc2_contoca"]), lContoCg,
+							Pa2Primo(dtrMm, "mm_codcena", dtrAnc2, "anc2_codcena"), Pa2Primo(dtrMm, "mm_codcfam", dtrAnc2, "anc2_codcfam"),
+							CLN__STD.NTSCInt(dtrAnc2["anc2_coddivi"]), CLN__STD.NTSCInt(dtrAnc2["anc2_codstab"]),
+							CLN__STD.NTSCInt(dtrMm["mm_commeca"]), CLN__STD.NTSCInt(Pa2Colonna(dtrMm, "mm_subcommeca")),
+							CLN__STD.NTSCStr(dtrMm["mm_codart"]), CLN__STD.NTSCInt(dtrMm["mm_fase"]), CLN__STD.NTSCInt(dtrMm["tm_conto"]),
+							CLN__STD.NTSCDec(CLN__STD.ArrDbl((double)(CLN__STD.NTSCDec(dtrMm["mm_valore"]) * dPerc / 100), nDec)),
+							CLN__STD.NTSCDec(CLN__STD.ArrDbl((double)(CLN__STD.NTSCDec(Pa2Colonna(dtrMm, "mm_valorev")) * dPerc / 100), nDec)),
+							CLN__STD.NTSCDec(CLN__STD.ArrDbl((double)(CLN__STD.NTSCDec(dtrMm["mm_quant"]) * dPerc / 100), this.oApp_P.NDecQta)),
+							Pa2DataONull(Pa2Colonna(dtrMm, "mm_datini")), Pa2DataONull(Pa2Colonna(dtrMm, "mm_datfin")), CLN__STD.NTSCDate(strDatdoc).Date,
+							CLN__STD.NTSCStr(dtrMm["mm_tipork"]), nAnno, CLN__STD.NTSCStr(strSerie), lNumdoc,
+							CLN__STD.NTSCStr(this.oApp_P.User.Nome), DateTime.Now);
 					}
 				}
 				return true;
@@ -92,19 +92,19 @@ namespace SytaVan
 			return dtr.Table.Columns.Contains(strColonna) ? dtr[strColonna] : null;
 		}
 
-		/// <summary>The line's code when it has one, else the split's: as an SQL literal.</summary>
-		private static string Pa2Primo(DataRow dtrMm, string strColMm, DataRow dtrAnc2, string strColAnc2)
+		/// <summary>The line's code when it has one, else the split's.</summary>
+		private static object Pa2Primo(DataRow dtrMm, string strColMm, DataRow dtrAnc2, string strColAnc2)
 		{
 			object o = Pa2Colonna(dtrMm, strColMm);
 			bool bStringa = dtrAnc2.Table.Columns[strColAnc2].DataType == typeof(string);
 			if (bStringa)
-				return CLN__STD.CStrSQL(CLN__STD.NTSCStr(o).Trim() != "" ? o : dtrAnc2[strColAnc2]);
-			return CLN__STD.NTSCInt(o) != 0 ? CLN__STD.NTSCInt(o).ToString() : CLN__STD.NTSCInt(dtrAnc2[strColAnc2]).ToString();
+				return CLN__STD.NTSCStr(CLN__STD.NTSCStr(o).Trim() != "" ? o : dtrAnc2[strColAnc2]);
+			return CLN__STD.NTSCInt(o) != 0 ? CLN__STD.NTSCInt(o) : CLN__STD.NTSCInt(dtrAnc2[strColAnc2]);
 		}
 
-		private static string Pa2DataONull(object o)
+		private static object Pa2DataONull(object o)
 		{
-			return o == null || o is DBNull ? "NULL" : CLN__STD.CDataSQL(o);
+			return o == null || o is DBNull ? (object)DBNull.Value : CLN__STD.NTSCDate(o).Date;
 		}
 	}
 }

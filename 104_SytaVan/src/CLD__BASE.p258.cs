@@ -21,9 +21,8 @@ namespace SytaVan
 				" AND rp_liv3 = @p2 AND rp_idut = @p3" +
 				" AND rp_nomprop = @p4";
 			ExecutePar("DELETE FROM regprop" + strWhere, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strIdutDb, strNomprop);
-			Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (" +
-				CLN__STD.CStrSQL(strLiv1) + ", " + CLN__STD.CStrSQL(strLiv2) + ", " + CLN__STD.CStrSQL(strLiv3) + ", " +
-				CLN__STD.CStrSQL(strIdutDb) + ", " + CLN__STD.CStrSQL(strNomprop) + ", " + CLN__STD.CStrSQL(strValprop) + ")", CLE__APP.DBTIPO.DBPRC);
+			ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+				CLE__APP.DBTIPO.DBPRC, CLN__STD.NTSCStr(strLiv1), CLN__STD.NTSCStr(strLiv2), CLN__STD.NTSCStr(strLiv3), strIdutDb, CLN__STD.NTSCStr(strNomprop), CLN__STD.NTSCStr(strValprop));
 			return true;
 		}
 
@@ -39,10 +38,8 @@ namespace SytaVan
 				" AND rd_liv2 = @p2 AND rd_liv3 = @p3" +
 				" AND rd_idut = @p4 AND rd_nomprop = @p5";
 			ExecutePar("DELETE FROM regdir" + strWhere, CLE__APP.DBTIPO.DBAZI, strDitta, strLiv1, strLiv2, strLiv3, strIdutDb, strNomprop);
-			Execute("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES (" +
-				CLN__STD.CStrSQL(strDitta) + ", " + CLN__STD.CStrSQL(strLiv1) + ", " + CLN__STD.CStrSQL(strLiv2) + ", " +
-				CLN__STD.CStrSQL(strLiv3) + ", " + CLN__STD.CStrSQL(strIdutDb) + ", " + CLN__STD.CStrSQL(strNomprop) + ", " +
-				CLN__STD.CStrSQL(strValprop) + ")", CLE__APP.DBTIPO.DBAZI);
+			ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", CLE__APP.DBTIPO.DBAZI,
+				CLN__STD.NTSCStr(strDitta), CLN__STD.NTSCStr(strLiv1), CLN__STD.NTSCStr(strLiv2), CLN__STD.NTSCStr(strLiv3), strIdutDb, CLN__STD.NTSCStr(strNomprop), CLN__STD.NTSCStr(strValprop));
 			return true;
 		}
 	}
