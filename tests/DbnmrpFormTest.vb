@@ -108,4 +108,32 @@ Public Class DbnmrpFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A refused article, typed and left with Tab, puts back the one before, its description stays, and the next is checked as usual.</summary>
+  <Fact>
+  Public Sub Articolo_Rifiutato_RimetteIlPrecedente()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBNMRP, host)
+      Try
+        AddHandler DirectCast(frm.oCleNmrp, CLEDBNMRP).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        For Each strCodice As String In {"ZZNMRP1", "88nope", "ZZNMRP2"}
+          Digita(frm.edArticolo, strCodice)
+          PremiTasto(frm.edArticolo, Keys.Tab)
+          Application.DoEvents()
+          If strCodice = "88nope" Then
+            Assert.Contains(lstMsg, Function(s) s.Contains("88NOPE") AndAlso s.Contains("inesistente"))
+            Assert.Equal("ZZNMRP1", NTSCStr(frm.edArticolo.Text))
+            Assert.Equal("Tavolo finito", NTSCStr(frm.lbArticolo.Text))
+          End If
+        Next
+        Assert.Equal("Piano in legno", NTSCStr(frm.lbArticolo.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

@@ -238,8 +238,17 @@ Public Class NTSTextBox
     bEntratoCliccando = False
   End Sub
 
+  ''' <summary>ValidatedAndChanged comes after the window's Validated handlers, as their last, so that it too reads the value before in OldEditValue.</summary>
   Protected Overrides Sub OnValidated(ByVal e As EventArgs)
-    MyBase.OnValidated(e)
+    AddHandler Validated, AddressOf SeCambiato
+    Try
+      MyBase.OnValidated(e)
+    Finally
+      RemoveHandler Validated, AddressOf SeCambiato
+    End Try
+  End Sub
+
+  Private Sub SeCambiato(ByVal sender As Object, ByVal e As EventArgs)
     If Text <> NTSOldValue Then
       NTSOldValue = Text
       RaiseEvent ValidatedAndChanged(Me, EventArgs.Empty)

@@ -444,7 +444,7 @@ namespace DevExpress.XtraEditors
     {
         protected RepositoryItem fProperties;
         object editValue;
-        bool settingText;
+        bool settingText, validating;
         public TextEdit()
         {
             fProperties = CreateRepositoryItem();
@@ -478,7 +478,7 @@ namespace DevExpress.XtraEditors
                 if (e.Cancel) return;
                 if (!fProperties.RaiseEditValueChanging(this, editValue, value)) return;
                 editValue = value;
-                OldEditValue = value;
+                if (!validating) OldEditValue = value;
                 settingText = true;
                 try { base.Text = FormatEditValue(value); } finally { settingText = false; }
                 OnEditValueChanged();
@@ -510,10 +510,15 @@ namespace DevExpress.XtraEditors
         public override string Text
         {
             get { return base.Text; }
-            set { bool typing = SelectionLength == 0 && SelectionStart > 0 && SelectionStart == TextLength; base.Text = value; if (typing) SelectionStart = TextLength; if (!Focused) OldEditValue = editValue; }
+            set { bool typing = SelectionLength == 0 && SelectionStart > 0 && SelectionStart == TextLength; base.Text = value; if (typing) SelectionStart = TextLength; if (!Focused && !validating) OldEditValue = editValue; }
         }
-        /// <summary>The value validated (or put back by the Validated handlers) is the one OldEditValue gives until the next.</summary>
-        protected override void OnValidated(EventArgs e) { base.OnValidated(e); OldEditValue = editValue; }
+        /// <summary>The value validated (or put back by the Validated handlers) is the one OldEditValue gives until the next: while they run it stays the value before.</summary>
+        protected override void OnValidated(EventArgs e)
+        {
+            validating = true;
+            try { base.OnValidated(e); } finally { validating = false; }
+            OldEditValue = editValue;
+        }
         public bool DoValidate() { var e = new CancelEventArgs(); OnValidating(e); if (!e.Cancel) OnValidated(EventArgs.Empty); return !e.Cancel; }
         public void Reset() { EditValue = null; }
         public void SendKey(Keys key) { }
