@@ -381,4 +381,40 @@ Public Class AutoFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A batch on a bank opened and saved, then a new batch printed with no bank typed: the old bank's IBAN is not printed.</summary>
+  <Fact>
+  Public Sub TlbStampa_NuovaDistintaSenzaBanca_NonStampaLaBancaPrecedente()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_prefiban, tb_cin, tb_abi, tb_cab, tb_csbf) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, Ditta, 9097, "Banca autorizzazioni 097", "IT60", "X", 5428, 11101, "123456")
+    oCld.ExecutePar("UPDATE scaden SET sc_codbanc = 9097 WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+                    "sc_tippaga, sc_integr, sc_codvalu, sc_flsaldato, sc_fldis, sc_anndist, sc_numdist, sc_codbanc) VALUES (@p0, @p1, 2031, ' ', 98, 1, '2031-07-31', 'A', 70, 70, 0, 0, 2, 'N', 0, 'N', 'N', 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Conto)
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "BSCGAUTO.RPT"), IO.Path.Combine(strRpt, "BSCGAUTO.RPT"), True)
+    Dim strPrint As String = IO.Path.Combine(strRpt, "Print")
+    If IO.Directory.Exists(strPrint) Then IO.Directory.Delete(strPrint, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As Timer = SelezioneDelFornitore()
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SceltaDistinta("2", 2031, 97991)
+          frm.tlbApri.PerformClick()
+          frm.tlbSalva.PerformClick()
+        End Using
+        Using dlg As New SceltaDistinta("2", 2031, 97997)
+          tmr.Start()
+          frm.tlbNuovo.PerformClick()
+        End Using
+        frm.tlbStampa.PerformClick()
+        Dim strStampato As String = If(IO.Directory.Exists(strPrint), String.Concat(IO.Directory.GetFiles(strPrint).Select(AddressOf IO.File.ReadAllText)), "")
+        Assert.DoesNotContain("IT60X0542811101000123456", strStampato)
+      Finally
+        DirectCast(frm.oCleAuto, CLECGAUTO).bHasChanged = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

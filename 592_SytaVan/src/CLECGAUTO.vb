@@ -49,6 +49,7 @@ Public Class CLECGAUTO
       nValuta = NTSCInt(dValuta)
       nBanca = 0
       nBancaLetta = 0
+      dttTabbanc.Clear()
       If nAnno = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130100000000000001, "Indicare l'anno della distinta")))
         Return False
