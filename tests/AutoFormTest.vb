@@ -356,7 +356,7 @@ Public Class AutoFormTest
   <Fact>
   Public Sub TlbStampa_Distinta_StampaLeScadenze()
     Dim oCld As CLD__BASE = Dati()
-    oCld.Execute("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_prefiban, tb_cin, tb_abi, tb_cab, tb_csbf) VALUES ('DEMO', 9097, 'Banca autorizzazioni 097', 'IT60', 'X', 5428, 11101, '123456')")
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_prefiban, tb_cin, tb_abi, tb_cab, tb_csbf) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, Ditta, 9097, "Banca autorizzazioni 097", "IT60", "X", 5428, 11101, "123456")
     oCld.ExecutePar("UPDATE scaden SET sc_codbanc = 9097 WHERE codditt = 'DEMO' AND sc_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     Dim strRpt As String = NuovaApp().RptDir
     IO.Directory.CreateDirectory(strRpt)
