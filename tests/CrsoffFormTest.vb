@@ -32,7 +32,7 @@ Public Class CrsoffFormTest
     oCld.Execute("DELETE FROM accdito WHERE codditt = 'DEMO' AND opdi_opnome = 'admin'")
     oCld.Execute("DELETE FROM tabmast WHERE tb_codmast IN (9228, 9229)")
     oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9228")
-    oCld.Execute("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSCRSOFF'")
+    oCld.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSCRSOFF")
   End Sub
 
   ''' <summary>A customer and a supplier mastro, a warehouse, a lead admin may see and (bOfferta) a released offer of serie K on it.</summary>
@@ -95,9 +95,9 @@ Public Class CrsoffFormTest
         Assert.False(frm.bSoffEreditaAnnoSerie)
         ' The exchange rate at the processing date, with the nearest-rate exception the window ticks.
         Assert.Equal(3, frm.nSoffOptionOut)
-        Dim dtt As DataTable = oCld.OpenRecordset("SELECT rd_nomprop, rd_valprop FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSCRSOFF' ORDER BY rd_nomprop")
-        Assert.Contains(dtt.Rows.Cast(Of DataRow), Function(r) r!rd_nomprop.ToString = "CodiceMastroCliente" AndAlso r!rd_valprop.ToString = "9228")
-        Assert.Contains(dtt.Rows.Cast(Of DataRow), Function(r) r!rd_nomprop.ToString = "MagazzinoOrdineNuovo" AndAlso r!rd_valprop.ToString = "9228")
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT rp_nomprop, rp_valprop FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 ORDER BY rp_nomprop", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSCRSOFF")
+        Assert.Contains(dtt.Rows.Cast(Of DataRow), Function(r) r!rp_nomprop.ToString = "CodiceMastroCliente" AndAlso r!rp_valprop.ToString = "9228")
+        Assert.Contains(dtt.Rows.Cast(Of DataRow), Function(r) r!rp_nomprop.ToString = "MagazzinoOrdineNuovo" AndAlso r!rp_valprop.ToString = "9228")
       Finally
         Chiudi(frm, host)
         Pulisci(oCld)
@@ -127,7 +127,7 @@ Public Class CrsoffFormTest
         Application.DoEvents()
         Assert.Contains(lstMsg, Function(m) m.Contains("Non esistono offerte"))
         Assert.False(frm.bOk)
-        Assert.Equal(0, oCld.OpenRecordset("SELECT rd_valprop FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSCRSOFF'").Rows.Count)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT rp_valprop FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSCRSOFF").Rows.Count)
       Finally
         Chiudi(frm, host)
         Pulisci(oCld)

@@ -18,9 +18,9 @@ Public Class GregFormTest
     oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, LIV1)
   End Sub
 
-  ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar (with no value, stops at the new row).</summary>
-  Private Sub NuovaProprieta(ByVal frm As Object, ByVal strNome As String, ByVal strValore As String)
-    ApriOpz(frm)
+  ''' <summary>Opens the folder ZZTGREG\Opz (or strLiv1\strLiv2) in the tree (as a click on it) and types a new property in the grid, saving it from the toolbar (with no value, stops at the new row).</summary>
+  Private Sub NuovaProprieta(ByVal frm As Object, ByVal strNome As String, ByVal strValore As String, Optional ByVal strLiv1 As String = LIV1, Optional ByVal strLiv2 As String = "Opz")
+    ApriOpz(frm, strLiv1, strLiv2)
     ' The grid taking the focus turns on the row tools (Stato(1)).
     frm.grProp.Focus()
     Application.DoEvents()
@@ -33,17 +33,17 @@ Public Class GregFormTest
     frm.tlbRecordSalva.PerformClick()
   End Sub
 
-  ''' <summary>Opens the folder ZZTGREG\Opz in the tree (as a click on it); gives the folder ZZTGREG.</summary>
-  Private Function ApriOpz(ByVal frm As Object) As TreeNode
+  ''' <summary>Opens the folder ZZTGREG\Opz (or strLiv1\strLiv2) in the tree (as a click on it); gives the folder ZZTGREG (strLiv1).</summary>
+  Private Function ApriOpz(ByVal frm As Object, Optional ByVal strLiv1 As String = LIV1, Optional ByVal strLiv2 As String = "Opz") As TreeNode
     Dim nodRoot As TreeNode = frm.nodReg
     frm.ApriRamo(nodRoot)
-    Dim nod1 As TreeNode = nodRoot.Nodes("business|" & LIV1.ToLower)
+    Dim nod1 As TreeNode = nodRoot.Nodes("business|" & strLiv1.ToLower)
     frm.trGreg.SelectedNode = nod1
     frm.treGreg_NodeClick(nod1)
-    Dim nod2 As TreeNode = nod1.Nodes("business|" & LIV1.ToLower & "|opz")
+    Dim nod2 As TreeNode = nod1.Nodes("business|" & strLiv1.ToLower & "|" & strLiv2.ToLower)
     frm.trGreg.SelectedNode = nod2
     frm.treGreg_NodeClick(nod2)
-    Assert.Equal("BUSINESS\" & LIV1 & "\Opz", CStr(frm.lbPath.Text))
+    Assert.Equal("BUSINESS\" & strLiv1 & "\" & strLiv2, CStr(frm.lbPath.Text))
     Return nod1
   End Function
 
@@ -169,6 +169,43 @@ Public Class GregFormTest
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' A company's LastTipoDoc made here (folder BNVEBOLL\Recent depending on company) over a common one: DEMO's Documenti di
+  ''' vendita shows it, another company reads the common one, and the window's save on closing (the common row) leaves it.
+  ''' </summary>
+  <Fact>
+  Public Sub ProprietaDiDitta_LaLeggeSoloLaDittaERestaDopoIlSalvaDellaFinestra()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Dim par As Object() = {" ", "BNVEBOLL", "Recent", ".", "N", "S", "LastTipoDoc", "B"}
+    Dim PulisciRecent As Action = Sub()
+                                    oCld.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par)
+                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p1 AND rd_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par)
+                                  End Sub
+    PulisciRecent()
+    oCld.ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (@p0, @p1, @p2, @p3, @p0, @p0, @p4, @p5, @p4)", CLE__APP.DBTIPO.DBAZI, par)
+    oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p1, @p2, @p3, @p0, @p0, @p0, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, par)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriForm("BN__GREG", "FRM__GREG", host)
+        NuovaProprieta(frm, "LastTipoDoc", "Z", "BNVEBOLL", "Recent")
+        ChiudiForm(frm, host)
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        Assert.Equal("Z", frm.cbTipoDoc.SelectedValue)
+        Assert.Equal("B", frm.oMenu.GetSettingBusDitt("ALTRA", "BNVEBOLL", "Recent", ".", "LastTipoDoc", " ", " ", "A"))
+        frm.cbTipoDoc.SelectedValue = "A"
+        ChiudiForm(frm, host)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT rp_idaz, rp_valprop FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_nomprop = @p6 ORDER BY rp_idaz", CLE__APP.DBTIPO.DBAZI, par)
+        Assert.Equal({" :A", "DEMO:Z"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!rp_idaz) & ":" & NTSCStr(r!rp_valprop)))
+      Finally
+        If host IsNot Nothing AndAlso Not host.IsDisposed Then ChiudiForm(frm, host)
+        PulisciRecent()
       End Try
     End Using
   End Sub

@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' 141/500: the checks of a sales document (a DDT "B", CLEVEBOLL on CLEMGDOCU) on its rows and on its save, with the
-''' document type's options (regdir) as a company sets them: the price against the cost, the final stock.
+''' document type's options (regprop) as a company sets them: the price against the cost, the final stock.
 ''' </summary>
 Public Class VebollControlliTest
   Private Const Serie As String = "U"
@@ -20,12 +20,12 @@ Public Class VebollControlliTest
     Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
-  ''' <summary>A company option of the documents (regdir), removed after the test.</summary>
+  ''' <summary>A company option of the documents (regprop), removed after the test.</summary>
   Private Sub Opzione(ByVal strNome As String, ByVal strValore As String)
-    Dim strWhere As String = "codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.' AND rd_nomprop = @p0"
-    Sql("DELETE FROM regdir WHERE " & strWhere, strNome)
-    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', ' ', @p0, @p1)", strNome, strValore)
-    lstPulizia.Add(Sub() Sql("DELETE FROM regdir WHERE " & strWhere, strNome))
+    Dim strWhere As String = "rp_idaz = @p1 AND rp_liv1 = @p2 AND rp_liv2 = @p3 AND rp_liv3 = @p4 AND rp_nomprop = @p0"
+    Sql("DELETE FROM regprop WHERE " & strWhere, strNome, "DEMO", "BSVEBOLL", "OPZIONI", ".")
+    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", "DEMO", "BSVEBOLL", "OPZIONI", ".", " ", strNome, strValore)
+    lstPulizia.Add(Sub() Sql("DELETE FROM regprop WHERE " & strWhere, strNome, "DEMO", "BSVEBOLL", "OPZIONI", "."))
   End Sub
 
   Private Sub Pulisci()

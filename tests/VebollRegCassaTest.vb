@@ -14,7 +14,7 @@ Public Class VebollRegCassaTest
   End Sub
 
   Private Sub Pulisci()
-    Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_liv2 = 'RegCassa'")
+    oCle.oCldBoll.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSVEBOLL", "RegCassa")
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBRCA1'")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9552")
   End Sub

@@ -29,7 +29,7 @@ Public Class VebollSpeseNoteTest
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9581")
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9581")
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9581")
-    Sql("DELETE FROM regdir WHERE codditt = 'DEMO' AND rd_liv1 = 'BSVEBOLL' AND rd_nomprop = 'CumulaSpeseTraspInEvasNote'")
+    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop = @p2", "DEMO", "BSVEBOLL", "CumulaSpeseTraspInEvasNote")
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'") : bAnaditac = False
   End Sub
 
@@ -56,7 +56,8 @@ Public Class VebollSpeseNoteTest
       bAnaditac = True
     End If
     ' The option of the DDTs among the company's document options, as the user sets it.
-    Sql("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_valprop) VALUES ('DEMO', 'BSVEBOLL', 'OPZIONI', '.', 'B', 'CumulaSpeseTraspInEvasNote', @p0)", CStr(nCumula))
+    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
+        "DEMO", "BSVEBOLL", "OPZIONI", ".", " ", "B", "CumulaSpeseTraspInEvasNote", CStr(nCumula))
     Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9581, 22)")
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente note')", Cliente)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo) VALUES ('DEMO', 'VEBNOT1', 'Articolo note', 'PZ', 9581, 'N')")

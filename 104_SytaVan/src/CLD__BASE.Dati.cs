@@ -285,26 +285,29 @@ namespace SytaVan
 		}
 
 		/// <summary>
-		/// A program option from regprop: the row of the operator strIdut, else the common row
-		/// (" "), else strDefault.
+		/// A program option from regprop, of no company and no document type (rp_idaz, rp_idtdoc " "):
+		/// the row of the operator strIdut, else the common row (" "), else strDefault.
 		/// </summary>
 		public virtual string GetSettingBus(string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
 			string strSQL = "SELECT rp_idut, rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1" +
-				" AND rp_liv3 = @p2 AND rp_nomprop = @p3" +
+				" AND rp_liv3 = @p2 AND rp_nomprop = @p3 AND rp_idaz = ' ' AND rp_idtdoc = ' '" +
 				" AND rp_idut IN (@p4, ' ') ORDER BY rp_idut DESC";
 			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strNomprop, strIdut);
 			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
 		}
 
-		/// <summary>A company option from regdir, else the option as GetSettingBus reads it (regprop, else strDefault).</summary>
+		/// <summary>
+		/// A company option from regprop (rp_idut " "): the row of company strDitta, else the common
+		/// row (rp_idaz " "), each of the document type strIdut before the one of none (rp_idtdoc " "),
+		/// else strDefault.
+		/// </summary>
 		public virtual string GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
-			string strSQL = "SELECT rd_idut, rd_valprop FROM regdir WHERE codditt = @p0 AND rd_liv1 = @p1" +
-				" AND rd_liv2 = @p2 AND rd_liv3 = @p3 AND rd_nomprop = @p4" +
-				" AND rd_idut IN (@p5, ' ') ORDER BY rd_idut DESC";
-			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, strDitta, strLiv1, strLiv2, strLiv3, strNomprop, strIdut);
-			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rd_valprop"]) : GetSettingBus(strLiv1, strLiv2, strLiv3, strNomprop, strDefault, strIdut, strDefaultUt);
+			string strSQL = "SELECT rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3" +
+				" AND rp_idut = ' ' AND rp_idaz IN (@p4, ' ') AND rp_idtdoc IN (@p5, ' ') ORDER BY rp_idaz DESC, rp_idtdoc DESC";
+			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strNomprop, strDitta, strIdut);
+			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
 		}
 
 		/// <summary>Writes one line of the activity log (actlog).</summary>

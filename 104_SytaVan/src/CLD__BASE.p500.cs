@@ -9,13 +9,15 @@ namespace SytaVan
 	public partial class CLD__BASE
 	{
 		/// <summary>
-		/// All company options of strLiv1/strLiv2/strLiv3 for the key strIdut (a document type) and the
-		/// common ones (' '), the key's first: rd_nomprop, rd_valprop, rd_idut.
+		/// All company options of strLiv1/strLiv2/strLiv3 (regprop, rp_idut ' ') of company strDitta and of
+		/// the document type strIdut, and the common ones (' '), as GetSettingBusDitt reads one: those of
+		/// the company first, then those of the document type. Columns rd_nomprop, rd_valprop, rd_idut
+		/// (the document type).
 		/// </summary>
 		public virtual bool GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strIdut, ref DataTable dttOut)
 		{
-			dttOut = OpenRecordsetPar("SELECT rd_nomprop, rd_valprop, rd_idut FROM regdir WHERE codditt = @p0 AND rd_liv1 = @p1 AND rd_liv2 = @p2 AND rd_liv3 = @p3" +
-				" AND rd_idut IN (@p4, ' ') ORDER BY rd_idut DESC", CLE__APP.DBTIPO.DBAZI, strDitta, strLiv1, strLiv2, strLiv3, strIdut);
+			dttOut = OpenRecordsetPar("SELECT rp_nomprop AS rd_nomprop, rp_valprop AS rd_valprop, rp_idtdoc AS rd_idut FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2" +
+				" AND rp_idut = ' ' AND rp_idaz IN (@p3, ' ') AND rp_idtdoc IN (@p4, ' ') ORDER BY rp_idaz DESC, rp_idtdoc DESC", CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strDitta, strIdut);
 			return true;
 		}
 

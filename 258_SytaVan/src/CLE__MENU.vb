@@ -51,7 +51,7 @@ Public Class CLE__MENU
     End Property
 #End Region
 
-#Region " Opzioni (regprop / regdir) "
+#Region " Opzioni (regprop) "
     Public Overridable Function GetSettingBus(ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String, ByVal strNomprop As String, _
                                               ByVal strDefault As String, Optional ByVal strIdut As String = " ", Optional ByVal strDefaultUt As String = "") As String
         Return oCldMenu.GetSettingBus(strLiv1, strLiv2, strLiv3, strNomprop, strDefault, strIdut, strDefaultUt)

@@ -91,9 +91,9 @@ Public Class CLDRGCORE
     End Function
 
     ''' <summary>
-    ''' Writes the settings of dttImpostaz (rows of regprop, or of regdir when they carry the
-    ''' rd_ columns and the company) where GetSettingBus and GetSettingBusDitt read them, each row
-    ''' replacing the one of the same key.
+    ''' Writes the settings of dttImpostaz (rows of regprop, or company options when they carry the
+    ''' rd_ columns and the company, rd_idut their document type) where GetSettingBus and
+    ''' GetSettingBusDitt read them, each row replacing the one of the same key.
     ''' </summary>
     Public Overridable Function ImportaImpostazioni(ByVal dttImpostaz As DataTable) As Boolean
         Try

@@ -5,9 +5,8 @@ Imports SytaVan.CLN__STD
 
 ''' <summary>
 ''' Data access of the settings registry (043 CLE__GREG): the folders live in regdir, the
-''' properties in regprop (where GetSettingBus reads them). A folder is a regdir row with a blank
-''' company, operator and property name (the rows with a company are the company options that
-''' SaveSettingBusDitt writes); its three levels use "." for an unused level and rd_diput,
+''' properties in regprop (where GetSettingBus and GetSettingBusDitt read them). A folder is a regdir
+''' row with a blank company, operator and property name; its three levels use "." for an unused level and rd_diput,
 ''' rd_dipaz, rd_diptdoc ("S"/"N") say whether its properties depend on operator, company and
 ''' document type. Folder rows are read as table REGDIR (levels in columns 0-2, dependencies in
 ''' 3-5), properties as REGPROP, the property names with their defaults as NOMPROP.
