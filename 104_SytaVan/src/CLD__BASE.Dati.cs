@@ -285,28 +285,21 @@ namespace SytaVan
 		}
 
 		/// <summary>
-		/// A program option from regprop, of no company and no document type (rp_idaz, rp_idtdoc " "):
-		/// the row of the operator strIdut, else the common row (" "), else strDefault.
+		/// A program option from regprop: the row of the key that its folder gives (ChiaveOpzione, of the
+		/// current company and the document type strIdut), else strDefault.
 		/// </summary>
 		public virtual string GetSettingBus(string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
-			string strSQL = "SELECT rp_idut, rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1" +
-				" AND rp_liv3 = @p2 AND rp_nomprop = @p3 AND rp_idaz = ' ' AND rp_idtdoc = ' '" +
-				" AND rp_idut IN (@p4, ' ') ORDER BY rp_idut DESC";
-			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strNomprop, strIdut);
-			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
+			return GetSettingBusDitt(this.oApp_P.Ditta, strLiv1, strLiv2, strLiv3, strNomprop, strDefault, strIdut, strDefaultUt);
 		}
 
-		/// <summary>
-		/// A company option from regprop (rp_idut " "): the row of company strDitta, else the common
-		/// row (rp_idaz " "), each of the document type strIdut before the one of none (rp_idtdoc " "),
-		/// else strDefault.
-		/// </summary>
+		/// <summary>GetSettingBus of company strDitta.</summary>
 		public virtual string GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strNomprop, string strDefault, string strIdut, string strDefaultUt)
 		{
+			string[] strChiave = ChiaveOpzione(strLiv1, strLiv2, strLiv3, strDitta, strIdut);
 			string strSQL = "SELECT rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3" +
-				" AND rp_idut = ' ' AND rp_idaz IN (@p4, ' ') AND rp_idtdoc IN (@p5, ' ') ORDER BY rp_idaz DESC, rp_idtdoc DESC";
-			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strNomprop, strDitta, strIdut);
+				" AND rp_idut = @p4 AND rp_idaz = @p5 AND rp_idtdoc = @p6";
+			DataTable dtt = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strNomprop, strChiave[0], strChiave[1], strChiave[2]);
 			return dtt.Rows.Count > 0 ? CLN__STD.NTSCStr(dtt.Rows[0]["rp_valprop"]) : strDefault;
 		}
 

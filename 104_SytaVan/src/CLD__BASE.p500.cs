@@ -9,15 +9,15 @@ namespace SytaVan
 	public partial class CLD__BASE
 	{
 		/// <summary>
-		/// All company options of strLiv1/strLiv2/strLiv3 (regprop, rp_idut ' ') of company strDitta and of
-		/// the document type strIdut, and the common ones (' '), as GetSettingBusDitt reads one: those of
-		/// the company first, then those of the document type. Columns rd_nomprop, rd_valprop, rd_idut
-		/// (the document type).
+		/// All options of strLiv1/strLiv2/strLiv3 (regprop) of company strDitta and the document type
+		/// strIdut, as GetSettingBusDitt reads one: the rows of the key that the folder gives
+		/// (ChiaveOpzione). Columns rd_nomprop, rd_valprop, rd_idut (the document type).
 		/// </summary>
 		public virtual bool GetSettingBusDitt(string strDitta, string strLiv1, string strLiv2, string strLiv3, string strIdut, ref DataTable dttOut)
 		{
+			string[] strChiave = ChiaveOpzione(strLiv1, strLiv2, strLiv3, strDitta, strIdut);
 			dttOut = OpenRecordsetPar("SELECT rp_nomprop AS rd_nomprop, rp_valprop AS rd_valprop, rp_idtdoc AS rd_idut FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2" +
-				" AND rp_idut = ' ' AND rp_idaz IN (@p3, ' ') AND rp_idtdoc IN (@p4, ' ') ORDER BY rp_idaz DESC, rp_idtdoc DESC", CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strDitta, strIdut);
+				" AND rp_idut = @p3 AND rp_idaz = @p4 AND rp_idtdoc = @p5", CLE__APP.DBTIPO.DBPRC, strLiv1, strLiv2, strLiv3, strChiave[0], strChiave[1], strChiave[2]);
 			return true;
 		}
 
