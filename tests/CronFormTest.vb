@@ -40,6 +40,7 @@ Public Class CronFormTest
     oCld.Execute("DELETE FROM acccrm WHERE codditt = 'DEMO' AND opcr_alopnome = 'ZZ249'")
     oCld.Execute("DELETE FROM accdito WHERE codditt = 'DEMO' AND opdi_opnome = 'admin'")
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSXXCRON'")
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BSXXCRON")
   End Sub
 
   ''' <summary>The panel on the window, set up as its host screen does, on lead 7249.</summary>

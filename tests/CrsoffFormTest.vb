@@ -33,6 +33,7 @@ Public Class CrsoffFormTest
     oCld.Execute("DELETE FROM tabmast WHERE tb_codmast IN (9228, 9229)")
     oCld.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9228")
     oCld.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSCRSOFF")
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BSCRSOFF")
   End Sub
 
   ''' <summary>A customer and a supplier mastro, a warehouse, a lead admin may see and (bOfferta) a released offer of serie K on it.</summary>

@@ -22,6 +22,7 @@ Public Class FiltDialogTest
     oCld.Execute("DELETE FROM tabelle WHERE cb_nomtab = 'tabciva' AND cb_destab = 'ZZ Codici IVA'")
     oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (9901, 9902, 9903)")
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSZZFILT'")
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BSZZFILT")
   End Sub
 
   ''' <summary>The control on the window, set up as its host screen does.</summary>

@@ -174,21 +174,24 @@ Public Class GregFormTest
   End Sub
 
   ''' <summary>
-  ''' A company's LastTipoDoc made here (folder BNVEBOLL\Recent depending on company) over a common one: DEMO's Documenti di
-  ''' vendita shows it, another company reads the common one, and the window's save on closing (the common row) leaves it.
+  ''' DEMO's LastTipoDoc set here in a folder BNVEBOLL\Recent depending on company: DEMO's Documenti di vendita shows it, and
+  ''' the type chosen and the window closed change DEMO's row and no other. With no folder, the window's save makes BNVEBOLL\Recent
+  ''' with its caller's dependencies (True, True, False: on operator and company), and the folder shows here with that row.
   ''' </summary>
   <Fact>
-  Public Sub ProprietaDiDitta_LaLeggeSoloLaDittaERestaDopoIlSalvaDellaFinestra()
+  Public Sub ProprietaDiDitta_LaLeggeLaDittaEIlSalvaDellaFinestraLaCambia()
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
-    Dim par As Object() = {" ", "BNVEBOLL", "Recent", ".", "N", "S", "LastTipoDoc", "B"}
+    Dim par As Object() = {" ", "BNVEBOLL", "Recent", ".", "N", "S", "LastTipoDoc", "B", "ALTRA"}
     Dim PulisciRecent As Action = Sub()
                                     oCld.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par)
-                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p1 AND rd_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par)
+                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, par)
                                   End Sub
+    Dim Righe As Func(Of String) = Function() String.Join(" ", oCld.OpenRecordsetPar("SELECT rp_idut, rp_idaz, rp_valprop FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_nomprop = @p6 ORDER BY rp_idaz",
+                                     CLE__APP.DBTIPO.DBAZI, par).Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!rp_idut).Trim.ToUpper & ":" & NTSCStr(r!rp_idaz).Trim & ":" & NTSCStr(r!rp_valprop)))
     PulisciRecent()
-    oCld.ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (@p0, @p1, @p2, @p3, @p0, @p0, @p4, @p5, @p4)", CLE__APP.DBTIPO.DBAZI, par)
-    oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p1, @p2, @p3, @p0, @p0, @p0, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, par)
+    Cartella(oCld, "BNVEBOLL", "Recent", ".", "N", "S", "N")
+    oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p1, @p2, @p3, @p0, @p8, @p0, @p6, @p7)", CLE__APP.DBTIPO.DBAZI, par)
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
@@ -198,11 +201,19 @@ Public Class GregFormTest
         ChiudiForm(frm, host)
         frm = ApriDietroLicenza(New FRMVEBOLL, host)
         Assert.Equal("Z", frm.cbTipoDoc.SelectedValue)
-        Assert.Equal("B", frm.oMenu.GetSettingBusDitt("ALTRA", "BNVEBOLL", "Recent", ".", "LastTipoDoc", " ", " ", "A"))
         frm.cbTipoDoc.SelectedValue = "A"
         ChiudiForm(frm, host)
-        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT rp_idaz, rp_valprop FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_nomprop = @p6 ORDER BY rp_idaz", CLE__APP.DBTIPO.DBAZI, par)
-        Assert.Equal({" :A", "DEMO:Z"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!rp_idaz) & ":" & NTSCStr(r!rp_valprop)))
+        Assert.Equal(":ALTRA:B :DEMO:A", Righe())
+        ' No folder: the window's save makes it, on operator and company.
+        PulisciRecent()
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        ChiudiForm(frm, host)
+        Assert.Equal("ADMIN:DEMO:B", Righe())
+        frm = ApriForm("BN__GREG", "FRM__GREG", host)
+        ApriOpz(frm, "BNVEBOLL", "Recent")
+        Assert.Equal("S S N", String.Join(" ", oCld.OpenRecordsetPar("SELECT rd_diput, rd_dipaz, rd_diptdoc FROM regdir WHERE rd_liv1 = @p1 AND rd_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par).Rows(0).ItemArray))
+        Assert.Contains(DirectCast(frm.dsGreg, DataSet).Tables("REGPROP").Rows.Cast(Of DataRow), Function(r) NTSCStr(r!rp_nomprop) = "LastTipoDoc" AndAlso NTSCStr(r!rp_valprop) = "B")
       Finally
         If host IsNot Nothing AndAlso Not host.IsDisposed Then ChiudiForm(frm, host)
         PulisciRecent()

@@ -14,6 +14,7 @@ Public Class MgtermFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSMGLSAR' AND rp_liv2 = 'Terminale_T176'")
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0 AND rd_liv2 = @p1", CLE__APP.DBTIPO.DBAZI, "BSMGLSAR", "Terminale_T176")
     Return oCld
   End Function
 

@@ -42,7 +42,7 @@ Public Class NuoveFinestreTest
     For Each t As String In New String() {"tabmaga WHERE tb_codmaga", "tabcaum WHERE tb_codcaum", "tabtpbf WHERE tb_codtpbf", "tabpaga WHERE tb_codpaga"}
       Sql("DELETE FROM " & t & " = 9682")
     Next
-    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_nomprop = @p1", Ditta, "Abilita_Promozioni")
+    Sql("DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_nomprop = @p1", "OPZIONI", "Abilita_Promozioni")
     Sql("DELETE FROM regprop WHERE rp_nomprop IN ('NoWing', 'PMControllaBaseCostOM')")
     Sql("DELETE FROM priana WHERE codditt = @p0 AND pa_commeca = @p1", Ditta, Comm)
     Sql("DELETE FROM ttprianax WHERE codditt = @p0 AND pa_commeca = @p1", Ditta, Comm)
@@ -195,7 +195,7 @@ Public Class NuoveFinestreTest
   <Fact>
   Public Sub Promozioni_ArticoloDellaRiga_PrezzoDellaScelta()
     Prepara()
-    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5)", Ditta, "OPZIONI", ".", "Abilita_Promozioni", "-1", " ")
+    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5)", " ", "OPZIONI", ".", "Abilita_Promozioni", "-1", " ")
     Sql("INSERT INTO tabtpro (codditt, tb_codtpro, tb_destpro) VALUES (@p0, 6831, 'Promo 683 A'), (@p0, 6832, 'Promo 683 B')", Ditta)
     For Each r As Object() In New Object()() {New Object() {0, 10D}, New Object() {6831, 8D}, New Object() {6832, 7.5D}}
       Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas, lc_datagg, lc_datscad)" &

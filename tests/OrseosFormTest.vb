@@ -14,6 +14,7 @@ Public Class OrseosFormTest
     oCld.ExecutePar("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = @p0", CLE__APP.DBTIPO.DBAZI, TPBF)
     oCld.ExecutePar("DELETE FROM tabstag WHERE codditt = 'DEMO' AND tb_codstag = @p0", CLE__APP.DBTIPO.DBAZI, STAG)
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 IN ('Bsorgsor', 'Bsorgnor', 'BSORGNOR') AND rp_liv2 = 'Recent'")
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, "Bsorgsor", "Bsorgnor")
   End Sub
 
   Private Function Apri(ByVal oCle As CLEORGNOR, ByRef host As Form) As FRMORSEOS

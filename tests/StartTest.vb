@@ -104,6 +104,7 @@ Public Class StartTest
       Assert.Equal("0", oMenu.GetSettingBusDitt("ALTRA", "BST258", "OPZIONI", ".", "Prova", "0"))
     Finally
       oMenu.oCldMenu.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BST258'", CLE__APP.DBTIPO.DBPRC)
+      oMenu.oCldMenu.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BST258")
     End Try
   End Sub
 End Class

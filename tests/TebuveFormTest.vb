@@ -203,6 +203,7 @@ Public Class TebuveFormTest
     oCld.ExecutePar("DELETE FROM budven WHERE codditt = 'DEMO' AND bv_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO)
     oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage IN (9871, 9872)")
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSTEBUVE'")
+    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BSTEBUVE")
   End Sub
 
   ''' <summary>New budget from the toolbar, one row for agent nCodage in March, saved with the toolbar.</summary>

@@ -20,12 +20,12 @@ Public Class VebollControlliTest
     Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
-  ''' <summary>A company option of the documents (regprop), removed after the test.</summary>
+  ''' <summary>An option of the documents (regprop, the common row: its folder is not there), removed after the test.</summary>
   Private Sub Opzione(ByVal strNome As String, ByVal strValore As String)
     Dim strWhere As String = "rp_idaz = @p1 AND rp_liv1 = @p2 AND rp_liv2 = @p3 AND rp_liv3 = @p4 AND rp_nomprop = @p0"
-    Sql("DELETE FROM regprop WHERE " & strWhere, strNome, "DEMO", "BSVEBOLL", "OPZIONI", ".")
-    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", "DEMO", "BSVEBOLL", "OPZIONI", ".", " ", strNome, strValore)
-    lstPulizia.Add(Sub() Sql("DELETE FROM regprop WHERE " & strWhere, strNome, "DEMO", "BSVEBOLL", "OPZIONI", "."))
+    Sql("DELETE FROM regprop WHERE " & strWhere, strNome, " ", "BSVEBOLL", "OPZIONI", ".")
+    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", " ", "BSVEBOLL", "OPZIONI", ".", " ", strNome, strValore)
+    lstPulizia.Add(Sub() Sql("DELETE FROM regprop WHERE " & strWhere, strNome, " ", "BSVEBOLL", "OPZIONI", "."))
   End Sub
 
   Private Sub Pulisci()

@@ -122,7 +122,7 @@ Public Class VebollFormTest
     Assert.Empty(lstErrori)
   End Sub
 
-  ''' <summary>The type chosen is the one the window shows when opened again (saved on closing as a common option, read back per company).</summary>
+  ''' <summary>The type chosen is the one the window shows when opened again (saved on closing and read back by the key of its folder).</summary>
   <Fact>
   Public Sub Riapri_MostraLUltimoTipoScelto()
     Dim host As Form = Nothing
@@ -134,6 +134,7 @@ Public Class VebollFormTest
       Finally
         ChiudiForm(frm, host)
         NuovoMenu(NuovaApp()).ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1", CLE__APP.DBTIPO.DBPRC, "BNVEBOLL", "Recent")
+        NuovoMenu(NuovaApp()).ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BNVEBOLL")
       End Try
     End Using
   End Sub

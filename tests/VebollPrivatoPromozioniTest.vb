@@ -57,7 +57,7 @@ Public Class VebollPrivatoPromozioniTest
     For Each t As String In New String() {"tabmaga WHERE tb_codmaga", "tabcaum WHERE tb_codcaum", "tabtpbf WHERE tb_codtpbf", "tabpaga WHERE tb_codpaga"}
       Sql("DELETE FROM " & t & " = 9743")
     Next
-    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_nomprop IN (@p1, @p2)", Ditta, "Abilita_Promozioni", "ApriAnagraficaPrivata")
+    Sql("DELETE FROM regprop WHERE rp_liv1 IN (@p0, @p1) AND rp_nomprop IN (@p2, @p3)", "OPZIONI", "BSVEBOLL", "Abilita_Promozioni", "ApriAnagraficaPrivata")
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
     Sql("UPDATE tabpeve SET tb_conclpriv = 0 WHERE codditt = @p0", Ditta)
@@ -111,7 +111,7 @@ Public Class VebollPrivatoPromozioniTest
       Try
         Prepara()
         Sql("UPDATE tabpeve SET tb_conclpriv = @p1 WHERE codditt = @p0", Ditta, Cliente)
-        Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", Ditta, "BSVEBOLL", "OPZIONI", ".", "ApriAnagraficaPrivata", "1", " ")
+        Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", " ", "BSVEBOLL", "OPZIONI", ".", "ApriAnagraficaPrivata", "1", " ")
         frm = NuovoDdt(host)
         Digita(frm.edEt_conto, Cliente.ToString)
         frm.edEt_tipobf.Focus()
@@ -145,7 +145,7 @@ Public Class VebollPrivatoPromozioniTest
                                               End Sub)
       Try
         Prepara()
-        Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5)", Ditta, "OPZIONI", ".", "Abilita_Promozioni", "-1", " ")
+        Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5)", " ", "OPZIONI", ".", "Abilita_Promozioni", "-1", " ")
         Sql("INSERT INTO tabtpro (codditt, tb_codtpro, tb_destpro) VALUES (@p0, 7431, 'Promo 743 A'), (@p0, 7432, 'Promo 743 B')", Ditta)
         For Each r As Object() In New Object()() {New Object() {1, 0, 10D}, New Object() {1, 7431, 8D}, New Object() {2, 7432, 6D}}
           Sql("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto, lc_perqta, lc_codcas, lc_datagg, lc_datscad)" &

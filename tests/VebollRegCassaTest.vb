@@ -14,7 +14,8 @@ Public Class VebollRegCassaTest
   End Sub
 
   Private Sub Pulisci()
-    oCle.oCldBoll.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSVEBOLL", "RegCassa")
+    oCle.oCldBoll.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1", CLE__APP.DBTIPO.DBAZI, "BSVEBOLL", "RegCassa")
+    oCle.oCldBoll.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0 AND rd_liv2 = @p1", CLE__APP.DBTIPO.DBAZI, "BSVEBOLL", "RegCassa")
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBRCA1'")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9552")
   End Sub

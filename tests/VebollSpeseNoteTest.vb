@@ -30,6 +30,7 @@ Public Class VebollSpeseNoteTest
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf = 9581")
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9581")
     Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop = @p2", "DEMO", "BSVEBOLL", "CumulaSpeseTraspInEvasNote")
+    Sql("DELETE FROM regdir WHERE rd_liv1 = @p0 AND rd_liv2 = @p1", "BSVEBOLL", "OPZIONI")
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'") : bAnaditac = False
   End Sub
 
@@ -55,7 +56,8 @@ Public Class VebollSpeseNoteTest
       Sql("INSERT INTO anaditac (codditt, ac_flgiobol) VALUES ('DEMO', 'N')")
       bAnaditac = True
     End If
-    ' The option of the DDTs among the company's document options, as the user sets it.
+    ' The option of the DDTs among the company's document options, as the user sets it (in a folder depending on company and type).
+    Cartella(oCle.oCldBoll, "BSVEBOLL", "OPZIONI", ".", "N", "S", "S")
     Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
         "DEMO", "BSVEBOLL", "OPZIONI", ".", " ", "B", "CumulaSpeseTraspInEvasNote", CStr(nCumula))
     Sql("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (9581, 22)")

@@ -21,7 +21,7 @@ Public Class VebollStampaTest
   End Function
 
   Private Sub Pulisci()
-    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop LIKE @p2", "DEMO", "BSVEBOLL", "QueryStampa%")
+    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop LIKE @p2", " ", "BSVEBOLL", "QueryStampa%")
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_serie = @p0", Serie)
     Sql("DELETE FROM tabtpbf WHERE codditt = 'DEMO' AND tb_codtpbf IN (9303, 9304, 9305)")
@@ -60,7 +60,7 @@ Public Class VebollStampaTest
     Prepara()
     Try
       Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES " &
-          "(@p0, @p1, @p2, @p3, @p4, @p5, @p6), (@p0, @p1, @p2, @p3, @p4, @p7, @p8)", "DEMO", "BSVEBOLL", "Opzioni", ".", " ", "QueryStampa1", "UPDATE tabellainesistente SET x = 1",
+          "(@p0, @p1, @p2, @p3, @p4, @p5, @p6), (@p0, @p1, @p2, @p3, @p4, @p7, @p8)", " ", "BSVEBOLL", "Opzioni", ".", " ", "QueryStampa1", "UPDATE tabellainesistente SET x = 1",
           "QueryStampa2", "UPDATE anagra SET an_descr2 = 'Stampato' WHERE codditt = 'DEMO' AND an_conto = " & Cliente)
       Assert.True(oCle.RunQueryBeforePrint("BSVEBOLL"), String.Join(" | ", lstMsg))
       Assert.Equal("Stampato", CLN__STD.NTSCStr(Leggi("SELECT an_descr2 FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente).Rows(0)(0)))

@@ -16,6 +16,7 @@ Public Class VebollTerminaleTest
 
   Private Sub Pulisci()
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_liv2 = @p0", Layout)
+    Sql("DELETE FROM regdir WHERE rd_liv1 = 'BSVEBOLL' AND rd_liv2 = @p0", Layout)
     Sql("DELETE FROM barcode WHERE codditt = 'DEMO' AND bc_code = '8009990001412'")
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart IN ('VEBTER1', 'VEBTER2')")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9542")

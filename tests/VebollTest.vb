@@ -552,11 +552,11 @@ Public Class VebollTest
       Dim dIca As Decimal = 0
       oCle.GetImpIca(dIca, "VEB500A")
       Assert.Equal(3D, dIca)
-      Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5)", "DEMO", "OPZIONI", ".", " ", "ControllaConcorrenzaOggetti", "1")
+      Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5)", " ", "OPZIONI", ".", " ", "ControllaConcorrenzaOggetti", "1")
       oCle.LeggiRegistro()
       Assert.Equal(1, oCle.nControllaConcorrenzaOggetti)
     Finally
-      Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop = @p2", "DEMO", "OPZIONI", "ControllaConcorrenzaOggetti")
+      Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop = @p2", " ", "OPZIONI", "ControllaConcorrenzaOggetti")
       Sql("DELETE FROM movord WHERE codditt = 'DEMO' AND mo_anno = @p0 AND mo_serie = 'V' AND mo_numord = 95002", Anno)
       Pulisci()
     End Try

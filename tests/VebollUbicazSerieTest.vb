@@ -32,7 +32,7 @@ Public Class VebollUbicazSerieTest
       Sql("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_anno = @p0 AND mm_serie = @p1", Anno, strSerie)
       Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'B' AND tb_numserie = @p0 AND tb_numcodl = @p1", strSerie, Anno)
     Next
-    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_liv3 = @p3 AND rp_nomprop = @p4", "DEMO", "BSVEBOLL", "OPZIONI", ".", "CoerenzaSerieTipobf")
+    Sql("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_liv3 = @p3 AND rp_nomprop = @p4", " ", "BSVEBOLL", "OPZIONI", ".", "CoerenzaSerieTipobf")
     Sql("DELETE FROM trktpbf WHERE codditt = 'DEMO' AND tkt_tipobf IN (9571, 9572)")
     Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", Cliente)
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEY7A'")
@@ -139,7 +139,7 @@ Public Class VebollUbicazSerieTest
   Public Sub Duplica_TipoBFDallaSerie()
     Prepara()
     Try
-      Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", "DEMO", "BSVEBOLL", "OPZIONI", ".", " ", "CoerenzaSerieTipobf", "-1")
+      Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", " ", "BSVEBOLL", "OPZIONI", ".", " ", "CoerenzaSerieTipobf", "-1")
       Sql("INSERT INTO trktpbf (codditt, tkt_tipork, tkt_serie, tkt_conto, tkt_tipobf) VALUES ('DEMO', 'B', @p0, 0, 9572)", SerieCopia)
       Dim lNum As Integer = Nuovo()
       Riga(0)

@@ -22,12 +22,12 @@ Public Class VebollVerificheTest
     Return oCle.oCldBoll.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, par)
   End Function
 
-  ''' <summary>A company option of the document type B (regprop), removed after the test.</summary>
+  ''' <summary>An option of the documents (regprop, the common row: its folder is not there), removed after the test.</summary>
   Private Sub Opzione(ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String, ByVal strNome As String, ByVal strValore As String)
     Dim strWhere As String = "rp_idaz = @p4 AND rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3"
-    Sql("DELETE FROM regprop WHERE " & strWhere, strLiv1, strLiv2, strLiv3, strNome, "DEMO")
-    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", "DEMO", strLiv1, strLiv2, strLiv3, " ", strNome, strValore)
-    lstPulizia.Add(Sub() Sql("DELETE FROM regprop WHERE " & strWhere, strLiv1, strLiv2, strLiv3, strNome, "DEMO"))
+    Sql("DELETE FROM regprop WHERE " & strWhere, strLiv1, strLiv2, strLiv3, strNome, " ")
+    Sql("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", " ", strLiv1, strLiv2, strLiv3, " ", strNome, strValore)
+    lstPulizia.Add(Sub() Sql("DELETE FROM regprop WHERE " & strWhere, strLiv1, strLiv2, strLiv3, strNome, " "))
   End Sub
 
   Private Sub Pulisci()

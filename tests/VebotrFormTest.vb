@@ -9,16 +9,20 @@ Imports Xunit
 Public Class VebotrFormTest
   Private Const IVA As Integer = 9871
   Private Const OPZIONI As String = "SELECT * FROM regprop WHERE rp_liv1 = 'OPZIONI' AND rp_nomprop IN ('DeterminaBolliSuOperazEsenti', 'TipoCalcoloBolli')"
+  ' The folder OPZIONI, which the save makes when it is not there.
+  Private Const CARTELLA As String = "SELECT * FROM regdir WHERE rd_liv1 = 'OPZIONI' AND rd_liv2 = '.'"
 
   Private oCld As CLD__BASE
   Private dttBotr As DataTable
   Private dttOpz As DataTable
+  Private dttDir As DataTable
 
   Private Sub Prepara()
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     dttBotr = oCld.OpenRecordset("SELECT * FROM tabbotr")
     dttOpz = oCld.OpenRecordset(OPZIONI, CLE__APP.DBTIPO.DBPRC)
+    dttDir = oCld.OpenRecordset(CARTELLA)
     oCld.Execute("DELETE FROM tabbotr")
     oCld.ExecutePar("DELETE FROM tabciva WHERE tb_codciva IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, IVA, IVA + 1)
     oCld.ExecutePar("INSERT INTO tabciva (tb_codciva, tb_desciva) VALUES (@p0, 'Esente art. 15 (075)')", CLE__APP.DBTIPO.DBAZI, IVA)
@@ -40,6 +44,8 @@ Public Class VebotrFormTest
     Rimetti("tabbotr", dttBotr, CLE__APP.DBTIPO.DBAZI)
     oCld.Execute(OPZIONI.Replace("SELECT *", "DELETE"), CLE__APP.DBTIPO.DBPRC)
     Rimetti("regprop", dttOpz, CLE__APP.DBTIPO.DBPRC)
+    oCld.Execute(CARTELLA.Replace("SELECT *", "DELETE"))
+    Rimetti("regdir", dttDir, CLE__APP.DBTIPO.DBAZI)
     oCld.ExecutePar("DELETE FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, IVA)
   End Sub
 

@@ -22,8 +22,8 @@ Public Class VepnsxFormTest
   End Sub
 
   Private Sub Opzione(ByVal strNome As String, ByVal strValore As String)
-    oCld.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop = @p2", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSVEPNSX", strNome)
-    oCld.ExecutePar("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSVEPNSX", "OPZIONI", ".", " ", strNome, strValore)
+    oCld.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1 AND rp_nomprop = @p2", CLE__APP.DBTIPO.DBAZI, " ", "BSVEPNSX", strNome)
+    oCld.ExecutePar("INSERT INTO regprop (rp_idaz, rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", CLE__APP.DBTIPO.DBAZI, " ", "BSVEPNSX", "OPZIONI", ".", " ", strNome, strValore)
   End Sub
 
   ''' <summary>The options and tables the window needs, and an issued delivery note of 250 not yet invoiced.</summary>
@@ -54,7 +54,7 @@ Public Class VepnsxFormTest
       a()
     Next
     lstPulizia.Clear()
-    oCld.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, "DEMO", "BSVEPNSX")
+    oCld.ExecutePar("DELETE FROM regprop WHERE rp_idaz = @p0 AND rp_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, " ", "BSVEPNSX")
     oCld.ExecutePar("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_tmtipork = 'B' AND pn_tmserie = @p0 AND pn_tmnumdoc = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Numero)
     oCld.ExecutePar("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_serie = @p0 AND tm_numdoc = @p1", CLE__APP.DBTIPO.DBAZI, Serie, Numero)
     oCld.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (9148001, 9148002, 9148003, 9148010)")
