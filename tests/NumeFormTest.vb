@@ -297,6 +297,35 @@ Public Class NumeFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 107 item 1: a D.D.T. numerator (type B) typed in the grid's new row with the Serie cell left empty and saved is
+  ''' the counter of the blank series that the documents read, ' ' as db/ stores it (tabnuma declared no default for it, so the new row took '').
+  ''' </summary>
+  <Fact>
+  Public Sub DdtSerieVuota_Salvato_LettoDaiDocumenti()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim li As ListBox = frm.liTipo
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "B")))
+        Assert.Equal("B", frm.strTipoSelected)
+        Dim grid As DataGridView = frm.grDati
+        Clic(grid, grid.GetCellDisplayRectangle(grid.Columns("tb_numserie").Index, grid.NewRowIndex, False))
+        Tasto(host, Keys.Tab)
+        Tasti(host, "2086")
+        Tasto(host, Keys.Tab)
+        Tasti(host, "861")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(861, oCld.LegNuma(Ditta, "B", " ", 2086, False))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = @p1 AND tb_numcodl = @p2", CLE__APP.DBTIPO.DBAZI, Ditta, "B", 2086)
+      End Try
+    End Using
+  End Sub
+
   Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
     Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
     li.TopIndex = n

@@ -1285,6 +1285,7 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numflag2 varchar(50);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog2 numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ALTER COLUMN tb_numserie SET DEFAULT ' ';
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval2 numeric(18,6);
