@@ -298,7 +298,7 @@ Public Class NumeFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 107 item 1: a D.D.T. numerator (type B) typed in the grid's new row with the Serie cell left empty and saved is
+  ''' A D.D.T. numerator (type B) typed in the grid's new row with the Serie cell left empty and saved is
   ''' the counter of the blank series that the documents read, ' ' as db/ stores it (tabnuma declared no default for it, so the new row took '').
   ''' </summary>
   <Fact>

@@ -93,7 +93,7 @@ Public Class CLDRGCORE
     ''' <summary>
     ''' Writes the settings of dttImpostaz (rows of regprop, or company options when they carry the
     ''' rd_ columns and the company, rd_idut their document type) where GetSettingBus and
-    ''' GetSettingBusDitt read them, each row replacing the one of the same key.
+    ''' GetSettingBusDitt read them, each row replacing the one of the key that its folder gives.
     ''' </summary>
     Public Overridable Function ImportaImpostazioni(ByVal dttImpostaz As DataTable) As Boolean
         Try
@@ -104,7 +104,7 @@ Public Class CLDRGCORE
                                        NTSCStr(dtr("rd_nomprop")), NTSCStr(dtr("rd_valprop")), NTSCStr(dtr("rd_idut")))
                 Else
                     SaveSettingBus(NTSCStr(dtr("rp_liv1")), NTSCStr(dtr("rp_liv2")), NTSCStr(dtr("rp_liv3")), _
-                                   NTSCStr(dtr("rp_nomprop")), NTSCStr(dtr("rp_valprop")), NTSCStr(dtr("rp_idut")))
+                                   NTSCStr(dtr("rp_nomprop")), NTSCStr(dtr("rp_valprop")), If(dttImpostaz.Columns.Contains("rp_idtdoc"), NTSCStr(dtr("rp_idtdoc")), " "))
                 End If
             Next
             Return True
