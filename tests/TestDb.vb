@@ -69,13 +69,12 @@ Public Module TestDb
 
   ''' <summary>
   ''' The folder strLiv1\strLiv2\strLiv3 of Registro di Business (regdir) made anew with the dependencies on operator, company
-  ''' and document type ("S"/"N") that the key of an option row put by a test needs; gives what removes it.
+  ''' and document type ("S"/"N") that the key of an option row put by a test needs.
   ''' </summary>
-  Public Function Cartella(ByVal oCld As CLD__BASE, ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String, ByVal strDipUt As String, ByVal strDipAz As String, ByVal strDipTdoc As String) As Action
+  Public Sub Cartella(ByVal oCld As CLD__BASE, ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String, ByVal strDipUt As String, ByVal strDipAz As String, ByVal strDipTdoc As String)
     Dim strDel As String = "DELETE FROM regdir WHERE codditt = ' ' AND rd_idut = ' ' AND rd_nomprop = ' ' AND rd_liv1 = @p0 AND rd_liv2 = @p1 AND rd_liv3 = @p2"
     oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBAZI, strLiv1, strLiv2, strLiv3)
     oCld.ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', @p0, @p1, @p2, ' ', ' ', @p3, @p4, @p5)",
                     CLE__APP.DBTIPO.DBAZI, strLiv1, strLiv2, strLiv3, strDipUt, strDipAz, strDipTdoc)
-    Return Sub() oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBAZI, strLiv1, strLiv2, strLiv3)
-  End Function
+  End Sub
 End Module
