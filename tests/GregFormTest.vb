@@ -175,8 +175,9 @@ Public Class GregFormTest
 
   ''' <summary>
   ''' DEMO's LastTipoDoc set here in a folder BNVEBOLL\Recent depending on company: DEMO's Documenti di vendita shows it, and
-  ''' the type chosen and the window closed change DEMO's row and no other. With no folder, the window's save makes BNVEBOLL\Recent
-  ''' with its caller's dependencies (True, True, False: on operator and company), and the folder shows here with that row.
+  ''' the type chosen and the window closed change DEMO's row and no other. With no folders, the window's save makes BNVEBOLL\Recent
+  ''' with its caller's dependencies (True, True, False: on operator and company), and the folder shows here with that row; the
+  ''' upper folders it makes, BNVEBOLL and BSVEBOLL, depend on nothing (issue 112 item 1: they took the Boolean's S too).
   ''' </summary>
   <Fact>
   Public Sub ProprietaDiDitta_LaLeggeLaDittaEIlSalvaDellaFinestraLaCambia()
@@ -185,7 +186,7 @@ Public Class GregFormTest
     Dim par As Object() = {" ", "BNVEBOLL", "Recent", ".", "N", "S", "LastTipoDoc", "B", "ALTRA"}
     Dim PulisciRecent As Action = Sub()
                                     oCld.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par)
-                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p1", CLE__APP.DBTIPO.DBAZI, par)
+                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 IN (@p1, 'BSVEBOLL')", CLE__APP.DBTIPO.DBAZI, par)
                                   End Sub
     Dim Righe As Func(Of String) = Function() String.Join(" ", oCld.OpenRecordsetPar("SELECT rp_idut, rp_idaz, rp_valprop FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_nomprop = @p6 ORDER BY rp_idaz",
                                      CLE__APP.DBTIPO.DBAZI, par).Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!rp_idut).Trim.ToUpper & ":" & NTSCStr(r!rp_idaz).Trim & ":" & NTSCStr(r!rp_valprop)))
@@ -204,7 +205,7 @@ Public Class GregFormTest
         frm.cbTipoDoc.SelectedValue = "A"
         ChiudiForm(frm, host)
         Assert.Equal(":ALTRA:B :DEMO:A", Righe())
-        ' No folder: the window's save makes it, on operator and company.
+        ' No folders: the window's save makes them, the option's own on operator and company.
         PulisciRecent()
         frm = ApriDietroLicenza(New FRMVEBOLL, host)
         frm.cbTipoDoc.SelectedValue = "B"
@@ -212,7 +213,8 @@ Public Class GregFormTest
         Assert.Equal("ADMIN:DEMO:B", Righe())
         frm = ApriForm("BN__GREG", "FRM__GREG", host)
         ApriOpz(frm, "BNVEBOLL", "Recent")
-        Assert.Equal("S S N", String.Join(" ", oCld.OpenRecordsetPar("SELECT rd_diput, rd_dipaz, rd_diptdoc FROM regdir WHERE rd_liv1 = @p1 AND rd_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par).Rows(0).ItemArray))
+        Assert.Equal("BNVEBOLL . NNN|BNVEBOLL Recent SSN|BSVEBOLL . NNN|BSVEBOLL Recent SSN", String.Join("|", oCld.OpenRecordsetPar("SELECT rd_liv1, rd_liv2, rd_diput || rd_dipaz || rd_diptdoc FROM regdir WHERE rd_liv1 IN (@p1, 'BSVEBOLL') ORDER BY rd_liv1, rd_liv2",
+                                                                                                                            CLE__APP.DBTIPO.DBAZI, par).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray))))
         Assert.Contains(DirectCast(frm.dsGreg, DataSet).Tables("REGPROP").Rows.Cast(Of DataRow), Function(r) NTSCStr(r!rp_nomprop) = "LastTipoDoc" AndAlso NTSCStr(r!rp_valprop) = "B")
       Finally
         If host IsNot Nothing AndAlso Not host.IsDisposed Then ChiudiForm(frm, host)

@@ -326,6 +326,42 @@ Public Class NumeFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 111: a blank series is one series whether it is stored or asked for as '' or ' '. A D.D.T. series typed and
+  ''' erased in the grid (stored '') is the counter that a document of that year takes its number from (it asks for ' '); the
+  ''' attachments' counter (OO) saved with its series left blank (stored ' ') is the one its callers read (they ask for "").
+  ''' </summary>
+  <Fact>
+  Public Sub SerieVuota_DigitataOLasciata_UnSoloContatore()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim li As ListBox = frm.liTipo
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "B")))
+        Dim grid As DataGridView = frm.grDati
+        Clic(grid, grid.GetCellDisplayRectangle(grid.Columns("tb_numserie").Index, grid.NewRowIndex, False))
+        Tasti(host, "C" & vbBack)
+        Tasto(host, Keys.Tab)
+        Tasti(host, "2084")
+        Tasto(host, Keys.Tab)
+        Tasti(host, "840")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(841, oCld.LegNuma(Ditta, "B", " ", 2084))
+        Clic(li, li.GetItemRectangle(IndiceTipo(li, "OO")))
+        Assert.Equal("OO", frm.strTipoSelected)
+        Clic(grid, grid.GetCellDisplayRectangle(grid.Columns("tb_numprog").Index, grid.NewRowIndex, False))
+        Tasti(host, "17")
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(18, oCld.LegNuma(Ditta, "OO", "", 0))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = @p0 AND ((tb_numtipo = @p1 AND tb_numcodl = @p2) OR tb_numtipo = @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, "B", 2084, "OO")
+      End Try
+    End Using
+  End Sub
+
   Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
     Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
     li.TopIndex = n

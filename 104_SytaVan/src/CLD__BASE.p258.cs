@@ -70,7 +70,8 @@ namespace SytaVan
 		/// Makes the folder strLiv1-3 when it is not there, and each upper level that is missing, by
 		/// CLE__GREG.CreaCartellaGreg's rule: oDip1-3 (operator, company, document type) give a
 		/// character for each level, "." taking the flag of the folder above ("N" with none above),
-		/// "N" where there is no character; a Boolean gives "S" or "N" at every level.
+		/// "N" where there is no character; a Boolean gives its "S" or "N" to the folder itself and "N" to
+		/// the upper levels made.
 		/// </summary>
 		protected virtual void CreaCartellaOpzione(string strLiv1, string strLiv2, string strLiv3, object oDip1, object oDip2, object oDip3)
 		{
@@ -91,7 +92,7 @@ namespace SytaVan
 			{
 				for (int i = 0; i < 3; i++)
 				{
-					string strCar = oDip[i] is bool ? ((bool)oDip[i] ? "S" : "N") : CLN__STD.NTSCStr(oDip[i]).Length >= n ? CLN__STD.NTSCStr(oDip[i]).Substring(n - 1, 1) : "N";
+					string strCar = oDip[i] is bool ? ((bool)oDip[i] && n == nFine ? "S" : "N") : CLN__STD.NTSCStr(oDip[i]).Length >= n ? CLN__STD.NTSCStr(oDip[i]).Substring(n - 1, 1) : "N";
 					if (strCar != ".") strFlag[i] = strCar;
 				}
 				ExecutePar("INSERT INTO regdir (codditt, rd_liv1, rd_liv2, rd_liv3, rd_idut, rd_nomprop, rd_diput, rd_dipaz, rd_diptdoc) VALUES (' ', @p0, @p1, @p2, ' ', ' ', @p3, @p4, @p5)",
