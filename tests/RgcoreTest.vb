@@ -57,6 +57,40 @@ Public Class RgcoreTest
     End Try
   End Sub
 
+  ''' <summary>The shop's copy of the settings files: two rows of one option for two companies in one file stay two rows, each under its own key.</summary>
+  <Fact>
+  Public Sub CopyPersToNeg_LeRigheImportateTengonoLaChiave()
+    Dim oCle As CLERGCORE = Entity()
+    ' The folders as the start gives them (RptDir "...\Rpt"; the settings files in "...\SCRIPT\"), in a folder of this test's own.
+    Dim s As Dictionary(Of String, String) = Settings()
+    Dim strTmp As String = Path.Combine(Path.GetTempPath, "sytavan_t1122")
+    oCle.oApp.InitVarGlobali(strTmp, "", s("DB_HOST"), strTmp & "\Rpt", strTmp, "", "", "", "", "", "SQLServer7", "", "", AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar),
+                             "", "", "", "", "", "", "SQLOLEDB", Connessione(), "", False, strTmp, strTmp, strTmp, s("DB_NAME"))
+    Dim strFile As String = Path.Combine(Path.Combine(strTmp, "SCRIPT"), "t1122.xml")
+    Try
+      Directory.CreateDirectory(Path.Combine(strTmp, "SCRIPT"))
+      Dim dtt As New DataTable("regprop")
+      For Each strCol As String In {"rp_liv1", "rp_liv2", "rp_liv3", "rp_idut", "rp_idaz", "rp_idtdoc", "rp_nomprop", "rp_valprop"}
+        dtt.Columns.Add(strCol, GetType(String))
+      Next
+      dtt.Rows.Add("T1122", "OPZIONI", ".", " ", "DEMO", " ", "Importata", "uno")
+      dtt.Rows.Add("T1122", "OPZIONI", ".", " ", "ALTRA", " ", "Importata", "due")
+      dtt.WriteXml(strFile, XmlWriteMode.WriteSchema)
+      Assert.True(oCle.CopyPersToNeg(Path.Combine(strTmp, "Start")), String.Join(" ", lstMsg))
+      Dim lstRighe As New List(Of String)
+      For Each dtr As DataRow In oCle.oCldCore.OpenRecordsetPar("SELECT rp_idut, rp_idaz, rp_idtdoc, rp_valprop FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3 ORDER BY rp_idaz",
+                                                                CLE__APP.DBTIPO.DBPRC, "T1122", "OPZIONI", ".", "Importata").Rows
+        lstRighe.Add("[" & dtr!rp_idut.ToString & "|" & dtr!rp_idaz.ToString & "|" & dtr!rp_idtdoc.ToString & "]=" & dtr!rp_valprop.ToString)
+      Next
+      Assert.Equal({"[ |ALTRA| ]=due", "[ |DEMO| ]=uno"}, lstRighe.ToArray)
+      Assert.False(File.Exists(strFile))
+    Finally
+      oCle.oCldCore.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p0", CLE__APP.DBTIPO.DBPRC, "T1122")
+      oCle.oCldCore.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "T1122")
+      If Directory.Exists(strTmp) Then Directory.Delete(strTmp, True)
+    End Try
+  End Sub
+
   <Fact>
   Public Sub TrascodificaSerie_SerieSconosciuta()
     Dim oCle As CLERGCORE = Entity()

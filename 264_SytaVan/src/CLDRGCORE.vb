@@ -91,17 +91,25 @@ Public Class CLDRGCORE
     End Function
 
     ''' <summary>
-    ''' Writes the settings of dttImpostaz (rows of regprop, or company options when they carry the
-    ''' rd_ columns and the company, rd_idut their document type) where GetSettingBus and
-    ''' GetSettingBusDitt read them, each row replacing the one of the key that its folder gives.
+    ''' Writes the settings of dttImpostaz: rows of regprop that carry their key (rp_idut, rp_idaz,
+    ''' rp_idtdoc) under that key, as Registro di Business's import writes them (a blank key as ' ');
+    ''' other rows of regprop, or company options when they carry the rd_ columns and the company
+    ''' (rd_idut their document type), where GetSettingBus and GetSettingBusDitt read them, under
+    ''' the key that the folder gives. Each row replaces the one of its key.
     ''' </summary>
     Public Overridable Function ImportaImpostazioni(ByVal dttImpostaz As DataTable) As Boolean
         Try
             Dim bDitta As Boolean = dttImpostaz.Columns.Contains("rd_nomprop")
+            Dim bChiave As Boolean = dttImpostaz.Columns.Contains("rp_idut") AndAlso dttImpostaz.Columns.Contains("rp_idaz") AndAlso dttImpostaz.Columns.Contains("rp_idtdoc")
+            ' DataTable.ReadXml gives a blank key back as "" (or DBNull): regprop's blank key is ' '.
+            Dim Chiave As Func(Of Object, String) = Function(o) If(NTSCStr(o).Trim = "", " ", NTSCStr(o))
             For Each dtr As DataRow In dttImpostaz.Rows
                 If bDitta Then
                     SaveSettingBusDitt(NTSCStr(dtr("codditt")), NTSCStr(dtr("rd_liv1")), NTSCStr(dtr("rd_liv2")), NTSCStr(dtr("rd_liv3")), _
                                        NTSCStr(dtr("rd_nomprop")), NTSCStr(dtr("rd_valprop")), NTSCStr(dtr("rd_idut")))
+                ElseIf bChiave Then
+                    SalvaRegprop(NTSCStr(dtr("rp_liv1")), NTSCStr(dtr("rp_liv2")), NTSCStr(dtr("rp_liv3")), Chiave(dtr("rp_idut")), Chiave(dtr("rp_idaz")), _
+                                 Chiave(dtr("rp_idtdoc")), NTSCStr(dtr("rp_nomprop")), NTSCStr(dtr("rp_valprop")))
                 Else
                     SaveSettingBus(NTSCStr(dtr("rp_liv1")), NTSCStr(dtr("rp_liv2")), NTSCStr(dtr("rp_liv3")), _
                                    NTSCStr(dtr("rp_nomprop")), NTSCStr(dtr("rp_valprop")), If(dttImpostaz.Columns.Contains("rp_idtdoc"), NTSCStr(dtr("rp_idtdoc")), " "))
