@@ -89,4 +89,41 @@ Public Class RescclFormTest
       End Try
     End Using
   End Sub
+
+  <Fact>
+  Public Sub OpzioneNoCrediti_DellaCartellaPerDitta_LettaSoloDallaSuaDitta()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Dim strDel As String = "DELETE FROM regprop WHERE rp_liv1 = 'BSRESCCL' AND rp_liv2 = 'OPZIONI' AND rp_liv3 = '.' AND rp_nomprop = 'MocaNoCreditiClienti'"
+    Dim strIns As String = "INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop)" & _
+                           " VALUES ('BSRESCCL', 'OPZIONI', '.', ' ', @p0, ' ', 'MocaNoCreditiClienti', @p1)"
+    Dim host As Form = Nothing
+    Dim lstMsg As New List(Of String)
+    Try
+      Pulisci(oCld)
+      oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', @p0, 'Cliente 168', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
+      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC)
+      TestDb.Cartella(oCld, "BSRESCCL", "OPZIONI", ".", "N", "S", "N")
+      oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBPRC, "ALTRA", "0")
+      Using op As New OperatoreCheRisponde
+        Dim frm As Object = Apri(CONTO, lstMsg, host)
+        Try
+          Assert.True(frm.cmdNuovoIncasso.Visible)
+        Finally
+          ChiudiForm(frm, host)
+        End Try
+        oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBPRC, Ditta, "0")
+        frm = Apri(CONTO, lstMsg, host)
+        Try
+          Assert.False(frm.cmdNuovoIncasso.Visible)
+        Finally
+          ChiudiForm(frm, host)
+        End Try
+      End Using
+    Finally
+      Pulisci(oCld)
+      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC)
+      oCld.ExecutePar("DELETE FROM regdir WHERE codditt = ' ' AND rd_idut = ' ' AND rd_nomprop = ' ' AND rd_liv1 = 'BSRESCCL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.'", CLE__APP.DBTIPO.DBAZI)
+    End Try
+  End Sub
 End Class

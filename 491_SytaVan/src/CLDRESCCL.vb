@@ -163,13 +163,17 @@ Public Class CLDRESCCL
         End Try
     End Function
 
-    ''' <summary>The option strNome of the customer card (BSRESCCL/OPZIONI, common row) as column val; no row when it isn't set.</summary>
+    ''' <summary>
+    ''' The option strNome of the customer card (BSRESCCL/OPZIONI) as column val, from the row of the key
+    ''' that its folder gives, as GetSettingBus reads it (ChiaveOpzione, of the current company); no row when it isn't set.
+    ''' </summary>
     Public Overridable Function GetOpzione(ByVal strNome As String, ByRef dttOut As DataTable) As Boolean
         Dim strSQL As String = ""
         Try
+            Dim strChiave() As String = ChiaveOpzione("BSRESCCL", "OPZIONI", ".", oApp.Ditta, " ")
             strSQL = "SELECT rp_valprop AS val FROM regprop WHERE rp_liv1 = 'BSRESCCL' AND rp_liv2 = 'OPZIONI' AND rp_liv3 = '.'" & _
-                     " AND rp_nomprop = @p0 AND rp_idut = ' '"
-            dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strNome)
+                     " AND rp_nomprop = @p0 AND rp_idut = @p1 AND rp_idaz = @p2 AND rp_idtdoc = @p3"
+            dttOut = OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBPRC, strNome, strChiave(0), strChiave(1), strChiave(2))
             Return True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
