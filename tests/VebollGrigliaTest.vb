@@ -24,6 +24,7 @@ Public Class VebollGrigliaTest
     Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", Ditta, Cliente)
     Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'VEBGQA'", Ditta)
     Sql("DELETE FROM listini WHERE codditt = @p0 AND lc_codart = 'VEBGQA'", Ditta)
+    Sql("DELETE FROM sconti WHERE codditt = @p0 AND so_codart = 'VEBGQA'", Ditta)
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9744")
     Sql("DELETE FROM tabmaga WHERE codditt = @p0 AND tb_codmaga = 9744", Ditta)
     Sql("DELETE FROM tabcaum WHERE tb_codcaum = 9744")
@@ -71,6 +72,22 @@ Public Class VebollGrigliaTest
     Return frm
   End Function
 
+  ''' <summary>F5 (Zoom) on the window: in the price lists' window (FRMMGLIST, modal) the list's price is confirmed as soon as it shows; the name of the window confirmed.</summary>
+  Private Function ZoomConfermaListino(ByVal frm As Object) As String
+    Dim strAperta As String = ""
+    Using tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                               If f.GetType.Name = "FRMMGLIST" AndAlso f.Visible Then strAperta = f.GetType.Name : CObj(f).cmdConferma.PerformClick()
+                             Next
+                           End Sub
+      tmr.Start()
+      frm.tlbZoom.PerformClick()
+    End Using
+    Application.DoEvents()
+    Return strAperta
+  End Function
+
   ''' <summary>
   ''' F5 (Zoom) on the price cell of a row while its editor has the focus opens the price lists (FRMMGLIST): the grid counts
   ''' as focused while its cell editor is, and the window does not ask to stand on a row of the grid; the price confirmed there
@@ -93,24 +110,48 @@ Public Class VebollGrigliaTest
         grid.EditingControl.Focus()
         Application.DoEvents()
         Assert.True(grid.EditingControl.Focused)
-        ' In the price lists' window (FRMMGLIST, modal) the list's price is confirmed as soon as it shows.
-        Dim strAperta As String = ""
-        Using tmr As New Timer With {.Interval = 100}
-          AddHandler tmr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If f.GetType.Name = "FRMMGLIST" AndAlso f.Visible Then strAperta = f.GetType.Name : CObj(f).cmdConferma.PerformClick()
-                                 Next
-                               End Sub
-          tmr.Start()
-          frm.tlbZoom.PerformClick()
-        End Using
-        Application.DoEvents()
+        Dim strAperta As String = ZoomConfermaListino(frm)
         Assert.DoesNotContain(op.lstTesti, Function(s) s.StartsWith("Posizionarsi prima"))
         Assert.Equal("FRMMGLIST", strAperta)
         Assert.False(grid.IsCurrentCellInEditMode AndAlso grid.CurrentCell.OwningColumn.Name = "ec_prezzo")
         Assert.Equal(11D, CLN__STD.NTSCDec(frm.grvRighe.GetRowCellValue(0, "ec_prezzo")))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' With the option OPZIONI\.\.\SconClCliDaList set to S (common, as Registro di Business keeps it), the program as its start
+  ''' sets it up (company, then menu) gives a row whose price is taken from a list (not net) the list's discounts (sconti).
+  ''' </summary>
+  <Fact>
+  Public Sub Zoom_PrezzoDaListinoConSconClCliDaList_PortaGliScontiDelListino()
+    Prepara()
+    Sql("INSERT INTO sconti (codditt, so_codart, so_conto, so_codtpro, so_coddest, so_daquant, so_clscar, so_scont1, so_scont2, so_scont3, so_scont4, so_scont5, so_scont6)" &
+        " VALUES (@p0, 'VEBGQA', 0, 0, 0, 0, 0, @p1, @p2, 0, 0, 0, 0)", Ditta, 10D, 5D)
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p1, @p2, @p2, @p2, @p3, @p4)",
+        "OPZIONI", ".", " ", "SconClCliDaList", "S")
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDaOrdine(host)
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grRighe
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(0).Cells("ec_prezzo")
+        Application.DoEvents()
+        Assert.Equal("FRMMGLIST", ZoomConfermaListino(frm))
+        Assert.Equal(11D, CLN__STD.NTSCDec(frm.grvRighe.GetRowCellValue(0, "ec_prezzo")))
+        Assert.Equal(10D, CLN__STD.NTSCDec(frm.grvRighe.GetRowCellValue(0, "ec_scont1")))
+        Assert.Equal(5D, CLN__STD.NTSCDec(frm.grvRighe.GetRowCellValue(0, "ec_scont2")))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Sql("DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p1 AND rp_idut = @p2 AND rp_idaz = @p2 AND rp_idtdoc = @p2 AND rp_nomprop = @p3",
+            "OPZIONI", ".", " ", "SconClCliDaList")
         Pulisci()
       End Try
     End Using

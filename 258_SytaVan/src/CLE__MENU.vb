@@ -28,6 +28,9 @@ Public Class CLE__MENU
         oCldMenu = New CLD__MENU
         oCldMenu.Init(App)
         App.oMenu = Me
+        ' The global options that the files name, from their options for the company set (CLE__GVAR's other members keep their defaults).
+        App.oGvar.strSconClCliDaList = GetSettingBus("OPZIONI", ".", ".", "SconClCliDaList", "N", " ", "N")
+        App.oGvar.DeterminaBolliSuOperazEsenti = CBool(Val(GetSettingBus("OPZIONI", ".", ".", "DeterminaBolliSuOperazEsenti", "0", " ", "0")))
         ' The shared entity, late bound (BELBMENU.dll, SytaVan.CLELBMENU), Init on the same CLE__APP.
         Dim strErr As String = ""
         If Not NTSIstanziaDll(App.ServerDir, App.NetDir, "BNMENU", "BELBMENU", oCleComm, strErr) Then
