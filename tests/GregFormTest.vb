@@ -183,10 +183,10 @@ Public Class GregFormTest
   Public Sub ProprietaDiDitta_LaLeggeLaDittaEIlSalvaDellaFinestraLaCambia()
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
-    Dim par As Object() = {" ", "BNVEBOLL", "Recent", ".", "N", "S", "LastTipoDoc", "B", "ALTRA"}
+    Dim par As Object() = {" ", "BNVEBOLL", "Recent", ".", "N", "S", "LastTipoDoc", "B", "ALTRA", "BSVEBOLL"}
     Dim PulisciRecent As Action = Sub()
                                     oCld.ExecutePar("DELETE FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2", CLE__APP.DBTIPO.DBAZI, par)
-                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 IN (@p1, 'BSVEBOLL')", CLE__APP.DBTIPO.DBAZI, par)
+                                    oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 IN (@p1, @p9)", CLE__APP.DBTIPO.DBAZI, par)
                                   End Sub
     Dim Righe As Func(Of String) = Function() String.Join(" ", oCld.OpenRecordsetPar("SELECT rp_idut, rp_idaz, rp_valprop FROM regprop WHERE rp_liv1 = @p1 AND rp_liv2 = @p2 AND rp_nomprop = @p6 ORDER BY rp_idaz",
                                      CLE__APP.DBTIPO.DBAZI, par).Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!rp_idut).Trim.ToUpper & ":" & NTSCStr(r!rp_idaz).Trim & ":" & NTSCStr(r!rp_valprop)))
@@ -213,7 +213,7 @@ Public Class GregFormTest
         Assert.Equal("ADMIN:DEMO:B", Righe())
         frm = ApriForm("BN__GREG", "FRM__GREG", host)
         ApriOpz(frm, "BNVEBOLL", "Recent")
-        Assert.Equal("BNVEBOLL . NNN|BNVEBOLL Recent SSN|BSVEBOLL . NNN|BSVEBOLL Recent SSN", String.Join("|", oCld.OpenRecordsetPar("SELECT rd_liv1, rd_liv2, rd_diput || rd_dipaz || rd_diptdoc FROM regdir WHERE rd_liv1 IN (@p1, 'BSVEBOLL') ORDER BY rd_liv1, rd_liv2",
+        Assert.Equal("BNVEBOLL . NNN|BNVEBOLL Recent SSN|BSVEBOLL . NNN|BSVEBOLL Recent SSN", String.Join("|", oCld.OpenRecordsetPar("SELECT rd_liv1, rd_liv2, rd_diput || rd_dipaz || rd_diptdoc FROM regdir WHERE rd_liv1 IN (@p1, @p9) ORDER BY rd_liv1, rd_liv2",
                                                                                                                             CLE__APP.DBTIPO.DBAZI, par).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray))))
         Assert.Contains(DirectCast(frm.dsGreg, DataSet).Tables("REGPROP").Rows.Cast(Of DataRow), Function(r) NTSCStr(r!rp_nomprop) = "LastTipoDoc" AndAlso NTSCStr(r!rp_valprop) = "B")
       Finally

@@ -41,7 +41,7 @@ Public Class RescclFormTest
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci(oCld)
-    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', @p0, 'Cliente 168', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES (@p0, @p1, @p2, @p3, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, CONTO, "Cliente 168", "N")
     oCld.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_darave, pn_importo, pn_causale) VALUES ('DEMO', '2026-10-01', 916801, 1, @p0, 'D', 100, 0)", CLE__APP.DBTIPO.DBAZI, CONTO)
     oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_pagato, tm_pagato2, tm_resto, tm_flcont)" & _
                  " VALUES ('DEMO', 'C', 2026, 'R', 916801, @p0, '2026-10-05', 50, 30, 0, 0, 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
@@ -94,17 +94,18 @@ Public Class RescclFormTest
   Public Sub OpzioneNoCrediti_DellaCartellaPerDitta_LettaSoloDallaSuaDitta()
     Dim oCld As New CLD__BASE
     oCld.Init(NuovaApp())
-    Dim strDel As String = "DELETE FROM regprop WHERE rp_liv1 = 'BSRESCCL' AND rp_liv2 = 'OPZIONI' AND rp_liv3 = '.' AND rp_nomprop = 'MocaNoCreditiClienti'"
+    Dim strDel As String = "DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3"
     Dim strIns As String = "INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop)" & _
-                           " VALUES ('BSRESCCL', 'OPZIONI', '.', ' ', @p0, ' ', 'MocaNoCreditiClienti', @p1)"
+                           " VALUES (@p0, @p1, @p2, @p4, @p5, @p4, @p3, @p6)"
+    Dim par As Object() = {"BSRESCCL", "OPZIONI", ".", "MocaNoCreditiClienti", " "}
     Dim host As Form = Nothing
     Dim lstMsg As New List(Of String)
     Try
       Pulisci(oCld)
-      oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES ('DEMO', @p0, 'Cliente 168', 'N', 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
-      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC)
+      oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES (@p0, @p1, @p2, @p3, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, CONTO, "Cliente 168", "N")
+      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC, par)
       TestDb.Cartella(oCld, "BSRESCCL", "OPZIONI", ".", "N", "S", "N")
-      oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBPRC, "ALTRA", "0")
+      oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBPRC, par.Concat({"ALTRA", "0"}).ToArray)
       Using op As New OperatoreCheRisponde
         Dim frm As Object = Apri(CONTO, lstMsg, host)
         Try
@@ -112,7 +113,7 @@ Public Class RescclFormTest
         Finally
           ChiudiForm(frm, host)
         End Try
-        oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBPRC, Ditta, "0")
+        oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBPRC, par.Concat({Ditta, "0"}).ToArray)
         frm = Apri(CONTO, lstMsg, host)
         Try
           Assert.False(frm.cmdNuovoIncasso.Visible)
@@ -122,8 +123,8 @@ Public Class RescclFormTest
       End Using
     Finally
       Pulisci(oCld)
-      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC)
-      oCld.ExecutePar("DELETE FROM regdir WHERE codditt = ' ' AND rd_idut = ' ' AND rd_nomprop = ' ' AND rd_liv1 = 'BSRESCCL' AND rd_liv2 = 'OPZIONI' AND rd_liv3 = '.'", CLE__APP.DBTIPO.DBAZI)
+      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC, par)
+      oCld.ExecutePar("DELETE FROM regdir WHERE codditt = @p4 AND rd_idut = @p4 AND rd_nomprop = @p4 AND rd_liv1 = @p0 AND rd_liv2 = @p1 AND rd_liv3 = @p2", CLE__APP.DBTIPO.DBAZI, par)
     End Try
   End Sub
 End Class

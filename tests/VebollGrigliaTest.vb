@@ -130,7 +130,7 @@ Public Class VebollGrigliaTest
   Public Sub Zoom_PrezzoDaListinoConSconClCliDaList_PortaGliScontiDelListino()
     Prepara()
     Sql("INSERT INTO sconti (codditt, so_codart, so_conto, so_codtpro, so_coddest, so_daquant, so_clscar, so_scont1, so_scont2, so_scont3, so_scont4, so_scont5, so_scont6)" &
-        " VALUES (@p0, 'VEBGQA', 0, 0, 0, 0, 0, @p1, @p2, 0, 0, 0, 0)", Ditta, 10D, 5D)
+        " VALUES (@p0, @p1, @p2, @p2, @p2, @p2, @p2, @p3, @p4, @p2, @p2, @p2, @p2)", Ditta, "VEBGQA", 0, 10D, 5D)
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p1, @p2, @p2, @p2, @p3, @p4)",
         "OPZIONI", ".", " ", "SconClCliDaList", "S")
     Dim host As Form = Nothing
