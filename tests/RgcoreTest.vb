@@ -61,11 +61,9 @@ Public Class RgcoreTest
   <Fact>
   Public Sub CopyPersToNeg_LeRigheImportateTengonoLaChiave()
     Dim oCle As CLERGCORE = Entity()
-    ' The folders as the start gives them (RptDir "...\Rpt"; the settings files in "...\SCRIPT\"), in a folder of this test's own.
-    Dim s As Dictionary(Of String, String) = Settings()
+    ' The settings files' folder ("...\SCRIPT\", which GetPersDir keeps in strPersDir) in a folder of this test's own.
     Dim strTmp As String = Path.Combine(Path.GetTempPath, "sytavan_t1122")
-    oCle.oApp.InitVarGlobali(strTmp, "", s("DB_HOST"), strTmp & "\Rpt", strTmp, "", "", "", "", "", "SQLServer7", "", "", AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar),
-                             "", "", "", "", "", "", "SQLOLEDB", Connessione(), "", False, strTmp, strTmp, strTmp, s("DB_NAME"))
+    oCle.strPersDir = strTmp & "\SCRIPT\"
     Dim strFile As String = Path.Combine(Path.Combine(strTmp, "SCRIPT"), "t1122.xml")
     Try
       Directory.CreateDirectory(Path.Combine(strTmp, "SCRIPT"))
