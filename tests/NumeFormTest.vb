@@ -362,6 +362,95 @@ Public Class NumeFormTest
     End Using
   End Sub
 
+  ''' <summary>
+  ''' Issue 115: tabnuma's series compares as SQL Server compares it, so '' and ' ' are one blank counter. A D.D.T.
+  ''' counter of 2081 with its series erased (stored ''), then with Nuovo another of 2081 with the series left blank (' '):
+  ''' Numeratori refuses the second (CLD__NUME.CheckTable asks for ' ') and tabnuma keeps one row. Of 2082 the first is
+  ''' left blank (' ') and the second erased: CheckTable, given '', finds the first and refuses the second too.
+  ''' </summary>
+  <Fact>
+  Public Sub SerieVuota_SecondoContatoreDelloStessoAnno_Rifiutato()
+    Dim oCld As CLD__BASE = Dati()
+    Try
+      For Each bLasciata As Boolean In {False, True}
+        Dim nAnno As Integer = If(bLasciata, 2082, 2081)
+        Dim host As Form = Nothing
+        Using op As New OperatoreCheRisponde
+          Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+          Try
+            Dim lstMsg As New List(Of String)
+            AddHandler DirectCast(frm.oCleNume, CLE__NUME).RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+            Dim li As ListBox = frm.liTipo
+            Clic(li, li.GetItemRectangle(IndiceTipo(li, "B")))
+            RigaNuova(frm, If(bLasciata, Nothing, ""), nAnno, 500)
+            frm.tlbSalva.PerformClick()
+            Assert.DoesNotContain(lstMsg, Function(m) m.Contains("esistenti"))
+            RigaNuova(frm, If(bLasciata, "", Nothing), nAnno, 700)
+            frm.tlbSalva.PerformClick()
+            Assert.Contains(lstMsg, Function(m) m.Contains("Serie e anno già esistenti"))
+            Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_numprog FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = @p1 AND tb_numcodl = @p2", CLE__APP.DBTIPO.DBAZI, Ditta, "B", nAnno)
+            Assert.Equal(1, dtt.Rows.Count)
+            Assert.Equal(500, NTSCInt(dtt.Rows(0)!tb_numprog))
+          Finally
+            frm.dsNume.RejectChanges()
+            ChiudiForm(frm, host)
+          End Try
+        End Using
+      Next
+    Finally
+      oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = @p1 AND tb_numcodl IN (@p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, "B", 2081, 2082)
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' Issue 115: "Inizializza nuovo anno" from 2089, whose D.D.T. counter was stored with series '', to 2090, which has the
+  ''' D.D.T. counter of series ' ': CLD__NUME.FileElaboraSetTabNuma, given '', finds the counter of 2090 and adds no row.
+  ''' </summary>
+  <Fact>
+  Public Sub InizializzaNuovoAnno_SerieVuotaGiaNellAnnoNuovo_NessunaRiga()
+    Dim oCld As CLD__BASE = Dati()
+    Dim strIns As String = "INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES (@p0, @p1, @p2, @p3, @p4)"
+    oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBAZI, Ditta, "B", "", 2089, 90)
+    oCld.ExecutePar(strIns, CLE__APP.DBTIPO.DBAZI, Ditta, "B", " ", 2090, 4)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__NUME", "FRM__NUME", host)
+      Try
+        Dim lstAnni As New Queue(Of String)({"2089", "2090"})
+        Using tmr As New Timer
+          tmr.Interval = 100
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                   If f.Modal AndAlso f.Controls.OfType(Of TextBox).Any AndAlso lstAnni.Count > 0 Then
+                                     f.Controls.OfType(Of TextBox).First.Text = lstAnni.Dequeue
+                                     f.AcceptButton.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          frm.tlbInizAnno.PerformClick()
+        End Using
+        Assert.Contains(op.lstTesti, Function(m) m.Contains("terminata"))
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_numprog FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = @p1 AND tb_numcodl = @p2", CLE__APP.DBTIPO.DBAZI, Ditta, "B", 2090)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal(4, NTSCInt(dtt.Rows(0)!tb_numprog))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = @p1 AND tb_numcodl IN (@p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, "B", 2089, 2090)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A new row from the toolbar (Nuovo): its series strSerie ("" as typed and erased; Nothing: left as it is), year and number.</summary>
+  Private Sub RigaNuova(ByVal frm As Object, ByVal strSerie As String, ByVal nAnno As Integer, ByVal nProg As Integer)
+    frm.tlbNuovo.PerformClick()
+    Dim drv As DataRowView = DirectCast(frm.dcNume.Current, DataRowView)
+    If strSerie IsNot Nothing Then drv("tb_numserie") = strSerie
+    drv("tb_numcodl") = nAnno
+    drv("tb_numprog") = nProg
+  End Sub
+
   Private Function IndiceTipo(ByVal li As ListBox, ByVal strCod As String) As Integer
     Dim n As Integer = li.Items.Cast(Of DataRowView).ToList.FindIndex(Function(r) NTSCStr(r!cod) = strCod)
     li.TopIndex = n

@@ -327,12 +327,9 @@ namespace SytaVan
 			return true;
 		}
 
-		/// <summary>
-		/// The counter's row: company, type, series and year as @p0 to @p3. The series is compared without its
-		/// trailing blanks, as SQL Server compares it, so that '' and ' ' are the one blank series.
-		/// </summary>
+		/// <summary>The counter's row: company, type, series and year as @p0 to @p3.</summary>
 		private const string WhereNuma = " WHERE codditt = @p0 AND tb_numtipo = @p1" +
-			" AND rtrim(tb_numserie) = rtrim(@p2) AND tb_numcodl = @p3";
+			" AND tb_numserie = @p2 AND tb_numcodl = @p3";
 
 		/// <summary>The counter of tabnuma: the last number given, or the next one when bProssimo.</summary>
 		public virtual int LegNuma(string strDitta, string strTipo, string strSerie, int nAnno, bool bProssimo = true, DbConnection dbConn = null)

@@ -1274,7 +1274,9 @@ ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS tb_codmast integer;
 ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS tb_codpcon varchar(50);
 ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS tb_tipomast varchar(50);
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+-- tb_numserie is bpchar: it compares without trailing blanks, as SQL Server compares text, so '' and ' ' are
+-- the one blank series in every WHERE, GROUP BY and in the key; the value stays as stored.
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_alfpro varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
@@ -1284,7 +1286,7 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numflag varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numflag2 varchar(50);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog2 numeric(18,6);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ALTER COLUMN tb_numserie SET DEFAULT ' ';
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);

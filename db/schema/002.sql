@@ -963,11 +963,11 @@ ALTER TABLE tablpro ADD COLUMN IF NOT EXISTS codditt varchar(12);
 CREATE TABLE IF NOT EXISTS tabmfpr (codditt varchar(12));
 ALTER TABLE tabmfpr ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabpick (codditt varchar(12), tb_codpick integer, PRIMARY KEY (codditt, tb_codpick));

@@ -122,10 +122,10 @@ ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_idut varchar(20);
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_nomprop varchar(100);
 ALTER TABLE regdir ADD COLUMN IF NOT EXISTS rd_valprop text;
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);

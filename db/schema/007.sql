@@ -26,7 +26,7 @@ ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS tb_codpcon varchar(50);
 ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS tb_desmast varchar(50);
 ALTER TABLE tabmast ADD COLUMN IF NOT EXISTS tb_tipomast varchar(50);
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_alfpro varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_note text;
@@ -37,7 +37,7 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numflag varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numflag2 varchar(50);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog2 numeric(18,6);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval2 numeric(18,6);

@@ -28,7 +28,7 @@ BEGIN
 END $$;
 
 -- The activities' counter (C7) that CLECRCRAC.Nuovo draws from without creating it.
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
 INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog, tb_numprog2, tb_numval, tb_numval2)
   SELECT 'DEMO', 'C7', ' ', 0, 0, 0, 0, 0 WHERE NOT EXISTS (SELECT 1 FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'C7' AND tb_numserie = ' ' AND tb_numcodl = 0);

@@ -237,7 +237,7 @@ ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_ucodatti numeric(18,6);
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_unumreg integer;
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_cod770 integer;

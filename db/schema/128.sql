@@ -160,7 +160,7 @@ ALTER TABLE tabntra ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabntra ADD COLUMN IF NOT EXISTS tb_codntra numeric(18,6);
 ALTER TABLE tabntra ADD COLUMN IF NOT EXISTS tb_desntra varchar(255);
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS codditt varchar(12);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_alfpro varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
@@ -200,7 +200,7 @@ ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_desvalu varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_desvett varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_flresocl varchar(1);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_przbol numeric(18,6);

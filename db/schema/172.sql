@@ -487,11 +487,11 @@ ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 CREATE TABLE IF NOT EXISTS tabmaga (codditt varchar(12), tb_codmaga integer, PRIMARY KEY (codditt, tb_codmaga));
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_codstab integer;
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_alfpro varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numflag varchar(255);
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numval numeric(18,6);
 

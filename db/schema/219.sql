@@ -343,10 +343,10 @@ ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_desmaga text;
 CREATE TABLE IF NOT EXISTS tabmarc (codditt varchar(12), tb_codmarc numeric(18,6), PRIMARY KEY (codditt, tb_codmarc));
 ALTER TABLE tabmarc ADD COLUMN IF NOT EXISTS tb_desmarc text;
 
-CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie varchar(255), tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
+CREATE TABLE IF NOT EXISTS tabnuma (codditt varchar(12), tb_numtipo varchar(255), tb_numserie bpchar, tb_numcodl integer, PRIMARY KEY (codditt, tb_numtipo, tb_numserie, tb_numcodl));
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numcodl integer;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numprog integer;
-ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie varchar(255);
+ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numserie bpchar;
 ALTER TABLE tabnuma ADD COLUMN IF NOT EXISTS tb_numtipo varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabpdon (codditt varchar(12), tb_codpdon numeric(18,6), PRIMARY KEY (codditt, tb_codpdon));

@@ -2,7 +2,9 @@
 // the command translates its T-SQL (TSqlTranslator) and runs it as an NpgsqlCommand.
 using System;
 using System.Data;
+using System.Collections.Generic;
 using System.Data.Common;
+using System.Text.RegularExpressions;
 using Npgsql;
 
 namespace SqlServerStandIn
@@ -70,19 +72,35 @@ namespace SqlServerStandIn
                 sql = emptyText;
             }
             // Strings and NULLs go untyped so PostgreSQL converts them as SQL Server would ('5' for an int, '20240105'
-            // for a datetime); where PostgreSQL cannot tell the type (@p IS NULL ...), run again with them as text.
-            try { return Execute(sql, execute, typed: false); }
-            catch (PostgresException e) when (e.SqlState == "42P18" || e.SqlState == "42P08") { return Execute(sql, execute, typed: true); }
+            // for a datetime). A parameter whose type PostgreSQL cannot tell (@p IS NULL ...) goes again as text, the
+            // others still untyped, so that each compares as the column it meets does (a bpchar without its trailing
+            // blanks); all of them go as text when the error names none that is not so already.
+            var asText = new HashSet<int>();
+            while (true)
+            {
+                NpgsqlCommand cmd = null;
+                try { return Execute(sql, execute, asText, out cmd); }
+                catch (PostgresException e) when ((e.SqlState == "42P18" || e.SqlState == "42P08") && asText.Count < parameters.Count)
+                {
+                    int before = asText.Count;
+                    var m = Regex.Match(e.MessageText ?? "", @"parameter \$(\d+)");
+                    int n = m.Success ? int.Parse(m.Groups[1].Value) : 0;   // $n: the n-th parameter met in its statement
+                    foreach (var st in cmd.Statements)
+                        if (n > 0 && n <= st.InputParameters.Count) asText.Add(cmd.Parameters.IndexOf(st.InputParameters[n - 1]));
+                    asText.Remove(-1);
+                    if (asText.Count == before) for (int i = 0; i < parameters.Count; i++) asText.Add(i);
+                }
+            }
         }
 
-        T Execute<T>(string sql, Func<NpgsqlCommand, T> execute, bool typed)
+        T Execute<T>(string sql, Func<NpgsqlCommand, T> execute, HashSet<int> asText, out NpgsqlCommand cmd)
         {
-            var cmd = new NpgsqlCommand(sql, connection.Inner)
+            cmd = new NpgsqlCommand(sql, connection.Inner)
             {
                 CommandTimeout = CommandTimeout,
                 CommandType = CommandType == CommandType.StoredProcedure ? CommandType.StoredProcedure : CommandType.Text,
             };
-            foreach (SqlServerParameter p in parameters) cmd.Parameters.Add(p.ToNpgsql(typed));
+            for (int i = 0; i < parameters.Count; i++) cmd.Parameters.Add(parameters[i].ToNpgsql(asText.Contains(i)));
             running = cmd;
             connection.BeforeCommand();
             try
