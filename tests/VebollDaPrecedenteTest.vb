@@ -29,6 +29,8 @@ Public Class VebollDaPrecedenteTest
       Sql("DELETE FROM " & t & " = @p0", Cod)
     Next
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+    Sql("DELETE FROM allole WHERE codditt = @p0 AND ao_annodoc = @p1 AND ao_seriedoc = @p2", Ditta, Anno, Serie)
+    Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numtipo = @p1", Ditta, "OO")
   End Sub
 
   ''' <summary>A customer, an article, a warehouse, a DDT's causal, payment and kind of note; DDT 1 of one row in the tables.</summary>
@@ -94,6 +96,63 @@ Public Class VebollDaPrecedenteTest
         Dim dtr As DataRow = Assert.Single(frm.oCleBoll.dttEC.Select("ec_codart <> ''"))
         Assert.Equal("VB47P", CLN__STD.NTSCStr(dtr!ec_codart))
         Assert.Equal(2D, CLN__STD.NTSCDec(dtr!ec_quant))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Issue 116: DDT 1 with an attached object (allole), Ctrl+F2 with "No" to dropping the objects: DDT 2, saved, has its own
+  ''' copy of the attachment (a number of the attachments' counter of its own), and DDT 1 keeps its.
+  ''' </summary>
+  <Fact>
+  Public Sub DaPrecedente_DdtConAllegato_NuovoDdtNeHaLaCopia()
+    Prepara()
+    Sql("INSERT INTO allole (codditt, ao_progress, ao_tipo, ao_tipodoc, ao_annodoc, ao_seriedoc, ao_numdoc, ao_nomedoc) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
+        Ditta, 947001, "O", "B", Anno, Serie, 1, "allegato47.pdf")
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde With {.Risposta = DialogResult.No}
+      Try
+        frm = ApriDietroLicenza(New FRMVEBOLL, host)
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "1"
+        frm.tlbApri.PerformClick()
+        Application.DoEvents()
+        Using tmr As New Timer With {.Interval = 100}
+          AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Name = "FRMVESEBO" AndAlso f.Visible Then
+                                     tmr.Stop()
+                                     CObj(f).edNumero.Text = "2"
+                                     CObj(f).cmdOk.PerformClick()
+                                     Exit For
+                                   End If
+                                 Next
+                               End Sub
+          tmr.Start()
+          frm.tlbNuovoDocDaPrec.PerformClick()
+        End Using
+        Application.DoEvents()
+        Assert.Equal("Duplicazione documento terminata", op.lstTesti.Last)
+        Assert.True(op.lstTesti.First.StartsWith("Sono presenti degli oggetti associati"), String.Join(" | ", op.lstTesti))
+        Assert.Equal(2, op.lstTesti.Count)
+        ' Saved behind the licence's expiry check (which refuses a new document without a key), as VebollFormTest saves.
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.True(oCle.CalcolaScadenzeStandard(False))
+        Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "N", False, False, False))
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT ao_numdoc, ao_progress, ao_progresl, ao_nomedoc FROM allole WHERE codditt = @p0 AND ao_tipodoc = @p1" &
+                                                     " AND ao_annodoc = @p2 AND ao_seriedoc = @p3 ORDER BY ao_numdoc", CLE__APP.DBTIPO.DBAZI, Ditta, "B", Anno, Serie)
+        Assert.Equal(2, dtt.Rows.Count)
+        Assert.Equal(947001, CLN__STD.NTSCInt(dtt.Rows(0)!ao_progress))
+        Assert.Equal(2, CLN__STD.NTSCInt(dtt.Rows(1)!ao_numdoc))
+        Assert.Equal("allegato47.pdf", CLN__STD.NTSCStr(dtt.Rows(1)!ao_nomedoc))
+        Assert.NotEqual(947001, CLN__STD.NTSCInt(dtt.Rows(1)!ao_progress))
+        Assert.Equal(CLN__STD.NTSCInt(dtt.Rows(1)!ao_progress), CLN__STD.NTSCInt(dtt.Rows(1)!ao_progresl))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

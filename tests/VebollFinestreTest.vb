@@ -268,4 +268,29 @@ Public Class VebollFinestreTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Issue 116: Seleziona righe progetto on a new DDT reads its causal's link to a project (tabcaum tb_flimpiant) and goes on
+  ''' to the zoom of the project rows (ZOOMRIGHEPROGETTO) with no error box on the way. That zoom has no list of its own yet
+  ''' (NTSZOOM takes its name for a table): its own box, that it is not available, is the only one let through.
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaRigheProgetto_CausaleLettaSenzaErrori()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(New FRMVEBOLL, host, 0)
+        Using z As New SceltaDaZoom("ivm_id")
+          frm.tlbSelRigheProj.PerformClick()
+          Application.DoEvents()
+        End Using
+        Assert.Empty(op.lstTesti.Where(Function(t) Not t.StartsWith("Zoom ZOOMRIGHEPROGETTO ")))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

@@ -3,10 +3,13 @@
 
 CREATE TABLE IF NOT EXISTS allole (codditt varchar(12), ao_progress integer, PRIMARY KEY (codditt, ao_progress));
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_annodoc numeric(18,6);
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_datins timestamp;
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_numdoc numeric(18,6);
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_progresl integer;
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_seriedoc varchar(255);
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_tipo varchar(255);
 ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_tipodoc varchar(255);
+ALTER TABLE allole ADD COLUMN IF NOT EXISTS ao_ultagg timestamp;
 
 CREATE TABLE IF NOT EXISTS anaext (codditt varchar(12));
 ALTER TABLE anaext ADD COLUMN IF NOT EXISTS ax_coddest integer;

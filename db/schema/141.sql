@@ -555,6 +555,8 @@ ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_causec integer;
 ALTER TABLE movmag_apri ALTER COLUMN xxo_causec TYPE integer;
 -- The linked (secondary) causal is a causal code, a whole number as tb_codcaum (the row takes it as text into ec_causale2).
 ALTER TABLE tabcaum ALTER COLUMN tb_causec TYPE integer;
+-- The causal's link to a project (GetTipoCollImpiantisti: blank gives "F", any other value "C", tied to the project).
+ALTER TABLE tabcaum ADD COLUMN IF NOT EXISTS tb_flimpiant varchar(1);
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_causale text;
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codcacalv integer;
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_codcacadd integer;
