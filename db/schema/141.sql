@@ -703,6 +703,11 @@ ALTER TABLE tabduri DROP COLUMN IF EXISTS tb_numtipo;
 -- The parameters of a document's serial-number update (CLDVEBOLL, on save).
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_agganmatr varchar(1);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_agganmatrtpbf varchar(1);
+-- ... and what it writes on the serial number (nnmatrics): the purchase and sale warranty ends (document date plus the article's
+-- ar_garacq / ar_garven months) and, on a new serial, its assistance type (0).
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_dtscadgaracq timestamp;
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_dtscadgarven timestamp;
+ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_codtipa integer;
 -- The spare parts' links to the document that transferred or invoiced them (CLDVEBOLL, on save and delete).
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_fltrasf varchar(1);
 ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_trtipork varchar(1);
@@ -719,6 +724,8 @@ ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_mmrigaf integer;
 -- The kind of delivery note's flag that a document's opening decodes (CLDVEBOLL).
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_flmovsalini varchar(1);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_flapcdp varchar(1);
+-- The article's expense type for the health-card data (CLDVEBOLL.RitornaTipoSpesaArticolo; ' ' none).
+ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_tstipospesa varchar(2);
 -- The agents' commissions 3 to 10 of a document's head (CLEVEBOLL reads and totals them).
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov3 numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov4 numeric(18,6);
@@ -728,6 +735,18 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov7 numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov8 numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov9 numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totprov10 numeric(18,6);
+-- "Nuovo da FE" (a document made from a received e-invoice, CLDVEBOLL.34, .41 and .42): the e-invoice payment mode of a
+-- payment code (MPnn), the journal entry's e-invoice number that finds it, the VAT sign of its causal, and the second VAT
+-- register's document and protocol numbers and protocol suffix that the document takes from the entry (172 CLDVEPNFA reads
+-- and writes them too).
+ALTER TABLE tabpaga ADD COLUMN IF NOT EXISTS tb_modpagafe varchar(4);
+ALTER TABLE pnnote ADD COLUMN IF NOT EXISTS py_numdocex varchar(255);
+ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_segnoiva varchar(1);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc2 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numpro2 integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alfpro2 varchar(255);
+-- The currency of a state (tabstat), that a document for an account of that state takes (CLDVEBOLL.GetValutaDaStatoConto).
+ALTER TABLE tabstat ADD COLUMN IF NOT EXISTS tb_codvstat integer;
 ALTER TABLE anaditac ADD COLUMN IF NOT EXISTS ac_mandatiagente varchar(1);
 -- A document's foreign postage rows, removed with the document (CLDVEBOLL.DeleteDoc).
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS codditt varchar(12);
@@ -736,6 +755,9 @@ ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_tipork varchar(1);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_anno integer;
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_serie varchar(3);
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_numdoc integer;
+-- Whether a contract renewal's invoicing plan is active (S/N), that deleting a document billed from the renewal reads
+-- (CLDVEBOLL.20).
+ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_attpianofattrinn varchar(1);
 -- A DDT type's "prices on the delivery note" flag is S/N (CLDVEBOLL's print of the documents picked in
 -- the list reads it as xx_przbol and sets 'S' or 'N' there).
 ALTER TABLE tabtpbf ALTER COLUMN tb_przbol TYPE varchar(1) USING tb_przbol::varchar;
@@ -758,6 +780,16 @@ ALTER TABLE destdiv ADD COLUMN IF NOT EXISTS dd_tipoprzstpddte integer DEFAULT 0
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numdocex varchar(255);
 -- The receipt's number of a document (FRMVEBOLL's testac.tm_numsco; CLDVEBOLL.EstremiCorrispettivo and the till's Apri read it).
 ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_numsco integer;
+-- ... and the rest of the receipt that FRMVEBOLL binds (date, time, printed S/N, reset number, till serial) and the second
+-- payment in a foreign currency (amount, rate, currency), all cleared when a shop's document is copied (CLEVEBOLL).
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_datsco timestamp;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_orasco numeric(18,6);
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_scostp varchar(1);
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_azzsco integer;
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_regcasmatr varchar(50);
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_pagato2v numeric(18,6);
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_pagato2cambio numeric(18,6);
+ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_pagato2valu integer;
 -- A warehouse that keeps passive subcontracting from production commitments (tb_gestipcl S/N): the save's check of a DDT's loading rows (CLEVEBOLL.16) and FRMVEBOLL read it.
 ALTER TABLE tabmaga ADD COLUMN IF NOT EXISTS tb_gestipcl varchar(1) DEFAULT 'N';
 -- The shipment of an order row (movord.mo_codviag): a DDT that takes the row takes it into its head (CLEVEBOLL.ScriviRigaOrd).
