@@ -38,7 +38,7 @@ ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_progrcoll numeric(18,6);
 ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_qtacontr numeric(18,6);
 ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_qtadacon numeric(18,6);
 ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_qtanconf numeric(18,6);
-ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_result numeric(18,6);
+ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_result varchar(1);
 ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_rilev numeric(18,6);
 ALTER TABLE collaudi ADD COLUMN IF NOT EXISTS ce_trattato varchar(1);
 
@@ -46,6 +46,8 @@ CREATE TABLE IF NOT EXISTS collsotl (codditt varchar(12));
 ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS csl_annocoll numeric(18,6);
 ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS csl_codtdif numeric(18,6);
 ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS csl_progrcoll numeric(18,6);
+ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS csl_qtacontr numeric(18,6);
+ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS csl_result varchar(1);
 ALTER TABLE collsotl ADD COLUMN IF NOT EXISTS csl_sottolotto numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS compcam (codditt varchar(12));
@@ -54,6 +56,7 @@ ALTER TABLE compcam ADD COLUMN IF NOT EXISTS cc_codlivq numeric(18,6);
 ALTER TABLE compcam ADD COLUMN IF NOT EXISTS cc_codpcam numeric(18,6);
 ALTER TABLE compcam ADD COLUMN IF NOT EXISTS cc_finoaqta numeric(18,6);
 ALTER TABLE compcam ADD COLUMN IF NOT EXISTS cc_qtaacc numeric(18,6);
+ALTER TABLE compcam ADD COLUMN IF NOT EXISTS cc_qtadacon numeric(18,6);
 ALTER TABLE compcam ADD COLUMN IF NOT EXISTS cc_qtarif numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS comtcon (codditt varchar(12));
