@@ -86,6 +86,12 @@ ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_pmqtadis numeric(18,6);
 ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_pmvaldis numeric(18,6);
 ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_pmsalcon varchar(1);
 ALTER TABLE priana2 ADD COLUMN IF NOT EXISTS pa2_rigarg integer;
+-- comwbs: a job's WBS ids (by sub-job) and their descriptions, which CLD__BASE's priana2 query (strSelectPriana2) joins.
+CREATE TABLE IF NOT EXISTS comwbs (codditt varchar(12), cwb_commeca integer, cwb_subcommeca varchar(255), cwb_idwbs integer, PRIMARY KEY (codditt, cwb_commeca, cwb_subcommeca, cwb_idwbs));
+ALTER TABLE comwbs ADD COLUMN IF NOT EXISTS cwb_commeca integer;
+ALTER TABLE comwbs ADD COLUMN IF NOT EXISTS cwb_subcommeca varchar(255);
+ALTER TABLE comwbs ADD COLUMN IF NOT EXISTS cwb_idwbs integer;
+ALTER TABLE comwbs ADD COLUMN IF NOT EXISTS cwb_descr varchar(255);
 -- Part 013's other columns.
 CREATE TABLE IF NOT EXISTS anaditac (codditt varchar(12), PRIMARY KEY (codditt));
 ALTER TABLE anaditac ADD COLUMN IF NOT EXISTS ac_gprincomp varchar(1);

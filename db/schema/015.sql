@@ -175,6 +175,7 @@ ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_desciva text;
 
 CREATE TABLE IF NOT EXISTS tabdfor (tb_coddfor numeric(18,6), PRIMARY KEY (tb_coddfor));
 ALTER TABLE tabdfor ADD COLUMN IF NOT EXISTS tb_desdfor varchar(255);
+ALTER TABLE tabdfor ADD COLUMN IF NOT EXISTS tb_pecforf numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS tabduri (codditt varchar(12));
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
@@ -189,6 +190,7 @@ ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_aztipcont numeric(18,6);
 ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_dtfieser timestamp;
 ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_dtineser timestamp;
 ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_forfctre numeric(18,6);
+ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_forfflge varchar(1);
 
 CREATE TABLE IF NOT EXISTS tablipe (codditt varchar(12));
 ALTER TABLE tablipe ADD COLUMN IF NOT EXISTS tb_74tbaselorda numeric(18,6);
@@ -250,6 +252,7 @@ ALTER TABLE tabpriv ADD COLUMN IF NOT EXISTS tb_tiporeg varchar(50);
 
 CREATE TABLE IF NOT EXISTS tabusat (codditt varchar(12), tb_codusat numeric(18,6), PRIMARY KEY (codditt, tb_codusat));
 ALTER TABLE tabusat ADD COLUMN IF NOT EXISTS tb_desusat varchar(255);
+ALTER TABLE tabusat ADD COLUMN IF NOT EXISTS tb_percforf numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS trapiva (codditt varchar(12));
 ALTER TABLE trapiva ADD COLUMN IF NOT EXISTS instid integer;

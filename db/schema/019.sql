@@ -417,6 +417,8 @@ ALTER TABLE tabcont ADD COLUMN IF NOT EXISTS tb_descont varchar(255);
 ALTER TABLE tabcont ADD COLUMN IF NOT EXISTS tb_descont2 varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabcope (codditt varchar(12), tb_codcope numeric(18,6), PRIMARY KEY (codditt, tb_codcope));
+ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_ocodlavo integer;
+ALTER TABLE tabcope ADD COLUMN IF NOT EXISTS tb_opcodcale integer;
 
 CREATE TABLE IF NOT EXISTS tabcove (codditt varchar(12), tb_codcove integer, PRIMARY KEY (codditt, tb_codcove));
 ALTER TABLE tabcove ADD COLUMN IF NOT EXISTS tb_descove text;

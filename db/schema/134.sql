@@ -338,6 +338,12 @@ ALTER TABLE testrda ADD COLUMN IF NOT EXISTS td_riferim text;
 CREATE TABLE IF NOT EXISTS testrdo (codditt varchar(12));
 ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_note text;
 ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_riferim text;
+ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_valuta integer;
+ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_cambio numeric(18,6);
+ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_rdotipork varchar(1);
+ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_rdoanno integer;
+ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_rdoserie varchar(3);
+ALTER TABLE testrdo ADD COLUMN IF NOT EXISTS to_rdonum integer;
 
 CREATE TABLE IF NOT EXISTS movrdo (codditt varchar(12));
 ALTER TABLE movrdo ADD COLUMN IF NOT EXISTS rdo_note text;

@@ -196,6 +196,7 @@ ALTER TABLE listsel ADD COLUMN IF NOT EXISTS an_stato varchar(50);
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS an_valuta numeric(18,6);
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS an_zona integer;
 ALTER TABLE listsel ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE listsel ADD COLUMN IF NOT EXISTS lse_ogprogr integer;
 
 CREATE TABLE IF NOT EXISTS maimall (codditt varchar(12));
 ALTER TABLE maimall ADD COLUMN IF NOT EXISTS codditt varchar(12);

@@ -60,6 +60,7 @@ ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_temptra numeric(18,6);
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_terzista integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_coclie integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_commeca integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_codrepa integer;
 DO $$
 BEGIN
   IF NOT EXISTS (SELECT 1 FROM pg_constraint WHERE conrelid = 'cicli'::regclass AND contype = 'p') THEN

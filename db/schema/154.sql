@@ -192,6 +192,11 @@ ALTER TABLE tabdivi ADD COLUMN IF NOT EXISTS tb_coddicv varchar(255);
 ALTER TABLE tabdivi ADD COLUMN IF NOT EXISTS tb_codtcdc integer;
 
 CREATE TABLE IF NOT EXISTS tabdriv (tb_coddriv varchar(255), PRIMARY KEY (tb_coddriv));
+ALTER TABLE tabdriv ADD COLUMN IF NOT EXISTS tb_codscbg varchar(255);
+ALTER TABLE tabdriv ADD COLUMN IF NOT EXISTS tb_codvoca varchar(255);
+ALTER TABLE tabdriv ADD COLUMN IF NOT EXISTS tb_qtaval varchar(1);
+ALTER TABLE tabdriv ADD COLUMN IF NOT EXISTS tb_tipodrv varchar(1);
+ALTER TABLE tabdriv ADD COLUMN IF NOT EXISTS tb_unmis varchar(3);
 
 CREATE TABLE IF NOT EXISTS tabesco (codditt varchar(12), tb_codesco integer, PRIMARY KEY (codditt, tb_codesco));
 ALTER TABLE tabesco ADD COLUMN IF NOT EXISTS tb_codescg numeric(18,6);

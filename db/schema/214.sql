@@ -43,6 +43,7 @@ ALTER TABLE prinot ADD COLUMN IF NOT EXISTS pn_numreg integer;
 CREATE TABLE IF NOT EXISTS tabcauc (tb_codcauc integer, PRIMARY KEY (tb_codcauc));
 
 CREATE TABLE IF NOT EXISTS tabrsta (tb_codrsta numeric(18,6), PRIMARY KEY (tb_codrsta));
+ALTER TABLE tabrsta ADD COLUMN IF NOT EXISTS tb_ccond varchar(1);
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datregef timestamp;

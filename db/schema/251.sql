@@ -187,6 +187,8 @@ ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_riga integer;
 ALTER TABLE nnmovctra ADD COLUMN IF NOT EXISTS nnr_rinnid integer;
 
 CREATE TABLE IF NOT EXISTS nnricambi (codditt varchar(12));
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codattp integer;
+ALTER TABLE nnricambi ADD COLUMN IF NOT EXISTS ri_codlead integer;
 
 CREATE TABLE IF NOT EXISTS nnrinnovi (codditt varchar(12));
 ALTER TABLE nnrinnovi ADD COLUMN IF NOT EXISTS nnr_datascad timestamp;
