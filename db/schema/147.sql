@@ -61,6 +61,18 @@ ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_terzista integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_coclie integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_commeca integer;
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_codrepa integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_indfraz numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_indsovr numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_livrecu numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_relazsuc numeric(18,6);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_lottoin integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_lottofi integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_unlav varchar(3);
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_fvallegame integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_fdesnote integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_ftempatt integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_ftempese integer;
+ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_aggcp2 varchar(1);
 DO $$
 BEGIN
   IF NOT EXISTS (SELECT 1 FROM pg_constraint WHERE conrelid = 'cicli'::regclass AND contype = 'p') THEN
