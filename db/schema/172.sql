@@ -520,6 +520,7 @@ CREATE TABLE IF NOT EXISTS tabreto (codditt varchar(12), tb_codreto numeric(18,6
 CREATE TABLE IF NOT EXISTS tabstab (codditt varchar(12), tb_codstab integer, PRIMARY KEY (codditt, tb_codstab));
 
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_codcacadd integer;
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_flacconto varchar(255);
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_prestserv varchar(1);
 
@@ -529,6 +530,7 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_abbuonov numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_alffat varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_annfat numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_anno integer;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_autpag varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_cambio numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_ccontr_1 numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codpaga integer;
@@ -538,10 +540,13 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_conto integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datdoc timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datregef timestamp;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_datregin timestamp;
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_diffda numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_diffiva numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flcont varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_fleleff varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_flelvuo varchar(1);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impcontv_1 numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_impvuopr numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_magaz integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_nregiva integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_numdoc integer;
@@ -554,6 +559,8 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_serie varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipobf integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_tiporkfat varchar(255);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totlordo numeric(18,6);
+ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_totlordov numeric(18,6);
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_ultagg timestamp;
 
 CREATE TABLE IF NOT EXISTS testmagc (codditt varchar(12));
