@@ -518,6 +518,7 @@ ALTER TABLE tabrere ADD COLUMN IF NOT EXISTS tb_codstab numeric(18,6);
 CREATE TABLE IF NOT EXISTS tabreto (codditt varchar(12), tb_codreto numeric(18,6), PRIMARY KEY (codditt, tb_codreto));
 
 CREATE TABLE IF NOT EXISTS tabstab (codditt varchar(12), tb_codstab integer, PRIMARY KEY (codditt, tb_codstab));
+ALTER TABLE tabstab ADD COLUMN IF NOT EXISTS tb_contocorrinc integer;
 
 CREATE TABLE IF NOT EXISTS tabtpbf (codditt varchar(12), tb_codtpbf integer, PRIMARY KEY (codditt, tb_codtpbf));
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_codcacadd integer;
