@@ -23,7 +23,7 @@ Public Class CLDRESTOR
                      " testmag.tm_datdoc, testmag.tm_conto, anagra.an_descr1 AS xx_conto, movmag.mm_codart, movmag.mm_descr," & _
                      " CASE"
             For i = 1 To 24
-                strSQL &= " WHEN COALESCE(movmag.mm_quant" & i.ToString("00") & ", 0) <> 0 THEN '" & i.ToString("00") & "'"
+                strSQL &= " WHEN COALESCE(movmagtc.mm_quant" & i.ToString("00") & ", 0) <> 0 THEN '" & i.ToString("00") & "'"
             Next
             strSQL &= " ELSE '' END AS xx_taglia," & _
                      " movmag.mm_ump, movmag.mm_quant, movmag.mm_prezzo, movmag.mm_preziva, movmag.mm_scont1, movmag.mm_scont2," & _
@@ -33,6 +33,8 @@ Public Class CLDRESTOR
                      " tabrepc.tb_desrepc AS xx_desrepc, testmag.tm_coddest, destdiv.dd_nomdest AS xx_coddest" & _
                      " FROM movmag INNER JOIN testmag ON testmag.codditt = movmag.codditt AND testmag.tm_tipork = movmag.mm_tipork" & _
                      " AND testmag.tm_anno = movmag.mm_anno AND testmag.tm_serie = movmag.mm_serie AND testmag.tm_numdoc = movmag.mm_numdoc" & _
+                     " LEFT JOIN movmagtc ON movmagtc.codditt = movmag.codditt AND movmagtc.mm_tipork = movmag.mm_tipork AND movmagtc.mm_anno = movmag.mm_anno" & _
+                     " AND movmagtc.mm_serie = movmag.mm_serie AND movmagtc.mm_numdoc = movmag.mm_numdoc AND movmagtc.mm_riga = movmag.mm_riga" & _
                      " LEFT JOIN anagra ON anagra.codditt = testmag.codditt AND anagra.an_conto = testmag.tm_conto" & _
                      " LEFT JOIN tabtpbf ON tabtpbf.codditt = testmag.codditt AND tabtpbf.tb_codtpbf = testmag.tm_tipobf" & _
                      " LEFT JOIN tabstab ON tabstab.codditt = testmag.codditt AND tabstab.tb_codstab = testmag.tm_codstab" & _

@@ -21,7 +21,9 @@ Public Class CLDMGSCHC
     " AND testmag.tm_serie = keymag.km_serie AND testmag.tm_numdoc = keymag.km_numdoc" & _
     " INNER JOIN anagra ON anagra.codditt = keymag.codditt AND anagra.an_conto = keymag.km_conto" & _
     " INNER JOIN artico ON artico.codditt = keymag.codditt AND artico.ar_codart = keymag.km_codart" & _
-    " LEFT JOIN artfasi ON artfasi.codditt = keymag.codditt AND artfasi.af_codart = keymag.km_codart AND artfasi.af_fase = keymag.km_fase"
+    " LEFT JOIN artfasi ON artfasi.codditt = keymag.codditt AND artfasi.af_codart = keymag.km_codart AND artfasi.af_fase = keymag.km_fase" & _
+    " LEFT JOIN movmagtc ON movmagtc.codditt = movmag.codditt AND movmagtc.mm_tipork = movmag.mm_tipork AND movmagtc.mm_anno = movmag.mm_anno" & _
+    " AND movmagtc.mm_serie = movmag.mm_serie AND movmagtc.mm_numdoc = movmag.mm_numdoc AND movmagtc.mm_riga = movmag.mm_riga"
 
   ''' <summary>The agent that the operator's CRM access row (accdito) binds him to; 0 when none.</summary>
   Public Overridable Function RitornaCodcageAccdito(ByVal strDitta As String) As Integer
@@ -83,7 +85,7 @@ Public Class CLDMGSCHC
     Dim strQuant As String = ""
     Try
       For i As Integer = 1 To 24
-        strQuant &= ", SUM(movmag.mm_quant" & i.ToString("00") & ") AS quant" & i.ToString("00")
+        strQuant &= ", SUM(movmagtc.mm_quant" & i.ToString("00") & ") AS quant" & i.ToString("00")
       Next
       Dim par As New List(Of Object)(valori)
       par.Add(lConto)

@@ -11,12 +11,6 @@ ALTER TABLE keymag ADD COLUMN IF NOT EXISTS km_magaz integer;
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_perqta numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant numeric(18,6);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_valore numeric(18,6);
-DO $$
-BEGIN
-  FOR i IN 1..24 LOOP
-    EXECUTE format('ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_quant%s numeric(18,6)', lpad(i::text, 2, '0'));
-  END LOOP;
-END $$;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen integer;
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_codagen2 integer;
 ALTER TABLE anagra ADD COLUMN IF NOT EXISTS an_tipo varchar(255);

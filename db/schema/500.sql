@@ -549,15 +549,17 @@ ALTER TABLE testmag ADD COLUMN IF NOT EXISTS tm_orcreaz numeric(18,6);
 -- The movements of goods on approval (conto visione) that CLDVEBOLL.CreaSaldiCtoVisione weighs for FRMMGHLCV: the stock keys
 -- (keymag, its sign km_carscar) of the lines that name an approval line in mm_cv* (a line loaded into an approval warehouse
 -- names itself, the save sets it; those that return or sell its goods name it), with the line's description, notes, lot,
--- jobs, sizes and its head's destination. It stands here, after the columns it reads have their types (a view keeps them).
+-- jobs, sizes (movmagtc) and its head's destination. It stands here, after the columns it reads have their types (a view keeps them).
 CREATE OR REPLACE VIEW busvw_movcvis AS
 SELECT keymag.codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_fase, km_magaz, km_carscar, km_causale, km_conto, km_commeca,
   movmag.mm_subcommeca AS km_subcommeca, movmag.mm_descr, movmag.mm_desint, movmag.mm_note, movmag.mm_quant, movmag.mm_lotto, movmag.mm_commeca2,
   movmag.mm_subcommeca2, movmag.mm_cvtipo, movmag.mm_cvanno, movmag.mm_cvserie, movmag.mm_cvnum, movmag.mm_cvriga, testmag.tm_coddest,
-  movmag.mm_quant01, movmag.mm_quant02, movmag.mm_quant03, movmag.mm_quant04, movmag.mm_quant05, movmag.mm_quant06, movmag.mm_quant07, movmag.mm_quant08, movmag.mm_quant09, movmag.mm_quant10, movmag.mm_quant11, movmag.mm_quant12,
-  movmag.mm_quant13, movmag.mm_quant14, movmag.mm_quant15, movmag.mm_quant16, movmag.mm_quant17, movmag.mm_quant18, movmag.mm_quant19, movmag.mm_quant20, movmag.mm_quant21, movmag.mm_quant22, movmag.mm_quant23, movmag.mm_quant24
+  movmagtc.mm_quant01, movmagtc.mm_quant02, movmagtc.mm_quant03, movmagtc.mm_quant04, movmagtc.mm_quant05, movmagtc.mm_quant06, movmagtc.mm_quant07, movmagtc.mm_quant08, movmagtc.mm_quant09, movmagtc.mm_quant10, movmagtc.mm_quant11, movmagtc.mm_quant12,
+  movmagtc.mm_quant13, movmagtc.mm_quant14, movmagtc.mm_quant15, movmagtc.mm_quant16, movmagtc.mm_quant17, movmagtc.mm_quant18, movmagtc.mm_quant19, movmagtc.mm_quant20, movmagtc.mm_quant21, movmagtc.mm_quant22, movmagtc.mm_quant23, movmagtc.mm_quant24
 FROM keymag INNER JOIN movmag ON keymag.codditt = movmag.codditt AND km_tipork = movmag.mm_tipork AND km_anno = movmag.mm_anno
   AND km_serie = movmag.mm_serie AND km_numdoc = movmag.mm_numdoc AND km_riga = movmag.mm_riga
   INNER JOIN testmag ON movmag.codditt = testmag.codditt AND movmag.mm_tipork = tm_tipork AND movmag.mm_anno = tm_anno
   AND movmag.mm_serie = tm_serie AND movmag.mm_numdoc = tm_numdoc
+  LEFT JOIN movmagtc ON movmag.codditt = movmagtc.codditt AND movmag.mm_tipork = movmagtc.mm_tipork AND movmag.mm_anno = movmagtc.mm_anno
+  AND movmag.mm_serie = movmagtc.mm_serie AND movmag.mm_numdoc = movmagtc.mm_numdoc AND movmag.mm_riga = movmagtc.mm_riga
 WHERE movmag.mm_cvnum <> 0;
