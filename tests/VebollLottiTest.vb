@@ -16,6 +16,7 @@ Public Class VebollLottiTest
 
   Private Sub Pulisci()
     Sql("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'VEBLOT1'")
+    Sql("DELETE FROM lotcprotc WHERE codditt = 'DEMO' AND apt_codart = 'VEBLOT1'")
     Sql("DELETE FROM tabciva WHERE tb_codciva = 9582")
   End Sub
 
@@ -98,6 +99,23 @@ Public Class VebollLottiTest
       Assert.Equal(6D, CLN__STD.NTSCDec(dtr2!ec_valore))
       Assert.Equal(2D, CLN__STD.NTSCDec(dtr3!ec_valore))
       Assert.Empty(lstMsg)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The stock by size of a lot of the row's article, as the save's lot check asks it (CLDVEBOLL.TrovaEsistDaLotproTC):
+  ''' with a job, only that job's stock counts (6 of job 7, not the 2 of job 8).
+  ''' </summary>
+  <Fact>
+  Public Sub EsistenzaLottoPerCommessa()
+    Try
+      NuovaRiga()
+      oCle.oCldBoll.ExecutePar("INSERT INTO lotcprotc (codditt, apt_codart, apt_magaz, apt_lotto, apt_commeca, apt_fase, apt_ubicaz, apt_esist01) VALUES" &
+                               " ('DEMO', 'VEBLOT1', 1, 3, 7, 0, ' ', @p0), ('DEMO', 'VEBLOT1', 1, 3, 8, 0, ' ', @p1)", CLE__APP.DBTIPO.DBAZI, 6D, 2D)
+      Assert.Equal(6D, oCle.oCldBoll.TrovaEsistDaLotproTC("DEMO", "VEBLOT1", 1, 1, 7, 3))
+      Assert.Equal(8D, oCle.oCldBoll.TrovaEsistDaLotproTC("DEMO", "VEBLOT1", 1, 1, 0, 3))
     Finally
       Pulisci()
     End Try

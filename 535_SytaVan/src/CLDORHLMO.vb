@@ -10,7 +10,7 @@ Imports SytaVan.CLN__STD
 Public Class CLDORHLMO
   Inherits CLD__BASE
 
-  ''' <summary>The columns of a MOVORD line as the zoom shows it (residual, proposed quantity, descriptions) and as the documents take it (the order's account and kind of note, xx_conto, xx_tipobf).</summary>
+  ''' <summary>The columns of a MOVORD line as the zoom shows it (residual, proposed quantity, descriptions, the sizes' quantities of its MOVORDTC row) and as the documents take it (the order's account and kind of note, xx_conto, xx_tipobf).</summary>
   Protected Overridable Function SelectRighe(ByVal strTipork As String) As String
     Dim strResiduo As String = If(strTipork = "W", "(movord.mo_quant - movord.mo_quaeva - movord.mo_quapre)", "(movord.mo_quant - movord.mo_quaeva)")
     Dim strSQL As String = "SELECT movord.*, 'N' AS xx_seleziona, td_conto AS xx_conto, td_tipobf AS xx_tipobf, td_datord AS xx_datord, td_annpar AS xx_annpar," &
@@ -21,7 +21,8 @@ Public Class CLDORHLMO
       " 'C' AS xx_flevasdaeva, ar_codtagl AS xx_codtagl"
     For i As Integer = 1 To 24
       Dim s As String = i.ToString("00")
-      strSQL &= ", (CASE WHEN movord.mo_quant" & s & " - movord.mo_quaeva" & s & " < 0 THEN 0 ELSE movord.mo_quant" & s & " - movord.mo_quaeva" & s & " END) AS xx_quadaeva" & s
+      strSQL &= ", movordtc.mo_quant" & s & ", movordtc.mo_quaeva" & s &
+        ", (CASE WHEN movordtc.mo_quant" & s & " - movordtc.mo_quaeva" & s & " < 0 THEN 0 ELSE movordtc.mo_quant" & s & " - movordtc.mo_quaeva" & s & " END) AS xx_quadaeva" & s
     Next
     strSQL &= " FROM movord" &
       " INNER JOIN testord ON testord.codditt = movord.codditt AND testord.td_tipork = movord.mo_tipork" &
@@ -31,7 +32,9 @@ Public Class CLDORHLMO
       " LEFT JOIN commess ON movord.codditt = commess.codditt AND movord.mo_commeca = commess.co_comme" &
       " LEFT JOIN tabappr ON artico.codditt = tabappr.codditt AND artico.ar_codappr = tabappr.tb_codappr" &
       " LEFT JOIN tabcage ON testord.codditt = tabcage.codditt AND testord.td_codagen = tabcage.tb_codcage" &
-      " LEFT JOIN tabmaga ON movord.codditt = tabmaga.codditt AND movord.mo_magaz = tabmaga.tb_codmaga"
+      " LEFT JOIN tabmaga ON movord.codditt = tabmaga.codditt AND movord.mo_magaz = tabmaga.tb_codmaga" &
+      " LEFT JOIN movordtc ON movordtc.codditt = movord.codditt AND movordtc.mo_tipork = movord.mo_tipork AND movordtc.mo_anno = movord.mo_anno" &
+      "   AND movordtc.mo_serie = movord.mo_serie AND movordtc.mo_numord = movord.mo_numord AND movordtc.mo_riga = movord.mo_riga"
     Return strSQL
   End Function
 

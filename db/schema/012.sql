@@ -81,6 +81,7 @@ ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_gesvar varchar(255);
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS codditt varchar(12);
 
 CREATE TABLE IF NOT EXISTS commess (codditt varchar(12), co_comme numeric(18,6), PRIMARY KEY (codditt, co_comme));
+ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_chiusa varchar(1);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_codarea numeric(18,6);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_coddest numeric(18,6);
 ALTER TABLE commess ADD COLUMN IF NOT EXISTS co_codprog numeric(18,6);

@@ -152,6 +152,7 @@ ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_codiva integer;
 ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_desiva varchar(255);
 ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_imponpe numeric(18,6);
 ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_impospe numeric(18,6);
+ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_impospeindet numeric(18,6);
 ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_nregiva integer;
 ALTER TABLE regriep ADD COLUMN IF NOT EXISTS ti_tregiva varchar(255);
 

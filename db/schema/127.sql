@@ -32,7 +32,6 @@ ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_anno numeric(18,6);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_codcauc integer;
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_numregi2 integer;
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_obbnpro varchar(1);
-ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipoprot varchar(255);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipreg varchar(255);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_tipreg2 varchar(255);
 ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_udatreg timestamp;
@@ -41,6 +40,7 @@ ALTER TABLE tabcauc ADD COLUMN IF NOT EXISTS tb_utipreg varchar(255);
 
 CREATE TABLE IF NOT EXISTS tabduri (codditt varchar(12));
 ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS codditt varchar(12);
+ALTER TABLE tabduri ADD COLUMN IF NOT EXISTS tb_tipoprot varchar(1);
 
 CREATE TABLE IF NOT EXISTS testmag (codditt varchar(12), tm_tipork varchar(255), tm_anno integer, tm_serie varchar(255), tm_numdoc integer, PRIMARY KEY (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc));
 ALTER TABLE testmag ADD COLUMN IF NOT EXISTS codditt varchar(12);

@@ -312,7 +312,8 @@ ALTER TABLE imprevmov ADD COLUMN IF NOT EXISTS ivm_vocecons varchar(255);
 ALTER TABLE imprevmov ADD COLUMN IF NOT EXISTS ivm_vocefatt varchar(255);
 
 CREATE TABLE IF NOT EXISTS mgautoconf (codditt varchar(12));
-ALTER TABLE mgautoconf ADD COLUMN IF NOT EXISTS mc_mgauto varchar(255);
+-- An automatic warehouse's code, joined to tabmaga.tb_codmaga (CLDVEBOLL.TrovaEsistDaLotproTC).
+ALTER TABLE mgautoconf ADD COLUMN IF NOT EXISTS mc_mgauto integer;
 
 CREATE TABLE IF NOT EXISTS modellidoc (codditt varchar(12), md_codice varchar(255), PRIMARY KEY (codditt, md_codice));
 ALTER TABLE modellidoc ADD COLUMN IF NOT EXISTS md_codice varchar(255);
@@ -702,9 +703,11 @@ ALTER TABLE testmagc ADD COLUMN IF NOT EXISTS tm_codtes6 integer;
 -- the two ambiguous, so they go.
 ALTER TABLE tabnuma DROP COLUMN IF EXISTS tb_ftfig;
 ALTER TABLE tabduri DROP COLUMN IF EXISTS tb_numtipo;
--- The parameters of a document's serial-number update (CLDVEBOLL, on save).
+-- The parameters of a document's serial-number update (CLDVEBOLL, on save), and the DDT kind that is no customer's return
+-- (CLDVEBOLL.ResoDaCliente).
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_agganmatr varchar(1);
 ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_agganmatrtpbf varchar(1);
+ALTER TABLE tabpecs ADD COLUMN IF NOT EXISTS tb_codtbpfarrm integer;
 -- ... and what it writes on the serial number (nnmatrics): the purchase and sale warranty ends (document date plus the article's
 -- ar_garacq / ar_garven months) and, on a new serial, its assistance type (0).
 ALTER TABLE nnmatrics ADD COLUMN IF NOT EXISTS rl_dtscadgaracq timestamp;
@@ -803,6 +806,8 @@ ALTER TABLE tabpeve ADD COLUMN IF NOT EXISTS tb_codstag integer;
 -- The subcontracting warehouse a new document's kind proposes (CLEVEBOLL.ProponiMagazzinoCLav): N none, S/M/O/P/Q which field.
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_magazcl varchar(1) DEFAULT 'N';
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;
+-- A kind with tb_tmagimp <> 0 may be an internal production load's; the lowest such is taken (CLDVEBOLL.GetTipoBfProdInterna).
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagimp integer DEFAULT 0;
 
 -- The users' codes of a row (mm_codutcn, table number 432), described by tb_desutcn (CLDVEBOLL's ValCodiceDb "TABUTCN").
 CREATE TABLE IF NOT EXISTS tabutcn (codditt varchar(12), tb_codutcn integer, PRIMARY KEY (codditt, tb_codutcn));

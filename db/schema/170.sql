@@ -73,6 +73,7 @@ CREATE TABLE IF NOT EXISTS supostc (spd_postid numeric(18,6));
 CREATE TABLE IF NOT EXISTS supostco (spc_opnome varchar(255));
 ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_postid integer;
 ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_riga numeric(18,6);
+ALTER TABLE supostco ADD COLUMN IF NOT EXISTS spc_riservato varchar(1) DEFAULT 'N';
 
 CREATE TABLE IF NOT EXISTS supostd (spd_idfile varchar(255));
 ALTER TABLE supostd ADD COLUMN IF NOT EXISTS spd_path varchar(255);

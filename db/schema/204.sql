@@ -68,7 +68,7 @@ ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_item numeric(18,6);
 ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_ncampo numeric(18,6);
 ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_quant1 numeric(18,6);
 ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_quant2 numeric(18,6);
-ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_result numeric(18,6);
+ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_result varchar(1);
 ALTER TABLE comtcon ADD COLUMN IF NOT EXISTS vt_valore varchar(255);
 
 CREATE TABLE IF NOT EXISTS keycoll (codditt varchar(12));
@@ -76,6 +76,7 @@ ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_anno numeric(18,6);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_annocoll numeric(18,6);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_fase numeric(18,6);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_numdoc numeric(18,6);
+ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_primario varchar(1);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_progrcoll numeric(18,6);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_riga numeric(18,6);
 ALTER TABLE keycoll ADD COLUMN IF NOT EXISTS cm_rigaa numeric(18,6);

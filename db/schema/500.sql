@@ -189,6 +189,7 @@ ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarqtapdis varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarqtapeva varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarquae varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarquaeva numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarsalcon varchar(1);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarvaldis varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarvaldisv varchar(255);
 ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_inarvalore varchar(255);

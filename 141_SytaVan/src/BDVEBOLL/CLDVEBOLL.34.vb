@@ -468,7 +468,7 @@ Partial Public Class CLDVEBOLL
                                  , " AND apt_magaz IN (", strMagazzini, ")")
             ' A zero value for job, lot or phase means that filter is not applied.
             If lCommeca <> 0 Then
-                strSQL = String.Concat(strSQL, " AND aptp_commeca = ", lCommeca.ToString)
+                strSQL = String.Concat(strSQL, " AND apt_commeca = ", lCommeca.ToString)
             End If
             If lLotto <> 0 Then
                 strSQL = String.Concat(strSQL, " AND apt_lotto = ", lLotto.ToString)
