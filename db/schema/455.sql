@@ -232,6 +232,8 @@ ALTER TABLE repratresi ADD COLUMN IF NOT EXISTS pr_imponibile numeric(18,6);
 ALTER TABLE repratresi ADD COLUMN IF NOT EXISTS pr_imposta numeric(18,6);
 ALTER TABLE repratresi ADD COLUMN IF NOT EXISTS pr_totpratica numeric(18,6);
 ALTER TABLE repratresi ADD COLUMN IF NOT EXISTS pr_datscad timestamp;
+-- The refund's kind, FRMRETOTA's return tab: '1' document (cash), '2' voucher, '3' card top-up, as FRMREGSRE prints the return.
+ALTER TABLE repratresi ADD COLUMN IF NOT EXISTS pr_tiporeso varchar(1);
 -- Fields of the cash point, department, documents and cash movements that the point of sale reads.
 ALTER TABLE tabrepc ADD COLUMN IF NOT EXISTS tb_stampd varchar(255);
 ALTER TABLE tabrere ADD COLUMN IF NOT EXISTS tb_flpresco varchar(1);
