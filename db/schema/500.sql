@@ -389,7 +389,7 @@ END $$;
 -- The save and delete procedures that CLDVEBOLL runs (the SQL Server stand-in turns "bussp_x a, b" into
 -- SELECT * FROM bussp_x(a, b)). Arguments in the order the code passes them.
 -- bussp_bsveboll9_fcancella(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company, TC module S/N):
--- deletes the document: its head (testmag, testmagc), rows (movmag, and movmagtc with the TC module), serial numbers
+-- deletes the document: its head (testmag, testmagc), rows (movmag and their keys keymag, and movmagtc with the TC module), serial numbers
 -- (movmatr), CONAI rows (movcona), subcontracting links (movcla), work centres (lavcent) and transport sheet (schetrasp); the order rows they took
 -- are given back (bussp_aggmovord9) and the stock progressives of the deleted rows' articles rebuilt without them.
 -- Returns the rows deleted.
@@ -413,6 +413,7 @@ BEGIN
    WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc
      AND COALESCE(mm_codart, '') <> '';
   PERFORM bussp_aggmovord9(p_tipork, p_anno, p_serie, p_numdoc, 1, p_ditta);
+  DELETE FROM keymag WHERE codditt = p_ditta AND km_tipork = p_tipork AND km_anno = p_anno AND km_serie = p_serie AND km_numdoc = p_numdoc;
   DELETE FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc;
   GET DIAGNOSTICS m = ROW_COUNT; n := n + m;
   PERFORM bussp_artpro_ricostruisci(p_ditta, p_inizeser, codart, magaz, fase) FROM fcancella_art;
@@ -423,7 +424,9 @@ BEGIN
 END $$;
 
 -- bussp_bsveboll9_faggiorn2(tipork, anno, serie, numdoc, flag, start of the year, price decimals, company): after the
--- document is written, brings the stock and order progressives up to it (bussp_aggartpro9, bussp_aggmovord9).
+-- document is written, makes the keys of its rows again (keymag from movmag, keyprb from movprb of a picking note, as
+-- 418 CLDMGRCAP.RicreaKeymag / RicreaKeyprb make them) and brings the stock and order progressives up to it
+-- (bussp_aggartpro9, bussp_aggmovord9).
 -- Returns the rows of the document.
 -- bussp_aggmovord9(tipork, anno, serie, numdoc, flag, company): the order rows (movord) the document's rows take
 -- (mm_ortipo .. mm_orriga) made again from all the stock rows that take them: fulfilled quantity and packages
@@ -518,6 +521,22 @@ CREATE OR REPLACE FUNCTION bussp_bsveboll9_faggiorn2(p_tipork text, p_anno numer
                                                      p_inizeser timestamp, p_ndec integer, p_ditta text)
 RETURNS integer LANGUAGE plpgsql AS $$
 BEGIN
+  DELETE FROM keymag WHERE codditt = p_ditta AND km_tipork = p_tipork AND km_anno = p_anno AND km_serie = p_serie AND km_numdoc = p_numdoc;
+  INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_magaz, km_aammgg, km_carscar, km_causale, km_codart, km_conto, km_fase, km_ubicaz)
+  SELECT movmag.codditt, movmag.mm_tipork, movmag.mm_anno, movmag.mm_serie, movmag.mm_numdoc, movmag.mm_riga, movmag.mm_magaz, testmag.tm_datdoc,
+         COALESCE(tabcaum.tb_esist, 0), movmag.mm_causale, movmag.mm_codart, testmag.tm_conto, COALESCE(movmag.mm_fase, 0), movmag.mm_ubicaz FROM movmag
+    INNER JOIN testmag ON movmag.codditt = testmag.codditt AND movmag.mm_tipork = testmag.tm_tipork AND movmag.mm_anno = testmag.tm_anno
+                      AND movmag.mm_serie = testmag.tm_serie AND movmag.mm_numdoc = testmag.tm_numdoc
+    LEFT JOIN tabcaum ON movmag.mm_causale = tabcaum.tb_codcaum
+   WHERE movmag.codditt = p_ditta AND movmag.mm_tipork = p_tipork AND movmag.mm_anno = p_anno AND movmag.mm_serie = p_serie AND movmag.mm_numdoc = p_numdoc;
+  DELETE FROM keyprb WHERE codditt = p_ditta AND km_tipork = p_tipork AND km_anno = p_anno AND km_serie = p_serie AND km_numdoc = p_numdoc;
+  INSERT INTO keyprb (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_magaz, km_carscar, km_codart, km_fase, km_ubicaz)
+  SELECT movprb.codditt, movprb.mm_tipork, movprb.mm_anno, movprb.mm_serie, movprb.mm_numdoc, movprb.mm_riga, movprb.mm_magaz,
+         COALESCE(tabcaum.tb_esist, 0), movprb.mm_codart, COALESCE(movprb.mm_fase, 0), movprb.mm_ubicaz FROM movprb
+    INNER JOIN testprb ON movprb.codditt = testprb.codditt AND movprb.mm_tipork = testprb.tm_tipork AND movprb.mm_anno = testprb.tm_anno
+                      AND movprb.mm_serie = testprb.tm_serie AND movprb.mm_numdoc = testprb.tm_numdoc
+    LEFT JOIN tabcaum ON movprb.mm_causale = tabcaum.tb_codcaum
+   WHERE movprb.codditt = p_ditta AND movprb.mm_tipork = p_tipork AND movprb.mm_anno = p_anno AND movprb.mm_serie = p_serie AND movprb.mm_numdoc = p_numdoc;
   PERFORM bussp_aggmovord9(p_tipork, p_anno, p_serie, p_numdoc, p_flag, p_ditta);
   PERFORM bussp_aggartpro9(p_tipork, p_anno, p_serie, p_numdoc, p_flag, p_inizeser, p_ndec, p_ditta);
   RETURN (SELECT count(*)::integer FROM movmag WHERE codditt = p_ditta AND mm_tipork = p_tipork AND mm_anno = p_anno AND mm_serie = p_serie AND mm_numdoc = p_numdoc);
