@@ -130,8 +130,8 @@ CREATE TABLE IF NOT EXISTS femovmag (codditt varchar(12));
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_aliq varchar(255);
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_anno integer;
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_codartbus varchar(255);
-ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_codivabus varchar(255);
-ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_contropbus varchar(255);
+ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_codivabus integer;
+ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_contropbus integer;
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_desart text;
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_fasebus integer;
 ALTER TABLE femovmag ADD COLUMN IF NOT EXISTS mm_importo numeric(18,2);
@@ -162,6 +162,7 @@ ALTER TABLE femovmagex ADD COLUMN IF NOT EXISTS mme_tipork varchar(255);
 CREATE TABLE IF NOT EXISTS femovmagscon (codditt varchar(12));
 ALTER TABLE femovmagscon ADD COLUMN IF NOT EXISTS mms_anno integer;
 ALTER TABLE femovmagscon ADD COLUMN IF NOT EXISTS mms_numdoc integer;
+ALTER TABLE femovmagscon ADD COLUMN IF NOT EXISTS mms_riga integer;
 ALTER TABLE femovmagscon ADD COLUMN IF NOT EXISTS mms_serie varchar(255);
 ALTER TABLE femovmagscon ADD COLUMN IF NOT EXISTS mms_tipork varchar(255);
 

@@ -69,6 +69,8 @@ ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_descr text;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fase integer;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_fcorrlt numeric(18,6);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_livmindb numeric(18,6);
+-- The stock warehouse of a phase: 141 CLDVEBOLL.Nufe_ApriCorpoFattElettr (CLDVEBOLL.33) gives it to an e-invoice row of a phase-managed article.
+ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_magstock integer;
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_makebuy numeric(18,6);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_opnome varchar(255);
 ALTER TABLE artfasi ADD COLUMN IF NOT EXISTS af_rrfence numeric(18,6);
