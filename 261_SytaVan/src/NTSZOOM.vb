@@ -347,12 +347,14 @@ Public Module NTSZOOM
         lstPar.Add(v)
       Next
       ' The orders' zoom (ZOOMTESTORD): its callers hand the orders they may take as a condition on testord in strDescr,
-      ' and read the orders picked back whole (their td_ columns) in oParam.
+      ' and read the orders picked back whole (their td_ columns) in oParam; so does the receipts' zoom of a figurative invoice
+      ' (ZOOMTESTMAG given strDatreg, which FRMVEBOLL's "Aggiungi Corrispettivo a Fattura Figurativa" alone hands it).
+      Dim bInteri As Boolean = strTab = "testord" OrElse (strTab = "testmag" AndAlso NTSCStr(ValoreParam(oParam, "strDatreg")) <> "")
       Dim strOrdine As String = " ORDER BY " & String.Join(", ", lstCol.GetRange(0, nChiave))
-      If strTab = "testord" AndAlso NTSCStr(ValoreParam(oParam, "strDescr")).Trim <> "" Then lstWhere.Add("(" & NTSCStr(ValoreParam(oParam, "strDescr")) & ")")
+      If bInteri AndAlso NTSCStr(ValoreParam(oParam, "strDescr")).Trim <> "" Then lstWhere.Add("(" & NTSCStr(ValoreParam(oParam, "strDescr")) & ")")
       Dim strSQL As String = " FROM " & strTab
       If lstWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", lstWhere)
-      If strTab = "testord" Then
+      If bInteri Then
         ' The orders read once, whole; the list shows their key and descriptions.
         dttOrdini = oCld.OpenRecordsetPar("SELECT *" & strSQL & strOrdine, CLE__APP.DBTIPO.DBAZI, lstPar.ToArray)
         dtt = dttOrdini.DefaultView.ToTable(False, lstCol.ToArray)
