@@ -338,9 +338,6 @@ Public Class VebollContoLavoroTest
       Dim dtt As DataTable = Leggi("SELECT mc_flevas, mc_inquant FROM movcla WHERE codditt = 'DEMO' AND mc_carscar = 1 AND mc_innum = @p0 AND mc_inserie = @p1", lCarico, Serie)
       Assert.Equal(1, dtt.Rows.Count)
       Assert.Equal("N", CLN__STD.NTSCStr(dtt.Rows(0)!mc_flevas))
-      ' The stock key of the load's row, as the database keeps it for movmag.
-      Sql("INSERT INTO keymag (codditt, km_tipork, km_anno, km_serie, km_numdoc, km_riga, km_codart, km_magaz, km_fase, km_carscar, km_commeca, km_conto) " &
-          "VALUES ('DEMO', 'B', @p0, @p1, @p2, 1, 'VEB523C', 9523, 0, 1, 0, @p3)", Anno, Serie, lCarico, Cliente)
       Nuovo(9523, 9523, "VEB523P", 1)
       Dim dtrM As DataRow = oCle.dttMOVCLA.NewRow
       dtrM!mc_incodart = "VEB523C"

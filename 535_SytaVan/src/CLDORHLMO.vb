@@ -19,8 +19,11 @@ Public Class CLDORHLMO
       " tb_desmaga AS xx_magaz, co_descr1 AS xx_commeca, movord.mo_prezzo AS xx_prezzonetto," &
       " '' AS xx_articopadre, '' AS xx_desarticopadre, " & strResiduo & " AS xx_quadaeva, " & strResiduo & " AS xx_qtares," &
       " 'C' AS xx_flevasdaeva, ar_codtagl AS xx_codtagl"
+    ' The size row's keys under names of their own, so that a condition on movord's columns stays unambiguous.
+    Dim strTc As String = "SELECT codditt AS tc_codditt, mo_tipork AS tc_tipork, mo_anno AS tc_anno, mo_serie AS tc_serie, mo_numord AS tc_numord, mo_riga AS tc_riga"
     For i As Integer = 1 To 24
       Dim s As String = i.ToString("00")
+      strTc &= ", mo_quant" & s & ", mo_quaeva" & s
       strSQL &= ", movordtc.mo_quant" & s & ", movordtc.mo_quaeva" & s &
         ", (CASE WHEN movordtc.mo_quant" & s & " - movordtc.mo_quaeva" & s & " < 0 THEN 0 ELSE movordtc.mo_quant" & s & " - movordtc.mo_quaeva" & s & " END) AS xx_quadaeva" & s
     Next
@@ -33,8 +36,8 @@ Public Class CLDORHLMO
       " LEFT JOIN tabappr ON artico.codditt = tabappr.codditt AND artico.ar_codappr = tabappr.tb_codappr" &
       " LEFT JOIN tabcage ON testord.codditt = tabcage.codditt AND testord.td_codagen = tabcage.tb_codcage" &
       " LEFT JOIN tabmaga ON movord.codditt = tabmaga.codditt AND movord.mo_magaz = tabmaga.tb_codmaga" &
-      " LEFT JOIN movordtc ON movordtc.codditt = movord.codditt AND movordtc.mo_tipork = movord.mo_tipork AND movordtc.mo_anno = movord.mo_anno" &
-      "   AND movordtc.mo_serie = movord.mo_serie AND movordtc.mo_numord = movord.mo_numord AND movordtc.mo_riga = movord.mo_riga"
+      " LEFT JOIN (" & strTc & " FROM movordtc) movordtc ON movordtc.tc_codditt = movord.codditt AND movordtc.tc_tipork = movord.mo_tipork" &
+      "   AND movordtc.tc_anno = movord.mo_anno AND movordtc.tc_serie = movord.mo_serie AND movordtc.tc_numord = movord.mo_numord AND movordtc.tc_riga = movord.mo_riga"
     Return strSQL
   End Function
 

@@ -767,6 +767,11 @@ namespace SqlServerStandIn
                 if (p < 0 || !t[p].Op("(")) continue;
                 int c = Close(t, p);
                 var name = k.Lower;
+                if (name == "isnull")    // ISNULL(x, ''): '' is x's blank (setup.sql), 1900-01-01 for a date
+                {
+                    var ia = SplitTop(t, p + 1, c).Select(r => Emit(t, r.from, r.to).Trim()).ToList();
+                    if (ia.Count == 2 && ia[1] == "''" && !ia[0].StartsWith("'")) { Splice(t, i, c, "coalesce(" + ia[0] + ", mssql_blank(" + ia[0] + "))"); continue; }
+                }
                 if (Renames.TryGetValue(name, out var pg)) { t[i] = new Tok(Kind.Word, pg); continue; }
                 switch (name)
                 {

@@ -24,6 +24,10 @@ CREATE OR REPLACE FUNCTION mssql_intboolne(integer, boolean) RETURNS boolean
 -- A date compared with '' (the translator types that literal as text): SQL Server reads '' as 1900-01-01.
 CREATE OR REPLACE FUNCTION mssql_totimestamp(text) RETURNS timestamp
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT CASE WHEN trim($1) = '' THEN timestamp '1900-01-01' ELSE $1::timestamp END $$;
+-- ISNULL(x, ''): the '' takes x's type, as SQL Server converts it (the translator's mssql_blank(x)).
+CREATE OR REPLACE FUNCTION mssql_blank(timestamp) RETURNS timestamp LANGUAGE sql IMMUTABLE AS $$ SELECT timestamp '1900-01-01' $$;
+CREATE OR REPLACE FUNCTION mssql_blank(numeric) RETURNS numeric LANGUAGE sql IMMUTABLE AS $$ SELECT 0::numeric $$;
+CREATE OR REPLACE FUNCTION mssql_blank(text) RETURNS text LANGUAGE sql IMMUTABLE AS $$ SELECT ''::text $$;
 CREATE OR REPLACE FUNCTION mssql_tseq(timestamp, text) RETURNS boolean
   LANGUAGE sql IMMUTABLE STRICT AS $$ SELECT $1 = mssql_totimestamp($2) $$;
 CREATE OR REPLACE FUNCTION mssql_tsne(timestamp, text) RETURNS boolean
