@@ -43,12 +43,12 @@ Public Class VebollNuovoDaFeTest
     Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag) VALUES (@p0, @p1, 'C', 'Cliente FE 119', @p2)", Ditta, Cliente, Cod)
     Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_gesfasi) VALUES (@p0, @p1, 'Articolo FE 119', 'PZ', @p2, 'N', 'N')", Ditta, Articolo, Cod)
     Sql("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga) VALUES (@p0, @p1, 'Magazzino 119')", Ditta, Cod)
-    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 119', -1, 1, 0, 0, 0, 'N', 'V')", Ditta, Cod)
+    Sql("INSERT INTO tabcaum (codditt, tb_codcaum, tb_descaum, tb_esist, tb_scacli, tb_causec, tb_codcacalv, tb_codcacadd, tb_testci, tb_tipcaum) VALUES (@p0, @p1, 'Vendita 119', -1, 1, 0, 0, 0, ' ', 'V')", Ditta, Cod)
     Sql("INSERT INTO tabtpbf (codditt, tb_codtpbf, tb_destpbf, tb_tcaumag, tb_tmagazz) VALUES (@p0, @p1, 'Fattura 119', @p1, @p1)", Ditta, Cod)
     Sql("INSERT INTO tabpaga (tb_codpaga, tb_despaga, tb_tippaga, tb_decpaga, tb_numrate, tb_gioiniz, tb_gioiniz2, tb_gioperi, tb_giofiss, tb_mesees1, tb_mesees2, tb_prirata, tb_flcondp, tb_shiftm, tb_ggcalend) " &
         "VALUES (@p0, 'Pagamento 119', 2, 1, 1, 30, 0, 0, 0, 0, 0, '0', 'N', 'N', ' ')", Cod)
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-    Sql("INSERT INTO fetestmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datadoc, tm_tipodoc, tm_numerodoc) VALUES (@p0, '+', @p1, @p2, 1, @p3, @p4, 'TD01', 'FE119/1')",
+    Sql("INSERT INTO fetestmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datadoc, tm_tipodoc, tm_numerodoc, tm_divisa) VALUES (@p0, '+', @p1, @p2, 1, @p3, @p4, 'TD01', 'FE119/1', 'EUR')",
         Ditta, Anno, Serie, Cliente, Today.AddDays(-1))
     Sql("INSERT INTO femovmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codartbus, mm_desart, mm_quant, mm_unmis, mm_przun, mm_prztot, mm_aliq, mm_codivabus, mm_fasebus)" &
         " VALUES (@p0, '+', @p1, @p2, 1, 1, @p3, 'Riga FE 119', 3, 'PZ', 10, 30, '22', @p4, 0)", Ditta, Anno, Serie, Articolo, Cod)
@@ -56,7 +56,8 @@ Public Class VebollNuovoDaFeTest
 
   ''' <summary>
   ''' New invoice for the customer, "Nuovo da FE", the customer's e-invoice chosen in FRMVENUFE and Prosegui: the window's
-  ''' grid of the e-invoice's rows holds its row, with the article, quantity and the document's warehouse; Annulla leaves.
+  ''' grid of the e-invoice's rows holds its row, with the article, quantity and the document's warehouse; Conferma brings it into
+  ''' the document.
   ''' </summary>
   <Fact>
   Public Sub NuovoDaFe_Prosegui_RigaDellaFatturaElettronica()
@@ -108,10 +109,14 @@ Public Class VebollNuovoDaFeTest
                                            lstRighe.Add(CLN__STD.NTSCStr(dtr!xx_fedesart) & "|" & CLN__STD.NTSCDec(dtr!xx_fequant).ToString & "|" & CLN__STD.NTSCInt(dtr!xx_femagaz).ToString)
                                          Next
                                        End If
+                                       ' Conferma goes on; the file of its notes is not opened.
+                                       op.AllaDomanda = Sub(b) If op.lstTesti.Count > nMsg + 1 Then op.Risposta = DialogResult.No
+                                       fe.cmdConferma.PerformClick()
+                                       Application.DoEvents()
                                      Catch ex As Exception
                                        strErr = ex.ToString
                                      Finally
-                                       fe.cmdAnnulla.PerformClick()
+                                       If f.Visible Then fe.cmdAnnulla.PerformClick()
                                      End Try
                                      Exit For
                                    End If
@@ -122,11 +127,16 @@ Public Class VebollNuovoDaFeTest
         End Using
         Application.DoEvents()
         Assert.Null(strErr)
-        ' Only the question of the orders' auto-link, which Prosegui asks (no open orders here), and Annulla's.
         Dim lstMsg As List(Of String) = op.lstTesti.Skip(nMsg).ToList
-        Assert.True(lstMsg.Count = 2 AndAlso lstMsg(0).StartsWith("L'autocollegamento") AndAlso lstMsg(1).StartsWith("Confermi di uscire"), String.Join(" | ", lstMsg))
+        ' Only the question of the orders' auto-link, which Prosegui asks (no open orders here), and Conferma's two.
+        Assert.True(lstMsg.Count = 3 AndAlso lstMsg(0).StartsWith("L'autocollegamento") AndAlso lstMsg(1).EndsWith("Proseguire?") AndAlso
+                    lstMsg(2).StartsWith("Visualizzare il file"), String.Join(" | ", lstMsg))
         Assert.Equal(New String() {Articolo}, lstCodart.ToArray)
         Assert.Equal(New String() {"Riga FE 119|3|" & Cod.ToString}, lstRighe.ToArray)
+        ' Conferma: the row is the new document's.
+        Dim dttEc As DataTable = frm.oCleBoll.dttEC
+        Assert.Equal(New String() {Articolo & "|3"}, dttEc.Rows.Cast(Of DataRow).Where(Function(r) r.RowState <> DataRowState.Deleted) _
+                     .Select(Function(r) CLN__STD.NTSCStr(r!ec_codart) & "|" & CLN__STD.NTSCDec(r!ec_quant).ToString).ToArray)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

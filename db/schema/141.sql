@@ -100,6 +100,14 @@ ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_anno integer;
 ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_numdoc integer;
 ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_serie varchar(255);
 ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_tipork varchar(255);
+-- The e-invoice's VAT summary, as FRMVENUFE's grid shows it and the import of its rows checks it (CLEVEBOLL.Nufe_ImportazioneRighe).
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_codivabus integer;
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_aliq numeric(18,6);
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_natura varchar(255);
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_imponib numeric(18,6);
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_iva numeric(18,6);
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_esigib varchar(255);
+ALTER TABLE fedatiiva ADD COLUMN IF NOT EXISTS ri_arrotond numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS fedatimonof (codditt varchar(12));
 ALTER TABLE fedatimonof ADD COLUMN IF NOT EXISTS rf_anno integer;
@@ -193,6 +201,10 @@ ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_tipodoc varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_tipork varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_tiporkorig varchar(255);
 ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_ultagg timestamp;
+-- The e-invoice's payment, currency and total, which the import of its rows reads from the row chosen (CLEVEBOLL.Nufe_ImportazioneRighe).
+ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_codpaga integer;
+ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_divisa varchar(3);
+ALTER TABLE fetestmag ADD COLUMN IF NOT EXISTS tm_totdoc numeric(18,6);
 
 CREATE TABLE IF NOT EXISTS imdistrc (codditt varchar(12));
 ALTER TABLE imdistrc ADD COLUMN IF NOT EXISTS idc_accodattc varchar(255);
