@@ -56,7 +56,7 @@ Public Class MgschcFormTest
   End Sub
 
   ''' <summary>Runs azione on the grid window FRMMGGRCF once the screen has opened it (ShowDialog), then closes it.</summary>
-  Private Class SuGriglia
+  Friend Class SuGriglia
     Implements IDisposable
     Private WithEvents tmr As New Timer With {.Interval = 150}
     Private ReadOnly azione As Action(Of Object)

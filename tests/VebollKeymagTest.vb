@@ -45,38 +45,6 @@ Public Class VebollKeymagTest
     Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
   End Sub
 
-  ''' <summary>Runs azione on the grid window FRMMGGRCF once FRMMGSCHC has opened it (ShowDialog), then closes it.</summary>
-  Private Class SuGriglia
-    Implements IDisposable
-    Private WithEvents tmr As New Timer With {.Interval = 150}
-    Private ReadOnly azione As Action(Of Object)
-    Public exAzione As Exception
-
-    Public Sub New(ByVal a As Action(Of Object))
-      azione = a
-      tmr.Start()
-    End Sub
-
-    Private Sub tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmr.Tick
-      Dim frm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "FRMMGGRCF" AndAlso f.Visible)
-      If frm Is Nothing Then Return
-      tmr.Stop()
-      Try
-        azione(frm)
-      Catch ex As Exception
-        exAzione = ex
-      Finally
-        If frm.Visible Then frm.Close()
-      End Try
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      tmr.Stop()
-      tmr.Dispose()
-      If exAzione IsNot Nothing Then Throw New Exception("FRMMGGRCF: " & exAzione.Message, exAzione)
-    End Sub
-  End Class
-
   ''' <summary>
   ''' The card of the customer in FRMMGSCHC (the customers from Cliente to Cliente, the year Anno), as tlbStampaGriglia shows
   ''' it: its rows, or Nothing when the window says there are no movements.
@@ -92,7 +60,7 @@ Public Class VebollKeymagTest
         frm.edAlconto.Text = Cliente.ToString
         frm.edDadata.Text = "01/01/" & Anno
         frm.edAldata.Text = "31/12/" & Anno
-        Using g As New SuGriglia(Sub(f)
+        Using g As New MgschcFormTest.SuGriglia(Sub(f)
                                    dtt = TryCast(DirectCast(f.dcGrcf, BindingSource).DataSource, DataTable)
                                    strLetto = f.lbTot.Text
                                  End Sub)
