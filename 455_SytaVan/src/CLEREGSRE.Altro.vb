@@ -985,13 +985,18 @@ Partial Public Class CLEREGSRE
         Return NTSCInt(dtt.Rows(0)!maxnum) + 1
     End Function
 
-    ''' <summary>The customer's data into a return practice row.</summary>
+    ''' <summary>The customer's data into a return practice row; for a known customer also its name as the company name
+    ''' (pr_ragsoc) and its tax codes, which the window shows and Genera needs. The generic customer's are typed there.</summary>
     Public Overridable Sub CompilaDatiClientePraticaReso(ByVal dr As DataRow)
         If dttClie.Rows.Count = 0 Then Return
         Dim drC As DataRow = dttClie.Rows(0)
         For Each c As String In {"conto", "descr1", "indir", "cap", "citta", "prov", "telef", "email"}
             If dr.Table.Columns.Contains("pr_" & c) AndAlso dttClie.Columns.Contains("an_" & c) Then dr("pr_" & c) = drC("an_" & c)
         Next
+        If NTSCInt(drC!an_conto) = lClienteGenerico Then Return
+        dr!pr_ragsoc = drC!an_descr1
+        dr!pr_codfis = drC!an_codfis
+        dr!pr_pariva = drC!an_pariva
     End Sub
 
     ''' <summary>Whether a transport sheet can be opened: the order needs a customer other than the generic one.</summary>

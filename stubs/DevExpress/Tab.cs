@@ -40,7 +40,7 @@ namespace DevExpress.XtraTab
 
     public class XtraTabPage : TabPage
     {
-        bool pageVisible = true;
+        bool pageVisible = true, pageEnabled = true;
         internal XtraTabControl OwnerTab;
         public XtraTabPage() { }
         public XtraTabPage(string text) : base(text) { }
@@ -49,8 +49,10 @@ namespace DevExpress.XtraTab
         public Image Image { get; set; }
         public DefaultBoolean ShowCloseButton { get; set; }
         public XtraTabControl TabControl { get { return OwnerTab ?? Parent as XtraTabControl; } }
-        /// <summary>A disabled page can't be picked; PageEnabled is the page's Enabled (the code sets either).</summary>
-        public bool PageEnabled { get { return Enabled; } set { Enabled = value; } }
+        /// <summary>A disabled page can't be picked and its header is greyed; the controls on it keep their own Enabled.</summary>
+        public bool PageEnabled { get { return pageEnabled; } set { pageEnabled = value; TabControl?.Invalidate(); } }
+        /// <summary>A page's Enabled is its PageEnabled (the code sets either).</summary>
+        public new bool Enabled { get { return PageEnabled; } set { PageEnabled = value; } }
         /// <summary>A hidden page leaves the tab strip and comes back at its place; it stays in the control's TabPages,
         /// at its index, as the platform's does.</summary>
         public bool PageVisible
@@ -98,7 +100,14 @@ namespace DevExpress.XtraTab
         TabPage lastPage;
         bool reverting;
         bool moving;
-        public XtraTabControl() { TabPages = new XtraTabPageCollection(this); }
+        public XtraTabControl() { TabPages = new XtraTabPageCollection(this); DrawMode = TabDrawMode.OwnerDrawFixed; }
+        /// <summary>The header of a disabled page is drawn greyed.</summary>
+        protected override void OnDrawItem(DrawItemEventArgs e)
+        {
+            var page = e.Index >= 0 && e.Index < base.TabPages.Count ? base.TabPages[e.Index] as XtraTabPage : null;
+            if (page != null) TextRenderer.DrawText(e.Graphics, page.Text, Font, e.Bounds, page.PageEnabled ? ForeColor : SystemColors.GrayText);
+            base.OnDrawItem(e);
+        }
         /// <summary>All the pages, hidden ones included, at the indexes the code gives them.</summary>
         public new XtraTabPageCollection TabPages { get; private set; }
         /// <summary>Puts page on the tab strip when it is visible (at its place among the pages shown), takes it off when not.</summary>
