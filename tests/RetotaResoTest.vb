@@ -9,18 +9,20 @@ Public Class RetotaResoTest
   Private ReadOnly t As New RegsreFormTest
   Private Const CLIENTE2 As Integer = 92019012
 
-  ''' <summary>A voucher refund, picked among the refunds shown: the practice keeps pr_tiporeso '2'.</summary>
+  ''' <summary>A voucher refund, picked among the refunds shown: the return is a stock transfer note (Z), the practice keeps pr_tiporeso '2'.</summary>
   <Fact>
   Public Sub Reso_Buono_PraticaConTipoReso2()
     Dim bVisibile As Boolean = False
+    Dim strTipork As String = ""
     Dim strTiporeso As String = Reso(RegsreFormTest.CLIENTE, Sub(w)
                                                                 Digita(w.edPr_ragsoc, "Cliente reso 201")
                                                                 Digita(w.edPr_codfis, "RSSMRA80A01F205X")
                                                                 bVisibile = CBool(w.opBuono.Visible)
                                                                 Clicca(w.opBuono, 10)
-                                                              End Sub, Nothing)
+                                                              End Sub, Sub(oBoll) strTipork = NTSCStr(oBoll.dttET.Rows(0)!et_tipork))
     Assert.True(bVisibile)
     Assert.Equal("2", strTiporeso)
+    Assert.Equal("Z", strTipork)
   End Sub
 
   ''' <summary>
@@ -86,7 +88,7 @@ Public Class RetotaResoTest
                                                      ' expiry check); behind it (as RegsreFormTest saves) its data class writes it and the sale goes on.
                                                      Dim oBoll As CLEVEBOLL = w.oCleGsre.oCleBoll
                                                      bSalvato = oBoll.oCldBoll.SalvaDocumento(oBoll.dsShared, "N", False, False, False) AndAlso CBool(w.oCleGsre.DocumentoScritto(False))
-                                                     If bSalvato AndAlso salvato IsNot Nothing Then salvato(oBoll)
+                                                     If bSalvato Then salvato(oBoll)
                                                    Finally
                                                      f.Close()
                                                    End Try
