@@ -61,6 +61,23 @@ Public Class VebollFatturaFigurativaTest
         " VALUES (@p0, 'C', @p1, @p2, 85, 1, 'D', 'Venduto al banco 120', 'PZ', @p3, @p3, 2, 50, 100, @p3, 'S')", Ditta, Anno, Serie, Cod)
   End Sub
 
+  ''' <summary>A new invoice of the figurative series for the customer.</summary>
+  Private Function NuovaFattura(ByRef host As Form) As Object
+    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+    frm.cbTipoDoc.SelectedValue = "A"
+    frm.edAnnoDoc.Text = Anno.ToString
+    frm.edSerieDoc.Text = Serie
+    frm.edNumDoc.Text = "0"
+    frm.tlbNuovo.PerformClick()
+    Dim dtrET As DataRow = frm.oCleBoll.dttET.Rows(0)
+    dtrET!et_conto = Cliente
+    dtrET!et_magaz = Cod
+    dtrET!et_causale = Cod
+    dtrET!et_tipobf = Cod
+    Application.DoEvents()
+    Return frm
+  End Function
+
   ''' <summary>
   ''' A new invoice of the figurative series for the customer, "Aggiungi Corrispettivo a Fattura Figurativa": the zoom lists the
   ''' customer's receipts only, not its DDT; receipt 85 picked comes in as a row of its VAT (100 at 22%) citing it, and its
@@ -73,18 +90,8 @@ Public Class VebollFatturaFigurativaTest
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        frm = ApriDietroLicenza(New FRMVEBOLL, host)
-        frm.cbTipoDoc.SelectedValue = "A"
-        frm.edAnnoDoc.Text = Anno.ToString
-        frm.edSerieDoc.Text = Serie
-        frm.edNumDoc.Text = "0"
-        frm.tlbNuovo.PerformClick()
+        frm = NuovaFattura(host)
         Dim oCle As CLEVEBOLL = frm.oCleBoll
-        oCle.dttET.Rows(0)!et_conto = Cliente
-        oCle.dttET.Rows(0)!et_magaz = Cod
-        oCle.dttET.Rows(0)!et_causale = Cod
-        oCle.dttET.Rows(0)!et_tipobf = Cod
-        Application.DoEvents()
         Assert.True(CBool(frm.tlbAggCorrFF.Visible))
         Using z As New SceltaDaZoom("tm_numdoc", "85")
           frm.tlbAggCorrFF.PerformClick()
@@ -99,6 +106,35 @@ Public Class VebollFatturaFigurativaTest
         Assert.Equal("Venduto al banco 120", CLN__STD.NTSCStr(aRighe(1)!ec_descr))
         Assert.Equal(2D, CLN__STD.NTSCDec(aRighe(1)!ec_quant))
         Assert.Equal(CLN__STD.NTSCInt(aRighe(0)!ec_riga), CLN__STD.NTSCInt(aRighe(1)!ec_misura3))
+        Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Both receipts picked (86 with a sold row of its own too): the rows come in numbered 1 to 4, each receipt's row followed by
+  ''' its sold row, which points (ec_misura3) at the receipt's row.
+  ''' </summary>
+  <Fact>
+  Public Sub AggiungiCorrispettivo_DueRicevute_RigheNumerate()
+    Prepara()
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_prezzo, mm_valore, mm_codiva, mm_stasino)" &
+        " VALUES (@p0, 'C', @p1, @p2, 86, 1, 'D', 'Venduto al banco 86', 'PZ', @p3, @p3, 1, 100, 100, @p3, 'S')", Ditta, Anno, Serie, Cod)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovaFattura(host)
+        Using z As New SceltaDaZoom("tm_numdoc", "85", "86")
+          frm.tlbAggCorrFF.PerformClick()
+        End Using
+        Application.DoEvents()
+        Dim aRighe() As DataRow = DirectCast(frm.oCleBoll.dttEC, DataTable).Rows.Cast(Of DataRow).ToArray
+        Assert.Equal(New Integer() {1, 2, 3, 4}, aRighe.Select(Function(r) CLN__STD.NTSCInt(r!ec_riga)).ToArray)
+        Assert.Equal(New Integer() {0, 1, 0, 3}, aRighe.Select(Function(r) CLN__STD.NTSCInt(r!ec_misura3)).ToArray)
         Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)

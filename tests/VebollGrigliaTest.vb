@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' 141: the rows grid of the sales documents window FRMVEBOLL, opened behind the purchase check as RunChild does next:
-''' the keys pressed while a cell of it is edited.
+''' the keys pressed while a cell of it is edited, and its rows copied and pasted.
 ''' </summary>
 Public Class VebollGrigliaTest
   Private Const Serie As String = "GQ"
@@ -186,6 +186,41 @@ Public Class VebollGrigliaTest
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Sql("DELETE FROM comuni WHERE co_codcomu = 'Z97441'")
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The DDT's two rows (an order of two rows) ticked in Sel., Copia riga then Incolla righe on the rows' grid: the copies come in
+  ''' after them as rows 3 and 4.
+  ''' </summary>
+  <Fact>
+  Public Sub IncollaRighe_DueRigheCopiate_NumeriSeguenti()
+    Prepara()
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 1, 2, 'VEBGQA', 'Articolo griglia', 'PZ', 0, 9744, 2, 10, 20, 9744, 0, 0, 'C')", Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDaOrdine(host)
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        frm.Activate()
+        frm.grRighe.Focus()
+        frm.grvRighe.FocusedRowHandle = 0
+        ' Sel. ticked on both rows (the grid's check column reads as read-only here: its value is set as a tick sets it).
+        frm.grvRighe.SetRowCellValue(0, "xx_sel", "S")
+        frm.grvRighe.SetRowCellValue(1, "xx_sel", "S")
+        frm.tlbCopiaRiga.PerformClick()
+        frm.tlbIncollaRiga.PerformClick()
+        Application.DoEvents()
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.Equal(New Integer() {1, 2, 3, 4}, oCle.dttEC.Select().Select(Function(r) CLN__STD.NTSCInt(r!ec_riga)).ToArray)
+        Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()
       End Try
     End Using

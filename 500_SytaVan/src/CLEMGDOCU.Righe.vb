@@ -61,13 +61,39 @@ Partial Public Class CLEMGDOCU
   Protected Overridable Sub RigaAggiunta_CORPO(ByVal sender As Object, ByVal e As DataRowChangeEventArgs)
     If e.Action <> DataRowAction.Add Then Exit Sub
     If nInSetFields = 0 AndAlso dttET IsNot Nothing AndAlso dttET.Rows.Count > 0 Then SettaDatiTestaRiga(e.Row, 0)
-    If Not bModTCO OrElse dttECTC Is Nothing OrElse dttECTC.Select("ec_riga = " & NTSCInt(e.Row!ec_riga)).Length > 0 Then Exit Sub
+    If Not bModTCO OrElse dttECTC Is Nothing OrElse NTSCInt(e.Row!ec_riga) = 0 OrElse dttECTC.Select("ec_riga = " & NTSCInt(e.Row!ec_riga)).Length > 0 Then Exit Sub
     Dim dtrTc As DataRow = dttECTC.NewRow
     For Each strCol As String In New String() {"codditt", "ec_tipork", "ec_anno", "ec_serie", "ec_numdoc", "ec_riga"}
       If dttECTC.Columns.Contains(strCol) Then dtrTc(strCol) = e.Row(strCol)
     Next
     dttECTC.Rows.Add(dtrTc)
   End Sub
+
+  ''' <summary>
+  ''' A row added to CORPO with no number (Rows.Add raises no TableNewRow) takes the company, the key of the head and the
+  ''' next row number when its company is set (the callers set codditt first on a new row), and then its CORPOTC row.
+  ''' </summary>
+  Public Overridable Function AfterColUpdate_CORPO_codditt(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
+    If NTSCInt(e.Row!ec_riga) <> 0 OrElse dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return True
+    Dim dtrT As DataRow = dttET.Rows(0)
+    Dim nRiga As Integer = 0
+    For Each r As DataRow In dttEC.Rows
+      If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nRiga Then nRiga = NTSCInt(r!ec_riga)
+    Next
+    nInSetFields += 1
+    Try
+      e.Row!codditt = strDittaCorrente
+      e.Row!ec_tipork = dtrT!et_tipork
+      e.Row!ec_anno = dtrT!et_anno
+      e.Row!ec_serie = dtrT!et_serie
+      e.Row!ec_numdoc = dtrT!et_numdoc
+      e.Row!ec_riga = nRiga + 1
+      RigaAggiunta_CORPO(sender, New DataRowChangeEventArgs(e.Row, DataRowAction.Add))
+    Finally
+      nInSetFields -= 1
+    End Try
+    Return True
+  End Function
 
   ''' <summary>
   ''' Saves row nRow (its index in dttEC, or the row itself): with bDelete the row is checked

@@ -628,7 +628,7 @@ Partial Public Class CLEMGDOCU
       Dim aOrig() As Object = dtr.ItemArray
       Dim dQuantOrig As Decimal = NTSCDec(dtr!ec_quant), dColliOrig As Decimal = NTSCDec(dtr!ec_colli)
       Dim dtrTcOrig As DataRow = Nothing
-      If bTC AndAlso dttECTC.Columns.Contains("ec_riga") Then
+      If bTC AndAlso dttECTC IsNot Nothing AndAlso dttECTC.Columns.Contains("ec_riga") Then
         Dim aTc() As DataRow = dttECTC.Select("ec_riga = " & NTSCInt(dtr!ec_riga))
         If aTc.Length > 0 Then dtrTcOrig = aTc(0)
       End If

@@ -20,7 +20,8 @@ Partial Public Class CLEMGDOCU
   Public dttETC As DataTable
   Public dttEC As DataTable
   Public dttECIMP As DataTable = New DataTable
-  Public dttECTC As DataTable = New DataTable
+  ''' <summary>The rows' sizes (CORPOTC) with the sizes-and-colours module, else Nothing (as the screens test it).</summary>
+  Public dttECTC As DataTable
   Public dttMOVMATR As DataTable = New DataTable
   Public dttMOVCLA As DataTable = New DataTable
   Public dttMOVCONA As DataTable = New DataTable

@@ -71,30 +71,6 @@ Public Class CLEORGSOR
   End Function
 
   ''' <summary>
-  ''' A row added to CORPO takes the key of the head and the next row number when its company is
-  ''' set (the callers set codditt first on a new row).
-  ''' </summary>
-  Public Overridable Function AfterColUpdate_CORPO_codditt(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    If NTSCInt(e.Row!ec_riga) <> 0 OrElse dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return True
-    Dim dtrT As DataRow = dttET.Rows(0)
-    Dim nRiga As Integer = 0
-    For Each r As DataRow In dttEC.Rows
-      If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nRiga Then nRiga = NTSCInt(r!ec_riga)
-    Next
-    nInSetFields += 1
-    Try
-      e.Row!ec_tipork = dtrT!et_tipork
-      e.Row!ec_anno = dtrT!et_anno
-      e.Row!ec_serie = dtrT!et_serie
-      e.Row!ec_numdoc = dtrT!et_numdoc
-      e.Row!ec_riga = nRiga + 1
-    Finally
-      nInSetFields -= 1
-    End Try
-    Return True
-  End Function
-
-  ''' <summary>
   ''' Checks the head before rows go in or the order is saved: an account, an order date, the
   ''' exchange rate of a foreign currency, and for a new order a number not in use. The delivery
   ''' date defaults to the order date.

@@ -590,6 +590,14 @@ ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_orultagg timestamp;
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_npultagg timestamp;
 -- ... and the text of the row's lot (analotti alo_lottox), which the grid shows and the subcontracting zoom proposes.
 ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xxo_lottox varchar(255);
+-- movmag's columns that FRMVEBOLL's Incolla righe copies from the copied row (the grid's Massa Kg and Massa UM2); movmag_apri
+-- takes them from movmag, and a picking note's rows, saved from the same rows, go to movprb.
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_massakg numeric(18,6);
+ALTER TABLE movmag ADD COLUMN IF NOT EXISTS mm_massaum2 numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_massakg numeric(18,6);
+ALTER TABLE movprb ADD COLUMN IF NOT EXISTS mm_massaum2 numeric(18,6);
+-- ... and the row's selection flag, 'N' (FRMVEBOLL's grid column Sel., which Copia riga and the export of rows read).
+ALTER TABLE movmag_apri ADD COLUMN IF NOT EXISTS xx_sel varchar(1);
 DROP FUNCTION IF EXISTS bussp_bsveboll_aprimovmag(integer, text, text, integer, text, integer, integer);
 CREATE FUNCTION bussp_bsveboll_aprimovmag(p_prb integer, p_ditta text, p_tipork text, p_anno integer, p_serie text, p_numdoc integer, p_ordrig integer)
 RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
@@ -602,7 +610,7 @@ RETURNS SETOF movmag_apri LANGUAGE sql STABLE AS $$
        WHERE p_prb = 1 AND m.codditt = p_ditta AND m.mm_tipork = p_tipork AND m.mm_anno = p_anno AND m.mm_serie = p_serie AND m.mm_numdoc = p_numdoc
     ) r
     LEFT JOIN bussp_bsveboll_apritestmag(p_prb, p_ditta, p_tipork, p_anno, p_serie, p_numdoc) t ON true
-    CROSS JOIN LATERAL jsonb_populate_record(NULL::movmag_apri, r.j || jsonb_build_object(
+    CROSS JOIN LATERAL jsonb_populate_record(NULL::movmag_apri, r.j || jsonb_build_object('xx_sel', 'N',
            'xxo_pmqtadisda', 0, 'xxo_pmvaldisda', 0, 'xxo_pmqtares', 0, 'xxo_pmvalres', 0, 'xxo_pmqtarim', 0, 'xxo_pmvalrim', 0,
            'xxo_pmtaskid', COALESCE(r.j->>'mm_pmtaskid', ''), 'xxo_darave', '', 'xxo_prevgrup', 'N', 'xxo_gestcost', '1', 'xxo_codarfo', '',
            'xxo_valrigaic', CASE WHEN t.tm_scorpo = 'S' THEN round(round(
