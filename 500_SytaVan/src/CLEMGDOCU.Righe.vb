@@ -71,23 +71,14 @@ Partial Public Class CLEMGDOCU
 
   ''' <summary>
   ''' A row added to CORPO with no number (Rows.Add raises no TableNewRow) takes the company, the key of the head and the
-  ''' next row number when its company is set (the callers set codditt first on a new row), and then its CORPOTC row.
+  ''' next row number when its company is set (the callers set codditt first on a new row), as NuovaRiga_CORPO gives a new
+  ''' row, and then its CORPOTC row.
   ''' </summary>
   Public Overridable Function AfterColUpdate_CORPO_codditt(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
-    If NTSCInt(e.Row!ec_riga) <> 0 OrElse dttET Is Nothing OrElse dttET.Rows.Count = 0 Then Return True
-    Dim dtrT As DataRow = dttET.Rows(0)
-    Dim nRiga As Integer = 0
-    For Each r As DataRow In dttEC.Rows
-      If r.RowState <> DataRowState.Deleted AndAlso NTSCInt(r!ec_riga) > nRiga Then nRiga = NTSCInt(r!ec_riga)
-    Next
+    If NTSCInt(e.Row!ec_riga) <> 0 Then Return True
+    NuovaRiga_CORPO(sender, New DataTableNewRowEventArgs(e.Row))
     nInSetFields += 1
     Try
-      e.Row!codditt = strDittaCorrente
-      e.Row!ec_tipork = dtrT!et_tipork
-      e.Row!ec_anno = dtrT!et_anno
-      e.Row!ec_serie = dtrT!et_serie
-      e.Row!ec_numdoc = dtrT!et_numdoc
-      e.Row!ec_riga = nRiga + 1
       RigaAggiunta_CORPO(sender, New DataRowChangeEventArgs(e.Row, DataRowAction.Add))
     Finally
       nInSetFields -= 1
