@@ -422,9 +422,11 @@ Public Class OrgsorFormTest
         frm.tlbSalva.PerformClick()
         Dim strErr As String = ""
         Assert.True(oCle.oCldGsor.SalvaOrdine(oCle.dsShared, "N", strErr), strErr)
-        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mo_riga, mo_codart, mo_quant, mo_prezzo FROM movord WHERE codditt = @p0 AND mo_tipork = 'R' AND mo_anno = @p1 AND mo_serie = @p2 ORDER BY mo_riga",
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT mo_riga, mo_codart, mo_quant, mo_prezzo, mo_datcons FROM movord WHERE codditt = @p0 AND mo_tipork = 'R' AND mo_anno = @p1 AND mo_serie = @p2 ORDER BY mo_riga",
                                                      CLE__APP.DBTIPO.DBAZI, Ditta, Anno, Serie)
         Assert.Equal(2, dtt.Rows.Count)
+        ' Each row takes the head's delivery date (the order's date, as the head's check gives it when the grid is entered).
+        Assert.Equal(New Date() {Date.Today, Date.Today}, dtt.Select().Select(Function(r) CLN__STD.NTSCDate(r!mo_datcons)).ToArray)
         Assert.Equal("ORG074A", CLN__STD.NTSCStr(dtt.Rows(0)!mo_codart))
         Assert.Equal(2D, CLN__STD.NTSCDec(dtt.Rows(0)!mo_quant))
         Assert.Equal("ORG074B", CLN__STD.NTSCStr(dtt.Rows(1)!mo_codart))

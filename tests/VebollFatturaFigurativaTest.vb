@@ -142,4 +142,40 @@ Public Class VebollFatturaFigurativaTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' After the receipts came in (the invoice's rows locked), Ripristina and Apri of DDT 87 in the same window: DDT 87's Corpo page
+  ''' offers Cancella riga, as in a window just opened.
+  ''' </summary>
+  <Fact>
+  Public Sub AggiungiCorrispettivo_PoiApriDdt_CancellaRigaAttiva()
+    Prepara()
+    Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_prezzo, mm_valore, mm_codiva, mm_stasino)" &
+        " VALUES (@p0, 'B', @p1, @p2, 87, 1, 'D', 'Consegnato 87', 'PZ', @p3, @p3, 1, 100, 100, @p3, 'S')", Ditta, Anno, Serie, Cod)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovaFattura(host)
+        Using z As New SceltaDaZoom("tm_numdoc", "85")
+          frm.tlbAggCorrFF.PerformClick()
+        End Using
+        Application.DoEvents()
+        frm.tlbRipristina.PerformClick()
+        frm.cbTipoDoc.SelectedValue = "B"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "87"
+        frm.tlbApri.PerformClick()
+        Application.DoEvents()
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        Assert.True(CStr(frm.edNumDoc.Text) = "87" AndAlso DirectCast(frm.oCleBoll.dttEC, DataTable).Rows.Count = 1, String.Join(" | ", op.lstTesti))
+        Assert.True(CBool(frm.tlbRecordCancella.Enabled))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class

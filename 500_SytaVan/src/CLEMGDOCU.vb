@@ -101,6 +101,9 @@ Partial Public Class CLEMGDOCU
   End Function
 
 #Region " Documento: nuovo, apertura, ripristino "
+  ''' <summary>While NuovoDocumento runs: the document it binds is new.</summary>
+  Private bInNuovoDocumento As Boolean = False
+
   ''' <summary>Clears the state of the last document.</summary>
   Public Overridable Function ResetVar() As Boolean
     bNew = False
@@ -112,10 +115,12 @@ Partial Public Class CLEMGDOCU
 
   ''' <summary>
   ''' Binds the DataSet the heir loaded (ApriDoc): TESTA, TESTAC, CORPO and the side tables, with
-  ''' the column hooks of head and rows joined; computes the totals.
+  ''' the column hooks of head and rows joined; computes the totals. The last document's state is
+  ''' cleared first (ResetVar), unless a new document (NuovoDocumento, which cleared it) binds it.
   ''' </summary>
   Public Overridable Function ApriDocumento(ByRef ds As DataSet) As Boolean
     Try
+      If Not bInNuovoDocumento Then ResetVar()
       If dsShared IsNot Nothing Then RimuoviHandler()
       dsShared = ds
       dttET = ds.Tables("TESTA")
@@ -191,6 +196,9 @@ Partial Public Class CLEMGDOCU
     Dim ds As DataSet = dsShared
     Dim oMe As Object = Me
     Try
+      ' ResetVar sets bNew to False, so it runs before bNew is set.
+      ResetVar()
+      bInNuovoDocumento = True
       strDittaCorrente = strDitta
       bNew = True
       If ds IsNot Nothing AndAlso ds.Tables.Contains("TESTA") Then
@@ -229,6 +237,8 @@ Partial Public Class CLEMGDOCU
       Return True
     Catch ex As Exception
       Return GestisciErrore(ex)
+    Finally
+      bInNuovoDocumento = False
     End Try
   End Function
 

@@ -44,6 +44,18 @@ Public Class CLEORGSOR
     Return True
   End Function
 
+  ''' <summary>A new row takes the head's key and the next number, and the head's delivery date where it has none.</summary>
+  Protected Overrides Sub NuovaRiga_CORPO(ByVal sender As Object, ByVal e As DataTableNewRowEventArgs)
+    MyBase.NuovaRiga_CORPO(sender, e)
+    If dttET Is Nothing OrElse dttET.Rows.Count = 0 OrElse Not dttET.Columns.Contains("et_datcons") OrElse Not IsDBNull(e.Row!ec_datcons) Then Exit Sub
+    nInSetFields += 1
+    Try
+      e.Row!ec_datcons = dttET.Rows(0)!et_datcons
+    Finally
+      nInSetFields -= 1
+    End Try
+  End Sub
+
   ''' <summary>
   ''' Opens order strTipork/nAnno/strSerie/lNumord of strDitta into ds (TESTA, CORPO ... as
   ''' CLDORGSOR.ApriOrdine loads them) and binds it (dsShared, dttET, dttEC ...); the tables are
