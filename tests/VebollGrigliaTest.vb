@@ -191,33 +191,76 @@ Public Class VebollGrigliaTest
     End Using
   End Sub
 
+  ''' <summary>A new DDT from the customer's order with rows 2 (quantity 2) and 3 (quantity 3) added to its row 1 (quantity 4), on its Corpo page.</summary>
+  Private Function NuovoDaOrdineDiTreRighe(ByRef host As Form) As Object
+    For nRiga As Integer = 2 To 3
+      Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+          " VALUES (@p0, 'R', @p1, @p2, 1, @p3, 'VEBGQA', 'Articolo griglia', 'PZ', 0, 9744, @p4, 10, @p5, 9744, 0, 0, 'C')", Ditta, Anno, Serie, nRiga, CDec(nRiga), CDec(nRiga * 10))
+    Next
+    Dim frm As Object = NuovoDaOrdine(host)
+    frm.tsBoll.SelectedTabPageIndex = 1
+    Application.DoEvents()
+    frm.Activate()
+    frm.grRighe.Focus()
+    Return frm
+  End Function
+
   ''' <summary>
-  ''' The DDT's two rows (an order of two rows) ticked in Sel., Copia riga then Incolla righe on the rows' grid: the copies come in
-  ''' after them as rows 3 and 4.
+  ''' Rows 1 and 3 of the DDT's three rows ticked in Sel. as a user ticks them (a click on the cell of row 1, Space on the cell of
+  ''' row 3), Copia riga then Incolla righe: the two copies come in after the rows as rows 4 and 5.
   ''' </summary>
   <Fact>
-  Public Sub IncollaRighe_DueRigheCopiate_NumeriSeguenti()
+  Public Sub IncollaRighe_PrimaETerzaSpuntate_CopieNumerateQuattroECinque()
     Prepara()
-    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
-        " VALUES (@p0, 'R', @p1, @p2, 1, 2, 'VEBGQA', 'Articolo griglia', 'PZ', 0, 9744, 2, 10, 20, 9744, 0, 0, 'C')", Ditta, Anno, Serie)
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        frm = NuovoDaOrdine(host)
-        frm.tsBoll.SelectedTabPageIndex = 1
+        frm = NuovoDaOrdineDiTreRighe(host)
+        Dim grid As DataGridView = frm.grRighe
+        Dim nSel As Integer = grid.Columns("xx_sel").Index
+        ' the focus goes to Sel. of row 2 (the grid scrolls to it), then row 1's cell is clicked and Space pressed on row 3's
+        grid.CurrentCell = grid.Rows(1).Cells(nSel)
         Application.DoEvents()
-        frm.Activate()
-        frm.grRighe.Focus()
-        frm.grvRighe.FocusedRowHandle = 0
-        ' Sel. ticked on both rows (the grid's check column reads as read-only here: its value is set as a tick sets it).
-        frm.grvRighe.SetRowCellValue(0, "xx_sel", "S")
-        frm.grvRighe.SetRowCellValue(1, "xx_sel", "S")
+        Dim rc As Rectangle = grid.GetCellDisplayRectangle(nSel, 0, False)
+        Clicca(grid, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2)
+        grid.CurrentCell = grid.Rows(2).Cells(nSel)
+        PremiTasto(grid, Keys.Space)
         frm.tlbCopiaRiga.PerformClick()
         frm.tlbIncollaRiga.PerformClick()
         Application.DoEvents()
         Dim oCle As CLEVEBOLL = frm.oCleBoll
-        Assert.Equal(New Integer() {1, 2, 3, 4}, oCle.dttEC.Select().Select(Function(r) CLN__STD.NTSCInt(r!ec_riga)).ToArray)
+        Assert.Equal(New Integer() {1, 2, 3, 4, 5}, oCle.dttEC.Select().Select(Function(r) CLN__STD.NTSCInt(r!ec_riga)).ToArray)
+        Assert.Equal(New Decimal() {4D, 3D}, oCle.dttEC.Select("ec_riga > 3", "ec_riga").Select(Function(r) CLN__STD.NTSCDec(r!ec_quant)).ToArray)
+        Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' "Seleziona\deseleziona le righe da esportare", twice (the rows from the order come with Sel. empty: the first clears it), on
+  ''' the DDT's three rows, then a move to the first row: all three are ticked, and the untouched new row the order's import left under
+  ''' them (the grid's new-item row) stays no row.
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaDeseleziona_TreRighe_TutteSpuntateNessunaRigaInPiu()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDaOrdineDiTreRighe(host)
+        frm.tlbSelectDeselect.PerformClick()
+        frm.tlbSelectDeselect.PerformClick()
+        Application.DoEvents()
+        Dim grid As DataGridView = frm.grRighe
+        grid.CurrentCell = grid.Rows(0).Cells("ec_codart")
+        Application.DoEvents()
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.Equal(New String() {"S", "S", "S"}, oCle.dttEC.Select("", "ec_riga").Select(Function(r) CLN__STD.NTSCStr(r!xx_sel)).ToArray)
         Assert.True(op.lstTesti.Count = 0, String.Join(" | ", op.lstTesti))
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)

@@ -105,15 +105,39 @@ Partial Public Class NTSGridView
     ImpostaSelezione("N")
   End Sub
 
+  ''' <summary>The untouched row the last NTSNuovo started is the real grid's new-item row, no row the grid shows: it is left so.</summary>
   Private Sub ImpostaSelezione(ByVal strVal As String)
     If NTSColonnaMultiselezione = "" Then Return
     Dim col As DevExpress.XtraGrid.Columns.GridColumn = Columns.ColumnByName(NTSColonnaMultiselezione)
     If col Is Nothing Then col = Columns.ColumnByFieldName(NTSColonnaMultiselezione)
     If col Is Nothing Then Return
-    For i As Integer = 0 To RowCount - 1
-      SetRowCellValue(i, col, strVal)
+    For i As Integer = 0 To DataRowCount - 1
+      If Not RigaNuovaIntatta(GetDataRow(i)) Then SetRowCellValue(i, col, strVal)
     Next
   End Sub
+
+  ''' <summary>
+  ''' A click on a row's cell of the multiple selection column, or Space while that cell is focused, switches the row between the
+  ''' column's check and uncheck values (NTSSetParamCHK's), while the column is Enabled. Only a cell that takes no edit of its own is
+  ''' switched here (the designer's AllowEdit False, as FRMVEBOLL's Sel.): an editable check cell switches by itself.
+  ''' </summary>
+  Private Sub NTSGridView_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles MyBase.MouseUp
+    If e.Button <> MouseButtons.Left Then Return
+    Dim hi As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo = CalcHitInfo(e.Location)
+    If hi.InRowCell AndAlso hi.RowHandle = FocusedRowHandle AndAlso hi.Column Is FocusedColumn Then InvertiSelezione()
+  End Sub
+
+  Private Sub NTSGridView_KeyDownSelezione(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
+    If e.KeyData = Keys.Space AndAlso InvertiSelezione() Then e.Handled = True
+  End Sub
+
+  ''' <summary>Switches the focused cell, when it is one of the multiple selection column that NTSGridView_MouseUp describes; False otherwise.</summary>
+  Private Function InvertiSelezione() As Boolean
+    Dim nc As NTSGridColumn = TryCast(FocusedColumn, NTSGridColumn)
+    If nc Is Nothing OrElse NTSColonnaMultiselezione = "" OrElse nc IsNot NTSGetColumnByName(NTSColonnaMultiselezione) OrElse Not nc.Enabled OrElse Not nc.ReadOnly OrElse Not IsValidRowHandle(FocusedRowHandle) Then Return False
+    SetRowCellValue(FocusedRowHandle, nc, If(NTSCStr(GetRowCellValue(FocusedRowHandle, nc)) = NTSCStr(nc.NTSCheckValue), nc.NTSUnCheckValue, nc.NTSCheckValue))
+    Return True
+  End Function
 End Class
 
 Partial Public Class NTSFlowLayoutPanel
