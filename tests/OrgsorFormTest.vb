@@ -202,6 +202,36 @@ Public Class OrgsorFormTest
   End Sub
 
   ''' <summary>
+  ''' A new order with no customer, a click with the mouse in its rows: the window asks for the customer; then one click on the
+  ''' toolbar's Ripristina asks to drop the document, and the rows' refusal doesn't come again (the grid had kept the mouse, and
+  ''' every later click came back to it).
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_SenzaClienteClicNelleRighe_IlClicSeguenteRipristina()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriNuovo(host)
+        CType(frm, Control).TopLevelControl.Size = New Size(1000, 700)
+        Dim grid As DataGridView = frm.grRighe
+        MostraPagina(frm, grid)
+        CliccaColMouse(grid, 50, grid.ClientSize.Height - 10)
+        Assert.Equal({"Indicare il codice del cliente/fornitore dell'ordine."}, op.lstTesti.ToArray)
+        Dim ts As ToolStrip = DirectCast(frm.barDockControlTop, Control).Controls.OfType(Of ToolStrip).Single
+        Dim rc As Rectangle = ts.Items.Cast(Of ToolStripItem).Single(Function(it) it.Text = "Ripristina").Bounds
+        CliccaColMouse(ts, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2)
+        Assert.Equal({"Indicare il codice del cliente/fornitore dell'ordine.", "Ripristinare le modifiche apportate al documento?"}, op.lstTesti.ToArray)
+        Assert.True(CBool(frm.edNumDoc.Enabled))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' The window opened for a company with no agents and no pick notes hides the head's agent and commission fields and the
   ''' rows' booked quantity, packages and flag; opened once the company has an agent (tabcage) and a pick note (testprb),
   ''' it shows them.

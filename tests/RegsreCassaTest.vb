@@ -924,25 +924,6 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal strNome As IntPtr) As IntPtr
-  Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal dpy As IntPtr) As Integer
-  Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal dpy As IntPtr, ByVal nSchermo As Integer, ByVal nX As Integer, ByVal nY As Integer, ByVal nRitardo As ULong) As Integer
-  Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal dpy As IntPtr, ByVal nTasto As UInteger, ByVal bPremuto As Boolean, ByVal nRitardo As ULong) As Integer
-
-  ''' <summary>Clicks ctl at (nX, nY) with the window system's mouse: its press and release reach the window that holds the mouse, if one does, as a user's click does; then the till handles them.</summary>
-  Private Shared Sub CliccaColMouse(ByVal ctl As Control, ByVal nX As Integer, ByVal nY As Integer)
-    Dim pt As Drawing.Point = ctl.PointToScreen(New Drawing.Point(nX, nY))
-    Dim dpy As IntPtr = XOpenDisplay(IntPtr.Zero)
-    XTestFakeMotionEvent(dpy, -1, pt.X, pt.Y, 0)
-    XTestFakeButtonEvent(dpy, 1, True, 0)
-    XTestFakeButtonEvent(dpy, 1, False, 0)
-    XCloseDisplay(dpy)
-    For i As Integer = 1 To 20
-      Application.DoEvents()
-      Threading.Thread.Sleep(25)
-    Next
-  End Sub
-
   ''' <summary>A code that is no article typed in the Cod. Art. cell of a new sale, then a click with the mouse on the Qta box, the refusal answered: the first click back in the cell takes the focus there, and the code then typed is taken.</summary>
   <Fact>
   Public Sub CellaArticolo_CodiceIgnotoPoiClicSuQta_IlPrimoClicTornaNellaCella()

@@ -252,8 +252,17 @@ namespace DevExpress.XtraGrid
 
         // Enter runs when the focus comes into the grid, not again when its own cell editor takes it (Mono raises it then
         // too, and a screen's Enter, that sets the column to start from, sent the next cell's typing back there).
-        bool entered;
-        protected override void OnEnter(EventArgs e) { if (entered) return; entered = true; base.OnEnter(e); }
+        // Mono's click raises Enter before the grid takes the mouse: a window that Enter opened (a screen's refusal) took the click's
+        // release, and the grid kept the mouse, every later click coming back to it. As the platform's grid, it then drops that
+        // mouse-down, and the hold on the mouse is let go after the click.
+        bool entered, enterTookClick;
+        protected override void OnEnter(EventArgs e)
+        {
+            if (entered) return; entered = true;
+            var pressed = MouseButtons;
+            base.OnEnter(e);
+            if (pressed != MouseButtons.None && MouseButtons == MouseButtons.None) { enterTookClick = true; BeginInvoke(new Action(() => { enterTookClick = false; LetGoMouse(TopLevelControl); })); }
+        }
         // The untouched new row of the view (no row of the list in the platform's grid) goes as the focus leaves the grid, before the leave is reported.
         // Mono's leave ends the cell's edit: a commit that drops its own row is held there as in a move. A window the commit opened (the
         // till's refusal) took the release of the click that left the grid, and the control clicked took the mouse after it (Mono's click
@@ -369,6 +378,7 @@ namespace DevExpress.XtraGrid
         // hit ('Row index is out of range', the program ended). A move refused, or one that changed the rows, ends the click there.
         protected override void OnMouseDown(MouseEventArgs e)
         {
+            if (enterTookClick) return;
             var hit = HitTest(e.X, e.Y);
             int n = Rows.Count;
             if (hit.Type == DataGridViewHitTestType.Cell && CurrentCellAddress.Y >= 0 && hit.RowIndex != CurrentCellAddress.Y
