@@ -48,18 +48,21 @@ Public Class CpconpTest
   End Sub
 
   ''' <summary>
-  ''' A neutral article that manages phases (ar_gesfasi 'S') configured with one choice (Genera_ArtConf_DistChiuse, level 0,
-  ''' its code by the numerator): the new article gets the neutral one's phase (the copy names af_coddica, af_coddicv).
+  ''' A neutral article that manages phases (ar_gesfasi 'S') and has a bill of materials, configured with one choice
+  ''' (Genera_ArtConf_DistChiuse, level 0, its code by the numerator): the new article gets the neutral one's phase (the copy
+  ''' names af_coddica, af_coddicv) and its bill's rows with their quantities (the copy names movdis's formula columns).
   ''' </summary>
   <Fact>
-  Public Sub GeneraArtConf_FasiDelNeutroCopiate()
+  Public Sub GeneraArtConf_FasiEDistintaDelNeutroCopiate()
     Dim oComm As CLDLBMENU = Nothing
     Dim oCld As CLDCPCONP = Dati(oComm)
     Dim strNuovo As String = "016000001", nInst As Integer = 91601
     Dim pulisci As Action = Sub()
                               For Each strTab As String In New String() {"artfasi WHERE codditt = @p0 AND af_codart IN (@p1, @p2)", "artconf WHERE codditt = @p0 AND ac_codart IN (@p1, @p2)",
                                   "composix WHERE codditt = @p0 AND co_codart IN (@p1, @p2)", "compcax WHERE codditt = @p0 AND cca_codart IN (@p1, @p2)",
-                                  "tabnuma WHERE codditt = @p0 AND tb_numtipo = 'AA' AND tb_numserie IN (@p1, @p2)", "artico WHERE codditt = @p0 AND ar_codart IN (@p1, @p2)"}
+                                  "movdis WHERE codditt = @p0 AND md_coddb IN (@p1, @p2)", "distbas WHERE codditt = @p0 AND db_coddb IN (@p1, @p2)",
+                                  "tabnuma WHERE codditt = @p0 AND tb_numtipo = 'AA' AND tb_numserie IN (@p1, @p2)",
+                                  "artico WHERE codditt = @p0 AND ar_codart IN (@p1, @p2, 'ZZ016C1', 'ZZ016C2')"}
                                 oCld.ExecutePar("DELETE FROM " & strTab, CLE__APP.DBTIPO.DBAZI, "DEMO", "ZZ016N", strNuovo)
                               Next
                               oCld.ExecutePar("DELETE FROM ttcompcax WHERE instid = @p0", CLE__APP.DBTIPO.DBAZI, nInst)
@@ -68,6 +71,10 @@ Public Class CpconpTest
     Try
       oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gesfasi, ar_ultfase, ar_gestser) VALUES (@p0, 'ZZ016N', 'Neutro a fasi', 'PZ', 'S', 10, 'A')", CLE__APP.DBTIPO.DBAZI, "DEMO")
       oCld.ExecutePar("INSERT INTO artfasi (codditt, af_codart, af_fase, af_descr) VALUES (@p0, 'ZZ016N', 10, 'Taglio')", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis) VALUES (@p0, 'ZZ016C1', 'Vite', 'PZ'), (@p0, 'ZZ016C2', 'Colla', 'KG')", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO distbas (codditt, db_coddb, db_fantasma) VALUES (@p0, 'ZZ016N', 'N')", CLE__APP.DBTIPO.DBAZI, "DEMO")
+      oCld.ExecutePar("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_unmis, md_quant, md_ump, md_quantump) " &
+                      "VALUES (@p0, 'ZZ016N', 1, 'ZZ016C1', 'PZ', 2, 'PZ', 2), (@p0, 'ZZ016N', 2, 'ZZ016C2', 'KG', 0.5, 'KG', 0.5)", CLE__APP.DBTIPO.DBAZI, "DEMO")
       oCld.ExecutePar("INSERT INTO artconf (codditt, ac_codart, ac_formgencod, ac_formgendes, ac_fpostcreaz) VALUES (@p0, 'ZZ016N', 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, "DEMO")
       oCld.ExecutePar("INSERT INTO tabnuma (codditt, tb_numtipo, tb_numserie, tb_numcodl, tb_numprog) VALUES (@p0, 'AA', 'ZZ016N', 0, 16000000)", CLE__APP.DBTIPO.DBAZI, "DEMO")
       oCld.ExecutePar("INSERT INTO ttcompcax (instid, codditt, cca_codconf, cca_casid, cca_selez, cca_misura) VALUES (@p0, @p1, 'ZZ016N', 1, 'S', 0)", CLE__APP.DBTIPO.DBAZI, nInst, "DEMO")
@@ -77,6 +84,8 @@ Public Class CpconpTest
       Assert.Equal(strNuovo, strCodart)
       Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT af_fase, af_descr FROM artfasi WHERE codditt = @p0 AND af_codart = @p1", CLE__APP.DBTIPO.DBAZI, "DEMO", strNuovo)
       Assert.Equal("Taglio", CLN__STD.NTSCStr(Assert.Single(dtt.Rows)!af_descr))
+      dtt = oCld.OpenRecordsetPar("SELECT md_codfigli, md_quant FROM movdis WHERE codditt = @p0 AND md_coddb = @p1 ORDER BY md_riga", CLE__APP.DBTIPO.DBAZI, "DEMO", strNuovo)
+      Assert.Equal({"ZZ016C1 2", "ZZ016C2 0.5"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) CLN__STD.NTSCStr(r!md_codfigli) & " " & CLN__STD.NTSCDec(r!md_quant).ToString("0.##", Globalization.CultureInfo.InvariantCulture)))
     Finally
       pulisci()
     End Try

@@ -39,6 +39,28 @@ ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_coclie integer;
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_commeca integer;
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_opnome varchar(20);
 ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_ultagg timestamp;
+-- The columns that 016 CLDCPCONP's generation of an article copies from the neutral one's rows; md_formqta,
+-- md_formmis1-3, md_fvallegame and md_fistanza are the numbers of its procedures (confproc).
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_sfrido numeric(18,6);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_sottopr varchar(1);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_formula varchar(255);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_ritardo numeric(18,6);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_lottoin integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_lottofi integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_formqta integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_formmis1 integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_formmis2 integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_formmis3 integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_fvallegame integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_fistanza integer;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_fllapcp3 varchar(1);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_flconvccp3 varchar(1);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_flqtavcp3 varchar(1);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_flqtaccp3 varchar(1);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_moltform numeric(18,6);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_notemolt text;
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_tccodvar varchar(50);
+ALTER TABLE movdis ADD COLUMN IF NOT EXISTS md_aggcp2 varchar(1);
 
 CREATE TABLE IF NOT EXISTS cicli (codditt varchar(12));
 ALTER TABLE cicli ADD COLUMN IF NOT EXISTS dd_coddb varchar(255);
