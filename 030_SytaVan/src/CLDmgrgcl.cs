@@ -119,7 +119,7 @@ namespace SytaVan
                         dataRows[0]["kk_contosaldo"] = "S";
                         // AcceptChanges keeps the mark from showing as a pending change on the
                         // dataset; the mark reaches the database only through
-                        // ScriviTabellaTemporanea below.
+                        // ScriviContoSaldo below.
                         dataRows[0].AcceptChanges();
                     }
                 }
@@ -128,7 +128,7 @@ namespace SytaVan
 
                 // Scrivo sulla tabella temporanea identificando le righe di residuo che non verranno strcl
                 dtTemp = ds.Tables[strTabella];
-                this.ScriviTabellaTemporanea(strDitta, strTabella, ref dtTemp, lIITTStrcl);
+                this.ScriviContoSaldo(strDitta, strTTStrcl, dtTemp, lIITTStrcl);
 
                 return true;
             }
@@ -143,6 +143,16 @@ namespace SytaVan
                 // dtTable is created at declaration, so it is never null here, even when an
                 // exception is thrown before the balance query.
                 dtTable.Clear();
+            }
+        }
+
+        private void ScriviContoSaldo(string strDitta, string strTTStrcl, DataTable dttTable, int lIITTStrcl)
+        {
+            foreach (DataRow dr in dttTable.Select("kk_contosaldo = 'S'"))
+            {
+                string strUpd = "UPDATE " + strTTStrcl + " SET kk_contosaldo = 'S' WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + lIITTStrcl.ToString();
+                strUpd += " AND kk_tipork = " + CLN__STD.CStrSQL(dr["kk_tipork"]) + " AND kk_anno = " + dr["kk_anno"].ToString() + " AND kk_serie = " + CLN__STD.CStrSQL(dr["kk_serie"]) + " AND kk_numdoc = " + dr["kk_numdoc"].ToString() + " AND kk_riga = " + dr["kk_riga"].ToString();
+                this.Execute(strUpd);
             }
         }
 
