@@ -324,7 +324,7 @@ namespace SytaVan
                 }
 
                 // Verifico se esito comando è quello di pagamento (a volte viene inviato TT01)
-                if (arrEsitoPos["TIPO_COMANDO"].IndexOf(strUltimoComando, StringComparison.CurrentCultureIgnoreCase) == -1)
+                if (arrEsitoPos["TIPO_COMANDO"].IndexOf(strUltimoComando.Split(',')[0], StringComparison.CurrentCultureIgnoreCase) == -1)
                     return;
 
                 // A questo punto posso fermare il timer
