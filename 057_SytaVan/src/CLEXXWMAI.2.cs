@@ -103,7 +103,8 @@ namespace SytaVan
 				// en-GB gives English day and month names. The time is formatted with dots and
 				// then turned into colons. The "zzz" offset, for example "+02:00", is cut to "+02"
 				// and padded to "+0200".
-				sbHeader.Append("Date: " + DateAndTime.Now.AddMinutes(1).ToString("ddd, dd MMM yyyy", new CultureInfo("en-GB")) + " " + DateAndTime.Now.ToString("HH.mm.ss").Replace('.', ':') + " " + DateAndTime.Now.ToString("zzz").Split(':')[0].PadRight(5, '0') + "\r\n");
+				DateTime dtDataOra = DateAndTime.Now;
+				sbHeader.Append("Date: " + dtDataOra.ToString("ddd, dd MMM yyyy", new CultureInfo("en-GB")) + " " + dtDataOra.ToString("HH.mm.ss").Replace('.', ':') + " " + dtDataOra.ToString("zzz").Split(':')[0].PadRight(5, '0') + "\r\n");
 				
 				sbHeader.Append("Message-ID: " + MessaggioID + "\r\n");
 				if (Operators.CompareString(strIDMsgEst.Trim(), "", false) != 0)
@@ -398,7 +399,11 @@ namespace SytaVan
 								// The stored text is passed as the HTML body with an empty plain
 								// body. The nested message gets its own headers and its own
 								// boundaries.
-								CreaEmail(vDest, vDestCc, vDestCcn, strTesto1, "", arAllegati1, CLN__STD.NTSCStr(dsMail.Tables["EMAILS"].Rows[0]["em_meeting"]), ref strEmail1);
+								if (! CreaEmail(vDest, vDestCc, vDestCcn, strTesto1, "", arAllegati1, CLN__STD.NTSCStr(dsMail.Tables["EMAILS"].Rows[0]["em_meeting"]), ref strEmail1))
+								{
+									strOtherTitle = "";
+									return CreaEmailRet;
+								}
 								strOtherTitle = "";
 								sbHeader.Append(strEmail1);
 							}
