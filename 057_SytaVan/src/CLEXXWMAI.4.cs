@@ -205,6 +205,7 @@ namespace SytaVan
         }
         oTcpClient = new TcpClient();
         oTcpClient.Connect(strServer, lPorta);
+        this.strServer = strServer;
         if (bSecureSSL)
         {
           SslStream sslStream = new SslStream(oTcpClient.GetStream());
@@ -433,7 +434,7 @@ namespace SytaVan
           return InviaMessaggio;
         }
 
-        SendToServer(strEmail.Replace(".\r\n", ". \r\n"));
+        SendToServer((strEmail.StartsWith(".") ? "." : "") + strEmail.Replace("\r\n.", "\r\n.."));
         SendToServer(".");
 
         if (!GestioneErroreSMTP(250, ref iSkip))
@@ -528,7 +529,7 @@ namespace SytaVan
         {
           var asServer = strLine.Split(' ');
           if (asServer.Length >= 2)
-            if (asServer[0] == "220")
+            if (asServer[0] == "220" && string.IsNullOrEmpty(strServer))
               strServer = asServer[1];
 
           ScartaDatiRimanenti();
@@ -555,12 +556,12 @@ namespace SytaVan
 
           strLastError = strLine;
           string[] strStatusCode;
-          while (strLine.Substring(3, 1) == "-")
+          while (strLine.Length > 3 && strLine.Substring(3, 1) == "-")
           {
             strLine = srIn.ReadLine();
-            string strComment = strLine.Substring(4);
+            string strComment = strLine.Length > 4 ? strLine.Substring(4) : "";
             strStatusCode = strComment.Split(new Char[] { char.Parse(" ") }, 2);
-            strLastError = strLastError + strStatusCode[1];
+            strLastError = strLastError + strStatusCode[strStatusCode.Length - 1];
           }
 
           oEvent = new NTSEventArgs("", oApp.Tr(ref oThis, 128963501703327766, "Messaggio di errore dal server: ") + strLine);
