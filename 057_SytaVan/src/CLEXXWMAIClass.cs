@@ -86,6 +86,8 @@ namespace SytaVan
                 bool bTrovato = false;
 
                 // Ricava l'id del messaggio
+                if (strEmail.IndexOf("Message-ID: <") == -1)
+                    return false;
                 lInizioIDmessaggio = strEmail.IndexOf("Message-ID: <") + 12;
                 lFineIDmessaggio = strEmail.IndexOf(">", lInizioIDmessaggio);
                 strMessaggioID = strEmail.Substring(lInizioIDmessaggio, lFineIDmessaggio + 1 - lInizioIDmessaggio);
@@ -125,6 +127,7 @@ namespace SytaVan
                     return false;
                 }
 
+                lCicliRef = 0;
                 // Il var. lMaxCicliRef mi permette di ripetere la ricerca del messaggio (UID COPY) per lMaxCicliRef volte
                 while (true)
                 {
@@ -240,6 +243,17 @@ namespace SytaVan
             catch (Exception exc)
             {
                 ProjectData.SetProjectError(exc);
+                if (swOutImap != null)
+                {
+                    try
+                    {
+                        swOutImap.Close();
+                    }
+                    catch (Exception)
+                    {
+                    }
+                    swOutImap = null;
+                }
                 Exception ex = exc;
 
                 if (CLN__STD.GestErrorCallThrow())
@@ -257,7 +271,8 @@ namespace SytaVan
             int i;
             int j;
             bool bTls = false;
-            System.Net.Sockets.TcpClient oTcpClient;
+            System.Net.Sockets.TcpClient oTcpClient = null;
+            bool bConnesso = false;
             object oThis = this;
             NTSEventArgs evArgs;
 
@@ -384,6 +399,7 @@ namespace SytaVan
                     strImapSep = s.Substring(i + 1, j - (i + 1));
                 }
 
+                bConnesso = true;
                 return true;
             }
             catch (System.Net.Sockets.SocketException e)
@@ -403,6 +419,16 @@ namespace SytaVan
                 evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
+            }
+            finally
+            {
+                if (bConnesso == false)
+                {
+                    if (oTcpClient != null)
+                        oTcpClient.Close();
+                    swOutImap = null;
+                    srInImap = null;
+                }
             }
             return false;
         }
