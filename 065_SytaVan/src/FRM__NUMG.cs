@@ -1309,6 +1309,7 @@ namespace SytaVan
 				fmNumerazioni.Text = oApp.Tr(ref oThis, 129004313397710439L, "Numeratori") + " " + ((DataRowView)liTipo.SelectedItem)["val"].ToString();
 				if (!oCleNumg.Apri(DittaCorrente, liTipo.SelectedValue.ToString(), ref dsNumg)) {
 					Close();
+					return;
 				}
 				grDati.DataSource = null;
 				dcNumg.DataSource = null;
