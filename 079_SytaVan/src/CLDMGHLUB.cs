@@ -98,7 +98,7 @@ namespace SytaVan
 				// movement insert above. Locations with lots but no recent movements are added by
 				// the next insert, which checks NOT EXISTS. Running that insert before this update
 				// would add their lot quantity twice.
-				sqlString = "UPDATE TTSTLOCS SET tt_quant = tt_quant + ld_quant FROM TTSTLOCS INNER JOIN lotcdef ON TTSTLOCS.codditt = lotcdef.codditt AND " + "TTSTLOCS.tt_codart = lotcdef.ld_codart AND TTSTLOCS.tt_magaz = lotcdef.ld_magaz AND " + "TTSTLOCS.tt_ubicaz = lotcdef.ld_ubicaz AND TTSTLOCS.tt_fase = lotcdef.ld_fase " + "WHERE lotcdef.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + ntInstId;
+				sqlString = "UPDATE TTSTLOCS SET tt_quant = tt_quant + ld_quant FROM TTSTLOCS INNER JOIN (SELECT codditt, ld_codart, ld_magaz, ld_ubicaz, ld_fase, SUM(ld_quant) AS ld_quant FROM lotcdef GROUP BY codditt, ld_codart, ld_magaz, ld_ubicaz, ld_fase) lotcdef ON TTSTLOCS.codditt = lotcdef.codditt AND " + "TTSTLOCS.tt_codart = lotcdef.ld_codart AND TTSTLOCS.tt_magaz = lotcdef.ld_magaz AND " + "TTSTLOCS.tt_ubicaz = lotcdef.ld_ubicaz AND TTSTLOCS.tt_fase = lotcdef.ld_fase " + "WHERE lotcdef.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + ntInstId;
 				Execute(sqlString);
 				
 				// carica gli eventuali lotti che non hanno movimenti (es.inventario)
@@ -130,7 +130,7 @@ namespace SytaVan
 				// tt_qtacar is reset to tt_quant, because it subtracts from the current value.
 				// Example: stock 10, pending line of 4 with 1 processed and carscar 1 gives 10 - 3
 				// = 7.
-				sqlString = "UPDATE TTSTLOCS SET tt_qtacar = tt_qtacar - ((mm_quant - mm_nprquaeva) * km_carscar) FROM TTSTLOCS INNER JOIN " + "(movprb INNER JOIN keyprb ON (movprb.codditt = keyprb.codditt) AND " + "(movprb.mm_riga = keyprb.km_riga) AND (movprb.mm_numdoc = keyprb.km_numdoc) AND " + "(movprb.mm_serie = keyprb.km_serie) AND (movprb.mm_anno = keyprb.km_anno) AND " + "(movprb.mm_tipork = keyprb.km_tipork)) ON " + "TTSTLOCS.codditt = keyprb.codditt AND TTSTLOCS.tt_codart = keyprb.km_codart AND " + "TTSTLOCS.tt_magaz = keyprb.km_magaz AND TTSTLOCS.tt_ubicaz = keyprb.km_ubicaz AND " + "TTSTLOCS.tt_fase = keyprb.km_fase WHERE TTSTLOCS.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + ntInstId;
+				sqlString = "UPDATE TTSTLOCS SET tt_qtacar = tt_qtacar - keyprb.km_qtaprb FROM TTSTLOCS INNER JOIN " + "(SELECT keyprb.codditt, keyprb.km_codart, keyprb.km_magaz, keyprb.km_ubicaz, keyprb.km_fase, SUM((mm_quant - mm_nprquaeva) * km_carscar) AS km_qtaprb " + "FROM movprb INNER JOIN keyprb ON (movprb.codditt = keyprb.codditt) AND " + "(movprb.mm_riga = keyprb.km_riga) AND (movprb.mm_numdoc = keyprb.km_numdoc) AND " + "(movprb.mm_serie = keyprb.km_serie) AND (movprb.mm_anno = keyprb.km_anno) AND " + "(movprb.mm_tipork = keyprb.km_tipork) " + "GROUP BY keyprb.codditt, keyprb.km_codart, keyprb.km_magaz, keyprb.km_ubicaz, keyprb.km_fase) keyprb ON " + "TTSTLOCS.codditt = keyprb.codditt AND TTSTLOCS.tt_codart = keyprb.km_codart AND " + "TTSTLOCS.tt_magaz = keyprb.km_magaz AND TTSTLOCS.tt_ubicaz = keyprb.km_ubicaz AND " + "TTSTLOCS.tt_fase = keyprb.km_fase WHERE TTSTLOCS.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND instid = " + ntInstId;
 				Execute(sqlString);
 				
 				// Cancellazione temporanea dati vuoti
