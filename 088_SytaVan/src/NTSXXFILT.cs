@@ -713,7 +713,10 @@ namespace SytaVan
 			{
 				
 				oCleFilt.CaricaCampiTabelle();
-				PreparaDatiIniziali();
+				if (! PreparaDatiIniziali())
+				{
+					return false;
+				}
 				InitControls();
 				functionReturnValue = true;
 			}
@@ -1165,6 +1168,7 @@ namespace SytaVan
 				oEvnt = null;
 				if (! frmModal.Init(ref oMenu, ref dp, oParent.DittaCorrente, ref oEvnt))
 				{
+					frmModal.Dispose();
 					return;
 				}
 				frmModal.ShowDialog();
@@ -1173,6 +1177,7 @@ namespace SytaVan
 					grvFilt.NTSGetCurrentDataRow()["xx_nome"] = frmModal.strNomeCampo;
 					grvFilt.FocusedColumn = this.xx_valore;
 				}
+				frmModal.Dispose();
 			}
 			
 			catch (System.Exception ex1)
