@@ -784,7 +784,7 @@ namespace SytaVan {
 						// Only the value "-1" checks the box, matching what tlbGeneraBub_ItemClick
 						// writes. "0" or any other value unchecks it. If the key appears more than
 						// once, the last line wins.
-						if(myvar.CompareTo("ckkeymag") == 0)
+						if(myvar.CompareTo("ckkeymag") == 0 && vett.Length > 1)
 							if(vett[1] == "-1")
 								this.ckRicreakeymag.Checked = true;
 							else
@@ -880,13 +880,16 @@ namespace SytaVan {
 				}
                 // Opened with append false, so the file is always rewritten from scratch.
                 sw = new StreamWriter(this.oApp.AscDir + @"\BNMGRCAP.BUB", false);
+                try {
                 // Writes "-1" or "0" in the one format the batch reader in
                 // FRMMGRCAP_ActivatedFirst accepts. Renaming the key or changing the values here
                 // breaks scheduled runs.
                 sw.WriteLine("ckKeymag=" + Microsoft.VisualBasic.Interaction.IIf(ckRicreakeymag.Checked, "-1", "0").ToString());
 				
 				sw.Flush();
+				} finally {
 				sw.Close();
+				}
 				
 				oApp.MsgBoxInfo(oApp.Tr(ref oThis,128744371685129000L,
 					"Creato file |" + this.oApp.AscDir + @"\BNMGRCAP.BUB| correttamente"));
