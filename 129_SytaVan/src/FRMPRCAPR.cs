@@ -20,7 +20,7 @@ namespace SytaVan
 			__ENCList.Add(new WeakReference(this));
 			strCodagedaOld = "0";
 			strDescrdaOld = "";
-			strCodageaOld = "0";
+			strCodageaOld = "9999";
 			strDescraOld = "";
 			Moduli_P = 8;
 			ModuliExt_P = 0;
@@ -891,6 +891,7 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
+				this.Cursor = Cursors.Default;
 				objThis = this;
 				string Msg = CLN__STD.GestError(ex, ref objThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
