@@ -876,8 +876,8 @@ namespace SytaVan
                 // The commit comes only after every statement has succeeded, so a company is
                 // either fully anonymised or left untouched.
                 this.ChiudiTrans();
-                // The connection is closed only on the success path. It is closed after the commit
-                // so that the commit is not lost.
+                // On the success path the connection is closed after the commit so that the commit
+                // is not lost.
                 cn.Close();
 
                 return true;
@@ -891,6 +891,8 @@ namespace SytaVan
                 // before any transaction exists.
                 if (this.IsInTrans)
                     this.AnnullaTrans();
+                if (cn != null)
+                    cn.Close();
                 object CompareString = this;
                 // strSQL still holds the statement that was running when the failure occurred, so
                 // the error report names the failing SQL. If the failure happened before the first
