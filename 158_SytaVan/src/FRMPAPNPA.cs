@@ -1819,8 +1819,8 @@ namespace SytaVan
 					s.WriteLine("prgParent=BNPAPNPA");
 
 					s.Flush();
-					// The writer is closed only on the success path. If a write throws, the catch
-					// logs the error and the file may stay open until the writer is collected.
+					// If a write throws, the catch logs the error and the finally block closes the
+					// writer.
 					s.Close();
 					oApp.MsgBoxInfo(oApp.Tr(ref oThis, 128744371685129000L, "Creato file |" + oApp.AscDir + "\\BNPAPNPA.BUB| correttamente"));
 
@@ -1832,6 +1832,14 @@ namespace SytaVan
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
+			} finally {
+				// After a failed write the buffer still holds data, so Close throws again; it
+				// releases the file all the same, and the error is already logged.
+				try {
+					if (s != null)
+						s.Close();
+				} catch (IOException) {
+				}
 			}
 		}
 
@@ -2150,6 +2158,14 @@ namespace SytaVan
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
+			} finally {
+				// After a failed write the buffer still holds data, so Close throws again; it
+				// releases the file all the same, and the error is already logged.
+				try {
+					if (s != null)
+						s.Close();
+				} catch (IOException) {
+				}
 			}
 		}
 	}
