@@ -91,7 +91,7 @@ namespace SytaVan
             // 
             // edConfermaPwd
             // 
-            this.edConfermaPwd.Cursor = System.Windows.Forms.Cursors.SizeNWSE;
+            this.edConfermaPwd.Cursor = System.Windows.Forms.Cursors.Default;
             this.edConfermaPwd.Location = new System.Drawing.Point(147, 98);
             this.edConfermaPwd.Name = "edConfermaPwd";
             this.edConfermaPwd.NTSDbField = "";
@@ -106,7 +106,7 @@ namespace SytaVan
             // 
             // edNuovaPwd
             // 
-            this.edNuovaPwd.Cursor = System.Windows.Forms.Cursors.Hand;
+            this.edNuovaPwd.Cursor = System.Windows.Forms.Cursors.Default;
             this.edNuovaPwd.Location = new System.Drawing.Point(147, 76);
             this.edNuovaPwd.Name = "edNuovaPwd";
             this.edNuovaPwd.NTSDbField = "";
