@@ -775,7 +775,7 @@ namespace SytaVan
 			this.edSerie.RightToLeft = RightToLeft.No;
 			this.edSerie.Size = new Size(34, 20);
 			this.edSerie.TabIndex = 2;
-			this.ckSerie.Cursor = Cursors.SizeNWSE;
+			this.ckSerie.Cursor = Cursors.Default;
 			this.ckSerie.Location = new Point(9, 33);
 			this.ckSerie.Name = "ckSerie";
 			this.ckSerie.NTSCheckValue = "S";
@@ -791,7 +791,7 @@ namespace SytaVan
 			this.fmOrcaor.Controls.Add(this.ckOrdfor);
 			this.fmOrcaor.Controls.Add(this.ckPreven);
 			this.fmOrcaor.Controls.Add(this.ckImpcli);
-			this.fmOrcaor.Cursor = Cursors.Hand;
+			this.fmOrcaor.Cursor = Cursors.Default;
 			this.fmOrcaor.Location = new Point(12, 195);
 			this.fmOrcaor.Name = "fmOrcaor";
 			this.fmOrcaor.Size = new Size(141, 92);
