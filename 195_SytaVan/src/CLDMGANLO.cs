@@ -99,8 +99,11 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				
-				// Any exception gives false here instead of raising an error.
-				functionReturnValue = false;
+				// Any exception is raised as a handled error.
+				Exception exc = ex;
+				object objThis = this;
+				//ERRORE GESTITO
+				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 			return functionReturnValue;
 		}
@@ -499,7 +502,7 @@ namespace SytaVan
 				strSql = "DELETE FROM allole  WHERE codditt = " + CLN__STD.CStrSQL(strDitta);
 				if (Operators.CompareString(strCodart, "", false) != 0)
 				{
-					strWhere = " AND ao_strcod = " + CLN__STD.CStrSQL(strCodart) + " AND ao_lotto = " + Conversions.ToString(lLotto);
+					strSql = strSql + " AND ao_strcod = " + CLN__STD.CStrSQL(strCodart) + " AND ao_lotto = " + Conversions.ToString(lLotto);
 				}
 				// Only lot-type entries (ao_tipo 'L') with a non-zero lot are removed, and only
 				// when their key no longer matches any remaining lot.
