@@ -926,7 +926,10 @@ namespace SytaVan
             try
             {
                 if (!oCleVaar.AutmApri(DittaCorrente, ref dsAutm))
+                {
                     Close();
+                    return;
+                }
 
                 // AutmApri has to fill a table named "ARTICO". That table is the only one the grid
                 // is bound to.
@@ -1004,7 +1007,10 @@ namespace SytaVan
                 // The row being edited is saved before processing starts. The form closes only
                 // when ElaboraGriglia reports success, so a failed run leaves the grid open for
                 // corrections.
-                Salva();
+                if (!Salva())
+                {
+                    return;
+                }
                 if (!oCleVaar.ElaboraGriglia())
                 {
                     return;
