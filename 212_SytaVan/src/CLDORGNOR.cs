@@ -154,7 +154,7 @@ namespace SytaVan
 				// warehouse arguments are ignored in this branch.
 				if (!String.IsNullOrEmpty(strOrdlistProgressiviDaElab))
 				{
-					strWhereOut = "ordlist WHERE ordlist.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND ol_tipork = " + CLN__STD.CStrSQL(strOrdlistTipork) + " AND ol_progr IN (" + ListaProgressiviSQL(strOrdlistProgressiviDaElab) + ") AND ol_conto <> 0";
+					strWhereOut = (bModRA ? "movrdo INNER JOIN ordlist ON movrdo.codditt = ordlist.codditt AND movrdo.rdo_progr = ordlist.ol_progr LEFT JOIN testrdo ON movrdo.codditt = testrdo.codditt AND movrdo.rdo_rdotipork = testrdo.to_rdotipork AND movrdo.rdo_rdotipork = testrdo.to_rdotipork AND movrdo.rdo_rdoanno = testrdo.to_rdoanno AND movrdo.rdo_rdoserie = testrdo.to_rdoserie AND movrdo.rdo_rdonum = testrdo.to_rdonum" : "ordlist") + " WHERE ordlist.codditt = " + CLN__STD.CStrSQL(strDitta) + " AND ol_tipork = " + CLN__STD.CStrSQL(strOrdlistTipork) + " AND ol_progr IN (" + ListaProgressiviSQL(strOrdlistProgressiviDaElab) + ") AND ol_conto <> 0";
 					if (! (nCodStabilimento == 0))
 						strWhereOut += " AND ordlist.ol_commen = " + Convert.ToString(nCodStabilimento);
 					return true;
