@@ -20,7 +20,7 @@ namespace SytaVan
             bool argretGetData = false;
             try
             {
-                GetData(strDitta, strHlmaCodart, lHlmaConto, strHlmaQuery, bckCoddest, stredCoddest, bckPadre, stredPadre, stredMatricolaP, strDescr, strFxaxWhere, "", ref dsHlma);
+                argretGetData = GetData(strDitta, strHlmaCodart, lHlmaConto, strHlmaQuery, bckCoddest, stredCoddest, bckPadre, stredPadre, stredMatricolaP, strDescr, strFxaxWhere, "", ref dsHlma);
             }
             catch (Exception e)
             {
