@@ -1369,6 +1369,7 @@ Public Class CLD__ANAZ
             If IsInTrans Then AnnullaTrans()
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
         Finally
+            If dbConn IsNot Nothing Then dbConn.Close()
             ' Runs on every exit, even when dttRis has already been cleared and disposed above.
             dttRis.Clear()
             dttRis.Dispose()
@@ -1981,6 +1982,8 @@ Public Class CLD__ANAZ
             If IsInTrans Then AnnullaTrans()
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
 
+        Finally
+            If dbConn IsNot Nothing Then dbConn.Close()
         End Try
     End Function
 
