@@ -1288,6 +1288,7 @@ Public Class CLD__CEDI
 			If cn Is Nothing Then
 				Return False
 			End If
+			cn.Close()
 
 			Return True
 
@@ -1313,6 +1314,11 @@ Public Class CLD__CEDI
 				' this False as "the row is already there".
 				Case "2627"
 					Return False
+				Case Else
+					' The database's provider opens the message with the SQLSTATE instead, 23505
+					' for the same violation.
+					If ex.Message.StartsWith("23505:") Then Return False
+					Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 
 			End Select
 		End Try
@@ -2072,6 +2078,8 @@ Public Class CLD__CEDI
 
 		Catch ex As Exception
 			Throw New NTSException(GestError(ex, Me, strQuery, oApp.InfoError))
+		Finally
+			If Not myConn Is Nothing Then myConn.Close()
 		End Try
 	End Function
 
@@ -2106,12 +2114,15 @@ Public Class CLD__CEDI
 
 			' Only the schema of the SELECT * is kept. No data rows are read from the reader.
 			dttImport = dr.GetSchemaTable
+			dr.Close()
 			myConn.Close()
 
 			Return True
 
 		Catch ex As Exception
 			Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
+		Finally
+			If Not myConn Is Nothing Then myConn.Close()
 		End Try
 	End Function
 
@@ -2204,6 +2215,7 @@ Public Class CLD__CEDI
 					Dim myCommand As SqlClient.SqlCommand = Nothing
 					Dim ole() As Byte = Nothing
 
+					Try
 					For i = 0 To ds.Tables("TABELLA").Rows.Count - 1
 						strInsert = GetQueryInsertValue(ds.Tables("TABELLA"), ds.Tables("TABELLA").Rows(i), "")
 
@@ -2228,7 +2240,9 @@ Public Class CLD__CEDI
 							Execute(strSQL)
 						End If
 					Next
-					myconSQL.Close()
+					Finally
+						myconSQL.Close()
+					End Try
 					' The method returns here, so the generic insert loop below never sees ALLOLE
 					' rows.
 					Return True
@@ -2298,8 +2312,8 @@ Public Class CLD__CEDI
 							strSQL = strSQL & " AND an_tipo = " & CStrSQL(strTipo)
 						End If
 
-					Case "anaxet"
-						Select Case CStrSQL(strTipo)
+					Case "anaext"
+						Select Case strTipo
 							Case "C"
 								strSQL = strSQL & " AND ax_tipork IN ('C', 'D', 'L')"
 							Case "F"
@@ -2341,7 +2355,7 @@ Public Class CLD__CEDI
 						End If
 
 					Case "anaext"
-						Select Case CStrSQL(strTipo)
+						Select Case strTipo
 							Case "C"
 								strSQL = strSQL & " AND ax_tipork IN ('C', 'D', 'L')"
 							Case "F"
@@ -2405,6 +2419,10 @@ Public Class CLD__CEDI
 				' False so the caller can report it.
 				Case "547"
 					Return False
+				Case Else
+					' The same conflict as the database's provider reports it (SQLSTATE 23503).
+					If ex.Message.StartsWith("23503:") Then Return False
+					Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 			End Select
 		End Try
 	End Function
@@ -2452,6 +2470,8 @@ Public Class CLD__CEDI
 				' 2627 returns False, the same as a duplicate in CopiaDatiEsegui.
 				Case "2627"
 					Return False
+				Case Else
+					Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
 			End Select
 		Finally
 			dtrTabanaz.Clear()
