@@ -447,7 +447,7 @@ Public Class CLD__CIVA
             dt.Clear() : dt.Dispose()
 
             '-- Prova25
-            strSQL = "SELECT TOP 1 codditt, tc_numcom, tc_codiva_1, tc_codiva_2, tc_codiva_3, tc_codiva_4, tc_codiva_5, tc_codiva_6, tc_codiva_7, tc_codiva_8 FROM testcom" & _
+            strSQL = "SELECT TOP 1 codditt, tc_tipork, tc_numcom, tc_codiva_1, tc_codiva_2, tc_codiva_3, tc_codiva_4, tc_codiva_5, tc_codiva_6, tc_codiva_7, tc_codiva_8 FROM testcom" & _
                      " WHERE (tc_codiva_1 = " & nCodciva & " OR tc_codiva_2 = " & nCodciva & " OR tc_codiva_3 = " & nCodciva & " OR tc_codiva_4 = " & nCodciva & " OR tc_codiva_5 = " & nCodciva & " OR tc_codiva_6 = " & nCodciva & " OR tc_codiva_7 = " & nCodciva & " OR tc_codiva_8 = " & nCodciva & ")" & IIf(bTestOK = False, " AND codditt = " & CStrSQL(strDitta), "").ToString & _
                      " ORDER BY codditt, tc_numcom"
             ' One query tests all eight VAT summary slots, tc_codiva_1 to tc_codiva_8. Which slot
