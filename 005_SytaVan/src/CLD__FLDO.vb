@@ -815,7 +815,7 @@ Public Class CLD__FLDO
                     " '' as xxo_magaz, '' as xxo_magaz2, '' as xxo_controp, " & _
                     " tb_desciva as xxo_codiva, tb_descfam as xxo_codcfam, '' as xxo_commeca, '' as xxo_codcena, " & _
                     " af_descr as xxo_fase, '' as xxo_causale " & _
-                    " FROM ((((((testoff INNER JOIN movoff ON " & _
+                    " FROM (((((((testoff INNER JOIN movoff ON " & _
                     "testoff.codditt = movoff.codditt AND " & _
                     "testoff.td_tipork = movoff.mo_tipork  AND " & _
                     "testoff.td_anno = movoff.mo_anno AND " & _
@@ -826,6 +826,7 @@ Public Class CLD__FLDO
                     "movoff.codditt = artico.codditt  AND " & _
                     "movoff.mo_codart = artico.ar_codart) " & _
                     " LEFT JOIN anagra ON testoff.codditt = anagra.codditt AND testoff.td_conto = anagra.an_conto) " & _
+                    " LEFT JOIN leads ON testoff.codditt = leads.codditt AND testoff.td_codlead = leads.le_codlead) " & _
                     " LEFT JOIN tabciva ON movoff.mo_codiva = tabciva.tb_codciva) " & _
                     " LEFT JOIN tabcfam ON movoff.codditt = tabcfam.codditt AND movoff.mo_codcfam = tabcfam.tb_codcfam) " & _
                     " LEFT JOIN artfasi ON movoff.codditt = artfasi.codditt AND movoff.mo_codart = artfasi.af_codart " & _
@@ -907,7 +908,7 @@ GetDataCorpo_Ordini:
                 strMySqlNTS = ""
                 strMySql = ""
 
-                strMySql = "SELECT td_conto as xxo_conto, mo_tipork as ec_tipork, mo_anno as ec_anno, mo_serie as ec_serie, mo_numord as ec_numdoc, " & _
+                strMySql = "SELECT td_conto as xxo_conto, 0 as xxo_codlead, mo_tipork as ec_tipork, mo_anno as ec_anno, mo_serie as ec_serie, mo_numord as ec_numdoc, " & _
                     " 0 as ec_vers, mo_codart as ec_codart, mo_descr as ec_descr, mo_desint as ec_desint, " & _
                     " mo_unmis as ec_unmis, mo_colli as ec_colli, mo_ump as ec_ump, mo_quant as ec_quant, " & _
                     " mo_prezzo as ec_prezzo, mo_prezvalc as ec_prezvalc, mo_preziva as ec_preziva, " & _
@@ -1007,7 +1008,7 @@ GetDataCorpo_Prinote:
                 strMySqlNTS = ""
                 strMySql = ""
 
-                strMySql = "SELECT tm_conto as xxo_conto, mm_tipork as ec_tipork, mm_anno as ec_anno, mm_serie as ec_serie, mm_numdoc as ec_numdoc, " & _
+                strMySql = "SELECT tm_conto as xxo_conto, 0 as xxo_codlead, mm_tipork as ec_tipork, mm_anno as ec_anno, mm_serie as ec_serie, mm_numdoc as ec_numdoc, " & _
                     " 0 as ec_vers, mm_codart as ec_codart, mm_descr as ec_descr, mm_desint as ec_desint, " & _
                     " mm_unmis as ec_unmis, mm_colli as ec_colli, mm_ump as ec_ump, mm_quant as ec_quant, " & _
                     " mm_prezzo as ec_prezzo, mm_prezvalc as ec_prezvalc, mm_preziva as ec_preziva, " & _
@@ -1106,7 +1107,7 @@ GetDataCorpo_Magaz:
                 strMySqlNTS = ""
                 strMySql = ""
 
-                strMySql = "SELECT tm_conto as xxo_conto, mm_tipork as ec_tipork, mm_anno as ec_anno, mm_serie as ec_serie, mm_numdoc as ec_numdoc, " & _
+                strMySql = "SELECT tm_conto as xxo_conto, 0 as xxo_codlead, mm_tipork as ec_tipork, mm_anno as ec_anno, mm_serie as ec_serie, mm_numdoc as ec_numdoc, " & _
                     " 0 as ec_vers, mm_codart as ec_codart, mm_descr as ec_descr, mm_desint as ec_desint, " & _
                     " mm_unmis as ec_unmis, mm_colli as ec_colli, mm_ump as ec_ump, mm_quant as ec_quant, " & _
                     " mm_prezzo as ec_prezzo, mm_prezvalc as ec_prezvalc, mm_preziva as ec_preziva, " & _
@@ -1215,7 +1216,7 @@ GetDataCorpo_Fatture:
                 ' tm_numfat point at the invoice in testmag. The lines listed are theirs, shown
                 ' with the invoice's tm_conto. The tipork list is the one the document section
                 ' excludes, so the two sections never return the same header.
-                strMySql = "SELECT testmag.tm_conto as xxo_conto, mm_tipork as ec_tipork, mm_anno as ec_anno, mm_serie as ec_serie, mm_numdoc as ec_numdoc, " & _
+                strMySql = "SELECT testmag.tm_conto as xxo_conto, 0 as xxo_codlead, mm_tipork as ec_tipork, mm_anno as ec_anno, mm_serie as ec_serie, mm_numdoc as ec_numdoc, " & _
                     " 0 as ec_vers, mm_codart as ec_codart, mm_descr as ec_descr, mm_desint as ec_desint, mm_unmis as ec_unmis, mm_colli as ec_colli, mm_ump as ec_ump, mm_quant as ec_quant, mm_prezzo as ec_prezzo, mm_prezvalc as ec_prezvalc, mm_preziva as ec_preziva, mm_scont1 as ec_scont1, mm_scont2 as ec_scont2, mm_scont3 as ec_scont3, mm_scont4 as ec_scont4, mm_scont5 as ec_scont5, mm_scont6 as ec_scont6, cast(mm_note as varchar(255)) as ec_note, " & _
                     " null as ec_datcons, mm_magaz as ec_magaz, mm_magaz2 as ec_magaz2, mm_nprquaeva as ec_quaeva, 0 as ec_quapre, " & _
                     " mm_nprflevas as ec_flevas, 'C' as ec_flevapre, mm_provv as ec_provv, " & _
