@@ -73,7 +73,7 @@ Partial Public Class CLD__MENU
                 rs = New DataTable
                 strWHERE = "tb_codpcon = " & CStrSQL(strTipoPcon)
                 If strTabName = "TABCAUC" Then
-                    strWHERE = strWHERE & " OR tb_codpcon = ' '"
+                    strWHERE = "(" & strWHERE & " OR tb_codpcon = ' ')"
                 End If
             End If
 
