@@ -125,7 +125,7 @@ Partial Public Class CLD__MENU
       strSQL = strSQL & _
                "    AND (ca_dataprev > " & CDataSQL(dtTodoDal) & _
                "     OR (ca_dataprev = " & CDataSQL(dtTodoDal) & " AND ca_oraprev >= " & CDblSQL(ConvOra60Ora100(NTSCDec((dtTodoDal.Hour * 100 + dtTodoDal.Minute) / 100), oApp.NDecSuTempiDiba)) & "))" & _
-               "    AND ca_status = 'D') " & _
+               "    AND ca_status = 'D' ORDER BY ca_dataprev, ca_oraprev) " & _
                " AS cract INNER JOIN tabtaco ON ca_codtaco = tb_codtaco AND cract.codditt = tabtaco.codditt " & _
                " ORDER BY ca_dataprev, ca_oraprev"
 
@@ -358,7 +358,7 @@ Partial Public Class CLD__MENU
         Return InvokeRet
       End If
 
-      strSQL = "SELECT " & IIf(IsBis(), "TOP " & nTop.ToString(), "").ToString() & _
+      strSQL = "SELECT " & IIf(IsBis() AndAlso nTop > 0, "TOP " & nTop.ToString(), "").ToString() & _
                " em_ogprogr AS ID, MAX(em_dtorsent) AS LAST_UPDATE" & _
                " FROM emails " & _
                " WHERE em_tipo = 'S' " & _
