@@ -97,6 +97,7 @@ Partial Public Class CLD__MENU
             Return True
         Catch ex As Exception
             If IsInTrans Then AnnullaTrans()
+            If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then cn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
     End Function
@@ -283,7 +284,7 @@ Partial Public Class CLD__MENU
             If NTSCStr(dtrT("az_adoconnect")).Trim = "" Then Return True
 
             strServer = NTSCStr(dtrT("az_adoconnect")).ToUpper
-            strServer = strServer.Substring(strServer.IndexOf("SERVER") + 7).Trim
+            strServer = New SqlConnectionStringBuilder(strServer).DataSource.Trim & ";"
             Dim n As Integer = strServer.IndexOf(";")
             Dim nn As Integer = strServer.IndexOf("\")
             If nn > -1 And nn < n Then n = nn
