@@ -136,7 +136,8 @@ Partial Public Class CLD__MENU
                         & "LEFT JOIN MENULIN ON MENUPOP.MnLiv3 = MENULIN.MnlLiv3 AND " _
                         & " MENUPOP.MnLiv2 = MENULIN.MnlLiv2 AND " _
                         & "MENUPOP.MnLiv1 = MENULIN.MnlLiv1 AND " _
-                        & " MENUPOP.MnLivello = MENULIN.MnlLivello "
+                        & " MENUPOP.MnLivello = MENULIN.MnlLivello AND " _
+                        & " MENULIN.MnlCodling = " & nLingua & " "
             End If
             If IsWebApp() Then
                 strSQL = strSQL & " WHERE mnlungdescr IN (3, 4, 5) " 'In webapp cerco solo ClickOnce e Web
@@ -175,7 +176,11 @@ Partial Public Class CLD__MENU
 
             If IsBis() Then
 
-                dta.Rows.Add(2, "31", "21", "00", "Gestione File", "BN__GESF", "FRM__GESF", "N", "", "")
+                If nLingua = 0 Then
+                    dta.Rows.Add(2, "31", "21", "00", "Gestione File", "BN__GESF", "FRM__GESF", "N", "", "")
+                Else
+                    dta.Rows.Add(2, "31", "21", "00", "Gestione File", "BN__GESF", "FRM__GESF", DBNull.Value, "N", "", "")
+                End If
                 dta.AcceptChanges()
 
             End If
