@@ -336,6 +336,7 @@ Public Class CLD__SOTC
           " FROM (anagpc INNER JOIN tabanaz ON anagpc.pc_codpcon = tabanaz.tb_azcodpcon)" _
           & " LEFT JOIN anagra ON anagra.an_codpcon = anagpc.pc_codpcon" _
           & " AND anagra.an_pcconto = anagpc.pc_conto" _
+          & " AND anagra.codditt = tabanaz.codditt" _
           & " WHERE pc_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString) _
           & " AND pc_conto = " & NTSCInt(dtrIn("an_pcconto")).ToString _
           & " AND an_conto is null"
@@ -521,9 +522,9 @@ Public Class CLD__SOTC
       dt.Clear()
       dt.Dispose()
 
-      ' Counterpart rows are matched on tb_concove against lCovpOld, within this chart only.
+      ' Counterpart rows are matched on tb_codcovp against lCovpOld, within this chart only.
       ssql = "DELETE FROM tabcovp" _
-               & " WHERE tb_concove = " & lCovpOld.ToString _
+               & " WHERE tb_codcovp = " & lCovpOld.ToString _
                & " AND tb_codpcon = " & CStrSQL(dtrIn("an_codpcon").ToString)
       Execute(ssql, CLE__APP.DBTIPO.DBAZI, dbConn)
 
