@@ -384,7 +384,7 @@ Public Class CLD__STWO
                                                "LEFT JOIN tabcage ON opportun.codditt = tabcage.codditt " & _
                                                     "AND opportun.op_agente = tabcage.tb_codcage) " & _
                                                "LEFT JOIN tabcage As tabcage_1 ON opportun.codditt = tabcage_1.codditt " & _
-                                                    "AND opportun.op_agente = tabcage_1.tb_codcage) " & _
+                                                    "AND opportun.op_agente2 = tabcage_1.tb_codcage) " & _
                                                "LEFT JOIN tabcptr ON opportun.codditt = tabcptr.codditt " & _
                                                     "AND opportun.op_codcptr = tabcptr.tb_codcptr) " & _
                                                "LEFT JOIN anagra As anagra_1 ON opportun.codditt = anagra_1.codditt " & _
@@ -947,7 +947,7 @@ Public Class CLD__STWO
     End Function
 
     'BN__LSEL
-    Public Overridable Function InsertIntoCract(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal lCodoppo As Integer, ByVal strStawCa_Oggetto As String, ByVal nStawCa_Codtaco As Integer, ByVal strStawCa_Dataperv As String, ByVal dStawCa_Oraprev As Decimal, ByVal strStawCa_Opincpr As String, ByVal strPersona As String, ByVal nRecordsAffected As Integer) As Boolean
+    Public Overridable Function InsertIntoCract(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal lCodoppo As Integer, ByVal strStawCa_Oggetto As String, ByVal nStawCa_Codtaco As Integer, ByVal strStawCa_Dataperv As String, ByVal dStawCa_Oraprev As Decimal, ByVal strStawCa_Opincpr As String, ByVal strPersona As String, ByRef nRecordsAffected As Integer) As Boolean
         Dim strSQL As String = ""
         Dim dOra As Decimal
 
@@ -1018,7 +1018,7 @@ Public Class CLD__STWO
     End Function
 
     'bn__lsel
-    Public Overridable Function InsertIntoOpportun(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal strStawOp_Oggetto As String, ByVal strStawOp_Codart As String, ByVal strStawOp_Opinc As String, ByVal nStawOp_Codperv As Integer, ByVal nStawOp_Codtopp As Integer, ByVal nStawOp_Codcamp As Integer, ByVal nRecordsAffected As Integer) As Boolean
+    Public Overridable Function InsertIntoOpportun(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal strStawOp_Oggetto As String, ByVal strStawOp_Codart As String, ByVal strStawOp_Opinc As String, ByVal nStawOp_Codperv As Integer, ByVal nStawOp_Codtopp As Integer, ByVal nStawOp_Codcamp As Integer, ByRef nRecordsAffected As Integer) As Boolean
         Dim strSQL As String = ""
         Try
 
@@ -1096,7 +1096,7 @@ Public Class CLD__STWO
                      "ca_ultagg = " & CDataOraSQL(Now) & ", " & _
                      "ca_opnome = " & CStrSQL(oApp.User.Nome) & ", " & _
                      "ca_dataes = " & CDataSQL(Now) & ", " & _
-                     "ca_oraes = " & CDblSQL(NTSCDec(Right("00" & NTSCStr(Hour(Now)), 2) & "," & Right("00" & NTSCStr(Minute(Now)), 2))) & ", " & _
+                     "ca_oraes = " & CDblSQL(ConvOra60Ora100(NTSCDec(Right("00" & NTSCStr(Hour(Now)), 2) & "," & Right("00" & NTSCStr(Minute(Now)), 2)), oApp.NDecSuTempiDiba)) & ", " & _
                      "ca_servdtua = " & CDataOraSQL(DataGMT()) & _
                      "  WHERE codditt = " & CStrSQL(strDitta) & " AND ca_codcrac = " & lCodcrac
 
@@ -1226,7 +1226,7 @@ Public Class CLD__STWO
                             "LEFT JOIN tabtcom ON commess.codditt = tabtcom.codditt And commess.co_codtcom = tabtcom.tb_codtcom) " & _
                             "LEFT JOIN tabtimp ON commess.codditt = tabtimp.codditt And commess.co_codtimp = tabtimp.tb_codtimp)  " & _
                             "LEFT JOIN coqtest ON commess.codditt = coqtest.codditt And commess.co_cqprogr = coqtest.cqp_progr) " & _
-                            "LEFT JOIN destdiv ON (commess.codditt = destdiv.codditt) And (commess.co_comme = destdiv.dd_conto) AND (commess.co_coddest = destdiv.dd_coddest)) " & _
+                            "LEFT JOIN destdiv ON (commess.codditt = destdiv.codditt) And (commess.co_conto = destdiv.dd_conto) AND (commess.co_coddest = destdiv.dd_coddest)) " & _
                             "LEFT JOIN organig ON commess.codditt = organig.codditt And commess.co_respons = organig.og_progr) " & _
                             "LEFT JOIN tabcont ON organig.codditt = tabcont.codditt And organig.og_codcont = tabcont.tb_codcont)  " & _
                             "LEFT JOIN tabseta ON commess.codditt = tabseta.codditt And commess.co_codseta = tabseta.tb_codseta) " & _
@@ -1277,7 +1277,7 @@ Public Class CLD__STWO
                             "LEFT JOIN tabtcom ON commess.codditt = tabtcom.codditt And commess.co_codtcom = tabtcom.tb_codtcom) " & _
                             "LEFT JOIN tabtimp ON commess.codditt = tabtimp.codditt And commess.co_codtimp = tabtimp.tb_codtimp)  " & _
                             "LEFT JOIN coqtest ON commess.codditt = coqtest.codditt And commess.co_cqprogr = coqtest.cqp_progr) " & _
-                            "LEFT JOIN destdiv ON (commess.codditt = destdiv.codditt) And (commess.co_comme = destdiv.dd_conto) AND (commess.co_coddest = destdiv.dd_coddest)) " & _
+                            "LEFT JOIN destdiv ON (commess.codditt = destdiv.codditt) And (commess.co_conto = destdiv.dd_conto) AND (commess.co_coddest = destdiv.dd_coddest)) " & _
                             "LEFT JOIN organig ON commess.codditt = organig.codditt And commess.co_respons = organig.og_progr) " & _
                             "LEFT JOIN tabcont ON organig.codditt = tabcont.codditt And organig.og_codcont = tabcont.tb_codcont)  " & _
                             "LEFT JOIN tabseta ON commess.codditt = tabseta.codditt And commess.co_codseta = tabseta.tb_codseta) " & _
