@@ -59,7 +59,7 @@ Partial Public Class CLDCGLIQI
                            ", " & CLN__STD.NTSCInt(dtrP("pn_numreg")) & _
                            ", " & CLN__STD.NTSCInt(dtrP("pn_riga")) & _
                            ", " & CLN__STD.CDataSQL(CLN__STD.NTSCStr(dtrT("pn_datreg"))) & _
-                           ", " & CLN__STD.NTSCInt(dtrT("pn_numpro")) & _
+                           ", " & CLN__STD.NTSCInt(dtrT("pn_numreg")) & _
                            ", " & CLN__STD.NTSCInt(dtrT("pn_riga")) & _
                            ", " & CLN__STD.NTSCInt(dtrT("pn_numdoc")) & _
                            ", " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(dtrT("pn_alfdoc"))) & _
