@@ -190,7 +190,7 @@ Partial Public Class CLDCGLIQI
 					" AND sc_alfpar = " & CStrSQL(dtrFt.Item("sc_alfpar")) & " AND sc_numpar = " & dtrFt.Item("sc_numpar").ToString)
 				' With allowances, the paid amount is scaled up to the gross invoice, e.g. fattura
 				' 1000, abbuoni 100, saldato 450 becomes 450 / 900 * 1000 = 500.
-				If NTSCDec(RowFtIva(0).Item("xx_abbuoni")) <> 0 Then dtrFt.Item("xx_saldato") = ArrDbl(NTSCDec(dtrFt.Item("xx_saldato")) / _
+				If NTSCDec(RowFtIva(0).Item("xx_abbuoni")) <> 0 And NTSCDec(RowFtIva(0).Item("xx_fattura")) - NTSCDec(RowFtIva(0).Item("xx_abbuoni")) <> 0 Then dtrFt.Item("xx_saldato") = ArrDbl(NTSCDec(dtrFt.Item("xx_saldato")) / _
 					(NTSCDec(RowFtIva(0).Item("xx_fattura")) - NTSCDec(RowFtIva(0).Item("xx_abbuoni"))) * NTSCDec(RowFtIva(0).Item("xx_fattura")), TrovaNdec(0))
 				
 				' moviva totals carry the opposite sign to the invoice amount in prinot, so the
