@@ -470,6 +470,7 @@ Partial Public Class CLDCGLIQI
                             & " AND pn_causale = " & nCausale _
                             & " AND pn_datreg = " & CDataSQL(strDatreg) _
                             & " AND pn_datdoc = " & CDataSQL(strDatreg) _
+                            & " AND pn_conto = " & lConto _
                         & " GROUP BY pn_datreg, pn_numreg ORDER BY pn_datreg, pn_numreg"
 
             dttTmp = OpenRecordset(strSQL)
