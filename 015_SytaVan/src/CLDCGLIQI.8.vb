@@ -161,6 +161,7 @@ Partial Public Class CLDCGLIQI
 				CDblSQL(dImposta) & _
 				")"
 			Execute(strErr)
+			Return True
 	    Catch ex As Exception
 			Throw New NTSException(GestError(ex , Me , strErr , oApp.InfoError))
 	    End Try
