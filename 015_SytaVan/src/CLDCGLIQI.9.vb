@@ -202,7 +202,7 @@ Partial Public Class CLDCGLIQI
                    CStr(NTSCInt(dtrP.Item("pn_numreg"))) & ", " & _
                    CStr(NTSCInt(dtrP.Item("pn_riga"))) & ", " & _
                    CDataSQL(NTSCStr(dtrT.Item("pn_datreg"))) & ", " & _
-                   CStr(NTSCInt(dtrT.Item("pn_numpro"))) & ", " & _
+                   CStr(NTSCInt(dtrT.Item("pn_numreg"))) & ", " & _
                    CStr(NTSCInt(dtrT.Item("pn_riga"))) & ", " & _
                    CStr(NTSCInt(dtrT.Item("pn_numdoc"))) & ", " & _
                    CStrSQL(NTSCStr(dtrT.Item("pn_alfdoc"))) & ", " & _
@@ -252,7 +252,7 @@ Partial Public Class CLDCGLIQI
                    CStr(NTSCInt(dtrP.Item("pn_numreg"))) & ", " & _
                    CStr(NTSCInt(dtrP.Item("pn_riga"))) & ", " & _
                    CDataSQL(NTSCStr(dtrT.Item("pn_datreg"))) & ", " & _
-                   CStr(NTSCInt(dtrT.Item("pn_numpro"))) & ", " & _
+                   CStr(NTSCInt(dtrT.Item("pn_numreg"))) & ", " & _
                    CStr(NTSCInt(dtrT.Item("pn_riga"))) & ", " & _
                    CStr(NTSCInt(dtrT.Item("pn_numdoc"))) & ", " & _
                    CStrSQL(NTSCStr(dtrT.Item("pn_alfdoc"))) & ", " & _
