@@ -402,6 +402,7 @@ Partial Public Class CLDCGLIQI
             If Me.IsInTrans Then
                 Me.AnnullaTrans()
             End If
+            If Not cnDittaOrigine Is Nothing Then cnDittaOrigine.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
     End Function
