@@ -1027,6 +1027,7 @@ Label4:
                             strDesart = ""
                             strDesint = ""
                             strNoteart = ""
+                            strRestoDesart = ""
                             If Len(strArLingue(nRet)) > 0 Then
                                 strDesart = Left(strArLingue(nRet), 40)
                                 If Len(strArLingue(nRet)) > 40 Then
