@@ -33,7 +33,8 @@ Partial Public Class CLDCPCONP
             ' "." and -1 mean "not passed". Without an item code, none of these can come from the
             ' database, so all must be supplied.
             If strCodart = "" _
-                And (strConfez2 = "." _
+                And (strUnmis = "." _
+                         Or strConfez2 = "." _
                          Or dQtacon2 = -1 _
                          Or strUnmis2 = "." _
                          Or dConver = -1 _
