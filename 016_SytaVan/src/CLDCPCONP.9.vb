@@ -35,23 +35,23 @@ Partial Public Class CLDCPCONP
         .AddCode("gstrDir = """ & CStr(oApp.Dir) & """")
         .AddCode("gstrRptDir = """ & CStr(oApp.RptDir) & """")
         .AddCode("gstrMSOfficeDir = """ & CStr(oApp.OfficeDir) & """")
-        .AddCode("gstrPrcConnect = ""ODBC;Driver={SQL Server};" & oApp.DbAp.Connect & """")
+        .AddCode("gstrPrcConnect = ""ODBC;Driver={SQL Server};" & Replace(CStr(oApp.DbAp.Connect), """", """""") & """")
         .AddCode("gstrPrcExt = """ & CStr(oApp.PrcExt) & """")
         .AddCode("gstrPrcDir = """ & CStr(oApp.PrcDir) & """")
         .AddCode("gstrPrcDataType = """ & CStr(oApp.PrcDataType) & """")
         .AddCode("gstrPrcPrefix  = """ & CStr(oApp.PrcPrefix) & """")
         .AddCode("gstrPrcSubDataType  = ""SQLServer7""")
-        .AddCode("gstrCmbConnect  = """ & CStr(oApp.CmbConnect) & """")
+        .AddCode("gstrCmbConnect  = """ & Replace(CStr(oApp.CmbConnect), """", """""") & """")
         .AddCode("gstrCmbExt  = """ & CStr(oApp.CmbExt) & """")
         .AddCode("gstrCmbDir  = """ & CStr(oApp.CmbDir) & """")
         .AddCode("gstrCmbDataType  = """ & CStr(oApp.CmbDataType) & """")
         .AddCode("gstrCmbPrefix  = """ & CStr(oApp.CmbPrefix) & """")
         .AddCode("gstrCmbSubDataType  = ""(Nessuno)""")
         .AddCode("gstrPrcAdoProvider  = """ & CStr(oApp.PrcAdoProvider) & """")
-        .AddCode("gstrPrcAdoConnect  = """ & CStr(oApp.PrcConnect) & """")
+        .AddCode("gstrPrcAdoConnect  = """ & Replace(CStr(oApp.PrcConnect), """", """""") & """")
         .AddCode("gstrPrcRdsServerName  = """ & CStr(oApp.PrcRdsServerName) & """")
         .AddCode("gstrCmbAdoProvider  = """ & CStr(oApp.CmbAdoProvider) & """")
-        .AddCode("gstrCmbAdoConnect  = """ & CStr(oApp.CmbConnect) & """")
+        .AddCode("gstrCmbAdoConnect  = """ & Replace(CStr(oApp.CmbConnect), """", """""") & """")
         .AddCode("gstrCmbRdsServerName  = """ & CStr(oApp.CmbRdsServerName) & """")
         .AddCode("gstrOpnome  = """ & CStr(oApp.User.Nome) & """")
         ' Quotes in the password are doubled so they stay inside the VBScript literal. For
@@ -60,12 +60,12 @@ Partial Public Class CLDCPCONP
         .AddCode("gstrCodazi  = """ & oApp.Db.Nome & """")
         .AddCode("gstrExt  = """ & CStr(oApp.Ditta) & """")
         .AddCode("gstrPrefix  = """"")
-        .AddCode("gstrConnect  = ""ODBC;Driver={SQL Server};" & oApp.Db.Connect & """")
+        .AddCode("gstrConnect  = ""ODBC;Driver={SQL Server};" & Replace(CStr(oApp.Db.Connect), """", """""") & """")
         .AddCode("gstrDataType  = ""Access""")
         .AddCode("gstrSubDataType  = ""SQLServer7""")
         .AddCode("gstrDirCodazi  = """ & oApp.Db.Nome & """")
         .AddCode("gstrAdoProvider  = ""SQLOLEDB""")
-        .AddCode("gstrAdoConnect  = """ & oApp.Db.Connect & """")
+        .AddCode("gstrAdoConnect  = """ & Replace(CStr(oApp.Db.Connect), """", """""") & """")
         .AddCode("gstrRdsServerName  = """"")
         .AddCode("bsTtlMsg = ""Messaggio di Business Net""")
         .AddCode("bsDbAzienda = False")
@@ -82,9 +82,9 @@ Partial Public Class CLDCPCONP
                           "Sub NTS_ApriADO" & vbCrLf & _
                           "  Set gacn = CreateObject(""ADODB.Connection"")" & vbCrLf & _
                           "  Set gacnAP = CreateObject(""ADODB.Connection"")" & vbCrLf & _
-                          "  gacn.Open ""Provider=SQLOLEDB;" & oApp.Db.Connect & """" & vbCrLf & _
+                          "  gacn.Open ""Provider=SQLOLEDB;" & Replace(CStr(oApp.Db.Connect), """", """""") & """" & vbCrLf & _
                           "  gacn.Execute ""SET TRANSACTION ISOLATION LEVEL READ UNCOMMITTED""" & vbCrLf & _
-                          "  gacnAP.Open ""Provider=SQLOLEDB;" & oApp.DbAp.Connect & """" & vbCrLf & _
+                          "  gacnAP.Open ""Provider=SQLOLEDB;" & Replace(CStr(oApp.DbAp.Connect), """", """""") & """" & vbCrLf & _
                           "End sub " & vbCrLf
         .AddCode(strScriptInit)
         ' The connections open here, before any procedure is loaded. If a connection fails, the
@@ -214,35 +214,35 @@ Partial Public Class CLDCPCONP
         .AddCode("gstrDir = """ & CStr(oApp.Dir) & """")
         .AddCode("gstrRptDir = """ & CStr(oApp.RptDir) & """")
         .AddCode("gstrMSOfficeDir = """ & CStr(oApp.OfficeDir) & """")
-        .AddCode("gstrPrcConnect = ""ODBC;Driver={SQL Server};" & oApp.DbAp.Connect & """")
+        .AddCode("gstrPrcConnect = ""ODBC;Driver={SQL Server};" & Replace(CStr(oApp.DbAp.Connect), """", """""") & """")
         .AddCode("gstrPrcExt = """ & CStr(oApp.PrcExt) & """")
         .AddCode("gstrPrcDir = """ & CStr(oApp.PrcDir) & """")
         .AddCode("gstrPrcDataType = """ & CStr(oApp.PrcDataType) & """")
         .AddCode("gstrPrcPrefix  = """ & CStr(oApp.PrcPrefix) & """")
         .AddCode("gstrPrcSubDataType  = ""SQLServer7""")
-        .AddCode("gstrCmbConnect  = """ & CStr(oApp.CmbConnect) & """")
+        .AddCode("gstrCmbConnect  = """ & Replace(CStr(oApp.CmbConnect), """", """""") & """")
         .AddCode("gstrCmbExt  = """ & CStr(oApp.CmbExt) & """")
         .AddCode("gstrCmbDir  = """ & CStr(oApp.CmbDir) & """")
         .AddCode("gstrCmbDataType  = """ & CStr(oApp.CmbDataType) & """")
         .AddCode("gstrCmbPrefix  = """ & CStr(oApp.CmbPrefix) & """")
         .AddCode("gstrCmbSubDataType  = ""(Nessuno)""")
         .AddCode("gstrPrcAdoProvider  = """ & CStr(oApp.PrcAdoProvider) & """")
-        .AddCode("gstrPrcAdoConnect  = """ & CStr(oApp.PrcConnect) & """")
+        .AddCode("gstrPrcAdoConnect  = """ & Replace(CStr(oApp.PrcConnect), """", """""") & """")
         .AddCode("gstrPrcRdsServerName  = """ & CStr(oApp.PrcRdsServerName) & """")
         .AddCode("gstrCmbAdoProvider  = """ & CStr(oApp.CmbAdoProvider) & """")
-        .AddCode("gstrCmbAdoConnect  = """ & CStr(oApp.CmbConnect) & """")
+        .AddCode("gstrCmbAdoConnect  = """ & Replace(CStr(oApp.CmbConnect), """", """""") & """")
         .AddCode("gstrCmbRdsServerName  = """ & CStr(oApp.CmbRdsServerName) & """")
         .AddCode("gstrOpnome  = """ & CStr(oApp.User.Nome) & """")
         .AddCode("gstrPasswd  = """ & Replace(CStr(oApp.User.Pwd), """", """""") & """")
         .AddCode("gstrCodazi  = """ & oApp.Db.Nome & """")
         .AddCode("gstrExt  = """ & CStr(oApp.Ditta) & """")
         .AddCode("gstrPrefix  = """"")
-        .AddCode("gstrConnect  = ""ODBC;Driver={SQL Server};" & oApp.Db.Connect & """")
+        .AddCode("gstrConnect  = ""ODBC;Driver={SQL Server};" & Replace(CStr(oApp.Db.Connect), """", """""") & """")
         .AddCode("gstrDataType  = ""Access""")
         .AddCode("gstrSubDataType  = ""SQLServer7""")
         .AddCode("gstrDirCodazi  = """ & oApp.Db.Nome & """")
         .AddCode("gstrAdoProvider  = ""SQLOLEDB""")
-        .AddCode("gstrAdoConnect  = """ & oApp.Db.Connect & """")
+        .AddCode("gstrAdoConnect  = """ & Replace(CStr(oApp.Db.Connect), """", """""") & """")
         .AddCode("gstrRdsServerName  = """"")
         .AddCode("bsTtlMsg = ""Messaggio di Business Net""")
         .AddCode("bsDbAzienda = False")
@@ -257,9 +257,9 @@ Partial Public Class CLDCPCONP
                           "Sub NTS_ApriADO" & vbCrLf & _
                           "  Set gacn = CreateObject(""ADODB.Connection"")" & vbCrLf & _
                           "  Set gacnAP = CreateObject(""ADODB.Connection"")" & vbCrLf & _
-                          "  gacn.Open ""Provider=SQLOLEDB;" & oApp.Db.Connect & """" & vbCrLf & _
+                          "  gacn.Open ""Provider=SQLOLEDB;" & Replace(CStr(oApp.Db.Connect), """", """""") & """" & vbCrLf & _
                           "  gacn.Execute ""SET TRANSACTION ISOLATION LEVEL READ UNCOMMITTED""" & vbCrLf & _
-                          "  gacnAP.Open ""Provider=SQLOLEDB;" & oApp.DbAp.Connect & """" & vbCrLf & _
+                          "  gacnAP.Open ""Provider=SQLOLEDB;" & Replace(CStr(oApp.DbAp.Connect), """", """""") & """" & vbCrLf & _
                           "End sub " & vbCrLf
         .AddCode(strScriptInit)
         ' These connections belong to this engine only; they are not the ones opened by
