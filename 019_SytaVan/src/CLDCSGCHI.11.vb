@@ -34,11 +34,12 @@ Partial Public Class CLDCSGCHI
                 For lCont = 0 To ds.Tables("ATTPREVC").Rows.Count - 1
                     With ds.Tables("ATTPREVC").Rows(lCont)
                         If NTSCInt(.Item("ap_codattp")) = lCodattp Then
+                            Dim bAccept As Boolean = (.RowState = DataRowState.Unchanged)
                             .Item("ap_conferm") = "N"
                             ' The database row is already updated, so the edit is accepted rather
-                            ' than left pending for a later save. This accepts every pending
-                            ' change in the table, not just this row.
-                            ds.Tables("ATTPREVC").AcceptChanges()
+                            ' than left pending for a later save. Only a row with no other pending
+                            ' change is accepted, so other edits stay pending.
+                            If bAccept Then .AcceptChanges()
                             ' Only the first row with this code is updated in each table.
                             Exit For
                         End If
@@ -47,8 +48,9 @@ Partial Public Class CLDCSGCHI
                 For lCont = 0 To ds.Tables("ATTIVIT").Rows.Count - 1
                     With ds.Tables("ATTIVIT").Rows(lCont)
                         If NTSCInt(.Item("ap_codattp")) = lCodattp Then
+                            Dim bAccept As Boolean = (.RowState = DataRowState.Unchanged)
                             .Item("ap_conferm") = "N"
-                            ds.Tables("ATTIVIT").AcceptChanges()
+                            If bAccept Then .AcceptChanges()
                             Exit For
                         End If
                     End With
@@ -66,16 +68,18 @@ Partial Public Class CLDCSGCHI
                                 Execute(strSQL)
                                 For lCont = 0 To ds.Tables("ATTPREVC").Rows.Count - 1
                                     If NTSCInt(ds.Tables("ATTPREVC").Rows(lCont).Item("ap_codattp")) = NTSCInt(.Item("ap_codattp")) Then
+                                        Dim bAccept As Boolean = (ds.Tables("ATTPREVC").Rows(lCont).RowState = DataRowState.Unchanged)
                                         ds.Tables("ATTPREVC").Rows(lCont).Item("ap_conferm") = "N"
-                                        ds.Tables("ATTPREVC").AcceptChanges()
+                                        If bAccept Then ds.Tables("ATTPREVC").Rows(lCont).AcceptChanges()
                                         Exit For
                                     End If
                                 Next
 
                                 For lCont = 0 To ds.Tables("ATTIVIT").Rows.Count - 1
                                     If NTSCInt(ds.Tables("ATTIVIT").Rows(lCont).Item("ap_codattp")) = NTSCInt(.Item("ap_codattp")) Then
+                                        Dim bAccept As Boolean = (ds.Tables("ATTIVIT").Rows(lCont).RowState = DataRowState.Unchanged)
                                         ds.Tables("ATTIVIT").Rows(lCont).Item("ap_conferm") = "N"
-                                        ds.Tables("ATTIVIT").AcceptChanges()
+                                        If bAccept Then ds.Tables("ATTIVIT").Rows(lCont).AcceptChanges()
                                         Exit For
                                     End If
                                 Next
