@@ -222,6 +222,9 @@ Partial Public Class CLDCSGCHI
 
         Try
 
+            ' Kept so it can be restored in the Catch block if the save fails.
+            dtUltAgg = CLN__STD.NTSCDate(ds.Tables("NNCHIAM").Rows(0)("op_ultagg"))
+
             ' STACCO UNA NUOVA CONNESSIONE
             dbConn = ApriDB()
 
@@ -234,9 +237,6 @@ Partial Public Class CLDCSGCHI
             Else
                 AggiornaNnmatrdate(CLN__STD.NTSCStr(ds.Tables("NNCHIAM").Rows(0)("codditt")), CLN__STD.NTSCStr(ds.Tables("NNCHIAM").Rows(0).Item("op_codart", DataRowVersion.Original)), CLN__STD.NTSCStr(ds.Tables("NNCHIAM").Rows(0).Item("op_matric1", DataRowVersion.Original)), CLN__STD.NTSCInt(ds.Tables("NNCHIAM").Rows(0).Item("op_codtchi", DataRowVersion.Original)), dbConn, True)
             End If
-
-            ' Kept so it can be restored in the Catch block if the save fails.
-            dtUltAgg = CLN__STD.NTSCDate(ds.Tables("NNCHIAM").Rows(0)("op_ultagg"))
 
             ds.Tables("NNCHIAM").Rows(0)("op_opnome") = oApp.User.Nome
 
@@ -256,16 +256,19 @@ Partial Public Class CLDCSGCHI
 
             If Not AggiornaPriana(ds, dbConn, lModuliDittaDitt, strErr) Then
                 If IsInTrans Then AnnullaTrans()
+                dbConn.Close()
                 Return False
             End If
 
             If Not AggiornaPriana2(ds, dbConn, lModuliSupDittaDitt) Then
                 If IsInTrans Then AnnullaTrans()
+                dbConn.Close()
                 Return False
             End If
 
             If Not AggiornaLavmano(ds, dbConn) Then
                 If IsInTrans Then AnnullaTrans()
+                dbConn.Close()
                 Return False
             End If
 
@@ -273,6 +276,7 @@ Partial Public Class CLDCSGCHI
             If strState <> "I" Then
                 If Not (DeleteChiamata(strState, ds, dbConn)) Then
                     If IsInTrans Then AnnullaTrans()
+                    dbConn.Close()
                     Return False
                 End If
             End If
@@ -313,6 +317,7 @@ Partial Public Class CLDCSGCHI
                     ' new calls.
                     If Not ScriviActLog(ds.Tables("NNCHIAM").Rows(0).Item("codditt").ToString, "BSCSGCHI", "nnchiam", "nnchiam", "", "M", "D", strInsert & " VALUES " & strValue, False) Then
                         If IsInTrans Then AnnullaTrans()
+                        dbConn.Close()
                         Return False
                     End If
                 End If
