@@ -124,7 +124,7 @@ Partial Public Class CLDCSGCHI
 
             ' The INNER JOIN and the two <> 0 filters return nothing when the document type has no
             ' warehouse, no movement code, or a code missing from tabcaum.
-            strSQL = "SELECT tabtpbf.*, tabcaum.tb_causec FROM tabtpbf INNER JOIN tabcaum ON tabtpbf.tb_tcaumag = tabcaum.tb_codcaum WHERE tabtpbf.codditt = " & CStrSQL(strDitta) & " AND tabtpbf.tb_codtpbf = " & nTipoBF & " AND tabtpbf.tb_tmagazz <> 0 AND tabtpbf.tb_tcaumag <> 0"
+            strSQL = "SELECT tabtpbf.*, tabcaum.tb_causec FROM tabtpbf INNER JOIN tabcaum ON tabtpbf.codditt = tabcaum.codditt AND tabtpbf.tb_tcaumag = tabcaum.tb_codcaum WHERE tabtpbf.codditt = " & CStrSQL(strDitta) & " AND tabtpbf.tb_codtpbf = " & nTipoBF & " AND tabtpbf.tb_tmagazz <> 0 AND tabtpbf.tb_tcaumag <> 0"
             ds = OpenRecordset(strSQL, , "TABTPBF")
 
             Return True
@@ -160,7 +160,7 @@ Partial Public Class CLDCSGCHI
 
             ' dtrTmp must contain tb_tcaumag; the row from GetTabTpbfCarScarMateriale does. The
             ' value is inserted without quotes, so it must be numeric.
-            strSQL = "SELECT tb_codcaum FROM tabcaum WHERE tb_codcaum = " & NTSCStr(dtrTmp("tb_tcaumag")) & " AND tb_causec <> 0"
+            strSQL = "SELECT tb_codcaum FROM tabcaum WHERE codditt = " & CStrSQL(strDitta) & " AND tb_codcaum = " & NTSCStr(dtrTmp("tb_tcaumag")) & " AND tb_causec <> 0"
             ds = OpenRecordset(strSQL, , "TABCAUM")
 
             Return True
