@@ -307,7 +307,9 @@ Partial Public Class CLDCSGCHI
 
             strSql = strSql & " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
                      " AND ri_codrica IN (" & strCodrica & ")"
-            Execute(strSql, CLE__APP.DBTIPO.DBAZI, Nothing)
+            If bCaAddebitaRicambi = False OrElse strTipork = "A" OrElse strTipork = "B" OrElse strTipork = "C" Then
+                Execute(strSql, CLE__APP.DBTIPO.DBAZI, Nothing)
+            End If
 
             ' Same two-pass loop as in AggiornaNnRicambiRirerimScarico: NNRICAMBI first, then
             ' RICAMBI, with the same filter used by the UPDATE.
