@@ -149,7 +149,7 @@ Partial Public Class CLDCSGCHI
                 ' A line whose account or value was cleared no longer belongs in the journal, so
                 ' its entry is removed rather than updated.
                 If CLN__STD.NTSCInt(rowAttCo!ACD_CONTOCA) = 0 Or
-                     CLN__STD.NTSCInt(rowAttCo!ACD_VALORE) = 0 Then
+                     CLN__STD.NTSCDec(rowAttCo!ACD_VALORE) = 0 Then
                     CancellaPriana(ds, dbConn, rowAttCo)
                 Else
                     rsCO.Clear()
