@@ -549,6 +549,8 @@ Partial Public Class CLDCSGCHI
 
             ds = OpenRecordset(strSQL, , "NNPREPAG")
 
+            Return True
+
         Catch oErr As Exception
 
             Throw New NTSException(CLN__STD.GestError(oErr, Me, strSQL, oApp.InfoError, "", False))
