@@ -86,6 +86,7 @@ Partial Public Class CLDCSGCHI
                 'aggiorna ACTLOG --> nnchiam 
                 If Not ScriviActLog(strDitta, "BSCSGCHI", "nnchiam", "nnchiam", "", "M", "D", sSQLUpdate, False) Then
                     If Me.IsInTrans Then Me.AnnullaTrans()
+                    dbConnLoc.Close()
                     Return False
                 End If
             End If
@@ -99,7 +100,7 @@ Partial Public Class CLDCSGCHI
         Catch ex As Exception
 
             If Me.IsInTrans Then Me.AnnullaTrans()
-            If dbConnLoc.State = ConnectionState.Open Then dbConnLoc.Close()
+            If dbConnLoc IsNot Nothing AndAlso dbConnLoc.State = ConnectionState.Open Then dbConnLoc.Close()
             Throw New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False))
 
         End Try
@@ -390,6 +391,7 @@ Partial Public Class CLDCSGCHI
 
             ' Only agent categories with a non-zero supplier code are returned.
             ds = OpenRecordset(sSQLQuery, CLE__APP.DBTIPO.DBAZI, "TABCAGE", Nothing, Nothing)
+            Return True
 
         Catch ex As Exception
 
