@@ -263,7 +263,7 @@ Partial Public Class CLDCSGSCO
         Dim strSQL As String = ""
 
         Try
-            SalvaContratto(strDitta, lSecoNumcontr, ds, bNew, "")
+            Return SalvaContratto(strDitta, lSecoNumcontr, ds, bNew, "")
 
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError))
@@ -323,11 +323,11 @@ Partial Public Class CLDCSGSCO
                     j = Me.AggNuma(strDitta, "C6", " ", 0, lSecoNumcontr, True, True, , dbConn)
                     If j <> lSecoNumcontr Then
                         lSecoNumcontr = j
-                        ' nnc_ncontrpr is set to the contract's own number, and every renewal and
-                        ' line row is renumbered too. Without this the child rows would be
-                        ' inserted under the old number.
+                        ' nnc_ncontrpr follows the new number only when it pointed to the contract
+                        ' itself, and every renewal and line row is renumbered too. Without this
+                        ' the child rows would be inserted under the old number.
+                        If CLN__STD.NTSCInt(ds.Tables("NNCONTRAS").Rows(0).Item("nnc_ncontrpr")) = CLN__STD.NTSCInt(ds.Tables("NNCONTRAS").Rows(0).Item("nnc_numcontr")) Then ds.Tables("NNCONTRAS").Rows(0).Item("nnc_ncontrpr") = lSecoNumcontr
                         ds.Tables("NNCONTRAS").Rows(0).Item("nnc_numcontr") = lSecoNumcontr
-                        ds.Tables("NNCONTRAS").Rows(0).Item("nnc_ncontrpr") = lSecoNumcontr
                         For i = 0 To ds.Tables("NNRINNOVI").Rows.Count - 1
                             ds.Tables("NNRINNOVI").Rows(i).Item("nnr_numcontr") = lSecoNumcontr
                         Next i
@@ -408,7 +408,7 @@ Partial Public Class CLDCSGSCO
             ' The connection is closed only if it is still open, because the failure paths above
             ' may already have closed it.
             If IsInTrans = True Then Me.AnnullaTrans()
-            If dbConn.State = System.Data.ConnectionState.Open Then dbConn.Close()
+            If dbConn IsNot Nothing AndAlso dbConn.State = System.Data.ConnectionState.Open Then dbConn.Close()
             Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
         End Try
     End Function
@@ -720,7 +720,7 @@ Partial Public Class CLDCSGSCO
                      "tabciva.tb_desciva, tabcove.tb_descove, tabcena.tb_descena, anagca.ac_descr1, tabpaga.tb_despaga, " & _
                      "organig.og_descont + ' ' + og_descont2 As Desopabit, " & _
                      "artico.ar_note, artico.ar_descr, artico.ar_desint, artico.ar_ubicaz, artico.ar_sostit, artico.ar_flmod, artico.ar_codalt, artico.ar_gif1, artico.ar_gif2, " & _
-                     "tabciva.tb_desciva, tabciva_1.tb_desciva As Desciva, anagca.ac_descr1 As Descontocontr, tabcove_1.tb_descove As Descove"
+                     "tabciva.tb_desciva, tabciva_1.tb_desciva As Desciva, anagca_1.ac_descr1 As Descontocontr, tabcove_1.tb_descove As Descove"
             ' Renewals and lines are INNER JOINed, so a renewal with no lines produces no rows at
             ' all.
             strSQL = strSQL & _
@@ -732,7 +732,7 @@ Partial Public Class CLDCSGSCO
                      " LEFT JOIN destdiv ON nncontras.codditt = destdiv.codditt AND nncontras.nnc_conto = destdiv.dd_conto AND nncontras.nnc_coddest = destdiv.dd_coddest)" & _
                      " LEFT JOIN tabnntc ON nncontras.codditt = tabnntc.codditt AND nncontras.nnc_codnntc = tabnntc.tb_codnntc)" & _
                      " LEFT JOIN tabcage ON nnrinnovi.codditt = tabcage.codditt AND nnrinnovi.nnr_codcage = tabcage.tb_codcage)" & _
-                     " LEFT JOIN tabcage As tabcage_1 ON nnrinnovi.codditt = tabcage_1.codditt AND nnrinnovi.nnr_codcage = tabcage_1.tb_codcage)" & _
+                     " LEFT JOIN tabcage As tabcage_1 ON nnrinnovi.codditt = tabcage_1.codditt AND nnrinnovi.nnr_codcage2 = tabcage_1.tb_codcage)" & _
                      " LEFT JOIN anagra As anagra_1 ON tabcage.codditt = anagra_1.codditt AND tabcage.tb_codforn = anagra_1.an_conto)" & _
                      " LEFT JOIN anagra As anagra_2 ON tabcage_1.codditt = anagra_2.codditt AND tabcage_1.tb_codforn = anagra_2.an_conto)" & _
                      " LEFT JOIN tabciva ON nncontras.nnc_codiva = tabciva.tb_codciva)" & _
