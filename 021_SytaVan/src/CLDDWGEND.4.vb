@@ -373,10 +373,10 @@ Partial Public Class CLDDWGEND
 
                                     strNomeTabella = NTSCStr(dsM.Tables(indice2).Columns(0).ColumnName)
                                     ' When this M table has fewer rows than the longest table, the
-                                    ' default is used for every line, not only the missing ones.
-                                    ' In the other branch, its row count is at least
-                                    ' maxRighedaStampare, so Rows(indice1) exists.
-                                    If maxRighedaStampare > dsM.Tables(indice2).Rows.Count Then
+                                    ' default is used only for the missing lines.
+                                    ' In the other branch, indice1 is below its row count, so
+                                    ' Rows(indice1) exists.
+                                    If indice1 >= dsM.Tables(indice2).Rows.Count Then
                                         strValueCampo = RitornaValoreDefault(dttPar, NTSCStr(dsM.Tables(indice2).Columns(0).ColumnName), dsTabdime)
                                     Else
                                         strValueCampo = NTSCStr(dsM.Tables(indice2).Rows(indice1).Item(0))
@@ -548,10 +548,10 @@ Partial Public Class CLDDWGEND
             End If
 
 
-            ' Deletes only rows for this company, scenario and import progressive, with the date
-            ' inside the inclusive BETWEEN range.
+            ' Deletes only rows for this company and scenario, across all import progressives,
+            ' with the date inside the inclusive BETWEEN range.
             strErr = "DELETE FROM dwarehe WHERE dwarehe.codditt = " & CStrSQL(LeggidttPar(dttPar, "strDitta")) & " AND dw_scenario = " _
-            & NTSCStr(dtrDwimpsce("sce_codscen")) & " AND dw_sceprogr = " & NTSCStr(dtrDwimpsce("sce_progr")) _
+            & NTSCStr(dtrDwimpsce("sce_codscen")) _
             & " AND " & strCampoData & " BETWEEN " & CDataSQL(LeggidttPar(dttPar, "strDadata")) _
             & " AND " & CDataSQL(LeggidttPar(dttPar, "strAdata"))
             Execute(strErr, DBTIPO.DBAZI, Nothing)
