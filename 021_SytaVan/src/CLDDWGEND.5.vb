@@ -52,7 +52,7 @@ Partial Public Class CLDDWGEND
               dsF.Tables("F").Columns.Add(NTSCStr(.Item("scd_coddimd")))
               ' An empty result is logged and stops the whole import with False rather than an
               ' exception.
-              If dttCelexc.Rows.Count = 0 And dttCelexc.Columns.Count = 0 Then
+              If dttCelexc.Rows.Count = 0 Or dttCelexc.Columns.Count = 0 Then
                 lw1.WriteLine("Cella unica fissa: " & NTSCStr(.Item("scd_idcella")) & " non esistente")
                 Return False
               End If
