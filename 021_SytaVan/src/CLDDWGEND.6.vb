@@ -195,7 +195,7 @@ Partial Public Class CLDDWGEND
                 ' along with its value, so both lists stay the same length. ScriviSuDatabase trims
                 ' and uses strSQLInsert and strSQLValues, so the text only reaches the statement
                 ' when those are the keys named here.
-                If ControlloCampoPresente(LeggidttPar(dttPar, LeggidttPar(dttPar, "strSQLInsertNome")), StrTmp) = False Then
+                If ControlloCampoPresente(", " & LeggidttPar(dttPar, LeggidttPar(dttPar, "strSQLInsertNome")), ", " & StrTmp & ", ") = False Then
                     Call AccodadttPar(dttPar, LeggidttPar(dttPar, "strSQLInsertNome"), StrTmp & ", ")
                     Select Case NTSCStr(dtrTmp("tb_tipo"))
                         Case "N"
@@ -272,9 +272,9 @@ Partial Public Class CLDDWGEND
 				If NTSCStr(dtrDwimpdime("scd_idcellaas" & y)) <> "" Then
 					Call ScrividttPar(dttPar, "strRigaExcel", NTSCStr(dtrDwimpdime("scd_idcellaas" & y)))
 					Call ScrividttPar(dttPar, "strColonnaExcel", NTSCStr(dtrDwimpdime("scd_idcellaas" & y)))
-					Call LeggiExcel(dttPar, dsTabScen, dttExcel)
+					If LeggiExcel(dttPar, dsTabScen, dttExcel) = False Then Return False
 					' Rows(0) needs at least one row. When LeggiExcel fails it leaves dttExcel
-					' empty and this line raises.
+					' empty, so False is returned before this line.
 					strValore = NTSCStr(dttExcel.Rows(0).Item(0))
 				Else
 					strValore = NTSCStr(dtrDwimpdime("scd_valcostanas" & y))
@@ -339,6 +339,8 @@ Partial Public Class CLDDWGEND
                 dadTmp.Fill(dttOut)
                 cnTmp.Close()
             Catch Err As System.Data.OleDb.OleDbException
+                cnTmp.Close()
+                dadTmp.Dispose()
                 Call AccodadttPar(dttPar, "strErrImport", oApp.Tr(Me, 129272224442258247, "Errore |" & Err.Message & "| durante l'apertura del file di Excel |" & LeggidttPar(dttPar, "strImportDataSource") & _
                                   "|. Controllare che il file sia corretto e contenga il foglio di lavoro di nome '|" & LeggidttPar(dttPar, "strFoglioExcel") & _
                                   "|'." & vbCrLf))
@@ -378,6 +380,7 @@ ExitSub:
                 dadTmp.Fill(dttOut)
                 cnTmp.Close()
             Catch Err As System.Data.OleDb.OleDbException
+                cnTmp.Close()
                 Call AccodadttPar(dttPar, "strErrImport", oApp.Tr(Me, 129272224484435487, "Errore |" & Err.Message & "| durante l'apertura del file di Access |" & LeggidttPar(dttPar, "strImportDataSource") & _
                                   "|. Controllare che il file sia corretto e contenga la tabella |" & LeggidttPar(dttPar, "strTabellaAccess") & "| e il campo |" & LeggidttPar(dttPar, "strCampoAccess") & _
                                   "|." & vbCrLf))
