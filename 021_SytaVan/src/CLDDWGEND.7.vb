@@ -120,6 +120,8 @@ Fine:
 
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, LeggidttPar(dttPar, "strSQLElaboraImport"), oApp.InfoError))
+        Finally
+            If Not ImportoConnessioneSql Is Nothing Then ImportoConnessioneSql.Dispose()
         End Try
     End Function
 
@@ -209,6 +211,7 @@ Fine:
             dttPar.Rows.Add(New Object() {strNomevar, strValorevar, strTipoVar})
             ' AcceptChanges marks the new row and every pending edit in dttPar as unchanged.
             dttPar.AcceptChanges()
+            CreaRigadttPar = True
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, c, oApp.InfoError))
         Finally
