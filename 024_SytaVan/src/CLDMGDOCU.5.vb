@@ -274,7 +274,7 @@ Partial Public Class CLDMGDOCU
                     "    AND tb_codlsar = 0 " & _
                     "    AND tb_gruppo IN (0, " & NTSCInt(myRow("ar_gruppo")) & ") " & _
                     "    AND tb_sotgru IN (0, " & NTSCInt(myRow("ar_sotgru")) & ") " & _
-                    "    AND tb_codcfam IN (null, " & CStrSQL(myRow("ar_famprod")) & _
+                    "    AND (tb_codcfam IS NULL OR tb_codcfam = " & CStrSQL(myRow("ar_famprod")) & _
                     "))) "
             myRow = Nothing
 
