@@ -98,7 +98,7 @@ Partial Public Class CLDMGDOCU
         Try
             strSQL = "SELECT " & CLN__STD.CStrSQL(strCodart) & " as mm_codart, " & nMagClav & " as mm_magaz, " _
                      & "movmag.mm_cctipo,  movmag.mm_ccanno, movmag.mm_ccserie, movmag.mm_ccnum, movmag.mm_ccriga, min(tm_datdoc) as Datdoc,  Sum(movmag.mm_quant*keymag.km_carscar) as Somma, min(mIT.mm_ornum) as NumIT " _
-                     & " FROM ((movmag INNER JOIN keymag ON movmag.mm_riga = keymag.km_riga AND " _
+                     & " FROM ((movmag INNER JOIN keymag ON movmag.codditt = keymag.codditt AND movmag.mm_riga = keymag.km_riga AND " _
                      & " movmag.mm_numdoc = keymag.km_numdoc AND movmag.mm_serie = keymag.km_serie AND " _
                      & " movmag.mm_anno = keymag.km_anno AND movmag.mm_tipork = keymag.km_tipork) " _
                      & " LEFT JOIN testmag ON movmag.mm_cctipo = testmag.tm_tipork AND " _
