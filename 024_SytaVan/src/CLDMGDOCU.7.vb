@@ -231,6 +231,7 @@ Partial Public Class CLDMGDOCU
             ' The rollback runs only while a transaction is open, because ApriDB can fail before
             ' ApriTrans runs.
             If Me.IsInTrans Then Call Me.AnnullaTrans()
+            If cnn IsNot Nothing Then cnn.Close()
             Throw New NTSException(GestError(Err, Me, sSQL, oApp.InfoError, "", False))
         End Try
     End Function
@@ -294,7 +295,7 @@ Partial Public Class CLDMGDOCU
                    " and tsk_uidpadre = " & lTaskIdPadre
             dttTask = Me.OpenRecordset(sSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dttTask.Rows.Count = 0 Then
-                Return True
+                Return False
             Else
                 Return True
             End If
