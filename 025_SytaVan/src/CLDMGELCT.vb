@@ -20,7 +20,7 @@ Public Class CLDMGELCT
     ''' </summary>
     Overridable Function LeggiTabella(ByVal strDitta As String, ByVal strNomeTabella As String, ByRef dsOut As DataSet, ByVal nConto As Integer, ByVal nMarca As Integer, ByVal dateDataAgg As Date) As Boolean
         Try
-            LeggiTabella(strDitta, strNomeTabella, dsOut, nConto, nMarca, dateDataAgg, True)
+            Return LeggiTabella(strDitta, strNomeTabella, dsOut, nConto, nMarca, dateDataAgg, True)
 
         Catch ex As Exception
 
@@ -308,11 +308,11 @@ Public Class CLDMGELCT
                         End If
 
                         ' The pack barcode uses unit ae_confez2. Its quantity ae_qtacon2 passes
-                        ' through NTSCInt, so it is written as an integer.
+                        ' through NTSCDec, so a fractional quantity is kept.
                         sSQLQualifica = "INSERT INTO barcode (codditt, bc_codart, bc_datins, bc_code, bc_unmis, bc_quant, bc_orins, bc_datagg, bc_oragg, bc_tipo, bc_tagl, bc_fase)" _
                                       & " VALUES (" & CStrSQL(strDitta) & ", " & CStrSQL(dtrIn.Item("ae_codart")) & "," _
                                       & " " & CDataSQL(Date.Now) & "," _
-                                      & " " & CStrSQL(dtrIn.Item("ae_codeconf")) & ", " & CStrSQL(dtrIn.Item("ae_confez2")) & ", " & NTSCInt(dtrIn.Item("ae_qtacon2")) & ", " & 0 & "," _
+                                      & " " & CStrSQL(dtrIn.Item("ae_codeconf")) & ", " & CStrSQL(dtrIn.Item("ae_confez2")) & ", " & CDblSQL(NTSCDec(dtrIn.Item("ae_qtacon2"))) & ", " & 0 & "," _
                                       & " " & CDataSQL(Date.Now) & ","
                         sSQLQualifica = sSQLQualifica & " " & 0 & ", " & "'E'" & ", " & "NULL" & "," & 0 & ")"
                         Execute(sSQLQualifica, , cnMagExpPRO)
@@ -408,6 +408,8 @@ Public Class CLDMGELCT
 
             Throw New NTSException(GestError(ex, Me, sSQLQualifica, oApp.InfoError))
 
+        Finally
+            If cnMagExpPRO IsNot Nothing Then cnMagExpPRO.Close()
         End Try
 
     End Function
