@@ -293,7 +293,7 @@ Public Class CLDMGETTE
             strSQL = "INSERT INTO ttstmatr (codditt, tt_codart, instid, tt_matric, tt_quant, tt_qtacar, tt_riferim" & _
                      " ) " & _
                  " VALUES (" & CStrSQL(strDitta) & ", " & CStrSQL(strCodart) & ", " & CStr(lIIstMatr) & _
-                           ", " & CStrSQL(strBarcode) & ", 0, " & CStr(dBarqta) & ", " & CStrSQL(strBarUM) & ")"
+                           ", " & CStrSQL(strBarcode) & ", 0, " & CDblSQL(dBarqta) & ", " & CStrSQL(strBarUM) & ")"
             Execute(strSQL)
 
             Return True
@@ -874,7 +874,7 @@ Public Class CLDMGETTE
             For i = 0 To drChanged.Length - 1
                 ' Only tt_quant is saved. Changes to any other column of the row are lost. The
                 ' instid comes from lIIstMatrTmp, not from the row.
-                strSQL = "UPDATE TTSTMATR SET tt_quant = " & CStr(NTSCDec(drChanged(i).Item("tt_quant"))) & _
+                strSQL = "UPDATE TTSTMATR SET tt_quant = " & CDblSQL(NTSCDec(drChanged(i).Item("tt_quant"))) & _
                                 " WHERE instid = " & lIIstMatrTmp & _
                                     " AND codditt = " & CStrSQL(drChanged(i).Item("codditt")) & _
                                     " AND tt_codart = " & CStrSQL(drChanged(i).Item("tt_codart")) & _
