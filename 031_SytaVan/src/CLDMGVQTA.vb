@@ -154,18 +154,18 @@ Public Class CLDMGVQTA
 
                 Execute(strSQL, , dbTrans)
 
-                'aggiornamento ar_perqta
-                strSQL = "UPDATE artico SET ar_perqta = " & CDblSQL(dAr_perqta) & ", ar_ultagg = " & CDataSQL(Date.Now) & _
-                    ", ar_oragg = " & CDblSQL(Format(Date.Now, "hhmm")) & " WHERE codditt = " & CStrSQL(strDitta) & strWhere
-
-                Execute(strSQL, , dbTrans)
-
                 'Aggiornamento Conto Economico
                 strSQL = "UPDATE movcona SET mma_prezzo = ROUND((mma_prezzo / ar_perqta) * " & CDblSQL(dAr_perqta) & ", " & TrovaNdecSuPrzUn & _
                  "), mma_prezval = ROUND((mma_prezval / ar_perqta) * " & CDblSQL(dAr_perqta) & ", " & TrovaNdecSuPrzUn(1) & _
                  "), mma_perqta = " & CDblSQL(dAr_perqta) & _
                  " FROM movcona INNER JOIN artico ON movcona.codditt = artico.codditt AND movcona.mma_codart = artico.ar_codart" & _
                  " WHERE movcona.codditt = " & CStrSQL(strDitta) & strWhere
+
+                Execute(strSQL, , dbTrans)
+
+                'aggiornamento ar_perqta
+                strSQL = "UPDATE artico SET ar_perqta = " & CDblSQL(dAr_perqta) & ", ar_ultagg = " & CDataSQL(Date.Now) & _
+                    ", ar_oragg = " & CDblSQL(Format(Date.Now, "HHmm")) & " WHERE codditt = " & CStrSQL(strDitta) & strWhere
 
                 Execute(strSQL, , dbTrans)
 
@@ -306,7 +306,7 @@ Public Class CLDMGVQTA
                         strSQL &= " ar_gesubic = " & CStrSQL(strAr_gesubicFin) & ","
                     End If
 
-                    strSQL &= " ar_ultagg = " & CDataSQL(Date.Now) & ", ar_oragg = " & CDblSQL(Format(Date.Now, "hhmm")) & _
+                    strSQL &= " ar_ultagg = " & CDataSQL(Date.Now) & ", ar_oragg = " & CDblSQL(Format(Date.Now, "HHmm")) & _
                               " WHERE codditt = " & CStrSQL(strDitta) & " AND ar_codart = " & CStrSQL(tbArticoOut.Rows(i).Item("ar_codart").ToString)
 
                     Execute(strSQL, , dbTrans)
