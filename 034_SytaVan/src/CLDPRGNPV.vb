@@ -142,8 +142,8 @@ Public Class CLDPRGNPV
                      " FROM provvig INNER JOIN testmag ON provvig.codditt = testmag.codditt AND provvig.pv_anno = testmag.tm_anno " & _
                      "AND provvig.pv_tipdoc = testmag.tm_tipork AND provvig.pv_serie = testmag.tm_serie AND provvig.pv_numdoc = testmag.tm_numdoc " & _
                      "INNER JOIN tabcage ON provvig.codditt = tabcage.codditt and provvig.pv_codage = tabcage.tb_codcage " & _
-                     " LEFT JOIN scaden ON provvig.codditt = scaden.codditt AND provvig.pv_conto = scaden.sc_conto AND provvig.pv_anno = scaden.sc_annpar " & _
-                     "AND provvig.pv_serie = scaden.sc_alfpar AND provvig.pv_numdoc = scaden.sc_numpar AND provvig.pv_numrat = scaden.sc_numrata " & _
+                     " LEFT JOIN scaden ON provvig.codditt = scaden.codditt AND provvig.pv_conto = scaden.sc_conto AND provvig.pv_annpart = scaden.sc_annpar " & _
+                     "AND provvig.pv_alfpart = scaden.sc_alfpar AND provvig.pv_numpart = scaden.sc_numpar AND provvig.pv_numrat = scaden.sc_numrata " & _
                       "WHERE provvig.codditt = " & CStrSQL(strDittaCorrente) & _
             " AND UPPER(pv_origine) = 'T' AND UPPER(tabcage.tb_tippro) = 'I' AND pv_tipdoc IN (" & strTipoDocumento & ")" & _
                      " AND pv_impvpag <> 0 " & _
