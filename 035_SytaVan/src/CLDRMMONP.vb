@@ -286,7 +286,8 @@ Public Class CLDRMMONP
 				strSQL = "UPDATE " & NTSCStr(IIf(NTSCStr(dtbPick.Rows(lIndice)("tp_mxtipork")) = "W", "testprb", "testmag")) & _
 						 " SET tm_vistato = " & CStrSQL("N") & ", tm_idpick = 0, " & _
 						 " tm_ultagg = " & CDataOraSQL(Date.Now) & _
-						 " WHERE tm_tipork = " & CStrSQL(dtbPick.Rows(lIndice)("tp_mxtipork")) & _
+						 " WHERE codditt = " & CStrSQL(strDitta) & _
+						 " AND tm_tipork = " & CStrSQL(dtbPick.Rows(lIndice)("tp_mxtipork")) & _
 						 " AND tm_anno = " & NTSCInt(dtbPick.Rows(lIndice)("tp_mxanno")) & _
 						 " AND tm_serie = " & CStrSQL(dtbPick.Rows(lIndice)("tp_mxserie")) & _
 						 " AND tm_numdoc = " & NTSCInt(dtbPick.Rows(lIndice)("tp_mxnumdoc"))
@@ -334,6 +335,7 @@ Public Class CLDRMMONP
 			' Rollback is attempted only while a transaction is open, so a failure in ApriDB
 			' before ApriTrans does not try to roll back.
 			If IsInTrans Then AnnullaTrans()
+			If cnSQL IsNot Nothing Then cnSQL.Close()
 			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
