@@ -1401,7 +1401,7 @@ Exit_Function:
                     '/////////////
                     'Secondo caso
                     '/////////////
-                    For i = SortNumber To nSortEffettivo
+                    For i = nSortEffettivo To SortNumber - 1
 
                         vFieldDef0 = oRepDoc.DataDefinition.SortFields(i).Field
 
@@ -2177,7 +2177,7 @@ Exit_Function:
             ' Runs the preview cleanup for each job that has a form, then disposes the remaining
             ' reports. Every error is swallowed.
             For Each ro In JOB.Rows
-                If ro.Item("oFrm") IsNot Nothing Then
+                If ro.Item("oFrm") IsNot Nothing AndAlso Not ro.Item("oFrm").Equals(DBNull.Value) Then
                     oFrm_Disposed(ro.Item("oFrm"), Nothing)
                 End If
 
