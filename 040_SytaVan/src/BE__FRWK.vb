@@ -416,6 +416,7 @@ Imports System.Windows.Forms
         strOfficeDir = OfficeDir
         strPrcExt = PrcExt
         strPrcDir = PrcDir
+        strPrcDataType = PrcDataType
 
         strPrcPrefix = PrcPrefix
 
@@ -1789,7 +1790,7 @@ CheckPi:
             Dim o As Object = Nothing
             ' If compilation yields no assembly and no errors, True is still returned with oScript
             ' left as Nothing.
-            If results.Errors.Count = 0 And Not results.CompiledAssembly Is Nothing Then
+            If Not results.Errors.HasErrors And Not results.CompiledAssembly Is Nothing Then
 
                 ' In the compiled path the class name is used exactly as passed, with no
                 ' "SytaVan." prefix, unlike the DLL path.
