@@ -255,7 +255,7 @@ Public Class CLE__GESC
                     Else
                         ' On failure the slot registered above is released again.
                         clnChildOp.CloseChild(strServer, strClasse, lOci)
-                        RunChildCom = True
+                        RunChildCom = False
                     End If
                 ElseIf nInstance = 1 Then
                     'Il programma f in esecuzione
@@ -876,7 +876,7 @@ Public Class CLE__GESC
                                         If nInstance < nObjInstance(nFirstChildEmpty) Then
                                             nInstance = nObjInstance(nFirstChildEmpty)
                                         End If
-                                        If objChild(nFirstChildEmpty).TopLevel = False Then
+                                        If objChild(nFirstChildEmpty) Is Nothing OrElse objChild(nFirstChildEmpty).TopLevel = False Then
                                             '******************************************************************************************
                                             'Siamo in fase di apertura del top level
                                             'In questa condizione non viene mai conteggiato
@@ -924,7 +924,7 @@ Public Class CLE__GESC
                 strServer(nItem) = Server.ToUpper.Replace("-", "_")
                 strClasse(nItem) = Classe.ToUpper.Replace("-", "_")
                 nObjInstance(nItem) = nInstance
-                bIsNet(nChildOp) = IsChildNet
+                bIsNet(nItem) = IsChildNet
                 objChild(nItem) = Nothing
                 AddChild = 0
                 If Server.ToUpper.Substring(0, 2) = "BS" Then
@@ -1031,7 +1031,7 @@ Public Class CLE__GESC
                     oChild = objChild(nItem)
                     ' This returns "*" plus the zero-based index of the first matching COM list
                     ' entry. If no entry matches, the scan goes on and may end in Nothing.
-                    If oChild.ToString = "*" Then
+                    If oChild IsNot Nothing AndAlso oChild.ToString = "*" Then
                         For nCom = 0 To arChildComOpen.Count - 1
                             If arChildComOpen(nCom).ToString = Server.ToUpper.Replace("-", "_") & "." & Classe.ToUpper.Replace("-", "_") Then
                                 Return "*" & nCom
