@@ -371,7 +371,7 @@ Public Class CLE__GREG
     End Function
     Public Overridable Sub Nuovo()
         Try
-            dsShared.Tables("PARSTAG").Rows.Add(dsShared.Tables("PARSTAG").NewRow)
+            dsShared.Tables("REGPROP").Rows.Add(dsShared.Tables("REGPROP").NewRow)
             Me.bHasChanges = True
         Catch ex As Exception
             If GestErrorCallThrow() Then
@@ -655,7 +655,7 @@ Public Class CLE__GREG
                     For n = 0 To ar.Length - 1
                         strValori(n) = ar(n)
                     Next
-                    If strPercorso.Length = 3 Then
+                    If ar.Length = 3 Then
                         Exit Sub
                     End If
                     For n = ar.Length To 2
@@ -964,6 +964,7 @@ Public Class CLE__GREG
             stream.Flush()
             stream.Close()
         Catch ex As Exception
+            If Not stream Is Nothing Then stream.Close()
             If GestErrorCallThrow() Then
                 Throw New SytaVan.NTSException(GestError(CType(ex, Exception), Me, "", Me.oApp.InfoError, ""))
             Else
@@ -1225,6 +1226,7 @@ Public Class CLE__GREG
             Loop
             stream.Close()
         Catch ex As Exception
+            If Not stream Is Nothing Then stream.Close()
             If GestErrorCallThrow() Then
                 Throw New SytaVan.NTSException(GestError(CType(ex, Exception), Me, "", Me.oApp.InfoError, ""))
             Else
