@@ -554,6 +554,7 @@ CtrDoppioni:
                 End If
                 i += 1
             End While
+            Return True
 
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
@@ -1250,6 +1251,7 @@ EndInvioEmail:
                         End If
                     End With
                 End If
+                Try
                 If strCome = "Y" Or strCome = " " And CLN__STD.NTSCStr(dtrMessages("strUsaem")) = "Y" Then
                 Else
                     objFaxDoc.Recipients.Add(CLN__STD.NTSCStr(dtrMessages.Item("strFax")), strDesconto)
@@ -1258,11 +1260,12 @@ EndInvioEmail:
                     ' so they must change together.
                     objFaxDoc.ConnectedSubmit(objFaxCom)
                 End If
-
+                Finally
                 If strCome = "Y" Or strCome = " " And CLN__STD.NTSCStr(dtrMessages("strUsaem")) = "Y" Then
                 Else
                     objFaxCom.Disconnect()
                 End If
+                End Try
             Else
                 strSendErrors &= vbCrLf & oApp.Tr(Me, 129685279839415606, "Codice destinatario '|" & dtrMessages("conto").ToString & "|': nell' anagrafica non è stato indicato il numero di Fax. Impossibile inviare il messaggio")
             End If
@@ -1309,6 +1312,7 @@ EndInvioEmail:
                         GoTo EndInvioHylafax
                     End Try
                     oWordApp = New Microsoft.Office.Interop.Word.ApplicationClass
+                    Try
                     oWordApp.Visible = True
                     ' DoNotSetAsSysDefault keeps the Windows default printer unchanged.
                     oWordApp.WordBasic.FilePrintSetup(Printer:="Fax server", DoNotSetAsSysDefault:=1)
@@ -1318,7 +1322,9 @@ EndInvioEmail:
                     oWordApp.PrintOut(Background:=False, Append:=False, OutputFileName:=strNomeFile & ".ps", Copies:=1, PageType:=0, PrintToFile:=True, Collate:=True, FileName:="")
                     oWordApp.ScreenRefresh()
                     System.Threading.Thread.Sleep(100)
+                    Finally
                     oWordApp.Quit()
+                    End Try
                     System.Threading.Thread.Sleep(100)
                     oWordApp = Nothing
                     strNomeFile &= ".ps"
@@ -1332,7 +1338,7 @@ EndInvioEmail:
                         strJavaExePath = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\JavaSoft\\Java Runtime Environment\\" & strJavaExePath, False).GetValue("JavaHome")
                         strJavaExePath &= "\bin\java.exe"
                     Catch ex1 As Exception
-                        strSendErrors = oApp.Tr(Me, 129502707357197266, "Impossibile inviare il FAX tramite Hylafax: Runtime di JAVA non installata (versione 1.6 o sup.)")
+                        strSendErrors &= vbCrLf & oApp.Tr(Me, 129502707357197266, "Impossibile inviare il FAX tramite Hylafax: Runtime di JAVA non installata (versione 1.6 o sup.)")
                         Return False
                     End Try
                     ' The jar is looked for in NetDir under the Hylafax_YajhfcName setting, with
@@ -1473,6 +1479,7 @@ EndInvioHylafax:
         Dim iLoop2 As Integer
         Dim smtpClient As System.Net.Mail.SmtpClient
         Dim msgMailSmtp As System.Net.Mail.MailMessage
+        Dim strErroriPrima As String = strSendErrors
         Try
             Dim CustomClass As System.Collections.ArrayList
             Dim ReturnValue As Object = Nothing
@@ -1657,6 +1664,7 @@ EndInvioHylafax:
                     ' The handler is attached only for this send and then removed, so events from
                     ' the shared object are not forwarded twice on the next message.
                     AddHandler CType(oCleWmai, CLE__BASN).RemoteEvent, AddressOf GestisciEventiEntityWmai
+                    Try
                     strCCN = ""
                     If Not strProgrChiamante.IndexOf("XXSOCI") = -1 Then
                         strCCN = strCC
@@ -1664,7 +1672,9 @@ EndInvioHylafax:
                     End If
                     CType(oCleWmai, CLE__BASN).strDittaCorrente = strDitta
                     oCleWmai.SpedisciEmail(CLN__STD.NTSCStr(rwDatiUser("codditt")), strToEx, strCC, strCCN, strHtmlEmail, strTestoEmail, arrAllegatiCollection, "N", True)
+                    Finally
                     RemoveHandler CType(oCleWmai, CLE__BASN).RemoteEvent, AddressOf GestisciEventiEntityWmai
+                    End Try
                     lCountEmailConnection += 1
                     ' When the limit is reached the object is dropped and rebuilt on the next
                     ' call; otherwise lBozza is reset before the next message reuses it.
@@ -1768,6 +1778,9 @@ EndInvioHylafax:
                     Catch ex1 As Exception
                         ' A failed SMTP send is recorded and the batch continues.
                         strSendErrors &= vbCrLf & oApp.Tr(Me, 128962839214409082, "Errore in fase di invio e-mail a |" & vbCrLf & strTo & ":" & vbCrLf & ex1.Message & "|")
+                    Finally
+                        msgMailSmtp.Dispose()
+                        smtpClient.Dispose()
                     End Try
                 End If
 
@@ -1775,7 +1788,8 @@ EndInvioHylafax:
                     System.Threading.Thread.Sleep(Convert.ToInt32(dSecondiInvioEmail))
                 End If
             End If
-
+            ' A MAPI or SMTP send that failed has added its error: the callers show it on False.
+            Return strSendErrors = strErroriPrima
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
         End Try
