@@ -50,12 +50,12 @@ Partial Public Class CLE__SPAR
                     strOnlyMainTab = ""
                     strRestOfSQL = ""
                     If Len(strPz_Sql) Then
-                        i = InStr(1, strPz_Sql, "GROUP BY", vbTextCompare)
+                        i = InStr(1, strSQL, "GROUP BY", vbTextCompare)
                         If i Then
                             strOnlyMainTab = Left$(strSQL, i - 1)
                             strRestOfSQL = Mid$(strSQL, i)
                         Else
-                            i = InStr(1, strPz_Sql, "ORDER BY", vbTextCompare)
+                            i = InStr(1, strSQL, "ORDER BY", vbTextCompare)
 
                             If i Then
                                 strOnlyMainTab = Left$(strSQL, i - 1)
@@ -98,6 +98,7 @@ Partial Public Class CLE__SPAR
                     ''ma ha presentato problemi con la proprerty over partition by, pertanto, se per errore l'ORDER BY è contenuto, all'interno di una property analitica viene considerata come tale.
                     If InStr(1, ConvEnterInSpace(strSQL.ToUpper), "PARTITION BY", vbTextCompare) > 0 Then
                         m = InStr(i + 1, ConvEnterInSpace(strSQL), " ORDER BY ", vbTextCompare)
+                        If m = 0 AndAlso i > 0 AndAlso NumOccorrenze(Left$(strSQL, i), "(") = NumOccorrenze(Left$(strSQL, i), ")") Then m = i
                         If m Then
                             strOnlyMainTab = Left$(strSQL, m - 1)
                             strRestOfSQL = Mid$(strSQL, m)
@@ -498,8 +499,8 @@ Partial Public Class CLE__SPAR
                 f = 0
 
                 Do While f <= 4
-                    N__Cases = N__Cases + 1
                     If getPz_DescamS(f + 1, stredPz_Descams1, stredPz_Descams2, stredPz_Descams3, stredPz_Descams4, stredPz_Descams5) <> "" Then
+                        N__Cases = N__Cases + 1
                         Select Case getPz_TipoS(f + 1, lPz_Tipos1, lPz_Tipos2, lPz_Tipos3, lPz_Tipos4, lPz_Tipos5)
 
 
