@@ -230,8 +230,8 @@ Partial Public Class CLE__SPAR
                                     strPz_Column6, strPz_Column7, strPz_Column8, strPz_Column9, strPz_Column10, _
                                     strPz_Column11, strPz_Column12, strPz_Column13, strPz_Column14, strPz_Column15) & "}))"
                             Else
-                                ' Shifted types 7 and 8 wrap the value in single quotes; the value
-                                ' itself goes in unchanged.
+                                ' Shifted types 7 and 8 wrap the value in single quotes; any single
+                                ' quote inside the value is doubled.
                                 strSel2Rem = " {" & getPz_Column(lCont, strPz_Column1, strPz_Column2, strPz_Column3, strPz_Column4, strPz_Column5, _
                                     strPz_Column6, strPz_Column7, strPz_Column8, strPz_Column9, strPz_Column10, _
                                     strPz_Column11, strPz_Column12, strPz_Column13, strPz_Column14, strPz_Column15) & "} " & _
@@ -241,7 +241,7 @@ Partial Public Class CLE__SPAR
                                     getPz_Val(lCont, stredPz_Val1, stredPz_Val2, stredPz_Val3, _
                                     stredPz_Val4, stredPz_Val5, stredPz_Val6, stredPz_Val7, stredPz_Val8, _
                                     stredPz_Val9, stredPz_Val10, stredPz_Val11, stredPz_Val12, stredPz_Val13, _
-                                    stredPz_Val14, stredPz_Val15) & "'"
+                                    stredPz_Val14, stredPz_Val15).Replace("'", "''") & "'"
                             End If
                     End Select
 
@@ -348,7 +348,7 @@ Partial Public Class CLE__SPAR
             ' and a single digit also matches inside a two-digit marker.
             For c = 1 To 14
                 index = strWhere.IndexOf(IIf(c = 10, 0, c).ToString)
-                If index > 0 Then
+                If index >= 0 Then
                     If index < last_index Then
                         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129144163271845703, "ATTENZIONE: i marcatori numerici nei filtri utente non sono in progressione. Elaborazione interrotta.")))
                         Return False
