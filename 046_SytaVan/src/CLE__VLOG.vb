@@ -398,6 +398,7 @@ End Function
            ThrowRemoteEvent(New NTSEventArgs("CALL_PROCESSSTART", sDirectory))
 
         Catch ex As Exception
+           If Not sWriter Is Nothing Then sWriter.Close()
            If GestErrorCallThrow() = True Then
               Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
            Else
@@ -503,6 +504,7 @@ End Sub
            ThrowRemoteEvent(New NTSEventArgs("CALL_PROCESSSTART", sDirectory))
 
         Catch ex As Exception
+           If Not sWriter Is Nothing Then sWriter.Close()
            If GestErrorCallThrow() = True Then
               Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
            Else
