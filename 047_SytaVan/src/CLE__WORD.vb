@@ -884,7 +884,7 @@ Final:
             NumeroDocumento = NumeroDocumento + 1
 
             CurrentRecord = i + 1
-            If CInt(i / 50) * 50 = n Then
+            If CInt(i / 50) * 50 = i Then
                ThrowRemoteEvent(New NTSEventArgs("PRINTWORD:" & (i + 1).ToString("#,##0") & "/" & dttIn.Rows.Count.ToString("#,##0"), ""))
             End If
 
@@ -1089,7 +1089,7 @@ Final:
                dttOut.AcceptChanges()
 
                ' Mostra il documento se vuole controllare o apportare modifiche 
-               If bConsentiModifiche Then Process.Start(strNomeUnicoFileDoc)
+               If bConsentiModifiche Then Process.Start(strNomeFileOut)
             End If
 
          Catch ex As Exception
@@ -1588,7 +1588,7 @@ Final:
             ' A copy failure puts the error message into the document in place of the picture
             ' instead of stopping the merge.
             strValore = ImgEx.Message
-            Exit Try
+            Return strValore
          End Try
 
          ' Carica l'immagine
@@ -2045,7 +2045,8 @@ Esci:
          strCorpoCampo = strCorpoCampo.Substring(0, strCorpoCampo.IndexOf("</w:body>"))
 
          ' RISOLVI LE IMMAGINI
-         Dim arrImmagini() As String = System.IO.Directory.GetFiles(strDirAllegato & "\word\media")
+         Dim arrImmagini() As String = New String() {}
+         If Directory.Exists(strDirAllegato & "\word\media") Then arrImmagini = System.IO.Directory.GetFiles(strDirAllegato & "\word\media")
          If arrImmagini.Length > 0 Then
             ' Carica le relazioni dell'allegato e della destinazione
             oFile = New StreamReader(strDirAllegato & "\word\_rels\document.xml.rels")
@@ -2169,6 +2170,9 @@ Esci:
             oFileW.Flush()
             oFileW.Close()
          End If
+
+         'Elimina Temporanea allegato 
+         Directory.Delete(strDirAllegato, True)
 
          strString = strCorpoCampo
 
