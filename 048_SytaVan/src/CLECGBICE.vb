@@ -748,6 +748,7 @@ Public Class CLECGBICE
                 drlCee = dttAnagraEuro.Select("F1 = '" & Val(strCoCeeP) & "'")
                 If drlCee.Length = 0 Then
                     Me.ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 128846933694830000, "Attenzione ! Il conto |" & nCesp.ToString & "| punta ad un codice '|" & strCoCeeP & "|' inesistente in B.E.! ")))
+                    strCoCee = ""
                 Else
                     strCoCee = NTSCStr(drlCee(0).Item("F3"))
                     If strCoCee = "" Then
@@ -761,6 +762,7 @@ Public Class CLECGBICE
                 drlCee = dttAnagraEuro.Select("F1 = '" & Val(strCoRicP) & "'")
                 If drlCee.Length = 0 Then
                     Me.ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 128287264367614000, "Attenzione ! Il conto |" & nCesp.ToString & "| punta ad un codice '|" & strCoRicP & "|' inesistente in B.E.! ")))
+                    strCoRic = ""
                 Else
                     strCoRic = NTSCStr(drlCee(0).Item("F3"))
                     If strCoRic = "" Then
@@ -931,6 +933,7 @@ Public Class CLECGBICE
                 drlCee = dttAnagraEuro.Select("F1 = '" & strCoCeeP & "'")
                 If drlCee.Length = 0 Then
                     Me.ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 129321179470136718, "Attenzione ! Il conto |" & nCesp.ToString & "| punta ad un codice '|" & strCoCeeP & "|' inesistente in Notagen/Notax! ")))
+                    strCoCee = ""
                 Else
                     strCoCee = NTSCStr(drlCee(0).Item("F1"))
                     If strCoCee = "" Then
@@ -946,6 +949,7 @@ Public Class CLECGBICE
                 drlCee = dttAnagraEuro.Select("F1 = '" & strCoRicP & "'")
                 If drlCee.Length = 0 Then
                     Me.ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 129321179525253906, "Attenzione ! Il conto |" & nCesp.ToString & "| punta ad un codice '|" & strCoRicP & "|' inesistente in Notagen/Notax! ")))
+                    strCoRic = ""
                 Else
                     strCoRic = NTSCStr(drlCee(0).Item("F1"))
                     If strCoRic = "" Then
