@@ -166,15 +166,21 @@ Public Class CLE__CALC
 			args(0).Value = "MS Excel 97"
 			
 			' Saves over the opened path in Excel 97 format, then closes the document.
-			xCalc.storeAsURL("file:///" & strFileName.Replace("\","/") ,args)
-			xCalc.close(False)
-			xCalc = Nothing
-			
-			' Only a process found to have started in ApriCalc is killed. Any Calc instance that
-			' was already running is left alone.
-			If Not strPid.StartsWith("-") And strPid <> "" Then
-				System.Diagnostics.Process.GetProcessById(strPid).Kill()
-			End If
+			Try
+				xCalc.storeAsURL("file:///" & strFileName.Replace("\","/") ,args)
+			Finally
+				Try
+					xCalc.close(False)
+				Finally
+					xCalc = Nothing
+					
+					' Only a process found to have started in ApriCalc is killed. Any Calc instance that
+					' was already running is left alone.
+					If Not strPid.StartsWith("-") And strPid <> "" Then
+						System.Diagnostics.Process.GetProcessById(strPid).Kill()
+					End If
+				End Try
+			End Try
 			
 			xDesktop = Nothing
 		
@@ -458,6 +464,7 @@ Public Class CLE__CALC
 		Dim strType As String = ""
 		
 		Dim bTrovato As Boolean = False
+		Dim nColSaldo As Integer = lColAtt
 		
 		Try
 
@@ -466,14 +473,18 @@ Public Class CLE__CALC
 			Select Case strSez
 				Case "ATTIVITA'"
 					oSheet = oSheetAttività
+					nColSaldo = lColAtt
 				Case "PASSIVITA'"
 					oSheet = oSheetPassività
+					nColSaldo = lColPas
 				' The section keys must match exactly, including the trailing quote here. An
 				' unknown key leaves oSheet as Nothing, and the lookup below then fails.
 				Case "CONTO D'ORDINE'"
 					oSheet = oSheetContidOr
+					nColSaldo = lColOrd
 				Case "CONTO ECONOMICO"
 					oSheet = oSheetContoEco
+					nColSaldo = lColCE
 			End Select
 		
 			' Only the first row whose column-0 marker matches, ignoring case, gets the balance.
@@ -481,11 +492,11 @@ Public Class CLE__CALC
 				PrelevaTestoCella(oSheet,0,nRow,oValue,strType)
 				If NTSCStr(oValue).ToLower = strMarcatore.ToLower Then
 					If bArrotondaImporti Then
-						' The balance is written to column lColAtt on every sheet. Math.Round
+						' The balance is written to the data column of the chosen sheet. Math.Round
 						' rounds halves to even by default, so 2.5 becomes 2 and 3.5 becomes 4.
-						InserisciTestoCella(oSheet,lColAtt,nRow, Math.Round((NTSCDec(dSaldo)),0))
+						InserisciTestoCella(oSheet,nColSaldo,nRow, Math.Round((NTSCDec(dSaldo)),0))
 					Else
-						InserisciTestoCella(oSheet,lColAtt,nRow, NTSCDec(dSaldo))
+						InserisciTestoCella(oSheet,nColSaldo,nRow, NTSCDec(dSaldo))
 					End If
 					bTrovato=True
 					Exit For
