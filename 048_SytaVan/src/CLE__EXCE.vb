@@ -262,28 +262,28 @@ Partial Public Class CLE__EXCE : Inherits CLE__BASN
                 For nRow = 8 To nMaxExcelRow
                     'Ripulisce sempre le celle cancellando contenuto errato.
                     'Attività
-                    If IsNumeric(oSheetAttività.Cells(nRow, lColAtt + 1)) Then
-                        If Not CDbl(oSheetAttività.Cells(nRow, lColAtt + 1)) = 0 Then
+                    If IsNumeric(oSheetAttività.Cells(nRow, lColAtt + 1).Value) Then
+                        If Not CDbl(oSheetAttività.Cells(nRow, lColAtt + 1).Value) = 0 Then
                             oSheetAttività.Cells(nRow, lColAtt + 1).Value = 0
                         End If
                     End If
                     'Passività
-                    If IsNumeric(oSheetPassività.Cells(nRow, lColPas + 1)) Then
-                        If Not CDbl(oSheetPassività.Cells(nRow, lColPas + 1)) = 0 Then
+                    If IsNumeric(oSheetPassività.Cells(nRow, lColPas + 1).Value) Then
+                        If Not CDbl(oSheetPassività.Cells(nRow, lColPas + 1).Value) = 0 Then
                             oSheetPassività.Cells(nRow, lColPas + 1).Value = 0
                         End If
                     End If
                     'Conto economico
-                    If IsNumeric(oSheetContoEco.Cells(nRow, lColCE + 1)) Then
-                        If Not CDbl(oSheetContoEco.Cells(nRow, lColCE + 1)) = 0 Then
+                    If IsNumeric(oSheetContoEco.Cells(nRow, lColCE + 1).Value) Then
+                        If Not CDbl(oSheetContoEco.Cells(nRow, lColCE + 1).Value) = 0 Then
                             oSheetContoEco.Cells(nRow, lColCE + 1).Value = 0
                         End If
 
                     End If
                     If bContiOr Then
                         'Conti d'ordine
-                        If IsNumeric(oSheetContidOr.Cells(nRow, lColOrd + 1)) Then
-                            If Not CDbl(oSheetContidOr.Cells(nRow, lColOrd + 1)) = 0 Then
+                        If IsNumeric(oSheetContidOr.Cells(nRow, lColOrd + 1).Value) Then
+                            If Not CDbl(oSheetContidOr.Cells(nRow, lColOrd + 1).Value) = 0 Then
                                 oSheetContidOr.Cells(nRow, lColOrd + 1).Value = 0
                             End If
 
@@ -370,12 +370,16 @@ Partial Public Class CLE__EXCE : Inherits CLE__BASN
             Select Case strSezione
                 Case "ATTIVITA'"
                     oFoglio = oSheetAttività
+                    nC = lColAtt
                 Case "PASSIVITA'"
                     oFoglio = oSheetPassività
+                    nC = lColPas
                 Case "CONTO D'ORDINE'"
                     oFoglio = oSheetContidOr
+                    nC = lColOrd
                 Case "CONTO ECONOMICO"
                     oFoglio = oSheetContoEco
+                    nC = lColCE
             End Select
 
             For nR = 1 To nMaxExcelRow
@@ -385,9 +389,9 @@ Partial Public Class CLE__EXCE : Inherits CLE__BASN
                     If bArrotondaImporti Then
                         ' Math.Round on a Decimal rounds halves to even. For example, 2.5 becomes
                         ' 2 and 3.5 becomes 4.
-                        oFoglio.Cells(nR, lColAtt).Value = Math.Round(dSaldo, 0)
+                        oFoglio.Cells(nR, nC).Value = Math.Round(dSaldo, 0)
                     Else
-                        oFoglio.Cells(nR, lColAtt).Value = Convert.ToDouble(dSaldo)
+                        oFoglio.Cells(nR, nC).Value = Convert.ToDouble(dSaldo)
                     End If
                     bEsito = True
                     Exit For
