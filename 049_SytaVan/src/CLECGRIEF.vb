@@ -491,7 +491,7 @@ Public Class CLECGRIEF
                                     ' is "B" are dropped. All of their instalments are removed
                                     ' from dttScaden.
                                     If NTSCStr(drKey("an_tipo")) <> "S" And NTSCStr(drKey("an_blocco")) = "B" Then
-                                        strDescrTmp = strDescrTmp & "    . Cliente: " & NTSCStr(drKey("an_conto")) & IIf(NTSCStr(drKey("an_descr1")).Trim <> "", " - ", "").ToString & NTSCStr(drKey("an_descr1")).Trim & " NON considerato in quanto con 'Blocco Fisso'" & vbCrLf
+                                        strDescrTmp = "    . Cliente: " & NTSCStr(drKey("an_conto")) & IIf(NTSCStr(drKey("an_descr1")).Trim <> "", " - ", "").ToString & NTSCStr(drKey("an_descr1")).Trim & " NON considerato in quanto con 'Blocco Fisso'" & vbCrLf
                                         LogWrite(strDescrTmp, True)
                                         bVisualizzaLOG = True
 
@@ -528,10 +528,13 @@ Public Class CLECGRIEF
                 For Each drKey In dttMyRowScad
                     ' For Each keeps the array it started with, so reusing dttMyRowScad here does
                     ' not change which groups are visited.
+                    Dim strFiltroDatsca As String = ""
+                    If bDatScad Then strFiltroDatsca = " AND sc_datsca = " & CDataSQL(drKey("sc_datsca").ToString)
                     dttMyRowScad = dttScaden.Select("sc_conto = " & drKey("sc_conto").ToString & _
                                               " AND sc_codvalu = " & drKey("sc_codvalu").ToString & _
                                               " AND sc_cambio = " & CDblSQL(NTSCDec(drKey("sc_cambio"))) & _
                                               " AND sc_abi = " & drKey("sc_abi").ToString & _
+                                              " AND sc_cab = " & drKey("sc_cab").ToString & strFiltroDatsca & _
                                               " AND sc_cup = " & CStrSQL(drKey("sc_cup")) & _
                                               " AND sc_cig = " & CStrSQL(drKey("sc_cig")) & _
                                               " AND sc_riferimpa = " & CStrSQL(drKey("sc_riferimpa")))
@@ -766,7 +769,7 @@ Public Class CLECGRIEF
                                         ' partita list can grow long.
                                         .Item("pn_descr") = Left("RID al " & NTSCDate(strDatscadCODIF).ToString(strFormatDataCod) & ": " & strActLogtmp, 255)
                                     Else
-                                        .Item("pn_descr") = "TR al " & strDatscadCODIF
+                                        .Item("pn_descr") = Left("TR al " & NTSCDate(strDatscadCODIF).ToString(strFormatDataCod) & ": " & strActLogtmp, 255)
 
                                     End If
 
