@@ -205,7 +205,7 @@ Public Class CLECICENA
                 ' The proposed code is compared as a string, case-sensitively, against every row
                 ' of TABCENA. Equal values have already left in BeforeColUpdate, so the row's own
                 ' current code cannot match.
-                If NTSCStr(e.ProposedValue) = NTSCStr(dsShared.Tables("TABCENA").Rows(nrow).Item("tb_codcena")) Then
+                If dsShared.Tables("TABCENA").Rows(nrow).RowState <> DataRowState.Deleted AndAlso NTSCStr(e.ProposedValue) = NTSCStr(dsShared.Tables("TABCENA").Rows(nrow).Item("tb_codcena")) Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128681167676250000, "Codice già in uso")))
                     Exit Sub
@@ -556,14 +556,16 @@ Public Class CLECICENA
                 If NTSCInt(rows(nrow)("rc_codcena")) = 0 Then rows(nrow)("rc_codcena") = nCodcena
             Next
 
-            ' The duplicate key is built only from the first added or modified row. The match
+            ' The duplicate key is built from each added or modified row in turn. The match
             ' count includes that row itself, so more than one match means another current row has
             ' the same company, centre, second centre, family and article.
-            Dim ChkRows As DataRow() = dsRiceShared.Tables("RIPCENA").Select("codditt = " & CStrSQL(rows(0)("codditt")) & " AND rc_codcena = " & CStrSQL(rows(0)("rc_codcena")) & " AND rc_codcena2 = " & CStrSQL(rows(0)("rc_codcena2")) & " AND rc_codcfam = " & CStrSQL(rows(0)("rc_codcfam")) & " AND rc_codart = " & CStrSQL(rows(0)("rc_codart")))
-            If ChkRows.Length > 1 Then
-                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128607728992812500, "Esiste gia una riga con le stesse caratteristiche")))
-                Return False
-            End If
+            For nrow = 0 To rows.Length - 1
+                Dim ChkRows As DataRow() = dsRiceShared.Tables("RIPCENA").Select("codditt = " & CStrSQL(rows(nrow)("codditt")) & " AND rc_codcena = " & CStrSQL(rows(nrow)("rc_codcena")) & " AND rc_codcena2 = " & CStrSQL(rows(nrow)("rc_codcena2")) & " AND rc_codcfam = " & CStrSQL(rows(nrow)("rc_codcfam")) & " AND rc_codart = " & CStrSQL(rows(nrow)("rc_codart")))
+                If ChkRows.Length > 1 Then
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128607728992812500, "Esiste gia una riga con le stesse caratteristiche")))
+                    Return False
+                End If
+            Next
             Return True
         Catch ex As System.Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
