@@ -663,6 +663,7 @@ Public Class CLECRGNIC
                     oCldGnic.GetTESTOFF(strDittaCorrente, NTSCInt(.Item("td_anno")), NTSCStr(.Item("td_serie")), NTSCInt(.Item("td_numord")), NTSCInt(.Item("td_vers")), dataOffRif)
                 End With
 
+                nNeword = 0
                 For Each pdr As DataRow In dataOffRif.Rows
                     ' The result is not checked, so one failed offer does not stop the remaining
                     ' ones.
@@ -681,7 +682,7 @@ Public Class CLECRGNIC
 
             Next
 
-            If dataOffRif.Rows.Count > 0 Then
+            If lGiafat > 0 Then
 
                 strLog += vbNewLine & " - Selezionando i dati seguenti...............: "
                 If bSerie Then
