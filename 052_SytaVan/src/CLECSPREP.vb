@@ -1416,16 +1416,18 @@ Public Class CLECSPREP
                 End If
             Next
 
-            ' The duplicate check builds a filter from the key of the first changed row (company,
+            ' The duplicate check builds a filter from the key of each changed row (company,
             ' prepaid number, qualification) and searches all current rows of the table. More than
             ' one match means another row has the same qualification.
-            dr = dsLqprShared.Tables("NNPREQPRO").Select("codditt = " & CStrSQL(row(0).Item("codditt").ToString()) & _
-                                                  " AND nnd_numprep = " & NTSCStr(row(0).Item("nnd_numprep")) & _
-                                                  " AND nnd_codqpro = " & NTSCStr(row(0).Item("nnd_codqpro")))
-            If dr.Length > 1 Then
-                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128812445890722584, "Esiste gia una riga con le stesse caratteristiche")))
-                Return False
-            End If
+            For nRiga = 0 To row.Length - 1
+                dr = dsLqprShared.Tables("NNPREQPRO").Select("codditt = " & CStrSQL(row(nRiga).Item("codditt").ToString()) & _
+                                                      " AND nnd_numprep = " & NTSCStr(row(nRiga).Item("nnd_numprep")) & _
+                                                      " AND nnd_codqpro = " & NTSCStr(row(nRiga).Item("nnd_codqpro")))
+                If dr.Length > 1 Then
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128812445890722584, "Esiste gia una riga con le stesse caratteristiche")))
+                    Return False
+                End If
+            Next
 
             Return True
         Catch ex As Exception
