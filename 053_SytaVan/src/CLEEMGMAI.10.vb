@@ -56,7 +56,7 @@ Partial Public Class CLEEMGMAI
 
     Public Overridable Function ThreadScaricaID_GeneraFile(ByVal strIndirizzo As String, ByVal strCorpo As String) As Boolean
         Dim strFilename As String = ""
-        Dim swOut As IO.StreamWriter
+        Dim swOut As IO.StreamWriter = Nothing
         Try
             ' Month, day, minute and second are zero-padded but the hour is not, so 9:05:07 gives
             ' "90507" and 19:05:07 gives "190507". Two dumps for the same address within one
@@ -78,6 +78,8 @@ Partial Public Class CLEEMGMAI
             Else
                 ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
+        Finally
+            If swOut IsNot Nothing Then swOut.Close()
         End Try
     End Function
 
@@ -109,7 +111,7 @@ Partial Public Class CLEEMGMAI
     Public Overridable Sub GeneraEmailAvviso(ByVal strIndirizzo As String, ByVal strID As String, ByVal bEmailAllegata As Boolean, ByRef dttEmail1 As DataTable, ByVal strTestoEmail As String)
         'Genera e-mail tradotte
         Dim dttResp As New DataTable
-        Dim swOut As IO.StreamWriter
+        Dim swOut As IO.StreamWriter = Nothing
         Dim strFilename As String = ""
         Try
             Dim args As New ArrayList(New Object() {strIndirizzo, strID, bEmailAllegata, dttEmail1, strTestoEmail})
@@ -132,15 +134,19 @@ Partial Public Class CLEEMGMAI
                     .Item("codditt") = strDittaInCorso
                     ' Waits while another thread holds the write flag, so ID lookup and save are
                     ' done one at a time per instance.
-                    Do While bInSCritturaDb
+                    Do
+                        SyncLock Me
+                            If Not bInSCritturaDb Then
+                                bInSCritturaDb = True
+                                Exit Do
+                            End If
+                        End SyncLock
                         Threading.Thread.Sleep(10)
                     Loop
-                    bInSCritturaDb = True
                     ' An early exit here still clears the flag in Finally.
                     If Not oCldGmai.TrovaID(dttResp) Then
                         Exit Sub
                     End If
-                    bInSCritturaDb = False
                     ' The new ID is the last ID plus one, e.g. xx_id 41 gives 42. The same value
                     ' is used for em_idmsgest and em_idmsgserver.
                     .Item("em_id") = NTSCInt(dttResp.Rows(0)("xx_id")) + 1
@@ -188,10 +194,6 @@ Partial Public Class CLEEMGMAI
                     .Item("em_qsprogr") = 0
                     .Item("em_socodsolu") = 0
                 End With
-                Do While bInSCritturaDb
-                    Threading.Thread.Sleep(10)
-                Loop
-                bInSCritturaDb = True
                 If Not oCldGmai.Salva(dttEmail1, New DataTable, New DataTable) Then
                     Exit Sub
                 End If
@@ -202,6 +204,7 @@ Partial Public Class CLEEMGMAI
         Finally
             ' Clears the flag on every exit path, including the Exit Sub branches and exceptions.
             bInSCritturaDb = False
+            If swOut IsNot Nothing Then swOut.Close()
         End Try
     End Sub
 
