@@ -405,8 +405,11 @@ Partial Public Class CLEEMGMAI
     End Function
 
     'Funzione che scrive il log del social renderlo immune da errori di scrittura concorrente
+    Private Shared ReadOnly oMailLogWriteLock As New Object
+
     Public Overridable Sub MailLogWrite(ByVal strWrite As String)
         Dim lConta As Integer = 0
+        SyncLock oMailLogWriteLock
         Try
             If bLogClientServer = False Then Return
             Do While bLockLog
@@ -436,6 +439,7 @@ Partial Public Class CLEEMGMAI
         Finally
             bLockLog = False
         End Try
+        End SyncLock
 
     End Sub
 
