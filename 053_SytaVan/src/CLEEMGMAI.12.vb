@@ -53,6 +53,7 @@ Partial Public Class CLEEMGMAI
             dttCommento.Rows(0)("spc_postid") = lPostId
             dttCommento.Rows(0)("spc_opnome") = strUser
             dttCommento.Rows(0)("spc_testo") = oRTB.SelectedRtf
+            oRTB.Dispose()
             dttCommento.Rows(0)("spc_riservato") = "N"
             dttCommento.TableName = "SUPOSTCO"
 
@@ -264,7 +265,9 @@ Partial Public Class CLEEMGMAI
             AddHandler oCleSoci.RemoteEvent, AddressOf GestisciEventiEntitySoci
             If Not oCleSoci.Init(Me.oApp, Me.oScript, Me.oCleComm, _
                                      "", False, "", "") Then
-                Return True
+                RemoveHandler oCleSoci.RemoteEvent, AddressOf GestisciEventiEntitySoci
+                oCleSoci = Nothing
+                Return False
             End If
 
             Return True
@@ -423,7 +426,7 @@ Partial Public Class CLEEMGMAI
             strResult = InviaRichiestaRitornaRispostaImap(strImapPref & " SEARCH UID " & strIdEmail, swOut1, srIn1)
             If ControllaRispostaOk(strResult) Then
                 Me.ThrowRemoteEvent(New NTSEventArgs("", Me.oApp.Tr(Me, 129847549276727318, "Attenzione: non è stato possibile trovare la mail sul server IMAP.")))
-                Return True
+                Return False
             End If
 
             Return True
