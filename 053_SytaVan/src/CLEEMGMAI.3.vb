@@ -78,6 +78,11 @@ Partial Public Class CLEEMGMAI
 
         End While
 
+        ' Reads the remaining body lines up to the "." terminator of the TOP reply.
+        Do While sLine IsNot Nothing AndAlso sLine <> "."
+          sLine = srIn1.ReadLine
+        Loop
+
         strMsg = stbCorpo.ToString
 
         ' Drops what the reader has already buffered of the TOP reply, so the next command does
@@ -458,7 +463,7 @@ Partial Public Class CLEEMGMAI
 
         Catch ex As InvalidOperationException
 
-          MsgBox("Message Retrival Failed: " & vbCrLf & Err.ToString)
+          GestioneErroriThread(ex)
 
         End Try
 
