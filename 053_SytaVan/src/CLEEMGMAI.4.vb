@@ -350,7 +350,7 @@ FineAnalisiRighe:
             End If
 
             line = srIn.ReadLine()
-            While Not line = "."
+            While line IsNot Nothing AndAlso Not line = "."
 
                 strBuilder.AppendLine(line)
 
