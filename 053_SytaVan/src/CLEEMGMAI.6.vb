@@ -377,9 +377,15 @@ Partial Public Class CLEEMGMAI
                     End Try
 
                 Next
-                StreamWriter.Write(dttAllegatoTmp1.Rows(nRiga).Item("strFile").ToString)
-                StreamWriter.Flush()
-                StreamWriter.Close()
+                ' A file that could not be opened is reported and the next attachment is saved.
+                If StreamWriter Is Nothing Then GestioneErroriThread(Err) : Continue For
+                Try
+                    StreamWriter.Write(dttAllegatoTmp1.Rows(nRiga).Item("strFile").ToString)
+                    StreamWriter.Flush()
+                Finally
+                    StreamWriter.Close()
+                    StreamWriter = Nothing
+                End Try
 
             Next
 
@@ -551,7 +557,7 @@ Partial Public Class CLEEMGMAI
 
             For i = 0 To Chars.Length - 1
                 If Chars(i) = "=" Then
-                    If Not i + 1 > Chars.Length - 1 Then
+                    If Not i + 2 > Chars.Length - 1 Then
                         If Chars(i + 1) & Chars(i + 2) <> vbCrLf Then
                             strHex = Chars(i + 1) & Chars(i + 2)
                             nCodice = NTSCInt(Val("&H" & strHex))
