@@ -49,6 +49,7 @@ Partial Public Class CLEEMGMAI
 				k = strCharset.ToLower.IndexOf("charset=")
 				If k <> -1 Then
 					k += 8
+					If k < strCharset.Length AndAlso strCharset(k) = """"c Then k += 1
 					i = strCharset.ToLower.IndexOfAny(New Char() {""""c, ">"c}, k)
 					If i <> -1 Then
 						strDestChar = strCharset.Substring(k, i - k)
