@@ -78,8 +78,8 @@ Partial Public Class CLEEMGMAI
                                 .Item("em_ogprogr") = NTSCInt(ris(0).Item("og_progr"))
                             End If
                         End If
-                        If NTSCStr(.Item("em_leadmitt")).Trim <> "" _
-                        And NTSCStr(.Item("em_contomitt")).Trim = "" Then
+                        If NTSCInt(.Item("em_leadmitt")) <> 0 _
+                        And NTSCInt(.Item("em_contomitt")) = 0 Then
                             'Non devo fare la ricerca dei leads, perchè li mando in conflitto uno ad uno
 
                             If NTSCInt(dttOrganig.Rows(0).Item("og_coddest")) = 0 Then
@@ -90,7 +90,7 @@ Partial Public Class CLEEMGMAI
                                     .Item("em_contomitt") = 0
                                 End If
                             Else
-                                oCldGmai.CercaDestdivDaLead(NTSCStr(.Item("codditt")), NTSCInt(.Item("em_leadmitt")), NTSCInt(dttInfo1.Rows(0).Item("og_coddest")), dttDettagliLead)
+                                oCldGmai.CercaDestdivDaLead(NTSCStr(.Item("codditt")), NTSCInt(.Item("em_leadmitt")), NTSCInt(dttOrganig.Rows(0).Item("og_coddest")), dttDettagliLead)
                                 If dttDettagliLead.Rows.Count <> 0 Then
                                     .Item("em_contomitt") = NTSCInt(dttDettagliLead.Rows(0).Item("dd_conto"))
                                 Else
@@ -98,7 +98,7 @@ Partial Public Class CLEEMGMAI
                                 End If
                             End If
 
-                        ElseIf NTSCStr(.Item("em_leadmitt")).Trim = "" And NTSCStr(.Item("em_contomitt")).Trim <> "" Then
+                        ElseIf NTSCInt(.Item("em_leadmitt")) = 0 And NTSCInt(.Item("em_contomitt")) <> 0 Then
                             oCldGmai.CercaLeadsDaConto(NTSCStr(.Item("codditt")), NTSCInt(.Item("em_contomitt")), dttDettagliLead)
                             If dttDettagliLead.Rows.Count <> 0 Then
                                 .Item("em_leadmitt") = NTSCInt(dttDettagliLead.Rows(0).Item("le_codlead"))
@@ -336,15 +336,16 @@ Partial Public Class CLEEMGMAI
                                     txtValido = False
                                 End If
 
-                                strOut = strOut & DecodeQP(txt(j + 1).ToCharArray).Replace("_"c, " "c)
+                                Dim strQP As String = DecodeQP(txt(j + 1).ToCharArray).Replace("_"c, " "c)
                                 Try
                                     ' An unknown charset name makes GetEncoding throw; the error
                                     ' is swallowed and the text stays as DecodeQP returned it.
-                                    byteArray = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(txt(0)), System.Text.Encoding.Default, System.Text.Encoding.Default.GetBytes(strOut.ToCharArray))
-                                    strOut = New String(System.Text.Encoding.Default.GetChars(byteArray))
+                                    byteArray = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(txt(0)), System.Text.Encoding.Default, System.Text.Encoding.Default.GetBytes(strQP.ToCharArray))
+                                    strQP = New String(System.Text.Encoding.Default.GetChars(byteArray))
                                 Catch ex As Exception
 
                                 End Try
+                                strOut = strOut & strQP
                                 ' Only the first encoding marker in a segment is used.
                                 Exit For
                             ElseIf txt(j).ToLower = "b" Then
