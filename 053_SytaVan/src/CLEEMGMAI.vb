@@ -516,7 +516,7 @@ Partial Public Class CLEEMGMAI
             ' Finally also runs on every early Exit Sub and on a parse failure of strParam, so the
             ' running-download counter is always released. The wait loops in
             ' ThreadScarica_WaitAndSleep depend on this.
-            nMailIndownload -= 1
+            Interlocked.Decrement(nMailIndownload)
             ' Same condition as in ThreadScaricaEmail_Connessione. QUIT and Close are sent only
             ' when this thread opened its own connection. A borrowed shared stream stays open.
             If nMaildDownload > 1 Or bThread Then
