@@ -490,7 +490,7 @@ Public Class CLERECHIC
             For i = 2 To dttChic.Columns.Count - 1
                 ' Columns 0 and 1 are not checked. Cash and the grand total may be negative, while
                 ' every other payment type on the total row must not be.
-                If CLN__STD.NTSCInt(dttChic.Rows(nRigaTotale).Item(i)) < 0 And dttChic.Columns(i).ColumnName <> "cd_contanti" And dttChic.Columns(i).ColumnName <> "cd_totale" Then
+                If CLN__STD.NTSCDec(dttChic.Rows(nRigaTotale).Item(i)) < 0 And dttChic.Columns(i).ColumnName <> "cd_contanti" And dttChic.Columns(i).ColumnName <> "cd_totale" Then
                     Call ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129615905254850890, "I totali spezzati per tipologia di pagamento non possono essere minori di 0." & vbCrLf & "Eseguire un movimento di rettifica per portare l'importo negativo a 0.")))
                     Return False
                 End If
@@ -729,7 +729,7 @@ Public Class CLERECHIC
         Try
             For i = 0 To dttDati.Rows.Count - 1
                 drwTemp = dttDati.Rows(i)
-                If CLN__STD.NTSCInt(drwTemp.Item("xx_importo")) = 0 Then Continue For
+                If CLN__STD.NTSCDec(drwTemp.Item("xx_importo")) = 0 Then Continue For
                 strMezzo = CLN__STD.NTSCStr(drwTemp.Item("xx_tipo"))
                 Select Case strMezzo
                     Case "C"
