@@ -116,7 +116,7 @@ Partial Public Class CLERMPICK
                     drwUBICA = dttUBICA.Rows(J_add)
                     ' Rows that match are merged into the earlier row. Checked and total
                     ' quantities and colli are summed, and the later row is deleted.
-                    If RigheUguali(row_add, drwUBICA, True) Then
+                    If row_add.RowState <> DataRowState.Deleted AndAlso drwUBICA.RowState <> DataRowState.Deleted AndAlso RigheUguali(row_add, drwUBICA, True) Then
                         row_add("mp_colliriscr") = CLN__STD.NTSCDec(row_add("mp_colliriscr")) + CLN__STD.NTSCDec(drwUBICA("mp_colliriscr"))
                         row_add("mp_quantriscr") = CLN__STD.NTSCDec(row_add("mp_quantriscr")) + CLN__STD.NTSCDec(drwUBICA("mp_quantriscr"))
 
@@ -365,7 +365,7 @@ _End:
             ' reused as the output table of MaxRigaPall.
             dttmax_rp = dttMovPic.Copy
             dttmax_rp.AcceptChanges()
-            drw_rp = dttmax_rp.Select("MAX(mp_rigapall) = mp_rigapall AND mp_idpall = " & CLN__STD.CStrSQL(strPallet))
+            drw_rp = dttmax_rp.Select("mp_idpall = " & CLN__STD.CStrSQL(strPallet), "mp_rigapall DESC")
             If drw_rp.Length > 0 Then i_rp = CLN__STD.NTSCInt(drw_rp(0)("mp_rigapall"))
 
             oCldPick.MaxRigaPall(strDittaCorrente, strPallet, dttmax_rp)
