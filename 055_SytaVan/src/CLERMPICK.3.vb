@@ -509,7 +509,7 @@ Partial Public Class CLERMPICK
             ' it is written back to the ByRef arguments for the caller.
             lNum = DirectCast(oCldPick, CLD__BASE).LegNuma(strDittaCorrente, strTipoDoc, strSerie, lAnno, True)
             '
-            oCleBoll.DuplicaDoc(strTipoDoc, lAnno, strSerie, lNum, 0, 0)
+            If Not oCleBoll.DuplicaDoc(strTipoDoc, lAnno, strSerie, lNum, 0, 0) Then Return False
             '
             If Not CBool(DirectCast(oCldPick, CLD__BASE).GetSettingBus("BSRMPICK", "OPZIONI", ".", "CreaDocUsaDataNP", "0", ".", "0")) Then
               If NTSCDate(DirectCast(oCleBoll, CLEMGDOCU).dttET.Rows(0)("et_datdoc")).ToShortDateString <> Now.ToShortDateString Then
@@ -551,7 +551,7 @@ Partial Public Class CLERMPICK
               DirectCast(oCleBoll, CLEMGDOCU).bCalcolaPesoLordo = False
               DirectCast(oCleBoll, CLEMGDOCU).bCalcolaPesoNetto = False
             End If
-            oCleBoll.SalvaDocumento("N")
+            If Not oCleBoll.SalvaDocumento("N") Then Return False
             '
           End If
           '
