@@ -46,11 +46,12 @@ Partial Public Class CLERMPICK
         Try
             Dim lOra As Integer
             Dim dtmData As Date
+            Dim dtmAdesso As Date = Now()
 
             ' Only the date part is kept; the time of day travels separately in lOra.
-            dtmData = Now().Date
+            dtmData = dtmAdesso.Date
             ' Packs the current time into one integer as HHMMSS, e.g. 14:05:09 becomes 140509.
-            lOra = Now.Second + (Now.Minute * 100) + (Now().Hour * 10000)
+            lOra = dtmAdesso.Second + (dtmAdesso.Minute * 100) + (dtmAdesso.Hour * 10000)
 
             If Not oCldPick.MemorizzaBC(strDittaCorrente, strBC, strCodart, lFase, strUnmis, strTaglia, lOra, dtmData) Then Return False
 
