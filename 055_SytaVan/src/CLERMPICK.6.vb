@@ -122,7 +122,7 @@ Partial Public Class CLERMPICK
                         For i = 0 To rowM.Length - 1
                             If CLN__STD.NTSCDec(rowM(i)("mp_quant")) >= CLN__STD.NTSCDec(rowM(i)("mp_quantriscr")) + CLN__STD.NTSCDec(rowU("mp_quant")) Then
                                 dtrDati("strArt") = CLN__STD.NTSCStr(rowM(0)("mp_codart"))
-                                dtrDati("dQta") = CLN__STD.NTSCDec(rowM(0)("mp_quant"))
+                                dtrDati("dQta") = CLN__STD.NTSCDec(rowU("mp_quant"))
                                 dtrDati("strTagl") = CLN__STD.NTSCStr(rowM(0)("mp_tctaglia"))
                                 dtrDati("lFase") = CLN__STD.NTSCInt(rowM(0)("mp_fase"))
                                 dtrDati("lComm") = CLN__STD.NTSCInt(rowM(0)("mp_commeca"))
@@ -160,6 +160,7 @@ Partial Public Class CLERMPICK
                     If dttMaga Is Nothing Then
                         dttMaga = New DataTable
                         If Not oCldPick.ValCodiceDb(CLN__STD.NTSCStr(lMaga), strDittaCorrente, "TABMAGA", "N", "", dttMaga, "", "", "") Then
+                            dttMaga = Nothing
                             Return False
                         End If
                     End If
@@ -248,6 +249,7 @@ Partial Public Class CLERMPICK
                 If dttMaga Is Nothing Then
                     dttMaga = New DataTable
                     If Not oCldPick.ValCodiceDb(CLN__STD.NTSCStr(lMaga), strDittaCorrente, "TABMAGA", "N", "", dttMaga, "", "", "") Then
+                        dttMaga = Nothing
                         Return False
                     End If
                 End If
