@@ -122,12 +122,12 @@ Partial Public Class CLERMPICK
                     ' A filter is added only for the attributes the article manages (phase, order,
                     ' lot, size, serial). Rows with status V are excluded. The sort makes the
                     ' first row the preferred location.
-                    dtrT = dsShared.Tables("MOVPIC").Select("mp_codart = '" & CLN__STD.NTSCStr(.Item("strArt")) & "' AND xx_status <> 'V'" & _
+                    dtrT = dsShared.Tables("MOVPIC").Select("mp_codart = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(.Item("strArt"))) & " AND xx_status <> 'V'" & _
                         CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("gesFase")) <> "N", " AND mp_fase = " & CLN__STD.NTSCInt(.Item("lFase")), "")) & _
                         CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("gesComm")) <> "N", " AND mp_commeca = " & CLN__STD.NTSCInt(.Item("lComm")), "")) & _
                         CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("gesLotti")) <> "N", " AND mp_lotto = " & CLN__STD.NTSCInt(.Item("lLotto")), "")) & _
-                        CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("strTagl")).Trim <> "", " AND mp_tctaglia = '" & CLN__STD.NTSCStr(.Item("strTagl")) & "'", "")) & _
-                        CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("gesMatr")) <> "N", " AND mp_matric = '" & CLN__STD.NTSCStr(.Item("strMatr")) & "'", "")), "xx_proposta, mp_rigapick, mp_riga")
+                        CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("strTagl")).Trim <> "", " AND mp_tctaglia = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(.Item("strTagl"))), "")) & _
+                        CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(.Item("gesMatr")) <> "N", " AND mp_matric = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(.Item("strMatr"))), "")), "xx_proposta, mp_rigapick, mp_riga")
                 End With
                 If dtrT.Length > 0 Then
                     strTesto = oApp.Tr(Me, 129670323764730000, "Ubicazione") & vbNewLine & CLN__STD.NTSCStr(dtrT(0).Item("xx_ubica"))
