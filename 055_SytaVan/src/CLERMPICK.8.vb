@@ -54,7 +54,7 @@ Partial Public Class CLERMPICK
 
                 ' dttDati is shared across loop passes. TrovaDatiAnagrafici adds its row and
                 ' columns only while the table is empty, so later passes overwrite row 0.
-                Call TrovaDatiAnagrafici(dttContoEDest, dttDati)
+                If Not TrovaDatiAnagrafici(dttContoEDest, dttDati) Then InserisciTTSTCO_Sovraccollo = False : Exit Function
 
 
                 If bSoloPacco Then
@@ -350,10 +350,10 @@ Partial Public Class CLERMPICK
                                 .Item("mp_ubicaz") = NTSCStr(dttARMA.Rows(0).Item("am_ubicaz")).ToUpper.PadRight(12, "-"c)
                             End If
                         End If
-                        If NTSCStr(.Item("mp_ubicaz")).Trim = "" Then
+                        If NTSCStr(.Item("mp_ubicaz")).Trim = "" OrElse NTSCStr(.Item("mp_ubicaz")) = "".PadRight(12, "-"c) Then
                             .Item("mp_ubicaz") = NTSCStr(dttARTI.Rows(0).Item("ar_ubicaz")).ToUpper.PadRight(12, "-"c)
                         End If
-                        If NTSCStr(.Item("mp_ubicaz")).Trim = "" Then
+                        If NTSCStr(.Item("mp_ubicaz")).Trim = "" OrElse NTSCStr(.Item("mp_ubicaz")) = "".PadRight(12, "-"c) Then
                             Call oCldPick.ValCodiceDb(NTSCStr(lMaga), strDittaCorrente, "TABMAGA", "N", "", dttARMA, "", "", "")
                             .Item("mp_ubicaz") = NTSCStr(dttARMA.Rows(0).Item("tb_ubicaz")).ToUpper.PadRight(12, "-"c)
                         End If
@@ -365,6 +365,8 @@ Partial Public Class CLERMPICK
                 End If
 
             End With
+
+            GestioneUbicazioni = True
 
 
         Catch ex As Exception
