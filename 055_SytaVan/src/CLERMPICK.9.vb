@@ -135,9 +135,10 @@ Partial Public Class CLERMPICK
                     'Questo ciclo viene bypassato se non vengono scalate le giacnze alla generazione dei cammion.
                     'spezzo la riga senza discuterne.
                     If bCambioAutoLotto Then
-                        ' Any line with enough residual quantity qualifies here, whatever its lot,
+                        ' Any non-voided line with enough residual quantity qualifies here, whatever its lot,
                         ' since it receives the scanned lot afterwards.
                         dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+                                                                      "xx_status <> 'V' AND " & _
                                                                       "mp_quant - mp_quantriscr >= " & CDblSQL(NTSCDec(dttDati.Rows(0)("dQta"))) & _
                                                                       NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                                       NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
