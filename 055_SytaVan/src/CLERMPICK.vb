@@ -226,7 +226,7 @@ Partial Public Class CLERMPICK
                 Else
 
                     If NTSCStr(dttCmb.Rows(i)("val")).Length > 4 Then
-                        dttCmb.Rows(i)("val") = NTSCStr(dttCmb.Rows(0)("val")).Substring(1, NTSCStr(dttCmb.Rows(0)("val")).Length - 2)
+                        dttCmb.Rows(i)("val") = NTSCStr(dttCmb.Rows(i)("val")).Substring(1, NTSCStr(dttCmb.Rows(i)("val")).Length - 2)
                         dttCmb.Rows(i)("val") = NTSCStr(dttCmb.Rows(i)("val")).Substring(NTSCStr(dttCmb.Rows(i)("val")).Length - 3, 3)
                         dttCmb.Rows(i)("val") = "-" & NTSCStr(dttCmb.Rows(i)("val"))
                     End If
