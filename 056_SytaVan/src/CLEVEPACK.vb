@@ -1361,8 +1361,8 @@ Public Class CLEVEPACK
                 ' With bColliQuant1, colli and quantity are forced to 1 for per-unit lines.
                 dtrMovpac.Item("mp_colli") = IIf(Not bColliQuant1, dttTmp.Rows(i).Item("mo_colli"), 1)
                 dtrMovpac.Item("mp_quant") = IIf(Not bColliQuant1, dttTmp.Rows(i).Item("mo_quant"), 1)
-                dtrMovpac.Item("mp_peso") = NTSCDec(dttArti.Rows(0).Item("ar_pesolor")) * NTSCDec(dttTmp.Rows(i).Item("mo_quant"))
-                dtrMovpac.Item("mp_pesonetto") = NTSCDec(dttArti.Rows(0).Item("ar_pesonet")) * NTSCDec(dttTmp.Rows(i).Item("mo_quant"))
+                dtrMovpac.Item("mp_peso") = NTSCDec(dttArti.Rows(0).Item("ar_pesolor")) * NTSCDec(dtrMovpac.Item("mp_quant"))
+                dtrMovpac.Item("mp_pesonetto") = NTSCDec(dttArti.Rows(0).Item("ar_pesonet")) * NTSCDec(dtrMovpac.Item("mp_quant"))
                 dtrMovpac.Item("mp_note") = dttTmp.Rows(i).Item("mo_note")
                 dtrMovpac.Item("mp_desint") = dttTmp.Rows(i).Item("mo_desint")
                 dtrMovpac.Item("mp_ump") = dttTmp.Rows(i).Item("mo_ump")
@@ -1589,11 +1589,11 @@ Public Class CLEVEPACK
                     End If
                     'controllo che non ce ne sia una con lo stesso numero di riga
                     nRigheMaggiori = dsShared.Tables("MOVPAC").Select("mp_riga = " & CDblSQL(dblMemoRow))
-                    ' A rounded number that already exists stops the whole operation, not just
-                    ' this row.
+                    ' A rounded number that already exists stops the processing of this and the
+                    ' following rows. Rows already split are still inserted.
                     If nRigheMaggiori.Length <> 0 Then
                         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128711247503675037, "Non si possono inserire più righe in questo punto")))
-                        Exit Sub
+                        Exit For
                     End If
 
                     Dim evtInput As New NTSEventArgs("INPUTBOX", oApp.Tr(Me, 128711309870251230, "Inserire la quantità da estrarre dall'articolo '|" & NTSCStr(dtrRiga.Item("mp_codart")) & "|'"))
