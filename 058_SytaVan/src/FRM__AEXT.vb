@@ -394,7 +394,7 @@ Partial Public Class FRM__AEXT
         '
         'edTb_descr1
         '
-        Me.edTb_descr1.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_descr1.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_descr1.Location = New System.Drawing.Point(120, 110)
         Me.edTb_descr1.Name = "edTb_descr1"
         Me.edTb_descr1.NTSDbField = ""
