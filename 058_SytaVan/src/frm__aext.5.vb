@@ -199,6 +199,7 @@ Partial Public Class FRM__AEXT
 
                 If Not oCleAext.RecordApri(dsAext, charTipork) Then
                     Me.Close()
+                    Exit Function
                 End If
 
                 dcAext.DataSource = dsAext.Tables("TABAEXT")
