@@ -200,6 +200,7 @@ Partial Public Class FRM__CEDI
             ' "abc".
             Dim strSplit() As String = e.TipoEvento.Split("|"c)
             For i = 0 To strSplit.Length - 1
+                If strSplit(i).Length < 10 Then Continue For
                 Dim strKeyName As String = strSplit(i).Substring(0, 10)
                 Select Case strKeyName
                     Case "CANCELDIT:"
@@ -294,7 +295,7 @@ Partial Public Class FRM__CEDI
             ' Cleared first so a value left from an earlier zoom is not taken as the new choice.
             NTSZOOM.strIn = ""
             NTSZOOM.ZoomStrIn("ZOOMFXDI", DittaCorrente, tmpparams)
-            posizionaAfterApri(NTSZOOM.strIn.Trim)
+            If NTSZOOM.strIn.Trim <> "" Then posizionaAfterApri(NTSZOOM.strIn.Trim)
         Catch ex As System.Exception
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -352,6 +353,7 @@ Partial Public Class FRM__CEDI
         Try
             If Not oCleCedi.Apri(dsCedi) Then
                 Me.Close()
+                Return False
             End If
 
             ' Setting a new data source resets the position to the first row.
