@@ -423,7 +423,7 @@ Partial Class FRM__IMPD
         '
         'ckScollegaAG
         '
-        Me.ckScollegaAG.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckScollegaAG.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckScollegaAG.Location = New System.Drawing.Point(48, 212)
         Me.ckScollegaAG.Name = "ckScollegaAG"
         Me.ckScollegaAG.NTSCheckValue = "S"
