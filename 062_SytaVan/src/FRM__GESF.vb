@@ -243,7 +243,7 @@ Public Class FRM__GESF
                 Return False
             End If
 
-            If strDir = "*" Then
+            If strDir = "*" OrElse strDir = "" Then
 
                 grFile.DataSource = Nothing
                 dcFile.DataSource = Nothing
