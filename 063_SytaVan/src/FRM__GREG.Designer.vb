@@ -261,7 +261,7 @@ Partial Class FRM__GREG
         '
         Me.tlbIncollaRighe.Caption = "Incolla righe"
         Me.tlbIncollaRighe.Id = 20
-        Me.tlbIncollaRighe.ItemShortcut = New DevExpress.XtraBars.BarShortcut(CType((System.Windows.Forms.Keys.Shift Or System.Windows.Forms.Keys.F2), System.Windows.Forms.Keys))
+        Me.tlbIncollaRighe.ItemShortcut = New DevExpress.XtraBars.BarShortcut(CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F2), System.Windows.Forms.Keys))
         Me.tlbIncollaRighe.Name = "tlbIncollaRighe"
         Me.tlbIncollaRighe.Visible = True
         '
