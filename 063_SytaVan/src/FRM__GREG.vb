@@ -136,6 +136,7 @@ Partial Public Class FRM__GREG
 
             Dim sLista As String() = (e.TipoEvento.Split(CChar("|")))
             For i = 0 To sLista.Length - 1
+                If sLista(i).Length < 10 Then Continue For
                 Dim strTipoEvento As String = sLista(i).Substring(0, 10)
 
                 ' When a new row is requested, the selected folder path, the three dependency
@@ -466,7 +467,10 @@ Partial Public Class FRM__GREG
         Dim i As Integer
 
         Try
-            If Not oCleGreg.Apri(Me.DittaCorrente, strFoglie, strDip, dsGreg) Then Me.Close()
+            If Not oCleGreg.Apri(Me.DittaCorrente, strFoglie, strDip, dsGreg) Then
+                Me.Close()
+                Exit Sub
+            End If
 
             dcGreg.DataSource = dsGreg.Tables("REGPROP")
             grProp.DataSource = dcGreg
