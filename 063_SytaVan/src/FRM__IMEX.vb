@@ -277,10 +277,10 @@ Partial Public Class FRM__IMEX
 				SaveFileDialog1.InitialDirectory = oApp.Dir
 				SaveFileDialog1.FileName = ""
 				SaveFileDialog1.oMenu = oMenu
-				' The dialog result is not checked; the text box takes whatever FileName holds
-				' afterwards.
-				Call SaveFileDialog1.ShowDialog()
-				edNomeFile.Text = SaveFileDialog1.FileName
+				' The text box takes FileName only when the dialog is confirmed with OK.
+				If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+					edNomeFile.Text = SaveFileDialog1.FileName
+				End If
 			Else
 				OpenFileDialog1 = New NTSOpenFileDialog()
 				OpenFileDialog1.CheckFileExists = True
