@@ -167,6 +167,7 @@ Partial Public Class FRM__GREG
 
       ' A node at depth 4 is never expanded, so only columns rd_liv1 to rd_liv3 are ever read.
       If contFor = 4 Then
+        Me.Cursor = Cursors.Default
         Exit Sub
       End If
 
@@ -181,6 +182,7 @@ Partial Public Class FRM__GREG
       Me.oCleGreg.ApriRamo(strArrCampi, contFor, softDataset)
 
       If softDataset.Tables("REGDIR").Rows.Count = 0 Then
+        Me.Cursor = Cursors.Default
         Exit Sub
       End If
 
@@ -298,11 +300,14 @@ Partial Public Class FRM__GREG
         If LCase(Nodo.Text) = strCartella Then
           Me.FileApri(Nodo)
           Me.trGreg.SelectedNode = Nodo
+          Trova = True
+          Exit Function
         End If
         If nLev < 3 And Not bSalta0 Then
           ApriRamo(Nodo)
           rtn = Trova(Nodo, strCartella, nLev)
           If rtn Then
+            Trova = True
             Exit Function
           End If
         End If
@@ -326,12 +331,12 @@ Partial Public Class FRM__GREG
       End If
 
       Me.bEsciDaZoom = False
-      ' A value shorter than the Substring needs, such as fewer than 7 characters at 314 or an
+      ' A value shorter than the Substring needs, such as fewer than 3 characters in level 1 or an
       ' empty level 2 at 337, throws here. The inner Catch then sets bEsciDaZoom instead of
       ' reporting an error.
       Try
         If strCampi(2) = "." Then
-          If strCampi(1).Substring(0, 7).ToLower = "reports" Then
+          If strCampi(1).ToLower.StartsWith("reports", StringComparison.Ordinal) Then
             strCampi(0) = "."
             strCampi(1) = "REPORTS"
             strCampi(2) = "."
