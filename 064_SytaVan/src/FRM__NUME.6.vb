@@ -37,7 +37,7 @@ Partial Public Class FRM__NUME
             Dim events() As String = e.TipoEvento.Split("|"c)
             Dim i As Integer
             For i = 0 To events.Length - 1
-                Select Case events(i).Substring(0, 10)
+                Select Case events(i).PadRight(10).Substring(0, 10)
                     Case "GETVARIAB:"
                         ' When a GETVARIAB: request arrives, the currently selected counter type
                         ' is pushed into oCleNume, so the entity side reads the type the user
