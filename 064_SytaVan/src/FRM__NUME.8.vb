@@ -70,7 +70,7 @@ Partial Public Class FRM__NUME
 
             DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BN__NUME", "", Moduli, ModuliExt, ModuliSup, ModuliSupExt, ModuliPtn, ModuliPtnExt, blnModuloPresente, blnLicenseOK)
 
-            If DittaCorrente = "" Then Me.Close()
+            If DittaCorrente = "" Then Me.Close() : Return
 
             ' Either a missing module or a failed license hides and disables the company switch.
             If Not blnModuloPresente Or Not blnLicenseOK Then
@@ -80,7 +80,7 @@ Partial Public Class FRM__NUME
                 GctlSetVisEnab(tlbCambioDitta, True)
             End If
 
-            If Not oCleNume.LeggiDatiDitta(DittaCorrente) Then Me.Close()
+            If Not oCleNume.LeggiDatiDitta(DittaCorrente) Then Me.Close() : Return
 
             Text = oMenu.SetCaptionDitt(DittaCorrente, Text)
 
