@@ -439,7 +439,7 @@ Partial Class FRM__PAGA
         '
         'edTb_speinca
         '
-        Me.edTb_speinca.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edTb_speinca.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_speinca.EditValue = "0"
         Me.edTb_speinca.Location = New System.Drawing.Point(551, 166)
         Me.edTb_speinca.Name = "edTb_speinca"
@@ -636,7 +636,7 @@ Partial Class FRM__PAGA
         '
         'edTb_mesees1
         '
-        Me.edTb_mesees1.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_mesees1.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_mesees1.EditValue = "0"
         Me.edTb_mesees1.Location = New System.Drawing.Point(421, 122)
         Me.edTb_mesees1.Margin = New System.Windows.Forms.Padding(3, 3, 3, 1)
@@ -1141,7 +1141,7 @@ Partial Class FRM__PAGA
         '
         'edTb_giorni_5
         '
-        Me.edTb_giorni_5.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_giorni_5.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_giorni_5.EditValue = "0"
         Me.edTb_giorni_5.Location = New System.Drawing.Point(337, 126)
         Me.edTb_giorni_5.Name = "edTb_giorni_5"
@@ -1363,7 +1363,7 @@ Partial Class FRM__PAGA
         '
         'edTb_giorni_1
         '
-        Me.edTb_giorni_1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edTb_giorni_1.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_giorni_1.EditValue = "0"
         Me.edTb_giorni_1.Location = New System.Drawing.Point(337, 38)
         Me.edTb_giorni_1.Name = "edTb_giorni_1"
