@@ -103,7 +103,7 @@ Partial Public Class FRM__PAGA
     Try
       If Not Salva() Then Exit Sub
       oFrmTEST = NTSNewFormModal("FRM__TEST")
-      oFrmTEST.Init(oMenu, Nothing, DittaCorrente, Nothing)
+      If Not oFrmTEST.Init(oMenu, Nothing, DittaCorrente, Nothing) Then Exit Sub
       ' The test form gets this form's entity object itself and the payment type table, so its due
       ' dates use the same record and the same codes.
       oFrmTEST.oClePaga = oClePaga
