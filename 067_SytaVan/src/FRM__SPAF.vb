@@ -913,7 +913,7 @@ Public Class FRM__SPAF : Inherits FRM__CHIL
 
         Try
             'leggo la ditta
-            DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BN__SPAR", "", Moduli, ModuliExt, ModuliSup, ModuliSupExt, ModuliPtn, ModuliPtnExt, bGestAnaext, bModuloANG)
+            DittaCorrente = oMenu.CambioDitta(oCallParams, DittaCorrente, "BN__SPAF", "", Moduli, ModuliExt, ModuliSup, ModuliSupExt, ModuliPtn, ModuliPtnExt, bGestAnaext, bModuloANG)
             ' An empty result means no company was chosen, so the form closes.
             If DittaCorrente = "" Then
                 Me.Close()
