@@ -49,9 +49,9 @@ Partial Class FRM__SPAR
             ' The order must match the helper's signature: operators 1-5, then descriptions 1-5,
             ' then values 1-5.
             Me.edDisplayfiltriS.Text = oCleSpar.EspandiFiltriS(Me.edPz_strOprel2.Text, NTSCInt(Me.cbPz_Ops1.SelectedIndex), NTSCInt(Me.cbPz_Ops2.SelectedIndex), NTSCInt(Me.cbPz_Ops3.SelectedIndex),
-                                                             NTSCInt(Me.cbPz_Ops4.SelectedIndex), NTSCInt(Me.cbPz_Ops5.SelectedIndex), Me.edPz_Descam1.Text, Me.edPz_Descam2.Text,
-                                                             Me.edPz_Descam3.Text, Me.edPz_Descam4.Text, Me.edPz_Descam5.Text, Me.edPz_Val1.Text, Me.edPz_Val2.Text,
-                                                             Me.edPz_Val3.Text, Me.edPz_Val4.Text, Me.edPz_Val5.Text)
+                                                             NTSCInt(Me.cbPz_Ops4.SelectedIndex), NTSCInt(Me.cbPz_Ops5.SelectedIndex), Me.edPz_Descams1.Text, Me.edPz_Descams2.Text,
+                                                             Me.edPz_Descams3.Text, Me.edPz_Descams4.Text, Me.edPz_Descams5.Text, Me.edPz_Vals1.Text, Me.edPz_Vals2.Text,
+                                                             Me.edPz_Vals3.Text, Me.edPz_Vals4.Text, Me.edPz_Vals5.Text)
 
             Return True
 
