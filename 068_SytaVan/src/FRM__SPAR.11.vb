@@ -187,6 +187,10 @@ Partial Public Class FRM__SPAR
                             ' Closes the bracket opened above. This keeps the subreport's own
                             ' selection and the user filter as two separate ANDed groups.
                             cSelezioneCorr = cSelezioneCorr & cAliasEx & " )"
+                        Else
+                            ' With no filter formula the bracket is closed on a condition that always
+                            ' holds.
+                            cSelezioneCorr = cSelezioneCorr & "1 = 1 )"
                         End If
 
                         If cAlias <> "" Then
@@ -253,16 +257,17 @@ Partial Public Class FRM__SPAR
 
             End If
 
-            ' The company-change button is re-enabled only when bAnagen is set and none of the
-            ' early exits above was taken.
-            If bAnagen Then
-                tlbCambioDitta.Enabled = True
-            End If
-
         Catch ex As Exception
             ' Errors are handed to the common handler and not rethrown, so the caller sees a
             ' normal return.
             Dim cErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+
+        Finally
+            ' The company-change button is re-enabled whenever bAnagen is set, whatever way
+            ' the method ends.
+            If bAnagen Then
+                tlbCambioDitta.Enabled = True
+            End If
 
         End Try
 
