@@ -33,9 +33,8 @@ Partial Public Class FRM__SPAR
             ' Called before any control value is read below.
             ValidaLastControl()
 
-            ' This is re-enabled only at the end of the method and only when bAnagen is set. Every
-            ' early Exit Sub and the Catch path leave the toolbar button disabled, since Finally
-            ' does not touch it.
+            ' This is re-enabled only when bAnagen is set. Finally re-enables it on every exit
+            ' path, including the early Exit Sub statements and the Catch path.
             tlbCambioDitta.Enabled = False
 
             If cbParstag.Text = "" Then Exit Sub
@@ -304,8 +303,6 @@ Partial Public Class FRM__SPAR
 
             End If
 
-            If bAnagen Then tlbCambioDitta.Enabled = True
-
         Catch ex As Exception
             sErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
@@ -314,6 +311,7 @@ Partial Public Class FRM__SPAR
             If Not (oGrsp Is Nothing) Then oGrsp.Dispose()
             oGrsp = Nothing
             Me.Cursor = Cursors.Default
+            If bAnagen Then tlbCambioDitta.Enabled = True
         End Try
 
     End Sub
