@@ -51,7 +51,7 @@ Partial Public Class FRM__SPAR
                     End If
                 End If
 
-                If data.Length = 6 Then
+                If data.Length = 6 And data.IndexOf(pos) < 0 Then
                     ' 123456 becomes 12/34/56.
                     data = data.Substring(0, 2) & CStr(Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.DateSeparator) & data.Substring(2, 2) & CStr(Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.DateSeparator) & data.Substring(4, 2)
                     CType(sender, NTSTextBox).NTSTextDB = data
