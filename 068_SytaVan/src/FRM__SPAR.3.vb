@@ -201,7 +201,7 @@ Partial Public Class FRM__SPAR
 
                     ' This is the same rule as the account preset, applied to columns containing
                     ' "_codart".
-                    If NTSCInt(arCriteri(3)) <> 0 Then
+                    If arCriteri(3).Trim <> "" AndAlso arCriteri(3).Trim <> "0" Then
 
                         For i = 1 To 15
 
