@@ -278,6 +278,7 @@ Partial Public Class FRM__SPAR
             ' Apro le tabelle
             If Not oCleSpar.Apri(DittaCorrente, dsSpar) Then
                 Me.Close()
+                Return False
             End If
             dcSpar.DataSource = dsSpar.Tables("PARSTAG")
 
