@@ -189,11 +189,10 @@ Partial Public Class FRM__SPAR
 
             ' GetCodici must fill a table named "PARSTAG". Otherwise Tables("PARSTAG") returns
             ' Nothing, and the exception goes to the Catch below.
+            ' The columns are always added. With no rows, myTable stays empty when it is bound below.
+            myTable.Columns.Add("cod", GetType(String))
+            myTable.Columns.Add("val", GetType(String))
             If myDataset.Tables("PARSTAG").Rows.Count > 0 Then
-                ' The columns are added only when rows exist. With no rows, myTable stays empty
-                ' and without columns when it is bound below.
-                myTable.Columns.Add("cod", GetType(String))
-                myTable.Columns.Add("val", GetType(String))
 
                 Dim intIndex As Integer
                 Dim strCodTitolo As String
@@ -212,7 +211,7 @@ Partial Public Class FRM__SPAR
             cbParstag.DataSource = myTable
             cbParstag.ValueMember = "cod"
             cbParstag.DisplayMember = "val"
-            cbParstag.SelectedIndex = 0
+            If myTable.Rows.Count > 0 Then cbParstag.SelectedIndex = 0
 
         Catch ex As Exception
             Dim strErrore As String = GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile, True)
