@@ -145,23 +145,23 @@ Partial Public Class FRM__SPAR
             'campi ordine
             If oCleSpar.ControllaValoreCampoS( _
             CType(cbParstag, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(cbPz_Op1, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(cbPz_Op2, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(cbPz_Op3, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(cbPz_Op4, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(cbPz_Op5, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Descam1, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Descam2, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Descam3, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Descam4, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Descam5, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Val1, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Val2, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Val3, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Val4, DevExpress.XtraEditors.TextEdit).Text, _
-            CType(edPz_Val5, DevExpress.XtraEditors.TextEdit).Text _
+            CType(cbPz_Ops1, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(cbPz_Ops2, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(cbPz_Ops3, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(cbPz_Ops4, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(cbPz_Ops5, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Descams1, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Descams2, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Descams3, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Descams4, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Descams5, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Vals1, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Vals2, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Vals3, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Vals4, DevExpress.XtraEditors.TextEdit).Text, _
+            CType(edPz_Vals5, DevExpress.XtraEditors.TextEdit).Text _
         ) = False Then
-                ' The order check receives the query name and the first five operator, description
+                ' The order check receives the query name and the five sort operator, description
                 ' and value controls.
                 Exit Sub
             End If
