@@ -172,7 +172,7 @@ Partial Public Class FRM__SPAR
                     If strIn <> getPz_ValS(i) And strIn <> "" Then
                         setPz_ValS(i)
                     End If
-                Case "MOVMAG.MM_CAUSALE", "MOVMAG.MM_CAUSALE2", "MOVPRB.MM_CAUSALE", "MOVPRB.MM_CAUSALE2", "TABTPBF.TB_TCAUMAG", "TABTPBF.TB_TCAUTRA", "TESTMAG.TMCAUSALE", "TESTMAG.CAUSTRA", "TESTORD.TD_CAMBIO", "TESTPRB.TM_CAUSALE", "TESTPRB.TM_CAUSTRA"
+                Case "MOVMAG.MM_CAUSALE", "MOVMAG.MM_CAUSALE2", "MOVPRB.MM_CAUSALE", "MOVPRB.MM_CAUSALE2", "TABTPBF.TB_TCAUMAG", "TABTPBF.TB_TCAUTRA", "TESTMAG.TM_CAUSALE", "TESTMAG.TM_CAUSTRA", "TESTPRB.TM_CAUSALE", "TESTPRB.TM_CAUSTRA"
                     ' Only this lookup sets strCodPdc and nEscomp before the call. Every other
                     ' branch passes oPar with the values it was created with.
                     oPar.strCodPdc = "*"
