@@ -194,10 +194,10 @@ Partial Public Class FRMCSHLMA
             Dim bAltro As Boolean = oMenu.GetSettingBus("BSCSHLMA", "RECENT", ".", "SelezAltro", "-1", " ", "-1")
             Dim bPrinc As Boolean = oMenu.GetSettingBus("BSCSHLMA", "RECENT", ".", "SelezPrincipale", "-1", " ", "-1")
             Dim bAccess As Boolean = oMenu.GetSettingBus("BSCSHLMA", "RECENT", ".", "SelezAccessorio", "-1", " ", "-1")
-            ' A search is refused when no status or no type is ticked. So if every saved flag is
-            ' off, all are turned back on rather than opening the form in a state that can't
-            ' search.
-            If Not bInuso And Not bDisinst And Not bPersa And Not bUsoNoServizi And Not bAltro And Not bPrinc And Not bAccess Then
+            ' A search is refused when no status or no type is ticked. So if no saved status or no
+            ' saved type is on, all are turned back on rather than opening the form in a state
+            ' that can't search.
+            If (Not bInuso And Not bDisinst And Not bPersa And Not bUsoNoServizi And Not bAltro) Or (Not bPrinc And Not bAccess) Then
                 bInuso = True
                 bDisinst = True
                 bPersa = True
@@ -293,9 +293,9 @@ Partial Public Class FRMCSHLMA
                 End If
                 Exit Sub
             End If
-            ' Key values 41 to 126 pressed on the grid start a new description, replacing the old
-            ' text.
-            If e.KeyValue > 40 And e.KeyValue < 127 And Not e.Alt And Not e.Control And Not e.Shift And grvZoom.Focused Then
+            ' Digit, keypad digit and letter keys pressed on the grid start a new description,
+            ' replacing the old text.
+            If ((e.KeyValue >= 48 And e.KeyValue <= 90) Or (e.KeyValue >= 96 And e.KeyValue <= 105)) And Not e.Alt And Not e.Control And Not e.Shift And grvZoom.Focused Then
                 edDescr.Focus()
                 edDescr.SelectAll()
                 ' Keypad keys are named "NumPad0" to "NumPad9", so Substring(6) leaves the digit.
