@@ -149,8 +149,7 @@ Partial Public Class FRMCSHLMA
             End If
 
             cDecod = ""
-            ' The type condition is always appended, unlike the status one.
-            cE = cE + " AND rl_tipomatr IN ("
+            ' The type condition is appended only when a type box is checked, like the status one.
             If ckPrincipale.Checked Then
                 cDecod = cDecod & " 'P',"
             End If
@@ -158,9 +157,12 @@ Partial Public Class FRMCSHLMA
                 cDecod = cDecod & " 'A',"
             End If
             ' The comma is trimmed only when at least one type was added.
-            If Not cDecod.Trim.Length = 0 Then cDecod = Strings.Left(cDecod, Len(cDecod) - 1)
-            cE = cE & cDecod
-            cE = cE & ")"
+            If Not cDecod.Trim.Length = 0 Then
+                cDecod = Strings.Left(cDecod, Len(cDecod) - 1)
+                cE = cE + " AND rl_tipomatr IN ("
+                cE = cE & cDecod
+                cE = cE & ")"
+            End If
             oCleHlma.strQuery = oCleHlma.strQuery & cE
 
         Catch Err As Exception
