@@ -449,7 +449,7 @@ Partial Public Class FRMCSHLMA
         '
         'edCoddest
         '
-        Me.edCoddest.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edCoddest.Cursor = System.Windows.Forms.Cursors.Default
         Me.edCoddest.EditValue = "0"
         Me.edCoddest.Location = New System.Drawing.Point(79, 23)
         Me.edCoddest.Name = "edCoddest"
