@@ -29,8 +29,8 @@ Partial Public Class FRMCSDALE
       edNote.NTSSetParam(oMenu, oApp.Tr(Me, 129459536474090576, "Note"), 0)
       edClascon.NTSSetParam(oMenu, oApp.Tr(Me, 129459536474558903, "Classe sconto"), "0")
       edListino.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475027230, "Listino"), "0")
-      edBanc2.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475183339, "Banca 1"), 0)
-      edBanc1.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475339448, "Banca 2"), 0)
+      edBanc1.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475183339, "Banca 1"), 0)
+      edBanc2.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475339448, "Banca 2"), 0)
       edCab.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475651666, "Cab"), "0")
       edAbi.NTSSetParam(oMenu, oApp.Tr(Me, 129459536475963884, "Abi"), "0")
       edCodperv.NTSSetParam(oMenu, oApp.Tr(Me, 129459536476432211, "Modalità acquisizione"), "0")
@@ -189,7 +189,7 @@ Partial Public Class FRMCSDALE
           edCell.Text = NTSCStr(.Item("le_cell"))
           edEmail.Text = NTSCStr(.Item("le_email"))
           ' Modalita invio fax
-          Select Case NTSCStr(.Item("le_email"))
+          Select Case NTSCStr(.Item("le_usaem"))
             Case "H"
               edUsaem.Text = "HylaFAX"
             Case "N"
