@@ -202,7 +202,7 @@ Partial Class FRMCSDALE
         '
         'edTitolo
         '
-        Me.edTitolo.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edTitolo.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTitolo.Location = New System.Drawing.Point(324, 12)
         Me.edTitolo.Name = "edTitolo"
         Me.edTitolo.NTSDbField = ""
@@ -555,7 +555,7 @@ Partial Class FRMCSDALE
         '
         'edCell
         '
-        Me.edCell.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edCell.Cursor = System.Windows.Forms.Cursors.Default
         Me.edCell.Location = New System.Drawing.Point(555, 84)
         Me.edCell.Name = "edCell"
         Me.edCell.NTSDbField = ""
@@ -858,7 +858,7 @@ Partial Class FRMCSDALE
         '
         'edCodcana
         '
-        Me.edCodcana.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edCodcana.Cursor = System.Windows.Forms.Cursors.Default
         Me.edCodcana.Location = New System.Drawing.Point(123, 325)
         Me.edCodcana.Name = "edCodcana"
         Me.edCodcana.NTSDbField = ""
