@@ -93,7 +93,7 @@ Public Class FRMCSDET1
         Try
             ' Columns are set up before the data source is bound.
             Me.InitControls()
-            If Not oCleStaa.DettApri(DittaCorrente, dsDett) Then Me.Close()
+            If Not oCleStaa.DettApri(DittaCorrente, dsDett) Then Me.Close() : Exit Sub
             ' The name must match the table that DettApri puts into dsDett.
             Me.dcDett.DataSource = dsDett.Tables("TABELLA")
             Me.grDett.DataSource = dcDett
