@@ -433,7 +433,7 @@ Partial Class FRMCSDET3
         Me.xx_valore.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         Me.xx_valore.Caption = "Valore fatt."
         Me.xx_valore.Enabled = True
-        Me.xx_valore.FieldName = "ri_valore"
+        Me.xx_valore.FieldName = "xx_valore"
         Me.xx_valore.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_valore.Name = "xx_valore"
         Me.xx_valore.NTSRepositoryComboBox = Nothing

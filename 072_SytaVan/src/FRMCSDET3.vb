@@ -76,8 +76,7 @@ Partial Public Class FRMCSDET3
             ri_unmisfa.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129459704608161659, "U.M. fatt."), 0, True)
             ri_quantfa.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129459704608318144, "Qtà fatt."), "#,##0.00", 15)
             ri_prezzofa.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129459704608474629, "Prezzo fatt."), "#,##0.00", 15)
-            ' The designer binds this column to ri_valore as well, so it shows the same value as
-            ' Valore, set up as a text column.
+            ' The billed value (xx_valore), set up as a text column.
             xx_valore.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129459704608631114, "Valore fatt."), 0, True)
             ' Codes are integers from 0 to 9999, at most 4 digits. The CA account, job order,
             ' number and row columns below allow 9 digits, up to 999999999.
