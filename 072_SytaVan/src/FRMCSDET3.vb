@@ -153,6 +153,7 @@ Partial Public Class FRMCSDET3
             'Carica grid dettaglio
             If Not oCleStaa.DettApri(DittaCorrente, dsDett) Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' "TABELLA" must match the table name DettApri puts into dsDett. Otherwise the grid is
