@@ -269,7 +269,7 @@ Public Class FRMCSGR10
             ' Nothing opens when Visualizza returns False for the current row.
             If Not oCleStaa.Visualizza(grvGraa.NTSGetCurrentDataRow) Then Exit Sub
 
-            ' Type 2 opens FRMCSDET1, types 3 and 9 open FRMCSDET2, and types 4 and 12 open
+            ' Type 2 opens FRMCSDET1, types 3 and 9 open FRMCSDET2, and types 4, 5 and 12 open
             ' FRMCSDET3. Each one reads the row through the shared oCleStaa.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
@@ -288,7 +288,7 @@ Public Class FRMCSGR10
                     FORM2.InitEntity(oCleStaa)
                     FORM2.ShowDialog()
 
-                Case 4, 12
+                Case 4, 5, 12
 
                     FORM3 = CType(NTSNewFormModal("FRMCSDET3"), FRMCSDET3)
 
