@@ -303,7 +303,7 @@ Partial Public Class FRMCSGR11
             ' window opens.
             If Not oCleStaa.Visualizza(grvGraa.NTSGetCurrentDataRow) Then Exit Sub
 
-            ' Only print types 2, 3, 9, 4 and 12 open a window here. The button is hidden in Load
+            ' Only print types 2, 3, 9, 4, 5 and 12 open a window here. The button is hidden in Load
             ' for types outside 2, 3, 4, 5, 9 and 12.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
@@ -319,7 +319,7 @@ Partial Public Class FRMCSGR11
                     cDete2.InitEntity(oCleStaa)
 
                     cDete2.ShowDialog()
-                Case 4, 12
+                Case 4, 5, 12
                     cDete3 = Me.NTSNewFormModal("FRMCSDET3")
                     cDete3.Init(oMenu, cCallDete, Me.DittaCorrente, Nothing)
                     cDete3.InitEntity(oCleStaa)
