@@ -381,8 +381,8 @@ Partial Public Class FRMCSGRA2
             '**imposto i dati del campo 
             If oCleStaa.Visualizza(Me.grvGraa.NTSGetCurrentDataRow) = False Then Exit Sub
 
-            ' Mapping of print type to detail window: 2 opens FRMCSDET1, 3 and 9 open FRMCSDET2, 4
-            ' and 12 open FRMCSDET3. Any other value opens nothing after Visualizza has run.
+            ' Mapping of print type to detail window: 2 opens FRMCSDET1, 3 and 9 open FRMCSDET2, 4,
+            ' 5 and 12 open FRMCSDET3. Any other value opens nothing after Visualizza has run.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
                     lForm1 = CType(Me.NTSNewFormModal("FRMCSDET1"), FRMCSDET1)
@@ -394,7 +394,7 @@ Partial Public Class FRMCSGRA2
                     lForm2.Init(oMenu, oParam, DittaCorrente, Nothing)
                     lForm2.InitEntity(oCleStaa)
                     lForm2.ShowDialog()
-                Case 4, 12
+                Case 4, 5, 12
                     lForm3 = CType(Me.NTSNewFormModal("FRMCSDET3"), FRMCSDET3)
                     lForm3.Init(oMenu, oParam, DittaCorrente, Nothing)
                     lForm3.InitEntity(oCleStaa)
