@@ -325,7 +325,7 @@ Public Class FRMCSGRA5
                     frmDet2.InitEntity(oCleStaa)
                     frmDet2.ShowDialog()
 
-                Case 4, 12
+                Case 4, 5, 12
                     frmDet3 = NTSNewFormModal("FRMCSDET3")
                     frmDet3.Init(oMenu, cleCallParams, DittaCorrente)
                     frmDet3.InitEntity(oCleStaa)
