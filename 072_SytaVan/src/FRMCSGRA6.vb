@@ -405,7 +405,7 @@ Partial Public Class FRMCSGRA6
                     frmLoca.InitEntity(oCleStaa)
                     frmLoca.ShowDialog()
 
-                Case 4, 12
+                Case 4, 5, 12
                     frmImp = Me.NTSNewFormModal("FRMCSDET3")
                     frmImp.Init(oMenu, oCallParams, DittaCorrente, Nothing)
                     frmImp.InitEntity(oCleStaa)
