@@ -249,6 +249,40 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
+  ''' Issue 137: "Sovrascrivi a parità di codice", a zone the destination has already: the insert's duplicate key gives way
+  ''' to the update of its row (CLD__CEDI.CopiaDatiEsegui), and the import goes on to its end.
+  ''' </summary>
+  <Fact>
+  Public Sub CmdImporta_Sovrascrivi_ZonaGiaPresenteAggiornata()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES (@p0, 901, 'Zona prova')", CLE__APP.DBTIPO.DBAZI, Orig)
+    oCld.ExecutePar("INSERT INTO tabzone (codditt, tb_codzone, tb_deszone) VALUES (@p0, 901, 'Zona da sostituire')", CLE__APP.DBTIPO.DBAZI, Dest)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SuDialogo("FRM__IMPD", Sub(f)
+                                                   f.opImporta1.Checked = True
+                                                   f.opSovrascrivi.Checked = True
+                                                   Digita(f, Orig)
+                                                   f.liTabelle.SetSelected(1, True)
+                                                   f.cmdOk.PerformClick()
+                                                   f.cmdAnnulla.PerformClick()
+                                                 End Sub)
+          frm.cmdImporta.PerformClick()
+        End Using
+        Assert.Contains("Operazione terminata.", op.lstTesti)
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tb_deszone FROM tabzone WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Dest)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("Zona prova", NTSCStr(dtt.Rows(0)!tb_deszone))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' Issue 67 item 2: "Tutti i dati" imports the origin company into the one shown, table by table in the order of
   ''' ordertbl (which db/ left empty: "Tabella 'OrderTbl' vuota"): the destination's rows give way to the origin's, and
   ''' the origin keeps its own.
