@@ -53,4 +53,20 @@ Public Class CivaTest
     Assert.Contains(lstMsg, Function(s) s.Contains("Descrizione IVA obbligatoria"))
     Assert.Equal(0, oCle.oCldCiva.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE tb_codciva = 7002").Rows.Count)
   End Sub
+
+  ''' <summary>Issue 137: the deletion check refuses a code in the VAT summary of a point-of-sale header (testcom), naming it.</summary>
+  <Fact>
+  Public Sub TestPreCancella_CodiceInUnaComanda_Segnalato()
+    Dim oCle As CLE__CIVA = Entity()
+    oCle.oCldCiva.Execute("DELETE FROM testcom WHERE codditt = 'DEMO' AND tc_numcom = '7003'")
+    Try
+      oCle.oCldCiva.Execute("INSERT INTO testcom (codditt, tc_tipork, tc_numcom, tc_codiva_1, tc_codiva_2) VALUES ('DEMO', 'B', '7003', 22, 7003)")
+      Dim dtt As New DataTable
+      dtt.Columns.Add("tb_codciva", GetType(Integer))
+      Assert.False(oCle.TestPreCancella(dtt.Rows.Add(7003)))
+      Assert.Contains(lstMsg, Function(s) s.Contains("TESTCOM") AndAlso s.Contains("7003"))
+    Finally
+      oCle.oCldCiva.Execute("DELETE FROM testcom WHERE codditt = 'DEMO' AND tc_numcom = '7003'")
+    End Try
+  End Sub
 End Class
