@@ -60,4 +60,25 @@ Public Class LoginTest
     Assert.Equal("sytavan", ds.Tables("AZIENDE").Rows(0)("AzDefault").ToString)
     Assert.Equal(0, oMenu.LeggiAziendeOperatore(Operatore, "sbagliata").Tables(0).Rows.Count)
   End Sub
+
+  ''' <summary>Issue 137: an operator of language 1 keeps a program translated only into language 2, under its own description.</summary>
+  <Fact>
+  Public Sub LegMenu_VoceTradottaSoloInAltraLingua_Elencata()
+    Dim oMenu As CLD__MENU = NuovoMenu(NuovaApp())
+    Dim Pulisci As Action = Sub()
+                              oMenu.Execute("DELETE FROM operat WHERE opnome = 't006_ling'")
+                              oMenu.Execute("DELETE FROM menulin WHERE mnllivello = 3 AND mnlliv1 = 1 AND mnlliv2 = 1 AND mnlliv3 = 1 AND mnlcodling = 2")
+                            End Sub
+    Pulisci()
+    Try
+      oMenu.Execute("INSERT INTO operat (opnome, oppasswd, opabil, opdatscad, opazienda, opcodling, opgruppo, opsulimiti, opsumail, opsutipouser) VALUES (" &
+                    "'t006_ling', 'pw', 'S', '2099-12-31', 'sytavan', 1, 0, 'N', ' ', 'N')")
+      oMenu.Execute("INSERT INTO menulin (mnllivello, mnlliv1, mnlliv2, mnlliv3, mnlcodling, mnldescr) VALUES (3, 1, 1, 1, 2, 'VAT codes')")
+      Dim r() As DataRow = oMenu.LegMenu("t006_ling", "").Select("MnProgr = 'BN__CIVA'")
+      Assert.Equal(1, r.Length)
+      Assert.Equal("Codici IVA", r(0)("MnDescr").ToString)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
