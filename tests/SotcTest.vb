@@ -33,4 +33,24 @@ Public Class SotcTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>Issue 137: DeleteDataPDC with counterpart code 9107 deletes that code's tabcovp row, not the one whose account is 9107.</summary>
+  <Fact>
+  Public Sub DeleteDataPDC_CancellaLaContropartitaDelCodice()
+    Dim oCld As New CLD__SOTC
+    oCld.Init(NuovaApp())
+    oCld.Execute("DELETE FROM tabcovp WHERE tb_codpcon = 'T010'")
+    Try
+      oCld.Execute("INSERT INTO tabcovp (tb_codcovp, tb_codpcon, tb_concove) VALUES (9107, 'T010', 5001), (9108, 'T010', 9107)")
+      Dim dtt As New DataTable
+      dtt.Columns.Add("an_codpcon", GetType(String))
+      dtt.Columns.Add("an_pcconto", GetType(Integer))
+      Assert.True(oCld.DeleteDataPDC(dtt.Rows.Add("T010", 5001), 9107))
+      Dim dttC As DataTable = oCld.OpenRecordset("SELECT tb_codcovp FROM tabcovp WHERE tb_codpcon = 'T010'")
+      Assert.Equal(1, dttC.Rows.Count)
+      Assert.Equal(9108, CInt(dttC.Rows(0)!tb_codcovp))
+    Finally
+      oCld.Execute("DELETE FROM tabcovp WHERE tb_codpcon = 'T010'")
+    End Try
+  End Sub
 End Class
