@@ -151,6 +151,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
+      If dbConn IsNot Nothing Then dbConn.Close()
       Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
@@ -426,6 +427,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
+      If dbConn IsNot Nothing Then dbConn.Close()
       Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dt.Clear()
@@ -477,6 +479,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
+      If dbConn IsNot Nothing Then dbConn.Close()
       Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     End Try
   End Function
@@ -547,6 +550,7 @@ Public Class CLD__SOTC
       Return True
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
+      If dbConn IsNot Nothing Then dbConn.Close()
       Throw New NTSException(GestError(ex, Me, ssql, oApp.InfoError))
     Finally
       dt.Clear()
