@@ -373,6 +373,7 @@ Partial Public Class CLD__MENU
 
     Catch ex As Exception
       If IsInTrans Then AnnullaTrans()
+      If Not cn Is Nothing AndAlso cn.State = ConnectionState.Open Then cn.Close()
       Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError))
 
     End Try
