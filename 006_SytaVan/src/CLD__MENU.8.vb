@@ -320,6 +320,7 @@ Partial Public Class CLD__MENU
     Catch ex As Exception
       ' Rolls back the work on both directions if either step fails.
       If IsInTrans Then AnnullaTrans()
+      If Not conDb Is Nothing AndAlso conDb.State = ConnectionState.Open Then conDb.Close()
       Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
     End Try
   End Function
