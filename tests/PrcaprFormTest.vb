@@ -85,6 +85,22 @@ Public Class PrcaprFormTest
     End Using
   End Sub
 
+  ''' <summary>An agent the company lacks, typed first in A agente, is refused and the field goes back to its start, 9999.</summary>
+  <Fact>
+  Public Sub CodiceAgenteA_PrimoInesistente_TornaA9999()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPRCAPR, host)
+      Try
+        frm.edCodagea.Text = "9131"
+        frm.edCodagea_Validated(frm.edCodagea, EventArgs.Empty)
+        Assert.Equal(9999, CLN__STD.NTSCInt(frm.edCodagea.Text))
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' Issue 82 item 4: Da agente above A agente, Tab: after the refusal's message the box, reset, is drawn as it is, enabled
   ''' (reset while the message box disabled the window behind, it kept the greyed look until clicked).
