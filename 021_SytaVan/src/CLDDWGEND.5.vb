@@ -70,9 +70,9 @@ Partial Public Class CLDDWGEND
               dttCelexc.AcceptChanges()
               ' The linked dimensions are loaded with indexes 1, 2 and 3 before the table goes
               ' into dsM.
-              CaricaCoddimdCollegati(dttPar, dttCelexc, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 1)
-              CaricaCoddimdCollegati(dttPar, dttCelexc, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 2)
-              CaricaCoddimdCollegati(dttPar, dttCelexc, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 3)
+              If Not CaricaCoddimdCollegati(dttPar, dttCelexc, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 1) Then Return False
+              If Not CaricaCoddimdCollegati(dttPar, dttCelexc, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 2) Then Return False
+              If Not CaricaCoddimdCollegati(dttPar, dttCelexc, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 3) Then Return False
               dsM.Tables.Add(dttCelexc)
               dsM.AcceptChanges()
           End Select
@@ -168,9 +168,9 @@ Partial Public Class CLDDWGEND
                 dttCel.Columns.Add("scd_riga")
                 dttCel.Rows(0).Item("scd_riga") = NTSCStr(.Item("scd_riga"))
                 dttCel.AcceptChanges()
-                CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 1)
-                CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 2)
-                CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 3)
+                If Not CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 1) Then Return False
+                If Not CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 2) Then Return False
+                If Not CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 3) Then Return False
                 dsM.Tables.Add(dttCel)
                 dsM.AcceptChanges()
             End Select
@@ -247,9 +247,9 @@ Partial Public Class CLDDWGEND
                 dttCel.Columns.Add("scd_riga")
                 dttCel.Rows(0).Item("scd_riga") = NTSCStr(.Item("scd_riga"))
                 dttCel.AcceptChanges()
-                CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 1)
-                CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 2)
-                CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 3)
+                If Not CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 1) Then Return False
+                If Not CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 2) Then Return False
+                If Not CaricaCoddimdCollegati(dttPar, dttCel, dsM, dsDwimpdime.Tables("DWIMPDIME").Rows(i), dsTabScen, 3) Then Return False
                 dsM.Tables.Add(dttCel)
                 dsM.AcceptChanges()
             End Select
