@@ -147,4 +147,20 @@ Public Class VqtaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Issue 137: the multiplier 1 to 10 rescales the cost accounting movements too (movcona: 2.5 each becomes 25 per 10).</summary>
+  <Fact>
+  Public Sub Elabora_Moltiplicatore_MovimentiContoEconomico()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO movcona (codditt, mma_codart, mma_prezzo, mma_prezval, mma_perqta) VALUES ('DEMO', @p0, 2.5, 0, 1)", CLE__APP.DBTIPO.DBAZI, Art)
+    Try
+      Dim oVqta As New CLDMGVQTA
+      oVqta.Init(NuovaApp())
+      Assert.True(oVqta.Elabora(Ditta, "ar_codart = '" & Art & "'", True, 10D, False, "", "", False, "", "", False, "", "", False, "", ""))
+      Assert.Equal(25D, NTSCDec(oCld.OpenRecordsetPar("SELECT mma_prezzo FROM movcona WHERE codditt = 'DEMO' AND mma_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows(0)!mma_prezzo))
+    Finally
+      oCld.ExecutePar("DELETE FROM movcona WHERE codditt = 'DEMO' AND mma_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class
