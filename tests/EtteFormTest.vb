@@ -279,4 +279,17 @@ Public Class EtteFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Issue 137: a barcode of a fractional quantity (1.5) goes into the work table TTSTMATR as it is, in the program's culture (decimal comma).</summary>
+  <Fact>
+  Public Sub InsertBarcodeTTstmatr_QuantitaDecimale()
+    Dim oEtte As New CLDMGETTE
+    oEtte.Init(NuovaApp())
+    Try
+      Assert.True(oEtte.InsertBarcodeTTstmatr(Ditta, 9073, Art, "8009073000031", 1.5D, "KG"))
+      Assert.Equal(1.5D, NTSCDec(oEtte.OpenRecordsetPar("SELECT tt_qtacar FROM ttstmatr WHERE codditt = 'DEMO' AND instid = 9073 AND tt_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows(0)!tt_qtacar))
+    Finally
+      oEtte.ExecutePar("DELETE FROM ttstmatr WHERE codditt = 'DEMO' AND instid = 9073 AND tt_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    End Try
+  End Sub
 End Class
