@@ -89,4 +89,30 @@ Public Class WordTest
       If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
     End Try
   End Sub
+
+  ''' <summary>A picture that cannot be copied into the document: its message stands in its place, the merge goes on.</summary>
+  <Fact>
+  Public Sub StampaOpenoffice_ImmagineMancante_DocumentoCreato()
+    Try
+      Dim oWord As CLE__WORD = Word()
+      Dim strSrc As String = Path.Combine(strDir, "foto")
+      Directory.CreateDirectory(Path.Combine(strSrc, "META-INF"))
+      File.WriteAllText(Path.Combine(strSrc, "mimetype"), "application/vnd.oasis.opendocument.text-template")
+      File.WriteAllText(Path.Combine(strSrc, "META-INF", "manifest.xml"), "<?xml version=""1.0"" encoding=""UTF-8""?><manifest:manifest xmlns:manifest=""urn:oasis:names:tc:opendocument:xmlns:manifest:1.0""><manifest:file-entry manifest:full-path=""content.xml"" manifest:media-type=""text/xml""/></manifest:manifest>")
+      File.WriteAllText(Path.Combine(strSrc, "content.xml"), "<?xml version=""1.0"" encoding=""UTF-8""?><office:document-content " & Ns & " office:version=""1.2""><office:automatic-styles/>" &
+        "<office:body><office:text><text:p>{foto;IMG;100;100}</text:p></office:text></office:body></office:document-content>")
+      Dim strModello As String = Path.Combine(strDir, "foto.ott")
+      Assert.True(New CLE__ZIP().Zip(strModello, strSrc))
+      Dim dtt As New DataTable
+      dtt.Columns.Add("conto", GetType(Integer)) : dtt.Columns.Add("foto")
+      dtt.Rows.Add(1001, "manca047.jpg")
+      Dim strOut As String = Path.Combine(strDir, "foto.odt")
+      Dim dttOut As DataTable = Nothing
+      oWord.StampaOpenoffice(dtt, strModello, strOut, "", True, False, False, "conto", dttOut)
+      Assert.Equal(strOut, dttOut.Rows(0)!File.ToString)
+      Assert.True(File.Exists(strOut))
+    Finally
+      If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
+    End Try
+  End Sub
 End Class
