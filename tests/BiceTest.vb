@@ -169,4 +169,30 @@ Public Class BiceTest
       If Directory.Exists(strWin) Then Directory.Delete(strWin, True)
     End Try
   End Sub
+
+  ''' <summary>An account whose references the European model lacks, after one that resolved: no line for it.</summary>
+  <Fact>
+  Public Sub CreaFileBilancioEuropeo_ContoNonNelModello_NonScritto()
+    Dim oCle As CLECGBICE = Entity()
+    Dati(oCle.oCldBice)
+    Dim strModel As String = Path.Combine(oCle.oApp.OfficeDir, "bice048_eur_" & Guid.NewGuid.ToString("N") & ".txt")
+    Dim strFile As String = strModel & ".out"
+    Try
+      Directory.CreateDirectory(oCle.oApp.OfficeDir)
+      File.WriteAllLines(strModel, {"904801;Crediti;INT1;NO", "904802;Debiti;INT2;NO"})
+      Dim dttSaldi As New DataTable
+      dttSaldi.Columns.Add("sa_sotcon", GetType(Integer)) : dttSaldi.Columns.Add("sa_saldo", GetType(Decimal))
+      dttSaldi.Columns.Add("sa_dessez") : dttSaldi.Columns.Add("sa_descr")
+      dttSaldi.Rows.Add(90480001, 100D, "AII1", "Crediti prova")
+      dttSaldi.Rows.Add(90480002, 100D, "CA1", "Ricavi prova")
+      Assert.True(oCle.CreaFileBilancioEuropeo(dttSaldi, strModel, strFile, -1, True))
+      Dim arRighe() As String = File.ReadAllLines(strFile)
+      Assert.Equal(1, arRighe.Length)
+      Assert.StartsWith("090480001", arRighe(0))
+    Finally
+      Pulisci(oCle.oCldBice)
+      File.Delete(strModel)
+      File.Delete(strFile)
+    End Try
+  End Sub
 End Class
