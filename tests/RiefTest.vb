@@ -134,4 +134,30 @@ Public Class RiefTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' By bank details (bAbicabScaden): two accounts of one bank branch (ABI and CAB) fold into one group; the
+  ''' instalments of another branch of the same bank make a group of their own.
+  ''' </summary>
+  <Fact>
+  Public Sub Elabora_PerBanca_OgniSportelloHaIlSuoRaggruppamento()
+    Prepara()
+    Try
+      Sql("UPDATE scaden SET sc_abi = 3069, sc_cab = 1600, sc_numcc = 'X', sc_cup = '', sc_cig = '', sc_riferimpa = '' WHERE codditt = 'DEMO' AND sc_conto = @p0", Conto)
+      For Each r As Object() In New Object()() {New Object() {93014, 20, 1600, "Y"}, New Object() {93015, 30, 1700, "X"}, New Object() {93016, 40, 1700, "X"}}
+        Sql("INSERT INTO scaden (codditt, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_numrata, sc_datsca, sc_darave, sc_importo, sc_importoda, sc_impval, sc_impvalda, " &
+            "sc_tippaga, sc_codpaga, sc_integr, sc_datreg, sc_numreg, sc_codvalu, sc_cambio, sc_flsaldato, sc_abi, sc_cab, sc_numcc, sc_cup, sc_cig, sc_riferimpa, sc_controp) VALUES ('DEMO', @p0, 2024, ' ', " &
+            "@p1, 1, '2024-03-15', 'D', @p2, @p3, 0, 0, 2, 0, 'N', '2024-01-15', 1, 0, 0, 'N', 3069, @p4, @p5, '', '', '', 0)", Conto, r(0), r(1), r(1), r(2), r(3))
+      Next
+      Assert.True(oCle.LeggiDatiDitta(Ditta, 0))
+      Dim lNumpar As Integer = 93001
+      Assert.True(oCle.Elabora(9301, D(2024, 3, 31), D(2024, 3, 31), lNumpar, "Z", Conto, Conto, 0, 999, 0D, False, True, False, "C", "2",
+                               D(2024, 3, 1), D(2024, 3, 31), False, "N", "Raggruppamento RB"), String.Join(" | ", lstMsg))
+      Dim dtt As DataTable = oCle.oCldRief.OpenRecordsetPar("SELECT sc_importo FROM scaden WHERE codditt = 'DEMO' AND sc_conto = @p0 AND sc_flsaldato = 'N' ORDER BY sc_importo",
+                                                            CLE__APP.DBTIPO.DBAZI, Conto)
+      Assert.Equal({"70", "170"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCDec(r!sc_importo).ToString("0")).ToArray)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
