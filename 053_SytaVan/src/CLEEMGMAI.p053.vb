@@ -164,10 +164,15 @@ Partial Public Class CLEEMGMAI
       Dim strDitta As String = NTSCStr(dttEmail1.Rows(0)("codditt"))
 
       ' One id at a time per instance, as GeneraEmailAvviso does.
-      Do While bInSCritturaDb
+      Do
+        SyncLock Me
+          If Not bInSCritturaDb Then
+            bInSCritturaDb = True
+            Exit Do
+          End If
+        End SyncLock
         Thread.Sleep(10)
       Loop
-      bInSCritturaDb = True
       Try
         If Not oCldGmai.TrovaID(dttResp) Then Return False
         lId = NTSCInt(dttResp.Rows(0)("xx_id")) + 1
