@@ -64,7 +64,7 @@ Partial Public Class CLEEMGMAI
           For i As Integer = dttID.Rows.Count - 1 To 0 Step -1
             Dim dtr As DataRow = dttID.Rows(i)
             ThreadScarica_WaitAndSleep()
-            nMailIndownload += 1
+            Interlocked.Increment(nMailIndownload)
             ThreadScaricaEmail(NTSCStr(dtr("strMsg")) & "§" & NTSCStr(dtr("strId")) & If(bImapSession, "§" & NTSCStr(dtr("Folder")), ""))
           Next
           If bAggiornaDtDownload Then oCldGmai.AggiornaUltAgg(strEmail, dtLastAgg)
