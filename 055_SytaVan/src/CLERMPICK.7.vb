@@ -268,7 +268,7 @@ Partial Public Class CLERMPICK
             ' + Prendo l'info del corriere
             If Not oCldPick.ValCodiceDb(CLN__STD.NTSCStr(dttDocOr.Rows(0).Item("tm_vettor")), strDittaCorrente, "TABVETT", "N", strTrasp, Nothing, "", "", "") Then Return False
             'Assegno
-            TrovaDatiAnagrafici(dttDocOr, dttAnag)
+            If Not TrovaDatiAnagrafici(dttDocOr, dttAnag) Then Return False
             'Cerco di caricare effettivamente il TTSTCO
             If Not oCldPick.InserisciTTSTCO_Articolo(strDittaCorrente, lInstId, lQuant, dtrRow, dttDocOr, dttAnag, strTrasp) Then Return False
             Return True
