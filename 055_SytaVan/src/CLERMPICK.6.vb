@@ -45,16 +45,16 @@ Partial Public Class CLERMPICK
                     ' First look for a line whose quantity still to check equals the unit's
                     ' quantity exactly. With mp_quant 10 and mp_quantriscr 4, a unit of 6 matches.
                     ' The lot is ignored when bCambioAutoLotto is set.
-                    Dim rowM() As DataRow = dsShared.Tables("MOVPIC").Select("mp_codart = '" & CLN__STD.NTSCStr(rowU("mp_codart")) & "'" & _
-                                            CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(rowU("mp_matric")).Trim <> "", "AND mp_matric = '" & CLN__STD.NTSCStr(rowU("mp_matric")) & "'", "")) & _
+                    Dim rowM() As DataRow = dsShared.Tables("MOVPIC").Select("mp_codart = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(rowU("mp_codart"))) & _
+                                            CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(rowU("mp_matric")).Trim <> "", "AND mp_matric = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(rowU("mp_matric"))), "")) & _
                                             CLN__STD.NTSCStr(IIf(bCambioAutoLotto, "", " AND mp_lotto = " & CLN__STD.NTSCInt(rowU("mp_lotto")))) & _
                                             " AND mp_fase = " & CLN__STD.NTSCInt(rowU("mp_fase")) & _
                                             " AND mp_commeca = " & CLN__STD.NTSCInt(rowU("mp_commeca")) & _
                                             " AND mp_quant = mp_quantriscr + " & CLN__STD.NTSCDec(rowU("mp_quant")), "mp_rigapick, mp_riga")
                     If rowM.Length = 0 Then
                         ' Next try lines with more quantity still open than the unit holds.
-                        rowM = dsShared.Tables("MOVPIC").Select("mp_codart = '" & CLN__STD.NTSCStr(rowU("mp_codart")) & "'" & _
-                                            CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(rowU("mp_matric")).Trim <> "", "AND mp_matric = '" & CLN__STD.NTSCStr(rowU("mp_matric")) & "'", "")) & _
+                        rowM = dsShared.Tables("MOVPIC").Select("mp_codart = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(rowU("mp_codart"))) & _
+                                            CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(rowU("mp_matric")).Trim <> "", "AND mp_matric = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(rowU("mp_matric"))), "")) & _
                                             CLN__STD.NTSCStr(IIf(bCambioAutoLotto, "", " AND mp_lotto = " & CLN__STD.NTSCInt(rowU("mp_lotto")))) & _
                                             " AND mp_fase = " & CLN__STD.NTSCInt(rowU("mp_fase")) & _
                                             " AND mp_commeca = " & CLN__STD.NTSCInt(rowU("mp_commeca")) & _
@@ -64,8 +64,8 @@ Partial Public Class CLERMPICK
                                 CLN__STD.NTSCStr(dttTipo.Rows(0)("tp_tipo")) = "M" Then
                         ' For a multi load unit, any line still open is accepted as a last resort,
                         ' even when the unit holds more than the line needs.
-                        rowM = dsShared.Tables("MOVPIC").Select("mp_codart = '" & CLN__STD.NTSCStr(rowU("mp_codart")) & "'" & _
-                                            CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(rowU("mp_matric")).Trim <> "", "AND mp_matric = '" & CLN__STD.NTSCStr(rowU("mp_matric")) & "'", "")) & _
+                        rowM = dsShared.Tables("MOVPIC").Select("mp_codart = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(rowU("mp_codart"))) & _
+                                            CLN__STD.NTSCStr(IIf(CLN__STD.NTSCStr(rowU("mp_matric")).Trim <> "", "AND mp_matric = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(rowU("mp_matric"))), "")) & _
                                             CLN__STD.NTSCStr(IIf(bCambioAutoLotto, "", " AND mp_lotto = " & CLN__STD.NTSCInt(rowU("mp_lotto")))) & _
                                             " AND mp_fase = " & CLN__STD.NTSCInt(rowU("mp_fase")) & _
                                             " AND mp_commeca = " & CLN__STD.NTSCInt(rowU("mp_commeca")) & _
@@ -231,7 +231,7 @@ Partial Public Class CLERMPICK
 
             ' The article must appear among the picking lines. Otherwise the scan is rejected
             ' without a message.
-            Dim rowCt() As DataRow = dsShared.Tables("MOVPIC").Select("mp_codart = '" & CLN__STD.NTSCStr(strArt) & "'")
+            Dim rowCt() As DataRow = dsShared.Tables("MOVPIC").Select("mp_codart = " & CLN__STD.CStrSQL(CLN__STD.NTSCStr(strArt)))
             If rowCt.Length = 0 Then
                 Return False
             Else
