@@ -100,12 +100,12 @@ Partial Public Class CLERMPICK
             dtrNew = dttDati.Rows(0)
 
             'CASO A)
-            dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+            dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrNew("strArt"))) & " AND " & _
                                                           "xx_status <> 'V'" & _
                                                          NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                          NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
                                                          NTSCStr(IIf(NTSCInt(dtrNew("lLotto")) >= 0, " AND mp_lotto = " & NTSCInt(dtrNew("lLotto")), "")) & _
-                                                         NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = '" & NTSCStr(dtrNew("strTagl")) & "'", "")) _
+                                                         NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrNew("strTagl"))), "")) _
                                                          , "mp_rigapick, mp_riga")
 
 
@@ -113,11 +113,11 @@ Partial Public Class CLERMPICK
             ' the first line still without a lot (mp_lotto = 0), in mp_rigapick, mp_riga order.
             If dtrMovPick.Length = 0 Then
                 'CASO B)
-                dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+                dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrNew("strArt"))) & " AND " & _
                                                               "xx_status <> 'V'" & _
                                                              NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                              NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
-                                                             NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = '" & NTSCStr(dtrNew("strTagl")) & "'", "")) & _
+                                                             NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrNew("strTagl"))), "")) & _
                                                              " AND mp_lotto = 0" _
                                                              , "mp_rigapick, mp_riga")
 
@@ -137,12 +137,12 @@ Partial Public Class CLERMPICK
                     If bCambioAutoLotto Then
                         ' Any non-voided line with enough residual quantity qualifies here, whatever its lot,
                         ' since it receives the scanned lot afterwards.
-                        dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+                        dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrNew("strArt"))) & " AND " & _
                                                                       "xx_status <> 'V' AND " & _
                                                                       "mp_quant - mp_quantriscr >= " & CDblSQL(NTSCDec(dttDati.Rows(0)("dQta"))) & _
                                                                       NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                                       NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
-                                                                      NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = '" & NTSCStr(dtrNew("strTagl")) & "'", "")) _
+                                                                      NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrNew("strTagl"))), "")) _
                                                                       , "mp_rigapick, mp_riga")
 
                         If dtrMovPick.Length > 0 Then
@@ -189,24 +189,24 @@ Partial Public Class CLERMPICK
             dtrNew = dttDati.Rows(0)
 
             'CASO A)
-            dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+            dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrNew("strArt"))) & " AND " & _
                                                           "xx_status <> 'V'" & _
                                                          NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                          NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
                                                          NTSCStr(IIf(NTSCInt(dtrNew("lLotto")) >= 0, " AND mp_lotto = " & NTSCInt(dtrNew("lLotto")), "")) & _
-                                                         NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = '" & NTSCStr(dtrNew("strTagl")) & "'", "")) & _
-                                                         NTSCStr(IIf(NTSCStr(dtrNew("strMatr")) <> "", " AND mp_matric = '" & NTSCStr(dtrNew("strMatr")) & "'", "")) _
+                                                         NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrNew("strTagl"))), "")) & _
+                                                         NTSCStr(IIf(NTSCStr(dtrNew("strMatr")) <> "", " AND mp_matric = " & CStrSQL(NTSCStr(dtrNew("strMatr"))), "")) _
                                                          , "mp_rigapick, mp_riga")
 
 
             If dtrMovPick.Length = 0 Then
                 'CASO B)
-                dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+                dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrNew("strArt"))) & " AND " & _
                                                               "xx_status <> 'V'" & _
                                                              NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                              NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
                                                              NTSCStr(IIf(NTSCInt(dtrNew("lLotto")) >= 0, " AND mp_lotto = " & NTSCInt(dtrNew("lLotto")), "")) & _
-                                                             NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = '" & NTSCStr(dtrNew("strTagl")) & "'", "")) & _
+                                                             NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrNew("strTagl"))), "")) & _
                                                              " AND (mp_matric = ' ' OR mp_matric = '' OR mp_matric IS NULL)" _
                                                              , "mp_rigapick, mp_riga") 'Io cerco questa riga prima di andare a spezzare
 
@@ -218,12 +218,12 @@ Partial Public Class CLERMPICK
                 Else
 
                     'CASO C)
-                    dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrNew("strArt")) & "' AND " & _
+                    dtrMovPick = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrNew("strArt"))) & " AND " & _
                                                                   "xx_status <> 'V'" & _
                                                                  NTSCStr(IIf(NTSCInt(dtrNew("lFase")) >= 0, " AND mp_fase = " & NTSCInt(dtrNew("lFase")), "")) & _
                                                                  NTSCStr(IIf(NTSCInt(dtrNew("lComm")) >= 0, " AND mp_commeca = " & NTSCInt(dtrNew("lComm")), "")) & _
                                                                  NTSCStr(IIf(NTSCInt(dtrNew("lLotto")) >= 0, " AND mp_lotto = " & NTSCInt(dtrNew("lLotto")), "")) & _
-                                                                 NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = '" & NTSCStr(dtrNew("strTagl")) & "'", "")) _
+                                                                 NTSCStr(IIf(NTSCStr(dtrNew("strTagl")) <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrNew("strTagl"))), "")) _
                                                                  , "mp_rigapick, mp_riga") 'Io cerco questa riga prima di andare a spezzare
 
                     ' Case C drops the serial number filter and splits dQta off the first matching
