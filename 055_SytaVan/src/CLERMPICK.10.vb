@@ -15,14 +15,14 @@ Partial Public Class CLERMPICK
 
       Dim strUbic2 As String = ""
       ' Phase, order, lot and serial filters apply only when their ges flag is not "N"; size
-      ' applies only when given. Values are pasted into the filter text as they are.
-      dtrFind = dttMovimenti.Select("mp_codart = '" & NTSCStr(dtrDati("strArt")) & _
-                                "' AND xx_status <> 'V' AND mp_ubicaz = '" & strUbic & "'" & _
+      ' applies only when given. The location is pasted into the filter text as it is.
+      dtrFind = dttMovimenti.Select("mp_codart = " & CStrSQL(NTSCStr(dtrDati("strArt"))) & _
+                                " AND xx_status <> 'V' AND mp_ubicaz = '" & strUbic & "'" & _
                                 NTSCStr(IIf(NTSCStr(dtrDati("gesFase")) <> "N", " AND mp_fase = " & NTSCInt(dtrDati("lFase")), "")) & _
                                 NTSCStr(IIf(NTSCStr(dtrDati("gesComm")) <> "N", " AND mp_commeca = " & NTSCInt(dtrDati("lComm")), "")) & _
                                 NTSCStr(IIf(NTSCStr(dtrDati("gesLotti")) <> "N", " AND mp_lotto = " & NTSCInt(dtrDati("lLotto")), "")) & _
-                                NTSCStr(IIf(NTSCStr(dtrDati("strTagl")).Trim <> "", " AND mp_tctaglia = '" & NTSCStr(dtrDati("strTagl")) & "'", "")) & _
-                                NTSCStr(IIf(NTSCStr(dtrDati("gesMatr")) <> "N", " AND mp_matric = '" & NTSCStr(dtrDati("strMatr")) & "'", "")), _
+                                NTSCStr(IIf(NTSCStr(dtrDati("strTagl")).Trim <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrDati("strTagl"))), "")) & _
+                                NTSCStr(IIf(NTSCStr(dtrDati("gesMatr")) <> "N", " AND mp_matric = " & CStrSQL(NTSCStr(dtrDati("strMatr"))), "")), _
                                 "mp_rigapick, mp_riga")
 
       If dtrFind.Length = 0 Then
@@ -33,25 +33,25 @@ Partial Public Class CLERMPICK
 
         ' The second search compares the spaced location with xx_ubica and only looks at rows
         ' with nothing counted yet.
-        dtrFind = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrDati("strArt")) & _
-                                "' AND xx_status <> 'V' AND xx_ubica = " & CStrSQL(strUbic2) & " AND mp_quantriscr = 0 " & _
+        dtrFind = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrDati("strArt"))) & _
+                                " AND xx_status <> 'V' AND xx_ubica = " & CStrSQL(strUbic2) & " AND mp_quantriscr = 0 " & _
                                 NTSCStr(IIf(NTSCStr(dtrDati("gesFase")) <> "N", " AND mp_fase = " & NTSCInt(dtrDati("lFase")), "")) & _
                                 NTSCStr(IIf(NTSCStr(dtrDati("gesComm")) <> "N", " AND mp_commeca = " & NTSCInt(dtrDati("lComm")), "")) & _
                                 NTSCStr(IIf(NTSCStr(dtrDati("gesLotti")) <> "N", " AND mp_lotto = " & NTSCInt(dtrDati("lLotto")), "")) & _
-                                NTSCStr(IIf(NTSCStr(dtrDati("strTagl")).Trim <> "", " AND mp_tctaglia = '" & NTSCStr(dtrDati("strTagl")) & "'", "")) & _
-                                NTSCStr(IIf(NTSCStr(dtrDati("gesMatr")) <> "N", " AND mp_matric = '" & NTSCStr(dtrDati("strMatr")) & "'", "")), _
+                                NTSCStr(IIf(NTSCStr(dtrDati("strTagl")).Trim <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrDati("strTagl"))), "")) & _
+                                NTSCStr(IIf(NTSCStr(dtrDati("gesMatr")) <> "N", " AND mp_matric = " & CStrSQL(NTSCStr(dtrDati("strMatr"))), "")), _
                                 "mp_rigapick, mp_riga")
 
         If dtrFind.Length = 0 Then
           ' Last resort: rows with a blank location or nothing counted yet. Unless
           ' bAssegnaPerRiga is set, rows with the smallest mp_quant are tried first.
-          dtrFind = dsShared.Tables("MOVPIC").Select("mp_codart = '" & NTSCStr(dtrDati("strArt")) & _
-                               "' AND xx_status <> 'V' AND (mp_ubicaz = ' ' OR mp_ubicaz = '' or mp_quantriscr = 0)" & _
+          dtrFind = dsShared.Tables("MOVPIC").Select("mp_codart = " & CStrSQL(NTSCStr(dtrDati("strArt"))) & _
+                               " AND xx_status <> 'V' AND (mp_ubicaz = ' ' OR mp_ubicaz = '' or mp_quantriscr = 0)" & _
                                NTSCStr(IIf(NTSCStr(dtrDati("gesFase")) <> "N", " AND mp_fase = " & NTSCInt(dtrDati("lFase")), "")) & _
                                NTSCStr(IIf(NTSCStr(dtrDati("gesComm")) <> "N", " AND mp_commeca = " & NTSCInt(dtrDati("lComm")), "")) & _
                                NTSCStr(IIf(NTSCStr(dtrDati("gesLotti")) <> "N", " AND mp_lotto = " & NTSCInt(dtrDati("lLotto")), "")) & _
-                               NTSCStr(IIf(NTSCStr(dtrDati("strTagl")).Trim <> "", " AND mp_tctaglia = '" & NTSCStr(dtrDati("strTagl")) & "'", "")) & _
-                               NTSCStr(IIf(NTSCStr(dtrDati("gesMatr")) <> "N", " AND mp_matric = '" & NTSCStr(dtrDati("strMatr")) & "'", "")), _
+                               NTSCStr(IIf(NTSCStr(dtrDati("strTagl")).Trim <> "", " AND mp_tctaglia = " & CStrSQL(NTSCStr(dtrDati("strTagl"))), "")) & _
+                               NTSCStr(IIf(NTSCStr(dtrDati("gesMatr")) <> "N", " AND mp_matric = " & CStrSQL(NTSCStr(dtrDati("strMatr"))), "")), _
                                NTSCStr(IIf(bAssegnaPerRiga, "mp_rigapick, mp_riga", "mp_quant, mp_rigapick, mp_riga")))
         End If
       End If
