@@ -96,4 +96,11 @@ Public Class GmaiTest
       Pulisci(oCld)
     End Try
   End Sub
+
+  ''' <summary>A quoted-printable text whose second-to-last character is "=" keeps its decoded text.</summary>
+  <Fact>
+  Public Sub DecodeQP_UgualePenultimo_TestoConservato()
+    Dim oGmai As CLEEMGMAI = Entity()
+    Assert.StartsWith("Testo ricevuto = 9702", oGmai.DecodeQP("Testo ricevuto =3D 9702=0".ToCharArray))
+  End Sub
 End Class
