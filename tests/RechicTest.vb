@@ -139,4 +139,19 @@ Public Class RechicTest
       Pulisci(oCle.oCldChic)
     End Try
   End Sub
+
+  ''' <summary>A payment type below zero by cents only is refused as well.</summary>
+  <Fact>
+  Public Sub SalvaChiusura_TotaleAssegniNegativoDiCentesimi_Rifiutata()
+    Dim oCle As CLERECHIC = Entity()
+    Try
+      Apertura(oCle.oCldChic)
+      Dim dttTesta As DataTable = oCle.oCldChic.OpenRecordset("SELECT * FROM rechiusc WHERE 1 = 0")
+      dttTesta.Rows.Add()
+      Assert.False(oCle.SalvaChiusura(Griglia(oCle, -0.4D), dttTesta, Nothing, Nothing))
+      Assert.Contains(lstMsg, Function(s) s.Contains("non possono essere minori di 0"))
+    Finally
+      Pulisci(oCle.oCldChic)
+    End Try
+  End Sub
 End Class
