@@ -90,4 +90,20 @@ Public Class RmpickTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>A pallet's next row follows its own highest row, though another pallet in the table holds a higher one.</summary>
+  <Fact>
+  Public Sub RitornaProssimaRigaPallet_AltroPalletPiuAlto()
+    Prepara()
+    Try
+      Dim dtt As New DataTable
+      dtt.Columns.Add("mp_idpall", GetType(String))
+      dtt.Columns.Add("mp_rigapall", GetType(Integer))
+      dtt.Rows.Add("-905502", 5)
+      dtt.Rows.Add(Udc, 2)
+      Assert.Equal(3, oCle.RitornaProssimaRigaPallet(dtt, Udc))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
