@@ -71,4 +71,24 @@ Public Class VepackTest
     Assert.Contains(lstMsg, Function(s) s.Contains("La data documento non è compresa nell'anno indicato."))
     Assert.Equal(0, oCle.oCldPack.OpenRecordset("SELECT tp_numdoc FROM testpac WHERE codditt = 'DEMO' AND tp_serie = 'Z' AND tp_numdoc = 7401").Rows.Count)
   End Sub
+
+  ''' <summary>An order line of 3 of a serial-managed article, imported a unit a line: each line weighs one unit.</summary>
+  <Fact>
+  Public Sub InserisciDaOrd_UnaRigaPerUnita_PesoDellaSingolaUnita()
+    Dim ds As DataSet = Nothing
+    Dim oCle As CLEVEPACK = Entity(ds)
+    Dim c As CLDVEPACK = oCle.oCldPack
+    c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZ056M'")
+    Try
+      c.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_gestmatr, ar_pesolor, ar_pesonet) VALUES ('DEMO', 'ZZ056M', 'Pezzo con matricola', 'PZ', 'S', 2, 1.5)")
+      Dim dttArti As DataTable = c.OpenRecordset("SELECT * FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZ056M'")
+      Dim dttOrd As DataTable = c.OpenRecordset("SELECT mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_unmis, mo_descr, mo_colli, mo_quant, mo_note, mo_desint, mo_ump, mo_lotto, '' AS xx_lottox FROM movord WHERE 1 = 0")
+      dttOrd.Rows.Add("R", 2026, "Z", 7401, 1, "ZZ056M", "PZ", "Pezzo con matricola", 3, 3, "", "", "PZ", 0, "")
+      Assert.True(oCle.InserisciDaOrd(dttOrd, dttArti, 0, 2026, "Z", 7401, 1, False, ds.Tables("MOVPAC"), True), String.Join(" | ", lstMsg))
+      Assert.Equal(2D, CDec(ds.Tables("MOVPAC").Rows(0)!mp_peso))
+      Assert.Equal(1.5D, CDec(ds.Tables("MOVPAC").Rows(0)!mp_pesonetto))
+    Finally
+      c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZ056M'")
+    End Try
+  End Sub
 End Class
