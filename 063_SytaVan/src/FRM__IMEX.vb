@@ -292,8 +292,9 @@ Partial Public Class FRM__IMEX
 				OpenFileDialog1.InitialDirectory = oApp.Dir
 				OpenFileDialog1.FileName = ""
 				OpenFileDialog1.oMenu = oMenu
-				Call OpenFileDialog1.ShowDialog()
-				edNomeFile.Text = OpenFileDialog1.FileName
+				If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+					edNomeFile.Text = OpenFileDialog1.FileName
+				End If
 			End If
 		Catch ex As Exception
 			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
