@@ -413,7 +413,7 @@ Partial Class FRM__PAGA_F
         '
         'edTb_speinca
         '
-        Me.edTb_speinca.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_speinca.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_speinca.EditValue = "0"
         Me.edTb_speinca.Location = New System.Drawing.Point(549, 165)
         Me.edTb_speinca.Name = "edTb_speinca"
@@ -610,7 +610,7 @@ Partial Class FRM__PAGA_F
         '
         'edTb_mesees1
         '
-        Me.edTb_mesees1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edTb_mesees1.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_mesees1.EditValue = "0"
         Me.edTb_mesees1.Location = New System.Drawing.Point(419, 121)
         Me.edTb_mesees1.Margin = New System.Windows.Forms.Padding(3, 3, 3, 1)
@@ -1096,7 +1096,7 @@ Partial Class FRM__PAGA_F
         '
         'edTb_giorni_5
         '
-        Me.edTb_giorni_5.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_giorni_5.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_giorni_5.EditValue = "0"
         Me.edTb_giorni_5.Location = New System.Drawing.Point(330, 124)
         Me.edTb_giorni_5.Name = "edTb_giorni_5"
