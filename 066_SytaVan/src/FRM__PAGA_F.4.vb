@@ -117,7 +117,7 @@ Partial Public Class FRM__PAGA_F
 			CaricaCombo()
 			InitControls()
 
-			If Not oClePaga.Apri(DittaCorrente, dsPaga) Then Me.Close()
+			If Not oClePaga.Apri(DittaCorrente, dsPaga) Then Me.Close() : Return
 
 			dcPaga.DataSource = dsPaga.Tables("TABPAGA")
 			' Accepting changes makes the freshly loaded rows count as unchanged, so nothing is
