@@ -119,7 +119,7 @@ Partial Public Class FRM__PAGA_F
       If Not Salva() Then Exit Sub
 
       oTest = NTSNewFormModal("FRM__TEST")
-      oTest.Init(oMenu, Nothing, DittaCorrente, Nothing)
+      If Not oTest.Init(oMenu, Nothing, DittaCorrente, Nothing) Then Exit Sub
       ' The test form gets the same entity and the same type list as this form, so the computed
       ' due dates use the payment just saved.
       oTest.oClePaga = oClePaga
