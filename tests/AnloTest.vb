@@ -18,6 +18,7 @@ Public Class AnloTest
     oCld.Execute("DELETE FROM campqua WHERE codditt = 'DEMO' AND ct_codpqua = 9195")
     oCld.Execute("DELETE FROM compqua WHERE codditt = 'DEMO' AND vt_codpqua = 9195")
     oCld.Execute("DELETE FROM movmag WHERE codditt = 'DEMO' AND mm_tipork = 'Z' AND mm_numdoc = 9195")
+    oCld.Execute("DELETE FROM allole WHERE codditt = 'DEMO' AND ao_progress = 919501")
   End Sub
 
   <Fact>
@@ -47,6 +48,17 @@ Public Class AnloTest
     Assert.Equal(0, dtt.Rows.Count)
     ' A lot numbered past the highest of the article.
     Assert.Equal(3, oCld.ProgressivoLottoPerArticolo(Ditta, "ZZ195"))
+    Pulisci(oCld)
+  End Sub
+
+  <Fact>
+  Public Sub DeleteAnalotti_UnLotto_AllegatiDiAltriArticoliRestano()
+    Dim oCld As CLDMGANLO = Dati()
+    oCld.Execute("INSERT INTO allole (codditt, ao_progress, ao_tipo, ao_strcod, ao_lotto) VALUES ('DEMO', 919501, 'L', 'ZZ195B', 5)")
+    Dim n As Integer = 0
+    Assert.True(oCld.DeleteAnalotti(Ditta, "ZZ195", 1, n))
+    Assert.Equal(1, n)
+    Assert.Equal(1, oCld.OpenRecordset("SELECT ao_progress FROM allole WHERE codditt = 'DEMO' AND ao_progress = 919501").Rows.Count)
     Pulisci(oCld)
   End Sub
 End Class
