@@ -90,4 +90,39 @@ Public Class WmaiTest
       Pulisci(oCle.oCldWmai)
     End Try
   End Sub
+
+  <Fact>
+  Public Sub InviaMessaggio_RigheConPunto_ArrivanoIntatte()
+    Dim oCle As CLEXXWMAI = Entity()
+    Dim ms As New MemoryStream
+    oCle.swOut = New StreamWriter(ms)
+    oCle.srIn = New StreamReader(New MemoryStream(Text.Encoding.ASCII.GetBytes("354 Avanti" & vbCrLf & "250 OK" & vbCrLf)))
+    Assert.True(oCle.InviaMessaggio("Fine frase." & vbCrLf & ".inizio"))
+    ' Lines starting with a dot are doubled (the server takes one away), the others go as they are.
+    Assert.Equal("DATA" & vbCrLf & "Fine frase." & vbCrLf & "..inizio" & vbCrLf & "." & vbCrLf, Text.Encoding.ASCII.GetString(ms.ToArray))
+  End Sub
+
+  <Fact>
+  Public Sub Connessione_SalutoConIlNomeDelServer_TieneIlServerDellAccount()
+    Dim oCle As CLEXXWMAI = Entity()
+    Dim l As New TcpListener(IPAddress.Loopback, 0)
+    l.Start()
+    Dim t As Threading.Tasks.Task = Threading.Tasks.Task.Run(
+      Sub()
+        Using c As TcpClient = l.AcceptTcpClient(), w As New StreamWriter(c.GetStream())
+          w.Write("220 mx1.interno.example ESMTP" & vbCrLf)
+          w.Flush()
+          Threading.Thread.Sleep(300)
+        End Using
+      End Sub)
+    Try
+      Assert.True(oCle.Connessione("127.0.0.1", CType(l.LocalEndpoint, IPEndPoint).Port, False))
+      ' The name TLS checks the certificate against (Login, STARTTLS) is the account's server.
+      Assert.Equal("127.0.0.1", oCle.strServer)
+    Finally
+      t.Wait()
+      If oCle.oTcpClient IsNot Nothing Then oCle.oTcpClient.Close()
+      l.Stop()
+    End Try
+  End Sub
 End Class
