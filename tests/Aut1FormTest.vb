@@ -38,6 +38,9 @@ Public Class Aut1FormTest
   <Fact>
   Public Sub TlbElabora_NuovaUbicazione_InArtico()
     Dim oApp As CLE__APP = NuovaApp()
+    ' Not batch, where the question whether to save the row gets no answer (a Cancel): the operator answers Yes.
+    oApp.Batch = False
+    Dim op As New OperatoreCheRisponde
     Dim oCld As CLD__BASE = Db(oApp)
     oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_ubicaz) VALUES ('DEMO', 'T465AUT1A', 'Articolo 210 A', 'A01'), ('DEMO', 'T465AUT1B', 'Articolo 210 B', 'B02')")
     Dim oMenu As New CLE__MENU
@@ -56,6 +59,7 @@ Public Class Aut1FormTest
       Assert.Equal("B02", NTSCStr(dtt.Rows(1)!ar_ubicaz))
     Finally
       ChiudiForm(frm, host)
+      op.Dispose()
       Db(oApp)
     End Try
   End Sub
