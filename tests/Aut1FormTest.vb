@@ -65,6 +65,31 @@ Public Class Aut1FormTest
   End Sub
 
   <Fact>
+  Public Sub TlbElabora_SalvataggioAnnullato_NonElabora()
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim op As New OperatoreCheRisponde With {.Risposta = DialogResult.Cancel}
+    Dim oCld As CLD__BASE = Db(oApp)
+    oCld.Execute("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_ubicaz) VALUES ('DEMO', 'T465AUT1A', 'Articolo 210 A', 'A01'), ('DEMO', 'T465AUT1B', 'Articolo 210 B', 'B02')")
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim host As Form = Nothing
+    Dim frm As FRM__AUT1 = Apri(oMenu, Entita(oApp, oMenu, "ar_ubicaz"), host)
+    Try
+      frm.dcAutm.Position = 0
+      DirectCast(frm.dcAutm.Current, DataRowView)("xx_valorenew") = "Z99"
+      frm.tlbElabora.PerformClick()
+      Assert.Equal("A01", NTSCStr(oCld.OpenRecordset("SELECT ar_ubicaz FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'T465AUT1A'").Rows(0)!ar_ubicaz))
+    Finally
+      ' No drops the edit, so the window closes.
+      op.Risposta = DialogResult.No
+      ChiudiForm(frm, host)
+      op.Dispose()
+      Db(oApp)
+    End Try
+  End Sub
+
+  <Fact>
   Public Sub AutmApri_CampoNonValido_NonApre()
     Dim oApp As CLE__APP = NuovaApp()
     Dim oMenu As New CLE__MENU
