@@ -424,13 +424,6 @@ Partial Public Class FRM__SPAR
             End If
             '---
 
-            If bAnagen = True Then
-                ' The company-change button comes back only after a completed run and only when
-                ' bAnagen is True. Early exits and exceptions leave it disabled.
-                Me.tlbCambioDitta.Enabled = True
-            End If
-            '---
-
 
         Catch ex As Exception
             Dim DefMsg As String
@@ -440,6 +433,9 @@ Partial Public Class FRM__SPAR
             ' Finally also runs on every Exit Sub inside the Try, so the cursor is reset even when
             ' the wait cursor was never set.
             Me.Cursor = Cursors.Default
+            ' The company-change button comes back whenever bAnagen is True, whatever way the
+            ' method ends.
+            If bAnagen = True Then Me.tlbCambioDitta.Enabled = True
         End Try
     End Sub
 
