@@ -82,7 +82,7 @@ Partial Public Class FRMCSGRA1
             ' window opens.
             If Not oCleStaa.Visualizza(grvGraa.NTSGetCurrentDataRow) Then Return
 
-            ' Report types 2, 3, 9, 4 and 12 open a detail window; any other value does nothing.
+            ' Report types 2, 3, 9, 4, 5 and 12 open a detail window; any other value does nothing.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
                     oFrmDet1 = Me.NTSNewFormModal("FRMCSDET1")
@@ -96,7 +96,7 @@ Partial Public Class FRMCSGRA1
                     oFrmDet2.InitEntity(oCleStaa)
                     oFrmDet2.ShowDialog()
 
-                Case 4, 12
+                Case 4, 5, 12
                     oFrmDet3 = Me.NTSNewFormModal("FRMCSDET3")
                     oFrmDet3.Init(oMenu, oParamFrm, DittaCorrente, Nothing)
                     oFrmDet3.InitEntity(oCleStaa)
