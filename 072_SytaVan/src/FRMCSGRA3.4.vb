@@ -186,7 +186,7 @@ Partial Public Class FRMCSGRA3
             If grvGraa.NTSGetCurrentDataRow Is Nothing Then Exit Sub
             ' When Visualizza returns False for the row, no window is opened.
             If oCleStaa.Visualizza(grvGraa.NTSGetCurrentDataRow) = False Then Exit Sub
-            ' Type 2 maps to FRMCSDET1, types 3 and 9 to FRMCSDET2, and types 4 and 12 to
+            ' Type 2 maps to FRMCSDET1, types 3 and 9 to FRMCSDET2, and types 4, 5 and 12 to
             ' FRMCSDET3. All three receive the same oCleStaa entity.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
@@ -199,7 +199,7 @@ Partial Public Class FRMCSGRA3
                     obj2.Init(oMenu, oPar, DittaCorrente, Nothing)
                     obj2.InitEntity(oCleStaa)
                     obj2.ShowDialog()
-                Case 4, 12
+                Case 4, 5, 12
                     obj3 = NTSNewFormModal("FRMCSDET3")
                     obj3.Init(oMenu, oPar, DittaCorrente, Nothing)
                     obj3.InitEntity(oCleStaa)
