@@ -359,7 +359,7 @@ Partial Public Class FRMCSGRA7
             ' A False result from the entity for this row ends the click without opening a window.
             If Not oCleStaa.Visualizza(Me.grvGraa.NTSGetCurrentDataRow) Then Exit Sub
 
-            ' Type 2 opens FRMCSDET1, types 3 and 9 open FRMCSDET2, and types 4 and 12 open
+            ' Type 2 opens FRMCSDET1, types 3 and 9 open FRMCSDET2, and types 4, 5 and 12 open
             ' FRMCSDET3. Any other type opens no window.
             Select Case oCleStaa.nGraaTipoStampa
                 Case 2
@@ -372,7 +372,7 @@ Partial Public Class FRMCSGRA7
                     oChildForm2.Init(oMenu, oCallParams, DittaCorrente, Nothing)
                     oChildForm2.InitEntity(oCleStaa)
                     oChildForm2.ShowDialog()
-                Case 4, 12
+                Case 4, 5, 12
                     oChildForm3 = CType(Me.NTSNewFormModal("FRMCSDET3"), FRMCSDET3)
                     oChildForm3.Init(oMenu, oCallParams, DittaCorrente, Nothing)
                     oChildForm3.InitEntity(oCleStaa)
