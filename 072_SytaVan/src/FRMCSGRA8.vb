@@ -423,7 +423,7 @@ Public Class FRMCSGRA8
                     frmT2.Init(oMenu, cldP, DittaCorrente, Nothing)
                     frmT2.InitEntity(oCleStaa)
                     frmT2.ShowDialog()
-                Case 4, 12
+                Case 4, 5, 12
                     frmT3 = NTSNewFormModal("FRMCSDET3")
                     frmT3.Init(oMenu, cldP, DittaCorrente, Nothing)
                     frmT3.InitEntity(oCleStaa)
