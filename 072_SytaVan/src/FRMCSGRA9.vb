@@ -371,7 +371,7 @@ Public Class FRMCSGRA9
                     fr2.InitEntity(oCleStaa)
                     fr2.ShowDialog()
 
-                Case 4, 12
+                Case 4, 5, 12
                     '
                     fr3 = NTSNewFormModal("FRMCSDET3")
                     fr3.Init(oMenu, zPar, DittaCorrente)
