@@ -173,10 +173,11 @@ Public Class FRMCSGR10
             ' they see this filter too.
             oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
 
-            ' If the open fails, Close is called but the binding and field setup below still run,
-            ' so the dataset may have no "TABELLA" table at that point.
+            ' If the open fails, Close is called and the binding and field setup below are skipped,
+            ' as the dataset may have no "TABELLA" table at that point.
             If Not oCleStaa.GraaApri(DittaCorrente, dsGraa) Then
                 Close()
+                Exit Sub
             End If
 
             ' The table name must match the one GraaApri fills.
