@@ -167,7 +167,7 @@ Partial Public Class FRMCSGR11
 
             ''15/12/2016: elimino i ricambi che non devono essere visualizzati filtrando
             oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
-            If Not oCleStaa.GraaApri(Me.DittaCorrente, dsGraa) Then Me.Close()
+            If Not oCleStaa.GraaApri(Me.DittaCorrente, dsGraa) Then Me.Close() : Exit Sub
             ' The grid binds to the "TABELLA" table of dsGraa through dcGraa.
             dcGraa.DataSource = dsGraa.Tables("TABELLA")
             grGraa.DataSource = dcGraa
