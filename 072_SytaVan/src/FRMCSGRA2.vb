@@ -208,6 +208,7 @@ Partial Public Class FRMCSGRA2
             'solo visualizzazione
             If oCleStaa.GraaApri(DittaCorrente, dsGraa) = False Then
                 Me.Close()
+                Exit Sub
             End If
             'creo dei colonne al di fuori della tabella del DB 
             dcGraa.DataSource = dsGraa.Tables("TABELLA")
