@@ -51,9 +51,9 @@ Partial Public Class FRMCSGRA3
             End Select
 
             oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
-            ' If the open fails the form is asked to close, but the rest of this method still
-            ' runs; an exception from here on is reported by the Catch below.
-            If oCleStaa.GraaApri(DittaCorrente, dsGraa) = False Then Me.Close()
+            ' If the open fails the form is asked to close and the rest of this method is skipped;
+            ' an exception from here on is reported by the Catch below.
+            If oCleStaa.GraaApri(DittaCorrente, dsGraa) = False Then Me.Close() : Exit Sub
             dcGraa.DataSource = dsGraa.Tables("TABELLA")
             grGraa.DataSource = dcGraa
             ' An empty result leaves the prospect fields as they are; otherwise they show the
