@@ -200,6 +200,7 @@ Partial Public Class FRMCSGRA4
             oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
             If Not oCleStaa.GraaApri(DittaCorrente, dsGraa) Then
                 Me.Close()
+                Exit Sub
             End If
 
             dcGraa.DataSource = dsGraa.Tables("TABELLA")
