@@ -191,6 +191,7 @@ Public Class FRMCSGRA5
 
             If oCleStaa.GraaApri(DittaCorrente, dsGraa) = False Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' The table name must match the one GraaApri fills in dsGraa.
