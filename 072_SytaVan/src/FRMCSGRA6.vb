@@ -262,6 +262,7 @@ Partial Public Class FRMCSGRA6
             ' asked to close.
             If Not oCleStaa.GraaApri(DittaCorrente, dsGraa) Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' The grid binds through the BindingSource to the table named "TABELLA", so the table
