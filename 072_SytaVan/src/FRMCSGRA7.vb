@@ -189,6 +189,7 @@ Partial Public Class FRMCSGRA7
                 oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
                 If Not oCleStaa.GraaApri(DittaCorrente, dsGraa) Then
                     Me.Close()
+                    Exit Sub
                 End If
                 dcGraa.DataSource = dsGraa.Tables("TABELLA")
                 grGraa.DataSource = dcGraa
