@@ -228,6 +228,7 @@ Public Class FRMCSGRA8
             oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
             If Not oCleStaa.GraaApri(Me.DittaCorrente, dsGraa) Then
                 Me.Close()
+                Exit Sub
             End If
             ' The grid binds to the table named "TABELLA", so GraaApri has to produce a table with
             ' that name.
