@@ -244,9 +244,10 @@ Public Class FRMCSGRA9
             oCleStaa.strWhereNnricambi = oCleStaa.strGraaWhereNnricambi
             '
             If Not oCleStaa.GraaApri(Me.DittaCorrente, dsGraa) Then
-                ' Close does not leave this method. The binding below still runs, even though
-                ' GraaApri returned False.
+                ' Close does not leave this method, so it is left here and the binding below is
+                ' skipped.
                 Me.Close()
+                Exit Sub
             End If
             '
             dcGraa.DataSource = dsGraa.Tables("TABELLA")
