@@ -124,6 +124,7 @@ Public Class FRMCSDET2
       ' Nothing, this line throws, and the error ends in GestError.
       If Not (oCleStaa.DettApri(DittaCorrente, dsDett)) Then
         Me.Close()
+        Exit Sub
       End If
       ' The grid reads only the table named TABELLA. If DettApri creates no such table, the
       ' binding gets Nothing and the grid shows no rows.
