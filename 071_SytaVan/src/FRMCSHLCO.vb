@@ -90,7 +90,7 @@ Partial Public Class FRMCSHLCO
             If oMenu.ValCodiceDb(NTSCStr(oCleHlma.strHlcoCodart), DittaCorrente, "ARTICO", "S", strConto, Nothing, "", "", "") Then lbCodart.Text = " ARTICOLO: '" & oCleHlma.strHlcoCodart & "' - " & strConto
             lbMatric.Text = " MATRICOLA: '" & oCleHlma.strHlcoMatric & "'"
 
-            If Not oCleHlma.HlcoApri(DittaCorrente, dsHlco) Then Me.Close()
+            If Not oCleHlma.HlcoApri(DittaCorrente, dsHlco) Then Me.Close() : Exit Sub
 
             ' The table name must match the one HlcoApri fills into dsHlco.
             dcHlco.DataSource = dsHlco.Tables("NNMATRCOM")
