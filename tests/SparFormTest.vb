@@ -227,4 +227,80 @@ Public Class SparFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A value not numeric stops Elabora before its query: the company-change button, disabled while it runs, is enabled again.</summary>
+  <Fact>
+  Public Sub TlbElabora_NonEsegue_CambioDittaDiNuovoAbilitato()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", True)
+    ' A second company, so that the button is there.
+    oCld.Execute("DELETE FROM tabanaz WHERE codditt = 'ZZ068'")
+    oCld.Execute("INSERT INTO tabanaz (codditt, tb_azrags1, tb_escomp) VALUES ('ZZ068', 'Ditta 068', 2026)")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Nothing
+      Try
+        frm = Elabora(host, "abc", New List(Of String))
+        Assert.True(frm.tlbCambioDitta.Enabled)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+        oCld.Execute("DELETE FROM tabanaz WHERE codditt = 'ZZ068'")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Setup 9681 printing PAR0010.RPT with a filter field (Importo) but no clause order (pz_stroprel): Stampa a video prints.</summary>
+  <Fact>
+  Public Sub TlbStampaVideo_FiltroSenzaOrdineDeiFiltri_Stampa()
+    Dim oCld As CLD__BASE = Dati("SELECT ar_codart FROM artico", True)
+    oCld.Execute("UPDATE parstag SET pz_nomrpt = 'PAR0010.RPT' WHERE pz_codform = '9681'")
+    Dim strRpt As String = NuovaApp().RptDir
+    IO.Directory.CreateDirectory(strRpt)
+    IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rpt", "PAR0010.RPT"), IO.Path.Combine(strRpt, "PAR0010.RPT"), True)
+    Dim host As Form = Nothing
+    Dim frmPreview As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+      Try
+        frm.cbParstag.SelectedValue = "9681"
+        Application.DoEvents()
+        frm.cbPz_Op1.Text = "="
+        frm.Validate()
+        frm.edPz_Val1.Text = "7"
+        frm.tlbStampaVideo.PerformClick()
+        For Each f As Form In Application.OpenForms
+          If f.Name = "frmPreview" Then frmPreview = f
+        Next
+        Assert.Empty(op.lstTesti)
+        Assert.NotNull(frmPreview)
+      Finally
+        If frmPreview IsNot Nothing Then frmPreview.Dispose()
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A date field (pz_tipo1 8) typed with its separators and a two-digit year, "1/2/24": leaving it keeps the date as typed.</summary>
+  <Fact>
+  Public Sub EdPzVal1_DataConSeparatori_Invariata()
+    Dim oCld As CLD__BASE = Dati("UPDATE parstag SET pz_titstam = 'Eseguita' WHERE pz_codform = '9681'", True)
+    oCld.Execute("UPDATE parstag SET pz_descam1 = 'Data', pz_tipo1 = 8 WHERE pz_codform = '9681'")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BN__SPAR", "FRM__SPAR", host)
+      Try
+        frm.cbParstag.SelectedValue = "9681"
+        Application.DoEvents()
+        frm.edPz_Val1.Focus()
+        frm.edPz_Val1.Text = "1/2/24"
+        frm.cbPz_Op1.Focus()
+        frm.Validate()
+        Assert.Equal("1/2/24", NTSCStr(frm.edPz_Val1.Text))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM parstag WHERE pz_codform = '9681'")
+      End Try
+    End Using
+  End Sub
 End Class
