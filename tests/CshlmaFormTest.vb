@@ -288,4 +288,58 @@ Public Class CshlmaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Every status unticked (the types kept) when the zoom closes: opened again, all the statuses are back on and the
+  ''' first search runs, with no warning.
+  ''' </summary>
+  <Fact>
+  Public Sub Apertura_NessunoStatusSalvato_CercaConTutti()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        frm.ckInuso.Checked = False
+        frm.ckDisinstallata.Checked = False
+        frm.ckPersa.Checked = False
+        frm.ckUsoNoServizi.Checked = False
+        frm.ckAltro.Checked = False
+        ChiudiForm(frm, host)
+        frm = ApriZoom(oPar, host)
+        Assert.Empty(op.lstRisposte)
+        Assert.True(frm.ckInuso.Checked)
+        Assert.Equal(2, frm.dsHlma.Tables("NNMATRICS").Rows.Count)
+      Finally
+        For Each strCk As String In New String() {"ckInuso", "ckDisinstallata", "ckPersa", "ckUsoNoServizi", "ckAltro"}
+          CallByName(frm, strCk, CallType.Get).Checked = True
+        Next
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Delete pressed while the grid has the focus leaves the description as it is (only digits and letters start a new one).</summary>
+  <Fact>
+  Public Sub Griglia_TastoCanc_DescrizioneInvariata()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Dim oPar As New CLE__PATB
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriZoom(oPar, host)
+      Try
+        frm.edDescr.Text = ""
+        frm.grZoom.Focus()
+        Application.DoEvents()
+        Assert.True(frm.grvZoom.Focused)
+        frm.FRMCSHLMA_KeyDown(frm, New KeyEventArgs(Keys.Delete))
+        Assert.Equal("", NTSCStr(frm.edDescr.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
