@@ -1303,13 +1303,13 @@ Public Class CLERMINVE
             End If
           End If
 
-          If NTSCStr(dtrDati.Item("lsa_ubicaz")).Trim = "" Then
+          If NTSCStr(dtrDati.Item("lsa_ubicaz")).Trim = "" OrElse NTSCStr(dtrDati.Item("lsa_ubicaz")) = "".PadRight(12, "-"c) Then
             'Se non è stata trovata l'ubicazione per codice articolo e fase
             'Ricerco l'ubicazione del codice articolo
             oCldInve.ValCodiceDb(NTSCStr(dtrDati.Item("lsa_codart")), strDittaCorrente, "ARTICO", "S", "", dttTmp)
             dtrDati.Item("lsa_ubicaz") = NTSCStr(dttTmp.Rows(0)("ar_ubicaz")).ToUpper.PadRight(12, "-")
 
-            If NTSCStr(dtrDati.Item("lsa_ubicaz")).Trim = "" Then
+            If NTSCStr(dtrDati.Item("lsa_ubicaz")).Trim = "" OrElse NTSCStr(dtrDati.Item("lsa_ubicaz")) = "".PadRight(12, "-"c) Then
               oCldInve.ValCodiceDb(NTSCStr(lMaga), strDittaCorrente, "TABMAGA", "N", "", dttTmp)
               dtrDati.Item("lsa_ubicaz") = NTSCStr(dttTmp.Rows(0)("tb_ubicaz")).ToUpper.PadRight(12, "-")
             End If
@@ -1321,6 +1321,7 @@ Public Class CLERMINVE
       End If
 
       dtrDati = Nothing
+      GestioneUbicazioni = True
 
     Catch ex As Exception
       GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile, True)
