@@ -89,8 +89,8 @@ Public Class CsstaaDettagliTest
     Sql("INSERT INTO attconsc (codditt, ac_codattc, ac_codchia, ac_codlead, ac_dataesec, ac_fatturato, ac_opinc, ac_oggetto) VALUES (@p0, @p1, @p2, @p3, @p4, 'N', 0, 'Riparazione 072')",
         Ditta, Attivita, Chiamata, Lead, New Date(2036, 4, 3))
     Sql("INSERT INTO attconscd (codditt, acd_codattc, acd_riga, acd_tiporiga, acd_codart, acd_quant) VALUES (@p0, @p1, 1, 'A', @p2, 2)", Ditta, Attivita, Articolo)
-    Sql("INSERT INTO nnricambi (codditt, ri_codchia, ri_codattc, ri_codrica, ri_codart, ri_descr, ri_unmis, ri_quant, ri_tipoadde, ri_monumord, ri_mmnumdoc)" &
-        " VALUES (@p0, @p1, @p2, 1, @p3, 'Valvola 072', 'NR', 3, 'P', 0, 0)", Ditta, Chiamata, Attivita, Articolo)
+    Sql("INSERT INTO nnricambi (codditt, ri_codchia, ri_codattc, ri_codrica, ri_codart, ri_descr, ri_unmis, ri_quant, ri_tipoadde, ri_monumord, ri_mmnumdoc, ri_quantfa, ri_prezzofa)" &
+        " VALUES (@p0, @p1, @p2, 1, @p3, 'Valvola 072', 'NR', 3, 'P', 0, 0, 2, 4.5)", Ditta, Chiamata, Attivita, Articolo)
   End Sub
 
   Private Sub Pulisci()
@@ -196,6 +196,7 @@ Public Class CsstaaDettagliTest
         Assert.Equal(1, oss.dttDettaglio.Rows.Count)
         Assert.Equal("Valvola 072", NTSCStr(oss.dttDettaglio.Rows(0)!ri_descr))
         Assert.Equal(3D, NTSCDec(oss.dttDettaglio.Rows(0)!ri_quant))
+        Assert.Equal(9D, NTSCDec(oss.dttDettaglio.Rows(0)!xx_valore))
       End Using
     Finally
       Pulisci()

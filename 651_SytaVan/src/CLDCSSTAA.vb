@@ -270,7 +270,7 @@ Public Class CLDCSSTAA
           ' The spare parts of the call (4), of its done activity (5, 12), with the descriptions of their codes.
           strSQL = "SELECT nnricambi.*, tabciva.tb_desciva, tabcove.tb_descove, tabcaum.tb_descaum, tabmaga.tb_desmaga, tabcena.tb_descena, anagca.ac_descr1," &
                    " tabcfam.tb_descfam, commess.co_descr1, CASE WHEN ri_monumord <> 0 THEN ri_motipork ELSE '' END AS xx_tipoimp," &
-                   " CASE WHEN ri_mmnumdoc <> 0 THEN ri_mmtipork ELSE '' END AS xx_tiposcar FROM nnricambi" &
+                   " CASE WHEN ri_mmnumdoc <> 0 THEN ri_mmtipork ELSE '' END AS xx_tiposcar, ri_quantfa * ri_prezzofa AS xx_valore FROM nnricambi" &
                    " LEFT JOIN tabciva ON nnricambi.ri_codiva = tabciva.tb_codciva" &
                    " LEFT JOIN tabcove ON nnricambi.codditt = tabcove.codditt AND nnricambi.ri_controp = tabcove.tb_codcove" &
                    " LEFT JOIN tabcaum ON nnricambi.ri_causale = tabcaum.tb_codcaum" &
