@@ -151,7 +151,7 @@ Public Class CLDCRMAIM
         End Try
     End Function
 
-    Public Overridable Function InsertIntoCract(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal lCodoppo As Integer, ByVal strStawCa_Oggetto As String, ByVal nStawCa_Codtaco As Integer, ByVal strStawCa_Dataperv As String, ByVal dStawCa_Oraprev As Decimal, ByVal lStawCa_Opincpr As Integer, ByVal strPersona As String, ByVal nRecordsAffected As Integer, ByVal strOp_opnomeinc As String, ByVal strDtElabMaim As String) As Boolean
+    Public Overridable Function InsertIntoCract(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal lCodoppo As Integer, ByVal strStawCa_Oggetto As String, ByVal nStawCa_Codtaco As Integer, ByVal strStawCa_Dataperv As String, ByVal dStawCa_Oraprev As Decimal, ByVal lStawCa_Opincpr As Integer, ByVal strPersona As String, ByRef nRecordsAffected As Integer, ByVal strOp_opnomeinc As String, ByVal strDtElabMaim As String) As Boolean
         Dim strSQL As String = ""
         Dim nCodcamp As Integer = 0
         Dim dta As DataTable = Nothing
@@ -210,7 +210,7 @@ Public Class CLDCRMAIM
         End Try
     End Function
 
-    Public Overridable Function InsertIntoOpportun(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal strStawOp_Oggetto As String, ByVal strStawOp_Codart As String, ByVal lStawOp_Opinc As Integer, ByVal nStawOp_Codperv As Integer, ByVal nStawOp_Codtopp As Integer, ByVal nStawOp_Codcamp As Integer, ByVal nRecordsAffected As Integer, ByVal strOp_opnomeinc As String) As Boolean
+    Public Overridable Function InsertIntoOpportun(ByVal strDitta As String, ByVal lcod As Integer, ByVal lCodlead As Integer, ByVal strStawOp_Oggetto As String, ByVal strStawOp_Codart As String, ByVal lStawOp_Opinc As Integer, ByVal nStawOp_Codperv As Integer, ByVal nStawOp_Codtopp As Integer, ByVal nStawOp_Codcamp As Integer, ByRef nRecordsAffected As Integer, ByVal strOp_opnomeinc As String) As Boolean
 
         Dim strSQL As String = ""
 
@@ -255,7 +255,7 @@ Public Class CLDCRMAIM
                     ", ca_ultagg = " & CLN__STD.CDataOraSQL(Now()) & _
                     ", ca_opnome = " & CLN__STD.CStrSQL(oApp.User.Nome) & _
                     ", ca_dataes = " & CLN__STD.CDataSQL(Now()) & _
-                    ", ca_oraes = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(Right("00" & CLN__STD.NTSCStr(Hour(Now())), 2) & "," & Right("00" & CLN__STD.NTSCStr(Minute(Now())), 2))) & _
+                    ", ca_oraes = " & CLN__STD.CDblSQL(CLN__STD.ConvOra60Ora100(CLN__STD.NTSCDec(Right("00" & CLN__STD.NTSCStr(Hour(Now())), 2) & "," & Right("00" & CLN__STD.NTSCStr(Minute(Now())), 2)), oApp.NDecSuTempiDiba)) & _
                     ", ca_servdtua = " & CLN__STD.CDataOraSQL(DataGMT()) & _
                     "  WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND ca_codcrac = " & lCodcrac
             Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
