@@ -43,6 +43,19 @@ Public Class GposTest
   End Sub
 
   <Fact>
+  Public Sub InviaStorno_RispostaColSoloTipoComando()
+    Dim oCle As CLE__GPOS = Entity(10)
+    Assert.True(oCle.InizializzaPOS(Ditta, 9042))
+    Assert.True(oCle.InviaStorno(5D, CLE__GPOS.TipoPagamentoPOS.GestitoDaPOS))
+    ' The reply names the command by its type only, without amount and card type.
+    File.WriteAllText(Path.Combine(strDir, "pos9042.out"), "TIPO_COMANDO=POS_STORNO" & vbCrLf & "ESITO_COMANDO=OK" & vbCrLf &
+                      "ESITO_TRANSAZ=00" & vbCrLf & "POSDATA.CardType=2" & vbCrLf)
+    Assert.True(evEsito.WaitOne(8000))
+    Assert.Contains("POS_OK|CodPaga=12;", lstEventi)
+    oCle.ocldBase.Execute("DELETE FROM tabcpos WHERE codditt = 'DEMO' AND tb_codcpos = 9042")
+  End Sub
+
+  <Fact>
   Public Sub Comandi_RifiutatiSenzaPOSOSenzaRisposta()
     Dim oCle As CLE__GPOS = Entity(1)
     Assert.False(oCle.RichiestaStatoCassa())
