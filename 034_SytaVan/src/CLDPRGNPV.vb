@@ -648,6 +648,7 @@ Public Class CLDPRGNPV
             ' ApriDB runs before ApriTrans. IsInTrans keeps a failure there from trying to roll
             ' back a transaction that was never opened.
             If IsInTrans Then Call AnnullaTrans()
+            If Not CnNTS Is Nothing Then CnNTS.Close()
             Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError))
         End Try
     End Function
