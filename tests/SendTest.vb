@@ -56,6 +56,14 @@ Public Class SendTest
   End Sub
 
   <Fact>
+  Public Sub InviaMail_InvioNonRiuscito_FalseConLErrore()
+    Dim strErr As String = ""
+    ' No integrated mail nor SMTP server is set: the way is Outlook through Simple MAPI, which is not here.
+    Assert.False(Entity().InviaMail(Ditta, "rossi@esempio.it", "", "", "Offerta 44", Nothing, False, "Testo", strErr))
+    Assert.Contains("Errore in fase di invio e-mail a", strErr)
+  End Sub
+
+  <Fact>
   Public Sub Invia_SenzaNumeroOSenzaServerHylafax_SegnalaPerRiga()
     Directory.CreateDirectory(strDir)
     Try
