@@ -134,15 +134,7 @@ Partial Public Class CLEEMGMAI
                     .Item("codditt") = strDittaInCorso
                     ' Waits while another thread holds the write flag, so ID lookup and save are
                     ' done one at a time per instance.
-                    Do
-                        SyncLock Me
-                            If Not bInSCritturaDb Then
-                                bInSCritturaDb = True
-                                Exit Do
-                            End If
-                        End SyncLock
-                        Threading.Thread.Sleep(10)
-                    Loop
+                    PrendiScritturaDb()
                     ' An early exit here still clears the flag in Finally.
                     If Not oCldGmai.TrovaID(dttResp) Then
                         Exit Sub

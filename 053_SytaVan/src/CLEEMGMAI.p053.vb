@@ -141,6 +141,22 @@ Partial Public Class CLEEMGMAI
   End Function
 
   ''' <summary>
+  ''' Waits while another thread holds the write flag bInSCritturaDb, then takes it: the test and the set are one
+  ''' step, so two threads can't both take it. The caller clears it when done.
+  ''' </summary>
+  Private Sub PrendiScritturaDb()
+    Do
+      SyncLock Me
+        If Not bInSCritturaDb Then
+          bInSCritturaDb = True
+          Return
+        End If
+      End SyncLock
+      Thread.Sleep(10)
+    Loop
+  End Sub
+
+  ''' <summary>
   ''' Saves a received message: links its sender and recipients to the company's contacts, applies
   ''' the sorting rules (a message attached to another keeps no folder), gives it the next id and
   ''' stores it with its recipients and attachments.
@@ -164,15 +180,7 @@ Partial Public Class CLEEMGMAI
       Dim strDitta As String = NTSCStr(dttEmail1.Rows(0)("codditt"))
 
       ' One id at a time per instance, as GeneraEmailAvviso does.
-      Do
-        SyncLock Me
-          If Not bInSCritturaDb Then
-            bInSCritturaDb = True
-            Exit Do
-          End If
-        End SyncLock
-        Thread.Sleep(10)
-      Loop
+      PrendiScritturaDb()
       Try
         If Not oCldGmai.TrovaID(dttResp) Then Return False
         lId = NTSCInt(dttResp.Rows(0)("xx_id")) + 1
