@@ -31,7 +31,7 @@ Partial Class FRMCSSTAA
         '
         'edAc_Idprepag
         '
-        Me.edAc_Idprepag.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAc_Idprepag.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAc_Idprepag.Location = New System.Drawing.Point(180, 170)
         Me.edAc_Idprepag.Name = "edAc_Idprepag"
         Me.edAc_Idprepag.NTSDbField = ""
@@ -550,7 +550,7 @@ Partial Class FRMCSSTAA
         '
         'edRl_Dtacqffin
         '
-        Me.edRl_Dtacqffin.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edRl_Dtacqffin.Cursor = System.Windows.Forms.Cursors.Default
         Me.edRl_Dtacqffin.Location = New System.Drawing.Point(146, 23)
         Me.edRl_Dtacqffin.Name = "edRl_Dtacqffin"
         Me.edRl_Dtacqffin.NTSDbField = ""
