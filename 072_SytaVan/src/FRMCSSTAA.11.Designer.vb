@@ -136,7 +136,7 @@ Partial Class FRMCSSTAA
         edRl_Dtrilasciofin.Size = New System.Drawing.Size(87, 20)
         edRl_Dtrilasciofin.TabIndex = 73
         edRl_Dtrilasciofin.TextData = New Date(1900, 1, 1, 0, 0, 0, 0)
-        ckRl_Dtrilascio.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        ckRl_Dtrilascio.Cursor = System.Windows.Forms.Cursors.Default
         ckRl_Dtrilascio.Location = New System.Drawing.Point(5, 0)
         ckRl_Dtrilascio.Name = "ckRl_Dtrilascio"
         ckRl_Dtrilascio.NTSCheckValue = "S"
