@@ -122,10 +122,10 @@ Partial Public Class FRMCSSTAA
 					strStrAppo = UCase(edOp_Oggetto.Text)
 					fLen = InStr(strStrAppo, "*")
 					i = InStr(strStrAppo, "?")
-					' If the text holds "*" or "?", it goes to LIKE exactly as typed, after
-					' upper-casing. Otherwise it is treated as a prefix search.
+					' If the text holds "*" or "?", it goes to LIKE after upper-casing, with "*"
+					' and "?" turned into "%" and "_". Otherwise it is treated as a prefix search.
 					If fLen > 0 Or i > 0 Then
-						strSql = strSql & " AND " & "UPPER(op_oggetto)" & " LIKE " & CLN__STD.CStrSQL(strStrAppo)
+						strSql = strSql & " AND " & "UPPER(op_oggetto)" & " LIKE " & CLN__STD.CStrSQL(Replace(Replace(strStrAppo, "*", "%"), "?", "_"))
 					Else
 						' Prefix search pads the upper bound with "Z" up to 255 characters. For
 						' "ABC", fLen = 252, so the test is BETWEEN 'ABC' AND 'ABC' followed by
@@ -310,7 +310,7 @@ Partial Public Class FRMCSSTAA
 						fLen = InStr(strStrAppo, "*")
 						i = InStr(strStrAppo, "?")
 						If fLen > 0 Or i > 0 Then
-							strSql = strSql & " AND " & "UPPER(ap_oggetto)" & " LIKE " & CLN__STD.CStrSQL(strStrAppo)
+							strSql = strSql & " AND " & "UPPER(ap_oggetto)" & " LIKE " & CLN__STD.CStrSQL(Replace(Replace(strStrAppo, "*", "%"), "?", "_"))
 						Else
 							If Len(strStrAppo) < 255 Then
 								fLen = 255 - CLN__STD.NTSCInt(Len(strStrAppo))
@@ -392,7 +392,7 @@ Partial Public Class FRMCSSTAA
 					fLen = InStr(strStrAppo, "*")
 					i = InStr(strStrAppo, "?")
 					If fLen > 0 Or i > 0 Then
-						strSql = strSql & " AND " & "UPPER(ac_oggetto)" & " LIKE " & CLN__STD.CStrSQL(strStrAppo)
+						strSql = strSql & " AND " & "UPPER(ac_oggetto)" & " LIKE " & CLN__STD.CStrSQL(Replace(Replace(strStrAppo, "*", "%"), "?", "_"))
 					Else
 						If Len(strStrAppo) < 255 Then
 							fLen = 255 - CLN__STD.NTSCInt(Len(strStrAppo))
