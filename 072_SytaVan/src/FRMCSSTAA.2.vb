@@ -197,7 +197,7 @@ Partial Public Class FRMCSSTAA
         '
         'ckNnr_SelezionaPeriodo
         '
-        Me.ckNnr_SelezionaPeriodo.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckNnr_SelezionaPeriodo.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckNnr_SelezionaPeriodo.Location = New System.Drawing.Point(5, 0)
         Me.ckNnr_SelezionaPeriodo.Name = "ckNnr_SelezionaPeriodo"
         Me.ckNnr_SelezionaPeriodo.NTSCheckValue = "S"
@@ -226,7 +226,7 @@ Partial Public Class FRMCSSTAA
         '
         'ckNnr_Statusp2
         '
-        Me.ckNnr_Statusp2.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckNnr_Statusp2.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckNnr_Statusp2.EditValue = True
         Me.ckNnr_Statusp2.Location = New System.Drawing.Point(5, 39)
         Me.ckNnr_Statusp2.Name = "ckNnr_Statusp2"
