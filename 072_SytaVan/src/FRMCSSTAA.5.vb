@@ -122,7 +122,7 @@ Partial Public Class FRMCSSTAA
         '
         'edAp_Codtchi
         '
-        Me.edAp_Codtchi.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAp_Codtchi.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAp_Codtchi.Location = New System.Drawing.Point(180, 123)
         Me.edAp_Codtchi.Name = "edAp_Codtchi"
         Me.edAp_Codtchi.NTSDbField = ""
@@ -373,7 +373,7 @@ Partial Public Class FRMCSSTAA
         '
         'ckAc_Salcon1
         '
-        Me.ckAc_Salcon1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.ckAc_Salcon1.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckAc_Salcon1.EditValue = True
         Me.ckAc_Salcon1.Location = New System.Drawing.Point(5, 44)
         Me.ckAc_Salcon1.Name = "ckAc_Salcon1"
@@ -441,7 +441,7 @@ Partial Public Class FRMCSSTAA
         '
         'ckAc_Dataesec
         '
-        Me.ckAc_Dataesec.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckAc_Dataesec.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckAc_Dataesec.Location = New System.Drawing.Point(5, 0)
         Me.ckAc_Dataesec.Name = "ckAc_Dataesec"
         Me.ckAc_Dataesec.NTSCheckValue = "S"
