@@ -299,14 +299,14 @@ Partial Public Class FRMCSSTAA
 
         ' Accepting changes first drops rows marked as deleted. Reading "xx_nome" from a deleted
         ' row would throw.
+        If dsFiltri.Tables("FILTRI1") Is Nothing Then Exit Sub
         dsFiltri.Tables("FILTRI1").AcceptChanges()
         For i = 0 To dsFiltri.Tables("FILTRI1").Rows.Count - 1
             sr = sr & dsFiltri.Tables("FILTRI1").Rows(i)("xx_nome").ToString & ";"
         Next
-        ' This removes the trailing ";", so rows "a" and "b" are saved as "a;b". FILTRI1 must have
-        ' at least one row: with none, sr is empty and Substring(0, -1) throws, and this handler
-        ' has no Try block.
-        sr = sr.Substring(0, sr.Length - 1)
+        ' This removes the trailing ";", so rows "a" and "b" are saved as "a;b". With no rows in
+        ' FILTRI1, sr stays empty and is saved as it is.
+        If sr.Length > 0 Then sr = sr.Substring(0, sr.Length - 1)
         oMenu.SaveSettingBus("BNCSSTAA", "RECENT", ".", "Filtri1", sr, " ", "NS.", "NS.", "...")
 
     End Sub
