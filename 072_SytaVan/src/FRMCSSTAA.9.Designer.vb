@@ -106,7 +106,7 @@ Partial Class FRMCSSTAA
     '
     'ckRi_Fatturato1
     '
-    Me.ckRi_Fatturato1.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.ckRi_Fatturato1.Cursor = System.Windows.Forms.Cursors.Default
     Me.ckRi_Fatturato1.EditValue = True
     Me.ckRi_Fatturato1.Location = New System.Drawing.Point(5, 44)
     Me.ckRi_Fatturato1.Name = "ckRi_Fatturato1"
@@ -154,7 +154,7 @@ Partial Class FRMCSSTAA
     Me.fmGeneratoImpegno.Appearance.Options.UseBackColor = True
     Me.fmGeneratoImpegno.Controls.Add(Me.ckRi_Genimp1)
     Me.fmGeneratoImpegno.Controls.Add(Me.ckRi_Genimp0)
-    Me.fmGeneratoImpegno.Cursor = System.Windows.Forms.Cursors.Hand
+    Me.fmGeneratoImpegno.Cursor = System.Windows.Forms.Cursors.Default
     Me.fmGeneratoImpegno.Location = New System.Drawing.Point(268, 3)
     Me.fmGeneratoImpegno.Name = "fmGeneratoImpegno"
     Me.fmGeneratoImpegno.Size = New System.Drawing.Size(119, 73)
@@ -373,7 +373,7 @@ Partial Class FRMCSSTAA
     '
     'edRi_Codmaga
     '
-    Me.edRi_Codmaga.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edRi_Codmaga.Cursor = System.Windows.Forms.Cursors.Default
     Me.edRi_Codmaga.Location = New System.Drawing.Point(85, 259)
     Me.edRi_Codmaga.Name = "edRi_Codmaga"
     Me.edRi_Codmaga.NTSDbField = ""
