@@ -21,7 +21,7 @@ Partial Public Class FRMCSSTAA
             For i = 0 To ListaParam.Length - 1
                 ' Each |-separated entry matches on its first 10 characters. Repeated
                 ' STATUSBAR: entries all set the same e.Message.
-                Select Case ListaParam(i).Substring(0, 10)
+                Select Case ListaParam(i).PadRight(10).Substring(0, 10)
                     Case "STATUSBAR:"
                         lbStatus.Text = e.Message
                         ' Repaints now instead of at the next paint message.
