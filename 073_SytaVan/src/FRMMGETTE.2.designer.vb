@@ -1641,6 +1641,7 @@ Partial Public Class FRMMGETTE
         CType(Me.fmPrezzi, System.ComponentModel.ISupportInitialize).EndInit()
         Me.fmPrezzi.ResumeLayout(False)
         Me.fmPrezzi.PerformLayout()
+        CType(Me.ckPrzNetClasseSconto.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ckDatamod.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ckValuta.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.edDatamod.Properties, System.ComponentModel.ISupportInitialize).EndInit()
