@@ -68,6 +68,7 @@ Partial Public Class FRMMGETTE
                                 For nRiga = 0 To rsStetic.Rows.Count - 1
                                     If Not oCleEtte.InsertBarcodeTTstmatr(nInstId, NTSCStr(rsArtico.Rows(i).Item("Codart")), NTSCStr(rsStetic.Rows(nRiga).Item("bc_code")), NTSCDec(rsStetic.Rows(nRiga).Item("bc_quant")), NTSCStr(rsStetic.Rows(nRiga).Item("bc_unmis"))) Then Exit Sub
                                 Next
+                                If Not fMGetBA Is Nothing Then fMGetBA.Dispose()
                                 fMGetBA = NTSNewFormModal("FRMMGETBA")
                                 If Not fMGetBA.Init(oMenu, Nothing, DittaCorrente, Nothing) Then Exit Sub
                                 fMGetBA.lIIstMatrTmp = nInstId
@@ -150,7 +151,7 @@ Partial Public Class FRMMGETTE
 
                     nRet = oMenu.PESetFormula(NTSCInt(rpt(0, i)), "STAMPAPREZZI", "'" & NTSCStr(IIf(ckPrezzi.Checked, "S", "N")) & "'")
                     If ckPrezzi.Checked Then
-                        nRet = oMenu.PESetFormula(NTSCInt(rpt(0, i)), "DATAVAL", edValida.Text)
+                        nRet = oMenu.PESetFormula(NTSCInt(rpt(0, i)), "DATAVAL", "'" & edValida.Text & "'")
                         nRet = oMenu.PESetFormula(NTSCInt(rpt(0, i)), "LISTINO", edListino.Text)
                         nRet = oMenu.PESetFormula(NTSCInt(rpt(0, i)), "STAMPAPREZZIVAL", "'" & NTSCStr(IIf(ckValuta.Checked, "S", "N")) & "'")
                         If ckValuta.Checked Then
