@@ -60,6 +60,7 @@ Partial Public Class FRMMGETTE
     Dim stpEtichRiga As String
     Dim nSubProg As Integer
     Dim nNumRec As Integer
+    Dim bPortaAperta As Boolean = False
 
     Try
 
@@ -75,6 +76,7 @@ Partial Public Class FRMMGETTE
       stpIdPzArray = Split(stpTermAsciiEnter, ";")
 
       Return_Value = oRec.OpenPort(aStmp)
+      bPortaAperta = True
       Return_Value = oRec.StartDocPort(Me.Text, Nothing, Nothing)
       oRec.StartPagePort()
 
@@ -125,10 +127,13 @@ Partial Public Class FRMMGETTE
       oRec.EndDocPort()  '- (Da il comando di stampa finale)
 
       oRec.ClosePort()
+      bPortaAperta = False
 
 
     Catch ex As Exception
       sErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    Finally
+      If bPortaAperta Then oRec.ClosePort()
     End Try
 
   End Sub
