@@ -96,6 +96,7 @@ Partial Public Class FRMMGETTE_F
           cbOrigine.Enabled = False
           If Not oCleEtte.DaMagazzino(strTipoDocu, nAnnoDocu, strSerieDocu, lNumDocu, dtMaga) Then
             Me.Close()
+            Return
           End If
           ' The first row of dtMaga supplies the document date and account used to fill the
           ' warehouse fields.
@@ -106,6 +107,7 @@ Partial Public Class FRMMGETTE_F
           cbOrigine.Enabled = False
           If Not oCleEtte.DaOrdini(strTipoDocu, nAnnoDocu, strSerieDocu, lNumDocu, dtMaga) Then
             Me.Close()
+            Return
           End If
           ' Orders use the td_ columns instead of the tm_ ones used for stock documents.
           RiempiDatiMagaz(NTSCStr(dtMaga.Rows(0).Item("td_datord")), NTSCStr(dtMaga.Rows(0).Item("td_conto")))
