@@ -85,6 +85,9 @@ Partial Public Class FRMMGETTE_F
                                     End If
                                 Next nInizio
 
+                                If Not frmMag Is Nothing Then
+                                    frmMag.Dispose()
+                                End If
                                 frmMag = CType(NTSNewFormModal("FRMMGETBA"), FRMMGETBA)
                                 If frmMag.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
                                     Exit Sub
@@ -174,7 +177,7 @@ Partial Public Class FRMMGETTE_F
                     End If
                     nRet = oMenu.PESetFormula(NTSCInt(CType(CodArti, Array).GetValue(0, nPosizione)), "STAMPAPREZZI", "'" & NTSCStr(IIf(CType(ckPrezzi, CheckEdit).Checked, "S", "N")) & "'")
                     If CType(ckPrezzi, CheckEdit).Checked Then
-                        nRet = oMenu.PESetFormula(NTSCInt(CType(CodArti, Array).GetValue(0, nPosizione)), "DATAVAL", CType(edValida, TextEdit).Text)
+                        nRet = oMenu.PESetFormula(NTSCInt(CType(CodArti, Array).GetValue(0, nPosizione)), "DATAVAL", "'" & CType(edValida, TextEdit).Text & "'")
                         nRet = oMenu.PESetFormula(NTSCInt(CType(CodArti, Array).GetValue(0, nPosizione)), "LISTINO", CType(edListino, TextEdit).Text)
                         nRet = oMenu.PESetFormula(NTSCInt(CType(CodArti, Array).GetValue(0, nPosizione)), "STAMPAPREZZIVAL", "'" & NTSCStr(IIf(CType(ckValuta, CheckEdit).Checked, "S", "N")) & "'")
                         If CType(ckValuta, CheckEdit).Checked Then
