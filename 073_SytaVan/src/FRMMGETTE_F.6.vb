@@ -480,7 +480,10 @@ Partial Public Class FRMMGETTE_F
             System.Windows.Forms.Application.DoEvents()
         End If
         ' Only events raised for this form are handled past this point.
-        If Not IsMyThrowRemoteEvent() Then Exit Sub
+        If Not IsMyThrowRemoteEvent() Then
+            If mTop Then Me.TopMost = True
+            Exit Sub
+        End If
 
         ' The base handler runs first, so it sees every event this form accepts, not just "LABEL".
         MyBase.GestisciEventiEntity(sender, e)
@@ -496,6 +499,7 @@ Partial Public Class FRMMGETTE_F
                     lbAvviso.Refresh()
             End Select
         End If
+        If mTop Then Me.TopMost = True
     End Sub
 
 End Class
