@@ -65,10 +65,12 @@ Partial Public Class FRMMGETTE_F
                 ElseIf Len(strValnet) = 6 Then
                     strTemp = strCodart & "/" & Mid(strValnet, 5, 1) & Mid(strValnet, 6, 1) & "." & Mid(strValnet, 1, 1) & Mid(strValnet, 2, 1) & Mid(strValnet, 3, 1)
                     strRis = strTemp
+                ElseIf Len(strValnet) > 6 Then
+                    strTemp = strCodart & "/" & Mid(strValnet, Len(strValnet) - 1, 2) & "." & Mid(strValnet, 1, Len(strValnet) - 3)
+                    strRis = strTemp
                 End If
             Else
-                ' A net value of 1000 or more matches no length, so the default "/00.0" is kept
-                ' and the stock part is still appended after it.
+                ' The net part is built first and the stock part is appended after it.
                 If Len(strValnet) = 3 Then
                     strTemp = strCodart & "/" & Mid(strValnet, 3, 1) & Mid(strValnet, 4, 1) & "." & Mid(strValnet, 1, 1)
                     strRis = strTemp
@@ -80,6 +82,9 @@ Partial Public Class FRMMGETTE_F
                     strRis = strTemp
                 ElseIf Len(strValnet) = 6 Then
                     strTemp = strCodart & "/" & Mid(strValnet, 5, 1) & Mid(strValnet, 6, 1) & "." & Mid(strValnet, 1, 1) & Mid(strValnet, 2, 1) & Mid(strValnet, 3, 1)
+                    strRis = strTemp
+                ElseIf Len(strValnet) > 6 Then
+                    strTemp = strCodart & "/" & Mid(strValnet, Len(strValnet) - 1, 2) & "." & Mid(strValnet, 1, Len(strValnet) - 3)
                     strRis = strTemp
                 End If
 
@@ -94,6 +99,9 @@ Partial Public Class FRMMGETTE_F
                     strRis = strTemp
                 ElseIf Len(strValcar) = 6 Then
                     strTemp = strRis & "/" & Mid(strValcar, 5, 1) & Mid(strValcar, 6, 1) & "." & Mid(strValcar, 1, 1) & Mid(strValcar, 2, 1) & Mid(strValcar, 3, 1)
+                    strRis = strTemp
+                ElseIf Len(strValcar) > 6 Then
+                    strTemp = strRis & "/" & Mid(strValcar, Len(strValcar) - 1, 2) & "." & Mid(strValcar, 1, Len(strValcar) - 3)
                     strRis = strTemp
                 End If
             End If
