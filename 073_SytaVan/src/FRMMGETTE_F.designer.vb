@@ -495,7 +495,7 @@ Partial Class FRMMGETTE_F
         '
         'ckMisura
         '
-        Me.ckMisura.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.ckMisura.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckMisura.Enabled = False
         Me.ckMisura.Location = New System.Drawing.Point(199, 24)
         Me.ckMisura.Name = "ckMisura"
@@ -546,7 +546,7 @@ Partial Class FRMMGETTE_F
         '
         'cbOperazione
         '
-        Me.cbOperazione.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.cbOperazione.Cursor = System.Windows.Forms.Cursors.Default
         Me.cbOperazione.DataSource = Nothing
         Me.cbOperazione.DisplayMember = ""
         Me.cbOperazione.Enabled = False
@@ -860,7 +860,7 @@ Partial Class FRMMGETTE_F
         '
         'edAnumero
         '
-        Me.edAnumero.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAnumero.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAnumero.EditValue = "999999999"
         Me.edAnumero.Location = New System.Drawing.Point(281, 87)
         Me.edAnumero.Name = "edAnumero"
