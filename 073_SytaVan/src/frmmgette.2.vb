@@ -118,6 +118,7 @@ Partial Public Class FRMMGETTE
                     cbOrigine.Enabled = False
                     If Not oCleEtte.DaMagazzino(strTipoDocu, nAnnoDocu, strSerieDocu, lNumDocu, dt) Then
                         Close()
+                        Return
                     End If
                     ' The document date and account are taken from the first row returned.
                     RiempiDatiMagaz(NTSCStr(dt.Rows(0).Item("tm_datdoc")), NTSCStr(dt.Rows(0).Item("tm_conto")))
@@ -128,6 +129,7 @@ Partial Public Class FRMMGETTE
                     cbOrigine.Enabled = False
                     If Not oCleEtte.DaOrdini(strTipoDocu, nAnnoDocu, strSerieDocu, lNumDocu, dt) Then
                         Close()
+                        Return
                     End If
                     RiempiDatiMagaz(NTSCStr(dt.Rows(0).Item("td_datord")), NTSCStr(dt.Rows(0).Item("td_conto")))
                 End If
