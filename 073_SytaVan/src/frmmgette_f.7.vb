@@ -25,6 +25,7 @@ Partial Public Class FRMMGETTE_F
     Dim lLen1 As Integer
     Dim lLen2 As Integer
     Dim lLen3 As Integer
+    Dim bPortaAperta As Boolean = False
 
     Try
 
@@ -57,12 +58,16 @@ Partial Public Class FRMMGETTE_F
       Dim asEnter As String() = Split(sStpTermAsciiEnter, ";")
 
       oPort.OpenPort(sStpTermNome)                                       'Apertura della porta di Stampa (es: LPT1)
+      bPortaAperta = True
       oPort.StartDocPort(Text, Nothing, Nothing)                         'Start Stampa
       oPort.StartPagePort()
 
       ' The data is read after the port is opened, and a false result ends the routine without
       ' printing.
-      If Not oCleEtte.DatiTermica(bUsaTtstmatr, cbOrigine.SelectedValue, lIIstMatr, lIIstMats, oTabella) Then Exit Sub
+      If Not oCleEtte.DatiTermica(bUsaTtstmatr, cbOrigine.SelectedValue, lIIstMatr, lIIstMats, oTabella) Then
+        oPort.ClosePort()
+        Exit Sub
+      End If
 
       For lIndice = 0 To oTabella.Rows.Count - 1                                        'Ciclo di stampa
         Dim lRec As String = "."
@@ -174,6 +179,7 @@ Partial Public Class FRMMGETTE_F
       ' Any failure while reading settings, data or the port is reported through GestError instead
       ' of being raised to the caller.
       Dim sMsg As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      If bPortaAperta Then oPort.ClosePort()
     End Try
 
   End Sub
@@ -201,6 +207,7 @@ Partial Public Class FRMMGETTE_F
     Dim sARCodart As String
     Dim nrows As Integer
     Dim iindicepz As Integer
+    Dim bPortaAperta As Boolean = False
 
     Try
 
@@ -219,10 +226,14 @@ Partial Public Class FRMMGETTE_F
       Dim asEnter As String() = Split(sStpTermAsciiEnter, ";")
 
       lIResult = oPort.OpenPort(sStpTermNome)                            'Apertura della porta di Stampa (es: LPT1)
+      bPortaAperta = True
       lIResult = oPort.StartDocPort(Text, Nothing, Nothing)              'Start Stampa
       oPort.StartPagePort()
 
-      If Not oCleEtte.DatiTermicaPeldatra(cbOrigine.SelectedValue, bUsaTtstmatr, lIIstMatr, lIIstMats, oTabella) Then Exit Sub
+      If Not oCleEtte.DatiTermicaPeldatra(cbOrigine.SelectedValue, bUsaTtstmatr, lIIstMatr, lIIstMats, oTabella) Then
+        oPort.ClosePort()
+        Exit Sub
+      End If
 
       ' The piece counter starts at 1 and rises by one per label, so each copy gets its own id.
       ' Past 9999 only the last four digits survive in the id.
@@ -239,6 +250,7 @@ Partial Public Class FRMMGETTE_F
         ' The article is read again on every pass for the same code. A failed read ends the
         ' routine.
         If Not oCleEtte.LeggiArtico(NTSCStr(oTabella.Rows(0).Item("tt_codart")), oTabellaAR) Then
+          oPort.ClosePort()
           Exit Sub
         End If
 
@@ -279,6 +291,7 @@ Partial Public Class FRMMGETTE_F
 
     Catch ex As Exception
       Dim sMsg As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      If bPortaAperta Then oPort.ClosePort()
     End Try
 
   End Sub
