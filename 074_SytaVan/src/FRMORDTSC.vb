@@ -80,14 +80,14 @@ Public Class FRMORDTSC
             Dtt.AcceptChanges()
 
             ' All eight combos share this one table, so a change to it shows in every list.
-            Me.cbEt_tippaga_1.DataSource = Dtt : Me.cbEt_tippaga_1.ValueMember = "cod" : Me.cbEt_tippaga_1.DisplayMember = "val"
-            Me.cbEt_tippaga_2.DataSource = Dtt : Me.cbEt_tippaga_2.ValueMember = "cod" : Me.cbEt_tippaga_2.DisplayMember = "val"
-            Me.cbEt_tippaga_3.DataSource = Dtt : Me.cbEt_tippaga_3.ValueMember = "cod" : Me.cbEt_tippaga_3.DisplayMember = "val"
-            Me.cbEt_tippaga_4.DataSource = Dtt : Me.cbEt_tippaga_4.ValueMember = "cod" : Me.cbEt_tippaga_4.DisplayMember = "val"
-            Me.cbEt_tippaga_5.DataSource = Dtt : Me.cbEt_tippaga_5.ValueMember = "cod" : Me.cbEt_tippaga_5.DisplayMember = "val"
-            Me.cbEt_tippaga_6.DataSource = Dtt : Me.cbEt_tippaga_6.ValueMember = "cod" : Me.cbEt_tippaga_6.DisplayMember = "val"
-            Me.cbEt_tippaga_7.DataSource = Dtt : Me.cbEt_tippaga_7.ValueMember = "cod" : Me.cbEt_tippaga_7.DisplayMember = "val"
-            Me.cbEt_tippaga_8.DataSource = Dtt : Me.cbEt_tippaga_8.ValueMember = "cod" : Me.cbEt_tippaga_8.DisplayMember = "val"
+            Me.cbEt_tippaga_1.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_1.ValueMember = "cod" : Me.cbEt_tippaga_1.DisplayMember = "val"
+            Me.cbEt_tippaga_2.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_2.ValueMember = "cod" : Me.cbEt_tippaga_2.DisplayMember = "val"
+            Me.cbEt_tippaga_3.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_3.ValueMember = "cod" : Me.cbEt_tippaga_3.DisplayMember = "val"
+            Me.cbEt_tippaga_4.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_4.ValueMember = "cod" : Me.cbEt_tippaga_4.DisplayMember = "val"
+            Me.cbEt_tippaga_5.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_5.ValueMember = "cod" : Me.cbEt_tippaga_5.DisplayMember = "val"
+            Me.cbEt_tippaga_6.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_6.ValueMember = "cod" : Me.cbEt_tippaga_6.DisplayMember = "val"
+            Me.cbEt_tippaga_7.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_7.ValueMember = "cod" : Me.cbEt_tippaga_7.DisplayMember = "val"
+            Me.cbEt_tippaga_8.DataSource = New DataView(Dtt) : Me.cbEt_tippaga_8.ValueMember = "cod" : Me.cbEt_tippaga_8.DisplayMember = "val"
 
             cbEt_tippaga_8.NTSSetParam(oApp.Tr(Me, 128686243031712500, "Tipo scadenza 8"))
             cbEt_tippaga_7.NTSSetParam(oApp.Tr(Me, 128686243031868750, "Tipo scadenza 7"))
