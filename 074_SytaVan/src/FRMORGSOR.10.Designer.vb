@@ -63,7 +63,7 @@ Partial Class FRMORGSOR
         Me.fmStato.Size = New System.Drawing.Size(352, 96)
         Me.fmStato.TabIndex = 58
         Me.fmStato.Text = "Stato / opzioni"
-        Me.ckEt_sospeso.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckEt_sospeso.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_sospeso.Location = New System.Drawing.Point(111, 71)
         Me.ckEt_sospeso.Name = "ckEt_sospeso"
         Me.ckEt_sospeso.NTSCheckValue = "S"
