@@ -148,11 +148,17 @@ Partial Public Class FRMORGSOR
             ' If the dataset has fewer than three tables, ApriOrdine is run first with type "R",
             ' year 0, blank series and number 0, and NuovoOrdine then works on that dataset.
             If dsGsor.Tables.Count < 3 Then
-                If Not oCleGsor.ApriOrdine(DittaCorrente, True, "R", 0, " ", 0, dsGsor) Then Exit Sub
+                If Not oCleGsor.ApriOrdine(DittaCorrente, True, "R", 0, " ", 0, dsGsor) Then
+                    bInLoadOrd = False
+                    Exit Sub
+                End If
             End If
 
             If Not oCleGsor.NuovoOrdine(DittaCorrente, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), _
-                edSerieDoc.Text, NTSCInt(edNumDoc.Text)) Then Exit Sub
+                edSerieDoc.Text, NTSCInt(edNumDoc.Text)) Then
+                bInLoadOrd = False
+                Exit Sub
+            End If
             ' Marks the new header rows as unchanged in the DataTable.
             dsGsor.Tables("TESTA").AcceptChanges()
             dcGsor.DataSource = dsGsor.Tables("TESTA")
@@ -239,7 +245,10 @@ Partial Public Class FRMORGSOR
             NTSFormClearDataBinding(Me)
 
             If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), _
-                edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then Exit Sub
+                edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then
+                bInLoadOrd = False
+                Exit Sub
+            End If
             dsGsor.Tables("TESTA").AcceptChanges()
             ' No header row means no document matched; the loading flag is reset before leaving.
             If dsGsor.Tables("TESTA").Rows.Count = 0 Then
