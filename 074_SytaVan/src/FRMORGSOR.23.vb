@@ -143,8 +143,8 @@ Partial Public Class FRMORGSOR
                     oCleGsor.LeggiRegistroDoc(cbTipoDoc.SelectedValue)
                 End If
 
+                oApp.MsgBoxInfo(oApp.Tr(Me, 128521248721816000, "Configurazioni delle Personalizzazioni vendite\acquisti e Registro di Business ricaricate"))
             End If
-            oApp.MsgBoxInfo(oApp.Tr(Me, 128521248721816000, "Configurazioni delle Personalizzazioni vendite\acquisti e Registro di Business ricaricate"))
 
         Catch Err As Exception
 
