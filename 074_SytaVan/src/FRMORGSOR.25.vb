@@ -308,14 +308,16 @@ Partial Public Class FRMORGSOR
 
             'importo nuovamente tutte le righe, tranne quelle cancellate
 
-            For nInd As Integer = 0 To dsRiga.Tables("CORPOIMP").Rows.Count - 1
+            Dim dtrRigheImp(dsRiga.Tables("CORPOIMP").Rows.Count - 1) As DataRow
+            dsRiga.Tables("CORPOIMP").Rows.CopyTo(dtrRigheImp, 0)
+            For nInd As Integer = 0 To dtrRigheImp.Length - 1
                 ' Rows deleted in the dialog are skipped. Rows without a positive ec_riga are
                 ' discarded instead of imported.
-                If dsRiga.Tables("CORPOIMP").Rows(nInd).RowState <> DataRowState.Deleted Then
-                    If NTSCInt(dsRiga.Tables("CORPOIMP").Rows(nInd).Item("ec_riga")) > 0 Then
-                        dsGsor.Tables("CORPOIMP").ImportRow(dsRiga.Tables("CORPOIMP").Rows(nInd))
+                If dtrRigheImp(nInd).RowState <> DataRowState.Deleted Then
+                    If NTSCInt(dtrRigheImp(nInd).Item("ec_riga")) > 0 Then
+                        dsGsor.Tables("CORPOIMP").ImportRow(dtrRigheImp(nInd))
                     Else
-                        dsRiga.Tables("CORPOIMP").Rows(nInd).Delete()
+                        dtrRigheImp(nInd).Delete()
                     End If
                 End If
             Next
