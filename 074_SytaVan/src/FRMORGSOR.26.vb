@@ -124,19 +124,20 @@ Partial Public Class FRMORGSOR
 
             ' Deleted rows and rows with at_riga <= 0 are not brought back. ImportRow copies only
             ' same-named columns, so ATTIVIT takes its phase fields and ASSRIS takes its own.
-            For nCounter = 0 To dsSelAtt.Tables("ATTIVIT").Rows.Count - 1
-                If dsSelAtt.Tables("ATTIVIT").Rows(nCounter).RowState <> DataRowState.Deleted Then
-                    If NTSCInt(dsSelAtt.Tables("ATTIVIT").Rows(nCounter).Item("at_riga")) > 0 Then
+            dtrSel = dsSelAtt.Tables("ATTIVIT").Select()
+            For nCounter = 0 To dtrSel.Length - 1
+                If dtrSel(nCounter).RowState <> DataRowState.Deleted Then
+                    If NTSCInt(dtrSel(nCounter).Item("at_riga")) > 0 Then
 
-                        dsGsor.Tables("ATTIVIT").ImportRow(dsSelAtt.Tables("ATTIVIT").Rows(nCounter))
+                        dsGsor.Tables("ATTIVIT").ImportRow(dtrSel(nCounter))
 
                         ' A resource assignment is recreated only when the phase has a nonzero
                         ' as_codcent.
-                        If NTSCInt(dsSelAtt.Tables("ATTIVIT").Rows(nCounter).Item("as_codcent")) <> 0 Then
-                            dsGsor.Tables("ASSRIS").ImportRow(dsSelAtt.Tables("ATTIVIT").Rows(nCounter))
+                        If NTSCInt(dtrSel(nCounter).Item("as_codcent")) <> 0 Then
+                            dsGsor.Tables("ASSRIS").ImportRow(dtrSel(nCounter))
                         End If
                     Else
-                        dsSelAtt.Tables("ATTIVIT").Rows(nCounter).Delete()
+                        dtrSel(nCounter).Delete()
                     End If
                 End If
             Next
@@ -296,16 +297,17 @@ Partial Public Class FRMORGSOR
 
                 If oCleGsor.strTermCommand.Trim <> "" Then
                     Try
-                        Dim oProc As New System.Diagnostics.Process
-                        If oCleGsor.bTermSilent Then
-                            oProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-                        End If
-                        oProc.StartInfo.FileName = oCleGsor.strTermCommand
-                        oProc.StartInfo.UseShellExecute = True
-                        oProc.Start()
-                        ' The form blocks until the command ends, so the file the command writes
-                        ' is there before the import starts.
-                        oProc.WaitForExit()
+                        Using oProc As New System.Diagnostics.Process
+                            If oCleGsor.bTermSilent Then
+                                oProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                            End If
+                            oProc.StartInfo.FileName = oCleGsor.strTermCommand
+                            oProc.StartInfo.UseShellExecute = True
+                            oProc.Start()
+                            ' The form blocks until the command ends, so the file the command writes
+                            ' is there before the import starts.
+                            oProc.WaitForExit()
+                        End Using
                     Catch excErr As Exception
                         oApp.MsgBoxErr(oApp.Tr(Me, 128571304353281250, "Errore durante l'esecuzione della Shell '|" & oCleGsor.strTermCommand & "|'. Errore: ") & vbCrLf & excErr.Message)
                         Exit Sub
