@@ -47,6 +47,7 @@ Partial Public Class FRMORGSOR
              " AND ec_serie = " & CStrSQL(grvRighe.NTSGetCurrentDataRow("ec_serie")) & _
              " AND ec_numdoc = " & NTSCStr(grvRighe.NTSGetCurrentDataRow("ec_numdoc")) & _
              " AND ec_riga = " & NTSCStr(grvRighe.NTSGetCurrentDataRow("ec_riga")))
+                            If drSel.Length = 0 Then Return True
 
                             strBarcode = "ATC;" & strCodart & ";"
                             i = 1
