@@ -463,7 +463,7 @@ Partial Class FRMORGSOR
         '
         'edEt_codcfam
         '
-        Me.edEt_codcfam.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_codcfam.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_codcfam.EditValue = " "
         Me.edEt_codcfam.Location = New System.Drawing.Point(225, 341)
         Me.edEt_codcfam.Name = "edEt_codcfam"
