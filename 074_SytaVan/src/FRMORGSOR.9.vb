@@ -98,7 +98,7 @@ Partial Class FRMORGSOR
         '
         'edEt_totomagv
         '
-        Me.edEt_totomagv.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_totomagv.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_totomagv.EditValue = "0"
         Me.edEt_totomagv.Enabled = False
         Me.edEt_totomagv.Location = New System.Drawing.Point(77, 235)
