@@ -146,7 +146,7 @@ Partial Public Class FRMORGSOR_F
             Me.edEt_pagato.NTSSetParam(oMenu, oApp.Tr(Me, 129048472148622323, "Incassato"), oApp.FormatImporti, 13, -9999999999, 99999999999)
             Me.edEt_totomagv.NTSSetParam(oMenu, oApp.Tr(Me, 129048472184091981, "Omaggi in valuta"), oApp.FormatImpVal, 13, -9999999999, 99999999999)
             Me.edEt_totomag.NTSSetParam(oMenu, oApp.Tr(Me, 129048472203936239, "Omaggi"), oApp.FormatImporti, 13, -9999999999, 99999999999)
-            Me.edEt_totdocv.NTSSetParam(oMenu, oApp.Tr(Me, 129048472231593197, "Totale documento in valuta"), oApp.FormatImporti, 13, -9999999999, 99999999999)
+            Me.edEt_totdocv.NTSSetParam(oMenu, oApp.Tr(Me, 129048472231593197, "Totale documento in valuta"), oApp.FormatImpVal, 13, -9999999999, 99999999999)
             Me.edEt_totdoc.NTSSetParam(oMenu, oApp.Tr(Me, 129048472252531233, "Totale documento"), oApp.FormatImporti, 13, -9999999999, 99999999999)
             Me.edTotIvav.NTSSetParam(oMenu, oApp.Tr(Me, 129048472282375747, "Totale IVA in valuta"), oApp.FormatImpVal, 13, -9999999999, 99999999999)
             Me.edTotIva.NTSSetParam(oMenu, oApp.Tr(Me, 129048472307688895, "Totale IVA"), oApp.FormatImporti, 13, -9999999999, 99999999999)
@@ -402,7 +402,7 @@ Partial Public Class FRMORGSOR_F
             ' Task status combo bound to dttStatOrd through its val and cod columns.
             Me.ec_pmsalcon.NTSSetParamCMB(Me.oMenu, Me.oApp.Tr(Me, 129048477649075631, "Sal. Task"), dttStatOrd, "val", "cod")
             Me.xxo_pmqtadisda.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129048477673451255, "Qta dis. Task"), oApp.FormatQta, 13)
-            Me.xxo_pmvaldisda.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129048477697983133, "Val. dis. Task"), oApp.FormatQta, 13)
+            Me.xxo_pmvaldisda.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129048477697983133, "Val. dis. Task"), oApp.FormatImporti, 13)
             Me.xxo_darave.NTSSetParamSTR(Me.oMenu, oApp.Tr(Me, 129048477728921425, "Dare-Avere"), 1, True)
             'ubicazione dei prodotti (drst_ec_ubicaz)
             Me.ec_ubicaz.NTSSetParamSTR(Me.oMenu, oApp.Tr(Me, 129048477763609813, "Ubicazione"), 18, False)
