@@ -295,10 +295,9 @@ Partial Public Class FRMORGSOR_F
                                     tlbApri_ItemClick(tlbApri, Nothing)
                                 End If
 
-                                ' The row in field 5 is searched only when the whole parameter
-                                ' string is longer than 24 characters. A longer string without
-                                ' that field throws once the search reaches a row.
-                                If oCallParams.strParam.Length > 24 Then
+                                ' The row in field 5 is searched only when that field is
+                                ' present.
+                                If arrParam.Length > 5 Then
                                     ' Tab index 1 is the second page, which holds the row grid.
                                     tsGsor.SelectedTabPageIndex = 1
                                     grRighe.Focus()
