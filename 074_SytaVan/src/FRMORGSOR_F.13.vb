@@ -20,6 +20,7 @@ Partial Public Class FRMORGSOR_F
     'Attiva / Disattiva la cella del codice articolo.
     Public Overridable Function AbilitaCellaCodart() As Boolean
         Dim sErrore As String
+        Dim bFlagImpostato As Boolean = False
         Try
             If oCleGsor Is Nothing Then
                 AbilitaCellaCodart = True
@@ -28,7 +29,7 @@ Partial Public Class FRMORGSOR_F
 
             ' Re-entrancy guard: ShowEditorByMouse and the sent Down key below can bring the grid
             ' back into this method, and the nested call must return at once. The Finally block
-            ' clears the flag on every exit.
+            ' clears the flag only in the call that set it.
             If bInAbilitaCellaEnter Then
                 AbilitaCellaCodart = True
                 Exit Try
@@ -50,6 +51,7 @@ Partial Public Class FRMORGSOR_F
                             AndAlso ec_codart.Enabled AndAlso grvRighe.Enabled Then
                     If NTSCStr(grvRighe.GetRowCellValue(grvRighe.FocusedRowHandle, "ec_codart")) = "" Then
                         bInAbilitaCellaEnter = True
+                        bFlagImpostato = True
                         grvRighe.ShowEditorByMouse()
                         If Not grvRighe.ActiveEditor Is Nothing Then
                             NTSSendKeys.Send(0, "{Down}")
@@ -62,7 +64,7 @@ Partial Public Class FRMORGSOR_F
         Catch ex As Exception
             sErrore = NTSCStr(GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True))
         Finally
-            bInAbilitaCellaEnter = False
+            If bFlagImpostato Then bInAbilitaCellaEnter = False
         End Try
     End Function
     '---------------------------------------------------------------
@@ -91,10 +93,10 @@ Partial Public Class FRMORGSOR_F
             '--
             If Not ec_unmis.ColumnEdit Is Nothing Then
                 CType(ec_unmis.ColumnEdit, NTSRepositoryItemComboBox).DataSource = dttUm
-                ' And does not short-circuit in VB, so all three conditions are evaluated even
-                ' when the focused column is not ec_unmis.
-                If (grvRighe.FocusedColumn.Name = "ec_unmis") And _
-                   (grvRighe.GetFocusedRowCellValue(ec_codart).ToString <> "") And _
+                ' AndAlso short-circuits, so the item-code checks run only when the focused
+                ' column is ec_unmis.
+                If (grvRighe.FocusedColumn.Name = "ec_unmis") AndAlso _
+                   (NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)) <> "") AndAlso _
                    (NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)).Trim <> "") Then
                     grvRighe.liListCmb.Visible = False
 
@@ -311,6 +313,7 @@ Partial Public Class FRMORGSOR_F
             sErrore = NTSCStr(GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True))
         Finally
             Me.Cursor = Cursors.Default
+            bInLoadOrd = False
         End Try
     End Sub
 
@@ -371,7 +374,10 @@ Partial Public Class FRMORGSOR_F
             '-----------------
             NTSFormClearDataBinding(Me)
 
-            If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then Exit Try
+            If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then
+                bInLoadOrd = False
+                Exit Try
+            End If
             dsGsor.Tables("TESTA").AcceptChanges()
             '-----------------------------------------------------------------------
             'Se non esite alcun record con tutti questi parametri di ricerca
