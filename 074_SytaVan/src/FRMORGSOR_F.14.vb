@@ -137,7 +137,7 @@ Partial Public Class FRMORGSOR_F
                                 With dttOpens.Rows(lPos)
                                     If CLN__STD.NTSCStr(.Item("td_tipork")) = CLN__STD.NTSCStr(Me.cbTipoDoc.SelectedValue) And _
                                        CLN__STD.NTSCInt(.Item("td_anno")) = CLN__STD.NTSCInt(Me.edAnnoDoc.Text) And _
-                                       CLN__STD.NTSCStr(.Item("td_serie")).ToUpper = Me.edSerieDoc.Text And _
+                                       CLN__STD.NTSCStr(.Item("td_serie")).ToUpper = Me.edSerieDoc.Text.ToUpper And _
                                        CLN__STD.NTSCInt(.Item("td_numord")) = CLN__STD.NTSCInt(Me.edNumDoc.Text) Then
                                         bTrovato = True
                                         Exit For
