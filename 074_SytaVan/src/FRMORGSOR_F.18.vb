@@ -433,7 +433,7 @@ Partial Public Class FRMORGSOR_F
 					'una volta eliminato il file a terminale va eseguito l'eseguibile a terminale
 					If oCleGsor.strTermCommand.Trim.ToString <> "" Then
 						Try
-							Dim oProc As New System.Diagnostics.Process
+							Using oProc As New System.Diagnostics.Process
 							If oCleGsor.bTermSilent Then
 								oProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 							End If
@@ -445,6 +445,7 @@ Partial Public Class FRMORGSOR_F
 							' This blocks the screen until the terminal program ends, so the file
 							' is complete before it is read.
 							oProc.WaitForExit()
+							End Using
 						Catch eive As Exception
 							oApp.MsgBoxErr(oApp.Tr(Me, 128571304353281250, "Errore durante l'esecuzione della Shell '" & Chr(124) & oCleGsor.strTermCommand & Chr(124) & "'. Errore: ") & vbCrLf & eive.Message)
 							Exit Sub
