@@ -169,7 +169,7 @@ Partial Public Class FRMORGSOR_F
             rowT("tipobf") = CLN__STD.NTSCInt(edEt_tipobf.Text)
             rowT("datcons") = CLN__STD.NTSCDate(edEt_datcons.Text)
             rowT("codpaga") = CLN__STD.NTSCInt(edEt_codpaga.Text)
-            rowT("datapag") = IIf(IsDate(edEt_datapag.Text), CLN__STD.NTSCDate(edEt_datapag.Text).ToShortDateString(), "").ToString()
+            rowT("datapag") = IIf(IsDate(edEt_datapag.Text), CLN__STD.NTSCDate(edEt_datapag.Text).ToShortDateString(), DBNull.Value)
             rowT("codagen") = CLN__STD.NTSCInt(edEt_codagen.Text)
             rowT("listino") = CLN__STD.NTSCInt(edEt_listino.Text)
             rowT("controp") = CLN__STD.NTSCInt(edEt_controp.Text)
