@@ -115,7 +115,7 @@ Partial Class FRMORGSOR_F
         Me.pnPiedeTotali.Controls.Add(Me.edTotSpese)
         Me.pnPiedeTotali.Controls.Add(Me.edTotSpesev)
         Me.pnPiedeTotali.Cursor = System.Windows.Forms.Cursors.Default
-        Me.pnPiedeTotali.Location = New System.Drawing.Point(0, 500)
+        Me.pnPiedeTotali.Location = New System.Drawing.Point(0, 175)
         Me.pnPiedeTotali.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
         Me.pnPiedeTotali.LookAndFeel.UseDefaultLookAndFeel = False
         Me.pnPiedeTotali.Name = "pnPiedeTotali"
