@@ -529,7 +529,7 @@ Partial Public Class FRMORGSOR_F
         'edUltCost
         '
         Me.edUltCost.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.edUltCost.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edUltCost.Cursor = System.Windows.Forms.Cursors.Default
         Me.edUltCost.EditValue = "0"
         Me.edUltCost.Enabled = False
         Me.edUltCost.Location = New System.Drawing.Point(177, 11)
