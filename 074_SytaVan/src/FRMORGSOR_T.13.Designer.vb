@@ -160,7 +160,7 @@ Partial Class FRMORGSOR_T
         '
         'edEt_cab
         '
-        Me.edEt_cab.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_cab.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_cab.EditValue = "0"
         Me.edEt_cab.Location = New System.Drawing.Point(88, 44)
         Me.edEt_cab.Name = "edEt_cab"
