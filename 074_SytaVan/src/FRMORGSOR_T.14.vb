@@ -171,6 +171,7 @@ Partial Public Class FRMORGSOR_T
 
         Catch ex As Exception
 
+            e.Allow = False
             strErrore = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
         Finally
@@ -287,6 +288,8 @@ Partial Public Class FRMORGSOR_T
     ''' </summary>
     Public Overridable Function AbilitaCellaCodart() As Boolean
 
+        Dim bFlagImpostato As Boolean = False
+
         Try
 
             If oCleGsor Is Nothing Then
@@ -294,7 +297,8 @@ Partial Public Class FRMORGSOR_T
             End If
 
             ' Re-entry guard: opening the editor and sending a key can move focus and raise the
-            ' grid events that call this method again. The Finally block always clears the flag.
+            ' grid events that call this method again. The Finally block clears the flag only in
+            ' the call that set it.
             If bInAbilitaCellaEnter = True Then
                 Return True
             End If
@@ -310,6 +314,7 @@ Partial Public Class FRMORGSOR_T
 
                     If CLN__STD.NTSCStr(grvRighe.GetRowCellValue(grvRighe.FocusedRowHandle, "ec_codart")) = "" Then
                         bInAbilitaCellaEnter = True
+                        bFlagImpostato = True
                         grvRighe.ShowEditorByMouse()
                         If Not (grvRighe.ActiveEditor Is Nothing) Then
                             NTSSendKeys.Send(0, "{Down}")
@@ -328,7 +333,9 @@ Partial Public Class FRMORGSOR_T
             strError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
         Finally
-            bInAbilitaCellaEnter = False
+            If bFlagImpostato Then
+                bInAbilitaCellaEnter = False
+            End If
         End Try
 
     End Function
