@@ -137,9 +137,15 @@ Partial Public Class FRMORGSOR_T
             ' With fewer than three tables, an ApriOrdine call first builds dsGsor's tables, and
             ' NuovoOrdine then fills them.
             If dsGsor.Tables.Count < 3 Then
-                If Not oCleGsor.ApriOrdine(DittaCorrente, True, "R", 0, " ", 0, dsGsor) Then Exit Sub
+                If Not oCleGsor.ApriOrdine(DittaCorrente, True, "R", 0, " ", 0, dsGsor) Then
+                    bInLoadOrd = False
+                    Exit Sub
+                End If
             End If
-            If Not oCleGsor.NuovoOrdine(DittaCorrente, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text)) Then Exit Sub
+            If Not oCleGsor.NuovoOrdine(DittaCorrente, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text)) Then
+                bInLoadOrd = False
+                Exit Sub
+            End If
 
             ' The new header row becomes Unchanged, so only edits made after this point show as
             ' changes.
@@ -167,6 +173,7 @@ Partial Public Class FRMORGSOR_T
             ColoraCampoAbiCab()
 
         Catch ex As Exception
+            bInLoadOrd = False
             Dim strRes As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
             Me.Cursor = Cursors.Default
@@ -223,6 +230,7 @@ Partial Public Class FRMORGSOR_T
 
             If Not oCleGsor.ApriOrdine(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, _
                                     NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsGsor) Then
+                bInLoadOrd = False
                 Exit Sub
             End If
 
