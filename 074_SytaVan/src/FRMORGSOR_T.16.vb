@@ -115,6 +115,15 @@ Partial Class FRMORGSOR_T
 
                     '	Poveri voi!
                     '
+                    aSel = dttOpens.Select("td_tipork = " & CLN__STD.CStrSQL(cbTipoDoc.SelectedValue) _
+                        & " AND td_anno = " & CLN__STD.NTSCInt(CType(edAnnoDoc, DevExpress.XtraEditors.TextEdit).Text) _
+                        & " AND td_serie = " & CLN__STD.CStrSQL(CType(edSerieDoc, DevExpress.XtraEditors.TextEdit).Text) _
+                        & " AND td_numord = " & CLN__STD.NTSCInt(CType(edNumDoc, DevExpress.XtraEditors.TextEdit).Text))
+
+                    If aSel.Length > 0 Then aSel(0).Delete()
+
+                    dttOpens.AcceptChanges()
+
                     Me.SetStato(0, False)
                     oCleGsor.bInUnload = False
 
