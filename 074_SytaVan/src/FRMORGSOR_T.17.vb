@@ -150,6 +150,16 @@ Partial Public Class FRMORGSOR_T
                 NTSZOOM.ZoomStrIn("ZOOMSERIE", DittaCorrente, ParamAddizionali)
                 ' The result is read from strOut, not strIn; empty means nothing was picked.
                 If ParamAddizionali.strOut <> "" Then edSerieDoc.NTSTextDB = ParamAddizionali.strOut
+            ElseIf edEt_organig.Focused Then
+                SetFastZoom(edEt_organig.Text, ParamAddizionali)
+                ParamAddizionali.lContoCF = CLN__STD.NTSCInt(edEt_conto.Text)
+                ParamAddizionali.strTipo = "I"
+                NTSZOOM.ZoomStrIn("ZOOMORGANIG", DittaCorrente, ParamAddizionali)
+                ' Accepted only when the result is non-zero and differs from the current
+                ' value.
+                If CLN__STD.NTSCInt(NTSZOOM.strIn) <> 0 AndAlso CLN__STD.NTSCInt(NTSZOOM.strIn) <> CLN__STD.NTSCInt(edEt_organig.Text) Then
+                    edEt_organig.NTSTextDB = NTSZOOM.strIn
+                End If
             Else
                 ctlFocused = NTSFindControlForZoom()
                 ' No control found means there is no field to search.
@@ -275,16 +285,6 @@ Partial Public Class FRMORGSOR_T
                         ParamAddizionali.strTipo = "C"
                         NTSZOOM.ZoomStrIn("ZOOMANAGRA", DittaCorrente, ParamAddizionali)
                         If NTSZOOM.strIn <> CLN__STD.NTSCStr(grvRighe.EditingValue) Then grvRighe.SetFocusedValue(NTSZOOM.strIn)
-                    ElseIf edEt_organig.Focused Then
-                        SetFastZoom(edEt_organig.Text, ParamAddizionali)
-                        ParamAddizionali.lContoCF = CLN__STD.NTSCInt(edEt_conto.Text)
-                        ParamAddizionali.strTipo = "I"
-                        NTSZOOM.ZoomStrIn("ZOOMORGANIG", DittaCorrente, ParamAddizionali)
-                        ' Accepted only when the result is non-zero and differs from the current
-                        ' value.
-                        If CLN__STD.NTSCInt(NTSZOOM.strIn) <> 0 AndAlso CLN__STD.NTSCInt(NTSZOOM.strIn) <> CLN__STD.NTSCInt(edEt_organig.Text) Then
-                            edEt_organig.NTSTextDB = NTSZOOM.strIn
-                        End If
                     ElseIf grvRighe.FocusedColumn.Equals(ec_prezzo) Then
                         ' The price list view opens for the net price only when prices are not
                         ' VAT-inclusive and no currency is set (valuta 0). Modes 0, 1 and 2 go
