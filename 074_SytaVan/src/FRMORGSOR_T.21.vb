@@ -104,12 +104,14 @@ Partial Public Class FRMORGSOR_T
             grvRighe.Focus()
 
             'riaggiungo le righe eliminate che non sono state cancellate
-            For nCont = 0 To dsCollegati.Tables("CORPOIMP").Rows.Count - 1
-                If dsCollegati.Tables("CORPOIMP").Rows(nCont).RowState <> DataRowState.Deleted Then
-                    If NTSCInt(dsCollegati.Tables("CORPOIMP").Rows(nCont)("ec_riga")) > 0 Then
-                        dsGsor.Tables("CORPOIMP").ImportRow(dsCollegati.Tables("CORPOIMP").Rows(nCont))
+            Dim dtrRitorno(dsCollegati.Tables("CORPOIMP").Rows.Count - 1) As DataRow
+            dsCollegati.Tables("CORPOIMP").Rows.CopyTo(dtrRitorno, 0)
+            For nCont = 0 To dtrRitorno.Length - 1
+                If dtrRitorno(nCont).RowState <> DataRowState.Deleted Then
+                    If NTSCInt(dtrRitorno(nCont)("ec_riga")) > 0 Then
+                        dsGsor.Tables("CORPOIMP").ImportRow(dtrRitorno(nCont))
                     Else
-                        dsCollegati.Tables("CORPOIMP").Rows(nCont).Delete()
+                        dtrRitorno(nCont).Delete()
                     End If
                 End If
             Next
