@@ -135,17 +135,19 @@ Partial Public Class FRMORGSOR_T
             grvRighe.Focus()
 
             'Copia le operazioni nuove su Operazioni home 
-            For i = 0 To dsAttLavor.Tables("ATTIVIT").Rows.Count - 1
-                If dsAttLavor.Tables("ATTIVIT").Rows(i).RowState <> DataRowState.Deleted Then
+            Dim drLav As DataRow() = New DataRow(dsAttLavor.Tables("ATTIVIT").Rows.Count - 1) {}
+            dsAttLavor.Tables("ATTIVIT").Rows.CopyTo(drLav, 0)
+            For i = 0 To drLav.Length - 1
+                If drLav(i).RowState <> DataRowState.Deleted Then
                     ' Rows left with at_riga of zero or less are discarded instead of being copied
                     ' back.
-                    If NTSCInt(dsAttLavor.Tables("ATTIVIT").Rows(i).Item("at_riga")) > 0 Then
-                        dsGsor.Tables("ATTIVIT").ImportRow(dsAttLavor.Tables("ATTIVIT").Rows(i))
+                    If NTSCInt(drLav(i).Item("at_riga")) > 0 Then
+                        dsGsor.Tables("ATTIVIT").ImportRow(drLav(i))
                         ' An assignment row is written to ASSRIS only when a work centre is set.
                         ' ImportRow carries over only the columns whose names ASSRIS also has.
-                        If NTSCInt(dsAttLavor.Tables("ATTIVIT").Rows(i).Item("as_codcent")) <> 0 Then dsGsor.Tables("ASSRIS").ImportRow(dsAttLavor.Tables("ATTIVIT").Rows(i))
+                        If NTSCInt(drLav(i).Item("as_codcent")) <> 0 Then dsGsor.Tables("ASSRIS").ImportRow(drLav(i))
                     Else
-                        dsAttLavor.Tables("ATTIVIT").Rows(i).Delete()
+                        drLav(i).Delete()
                     End If
                 End If
             Next
@@ -267,7 +269,10 @@ Partial Public Class FRMORGSOR_T
                 opfDlg.FileName = Mid(strFileName, 2)
                 opfDlg.oMenu = oMenu
 
-                opfDlg.ShowDialog()
+                If opfDlg.ShowDialog() <> DialogResult.OK Then
+                    opfDlg.Dispose()
+                    Exit Sub
+                End If
 
                 ' When the dialog returns an empty name, the configured name is kept.
                 If opfDlg.FileName <> "" Then oCleGsor.strTermFileName = opfDlg.FileName
@@ -292,7 +297,7 @@ Partial Public Class FRMORGSOR_T
 
                 If oCleGsor.strTermCommand.Trim <> "" Then
                     Try
-                        Dim proc As New System.Diagnostics.Process()
+                        Using proc As New System.Diagnostics.Process()
 
                         If oCleGsor.bTermSilent Then
                             proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -304,6 +309,7 @@ Partial Public Class FRMORGSOR_T
                         ' Waits for the command to finish so the file is complete before it is
                         ' read. The form stays blocked meanwhile.
                         proc.WaitForExit()
+                        End Using
                     Catch ex As Exception
                         oApp.MsgBoxErr(oApp.Tr(Me, 128571304353281250, _
                         "Errore durante l'esecuzione della Shell '|" & oCleGsor.strTermCommand & "|'. Errore: ") _
