@@ -43,6 +43,7 @@ Partial Public Class FRMORGSOR_T
 
       ' The dialog is only disposed in Finally, so its fields can still be read after it closes.
       ofrmSearch.ShowDialog()
+      If Not ofrmSearch.bOk Then Exit Sub
 
       Me.Cursor = Cursors.WaitCursor
 
