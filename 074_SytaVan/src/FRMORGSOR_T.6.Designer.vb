@@ -390,7 +390,7 @@ Partial Class FRMORGSOR_T
         Me.lbTotale.Tooltip = ""
         Me.lbTotale.UseMnemonic = False
         'Spese di Accessori
-        Me.edEt_speacc.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_speacc.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_speacc.EditValue = "0"
         Me.edEt_speacc.Location = New System.Drawing.Point(163, 16)
         Me.edEt_speacc.Name = "edEt_speacc"
@@ -499,7 +499,7 @@ Partial Class FRMORGSOR_T
         Me.edEt_speimb.Size = New System.Drawing.Size(77, 20)
         Me.edEt_speimb.TabIndex = 60
         'Abbuono
-        Me.edEt_abbuono.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_abbuono.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_abbuono.EditValue = "0"
         Me.edEt_abbuono.Location = New System.Drawing.Point(410, 115)
         Me.edEt_abbuono.Name = "edEt_abbuono"
