@@ -196,7 +196,10 @@ Partial Public Class FRMORGSOR_T
                                 edTmp1.Parent = Me
                                 edTmp1.NTSSetParam(oMenu, oApp.Tr(Me, 128599798701250000, "Data di validità della distinta base."), True)
                                 edTmp1.Text = str
-                                If edTmp1.Text = "" Then Continue Do
+                                If edTmp1.Text = "" Then
+                                    edTmp1.Dispose()
+                                    Continue Do
+                                End If
                                 e.RetValue = edTmp1.Text
                                 edTmp1.Dispose()
                             End If
