@@ -283,7 +283,7 @@ Partial Class FRMORGSOR_T
         Me.edEt_speincv.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.edEt_speincv.Size = New System.Drawing.Size(77, 20)
         Me.edEt_speincv.TabIndex = 64
-        Me.edEt_totomagv.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_totomagv.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_totomagv.EditValue = "0"
         Me.edEt_totomagv.Enabled = False
         Me.edEt_totomagv.Location = New System.Drawing.Point(328, 41)
