@@ -82,7 +82,7 @@ Partial Public Class FRMORGSOR
                 Select Case strEvento
                     Case "PRINTWORD:"
                         Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") & _
-                                    e.TipoEvento.Substring(10)
+                                    sParts(r).Substring(10)
                     Case "edDtPrimoP"
                         ' Any value other than "N" goes to GctlSetVisEnab instead of a plain
                         ' disable.
@@ -218,6 +218,7 @@ InputData:
                             oDato.NTSSetParam(oMenu, oApp.Tr(Me, 128599798701250000, "Data di validità della distinta base."), True)
                             oDato.Text = strInput
                             If oDato.Text = "" Then
+                                oDato.Dispose()
                                 GoTo InputData
                             Else
                                 e.RetValue = oDato.Text
