@@ -474,7 +474,7 @@ Partial Class FRMORGSOR
         Me.lbXx_coddivi.Tooltip = ""
         Me.lbXx_coddivi.UseMnemonic = False
         'edEt_coddivi
-        Me.edEt_coddivi.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_coddivi.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_coddivi.EditValue = "0"
         Me.edEt_coddivi.Location = New System.Drawing.Point(88, 65)
         Me.edEt_coddivi.Name = "edEt_coddivi"
