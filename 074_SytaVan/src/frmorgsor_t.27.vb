@@ -389,7 +389,7 @@ Partial Public Class FRMORGSOR_T
                 .Item("datcons") = NTSCDate(edEt_datcons.Text)
 
                 .Item("codpaga") = NTSCInt(edEt_codpaga.Text)
-                .Item("datapag") = IIf(IsDate(edEt_datapag.Text), CDate(NTSCDate(edEt_datapag)).ToShortDateString, "").ToString
+                .Item("datapag") = If(IsDate(edEt_datapag.Text), CObj(NTSCDate(edEt_datapag.Text)), DBNull.Value)
                 .Item("codagen") = NTSCInt(edEt_codagen.Text)
                 .Item("listino") = NTSCInt(edEt_listino.Text)
                 .Item("controp") = NTSCInt(edEt_controp.Text)
