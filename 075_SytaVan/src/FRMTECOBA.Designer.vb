@@ -282,7 +282,7 @@ Partial Class FRMTECOBA
           '
           'edCb_causale
           '
-          Me.edCb_causale.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+          Me.edCb_causale.Cursor = System.Windows.Forms.Cursors.Default
           Me.edCb_causale.Location = New System.Drawing.Point(84, 39)
           Me.edCb_causale.Name = "edCb_causale"
           Me.edCb_causale.NTSDbField = ""
