@@ -403,7 +403,7 @@ Partial Public Class FRMTECOBA
                 ' Validation runs before the question, so an invalid record is never offered for
                 ' saving.
                 If GctlControllaOutNotEqual() = False Then Return False
-                rc = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128306257061636669, "Salvo la condizione bancaria?"))
+                rc = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 128306257061636669, "Salvo la condizione bancaria?"))
                 If rc = Windows.Forms.DialogResult.Cancel Then
                     Salva = False
                     Exit Function
