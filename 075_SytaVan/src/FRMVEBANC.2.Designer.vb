@@ -247,7 +247,7 @@ Partial Public Class FRMVEBANC
         '
         'edTb_desbanc
         '
-        Me.edTb_desbanc.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_desbanc.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_desbanc.Location = New System.Drawing.Point(273, 8)
         Me.edTb_desbanc.Margin = New System.Windows.Forms.Padding(3, 0, 3, 0)
         Me.edTb_desbanc.Name = "edTb_desbanc"
