@@ -228,7 +228,7 @@ Partial Public Class FRMVEBANC : Inherits FRM__CHIL
       edTb_scaglconsm1.NTSSetParam(oMenu, oApp.Tr(Me, 128230023325616941, "Importo scaglione per cons. media 1"), oApp.FormatImporti, 20, 0, 9999999999999D)
       edTb_scaglconsm2.NTSSetParam(oMenu, oApp.Tr(Me, 128230023325773114, "Importo scaglione per cons. media 2"), oApp.FormatImporti, 20, 0, 9999999999999D)
       cbTb_accinat.NTSSetParam(oApp.Tr(Me, 128230023325929287, "Periodo accredito interessi attivi"))
-      cbTb_addimpa.NTSSetParam(oApp.Tr(Me, 128230023326085460, "Periodo accredito interessi passivi"))
+      cbTb_addimpa.NTSSetParam(oApp.Tr(Me, 128230023326085460, "Periodo addebito interessi passivi"))
       edTb_dtulacint.NTSSetParam(oMenu, oApp.Tr(Me, 128230023326241633, "Data ultimo accredito interessi"), False)
       edTb_dtuladint.NTSSetParam(oMenu, oApp.Tr(Me, 128230023326397806, "Data ultimo addebito interessi"), False)
       edTb_dtulchiu.NTSSetParam(oMenu, oApp.Tr(Me, 128230023326553979, "Data ultima chiusura"), False)
