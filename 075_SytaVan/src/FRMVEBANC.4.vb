@@ -28,6 +28,7 @@ Partial Public Class FRMVEBANC
 			' An empty company means no company was chosen, so the form is closed.
 			If DittaCorrente = "" Then
 				Me.Close()
+				Exit Sub
 			End If
 			' The company-switch button stays visible only when both flags come back True.
 			If Not bModCG Or Not bModExtCGE Then
@@ -48,6 +49,7 @@ Partial Public Class FRMVEBANC
 
 			If Not oCleBanc.Apri(DittaCorrente, dsBanc) Then
 				Me.Close()
+				Exit Sub
 			End If
 			dcBanc.DataSource = dsBanc.Tables("TABBANC")
 			' Marks the freshly loaded rows Unchanged. The Added-state checks in delete and revert
@@ -247,6 +249,7 @@ Partial Public Class FRMVEBANC
 					Else
 						edTb_codbanc.Enabled = False
 					End If
+					ColoraCampoAbiCab()
 					Exit Sub
 			End Select
 			ColoraCampoAbiCab()
@@ -340,7 +343,7 @@ Partial Public Class FRMVEBANC
 				oParamPaten.strDescr = edTb_abi.Text
 				NTSZOOM.strIn = ""
 				NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, oParamPaten)
-				If NTSZOOM.strIn <> edTb_cab.Text Then
+				If NTSZOOM.strIn <> "" AndAlso NTSZOOM.strIn <> edTb_cab.Text Then
 					edTb_cab.NTSTextDB = NTSZOOM.strIn
 				End If
 			Else
