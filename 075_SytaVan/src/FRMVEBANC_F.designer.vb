@@ -934,7 +934,7 @@ Partial Class FRMVEBANC_F
         '
         'edTb_iban
         '
-        Me.edTb_iban.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_iban.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_iban.Location = New System.Drawing.Point(181, 238)
         Me.edTb_iban.Margin = New System.Windows.Forms.Padding(3, 0, 3, 0)
         Me.edTb_iban.Name = "edTb_iban"
