@@ -349,6 +349,7 @@ Partial Public Class FRMVEBANC_F
 
             If DittaCorrente = "" Then
                 Me.Close()
+                Exit Sub
             End If
             If ModDitCG = False Or ModDitCGE = False Then
                 tlbCambioDitta.Visible = False
@@ -365,6 +366,7 @@ Partial Public Class FRMVEBANC_F
             Me.Text = oMenu.SetCaptionDitt(DittaCorrente, Me.Text)
             If Not oCleBanc.Apri(DittaCorrente, dsBanc) Then
                 Me.Close()
+                Exit Sub
             End If
             'se ho il dataset si apre la form 
             Me.dcBanc.DataSource = dsBanc.Tables("TABBANC")
