@@ -39,7 +39,7 @@ Partial Public Class FRMCSCAOP
             tt_nimp02m.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129483890578064740, "02 m"), "0", 4, 0, 9999)
             tt_tempo02p.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129483890578221538, "T. g 2 PM"), 0, True)
             tt_nimp02p.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129483890578378336, "02 p"), "0", 4, 0, 9999)
-            tt_tempo03m.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129483890578535134, "T. g 3 PM"), 0, True)
+            tt_tempo03m.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129483890578535134, "T. g 3 AM"), 0, True)
             tt_nimp03m.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129483890578691932, "03 m"), "0", 4, 0, 9999)
             tt_tempo03p.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129483890578848730, "T. g 3 PM"), 0, True)
             tt_nimp03p.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129483890579005528, "03 p"), "0", 4, 0, 9999)
@@ -96,7 +96,7 @@ Partial Public Class FRMCSCAOP
             edPomeriggiofin.NTSSetParam(oMenu, oApp.Tr(Me, 129483890592019762, "Pom fin"), oApp.FormatTempi)
             edPomeriggioini.NTSSetParam(oMenu, oApp.Tr(Me, 129483890592176560, "Pom ini"), oApp.FormatTempi)
             edMattinafin.NTSSetParam(oMenu, oApp.Tr(Me, 129483890592490156, "Mat fin"), oApp.FormatTempi)
-            edMattinaini.NTSSetParam(oMenu, oApp.Tr(Me, 129483890592646954, "Pom ini"), oApp.FormatTempi)
+            edMattinaini.NTSSetParam(oMenu, oApp.Tr(Me, 129483890592646954, "Mat ini"), oApp.FormatTempi)
 
             ' Courier New is fixed-width, so text in the slot cells lines up character by
             ' character across days and operators. Each Font assignment is paired with UseFont =
