@@ -556,7 +556,7 @@ Public Class CLEDBAVEX
 
                    dtrTmp("xx_tempattpr") = CLN__STD.ConvOra100Ora60(CLN__STD.NTSCDec(dtrTmp("at_tempattpr")))
                    dtrTmp("xx_tempesepr") = CLN__STD.ConvOra100Ora60(CLN__STD.NTSCDec(dtrTmp("at_tempesepr")))
-                   dtrTmp("at_tempesees") = CLN__STD.ConvOra100Ora60(CLN__STD.NTSCDec(dtrTmp("at_tempattees")))
+                   dtrTmp("at_tempesees") = CLN__STD.ConvOra100Ora60(CLN__STD.NTSCDec(dtrTmp("at_tempesees")))
 
                    'verifica la presenza del codice centri di lavoro associata
                    If Not CLN__STD.NTSCInt(dtrTmp("as_codcent")) = 0 Then
@@ -1199,7 +1199,7 @@ Public Class CLEDBAVEX
                If (Not bCheckQtaFasiFinale) AndAlso CLN__STD.NTSCDec(stredQtaBuona) + CLN__STD.NTSCDec(stredQtaScartata) > dQtaPrec And nFaseprec > 0 Then
                    ' Same limit as for the good quantity, but without requiring a non-zero good
                    ' value. Only scrap is reset, to 0.
-                   ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128804765708669429, "La somma delle quantità buona e scartata non può essere superiore alla quantità totale eseguita nella fase precedente (|" & nFaseprec & "|) |" & Format(dQtaPrec, oApp.FormatQta) & "| diminuita della quantità già avanzata in questa fase  (|" & nFase & "|) '|" & Format(dDeltaQtaPrec, oApp.FormatQta) & "|'." & vbNewLine & "Quantità residua: |" & Format(dQtaPrec - dDeltaQtaPrec, oApp.FormatQta) & "|. Ripetere l'inserimento.")))
+                   ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128804765708669429, "La somma delle quantità buona e scartata non può essere superiore alla quantità totale eseguita nella fase precedente (|" & nFaseprec & "|) |" & Format(dQtaPrec + dDeltaQtaPrec, oApp.FormatQta) & "| diminuita della quantità già avanzata in questa fase  (|" & nFase & "|) '|" & Format(dDeltaQtaPrec, oApp.FormatQta) & "|'." & vbNewLine & "Quantità residua: |" & Format(dQtaPrec, oApp.FormatQta) & "|. Ripetere l'inserimento.")))
                    stredQtaScartata = Format("0", oApp.FormatQta)
                    strlbQtaTotale = Format(CLN__STD.NTSCDec(stredQtaBuona) + CLN__STD.NTSCDec(stredQtaScartata), oApp.FormatQta)
                    CheckQtaScartata = False
@@ -1775,7 +1775,7 @@ operazioneannullata:
                    Exit Function
                End If
 
-               EseguiEx = True
+               EseguiEx = False
 
            Catch ex As Exception
                If CLN__STD.GestErrorCallThrow Then
@@ -1851,9 +1851,9 @@ operazioneannullata:
                            stredIdRiga = sValue(nIndex)
 
                            If bIdro Then
-                               CheckIdRigaFormaIdro(sValue(nIndex))
+                               If Not CheckIdRigaFormaIdro(sValue(nIndex)) Then Continue For
                            Else
-                               CheckIdRigaForma(sValue(nIndex))
+                               If Not CheckIdRigaForma(sValue(nIndex)) Then Continue For
                            End If
 
                            ' The same lMainProgr variable is passed by reference to every insert
@@ -2064,7 +2064,7 @@ operazioneannullata:
                        strlbDescr = strlbDescr & vbNewLine
                    End If
                    strlbDescr = strlbDescr & oApp.Tr(Me, 130069771199682992, "Lavorazione") & ": " & CLN__STD.NTSCStr(ds.Tables("MOVORD").Rows(0).Item("at_codlavo"))
-                   If CLN__STD.NTSCInt(ds.Tables("MOVORD").Rows(0).Item("tb_deslavo")) <> 0 AndAlso Not Trim(CLN__STD.NTSCStr(ds.Tables("MOVORD").Rows(0).Item("tb_deslavo"))) = "" Then
+                   If CLN__STD.NTSCInt(ds.Tables("MOVORD").Rows(0).Item("at_codlavo")) <> 0 AndAlso Not Trim(CLN__STD.NTSCStr(ds.Tables("MOVORD").Rows(0).Item("tb_deslavo"))) = "" Then
                        strlbDescr = strlbDescr & " - " & CLN__STD.NTSCStr(ds.Tables("MOVORD").Rows(0).Item("tb_deslavo")) & vbNewLine
                    Else
                        strlbDescr = strlbDescr & vbNewLine
