@@ -349,8 +349,8 @@ Partial Public Class FRM__IMPO
 
             If strVersioneDest <> strVersioneSource Then
                 If oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 128740869960625007, "Attenzione! Conflitto di versione database:" + vbCrLf + vbCrLf + _
-                "Database origine: |" + strVersioneDest + "|" + vbCrLf + _
-                "Database destinazione: |" + strVersioneSource + "|" + vbCrLf + vbCrLf + _
+                "Database origine: |" + strVersioneSource + "|" + vbCrLf + _
+                "Database destinazione: |" + strVersioneDest + "|" + vbCrLf + vbCrLf + _
                 "Procedere ugualmente?")) = vbNo Then
                     Return False
                 End If
