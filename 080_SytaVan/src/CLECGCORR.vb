@@ -2355,6 +2355,7 @@ Public Class CLECGCORR
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129544350694853515, "Codice sottoconto non corretto")))
                 dttWrk.Clear()
                 e.ProposedValue = e.Row("xx_cconto")
+                Exit Sub
             End If
 
             If Not Testconto(dttWrk, strErr) Then
@@ -2514,6 +2515,7 @@ Public Class CLECGCORR
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129544350712294922, "Codice sottoconto non corretto")))
                 dttWrk.Clear()
                 e.ProposedValue = e.Row("xx_rconto")
+                Exit Sub
             End If
 
             If Not Testconto(dttWrk, strErr) Then
