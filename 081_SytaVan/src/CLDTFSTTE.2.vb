@@ -160,7 +160,7 @@ Partial Public Class CLDTFSTTE
                         .Item("tb_codbanc") = oRowBanche.Item("tb_codbanc")
                         ' The date only gives the placeholder a value. With a zero amount it adds
                         ' nothing to any period, and drill-down removes it.
-                        .Item("pn_dtvaluta") = NTSCDate(Date.Now.ToShortDateString)
+                        .Item("pn_dtvaluta") = NTSCDate(strDataDa)
                         If bPerDrillDown = True Then
                             .Item("xx_desconto") = NTSCStr(oRowBanche.Item("tb_desbanc"))
                             .Item("xx_tipo") = "P"
