@@ -198,13 +198,13 @@ Partial Public Class CLDTFSTTE
                             If dtrBanc.Length > 0 Then nCodbancZ = NTSCInt(dtrBanc(0)!tb_codbanc)
                         End If
 
-                        ' With neither linked bank, the warning is appended once and every
-                        ' remaining maturing row of this run is left unassigned.
+                        ' With neither linked bank, the warning is appended and this
+                        ' maturing row is left unassigned.
                         If nCodbancB = 0 And nCodbancZ = 0 Then
                             strError = strError & oApp.Tr(Me, 129721403568533254, "ATTENZIONE: per il cod. banca |" & dtrAnt!sc_codbanc.ToString & _
                                        "| non è stato trovato nessun conto 'banca C/ANT. SBF', oppure  non è stato trovato nessun sottoconto Banca C/C collegato all'abi/cab' |" & _
                                        nAbi.ToString & "/" & nCab.ToString & "|': non sarà possibile assegnare a tale banca gli effetti in maturazione") & vbCrLf
-                            Exit For
+                            Continue For
                         End If
 
                         dImpAnt = 0
