@@ -36,7 +36,7 @@ Partial Public Class CLDTFSTTE
             Dim oPars As New ArrayList(New Object() {strDitta, lIIttsttfte, strDataDa, strDataA, nGGragg, _
                                         dPercinso, bRatingNull, bRating1, bRating2, bRating3, bRating4, _
                                         strIntegr, nCodvalu, bUsaScadenec, bPerDrillDown, dttDrilld, _
-                                        strTiposaldo, strTipoScad})
+                                        strTiposaldo, strTipoScad, arPeriodi})
             If CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod, oPars, oOut) Then
                 ' Index 15 in oPars is dttDrilld, so the custom function's table is handed back
                 ' through the ByRef parameter.
