@@ -50,23 +50,23 @@ Partial Public Class CLDTFSTTE
             '----------------- Costruzione della QUERY -----------------------------------------------------
             '*
             '*
-            If strDtMinima = "" Then
-                ' An empty strDtMinima means the earliest bucket is labelled with the first
-                ' boundary itself.
-                strDtMinima = arPeriodi(0).ToString ' la prima data imposta per il ragguppamneto
-            End If
-
             ' With no list given, boundaries are generated as dtDtini plus multiples of nGGragg
             ' days. The list is ByRef, so the caller gets back the same boundaries used in the
             ' SQL.
             If arPeriodi Is Nothing Then
                 arPeriodi = New ArrayList
-                For nMult = 1 To 12
-                    ' For example, dtDtini 1 Jan with nGGragg 7 gives 8 Jan, 15 Jan, 22 Jan and so
+                For nMult = 0 To 12
+                    ' For example, dtDtini 1 Jan with nGGragg 7 gives 1 Jan, 8 Jan, 15 Jan and so
                     ' on. Values are stored as short date strings in the current culture and
                     ' converted by CDataSQL when the SQL is built.
                     arPeriodi.Add(dtDtini.AddDays(nGGragg * nMult).ToShortDateString)
                 Next
+            End If
+
+            If strDtMinima = "" Then
+                ' An empty strDtMinima means the earliest bucket is labelled with the first
+                ' boundary itself.
+                strDtMinima = arPeriodi(0).ToString ' la prima data imposta per il ragguppamneto
             End If
 
             ' strFieldName is concatenated as written, so it must already be a valid SQL column or
