@@ -296,6 +296,8 @@ ByVal strWhere As String _
                             'calcolo quote parte x ogni rata
                             If Not Elabora_CalcolaQuote(dttTestmag.Rows(nIndiceTestmag), nTotPercPv1, totQuotaDocPerc, dTotaleImponibile, ar) Then Return False
 
+                            If Not dttRate Is Nothing Then dttRate.Clear()
+
                             'Gestione delle elaborazioni di Fatture Emesse, Incassate totalmente o Parzialmente
                             If bProvvig2 And strTipoProvvigione = "I" And strOrigine <> "X" Then
 
@@ -331,8 +333,8 @@ ByVal strWhere As String _
 
                                 ' When tm_totomag is nonzero, numbering starts at 2. Three
                                 ' instalments become 2, 3 and 4. nNumRat is what gets stored and
-                                ' matched in dttProvvigINSERT, while the database duplicate check
-                                ' below uses nRataX.
+                                ' matched in dttProvvigINSERT and by the database duplicate check
+                                ' below.
                                 If NTSCDec(dttTestmag.Rows(nIndiceTestmag)("tm_totomag")) <> 0 And nNumRat = 1 Then nNumRat = nNumRat + 1
 
                                 ' Payment type per instalment, as filled by
@@ -500,7 +502,7 @@ ByVal strWhere As String _
                                     ' The database duplicate check is skipped for origin "X".
                                     If oCldGnpv.EsisteProvvigione(strDittaCorrente, nCodage, NTSCStr(dttTestmag.Rows(nIndiceTestmag)("tm_tipork")), _
                                                                   NTSCInt(dttTestmag.Rows(nIndiceTestmag)("tm_anno")), NTSCStr(dttTestmag.Rows(nIndiceTestmag)("tm_serie")), NTSCInt(dttTestmag.Rows(nIndiceTestmag)("tm_numdoc")), _
-                                                                  nRataX, "M", dtrTabCage) Then
+                                                                  nNumRat, "M", dtrTabCage) Then
 
                                         'esiste già questa provvigione
                                         If NTSCStr(dtrTabCage.Rows(0)("pv_origine")) = "T" And NTSCDec(dtrTabCage.Rows(0)("pv_impvpag")) <> 0 Then
@@ -571,7 +573,7 @@ ByVal strWhere As String _
 
                                             strMsg = "Attenzione!" & vbCrLf & _
                                 "Si sta cercando di inserire una provvigione già esistente" & vbCrLf & _
-                                "per l'agente n°|" & NTSCInt(dttTestmag.Rows(nIndiceTestmag)("tm_codagen")) & "|." & vbCrLf & _
+                                "per l'agente n°|" & nCodage & "|." & vbCrLf & _
                                 "Controllare che '|" & strNomeDoc & "|' n°" & NTSCStr(dttTestmag.Rows(nIndiceTestmag)("tm_numdoc")) & _
                                 "|, serie '|" & NTSCStr(dttTestmag.Rows(nIndiceTestmag)("tm_serie")) & _
                                 "|' del |" & NTSCStr(dttTestmag.Rows(nIndiceTestmag)("tm_datdoc")) & _
