@@ -28,6 +28,7 @@ Partial Public Class CLEPRGNPV
                 '
                 If NTSCInt(dtrT("tm_codpaga")) = 0 Then
                     dtrT.Delete()
+                    Return True
                 End If
                 '
                 oCldGnpv.ValCodiceDb(NTSCInt(dtrT("tm_codpaga")).ToString, strDittaCorrente, "TABPAGA", "N", "", dttaTp)
