@@ -102,6 +102,7 @@ Partial Public Class CLEPRGNPV
                 ' The flag is reset here because it is a class field that would otherwise keep the
                 ' previous document's result.
                 bEsisteProvvig = False
+                dPv_impvpag = 0
             Else
                 oCldGnpv.ApriProvvig(strDittaCorrente, _
                                      nAgente, _
