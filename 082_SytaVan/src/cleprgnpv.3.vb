@@ -283,7 +283,7 @@ Partial Public Class CLEPRGNPV
                             ' The last instalment's value comes from dPerco_iva, the shares
                             ' already assigned, not from its own amount.
                             If nI = nTotRate Then
-                                dQuozRate(nI) = 100 - dPerco_iva
+                                dQuozRate(nI) = 1 - dPerco_iva
                             Else
                                 If dTm_Imposta_n = 0 Then
                                     dQuozRate(nI) = P.dImpsca(nI) / (NTSCDec(.Item("tm_totdoc")) - dT_Totdoc - NTSCDec(.Item("tm_totomag")) - dTm_totiva)
