@@ -825,7 +825,7 @@ Public Class CLECRLEAD
 
             ' A failed check or a duplicate raises a warning only. The entered VAT number is kept.
             If Not e.ProposedValue.ToString = "" Then
-                If e.Row.Item("le_stato").ToString = "CHF" Then
+                If e.Row.Item("le_stato").ToString = "I" Or e.Row.Item("le_stato").ToString = "" Then
                     If Not oApp.CheckCfpi(2, e.ProposedValue.ToString()) Then
                         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128895473463531792, "Partita Iva non corretta")))
                     Else
@@ -1195,6 +1195,7 @@ Public Class CLECRLEAD
         Try
             If CLN__STD.NTSCInt(e.ProposedValue) = 0 Then
                 e.Row.Item("xx_capogruppo") = ""
+                Return
             End If
 
             If oCldLead.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "LEADS", "N", strDescrLead) = False Then
@@ -1578,6 +1579,8 @@ Public Class CLECRLEAD
                     dtrOrganig("og_coddest") = 0
                     dtrOrganig("og_codlead") = -1
                     bDelete = False
+                Else
+                    dtrOrganig.Delete()
                 End If
             End If
 
@@ -1707,18 +1710,18 @@ Public Class CLECRLEAD
 
             End If
 
+            ' The check runs before SalvaAcclead is called, so a table with no remaining rows is
+            ' not passed on.
+            If dsSharedAccl.Tables("ACCLEAD").Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length = 0 Then
+                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128933250895348780, "Indicare almeno un operatore")))
+                Return False
+            End If
+
             ' bHasChangesAccl is cleared only when the data layer reports success.
             bOK = oCldLead.SalvaAcclead(strDittaCorrente, dsSharedAccl.Tables("ACCLEAD"))
 
             If bOK Then
                 bHasChangesAccl = False
-            End If
-
-            ' The check runs after SalvaAcclead has been called, so the table is passed on even
-            ' when it is empty.
-            If dsSharedAccl.Tables("ACCLEAD").Rows.Count = 0 Then
-                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128933250895348780, "Indicare almeno un operatore")))
-                Return False
             End If
 
 
