@@ -138,7 +138,7 @@ Partial Public Class FRMCSGSCO
 
     Public Overridable Sub ckNnc_assbloc_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            If ckNnc_assbloc.Checked = False Then
+            If ckNnc_assbloc.Checked = True Then
                 If edNnc_dtinibl.Enabled = False Then GctlSetVisEnab(edNnc_dtinibl, False)
 
             Else
