@@ -443,7 +443,7 @@ Partial Class FRMCSGSCO
         '
         'edNnc_contocontr
         '
-        Me.edNnc_contocontr.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edNnc_contocontr.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNnc_contocontr.EditValue = "0"
         Me.edNnc_contocontr.Location = New System.Drawing.Point(110, 151)
         Me.edNnc_contocontr.Name = "edNnc_contocontr"
