@@ -610,7 +610,7 @@ Partial Public Class FRMCSGSCO
                                 ' The same rule as the toolbar restore: an unsaved sole renewal is
                                 ' undone with the bindings detached, and the form returns to the
                                 ' first tab.
-                                If dsRinnovi.Tables("NNRINNOVI").Rows.Count = 1 And dsRinnovi.Tables("NNRINNOVI").Rows(0).RowState = DataRowState.Added Then
+                                If dsRinnovi.Tables("NNRINNOVI").Rows.Count = 1 AndAlso dsRinnovi.Tables("NNRINNOVI").Rows(0).RowState = DataRowState.Added Then
                                     bWasWorking = True
                                     NTSFormClearDataBinding(Me)
                                 End If
