@@ -28,6 +28,7 @@ Partial Public Class FRMCSGSCO
       ' The body line is saved first, so the readings screen works on a persisted article and
       ' serial number. If that save fails, nothing is opened.
       If Not CorpoSalva() Then Exit Sub
+      If grvRighe.NTSGetCurrentDataRow() Is Nothing Then Exit Sub
 
       ' se non ho indicato un articolo
       If NTSCStr(grvRighe.NTSGetCurrentDataRow().Item("nnr_codart")).Trim = "" Then
