@@ -570,7 +570,7 @@ Partial Class FRMMGGSAD_F
         '
         'edAd_scacli
         '
-        Me.edAd_scacli.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAd_scacli.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_scacli.EditValue = "0"
         Me.edAd_scacli.Location = New System.Drawing.Point(169, 5)
         Me.edAd_scacli.Name = "edAd_scacli"
