@@ -546,7 +546,7 @@ Public Class CLECRCRAC
                     ' times are cleared.
                     e.Row("ca_status") = "E"
                     e.Row("ca_dataprev") = DBNull.Value
-                    e.Row("ca_oraprev") = 0
+                    e.Row("xx_oraprev") = 0
                     e.Row("xx_temppr") = 0
 
                     If CLN__STD.NTSCStr(e.Row("ca_dataes")) = "" Then
@@ -1223,8 +1223,10 @@ Public Class CLECRCRAC
             If strNomeTabella <> "CRACT" Then
                 ' This runs even when validation or saving fails, so the card always returns to
                 ' the strNomeTabella naming that the column handlers and the next save expect. It
-                ' renames from "CRACT" because the rename above has already taken place.
-                CLN__STD.CambiaPrefissoCampiDatatable(dsShared.Tables("CRACT"), "CRACT", strNomeTabella, "ca_", "ca_")
+                ' renames from "CRACT" only when the rename above has already taken place.
+                If dsShared.Tables.Contains("CRACT") Then
+                    CLN__STD.CambiaPrefissoCampiDatatable(dsShared.Tables("CRACT"), "CRACT", strNomeTabella, "ca_", "ca_")
+                End If
             End If
         End Try
 
@@ -1260,7 +1262,11 @@ Public Class CLECRCRAC
                     '*** Annullamento attività
                     strEmail = ""
                     For i As Integer = 0 To dsShared.Tables("CRACTOPP").Rows.Count - 1
-                        TrovaEmailDaOperat(CLN__STD.NTSCStr(dsShared.Tables("CRACTOPP").Rows(i).Item("cap_opcrmincpr")), strEmail)
+                        If dsShared.Tables("CRACTOPP").Rows(i).RowState = DataRowState.Deleted Then
+                            TrovaEmailDaOperat(CLN__STD.NTSCStr(dsShared.Tables("CRACTOPP").Rows(i).Item("cap_opcrmincpr", DataRowVersion.Original)), strEmail)
+                        Else
+                            TrovaEmailDaOperat(CLN__STD.NTSCStr(dsShared.Tables("CRACTOPP").Rows(i).Item("cap_opcrmincpr")), strEmail)
+                        End If
                     Next
 
                     If strEmail <> "" Then
