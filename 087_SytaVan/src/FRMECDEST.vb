@@ -160,7 +160,7 @@ Partial Public Class FRMECDEST
 
             ' The range check runs before any reload, so a rejected range leaves the grid showing
             ' the previous results.
-            If NTSCDate(edAData.Text) <= NTSCDate(edDaData.Text) Then
+            If NTSCDate(edAData.Text) < NTSCDate(edDaData.Text) Then
                 oApp.MsgBoxInfo(oApp.Tr(Me, 130414213935894589, "Il valore del filtro 'A data' non può essere minore del valore 'Da data'."))
                 Exit Sub
             End If
