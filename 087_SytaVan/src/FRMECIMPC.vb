@@ -159,9 +159,9 @@ Public Class FRMECIMPC
     End Sub
     Public Overridable Sub cmdCerca_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCerca.Click
         Try
-            ' Equal dates are refused as well, so only an A date later than the Da date starts a
+            ' Equal dates are accepted, so an A date equal to or later than the Da date starts a
             ' search.
-            If NTSCDate(edAData.Text) <= NTSCDate(edDaData.Text) Then
+            If NTSCDate(edAData.Text) < NTSCDate(edDaData.Text) Then
                 Call oApp.MsgBoxInfo(oApp.Tr(Me, 130414213935894589, "Il valore del filtro 'A data' non può essere minore del valore 'Da data'."))
             Else
                 Call CaricaDatiFiltratiPerTipoDato()
