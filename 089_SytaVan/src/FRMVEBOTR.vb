@@ -252,6 +252,7 @@ Public Class FRMVEBOTR
                 tlbZoom.Enabled = False
             Else
                 Me.Close()
+                Exit Sub
             End If
 
             oCleBotr.OpzioniPerDitta()
