@@ -501,7 +501,7 @@ Public Class CLEVEBOTR
    ''' </example>
    Public Overridable Function CheckEsistenzaOpzioni() As Integer
       Try
-         Call CheckEsistenzaOpzioni("")
+         Return CheckEsistenzaOpzioni("")
       Catch ex As Exception
          If CLN__STD.GestErrorCallThrow = True Then
             Throw New SytaVan.NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
