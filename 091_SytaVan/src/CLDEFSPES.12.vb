@@ -49,6 +49,7 @@ Partial Public Class CLDEFSPES
         Dim dtScaden As New DataTable
         Dim strSelect As String = ""
         Dim bDatiVariati As Boolean
+        Dim nUltimaRiga As Integer = -1
 
         Try
 
@@ -103,13 +104,13 @@ Partial Public Class CLDEFSPES
                     dtScaden.Clear()
                     dtScaden.Dispose()
                     bDatiVariati = False
-                    If i > 0 Then
+                    If nUltimaRiga >= 0 Then
                         ' A row is merged when its registration date, number and xx_ftfig all
-                        ' match the previous extracted row. Its amounts are then added to the last
-                        ' SPRIGHE row instead of opening a new one.
-                        bDatiVariati = NTSCDate(dtE.Rows(i - 1).Item("mi_datreg")) = NTSCDate(dtE.Rows(i).Item("mi_datreg")) And _
-                                       NTSCInt(dtE.Rows(i - 1).Item("mi_numreg")) = NTSCInt(dtE.Rows(i).Item("mi_numreg")) And _
-                                       NTSCStr(dtE.Rows(i - 1).Item("xx_ftfig")) = NTSCStr(dtE.Rows(i).Item("xx_ftfig"))
+                        ' match the previous extracted row that was not skipped. Its amounts are
+                        ' then added to the last SPRIGHE row instead of opening a new one.
+                        bDatiVariati = NTSCDate(dtE.Rows(nUltimaRiga).Item("mi_datreg")) = NTSCDate(dtE.Rows(i).Item("mi_datreg")) And _
+                                       NTSCInt(dtE.Rows(nUltimaRiga).Item("mi_numreg")) = NTSCInt(dtE.Rows(i).Item("mi_numreg")) And _
+                                       NTSCStr(dtE.Rows(nUltimaRiga).Item("xx_ftfig")) = NTSCStr(dtE.Rows(i).Item("xx_ftfig"))
                     End If
                     If bDatiVariati Then
                         rdTemp = ds.Tables("SPRIGHE").Rows(ds.Tables("SPRIGHE").Rows.Count - 1)
@@ -292,6 +293,7 @@ Partial Public Class CLDEFSPES
                     ' in the threshold loop therefore marks rows, and they are removed at the
                     ' final AcceptChanges.
                     ds.Tables("SPRIGHE").AcceptChanges()
+                    nUltimaRiga = i
                 End If
             Next
             ' The threshold is checked after merging, so it applies to the total of each
