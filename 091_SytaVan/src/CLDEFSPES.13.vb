@@ -184,8 +184,12 @@ Partial Public Class CLDEFSPES
                        And NTSCInt(dtEstrazione.Rows(lRow - 1).Item("mi_numreg")) = NTSCInt(dtEstrazione.Rows(lRow).Item("mi_numreg")) _
                        And NTSCStr(dtEstrazione.Rows(lRow - 1).Item("xx_ftfig")) = NTSCStr(dtEstrazione.Rows(lRow).Item("xx_ftfig")) Then
                         With ds.Tables("SPRIGHE").Rows(ds.Tables("SPRIGHE").Rows.Count - 1)
-                            .Item("sp_imponibatt") = NTSCDec(.Item("sp_imponibatt")) + NTSCDec(dtEstrazione.Rows(lRow).Item("mi_imponib"))
-                            .Item("sp_impostaatt") = NTSCDec(.Item("sp_impostaatt")) + NTSCDec(dtEstrazione.Rows(lRow).Item("mi_importo"))
+                            If NTSCStr(dtEstrazione.Rows(lRow).Item("tb_tdociva")) = "4" Then
+                                .Item("sp_imponibatt") = NTSCDec(.Item("sp_imponibatt")) + NTSCDec(dtEstrazione.Rows(lRow).Item("mi_imponib")) + NTSCDec(dtEstrazione.Rows(lRow).Item("mi_importo"))
+                            Else
+                                .Item("sp_imponibatt") = NTSCDec(.Item("sp_imponibatt")) + NTSCDec(dtEstrazione.Rows(lRow).Item("mi_imponib"))
+                                .Item("sp_impostaatt") = NTSCDec(.Item("sp_impostaatt")) + NTSCDec(dtEstrazione.Rows(lRow).Item("mi_importo"))
+                            End If
                         End With
                         ' Skips building a row but still reaches AcceptChanges.
                         GoTo nextidx
