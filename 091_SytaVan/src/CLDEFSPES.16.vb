@@ -33,6 +33,7 @@ Partial Public Class CLDEFSPES
                                 ByRef ds As DataSet) As Boolean
 
         Dim index As Integer = 0
+        Dim nPrec As Integer = -1
         Dim dttMovimenti As New DataTable
         Dim dttVerifica As New DataTable
         Dim rowNew As DataRow
@@ -80,10 +81,10 @@ Partial Public Class CLDEFSPES
                 Select Case nUsa
                     ' SPE yy
                     Case 0
-                        strFiltro = strFiltro & " AND tabciva.tb_tipiva NOT IN (4, 8)"
+                        strQuery = strQuery & " AND tabciva.tb_tipiva NOT IN (4, 8)"
                         ' CER
                     Case 1
-                        strFiltro = strFiltro & " AND (tabciva.tb_estrdat2 IS NULL OR tabciva.tb_estrdat2 <> '6')"
+                        strQuery = strQuery & " AND (tabciva.tb_estrdat2 IS NULL OR tabciva.tb_estrdat2 <> '6')"
                 End Select
             End If
 
@@ -135,10 +136,10 @@ Partial Public Class CLDEFSPES
                     ' Verifico se si tratta dello stesso documento
                     ' (ad esempio registrazione IVA DIFFERITA): in tal caso
                     ' sommo gli importi sul record precedente
-                    If index > 0 AndAlso _
-                        (NTSCDate(dttMovimenti.Rows(index - 1).Item("mi_datreg")) = NTSCDate(dttMovimenti.Rows(index).Item("mi_datreg")) And _
-                        NTSCInt(dttMovimenti.Rows(index - 1).Item("mi_numreg")) = NTSCInt(dttMovimenti.Rows(index).Item("mi_numreg")) And _
-                        NTSCStr(dttMovimenti.Rows(index - 1).Item("xx_ftfig")) = NTSCStr(dttMovimenti.Rows(index).Item("xx_ftfig"))) Then
+                    If nPrec >= 0 AndAlso _
+                        (NTSCDate(dttMovimenti.Rows(nPrec).Item("mi_datreg")) = NTSCDate(dttMovimenti.Rows(index).Item("mi_datreg")) And _
+                        NTSCInt(dttMovimenti.Rows(nPrec).Item("mi_numreg")) = NTSCInt(dttMovimenti.Rows(index).Item("mi_numreg")) And _
+                        NTSCStr(dttMovimenti.Rows(nPrec).Item("xx_ftfig")) = NTSCStr(dttMovimenti.Rows(index).Item("xx_ftfig"))) Then
 
                         ' Aggiorno il record indietro con i dati del record in analisi
                         With ds.Tables("SPRIGHE").Rows(ds.Tables("SPRIGHE").Rows.Count - 1)
@@ -346,6 +347,7 @@ Partial Public Class CLDEFSPES
 nextrecord:
                 ' Sets each new or merged row to Unchanged as it is built.
                 ds.Tables("SPRIGHE").AcceptChanges()
+                nPrec = index
 
             Next index
 
@@ -535,7 +537,7 @@ nextrecord:
         Try
 
             ' Forwards to the overload that takes one more Boolean, passing False for it.
-            SelezionaDati(strDitta, bSelPeriodo, nAnno, nMese, bQuadroFA, bQuadroSA, bQuadroBL, bQuadroFE, bQuadroFR, _
+            Return SelezionaDati(strDitta, bSelPeriodo, nAnno, nMese, bQuadroFA, bQuadroSA, bQuadroBL, bQuadroFE, bQuadroFR, _
                           bQuadroNE, bQuadroNR, bQuadroDF, bQuadroFN, bQuadroSE, False, ds)
 
         Catch ex As Exception
