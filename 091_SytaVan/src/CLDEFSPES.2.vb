@@ -58,7 +58,7 @@ Partial Public Class CLDEFSPES
                               " AND (an_codnscol IS NULL OR an_codnscol <> 'EORI')" & _
                               " AND ((mi_tregiva = 'A')" & _
                                    " OR (mi_tregiva = 'V' AND tabcauc.tb_tipreg2 = ' ')" & _
-                                   " OR (mi_tregiva = 'C' AND (an_pariva IS NOT NULL OR an_pariva <> '0')))" & _
+                                   " OR (mi_tregiva = 'C' AND (an_pariva IS NOT NULL AND an_pariva <> '0')))" & _
                                " AND tabcauc.tb_tdociva IN ('1', '2', '3')"
             Select Case nUsa
                 Case 0      'DIAL
