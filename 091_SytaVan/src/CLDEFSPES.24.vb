@@ -190,8 +190,8 @@ Partial Public Class CLDEFSPES
                     " WHERE moviva.codditt = " & CStrSQL(strDitta) & _
                       " AND YEAR(mi_datreg) = " & nAnno & _
                       " AND (mi_tregiva = 'A' OR (mi_tregiva = 'V' AND tb_tipreg2 = ' ') OR mi_tregiva = 'C') AND mi_tipoivaed <> 'P'" & _
-                      " AND CAST(mi_datreg AS varchar(10)) + CAST(mi_numreg AS varchar(10)) NOT IN" & _
-                            " (SELECT CAST(sp_datregpn AS varchar(10)) + CAST(sp_numregpn AS varchar(10)) FROM sprighe" & _
+                      " AND CONVERT(varchar(8), mi_datreg, 112) + CAST(mi_numreg AS varchar(10)) NOT IN" & _
+                            " (SELECT CONVERT(varchar(8), sp_datregpn, 112) + CAST(sp_numregpn AS varchar(10)) FROM sprighe" & _
                               " WHERE codditt = " & CStrSQL(strDitta) & _
                                 " AND sp_idelab = " & lIdelab & _
                                 " AND sp_datregpn IS NOT NULL)" & _
