@@ -240,7 +240,7 @@ Partial Public Class CLDEFSPES
             ' The rollback runs only when a transaction is open, because the failure may come
             ' before ApriTrans.
             If IsInTrans Then AnnullaTrans()
-            If oCn.State = ConnectionState.Open Then oCn.Close()
+            If oCn IsNot Nothing AndAlso oCn.State = ConnectionState.Open Then oCn.Close()
 
             Throw New NTSException(CLN__STD.GestError(Err, Me, miSql, oApp.InfoError))
         End Try
