@@ -28,9 +28,9 @@ Partial Public Class CLDEFSPES
             ' registrations before 24/02/2014.
             strWhereAgg = " AND tb_tdociva IN ('1', '2', '3') AND ((mi_tregiva = 'V' AND tb_tipreg2 = ' ') OR (mi_tregiva = 'A')) " & _
                           "AND (" & _
-                          "((an_tpsogiva IN ('E', 'D', 'I') AND tabstat.tb_codnaz = 'S' AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL')) OR ((an_nazion1 IS NOT NULL OR an_nazion1 <> '') AND an_nazion2 = 'BLX')) " & _
+                          "((an_tpsogiva IN ('E', 'D', 'I') AND tabstat.tb_codnaz = 'S' AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL')) OR ((an_nazion1 IS NOT NULL AND an_nazion1 <> '') AND an_nazion2 = 'BLX')) " & _
                           "OR " & _
-                          "(anagra.an_tpsogiva = 'R' AND tabstat.tb_codnaz = 'S' AND moviva.mi_datreg3 < " & CLN__STD.CDataSQL(CLN__STD.IntSetDate("24/02/2014")) & ") AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL') OR ((an_nazion1 IS NOT NULL OR an_nazion1 <> '') AND an_nazion2 = 'BLX')" & _
+                          "(anagra.an_tpsogiva = 'R' AND tabstat.tb_codnaz = 'S' AND moviva.mi_datreg3 < " & CLN__STD.CDataSQL(CLN__STD.IntSetDate("24/02/2014")) & ") AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL') OR ((an_nazion1 IS NOT NULL AND an_nazion1 <> '') AND an_nazion2 = 'BLX')" & _
                           ")"
 
             ' 1 to 12 select one month and 13 to 16 select quarters 1 to 4. Any other value,
@@ -68,11 +68,11 @@ Partial Public Class CLDEFSPES
                 ' second branch is dated on that column.
                 vettstr(4) = " AND tb_tdociva IN ('1', '2', '3') AND ((mi_tregiva = 'V' AND tb_tipreg2 = ' ') OR (mi_tregiva = 'A')) " & _
                           "AND (" & _
-                          "((an_tpsogiva IN ('E', 'D', 'I') AND tabstat.tb_codnaz = 'S' AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL')) OR ((an_nazion1 IS NOT NULL OR an_nazion1 <> '') AND an_nazion2 = 'BLX')) " & _
+                          "((an_tpsogiva IN ('E', 'D', 'I') AND tabstat.tb_codnaz = 'S' AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL')) OR ((an_nazion1 IS NOT NULL AND an_nazion1 <> '') AND an_nazion2 = 'BLX')) " & _
                           "OR " & _
                           "(anagra.an_tpsogiva = 'R' AND tabstat.tb_codnaz = 'S' AND mi_datreg < "
                 vettstr(5) = CLN__STD.CDataSQL(CLN__STD.IntSetDate("24/02/2014"))
-                vettstr(6) = ") AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL') OR ((an_nazion1 IS NOT NULL OR an_nazion1 <> '') AND an_nazion2 = 'BLX')" & _
+                vettstr(6) = ") AND (an_codnscol IS NULL OR an_codnscol <> 'PRBL') OR ((an_nazion1 IS NOT NULL AND an_nazion1 <> '') AND an_nazion2 = 'BLX')" & _
                           ")"
 
                 strSQL = vettstr(0) & vettstr(1) & vettstr(2) & vettstr(3) & vettstr(4) & vettstr(5) & vettstr(6)
