@@ -131,11 +131,11 @@ Partial Public Class CLDEFSPES
 			For nLoop = 0 To dtbSpesometro.Rows.Count - 1
 				If nLoop > 0 Then
 					' A "C" row with the same date and number as the previous row gets no row of
-					' its own. Its imponib plus importo replaces, rather than adds to,
+					' its own. Its imponib plus importo is added to
 					' sp_imponibatt of the last row written.
 					If CLN__STD.NTSCDate(dtbSpesometro.Rows(nLoop - 1).Item("mi_datreg")) = CLN__STD.NTSCDate(dtbSpesometro.Rows(nLoop).Item("mi_datreg")) And CLN__STD.NTSCInt(dtbSpesometro.Rows(nLoop - 1).Item("mi_numreg")) = CLN__STD.NTSCInt(dtbSpesometro.Rows(nLoop).Item("mi_numreg")) And CLN__STD.NTSCStr(dtbSpesometro.Rows(nLoop).Item("mi_tregiva")) = "C" Then
 						With ds.Tables("SPRIGHE").Rows(ds.Tables("SPRIGHE").Rows.Count - 1)
-							.Item("sp_imponibatt") = CLN__STD.NTSCDec(dtbSpesometro.Rows(nLoop).Item("mi_imponib")) + CLN__STD.NTSCDec(dtbSpesometro.Rows(nLoop).Item("mi_importo"))
+							.Item("sp_imponibatt") = CLN__STD.NTSCDec(.Item("sp_imponibatt")) + CLN__STD.NTSCDec(dtbSpesometro.Rows(nLoop).Item("mi_imponib")) + CLN__STD.NTSCDec(dtbSpesometro.Rows(nLoop).Item("mi_importo"))
 						End With
 						' Skips numbering and row creation, so lProgr is not advanced for merged
 						' rows.
