@@ -22,7 +22,7 @@ Partial Public Class CLDEFSPES
 
         Try
             sStmt = " AND an_tpsogiva IN ('N', 'L') AND (tabstat.tb_codnaz IS NULL OR tabstat.tb_codnaz <> 'S') AND (an_codnscol IS NULL OR an_codnscol <> 'EORI')" _
-                & " AND (mi_tregiva = 'V' AND tabcauc.tb_tipreg2 = ' ' OR (mi_tregiva = 'C' AND (an_pariva IS NOT NULL OR an_pariva <> '0')))" _
+                & " AND (mi_tregiva = 'V' AND tabcauc.tb_tipreg2 = ' ' OR (mi_tregiva = 'C' AND (an_pariva IS NOT NULL AND an_pariva <> '0')))" _
                 & " AND tabcauc.tb_tdociva = '1'"
 
             ' Values of nUsa other than 0 and 1 add no VAT-code filter.
