@@ -187,7 +187,7 @@ Partial Public Class CLDEFSPES
                     ' A blank company VAT number or tax code never counts as a match, so a
                     ' self-invoice is flagged only on a real equality.
                     If (CLN__STD.NTSCStr(.Item("sp_pariva")) = strPartitaIvaAzienda And strPartitaIvaAzienda.Trim <> "") _
-                    Or (CLN__STD.NTSCStr(.Item("sp_codfis")) = strCodiceFiscaleAzienda And strCodiceFiscaleAzienda.Trim <> "") Then
+                    Or (CLN__STD.NTSCStr(dtb1.Rows(ix)("an_codfis")) = strCodiceFiscaleAzienda And strCodiceFiscaleAzienda.Trim <> "") Then
                         .Item("sp_autfatt") = "S"
                     End If
                     ' These are the first line's amounts; further lines of the same registration
