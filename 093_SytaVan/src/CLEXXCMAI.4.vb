@@ -441,6 +441,7 @@ Partial Public Class CLEXXCMAI
                     End If
                 Else
                     For i = 0 To arrRicerca.Length - 1
+                        If arrRicerca(i).Trim = "" Then Continue For
                         If sbFiltro.Length <> 0 Then sbFiltro.Append(" OR ")
                         sbFiltro.Append("xx_testo LIKE " & CStrSQL("*" & arrRicerca(i) & "*"))
 
