@@ -54,7 +54,7 @@ Partial Public Class CLEXXCMAI
         Try
             strOperatoreEntry = strDittaCorrente
             If strDittaCorrente = "" Then strDittaCorrente = oApp.Ditta
-            IstanziaGmai(strEmail)
+            If Not IstanziaGmai(strEmail) Then Return False
             'Attivazione log lato Client-Server
             If oCleGmai.bLogClientServer Then
                 ' Log name ends with a timestamp such as 20240305_091502, formatted as year,
@@ -186,23 +186,23 @@ Partial Public Class CLEXXCMAI
             ' any folders already created stay in place.
             If Not oCldCmai.VerificaEsistenzaCartelle(strDitta, strEmail, dttCartella, "Bozze") Then Return False
             If dttCartella.Rows.Count = 0 Then
-                If Not oCldCmai.CreaCartelle(strDittaCorrente, strEmail, "Bozze") Then Return False
+                If Not oCldCmai.CreaCartelle(strDitta, strEmail, "Bozze") Then Return False
             End If
             If Not oCldCmai.VerificaEsistenzaCartelle(strDitta, strEmail, dttCartella, "Posta in arrivo") Then Return False
             If dttCartella.Rows.Count = 0 Then
-                If Not oCldCmai.CreaCartelle(strDittaCorrente, strEmail, "Posta in arrivo") Then Return False
+                If Not oCldCmai.CreaCartelle(strDitta, strEmail, "Posta in arrivo") Then Return False
             End If
             If Not oCldCmai.VerificaEsistenzaCartelle(strDitta, strEmail, dttCartella, "Posta inviata") Then Return False
             If dttCartella.Rows.Count = 0 Then
-                If Not oCldCmai.CreaCartelle(strDittaCorrente, strEmail, "Posta inviata") Then Return False
+                If Not oCldCmai.CreaCartelle(strDitta, strEmail, "Posta inviata") Then Return False
             End If
             If Not oCldCmai.VerificaEsistenzaCartelle(strDitta, strEmail, dttCartella, "Cestino") Then Return False
             If dttCartella.Rows.Count = 0 Then
-                If Not oCldCmai.CreaCartelle(strDittaCorrente, strEmail, "Cestino") Then Return False
+                If Not oCldCmai.CreaCartelle(strDitta, strEmail, "Cestino") Then Return False
             End If
             If Not oCldCmai.VerificaEsistenzaCartelle(strDitta, strEmail, dttCartella, "Posta in uscita") Then Return False
             If dttCartella.Rows.Count = 0 Then
-                If Not oCldCmai.CreaCartelle(strDittaCorrente, strEmail, "Posta in uscita") Then Return False
+                If Not oCldCmai.CreaCartelle(strDitta, strEmail, "Posta in uscita") Then Return False
             End If
 
             bRet = True
@@ -250,7 +250,7 @@ Partial Public Class CLEXXCMAI
                 Return False
             End If
 
-            IstanziaGmai(strEmail)
+            If Not IstanziaGmai(strEmail) Then Return False
 
             ' Set the folder before Scarica so only that folder is synchronised.
             oCleGmai.strImapFolderSinc = strFolder
