@@ -38,22 +38,24 @@ Partial Public Class CLEXXCMAI
 
 						Try
 
-							' Modified base64 has no padding and a single "=" is appended, so only
-							' runs whose length leaves a remainder of 3 decode. Any run that fails
-							' to decode is replaced by an empty string.
-							bytB64 = Convert.FromBase64String(strB64 & "=")
-							' A leading zero byte means UTF-16 big-endian text with zero high
-							' bytes, so only the odd-index bytes are kept. For example, "AOA" plus
-							' "=" gives 00 E0, which becomes E0. Only the first byte is tested,
-							' but the whole run is halved.
-							If bytB64(0) = 0 Then
+							' Modified base64 has no padding, so "=" is appended up to a multiple
+							' of four characters. Any run that fails to decode is replaced by an
+							' empty string.
+							bytB64 = Convert.FromBase64String(strB64.PadRight(strB64.Length + (4 - strB64.Length Mod 4) Mod 4, "="c))
+							' When every high byte is zero the UTF-16 big-endian text is Latin-1,
+							' so only the odd-index bytes are kept. For example, "AOA" plus
+							' "=" gives 00 E0, which becomes E0. Otherwise the run is decoded
+							' as UTF-16 big-endian.
+							If SoloByteAltiZero(bytB64) Then
 								Dim bytTmp(NTSCInt(bytB64.Length / 2) - 1) As Byte
 								For i As Integer = 1 To bytB64.Length - 1 Step 2
 									bytTmp(NTSCInt(Math.Floor(i / 2))) = bytB64(i)
 								Next
 								bytB64 = bytTmp
+								strConv = Encoding.UTF7.GetString(bytB64)
+							Else
+								strConv = Encoding.BigEndianUnicode.GetString(bytB64)
 							End If
-							strConv = Encoding.UTF7.GetString(bytB64)
 						Catch ex As Exception
 							strConv = ""
 						End Try
@@ -94,6 +96,13 @@ Partial Public Class CLEXXCMAI
 		' done so far.
 		Return strTesto
 
+	End Function
+
+	Private Function SoloByteAltiZero(ByVal bytDati As Byte()) As Boolean
+		For i As Integer = 0 To bytDati.Length - 1 Step 2
+			If bytDati(i) <> 0 Then Return False
+		Next
+		Return True
 	End Function
 
 	Public Overridable Function ListaCartelle(ByVal strEmail As String, ByVal lLivello As Integer, ByRef dttOut As DataTable, ByVal strDittaInUso As String, ByVal strCartella As String) As Boolean
@@ -357,6 +366,7 @@ Partial Public Class CLEXXCMAI
 		Dim strImageFileNot As String
 		Dim strDirDest As String
 		Dim strImageFilePresent As String
+		Dim strImageFileOrig As String
 
 		Try
 
@@ -376,6 +386,7 @@ Partial Public Class CLEXXCMAI
 				' and the error path is taken.
 				intI = strImageFilePresent.IndexOfAny(New Char() {Chr(34), " "c})
 				strImageFilePresent = strImageFileNot.Substring(intJ + 12, intI).Trim(Chr(34))
+				strImageFileOrig = strImageFilePresent
 
 				'Se non è nell'unità standard vado a vedere se è raggiungibile direttamente.
 				If strImageFilePresent.Substring(1, 1) <> ":" Then
@@ -428,7 +439,7 @@ Partial Public Class CLEXXCMAI
 				fi.Attributes = FileAttributes.Normal
 
 				'Modifico il percorso sulla mia firma.
-				strFirma = strFirma.Replace(strImageFilePresent, strDirDest + astrImageFile(astrImageFile.Length - 1))
+				strFirma = strFirma.Replace(strImageFileOrig, strDirDest + astrImageFile(astrImageFile.Length - 1))
 
 				strImageFileNot = strImageFileNot.Substring(intI)
 				intJ = strImageFileNot.IndexOf("src=" & Chr(34) & "file://", intJ + 1, StringComparison.CurrentCultureIgnoreCase)
