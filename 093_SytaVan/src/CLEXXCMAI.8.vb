@@ -65,9 +65,9 @@ Partial Public Class CLEXXCMAI
 
             oCleGmai.Scarica(strEmail)
 
-            ' Poll until the engine finishes, relaying its status every 5 ms. Each error queue is
+            ' Poll until the engine finishes and its queues are empty, relaying its status every 5 ms. Each error queue is
             ' drained from the front, so messages reach the client in the order they were raised.
-            Do While oCleGmai.bInElaborazione
+            Do While oCleGmai.bInElaborazione OrElse oCleGmai.oException.Count <> 0 OrElse oCleGmai.strErrorMsgBox.Count <> 0
                 Thread.Sleep(5)
                 ThrowRemoteEvent(New NTSEventArgs("LABELSTATO", oCleGmai.strStatus))
                 While oCleGmai.oException.Count <> 0
@@ -137,7 +137,7 @@ Partial Public Class CLEXXCMAI
                 If NTSCStr(.Item("xx_fontdim")) = " " Then .Item("xx_fontdim") = oCldCmai.GetSettingBus("BSXXCMAI", "OPZIONI", ".", "DefaultDimensioneFont", "2", " ", "2")
                 If NTSCStr(.Item("xx_letta")) = " " Then .Item("xx_letta") = oCldCmai.GetSettingBus("BSXXCMAI", "OPZIONI", ".", "DefaultAnteprimaLetta", "-1", " ", "-1")
                 If NTSCStr(.Item("xx_word")) = " " Then .Item("xx_word") = oCldCmai.GetSettingBus("BSXXCMAI", "OPZIONI", ".", "UsaWinwordNewMail", "-1", " ", "-1")
-                If NTSCStr(.Item("xx_eventi")) = " " Then .Item("xx_eventi") = oCldCmai.GetSettingBus("BSEMWMAI", "OPZIONIUT", ".", "InvioAutomaticoAvvisiEventi", " ", ".", " ")
+                If NTSCStr(.Item("xx_eventi")) = " " Then .Item("xx_eventi") = oCldCmai.GetSettingBus("BSEMWMAI", "OPZIONI", ".", "InvioAutomaticoAvvisiEventi", " ", ".", " ")
             End With
 
             dttOpzi = dttOut
