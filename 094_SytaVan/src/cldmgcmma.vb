@@ -364,6 +364,7 @@ Public Class CLDMGCMMA
             Return True
 
         Catch Err As Exception
+            If cn IsNot Nothing Then cn.Close()
             Throw New NTSException(GestError(Err, Me, sSQL, oApp.InfoError, "", False))
         End Try
 
@@ -436,6 +437,7 @@ Public Class CLDMGCMMA
                         For Each oRowDM As DataRow In tb.Rows
                             If Not ScriviPriana2DaTestmag(NTSCStr(strDitta), NTSCStr(oRowDM.Item("tm_tipork").ToString), _
                             NTSCInt(oRowDM.Item("tm_anno")), NTSCStr(oRowDM.Item("tm_serie").ToString), NTSCInt(oRowDM.Item("tm_numdoc")), NTSCStr(oRowDM.Item("tm_datdoc")), cn, lID, False) Then
+                                cn.Close()
                                 Return False
                             End If
                         Next
@@ -581,6 +583,7 @@ Public Class CLDMGCMMA
             Return True
 
         Catch Err As Exception
+            If cn IsNot Nothing Then cn.Close()
             Throw New NTSException(GestError(Err, Me, sSQL, oApp.InfoError, "", False))
         Finally
             ' Errors from the release are swallowed, so they cannot replace an exception already
