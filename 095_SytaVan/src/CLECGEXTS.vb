@@ -273,6 +273,8 @@ Public Class CLECGEXTS
                     nNumeroBuoneRigheIva = 0
                     nNumeroBuoneRigheConto = 0
                     nNumeroRigheTot = 0
+                    lConto1 = 0
+                    lConto2 = 0
                     ' The layout follows the first row's register type. A blank type pre-fills the
                     ' VAT, total and account blocks and leaves the 80 movement lines to the loop.
                     ' Any other type pre-fills the 80 movement lines and leaves the VAT and
@@ -335,9 +337,8 @@ Public Class CLECGEXTS
                                 Else
                                     strRigaTot = strRigaTot & "D"
                                 End If
-                                ' RitornaImporto leaves dImportoLordo non-negative from here on,
-                                ' so both lines carry the absolute amount.
-                                strRigaTot = strRigaTot & Right(New String("0", 11) & RitornaImporto(dImportoLordo), 11)
+                                ' Both lines carry the absolute amount, signed as dImportoLordo.
+                                strRigaTot = strRigaTot & Right(New String("0", 11) & RitornaImporto(NTSCDec(dImportoLordo)), 11)
 
                                 If (dImportoLordo >= 0) Then
                                     strRigaTot = strRigaTot & "+"
@@ -346,7 +347,7 @@ Public Class CLECGEXTS
                                 End If
                                 strRigaTot = strRigaTot & New String(" ", 18) & New String(" ", 26)
 
-                                strRigaTot = strRigaTot & Right(New String("0", 7) & lContoCassaTSIncPagDaTestmag, 7) & strDareAvere & Right(New String("0", 11) & RitornaImporto(dImportoLordo), 11)
+                                strRigaTot = strRigaTot & Right(New String("0", 7) & lContoCassaTSIncPagDaTestmag, 7) & strDareAvere & Right(New String("0", 11) & RitornaImporto(NTSCDec(dImportoLordo)), 11)
 
                                 If (dImportoLordo >= 0) Then
                                     strRigaTot = strRigaTot & "+"
@@ -575,7 +576,7 @@ Public Class CLECGEXTS
                         ' PrelevaDatiClienteFornitore.
                         dTotFattura = RitornaImportoIntrastat(NTSCDec(dTotFattura), dttBnRecord)
 
-                        strRigaConsumatoIntra = Right(New String("0", 11) & RitornaImporto(dTotFattura), 11)
+                        strRigaConsumatoIntra = Right(New String("0", 11) & RitornaImporto(NTSCDec(dTotFattura)), 11)
 
                         If (dTotFattura >= 0) Then
                             strRigaConsumatoIntra = strRigaConsumatoIntra & "+"
@@ -601,6 +602,12 @@ Public Class CLECGEXTS
                     End If
                 End If
             Next 'fine lettura registrazione contabile
+            If (strMessaggioLog.Length <> 0) Then
+                oLogSTrm.WriteLine(strMessaggioLog)
+                bLogEsiste = True
+                strMessaggioLog = ""
+                oLogSTrm.Flush()
+            End If
             ' Both writers are closed before the copy, so the support file is complete and no
             ' longer held open.
             oSTrm.Close()
@@ -1297,7 +1304,7 @@ Public Class CLECGEXTS
     End Sub
     ''' <summary>
     ''' Returns the mapped state code right-aligned in 4 characters. When the state has no mapping,
-    ''' it returns 000 and logs a message.
+    ''' it returns 0000 and logs a message.
     ''' </summary>
     Public Overridable Function PrelevaCodiceStato(ByVal dDatreg As DateTime, ByVal lNumreg As Integer, ByVal strStato As String, ByRef strMessage As String) As String
         Dim dttBnRecord As System.Data.DataTable = Nothing
@@ -1307,7 +1314,7 @@ Public Class CLECGEXTS
             dttBnRecord = oCldExts.StatoMappato(strDittaCorrente, strStato)
             If dttBnRecord.Rows.Count = 0 Then
                 strMessage = strMessage & CStr(vbCrLf) & oApp.Tr(Me, 130690058087151640, "La registrazione N. |" & lNumreg & "| del |" & dDatreg.ToString("d") & "| possiede il Codice Stato Estero (|" & strStato & "|) non rimappato. Impostare correttamente la tabella dei 'Valori varianti' relativa al tipo variante 'INTRST' con codice variante = codice stato di Bus e descrizione variante = codice stato da utilizzare nel programma che dovrà importare i dati")
-                strMansStato = New String("0", 3)
+                strMansStato = New String("0", 4)
             Else
                 strMansStato = Right(New String("0", 4) & Trim(NTSCStr(dttBnRecord.Rows(0).Item("vv_desvvar"))), 4)
             End If
@@ -1482,11 +1489,11 @@ Public Class CLECGEXTS
                             strTipoOperazione = strTipoOperazione & Left(NTSCStr(dttBnRecord.Rows(nInRet).Item("tb_ccond")) & New String(" ", 1), 1) 'Ccondh
                             strTipoOperazione = strTipoOperazione & Left(NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_codmpor")) & New String(" ", 1), 1) 'Codmpor
                             strValutaEuro = PrelevaCodiceStato(NTSCDate(dttDettagliPrinot.Rows(0).Item("pn_datreg")), NTSCInt(dttDettagliPrinot.Rows(0).Item("pn_numreg")), NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_paeprov")), strMessaggio)
-                            strTipoOperazione = strTipoOperazione & Left(strValutaEuro & New String(" ", 3), 3) 'Paeprov
+                            strTipoOperazione = strTipoOperazione & Right(New String(" ", 3) & strValutaEuro, 3) 'Paeprov
                             strValutaEuro = PrelevaCodiceStato(NTSCDate(dttDettagliPrinot.Rows(0).Item("pn_datreg")), NTSCInt(dttDettagliPrinot.Rows(0).Item("pn_numreg")), NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_paeorig")), strMessaggio)
-                            strTipoOperazione = strTipoOperazione & Left(strValutaEuro & New String(" ", 3), 3) 'Paeorig
+                            strTipoOperazione = strTipoOperazione & Right(New String(" ", 3) & strValutaEuro, 3) 'Paeorig
                             strValutaEuro = PrelevaCodiceStato(NTSCDate(dttDettagliPrinot.Rows(0).Item("pn_datreg")), NTSCInt(dttDettagliPrinot.Rows(0).Item("pn_numreg")), NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_paedest")), strMessaggio)
-                            strTipoOperazione = strTipoOperazione & Left(strValutaEuro & New String(" ", 3), 3) 'Paedest
+                            strTipoOperazione = strTipoOperazione & Right(New String(" ", 3) & strValutaEuro, 3) 'Paedest
                             strTipoOperazione = strTipoOperazione & Left(NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_prodest")) & New String(" ", 2), 2) 'Prodest
                             strTipoOperazione = strTipoOperazione & Left(NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_proorig")) & New String(" ", 2), 2) 'Proorig
                             ' ik_rettif X or S marks the line negative. Every other value gives +.
@@ -1560,7 +1567,7 @@ Public Class CLECGEXTS
                             strValutaEuro = Replace(NTSCStr(strValutaEuro), ".", "")
                             strTipoOperazione = Left(NTSCStr(strValutaEuro) & New String(" ", 6), 6)
                             strValutaEuro = PrelevaCodiceStato(NTSCDate(dttDettagliPrinot.Rows(0).Item("pn_datreg")), NTSCInt(dttDettagliPrinot.Rows(0).Item("pn_numreg")), NTSCStr(dttBnRecord.Rows(nInRet).Item("ik_paepag")), strMessaggio)
-                            strTipoOperazione = strTipoOperazione & Left(strValutaEuro & New String(" ", 3), 3) 'Paepag
+                            strTipoOperazione = strTipoOperazione & Right(New String(" ", 3) & strValutaEuro, 3) 'Paepag
                             strTipoOperazione = strTipoOperazione & RitornaImportoConSegno(NTSCDec(dttBnRecord.Rows(nInRet).Item("ik_importo")), 2, 12) 'importo
                             strTipoOperazione = strTipoOperazione & RitornaImportoConSegno(NTSCDec(dttBnRecord.Rows(nInRet).Item("ik_impval")), 2, 12) 'importo valuta
                             strTipoOperazione = strTipoOperazione & Right(New String("0", 2) & CStr(Day(NTSCDate(dttBnRecord.Rows(nInRet).Item("ik_datfat")))), 2) & Right(New String("0", 2) & CStr(Month(NTSCDate(dttBnRecord.Rows(nInRet).Item("ik_datfat")))), 2) & CStr(Year(NTSCDate(dttBnRecord.Rows(nInRet).Item("ik_datfat")))) 'Datfat
@@ -1673,7 +1680,7 @@ Public Class CLECGEXTS
         Try
 
             If Math.Abs(lDecimali) > 0 Then
-                lImporto = NTSCInt(CDbl(Math.Abs(dValoreRicevuto)) * 10 ^ lDecimali)
+                lImporto = NTSCLng(CDbl(Math.Abs(dValoreRicevuto)) * 10 ^ lDecimali)
             Else
                 lImporto = NTSCInt(Math.Abs(dValoreRicevuto))
             End If
