@@ -168,13 +168,13 @@ Partial Public Class FRMCRCRA2
                     dsCrac.Tables("CRACT").Rows(0).Item("ca_codoppo") = sParams(5)
                     dsCrac.Tables("CRACT").Rows(0).Item("ca_tdanno") = sParams(6)
                     dsCrac.Tables("CRACT").Rows(0).Item("ca_tdserie") = sParams(7)
-                    dsCrac.Tables("CRACT").Rows(0).Item("ca_tdnumord") = sParams(8)
-                    dsCrac.Tables("CRACT").Rows(0).Item("ca_tdvers") = sParams(9)
-                    dsCrac.Tables("CRACT").Rows(0).Item("ca_oggetto") = sParams(10)
+                    If sParams.Length > 8 Then dsCrac.Tables("CRACT").Rows(0).Item("ca_tdnumord") = sParams(8)
+                    If sParams.Length > 9 Then dsCrac.Tables("CRACT").Rows(0).Item("ca_tdvers") = sParams(9)
+                    If sParams.Length > 10 Then dsCrac.Tables("CRACT").Rows(0).Item("ca_oggetto") = sParams(10)
                     ' The parameter is split on ";", so semicolons inside the notes arrive as "§"
                     ' and are restored here.
-                    dsCrac.Tables("CRACT").Rows(0).Item("ca_note") = sParams(11).Replace(CChar("§"), CChar(";"))
-                    bAutosave = CBool(sParams(12))
+                    If sParams.Length > 11 Then dsCrac.Tables("CRACT").Rows(0).Item("ca_note") = sParams(11).Replace(CChar("§"), CChar(";"))
+                    If sParams.Length > 12 Then bAutosave = CBool(sParams(12))
                 End If
 
                 dcCrac.MoveLast()
@@ -261,10 +261,10 @@ Partial Public Class FRMCRCRA2
 
             'Ticket# 2014052110000020 - Inserimento automatico partecipante attività
             If strPartencipante <> "" Then
-                ' Rows.Add() with no arguments appends an empty row. Rows(1) is that row only when
-                ' CRACTOPP held exactly one row before.
+                ' Rows.Add() with no arguments appends an empty row, which is the last row of
+                ' CRACTOPP.
                 dsCrac.Tables("CRACTOPP").Rows.Add() 'Ticket# 2017091310001703
-                dsCrac.Tables("CRACTOPP").Rows(1).Item("cap_opcrmincpr") = strPartencipante
+                dsCrac.Tables("CRACTOPP").Rows(dsCrac.Tables("CRACTOPP").Rows.Count - 1).Item("cap_opcrmincpr") = strPartencipante
             End If
 
             'Ticket# 2014061910000117 - Valorizzazione dell'operatore intestatario (supporto) quando viene generato l'inbound da cdr o mediante interfaccia CRM
