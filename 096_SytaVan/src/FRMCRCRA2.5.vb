@@ -231,7 +231,9 @@ Partial Public Class FRMCRCRA2
                 ' The swatch colour is read from the TABTACO row at e.Index. The list items must
                 ' therefore stay in the same order as the table rows, with row 0 being the entry
                 ' that is drawn bold without a swatch.
-                e.Graphics.FillRectangle(New SolidBrush(TacoColor(NTSCInt(dsTaco.Tables("TABTACO").Rows(e.Index).Item("tb_color")))), rect)
+                Using brSwatch As New SolidBrush(TacoColor(NTSCInt(dsTaco.Tables("TABTACO").Rows(e.Index).Item("tb_color"))))
+                    e.Graphics.FillRectangle(brSwatch, rect)
+                End Using
 
                 ' Use preset font and text color with custom styles
                 Dim slRect As Rectangle = e.Bounds
@@ -239,9 +241,13 @@ Partial Public Class FRMCRCRA2
                 ' which ends at 31.
                 slRect.X = 33
                 slRect.Y = slRect.Y + 2
-                e.Graphics.DrawString(e.Item.ToString(), New Font(cbCa_codtaco.Font, FontStyle.Regular), Brushes.Black, slRect)
+                Using fntItem As New Font(cbCa_codtaco.Font, FontStyle.Regular)
+                    e.Graphics.DrawString(e.Item.ToString(), fntItem, Brushes.Black, slRect)
+                End Using
             Else
-                e.Graphics.DrawString(e.Item.ToString(), New Font(cbCa_codtaco.Font, FontStyle.Bold), Brushes.Black, e.Bounds)
+                Using fntBold As New Font(cbCa_codtaco.Font, FontStyle.Bold)
+                    e.Graphics.DrawString(e.Item.ToString(), fntBold, Brushes.Black, e.Bounds)
+                End Using
             End If
             ' This stops the default painting, which would otherwise draw the item text over the
             ' custom drawing.
