@@ -155,16 +155,16 @@ Partial Public Class FRMCRCRAC
                     ' The opportunity from the list replaces the one set above.
                     dsCrac.Tables("CRACT").Rows(0)("ca_codoppo") = CStr(UltCA_CODCRACT(5))
                     dsCrac.Tables("CRACT").Rows(0)("ca_tdanno") = CStr(UltCA_CODCRACT(6))
-                    dsCrac.Tables("CRACT").Rows(0)("ca_tdserie") = CStr(UltCA_CODCRACT(7))
-                    dsCrac.Tables("CRACT").Rows(0)("ca_tdnumord") = CStr(UltCA_CODCRACT(8))
-                    dsCrac.Tables("CRACT").Rows(0)("ca_tdvers") = CStr(UltCA_CODCRACT(9))
-                    dsCrac.Tables("CRACT").Rows(0)("ca_oggetto") = CStr(UltCA_CODCRACT(10))
+                    If UltCA_CODCRACT.Length > 7 Then dsCrac.Tables("CRACT").Rows(0)("ca_tdserie") = CStr(UltCA_CODCRACT(7))
+                    If UltCA_CODCRACT.Length > 8 Then dsCrac.Tables("CRACT").Rows(0)("ca_tdnumord") = CStr(UltCA_CODCRACT(8))
+                    If UltCA_CODCRACT.Length > 9 Then dsCrac.Tables("CRACT").Rows(0)("ca_tdvers") = CStr(UltCA_CODCRACT(9))
+                    If UltCA_CODCRACT.Length > 10 Then dsCrac.Tables("CRACT").Rows(0)("ca_oggetto") = CStr(UltCA_CODCRACT(10))
                     ' Notes cannot contain the ';' separator, so callers send '§' and it is
                     ' turned back into ';' here.
-                    dsCrac.Tables("CRACT").Rows(0)("ca_note") = CStr(UltCA_CODCRACT(11)).Replace("§"c, ";"c)
+                    If UltCA_CODCRACT.Length > 11 Then dsCrac.Tables("CRACT").Rows(0)("ca_note") = CStr(UltCA_CODCRACT(11)).Replace("§"c, ";"c)
                     ' CType accepts "True"/"False" or numeric text. Any other text throws and
                     ' ends up in the handler below.
-                    bAutosave = CType(UltCA_CODCRACT(12), Boolean)
+                    If UltCA_CODCRACT.Length > 12 Then bAutosave = CType(UltCA_CODCRACT(12), Boolean)
                 End If
 
                 dcCrac.MoveLast()
