@@ -38,6 +38,7 @@ Partial Public Class FRMCGAUTO
             hReport = oMenu.ReportPEInit(oApp.Ditta, Me, "BSCGAUTO", "Reports9", " ", 0, 0, "BSCGSTEF.RPT", False, "Stampa Effetti", False)
 
             If hReport Is Nothing Then
+                oMenu.ResetTblInstId("TTSCADEN2", False, CurrInstID)
                 Exit Sub
             End If
 
