@@ -139,6 +139,8 @@ Partial Public Class FRMRECLIE
             ' default of 8.25 Tahoma.
             If dtFont <> 8.25 Or strFont <> "Tahoma" Then ImpostaFont(Me, strFont, dtFont)
 
+            Return True
+
         Catch ex As Exception
             Dim sKey As String
             sKey = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -580,6 +582,9 @@ Partial Public Class FRMRECLIE
             Dim sKey As String
             sKey = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
+        Finally
+            If Not oFrm Is Nothing Then oFrm.Dispose()
+            oFrm = Nothing
         End Try
 
     End Sub
