@@ -69,8 +69,6 @@ Partial Public Class FRMRECLIE
                 If tmpDs.Tables("DESTDIV").Rows(i).RowState <> DataRowState.Deleted Then
                     If NTSCInt(tmpDs.Tables("DESTDIV").Rows(i).Item("dd_coddest")) > 0 Then
                         dsClie.Tables("DESTDIV").ImportRow(tmpDs.Tables("DESTDIV").Rows(i))
-                    Else
-                        tmpDs.Tables("DESTDIV").Rows(i).Delete()
                     End If
                 End If
             Next
@@ -94,6 +92,12 @@ Partial Public Class FRMRECLIE
 
             Dim strError As String
             strError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+
+        Finally
+
+            If Not oFrmSedeAz Is Nothing Then
+                oFrmSedeAz.Dispose()
+            End If
 
         End Try
 
@@ -191,8 +195,8 @@ Partial Public Class FRMRECLIE
                 Else
                     nConto = NTSCInt(Mid$(oCallParams.strParam, 6))
                     If nConto = 0 Then nConto = NTSCInt(Mid$(oCallParams.strParam, 8))
-                    ' Skips the picker and the reset of bNuovoContoProposto.
-                    GoTo linefrmproposto
+                    ' Unless a new customer is requested, skips the picker and the reset of bNuovoContoProposto.
+                    If Not bNew Then GoTo linefrmproposto
                 End If
 
             End If
