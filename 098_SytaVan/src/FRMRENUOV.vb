@@ -133,7 +133,7 @@ Partial Public Class FRMRENUOV
                 e.Handled = True
             End If
             'Invio su OK in modo da saltare il controllo obbligatorieta sull'altro campo edMastro.
-            If e.KeyCode = Keys.Enter And Not NTSCInt(edProgr.Text) = 0 And edProgr.Text.Length > 6 Then
+            If e.KeyCode = Keys.Enter And Not NTSCInt(edProgr.Text) = 0 And edProgr.Text.Length <= 6 Then
                 ' The click handler still runs every check, so this path cannot confirm an entry
                 ' the button would reject.
                 cmdOk_Click(cmdOk, Nothing)
@@ -348,9 +348,8 @@ Partial Public Class FRMRENUOV
                 oApp.MsgBoxErr(oApp.Tr(Me, 128969755934695942, "Indicare il codice cliente/fornitore"))
                 Exit Sub
             End If
-            ' Values above lContoProgrMoltip are refused, and a value equal to it passes this
-            ' check.
-            If NTSCInt(edProgr.Text) > oCleClie.lContoProgrMoltip Then
+            ' Values equal to or above lContoProgrMoltip are refused.
+            If NTSCInt(edProgr.Text) >= oCleClie.lContoProgrMoltip Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 128969756177045896, "Progressivo cliente/fornitore di lunghezza superiore a quella consentita dal piano dei conti in uso (il numero deve essere inferiore a |" + oCleClie.lContoProgrMoltip.ToString() + "|)"))
                 Exit Sub
             End If
