@@ -381,4 +381,10 @@ Partial Public Class FRMRESTRU
         End Try
 
     End Sub
+
+    Private Sub FRMRESTRU_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        For Each oImg As Image In New Image() {cmdStorico.Image, cmdMovPunti.Image, cmdPremi.Image, cmdSintesi.Image, cmdClie.Image, cmdCalcolaCodFisc.Image, cmdLottiAperti.Image, cmdSelTerm.Image, cmdSelDaLista.Image, cmdRettifica.Image, cmdGenNumComm.Image, cmdSalvaCondPart.Image, cmdEleva.Image, cmdCreaClie.Image}
+            If oImg IsNot Nothing Then oImg.Dispose()
+        Next
+    End Sub
 End Class
