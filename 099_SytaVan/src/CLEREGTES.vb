@@ -409,8 +409,8 @@ Public Class CLEREGTES
 
         Try
             'Verifico che il numero inserito non sia stato usato su righe trattenute in memoria::solo il gpe può inserire e/o modificare tessere
-            drTmp = dsShared.Tables("REFITES").Select("ret_codtes = " & e.ProposedValue.ToString, "", DataViewRowState.OriginalRows)
-            If drTmp.Length > 0 Then
+            drTmp = dsShared.Tables("REFITES").Select("ret_codtes = " & e.ProposedValue.ToString, "", DataViewRowState.OriginalRows Or DataViewRowState.Added)
+            If drTmp.Length > 0 AndAlso Not (drTmp.Length = 1 AndAlso drTmp(0) Is e.Row) Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129471718030542840, "Il codice inserito è già stato utilizzato. Inserire un codice non utilizzato")))
                 ' A change is rejected by putting the current cell value back into ProposedValue
                 ' rather than by throwing. The row keeps its old value and editing continues.
@@ -716,6 +716,7 @@ Public Class CLEREGTES
             If CLN__STD.NTSCInt(e.Row("ret_contogruppo")) = 0 Then
                 ' A group destination needs the group account to be set first.
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130722602354987101, "Prima indicare il conto")))
+                e.ProposedValue = e.Row("ret_destgruppo")
                 Exit Sub
             End If
 
