@@ -365,7 +365,11 @@ Partial Public Class CLEDBAVST
 
                     ' The row value is split pro rata to the loaded quantity. Example: mo_valore
                     ' 500, mo_quant 100, quantity 30 gives 150.
-                    dvaloreNoRicalcoloCon1Man = CLN__STD.ArrDbl((CLN__STD.NTSCDec(.Item("mo_valore")) / CLN__STD.NTSCDec(.Item("mo_quant"))) * dpqDifferenzaTonCarSegno, oCldAvst.TrovaNdec(0))
+                    If CLN__STD.NTSCDec(.Item("mo_quant")) <> 0 Then
+                        dvaloreNoRicalcoloCon1Man = CLN__STD.ArrDbl((CLN__STD.NTSCDec(.Item("mo_valore")) / CLN__STD.NTSCDec(.Item("mo_quant"))) * dpqDifferenzaTonCarSegno, oCldAvst.TrovaNdec(0))
+                    Else
+                        dvaloreNoRicalcoloCon1Man = 0
+                    End If
                     dzzprezzocaricobolla = CLN__STD.NTSCDec(.Item("mo_prezzo"))
                     dpreivabolla = CLN__STD.NTSCDec(.Item("mo_preziva"))
                     dzzprezzocaricobollavalconto = CLN__STD.NTSCDec(.Item("mo_prezvalc"))
