@@ -178,6 +178,7 @@ Partial Public Class CLEDBAVST
                     End If
 
                     'Determino il conto di ricavo/costo da utilizzare
+                    nConcova = 0
                     If oCldAvst.ValCodiceDb(NTSCStr(nControp), strDitta, "TABCOVE", "N", "", dsTabcove, "", "", "") Then
                         If dsTabcove.Rows.Count > 0 Then
                             nConcova = NTSCInt(dsTabcove.Rows(0).Item("tb_concova"))
