@@ -176,7 +176,10 @@ Partial Public Class FRMPMAGCS
         Try
             ' A failed or cancelled save keeps the window open. Exit calls Salva first, and
             ' closing calls it again here.
-            If Not Salva() Then e.Cancel = True
+            If Not Salva() Then
+                e.Cancel = True
+                Exit Sub
+            End If
 
             If (bModifica) Then
                 oCleAvut.Closeing()
