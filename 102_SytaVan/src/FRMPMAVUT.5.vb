@@ -322,8 +322,8 @@ Partial Public Class FRMPMAVUT
 
 
         Try
-            ' The current row is saved before the confirmation. Its result does not stop the save.
-            Call Salva()
+            ' The current row is saved before the confirmation. If it fails, the save stops.
+            If Not Salva() Then Exit Sub
             If oCleAvut.bSeomNuovo Then
                 strConferma = "Si conferma l'inserimento dei dati ?"
             Else
