@@ -308,7 +308,7 @@ Partial Public Class FRMPMINDT
         openFileDialog1.ShowDialog()
 
         If openFileDialog1.FileName <> "" Then
-          edDes.Text = openFileDialog1.FileName
+          edDes.Text = Path.GetDirectoryName(openFileDialog1.FileName)
         Else
           edDes.Text = ""
         End If
