@@ -929,7 +929,7 @@ ProssimoRigo:
                ' leaving only the negative ones.
                For nCage = dttOut.Rows.Count - 1 To 0 Step -1
                    With dttOut.Rows(nCage)
-                       If NTSCInt(.Item("pv_impvmat")) >= 0 Then
+                       If NTSCDec(.Item("pv_impvmat")) >= 0 Then
                            ' Allora la fattura è in regola --> no malus
                            .Delete()
                        End If
@@ -1013,7 +1013,7 @@ ProssimoRigo:
                        With dttScad.Rows(nProvvig)
                            .Item("pv_datscadeff") = NTSCDate(.Item("pv_datscad"))
                            .Item("pv_scflsaldato") = "N"
-                           .Item("pv_dtsaldato") = ""
+                           .Item("pv_dtsaldato") = DBNull.Value
                        End With
                        dttScad.AcceptChanges()
                    Next
@@ -1112,7 +1112,7 @@ ProssimoRigo:
                dttProvvig.AcceptChanges()
 
                aProvvig = dttProvvig.Select("pv_scflsaldato = 'S' AND pv_origine = 'T' AND pv_segno <> 0 AND pv_impvmat = 0 AND pv_provv <> 0  AND pv_flag = 'N' AND pv_tippaga < 3" & _
-                                             IIf(bRbNoChiucli, " AND pv_dtsaldato <= " & CDataSQL(strData), " AND dateadd(d, tabcage.tb_giorni, pv_datscadeff) <= " & CDataSQL(strData)).ToString())
+                                             IIf(bRbNoChiucli, " AND pv_dtsaldato <= " & CDataSQL(strData), "").ToString())
                If aProvvig.Length > 0 Then
 
                    For nProvvig = 0 To aProvvig.Length - 1
@@ -1129,7 +1129,7 @@ ProssimoRigo:
 
                            ' A row matures only while a scadenza with the same rata, amount and
                            ' payment type still exists.
-                           If OpenRecordset(strSQL).Rows.Count > 0 Then
+                           If (bRbNoChiucli OrElse DateAdd(DateInterval.Day, NTSCInt(.Item("tb_giorni")), NTSCDate(.Item("pv_datscadeff"))) <= NTSCDate(strData)) AndAlso OpenRecordset(strSQL).Rows.Count > 0 Then
                                .Item("pv_datmatu") = NTSCDate(strData)
                                .Item("pv_impvmat") = NTSCDec(.Item("pv_provv"))
                            End If
@@ -1152,10 +1152,10 @@ ProssimoRigo:
                    Return True
                End If
 
-               For nProvvig = aProvvig.Length - 1 To 0 Step -1
-                   If NTSCInt(aProvvig(nProvvig).Item("pv_impvmat")) > 0 Then
+               For nProvvig = dttProvvig.Rows.Count - 1 To 0 Step -1
+                   If NTSCDec(dttProvvig.Rows(nProvvig).Item("pv_impvmat")) >= 0 Then
                        ' Allora la fattura è in regola --> no malus
-                       aProvvig(nProvvig).Delete()
+                       dttProvvig.Rows(nProvvig).Delete()
                    End If
                Next
                dttProvvig.AcceptChanges()
