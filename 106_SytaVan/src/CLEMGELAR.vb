@@ -1722,9 +1722,9 @@ CancellaRiga:
                         ' show where the base came from.
                         If NTSCStr(.Item("ar_gesvar")) = "S" And (NTSCStr(.Item("ar_prevar")) = "N" Or NTSCStr(.Item("ar_prevar")) = "1") Then
                             If NTSCStr(ods.Tables("LISTINI").Rows(0)("apx_dtulcar")) = "" Then
-                                strIneaDatabase = strTmp & " prelevato dai progressivi dell'articolo " & NTSCDate(ods.Tables("LISTINI").Rows(0)("apx_codart")).ToShortDateString & ", data ultimo carico: (non presente)"
+                                strIneaDatabase = strTmp & " prelevato dai progressivi dell'articolo " & NTSCStr(ods.Tables("LISTINI").Rows(0)("apx_codart")) & ", data ultimo carico: (non presente)"
                             Else
-                                strIneaDatabase = strTmp & " prelevato dai progressivi dell'articolo " & NTSCDate(ods.Tables("LISTINI").Rows(0)("apx_codart")).ToShortDateString & ", data ultimo carico: " & NTSCDate(ods.Tables("LISTINI").Rows(0)("apx_dtulcar")).ToShortDateString
+                                strIneaDatabase = strTmp & " prelevato dai progressivi dell'articolo " & NTSCStr(ods.Tables("LISTINI").Rows(0)("apx_codart")) & ", data ultimo carico: " & NTSCDate(ods.Tables("LISTINI").Rows(0)("apx_dtulcar")).ToShortDateString
                             End If
                         End If
                     End If
@@ -2200,7 +2200,7 @@ CancellaRiga:
                         dRis = dRis * NTSCDec(stredArrotond)
                     End If
                 Else
-                    dRis = 0
+                    dRis = dPrezzo2
                 End If
             Else
                 oCldElar.GetTabpdon(strDittaCorrente, NTSCStr(ods.Tables("ARTICO").Rows(0)("ar_codpdon")), stredListelab, ods1)
@@ -2290,7 +2290,7 @@ CancellaRiga:
                             dRis = dRis * NTSCDec(stredArrotond)
                         End If
                     Else
-                        dRis = 0
+                        dRis = dPrezzo2
                     End If
                 End If
             End If
