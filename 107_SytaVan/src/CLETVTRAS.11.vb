@@ -121,8 +121,8 @@ Partial Public Class CLETVTRAS
                                 strVettAnagCli = Mid(strx, 10, 2) & Mid(strx, 13, 5)
 
                                 ' Details are stored only the first time a key is seen. A repeated
-                                ' key does not stop the scan, which then runs to the last anacli
-                                ' record.
+                                ' key stops the scan without storing the details again.
+                                If strVettColoday = strVettAnagCli AndAlso dttAnacli.Select("xx_conto = " & NTSCInt(strVettAnagCli)).Length > 0 Then Exit While
                                 If strVettColoday = strVettAnagCli And dttAnacli.Select("xx_conto = " & NTSCInt(strVettAnagCli)).Length = 0 Then
 
                                     dttAnacli.Rows.Add(dttAnacli.NewRow())
@@ -188,6 +188,7 @@ Partial Public Class CLETVTRAS
                             End If
 
                         End While
+                        f3.Close()
 
                         ' After the scan strVettAnagCli holds the key of the last anacli record
                         ' read. It is passed on only if it is numeric and equals the row's key;
@@ -284,8 +285,10 @@ Partial Public Class CLETVTRAS
 
         Finally
 
-            dtsTTmopernp.Clear()
-            dtsTTmopernp.Dispose()
+            If dtsTTmopernp IsNot Nothing Then
+                dtsTTmopernp.Clear()
+                dtsTTmopernp.Dispose()
+            End If
 
         End Try
 
@@ -333,8 +336,10 @@ Partial Public Class CLETVTRAS
 
         Finally
 
-            dtsTTmopernp.Clear()
-            dtsTTmopernp.Dispose()
+            If dtsTTmopernp IsNot Nothing Then
+                dtsTTmopernp.Clear()
+                dtsTTmopernp.Dispose()
+            End If
 
         End Try
 
