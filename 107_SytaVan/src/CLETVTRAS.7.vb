@@ -176,7 +176,7 @@ Partial Public Class CLETVTRAS
             Case 6
               lRigo = lRigo & "|1000000|     |" & Left(NTSCStr(dsRow("an_rating")) & "".PadLeft(5), 5) & "|     |     |     |     |     |     "
 
-            Case 7
+            Case Else
               lRigo = lRigo & "|       |     |     |     |     |     |     |     |     "
 
           End Select
