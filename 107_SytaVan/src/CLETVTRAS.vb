@@ -627,7 +627,9 @@ Partial Public Class CLETVTRAS
                 ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             End If
         Finally
-
+            If Not (lw1 Is Nothing) Then
+                lw1.Close()
+            End If
         End Try
 
     End Function
