@@ -210,7 +210,7 @@ Partial Class FRMRMSIUB
         '
         'edMaga
         '
-        Me.edMaga.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edMaga.Cursor = System.Windows.Forms.Cursors.Default
         Me.edMaga.EditValue = "0"
         Me.edMaga.Location = New System.Drawing.Point(33, 32)
         Me.edMaga.Name = "edMaga"
