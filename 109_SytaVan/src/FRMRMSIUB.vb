@@ -923,7 +923,7 @@ Public Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional
                     xx_col.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.False
                     xx_col.OptionsFilter.AllowFilter = False
                     xx_col.Visible = True
-                    xx_col.VisibleIndex = 0
+                    xx_col.VisibleIndex = i
                     xx_col.Width = lDimColonne
                     grvSiub.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {xx_col})
                 Next
