@@ -125,7 +125,7 @@ Partial Public Class CLDPEM770
             ' Nothing, because Trim() is called on each. This updates every row of the batch.
             strSQL = "UPDATE curighe SET cu_bcodfis = " & IIf(Not strCodfis.Trim() = "", CStrSQL(NTSCStr(strCodfis)), "NULL").ToString() &
                     ", " & IIf(bPersonaFisica, "cu_bcognome", "cu_bdenom").ToString() & " = " & IIf(Not strCognome.Trim() = "", CStrSQL(NTSCStr(strCognome)), "NULL").ToString() &
-                    ", cu_bnome = " & IIf(Not strCognome.Trim() = "", CStrSQL(NTSCStr(strNome)), "NULL").ToString() &
+                    ", cu_bnome = " & IIf(Not strNome.Trim() = "", CStrSQL(NTSCStr(strNome)), "NULL").ToString() &
                     ", cu_dcomune = " & IIf(Not strComune.Trim() = "", CStrSQL(NTSCStr(strComune)), "NULL").ToString() &
                     ", cu_dprov = " & IIf(Not strProv.Trim() = "", CStrSQL(NTSCStr(strProv)), "NULL").ToString() &
                     ", cu_dcap = " & IIf(Not strCap.Trim() = "", CStrSQL(NTSCStr(strCap)), "NULL").ToString() &
@@ -134,7 +134,7 @@ Partial Public Class CLDPEM770
                     ", cu_btel = " & IIf(Not strTel.Trim() = "", CStrSQL(NTSCStr(strTel)), "NULL").ToString() &
                     ", cu_bemail = " & IIf(Not strEmail.Trim() = "", CStrSQL(NTSCStr(strEmail)), "NULL").ToString() &
                     ", cu_dcognome = " & IIf(Not strCognome.Trim() = "", CStrSQL(NTSCStr(strCognome)), "NULL").ToString() &
-                    ", cu_dnome = " & IIf(Not strCognome.Trim() = "", CStrSQL(NTSCStr(strNome)), "NULL").ToString() &
+                    ", cu_dnome = " & IIf(Not strNome.Trim() = "", CStrSQL(NTSCStr(strNome)), "NULL").ToString() &
                     ", cu_dtelef = " & IIf(Not strTel.Trim() = "", CStrSQL(NTSCStr(strTel)), "NULL").ToString() &
                     ", cu_demail = " & IIf(Not strEmail.Trim() = "", CStrSQL(NTSCStr(strEmail)), "NULL").ToString() &
                     ", cu_bcodfisappr = " & IIf(Not strCodfisappr.Trim() = "", CStrSQL(NTSCStr(strCodfisappr)), "NULL").ToString() &
