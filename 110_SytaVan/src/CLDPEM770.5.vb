@@ -123,6 +123,7 @@ Partial Public Class CLDPEM770
             " SUM(cu_haddcomimp) AS cu_haddcomimp," & _
             " SUM(cu_haddcomsosp) AS cu_haddcomsosp," & _
             " SUM(cu_himponprec) AS cu_himponprec," & _
+            " SUM(cu_hritprec) AS cu_hritprec," & _
             " SUM(cu_hprritenutdit) AS cu_hprritenutdit," & _
             " SUM(cu_hprritenutper) AS cu_hprritenutper," & _
             " SUM(cu_hsperimb) AS cu_hsperimb," & _
@@ -195,6 +196,7 @@ Partial Public Class CLDPEM770
                     ", cu_haddcomimp = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_haddcomimp"))) & _
                     ", cu_haddcomsosp = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_haddcomsosp"))) & _
                     ", cu_himponprec = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_himponprec"))) & _
+                    ", cu_hritprec = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_hritprec"))) & _
                     ", cu_hprritenutdit = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_hprritenutdit"))) & _
                     ", cu_hprritenutper = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_hprritenutper"))) & _
                     ", cu_hsperimb = " & CLN__STD.CDblSQL(CLN__STD.NTSCDec(rwPrimaRiga.Item("cu_hsperimb"))) & _
