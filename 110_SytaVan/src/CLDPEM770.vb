@@ -135,7 +135,7 @@ Partial Public Class CLDPEM770
 					If NTSCInt(dtrPagcomp("pe_7codanag")) <> 0 Then
 						strSQL = "SELECT TOP 1 an_conto, an_descr1 FROM anagra " & _
 										 "WHERE codditt = " & CStrSQL(strDitta) & " AND an_tipo = 'F' AND an_codanag = " & _
-										 NTSCInt(dtrPagcomp("pe_7codanag")) & " AND (an_descr1 IS NOT NULL OR LTRIM(RTRIM(an_descr1)) <> '')"
+										 NTSCInt(dtrPagcomp("pe_7codanag")) & " AND (an_descr1 IS NOT NULL AND LTRIM(RTRIM(an_descr1)) <> '')"
 
 						dttRitenutaConto = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 
