@@ -213,7 +213,7 @@ Partial Public Class FRMCRHLFL
     '
     'edOppDataAcreaz
     '
-    Me.edOppDataAcreaz.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edOppDataAcreaz.Cursor = System.Windows.Forms.Cursors.Default
     Me.edOppDataAcreaz.EditValue = "31/12/2099"
     Me.edOppDataAcreaz.Location = New System.Drawing.Point(159, 104)
     Me.edOppDataAcreaz.Name = "edOppDataAcreaz"
