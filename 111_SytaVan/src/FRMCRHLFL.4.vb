@@ -265,7 +265,7 @@ Partial Public Class FRMCRHLFL
         '
         'cbOffAnnullato
         '
-        Me.cbOffAnnullato.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.cbOffAnnullato.Cursor = System.Windows.Forms.Cursors.Default
         Me.cbOffAnnullato.DataSource = Nothing
         Me.cbOffAnnullato.DisplayMember = ""
         Me.cbOffAnnullato.Location = New System.Drawing.Point(213, 252)
@@ -443,7 +443,7 @@ Partial Public Class FRMCRHLFL
         '
         'edOffDtscadDa
         '
-        Me.edOffDtscadDa.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edOffDtscadDa.Cursor = System.Windows.Forms.Cursors.Default
         Me.edOffDtscadDa.EditValue = "01/01/1900"
         Me.edOffDtscadDa.Location = New System.Drawing.Point(92, 164)
         Me.edOffDtscadDa.Name = "edOffDtscadDa"
