@@ -132,10 +132,9 @@ Partial Public Class FRMCRHLFL
 				' ambiguous to split back.
 				Tmp = Tmp & dsFiltri.Tables("FILTRI1").Rows(Cont)("xx_nome").ToString & "|" & dsFiltri.Tables("FILTRI1").Rows(Cont)("xx_valore").ToString & ";"
 			Next
-			' Cuts the trailing ";", giving "CAMPO|X;ZONA|N". With no rows Tmp is "", so
-			' Substring(0, -1) throws. The catch then runs, and neither this setting nor any
-			' setting below is saved.
-			Tmp = Tmp.Substring(0, Tmp.Length - 1)
+			' Cuts the trailing ";", giving "CAMPO|X;ZONA|N". With no rows Tmp is "" and is
+			' saved as is.
+			If Tmp.Length > 0 Then Tmp = Tmp.Substring(0, Tmp.Length - 1)
 
 			' The key carries strTipo, so each search type keeps its own custom filter list.
 			oMenu.SaveSettingBus("BNCRHLFL", "RECENT", ".", "Filtri1_" & oCallParams.strTipo, Tmp, " ", "NS.", "NS.", "...")
