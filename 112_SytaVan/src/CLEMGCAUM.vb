@@ -320,7 +320,7 @@ Public Class CLEMGCAUM
       AddHandler dsShared.Tables(strNomeTabella).ColumnChanged, AddressOf AfterColUpdate
 
       ' setto le configurazioni di actlog
-      strActLog = oCldCaum.GetSettingBus(NOME_MODULO, "OPZIONI", ".", "ScriviActlog", "0", " ", " ")
+      strActLog = oCldCaum.GetSettingBus(NOME_MODULO, "OPZIONI", ".", "ScriviActlog", " ", " ", " ")
 
       ' A value of " " falls back to the application-wide oApp.ScriviActlogD setting.
       If strActLog = " " Then
