@@ -481,6 +481,7 @@ Public Class CLD__UICF
 		Catch Exception As System.Exception
 
 			If Me.IsInTrans Then Me.AnnullaTrans()
+			If Not DBPers Is Nothing Then DBPers.Close()
 			Throw New NTSException(CLN__STD.GestError(Exception, Me, strQuery, oApp.InfoError, "", False))
 
 		End Try
