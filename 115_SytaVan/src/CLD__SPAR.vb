@@ -49,6 +49,7 @@ Public Class CLD__SPAR
             Return True
         Catch ex As Exception
             If IsInTrans Then AnnullaTrans()
+            If CurrDBCmd IsNot Nothing Then CurrDBCmd.Close()
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
     End Function
