@@ -158,7 +158,7 @@ Partial Public Class FRMVESPRT
             ' time.
             NTSFormClearDataBinding(Me)
 
-            If Not oCleVett.SprtApri(DittaCorrente, dsSprt) Then Me.Close()
+            If Not oCleVett.SprtApri(DittaCorrente, dsSprt) Then Me.Close() : Return False
 
             dcSprt.DataSource = dsSprt.Tables("SPETRASP")
             ' Marks the loaded rows as unchanged, so the data just read is not taken for pending
