@@ -171,7 +171,7 @@ Partial Public Class CLETXIEDF
               strDescr = ""
               If oCldIedf.ValCodiceDb(NTSCStr(nCommessaAutoCA), strDittaCorrente, "COMMESS", "N", strDescr, Nothing, "", "", "") Then
                 !pa_commeca = nCommessaAutoCA
-                !xx_codcfam = strDescr
+                !xx_commeca = strDescr
               End If
             End If
             !pa_subcommeca = " "
