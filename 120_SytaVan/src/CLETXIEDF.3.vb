@@ -1081,7 +1081,7 @@ Partial Public Class CLETXIEDF
                         oStreamWriter.WriteLine(strRecord)
 
                         ' The reported position adds the row counts of both earlier tables.
-                        If (i + totScadSCA) Mod 10 = 0 Then ThrowRemoteEvent(New NTSEventArgs("PROGRESS_STEP", (i + totScadSCA + totScadSCAEC).ToString))
+                        If (i + totScadSCA + totScadSCAEC) Mod 10 = 0 Then ThrowRemoteEvent(New NTSEventArgs("PROGRESS_STEP", (i + totScadSCA + totScadSCAEC).ToString))
 
                     Next i
 
