@@ -171,7 +171,7 @@ Partial Public Class CLETXIEDF
 
                 If Not oCldIedf.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABCAUS", "N", "", dttout, e.Row.Item("rt_7annoc").ToString, "", "") Then
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128759032637772000, "Causale compenso |" & e.ProposedValue.ToString & "| inesistente per l'anno indicato (|" & e.Row.Item("rt_7annoc").ToString & "|).")))
-                    e.Row.Item("rt_codtpco") = 0
+                    e.ProposedValue = 0
                     e.Row.Item("xx_codtpco") = ""
                     dttout.Clear()
                     Exit Sub
@@ -209,7 +209,7 @@ Partial Public Class CLETXIEDF
 
                 If Not oCldIedf.ValCodiceDb(e.ProposedValue.ToString, strDittaCorrente, "TABTRIB", "S", "", dttout, "", "", "") Then
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128759032651032000, "Codice tributo |" & e.ProposedValue.ToString & "| inesistente")))
-                    e.Row.Item("rt_7cdtri") = ""
+                    e.ProposedValue = ""
                     dttout.Clear()
                     Exit Sub
                 Else
