@@ -306,7 +306,9 @@ Partial Public Class FRMRESTOR
       ' With no current row the previous picture and panel visibility are left as they were.
       If grvPrec.NTSGetCurrentDataRow() Is Nothing Then Exit Sub
 
+      Dim oOldImage As Image = pbArti.Image
       pbArti.Image = Nothing
+      If oOldImage IsNot Nothing Then oOldImage.Dispose()
 
       If oMenu.ValCodiceDb(CLN__STD.NTSCStr(grvPrec.NTSGetCurrentDataRow()("mm_codart")), _
                            DittaCorrente, _
