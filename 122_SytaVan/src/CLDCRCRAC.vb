@@ -136,7 +136,7 @@ Public Class CLDCRCRAC
 
         Catch ex As Exception
             If IsInTrans Then AnnullaTrans()
-            If dbConn.State = ConnectionState.Open Then dbConn.Close()
+            If dbConn IsNot Nothing AndAlso dbConn.State = ConnectionState.Open Then dbConn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
     End Function
