@@ -344,7 +344,7 @@ Module Module1
                     seleziona = seleziona.Substring(1).Trim
                     If seleziona.Trim = "" Then
                         Console.WriteLine("Non è sato indicato il numero della connessione da chiudere subito dopo al carattere '6'")
-                    ElseIf Not IsNumeric(seleziona) OrElse sck.arConn.Rows.Count < CInt(seleziona) Or CInt(seleziona) <= 0 Then
+                    ElseIf Not IsNumeric(seleziona) OrElse sck.arConn.Rows.Count < CInt(seleziona) OrElse CInt(seleziona) <= 0 Then
                         Console.WriteLine("Numero di connessione non valido (" & seleziona & ")")
                     Else
                         ' Closing the log and killing the process may throw if the process never
@@ -364,7 +364,7 @@ Module Module1
                     seleziona = seleziona.Substring(1).Trim
                     If seleziona.Trim = "" Then
                         Console.WriteLine("Non è sato indicato il numero della connessione da chiudere subito dopo al carattere '8'")
-                    ElseIf Not IsNumeric(seleziona) OrElse sck.arConn.Rows.Count < CInt(seleziona) Or CInt(seleziona) <= 0 Then
+                    ElseIf Not IsNumeric(seleziona) OrElse sck.arConn.Rows.Count < CInt(seleziona) OrElse CInt(seleziona) <= 0 Then
                         Console.WriteLine("Numero di connessione non valido (" & seleziona & ")")
                     ElseIf CType(sck.arConn.Rows.Item(CInt(seleziona) - 1).Item("SckCli"), SockClient).sbLog.Length = 0 Then
                         Console.WriteLine("Log vuoto")
@@ -386,7 +386,7 @@ Module Module1
                 End If
             End If
 
-        Loop Until seleziona.ToUpper = "QUIT"
+        Loop Until seleziona Is Nothing OrElse seleziona.ToUpper = "QUIT"
         ' Libera tutte le risorse
         NtsMutexElimina()
         ' Exits the whole process with code 0 even if listener threads are still running.
@@ -518,6 +518,7 @@ Module Module1
 
     Public Function NtsMutexCrea(ByVal strMutexName As String, ByRef bExist As Boolean) As Boolean
         Dim ptrTmp As IntPtr, iRet As Integer, iErr As Integer
+        Dim ptrSec As IntPtr
         Dim tSec As SECURITY_ATTRIBUTES, tSD As SECURITY_DESCRIPTOR
         NtsMutexCrea = False
         bExist = False
@@ -536,20 +537,22 @@ Module Module1
         iRet = InitializeSecurityDescriptor(ptrTmp, SECURITY_DESCRIPTOR_REVISION)
         iErr = Err.LastDllError
         ' An early exit here leaves both handles at 0, and the function reports False.
-        If iRet = 0 Then Exit Function
+        If iRet = 0 Then Marshal.FreeCoTaskMem(ptrTmp) : Exit Function
         ' Present flag 1 with a zero DACL pointer gives a null DACL, so processes under any
         ' account can open the global mutex.
         iRet = SetSecurityDescriptorDacl(ptrTmp, 1, 0, 0)
         iErr = Err.LastDllError
-        If iRet = 0 Then Exit Function
+        If iRet = 0 Then Marshal.FreeCoTaskMem(ptrTmp) : Exit Function
 
         tSec.lpSecurityDescriptor = ptrTmp
         tSec.bInheritHandle = 1
         tSec.nLength = Len(tSec)
+        ptrSec = Marshal.AllocCoTaskMem(Marshal.SizeOf(tSec))
+        Marshal.StructureToPtr(tSec, ptrSec, False)
         ' The "Global\" name is visible across all sessions, and initial ownership goes to this
         ' thread. The second mutex at the next step uses the plain name in the current session's
         ' namespace and is created unowned.
-        iRet = CreateMutex(VarPtr(tSec), 1, "Global\" & strMutexName)
+        iRet = CreateMutex(ptrSec.ToInt32(), 1, "Global\" & strMutexName)
         iErr = Err.LastDllError
         ' If the mutex already exists, CreateMutex still returns a handle to it without ownership.
         ' That handle is stored anyway, so NtsMutexElimina closes it as well.
@@ -557,9 +560,11 @@ Module Module1
         'Memorizza il mutex sia a livello globale che locale
         glNtsMutexGlobal = iRet
 
-        iRet = CreateMutex(VarPtr(tSec), 0, strMutexName)
+        iRet = CreateMutex(ptrSec.ToInt32(), 0, strMutexName)
         iErr = Err.LastDllError
         glNtsMutexLocal = iRet
+        Marshal.FreeCoTaskMem(ptrSec)
+        Marshal.FreeCoTaskMem(ptrTmp)
 
         NtsMutexCrea = True
     End Function
@@ -597,11 +602,13 @@ Module Module1
         Try
             iTmp = OpenMutex(MUTEX_ALL_ACCESS, 0, strMutexName)
             If iTmp <> 0 Then
+                CloseHandle(iTmp)
                 NtsMutexTrova = True
                 Exit Function
             End If
             iTmp = OpenMutex(MUTEX_ALL_ACCESS, 0, "Global\" & strMutexName)
             If iTmp <> 0 Then
+                CloseHandle(iTmp)
                 NtsMutexTrova = True
                 Exit Function
             End If
