@@ -335,7 +335,7 @@ Partial Public Class FRMMGMAGA
         Dim mrxParameters As Object
         Try
             ' The selection formula limits the report to rows of the company.
-            strFormula = "{tabmaga.codditt} = '" & oApp.Ditta & "'"
+            strFormula = "{tabmaga.codditt} = '" & DittaCorrente & "'"
             mrxParameters = oMenu.ReportPEInit(oApp.Ditta, Me, "BSMGMAGA", "Reports1", " ", 0, nDestin, "BSMGMAGA.RPT", False, "Magazzini/depositi/terzisti", False)
             If mrxParameters Is Nothing Then Exit Sub
             iVerticale = 1
