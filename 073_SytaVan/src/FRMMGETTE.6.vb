@@ -20,6 +20,7 @@ Partial Public Class FRMMGETTE
     Dim FindArray() As String = Nothing
     Dim sErr As String = ""
     Dim sTipo As String
+    Dim mTop As Boolean = Me.TopMost
 
     If Me.TopMost = True Then
       Me.TopMost = False
@@ -27,7 +28,10 @@ Partial Public Class FRMMGETTE
     End If
 
     ' Events raised for other forms are ignored.
-    If IsMyThrowRemoteEvent() = False Then Exit Sub
+    If IsMyThrowRemoteEvent() = False Then
+      If mTop Then Me.TopMost = True
+      Exit Sub
+    End If
 
     'gestione degli eventi
     Call MyBase.GestisciEventiEntity(sender, e) 'Evento presente in FRM__CHIL
@@ -42,6 +46,7 @@ Partial Public Class FRMMGETTE
           CType(lbAvviso, System.Windows.Forms.Control).Refresh()
       End Select
     End If
+    If mTop Then Me.TopMost = True
   End Sub
 
 #Region " Procedure Pubbliche Della Form "
