@@ -37,6 +37,7 @@ Partial Public Class FRMMGETTE
         Dim iTestoMaxLen2 As Int32
         Dim iTestoMaxLen3 As Int32
         Dim bStpTermTestoAnteponiEuro As Boolean
+        Dim bPortaAperta As Boolean = False
 
         Try
 
@@ -122,6 +123,7 @@ Partial Public Class FRMMGETTE
 
             ' Connette la stampante da collegare tramite porta e nome stampante
             porta.OpenPort(strNome)
+            bPortaAperta = True
             porta.StartDocPort(Me.Text, Nothing, Nothing)
             porta.StartPagePort()
 
@@ -129,7 +131,10 @@ Partial Public Class FRMMGETTE
             ' without printing any row.
             bErr = Not (oCleEtte.DatiTermica(bUsaTtstmatr, cbOrigine.SelectedValue, _
                                          lIIstMatr, lIIstMats, dtDatiTermica))
-            If bErr Then Exit Sub
+            If bErr Then
+                porta.ClosePort()
+                Exit Sub
+            End If
 
             ' Each row gives one label, printed "nrec" times. With no rows, the document is still
             ' started and ended, but no label is sent.
@@ -279,6 +284,7 @@ Partial Public Class FRMMGETTE
             ' Every exception during setup or printing goes to GestError, which reports it and
             ' writes it to the error log.
             strRet = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            If bPortaAperta Then porta.ClosePort()
         End Try
 
     End Sub
