@@ -7,8 +7,7 @@ Partial Public Class FRMMGETTE
     
     ''' <summary>
     ''' Codes the price as decimals, then ".", then integer part, after the item code. For example
-    ''' 12.34 becomes "code/34.12" and 123.45 becomes "code/45.123". Amounts of 1000 or more keep
-    ''' the "/00.0" default.
+    ''' 12.34 becomes "code/34.12" and 123.45 becomes "code/45.123", 1234.56 "code/56.1234".
     ''' </summary>
     Public Overridable Function PrezzoCriptato(ByVal dValore As Decimal, ByVal dValcar As Decimal, _
                                    ByVal strCodart As String) As String
@@ -29,6 +28,8 @@ Partial Public Class FRMMGETTE
                     strDesRet = strCodart & "/" & Mid(strPrezz, 4, 1) & Mid(strPrezz, 5, 1) & "." & Mid(strPrezz, 1, 1) & Mid(strPrezz, 2, 1)
                 ElseIf Len(strPrezz) = 6 Then
                     strDesRet = strCodart & "/" & Mid(strPrezz, 5, 1) & Mid(strPrezz, 6, 1) & "." & Mid(strPrezz, 1, 1) & Mid(strPrezz, 2, 1) & Mid(strPrezz, 3, 1)
+                ElseIf Len(strPrezz) > 6 Then
+                    strDesRet = strCodart & "/" & Mid(strPrezz, Len(strPrezz) - 1, 2) & "." & Mid(strPrezz, 1, Len(strPrezz) - 3)
                 End If
             Else
                 ' When dValcar is non-zero, its value is coded the same way and appended as a
@@ -41,6 +42,8 @@ Partial Public Class FRMMGETTE
                     strDesRet = strCodart & "/" & Mid(strPrezz, 4, 1) & Mid(strPrezz, 5, 1) & "." & Mid(strPrezz, 1, 1) & Mid(strPrezz, 2, 1)
                 ElseIf Len(strPrezz) = 6 Then
                     strDesRet = strCodart & "/" & Mid(strPrezz, 5, 1) & Mid(strPrezz, 6, 1) & "." & Mid(strPrezz, 1, 1) & Mid(strPrezz, 2, 1) & Mid(strPrezz, 3, 1)
+                ElseIf Len(strPrezz) > 6 Then
+                    strDesRet = strCodart & "/" & Mid(strPrezz, Len(strPrezz) - 1, 2) & "." & Mid(strPrezz, 1, Len(strPrezz) - 3)
                 End If
                 If Len(strValca) = 3 Then
                     strDesRet = strDesRet & "/" & Mid(strValca, 3, 1) & Mid(strValca, 4, 1) & "." & Mid(strValca, 1, 1)
@@ -50,6 +53,8 @@ Partial Public Class FRMMGETTE
                     strDesRet = strDesRet & "/" & Mid(strValca, 4, 1) & Mid(strValca, 5, 1) & "." & Mid(strValca, 1, 1) & Mid(strValca, 2, 1)
                 ElseIf Len(strValca) = 6 Then
                     strDesRet = strDesRet & "/" & Mid(strValca, 5, 1) & Mid(strValca, 6, 1) & "." & Mid(strValca, 1, 1) & Mid(strValca, 2, 1) & Mid(strValca, 3, 1)
+                ElseIf Len(strValca) > 6 Then
+                    strDesRet = strDesRet & "/" & Mid(strValca, Len(strValca) - 1, 2) & "." & Mid(strValca, 1, Len(strValca) - 3)
                 End If
             End If
 
