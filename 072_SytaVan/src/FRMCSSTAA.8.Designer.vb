@@ -423,7 +423,7 @@ Partial Public Class FRMCSSTAA
         Me.fmDataScadenza.Controls.Add(Me.lbNnr_Datascadfin)
         Me.fmDataScadenza.Controls.Add(Me.lbNnr_Datascadini)
         Me.fmDataScadenza.Controls.Add(Me.edNnr_Datascadini)
-        Me.fmDataScadenza.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.fmDataScadenza.Cursor = System.Windows.Forms.Cursors.Default
         Me.fmDataScadenza.Location = New System.Drawing.Point(252, 170)
         Me.fmDataScadenza.Name = "fmDataScadenza"
         Me.fmDataScadenza.Size = New System.Drawing.Size(240, 55)
@@ -449,7 +449,7 @@ Partial Public Class FRMCSSTAA
         '
         'ckNnr_Datascad
         '
-        Me.ckNnr_Datascad.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.ckNnr_Datascad.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckNnr_Datascad.Location = New System.Drawing.Point(5, 0)
         Me.ckNnr_Datascad.Name = "ckNnr_Datascad"
         Me.ckNnr_Datascad.NTSCheckValue = "S"
