@@ -963,7 +963,7 @@ Partial Public Class FRMMGETTE
         '
         'edAnumero
         '
-        Me.edAnumero.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAnumero.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAnumero.EditValue = "999999999"
         Me.edAnumero.Location = New System.Drawing.Point(263, 110)
         Me.edAnumero.Name = "edAnumero"
@@ -1048,7 +1048,7 @@ Partial Public Class FRMMGETTE
         '
         'edAanno
         '
-        Me.edAanno.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAanno.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAanno.EditValue = "1900"
         Me.edAanno.Location = New System.Drawing.Point(89, 110)
         Me.edAanno.Name = "edAanno"
@@ -1070,7 +1070,7 @@ Partial Public Class FRMMGETTE
         '
         'edDaanno
         '
-        Me.edDaanno.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDaanno.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDaanno.EditValue = "1900"
         Me.edDaanno.Location = New System.Drawing.Point(89, 84)
         Me.edDaanno.Name = "edDaanno"
@@ -1152,7 +1152,7 @@ Partial Public Class FRMMGETTE
         '
         'edDaclie
         '
-        Me.edDaclie.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edDaclie.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDaclie.EditValue = "0"
         Me.edDaclie.Location = New System.Drawing.Point(92, 30)
         Me.edDaclie.Name = "edDaclie"
@@ -1353,7 +1353,7 @@ Partial Public Class FRMMGETTE
         '
         'edListino
         '
-        Me.edListino.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edListino.Cursor = System.Windows.Forms.Cursors.Default
         Me.edListino.EditValue = "1"
         Me.edListino.Enabled = False
         Me.edListino.Location = New System.Drawing.Point(47, 25)
@@ -1431,7 +1431,7 @@ Partial Public Class FRMMGETTE
         '
         'ckTermica
         '
-        Me.ckTermica.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckTermica.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckTermica.Location = New System.Drawing.Point(17, 436)
         Me.ckTermica.Name = "ckTermica"
         Me.ckTermica.NTSCheckValue = "S"
