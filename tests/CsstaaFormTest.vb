@@ -368,4 +368,25 @@ Public Class CsstaaFormTest
       Pulisci(oCld)
     End Try
   End Sub
+
+  ''' <summary>The calls' subject typed with "*" (a pattern, as the print takes it): the grid gives the call whose subject it matches.</summary>
+  <Fact>
+  Public Sub StampaSuGriglia_OggettoConAsterisco_ChiamataCheCorrisponde()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("UPDATE nnchiam SET op_oggetto = 'Caldaia in blocco' WHERE codditt = @p0 AND op_codchia = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Lead * 10 + 1)
+    Dim host As Form = Nothing
+    Using oss As New Osservatore
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Try
+        frm.edOp_Oggetto.Text = "*blocco"
+        StampaSuGriglia(frm, Lead)
+        Assert.Empty(oss.lstMessaggi)
+        Assert.Equal(1, oss.dttRighe.Rows.Count)
+        Assert.Equal(Lead * 10 + 1, NTSCInt(oss.dttRighe.Rows(0)!op_codchia))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
