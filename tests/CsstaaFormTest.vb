@@ -389,4 +389,24 @@ Public Class CsstaaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The rows of "Filtri 1" all deleted, the window closes and keeps their names, none, for the next time.</summary>
+  <Fact>
+  Public Sub Chiusura_FiltriTuttiCancellati_NomiSalvati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCSSTAA = ApriDietroLicenza(New FRMCSSTAA, host)
+      Dim oMenu As CLE__MENU = frm.oMenu
+      Try
+        oMenu.SaveSettingBus("BNCSSTAA", "RECENT", ".", "Filtri1", ".", " ", "NS.", "NS.", "...")
+        Dim dtt As DataTable = DirectCast(DirectCast(frm.grFiltri1.DataSource, BindingSource).DataSource, DataTable)
+        For Each dr As DataRow In dtt.Rows
+          dr.Delete()
+        Next
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+      Assert.Equal("", oMenu.GetSettingBus("BNCSSTAA", "RECENT", ".", "Filtri1", "", " ", ""))
+    End Using
+  End Sub
 End Class
