@@ -292,4 +292,16 @@ Public Class EtteFormTest
       oEtte.ExecutePar("DELETE FROM ttstmatr WHERE codditt = 'DEMO' AND instid = 9073 AND tt_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
     End Try
   End Sub
+
+  ''' <summary>The coded price of the thermal labels (PrezzoCriptato, FRMMGETTE and FRMMGETTE_F) of values of 1000 or more: decimals, ".", integer digits, as for smaller ones.</summary>
+  <Fact>
+  Public Sub PrezzoCriptato_MilleOPiu_CodificatoComeGliAltri()
+    Using frm As New FRMMGETTE, frmF As New FRMMGETTE_F
+      Assert.Equal("A1/34.12", frm.PrezzoCriptato(12.34D, 0D, "A1"))
+      Assert.Equal("A1/56.1234", frm.PrezzoCriptato(1234.56D, 0D, "A1"))
+      Assert.Equal("A1/56.1234/50.2000", frm.PrezzoCriptato(1234.56D, 2000.5D, "A1"))
+      Assert.Equal("A1/56.1234", frmF.PrezzoCriptato(1234.56D, 0D, "A1"))
+      Assert.Equal("A1/56.1234/50.2000", frmF.PrezzoCriptato(1234.56D, 2000.5D, "A1"))
+    End Using
+  End Sub
 End Class
