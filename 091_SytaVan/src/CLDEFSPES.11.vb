@@ -139,7 +139,7 @@ Partial Public Class CLDEFSPES
 					!sp_autfatt = "N"
 					' And binds tighter than Or, and a blank company value never counts as a
 					' match.
-					If NTSCStr(!sp_pariva) = strPartitaIvaAzienda And strPartitaIvaAzienda.Trim <> "" Or NTSCStr(!sp_codfis) = strCodiceFiscaleAzienda And strCodiceFiscaleAzienda.Trim <> "" Then
+					If NTSCStr(!sp_pariva) = strPartitaIvaAzienda And strPartitaIvaAzienda.Trim <> "" Or NTSCStr(dtrDati.Rows(i)!an_codfis) = strCodiceFiscaleAzienda And strCodiceFiscaleAzienda.Trim <> "" Then
 						!sp_autfatt = "S"
 					End If
 					!sp_imponibatt = NTSCDec(dtrDati.Rows(i)!mi_imponib)
