@@ -179,8 +179,8 @@ Partial Public Class CLDEFSPES
             'Controllo che esistano registrazioni escluse
             strSQL = "SELECT TOP 1 mi_datreg FROM moviva LEFT JOIN tabcauc ON moviva.mi_causale = tabcauc.tb_codcauc " & _
                      "WHERE moviva.codditt = " & CLN__STD.CStrSQL(strDitta) & " AND YEAR(mi_datreg) = " & nAnno & " AND (mi_tregiva = 'A' OR (mi_tregiva = 'V' AND tb_tipreg2 = ' ') OR mi_tregiva = 'C') AND mi_tipoivaed <> 'P' " & _
-                     "AND CAST(mi_datreg AS varchar(10)) + CAST(mi_numreg AS varchar(10)) NOT IN " & _
-                     "(SELECT CAST(sp_datregpn AS varchar(10)) + CAST(sp_numregpn AS varchar(10)) FROM sprighe WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND sp_idelab = " & lIdelab & " AND sp_datregpn IS NOT NULL)"
+                     "AND CONVERT(varchar(8), mi_datreg, 112) + CAST(mi_numreg AS varchar(10)) NOT IN " & _
+                     "(SELECT CONVERT(varchar(8), sp_datregpn, 112) + CAST(sp_numregpn AS varchar(10)) FROM sprighe WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND sp_idelab = " & lIdelab & " AND sp_datregpn IS NOT NULL)"
             myTab = OpenRecordset(strSQL)
             If myTab.Rows.Count = 0 Then
                 Return False
