@@ -68,7 +68,7 @@ Partial Public Class CLEXXCMAI
             oCleGmai.ScaricaId(strEmail, strId, True)
             ' Poll every 25 ms while the entity works, forwarding its status and any queued errors
             ' and messages to the caller.
-            While oCleGmai.bInElaborazione
+            While oCleGmai.bInElaborazione OrElse oCleGmai.oException.Count <> 0 OrElse oCleGmai.strErrorMsgBox.Count <> 0
                 'Qui si aspetta che termini il thread se tutto funziona non ci dovrebbero essere problemi
                 System.Threading.Thread.Sleep(25)
                 ThrowRemoteEvent(New NTSEventArgs("LABELSTATO", oCleGmai.strStatus))
@@ -255,7 +255,7 @@ Partial Public Class CLEXXCMAI
             ' Set the folder before Scarica so only that folder is synchronised.
             oCleGmai.strImapFolderSinc = strFolder
             oCleGmai.Scarica(strEmail)
-            While oCleGmai.bInElaborazione
+            While oCleGmai.bInElaborazione OrElse oCleGmai.oException.Count <> 0 OrElse oCleGmai.strErrorMsgBox.Count <> 0
                 'Qui si aspetta che termini il thread se tutto funziona non ci dovrebbero essere problemi
                 System.Threading.Thread.Sleep(25)
                 ThrowRemoteEvent(New NTSEventArgs("LABELSTATO", oCleGmai.strStatus))
