@@ -807,7 +807,7 @@ Partial Class FRMMGGSAD_F
         '
         'edAd_vgiaini
         '
-        Me.edAd_vgiaini.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAd_vgiaini.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_vgiaini.EditValue = "0"
         Me.edAd_vgiaini.Location = New System.Drawing.Point(169, 71)
         Me.edAd_vgiaini.Name = "edAd_vgiaini"
