@@ -495,7 +495,7 @@ Partial Class FRMMGGSAD
         '
         'edAd_resfor
         '
-        Me.edAd_resfor.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAd_resfor.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_resfor.EditValue = "0"
         Me.edAd_resfor.Location = New System.Drawing.Point(396, 95)
         Me.edAd_resfor.Name = "edAd_resfor"
@@ -867,7 +867,7 @@ Partial Class FRMMGGSAD
         '
         'edAd_vscavar
         '
-        Me.edAd_vscavar.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAd_vscavar.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_vscavar.EditValue = "0"
         Me.edAd_vscavar.Location = New System.Drawing.Point(396, 69)
         Me.edAd_vscavar.Name = "edAd_vscavar"
@@ -1022,7 +1022,7 @@ Partial Class FRMMGGSAD
         '
         'edAd_vcarpro
         '
-        Me.edAd_vcarpro.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAd_vcarpro.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_vcarpro.EditValue = "0"
         Me.edAd_vcarpro.Location = New System.Drawing.Point(143, 69)
         Me.edAd_vcarpro.Name = "edAd_vcarpro"
@@ -1042,7 +1042,7 @@ Partial Class FRMMGGSAD
         '
         'edAd_vcarfor
         '
-        Me.edAd_vcarfor.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAd_vcarfor.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAd_vcarfor.EditValue = "0"
         Me.edAd_vcarfor.Location = New System.Drawing.Point(143, 44)
         Me.edAd_vcarfor.Name = "edAd_vcarfor"
