@@ -79,4 +79,52 @@ Public Class CrcracTest
       Pulisci(oCle.oCldCrac)
     End Try
   End Sub
+
+  ''' <summary>An operator removed from the grid, then the activity deleted: the deletion goes through.</summary>
+  <Fact>
+  Public Sub Salva_Cancella_DopoRimozioneOperatore()
+    Dim ds As DataSet = Nothing
+    Dim oCle As CLECRCRAC = Entity(ds)
+    Try
+      Dim dtr As DataRow = ds.Tables("CRACT").Rows(0)
+      Dim lCodcrac As Integer = CInt(dtr!ca_codcrac)
+      dtr!ca_codlead = 7861
+      dtr!ca_codtaco = 7861
+      dtr!ca_oggetto = "Da cancellare"
+      dtr!ca_dataprev = New Date(2026, 5, 4)
+      ds.Tables("CRACTOPP").Rows(0)!cap_opcrmincpr = "zz086op"
+      Assert.True(oCle.Salva(False))
+      ds = New DataSet
+      Assert.True(oCle.ApriCract(Ditta, lCodcrac, ds))
+      ds.Tables("CRACTOPP").Rows(0).Delete()
+      Assert.True(oCle.Salva(True), String.Join("|", lstMsg))
+      Assert.Equal(0, oCle.oCldCrac.OpenRecordsetPar("SELECT ca_codcrac FROM cract WHERE codditt = 'DEMO' AND ca_codcrac = @p0", CLE__APP.DBTIPO.DBAZI, lCodcrac).Rows.Count)
+    Finally
+      Pulisci(oCle.oCldCrac)
+    End Try
+  End Sub
+
+  ''' <summary>A planned time, then a non-forecast type: the activity is saved as done, with no planned time.</summary>
+  <Fact>
+  Public Sub Salva_TipoNonPrevisionale_SenzaOraPrevista()
+    Dim ds As DataSet = Nothing
+    Dim oCle As CLECRCRAC = Entity(ds)
+    Try
+      oCle.oCldCrac.Execute("INSERT INTO tabtaco (codditt, tb_codtaco, tb_destaco, tb_tipolc, tb_prevcons) VALUES ('DEMO', 7862, 'Visita fatta', ' ', 'N')")
+      Dim dtr As DataRow = ds.Tables("CRACT").Rows(0)
+      Dim lCodcrac As Integer = CInt(dtr!ca_codcrac)
+      dtr!ca_codlead = 7861
+      dtr!ca_oggetto = "Visita"
+      dtr!xx_oraprev = 10.3D
+      dtr!ca_codtaco = 7862
+      ds.Tables("CRACTOPP").Rows(0)!cap_opcrmincpr = "zz086op"
+      Assert.True(oCle.Salva(False), String.Join("|", lstMsg))
+      Dim dtt As DataTable = oCle.oCldCrac.OpenRecordsetPar("SELECT ca_status, ca_oraprev FROM cract WHERE codditt = 'DEMO' AND ca_codcrac = @p0", CLE__APP.DBTIPO.DBAZI, lCodcrac)
+      Assert.Equal("E", dtt.Rows(0)!ca_status.ToString)
+      Assert.Equal(0D, NTSCDec(dtt.Rows(0)!ca_oraprev))
+    Finally
+      Pulisci(oCle.oCldCrac)
+      oCle.oCldCrac.Execute("DELETE FROM tabtaco WHERE codditt = 'DEMO' AND tb_codtaco = 7862")
+    End Try
+  End Sub
 End Class
