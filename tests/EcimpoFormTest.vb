@@ -106,6 +106,34 @@ Public Class EcimpoFormTest
       t.Pulisci(oCld)
     End Try
   End Sub
+  ''' <summary>A range of one day (the order's) is searched and lists the order.</summary>
+  <Fact>
+  Public Sub Cerca_UnSoloGiorno_Elencato()
+    Dim t As New EcimpoTest
+    Dim oCle As CLEECIMPO = t.Entity()
+    Dim oCld As CLD__BASE = oCle.oCldImpo
+    t.Pulisci(oCld)
+    Dim host As Form = Nothing
+    Try
+      t.Dati(oCld, True, 1)
+      Dim frm As Object = Apri(oCle, host)
+      frm.opDaImportare.Checked = True
+      Dim strLog As String = Path.Combine(If(CLN__STD.LogDir = "", Path.GetTempPath, CLN__STD.LogDir), "BusNet_msgbox.log")
+      If File.Exists(strLog) Then File.Delete(strLog)
+      frm.edDaData.Text = New Date(EcimpoTest.Anno, 5, 2).ToShortDateString
+      frm.edAData.Text = New Date(EcimpoTest.Anno, 5, 2).ToShortDateString
+      frm.cmdCerca.PerformClick()
+      Application.DoEvents()
+      Assert.DoesNotContain("non può essere minore", If(File.Exists(strLog), File.ReadAllText(strLog), ""))
+      Dim dtt As DataTable = frm.dttImpc
+      Assert.True(dtt IsNot Nothing AndAlso dtt.Select("td_numordx = '" & EcimpoTest.Numordx & "'").Length = 1)
+      frm.Close()
+    Finally
+      If host IsNot Nothing Then host.Close() : host.Dispose()
+      t.Pulisci(oCld)
+    End Try
+  End Sub
+
   ''' <summary>
   ''' FRMECCLIE / FRMECDEST: a customer and its destination left by the e-commerce site (month 6 of the
   ''' test's year) are listed to import; imported, the customer (account of the mastro, chart "S") and its
