@@ -388,7 +388,7 @@ Public Function Init(ByRef Menu As CLE__MENU, ByRef Param As CLE__CLDP, Optional
         '
         'edMaga
         '
-        Me.edMaga.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edMaga.Cursor = System.Windows.Forms.Cursors.Default
         Me.edMaga.EditValue = "0"
         Me.edMaga.Location = New System.Drawing.Point(34, 36)
         Me.edMaga.Name = "edMaga"
