@@ -423,7 +423,7 @@ Partial Class FRMCRHLFL
         Me.lbContatto.Tooltip = ""
         Me.lbContatto.UseMnemonic = False
         'edLeadOpnome
-        Me.edLeadOpnome.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edLeadOpnome.Cursor = System.Windows.Forms.Cursors.Default
         Me.edLeadOpnome.EditValue = ""
         Me.edLeadOpnome.Location = New System.Drawing.Point(92, 269)
         Me.edLeadOpnome.Name = "edLeadOpnome"
