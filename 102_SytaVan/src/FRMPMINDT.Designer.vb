@@ -647,7 +647,7 @@ Partial Class FRMPMINDT
         '
         'edRifCliente
         '
-        Me.edRifCliente.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edRifCliente.Cursor = System.Windows.Forms.Cursors.Default
         Me.edRifCliente.Location = New System.Drawing.Point(111, 89)
         Me.edRifCliente.Name = "edRifCliente"
         Me.edRifCliente.NTSDbField = ""
@@ -708,7 +708,7 @@ Partial Class FRMPMINDT
         '
         'edNumero
         '
-        Me.edNumero.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edNumero.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNumero.Location = New System.Drawing.Point(334, 115)
         Me.edNumero.Name = "edNumero"
         Me.edNumero.NTSDbField = ""
@@ -727,7 +727,7 @@ Partial Class FRMPMINDT
         '
         'edAnno
         '
-        Me.edAnno.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAnno.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAnno.Location = New System.Drawing.Point(559, 115)
         Me.edAnno.Name = "edAnno"
         Me.edAnno.NTSDbField = ""
