@@ -371,7 +371,7 @@ Partial Class FRMPMAVUT
         '
         'edDeslavo
         '
-        Me.edDeslavo.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edDeslavo.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDeslavo.Location = New System.Drawing.Point(504, 65)
         Me.edDeslavo.Name = "edDeslavo"
         Me.edDeslavo.NTSDbField = ""
