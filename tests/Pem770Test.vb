@@ -58,4 +58,29 @@ Public Class Pem770Test
       oCle.oCldM770.ExecutePar("DELETE FROM curighe WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta146)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' Two rows of one recipient's progressive: AggiornaDataiDaANAGRA merges them into the first, which
+  ''' carries the sum of their withholdings of the years before (cu_hritprec) as of their other amounts.
+  ''' </summary>
+  <Fact>
+  Public Sub AggiornaDataiDaANAGRA_DueRigheDelloStessoProgressivo_SommaLeRitenutePrecedenti()
+    Dim oCle As CLEPEM770 = Entity()
+    Try
+      For Each a As Object() In {New Object() {1, 100D, 10D}, New Object() {2, 50D, 5D}}
+        oCle.oCldM770.ExecutePar("INSERT INTO curighe (codditt, cu_idelab, cu_riga, cu_anno, cu_descriz, cu_dprogr, cu_dconto, cu_htotlordo, cu_hritprec)" &
+                                 " VALUES (@p0, 9, @p1, 2025, 'CU di prova', 1, 91460, @p2, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta146, a(0), a(1), a(2))
+      Next
+      Dim dttT As New DataTable
+      dttT.Columns.Add("cu_dconto", GetType(Integer))
+      dttT.Columns.Add("cu_dprogr", GetType(Integer))
+      Assert.True(oCle.AggiornaDataiDaANAGRA(9, dttT))
+      Dim dtt As DataTable = oCle.oCldM770.OpenRecordsetPar("SELECT cu_riga, cu_htotlordo, cu_hritprec FROM curighe WHERE codditt = @p0 AND cu_idelab = 9", CLE__APP.DBTIPO.DBAZI, Ditta146)
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal(150D, NTSCDec(dtt.Rows(0)!cu_htotlordo))
+      Assert.Equal(15D, NTSCDec(dtt.Rows(0)!cu_hritprec))
+    Finally
+      oCle.oCldM770.ExecutePar("DELETE FROM curighe WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta146)
+    End Try
+  End Sub
 End Class
