@@ -198,4 +198,50 @@ Public Class PmavutFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The attributes window with a value changed: closing it and cancelling the save question keeps it
+  ''' open with the job still opened for editing (co_apmod "S"); closed then without saving, it frees the job.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSpeciali_ChiusuraAnnullata_CommessaRestaAperta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO valtask (codditt, alv_commeca, alv_taskid, alv_codttas, alv_ncampo, alv_descamp, alv_tipcamp, alv_valtext) VALUES (@p0, @p1, 1, 'ZZ', 1, 'Colore', 10, 'Rosso')",
+                    CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPMAVUT, host)
+      Try
+        Nuova(frm, Ope)
+        Dim bAperta As Boolean = False, strApmod As String = ""
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If f.GetType.Name = "FRMPMAGCS" AndAlso f.Visible Then
+                                   tmr.Stop()
+                                   Dim g As Object = f
+                                   g.dsAgcs.Tables("VALTASK").Rows(0)!xx_valore = "Blu"
+                                   op.Risposta = DialogResult.Cancel
+                                   f.Close()
+                                   bAperta = f.Visible
+                                   strApmod = NTSCStr(oCld.OpenRecordsetPar("SELECT co_apmod FROM commess WHERE codditt = @p0 AND co_comme = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm).Rows(0)(0))
+                                   op.Risposta = DialogResult.No
+                                   f.Close()
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        tmr.Start()
+        frm.tlbSpeciali.PerformClick()
+        tmr.Dispose()
+        Assert.True(bAperta)
+        Assert.Equal("S", strApmod)
+        Assert.Equal("N", NTSCStr(oCld.OpenRecordsetPar("SELECT co_apmod FROM commess WHERE codditt = @p0 AND co_comme = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm).Rows(0)(0)))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM valtask WHERE codditt = @p0 AND alv_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
