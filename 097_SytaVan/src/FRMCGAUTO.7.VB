@@ -77,7 +77,10 @@ Partial Public Class FRMCGAUTO
 
             RetStmp = oMenu.ReportPEInit(oApp.Ditta, Me, "BSCGAUTO", strModRep, " ", 0, nDestin, strReportFile, False, "Stampa Distinta Pagamenti", False)
 
-            If IsNothing(RetStmp) Then Exit Sub
+            If IsNothing(RetStmp) Then
+                oMenu.ResetTblInstId("TTSCADEN2", False, nTTSCADEN2)
+                Exit Sub
+            End If
 
             Dim strCodIban As String = _
             NTSCStr(oCleAuto.dttTabbanc.Rows(0).Item("tb_prefiban")).Trim() & _
