@@ -175,6 +175,8 @@ Partial Public Class FRMRENUOV
                 Me.ImpostaFont(Me, strFont, dFont)
             End If
 
+            Return True
+
         Catch exc As Exception
             GestError(exc, Me, "", Me.oApp.InfoError, Me.oApp.ErrorLogFile, True)
         End Try
