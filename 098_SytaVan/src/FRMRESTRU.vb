@@ -230,6 +230,8 @@ Partial Public Class FRMRESTRU
             ' Controls are walked only when the configured face or size differs from Tahoma 8.25.
             If Not Dimensione = 8.25 Or Not Carattere = "Tahoma" Then ImpostaFont(Me, Carattere, Dimensione)
 
+            Return True
+
         Catch Err As Exception
             Dim sMsgErr As String
             sMsgErr = CLN__STD.GestError(Err, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
