@@ -120,4 +120,21 @@ Public Class RegtesTest
       Pulisci(oCle.oCldGtes)
     End Try
   End Sub
+
+  ''' <summary>Two new cards in memory given one number: the second is refused and keeps its own.</summary>
+  <Fact>
+  Public Sub NuoveTessere_StessoNumero_SecondaRifiutata()
+    Dim oCle As CLEREGTES = Entity()
+    Try
+      Dim dtt As DataTable = NuovaTessera(oCle, New DataSet).Table
+      Dim dtr As DataRow = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr!ret_codtes = 9099002
+      dtr!ret_codtes = 9099001
+      Assert.Equal(9099002, NTSCInt(dtr!ret_codtes))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Il codice inserito è già stato utilizzato"))
+    Finally
+      Pulisci(oCle.oCldGtes)
+    End Try
+  End Sub
 End Class
