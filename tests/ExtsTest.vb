@@ -27,4 +27,13 @@ Public Class ExtsTest
     Assert.Contains(lstMsg, Function(s) s.Contains("Non esistono registrazioni contabili da esportare"))
     Assert.False(bLog)
   End Sub
+
+  ''' <summary>A signed amount with four decimals past 214748 (past the Integer range once scaled) is written whole; a half unit rounds up.</summary>
+  <Fact>
+  Public Sub RitornaImportoConSegno_OltreDuecentoquattordicimila()
+    Dim oCle As New CLECGEXTS
+    Assert.True(oCle.Init(NuovaApp(), Nothing, Nothing, "", False, "", ""))
+    Assert.Equal("0003000005000-", oCle.RitornaImportoConSegno(-300000.5D, 4, 14))
+    Assert.Equal("00000000013+", oCle.RitornaImportoConSegno(0.125D, 2, 12))
+  End Sub
 End Class
