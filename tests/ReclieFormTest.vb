@@ -329,4 +329,39 @@ Public Class ReclieFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>In the dialog FRMRENUOV a code equal to the chart's multiplier (10000, the next ledger's first account) is refused.</summary>
+  <Fact>
+  Public Sub Nuovo_CodiceUgualeAlMoltiplicatore_Rifiutato()
+    Dim oCld As CLD__BASE = Db()
+    Prepara(oCld)
+    Dim host As Form = Nothing
+    Dim bOk As Boolean = True
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRECLIE, host)
+      Dim tmr As New Timer With {.Interval = 200}
+      AddHandler tmr.Tick, Sub()
+                             Dim dlg As FRMRENUOV = Application.OpenForms.OfType(Of FRMRENUOV).FirstOrDefault(Function(f) f.Visible)
+                             If dlg Is Nothing Then Return
+                             tmr.Stop()
+                             dlg.opAn_privatoN.Checked = True
+                             dlg.edMastro.Text = MASTRO.ToString
+                             dlg.edMastro_Leave(dlg.edMastro, EventArgs.Empty)
+                             dlg.edProgr.Text = "10000"
+                             dlg.cmdOk_Click(dlg.cmdOk, EventArgs.Empty)
+                             bOk = dlg.bOk
+                             If Not bOk Then dlg.cmdAnnulla.PerformClick()
+                           End Sub
+      Try
+        tmr.Start()
+        frm.cmdNuovo_Click(frm.cmdNuovo, EventArgs.Empty)
+        Assert.False(bOk)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("lunghezza superiore"))
+      Finally
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
