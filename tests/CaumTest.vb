@@ -115,4 +115,32 @@ Public Class CaumTest
       oCld.Execute("DELETE FROM tabcaum WHERE tb_codcaum = 9113")
     End Try
   End Sub
+
+  ''' <summary>Without the program's option, the application-wide activity log (ScriviActlogD) decides: a change is logged.</summary>
+  <Fact>
+  Public Sub Salva_SenzaOpzioneConActlogDellApp_ScriveLaModifica()
+    Dim ds As DataSet = Nothing
+    Dim strLog As String = "SELECT al_tipo FROM actlog WHERE al_prog = 'BSMGCAUM' AND al_chiave = '9113'"
+    Dim oCle As CLEMGCAUM = Entity(ds)
+    oCle.oCldCaum.Execute("DELETE FROM actlog WHERE al_prog = 'BSMGCAUM' AND al_chiave = '9113'")
+    oCle.oCldCaum.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSMGCAUM' AND rp_nomprop = 'ScriviActlog'")
+    Try
+      oCle.Nuovo()
+      Dim dtr As DataRow = ds.Tables("TABCAUM").Rows(ds.Tables("TABCAUM").Rows.Count - 1)
+      dtr!tb_codcaum = 9113
+      dtr!tb_descaum = "Causale registrata"
+      Assert.True(oCle.Salva(False))
+      oCle.oApp.ScriviActlogD = True
+      ds = New DataSet
+      Assert.True(oCle.Apri(Ditta, ds))
+      ds.Tables("TABCAUM").Select("tb_codcaum = 9113")(0)!tb_descaum = "Causale cambiata"
+      Assert.True(oCle.Salva(False))
+      Dim dtt As DataTable = oCle.oCldCaum.OpenRecordset(strLog)
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal("M", dtt.Rows(0)!al_tipo.ToString)
+    Finally
+      oCle.oCldCaum.Execute("DELETE FROM actlog WHERE al_prog = 'BSMGCAUM' AND al_chiave = '9113'")
+      Pulisci(oCle)
+    End Try
+  End Sub
 End Class
