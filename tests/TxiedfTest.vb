@@ -58,4 +58,21 @@ Public Class TxiedfTest
       oCle.oCldIedf.Execute(strDel)
     End Try
   End Sub
+
+  ''' <summary>A withholding's fee type that is not in the table is refused: the message, and the code goes back to 0.</summary>
+  <Fact>
+  Public Sub Ritenuta_CausaleCompensoInesistente_TornaAZero()
+    Dim oCle As CLETXIEDF = Entity()
+    Dim dtt As New DataTable("RITENUT")
+    For Each strCol As String In {"codditt", "xx_codtpco", "rt_7cdtri", "xx_7cdtri"}
+      dtt.Columns.Add(strCol, GetType(String))
+    Next
+    dtt.Columns.Add("rt_codtpco", GetType(Integer))
+    dtt.Columns.Add("rt_7annoc", GetType(Integer))
+    Assert.True(oCle.SetDataTableRITENUT("DEMO", False, dtt))
+    Dim dtr As DataRow = dtt.Rows.Add("DEMO", "", "", "", 0, 2026)
+    dtr!rt_codtpco = 91209
+    Assert.Contains(lstMsg, Function(s) s.Contains("Causale compenso 91209 inesistente"))
+    Assert.Equal(0, CInt(dtr!rt_codtpco))
+  End Sub
 End Class
