@@ -101,4 +101,28 @@ Public Class CrleadTest
     Assert.Contains(lstMsg, Function(s) s.Contains("'Ragione sociale (1a parte)' è obbligatorio"))
     Assert.Equal(0, oCle.oCldLead.OpenRecordsetPar("SELECT le_codlead FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, oCle.lCodlead).Rows.Count)
   End Sub
+
+  ''' <summary>The lead's only operator row deleted and saved: refused, and the row stays in acclead.</summary>
+  <Fact>
+  Public Sub SalvaAcclead_UnicoOperatoreTolto_RifiutaENonCancella()
+    Dim dsLead As DataSet = Nothing
+    Dim oCle As CLECRLEAD = Entity(dsLead)
+    Dim oCld As CLDCRLEAD = oCle.oCldLead
+    Dim lCodlead As Integer = oCle.lCodlead
+    dsLead.Tables("LEADS").Rows(0)!le_descr1 = "Lead con operatore 083"
+    Try
+      Assert.True(oCle.SalvaLead(False, Operatore, Nothing), String.Join(" | ", lstMsg))
+      Dim dsAccl As DataSet = Nothing
+      Assert.True(oCle.ApriAcclead(lCodlead, dsAccl))
+      Assert.Equal(1, dsAccl.Tables("ACCLEAD").Rows.Count)
+      dsAccl.Tables("ACCLEAD").Rows(0).Delete()
+      Assert.False(oCle.SalvaAcclead(True))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Indicare almeno un operatore"))
+      Assert.True(oCld.AccleadGiaEsistente(Ditta, Operatore, lCodlead))
+    Finally
+      oCld.ExecutePar("DELETE FROM cract WHERE codditt = 'DEMO' AND ca_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
+      oCld.ExecutePar("DELETE FROM acclead WHERE codditt = 'DEMO' AND opcr_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
+      oCld.ExecutePar("DELETE FROM leads WHERE codditt = 'DEMO' AND le_codlead = @p0", CLE__APP.DBTIPO.DBAZI, lCodlead)
+    End Try
+  End Sub
 End Class
