@@ -98,4 +98,24 @@ Public Class CorrTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>A cash account that does not exist typed into the cash grid: one message, and the row keeps its account.</summary>
+  <Fact>
+  Public Sub GrigliaCassa_ContoInesistente_UnMessaggioEContoInvariato()
+    Prepara()
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.LeggiDatiDitta(Ditta), String.Join(" | ", lstMsg))
+      Assert.True(oCle.Nuovo(New Date(2024, 3, 31).ToShortDateString, 2024, False, ds), String.Join(" | ", lstMsg))
+      Dim strErr As String = ""
+      Assert.True(oCle.edCausale_Validated(9303, "", 0), String.Join(" | ", lstMsg))
+      Assert.True(oCle.edCassaControp_Validated(Cassa, 1, 1, "", strErr), strErr)
+      lstMsg.Clear()
+      ds.Tables("CASSAGG").Rows(0)!xx_cconto = 93039998
+      Assert.Equal(Cassa, NTSCInt(ds.Tables("CASSAGG").Rows(0)!xx_cconto))
+      Assert.Equal(New String() {"Codice sottoconto non corretto"}, lstMsg.ToArray)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
