@@ -90,7 +90,7 @@ Partial Public Class FRMVEBANC
 					Salva = False
 					Exit Function
 				End If
-				nMyRes = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128171550313281250, "Salvare le modifiche apportate alla Banca?"))
+				nMyRes = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 128171550313281250, "Salvare le modifiche apportate alla Banca?"))
 				If nMyRes = System.Windows.Forms.DialogResult.Cancel Then
 					Salva = False
 					Exit Function
