@@ -407,7 +407,7 @@ Partial Public Class FRMVEBANC_F
 
             If oCleBanc.RecordIsChanged Then
                 If Not GctlControllaOutNotEqual() Then Salva = False : Exit Function
-                Dim r As DialogResult = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128171550313281250, "Salvare le modifiche apportate alla Banca?"))
+                Dim r As DialogResult = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 128171550313281250, "Salvare le modifiche apportate alla Banca?"))
                 If r = DialogResult.Cancel Then Salva = False : Exit Function
 
                 If r = DialogResult.Yes Then
