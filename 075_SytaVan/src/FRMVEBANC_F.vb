@@ -596,6 +596,7 @@ Partial Public Class FRMVEBANC_F
                     Else
                         Me.edTb_codbanc.Enabled = False
                     End If
+                    ColoraCampoAbiCab()
                 Case Else
                     ColoraCampoAbiCab()
             End Select
@@ -715,7 +716,7 @@ Partial Public Class FRMVEBANC_F
                 NTSZOOM.strIn = ""
                 NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, Aciz)
 
-                If Not NTSZOOM.strIn = Me.edTb_cab.Text Then
+                If NTSZOOM.strIn <> "" AndAlso Not NTSZOOM.strIn = Me.edTb_cab.Text Then
                     Me.edTb_cab.NTSTextDB = NTSZOOM.strIn
                 End If
 
