@@ -365,7 +365,10 @@ Partial Public Class FRMTECOBA
         Try
 
             NTSFormClearDataBinding(Me)
-            If oCleBanc.CobaApri(dsCoba) = False Then Me.Close()
+            If oCleBanc.CobaApri(dsCoba) = False Then
+                Me.Close()
+                Return False
+            End If
 
             dcCoba.DataSource = dsCoba.Tables("CONDBAN")
             ' Loaded rows become Unchanged, so a record added below is the only row left in the
