@@ -107,7 +107,7 @@ Partial Public Class FRMORGSOR_T
                 ' in strDescr as the filter.
                 NTSZOOM.strIn = ""
                 NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, ParamAddizionali)
-                If NTSZOOM.strIn <> edEt_cab.Text Then edEt_cab.NTSTextDB = NTSZOOM.strIn
+                If NTSZOOM.strIn <> "" AndAlso NTSZOOM.strIn <> edEt_cab.Text Then edEt_cab.NTSTextDB = NTSZOOM.strIn
             ElseIf edEt_subcommeca.Focused Then
                 ' A sub-order needs its order code first; a value of 0 stops the search.
                 If CLN__STD.NTSCInt(edEt_commeca.Text) = 0 Then
