@@ -255,7 +255,10 @@ Partial Public Class FRMORGSOR_T
             dlgFile.InitialDirectory = strPath
             dlgFile.FileName = Mid(strFile, 2)
             dlgFile.oMenu = oMenu
-            dlgFile.ShowDialog()
+            If dlgFile.ShowDialog() <> DialogResult.OK Then
+               dlgFile.Dispose()
+               Exit Sub
+            End If
             ' Only a non-empty chosen name replaces arrCfg(3); otherwise the configured path goes
             ' on to the import as it is.
             If dlgFile.FileName <> "" Then
@@ -324,7 +327,10 @@ Partial Public Class FRMORGSOR_T
             dlgFile.InitialDirectory = strPath
             dlgFile.FileName = Mid(strFile, 2)
             dlgFile.oMenu = oMenu
-            dlgFile.ShowDialog()
+            If dlgFile.ShowDialog() <> DialogResult.OK Then
+               dlgFile.Dispose()
+               Exit Sub
+            End If
             If dlgFile.FileName <> "" Then
                arrCfg(3) = dlgFile.FileName
             End If
