@@ -109,7 +109,7 @@ Partial Class FRMORGSOR_T
 		'
 		'edEt_valuta
 		'
-		Me.edEt_valuta.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+		Me.edEt_valuta.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edEt_valuta.EditValue = "0"
 		Me.edEt_valuta.Location = New System.Drawing.Point(95, 6)
 		Me.edEt_valuta.Name = "edEt_valuta"
@@ -217,7 +217,7 @@ Partial Class FRMORGSOR_T
 		'
 		'edEt_contfatt
 		'
-		Me.edEt_contfatt.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+		Me.edEt_contfatt.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edEt_contfatt.EditValue = "0"
 		Me.edEt_contfatt.Location = New System.Drawing.Point(95, 77)
 		Me.edEt_contfatt.Name = "edEt_contfatt"
@@ -487,7 +487,7 @@ Partial Class FRMORGSOR_T
 		'
 		'ckEt_flevas
 		'
-		Me.ckEt_flevas.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+		Me.ckEt_flevas.Cursor = System.Windows.Forms.Cursors.Default
 		Me.ckEt_flevas.Location = New System.Drawing.Point(459, 155)
 		Me.ckEt_flevas.Name = "ckEt_flevas"
 		Me.ckEt_flevas.NTSCheckValue = "S"
