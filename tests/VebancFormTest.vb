@@ -290,4 +290,68 @@ Public Class VebancFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>F5 on Cod. CAB of a bank of ABI 98711 and CAB 1234, the zoom left with Annulla: the CAB stays.</summary>
+  <Fact>
+  Public Sub EdTb_cab_F5Annullato_CabResta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM abicab WHERE abcabi = 98711")
+    oCld.Execute("INSERT INTO abicab (codditt, abcabi, abccab, abccomune) VALUES ('DEMO', 98711, 1234, 'Comune 075')")
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc, tb_abi, tb_cab) VALUES ('DEMO', @p0, 'Banca di prova 075', 98711, 1234)", CLE__APP.DBTIPO.DBAZI, COD)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        For i As Integer = 0 To frm.dcBanc.Count - 1
+          If NTSCInt(DirectCast(frm.dcBanc(i), DataRowView)("tb_codbanc")) = COD Then frm.dcBanc.Position = i
+        Next
+        Dim drv As DataRowView = DirectCast(frm.dcBanc.Current, DataRowView)
+        frm.edTb_cab.Focus()
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("abccab")
+          PremiTasto(frm.edTb_cab, Keys.F5)
+        End Using
+        frm.edTb_desbanc2.Focus()
+        Application.DoEvents()
+        Assert.Equal(1234, NTSCInt(frm.edTb_cab.Text))
+        Assert.Equal(1234, NTSCInt(drv("tb_cab")))
+      Finally
+        frm.dsBanc.RejectChanges()
+        frm.oCleBanc.bHasChanges = False
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM abicab WHERE abcabi = 98711")
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' A bank's description changed, then New: at the question whether to save, the operator steps back with Esc (No when
+  ''' the box has no way back): the change stays on screen, unsaved, and no new bank is started.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_ConModifiche_EscAllaDomanda_ModificaResta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', @p0, 'Banca di prova 075')", CLE__APP.DBTIPO.DBAZI, COD)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Tasto = Keys.Escape, .Risposta = DialogResult.No}
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        For i As Integer = 0 To frm.dcBanc.Count - 1
+          If NTSCInt(DirectCast(frm.dcBanc(i), DataRowView)("tb_codbanc")) = COD Then frm.dcBanc.Position = i
+        Next
+        Dim nBanche As Integer = frm.dcBanc.Count
+        Digita(frm.edTb_desbanc, "Banca cambiata 075")
+        frm.tlbNuovo.PerformClick()
+        Assert.Equal(nBanche, CInt(frm.dcBanc.Count))
+        Assert.Equal("Banca cambiata 075", NTSCStr(DirectCast(frm.dcBanc.Current, DataRowView)("tb_desbanc")))
+        Assert.Equal("Banca di prova 075", NTSCStr(oCld.OpenRecordsetPar("SELECT tb_desbanc FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = @p0", CLE__APP.DBTIPO.DBAZI, COD).Rows(0)!tb_desbanc))
+      Finally
+        frm.dsBanc.RejectChanges()
+        frm.oCleBanc.bHasChanges = False
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
