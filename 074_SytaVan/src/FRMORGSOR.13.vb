@@ -71,7 +71,7 @@ Partial Public Class FRMORGSOR
         '
         'edEt_commeca
         '
-        Me.edEt_commeca.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_commeca.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_commeca.EditValue = "0"
         Me.edEt_commeca.Location = New System.Drawing.Point(88, 21)
         Me.edEt_commeca.Name = "edEt_commeca"
@@ -293,7 +293,7 @@ Partial Public Class FRMORGSOR
         '
         'edEt_abi
         '
-        Me.edEt_abi.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_abi.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_abi.EditValue = "0"
         Me.edEt_abi.Location = New System.Drawing.Point(88, 22)
         Me.edEt_abi.Name = "edEt_abi"
