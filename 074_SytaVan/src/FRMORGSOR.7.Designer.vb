@@ -179,7 +179,7 @@ Partial Class FRMORGSOR
         '
         'edTotalev
         '
-        Me.edTotalev.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTotalev.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTotalev.EditValue = "0"
         Me.edTotalev.Enabled = False
         Me.edTotalev.Location = New System.Drawing.Point(77, 262)
