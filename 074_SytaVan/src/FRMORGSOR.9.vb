@@ -74,7 +74,7 @@ Partial Class FRMORGSOR
         '
         'edTotImponib
         '
-        Me.edTotImponib.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edTotImponib.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTotImponib.EditValue = "0"
         Me.edTotImponib.Enabled = False
         Me.edTotImponib.Location = New System.Drawing.Point(159, 169)
