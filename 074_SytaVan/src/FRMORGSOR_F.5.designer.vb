@@ -508,7 +508,7 @@ Partial Class FRMORGSOR_F
         '
         'edEt_bolli
         '
-        Me.edEt_bolli.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_bolli.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_bolli.Enabled = False
         Me.edEt_bolli.Location = New System.Drawing.Point(163, 82)
         Me.edEt_bolli.Name = "edEt_bolli"
