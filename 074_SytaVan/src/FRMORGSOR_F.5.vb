@@ -77,7 +77,7 @@ Partial Public Class FRMORGSOR_F
         '
         'edEt_bolliv
         '
-        edEt_bolliv.Cursor = System.Windows.Forms.Cursors.Hand
+        edEt_bolliv.Cursor = System.Windows.Forms.Cursors.Default
         edEt_bolliv.Enabled = False
         edEt_bolliv.Location = New System.Drawing.Point(81, 82)
         edEt_bolliv.Name = "edEt_bolliv"
