@@ -173,7 +173,7 @@ Partial Class FRMORGSOR_F
         '
         'edEt_caustra
         '
-        Me.edEt_caustra.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edEt_caustra.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_caustra.Location = New System.Drawing.Point(101, 3)
         Me.edEt_caustra.Name = "edEt_caustra"
         Me.edEt_caustra.NTSDbField = ""
@@ -300,7 +300,7 @@ Partial Class FRMORGSOR_F
         '
         'edEt_codaspe
         '
-        Me.edEt_codaspe.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edEt_codaspe.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_codaspe.Location = New System.Drawing.Point(101, 25)
         Me.edEt_codaspe.Name = "edEt_codaspe"
         Me.edEt_codaspe.NTSDbField = ""
@@ -379,7 +379,7 @@ Partial Class FRMORGSOR_F
         '
         'edEt_coddest2
         '
-        Me.edEt_coddest2.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edEt_coddest2.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_coddest2.Location = New System.Drawing.Point(101, 69)
         Me.edEt_coddest2.Name = "edEt_coddest2"
         Me.edEt_coddest2.NTSDbField = ""
