@@ -53,7 +53,7 @@ Partial Class FRMORGSOR_F
         Me.edEt_listino.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.edEt_listino.Size = New System.Drawing.Size(53, 20)
         Me.edEt_listino.TabIndex = 46
-        Me.edEt_codpaga.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edEt_codpaga.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_codpaga.Location = New System.Drawing.Point(96, 47)
         Me.edEt_codpaga.Name = "edEt_codpaga"
         Me.edEt_codpaga.NTSDbField = ""
