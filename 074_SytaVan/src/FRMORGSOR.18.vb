@@ -236,12 +236,14 @@ Partial Public Class FRMORGSOR
   ''' Down key sent to it.
   ''' </summary>
   Public Overridable Function AbilitaCellaCodart() As Boolean
+    Dim bFlagImpostato As Boolean = False
 
     Try
 
       If oCleGsor Is Nothing Then Return True
 
-      ' Guards against re-entry while the editor is being opened. Finally clears the flag.
+      ' Guards against re-entry while the editor is being opened. Finally clears the flag only in
+      ' the call that set it.
       If bInAbilitaCellaEnter Then
         Return True
       End If
@@ -256,6 +258,7 @@ Partial Public Class FRMORGSOR
 
           If NTSCStr(grvRighe.GetRowCellValue(grvRighe.FocusedRowHandle, "ec_codart")) = "" Then
             bInAbilitaCellaEnter = True
+            bFlagImpostato = True
             grvRighe.ShowEditorByMouse()
 
             If Not grvRighe.ActiveEditor Is Nothing Then
@@ -272,6 +275,7 @@ Partial Public Class FRMORGSOR
 
           If NTSCStr(grvRighe.GetRowCellValue(grvRighe.FocusedRowHandle, "ec_matric")) = "" Then
             bInAbilitaCellaEnter = True
+            bFlagImpostato = True
             grvRighe.ShowEditorByMouse()
 
             If Not grvRighe.ActiveEditor Is Nothing Then
@@ -290,7 +294,7 @@ Partial Public Class FRMORGSOR
     Catch ex As Exception
       Dim strError As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     Finally
-      bInAbilitaCellaEnter = False
+      If bFlagImpostato Then bInAbilitaCellaEnter = False
     End Try
 
   End Function
