@@ -61,7 +61,7 @@ Partial Public Class FRMORGSOR
             ' Rows.Count.
             For i = 0 To dttOpens.Rows.Count - 1
               rw = dttOpens.Rows(i)
-              If CLN__STD.NTSCStr(rw("td_tipork")) = CLN__STD.NTSCStr(cbTipoDoc.SelectedValue) And CLN__STD.NTSCInt(rw("td_anno")) = CLN__STD.NTSCInt(edAnnoDoc.Text) And CLN__STD.NTSCStr(rw("td_serie")).ToUpper = edSerieDoc.Text And CLN__STD.NTSCInt(rw("td_numord")) = CLN__STD.NTSCInt(edNumDoc.Text) Then
+              If CLN__STD.NTSCStr(rw("td_tipork")) = CLN__STD.NTSCStr(cbTipoDoc.SelectedValue) And CLN__STD.NTSCInt(rw("td_anno")) = CLN__STD.NTSCInt(edAnnoDoc.Text) And CLN__STD.NTSCStr(rw("td_serie")).ToUpper = edSerieDoc.Text.ToUpper And CLN__STD.NTSCInt(rw("td_numord")) = CLN__STD.NTSCInt(edNumDoc.Text) Then
                 bMovePrec = True
                 Exit For
               End If
