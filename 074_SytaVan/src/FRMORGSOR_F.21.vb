@@ -72,6 +72,7 @@ Partial Public Class FRMORGSOR_F
                             ' The first CORPOTC row matching the current row's company, type,
                             ' year, series, number and row supplies the 24 quantities.
                             aoggetto = dsGsor.Tables("CORPOTC").Select("codditt = " + CStrSQL(DittaCorrente) + " AND ec_tipork = " + CStrSQL(grvRighe.NTSGetCurrentDataRow.Item("ec_tipork")) + " AND ec_anno = " + NTSCStr(grvRighe.NTSGetCurrentDataRow.Item("ec_anno")) + " AND ec_serie = " + CStrSQL(grvRighe.NTSGetCurrentDataRow.Item("ec_serie")) + " AND ec_numdoc = " + NTSCStr(grvRighe.NTSGetCurrentDataRow.Item("ec_numdoc")) + " AND ec_riga = " + NTSCStr(grvRighe.NTSGetCurrentDataRow.Item("ec_riga")))
+                            If aoggetto.Length = 0 Then Return True
                             'Determina stringa pertamenti di stampa
                             cstringa = "ATC;" & cCodartmatr & ";"
                             ' Appends 24 pairs of size-table destination and row quantity, with a
