@@ -156,14 +156,15 @@ Partial Public Class FRMORGSOR_F
 			grvRighe.Focus()
 
 			Dim nCont As Integer = 0
-			For nCont = 0 To dsImpI.Tables("CORPOIMP").Rows.Count - 1
-				If dsImpI.Tables("CORPOIMP").Rows(nCont).RowState <> DataRowState.Deleted Then
+			DRImpOrdinato = dsImpI.Tables("CORPOIMP").Select()
+			For nCont = 0 To DRImpOrdinato.Length - 1
+				If DRImpOrdinato(nCont).RowState <> DataRowState.Deleted Then
 					' import degli inseriti 
-					If NTSCInt(dsImpI.Tables("CORPOIMP").Rows(nCont).Item("ec_riga")) > 0 Then
-						dsGsor.Tables("CORPOIMP").ImportRow(dsImpI.Tables("CORPOIMP").Rows(nCont))
+					If NTSCInt(DRImpOrdinato(nCont).Item("ec_riga")) > 0 Then
+						dsGsor.Tables("CORPOIMP").ImportRow(DRImpOrdinato(nCont))
 					Else
 						' import delle cancellazioni 
-						dsImpI.Tables("CORPOIMP").Rows(nCont).Delete()
+						DRImpOrdinato(nCont).Delete()
 					End If
 
 				End If
@@ -292,18 +293,19 @@ Partial Public Class FRMORGSOR_F
 
 			grvRighe.Focus()
 
-			For nIndex = 0 To dsImpI.Tables("ATTIVIT").Rows.Count - 1
-				If dsImpI.Tables("ATTIVIT").Rows(nIndex).RowState <> DataRowState.Deleted Then
+			drImpOrdinati = dsImpI.Tables("ATTIVIT").Select()
+			For nIndex = 0 To drImpOrdinati.Length - 1
+				If drImpOrdinati(nIndex).RowState <> DataRowState.Deleted Then
 					' import degli inseriti 
-					If NTSCInt(dsImpI.Tables("ATTIVIT").Rows(nIndex).Item("at_riga")) > 0 Then
+					If NTSCInt(drImpOrdinati(nIndex).Item("at_riga")) > 0 Then
 						' The combined row goes back into ATTIVIT. It also goes into ASSRIS only
 						' when it carries a cost centre (as_codcent <> 0).
-						dsGsor.Tables("ATTIVIT").ImportRow(dsImpI.Tables("ATTIVIT").Rows(nIndex))	'con tutti i valori delle attività e degli assris
-						If NTSCInt(dsImpI.Tables("ATTIVIT").Rows(nIndex).Item("as_codcent")) <> 0 Then
-							dsGsor.Tables("ASSRIS").ImportRow(dsImpI.Tables("ATTIVIT").Rows(nIndex))
+						dsGsor.Tables("ATTIVIT").ImportRow(drImpOrdinati(nIndex))	'con tutti i valori delle attività e degli assris
+						If NTSCInt(drImpOrdinati(nIndex).Item("as_codcent")) <> 0 Then
+							dsGsor.Tables("ASSRIS").ImportRow(drImpOrdinati(nIndex))
 						End If
 					Else
-						dsImpI.Tables("ATTIVIT").Rows(nIndex).Delete()
+						drImpOrdinati(nIndex).Delete()
 					End If
 				End If
 			Next
