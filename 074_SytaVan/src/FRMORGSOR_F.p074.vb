@@ -1183,7 +1183,7 @@ Partial Public Class FRMORGSOR_F
             For i = 0 To e.TipoEvento.Split("|").Length - 1
                 Select Case e.TipoEvento.Split("|")(i).Substring(0, 10)
                     Case "PRINTWORD:"
-                        Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") + e.TipoEvento.Substring(10)
+                        Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") + e.TipoEvento.Split("|")(i).Substring(10)
                     Case "edDtPrimoP"
                         If e.TipoEvento.Split("|")(i).Substring(11, 1) = "N" Then
                             edEt_datapag.Enabled = False
@@ -1306,7 +1306,10 @@ Partial Public Class FRMORGSOR_F
                                 edTmp1.Parent = Me
                                 edTmp1.NTSSetParam(oMenu, oApp.Tr(Me, 128599798701250000, "Data di validità della distinta base."), True)
                                 edTmp1.Text = str
-                                If edTmp1.Text = "" Then Continue Do
+                                If edTmp1.Text = "" Then
+                                    edTmp1.Dispose()
+                                    Continue Do
+                                End If
                                 e.RetValue = edTmp1.Text
                                 edTmp1.Dispose()
                             End If
