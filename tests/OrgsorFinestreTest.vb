@@ -254,4 +254,68 @@ Public Class OrgsorFinestreTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' FRMORGSOR_F, 3 - Piede > Totali on a new order: the totals (Totale, Rimanenza) lie inside the foot's page, where the
+  ''' operator sees them.
+  ''' </summary>
+  <Fact>
+  Public Sub AltreVersioni_F_PiedeTotali_NelPiede()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoOrdine(New FRMORGSOR_F, host)
+        ' the window at its designed size
+        host.ClientSize = New Size(731, 475)
+        frm.tsGsor.SelectedTabPage = frm.TabPage3
+        Application.DoEvents()
+        frm.cmdPiedeTotali.PerformClick()
+        Application.DoEvents()
+        Dim pnPiede As Control = frm.pnPage3
+        For Each ed As Control In New Control() {frm.edTotale, frm.edResiduo}
+          Dim rc As Rectangle = pnPiede.RectangleToClient(ed.RectangleToScreen(ed.ClientRectangle))
+          Assert.True(pnPiede.ClientRectangle.Contains(rc), ed.Name & " " & rc.ToString & " " & pnPiede.ClientRectangle.ToString)
+        Next
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' FRMORGSOR_F: an order with no date of payment opened, 2 of its row's 5 pieces assigned and saved: the picking note is
+  ''' made from it (CreaNota), not refused with the error of its automatic generation.
+  ''' </summary>
+  <Fact>
+  Public Sub AltreVersioni_F_SenzaDataPagamento_NotaDiPrelievo()
+    Prepara()
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_datord, td_valuta, td_scorpo, td_magaz, td_codpaga, td_acuradi)" &
+        " VALUES (@p0, 'R', @p1, @p2, 5, @p3, @p4, 0, 'N', @p5, @p5, 'D')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 2), Cod)
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 5, 1, 'OR48A', 'Articolo ordini 48', 'PZ', 0, @p3, 5, 10, 50, @p3, 'C')", Ditta, Anno, Serie, Cod)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = ApriDietroLicenza(New FRMORGSOR_F, host)
+        frm.cbTipoDoc.SelectedValue = "R"
+        frm.edAnnoDoc.Text = Anno.ToString
+        frm.edSerieDoc.Text = Serie
+        frm.edNumDoc.Text = "5"
+        frm.tlbApri.PerformClick()
+        Dim oCle As CLEORGSOR = frm.oCleGsor
+        Assert.Equal("", CStr(frm.edEt_datapag.Text))
+        oCle.dttEC.Rows(0)!xxo_qtadaass = 2D
+        frm.tlbSalva.PerformClick()
+        Assert.DoesNotContain(op.lstTesti, Function(s) s.Contains("generazione automatica della Nota di prelievo"))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Sql("DELETE FROM testprb WHERE codditt = @p0 AND tm_tipork = 'W' AND tm_anno = @p1 AND tm_serie = @p2", Ditta, Anno, Serie)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class
