@@ -40,9 +40,10 @@ Partial Public Class FRMORGSOR
       frmSearch.Init(oMenu, Nothing, DittaCorrente, Nothing)
       frmSearch.InitEntity(oCleGsor)
       frmSearch.ShowDialog()
+      If Not frmSearch.bOk Then Exit Sub
 
       Me.Cursor = Cursors.WaitCursor
-      ' Runs after the dialog closes with whatever the dialog fields hold. The validity date is
+      ' Runs after the dialog is confirmed, with the dialog fields. The validity date is
       ' passed as a short date string.
       oCleGsor.CaricaCorpoDaDB(frmSearch.edCodart.Text, NTSCInt(frmSearch.edFase.Text), NTSCStr(frmSearch.cbUnmis.SelectedValue), _
                                NTSCDec(frmSearch.edColli.Text), NTSCDate(frmSearch.edDatavalDB.Text).ToShortDateString, "")
