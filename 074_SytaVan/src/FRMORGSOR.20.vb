@@ -33,7 +33,7 @@ Partial Public Class FRMORGSOR
 
   ''' <summary>
   ''' Asks for confirmation, restores an unsaved new row, then deletes the order. If other orders
-  ''' are open, it drops this one from dttOpens and reopens a neighbour; otherwise it resets the
+  ''' are open, it drops this one from dttOpens and reopens a neighbour; otherwise it drops it and resets the
   ''' screen.
   ''' </summary>
   Public Overridable Sub tlbCancella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancella.ItemClick
@@ -91,6 +91,12 @@ Partial Public Class FRMORGSOR
             oCleGsor.bRiapriDocSuSalva = nRiapriDocSuSalva
             oCleGsor.RipristinaDocumento()
           Else
+            Dim rwSel() As DataRow = dttOpens.Select("td_tipork = " & CLN__STD.CStrSQL(cbTipoDoc.SelectedValue) & " AND " & _
+                                      "td_anno = " & CLN__STD.NTSCInt(edAnnoDoc.Text) & " AND " & _
+                                      "td_serie = " & CLN__STD.CStrSQL(edSerieDoc.Text) & " AND " & _
+                                      "td_numord = " & CLN__STD.NTSCInt(edNumDoc.Text))
+            If rwSel.Length > 0 Then rwSel(0).Delete()
+            dttOpens.AcceptChanges()
             Me.SetStato(0, False)
             oCleGsor.bInUnload = False
             edNumDoc.Text = "0"
