@@ -149,7 +149,7 @@ Partial Class FRMVEBOLL
       edEt_pagato2.NTSSetParam(oMenu, oApp.Tr(Me, 129588447722373047, "Incassato contanti"), oApp.FormatImporti, 13, -9999999999, 99999999999)
       edEt_resto.NTSSetParam(oMenu, oApp.Tr(Me, 129588447852929688, "Resto"), oApp.FormatImporti, 13, -9999999999, 99999999999)
       edEt_totomag.NTSSetParam(oMenu, oApp.Tr(Me, 129055176038642374, "Omaggi"), oApp.FormatImporti, 13, -9999999999, 99999999999)
-      edEt_totdocv.NTSSetParam(oMenu, oApp.Tr(Me, 129055176058332268, "Totale documento in valuta"), oApp.FormatImporti, 13, -9999999999, 99999999999)
+      edEt_totdocv.NTSSetParam(oMenu, oApp.Tr(Me, 129055176058332268, "Totale documento in valuta"), oApp.FormatImpVal, 13, -9999999999, 99999999999)
       edEt_totdoc.NTSSetParam(oMenu, oApp.Tr(Me, 129055176079741121, "Totale documento"), oApp.FormatImporti, 13, -9999999999, 99999999999)
       edTotIvav.NTSSetParam(oMenu, oApp.Tr(Me, 129055176101149974, "Totale IVA in valuta"), oApp.FormatImpVal, 13, -9999999999, 99999999999)
       edTotIva.NTSSetParam(oMenu, oApp.Tr(Me, 129055176120527330, "Totale IVA"), oApp.FormatImporti, 13, -9999999999, 99999999999)
