@@ -72,28 +72,28 @@ Partial Public Class FRMVEDTSC
                 .AcceptChanges()
             End With
             ' All eight combos share the same DataTable.
-            cbEt_tippaga_1.DataSource = odttCau
+            cbEt_tippaga_1.DataSource = New DataView(odttCau)
             cbEt_tippaga_1.ValueMember = "cod"
             cbEt_tippaga_1.DisplayMember = "val"
-            cbEt_tippaga_2.DataSource = odttCau
+            cbEt_tippaga_2.DataSource = New DataView(odttCau)
             cbEt_tippaga_2.ValueMember = "cod"
             cbEt_tippaga_2.DisplayMember = "val"
-            cbEt_tippaga_3.DataSource = odttCau
+            cbEt_tippaga_3.DataSource = New DataView(odttCau)
             cbEt_tippaga_3.ValueMember = "cod"
             cbEt_tippaga_3.DisplayMember = "val"
-            cbEt_tippaga_4.DataSource = odttCau
+            cbEt_tippaga_4.DataSource = New DataView(odttCau)
             cbEt_tippaga_4.ValueMember = "cod"
             cbEt_tippaga_4.DisplayMember = "val"
-            cbEt_tippaga_5.DataSource = odttCau
+            cbEt_tippaga_5.DataSource = New DataView(odttCau)
             cbEt_tippaga_5.ValueMember = "cod"
             cbEt_tippaga_5.DisplayMember = "val"
-            cbEt_tippaga_6.DataSource = odttCau
+            cbEt_tippaga_6.DataSource = New DataView(odttCau)
             cbEt_tippaga_6.ValueMember = "cod"
             cbEt_tippaga_6.DisplayMember = "val"
-            cbEt_tippaga_7.DataSource = odttCau
+            cbEt_tippaga_7.DataSource = New DataView(odttCau)
             cbEt_tippaga_7.ValueMember = "cod"
             cbEt_tippaga_7.DisplayMember = "val"
-            cbEt_tippaga_8.DataSource = odttCau
+            cbEt_tippaga_8.DataSource = New DataView(odttCau)
             cbEt_tippaga_8.ValueMember = "cod"
             cbEt_tippaga_8.DisplayMember = "val"
 
