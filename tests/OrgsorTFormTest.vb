@@ -74,18 +74,20 @@ Public Class OrgsorTFormTest
   End Sub
 
   ''' <summary>
-  ''' The dialog of the rows from a bill of materials (FRMORSEAR) on a new order: the bill's article and 2 packages
-  ''' typed, Annulla: no row; typed again, OK: a row per component, its quantity times 2.
+  ''' The dialog of the rows from a bill of materials (FRMORSEAR) on a new order, in this version and in FRMORGSOR: the
+  ''' bill's article and 2 packages typed, Annulla: no row; typed again, OK: a row per component, its quantity times 2.
   ''' </summary>
-  <Fact>
-  Public Sub RigheDaDistinta_AnnullaNessuna_OkLeRighe()
+  <Theory>
+  <InlineData(False)>
+  <InlineData(True)>
+  Public Sub RigheDaDistinta_AnnullaNessuna_OkLeRighe(ByVal bPrincipale As Boolean)
     Prepara()
     Sql("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant) VALUES (@p0, 'ORT074P', 1, 'ORT074A', 3), (@p0, 'ORT074P', 2, 'ORT074B', 1)", Ditta)
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        frm = ApriDietroLicenza(New FRMORGSOR_T, host)
+        frm = ApriDietroLicenza(If(bPrincipale, CObj(New FRMORGSOR), New FRMORGSOR_T), host)
         frm.cbTipoDoc.SelectedValue = "R"
         frm.edAnnoDoc.Text = Anno.ToString
         frm.edSerieDoc.Text = Serie
