@@ -51,11 +51,14 @@ Partial Public Class FRMORGSOR
             If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then If Not oCleGsor.RecordRipristina(dcGsorRighe.Position, dcGsorRighe.Filter) Then Return
           End If
           If Not oCleGsor.SalvaOrdine("D") Then Return
+          Dim rwSel() As DataRow = dttOpens.Select("td_tipork = " & CLN__STD.CStrSQL(cbTipoDoc.SelectedValue) & " AND " & _
+                                    "td_anno = " & CLN__STD.NTSCInt(edAnnoDoc.Text) & " AND " & _
+                                    "td_serie = " & CLN__STD.CStrSQL(edSerieDoc.Text) & " AND " & _
+                                    "td_numord = " & CLN__STD.NTSCInt(edNumDoc.Text))
           If dttOpens.Rows.Count > 1 Then
             Dim bMovePrec As Boolean = False
             Dim nRiapriDocSuSalva As Integer = oCleGsor.bRiapriDocSuSalva
             Dim i As Integer = 0
-            Dim rwSel() As DataRow = Nothing
             Dim rw As DataRow
             ' Finds the current order's index. If no row matches, the loop ends with i =
             ' Rows.Count.
@@ -72,10 +75,6 @@ Partial Public Class FRMORGSOR
             If i > 0 Then
               i -= 1
             End If
-            rwSel = dttOpens.Select("td_tipork = " & CLN__STD.CStrSQL(cbTipoDoc.SelectedValue) & " AND " & _
-                                      "td_anno = " & CLN__STD.NTSCInt(edAnnoDoc.Text) & " AND " & _
-                                      "td_serie = " & CLN__STD.CStrSQL(edSerieDoc.Text) & " AND " & _
-                                      "td_numord = " & CLN__STD.NTSCInt(edNumDoc.Text))
             If rwSel.Length > 0 Then rwSel(0).Delete()
             ' AcceptChanges physically removes the deleted row, so Rows(i) below reads the shifted
             ' table and not a Deleted row.
@@ -91,10 +90,6 @@ Partial Public Class FRMORGSOR
             oCleGsor.bRiapriDocSuSalva = nRiapriDocSuSalva
             oCleGsor.RipristinaDocumento()
           Else
-            Dim rwSel() As DataRow = dttOpens.Select("td_tipork = " & CLN__STD.CStrSQL(cbTipoDoc.SelectedValue) & " AND " & _
-                                      "td_anno = " & CLN__STD.NTSCInt(edAnnoDoc.Text) & " AND " & _
-                                      "td_serie = " & CLN__STD.CStrSQL(edSerieDoc.Text) & " AND " & _
-                                      "td_numord = " & CLN__STD.NTSCInt(edNumDoc.Text))
             If rwSel.Length > 0 Then rwSel(0).Delete()
             dttOpens.AcceptChanges()
             Me.SetStato(0, False)
