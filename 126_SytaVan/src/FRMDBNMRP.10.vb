@@ -164,7 +164,9 @@ Partial Public Class FRMDBNMRP
             End Select
             ' The arguments come in (Y, X) order because the fields were stored Y first. The
             ' result runs from (X2, Y2) of the parent to (X1, Y1) of the child.
-            e.Graphics.DrawLine(New System.Drawing.Pen(col), Y1, X1, Y2, X2)
+            Using penLinea As New System.Drawing.Pen(col)
+                e.Graphics.DrawLine(penLinea, Y1, X1, Y2, X2)
+            End Using
         Next
     End Sub
     Public Overridable Sub Nodo_pcImage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -293,10 +295,13 @@ Partial Public Class FRMDBNMRP
             ' Works only with Alt held. tmp.bmp is overwritten on every save and then opened.
             If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
                 bm = New Bitmap(pnNodi.Width, pnNodi.Height)
-                pnFldo.DrawToBitmap(bm, New Rectangle(0, 0, pnNodi.Width, pnNodi.Height))
-                bm.Save(oApp.AscDir & "\tmp.bmp")
-                NTSProcessStart(oApp.AscDir & "\tmp.bmp", "")
-                bm.Dispose()
+                Try
+                    pnFldo.DrawToBitmap(bm, New Rectangle(0, 0, pnNodi.Width, pnNodi.Height))
+                    bm.Save(oApp.AscDir & "\tmp.bmp")
+                    NTSProcessStart(oApp.AscDir & "\tmp.bmp", "")
+                Finally
+                    bm.Dispose()
+                End Try
             End If
 
         Catch ex As Exception
