@@ -82,7 +82,7 @@ Partial Public Class FRMDBNMRP
         '
         'ckIm2
         '
-        Me.ckIm2.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckIm2.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckIm2.EditValue = True
         Me.ckIm2.Location = New System.Drawing.Point(6, 40)
         Me.ckIm2.Name = "ckIm2"
