@@ -589,6 +589,7 @@ Partial Public Class FRMDBNMRP
                 '
                 If Not CaricaGrigliaImpegni(NTSCInt(grvDocs.NTSGetCurrentDataRow()("dtta_progr")), NTSCStr(grvDocs.NTSGetCurrentDataRow()("dxx_dstipork")), oCleNmrp.nLiv, "") Then
                     bResetTab = VaiTabZero()
+                    Exit Sub
                 Else
                     ' Marks the result row as already viewed. AcceptChanges keeps this display
                     ' flag from counting as a pending edit on the row.
