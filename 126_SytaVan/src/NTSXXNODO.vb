@@ -87,7 +87,9 @@ Public Class NTSXXNODO
                 strNomeImage = ""
             End If
             If strNomeImage <> "" Then
+                Dim oldImage As Image = Me.pcImage.Image
                 Me.pcImage.Image = Image.FromFile(oApp.ChildImageDir & "\" & strNomeImage & ".gif")
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         End Set
     End Property
