@@ -325,7 +325,7 @@ Public Class CLDVEFDIN
             ' are read back from Params. The standard code below is skipped.
             If CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod, Params, objVar) Then
                 ds = CType(Params(0), DataSet)
-                strError = NTSCStr(Params(6))
+                strError = NTSCStr(Params(7))
                 Return CBool(objVar)
             End If
 
@@ -344,7 +344,7 @@ Public Class CLDVEFDIN
             Dim Params As New System.Collections.ArrayList(New Object() {ds, bConsentiModifCodPagaSc, strState, bProgrCambiato, bAggnumprot, bConsentiModifCodPagaSc, bNoUpdateTipobf, strError, bCa2, bConsentiModifFlspinc})
             If CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod, Params, objVar) Then
                 ds = CType(Params(0), DataSet)
-                strError = NTSCStr(Params(6))
+                strError = NTSCStr(Params(7))
                 Return CBool(objVar)
             End If
 
@@ -381,7 +381,7 @@ Public Class CLDVEFDIN
             Dim Params As New System.Collections.ArrayList(New Object() {ds, bConsentiModifCodPagaSc, strState, bProgrCambiato, bAggnumprot, bConsentiModifCodPagaSc, bNoUpdateTipobf, strError, bCa2, bConsentiModifFlspinc, bSostituisciCodicePagamento})
             If CheckInvokeCustomFunction(CustomClass, Me, System.Reflection.MethodBase.GetCurrentMethod, Params, objVar) Then
                 ds = CType(Params(0), DataSet)
-                strError = NTSCStr(Params(6))
+                strError = NTSCStr(Params(7))
                 Return CBool(objVar)
             End If
 
@@ -441,6 +441,7 @@ Public Class CLDVEFDIN
                     ' when it is "D" or "E".
                     If Not CancellaDocumento(.Item("codditt").ToString, .Item("tm_tipork").ToString, NTSCInt(.Item("tm_anno")), .Item("tm_serie").ToString, NTSCInt(.Item("tm_numdoc")), strState, dbConn, bCa2, lIITtkeys, ds) Then
                         If IsInTrans Then AnnullaTrans()
+                        dbConn.Close()
                         Return False
                     End If
                 End With
@@ -481,6 +482,7 @@ Public Class CLDVEFDIN
                         If IsInTrans Then AnnullaTrans()
                         strError = "*N*" & strError
                         ds.Tables("TESTMAG").Rows(0).Item("tm_numdoc") = nProg
+                        dbConn.Close()
                         Return False
                     End If
 
@@ -531,6 +533,8 @@ Public Class CLDVEFDIN
                 End If
 
                 If Not SalvaDocumentoAggiornaBoll(ds, bConsentiModifCodPagaSc, bNoUpdateTipobf, dbConn, bCa2, bConsentiModifFlspinc, bSostituisciCodicePagamento) Then
+                    If IsInTrans Then AnnullaTrans()
+                    dbConn.Close()
                     Return False
                 End If
 
@@ -1241,9 +1245,10 @@ Public Class CLDVEFDIN
                     strTiporkOut = NTSCStr(dtt.Rows(0).Item("tm_tipork"))
                 End If
 
-                ' The second query is the first one with only the comparison flipped, so the text
-                ' " AND tm_numdoc < " must stay exactly as written above for Replace to find it.
-                strSQL = strSQL.Replace(" AND tm_numdoc < ", " AND tm_numdoc > ")
+                ' The second query is the first one with the comparison and the sort order flipped,
+                ' so the texts " AND tm_numdoc < " and " ORDER BY tm_numdoc DESC" must stay exactly
+                ' as written above for Replace to find them.
+                strSQL = strSQL.Replace(" AND tm_numdoc < ", " AND tm_numdoc > ").Replace(" ORDER BY tm_numdoc DESC", " ORDER BY tm_numdoc ASC")
 
                 dtt = OpenRecordset(strSQL)
                 If dtt.Rows.Count > 0 Then
