@@ -148,7 +148,8 @@ Partial Public Class CLDORGNNP
                         strSQL = "UPDATE TTMOPERNP SET mn_quant = " & CDblSQL(numQta - NTSCDec(dtrT("mn_mmquant"))) & _
                                  ", mn_colli = -1, mn_mmcolli = 0, mn_mmcoldisimp = 0, mn_mmqtadisimp = " & CDblSQL(numQta - NTSCDec(dtrT("mn_mmquant"))) & _
                                  ", mn_mmflevas = 'C', mn_lotto = 0 WHERE " & strWHERE & _
-                                 " AND mn_rigaa <> " & NTSCInt(dtrT("mn_rigaa"))
+                                 " AND mn_rigaa <> " & NTSCInt(dtrT("mn_rigaa")) & _
+                                 " AND mn_lotto = 0"
                         Execute(strSQL)
 
                     End If
