@@ -447,7 +447,7 @@ Partial Public Class CLECRGSOF
             ' must be the only header row left.
             If dttET.Rows.Count > 1 Then
                 For i = 0 To dttET.Rows.Count - 2
-                    dttET.Rows(0).Delete()
+                    dttET.Rows(i).Delete()
                 Next
                 dsShared.Tables("TESTA").AcceptChanges()
             End If
