@@ -347,7 +347,7 @@ Partial Public Class CLECRGSOF
 
                 .Columns("td_codcfam").DefaultValue = " "
 
-                .Columns("td_tipobf").DefaultValue = 0
+                .Columns("td_tipobf").DefaultValue = nPeveTipobf
 
                 oCldGsof.ValCodiceDb(nPeveTipobf.ToString, strDittaCorrente, "TABTPBF", "N", strCodice)
                 .Columns("xx_tipobf").DefaultValue = strCodice
