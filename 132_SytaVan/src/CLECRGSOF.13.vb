@@ -120,7 +120,9 @@ Partial Public Class CLECRGSOF
                         ' stamps, payment type and carriage as they are.
                         If CLN__STD.NTSCInt(e.Row.Item("et_conto")) <> 0 Then
                             e.Row.Item("et_codese") = dsLead.Tables("LEADS").Rows(0).Item("an_codese")
-                            oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codese")), strDittaCorrente, "TABCIVA", "N", CLN__STD.NTSCStr(e.Row.Item("xx_codese")), Nothing, "", "", "")
+                            strRetLeads = ""
+                            oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codese")), strDittaCorrente, "TABCIVA", "N", strRetLeads, Nothing, "", "", "")
+                            e.Row.Item("xx_codese") = strRetLeads
                             'Messaggio per esenzione scaduta
                             If CLN__STD.NTSCInt(e.Row.Item("et_codese")) <> 0 And Not Trim(CLN__STD.NTSCStr(dsLead.Tables("LEADS").Rows(0).Item("an_numdic"))) = "" And Not CLN__STD.NTSCStr(dsLead.Tables("LEADS").Rows(0).Item("an_scaddic")) = "" Then
                                 ' Only an exemption whose tb_aliq is 0 is checked for an expired
@@ -182,11 +184,17 @@ Partial Public Class CLECRGSOF
                             e.Row.Item("et_codagen") = CLN__STD.NTSCInt(dsLead.Tables("LEADS").Rows(0).Item("le_agente"))
                             e.Row.Item("et_codagen2") = CLN__STD.NTSCInt(dsLead.Tables("LEADS").Rows(0).Item("le_agente2"))
                         End If
-                        oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codagen")), strDittaCorrente, "TABCAGE", "N", CLN__STD.NTSCStr(e.Row.Item("xx_codagen")), Nothing, "", "", "")
-                        oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codagen2")), strDittaCorrente, "TABCAGE", "N", CLN__STD.NTSCStr(e.Row.Item("xx_codagen2")), Nothing, "", "", "")
+                        strRetLeads = ""
+                        oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codagen")), strDittaCorrente, "TABCAGE", "N", strRetLeads, Nothing, "", "", "")
+                        e.Row.Item("xx_codagen") = strRetLeads
+                        strRetLeads = ""
+                        oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codagen2")), strDittaCorrente, "TABCAGE", "N", strRetLeads, Nothing, "", "", "")
+                        e.Row.Item("xx_codagen2") = strRetLeads
                         If CLN__STD.NTSCInt(e.Row.Item("et_conto")) <> 0 Then
                             e.Row.Item("et_porto") = CLN__STD.NTSCStr(dsLead.Tables("LEADS").Rows(0).Item("an_porto"))
-                            oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_porto")), strDittaCorrente, "TABPORT", "N", CLN__STD.NTSCStr(e.Row.Item("xx_porto")), Nothing, "", "", "")
+                            strRetLeads = ""
+                            oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_porto")), strDittaCorrente, "TABPORT", "N", strRetLeads, Nothing, "", "", "")
+                            e.Row.Item("xx_porto") = strRetLeads
                         End If
                         ' These class fields are set only in the copy branch. nClpran is always
                         ' reset to 0.
