@@ -389,7 +389,7 @@ Partial Public Class CLECRGSOF
 
 			' Currency and scorporo cannot both be active: the currency is reset to 0 and its
 			' description cleared.
-			If e.Row.Item("et_scorpo").ToString = "S" Then
+			If e.Row.Item("et_scorpo").ToString = "S" And NTSCInt(e.ProposedValue) <> 0 Then
 				ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127791222103281250, "Impossibile utilizzare la valuta quando è attivo lo scorporo")))
 
 				e.ProposedValue = 0
