@@ -90,8 +90,8 @@ Partial Public Class CLECRGSOF
         End Try
     End Function
     ''' <summary>
-    ''' Tax-inclusive pricing cannot be combined with a currency. The function always returns True
-    ''' when no error occurs.
+    ''' Tax-inclusive pricing cannot be combined with a currency. The function returns False when
+    ''' the change is rejected, True otherwise when no error occurs.
     ''' </summary>
     Public Overridable Function BeforeColUpdate_TESTA_et_scorpo(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs) As Boolean
         Dim nAnno As Integer
@@ -109,7 +109,8 @@ Partial Public Class CLECRGSOF
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127791222103437500, "Impossibile utilizzare la valuta quando è attivo lo scorporo")))
 
                     'rimetto lo scorporo a 'No'
-                    e.Row("et_scorpo") = "N"
+                    e.ProposedValue = "N"
+                    Return False
 
                 End If
             End If
