@@ -264,9 +264,9 @@ Partial Public Class CLECRGSOF
                 dtrCurrECRows = dttEC.Select()
             End If
 
-            ' A Nothing dtrCurrRow ends here with the message and False in every mode, not
-            ' only in "C", so no recalculation settings are read after this point.
-            If dtrCurrRow Is Nothing OrElse dtrCurrECRows.Length = 0 Then
+            ' When no rows were collected the method ends here with the message and False,
+            ' so no recalculation settings are read after this point.
+            If dtrCurrECRows Is Nothing OrElse dtrCurrECRows.Length = 0 Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130409085846635801, "Non sono state trovate righe da trattare.")))
                 Return False
             End If
@@ -309,6 +309,8 @@ Partial Public Class CLECRGSOF
             End If
         Finally
             bRicalcolaValoriRiga = False
+            bNoCambioPrezzo = False
+            bNoCambioPrezzoListino = False
         End Try
     End Function
 
