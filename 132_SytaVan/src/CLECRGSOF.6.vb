@@ -244,7 +244,7 @@ Partial Public Class CLECRGSOF
 
             If nRow < 0 Then Return True
 
-            If nRow > dttEC.Rows.Count Then Return False
+            If nRow > dttEC.Rows.Count OrElse (nRow = dttEC.Rows.Count AndAlso Not bDelete) Then Return False
 
             ' Se la riga del corpo documento viene modificata
             If bDelete Then
