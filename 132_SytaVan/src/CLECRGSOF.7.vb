@@ -289,10 +289,11 @@ Partial Public Class CLECRGSOF
                     (100 - NTSCDec(dttET.Rows(0).Item("et_scopag"))) / 100, oCldGsof.TrovaNdec(0))
 
                 Else
-                    ' Net unit price is the value spread over quantity and per-quantity unit, and
+                    ' Net unit price is the value spread over quantity and expressed per the
+                    ' per-quantity unit, like ec_prezzo, and
                     ' is not rounded here. Example: value 42.75, quantity 5, ec_perqta 1 gives
                     ' 8.55.
-                    .Item("xxo_prznet") = (NTSCDec(.Item("ec_valore")) / NTSCDec(.Item("ec_quant"))) / NTSCDec(.Item("ec_perqta"))
+                    .Item("xxo_prznet") = (NTSCDec(.Item("ec_valore")) / NTSCDec(.Item("ec_quant"))) * NTSCDec(.Item("ec_perqta"))
                 End If
 
             End With
