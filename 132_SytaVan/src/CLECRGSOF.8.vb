@@ -105,8 +105,8 @@ Partial Public Class CLECRGSOF
 
     End Function
 
-    Public Overridable Function GetAgenteVettoreDaDestdiv(ByVal lConto As Integer, ByVal lCoddest As Integer, ByVal nAgent1 As Integer, ByVal nAgent2 As Integer, _
-                                                            ByVal nVettor1 As Integer, ByVal nVettor2 As Integer) As Boolean
+    Public Overridable Function GetAgenteVettoreDaDestdiv(ByVal lConto As Integer, ByVal lCoddest As Integer, ByRef nAgent1 As Integer, ByRef nAgent2 As Integer, _
+                                                            ByRef nVettor1 As Integer, ByRef nVettor2 As Integer) As Boolean
 
         Dim oDttDestdiv As New DataTable
 
