@@ -568,7 +568,7 @@ Inherits FRM__CHIL
     '
     'edArrotond
     '
-    Me.edArrotond.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edArrotond.Cursor = System.Windows.Forms.Cursors.Default
     Me.edArrotond.EditValue = "1"
     Me.edArrotond.Location = New System.Drawing.Point(305, 54)
     Me.edArrotond.Name = "edArrotond"
