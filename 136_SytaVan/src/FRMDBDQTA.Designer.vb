@@ -859,7 +859,7 @@ Partial Class FRMDBDQTA
         '
         'edQuant16
         '
-        Me.edQuant16.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edQuant16.Cursor = System.Windows.Forms.Cursors.Default
         Me.edQuant16.EditValue = "0"
         Me.edQuant16.Location = New System.Drawing.Point(219, 128)
         Me.edQuant16.Name = "edQuant16"
