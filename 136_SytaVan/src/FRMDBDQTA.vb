@@ -101,6 +101,7 @@ Partial Public Class FRMDBDQTA
 
             Me.oCleDqta = oCleDqta
             Me.dQuant = dQuant
+            bRet = True
 
         Catch oErr As Exception
             GestError(oErr, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
