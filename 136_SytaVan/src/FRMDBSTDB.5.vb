@@ -320,10 +320,11 @@ Partial Public Class FRMDBSTDB
                 strDesart = ""
                 If oCleStdb.ValidaCodiceArticolo(edDaCodart.Text, strDesart, dtbTmp) Then
 
-                    ' While ARTICO is already loaded, nothing below runs, so the table and the
-                    ' unit-of-measure options keep their earlier values.
+                    ' While ARTICO already holds this item, nothing below runs, so the unit,
+                    ' phase and quantity chosen stay; another item's table is dropped and rebuilt.
                     If Not dsStdb.Tables("ARTICO") Is Nothing Then
-                        Exit Sub
+                        If NTSCStr(dsStdb.Tables("ARTICO").Rows(0)("ar_codart")) = NTSCStr(dtbTmp.Rows(0)("ar_codart")) Then Exit Sub
+                        dsStdb.Tables.Remove("ARTICO")
                     End If
                     dsStdb.Tables.Add(dtbTmp)
                     dsStdb.AcceptChanges()
