@@ -209,6 +209,8 @@ Partial Public Class CLECSGSCO
             If oCldGsco.ValCodiceDb(CLN__STD.NTSCStr(ds.Tables("NNRINNOVI").Rows(0).Item("nnr_codpaga")), strDittaCorrente, "TABPAGA", "N", strDecCondPag, Nothing, "", "", "") Then
                 ds.Tables("NNRINNOVI").Rows(0).Item("xx_codpaga") = strDecCondPag
             End If
+
+            Return True
 			
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
