@@ -89,7 +89,8 @@ Partial Public Class CLECSGSCO
                     ' another row has the same article and serial; codes are compared untrimmed
                     ' here.
                     For Each r As DataRow In dsCorpoShared.Tables("NNMOVCTRA").Rows
-                        If NTSCStr(r.Item("nnr_codart")) = NTSCStr(rsRighe(i).Item("nnr_codart")) And
+                        If r.RowState <> DataRowState.Deleted AndAlso
+                            NTSCStr(r.Item("nnr_codart")) = NTSCStr(rsRighe(i).Item("nnr_codart")) AndAlso
                             NTSCStr(r.Item("nnr_matric")) = NTSCStr(rsRighe(i).Item("nnr_matric")) Then
                             nConta = nConta + 1
                         End If
