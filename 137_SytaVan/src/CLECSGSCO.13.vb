@@ -173,18 +173,21 @@ Partial Public Class CLECSGSCO
 
     Try
 
-      ' Each part uses the old routine when this class or the menu asks for it. The new search
-      ' below still runs with the same flags, so its values are written after these.
+      ' Each part uses the old routine when this class or the menu asks for it. That part is then
+      ' switched off for the new search below, so its values are kept.
       If (bSettaPrezzo AndAlso (bUsaVecchiaSettaPrezzo OrElse CType(oCleComm, CLELBMENU).bUsaVecchiaCercaPrezzo)) Then
         SettaPrezzo(e, bProposed)
+        bSettaPrezzo = False
       End If
 
       If (bSettaSconti AndAlso (bUsaVecchiaSettaSconti OrElse CType(oCleComm, CLELBMENU).bUsaVecchiaCercaSconti)) Then
         SettaSconti(e, bProposed)
+        bSettaSconti = False
       End If
 
       If (bSettaProvv AndAlso (bUsaVecchiaSettaProvvigioni OrElse CType(oCleComm, CLELBMENU).bUsaVecchiaCercaProvvigioni)) Then
         SettaProvv(e, bProposed)
+        bSettaProvv = False
       End If
 
       If bProposed Then
@@ -454,7 +457,7 @@ Partial Public Class CLECSGSCO
                                                ) As Boolean
 
     Try
-      CalcolaCanoneRiga(e, bProposed, nProposedSconti, bNnr_prezzoun, False)
+      Return CalcolaCanoneRiga(e, bProposed, nProposedSconti, bNnr_prezzoun, False)
     Catch ex As Exception
       If GestErrorCallThrow() Then
         Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
