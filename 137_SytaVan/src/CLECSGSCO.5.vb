@@ -216,10 +216,10 @@ Partial Public Class CLECSGSCO
                         Case "A"
                             errmess = NTSCStr(DateAdd("yyyy", intDur, NTSCDate(errmess)))
                         Case Else
-                            errmess = NTSCStr(DateAdd("m", nMesi * intDur, NTSCDate(errmess)))
+                            errmess = NTSCStr(DateAdd("d", -1, DateAdd("m", nMesi * intDur, DateAdd("d", 1, NTSCDate(errmess)))))
                     End SELECT
 
-                    If intDur = 0 Then Exit Do
+                    If intDur <= 0 Then Exit Do
                 Loop While intDur <= 0
 
                 If Not (e Is Nothing) Then
@@ -230,6 +230,8 @@ Partial Public Class CLECSGSCO
                     dtrTmp("nnc_datascan") = errmess
                 End If
             End If
+
+            Return True
 
         Catch ex As Exception
             ' When the error is not rethrown it is raised as a remote event, and the function
@@ -341,6 +343,7 @@ Partial Public Class CLECSGSCO
             End If
 
             dtrConto = Nothing
+            Return True
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
