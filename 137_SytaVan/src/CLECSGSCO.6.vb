@@ -407,8 +407,7 @@ Partial Public Class CLECSGSCO
                 Return False
             End If
 
-            'salva contratto attuale come sostituito  e la relativa data
-            oCldGsco.UpdateContrattoPrec(strDittaCorrente, lNumcontrDaDupl, lSecoNumcontr, nIdRin)
+            Dim nIdRinPrec As Integer = nIdRin
 
             ' From here nIdRin refers to the renewal id inside the new contract.
             nIdRin = 1
@@ -417,6 +416,9 @@ Partial Public Class CLECSGSCO
             If Not Salva(False) Then
                 Return False
             End If
+
+            'salva contratto attuale come sostituito  e la relativa data
+            oCldGsco.UpdateContrattoPrec(strDittaCorrente, lNumcontrDaDupl, lSecoNumcontr, nIdRinPrec)
 
             dsShared.AcceptChanges()
 
