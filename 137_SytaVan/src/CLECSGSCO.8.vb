@@ -63,7 +63,7 @@ Partial Public Class CLECSGSCO
 						lMesi = 12
 					ElseIf sDurata = "S" Then
 						Select Case Month(NTSCDate(Datascad))
-							Case 1, 2, 3, 4, 5
+							Case 1, 2, 3, 4, 5, 6
 								lMesi = 6
 							Case Else
 								lMesi = 12
