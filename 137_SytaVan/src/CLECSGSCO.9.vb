@@ -328,7 +328,7 @@ Partial Public Class CLECSGSCO
                         End If
                     End If
                     If System.DateTime.IsLeapYear(NTSCDate(aRows(i).Item("nnr_datascad")).Year) Then
-                        If NTSCDate(aRows(i).Item("nnr_datascad")).Month = 1 Or (NTSCDate(aRows(i).Item("nnr_datascad")).Month = 2 And NTSCDate(aRows(i).Item("nnr_datascad")).Day = 29) Then
+                        If NTSCDate(aRows(i).Item("nnr_datascad")).Month = 1 Or NTSCDate(aRows(i).Item("nnr_datascad")).Month >= 3 Or (NTSCDate(aRows(i).Item("nnr_datascad")).Month = 2 And NTSCDate(aRows(i).Item("nnr_datascad")).Day = 29) Then
                             nNumgioatt = 365
                         End If
                     End If
