@@ -224,7 +224,8 @@ Public Class FRMMGARPR
             NTSZOOM.strIn = ""
             NTSZOOM.ZoomStrIn("ZOOMARTICO", DittaCorrente, oCppPATB)
             ' Cancelling the zoom does not overwrite strWhereArtico.
-            If Not oCppPATB.CANCELZOOM Then strWhereArtico = CType(oCppPATB.strOut, String).Trim
+            If oCppPATB.CANCELZOOM Then Exit Sub
+            strWhereArtico = CType(oCppPATB.strOut, String).Trim
             ' An empty article filter adds nothing.
             If strWhereArtico = "" Then Exit Sub
 
