@@ -231,6 +231,8 @@ Partial Public Class CLEDWQVDA
             AddHandler dsDwcamcalShared.Tables("DWCAMCAL").ColumnChanged, AddressOf CalcAfterColUpdate
 
             bCalcHasChanges = False
+
+            Return True
 				
 		Catch ex As Exception
 			If CLN__STD.GestErrorCallThrow() Then
