@@ -477,6 +477,7 @@ Partial Public Class CLEDWQVDA
 	Public Overridable Function GetTabanaz(ByRef ds As DataSet) As Boolean
 		Try
 			oCldQvda.LeggiTabellaSemplice(strDittaCorrente, "TABANAZ", ds)
+			Return True
 		Catch ex As Exception
 			If GestErrorCallThrow() Then
 				Throw New NTSException(GestError(ex, Me))
