@@ -111,38 +111,40 @@ Partial Public Class CLEDWQVDA
             ' Controlli sulla CHIAVE primaria o univocità ------------------------------------
 
 
-            ' controllo duplicità progressivo
-            rowsdoppio = dsDwcrusShared.Tables("DWCRUS").Select("codditt = " & CStrSQL(NTSCStr(Rows(0).Item("codditt"))) & _
-                                                                   " AND dd_coddwim = " & NTSCStr(Rows(0).Item("dd_coddwim")) & _
-                                                                   " AND dd_progr = " & NTSCStr(Rows(0).Item("dd_progr")))
+            For lCount = 0 To Rows.Length - 1
+                ' controllo duplicità progressivo
+                rowsdoppio = dsDwcrusShared.Tables("DWCRUS").Select("codditt = " & CStrSQL(NTSCStr(Rows(lCount).Item("codditt"))) & _
+                                                                       " AND dd_coddwim = " & NTSCStr(Rows(lCount).Item("dd_coddwim")) & _
+                                                                       " AND dd_progr = " & NTSCStr(Rows(lCount).Item("dd_progr")))
 
-            ' The row used to build the filter matches its own filter, so one hit is normal and
-            ' more than one means a duplicate. Select only returns current rows, so deleted rows
-            ' do not count.
-            If rowsdoppio.Length > 1 Then
-                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128868666616370451, "Esiste gia una riga con le stesse caratteristiche")))
-                Return False
-            End If
+                ' The row used to build the filter matches its own filter, so one hit is normal and
+                ' more than one means a duplicate. Select only returns current rows, so deleted rows
+                ' do not count.
+                If rowsdoppio.Length > 1 Then
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128868666616370451, "Esiste gia una riga con le stesse caratteristiche")))
+                    Return False
+                End If
 
-            ' controllo duplicità Alias (nella stessa statistica)
-            rowsdoppio = dsDwcrusShared.Tables("DWCRUS").Select("codditt = " & CStrSQL(NTSCStr(Rows(0).Item("codditt"))) & _
-                                                                   " AND dd_coddwim = " & NTSCStr(Rows(0).Item("dd_coddwim")) & _
-                                                                   " AND dd_alias = " & CStrSQL(NTSCStr(Rows(0).Item("dd_alias"))))
+                ' controllo duplicità Alias (nella stessa statistica)
+                rowsdoppio = dsDwcrusShared.Tables("DWCRUS").Select("codditt = " & CStrSQL(NTSCStr(Rows(lCount).Item("codditt"))) & _
+                                                                       " AND dd_coddwim = " & NTSCStr(Rows(lCount).Item("dd_coddwim")) & _
+                                                                       " AND dd_alias = " & CStrSQL(NTSCStr(Rows(lCount).Item("dd_alias"))))
 
-            If rowsdoppio.Length > 1 Then
-                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129363810512526868, "Esiste già un Alias già configurato nella stessa statistica.")))
-                Return False
-            End If
+                If rowsdoppio.Length > 1 Then
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129363810512526868, "Esiste già un Alias già configurato nella stessa statistica.")))
+                    Return False
+                End If
 
-            ' controllo duplicità nome controllo (nella stessa statistica)
-            rowsdoppio = dsDwcrusShared.Tables("DWCRUS").Select("codditt = " & CStrSQL(NTSCStr(Rows(0).Item("codditt"))) & _
-                                                                   " AND dd_coddwim = " & NTSCStr(Rows(0).Item("dd_coddwim")) & _
-                                                                   " AND dd_control = " & CStrSQL(NTSCStr(Rows(0).Item("dd_control"))))
+                ' controllo duplicità nome controllo (nella stessa statistica)
+                rowsdoppio = dsDwcrusShared.Tables("DWCRUS").Select("codditt = " & CStrSQL(NTSCStr(Rows(lCount).Item("codditt"))) & _
+                                                                       " AND dd_coddwim = " & NTSCStr(Rows(lCount).Item("dd_coddwim")) & _
+                                                                       " AND dd_control = " & CStrSQL(NTSCStr(Rows(lCount).Item("dd_control"))))
 
-            If rowsdoppio.Length > 1 Then
-                ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129241770222513426, "Esiste già un nome controllo già configurato nella stessa statistica.")))
-                Return False
-            End If
+                If rowsdoppio.Length > 1 Then
+                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129241770222513426, "Esiste già un nome controllo già configurato nella stessa statistica.")))
+                    Return False
+                End If
+            Next
 
             Return True
         Catch ex As Exception
