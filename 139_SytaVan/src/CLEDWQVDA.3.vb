@@ -309,7 +309,7 @@ Partial Public Class CLEDWQVDA
                     oCldQvda.ValCodiceDb(stredValore1, strDittaCorrente, strTabNome.ToUpper, strTipoCod, strDescrizione, Nothing, strFilter1, strFilter2, strFilter3)
                 End If
                 'caso a valore non storicizzato
-            ElseIf NTSCStr(ds.Tables("TABDIME").Rows(0).Item("tb_valtipo")).Trim <> "" Then
+            ElseIf bRet AndAlso NTSCStr(ds.Tables("TABDIME").Rows(0).Item("tb_valtipo")).Trim <> "" Then
                 'tabdime.valtipo contiene l'elenco dei valori storicizzati es.:
                 '101;                  Attrezzature
                 '102;                  Autovetture
@@ -325,7 +325,7 @@ Partial Public Class CLEDWQVDA
                 ' returned untrimmed, including any padding.
                 For Each strVal As String In strValtipo.Split(New Char() {"§"c})
                     'su Strvaltipo c'e' (101;Attrezzature)
-                    If stredValore1 = strVal.Substring(0, strVal.IndexOf(";")) Then
+                    If strVal.IndexOf(";") >= 0 AndAlso stredValore1 = strVal.Substring(0, strVal.IndexOf(";")) Then
                         strDescrizione = strVal.Substring(strVal.IndexOf(";") + 1)
                         Exit For
                     End If
