@@ -345,6 +345,9 @@ Partial Public Class CLEDWQVDA
                         nNumDime = 11122
                     Case 13
                         nNumDime = 12122
+                    Case Else
+                        bGestAnaextA = True
+                        Return True
                 End Select
 
 
@@ -421,6 +424,9 @@ Partial Public Class CLEDWQVDA
                         strArrayDime = "tb_coddimd >= 11123 AND tb_coddimd <= 11168"
                     Case 13
                         strArrayDime = "tb_coddimd >= 12123 AND tb_coddimd <= 12168"
+                    Case Else
+                        bGestAnaextA = False
+                        Return True
                 End Select
 
                 ' The rows are collected into an array first, so removing them does not disturb
@@ -451,8 +457,10 @@ Partial Public Class CLEDWQVDA
                 Me.ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
             End If
         Finally
-            dsTmp.Clear()
-            dsTmp.Dispose()
+            If dsTmp IsNot Nothing Then
+                dsTmp.Clear()
+                dsTmp.Dispose()
+            End If
         End Try
     End Function
 
