@@ -40,7 +40,7 @@ Partial Public Class CLEDWQVDA
             ' A non-blank description already used as an alias drops the row; otherwise the
             ' description replaces tb_desdimd. A blank description always drops the row.
             If Trim(strDescrizione) <> "" Then
-                If EsisteTabdimeFromAlias(strDescrizione) Then
+                If EsisteTabdimeFromAlias(strDescrizione) AndAlso dtrTmp.Length > 0 Then
                     dsTabDimeShared.Tables("TABDIME").Rows.Remove(dtrTmp(0))
                 Else
                     If dtrTmp.Length > 0 Then
@@ -77,7 +77,7 @@ Partial Public Class CLEDWQVDA
             dtrTmp = dsTabDimeShared.Tables("TABDIME").Select("tb_coddimd = " & strCoddimd & " AND tb_scenario = " & nTipoScenario & " AND tb_gruppo = 2")
 
             If strDescrizione.Trim <> "" Then
-                If EsisteTabdimeFromAlias(strDescrizione) Then
+                If EsisteTabdimeFromAlias(strDescrizione) AndAlso dtrTmp.Length > 0 Then
                     dsTabDimeShared.Tables("TABDIME").Rows.Remove(dtrTmp(0))
                 Else
                     If dtrTmp.Length > 0 Then
