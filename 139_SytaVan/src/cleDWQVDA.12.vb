@@ -299,6 +299,9 @@ Partial Public Class CLEDWQVDA
 
             'Controlla l'esistenza di un metodo specifico per la colonna
             metodo = Me.GetType.GetMethod(strMethodName)
+            If metodo Is Nothing AndAlso strMethodName = "DocuBeforeColUpdate_xx_docvalcombo" Then
+                metodo = Me.GetType.GetMethod("DocuForBeforeColUpdate_xx_docvalcombo")
+            End If
 
             If Not metodo Is Nothing Then
                 metodo.Invoke(Me, New Object() {sender, e})
@@ -540,6 +543,7 @@ Partial Public Class CLEDWQVDA
             ' Handlers are attached only after loading and defaults, so filling the table raises
             ' no change tracking.
             AddHandler dsDwfiltShared.Tables("DWFILT").ColumnChanged, AddressOf FiltriAfterColUpdate
+            CaricaFiltri = True
 
             'resetta i flag di modifiche sui dataset 
             bFiltriHasChanges = False
