@@ -567,10 +567,9 @@ Public Class CLDXXLIST
 
             bStartSalva = False
             drrModificati = dttTable.Select(Nothing, Nothing, DataViewRowState.Added)
-            strSQL = "INSERT INTO listini " & GetQueryInsertField(dttTable, "lc_", "")
-
             For nContaOrd = 0 To drrModificati.Length - 1
 
+                strSQL = "INSERT INTO listini " & GetQueryInsertField(dttTable, "lc_", "")
                 strValori = GetQueryInsertValue(dttTable, drrModificati(nContaOrd), "lc_", "")
                 Execute(strSQL & " VALUES " & strValori)
 
