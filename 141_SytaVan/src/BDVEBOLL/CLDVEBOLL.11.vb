@@ -135,7 +135,8 @@ Partial Public Class CLDVEBOLL
             strSQL = " SELECT DISTINCT ipr_anno, ipr_serie, ipr_idproj, ipr_vers " &
                      " FROM impreven " &
                      " INNER JOIN imprevmov ON impreven.codditt = imprevmov.codditt AND ipr_anno = ivm_anno AND ipr_serie = ivm_serie AND ipr_idproj = ivm_idproj AND ipr_vers = ivm_vers " &
-                     " WHERE ipr_status = 'A' " &
+                     " WHERE impreven.codditt = " & CLN__STD.CstrSQL(strDitta) &
+                     "   AND ipr_status = 'A' " &
                      "   AND ivm_commeca = " & nCommeca
             dttVerifica = Me.OpenRecordset(strSQL)
             ' No active project on this job returns False, so the document row cannot settle
