@@ -50,16 +50,16 @@ Partial Public Class CLDVEBOLL
                     End If
 
                     For Each rsw In rstMovmag.Rows
-                        ' Only stored rows whose project fields all match the body row, and that
-                        ' carry a task on either side, are updated here. The task ids are then
-                        ' equal and nonzero, so both calls below run.
-                        If NTSCInt(row("ec_commeca")) = NTSCInt(rsw("mm_commeca")) _
-                            And NTSCInt(row("ec_pmtaskid")) = NTSCInt(rsw("mm_pmtaskid")) _
-                            And NTSCDec(row("ec_quant")) = NTSCDec(rsw("mm_quant")) _
-                            And NTSCDec(row("ec_valore")) = NTSCDec(rsw("mm_valore")) _
-                            And NTSCDec(row("ec_pmvaldis")) = NTSCDec(rsw("mm_pmvaldis")) _
-                            And NTSCStr(row("ec_pmsalcon")) = NTSCStr(rsw("mm_pmsalcon")) _
-                            And NTSCDec(row("ec_pmqtadis")) = NTSCDec(rsw("mm_pmqtadis")) _
+                        ' Only stored rows where any project field differs from the body row, and
+                        ' that carry a task on either side, are updated here. Each side that has
+                        ' a task is recomputed by the calls below.
+                        If (NTSCInt(row("ec_commeca")) <> NTSCInt(rsw("mm_commeca")) _
+                            Or NTSCInt(row("ec_pmtaskid")) <> NTSCInt(rsw("mm_pmtaskid")) _
+                            Or NTSCDec(row("ec_quant")) <> NTSCDec(rsw("mm_quant")) _
+                            Or NTSCDec(row("ec_valore")) <> NTSCDec(rsw("mm_valore")) _
+                            Or NTSCDec(row("ec_pmvaldis")) <> NTSCDec(rsw("mm_pmvaldis")) _
+                            Or NTSCStr(row("ec_pmsalcon")) <> NTSCStr(rsw("mm_pmsalcon")) _
+                            Or NTSCDec(row("ec_pmqtadis")) <> NTSCDec(rsw("mm_pmqtadis"))) _
                             And (NTSCInt(row("ec_pmtaskid")) <> 0 Or NTSCInt(rsw("mm_pmtaskid")) <> 0) Then
 
                             ' With Option Strict Off the task id converts to Boolean, so any
