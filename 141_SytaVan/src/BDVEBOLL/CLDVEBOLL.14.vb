@@ -121,7 +121,8 @@ Partial Public Class CLDVEBOLL
                 wQtadacon = NTSCDec(objFields.Item("ec_quant"))
 
                 ' trattaQtaContr is set only when the plan code is found in TABPCAM. Otherwise it
-                ' keeps the value from the previous line of this loop, or False on the first line.
+                ' stays False for this line.
+                trattaQtaContr = False
                 If ValCodiceDb(CStr(wCodPCam),
                                ds.Tables("TESTA").Rows(0).Item("codditt").ToString,
                                "TABPCAM",
