@@ -145,6 +145,7 @@ Partial Public Class CLDVEBOLL
 
                 For Each dRow As DataRow In dttDettaglio.Rows
                     ' Verifico se è una uscita per cliente (solo modali)
+                    bResoDaCliente = False
 
                 strSQL = "SELECT rl_codart, rl_matric, rl_conto, rl_coddest FROM nnmatrics " _
                             & "WHERE codditt = " & CLN__STD.CStrSQL(strDitta) _
@@ -459,12 +460,15 @@ Partial Public Class CLDVEBOLL
                 If bReso Then
                     For Each rOrg As DataRow In dttMovmatrOrig.Rows
                         Dim drrC As DataRow() = ds.Tables("CORPO").Select("ec_codart = " & CLN__STD.CStrSQL(rOrg("km_codart")))
+                        Dim bPresente As Boolean = False
                         For k As Integer = 0 To drrC.Length - 1
                             ' A serial from the original document that is still on a line of the
                             ' same article in the edited document is skipped. Only serials removed
                             ' from the return are restored.
                             Dim drrM As DataRow() = ds.Tables("MOVMATR").Select("mma_riga = " & NTSCInt(drrC(k)("ec_riga")) & " and mma_matric = " & CLN__STD.CStrSQL(rOrg("mma_matric")))
-                            If drrM.Length > 0 Then Continue For
+                            If drrM.Length > 0 Then bPresente = True
+                        Next
+                        If bPresente Then Continue For
 
                             ' Looks for another document carrying this serial that is dated on or
                             ' after the document date and was created after this document's
@@ -493,7 +497,6 @@ Partial Public Class CLDVEBOLL
                             ", CLN__STD.NTSCInt(rOrg("km_conto")), CLN__STD.NTSCInt(ds.Tables("TESTA").Rows(0)("et_coddest")), CLN__STD.CDataOraSQL(Now), CLN__STD.CStrSQL(oApp.User.Nome), CLN__STD.CStrSQL(strDitta), CLN__STD.CStrSQL(rOrg("km_codart")), CLN__STD.CStrSQL(rOrg("mma_matric")))
                                 Me.Execute(strSQL, , dbConn)
                             End If
-                        Next
                     Next
                 End If
             End If
