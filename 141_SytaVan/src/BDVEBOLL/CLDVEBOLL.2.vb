@@ -20,8 +20,8 @@ Partial Public Class CLDVEBOLL
 
         Try
             ' TOP 1 makes this an existence test for a movcla row that takes this line as input.
-            ' The last OR term also matches the row discharged by this same line, and that row is
-            ' removed below. dttOut therefore ends with at most one row, or none.
+            ' The OR terms leave out the row discharged by this same line, which is also removed
+            ' below. dttOut therefore ends with at most one row, or none.
             strSQL = "SELECT TOP 1 mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga " & _
                      "FROM movcla " & _
                      "WHERE codditt = " & CStrSQL(strDitta) & " " & _
@@ -34,7 +34,7 @@ Partial Public Class CLDVEBOLL
                        "OR mc_ouanno <> " & nAnno & " " & _
                        "OR mc_ouserie <> " & CStrSQL(strSerie) & " " & _
                        "OR mc_ounum <> " & lNumdoc & " " & _
-                       "OR mc_ouriga = " & lRiga & ")"
+                       "OR mc_ouriga <> " & lRiga & ")"
             dttOut = Me.OpenRecordset(strSQL)
 
             'Cancello le righe di scarico del documento corrente
@@ -262,6 +262,7 @@ Partial Public Class CLDVEBOLL
                      "       m.mc_inriga = " & lClRiga & " AND " & _
                      "       mm.mm_cctipo = " & CStrSQL(strTipo) & " AND " & _
                      "       mm.mm_ccanno = " & nAnno & " AND " & _
+                     "       mm.mm_ccserie = " & CStrSQL(strSerie) & " AND " & _
                        "     mm.mm_ccnum = " & lNumdoc & " AND " & _
                         "    mm.mm_ccriga = " & lNumRiga
 
@@ -489,9 +490,9 @@ Partial Public Class CLDVEBOLL
             ' that slot's code. The document is fixed within a group, so max() reads each header
             ' value once instead of adding it once per line. For example, lines of 600 and 400 at
             ' code 5, with tm_accodiva = 5 and tm_totacceva = 300, give Resid = 1000 - 300 = 700.
-            ' A code that matches no slot keeps its full sum. TOP 1 without ORDER BY returns at
-            ' most one group, so the loop below sees at most one row.
-            strsql = "SELECT TOP 1 " & String.Format("{0} as Resid, {1} As Residv, ", strCampoResid, strCampoResidv) & _
+            ' A code that matches no slot keeps its full sum. Every qualifying group is returned,
+            ' and the loop below stops at the first one that passes.
+            strsql = "SELECT " & String.Format("{0} as Resid, {1} As Residv, ", strCampoResid, strCampoResidv) & _
                            "mm_codiva, " & _
                             " max(tm_accodiva) as tm_accodiva, max(tm_accodiva2) as tm_accodiva2, max(tm_accodiva3) as tm_accodiva3, max(tm_accodiva4) as tm_accodiva4, " & _
                            " max(tm_salacceva) as tm_salacceva, max(tm_salacceva2) as tm_salacceva2, max(tm_salacceva3) as tm_salacceva3, max(tm_salacceva4) as tm_salacceva4, " & _
