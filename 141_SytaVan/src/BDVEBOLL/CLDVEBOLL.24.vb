@@ -27,14 +27,13 @@ Partial Public Class CLDVEBOLL
                 GetTimeStampTestmagNotePrel = True
                 Exit Function
             End If
-            strSelect = "SELECT Top 1 mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_ultagg " &
+            strSelect = "SELECT mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_ultagg " &
                         " FROM movprb WHERE codditt = " & CStrSQL(strDitta)
             While 0 = 0
                 bWhereComposta = False
                 For i = 0 To dtr.Length - 1
                     If i + nOffSet >= dtr.Length Then
-                        GetTimeStampTestmagNotePrel = True
-                        Exit Function
+                        Exit For
                     End If
                     ' Lines with no stored stamp, or with the 1/1/1900 empty date, are not
                     ' checked.
@@ -320,16 +319,16 @@ Partial Public Class CLDVEBOLL
             ' The order type is fixed to 'Y' in the query, and strOrtipo only picks the flag
             ' column. The line number is matched on movmag.mm_rigaor, the origin line of the
             ' linked row, not on mm_orriga.
-            strSQL = "SELECT TOP 1 mm_anno, mm_serie, mm_numdoc FROM movprb " &
+            strSQL = "SELECT TOP 1 movprb.mm_anno, movprb.mm_serie, movprb.mm_numdoc FROM movprb " &
                 "INNER JOIN movmag ON movprb.codditt = movmag.codditt AND movprb.mm_ortipo = movmag.mm_tipork AND movprb.mm_oranno = movmag.mm_anno AND movprb.mm_orserie = movmag.mm_serie AND movprb.mm_ornum = movmag.mm_numdoc AND movprb.mm_orriga = movmag.mm_riga " &
                 "INNER JOIN movmag As movmag_1 ON movmag.codditt = movmag_1.codditt AND movmag.mm_tiporkor = movmag_1.mm_tipork AND movmag.mm_annoor = movmag_1.mm_anno AND movmag.mm_serieor = movmag_1.mm_serie AND movmag.mm_numdocor = movmag_1.mm_numdoc AND movmag.mm_rigaor = movmag_1.mm_riga " &
                 "WHERE movprb.codditt = " & CStrSQL(strDitta) & " AND" &
                 " movmag.mm_rigaor = " & lOrriga & " AND" &
-                " mm_ortipo = 'Y' AND" &
-                " mm_oranno = " & nOranno & " AND" &
-                " mm_orserie = " & CStrSQL(strOrserie) & " AND" &
-                " mm_ornum = " & lOrnum & " AND" &
-                " " & IIf(strOrtipo <> "M" And strOrtipo <> "L" And strOrtipo <> "T", "mm_nprflevas", "mm_inarflevas").ToString & " = 'C'"
+                " movprb.mm_ortipo = 'Y' AND" &
+                " movprb.mm_oranno = " & nOranno & " AND" &
+                " movprb.mm_orserie = " & CStrSQL(strOrserie) & " AND" &
+                " movprb.mm_ornum = " & lOrnum & " AND" &
+                " movprb." & IIf(strOrtipo <> "M" And strOrtipo <> "L" And strOrtipo <> "T", "mm_nprflevas", "mm_inarflevas").ToString & " = 'C'"
             dttOut = Me.OpenRecordset(strSQL)
             BloccaEvasioneY = True
         Catch ex As Exception
@@ -459,7 +458,7 @@ Partial Public Class CLDVEBOLL
                            " movprb.mm_anno = " & nAnno & " AND" &
                            " movprb.mm_serie = " & CStrSQL(strSerie) & " AND" &
                            " movprb.mm_numdoc = " & lnumdoc & IIf(nRiga <> 0, " AND" &
-                           " movprb.mm_riga = " & nRiga, "").ToString & " AND mm_ortipo <> 'Y'" & " AND" &
+                           " movprb.mm_riga = " & nRiga, "").ToString & " AND ISNULL(movprb.mm_ortipo, '') <> 'Y'" & " AND" &
                            " " & IIf(strTipork = "W", "mm_nprflevas", "mm_inarflevas").ToString & " <> 'S'"
                 End If
                 dttOutTc = Me.OpenRecordset(strSQL)
