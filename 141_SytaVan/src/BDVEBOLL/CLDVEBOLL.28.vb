@@ -25,7 +25,7 @@ Partial Public Class CLDVEBOLL
                                  " LEFT JOIN modellidoc ON modellidoc.codditt = testmag.codditt AND modellidoc.md_codice = testmag.tm_modellidoc"
                 ' This text starts with a comma because it is appended directly after the
                 ' xx_coddest column.
-                strFldTmRes = ", MIN(tm_modellidoc), MIN(md_descr) AS xx_modellidoc"
+                strFldTmRes = ", MIN(tm_modellidoc) AS tm_modellidoc, MIN(md_descr) AS xx_modellidoc"
             End If
             If bVis_Cto_Vis_Tutte_Destin Then
                 ' The destination join goes into the same trailing join text, so it is added even
