@@ -290,9 +290,9 @@ Partial Public Class CLDVEBOLL
             End If
             strSQL = "SELECT " & strMsgAnag & " an_codpagscagl1, an_codpagscagl2,       tabpaga_1.tb_despaga AS Despaga1, tabpaga_2.tb_despaga AS Despaga2, tabpaga_3.tb_despaga AS Despaga " &
                          " FROM anagra  " &
-                         " LEFT JOIN tabpaga AS tabpaga_1 ON anagra.an_codpaga2 = tabpaga_1.tb_codpaga " &
-                         " LEFT JOIN tabpaga AS tabpaga_2 ON anagra.an_codpaga3 = tabpaga_2.tb_codpaga " &
-                         " LEFT JOIN tabpaga AS tabpaga_3 ON anagra.an_codpag = tabpaga_3.tb_codpaga" &
+                         " LEFT JOIN tabpaga AS tabpaga_1 ON anagra." & If(bDocArtDeterior, "an_codpagadet2", "an_codpaga2") & " = tabpaga_1.tb_codpaga " &
+                         " LEFT JOIN tabpaga AS tabpaga_2 ON anagra." & If(bDocArtDeterior, "an_codpagadet3", "an_codpaga3") & " = tabpaga_2.tb_codpaga " &
+                         " LEFT JOIN tabpaga AS tabpaga_3 ON anagra." & If(bDocArtDeterior, "an_codpagadet", "an_codpag") & " = tabpaga_3.tb_codpaga" &
                         " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " " & _
                         "  AND an_conto = " & lConto & " " & _
                         "  AND (an_codpagscagl1 <> 0 OR an_codpagscagl2 <> 0)"
