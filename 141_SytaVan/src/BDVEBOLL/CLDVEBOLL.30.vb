@@ -120,7 +120,7 @@ Partial Public Class CLDVEBOLL
   <Obsolete()> _
   Public Overridable Function GetAnaCona(ByVal strDitta As String, ByVal lConto As Integer, ByVal lSotgru As Integer, ByRef dttOut As DataTable) As Boolean
     Try
-      Return GetAnaCona(strDitta, lConto, lSotgru, dttOut, DateTime.Now)
+      Return GetAnaCona(strDitta, lConto, lSotgru, dttOut, DateTime.Today)
     Catch ex As Exception
       GestErr(ex, Me)
     End Try
