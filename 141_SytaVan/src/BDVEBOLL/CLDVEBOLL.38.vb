@@ -87,13 +87,13 @@ Partial Public Class CLDVEBOLL
                        NTSCInt(dtrT("et_contfatt")) <> NTSCInt(.Item("tm_contfatt")) OrElse _
                        NTSCInt(dtrT("et_codese")) <> NTSCInt(.Item("tm_codese")) OrElse _
                        NTSCInt(dtrT("et_codivaspeinc")) <> NTSCInt(.Item("tm_codivaspeinc")) OrElse _
-                       NTSCInt(dtrT("et_scont1")) <> NTSCInt(.Item("tm_scont1")) OrElse _
-                       NTSCInt(dtrT("et_scont2")) <> NTSCInt(.Item("tm_scont2")) OrElse _
-                       NTSCInt(dtrT("et_scopag")) <> NTSCInt(.Item("tm_scopag")) OrElse _
-                       NTSCInt(dtrT("et_scopagaf")) <> NTSCInt(.Item("tm_scopagaf")) OrElse _
+                       NTSCDec(dtrT("et_scont1")) <> NTSCDec(.Item("tm_scont1")) OrElse _
+                       NTSCDec(dtrT("et_scont2")) <> NTSCDec(.Item("tm_scont2")) OrElse _
+                       NTSCDec(dtrT("et_scopag")) <> NTSCDec(.Item("tm_scopag")) OrElse _
+                       NTSCDec(dtrT("et_scopagaf")) <> NTSCDec(.Item("tm_scopagaf")) OrElse _
                        NTSCDec(dtrT("et_pagato")) <> NTSCDec(.Item("tm_pagato")) OrElse _
                        NTSCDec(dtrT("et_pagatov")) <> NTSCDec(.Item("tm_pagatov")) OrElse _
-                       NTSCDec(dtrT("et_abbuono")) <> NTSCDec(.Item("tm_abbuonov")) OrElse _
+                       NTSCDec(dtrT("et_abbuono")) <> NTSCDec(.Item("tm_abbuono")) OrElse _
                        NTSCDec(dtrT("et_totmerce")) <> NTSCDec(.Item("tm_totmerce")) OrElse _
                        NTSCDec(dtrT("et_totmercev")) <> NTSCDec(.Item("tm_totmercev")) OrElse _
                        NTSCDec(dtrT("et_percomp")) <> NTSCDec(.Item("tm_percomp")) OrElse _
