@@ -137,7 +137,11 @@ Partial Public Class CLDVEBOLL
                     End If
                 End With
 
-                CancellaRifNotePrelievo(ds.Tables("TESTA").Rows(0), dtInizEser, bModTCO, dbConn)
+                If Not CancellaRifNotePrelievo(ds.Tables("TESTA").Rows(0), dtInizEser, bModTCO, dbConn) Then
+                    If Me.IsInTrans Then Me.AnnullaTrans()
+                    dbConn.Close()
+                    Return False
+                End If
             End If
             'Cancella anagrafica matricole
             If strState <> "N" Then

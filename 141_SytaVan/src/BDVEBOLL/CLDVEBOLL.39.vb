@@ -69,14 +69,12 @@ Partial Public Class CLDVEBOLL
             End If
           End If
 
-          ' If either cost-control update fails, the transaction is rolled back and the open
-          ' connection is closed before returning False.
+          ' If either cost-control update fails, the transaction opened by this method is rolled
+          ' back and its connection is closed before returning False.
           If bErr = True Then
-            If IsInTrans = True Then AnnullaTrans()
             If dbConn Is Nothing Then
+              If IsInTrans = True Then AnnullaTrans()
               dbCM.Close()
-            Else
-              dbConn.Close()
             End If
             Return False
           End If
@@ -165,7 +163,7 @@ Partial Public Class CLDVEBOLL
                  "FROM movprb tab3 WHERE tab3.codditt = tab2.codditt AND tab3.mm_tipork = tab2.mm_tipork AND tab3.mm_anno = tab2.mm_anno AND " & _
                  "tab3.mm_serie = tab2.mm_serie AND tab3.mm_numdoc = tab2.mm_numdoc AND tab3.mm_ortipo = tab2.mm_ortipo AND tab3.mm_oranno = " & _
                  "tab2.mm_oranno AND tab3.mm_orserie = tab2.mm_orserie AND tab3.mm_ornum = tab2.mm_ornum AND tab3.mm_orriga = tab2.mm_orriga " & _
-                 "AND tab3.mm_quant >= tab3." & IIf(NTSCStr(.Item("et_tipork")) = "W", "mm_nprquaeva", "mm_inarquaeva").ToString & _
+                 "AND tab3.mm_colli >= tab3." & IIf(NTSCStr(.Item("et_tipork")) = "W", "mm_nprcoleva", "mm_inarcoleva").ToString & _
                  ") FROM movord tab1, movprb tab2  WHERE tab1.codditt = tab2.codditt AND tab1.mo_tipork = tab2.mm_ortipo AND tab1.mo_anno = " & _
                  "tab2.mm_oranno AND tab1.mo_serie = tab2.mm_orserie AND tab1.mo_numord = tab2.mm_ornum AND tab1.mo_riga = tab2.mm_orriga AND " & _
                  "tab2.codditt = " & CStrSQL(.Item("codditt")) & " AND tab2.mm_tipork = " & CStrSQL(.Item("et_tipork")) & " AND tab2.mm_anno = " & _
@@ -223,6 +221,10 @@ Partial Public Class CLDVEBOLL
       Return True
     Catch ex As Exception
       ' Any error is passed to GestErr and reported to the caller as False.
+      If dbConn Is Nothing AndAlso dbCM IsNot Nothing Then
+        If IsInTrans = True Then AnnullaTrans()
+        dbCM.Close()
+      End If
       GestErr(ex, Me, "")
       Return False
     End Try
