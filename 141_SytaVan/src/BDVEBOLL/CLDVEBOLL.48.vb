@@ -185,7 +185,7 @@ Partial Public Class CLDVEBOLL
 
                     ValCodiceDb(NTSCStr(.Item("tm_tipobf")), strDitta, "TABTPBF", "N", "", dt)
 
-                    .Item("xx_flmovsalini") = NTSCStr(dt.Rows(0).Item("tb_flmovsalini"))
+                    If dt.Rows.Count > 0 Then .Item("xx_flmovsalini") = NTSCStr(dt.Rows(0).Item("tb_flmovsalini"))
 
                     dt.Clear()
                     dt.Dispose()
