@@ -100,7 +100,7 @@ Partial Public Class CLDVEBOLL
 										bModCS, oFirma, strDesFirma, _
 										bClavMan, bNes, nMagNesting, strProgrChiamante, _
 										bDocEmesso, dtrNufeFT, bDatiFiscaliCambiati, bIntrastat, _
-										nIntraEstraiAncheOmaggi, strIntra_CodiciIva, nIntraEstraiAncheOmaggi, _
+										nIntraEstraiAncheOmaggi, strIntra_CodiciIva, nIntra_UsaContoFatt, _
 										bModSup2KSP})
 
 				' A customisation can take over the whole save. Only ds, strError and
@@ -692,6 +692,8 @@ Partial Public Class CLDVEBOLL
 				' the loop run the whole save again, so at most three attempts are made. A third
 				' deadlock, or any other exception, goes to the Else branch.
 				If ex.ToString.ToLower.Contains("was deadlocked on lock resources") AndAlso nConsoleVersion < 2 Then
+					If IsInTrans = True Then AnnullaTrans()
+					If Not cnTrans Is Nothing AndAlso cnTrans.State = ConnectionState.Open Then cnTrans.Close()
 					Threading.Thread.Sleep(50)
 				Else
 					' Any other error rolls back, closes the connection if it is still open and is
