@@ -21,8 +21,9 @@ Partial Public Class CLDVEBOLL
         Dim intIpr_IdProj As Integer = 0
         Dim intIpr_Vers As Integer = 0
         Dim intIvm_Num As Integer = 0
-        ' -999999999 marks a total as not loaded yet. The totals are seeded from the first project
-        ' row found and then accumulated over all document lines. The final IMPREVEN update runs
+        ' -999999999 marks a total as not loaded yet. The totals are seeded from the project row
+        ' found and then accumulated over that project's lines; when the project changes, the
+        ' previous project's totals are written first. The final IMPREVEN update runs
         ' only if one was loaded.
         Dim totCosto As Decimal = -999999999
         Dim totCostoProgr As Decimal = -999999999
@@ -87,13 +88,14 @@ Partial Public Class CLDVEBOLL
                                             " WHERE ipr_status = 'A' AND ivm_id = " & rigaCORPO("ec_ivmid").ToString()
                     rs2 = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, adoCn)
                     If rs2.Rows.Count > 0 Then
+                        ScriviTotaliSeCambiaProgetto(strDitta, rs2, intIpr_Anno, strIpr_Serie, intIpr_IdProj, intIpr_Vers, totCosto, totCostoProgr, adoCn)
                         intIpr_Anno = NTSCInt(rs2.Rows(0)("ipr_anno"))
                         strIpr_Serie = rs2.Rows(0)("ipr_serie").ToString
                         intIpr_IdProj = NTSCInt(rs2.Rows(0)("ipr_idproj"))
                         intIpr_Vers = NTSCInt(rs2.Rows(0)("ipr_vers"))
                         intIvm_Num = NTSCInt(rigaCORPO("ec_ivmid"))
-                        ' The total is seeded only once, so later lines add to the running total
-                        ' instead of re-reading the stored one.
+                        ' The total is seeded once per project, so later lines add to the running
+                        ' total instead of re-reading the stored one.
                         If totCosto = -999999999 Then totCosto = NTSCDec(rs2.Rows(0)("ipr_totcoscons"))
                         If totCostoProgr = -999999999 Then totCostoProgr = NTSCDec(rs2.Rows(0)("ipr_totprogr"))
 
@@ -156,6 +158,7 @@ Partial Public Class CLDVEBOLL
                                             " AND ivm_tiporiga = 'K'"
                     rs2 = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, adoCn)
                     If rs2.Rows.Count > 0 Then
+                        ScriviTotaliSeCambiaProgetto(strDitta, rs2, intIpr_Anno, strIpr_Serie, intIpr_IdProj, intIpr_Vers, totCosto, totCostoProgr, adoCn)
                         intIpr_Anno = NTSCInt(rs2.Rows(0)("ipr_anno"))
                         strIpr_Serie = rs2.Rows(0)("ipr_serie").ToString
                         intIpr_IdProj = NTSCInt(rs2.Rows(0)("ipr_idproj"))
@@ -195,6 +198,8 @@ Partial Public Class CLDVEBOLL
                     End If
 
                 End If
+
+                If rs2.Rows.Count = 0 Then Continue For
 
                 ' Sommatoria dei colli/quantità consuntivati e del costo consuntivato calcolato di ogni riga di IMPREVMOV
                 strSQL = " SELECT ivm_tiporiga, " &
@@ -328,5 +333,24 @@ Partial Public Class CLDVEBOLL
         End Try
 
     End Function
+
+    Private Sub ScriviTotaliSeCambiaProgetto(ByVal strDitta As String, ByVal rs As DataTable, ByVal intAnno As Integer, ByVal strSerie As String,
+                                             ByVal intIdProj As Integer, ByVal intVers As Integer, ByRef totCosto As Decimal,
+                                             ByRef totCostoProgr As Decimal, ByVal adoCn As DbConnection)
+        If totCosto = -999999999 Then Return
+        If intAnno = NTSCInt(rs.Rows(0)("ipr_anno")) AndAlso strSerie = rs.Rows(0)("ipr_serie").ToString AndAlso
+           intIdProj = NTSCInt(rs.Rows(0)("ipr_idproj")) AndAlso intVers = NTSCInt(rs.Rows(0)("ipr_vers")) Then Return
+        Me.Execute(" UPDATE IMPREVEN SET" &
+                   " ipr_totcoscons = " & CDblSQL(totCosto) & "," &
+                   " ipr_totprogr = " & CDblSQL(totCostoProgr) & "," &
+                   " ipr_ultagg = " & CDataOraSQL(DateTime.Now) &
+                   " WHERE codditt = " & CStrSQL(strDitta) &
+                   "   AND ipr_anno = " & intAnno &
+                   "   AND ipr_serie = " & CStrSQL(strSerie) &
+                   "   AND ipr_idproj = " & intIdProj &
+                   "   AND ipr_vers = " & intVers, CLE__APP.DBTIPO.DBAZI, adoCn)
+        totCosto = -999999999
+        totCostoProgr = -999999999
+    End Sub
 
 End Class
