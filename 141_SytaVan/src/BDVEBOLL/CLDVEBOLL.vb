@@ -290,7 +290,7 @@ Partial Public Class CLDVEBOLL
 				'Fase della creazione nuova riga e voglio inserire un documento tra due esistenti
 				'Utile per avere l'avvertimento del Wizard di inserimento documento che mette WTA e si si preme salva poi mette
 				'il wizard del documento intermedio.
-				strSQL = strSQL.Replace(" AND tm_numdoc < ", " AND tm_numdoc > ")
+				strSQL = strSQL.Replace(" AND tm_numdoc < ", " AND tm_numdoc > ").Replace(" ORDER BY tm_numdoc DESC", " ORDER BY tm_numdoc ASC")
 				' Same filters with the comparison flipped, so with lNumdoc = 27 only numbers
 				' above 27 qualify. If none exist, strDatdocOut1 and strTiporkOut1 stay "".
 				dttTmp = OpenRecordSet(strSQL)
