@@ -370,7 +370,7 @@ Partial Public Class CLEVEBOLL
             dsOut.Tables("TEMPTCO").Clear()
 
             dttHelper = New DataTable
-            DirectCast(oCldBoll, CLD__BASE).ValCodiceDb(NTSCStr(drEC("xxo_codtagl")), strDittaCorrente, "TABTAGL", "N", s, dttHelper, "", "", "")
+            DirectCast(oCldBoll, CLD__BASE).ValCodiceDb(If(drEC Is Nothing, "", NTSCStr(drEC("xxo_codtagl"))), strDittaCorrente, "TABTAGL", "N", s, dttHelper, "", "", "")
             dttHelper.TableName = "TABTAGL"
             dsOut.Tables.Add(dttHelper)
 
