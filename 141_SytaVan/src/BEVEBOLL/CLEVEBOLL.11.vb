@@ -586,13 +586,13 @@ Partial Public Class CLEVEBOLL
 
             End If
 
-            ' Asked only when there are rows and tender management is on; any answer other than
-            ' "NO" writes the new code to every row.
+            ' Asked only when there are rows and tender management is on; "NO" or "CANCEL" leaves
+            ' the rows as they are, any other answer writes the new code to every row.
             appEventArgs = New NTSEventArgs("MSG_YESNOCANC", oApp.Tr(Me, 132514645529519719, "Cambiare anche il codice appalto delle righe del documento?"))
 
             ThrowRemoteEvent(appEventArgs)
 
-            If appEventArgs.RetValue.ToString() = "NO" Then
+            If appEventArgs.RetValue.ToString() = "NO" OrElse appEventArgs.RetValue.ToString() = "CANCEL" Then
 
                 Return True
 
