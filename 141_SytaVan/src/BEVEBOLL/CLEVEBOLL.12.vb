@@ -92,10 +92,11 @@ Partial Public Class CLEVEBOLL
                 End If
 
                 For Each drwSingle In dttProforma.Rows
-                    oCldDocu.ValCodiceDb(drwSingle.Item("ec_causale").ToString, strDittaCorrente, "TABCAUM", "N", "", dttTabucamTesta, "", "", "")
+                    Dim dttTabucamRiga As New DataTable
+                    oCldDocu.ValCodiceDb(drwSingle.Item("ec_causale").ToString, strDittaCorrente, "TABCAUM", "N", "", dttTabucamRiga, "", "", "")
 
-                    If dttTabucamTesta.Rows.Count > 0 Then
-                        drwFinded = dttTabucamTesta.Rows(0)
+                    If dttTabucamRiga.Rows.Count > 0 Then
+                        drwFinded = dttTabucamRiga.Rows(0)
 
                         If NTSCInt(drwFinded("tb_esist")) <> 0 Or
                         NTSCInt(drwFinded("tb_carfor")) <> 0 Or
@@ -125,7 +126,7 @@ Partial Public Class CLEVEBOLL
                         drwFinded("tb_testci").ToString <> " " Or
                         NTSCInt(drwFinded("tb_vvaloriz")) <> 0 Then
                             ' Line reasons raise the message even when bInDuplicadoc is set.
-                            Call MyBase.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128665619270156250, "Nelle fatture proforma la causale di magazzino deve essere 'NULLA', ovvero non deve aver impostato nessun flag. " & vbCrLf & "La causale '" & "|" & dttET.Rows(0).Item("et_causale").ToString & "|" & "' non soddisfa questi requisiti.")))
+                            Call MyBase.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128665619270156250, "Nelle fatture proforma la causale di magazzino deve essere 'NULLA', ovvero non deve aver impostato nessun flag. " & vbCrLf & "La causale '" & "|" & drwSingle.Item("ec_causale").ToString & "|" & "' non soddisfa questi requisiti.")))
                             CheckCausaleProforma = False
                             Exit Function
                         End If
