@@ -514,7 +514,7 @@ Partial Public Class CLEVEBOLL
             dtSaldature.Clear()
             If CType(oCleComm, CLELBMENU) _
                 .TestPreCancellaRegistrazioneEx(strDittaCorrente _
-                                          , NTSCDate(dttET.Rows(0).Item("et_datregef")).ToShortDateString _
+                                          , NTSCDate(dttET.Rows(0).Item("et_datregin")).ToShortDateString _
                                           , NTSCInt(dttET.Rows(0).Item("et_numrgin")), "N", False, strMsgErrore _
                                           , dtSaldature) = False Then
               If strMsgErrore <> "" Then ThrowRemoteEvent(New NTSEventArgs("", strMsgErrore))
@@ -546,7 +546,7 @@ Partial Public Class CLEVEBOLL
 
 
               If NTSCInt(dttET.Rows(0).Item("et_numrgin")) <> 0 Then
-                Dim dtr() As DataRow = dtSaldature.Select("sc_flsaldato = 'S' AND sc_dtsaldato = " & CDataSQL(NTSCDate(dttET.Rows(0).Item("et_datregef"))) & _
+                Dim dtr() As DataRow = dtSaldature.Select("sc_flsaldato = 'S' AND sc_dtsaldato = " & CDataSQL(NTSCDate(dttET.Rows(0).Item("et_datregin"))) & _
                                                           " AND sc_rgsaldato = " & NTSCInt(dttET.Rows(0).Item("et_numrgin")))
                 For Each drEliminando As DataRow In dtr
                   drEliminando.Delete()
