@@ -190,8 +190,9 @@ Partial Public Class CLEVEBOLL
                                                 If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
                                                 For jj As Integer = 0 To TgMyR2.Length - 1
                                                     Dim TgMyR As DataRow = TgMyR2(jj)
+                                                    Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
                                                     'quant normale
-                                                    nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+                                                    If TgMyLK.Length > 0 Then nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
                                                 Next
 
                                                 'qta originale
@@ -307,8 +308,9 @@ Partial Public Class CLEVEBOLL
                                                     If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
                                                 For jj As Integer = 0 To TgMyR2.Length - 1
                                                     Dim TgMyR As DataRow = TgMyR2(jj)
+                                                    Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
                                                     'quant normale
-                                                    nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+                                                    If TgMyLK.Length > 0 Then nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
                                                 Next
 
                                                 'qta originale
@@ -442,8 +444,9 @@ Partial Public Class CLEVEBOLL
 
                                                     For jj As Integer = 0 To TgMyR2.Length - 1
                                                         Dim TgMyR As DataRow = TgMyR2(jj)
+                                                        Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
                                                         'quant normale
-                                                        dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+                                                        If TgMyLK.Length > 0 Then dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
                                                     Next
 
                                                     'qta originale
