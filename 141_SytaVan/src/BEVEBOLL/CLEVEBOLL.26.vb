@@ -134,7 +134,7 @@ Partial Public Class CLEVEBOLL
         If Not clsGrpBy.NTSGroupBy(dttEC, dttDett,
                                    "SUM(ec_quant) AS QUANT, " &
                                    "MIN(ec_prezzo) AS MinPrezzo, " &
-                                   "MAX(ec_prezzo)Then As MaxPrezzo",
+                                   "MAX(ec_prezzo) As MaxPrezzo",
                                    "ec_codart = " & CStrSQL(bi("mma_codart").ToString) &
                                    " AND ec_prezzo " & If(NTSCStr(bi("ConaiProd")) = "S", "=", "<>") & " 0" &
                                    If(NTSCStr(bi("ConaiProd")) = "S", " AND ec_quant = 0", ""),
