@@ -316,7 +316,7 @@ Partial Public Class CLEVEBOLL
                   ' 1) = 16 days gives the 1st.
                   strDataFinCompRiga = NTSCDate(dttET.Rows(0)("et_datdoc")).AddDays((NTSCDate(dttET.Rows(0)("et_datdoc")).Day - 1) * (-1)).ToShortDateString
 
-                  If strDataIniCompRiga < strDataFinCompRiga Then
+                  If NTSCDate(strDataIniCompRiga) < NTSCDate(strDataFinCompRiga) Then
                     ThrowRemoteEvent(New NTSEventArgs("", strErrori & oApp.Tr(Me, 130945659471800287, " la data inizio competenza SULLA RIGA DI CARICO: tale data è INFERIORE al primo del mese della data del documento (i conti di CA sono gestiti a DATA di competenza economica): proseguo ugualmente.")))
                   End If
                 Else
@@ -324,7 +324,7 @@ Partial Public Class CLEVEBOLL
                   strDataIniCompRiga = NTSCDate(dttEC.Select("ec_riga = " & dtrSppfbf(nRow)("ec_prriga").ToString)(0)("ec_datini")).ToShortDateString
                   strDataFinCompRiga = NTSCDate(dttET.Rows(0)("et_datdoc")).ToShortDateString
 
-                  If strDataIniCompRiga < strDataFinCompRiga Then
+                  If NTSCDate(strDataIniCompRiga) < NTSCDate(strDataFinCompRiga) Then
                     ThrowRemoteEvent(New NTSEventArgs("", strErrori & oApp.Tr(Me, 129509529773876953, " la data inizio competenza SULLA RIGA DI CARICO: tale data è INFERIORE alla data del documento (i conti di CA sono gestiti a DATA di competenza economica): proseguo ugualmente.")))
                   End If
                 End If
@@ -363,11 +363,11 @@ Partial Public Class CLEVEBOLL
               ' Same warn-only rule as the "U" branch, applied to the row's own start date.
               Case "D"
                 If nDatiniCompMese = -1 Then
-                  If CLN__STD.NTSCDate(dtrSppfbf(nRow)("ec_datini")).ToShortDateString < CLN__STD.NTSCDate(dttET.Rows(0)("et_datdoc")).AddDays((CLN__STD.NTSCDate(dttET.Rows(0)("et_datdoc")).Day - 1) * (-1)).ToShortDateString Then
+                  If CLN__STD.NTSCDate(dtrSppfbf(nRow)("ec_datini")).Date < CLN__STD.NTSCDate(dttET.Rows(0)("et_datdoc")).AddDays((CLN__STD.NTSCDate(dttET.Rows(0)("et_datdoc")).Day - 1) * (-1)).Date Then
                     ThrowRemoteEvent(New NTSEventArgs("", strErrori & oApp.Tr(Me, 130945660389472754, " la data inizio competenza: tale data è INFERIORE al primo del mese della data del documento (i conti di CA sono gestiti a DATA di competenza economica): proseguo ugualmente.")))
                   End If
                 Else
-                  If CLN__STD.NTSCDate(dtrSppfbf(nRow)("ec_datini")).ToShortDateString < CLN__STD.NTSCDate(dttET.Rows(0)("et_datdoc")).ToShortDateString Then
+                  If CLN__STD.NTSCDate(dtrSppfbf(nRow)("ec_datini")).Date < CLN__STD.NTSCDate(dttET.Rows(0)("et_datdoc")).Date Then
                     ThrowRemoteEvent(New NTSEventArgs("", strErrori & oApp.Tr(Me, 129509518087333984, " la data inizio competenza: tale data è INFERIORE alla data del documento (i conti di CA sono gestiti a DATA di competenza economica): proseguo ugualmente.")))
                   End If
                 End If
