@@ -105,6 +105,7 @@ Partial Public Class CLEVEBOLL
                         decValue = NTSCDec(Me.dttET.Rows(0).Item("et_pagato"))
                         ' The account on the payment code comes first. The company default is used
                         ' only when the code is not found or gives 0.
+                        intCaConcLin = 0
                         oCldBoll.ValCodiceDb(NTSCInt((Me.dttET.Rows(0).Item("et_codpaga"))).ToString, strDittaCorrente, "TABPAGA", "N", "", dttPaga, "", "", "")
                         If dttPaga.Rows.Count > 0 Then
                             intCaConcLin = CoveAggControp(NTSCInt(dttPaga.Rows(0).Item("tb_concassp")))
@@ -143,6 +144,7 @@ Partial Public Class CLEVEBOLL
                         decValue = NTSCDec(Me.dttET.Rows(0).Item("et_pagato2"))
                         ' Same rule as the first payment, applied to the second payment code and
                         ' amount.
+                        intCaConcLin = 0
                         oCldBoll.ValCodiceDb(NTSCInt((Me.dttET.Rows(0).Item("et_codpaga2"))).ToString, strDittaCorrente, "TABPAGA", "N", "", dttPaga, "", "", "")
                         If dttPaga.Rows.Count > 0 Then
                             intCaConcLin = CoveAggControp(NTSCInt(dttPaga.Rows(0).Item("tb_concassp")))
@@ -283,13 +285,13 @@ Partial Public Class CLEVEBOLL
                 ' centre is set and any such dimension is also filled in, the centre must be of
                 ' type "P" or "*".
                 If NTSCInt(Me.dttET.Rows(0).Item("et_codcena")) <> 0 And (dttAnagcaCont.Rows(0).Item("ac_richcena").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richcena").ToString.ToUpper <> "N") Then
-                    ' And/Or do not short-circuit, so every operand is evaluated. The TABMAGA
-                    ' lookup for et_magaz therefore runs even when the warehouse is 0 or the
-                    ' branch is not asked for.
+                    ' And/Or do not short-circuit. The TABMAGA lookup for et_magaz follows an
+                    ' AndAlso, so it runs only when the branch is not "N" on at least one
+                    ' account.
                     If NTSCInt(Me.dttET.Rows(0).Item("et_commeca")) <> 0 And (dttAnagcaCont.Rows(0).Item("ac_richcomm").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richcomm").ToString.ToUpper <> "N") Or
                         NTSCStr(Me.dttET.Rows(0).Item("et_codcfam")).Trim <> "" And (dttAnagcaCont.Rows(0).Item("ac_richcfam").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richcfam").ToString.ToUpper <> "N") Or
                         NTSCInt(Me.dttET.Rows(0).Item("et_coddivi")) <> 0 And (dttAnagcaCont.Rows(0).Item("ac_richdivi").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richdivi").ToString.ToUpper <> "N") Or
-                        NTSCInt(dsTabmaga.Tables("TABMAGA").Select("tb_codmaga = " & NTSCInt(Me.dttET.Rows(0).Item("et_magaz")).ToString())(0).Item("tb_codstab")) <> 0 And (dttAnagcaCont.Rows(0).Item("ac_richstab").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richstab").ToString.ToUpper <> "N") Or
+                        (dttAnagcaCont.Rows(0).Item("ac_richstab").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richstab").ToString.ToUpper <> "N") AndAlso NTSCInt(dsTabmaga.Tables("TABMAGA").Select("tb_codmaga = " & NTSCInt(Me.dttET.Rows(0).Item("et_magaz")).ToString())(0).Item("tb_codstab")) <> 0 Or
                        NTSCInt(Me.dttET.Rows(0).Item("et_codcli")) <> 0 And (dttAnagcaCont.Rows(0).Item("ac_richcli").ToString.ToUpper <> "N" Or dttAnagcaContgiro.Rows(0).Item("ac_richcli").ToString.ToUpper <> "N") Then
 
                         strTipCena = oCldBoll.GetTipcenaCa2(strDittaCorrente, NTSCInt(Me.dttET.Rows(0).Item("et_codcena")))
