@@ -83,7 +83,7 @@ Partial Public Class CLEVEBOLL
 						rowsEC(i).Item("ec_valdisimp") = 0
 					End If
 				Else
-					If NTSCDec(rowsEC(i).Item("ec_qtadisimp")) <> 0 Then
+					If (Not AlternativoPrz AndAlso NTSCDec(rowsEC(i).Item("ec_qtadisimp")) <> 0) OrElse (AlternativoPrz AndAlso NTSCDec(rowsEC(i).Item("ec_coldisimp")) <> 0) Then
 						If Me.oCldBoll.TrovaNdec(0) = 0 Then
 							rowsEC(i).Item("ec_valdisimp") = (Fix((NTSCDec(rowsEC(i).Item("ec_valdisimp")) / NTSCDec(If(AlternativoPrz, rowsEC(i).Item("ec_coldisimp"), rowsEC(i).Item("ec_qtadisimp"))))) * NTSCDec(If(AlternativoPrz, rowsEC(i).Item("ec_colli"), rowsEC(i).Item("ec_quant"))))
 						Else
