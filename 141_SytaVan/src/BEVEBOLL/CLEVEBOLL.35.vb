@@ -45,12 +45,12 @@ Partial Public Class CLEVEBOLL
             '---------------------------------------
             If bClavMan Then
                 ' Manual mode: if no line uses causal type E, every link is rebuilt. Otherwise
-                ' only the links whose outgoing keys match a line with causal type F are removed,
+                ' only the links whose outgoing keys match a line with causal type F or K are removed,
                 ' so the other links in dttMOVCLA are kept as they are.
                 If dttEC.Select("xxo_tipcaum = 'E'").Length = 0 Then
                     dttMOVCLA.Clear()
                 Else
-                    For Each DrEC As DataRow In dttEC.Select("xxo_tipcaum = 'F'")
+                    For Each DrEC As DataRow In dttEC.Select("xxo_tipcaum = 'F' OR xxo_tipcaum = 'K'")
                         With DrEC
                             For Each DrMOVCLA As DataRow In dttMOVCLA.Select(String.Format( _
                                         "codditt = {0} AND mc_outipo = {1} " & vbCrLf & _
@@ -62,7 +62,7 @@ Partial Public Class CLEVEBOLL
                                         CStrSQL(.Item("ec_serie")), _
                                         NTSCInt(.Item("ec_numdoc")), _
                                         NTSCInt(.Item("ec_riga"))))
-                                ' Only rows whose outgoing keys match the F line are marked
+                                ' Only rows whose outgoing keys match the F or K line are marked
                                 ' deleted here.
                                 DrMOVCLA.Delete()
                             Next
@@ -304,13 +304,13 @@ Partial Public Class CLEVEBOLL
                                     End With
                                 Next
 
+                                'Carica le nuove quantita
+                                '========================
+                                If maxQuantCarMovCla > qtaCarBolla Then maxQuantCarMovCla = qtaCarBolla
+
                                 'Elabora solo se la quantita memorizzata è maggiore di zero
                                 '==========================================================
                                 If maxQuantCarMovCla > 0 Then
-
-                                    'Carica le nuove quantita
-                                    '========================
-                                    If maxQuantCarMovCla > qtaCarBolla Then maxQuantCarMovCla = qtaCarBolla
 
                                     ' The whole remaining quantity fits in this load, so one link
                                     ' covers it.
