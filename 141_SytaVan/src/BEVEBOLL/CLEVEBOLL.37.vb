@@ -246,7 +246,7 @@ Partial Public Class CLEVEBOLL
 
               ' The adjustment lines are rebuilt only while the first declaration's allowance is
               ' not exhausted and the document is not invoiced.
-              If Not bPlafoneFinito AndAlso NTSCStr(dttET.Rows(0)("et_flfatt")) <> "S" AndAlso (NTSCStr(dttET.Rows(0)("et_flcont")) <> "S" OrElse (NTSCStr(dttET.Rows(0)("et_flcont")) <> "S" AndAlso bMantieniPlafondMG)) Then
+              If Not bPlafoneFinito AndAlso NTSCStr(dttET.Rows(0)("et_flfatt")) <> "S" AndAlso (NTSCStr(dttET.Rows(0)("et_flcont")) <> "S" OrElse (NTSCStr(dttET.Rows(0)("et_flcont")) = "S" AndAlso bMantieniPlafondMG)) Then
 
                 strDescrRR = "Storno per splafonamento dich. d'intento"
                 ' Select returns an array, so deleting rows inside the loop does not disturb the
