@@ -335,7 +335,7 @@ Partial Public Class CLEVEBOLL
                                     End If
 
 
-                                    If NTSCDec(dImporto1 - dImporto1usato) <> 0 Then
+                                    If NTSCDec(dImporto2 - dImporto2Usato) <> 0 Then
                                         If _dttRet.Rows.Count = 0 OrElse (NTSCInt(_dttRet.Rows(0).Item("tb_codivapn")) = 0) Then
                                             _ne = New NTSEventArgs("", oApp.Tr(Me, 132811879333991717, "In 'Personalizzazione Contabilità generale' NON è indicato" & vbCrLf & "il codice IVA da usare per le righe di recupero IVA." & vbCrLf & "Impossibile procedere con l'allineamento del documento."))
 
@@ -364,7 +364,7 @@ Partial Public Class CLEVEBOLL
                                             Return False
                                         End If
                                     Else
-                                        If NTSCDec(dImporto1 - dImporto1usato) <> 0 Then
+                                        If NTSCDec(dImporto2 - dImporto2Usato) <> 0 Then
                                             If _dttRet.Rows.Count = 0 OrElse (NTSCInt(_dttRet.Rows(0).Item("tb_codivapn")) = 0) Then
                                                 _ne = New NTSEventArgs("", oApp.Tr(Me, 132811879355225881, "In 'Personalizzazione Contabilità generale' NON è indicato" & vbCrLf & "il codice IVA da usare per le righe di recupero IVA." & vbCrLf & "Impossibile procedere con l'allineamento del documento."))
 
