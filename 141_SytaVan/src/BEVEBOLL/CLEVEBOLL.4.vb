@@ -31,7 +31,7 @@ Partial Public Class CLEVEBOLL
         '--- ritorna False se non OK
         Dim dttTabmaga As New DataTable
         Dim bCheckFido As Boolean = True '56805
-        Dim bIgnoraFatturaProf__Fido As Boolean = Me.bIgnoraFattureProforma '26516
+        Dim bIgnoraFatturaProf__Fido As Boolean = False '26516
         Dim rowTabmaga As DataRow = Nothing '  SERVE PER CONTROLLO SU STABILIMENTO
         Dim rTabmaga() As DataRow = Nothing
         Dim strFlClavo2 As String = String.Empty
@@ -87,7 +87,9 @@ Partial Public Class CLEVEBOLL
                     dttET.Rows(0).Item("et_codese") = 0
                 End If
 
-            ElseIf NTSCInt(dttET.Rows(0).Item("et_valuta")) <> 0 And NTSCDec(dttET.Rows(0).Item("et_cambio")) = 0 Then
+            End If
+
+            If NTSCInt(dttET.Rows(0).Item("et_valuta")) <> 0 And NTSCDec(dttET.Rows(0).Item("et_cambio")) = 0 Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128523168912287500, "Il cambio deve essere diverso da 0 quando è indicata la valuta")))
                 Return False
             End If
