@@ -633,6 +633,13 @@ Partial Public Class CLEVEBOLL
               Me.dttET.Rows(0).Item("et_codviag") = NTSCInt(.Item("tm_codviag"))
             End If
 
+            strMsgO = ""
+            Me.DecodificaTipoNota(dttNote.Rows(0).Item("tm_tipork").ToString, strTipoDoc)
+            strMsg = Me.oApp.Tr(Me,
+                                128581069784687500,
+                                "Attenzione! I seguenti campi della " & strTipoDoc & " serie '|" & .Item("tm_serie").ToString & "|' " &
+                                "numero |" & .Item("tm_numdoc").ToString & "|, differiscono dal " &
+                                "documento corrente:" & vbCrLf & vbCrLf)
             ' With this option on, any difference in CUP, CIG or PA order reference, ignoring
             ' case, skips the note without asking.
             If bControlloCoerenzaDatiPA_InEvas Then
@@ -678,16 +685,16 @@ Partial Public Class CLEVEBOLL
                                 "documento corrente:" & vbCrLf & vbCrLf)
             strMsgO = ""
 
-            If NTSCInt(.Item("tm_scont1")) <> NTSCInt(Me.dttET.Rows(0).Item("et_scont1")) Then
+            If NTSCDec(.Item("tm_scont1")) <> NTSCDec(Me.dttET.Rows(0).Item("et_scont1")) Then
               strMsgO &= Me.oApp.Tr(Me,
                                     128734889140257839,
-                                    "- Sconto 1 di testata |" & NTSCInt(.Item("tm_scont1")).ToString(oApp.FormatSconti) & "%|" & vbCrLf)
+                                    "- Sconto 1 di testata |" & NTSCDec(.Item("tm_scont1")).ToString(oApp.FormatSconti) & "%|" & vbCrLf)
 
             End If
-            If NTSCInt(.Item("tm_scont2")) <> NTSCInt(Me.dttET.Rows(0).Item("et_scont2")) Then
+            If NTSCDec(.Item("tm_scont2")) <> NTSCDec(Me.dttET.Rows(0).Item("et_scont2")) Then
               strMsgO &= Me.oApp.Tr(Me,
                                     128734889207025839,
-                                    "- Sconto 2 di testata |" & NTSCInt(.Item("tm_scont2")).ToString(oApp.FormatSconti) & "%|" & vbCrLf)
+                                    "- Sconto 2 di testata |" & NTSCDec(.Item("tm_scont2")).ToString(oApp.FormatSconti) & "%|" & vbCrLf)
             End If
             ' A header without a payment code adopts the note's silently. A note without a payment
             ' code is never reported as different.
@@ -736,12 +743,12 @@ Partial Public Class CLEVEBOLL
                                     128581681603750000,
                                     "- Codice tipo Bolla/Fattura |" & NTSCInt(.Item("tm_tipobf")).ToString & "|" & vbCrLf)
             End If
-            If NTSCInt(.Item("tm_scopag")) <> NTSCInt(Me.dttET.Rows(0).Item("et_scopag")) Then
+            If NTSCDec(.Item("tm_scopag")) <> NTSCDec(Me.dttET.Rows(0).Item("et_scopag")) Then
               strMsgO &= Me.oApp.Tr(Me,
                                     128581682388593750,
-                                    "- Sconto pagamento |" & NTSCInt(.Item("tm_scopag")).ToString & "|" & vbCrLf)
+                                    "- Sconto pagamento |" & NTSCDec(.Item("tm_scopag")).ToString & "|" & vbCrLf)
             End If
-            If NTSCInt(.Item("tm_scopagaf")) <> NTSCInt(Me.dttET.Rows(0).Item("et_scopagaf")) Then
+            If NTSCDec(.Item("tm_scopagaf")) <> NTSCDec(Me.dttET.Rows(0).Item("et_scopagaf")) Then
               strMsgO &= Me.oApp.Tr(Me,
                                     128581682388593751,
                                     "- Sconto pagamento finanziario |" & NTSCDec(.Item("tm_scopagaf")).ToString & "|" & vbCrLf)
@@ -806,7 +813,7 @@ Partial Public Class CLEVEBOLL
               If NTSCStr(.Item("tm_subcommeca")) <> NTSCStr(Me.dttET.Rows(0).Item("et_subcommeca")) Then
                 strMsgO &= Me.oApp.Tr(Me,
                                       128734890108415839,
-                                      "- Codice sub-commessa |" & NTSCInt(.Item("tm_subcommeca")).ToString & "|" & vbCrLf)
+                                      "- Codice sub-commessa |" & NTSCStr(.Item("tm_subcommeca")) & "|" & vbCrLf)
               End If
             End If
             If NTSCInt(.Item("tm_coddest")) <> NTSCInt(Me.dttET.Rows(0).Item("et_coddest")) Then
@@ -1264,6 +1271,7 @@ Partial Public Class CLEVEBOLL
                     .Item("tt_serie") = rowFase.Item("mo_serie")
                     .Item("tt_numero") = rowFase.Item("mo_numord")
                     .Item("tt_riga") = rowFase.Item("mo_riga")
+                    strSalcon = NTSCStr(dttEC.Rows(dttEC.Rows.Count - 1).Item("ec_salcon"))
                     ' The proportional path is used unless the size-breakdown (TCO) module is on,
                     ' the new line has a cut code, and the order line has extra size rows. Only in
                     ' that case is the quantity split per size index.
@@ -1308,9 +1316,8 @@ Partial Public Class CLEVEBOLL
                         End If
                       End If
                     End If
-                    ' Whatever was decided above, the flag stored on the phase row is always the
-                    ' new document line's ec_salcon.
-                    strSalcon = NTSCStr(dttEC.Rows(dttEC.Rows.Count - 1).Item("ec_salcon"))
+                    ' The flag stored on the phase row is the new document line's ec_salcon, or S
+                    ' when the size quantity above settles the remaining order quantity.
                     .Item("tt_flevasdaeva") = strSalcon
 
                     .Item("tt_codart") = rowFase.Item("mo_codart")
@@ -1714,7 +1721,7 @@ TaskOK:
         Next
       End If
 
-      ' Totals were suspended for the whole import. This reset is reached only on the successful
+      ' Totals were suspended for the whole import and are recalculated here on the successful
       ' path.
       Me.bNoCalcolaTotali = False
       Me.CalcolaTotali()
@@ -1734,6 +1741,7 @@ TaskOK:
     Catch ex As Exception
       CLN__STD.GestErr(ex, Me, "")
     Finally
+      Me.bNoCalcolaTotali = False
       ' This runs on every exit, including early returns and exceptions. On success
       ' TESTA_EndSetFileds is called twice.
       If dttET IsNot Nothing AndAlso dttET.Rows.Count > 0 Then
