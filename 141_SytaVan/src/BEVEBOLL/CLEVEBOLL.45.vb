@@ -48,6 +48,8 @@ Partial Public Class CLEVEBOLL
             End If
             dtrCorpoBuff.Item("ec_codart") = dtrMovprb.Item("mm_codart").ToString
             If CLN__STD.NTSCStr(dtrCorpoBuff.Item("ec_codart")).Trim = "" Then
+                CORPO_EndSetFileds(dttEC.Rows(dttEC.Rows.Count - 1))
+                If bDocumentoU Then CORPOIMP_EndSetFileds(dttECIMP.Rows(dttECIMP.Rows.Count - 1))
                 ' Undoes every value written to this row so far.
                 dttCorpo.Rows(dttCorpo.Rows.Count - 1).RejectChanges()
                 Return False
@@ -71,8 +73,11 @@ Partial Public Class CLEVEBOLL
                         MyBase.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133687208491297788, "La causale di magazzino utilizzata in testata documento prevede l'inserimento di un magazzino 2," & vbCrLf & _
                              "ma questo non è indicato nè nella riga di nota di prelievo che si sta evadendo nè nel tipo bolla/fattura utilizzato in testata documento." & vbCrLf & _
                              "Impossibile procedere.")))
-                        ' The row is left as filled so far. Only the warehouse 2 check stops the
-                        ' copy here.
+                        ' Only the warehouse 2 check stops the copy here. The half-filled row is
+                        ' removed, as on the project check below.
+                        CORPO_EndSetFileds(dttEC.Rows(dttEC.Rows.Count - 1))
+                        If bDocumentoU Then CORPOIMP_EndSetFileds(dttECIMP.Rows(dttECIMP.Rows.Count - 1))
+                        dttCorpo.Rows(dttCorpo.Rows.Count - 1).Delete()
                         Return False
                     End If
                 End If
@@ -401,6 +406,8 @@ Partial Public Class CLEVEBOLL
                 'l'ordine è già stato stato fatturato, allora non deve fare la block, perchè il task e commessa sono bloccati dalle fatture
                 'e non è necessario.
                 If ScriviRigaOrdNota_InsertIntoPM(dttCorpo, bDocumentoU, lRifRigaT, CLN__STD.NTSCInt(dtrCorpoBuff.Item("ec_commeca")), CLN__STD.NTSCInt(dtrCorpoBuff.Item("ec_pmtaskid"))) = False Then
+                    CORPO_EndSetFileds(dttEC.Rows(dttEC.Rows.Count - 1))
+                    If bDocumentoU Then CORPOIMP_EndSetFileds(dttECIMP.Rows(dttECIMP.Rows.Count - 1))
                     ' Delete on a row still in Added state removes it from the table outright.
                     dttCorpo.Rows(dttCorpo.Rows.Count - 1).Delete()
                     Return False
