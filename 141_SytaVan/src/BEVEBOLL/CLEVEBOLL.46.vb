@@ -227,6 +227,7 @@ NextPrelMatr:
 
         ' A receipt holds up to 8 VAT groups, and codiva 0 marks an unused slot.
         Dim nIva As Integer = 0
+        Dim bGiaImportato As Boolean = False
         '18/01/19 - Ciclo su 8
         For nIva = 1 To 8
           'Aliquota Iva non risulta usata 
@@ -234,7 +235,7 @@ NextPrelMatr:
 
           'Verifico che non sia già presente un rigo che faceva riferimento allo stesso corrispettivo
           '-----------------------------------------------------------------------------------------
-          If dttEC.Select("xx_rifcorr = " & CStrSQL(NTSCStr(dtrCorr("tm_tipork")) & "|" & NTSCStr(dtrCorr("tm_anno")) & "|" & NTSCStr(dtrCorr("tm_serie")) & "|" & NTSCStr(dtrCorr("tm_numdoc")) & "|" & NTSCInt(dtrCorr("tm_codiva_" & nIva)))).Length Then Continue For
+          If dttEC.Select("xx_rifcorr = " & CStrSQL(NTSCStr(dtrCorr("tm_tipork")) & "|" & NTSCStr(dtrCorr("tm_anno")) & "|" & NTSCStr(dtrCorr("tm_serie")) & "|" & NTSCStr(dtrCorr("tm_numdoc")) & "|" & NTSCInt(dtrCorr("tm_codiva_" & nIva)))).Length Then bGiaImportato = True : Continue For
 
           Dim dImponibile As Decimal = NTSCDec(dtrCorr("tm_imponib_" & nIva))
           Dim dIva As Decimal = NTSCDec(dtrCorr("tm_imposta_" & nIva))
@@ -253,6 +254,9 @@ NextPrelMatr:
           ' stay.
           If Not (RecordSalva(dttEC.Rows(dttEC.Rows.Count - 1), False)) Then Return False
         Next
+
+        'Corrispettivo già importato: non riaggiungo abbuono e dettaglio
+        If bGiaImportato Then Continue For
 
         '18/01/19
         'dttET("et_abbuono")
