@@ -249,7 +249,7 @@ Partial Public Class CLEVEBOLL
                     If IsDocumentoEmesso(NTSCStr(dttET.Rows(0)("et_tipork")), False) Then
                         Dim sIdCommeca As Integer = oCldBoll.ContoProgettoDaCommeca(NTSCInt(dtrRigaCommeca("ivm_commeca")))
                         If sIdCommeca <> 0 Then
-                            If sIdCommeca <> NTSCInt(dttET.Rows(0)("et_conto")) AndAlso Not sComm.Contains(NTSCStr(dtrRigaCommeca("ivm_commeca"))) Then
+                            If sIdCommeca <> NTSCInt(dttET.Rows(0)("et_conto")) AndAlso Not (", " & sComm).Contains(", " & NTSCStr(dtrRigaCommeca("ivm_commeca")) & ", ") Then
                                 sComm &= NTSCStr(dtrRigaCommeca("ivm_commeca")) & ", "
                             End If
                         End If
