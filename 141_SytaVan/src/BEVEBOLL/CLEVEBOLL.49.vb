@@ -91,6 +91,7 @@ Partial Public Class CLEVEBOLL
         Dim nRicalcolaColli As Decimal = 0
         Dim nRicalcolaPesoLordo As Decimal = 0
         Dim dRicalcolaPesoNetto As Decimal = 0
+        Dim strOrdPesoColliPrec As String = ""
         Dim drowRigaOrdine As DataRow
         Dim i As Integer
 
@@ -797,12 +798,16 @@ Partial Public Class CLEVEBOLL
                     'Piede
                     If bRiportaPesoColliOrdine Then
                         ' The order header's packages and weights are added once for each
-                        ' selection row that gets this far.
-                        With dtrTestAppoOrd.Rows(0)
-                            nRicalcolaColli += NTSCDec(.Item("td_totcoll"))
-                            nRicalcolaPesoLordo += NTSCDec(.Item("td_peso"))
-                            dRicalcolaPesoNetto += NTSCDec(.Item("td_pesonetto"))
-                        End With
+                        ' order whose selection rows get this far.
+                        Dim strChiaveOrdPesoColli As String = strTipoOrdPrec & "|" & nAnnoOrdPrec.ToString & "|" & strSerieOrdPrec & "|" & nNumordOrdPrec.ToString
+                        If strChiaveOrdPesoColli <> strOrdPesoColliPrec Then
+                            strOrdPesoColliPrec = strChiaveOrdPesoColli
+                            With dtrTestAppoOrd.Rows(0)
+                                nRicalcolaColli += NTSCDec(.Item("td_totcoll"))
+                                nRicalcolaPesoLordo += NTSCDec(.Item("td_peso"))
+                                dRicalcolaPesoNetto += NTSCDec(.Item("td_pesonetto"))
+                            End With
+                        End If
                     End If
 
                 End If
