@@ -143,7 +143,7 @@ Partial Public Class CLEVEBOLL
 			dsShared.Tables("TESTAC").AcceptChanges()
 			If dttETC.Rows.Count > 1 Then
 				For i = 0 To dttETC.Rows.Count - 2
-					dttETC.Rows(0).Delete()
+					dttETC.Rows(i).Delete()
 				Next
 				dsShared.Tables("TESTAC").AcceptChanges()
 			End If
