@@ -101,7 +101,7 @@ Partial Public Class CLEVEBOLL
                         Else 'Valuta
                             For i As Integer = 0 To 8
                                 If structTestata.nCodiva(i) <> 0 Then
-                                    dSpeseIpari = dSpeseIpari + (structTestata.dImponibv(i) * nTotSpeseTrasp) / structTestata.dTotdoc
+                                    dSpeseIpari = dSpeseIpari + (structTestata.dImponibv(i) * nTotSpeseTrasp) / structTestata.dTotdocv
                                 End If
                             Next
                             dttET.Rows(0)("et_speaccv") = dSpeseIpari
