@@ -133,7 +133,7 @@ Partial Public Class CLEVEBOLL
                     ' field tt_dscodpaga instead of td_codpaga.
                     If bDaDropShipping AndAlso CLN__STD.NTSCInt(dttET.Rows(0)("et_codpaga")) <> CLN__STD.NTSCInt(dtrOrd("tt_dscodpaga")) Then
                         dttET.Rows(0)("et_codpaga") = dtrOrd("tt_dscodpaga")
-                    Else
+                    ElseIf Not bDaDropShipping Then
                         If CLN__STD.NTSCInt(dttET.Rows(0)("et_codpaga")) <> CLN__STD.NTSCInt(dtrTd("td_codpaga")) Then
                             dttET.Rows(0)("et_codpaga") = dtrTd("td_codpaga")
                         End If
