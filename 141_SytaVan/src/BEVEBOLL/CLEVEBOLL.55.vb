@@ -83,7 +83,7 @@ Partial Public Class CLEVEBOLL
       If NTSCInt(dtrTt("td_scopag")) <> NTSCInt(dttET.Rows(0)("et_scopag")) Then
         strMess = strMess + oApp.Tr(Me, 128734889538993839, "- Sconto pagamento |" + NTSCInt(dtrTt("td_scopag")).ToString + "|" + vbCrLf)
       End If
-      If NTSCInt(dtrTt("td_scopagaf")) <> NTSCInt(dttET.Rows(0)("et_scopagaf")) Then
+      If NTSCDec(dtrTt("td_scopagaf")) <> NTSCDec(dttET.Rows(0)("et_scopagaf")) Then
         strMess = strMess + oApp.Tr(Me, 128734889538993840, "- Sconto pagamento finanziario |" + NTSCDec(dtrTt("td_scopagaf")).ToString + "|" + vbCrLf)
       End If
       If bMandati = False Then
