@@ -55,6 +55,8 @@ Partial Public Class CLEVEBOLL
             ' A line with a blank article code is not carried. The row's changes are rejected and
             ' the caller gets False.
             If NTSCStr(dtrCorpo("ec_codart")).Trim = "" Then
+                CORPO_EndSetFileds(dttEC.Rows(dttEC.Rows.Count - 1))
+                If bDocumentoU Then CORPOIMP_EndSetFileds(dttECIMP.Rows(dttECIMP.Rows.Count - 1))
                 dttCorpo.Rows(dttCorpo.Rows.Count - 1).RejectChanges()
                 Return False
             End If
@@ -72,6 +74,9 @@ Partial Public Class CLEVEBOLL
                             MyBase.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 133687190993078361, "La causale di magazzino utilizzata in testata documento prevede l'inserimento di un magazzino 2," & vbCrLf &
                                 String.Format("ma questo non è indicato nè nella riga di {0} che si sta evadendo nè nel tipo bolla/fattura utilizzato in testata documento.", oApp.TraduciTipoRk(NTSCStr(dtrMovord("mo_tipork")), False)) &
                                 vbCrLf & "Impossibile procedere.")))
+                            CORPO_EndSetFileds(dttEC.Rows(dttEC.Rows.Count - 1))
+                            If bDocumentoU Then CORPOIMP_EndSetFileds(dttECIMP.Rows(dttECIMP.Rows.Count - 1))
+                            dttCorpo.Rows(dttCorpo.Rows.Count - 1).Delete()
                             Return False
                         End If
                     End If
@@ -393,6 +398,8 @@ Partial Public Class CLEVEBOLL
             If bModPM Then
                 ' If the PM step fails, the row is deleted, not rejected, and the line is refused.
                 If ScriviRigaOrdNota_InsertIntoPM(dttCorpo, bDocumentoU, lRifRigaT, NTSCInt(dtrCorpo("ec_commeca")), NTSCInt(dtrCorpo("ec_pmtaskid"))) = False Then
+                    CORPO_EndSetFileds(dttEC.Rows(dttEC.Rows.Count - 1))
+                    If bDocumentoU Then CORPOIMP_EndSetFileds(dttECIMP.Rows(dttECIMP.Rows.Count - 1))
                     dttCorpo.Rows(dttCorpo.Rows.Count - 1).Delete()
                     Return False
                 End If
