@@ -570,6 +570,7 @@ Partial Public Class CLEVEBOLL
 
             If Not bNew AndAlso bModCCC AndAlso Not bDocDaRetail Then
                 If ds.Tables("TESTA").Rows.Count > 0 Then
+                    If dttETC.Rows.Count > 0 Then
                     ' Up to six contract codes are checked. A zero code is skipped.
                     If CLN__STD.NTSCInt(dttETC.Rows(0).Item("tm_codtes")) <> 0 Then
                         ValidaContratto(dttETC.Rows(0), CLN__STD.NTSCInt(dttETC.Rows(0).Item("tm_codtes")), "tm_codtes", "xx_codtes")
@@ -588,6 +589,7 @@ Partial Public Class CLEVEBOLL
                     End If
                     If CLN__STD.NTSCInt(dttETC.Rows(0).Item("tm_codtes6")) <> 0 Then
                         ValidaContratto(dttETC.Rows(0), CLN__STD.NTSCInt(dttETC.Rows(0).Item("tm_codtes6")), "tm_codtes6", "xx_codtes6")
+                    End If
                     End If
                     Call CaricaPromozioni()
                     Call ColoraGrigliaPromozioni()
