@@ -32,6 +32,7 @@ Partial Public Class CLEVEBOLL
         Dim dRapportoGlob As Decimal = 0
         Dim strErrConvUm As String = ""
         Dim bInTryDaMettereInTraDTTLAVCENT As Boolean = False
+        Dim iRigheIniziali As Integer = -1
 
         Dim dTmpUn As Decimal
         Dim dTmpCOptCOC As Decimal
@@ -41,6 +42,7 @@ Partial Public Class CLEVEBOLL
 
         Try
 
+            iRigheIniziali = dttLAVCENT.Rows.Count
             dQuaDaEsc = dQuaDaEva
 
             ' dtrHT points to the body row only for this call and is cleared in the Finally.
@@ -128,12 +130,12 @@ Partial Public Class CLEVEBOLL
                                                  "' AND lce_ornum = " & dtrAt.Item("at_numord").ToString & _
                                                  " AND lce_orriga = " & dtrAt.Item("at_riga").ToString & _
                                                  " AND lce_orfase = " & dtrAt.Item("at_fase").ToString & _
-                                                 " AND lce_gtipork = '" & dtrLvc.Item("lce_tipork").ToString & _
+                                                 " AND lce_gtipork = 'G" & _
                                                  "' AND lce_ganno = " & dtrLvc.Item("lce_anno").ToString & _
                                                  " AND lce_gserie = '" & dtrLvc.Item("lce_serie").ToString & _
                                                  "' AND lce_gnumdoc = " & dtrLvc.Item("lce_numdoc").ToString & _
                                                  " AND lce_griga = " & dtrLvc.Item("lce_riga").ToString & _
-                                                 " AND lce_grigaa = " & dtrLvc.Item("lce_grigaa").ToString).Length > 0 Then
+                                                 " AND lce_grigaa = " & dtrLvc.Item("lce_rigaa").ToString).Length > 0 Then
                                 ScriviRigaLav = False
                                 Exit Function
                             End If
@@ -537,8 +539,12 @@ Partial Public Class CLEVEBOLL
             dtrHT = Nothing
             dttLvcT.Clear()
             ' This Finally also runs on every Exit Function inside the Try. Rows added for earlier
-            ' production rows before a refusal therefore stay in dttLAVCENT and are committed
-            ' here.
+            ' production rows before a refusal are removed here before the commit.
+            If Not ScriviRigaLav AndAlso iRigheIniziali >= 0 Then
+                For iRigaDel As Integer = dttLAVCENT.Rows.Count - 1 To iRigheIniziali Step -1
+                    dttLAVCENT.Rows.RemoveAt(iRigaDel)
+                Next
+            End If
             dttLAVCENT.AcceptChanges()
         End Try
 
