@@ -158,10 +158,10 @@ Partial Public Class CLEVEBOLL
       'SUL PNTE IN VARIAZIONE NON DEVO AGGIUNGERE AL CONTROLLO IL COSTO REALE MA SOLO IL DELTA DEL NTE*
       If bPMControllaBaseCostMG = True Then
 
-        ' The amount checked is the new value plus its change against dFValdisda, with both sides
+        ' The amount checked is the change of the new value against dFValdisda, with both sides
         ' rounded to the decimals given by TrovaNdec(0). For example, dmmvalore 100 and dFValdisda
-        ' 80 give 120, which is blocked when dFCostores is 110 and allowed when it is exactly 120.
-        If CLN__STD.ArrDbl(dmmvalore + (dmmvalore - dFValdisda), oCldBoll.TrovaNdec(0)) > CLN__STD.ArrDbl(dFCostores, oCldBoll.TrovaNdec(0)) Then
+        ' 80 give 20, which is blocked when dFCostores is 10 and allowed when it is exactly 20.
+        If CLN__STD.ArrDbl(dmmvalore - dFValdisda, oCldBoll.TrovaNdec(0)) > CLN__STD.ArrDbl(dFCostores, oCldBoll.TrovaNdec(0)) Then
           'Superamento costo su budget! Errore bloccante
           strMessage = oApp.Tr(Me, 129442457731640625, "Sul Task |" & lTaskid & "| superamento costo a budget: impossibile salvare" & vbCrLf &
                              " Correggere.")
