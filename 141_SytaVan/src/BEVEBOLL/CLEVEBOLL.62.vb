@@ -15,6 +15,8 @@ Partial Public Class CLEVEBOLL
     ''' </summary>
     Public Overridable Function ScriviRigaDaConai(ByRef dtrIn As DataRow) As Boolean
         Dim nDeltaQuant As Decimal = 0
+        Dim bDisabilitaMsgPrezzoZeroOLD As Boolean
+        Dim bRipristinaMsgPrezzoZero As Boolean = False
         Try
             bInImportConai = True
             Dim bIsEstero As Boolean
@@ -136,10 +138,10 @@ Partial Public Class CLEVEBOLL
             ' zero price. In the example above that line has quantity 20. When there is no
             ' reduction the difference is 0 and only the priced line exists.
             If NTSCDec(dtrIn("QuantConai")) - nDeltaQuant > 0 Then
-                Dim bDisabilitaMsgPrezzoZeroOLD As Boolean
                 bDisabilitaMsgPrezzoZeroOLD = bDisabilitaMsgPrezzoZero
+                bRipristinaMsgPrezzoZero = True
                 ' The zero-price warning is muted while the remainder line is saved, and the
-                ' previous setting is restored after the save succeeds.
+                ' previous setting is restored when the method exits.
                 bDisabilitaMsgPrezzoZero = True
                 If bSoloFatturaRigheConai AndAlso NTSCStr(dttET.Rows(0)!et_tipork) = "B" Then
                     ' This marks the priced line that was just saved, which is still the last row
@@ -190,6 +192,7 @@ Partial Public Class CLEVEBOLL
             ' This runs on every exit path, including the early returns, so the import flag never
             ' stays set.
             bInImportConai = False
+            If bRipristinaMsgPrezzoZero Then bDisabilitaMsgPrezzoZero = bDisabilitaMsgPrezzoZeroOLD
         End Try
     End Function
 
