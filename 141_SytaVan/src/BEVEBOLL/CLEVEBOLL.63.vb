@@ -202,7 +202,6 @@ Partial Public Class CLEVEBOLL
                     Exit For
                 End If
             Next
-            nCont -= 1
             ThrowRemoteEvent(New NTSEventArgs("MSG_INFO", oApp.Tr(Me, 128698332776875000, "Elaborazione completata: trattati |" & nCont.ToString & "| articoli")))
             Return True
         Catch ex As Exception
@@ -308,7 +307,7 @@ Partial Public Class CLEVEBOLL
                     End If
 
                     'Se non devo ricalcolare risetto anche le provvigioni originali...
-                    If bRicalcolaPrezzi = False Then
+                    If bRicalcolaProvv = False Then
                         oRowTemp(0).Item("ec_provv") = nProvv1
                         oRowTemp(0).Item("ec_provv2") = nProvv2
                         oRowTemp(0).Item("ec_provv3") = nProvv3
