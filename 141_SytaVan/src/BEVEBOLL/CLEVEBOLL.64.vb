@@ -286,7 +286,9 @@ Partial Public Class CLEVEBOLL
                                         dblImpEvasoAcc = (NTSCDec(dtt1.Rows(0).Item("ec_valore")) + dblSpeseTot) - ((NTSCDec(dtt1.Rows(0).Item("ec_valore")) + dblSpeseTot) - dblImpEvasoAcc)
                                         dblSpeseTot = (NTSCDec(dtt1.Rows(0).Item("ec_valore")) + dblSpeseTot) - dblImpEvasoAcc
                                     Else
-                                        'Warning - importazione totale, non faccio niente
+                                        'Warning - importazione totale, limitata alle righe dell'ordine più spese
+                                        dblImpEvasoAcc = NTSCDec(dtt1.Rows(0).Item("ec_valore")) + dblSpeseTot
+                                        dblSpeseTot = 0
                                     End If
                                     If dblImpEvasoAccV <> 0 AndAlso dblImpEvasoAccV < NTSCDec(dtt1.Rows(0).Item("ec_valorev")) + dblSpeseTotV Then
                                         dblImpEvasoAccV = (NTSCDec(dtt1.Rows(0).Item("ec_valorev")) + dblSpeseTotV) - ((NTSCDec(dtt1.Rows(0).Item("ec_valorev")) + dblSpeseTotV) - dblImpEvasoAccV)
