@@ -215,7 +215,7 @@ Partial Public Class CLEVEBOLL
             dtrRigaAll("al_codole") = nAoProgress
             ' The type passed here is read from TESTA, which already holds the new type, or the
             ' old one if it was left unchanged.
-            ConvMarcatoriTag(dtrRigaAll, NTSCStr(ds.Tables("TESTA").Rows(0).Item("et_tipork")), nNewAnno, strNewSerie)
+            ConvMarcatoriTag(dtrRigaAll, NTSCStr(ds.Tables("TESTA").Rows(0).Item("et_tipork")), NTSCInt(ds.Tables("TESTA").Rows(0).Item("et_anno")), NTSCStr(ds.Tables("TESTA").Rows(0).Item("et_serie")))
           Next
 
           ds.Tables("ALLOLE").Rows(i).Item("ao_progress") = nAoProgress
@@ -284,7 +284,7 @@ Partial Public Class CLEVEBOLL
             ' unchanged.
             .Item("al_valdouble") = 0
             If NTSCStr(.Item("al_default")).Contains("[ANNO]") _
-                Then .Item("al_valtext") = nNewAnno
+                Then .Item("al_valdouble") = nNewAnno
         End Select
       End With
 
