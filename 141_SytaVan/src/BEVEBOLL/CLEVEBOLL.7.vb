@@ -339,7 +339,7 @@ Partial Public Class CLEVEBOLL
                                  " AND lce_ornum = " & PfRows(i)("lce_ornum").ToString & _
                                  " AND lce_orriga = " & PfRows(i)("lce_orriga").ToString & _
                                  " AND lce_orfase = " & PfRows(i)("lce_orfase").ToString & _
-                                 " AND lce_flevas = 'S'", "lce_orriga DESC, lce_orfase")
+                                 " AND lce_flevas = 'S'", "lce_riga DESC, lce_rigaa DESC")
           For j = 1 To OrRows.Length - 1 'setta a 'saldato' tutte le righe originate tranne quella piu' recente
             OrRows(j)("lce_flevas") = "C"
           Next
