@@ -187,7 +187,7 @@ Partial Public Class CLEVEBOLL
 
             If Not RecordSalva(dtrQ, False, Nothing) Then
                 If bModTCO And NTSCInt(dtrQ.Item("xxo_codtagl")) <> 0 Then
-                    dttECTC.Rows(dttEC.Rows.Count - 1).Delete()
+                    dttECTC.Rows(dttECTC.Rows.Count - 1).Delete()
                 End If
                 ' On a failed save the line is deleted again, so the note does not keep an unsaved
                 ' line.
