@@ -654,15 +654,15 @@ Avanti:
                                 If args(0).ToUpper() = (oCleComm.GetPikDir().TrimEnd("\"c) & "\" & "PIK" & CLN__STD.NTSCInt(.Item("et_idpick")).ToString("000000000") & ".PIK").ToUpper() Then
                                     'Apro il file di picking 'definitivo'
 
-                                    Dim oMyStream As New StreamReader(args(0))
-                                    Do While oMyStream.EndOfStream = False
-                                        strStato = oMyStream.ReadLine()
-                                        ' Every line starting with "1" is counted. More than one
-                                        ' such line means the file holds several picking notes.
-                                        If strStato.Substring(0, 1) = "1" Then nCount = nCount + 1
-                                    Loop
+                                    Using oMyStream As New StreamReader(args(0))
+                                        Do While oMyStream.EndOfStream = False
+                                            strStato = oMyStream.ReadLine()
+                                            ' Every line starting with "1" is counted. More than one
+                                            ' such line means the file holds several picking notes.
+                                            If strStato.StartsWith("1", StringComparison.Ordinal) Then nCount = nCount + 1
+                                        Loop
 
-                                    oMyStream.Close()
+                                    End Using
                                     If nCount > 1 Then
                                         oEventArgs = New NTSEventArgs("",
                                                                       oApp.Tr(Me, 129738624729038312, "Attenzione!" + vbCrLf +
