@@ -167,10 +167,11 @@ Partial Public Class CLEVEBOLL
                     Dim drTmp() As DataRow
                     Dim drRigaMovmatr As DataRow
                     ' Serial rows of the source movement line are copied in mma_rigaa order and
-                    ' keep the values they had in dttMatr.
+                    ' take the new line number, keeping the other values they had in dttMatr.
                     drTmp = dttMatr.Select("mma_riga = " & drMovmag.Item("mm_riga").ToString, "mma_rigaa")
                     For Each drRigaMovmatr In drTmp
                         dttMOVMATR.ImportRow(drRigaMovmatr)
+                        dttMOVMATR.Rows(dttMOVMATR.Rows.Count - 1).Item("mma_riga") = .Item("ec_riga")
                     Next
 
                     If Not dttECTC Is Nothing Then
@@ -204,7 +205,7 @@ Partial Public Class CLEVEBOLL
                     Next
 
                     If Not dttECTC Is Nothing Then
-                        drTmp = dttECTC.Select("ec_riga = " & drMovmag.Item("mm_riga").ToString)
+                        drTmp = dttECTC.Select("ec_riga = " & dttEC.Rows(dttEC.Rows.Count - 1).Item("ec_riga").ToString)
                         For Each drItem In drTmp
                             drItem.Delete()
                         Next
