@@ -126,7 +126,8 @@ Partial Public Class CLEVEBOLL
                 bErroreInSpezzaDocumentoSuNumerazioni = False
 
                 'salvo il doc
-                If SalvaDocumento("N") = False AndAlso bErroreInSpezzaDocumentoSuNumerazioni Then
+                If SalvaDocumento("N") = False Then
+                    If Not bErroreInSpezzaDocumentoSuNumerazioni Then Return False
                     'RIPROVO ANCORA UNA VOLTA PER RITORNARE AI VECCHI NUMERI DAI QUALI SI ERA PARTITI
                     Return SalvaDocumento("N")
                 End If
