@@ -339,6 +339,7 @@ Partial Public Class CLEVEBOLL
 
             ' The warehouse entity works on the same establishment as this document.
             oCleMdSend.dtoGestStab.nCodStab = Me.dtoGestStab.nCodStab
+            Return True
 
         Catch ex As Exception
             CLN__STD.GestErr(ex, Me)
