@@ -829,6 +829,8 @@ ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_magazcl varchar(1) DEFAULT 'N';
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagazz2 integer DEFAULT 0;
 -- A kind with tb_tmagimp <> 0 may be an internal production load's; the lowest such is taken (CLDVEBOLL.GetTipoBfProdInterna).
 ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_tmagimp integer DEFAULT 0;
+-- A kind of reverse-charge invoices (S): its rows' VAT codes are checked on saving (CLEVEBOLL.CheckCodIvaReverseCharge).
+ALTER TABLE tabtpbf ADD COLUMN IF NOT EXISTS tb_fattrevch varchar(1) DEFAULT 'N';
 
 -- The users' codes of a row (mm_codutcn, table number 432), described by tb_desutcn (CLDVEBOLL's ValCodiceDb "TABUTCN").
 CREATE TABLE IF NOT EXISTS tabutcn (codditt varchar(12), tb_codutcn integer, PRIMARY KEY (codditt, tb_codutcn));

@@ -372,7 +372,7 @@ Partial Public Class CLEVEBOLL
 			Dim bResult As Boolean = True
 
 			'Verifica il codice di tipo d'iva corretto.
-			If Not Me.bDocEmesso AndAlso Me.bDisabilitaCheckCodIvaReverseCharge _
+			If Not Me.bDocEmesso AndAlso Not Me.bDisabilitaCheckCodIvaReverseCharge _
 					AndAlso NTSCInt(dttET.Rows(0)("et_tipobf")) <> 0 Then
 				If Me.oCldBoll.ValCodiceDb(NTSCStr(dttET.Rows(0)("et_tipobf")), strDittaCorrente, "TABTPBF", "N", "", dttReturn, "", "", "") _
 						AndAlso Not dttReturn Is Nothing AndAlso dttReturn.Rows.Count <> 0 AndAlso NTSCStr(dttReturn.Rows(0)("tb_fattrevch")) = "S" Then
