@@ -112,7 +112,7 @@ Partial Public Class CLEVEBOLL
                         ' percentage positive, and any other type stores it negative.
                         If NTSCDec(drSconto("mms_importo")) = 0 Then ' sconti a percentuale
                             If nContSc > 6 Then ' superati max 6 sconti
-                                Exit For
+                                Continue For
                             End If
                             drBoll("xx_fescont" & nContSc.ToString) = NTSCDec(drSconto("mms_perc")) * If(NTSCStr(drSconto("mms_tipo")) = "SC", 1, -1)
                             nContSc += 1
@@ -384,7 +384,7 @@ Partial Public Class CLEVEBOLL
                         Exit Sub
                     End If
                 End If
-                If dttTestArt.Rows(0)("ar_unmis").ToString.Trim = " " AndAlso NTSCStr(e.ProposedValue) <> "D" AndAlso NTSCStr(e.ProposedValue) <> "M" Then
+                If dttTestArt.Rows(0)("ar_unmis").ToString.Trim = "" AndAlso NTSCStr(e.ProposedValue) <> "D" AndAlso NTSCStr(e.ProposedValue) <> "M" Then
                     e.ProposedValue = e.Row("xx_fecodart")
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128548022072144000, "L'articolo inserito non ha l'unità di misura principale. Inserirla prima utilizzare l'articolo.")))
                     Exit Sub
