@@ -292,7 +292,7 @@ Partial Public Class CLEVEBOLL
 					e.Row("xx_fedesmagaz") = strMsg
 				End If
 			Else
-				e.Row("xx_femagaz") = ""
+				e.Row("xx_fedesmagaz") = ""
 			End If
 		Catch ex As Exception
 			GestErr(ex, Me, "")
