@@ -43,7 +43,7 @@ Partial Public Class CLEVEBOLL
 				Else
 					.Item("mm_salcon") = "C"
 				End If
-				If NTSCDec(.Item("xx_valoreriga")) = 0 Then
+				If NTSCDec(.Item("xx_valoreriga")) = 0 OrElse NTSCDec(.Item("xx_qtaord")) * NTSCDec(.Item("xx_przord")) = 0 Then
 					.Item("mm_prztot") = 0
 				Else
 					' Rescales the imported line value by the change in quantity times price. For
@@ -60,7 +60,7 @@ Partial Public Class CLEVEBOLL
 	Public Overridable Sub Nufe_AfterColUpdate_MOVMAG_mm_prezzo(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
 		Try
 			With e.Row
-				If NTSCDec(.Item("xx_valoreriga")) = 0 Then
+				If NTSCDec(.Item("xx_valoreriga")) = 0 OrElse NTSCDec(.Item("xx_qtaord")) * NTSCDec(.Item("xx_przord")) = 0 Then
 					.Item("mm_prztot") = 0
 				Else
 					.Item("mm_prztot") = (NTSCDec(.Item("xx_valoreriga")) * NTSCDec(.Item("mm_quant")) * NTSCDec(.Item("mm_prezzo"))) / (NTSCDec(.Item("xx_qtaord")) * NTSCDec(.Item("xx_przord")))
@@ -167,6 +167,7 @@ Partial Public Class CLEVEBOLL
 		Try
 			If NTSCStr(e.Row.Item("xx_fecodart")).Trim <> "" Then
 				oCldBoll.ValCodiceDb(NTSCStr(e.Row.Item("xx_fecodart")), strDittaCorrente, "ARTICO", "S", "", dttT, "", "", "")
+				If dttT.Rows.Count = 0 Then Exit Sub
 				If NTSCStr(dtrNufeFt.Item("tm_tipork")) = "-" AndAlso Not "NG".Contains(NTSCStr(dtrNufeFt.Item("tm_statusinvio"))) Then
 					If NTSCStr(dttT.Rows(0).Item("ar_stainv")) = "S" Then
 						' For this document type, the item description overwrites the imported one
@@ -330,7 +331,7 @@ Partial Public Class CLEVEBOLL
 			ThrowRemoteEvent(nee)
 			e.Row.EndEdit()
 			e.Row.EndEdit()
-			Dim strNomeMetodo As String = "Nufe_AfterColUpdate_DATIIVA" & e.Column.ColumnName.ToLower
+			Dim strNomeMetodo As String = "Nufe_AfterColUpdate_DATIIVA_" & e.Column.ColumnName.ToLower
 			Dim mi As Reflection.MethodInfo = Me.GetType.GetMethod(strNomeMetodo)
 			If mi IsNot Nothing Then
 				Dim paramsmi() As Object = {sender, e}
