@@ -268,9 +268,9 @@ Partial Public Class CLEVEBOLL
 				Next
 				dPrezzoTotRighePrecadenetiFE -= NTSCDec(dtrRigaFE("xx_feprztot"))
 			Else
-				' For simplified invoices, the linked rows' xx_feimponib is summed instead.
-				dPrezzoTotRighePrecadenetiFE = NTSCDec(dsSharedNufe.Tables("MOVMAG").Compute("SUM(xx_feimponib)", "mm_riga IN (" & NTSCStr(dtrRigaFE("xx_feidcoll")).Replace(";", ",") & ")"))
-				dPrezzoTotRighePrecadenetiFE -= NTSCDec(dtrRigaFE("xx_feprztot"))
+				' For simplified invoices, the invoice line's xx_feimponib is subtracted instead.
+				dPrezzoTotRighePrecadenetiFE = NTSCDec(dsSharedNufe.Tables("MOVMAG").Compute("SUM(mm_prztot)", "mm_riga IN (" & NTSCStr(dtrRigaFE("xx_feidcoll")).Replace(";", ",") & ")"))
+				dPrezzoTotRighePrecadenetiFE -= NTSCDec(dtrRigaFE("xx_feimponib"))
 			End If
 			
 			
