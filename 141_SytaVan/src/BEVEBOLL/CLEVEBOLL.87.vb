@@ -172,7 +172,7 @@ Partial Public Class CLEVEBOLL
                         End If
                     Case "AB", "AC"
                         'Abbuono, spesa accessoria
-                        strAppoMsgNoUnmis &= oApp.Tr(Me, 132175884942378029, "Nella riga |" & NTSCInt(dtrFemovmag("xx_feriga")) & "| della fattura elettronica è indicato come tipo prestazione '" & If(NTSCStr(dtrFemovmag("xx_fetipopr")) = "AB", "Abbuono", "Spesa accessoria") & "'. Sulla riga del documento è stato impostato 'Stampa riga = Sì'.") & Chr(13) & Chr(10)
+                        strAppoMsgNoUnmis &= oApp.Tr(Me, 132175884942378029, "Nella riga |" & NTSCInt(dtrFemovmag("xx_feriga")) & "| della fattura elettronica è indicato come tipo prestazione '" & If(NTSCStr(dtrFemovmag("xx_fetipopr")).Trim() = "AB", "Abbuono", "Spesa accessoria") & "'. Sulla riga del documento è stato impostato 'Stampa riga = Sì'.") & Chr(13) & Chr(10)
                 End Select
 
                 .Item("ec_fase") = dtrFemovmag("xx_fefase")
