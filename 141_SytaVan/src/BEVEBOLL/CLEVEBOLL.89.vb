@@ -62,15 +62,23 @@ Partial Public Class CLEVEBOLL
 
 					If strWarning1 <> "" Then strWarning1 = "------------------------------------------------------" & vbNewLine & oApp.Tr(Me, 132167313338522813, "Il prezzo totale della riga d'ordine non coincide con la somma dei prezzi totali delle righe della fattura elettronica ad essa associate. Verificare le seguenti righe di fattura elettronica:") & vbNewLine & strWarning1
 
-					' For simplified invoices this skips both the unit checks and the log block
-					' below.
-					If bNufeFt_IsSemplificata Then Continue For
+					' For simplified invoices this logs only the price warning and skips the unit
+					' checks below.
+					If bNufeFt_IsSemplificata Then
+						If strWarning1 <> "" Then
+							strLogImportRighe &= vbNewLine & "--------------------------------------------------------------------" & vbNewLine
+							strLogImportRighe &= oApp.Tr(Me, 132164914049697987, oApp.TraduciTipoRk(NTSCStr(.Item("mm_ortipo")), False) & " n. |" & NTSCInt(.Item("mm_ornum")) & "/" & NTSCStr(.Item("mm_orserie")) & "/" & NTSCInt(.Item("mm_oranno")) & "| riga |" & NTSCInt(.Item("mm_orriga")) & "|:") & vbNewLine
+							strLogImportRighe &= strWarning1 & vbNewLine
+						End If
+						Continue For
+					End If
 
 					'verifico se l'unità di misura è l'articolo sia la stessa tra riga d'ordine e righe di fattura elettronica associate
 					Dim dctQtaUMRigaOrdine As New Dictionary(Of String, Decimal)
 					Dim dctQtaUMRigheElett As New Dictionary(Of String, Decimal)
 					Dim dctQtaUMRigheOrdine As New Dictionary(Of String, Decimal)
 					Dim lstRigheElett As New List(Of String)
+					Dim lstRigheOrdAgg As New List(Of Integer)
 					' Each dictionary starts with this order row. Other order rows linked to the
 					' same e-invoice lines are added to it, so the totals cover the whole group.
 					dctQtaUMRigaOrdine.Add(NTSCStr(.Item("mm_ump")), NTSCDec(.Item("mm_quant")))
@@ -82,6 +90,8 @@ Partial Public Class CLEVEBOLL
 							' The current row is skipped because its quantities were already added
 							' above.
 							If NTSCInt(dtrOrdRow.Item("mm_riga")) = NTSCInt(.Item("mm_riga")) Then Continue For
+							If lstRigheOrdAgg.Contains(NTSCInt(dtrOrdRow.Item("mm_riga"))) Then Continue For
+							lstRigheOrdAgg.Add(NTSCInt(dtrOrdRow.Item("mm_riga")))
 							If Not dctQtaUMRigaOrdine.ContainsKey(NTSCStr(dtrOrdRow.Item("mm_ump"))) Then
 								dctQtaUMRigaOrdine.Add(NTSCStr(dtrOrdRow.Item("mm_ump")), NTSCDec(dtrOrdRow.Item("mm_quant")))
 							Else
@@ -210,7 +220,7 @@ Partial Public Class CLEVEBOLL
 
 				If Not AggiungiRigaCorpo(False, NTSCStr(dtrOrdRow.Item("mo_codart")), NTSCInt(dtrOrdRow.Item("mo_fase")), nTmpNumRigaEC, 0, 0) Then
 
-					ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132433449918765778, "Si è verificato un errore nell'importazione della riga |" & NTSCInt(dtrOrdRow.Item("mo_riga")) & "| dell'impegno di produzione | " & NTSCInt(dtrOrdRow.Item("mo_numord")) & "/" & NTSCInt(dtrOrdRow.Item("mo_serie")) & "/" & NTSCInt(dtrOrdRow.Item("mo_anno")) & "|: riga non importata.")))
+					ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132433449918765778, "Si è verificato un errore nell'importazione della riga |" & NTSCInt(dtrOrdRow.Item("mo_riga")) & "| dell'impegno di produzione | " & NTSCInt(dtrOrdRow.Item("mo_numord")) & "/" & NTSCStr(dtrOrdRow.Item("mo_serie")) & "/" & NTSCInt(dtrOrdRow.Item("mo_anno")) & "|: riga non importata.")))
 
 				Else
 					bAddRow = True
@@ -266,7 +276,7 @@ Partial Public Class CLEVEBOLL
 
 					If Not RecordSalva(dttEC.Rows(dttEC.Rows.Count - 1), False, Nothing) Then
 
-						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132433451115744445, "Si è verificato un errore nell'importazione della riga |" & NTSCInt(dtrOrdRow.Item("mo_riga")) & "| dell'impegno di produzione | " & NTSCInt(dtrOrdRow.Item("mo_numord")) & "/" & NTSCInt(dtrOrdRow.Item("mo_serie")) & "/" & NTSCInt(dtrOrdRow.Item("mo_anno")) & "|: riga non importata.")))
+						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132433451115744445, "Si è verificato un errore nell'importazione della riga |" & NTSCInt(dtrOrdRow.Item("mo_riga")) & "| dell'impegno di produzione | " & NTSCInt(dtrOrdRow.Item("mo_numord")) & "/" & NTSCStr(dtrOrdRow.Item("mo_serie")) & "/" & NTSCInt(dtrOrdRow.Item("mo_anno")) & "|: riga non importata.")))
 
 					Else
 						' Ho aggiunto la riga, niente
