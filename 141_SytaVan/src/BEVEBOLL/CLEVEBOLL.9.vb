@@ -98,6 +98,7 @@ Partial Public Class CLEVEBOLL
                         ' Lines for which IsRowMesEnable is false are never changed.
                         If IsRowMesEnable(nRit) Then
                             If bModPM Then
+                                sCausaleSuccessiva = ""
                                 Select Case dttEC.Rows(nRit).Item("xxo_testci").ToString
                                     Case " " : sCausaleSuccessiva = " "
                                     Case "A", "B" : sCausaleSuccessiva = "A"
