@@ -153,7 +153,8 @@ Partial Public Class CLEVEBOLL
                                                                             "relativa alla riga di Carico N°: |" & CLN__STD.NTSCStr(oRighe(0).Item("ec_prriga")) & "|" & vbCrLf & _
                                                                             "Salvataggio documento non possibile."))
                                 ThrowRemoteEvent(oEventArgs)
-
+                                TestSuDateCompetenzaEconomica = False
+                                Exit Function
                             End If
                         End With
                     Next
@@ -186,10 +187,8 @@ Partial Public Class CLEVEBOLL
 
         Try
 
-            ' Only for new documents of types A, B, L or M, with automatic advance handling
-            ' switched on.
+            ' Only for new documents of types A, B, L or M.
             If Me.bNew AndAlso _
-                Me.bEvadiAutomAcconti AndAlso _
                (CLN__STD.NTSCStr(dttET.Rows(0).Item("et_tipork")) = "A" OrElse _
                 CLN__STD.NTSCStr(dttET.Rows(0).Item("et_tipork")) = "B" OrElse _
                 CLN__STD.NTSCStr(dttET.Rows(0).Item("et_tipork")) = "L" OrElse _
