@@ -94,8 +94,7 @@ Partial Public Class CLEVEBOLL
 
     ''' <summary>
     ''' Lists the bill-of-materials components that have no movement on this line: loaded quantity 0
-    ''' and expected quantity from the bill. Exceptions are swallowed silently and Nothing is
-    ''' returned.
+    ''' and expected quantity from the bill. On an exception it returns Nothing after GestErr.
     ''' </summary>
     Public Overridable Function LeggiArticoliNoCarichiMovCla(ByRef dttMovcla As DataTable, ByRef dtrEc As DataRow) As DataTable
 
@@ -169,7 +168,7 @@ Partial Public Class CLEVEBOLL
             Return dttArticoli
 
         Catch ex As Exception
-
+            GestErr(ex, Me, "")
         End Try
 
     End Function
@@ -238,7 +237,7 @@ Partial Public Class CLEVEBOLL
     End Function
     ''' <summary>
     ''' True as soon as one row has VAT type "2" and a status among M, X, O, P. An empty ec_stasino
-    ''' also matches, since InStr returns 1 for it. Both conditions are always evaluated because And
+    ''' does not match. All conditions are always evaluated because And
     ''' does not short-circuit. On an exception the result is False.
     ''' </summary>
     Public Overridable Function RigheOmaggioNonImpon() As Boolean
@@ -246,7 +245,7 @@ Partial Public Class CLEVEBOLL
         Try
 
             For Each DR As DataRow In dttEC.Rows
-                If GetTipIva(NTSCInt(DR("ec_codiva"))) = "2" And InStr("MXOP", NTSCStr(DR("ec_stasino"))) > 0 Then
+                If GetTipIva(NTSCInt(DR("ec_codiva"))) = "2" And NTSCStr(DR("ec_stasino")) <> "" And InStr("MXOP", NTSCStr(DR("ec_stasino"))) > 0 Then
                     Return True
                 End If
             Next
@@ -269,8 +268,8 @@ Partial Public Class CLEVEBOLL
     End Function
 
     ''' <summary>
-    ''' The invoice entity is created once and reused. oCleFdin is assigned before Init, so after a
-    ''' failed Init a later call finds it set and returns True without retrying.
+    ''' The invoice entity is created once and reused. oCleFdin is assigned before Init and cleared
+    ''' again if Init fails, so a later call retries the creation.
     ''' </summary>
     Public Overridable Function CreaFdin() As Boolean
 
@@ -292,6 +291,8 @@ Partial Public Class CLEVEBOLL
 
 
                 If Not oCleFdin.Init(oApp, oScript, oCleComm) Then
+                    RemoveHandler oCleFdin.RemoteEvent, AddressOf GestisciEventiEntityFdin
+                    oCleFdin = Nothing
                     Return False
                 End If
 
