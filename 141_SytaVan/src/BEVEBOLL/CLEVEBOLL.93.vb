@@ -245,7 +245,7 @@ Partial Public Class CLEVEBOLL
                                                 Case "M"
                                                     If Not bCheckCa2 Then .Item("et_magaz") = intCodMaga
                                                 Case Else
-                                                    If Not bCheckCa2 AndAlso NTSCInt(dttTmp.Rows(0)("tb_causec")) > 0 Then .Item("et_magaz2") = intCodMaga
+                                                    If Not bCheckCa2 AndAlso dttTmp.Rows.Count > 0 AndAlso NTSCInt(dttTmp.Rows(0)("tb_causec")) > 0 Then .Item("et_magaz2") = intCodMaga
                                             End Select
                                         Case "M", "P"
                                             If NTSCInt(dttFor.Rows(0)("tb_tmagazz")) = 0 AndAlso Not bCheckCa2 Then .Item("et_magaz") = intCodMaga
