@@ -89,9 +89,9 @@ Partial Public Class CLEVEBOLL
           ' bRaggruppatoPerIosspaeorig is still False at this point, so lines are matched by
           ' article and rate only.
           drRowsTrovateEC = dttRigheInAperturaTEMP.Select("ec_codart = " & CStrSQL(NTSCStr(drRows("ec_codart"))) & " AND ec_aliqoss = " & CDblSQL(NTSCDec(drRows("ec_aliqoss"))) & IIf(bRaggruppatoPerIosspaeorig, " AND ec_iosspaeorig = " & NTSCStr(drRows("ec_iosspaeorig")), "").ToString)
-          ' Signs are ignored and only a difference above 0.5 counts as a change, so small
+          ' Signs are ignored and only a difference above 0.05 counts as a change, so small
           ' rounding drift keeps the existing lines.
-          If drRowsTrovateEC.Length > 0 AndAlso Abs(Abs(NTSCDec(drRows("ec_prezzo"))) - Abs(NTSCDec(drRowsTrovateEC(0)("ec_prezzo")))) > 0.5 Then 'se imponibile iva oss differente rispetto alle righe in apertura
+          If drRowsTrovateEC.Length > 0 AndAlso Abs(Abs(NTSCDec(drRows("ec_prezzo"))) - Abs(NTSCDec(drRowsTrovateEC(0)("ec_prezzo")))) > 0.05 Then 'se imponibile iva oss differente rispetto alle righe in apertura
             bFoundVariazioneIvaEsistenti = True
             Exit For
           End If
@@ -178,7 +178,11 @@ Partial Public Class CLEVEBOLL
           dttRigheIvaOSS.Rows.Add(dttRigheIvaOSS.NewRow)
           With dttRigheIvaOSS.Rows(dttRigheIvaOSS.Rows.Count - 1)
             .Item("ec_aliqoss") = NTSCDec(dttET.Rows(0)("et_aliqest"))
-            .Item("ec_valore") = dSpeseSuIvaOSS
+            If NTSCInt(dttET.Rows(0)("et_valuta")) Then
+              .Item("ec_valorev") = dSpeseSuIvaOSS
+            Else
+              .Item("ec_valore") = dSpeseSuIvaOSS
+            End If
           End With
         Else
           With drRowsTrovate(0)
