@@ -256,7 +256,7 @@ Partial Public Class CLEVEBOLL
                 Return False
             End If
 
-            For Ix = 0 To dsIn.Tables("CORPOIMP").Rows.Count - 1
+            For Ix = dsIn.Tables("CORPOIMP").Rows.Count - 1 To 0 Step -1
                 If dsIn.Tables("CORPOIMP").Rows(Ix).RowState = DataRowState.Deleted Then
                     Continue For
                 End If
@@ -298,7 +298,7 @@ Partial Public Class CLEVEBOLL
 
         Catch ex As Exception
             dsShared.Tables("CORPOIMP").RejectChanges()
-            dsIn.Tables("CORPOIMP").RejectChanges()
+            If dsIn.Tables.Contains("CORPOIMP") Then dsIn.Tables("CORPOIMP").RejectChanges()
             GestErr(ex, Me)
         Finally
             ' dtrHT is set by ApriScarichiCollegatiRiga and cleared here on every exit, whether
@@ -355,7 +355,7 @@ Partial Public Class CLEVEBOLL
                 Return False
             End If
 
-            For Ix = 0 To dsIn.Tables("LAVCENT").Rows.Count - 1
+            For Ix = dsIn.Tables("LAVCENT").Rows.Count - 1 To 0 Step -1
                 If dsIn.Tables("LAVCENT").Rows(Ix).RowState = DataRowState.Deleted Then
                     Continue For
                 End If
@@ -392,7 +392,7 @@ Partial Public Class CLEVEBOLL
 
         Catch ex As Exception
             dsShared.Tables("LAVCENT").RejectChanges()
-            dsIn.Tables("LAVCENT").RejectChanges()
+            If dsIn.Tables.Contains("LAVCENT") Then dsIn.Tables("LAVCENT").RejectChanges()
             GestErr(ex, Me)
         Finally
             dtrHT = Nothing
