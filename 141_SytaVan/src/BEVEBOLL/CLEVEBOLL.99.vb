@@ -164,9 +164,9 @@ Partial Public Class CLEVEBOLL
 
   Public Overridable Function BeforeColUpdate_CORPO_ec_clanno(sender As Object, e As System.Data.DataColumnChangeEventArgs) As Boolean
     Try
-      ' Only 0 or years from 1900 upward pass. Anything from 1 to 1899, or negative, becomes 0
+      ' Only 0 or years from 1900 to 2099 pass. Anything else, including negatives, becomes 0
       ' and is rejected with False.
-      If (CLN__STD.NTSCInt(e.ProposedValue) <> 0 And CLN__STD.NTSCInt(e.ProposedValue) < 1900) Then
+      If (CLN__STD.NTSCInt(e.ProposedValue) <> 0 And (CLN__STD.NTSCInt(e.ProposedValue) < 1900 Or CLN__STD.NTSCInt(e.ProposedValue) > 2099)) Then
         e.ProposedValue = 0
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128695881772031250, "Inserire un numero compreso tra 1900 e 2099 (oppure 0).")))
         Return False
