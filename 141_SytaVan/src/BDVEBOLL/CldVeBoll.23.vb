@@ -440,10 +440,10 @@ Partial Public Class CLDVEBOLL
             While True
                 ' Nuova Gestione x Evitare troppe Reitreazioni su SQL (Max 50 Where OR di lettura Timestamp)
                 For n = 0 To aRowsEc.Length - 1
-                    ' Running past the last grid row means every order reference was examined
-                    ' without a mismatch.
+                    ' Running past the last grid row ends the scan; any conditions still pending
+                    ' are queried below.
                     If n + nLoop >= aRowsEc.Length Then
-                        Return True
+                        Exit For
                     End If
 
                     ' Rows with an empty timestamp or 1/1/1900 carry no reference to compare and
