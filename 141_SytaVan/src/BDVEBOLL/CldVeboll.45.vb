@@ -382,7 +382,7 @@ End Function
                         bScaricoEvaso = True
                       End If
                     Case "X"
-                      If Not (NTSCInt(dtOr.Rows(0)("mo_magaz")) = NTSCInt(rw("mo_magaz2"))) Then
+                      If Not (NTSCInt(dtOr.Rows(0)("mo_magaz")) = NTSCInt(dtOr.Rows(0)("mo_magaz2"))) Then
                         If NTSCInt(dtOr.Rows(0)("mo_magaz")) = nMagNesting Then
                           bCaricoEvaso = True
                         End If
