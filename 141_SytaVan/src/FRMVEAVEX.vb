@@ -151,6 +151,7 @@ Partial Public Class FRMVEAVEX
   Public Overridable Sub FRMVEAVEX_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     Try
       dcAvex.Dispose()
+      RemoveHandler oCleBoll.RemoteEvent, AddressOf GestisciEventiEntity
       ' The empty Catch ignores every failure while closing, including when InitEntity never ran
       ' and oCleBoll is Nothing.
       oCleBoll.dsImpe.Dispose()
