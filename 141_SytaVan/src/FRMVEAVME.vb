@@ -149,6 +149,7 @@ Partial Public Class FRMVEAVME
 
         ' Errors while releasing the data are ignored so the form still closes.
         Try
+            RemoveHandler CType(oCleBoll, CLE__BASN).RemoteEvent, AddressOf GestisciEventiEntity
             dcAvme.Dispose()
             oCleBoll.dsImpe.Dispose()
         Catch
