@@ -748,7 +748,7 @@ Partial Public Class FRMVEBOLL
 
 			InitControls_LayoutGriglie(2)
 
-			If oApp.ConfUI.Gest_Commesse(Me.DittaCorrente) Then
+			If Not oApp.ConfUI.Gest_Commesse(Me.DittaCorrente) Then
 				grvRighe.NTSRemoveLayout(3)
 			Else
 				InitControls_LayoutGriglie(3)
