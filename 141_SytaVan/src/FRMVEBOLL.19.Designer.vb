@@ -167,6 +167,7 @@ Partial Class FRMVEBOLL
     Me.ec_codagen.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.NoWrap
     Me.ec_codagen.Caption = "Cod. Agente 1"
     Me.ec_codagen.Enabled = True
+    Me.ec_codagen.FieldName = "ec_codagen"
     Me.ec_codagen.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_codagen.Name = "ec_codagen"
     '
