@@ -420,8 +420,8 @@ Partial Public Class FRMVEBOLL
       ' still force a blank series.
       If StrSoloSerieLast = "" Then StrSoloSerieLast = " "
 
-      If StrSoloSerieLast <> "?" And StrSoloSerieLast.ToUpper <> edSerieDoc.Text Then
-        edSerieDoc.Text = StrSoloSerieLast.ToUpper
+      If StrSoloSerieLast <> "?" Then
+        If StrSoloSerieLast.ToUpper <> edSerieDoc.Text Then edSerieDoc.Text = StrSoloSerieLast.ToUpper
         edSerieDoc.Enabled = False
       Else
         Me.GctlSetEnable(edSerieDoc)
