@@ -166,6 +166,7 @@ Partial Public Class FRMVEBOLL
             ElseIf grRighe.Enabled And grvRighe.Enabled And grvRighe.NTSAllowInsert Then
                 ' The new row is appended at the end, so Rows.Count - 1 addresses it until it is
                 ' deleted.
+                Dim bRigaBarcodeAggiunta As Boolean = True
                 oCleBoll.dttEC.Rows.Add(oCleBoll.dttEC.NewRow)
                 If bBarcodeInCellMatric Then
                     ' Il testo contenuto nella casella è un barcode da aggiungere nella matricola riga
@@ -178,6 +179,7 @@ Partial Public Class FRMVEBOLL
                     ' Deleting a row still in the Added state removes it from the table, so from
                     ' here Rows.Count - 1 points to the previous last row.
                     oCleBoll.dttEC.Rows(oCleBoll.dttEC.Rows.Count - 1).Delete()
+                    bRigaBarcodeAggiunta = False
                 End If
                 If oApp.SO_TYPE.StartsWith("WIN") = True Then
                     edBarcodeIn.Text = "."
@@ -186,7 +188,7 @@ Partial Public Class FRMVEBOLL
                 End If
                 grvRighe.NTSMoveLastRow()
                 ' DataRow.SetAdded is allowed only on an Unchanged row.
-                If oCleBoll.dttEC.Rows(oCleBoll.dttEC.Rows.Count - 1).RowState <> DataRowState.Added Then
+                If bRigaBarcodeAggiunta AndAlso oCleBoll.dttEC.Rows(oCleBoll.dttEC.Rows.Count - 1).RowState <> DataRowState.Added Then
                     oCleBoll.dttEC.Rows(oCleBoll.dttEC.Rows.Count - 1).SetAdded()
                 End If
                 ValidaLastControl()
