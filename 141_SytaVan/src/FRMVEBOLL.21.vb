@@ -91,6 +91,7 @@ Partial Public Class FRMVEBOLL
         edSerieDoc.Text = NTSCStr(dttOpens.Rows(0).Item("tm_serie"))
         edNumDoc.TextInt = NTSCInt(dttOpens.Rows(0).Item("tm_numdoc"))
       Else
+        cbTipoDoc.SelectedValue = NTSCStr(dttOpens.Rows(0).Item("tm_tipork"))
         edSerieDoc.Text = NTSCStr(dttOpens.Rows(0).Item("tm_serie"))
         bNoResetDttOpens = True
         edAnnoDoc.TextInt = NTSCInt(dttOpens.Rows(0).Item("tm_anno"))
