@@ -278,7 +278,7 @@ Partial Class FRMVEBOLL
         Me.ec_descalcscn.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         Me.ec_descalcscn.Caption = "Descrizione calcolo sconti"
         Me.ec_descalcscn.Enabled = False
-        Me.ec_descalcscn.FieldName = "ec_descalcprz"
+        Me.ec_descalcscn.FieldName = "ec_descalcscn"
         Me.ec_descalcscn.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.ec_descalcscn.Name = "ec_descalcscn"
         Me.ec_descalcscn.OptionsColumn.AllowEdit = False
