@@ -448,6 +448,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant11.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant11.Caption = "QTA11"
     Me.ec_quant11.Enabled = True
+    Me.ec_quant11.FieldName = "ec_quant11"
     Me.ec_quant11.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant11.Name = "ec_quant11"
     Me.ec_quant11.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -462,6 +463,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant12.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant12.Caption = "QTA12"
     Me.ec_quant12.Enabled = True
+    Me.ec_quant12.FieldName = "ec_quant12"
     Me.ec_quant12.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant12.Name = "ec_quant12"
     Me.ec_quant12.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -476,6 +478,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant13.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant13.Caption = "QTA13"
     Me.ec_quant13.Enabled = True
+    Me.ec_quant13.FieldName = "ec_quant13"
     Me.ec_quant13.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant13.Name = "ec_quant13"
     Me.ec_quant13.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -490,6 +493,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant14.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant14.Caption = "QTA14"
     Me.ec_quant14.Enabled = True
+    Me.ec_quant14.FieldName = "ec_quant14"
     Me.ec_quant14.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant14.Name = "ec_quant14"
     Me.ec_quant14.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -504,6 +508,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant15.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant15.Caption = "QTA15"
     Me.ec_quant15.Enabled = True
+    Me.ec_quant15.FieldName = "ec_quant15"
     Me.ec_quant15.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant15.Name = "ec_quant15"
     Me.ec_quant15.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -518,6 +523,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant16.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant16.Caption = "QTA16"
     Me.ec_quant16.Enabled = True
+    Me.ec_quant16.FieldName = "ec_quant16"
     Me.ec_quant16.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant16.Name = "ec_quant16"
     Me.ec_quant16.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -532,6 +538,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant17.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant17.Caption = "QTA17"
     Me.ec_quant17.Enabled = True
+    Me.ec_quant17.FieldName = "ec_quant17"
     Me.ec_quant17.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant17.Name = "ec_quant17"
     Me.ec_quant17.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -546,6 +553,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant18.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant18.Caption = "QTA18"
     Me.ec_quant18.Enabled = True
+    Me.ec_quant18.FieldName = "ec_quant18"
     Me.ec_quant18.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant18.Name = "ec_quant18"
     Me.ec_quant18.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -560,6 +568,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant19.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant19.Caption = "QTA19"
     Me.ec_quant19.Enabled = True
+    Me.ec_quant19.FieldName = "ec_quant19"
     Me.ec_quant19.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant19.Name = "ec_quant19"
     Me.ec_quant19.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -574,6 +583,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant20.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant20.Caption = "QTA20"
     Me.ec_quant20.Enabled = True
+    Me.ec_quant20.FieldName = "ec_quant20"
     Me.ec_quant20.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant20.Name = "ec_quant20"
     Me.ec_quant20.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -588,6 +598,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant21.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant21.Caption = "QTA21"
     Me.ec_quant21.Enabled = True
+    Me.ec_quant21.FieldName = "ec_quant21"
     Me.ec_quant21.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant21.Name = "ec_quant21"
     Me.ec_quant21.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -602,6 +613,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant22.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant22.Caption = "QTA22"
     Me.ec_quant22.Enabled = True
+    Me.ec_quant22.FieldName = "ec_quant22"
     Me.ec_quant22.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant22.Name = "ec_quant22"
     Me.ec_quant22.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -616,6 +628,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant23.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant23.Caption = "QTA23"
     Me.ec_quant23.Enabled = True
+    Me.ec_quant23.FieldName = "ec_quant23"
     Me.ec_quant23.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant23.Name = "ec_quant23"
     Me.ec_quant23.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
@@ -630,6 +643,7 @@ Partial Class FRMVEBOLL
     Me.ec_quant24.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
     Me.ec_quant24.Caption = "QTA24"
     Me.ec_quant24.Enabled = True
+    Me.ec_quant24.FieldName = "ec_quant24"
     Me.ec_quant24.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
     Me.ec_quant24.Name = "ec_quant24"
     Me.ec_quant24.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
