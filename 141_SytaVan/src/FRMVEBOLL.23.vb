@@ -141,7 +141,7 @@ Partial Public Class FRMVEBOLL
             End If
 
             'Se durante l'inserimento di nuove righe digitalmente i lettori barcode mandano una conferma ad ogni riga
-            If Not e Is Nothing And oCleBoll.bConfermaRigaBarcode Then
+            If Not e Is Nothing AndAlso Not e.PrevFocusedColumn Is Nothing AndAlso oCleBoll.bConfermaRigaBarcode Then
                 ' A barcode confirm starts a new row only when moving from ec_matric to the next
                 ' column by absolute index, with a non-empty ec_matric on a row that is not
                 ' Unchanged.
@@ -245,9 +245,9 @@ Partial Public Class FRMVEBOLL
                 If grvRighe.FocusedColumn.Name = "ec_unmis" And NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)).Trim <> "" Then
                     grvRighe.liListCmb.Visible = False
                     ec_unmis.NTSComboValueOk = oCleBoll.GetArticoUnMis(NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)), False)
-                    ' Contains is a substring test, so a current unit found inside another code
-                    ' (e.g. "PZ" in "PZC") is not appended.
-                    If grvRighe.NTSGetCurrentDataRow().RowState <> DataRowState.Added AndAlso Not NTSCStr(ec_unmis.NTSComboValueOk).Contains(NTSCStr(grvRighe.GetFocusedRowCellValue(ec_unmis))) Then
+                    ' The test matches whole codes between "§" separators, so a current unit found
+                    ' inside another code (e.g. "PZ" in "PZC") is still appended.
+                    If grvRighe.NTSGetCurrentDataRow().RowState <> DataRowState.Added AndAlso Not ("§" & NTSCStr(ec_unmis.NTSComboValueOk) & "§").Contains("§" & NTSCStr(grvRighe.GetFocusedRowCellValue(ec_unmis)) & "§") Then
                         ec_unmis.NTSComboValueOk &= "§" & NTSCStr(grvRighe.GetFocusedRowCellValue(ec_unmis))
                     End If
                 End If
