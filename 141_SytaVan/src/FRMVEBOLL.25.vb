@@ -274,6 +274,7 @@ Partial Public Class FRMVEBOLL
 		Catch ex As Exception
 			GestErr(ex, Me, "")
 		Finally
+			bInLoadDoc = False
 			Cursor = Cursors.Default
 			dttSediti.Clear()
 			dttSediti.Dispose()
