@@ -37,7 +37,7 @@ Partial Public Class FRMVEBOLL
                             oApp.MsgBoxErr(oApp.Tr(Me, 133171299794608064, "Sono presenti degli articoli inviati al MES, non è possibile procedere alla Cancellazione del documento in quanto tali articoli hanno stato successivo a Schedulato."))
                             Exit Sub
                         Else
-                            For Each oRow As DataRow In oCleBoll.dttEC.Select("ec_statusmes <> '' OR ec_statusmes <> 'SC'")
+                            For Each oRow As DataRow In oCleBoll.dttEC.Select("ec_statusmes <> ''")
                                 oRow("xx_sel") = "S"
                             Next
                         End If
