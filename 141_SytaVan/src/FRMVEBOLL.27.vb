@@ -223,7 +223,7 @@ Partial Public Class FRMVEBOLL
                 dcC.strDescr = edEt_abi.Text
                 NTSZOOM.strIn = ""
                 NTSZOOM.ZoomStrIn("ZOOMABICAB", Me.DittaCorrente, dcC)
-                If NTSZOOM.strIn <> edEt_cab.Text Then
+                If NTSZOOM.strIn <> edEt_cab.Text And NTSZOOM.strIn <> "" Then
                     edEt_cab.NTSTextDB = NTSZOOM.strIn
                 End If
 
