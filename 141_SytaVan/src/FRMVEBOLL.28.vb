@@ -166,6 +166,7 @@ Partial Public Class FRMVEBOLL
         Finally
 
             bInDeleteRow = False
+            oCleBoll.bSbDeleted = False
 
             Cursor = Cursors.Default
 
