@@ -235,7 +235,7 @@ Partial Public Class FRMVEBOLL
             End If
 
             'imposto il tipork per l'autocompletamento
-            NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
+            NTSGetDataAutocompletamentoTipork = strTipoRand
 
             'Eseguo la duplicazione
             If oCleBoll.DuplicaDoc(strTipoRand, nAnnoRand, strSerieRand, nNumero, CLN__STD.NTSCInt(oFrmDest.edConto.Text), _
