@@ -158,7 +158,7 @@ Partial Public Class FRMVEBOLL
         .Item("provv5") = NTSCDec(grvRighe.NTSGetCurrentDataRow().Item("ec_provv5"))
         .Item("codlavo") = nCodLavo
         .Item("codtpro") = NTSCInt(grvRighe.NTSGetCurrentDataRow().Item("ec_codtpro"))
-        .Item("stasino") = NTSCInt(grvRighe.NTSGetCurrentDataRow().Item("ec_stasino"))
+        .Item("stasino") = NTSCStr(grvRighe.NTSGetCurrentDataRow().Item("ec_stasino"))
         .Item("tipork") = NTSCStr(grvRighe.NTSGetCurrentDataRow().Item("ec_tipork"))
       End With
       ' Leaves the single row in the Unchanged state before it is passed as ctlPar1.
