@@ -371,6 +371,7 @@ Partial Public Class FRMVEBOLL
               edTmp1.NTSSetParam(oMenu, oApp.Tr(Me, 128599798701250000, "Data di validità della distinta base."), True)
               edTmp1.Text = strRet
               If edTmp1.Text = "" Then
+                edTmp1.Dispose()
                 Continue Do
               End If
               e.RetValue = edTmp1.Text
