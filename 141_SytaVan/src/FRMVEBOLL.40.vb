@@ -400,7 +400,10 @@ Partial Public Class FRMVEBOLL
                     oSfileExport.InitialDirectory = strPath
                     oSfileExport.FileName = Mid(strFile, 2)
                     oSfileExport.oMenu = oMenu 'Voce di menu in uso...
-                    oSfileExport.ShowDialog()
+                    If oSfileExport.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+                        oSfileExport.Dispose()
+                        Exit Sub
+                    End If
                     ' Only a non-empty chosen name replaces the configured path.
                     If oSfileExport.FileName <> "" Then
                         aIMPE(3) = oSfileExport.FileName
