@@ -303,6 +303,8 @@ Partial Public Class FRMVEBOLL
 
         Catch ex As Exception
             GestErr(ex, Me, "")
+        Finally
+            Cursor = Cursors.Default
         End Try
 
     End Sub
@@ -418,6 +420,8 @@ Partial Public Class FRMVEBOLL
 
         Catch ex As Exception
             GestErr(ex, Me, "")
+        Finally
+            Cursor = Cursors.Default
         End Try
 
     End Sub
@@ -524,11 +528,11 @@ Partial Public Class FRMVEBOLL
             grvRighe.GetFocusedDataRow.Item("ec_ipclnum") = drImp.Item("mo_numord")
             grvRighe.GetFocusedDataRow.Item("ec_ipclriga") = drImp.Item("mo_riga")
 
-            ' The job is changed only when the line already has one. It is then overwritten with
-            ' mo_commeca, even when that is 0. The header warning is checked only when the line
+            ' The job is changed only when the commitment has one. It then overwrites the job of
+            ' the line. The header warning is checked only when the line
             ' warning did not fire.
-            If NTSCInt(grvRighe.GetFocusedDataRow.Item("ec_commeca")) <> 0 Then
-                If NTSCInt(drImp.Item("mo_commeca")) <> 0 AndAlso
+            If NTSCInt(drImp.Item("mo_commeca")) <> 0 Then
+                If NTSCInt(grvRighe.GetFocusedDataRow.Item("ec_commeca")) <> 0 AndAlso
                    NTSCInt(drImp.Item("mo_commeca")) <> NTSCInt(grvRighe.GetFocusedDataRow.Item("ec_commeca")) Then
                     oApp.MsgBoxInfo(oApp.Tr(Me, 133668015895794626, "Attenzione: sulla riga corrente è già presente una commessa diversa da quella indicata sulle righe impegni selezionate. " & vbCrLf & "Verrà forzato l'inserimento della commessa indicata negli impegni di produzione."))
                 ElseIf NTSCInt(oCleBoll.dttET.Rows(0).Item("et_commeca")) <> 0 AndAlso
@@ -542,6 +546,8 @@ Partial Public Class FRMVEBOLL
 
         Catch ex As Exception
             GestErr(ex, Me, "")
+        Finally
+            Cursor = Cursors.Default
         End Try
 
     End Sub
