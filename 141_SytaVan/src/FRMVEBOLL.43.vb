@@ -963,8 +963,9 @@ Partial Public Class FRMVEBOLL
         Catch ex As Exception
 
             ' Any exception stops setup at that point. Controls already changed keep their new
-            ' state.
+            ' state, but the critical fields are locked again.
             GestErr(ex, Me, "")
+            BloccaDatiCritici()
 
         End Try
 
