@@ -37,6 +37,10 @@ Partial Public Class FRMVEBOLL
                 ValidaLastControl()
 
                 dsSedo.Tables("SEDOC").AcceptChanges()
+                If dsSedo.Tables("SEDOC").Rows.Count = 0 OrElse dcSedo.Position < 0 Then
+                    oApp.MsgBoxInfo(oApp.Tr(Me, 127791432114843801, "Attenzione!" + vbCrLf + "Non esistono Documenti da stampare."))
+                    Return
+                End If
                 ' With nothing checked, the focused row is selected so the print acts on the
                 ' current document.
                 If dsSedo.Tables("SEDOC").Select("xx_selzoom = 'S'").Length = 0 Then
