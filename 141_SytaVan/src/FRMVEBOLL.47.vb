@@ -76,9 +76,9 @@ Partial Public Class FRMVEBOLL
         ' SalvaCondizioniFinali is "-1" for et_tipork, and Conf_salv_cond_part is also "S" for
         ' et_tipork. Answering No is not a failure, so the method returns True.
         If oMenu.GetSettingBus("BSVEBOLL", "OPZIONI", ".", "Conf_salv_cond_part", "S", cbTipoDoc.SelectedValue, "S").ToUpper() = "S" Then
-          ' Here i is still 0, so only the first row's article is tested. When it is "D" and
+          ' Every row's article is tested. When all of them are "D" and
           ' No_Salva_Cond_Art_D is set, the method returns True and saves nothing.
-          If bNoSalvaCondArtD AndAlso NTSCStr(oCleBoll.dttEC.Rows(i)!ec_codart).ToUpper() = "D" Then Return True
+          If bNoSalvaCondArtD AndAlso TutteRigheArtD() Then Return True
           If oMenu.GetSettingBus("BSVEBOLL", "OPZIONI", ".", "SalvaCondizioniFinali", "0", NTSCStr(oCleBoll.dttET.Rows(0)!et_tipork), "0") = "-1" AndAlso _
              oMenu.GetSettingBus("BSVEBOLL", "OPZIONI", ".", "Conf_salv_cond_part", "S", NTSCStr(oCleBoll.dttET.Rows(0)!et_tipork), "S").ToUpper() = "S" Then
             If oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 128673206501093750, "Procedere con il salvataggio delle condizioni particolari" & vbCrLf & "(prezzi, sconti, provvigioni)" & vbCrLf & "su tutte le righe del documento?")) = DialogResult.No Then Return True
@@ -126,7 +126,10 @@ Partial Public Class FRMVEBOLL
         For i = 0 To oCleBoll.dttEC.Rows.Count - 1
           If bNoSalvaCondArtD AndAlso NTSCStr(oCleBoll.dttEC.Rows(i)!ec_codart).ToUpper() = "D" Then Continue For
           ' Kit rows whose ec_flkit is "A" or "T" are never saved as conditions.
-          If NTSCStr(oCleBoll.dttEC.Rows(i)!ec_flkit).Trim() = "A" Or NTSCStr(oCleBoll.dttEC.Rows(i)!ec_flkit).Trim() = "T" Then Continue For
+          If NTSCStr(oCleBoll.dttEC.Rows(i)!ec_flkit).Trim() = "A" Or NTSCStr(oCleBoll.dttEC.Rows(i)!ec_flkit).Trim() = "T" Then
+            bKitEsclusi = True
+            Continue For
+          End If
 
           ' One table is reused for every document row. Clearing it keeps Rows(0) as the only row,
           ' and that row is the current one.
@@ -217,6 +220,13 @@ Partial Public Class FRMVEBOLL
       End Try
       ' This line is reached only after an exception.
       Return False
+    End Function
+
+    Private Function TutteRigheArtD() As Boolean
+      For Each dtrT As DataRow In oCleBoll.dttEC.Rows
+        If NTSCStr(dtrT!ec_codart).ToUpper() <> "D" Then Return False
+      Next
+      Return True
     End Function
 
     ''' <summary>
