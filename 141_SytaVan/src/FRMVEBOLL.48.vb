@@ -352,7 +352,7 @@ Partial Public Class FRMVEBOLL
           edDispon.TextDec = nDispon
           edImpegnato.TextDec = nImpegnato
         End If
-        edEsistenza.Text = (nDispNet + nEsistenza).ToString
+        edEsistenza.Text = nEsistenza.ToString
         edInarr.TextDec = nDispInarr
         edFormulacol1.TextDec = nFormulacol1
         edFormulacol2.TextDec = nFormulacol2
