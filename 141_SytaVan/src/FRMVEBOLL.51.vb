@@ -187,6 +187,7 @@ Partial Class FRMVEBOLL
 
     Public Overridable Sub EsplodiMatriceArticoloTCO()
         Dim bSalvTcoNoDatValDistinta As Boolean = oCleBoll.bNoDatValDistinta
+        Dim bSalvTcoInInsertArticoDaZoom As Boolean = oCleBoll.bInInsertArticoDaZoom
         Dim x As Integer = 0, j As Integer = 0
         ' The phase is read here, before the child form and the row restore can move the grid.
         ' Every generated row then inherits it, but only when it is not zero.
@@ -334,6 +335,7 @@ Partial Class FRMVEBOLL
             GestErr(ex, Me, "")
         Finally
             oCleBoll.bNoDatValDistinta = bSalvTcoNoDatValDistinta
+            oCleBoll.bInInsertArticoDaZoom = bSalvTcoInInsertArticoDaZoom
             dttArticori.Clear()
             dttArticori.Dispose()
         End Try
