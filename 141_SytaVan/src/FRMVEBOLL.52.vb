@@ -375,7 +375,7 @@ Partial Public Class FRMVEBOLL
         Dim lRigaSel As DataRow() = Nothing
         Dim dttAcconti As New DataTable
         Try
-            oPar.strDescr = oCleBoll.GetWhereHltmAcconti() & IIf(oCleBoll.strWhereDaTabellaACCONTI.Trim <> " AND " & oCleBoll.strWhereDaTabellaACCONTI, "", "").ToString()
+            oPar.strDescr = oCleBoll.GetWhereHltmAcconti() & IIf(oCleBoll.strWhereDaTabellaACCONTI.Trim <> "", " AND " & oCleBoll.strWhereDaTabellaACCONTI, "").ToString()
             oPar.nTipologia = 2
             oPar.strTipo = NTSCStr(dsBoll.Tables("TESTA").Rows(0)("et_tipork"))
             oPar.nCodStab = oCleBoll.dtoGestStab.nCodStab
