@@ -392,7 +392,9 @@ Partial Public Class FRMVEBOLL
                 AggiornaWing()
             Else
                 ' An existing wing has its running child closed before the same panel is reloaded.
-                DirectCast(pnChildWing.Controls(0), FRM__CHIL).ChiediAChild("CHIUDI_PROGR_WING", DittaCorrente)
+                If pnChildWing.Controls.Count > 0 Then
+                    DirectCast(pnChildWing.Controls(0), FRM__CHIL).ChiediAChild("CHIUDI_PROGR_WING", DittaCorrente)
+                End If
                 oMenu.RunChild("SytaVan", "FRM__WING", "", DittaCorrente, "", "BN__WING", Nothing, "BNVEBOLL", False, True, 0, pnChildWing)
             End If
 
