@@ -124,7 +124,7 @@ Partial Public Class FRMVEBOLL_F
         'edSconto
         '
         Me.edSconto.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.edSconto.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edSconto.Cursor = System.Windows.Forms.Cursors.Default
         Me.edSconto.EditValue = "0"
         Me.edSconto.Enabled = False
         Me.edSconto.Location = New System.Drawing.Point(329, 11)
