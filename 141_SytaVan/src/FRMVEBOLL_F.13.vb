@@ -300,7 +300,7 @@ Partial Public Class FRMVEBOLL_F
         '
         'edEt_controp
         '
-        Me.edEt_controp.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_controp.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_controp.EditValue = "0"
         Me.edEt_controp.Location = New System.Drawing.Point(97, 163)
         Me.edEt_controp.Name = "edEt_controp"
