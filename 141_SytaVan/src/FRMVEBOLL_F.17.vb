@@ -264,10 +264,10 @@ Partial Public Class FRMVEBOLL_F
                 Exit Sub
             End If
 
-            ' The access check runs only for a nonzero account that was not changed, for CRM users
+            ' The access check runs only for a nonzero account that was changed, for CRM users
             ' whose header has a type. A denied user gets the account reset to 0 and its label
             ' cleared.
-            If NTSCInt(edEt_conto.Text) = NTSCInt(edEt_conto.NTSOldValue) And dsBoll.Tables("TESTA").Rows.Count > 0 And NTSCInt(edEt_conto.Text) <> 0 Then
+            If NTSCInt(edEt_conto.Text) <> NTSCInt(edEt_conto.NTSOldValue) And dsBoll.Tables("TESTA").Rows.Count > 0 And NTSCInt(edEt_conto.Text) <> 0 Then
                 If oCleBoll.bModuloCRM And oCleBoll.bIsCRMUser And NTSCStr(dsBoll.Tables("TESTA").Rows(0)("xx_tipo")).Trim <> "" Then
                     If NTSCStr(dsBoll.Tables("TESTA").Rows(0)("xx_tipo")) = "C" Then 'Clienti
                         oCleBoll.bAccvis = oMenu.CercaAccessiCrmDaLead(DittaCorrente, oCleBoll.lLead, oCleBoll.bAccmod)
