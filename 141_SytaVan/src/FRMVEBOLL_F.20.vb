@@ -407,6 +407,9 @@ Partial Public Class FRMVEBOLL_F
                     frmMess.Dispose()
                     frmMess = Nothing
 
+                Else
+                    frmMess.Dispose()
+                    frmMess = Nothing
                 End If
                 ' A destination code of 0 means none, so no lookup is made.
                 If NTSCInt(oCleBoll.dttET.Rows(0).Item("et_coddest")) <> 0 Then
