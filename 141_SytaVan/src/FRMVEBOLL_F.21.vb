@@ -240,7 +240,7 @@ Partial Public Class FRMVEBOLL_F
                             Dim row As DataRow = dttOpens.Rows(nRightRow)
                             If NTSCStr(row("tm_tipork")) = NTSCStr(cbTipoDoc.SelectedValue) And _
                                      NTSCInt(row("tm_anno")) = NTSCInt(edAnnoDoc.Text) And _
-                                     NTSCStr(row("tm_serie")).ToUpper = edSerieDoc.Text And _
+                                     NTSCStr(row("tm_serie")).ToUpper = edSerieDoc.Text.ToUpper And _
                                      NTSCInt(row("tm_numdoc")) = NTSCInt(edNumDoc.Text) Then
                                 bFound = True
                                 Exit For
