@@ -257,9 +257,9 @@ Partial Public Class FRMVEBOLL_F
             If ee.opDiminuiscaDi.Checked = True Then
                 TipoModif = 2
                 If NTSCInt(edEt_valuta.Text) <> 0 Then
-                    ValModif = NTSCDec(edEt_totdocv.Text) - (NTSCDec(ee.edDiminuiscaDel.Text))
+                    ValModif = NTSCDec(edEt_totdocv.Text) - (NTSCDec(ee.edDiminuiscaDi.Text))
                 Else
-                    ValModif = NTSCDec(edEt_totdoc.Text) - (NTSCDec(ee.edDiminuiscaDel.Text))
+                    ValModif = NTSCDec(edEt_totdoc.Text) - (NTSCDec(ee.edDiminuiscaDi.Text))
                 End If
             End If
             ' A zero result is not applied. This includes a 100% reduction.
