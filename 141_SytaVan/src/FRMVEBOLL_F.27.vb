@@ -66,7 +66,10 @@ Partial Public Class FRMVEBOLL_F
 				ofdSearch.InitialDirectory = strDirExec
 				ofdSearch.FileName = Mid(strFileExec, 2)
 				ofdSearch.oMenu = Me.oMenu
-				ofdSearch.ShowDialog()
+				If ofdSearch.ShowDialog() <> DialogResult.OK Then
+					ofdSearch.Dispose()
+					Exit Sub
+				End If
 				' An empty name leaves strTermFileName as it was.
 				If ofdSearch.FileName <> "" Then
 					CType(oCleBoll, CLEMGDOCU).strTermFileName = ofdSearch.FileName
@@ -103,6 +106,8 @@ Partial Public Class FRMVEBOLL_F
 						oApp.MsgBoxErr(oApp.Tr(Me, 128571304353281250, "Errore durante l'esecuzione della Shell '|" & _
 														CType(oCleBoll, CLEMGDOCU).strTermCommand & "|'. Errore: ") & vbCrLf & exEx.Message)
 						Exit Sub
+					Finally
+						If exeProcess IsNot Nothing Then exeProcess.Dispose()
 					End Try
 				End If
 			End If
