@@ -224,6 +224,7 @@ Partial Public Class FRMVEBOLL_F
             oDtTipoDoc.Rows.Add(New Object() {"M", "DDT ricevuto"})
             oDtTipoDoc.Rows.Add(New Object() {"N", "Nota Accr. emessa"})
             oDtTipoDoc.Rows.Add(New Object() {"S", "Fatt.Ric.Fisc. Emessa"})
+            oDtTipoDoc.Rows.Add(New Object() {"T", "Carico da produzione"})
             oDtTipoDoc.Rows.Add(New Object() {"Z", "Bolla di mov. interna"})
 
             cbTipoDoc.DataSource = oDtTipoDoc
