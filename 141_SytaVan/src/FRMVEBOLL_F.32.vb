@@ -191,6 +191,7 @@ Partial Public Class FRMVEBOLL_F
                             ' bill-of-materials explosion follows.
                             edTmp1.Text = strData
                             If edTmp1.Text = "" Then
+                                edTmp1.Dispose()
                                 Continue Do
                             Else
                                 e.RetValue = edTmp1.Text
