@@ -294,7 +294,7 @@ Partial Public Class FRMVEBOLL_F
         '
         'edEt_peso
         '
-        Me.edEt_peso.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_peso.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_peso.EditValue = "0"
         Me.edEt_peso.Location = New System.Drawing.Point(78, 243)
         Me.edEt_peso.Name = "edEt_peso"
