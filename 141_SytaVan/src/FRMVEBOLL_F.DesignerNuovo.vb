@@ -81,7 +81,7 @@ Partial Class FRMVEBOLL_F
     '
     'edEt_caustra
     '
-    Me.edEt_caustra.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edEt_caustra.Cursor = System.Windows.Forms.Cursors.Default
     Me.edEt_caustra.EditValue = "0"
     Me.edEt_caustra.Location = New System.Drawing.Point(133, 3)
     Me.edEt_caustra.Name = "edEt_caustra"
