@@ -100,7 +100,7 @@ Partial Class FRMVEBOLL_T
         Me.lbEt_annorif.Text = "Anno/trim./mese rettifica"
         Me.lbEt_annorif.Tooltip = ""
         Me.lbEt_annorif.UseMnemonic = False
-        Me.edEt_paepag.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edEt_paepag.Cursor = System.Windows.Forms.Cursors.Default
         Me.edEt_paepag.EditValue = " "
         Me.edEt_paepag.Location = New System.Drawing.Point(102, 169)
         Me.edEt_paepag.Name = "edEt_paepag"
