@@ -328,6 +328,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant11.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant11.Caption = "QTA11"
         ec_quant11.Enabled = True
+        ec_quant11.FieldName = "ec_quant11"
         ec_quant11.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant11.Name = "ec_quant11"
         ec_quant11.NTSRepositoryComboBox = Nothing
@@ -346,6 +347,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant12.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant12.Caption = "QTA12"
         ec_quant12.Enabled = True
+        ec_quant12.FieldName = "ec_quant12"
         ec_quant12.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant12.Name = "ec_quant12"
         ec_quant12.NTSRepositoryComboBox = Nothing
@@ -364,6 +366,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant13.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant13.Caption = "QTA13"
         ec_quant13.Enabled = True
+        ec_quant13.FieldName = "ec_quant13"
         ec_quant13.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant13.Name = "ec_quant13"
         ec_quant13.NTSRepositoryComboBox = Nothing
@@ -382,6 +385,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant14.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant14.Caption = "QTA14"
         ec_quant14.Enabled = True
+        ec_quant14.FieldName = "ec_quant14"
         ec_quant14.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant14.Name = "ec_quant14"
         ec_quant14.NTSRepositoryComboBox = Nothing
@@ -400,6 +404,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant15.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant15.Caption = "QTA15"
         ec_quant15.Enabled = True
+        ec_quant15.FieldName = "ec_quant15"
         ec_quant15.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant15.Name = "ec_quant15"
         ec_quant15.NTSRepositoryComboBox = Nothing
@@ -418,6 +423,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant16.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant16.Caption = "QTA16"
         ec_quant16.Enabled = True
+        ec_quant16.FieldName = "ec_quant16"
         ec_quant16.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant16.Name = "ec_quant16"
         ec_quant16.NTSRepositoryComboBox = Nothing
@@ -436,6 +442,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant17.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant17.Caption = "QTA17"
         ec_quant17.Enabled = True
+        ec_quant17.FieldName = "ec_quant17"
         ec_quant17.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant17.Name = "ec_quant17"
         ec_quant17.NTSRepositoryComboBox = Nothing
@@ -454,6 +461,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant18.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant18.Caption = "QTA18"
         ec_quant18.Enabled = True
+        ec_quant18.FieldName = "ec_quant18"
         ec_quant18.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant18.Name = "ec_quant18"
         ec_quant18.NTSRepositoryComboBox = Nothing
@@ -472,6 +480,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant19.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant19.Caption = "QTA19"
         ec_quant19.Enabled = True
+        ec_quant19.FieldName = "ec_quant19"
         ec_quant19.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant19.Name = "ec_quant19"
         ec_quant19.NTSRepositoryComboBox = Nothing
@@ -490,6 +499,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant20.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant20.Caption = "QTA20"
         ec_quant20.Enabled = True
+        ec_quant20.FieldName = "ec_quant20"
         ec_quant20.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant20.Name = "ec_quant20"
         ec_quant20.NTSRepositoryComboBox = Nothing
@@ -508,6 +518,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant21.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant21.Caption = "QTA21"
         ec_quant21.Enabled = True
+        ec_quant21.FieldName = "ec_quant21"
         ec_quant21.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant21.Name = "ec_quant21"
         ec_quant21.NTSRepositoryComboBox = Nothing
@@ -526,6 +537,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant22.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant22.Caption = "QTA22"
         ec_quant22.Enabled = True
+        ec_quant22.FieldName = "ec_quant22"
         ec_quant22.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant22.Name = "ec_quant22"
         ec_quant22.NTSRepositoryComboBox = Nothing
@@ -544,6 +556,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant23.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant23.Caption = "QTA23"
         ec_quant23.Enabled = True
+        ec_quant23.FieldName = "ec_quant23"
         ec_quant23.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant23.Name = "ec_quant23"
         ec_quant23.NTSRepositoryComboBox = Nothing
@@ -562,6 +575,7 @@ Partial Public Class FRMVEBOLL_T
         ec_quant24.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         ec_quant24.Caption = "QTA24"
         ec_quant24.Enabled = True
+        ec_quant24.FieldName = "ec_quant24"
         ec_quant24.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         ec_quant24.Name = "ec_quant24"
         ec_quant24.NTSRepositoryComboBox = Nothing
