@@ -21,7 +21,7 @@ Partial Class FRMVEBOLL_T
         Me.lbSconto.Tooltip = ""
         Me.lbSconto.UseMnemonic = False
         Me.edSconto.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
-        Me.edSconto.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edSconto.Cursor = System.Windows.Forms.Cursors.Default
         Me.edSconto.EditValue = "0"
         Me.edSconto.Enabled = False
         Me.edSconto.Location = New System.Drawing.Point(328, 11)
