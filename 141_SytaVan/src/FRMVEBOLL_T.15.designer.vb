@@ -99,7 +99,7 @@ Partial Class FRMVEBOLL_T
         '
         'ckEt_proforma
         '
-        Me.ckEt_proforma.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckEt_proforma.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_proforma.Location = New System.Drawing.Point(441, 73)
         Me.ckEt_proforma.Name = "ckEt_proforma"
         Me.ckEt_proforma.NTSCheckValue = "S"
@@ -127,7 +127,7 @@ Partial Class FRMVEBOLL_T
         '
         'ckEt_flboll
         '
-        Me.ckEt_flboll.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckEt_flboll.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckEt_flboll.Location = New System.Drawing.Point(441, 50)
         Me.ckEt_flboll.Name = "ckEt_flboll"
         Me.ckEt_flboll.NTSCheckValue = "S"
