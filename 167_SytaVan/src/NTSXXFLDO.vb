@@ -804,7 +804,9 @@ Partial Public Class NTSXXFLDO
             End Select
 
             ' Disegno le Linee
-            e.Graphics.DrawLine(New Pen(Colore), nX1, nY1, nX2, nY2)
+            Using penLinea As New Pen(Colore)
+                e.Graphics.DrawLine(penLinea, nX1, nY1, nX2, nY2)
+            End Using
         Next
 
     End Sub
@@ -1571,20 +1573,23 @@ Partial Public Class NTSXXFLDO
             If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
                 Dim bmp As New Bitmap(pnNodi.Width, pnNodi.Height)
 
-                pnFldo.DrawToBitmap(bmp, New Rectangle(0, 0, pnNodi.Width, pnNodi.Height))
+                Try
+                    pnFldo.DrawToBitmap(bmp, New Rectangle(0, 0, pnNodi.Width, pnNodi.Height))
 
-                bmp.Save(oApp.AscDir & "\tmp.bmp")
+                    bmp.Save(oApp.AscDir & "\tmp.bmp")
 
-                ' Only IsBis shows the path; otherwise, including bForzaFormX, the image is opened
-                ' with the associated program.
-                If IsBis() Then
-                    oApp.MsgBoxInfo(oApp.Tr(Me, 130316543493825460, "Immagine |" & oApp.AscDir & "\tmp.bmp| creata correttamente"))
-                Else
-                    CType(Me.FindForm, FRM__CHIL).NTSProcessStart(oApp.AscDir & "\tmp.bmp", "")
-                End If
+                    ' Only IsBis shows the path; otherwise, including bForzaFormX, the image is opened
+                    ' with the associated program.
+                    If IsBis() Then
+                        oApp.MsgBoxInfo(oApp.Tr(Me, 130316543493825460, "Immagine |" & oApp.AscDir & "\tmp.bmp| creata correttamente"))
+                    Else
+                        CType(Me.FindForm, FRM__CHIL).NTSProcessStart(oApp.AscDir & "\tmp.bmp", "")
+                    End If
 
 
-                bmp.Dispose()
+                Finally
+                    bmp.Dispose()
+                End Try
 
             End If
 
