@@ -150,6 +150,53 @@ Public Class PromFormTest
   End Sub
 
   ''' <summary>
+  ''' Dettagli: an article picked with "Seleziona", all deleted with "Cancella", then "Seleziona" again with the zoom
+  ''' left with Annulla: nothing is added, the deleted article does not come back.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbDettagli_ZoomAnnullato_NonRiaggiungeIlPrecedente()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO tabtpro (codditt, tb_codtpro, tb_destpro) VALUES ('DEMO', @p0, @p1)", CLE__APP.DBTIPO.DBAZI, 9871, "Con articoli")
+    Dim host As Form = Nothing
+    Dim nDopoScelta As Integer = -1, nDopoAnnulla As Integer = -1
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               Dim fa As FRMMGARPR = TryCast(f, FRMMGARPR)
+                               If fa IsNot Nothing AndAlso fa.Visible Then
+                                 tmr.Stop()
+                                 Using z As New SceltaDaZoom("ar_codart", "ZZPROM1")
+                                   fa.cmdSeleziona.PerformClick()
+                                 End Using
+                                 nDopoScelta = fa.dsArpr.Tables("artprom").Rows.Count
+                                 fa.cmdCancella.PerformClick()
+                                 Using z As New SceltaDaZoom("ar_codart")
+                                   fa.cmdSeleziona.PerformClick()
+                                 End Using
+                                 nDopoAnnulla = fa.dsArpr.Tables("artprom").Rows.Count
+                                 fa.Close()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As FRMMGPROM = Apri(host)
+      Try
+        frm.dcProm.Position = frm.dcProm.Find("tb_codtpro", 9871D)
+        frm.tlbDettagli.PerformClick()
+        Assert.Equal(1, nDopoScelta)
+        Assert.Equal(0, nDopoAnnulla)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT apr_codart FROM artprom WHERE codditt = 'DEMO' AND apr_codtpro = @p0", CLE__APP.DBTIPO.DBAZI, 9871).Rows.Count)
+      Finally
+        frm.Close()
+        host.Close()
+        host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
   ''' A new promotion given up (Ripristina) leaves the grid empty with no cell focused: the focus is on its
   ''' new-item line, whose code reads as not yet keyed (the row handler logs no error).
   ''' </summary>
