@@ -97,6 +97,34 @@ Public Class ListDialogTest
     End Using
   End Sub
 
+  ''' <summary>Two new rows (lists 2 and 3) written by one save of the entity: both reach listini.</summary>
+  <Fact>
+  Public Sub Salva_DueRigheNuove_EntrambeScritte()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRM__CHIL = DirectCast(ApriForm("BN__CIVA", "FRM__CIVA", host), FRM__CHIL)
+      Try
+        Dim ctl As NTSXXLIST = Listini(frm)
+        Dim lstMsg As New List(Of String)
+        AddHandler ctl.oCleList.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) lstMsg.Add(e.Message)
+        Dim dtt As DataTable = ctl.dsList.Tables("LISTINI")
+        For Each nListino As Integer In {2, 3}
+          Dim dtr As DataRow = dtt.NewRow
+          dtr!lc_listino = nListino
+          dtr!lc_prezzo = 12.5D
+          dtt.Rows.Add(dtr)
+        Next
+        Assert.True(ctl.oCleList.Salva(False), String.Join(" | ", lstMsg))
+        Assert.Equal(2, oCld.OpenRecordsetPar("SELECT lc_progr FROM listini WHERE lc_codart = @p0 AND lc_listino IN (@p1, @p2)", CLE__APP.DBTIPO.DBAZI, "ZZLIST1", 2, 3).Rows.Count)
+      Finally
+        ctl_Rifiuta(frm)
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   Private Sub ctl_Rifiuta(ByVal frm As FRM__CHIL)
     For Each c As Control In frm.Controls
       If TypeOf c Is NTSXXLIST Then DirectCast(c, NTSXXLIST).dsList.RejectChanges()
