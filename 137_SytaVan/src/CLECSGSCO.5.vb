@@ -429,6 +429,7 @@ Partial Public Class CLECSGSCO
                 ds.Tables("NNCONTRAS").Rows(0)("xx_cab") = sDescr
             End If
 
+            Return True
 
         Catch ex As Exception
             If GestErrorCallThrow() Then
