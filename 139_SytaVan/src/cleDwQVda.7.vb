@@ -231,6 +231,8 @@ Partial Public Class CLEDWQVDA
             listTabdimeBlock.Add(4019)
             listTabdimeBlock.Add(9019)
 
+            Return True
+
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
             Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, , oApp.InfoError)))
