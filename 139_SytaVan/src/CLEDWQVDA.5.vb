@@ -370,6 +370,7 @@ Partial Public Class CLEDWQVDA
                         arrValTipo = NTSCStr(dtrTmp("tb_valtipo")).Replace(vbCrLf, "§").Split(New [Char]() {"§"c})
 
                         For Each strVal In arrValTipo
+                            If strVal.IndexOf(";") < 0 Then Continue For
                             ' While the list is built, strFormat holds the upper-cased display
                             ' mode, not a number format.
                             strFormat = NTSCStr(dtrTmp("xx_valcombo")).ToUpper
