@@ -184,4 +184,32 @@ Public Class GscoFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A new contract billed by quarters (rates "S", period "T") for three periods from 15 May: its final expiry is the end of
+  ''' the third quarter, 31 December (not 30 December, the day that 30 June carried over).
+  ''' </summary>
+  <Fact>
+  Public Sub NuovoContratto_TreTrimestriDaMaggio_ScadeIl31Dicembre()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMCSGSCO = Apri(host)
+      Try
+        Using New Numeratore(Numcontr)
+          frm.tlbNuovo.PerformClick()
+        End Using
+        Dim dtr As DataRow = frm.dsGsco.Tables("NNCONTRAS").Rows(0)
+        dtr!nnc_fatratei = "S"
+        dtr!nnc_durata = "T"
+        dtr!nnc_duranni = 3
+        dtr!nnc_datastip = New Date(2026, 5, 15)
+        Assert.Equal(New Date(2026, 12, 31), NTSCDate(dtr!nnc_datascan))
+      Finally
+        frm.dsGsco.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
