@@ -171,4 +171,47 @@ Public Class GscoRinnoviTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A renewal from 15 March 2027 to 14 March 2028 (a year that holds 29 February) saved with the renewal's save button: it is
+  ''' taken, not refused as longer than a year.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbRecordSalva_RinnovoAnnualeCol29Febbraio_Salvato()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_codpag, an_agente) VALUES ('DEMO', @p0, 'C', 'Cliente rinnovi', 9085, 0)", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO tabnntc (codditt, tb_codnntc, tb_desnntc, tb_clifor, tb_gescontat, tb_durata, tb_fatratei, tb_tpdetcan) VALUES ('DEMO', @p0, 'Rinnovi prova', 'C', 'N', 'A', 'N', 'S')", CLE__APP.DBTIPO.DBAZI, Tipo)
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9085, 'Pagamento rinnovi')")
+    Dim frm As FRMCSGSCO = Nothing
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, AddressOf Numero
+      tmr.Start()
+      Try
+        frm = Apri(host)
+        Dim lstMsg As New List(Of String)
+        AddHandler frm.oCleGsco.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "" Then lstMsg.Add(e.Message)
+        frm.tlbNuovo.PerformClick()
+        Dim dtrContr As DataRow = frm.dsGsco.Tables("NNCONTRAS").Rows(0)
+        dtrContr!nnc_conto = Conto
+        dtrContr!nnc_codnntc = Tipo
+        dtrContr!nnc_datadec1 = New Date(2027, 3, 15)
+        dtrContr!nnc_datascan = New Date(2028, 3, 14)
+        frm.tlbRecordNuovo.PerformClick()
+        Dim dtrRinn As DataRow = frm.dsRinnovi.Tables("NNRINNOVI").Rows(0)
+        dtrRinn!nnr_datadec = New Date(2027, 3, 15)
+        dtrRinn!nnr_datascad = New Date(2028, 3, 14)
+        dtrRinn!nnr_canonean = 1200
+        dtrRinn!nnr_canoneac = 100
+        frm.tlbRecordSalva.PerformClick()
+        Assert.True(lstMsg.Count = 0, String.Join("|", lstMsg))
+        Assert.Equal(1, frm.dsGsco.Tables("NNRINNOVI").Rows.Count)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
