@@ -573,7 +573,7 @@ Partial Public Class CLEMGDOCU
         Case "S" : dtrRighe = dttEC.Select("xx_sel = 'S'")
         Case Else : dtrRighe = dttEC.Select()
       End Select
-      If dtr Is Nothing OrElse dtrRighe Is Nothing OrElse dtrRighe.Length = 0 Then
+      If dtrRighe Is Nothing OrElse dtrRighe.Length = 0 Then
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130409085846635801, "Non sono state trovate righe da trattare.")))
         Return False
       End If
