@@ -157,7 +157,7 @@ Partial Public Class CLEMGDOCU
                                     (100 - NTSCDec(!ec_scont4)) / 100 * (100 - NTSCDec(!ec_scont5)) / 100 * (100 - NTSCDec(!ec_scont6)) / 100 * (100 - NTSCDec(!ec_scontp)) / 100, oCldDocu.TrovaNdec(0)) *
                              (100 - NTSCDec(dT!et_scont1)) / 100 * (100 - NTSCDec(dT!et_scont2)) / 100 * (100 - NTSCDec(dT!et_scopag)) / 100, oCldDocu.TrovaNdec(0))
       Else
-        !xxo_prznet = NTSCDec(!ec_valore) / NTSCDec(!ec_quant) / If(NTSCDec(!ec_perqta) = 0, 1D, NTSCDec(!ec_perqta))
+        !xxo_prznet = NTSCDec(!ec_valore) / NTSCDec(!ec_quant) * If(NTSCDec(!ec_perqta) = 0, 1D, NTSCDec(!ec_perqta))
       End If
     End With
   End Sub
