@@ -179,7 +179,7 @@ Inherits CLE__BASN
             ' failure.
             If nRow < 0 Then Return True
 
-            If nRow > dttEC.Rows.Count Then
+            If nRow > dttEC.Rows.Count OrElse (nRow = dttEC.Rows.Count AndAlso Not bDelete) Then
                 Return False
             End If
 
