@@ -176,4 +176,21 @@ Public Class CrgsofTest
       oCld.Execute("DELETE FROM tabciva WHERE tb_codciva IN (91321, 91322)")
     End Try
   End Sub
+
+  ''' <summary>The agents and carriers of a customer's destination (destdiv) reach the caller, who puts them on the header.</summary>
+  <Fact>
+  Public Sub GetAgenteVettoreDaDestdiv_AgentiEVettoriDellaDestinazione()
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Const Conto As Integer = 91320
+    oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.ExecutePar("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest, dd_agente, dd_agente2, dd_vett, dd_vett2) VALUES ('DEMO', @p0, 1, 'Destinazione 132', 3, 4, 5, 6)", CLE__APP.DBTIPO.DBAZI, Conto)
+    Try
+      Dim nAgente, nAgente2, nVettore, nVettore2 As Integer
+      Assert.True(oCle.GetAgenteVettoreDaDestdiv(Conto, 1, nAgente, nAgente2, nVettore, nVettore2), String.Join(" | ", lstMsg))
+      Assert.Equal(New Integer() {3, 4, 5, 6}, New Integer() {nAgente, nAgente2, nVettore, nVettore2})
+    Finally
+      oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    End Try
+  End Sub
 End Class
