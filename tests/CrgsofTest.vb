@@ -193,4 +193,25 @@ Public Class CrgsofTest
       oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
     End Try
   End Sub
+
+  ''' <summary>Tax-inclusive pricing (et_scorpo) is refused on a header that has a currency: it stays "N".</summary>
+  <Fact>
+  Public Sub BeforeColUpdate_TESTA_et_scorpo_ConValutaRestaNo()
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Pulisci(oCld)
+    Try
+      Dim ds As DataSet = Nothing
+      NuovaOfferta(oCle, ds)
+      ' The currency as an opened quotation holds it (its own column's checks not run).
+      oCle.bNonValidare = True
+      oCle.dttET.Rows(0)!et_valuta = 1
+      oCle.bNonValidare = False
+      oCle.dttET.Rows(0)!et_scorpo = "S"
+      Assert.Equal("N", oCle.dttET.Rows(0)!et_scorpo.ToString)
+      Assert.Contains(lstMsg, Function(m) m.Contains("Impossibile utilizzare la valuta quando è attivo lo scorporo"))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class
