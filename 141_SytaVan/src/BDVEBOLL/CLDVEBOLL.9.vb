@@ -154,7 +154,7 @@ Partial Public Class CLDVEBOLL
                                             " FROM impreven " &
                                             " INNER JOIN imprevmov ON (impreven.codditt = imprevmov.codditt AND ipr_anno = ivm_anno AND " &
                                             "ipr_serie = ivm_serie AND ipr_idproj = ivm_idproj AND ipr_vers = ivm_vers) " &
-                                            " WHERE ipr_status = 'A' AND ivm_commeca = " & rigaCORPO("ec_commeca").ToString() &
+                                            " WHERE impreven.codditt = " & CStrSQL(strDitta) & " AND ipr_status = 'A' AND ivm_commeca = " & rigaCORPO("ec_commeca").ToString() &
                                             " AND ivm_tiporiga = 'K'"
                     rs2 = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, adoCn)
                     If rs2.Rows.Count > 0 Then
