@@ -304,7 +304,7 @@ Partial Public Class CLDVEBOLL
                     strSQL = " SELECT ipr_anno, ipr_serie, ipr_idproj, ipr_vers, ipr_totcoscons, ipr_totprogr, ivm_id " & _
                              " FROM impreven " & _
                              " INNER JOIN imprevmov ON (impreven.codditt = imprevmov.codditt AND ipr_anno = ivm_anno AND ipr_serie = ivm_serie AND ipr_idproj = ivm_idproj AND ipr_vers = ivm_vers) " & _
-                             " WHERE ipr_status = 'A'" & _
+                             " WHERE impreven.codditt = " & CStrSQL(strDitta) & " AND ipr_status = 'A'" & _
                              " AND ivm_commeca = " & NTSCInt(rigaM("ec_commeca")) & _
                              " AND ivm_tiporiga = 'K'"
                     rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
@@ -417,7 +417,7 @@ Partial Public Class CLDVEBOLL
                     strSQL = " SELECT ipr_anno, ipr_serie, ipr_idproj, ipr_vers, ivm_id, ipr_totcoscons, ipr_totprogr " & _
                              " FROM impreven " & _
                              " INNER JOIN imprevmov ON (impreven.codditt = imprevmov.codditt AND ipr_anno = ivm_anno AND ipr_serie = ivm_serie AND ipr_idproj = ivm_idproj AND ipr_vers = ivm_vers) " & _
-                             " WHERE ipr_status = 'A'" & _
+                             " WHERE impreven.codditt = " & CStrSQL(strDitta) & " AND ipr_status = 'A'" & _
                              " AND ivm_commeca = " & NTSCInt(rigaM("ec_commeca")) & _
                              " AND ivm_tiporiga = 'K'"
                     rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
