@@ -19,9 +19,9 @@ Partial Public Class CLDVEBOLL
         Dim strFlImpiant As String = ""
         Dim nAnnoProj As Integer = 0, cSerieProj As String = ""
         Dim nIdProj As Integer = 0, nVersProj As Integer = 0, nIdIvmid As Integer = 0
-        ' The value -999999999 marks a total that has not been loaded yet. The first project read
-        ' seeds it from ipr_totcoscons or ipr_totprogr. Later rows add to or subtract from that
-        ' seeded value.
+        ' The value -999999999 marks a total that has not been loaded yet. The project read seeds
+        ' it from ipr_totcoscons or ipr_totprogr, and that project's later rows add to or subtract
+        ' from it; when the project changes, the previous project's totals are written first.
         Dim curCumCosCons As Decimal = -999999999D, curCumProgr As Decimal = -999999999D
         ' This sign applies to the ipr_totfatt adjustment only. The document's 'R' cost is
         ' subtracted, or added when et_tipork is 'N'. The variable is overwritten for each body
@@ -309,6 +309,7 @@ Partial Public Class CLDVEBOLL
                              " AND ivm_tiporiga = 'K'"
                     rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     If rs.Rows.Count > 0 Then
+                        ScriviTotaliSeCambiaProgetto(strDitta, rs, nAnnoProj, cSerieProj, nIdProj, nVersProj, curCumCosCons, curCumProgr, cn)
                         nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
                         cSerieProj = rs.Rows(0).Item("ipr_serie").ToString()
                         nIdProj = NTSCInt(rs.Rows(0).Item("ipr_idproj"))
@@ -371,6 +372,7 @@ Partial Public Class CLDVEBOLL
                     rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
                     If rs.Rows.Count > 0 Then
+                        ScriviTotaliSeCambiaProgetto(strDitta, rs, nAnnoProj, cSerieProj, nIdProj, nVersProj, curCumCosCons, curCumProgr, cn)
                         nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
                         cSerieProj = rs.Rows(0).Item("ipr_serie").ToString()
                         nIdProj = NTSCInt(rs.Rows(0).Item("ipr_idproj"))
@@ -422,6 +424,7 @@ Partial Public Class CLDVEBOLL
                              " AND ivm_tiporiga = 'K'"
                     rs = Me.OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     If rs.Rows.Count > 0 Then
+                        ScriviTotaliSeCambiaProgetto(strDitta, rs, nAnnoProj, cSerieProj, nIdProj, nVersProj, curCumCosCons, curCumProgr, cn)
                         nAnnoProj = NTSCInt(rs.Rows(0).Item("ipr_anno"))
                         cSerieProj = rs.Rows(0).Item("ipr_serie").ToString()
                         nIdProj = NTSCInt(rs.Rows(0).Item("ipr_idproj"))
@@ -463,6 +466,8 @@ Partial Public Class CLDVEBOLL
                         Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
                     End If
                 End If
+
+                If rs.Rows.Count = 0 Then Continue For
 
                 ' This is read before the consumption update below, so the values are those from
                 ' before this row is undone. Quantities are packages when ivm_umprz is 'S', and
@@ -575,8 +580,8 @@ Partial Public Class CLDVEBOLL
                 '****************************************************************************
             Next
 
-            ' The totals are accumulated across all body rows and written once, to the project
-            ' whose keys were found last, so all rows are expected to belong to one project.
+            ' The totals of the project whose keys were found last are written here; those of
+            ' earlier projects were written when the rows moved on to another project.
             strSQL = " UPDATE IMPREVEN " & _
                      "SET ipr_totcoscons = " & CDblSQL(curCumCosCons) & _
                      ", ipr_totprogr = " & CDblSQL(curCumProgr) & _
