@@ -32,6 +32,7 @@ Public Class VebollDatiTest
     Sql("DELETE FROM commess WHERE codditt = 'DEMO' AND co_comme = 95301")
     Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'T' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
+    Sql("DELETE FROM movcla WHERE codditt = 'DEMO' AND mc_inanno = @p0 AND mc_inserie = @p1", Anno, Serie)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     bAnaditac = False
   End Sub
@@ -209,6 +210,24 @@ Public Class VebollDatiTest
       Assert.Equal(0, CLN__STD.NTSCInt(aRighe(2)!ec_pmtaskid))
       Assert.Contains(lstMsg, Function(m) m.Contains("Task 3 non compatibile con il tipo di registrazioni correnti"))
       Assert.Equal(2, lstMsg.FindAll(Function(m) m.Contains("si perderà il riferimento al Task")).Count)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+  ''' <summary>
+  ''' The check before a changed load line (CheckScaricoMovcla): a line that a second document already
+  ''' discharges is reported with that document, also when the line's own discharge comes first.
+  ''' </summary>
+  <Fact>
+  Public Sub ScaricoInSecondoDocumento()
+    Prepara()
+    Try
+      Sql("INSERT INTO movcla (codditt, mc_intipo, mc_inanno, mc_inserie, mc_innum, mc_inriga, mc_outipo, mc_ouanno, mc_ouserie, mc_ounum, mc_ouriga, mc_inquant, mc_carscar)" &
+          " VALUES ('DEMO', 'T', @p0, @p1, 95311, 1, 'T', @p0, @p1, 95311, 1, 5, 1), ('DEMO', 'T', @p0, @p1, 95311, 1, 'B', @p0, @p1, 95312, 3, 2, -1)", Anno, Serie)
+      Dim dtt As New DataTable
+      Assert.True(oCle.oCldBoll.CheckScaricoMovcla("DEMO", "T", Anno, Serie, 95311, 1, dtt))
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal(95312, CLN__STD.NTSCInt(dtt.Rows(0)!mc_ounum))
     Finally
       Pulisci()
     End Try
