@@ -232,4 +232,20 @@ Public Class VebollDatiTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>A DDT whose type (tm_tipobf) is no longer in its table opens all the same.</summary>
+  <Fact>
+  Public Sub DocumentoTipoBfMancante()
+    Prepara()
+    Try
+      Dim lNum As Integer = DdtSalvato()
+      Sql("UPDATE testmag SET tm_tipobf = 9531 WHERE codditt = 'DEMO' AND tm_tipork = 'B' AND tm_anno = @p0 AND tm_serie = @p1 AND tm_numdoc = @p2", Anno, Serie, lNum)
+      lstMsg.Clear()
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.Equal(lNum, CLN__STD.NTSCInt(ds.Tables("TESTA").Rows(0)!et_numdoc))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
