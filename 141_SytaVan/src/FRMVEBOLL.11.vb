@@ -378,7 +378,7 @@ Partial Class FRMVEBOLL
 
       ' TIPO-ANNO-SERIE-NUMERO FATTURA PROFORMA
       cbEt_protipo.NTSSetParam(oApp.Tr(Me, 129055173884392805, "Tipo fattura proforma"))
-      edEt_proanno.NTSSetParam(oMenu, oApp.Tr(Me, 129055173884392806, "Anno fattura proforma"), "0", 9, 0, 999999999)
+      edEt_proanno.NTSSetParam(oMenu, oApp.Tr(Me, 129055173884392806, "Anno fattura proforma"), "0", 4, 0, 2099)
       edEt_proserie.NTSSetParam(oMenu, oApp.Tr(Me, 129055173884392807, "Serie fattura proforma"), 0, True)
       edEt_pronum.NTSSetParam(oMenu, oApp.Tr(Me, 129055173884392808, "Numero fattura proforma"), "0", 9, 0, 999999999)
 
