@@ -260,8 +260,8 @@ Partial Public Class FRMVEBOLL_T
 			End If
 
 			' A configured series is forced in upper case and the field is locked.
-			If strSerieObb <> "?" And strSerieObb.ToUpper <> edSerieDoc.Text Then
-				edSerieDoc.Text = strSerieObb.ToUpper
+			If strSerieObb <> "?" Then
+				If strSerieObb.ToUpper <> edSerieDoc.Text Then edSerieDoc.Text = strSerieObb.ToUpper
 				edSerieDoc.Enabled = False
 			Else
 				edSerieDoc.Enabled = True
