@@ -229,7 +229,7 @@ Partial Public Class FRMVEBOLL_F
 
       ' In barcode-confirm mode, tabbing from ec_matric to the next column on a modified row with
       ' a serial entered moves down to a new row and returns to ec_matric for the next scan.
-      If Not e Is Nothing And oCleBoll.bConfermaRigaBarcode Then
+      If Not e Is Nothing AndAlso Not e.PrevFocusedColumn Is Nothing AndAlso oCleBoll.bConfermaRigaBarcode Then
         If e.PrevFocusedColumn.Name = "ec_matric" And oCleBoll.bConfermaRigaBarcode And
            e.PrevFocusedColumn.AbsoluteIndex = e.FocusedColumn.AbsoluteIndex - 1 Then
           If Not grvRighe.NTSGetCurrentDataRow Is Nothing AndAlso
