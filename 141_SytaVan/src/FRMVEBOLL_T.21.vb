@@ -116,7 +116,7 @@ Partial Public Class FRMVEBOLL_T
                 End If
             End If
 
-            If Not e Is Nothing And oCleBoll.bConfermaRigaBarcode Then
+            If Not e Is Nothing AndAlso Not e.PrevFocusedColumn Is Nothing AndAlso oCleBoll.bConfermaRigaBarcode Then
                 ' When barcode confirmation is on and focus moves from ec_matric to the next
                 ' column by absolute index on an edited row with a serial, the row is confirmed
                 ' with Down. Focus then goes back to ec_matric, so the next scan starts there.
