@@ -110,7 +110,7 @@ Partial Public Class FRMVEBOLL_F
         par.strDescr = edEt_abi.Text
         NTSZOOM.strIn = ""
         NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, par)
-        If NTSZOOM.strIn <> edEt_cab.Text Then
+        If NTSZOOM.strIn <> edEt_cab.Text And NTSZOOM.strIn <> "" Then
           edEt_cab.NTSTextDB = NTSZOOM.strIn
         End If
 
