@@ -111,7 +111,7 @@ Partial Public Class FRMVEBOLL_T
                 oParamZoom.strDescr = edEt_abi.Text
                 NTSZOOM.strIn = ""
                 NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, oParamZoom)
-                If NTSZOOM.strIn <> edEt_cab.Text Then edEt_cab.NTSTextDB = NTSZOOM.strIn
+                If NTSZOOM.strIn <> edEt_cab.Text And NTSZOOM.strIn <> "" Then edEt_cab.NTSTextDB = NTSZOOM.strIn
 
             ElseIf edEt_subcommeca.Focused Then
                 ' A sub-job lookup needs a job code. A zero or non-numeric job stops here.
