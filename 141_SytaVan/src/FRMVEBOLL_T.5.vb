@@ -193,6 +193,7 @@ L10_PROMPT:
               ' The hidden date box clears text it cannot take as a date, so an empty Text here
               ' means the entry was rejected.
               If (tr.Text = "") Then
+                tr.Dispose()
                 GoTo L10_PROMPT
               End If
               e.RetValue = tr.Text
