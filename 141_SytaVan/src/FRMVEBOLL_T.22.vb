@@ -144,6 +144,7 @@ Partial Public Class FRMVEBOLL_T
         Catch ex As Exception
             Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
+            bInLoadDoc = False
             Me.Cursor = Cursors.Default
         End Try
     End Sub
