@@ -857,4 +857,29 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Nuovo with the number of a DDT already there typed on the home panel: the entity refuses it, and the window is
+  ''' not left loading (bInLoadDoc), which keeps the account's and the entity's handlers from running.
+  ''' </summary>
+  <Fact>
+  Public Sub Nuovo_NumeroGiaUsato_NonRestaInCaricamento()
+    Prepara()
+    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4)",
+        Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        frm.edNumDoc.Text = "1"
+        frm.tlbNuovo.PerformClick()
+        Assert.Contains(op.lstTesti, Function(t) t.Contains("stesse caratteristiche"))
+        Assert.False(frm.bInLoadDoc)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class
