@@ -882,4 +882,35 @@ Public Class VebollFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>F5 (Zoom) on the head's CAB of a new DDT, the zoom left with Annulla: the CAB stays.</summary>
+  <Fact>
+  Public Sub Zoom_CabAnnullato_IlCabResta()
+    Prepara()
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(host)
+        frm.tlbNuovo.PerformClick()
+        frm.oCleBoll.dttET.Rows(0)!et_abi = 3069
+        frm.oCleBoll.dttET.Rows(0)!et_cab = 1600
+        Dim ed As Control = frm.edEt_cab
+        Dim ts As DevExpress.XtraTab.XtraTabControl = frm.tsBoll
+        For i As Integer = 0 To ts.TabPages.Count - 1
+          If ts.TabPages(i).Contains(ed) Then ts.SelectedTabPageIndex = i
+        Next
+        Application.DoEvents()
+        ed.Focus()
+        Application.DoEvents()
+        Using z As New SceltaDaZoom("abccab")
+          frm.tlbZoom.PerformClick()
+        End Using
+        Assert.Equal(1600, CLN__STD.NTSCInt(frm.oCleBoll.dttET.Rows(0)!et_cab))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class
