@@ -124,7 +124,7 @@ Partial Public Class FRMORGSOR
                 NTSZOOM.strIn = ""
                 NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, oCleMenu)
 
-                If NTSZOOM.strIn <> edEt_cab.Text Then
+                If NTSZOOM.strIn <> edEt_cab.Text And NTSZOOM.strIn <> "" Then
                     edEt_cab.NTSTextDB = NTSZOOM.strIn
                 End If
             ElseIf edEt_subcommeca.Focused Then

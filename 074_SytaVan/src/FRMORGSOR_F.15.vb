@@ -129,7 +129,7 @@ Partial Public Class FRMORGSOR_F
                 ' passes the ABI code to narrow the search.
                 NTSZOOM.strIn = ""
                 NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, oMenu)
-                If NTSZOOM.strIn <> edEt_cab.Text Then
+                If NTSZOOM.strIn <> edEt_cab.Text And NTSZOOM.strIn <> "" Then
                     edEt_cab.NTSTextDB = NTSZOOM.strIn
                 End If
             ElseIf Me.edSerieDoc.Focused = True Then

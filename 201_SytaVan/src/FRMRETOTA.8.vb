@@ -310,7 +310,7 @@ Partial Public Class FRMRETOTA
                     NTSZOOM.strIn = ""
                     NTSZOOM.ZoomStrIn("ZOOMABICAB", DittaCorrente, oCleZOOM)
                     ' The CAB code is rewritten only when the lookup result differs numerically.
-                    If Not (NTSCInt(NTSZOOM.strIn) = NTSCInt(Me.edEt_cab.Text)) Then
+                    If Not (NTSCInt(NTSZOOM.strIn) = NTSCInt(Me.edEt_cab.Text)) AndAlso NTSZOOM.strIn <> "" Then
                         Me.edEt_cab.NTSTextDB = NTSCInt(NTSZOOM.strIn).ToString
                     End If
                 ElseIf Me.edEt_subcommeca.Focused Then
