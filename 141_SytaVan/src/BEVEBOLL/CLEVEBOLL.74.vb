@@ -240,9 +240,8 @@ Partial Public Class CLEVEBOLL
         Dim objTmp As Object
 
         Try
-            ' The entity is created once per instance. A later call returns it without running
-            ' Init again, even when the first Init returned False, since the field is assigned
-            ' before Init.
+            ' The entity is created once per instance. The field is assigned before Init and
+            ' cleared again if Init fails, so a later call retries the creation.
             If Not oClePnfa Is Nothing Then
                 Return True
             End If
@@ -256,6 +255,8 @@ Partial Public Class CLEVEBOLL
 
             AddHandler oClePnfa.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntityPnfa)
             If oClePnfa.Init(oApp, oScript, oCleComm) = False Then
+                RemoveHandler oClePnfa.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntityPnfa)
+                oClePnfa = Nothing
                 Return False
             End If
 
@@ -305,6 +306,8 @@ Partial Public Class CLEVEBOLL
 
             AddHandler oClePnsx.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntityPnsx)
             If oClePnsx.Init(oApp, oScript, oCleComm) = False Then
+                RemoveHandler oClePnsx.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntityPnsx)
+                oClePnsx = Nothing
                 Return False
             End If
 
@@ -408,6 +411,8 @@ Partial Public Class CLEVEBOLL
             oCleFecons = CType(objTmp, CLE__BASN)
             AddHandler oCleFecons.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntityFecons)
             If oCleFecons.Init(oApp, oScript, oCleComm) = False Then
+                RemoveHandler oCleFecons.RemoteEvent, New NTSEventHandler(AddressOf GestisciEventiEntityFecons)
+                oCleFecons = Nothing
                 Return False
             End If
             oCleFecons.dtoGestStab.nCodStab = dtoGestStab.nCodStab
