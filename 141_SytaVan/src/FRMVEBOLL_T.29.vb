@@ -237,7 +237,7 @@ Partial Public Class FRMVEBOLL_T
       '--- consente il ripristino, segnandola cancellata
       '--- quindi non può essere accodata al ds principale
       '---------------------------------------------------------
-      For i = 0 To dsScarCollegati.Tables("CORPOIMP").Rows.Count - 1 Step 1
+      For i = dsScarCollegati.Tables("CORPOIMP").Rows.Count - 1 To 0 Step -1
         ' Rows deleted in the dialog are skipped, so they are not brought back into the main
         ' table. Surviving rows with ec_riga of zero or less are never re-imported; they are only
         ' marked deleted here.
@@ -395,7 +395,7 @@ Partial Public Class FRMVEBOLL_T
       '*******************************************
       ' 7) Cancello o accodo nuova riga di griglia al ds principale 
       '*******************************************
-      For i = 0 To dsLavEsterne.Tables("LAVCENT").Rows.Count - 1 Step 1
+      For i = dsLavEsterne.Tables("LAVCENT").Rows.Count - 1 To 0 Step -1
         If dsLavEsterne.Tables("LAVCENT").Rows(i).RowState <> DataRowState.Deleted Then
 
           ' Only rows with a positive lce_rigaa go back to the main table. Other rows are
