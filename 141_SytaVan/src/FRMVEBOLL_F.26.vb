@@ -275,7 +275,7 @@ ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs
 
             ' Only rows that are not deleted and have ec_riga above zero go back into CORPOIMP.
             ' Rows left with ec_riga zero or less are discarded with the local dataset.
-            For nIndRowHT = 0 To ds.Tables("CORPOIMP").Rows.Count - 1
+            For nIndRowHT = ds.Tables("CORPOIMP").Rows.Count - 1 To 0 Step -1
                 If ds.Tables("CORPOIMP").Rows(nIndRowHT).RowState <> DataRowState.Deleted Then
                     If NTSCInt(ds.Tables("CORPOIMP").Rows(nIndRowHT)("ec_riga")) > 0 Then
                         dsBoll.Tables("CORPOIMP").ImportRow(ds.Tables("CORPOIMP").Rows(nIndRowHT))
@@ -412,7 +412,7 @@ ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs
 
             ' Labour centre rows come back only if they are not deleted and have lce_rigaa above
             ' zero. The rest are dropped when the local tables are cleared.
-            For nIndRowHT = 0 To ds.Tables("LAVCENT").Rows.Count - 1
+            For nIndRowHT = ds.Tables("LAVCENT").Rows.Count - 1 To 0 Step -1
                 If ds.Tables("LAVCENT").Rows(nIndRowHT).RowState <> DataRowState.Deleted Then
                     If NTSCInt(ds.Tables("LAVCENT").Rows(nIndRowHT)("lce_rigaa")) > 0 Then
                         dsBoll.Tables("LAVCENT").ImportRow(ds.Tables("LAVCENT").Rows(nIndRowHT))
