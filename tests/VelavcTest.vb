@@ -137,4 +137,44 @@ Public Class VelavcTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' The works dialog holding a new row left empty ahead of one filled and saved: on closing it the filled
+  ''' row goes back to the document row, the empty one is dropped.
+  ''' </summary>
+  <Fact>
+  Public Sub SalvaLavorazioniCollegate_RigaVuotaDavantiAUnaSalvata()
+    Prepara()
+    Try
+      Dim lNum As Integer = oCle.LegNuma("T", Serie, Anno)
+      Assert.True(oCle.NuovoDocumento("DEMO", "T", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+      oCle.dttET.Rows(0)!et_conto = 95700001
+      oCle.dttET.Rows(0)!et_magaz = 9570
+      oCle.dttET.Rows(0)!et_causale = 9570
+      oCle.dttET.Rows(0)!et_tipobf = 9570
+      oCle.dttET.Rows(0)!et_magimp = 9571
+      oCle.dttET.Rows(0)!et_causcap = 9571
+      oCle.dttET.Rows(0)!et_codpaga = 9570
+      Assert.True(oCle.AggiungiRigaCorpo(False, "VEL570A", 0, 0, 0, 0), String.Join(" | ", lstMsg))
+      oCle.dttEC.Rows(0)!ec_quant = 2
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+      Dim ds As DataSet = Nothing
+      Assert.True(oCle.ApriLavorazioniCollegateRiga(oCle.dttEC.Rows(0), ds), String.Join(" | ", lstMsg))
+      ds.AcceptChanges()
+      oCle.dsLavc = ds
+      Assert.True(oCle.LavcentSetDataTable("DEMO", ds.Tables("LAVCENT")))
+      Dim dtt As DataTable = ds.Tables("LAVCENT")
+      dtt.Rows.Add(dtt.NewRow)
+      dtt.Rows.Add(dtt.NewRow)
+      dtt.Rows(1)!lce_codcent = 9570
+      dtt.Rows(1)!lce_qtaes = 2
+      Assert.True(oCle.LavcentRecordSalva(1, False, Nothing), String.Join(" | ", lstMsg))
+      Assert.True(oCle.SalvaLavorazioniCollegateRiga(oCle.dttEC.Rows(0), ds), String.Join(" | ", lstMsg))
+      Dim aLav() As DataRow = oCle.dttLAVCENT.Select("lce_riga = 1")
+      Assert.Single(aLav)
+      Assert.Equal(9570, CLN__STD.NTSCInt(aLav(0)!lce_codcent))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
