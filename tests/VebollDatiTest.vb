@@ -214,6 +214,7 @@ Public Class VebollDatiTest
       Pulisci()
     End Try
   End Sub
+
   ''' <summary>
   ''' The check before a changed load line (CheckScaricoMovcla): a line that a second document already
   ''' discharges is reported with that document, also when the line's own discharge comes first.
@@ -244,6 +245,31 @@ Public Class VebollDatiTest
       Dim ds As New DataSet
       Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
       Assert.Equal(lNum, CLN__STD.NTSCInt(ds.Tables("TESTA").Rows(0)!et_numdoc))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' The budget check of a row on a project task (CheckCongruenzaDati, bPMControllaBaseCostMG), for a new
+  ''' row: one of value 80 on a task with 100 of cost still at disposal is taken; one of 120 is refused.
+  ''' </summary>
+  <Fact>
+  Public Sub TaskDiProgetto_CostoEntroIlBudget()
+    Prepara()
+    Try
+      oCle.bPMControllaBaseCostMG = True
+      oCle.strFSalcon = "C"
+      oCle.strFPrevgrup = "N"
+      oCle.strFGestcost = "2"
+      oCle.dBasecost = 100
+      oCle.dFCostorim = 20
+      oCle.dFQtarim = 0
+      oCle.dFValdisda = 0
+      oCle.dFCostores = 100
+      Assert.True(oCle.CheckCongruenzaDati(95301, 1, 80), String.Join(" | ", lstMsg))
+      Assert.False(oCle.CheckCongruenzaDati(95301, 1, 120))
+      Assert.Contains(lstMsg, Function(m) m.Contains("superamento costo a budget"))
     Finally
       Pulisci()
     End Try
