@@ -31,11 +31,11 @@ Partial Public Class CLEVEBOLL
 
       strHead = oApp.Tr(Me, 128705520786718750, "Attenzione! I seguenti campi del |" + strTipodoc + "| serie '|" + dtrTt("td_serie").ToString + "|' numero |" + dtrTt("td_numord").ToString + "| differiscono dal documento corrente:" + vbCrLf + vbCrLf)
       strMess = ""
-      If NTSCInt(dtrTt("td_scont1")) <> NTSCInt(dttET.Rows(0)("et_scont1")) Then
-        strMess = strMess + oApp.Tr(Me, 128581679715156250, "- Sconto 1 di testata |" + NTSCInt(dtrTt("td_scont1")).ToString(oApp.FormatSconti) + "%|" + vbCrLf)
+      If NTSCDec(dtrTt("td_scont1")) <> NTSCDec(dttET.Rows(0)("et_scont1")) Then
+        strMess = strMess + oApp.Tr(Me, 128581679715156250, "- Sconto 1 di testata |" + NTSCDec(dtrTt("td_scont1")).ToString(oApp.FormatSconti) + "%|" + vbCrLf)
       End If
-      If NTSCInt(dtrTt("td_scont2")) <> NTSCInt(dttET.Rows(0)("et_scont2")) Then
-        strMess = strMess + oApp.Tr(Me, 128581679729687500, "- Sconto 2 di testata |" + NTSCInt(dtrTt("td_scont2")).ToString(oApp.FormatSconti) + "%|" + vbCrLf)
+      If NTSCDec(dtrTt("td_scont2")) <> NTSCDec(dttET.Rows(0)("et_scont2")) Then
+        strMess = strMess + oApp.Tr(Me, 128581679729687500, "- Sconto 2 di testata |" + NTSCDec(dtrTt("td_scont2")).ToString(oApp.FormatSconti) + "%|" + vbCrLf)
       End If
       If bDaDropShipping Then
         If NTSCInt(dtrOrd("tt_dscodpaga")) <> NTSCInt(dttET.Rows(0)("et_codpaga")) Then
@@ -80,8 +80,8 @@ Partial Public Class CLEVEBOLL
           End If
         End If
       End If
-      If NTSCInt(dtrTt("td_scopag")) <> NTSCInt(dttET.Rows(0)("et_scopag")) Then
-        strMess = strMess + oApp.Tr(Me, 128734889538993839, "- Sconto pagamento |" + NTSCInt(dtrTt("td_scopag")).ToString + "|" + vbCrLf)
+      If NTSCDec(dtrTt("td_scopag")) <> NTSCDec(dttET.Rows(0)("et_scopag")) Then
+        strMess = strMess + oApp.Tr(Me, 128734889538993839, "- Sconto pagamento |" + NTSCDec(dtrTt("td_scopag")).ToString + "|" + vbCrLf)
       End If
       If NTSCDec(dtrTt("td_scopagaf")) <> NTSCDec(dttET.Rows(0)("et_scopagaf")) Then
         strMess = strMess + oApp.Tr(Me, 128734889538993840, "- Sconto pagamento finanziario |" + NTSCDec(dtrTt("td_scopagaf")).ToString + "|" + vbCrLf)
