@@ -129,6 +129,34 @@ Public Class VebollDatiTest
   End Sub
 
   ''' <summary>
+  ''' The check of a DDT's CONAI detail against its rows before the save (TestPreSalvaTestmag_CheckConai), CONAI
+  ''' managed: the rows written from the detail (ScriviRigheDaConai), 100 packaging units at 0.50, pass it.
+  ''' </summary>
+  <Fact>
+  Public Sub ConaiRigheDalDettaglio_ControlloPassa()
+    Prepara()
+    Try
+      Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+      Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+      oCle.dttET.Rows(0)!et_conto = Cliente
+      Dim dtrC As DataRow = oCle.dttMOVCONA.NewRow
+      dtrC!codditt = "DEMO"
+      dtrC!mma_codart = "VEB310C"
+      dtrC!xx_unmis = "PZ"
+      dtrC!mma_quant = 100
+      dtrC!mma_prezzo = 0.5D
+      dtrC!mma_prezval = 0
+      dtrC!mma_perescon = 0
+      oCle.dttMOVCONA.Rows.Add(dtrC)
+      Assert.True(oCle.ScriviRigheDaConai(True), String.Join(" | ", lstMsg))
+      oCle.bConai = True
+      Assert.True(oCle.TestPreSalvaTestmag_CheckConai(), String.Join(" | ", lstMsg))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
   ''' A DDT made at a point of sale (tm_codcpos) opened with the retail module on: the entity says it
   ''' was made by the point-of-sale program and keeps it locked (bDocRetail); an ordinary DDT opens as usual.
   ''' </summary>
