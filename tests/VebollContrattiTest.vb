@@ -227,4 +227,25 @@ Public Class VebollContrattiTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A picking note (W) without its head extension (testprbc, which is not made for it when missing) opens
+  ''' with the contracts' module on, with the warning that the tables are not aligned: no contract to check.
+  ''' </summary>
+  <Fact>
+  Public Sub NotaPrelievoSenzaEstensione_SiApre()
+    Prepara()
+    Try
+      Sql("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_valuta, tm_scorpo) VALUES ('DEMO', 'W', @p0, @p1, 1, @p2, '2026-03-10', 0, 'N')", Anno, Serie, Cliente)
+      Sql("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant) VALUES ('DEMO', 'W', @p0, @p1, 1, 1, 'VEB517A', 2)", Anno, Serie)
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "W", Anno, Serie, 1, ds), String.Join(" | ", lstMsg))
+      Assert.Contains(lstMsg, Function(m) m.Contains("non è allineata"))
+      Assert.Equal(1, oCle.dttEC.Rows.Count)
+    Finally
+      Sql("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
+      Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = @p0 AND mm_serie = @p1", Anno, Serie)
+      Pulisci()
+    End Try
+  End Sub
 End Class
