@@ -153,4 +153,32 @@ Public Class VebollEvasioneTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' An order row without an article is refused by the import of the order rows (ScriviRigaOrd_InsertInto
+  ''' gives False, its row dropped); a row taken afterwards still gets its article's description.
+  ''' </summary>
+  <Fact>
+  Public Sub RigaOrdineSenzaArticolo_RifiutataPoiRigaNormale()
+    Prepara()
+    Try
+      Dim lNum As Integer = oCle.LegNuma("B", Serie, Anno)
+      Assert.True(oCle.NuovoDocumento("DEMO", "B", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+      With oCle.dttET.Rows(0)
+        !et_conto = Cliente
+        !et_magaz = 9511
+        !et_causale = 9511
+        !et_tipobf = 9511
+      End With
+      Dim dtrMovord As DataRow = Leggi("SELECT * FROM movord WHERE codditt = 'DEMO' AND mo_tipork = 'R' AND mo_anno = @p0 AND mo_serie = @p1 AND mo_riga = 1", Anno, Serie).Rows(0)
+      dtrMovord!mo_codart = " "
+      oCle.dttEC.Rows.Add(oCle.dttEC.NewRow)
+      Assert.False(oCle.ScriviRigaOrd_InsertInto(oCle.dttEC, dtrMovord, False, 0, "C", 9511, 0, 9511, 0, 9512, 0, 6, 5, 0))
+      Assert.Equal(0, oCle.dttEC.Rows.Count)
+      RigaDaOrdine("VEBEVA1", 6, 0, 1, "C")
+      Assert.Equal("Articolo evasione", CLN__STD.NTSCStr(oCle.dttEC.Rows(0)!ec_descr))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
