@@ -222,7 +222,7 @@ Partial Public Class FRMVEBOLL_T
         dlgFileSaveAs.InitialDirectory = strPathK
         dlgFileSaveAs.FileName = Mid(strFilePathK, 2)
         dlgFileSaveAs.oMenu = oMenu
-        dlgFileSaveAs.ShowDialog()
+        If dlgFileSaveAs.ShowDialog() <> DialogResult.OK Then Exit Sub
         If dlgFileSaveAs.FileName <> "" Then sConfigureParams(3) = dlgFileSaveAs.FileName
         dlgFileSaveAs.Dispose()
         dlgFileSaveAs = Nothing
