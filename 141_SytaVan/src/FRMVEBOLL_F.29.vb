@@ -319,7 +319,7 @@ Partial Public Class FRMVEBOLL_F
         loFD.InitialDirectory = sPath
         loFD.FileName = Mid(sNomeFile, 2)
         loFD.oMenu = oMenu
-        loFD.ShowDialog()
+        If loFD.ShowDialog() <> DialogResult.OK Then Exit Sub
         If loFD.FileName <> "" Then vbBuf(3) = loFD.FileName
         loFD.Dispose()
         loFD = Nothing
