@@ -352,7 +352,7 @@ Partial Public Class FRMVEBOLL
         oNTSOpenFileDialog.InitialDirectory = sNomeFileCompleto
         oNTSOpenFileDialog.FileName = Mid$(sNomeFile, 2)
         oNTSOpenFileDialog.oMenu = oMenu
-        oNTSOpenFileDialog.ShowDialog()
+        If oNTSOpenFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If oNTSOpenFileDialog.FileName <> "" Then oCleBoll.strTermFileName = oNTSOpenFileDialog.FileName
         oNTSOpenFileDialog.Dispose()
@@ -371,7 +371,7 @@ Partial Public Class FRMVEBOLL
 
         If oCleBoll.strTermCommand.Trim <> "" Then
           Try
-            Dim iProc As New System.Diagnostics.Process
+            Using iProc As New System.Diagnostics.Process
             If oCleBoll.bTermSilent Then iProc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             iProc.StartInfo.FileName = oCleBoll.strTermCommand
             iProc.StartInfo.UseShellExecute = True
@@ -379,6 +379,7 @@ Partial Public Class FRMVEBOLL
             ' the command has finished writing it.
             iProc.Start()
             iProc.WaitForExit()
+            End Using
           Catch ex2 As Exception
             oApp.MsgBoxErr(oApp.Tr(Me, 128571304353281250, "Errore durante l'esecuzione della Shell '|" & oCleBoll.strTermCommand & "|'. Errore: ") & vbCrLf & ex2.Message)
             Exit Sub
