@@ -43,7 +43,7 @@ Partial Public Class FRMVEBOLL_T
                 '
                 dlgOpenFile.oMenu = oMenu
                 '
-                dlgOpenFile.ShowDialog()
+                If dlgOpenFile.ShowDialog() <> DialogResult.OK Then Exit Sub
                 If Not (dlgOpenFile.FileName = "") Then
                     oCleBoll.strTermFileName = dlgOpenFile.FileName
                 End If
@@ -65,7 +65,7 @@ Partial Public Class FRMVEBOLL_T
                 ' Exec command for acquiring file
                 If oCleBoll.strTermCommand.Trim <> "" Then
                     Try
-                        Dim procRun As New Process
+                        Using procRun As New Process
 
                         If oCleBoll.bTermSilent Then procRun.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
@@ -75,6 +75,7 @@ Partial Public Class FRMVEBOLL_T
                         ' Blocks until the command ends so the import below reads a finished file.
                         ' A command that never exits freezes the form.
                         procRun.WaitForExit()
+                        End Using
                         '
                     Catch ex As Exception
                         oApp.MsgBoxErr(oApp.Tr(Me, 128571304353281250, "Errore durante l'esecuzione della Shell '|" & oCleBoll.strTermCommand & "|'. Errore: ") & vbCrLf & ex.Message)
