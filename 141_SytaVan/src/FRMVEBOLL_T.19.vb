@@ -355,9 +355,9 @@ Partial Public Class FRMVEBOLL_T
 			If oCleBoll Is Nothing Then Exit Sub
 			If bInLoadDoc Then Exit Sub
 
-			' The CRM check runs only when the account is non-zero, equals its previous value and
-			' a header row exists.
-			If NTSCInt(edEt_conto.Text) = NTSCInt(edEt_conto.NTSOldValue) And dsBoll.Tables("TESTA").Rows.Count > 0 And NTSCInt(edEt_conto.Text) <> 0 Then
+			' The CRM check runs only when the account is non-zero, differs from its previous value
+			' and a header row exists.
+			If NTSCInt(edEt_conto.Text) <> NTSCInt(edEt_conto.NTSOldValue) And dsBoll.Tables("TESTA").Rows.Count > 0 And NTSCInt(edEt_conto.Text) <> 0 Then
 				' ESEGUO IL CONTROLLO MODULO CRM
 				If oCleBoll.bModuloCRM And oCleBoll.bIsCRMUser And CLN__STD.NTSCStr(dsBoll.Tables("TESTA").Rows(0).Item("xx_tipo")).Trim <> "" Then
 					' Type "C" is checked against the lead's CRM access. Any other non-blank type
