@@ -290,6 +290,9 @@ Partial Public Class FRMVEBOLL_T
                     frmMsg.ShowDialog()
                     frmMsg.Dispose()
                     frmMsg = Nothing
+                Else
+                    frmMsg.Dispose()
+                    frmMsg = Nothing
                 End If
 
                 If NTSCInt(oCleBoll.dttET.Rows(0)("et_coddest")) <> 0 Then
