@@ -196,7 +196,7 @@ Partial Public Class FRMVEBOLL_T
               With dttOpens.Rows(lIndex)
                 If NTSCStr(.Item("tm_tipork")) = NTSCStr(cbTipoDoc.SelectedValue) And _
                  NTSCInt(.Item("tm_anno")) = NTSCInt(edAnnoDoc.Text) And _
-                 NTSCStr(.Item("tm_serie")).ToUpper = edSerieDoc.Text And _
+                 NTSCStr(.Item("tm_serie")).ToUpper = edSerieDoc.Text.ToUpper And _
                  NTSCInt(.Item("tm_numdoc")) = NTSCInt(edNumDoc.Text) Then
                   bNewDoc = True
                   Exit For
