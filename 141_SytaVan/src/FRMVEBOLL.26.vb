@@ -71,7 +71,7 @@ Partial Public Class FRMVEBOLL
 
                         For nRow = 0 To dttOpens.Rows.Count - 1
                             Dim oRowCorrente As DataRow = dttOpens.Rows(nRow)
-                            If NTSCStr(oRowCorrente("tm_tipork")) = NTSCStr(cbTipoDoc.SelectedValue) And NTSCInt(oRowCorrente("tm_anno")) = NTSCInt(DirectCast(edAnnoDoc, NTSTextBox).Text) And NTSCStr(oRowCorrente("tm_serie")).ToUpper = DirectCast(edSerieDoc, NTSTextBox).Text And NTSCInt(oRowCorrente("tm_numdoc")) = NTSCInt(DirectCast(edNumDoc, NTSTextBox).Text) Then
+                            If NTSCStr(oRowCorrente("tm_tipork")) = NTSCStr(cbTipoDoc.SelectedValue) And NTSCInt(oRowCorrente("tm_anno")) = NTSCInt(DirectCast(edAnnoDoc, NTSTextBox).Text) And NTSCStr(oRowCorrente("tm_serie")).ToUpper = DirectCast(edSerieDoc, NTSTextBox).Text.ToUpper And NTSCInt(oRowCorrente("tm_numdoc")) = NTSCInt(DirectCast(edNumDoc, NTSTextBox).Text) Then
                                 bTrovato = True
                                 Exit For
                             End If
