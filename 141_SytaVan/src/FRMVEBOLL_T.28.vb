@@ -187,9 +187,9 @@ Partial Public Class FRMVEBOLL_T
             If oFrmTotdoc.opDiminuiscaDi.Checked Then
                 nTipo = 2
                 If NTSCInt(Me.edEt_valuta.Text) <> 0 Then
-                    dVal = NTSCDec(Me.edEt_totdocv.Text) - NTSCDec(oFrmTotdoc.edDiminuiscaDel.Text)
+                    dVal = NTSCDec(Me.edEt_totdocv.Text) - NTSCDec(oFrmTotdoc.edDiminuiscaDi.Text)
                 Else
-                    dVal = NTSCDec(Me.edEt_totdoc.Text) - NTSCDec(oFrmTotdoc.edDiminuiscaDel.Text)
+                    dVal = NTSCDec(Me.edEt_totdoc.Text) - NTSCDec(oFrmTotdoc.edDiminuiscaDi.Text)
                 End If
             End If
 
