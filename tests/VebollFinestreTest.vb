@@ -293,4 +293,35 @@ Public Class VebollFinestreTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' FRMVEBOLL_F, Rettifica totale documento on a DDT of 25.62 (2 x 10.5 at 22%): "Diminuisca di" 1.22 takes the amount
+  ''' typed off the total, so the row's price comes down (the box of the percentage, left empty, would leave it as it is).
+  ''' </summary>
+  <Fact>
+  Public Sub AltraVersione_RettificaDiminuiscaDi_TogliLImporto()
+    Prepara()
+    DdtConRateAMano()
+    Sql("UPDATE movmag SET mm_controp = @p3, mm_perqta = 1 WHERE codditt = @p0 AND mm_anno = @p1 AND mm_serie = @p2", Ditta, Anno, Serie, Cliente)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstAltre As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(New FRMVEBOLL_F, host, 1)
+        Using tmr As Timer = AlDialogo("FRMVERTTD", Sub(f)
+                                                      f.opDiminuiscaDi.Checked = True
+                                                      f.edDiminuiscaDi.Text = "1,22"
+                                                      f.cmdOk.PerformClick()
+                                                    End Sub, lstAltre)
+          frm.tlbRettificaTotdoc.PerformClick()
+        End Using
+        Assert.Empty(lstAltre)
+        Assert.True(CLN__STD.NTSCDec(frm.oCleBoll.dttEC.Rows(0)!ec_prezzo) < 10.5D)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
 End Class
