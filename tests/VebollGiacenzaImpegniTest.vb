@@ -178,4 +178,44 @@ Public Class VebollGiacenzaImpegniTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' Assegna riga on a DDT's row of article GIU688A with no job: the commitment's row picked in FRMORHLIP is of job 9688,
+  ''' and the row takes that job with the commitment's link.
+  ''' </summary>
+  <Fact>
+  Public Sub ImpegniProduzione_AssegnaRiga_LaRigaPrendeLaCommessa()
+    Prepara()
+    Sql("INSERT INTO commess (codditt, co_comme) VALUES (@p0, 9688)", Ditta)
+    Sql("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto, td_scorpo, td_valuta, td_coddest) VALUES (@p0, 'Y', @p1, 'HL', 1, @p2, 'N', 0, 0)", Ditta, Anno, Cliente)
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_fase, mo_magaz, mo_quant, mo_quaeva, mo_flevas, mo_commeca, mo_lotto)" &
+        " VALUES (@p0, 'Y', @p1, 'HL', 1, 1, 'GIU688A', 'Impegno A', 0, 9688, 10, 0, 'C', 9688, 0)", Ditta, Anno)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDdt(host, "HL")
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Assert.True(oCle.AggiungiRigaCorpo(False, "GIU688A", 0, 0, 0, 0))
+        Dim dtr As DataRow = oCle.dttEC.Rows(0)
+        dtr!ec_magaz = 9688
+        frm.tsBoll.SelectedTabPageIndex = 1
+        Application.DoEvents()
+        Using New NuoveFinestreTest.SuFinestra("FRMORHLIP", Sub(f)
+                                                               For Each r As DataRow In f.dttImp.Rows
+                                                                 r!xx_seleziona = "S"
+                                                               Next
+                                                               f.cmdConferma.PerformClick()
+                                                             End Sub)
+          frm.tlbIpclAssegnaRiga.PerformClick()
+        End Using
+        Assert.Equal(1, NTSCInt(dtr!ec_ipclnum))
+        Assert.Equal(9688, NTSCInt(dtr!ec_commeca))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+        Sql("DELETE FROM commess WHERE codditt = @p0 AND co_comme = 9688", Ditta)
+      End Try
+    End Using
+  End Sub
 End Class
