@@ -676,14 +676,6 @@ Partial Public Class CLEVEBOLL
               End If
             End If
             strMsgO = ""
-            Me.DecodificaTipoNota(dttNote.Rows(0).Item("tm_tipork").ToString, strTipoDoc)
-
-            strMsg = Me.oApp.Tr(Me,
-                                128581069784687500,
-                                "Attenzione! I seguenti campi della " & strTipoDoc & " serie '|" & .Item("tm_serie").ToString & "|' " &
-                                "numero |" & .Item("tm_numdoc").ToString & "|, differiscono dal " &
-                                "documento corrente:" & vbCrLf & vbCrLf)
-            strMsgO = ""
 
             If NTSCDec(.Item("tm_scont1")) <> NTSCDec(Me.dttET.Rows(0).Item("et_scont1")) Then
               strMsgO &= Me.oApp.Tr(Me,
