@@ -144,6 +144,7 @@ Partial Public Class FRMVEBOLL_T
     ''' scan can go straight in.
     ''' </summary>
     Public Overridable Function AbilitaCellaCodart() As Boolean
+        Dim bImpostato As Boolean = False
 
         Try
             If oCleBoll Is Nothing Then Return True
@@ -155,9 +156,10 @@ Partial Public Class FRMVEBOLL_T
                 If grvRighe.FocusedColumn IsNot Nothing AndAlso grvRighe.FocusedColumn.Name = "ec_codart" AndAlso ec_codart.Enabled AndAlso grvRighe.Enabled Then
                     If NTSCStr(grvRighe.GetRowCellValue(grvRighe.FocusedRowHandle, "ec_codart")) = "" Then
                         bInAbilitaCellaEnter = True
+                        bImpostato = True
                         grvRighe.ShowEditorByMouse()
                         ' Down is sent only when an editor actually opened.
-                        If grvRighe.ActiveEditor IsNot Nothing Then NTSSendKeys.Send(0, "{Down}")
+                        If grvRighe.ActiveEditor IsNot Nothing Then NTSSendKeys.SendWait(0, "{Down}")
                     End If
                 End If
             End If
@@ -167,11 +169,11 @@ Partial Public Class FRMVEBOLL_T
             Dim Oggetto As Object = Me
             Dim strErrore As String = GestError(ex, Oggetto, , oApp.InfoError, oApp.ErrorLogFile)
         Finally
-            ' Runs even on the early returns, so the flag set below never stays on after this
+            ' Only the call that set the flag clears it, so it never stays on after that
             ' call. It is set before the editor opens so that a column or row change raised by
             ' opening the editor or by the Down key returns at the guard above instead of opening
             ' it again.
-            bInAbilitaCellaEnter = False
+            If bImpostato Then bInAbilitaCellaEnter = False
         End Try
 
     End Function
