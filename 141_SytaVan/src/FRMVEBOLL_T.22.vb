@@ -202,7 +202,10 @@ Partial Public Class FRMVEBOLL_T
 
             NTSFormClearDataBinding(Me)
 
-            If Not oCleBoll.ApriDoc(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsBoll) Then Return
+            If Not oCleBoll.ApriDoc(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsBoll) Then
+                bInLoadDoc = False
+                Return
+            End If
 
             dsBoll.Tables("TESTA").AcceptChanges()
             ' An empty header table means the key matched nothing. bInLoadDoc is reset here
