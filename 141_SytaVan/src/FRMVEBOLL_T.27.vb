@@ -132,7 +132,7 @@ Partial Public Class FRMVEBOLL_T
             'Modifica la property NTSGetDataAutocompletamentoTipork dell'oggetto autocompletamento per poter
             'utilizzare il tipo doc corretto(se no utilizza quello del doc precedente)
             'che e' fondamentale per il recupero corretto sull'archivio corretto.
-            NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
+            NTSGetDataAutocompletamentoTipork = strTipo
 
             'Richiede al client di duplicare il documento
             If oCleBoll.DuplicaDoc(strTipo, nAnno, strSerie, nNumero, 0, 0) Then
