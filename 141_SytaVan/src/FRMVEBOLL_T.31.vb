@@ -255,6 +255,7 @@ Partial Public Class FRMVEBOLL_T
       frm.Init(oMenu, Nothing, DittaCorrente, Nothing)
       frm.InitEntity(oCleBoll)
       frm.ShowDialog()
+      If Not frm.bOk Then Exit Sub
 
       Me.Cursor = Cursors.WaitCursor
 
