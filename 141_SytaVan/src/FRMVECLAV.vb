@@ -253,7 +253,7 @@ Partial Public Class FRMVECLAV
         Try
             For Each drw In dttArti.Rows
                 ' Sums only the movements of this article for this document line.
-                decSum = Convert.ToDecimal(dsBoll.Tables("MOVCLA").Compute("SUM(mc_inquant)", "mc_incodart = " & CStrSQL(drw("xx_codart")) & " AND mc_ouriga = " & dtrEc("ec_riga").ToString()))
+                decSum = NTSCDec(dsBoll.Tables("MOVCLA").Compute("SUM(mc_inquant)", "mc_incodart = " & CStrSQL(drw("xx_codart")) & " AND mc_ouriga = " & dtrEc("ec_riga").ToString()))
                 decRig = NTSCDec(drw("xx_quant"))
                 ' The target is capped at the DIBA quantity. For example, xx_quant 12 and
                 ' xx_quantdiba 10 give 10, so a sum of 10 passes and a sum of 12 does not.
@@ -788,7 +788,7 @@ Partial Public Class FRMVECLAV
             Next
 
             If Val(oMenu.GetSettingBus("BSVEBOLL", "OPZIONI", ".", "MostraDdtCLavSaldoZero", "0", " ", "0")) = 0 Then
-                For Each drwScaCar In dsBoll.Tables("MOVCLA").Select("mc_inquant = 0 AND xx_inquant = 0")
+                For Each drwScaCar In dsBoll.Tables("MOVCLA").Select("mc_ouriga = " & dtrEc("ec_riga").ToString() & " AND mc_inquant = 0 AND xx_inquant = 0")
                     drwScaCar.Delete()
                 Next
             End If
