@@ -236,8 +236,8 @@ Partial Public Class FRMVEDTSC
                 For i = 1 To 8
                     dTot = dTot + NTSCDec(CType(Me.pnSpese.Controls("edEt_impscav_" + i.ToString), NTSTextBox).Text)
                 Next
-                ' Rounds with the same TrovaNdec(0) decimals used for the base amounts.
-                If ArrDbl(dTotaleRatev, oMenu.TrovaNdec(0)) <> ArrDbl(dTot, oMenu.TrovaNdec(0)) Then
+                ' Rounds with the decimals of the document currency (et_valuta).
+                If ArrDbl(dTotaleRatev, oMenu.TrovaNdec(NTSCInt(ocleDocu.dttET.Rows(0).Item("et_valuta")))) <> ArrDbl(dTot, oMenu.TrovaNdec(NTSCInt(ocleDocu.dttET.Rows(0).Item("et_valuta")))) Then
                     Me.oApp.MsgBoxErr(Me.oApp.Tr(Me, _
                                                            128686271094525000, _
                                                            "Il totale delle rate in valuta deve essere |" + dTotaleRatev.ToString(Me.oApp.FormatImporti) + "| e non |" + dTot.ToString(Me.oApp.FormatImporti) + _
