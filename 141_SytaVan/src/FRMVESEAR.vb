@@ -254,7 +254,7 @@ Partial Public Class FRMVESEAR
                 artidttUnmis.Rows.Add(strArticoloDBSplit(i))
             Next
             artidttUnmis.AcceptChanges()
-            Me.cbUnmis.DataSource = artidttUnmis
+            Me.cbUnmis.DataSource = artidttUnmis.Copy()
             Me.cbUnmis.ValueMember = "tb_codumis"
             Me.cbUnmis.DisplayMember = "tb_codumis"
 
