@@ -504,9 +504,11 @@ Partial Public Class FRMVESEBO : Inherits FRM__CHIL
             End If
             tmpDataTable.Clear()
             tmpDataTable.Dispose()
+            ' Without a model type the new document keeps the type chosen in cbTipo.
+            If strTiprkOrig = "" Then strTiprkOrig = NTSCStr(cbTipo.SelectedValue)
 
             If bInDuplica AndAlso Not bEreditaConto_TipoBF_InDuplica AndAlso strTiporkOrig <> "" Then
-                If (Me.oCleBoll.IsDocumentoEmesso(strTiporkOrig, False) AndAlso "JLMT".Contains(strTiprkOrig)) _
+                If (Me.oCleBoll.IsDocumentoEmesso(strTiporkOrig, False) AndAlso strTiprkOrig <> "" AndAlso "JLMT".Contains(strTiprkOrig)) _
                   OrElse (Me.oCleBoll.IsDocumentoEmesso(cbTipo.SelectedValue, False) AndAlso "JLMT".Contains(strTiporkOrig)) Then
                     GctlSetEnable(edTipoBf)
                     GctlSetEnable(edConto)
