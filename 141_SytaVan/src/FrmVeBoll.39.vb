@@ -458,7 +458,7 @@ Partial Public Class FRMVEBOLL
         Try
             Me.Cursor = Cursors.WaitCursor
             ' The unload flag is already True while ValidaLastControl, OkTestata and RecordSalva
-            ' run, and it is cleared only after ScaricaMagaz returns.
+            ' run, and it is cleared on every exit path.
             oCleBoll.bInScaricoGiacenzeMagazzino = True
             ValidaLastControl()
             If Not oCleBoll.OkTestata() Then Exit Sub
@@ -469,6 +469,7 @@ Partial Public Class FRMVEBOLL
         Catch ex As Exception
             GestErr(ex, Me, "")
         Finally
+            oCleBoll.bInScaricoGiacenzeMagazzino = False
             Me.Cursor = Cursors.Default
         End Try
     End Sub
