@@ -194,7 +194,10 @@ Partial Public Class FRMVEBOLL
             Cursor = Cursors.WaitCursor
             bInLoadDoc = True
             NTSFormClearDataBinding(Me)
-            If oCleBoll.ApriDoc(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsBoll) = False Then Exit Sub
+            If oCleBoll.ApriDoc(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsBoll) = False Then
+                bInLoadDoc = False
+                Exit Sub
+            End If
             ' For existing documents, a form without a header always uses layout 8. Otherwise the
             ' last layout used for this document type is restored.
             If Not oCleBoll.bNew AndAlso Not oCleBoll.bInDuplicadoc Then
