@@ -235,6 +235,8 @@ Partial Public Class FRMVEBOLL
     Dim bLiv2 As Boolean = True
 
     Try
+      ValidaLastControl()
+
       NTSZOOM.strIn = NTSCStr(DirectCast(Me.grvRighe, GridView).EditingValue)
       '********************************************
       oParam.bLiv2 = bLiv2
