@@ -97,7 +97,7 @@ Partial Public Class CLEVEBOLL
                     Return False
                 End If
                 'SE IL DOCUMENTO E' DENTRO UNA CHIUSURA ALLORA NON E' POSSIBILE CANCELLARLO.
-                If NTSCInt(dttETC.Rows(0).Item("tm_progchiu")) > 0 AndAlso oCldBoll.GetSettingBus("BSREGSRE", "OPZIONI", ".", "BloccoDocumentiInChiusura", "0", ".", "0") = "S" Then
+                If NTSCInt(dttETC.Rows(0).Item("tm_progchiu")) > 0 AndAlso NTSCInt(oCldBoll.GetSettingBus("BSREGSRE", "OPZIONI", ".", "BloccoDocumentiInChiusura", "0", ".", "0")) <> 0 Then
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 132586362999390575, "Il documento è già stato incluso in una chiusura di cassa. Cancellazione non ammessa.")))
                     Return False
                 End If
