@@ -60,7 +60,7 @@ Partial Public Class CLEVEBOLL
         ListRigheOrd = New List(Of String)
         '
         ' Importo riga fattura elettronica
-        Prectot_ERP += CLN__STD.NTSCDec(RowFEMOVMAG("xx_feprztot"))
+        Prectot_ERP += CLN__STD.NTSCDec(RowFEMOVMAG(If(bNufeFt_IsSemplificata, "xx_feimponib", "xx_feprztot")))
         ' xx_feidcoll lists the linked mm_riga numbers separated by semicolons, turned into a
         ' comma list for IN. For example, FE rows of 60.00 and 40.00 both linked to order row 3
         ' (mm_prztot 100.00) give 100 against 100, so nothing is flagged.
