@@ -28,6 +28,7 @@ Partial Public Class CLEVEBOLL
         Dim l_dColliTest As Decimal = 0
         Dim l_sMsgWarning As String = ""
         Dim oArg As NTSEventArgs
+        Dim l_nRigheIniz As Integer = Integer.MaxValue
         Try
             With dtrMo
 
@@ -55,6 +56,7 @@ Partial Public Class CLEVEBOLL
 
                 'Collega materie alla riga
                 bInImportRigheOrd = True
+                l_nRigheIniz = dttEC.Rows.Count
                 ' Everything below assumes the row added here is the last row of dttEC.
                 ' bInImportRigheOrd is already True while it is added, and the Finally block
                 ' resets it on every exit.
@@ -180,7 +182,7 @@ Partial Public Class CLEVEBOLL
             Return True
         Catch ex As Exception
             ' After GestErr no Return runs, so the function yields False.
-            dttEC.Rows(dttEC.Rows.Count - 1).Delete()
+            If dttEC.Rows.Count > l_nRigheIniz Then dttEC.Rows(dttEC.Rows.Count - 1).Delete()
             GestErr(ex, Me)
         Finally
             bInImportRigheOrd = False
@@ -327,7 +329,7 @@ Partial Public Class CLEVEBOLL
                         If dttECTC IsNot Nothing Then
                             For Each dRowArr As DataRow In dttECTC.Select("ec_riga = " & NTSCInt(.Item("ec_riga")))
                                 dsNewDocArt62.Tables("CORPOTC").Rows.Add(dRowArr.ItemArray)
-                                dttECTC.AcceptChanges()
+                                dRowArr.Delete()
                             Next
                         End If
 
