@@ -79,7 +79,7 @@ Partial Public Class CLEVEBOLL
                         Next
                     End If
                     If bTrovato Then
-                        MyBase.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129082824849384766, "Mancano i riferimenti alla bolla di carico in conto lavoro per la riga |" & aEC(0)("ec_riga").ToString & "| dello scarico di produzione (associata alla riga |" & aEC(0)("ec_prriga").ToString & "|del carico); il tipo di causale di magazzino e il tipo del magazzino li richiedono.")))
+                        MyBase.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129082824849384766, "Mancano i riferimenti alla bolla di carico in conto lavoro per la riga |" & aEC(k)("ec_riga").ToString & "| dello scarico di produzione (associata alla riga |" & aEC(k)("ec_prriga").ToString & "|del carico); il tipo di causale di magazzino e il tipo del magazzino li richiedono.")))
                         TestPreSalvaTestmag_CheckContoLavoro = False
                         Exit Function
                     End If
