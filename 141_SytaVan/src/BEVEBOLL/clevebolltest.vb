@@ -78,16 +78,17 @@ Partial Public Class CLEVEBOLL
         dttNoOrdiniSide.AcceptChanges()
 
         ' Controllo di congruità
-        If dttNoOrdiniSide.Rows.Count = 0 Then Return True
+        If dttNoOrdiniSide.Rows.Count = 0 Then Continue For
 
         ' Inizializzo lo vaiabile della riga precedente e la setto come se fosse arrivata da un carico 
         ' A cui poi aggiungo la quantità lavorata su una singola commessa
         ' Se nella riga precedente ho quantità lavorata su più commesse la ciclo
-        lRigaPrec = NTSCInt(dttNoOrdiniSide.Rows(0)("lce_riga"))
+        rsLAVCENTgridPrec = dttNoOrdiniSide.Select("", "lce_riga, lce_rigaa")
+        lRigaPrec = NTSCInt(rsLAVCENTgridPrec(0)("lce_riga"))
         ' The walk starts from the first row and compares each later row with the one before it,
         ' so the loop starts at index 1.
-        lRigaAprec = NTSCInt(dttNoOrdiniSide.Rows(0)("lce_rigaa"))
-        nQtaEsePrec = NTSCDec(dttNoOrdiniSide.Rows(0)("lce_qtaes"))
+        lRigaAprec = NTSCInt(rsLAVCENTgridPrec(0)("lce_rigaa"))
+        nQtaEsePrec = NTSCDec(rsLAVCENTgridPrec(0)("lce_qtaes"))
         nQtaLavorataRM = NTSCDec(oDR("ec_quant"))
 
         ' Istanzio la riga successiva
