@@ -29,7 +29,7 @@ Partial Public Class CLEVEBOLL
     Dim strTipoRk As String = ""
     Dim strProForma As String = NTSCStr(dttET.Rows(0)("et_proforma"))
     Dim strModelloOri As String = ""
-    Dim bAllole As Boolean = False
+    Dim bAllole As Boolean = bDuplicaAllole
     Dim bCancellatoOSS As Boolean = False
     Dim dttNewConto As New DataTable
     Dim bCambiaCodlingRapp As Boolean = False
@@ -357,7 +357,7 @@ Partial Public Class CLEVEBOLL
                     If dttModello.Rows.Count > 0 Then
                         If NTSCStr(dttModello.Rows(0)("md_sosttpbf")) = "S" Then
                             If NTSCInt(dsShared.Tables("TESTA").Rows(0)("et_conto")) > 0 AndAlso NTSCInt(dttNewConto.Rows(0).Item("an_codtpbf")) > 0 Then
-                                dsShared.Tables("TESTA").Rows(0)("et_tipobf") = NTSCInt(dttTmp.Rows(0).Item("an_codtpbf"))
+                                dsShared.Tables("TESTA").Rows(0)("et_tipobf") = NTSCInt(dttNewConto.Rows(0).Item("an_codtpbf"))
                             Else
                                 ' Writing 0 first guarantees that the final assignment changes the
                                 ' value, even when it already equals nNewTipobf.
@@ -444,10 +444,6 @@ Partial Public Class CLEVEBOLL
 
       ' Duplicazione allole
       If bDuplicaAllole Then
-        If Not DuplicaDocAllole(strNewTipork, nNewAnno, strNewSerie, lNewNumord) Then
-          DuplicaDoc = False
-          Exit Function
-        End If
         If Not DuplicaDocAllole(strNewTipork, nNewAnno, strNewSerie, lNewNumord) Then
           DuplicaDoc = False
           Exit Function
