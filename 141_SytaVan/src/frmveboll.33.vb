@@ -274,8 +274,6 @@ Partial Public Class FRMVEBOLL
               End If
             End With
           Next
-          ' Marks the sign corrections as accepted, so they no longer show as pending row changes.
-          oCleBoll.dttEC.AcceptChanges()
         End If
 
         ' CONAI prices are recalculated only when the price recalculation setting is "S". This
