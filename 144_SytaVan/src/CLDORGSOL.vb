@@ -215,8 +215,8 @@ Public Class CLDORGSOL
             ' DATA CONSEGNA
             strWhereCondition = " WHERE ordlist.codditt = " & CLN__STD.CStrSQL(strDitta) & _
                     " AND ordlist.ol_tipork = " & CLN__STD.CStrSQL(strOrdlistTipork) & _
-                    " AND ordlist.ol_datcons BETWEEN " & CLN__STD.CDataSQL(strDatordini) & " AND " & CLN__STD.CDataSQL(strDatordfin) & _
-                    " AND ordlist.ol_datord BETWEEN " & CLN__STD.CDataSQL(strDatconsini) & " AND " & CLN__STD.CDataSQL(strDatconsfin)
+                    " AND ordlist.ol_datord BETWEEN " & CLN__STD.CDataSQL(strDatordini) & " AND " & CLN__STD.CDataSQL(strDatordfin) & _
+                    " AND ordlist.ol_datcons BETWEEN " & CLN__STD.CDataSQL(strDatconsini) & " AND " & CLN__STD.CDataSQL(strDatconsfin)
 
             If Not strSQLArtico = "" Then
 
