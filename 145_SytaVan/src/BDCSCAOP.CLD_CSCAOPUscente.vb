@@ -96,6 +96,7 @@ Partial Public Class CLDCSCAOP
 					" WHERE cract.codditt = " & CLN__STD.CStrSQL(strDitta) & _
 					"   AND cap_status = 'D'  " & _
 					"  AND ca_dataprev >= " & CLN__STD.CDataSQL(Now) & _
+					"   AND TTCAOP.instid = " & lIITtcaop & _
 					") AS tmp " & _
 					" GROUP BY ap_dataprev " & _
 					" ORDER BY ap_dataprev"
