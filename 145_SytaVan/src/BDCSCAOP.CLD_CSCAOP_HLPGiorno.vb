@@ -110,6 +110,7 @@ Partial Public Class CLDCSCAOP
 						strNomeCampoTesto = "tt_testo" & Right("0" & CLN__STD.NTSCStr(nIndOperai + 1), 2)
 						strNomeCampoColore = "tt_ncol" & Right("0" & CLN__STD.NTSCStr(nIndOperai + 1), 2)
 						bPrimoTesto = True
+						decDur = CLN__STD.NTSCDec(0.5)
 						
 						strSQL = "SELECT " & strNomeCampoTesto & " As Testo" & " FROM TTHLEA" & " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & " AND instid = " & lIITthlea & " AND tt_riga = " & lRiga
 						dsTthlea = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TTHLEA")
