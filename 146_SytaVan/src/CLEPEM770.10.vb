@@ -281,13 +281,13 @@ Partial Public Class CLEPEM770
                 Case 3
                     strPathDest = strPathPDF & "\" & strPathModello.Replace("_mod_p" & nPagina.ToString & ".pdf", "_" & NTSCStr(dtrT.Item("cu_idelab")) & "_p3_" & NTSCStr(dtrT.Item("cu_riga")) & ".pdf")
                 Case 7
-                    strPathDest = strPathPDF & "\" & strPathModello.Replace("_mod_p" & nPagina.ToString & ".pdf", "_" & NTSCStr(dtrT.Item("cu_idelab")) & "_p7_" & NTSCStr(dtrT.Item("cu_dprogr")) & "_" & NTSCStr(dtrT.Item("cu_riga")) & ".pdf")
+                    strPathDest = strPathPDF & "\" & strPathModello.Replace("a.pdf", ".pdf").Replace("_mod_p" & nPagina.ToString & ".pdf", "_" & NTSCStr(dtrT.Item("cu_idelab")) & "_p7_" & NTSCStr(dtrT.Item("cu_dprogr")) & "_" & NTSCStr(dtrT.Item("cu_riga")) & ".pdf")
             End Select
 
 
-            ' From here on the template is chosen by the current calendar year, not by cu_anno.
-            ' The earlier value only served to build the destination name.
-            strPathModello = oApp.RptDir & "\CU_" & NTSCDate(Now.ToShortDateString).Year.ToString & "_mod_p" & nPagina.ToString & ".pdf"
+            ' From here on the template is chosen by cu_anno and by the page variant.
+            ' The same name also served to build the destination name.
+            strPathModello = oApp.RptDir & "\" & strPathModello
 
             ' The file must not exist beforehand, because it is written with FileMode.CreateNew,
             ' which fails on an existing file.
@@ -302,7 +302,7 @@ Partial Public Class CLEPEM770
 
 
             fileRead = New FileStream(strPathModello, FileMode.Open, FileAccess.Read)
-            ReDim nBuff(fileRead.Length)
+            ReDim nBuff(fileRead.Length - 1)
             fileRead.Read(nBuff, 0, fileRead.Length)
             fileRead.Close()
 
