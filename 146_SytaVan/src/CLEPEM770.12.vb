@@ -175,10 +175,11 @@ Partial Public Class CLEPEM770
                 lCountLog = 0
                 bFileAperto = True
             Else
-                ' STOP leaves bFileAperto unchanged.
+                ' STOP closes the log: bFileAperto is False again.
                 If strMsg = "STOP" Then
                     oStreamOut = New StreamWriter(strNomeFileLOG, True)
                     oStreamOut.WriteLine("--------------------------------------------------------------------")
+                    bFileAperto = False
                 Else
                     ' Non-START calls append to strNomeFileLOG, so a START must have set the path
                     ' first.
@@ -195,9 +196,9 @@ Partial Public Class CLEPEM770
                         oStreamOut.WriteLine(strMsg)
                     End If
 
-                    ' After any ordinary message the flag is False again. The next ApriFileDiLog
-                    ' call therefore rewrites the log from scratch.
-                    bFileAperto = False
+                    ' After any ordinary message the flag stays True. The next ApriFileDiLog
+                    ' call therefore keeps appending to the current log.
+                    bFileAperto = True
 
                 End If
             End If

@@ -22,6 +22,7 @@ Partial Public Class CLEPEM770
         Dim DtRighe As New DataTable
         Try
             bBloccante = False
+            bFileAperto = False
             ' This check runs first and ends the whole test on a hit. No later check runs, so a
             ' batch with several kinds of error shows only this one until it is corrected. The
             ' rows listed below are read from DtRighe as this call leaves it.
