@@ -130,7 +130,7 @@ Partial Public Class CLEPEM770
 
                 ' Merges payee rows that stand for the same person. Rows are sorted by datfin, and
                 ' only neighbours in that order are compared. A pair matches when both have the
-                ' same codfis, or when the later row has a codfis and the earlier one has neither
+                ' same non-blank codfis, or when the later row has a codfis and the earlier one has neither
                 ' codfis nor pariva. The earlier row is deleted and the later one takes over its
                 ' datini, so the survivor covers both periods. Example: datini 01/01 to datfin
                 ' 31/03 plus 01/04 to 31/12 with the same codfis gives one row from 01/01 to
@@ -139,7 +139,7 @@ Partial Public Class CLEPEM770
                     oRelatedDataRow = RsPercip.Select("", "datfin ASC")
 
                     For nCta = 1 To oRelatedDataRow.Length - 1
-                        If (NTSCStr(oRelatedDataRow(nCta).Item("codfis")) = NTSCStr(oRelatedDataRow(nCta - 1).Item("codfis"))) Or (NTSCStr(oRelatedDataRow(nCta).Item("codfis")).Trim() <> "" And NTSCStr(oRelatedDataRow(nCta - 1).Item("codfis")).Trim() = "" And NTSCStr(oRelatedDataRow(nCta - 1).Item("pariva")).Trim() = "") Then
+                        If (NTSCStr(oRelatedDataRow(nCta).Item("codfis")) = NTSCStr(oRelatedDataRow(nCta - 1).Item("codfis")) And NTSCStr(oRelatedDataRow(nCta).Item("codfis")).Trim() <> "") Or (NTSCStr(oRelatedDataRow(nCta).Item("codfis")).Trim() <> "" And NTSCStr(oRelatedDataRow(nCta - 1).Item("codfis")).Trim() = "" And NTSCStr(oRelatedDataRow(nCta - 1).Item("pariva")).Trim() = "") Then
 
                             oRelatedDataRow(nCta).Item("datini") = oRelatedDataRow(nCta - 1).Item("datini")
 
