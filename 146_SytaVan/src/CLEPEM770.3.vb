@@ -346,7 +346,7 @@ Partial Public Class CLEPEM770
         Exit Sub
       End If
 
-      If NTSCDec(e.ProposedValue) < 0 Or NTSCDec(e.ProposedValue) > 999999999999999999D Then
+      If NTSCDec(e.ProposedValue) < 0 Or NTSCDec(e.ProposedValue) > 99999999999999999D Then
         e.ProposedValue = e.Row.Item(e.Column.ColumnName)
         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130675315686175787, "Attenzione!" & vbCrLf & "Il Protocollo di Invio deve essere compreso fra 0 e 99999999999999999.")))
         Exit Sub
