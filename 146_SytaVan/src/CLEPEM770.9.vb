@@ -432,8 +432,9 @@ Partial Public Class CLEPEM770
                                 NTSCDec(rsRR("cu_hindenesritenute")) = 0 And _
                                 NTSCDec(rsRR("cu_haltreindennsomme")) = 0 And _
                                 NTSCDec(rsRR("cu_haltreindennritenute")) = 0 Then
-                                ' This rule only logs the message. It never sets bBloccante, so on
-                                ' its own it cannot stop generation.
+                                ' This rule logs the message and sets bBloccante, so on its own it
+                                ' stops generation.
+                                bBloccante = True
                                 msgErr = oApp.Tr(Me, 130982076059589065, _
                                                   "Progressivo N°|" + NTSCStr(rsRR("cu_dprogr")) + "|, Il:" + vbNewLine + _
                                                   " . 'Codice Fiscale sezione indennità di esproprio'" + vbNewLine + _
