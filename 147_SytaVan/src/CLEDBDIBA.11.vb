@@ -28,7 +28,7 @@ Partial Public Class CLEDBDIBA
             Else
                 strCodpadre = UCase(Left$(EstraiDaNome(EstraiDaKey(strNodoPadreKey, 0, True), 3) & "".PadLeft(CLN__STD.CodartMaxLen, " "c), CLN__STD.CodartMaxLen))
             End If
-            If Left(strCodpadre, 1) = "!" Then strCodpadre = Mid$(strCodpadre, 1) & " "
+            If Left(strCodpadre, 1) = "!" Then strCodpadre = Mid$(strCodpadre, 2) & " "
 
             ' A leading "!" on name field 1 is dropped before the BOM code is resolved. TrovaCoddb
             ' then maps it to the code passed to the data layer.
