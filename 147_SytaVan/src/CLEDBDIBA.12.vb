@@ -196,7 +196,7 @@ Partial Public Class CLEDBDIBA
         Try
 
             'TENTA INSERIMENTO RIGA
-            RigheInserisciCicli(stredCoddb, strDd_riga, 0)
+            If Not RigheInserisciCicli(stredCoddb, strDd_riga, 0) Then Return False
 
             'CODICE COMPLETATO CON SUCCESSO SE NON HO TROVATO ALCUN ERRORE NELLA ELABORAZIONE
             Return True
