@@ -205,25 +205,28 @@ Partial Public Class CLEDBDIBA
         End Try
     End Function
     ''' <summary>
-    ''' Any exception gives False with no message, so a lookup failure looks the same as an invalid
-    ''' article.
+    ''' Any exception raises the error message and gives False.
     ''' </summary>
     Public Overridable Function ControllaArticolo(ByVal strCodart As String) As Boolean
         Try
             Return oCldDiba.ControllaArticolo(strDittaCorrente, _
                                                strCodart)
         Catch ex As Exception
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError)))
             Return False
         End Try
     End Function
     ''' <summary>
-    ''' As in ControllaArticolo, an exception gives False and no message is raised.
+    ''' As in ControllaArticolo, an exception raises the error message and gives False.
     ''' </summary>
     Public Overridable Function DaFogliaARamo(ByVal strCoddb As String) As Boolean
         Try
             Return oCldDiba.DaFogliaARamo(strDittaCorrente, _
                                            strCoddb)
         Catch ex As Exception
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError)))
             Return False
         End Try
     End Function
@@ -413,12 +416,14 @@ Partial Public Class CLEDBDIBA
     Public Overridable Function DbnoRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
             ' nRow indexes the rows matching strFilter, not the whole table; an index out of range
-            ' gives False and no message.
+            ' raises the error message and gives False.
             dsDbnoShared.Tables("DBNOTE").Select(strFilter)(nRow).RejectChanges()
             ' The flag is cleared for the whole table even though only one row is rolled back.
             bDbnoHasChanges = False
             Return True
         Catch ex As Exception
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError)))
             Return False
         End Try
     End Function
