@@ -252,12 +252,13 @@ Partial Public Class CLEDBDIBA
 
             ' The filter matches on all five key columns, so a difference in any one of them keeps
             ' a row from counting as a duplicate.
+            For i = 0 To dr.Length - 1
             drTmp = dsChmoShared.Tables("MOVDICHI").Select( _
-            "codditt = " & CStrSQL(dr(0).Item("codditt").ToString) & _
-            " AND mdc_coddb = " & CStrSQL(dr(0).Item("mdc_coddb").ToString) & _
-            " AND mdc_riga = " & NTSCInt(dr(0).Item("mdc_riga").ToString) & _
-            " AND mdc_codchia = " & CStrSQL(dr(0).Item("mdc_codchia").ToString) & _
-            " AND mdc_valchia = " & CStrSQL(dr(0).Item("mdc_valchia").ToString))
+            "codditt = " & CStrSQL(dr(i).Item("codditt").ToString) & _
+            " AND mdc_coddb = " & CStrSQL(dr(i).Item("mdc_coddb").ToString) & _
+            " AND mdc_riga = " & NTSCInt(dr(i).Item("mdc_riga").ToString) & _
+            " AND mdc_codchia = " & CStrSQL(dr(i).Item("mdc_codchia").ToString) & _
+            " AND mdc_valchia = " & CStrSQL(dr(i).Item("mdc_valchia").ToString))
 
 
             ' The row being checked matches its own filter, so the count is at least one. Two or
@@ -266,6 +267,7 @@ Partial Public Class CLEDBDIBA
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128868666744653343, "Esiste gia una riga con le stesse caratteristiche")))
                 Return False
             End If
+            Next i
 
             Return True
 
@@ -461,7 +463,12 @@ Partial Public Class CLEDBDIBA
                 '
                 If NTSCStr(e.ProposedValue) <> NTSCStr(e.Row(e.Column.ColumnName)) Then
                     '
-                    e.Row.Item("mdc_valchia") = ""
+                    RemoveHandler e.Row.Table.ColumnChanging, AddressOf ChmoBeforeColUpdate
+                    Try
+                        e.Row.Item("mdc_valchia") = ""
+                    Finally
+                        AddHandler e.Row.Table.ColumnChanging, AddressOf ChmoBeforeColUpdate
+                    End Try
                     ' The value and its description belong to the old key, so both are cleared
                     ' when the key code changes.
                     e.Row.Item("xx_valchia") = ""
@@ -632,7 +639,7 @@ Partial Public Class CLEDBDIBA
             End If
 
             '
-            If strActLog = "-1" Then
+            If ChcistrActLog = "-1" Then
                 strActLogProg = "BSDBDIBA"
                 strActLogNomOggLog = "ciclichi"
                 strActLogDesLog = oApp.Tr(Me, 129132337889762047, "Chiavi di percorso fasi di lavorazioni")
