@@ -62,8 +62,6 @@ Partial Public Class CLEDBDIBA
 
             End If
 
-            bCommitta = True
-
 STD:
 
             If Not bDelete Then
@@ -281,9 +279,9 @@ STD:
             End If
 
             If Left(TextCOD, 1) = "!" Then      'Gestione di codici < del nodo radice
-                ' Mid from position 1 keeps the whole code, so this only appends a space, making
-                ' it CodartMaxLen + 1 long.
-                TextCOD = Mid(TextCOD, 1) + " "
+                ' Mid from position 2 drops the marker, and the appended space keeps it
+                ' CodartMaxLen long.
+                TextCOD = Mid(TextCOD, 2) + " "
             End If
 
             strGesvar = TrovaGesvar(TextLIV)
