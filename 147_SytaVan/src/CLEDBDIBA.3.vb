@@ -18,6 +18,7 @@ Partial Public Class CLEDBDIBA
   Public Overridable Function MovdisTestPreSalva() As Boolean
 
     Dim bRes As Boolean
+    Dim bResPadre As Boolean
 
     'Legge e attiva dipendenze gerarchiche dei semilavorati...
     Dim dtartico As New DataTable
@@ -42,6 +43,7 @@ Partial Public Class CLEDBDIBA
         End If
         If CLN__STD.NTSCInt(dtartico.Rows(0)("ar_codtagl")) <> 0 Then tagliapadre = CLN__STD.NTSCInt(dtartico.Rows(0)("ar_codtagl"))
       End If
+      bResPadre = bRes
 
 
       Dim RowMovdis As DataRow()
@@ -65,7 +67,7 @@ Partial Public Class CLEDBDIBA
           Return False
         End If
 
-        If (bRes) Then
+        If (bResPadre) Then
           If CLN__STD.NTSCInt(RowMovdis(i)("md_faseiniz")) = 0 Then
             ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128789034407078848, "Codice distinta base gestito a fasi." & vbCrLf & "Fase iniziale obbligatoria.")))
             Return False
@@ -114,7 +116,7 @@ Partial Public Class CLEDBDIBA
             Return False
           End If
 
-          If Not (oCldDiba.ValCodiceDb(CLN__STD.NTSCStr(RowMovdis(i)("md_faseiniz")), strDittaCorrente, "ARTFASI", "N", "", dtartico, strDibaCoddb, "", "")) Then
+          If Not (oCldDiba.ValCodiceDb(CLN__STD.NTSCStr(RowMovdis(i)("md_fasefigli")), strDittaCorrente, "ARTFASI", "N", "", dtartico, CLN__STD.NTSCStr(RowMovdis(i)("md_codfigli")), "", "")) Then
             ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128789040517770174, "Fase inesistente per il codice articolo componente indicato.")))
             Return False
           End If
@@ -266,20 +268,6 @@ Partial Public Class CLEDBDIBA
 
           End Select
 
-          ' Colour pairings are removed for every link type except D, E and G. This call is made
-          ' while checking, so it has already run even if a later row makes the method return
-          ' False.
-          If Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "D" And Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "E" And Not _
-             CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "G" Then
-            oCldDiba.DeleteMovdistc(strDittaCorrente, strDibaCoddb, CLN__STD.NTSCStr(RowMovdis(i)("md_riga")))
-          End If
-
-          ' Size pairings are removed for every link type except C and G, also before the
-          ' remaining rows are checked.
-          If Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "C" And Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "G" Then
-            oCldDiba.DeleteMovdistt(strDittaCorrente, strDibaCoddb, CLN__STD.NTSCStr(RowMovdis(i)("md_riga")))
-          End If
-
           If CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "F" Or CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "E" Or CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "C" Or _
              CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "G" Then
 
@@ -393,6 +381,22 @@ Partial Public Class CLEDBDIBA
         RowMovdis(i)("md_opnome") = oApp.User.Nome
 
       Next
+
+      If tagliapadre <> 0 Then
+        For i = 0 To RowMovdis.Length - 1
+          ' Colour pairings are removed for every link type except D, E and G. This runs only
+          ' after every row has passed its checks.
+          If Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "D" And Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "E" And Not _
+             CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "G" Then
+            oCldDiba.DeleteMovdistc(strDittaCorrente, strDibaCoddb, CLN__STD.NTSCStr(RowMovdis(i)("md_riga")))
+          End If
+
+          ' Size pairings are removed for every link type except C and G.
+          If Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "C" And Not CLN__STD.NTSCStr(RowMovdis(i)("md_tctipo")) = "G" Then
+            oCldDiba.DeleteMovdistt(strDittaCorrente, strDibaCoddb, CLN__STD.NTSCStr(RowMovdis(i)("md_riga")))
+          End If
+        Next
+      End If
 
       Return True
 
