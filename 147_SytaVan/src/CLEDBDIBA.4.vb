@@ -13,8 +13,7 @@ Partial Public Class CLEDBDIBA
     Public Overridable Function MovdisBeforeDelete(ByVal dtrTmp As DataRow) As Boolean
         Try
             ' Same check with no table passed.
-            MovdisBeforeDelete(dtrTmp, Nothing)
-            Return True
+            Return MovdisBeforeDelete(dtrTmp, Nothing)
         Catch ex As Exception
             ' If the error is not rethrown, it is reported through an event and the function
             ' returns False.
@@ -83,7 +82,8 @@ Partial Public Class CLEDBDIBA
             Return True
 
         Catch ex As Exception
-
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError)))
         End Try
     End Function
 
