@@ -129,6 +129,7 @@ Partial Public Class CLEDBDIBA
             ' The unit is refused when no article code has been entered, because the conversion
             ' depends on the article.
             If Trim(NTSCStr(e.Row.Item("md_codfigli"))) = "" Then
+                e.ProposedValue = e.Row.Item(e.Column.ColumnName)
                 ThrowRemoteEvent(New NTSEventArgs(, oApp.Tr(Me, 128789241921126708, "Indicare il Codice Articolo prima di inserire l'unità di misura.")))
                 Exit Sub
             End If
@@ -197,6 +198,7 @@ Partial Public Class CLEDBDIBA
                         ' recompute md_quantump from the zero being written here.
                         bNonRicalcolare = True
                         e.Row.Item("md_quant") = 0
+                        bNonRicalcolare = False
                         Exit Sub
                     Else
                         ' Raised before writing md_quant so the md_quant handler leaves untouched
