@@ -134,6 +134,7 @@ Partial Public Class CLEDBDIBA
 
         Dim dttArticolo As New DataTable
         Dim strCodFase As String = ""
+        Dim bFiglioTrovato As Boolean = False
         Try
             'codice db_codice figlio
             'Se esiste metto la gesfasi di dibacoddb come predefinita
@@ -156,8 +157,9 @@ Partial Public Class CLEDBDIBA
 
             ' dttArticolo is refilled here with the child article, replacing the parent row read
             ' above.
-            If oCldDiba.ValCodiceDb(e.ProposedValue.ToString(), strDittaCorrente, _
-                                        "ARTICO", "S", , dttArticolo) Then
+            bFiglioTrovato = oCldDiba.ValCodiceDb(e.ProposedValue.ToString(), strDittaCorrente, _
+                                        "ARTICO", "S", , dttArticolo)
+            If bFiglioTrovato Then
 
                 ' This branch is empty on purpose. For a child with no unit of measure, the unit
                 ' and phase are left untouched unless the code is "D" or "M".
@@ -187,7 +189,7 @@ Partial Public Class CLEDBDIBA
                 End If
             End If
 
-            If bVisualizzaNoteArticoloFiglio Then
+            If bVisualizzaNoteArticoloFiglio AndAlso bFiglioTrovato Then
                 If Not NTSCStr(dttArticolo.Rows(0).Item("ar_note")) = "" Then
                     ' The note text travels in the event name after the "NOTEARTIC:" prefix, with
                     ' an empty message. Nothing is raised when the note is blank.
