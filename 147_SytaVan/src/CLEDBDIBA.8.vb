@@ -155,8 +155,7 @@ Partial Public Class CLEDBDIBA
     Public Overridable Function CicliBeforeDelete(ByVal dtrTmp As DataRow) As Boolean
         Try
             ' The single-argument overload passes no table to the full check.
-            Call CicliBeforeDelete(dtrTmp, Nothing)
-            Return True
+            Return CicliBeforeDelete(dtrTmp, Nothing)
         Catch exErr As Exception
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(exErr, Me, "", oApp.InfoError, "", False))
