@@ -538,7 +538,7 @@ Partial Class FRMVEPNSX
         '
         'edDatini
         '
-        Me.edDatini.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDatini.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDatini.EditValue = ""
         Me.edDatini.Location = New System.Drawing.Point(182, 128)
         Me.edDatini.Name = "edDatini"
