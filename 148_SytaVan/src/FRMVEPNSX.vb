@@ -293,9 +293,9 @@ Partial Public Class FRMVEPNSX
     End Sub
     Public Overridable Sub edDatreg_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edDatreg.Validated
         Try
-            ' This recomputes only when the registration text still equals its old value and
+            ' This recomputes only when the registration text differs from its old value and
             ' reversal entries are requested.
-            If edDatreg.Text = edDatreg.OldEditValue.ToString And ckStorno.Checked = True Then
+            If edDatreg.Text <> edDatreg.OldEditValue.ToString And ckStorno.Checked = True Then
                 ' The reversal date is the registration date plus one day. A posting on 31/12
                 ' therefore gives a reversal on 01/01 of the next year, and LeggiTabesco must find
                 ' an exercise containing that date.
