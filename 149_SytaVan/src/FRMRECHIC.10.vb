@@ -272,14 +272,15 @@ Partial Public Class FRMRECHIC
     Public Overridable Sub ColoraRigaEAllinea(ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs, ByVal oColor As Brush)
         Try
             Dim rctPaint As Rectangle = e.Bounds
-            Dim f As New StringFormat
+            Using f As New StringFormat, fntBold As New Font(ed1c.Font, FontStyle.Bold)
 
             f.Alignment = StringAlignment.Far
             f.LineAlignment = StringAlignment.Center
 
             ' Trimming one pixel keeps right-aligned text off the cell border.
             rctPaint.Width -= 1
-            e.Appearance.DrawString(e.Cache, e.DisplayText, rctPaint, New Font(ed1c.Font, FontStyle.Bold), oColor, f)
+            e.Appearance.DrawString(e.Cache, e.DisplayText, rctPaint, fntBold, oColor, f)
+            End Using
             ' Without Handled the grid would paint its default text over this drawing.
             e.Handled = True
         Catch ex As Exception
@@ -316,11 +317,12 @@ Partial Public Class FRMRECHIC
                         e.Appearance.DrawString(e.Cache, e.DisplayText, myRect)
                         e.Handled = True
                     Else
-                        Dim f As New StringFormat
+                        Using f As New StringFormat, fntBold As New Font(ed1c.Font, FontStyle.Bold)
                         f.Alignment = StringAlignment.Far
                         f.LineAlignment = StringAlignment.Center
                         myRect.Width -= 1
-                        e.Appearance.DrawString(e.Cache, e.DisplayText, myRect, New Font(ed1c.Font, FontStyle.Bold), Brushes.Crimson, f)
+                        e.Appearance.DrawString(e.Cache, e.DisplayText, myRect, fntBold, Brushes.Crimson, f)
+                        End Using
                         e.Handled = True
                     End If
                 End If
@@ -334,11 +336,12 @@ Partial Public Class FRMRECHIC
                         e.Appearance.DrawString(e.Cache, e.DisplayText, myRect)
                         e.Handled = True
                     Else
-                        Dim f As New StringFormat
+                        Using f As New StringFormat, fntBold As New Font(ed1c.Font, FontStyle.Bold)
                         f.Alignment = StringAlignment.Far
                         f.LineAlignment = StringAlignment.Center
                         myRect.Width -= 1
-                        e.Appearance.DrawString(e.Cache, e.DisplayText, myRect, New Font(ed1c.Font, FontStyle.Bold), Brushes.LimeGreen, f)
+                        e.Appearance.DrawString(e.Cache, e.DisplayText, myRect, fntBold, Brushes.LimeGreen, f)
+                        End Using
                         e.Handled = True
                     End If
                 End If
