@@ -74,7 +74,9 @@ Partial Public Class FRMRECHIC
                         Case Else
                             Exit Sub
                     End Select
-                    e.Appearance.DrawString(e.Cache, e.DisplayText, bounds, New Font(ed1c.Font, FontStyle.Bold), br, sFormat)
+                    Using fntBold As New Font(ed1c.Font, FontStyle.Bold)
+                        e.Appearance.DrawString(e.Cache, e.DisplayText, bounds, fntBold, br, sFormat)
+                    End Using
                     e.Handled = True
 
                 ' Beige marks the sco columns and BlanchedAlmond the doc columns so the two groups
@@ -119,8 +121,10 @@ Partial Public Class FRMRECHIC
                             sFormat.Alignment = StringAlignment.Far
                             sFormat.LineAlignment = StringAlignment.Center
                             bounds.Width -= 1
-                            e.Appearance.DrawString(e.Cache, e.DisplayText, bounds, _
-                                                  New Font(ed1c.Font, FontStyle.Bold), Brushes.Crimson, sFormat)
+                            Using fntBold As New Font(ed1c.Font, FontStyle.Bold)
+                                e.Appearance.DrawString(e.Cache, e.DisplayText, bounds, _
+                                                      fntBold, Brushes.Crimson, sFormat)
+                            End Using
                             e.Handled = True
                         End If
                     End If
@@ -137,8 +141,10 @@ Partial Public Class FRMRECHIC
                             sFormat.Alignment = StringAlignment.Far
                             sFormat.LineAlignment = StringAlignment.Center
                             bounds.Width -= 1
-                            e.Appearance.DrawString(e.Cache, e.DisplayText, bounds, _
-                                                  New Font(ed1c.Font, FontStyle.Bold), Brushes.LimeGreen, sFormat)
+                            Using fntBold As New Font(ed1c.Font, FontStyle.Bold)
+                                e.Appearance.DrawString(e.Cache, e.DisplayText, bounds, _
+                                                      fntBold, Brushes.LimeGreen, sFormat)
+                            End Using
                             e.Handled = True
                         End If
                     End If
