@@ -37,12 +37,22 @@ Partial Public Class FRMRECHIC
 
 				' inizializzo il totale
 				nTot = 0
+				Dim nColori As Integer = 0
+				Dim nPos As Integer = 0
+				For i = 0 To dttChic.Columns.Count - 1
+					If dttChic.Columns(i).ColumnName.StartsWith("backcolor_") Then nColori = nColori + 1
+				Next i
 				' calcolo il totale delle colonne del dettaglio
-				For i = 8 To dttChic.Columns.Count - 4
-					' Columns are summed by position, from index 8 up to the fourth-last column.
-					' Adding, removing or reordering any column in dttChic changes what goes into
-					' cd_totale.
-					nTot = nTot + NTSCDec(dttChic.Rows(oCleChic.nRigaPrelChius).item(i))
+				For i = 0 To dttChic.Columns.Count - 1
+					' Colour columns are skipped; the other columns are summed by position, from
+					' index 8 up to the fourth-last of them. Adding, removing or reordering any
+					' other column in dttChic changes what goes into cd_totale.
+					If Not dttChic.Columns(i).ColumnName.StartsWith("backcolor_") Then
+						If nPos >= 8 AndAlso nPos <= dttChic.Columns.Count - nColori - 4 Then
+							nTot = nTot + NTSCDec(dttChic.Rows(oCleChic.nRigaPrelChius).item(i))
+						End If
+						nPos = nPos + 1
+					End If
 				Next i
 
 				If nTot = 0 Then
