@@ -55,7 +55,7 @@ Partial Public Class FRMRECHIC
             ed5c.NTSSetParam(oMenu, oApp.Tr(Me, 129476905020806851, "5 centesimi"), "0", 4, 0, 9999)
             ed2c.NTSSetParam(oMenu, oApp.Tr(Me, 129476905020963108, "2 centesimi"), "0", 4, 0, 9999)
             ed1c.NTSSetParam(oMenu, oApp.Tr(Me, 129476905021119365, "1 centesimo"), "0", 4, 0, 9999)
-            ed10e.NTSSetParam(oMenu, oApp.Tr(Me, 129476905021275622, "10 centesimi"), "0", 4, 0, 9999)
+            ed10e.NTSSetParam(oMenu, oApp.Tr(Me, 129476905021275622, "10 euro"), "0", 4, 0, 9999)
             ed5e.NTSSetParam(oMenu, oApp.Tr(Me, 129476905021431879, "5 euro"), "0", 4, 0, 9999)
             ' The calculator fields get only a caption and 0, unlike the counters above.
             edCalcoliPrec.NTSSetParam(oMenu, oApp.Tr(Me, 129476905022525678, "Calcoli precedenti"), 0)
