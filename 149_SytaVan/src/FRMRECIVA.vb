@@ -178,8 +178,10 @@ Partial Public Class FRMRECIVA
                 Case "ci_codiva", "xx_desiva"
                     ' Fonts come from cmdEsci, so cell text follows the user's font family at the
                     ' button's size.
-                    e.Appearance.DrawString(e.Cache, e.DisplayText, rect, New Font(cmdEsci.Font, FontStyle.Bold), _
-                                            System.Drawing.Brushes.Black, sf)
+                    Using boldFont As New Font(cmdEsci.Font, FontStyle.Bold)
+                        e.Appearance.DrawString(e.Cache, e.DisplayText, rect, boldFont, _
+                                                System.Drawing.Brushes.Black, sf)
+                    End Using
                     ' Handled stops the grid's default drawing, so these cells show only what is
                     ' painted here.
                     e.Handled = True
@@ -201,6 +203,8 @@ Partial Public Class FRMRECIVA
 
         Catch ex As Exception
             Dim strRerrore As String = CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
+        Finally
+            sf.Dispose()
         End Try
     End Sub
 End Class
