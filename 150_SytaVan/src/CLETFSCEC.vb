@@ -1774,7 +1774,7 @@ Public Class CLETFSCEC
             Next
 
             ' Saves the whole shared set, including any other pending edits in it.
-            Me.Salva(False)
+            If Not Me.Salva(False) Then Return False
 
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError))
@@ -1858,7 +1858,9 @@ Public Class CLETFSCEC
         Try
             ' CType(Nothing, Integer) is 0, so no payment code is looked up and sc_codpaga is
             ' stored as 0.
-            SalvaScadenzeConCodpaga(dttScad, iIdRiga, strSegno, iConto, iCodstpg, CType(Nothing, Integer))
+            If Not SalvaScadenzeConCodpaga(dttScad, iIdRiga, strSegno, iConto, iCodstpg, CType(Nothing, Integer)) Then
+                Return False
+            End If
         Catch Err As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(Err, Me, "", oApp.InfoError))
             ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError)))
