@@ -40,7 +40,7 @@ Partial Public Class FRMCPIMCO
     End Sub
 
     ''' <summary>
-    ''' Returns True when the helper returns anything but Yes, or when BeforeRowUpdate leaves Allow
+    ''' Returns True when the helper returns anything but Yes or Cancel, or when BeforeRowUpdate leaves Allow
     ''' set. An exception ends the function with the Boolean default False, so callers treat it as a
     ''' failed save.
     ''' </summary>
@@ -57,6 +57,8 @@ Partial Public Class FRMCPIMCO
             Select Case eRet
                 Case Windows.Forms.DialogResult.Abort
 
+                Case Windows.Forms.DialogResult.Cancel
+                    Return False
                 Case Windows.Forms.DialogResult.Yes
                     Me.grvImco_SOLNONEXBeforeRowUpdate(Me, e)
                     If e.Allow = False Then
