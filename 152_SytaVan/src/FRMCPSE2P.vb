@@ -216,16 +216,13 @@ Partial Public Class FRMCPSE2P
                     Exit Sub
                 End If
                 ' A new configurator copied from an existing one keeps the source settings; only
-                ' the update stamp and operator are reset, plus the two copy options.
+                ' the update stamp and operator are reset.
                 If oCleSe2p.bSe2pDuplica Then
                     oCleSe2p.strSe2pCodconf = edConfiguratore.Text
                     oCleSe2p.strSe2pDescr = NTSCStr(dttTmp.Rows(0).Item("ar_descr"))
 
                     oCleSe2p.strSe2pUltagg = ""
                     oCleSe2p.strSe2pOpnome = " "
-
-                    oCleSe2p.bSe2pDuplicaListini = ckListini.Checked
-                    oCleSe2p.bSe2pDuplicaDescrLingua = ckLingua.Checked
 
                 Else
                     oCleSe2p.strSe2pCodconf = edConfiguratore.Text
@@ -258,6 +255,11 @@ Partial Public Class FRMCPSE2P
 
                 oCleSe2p.strSe2pCodconf = edConfiguratore.Text
                 oCleSe2p.strSe2pDescr = NTSCStr(dttTmp.Rows(0).Item("ar_descr"))
+                ' The copy options are shown and chosen with the configurator to duplicate.
+                If oCleSe2p.bSe2pDuplica Then
+                    oCleSe2p.bSe2pDuplicaListini = ckListini.Checked
+                    oCleSe2p.bSe2pDuplicaDescrLingua = ckLingua.Checked
+                End If
 
                 ' Opening copies the stored configurator settings and the formula descriptions
                 ' from dttTmp2.
