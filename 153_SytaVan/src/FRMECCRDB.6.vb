@@ -78,6 +78,8 @@ Partial Public Class FRMECCRDB
         Catch Err As Exception
             ' Handled is not set on failure, so the grid draws the cell its default way.
             Dim ErrTitle As String = GestError(Err, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If fntFin IsNot Nothing Then fntFin.Dispose()
         End Try
 
     End Sub
