@@ -121,6 +121,8 @@ Partial Public Class FRMECCRDB
 
             End If
 
+            Return ret
+
         Catch ex As Exception
             CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
         Finally
@@ -370,7 +372,7 @@ Partial Public Class FRMECCRDB
                                      ";Trusted_Connection=Yes;LANGUAGE=us_english;APP=Business"
             Else
                 StringaConnessione = "Server=" & edServerIstanza.Text & ";Database=" & strDatabasename & _
-                                     ";UID=" & edLogin.Text & ";pwd=" & edPassword.Text & _
+                                     ";UID=" & QuotaValoreConnessione(edLogin.Text) & ";pwd=" & QuotaValoreConnessione(edPassword.Text) & _
                                      ";LANGUAGE=us_english;APP=Business"
             End If
 
@@ -379,6 +381,11 @@ Partial Public Class FRMECCRDB
         Catch ex As Exception
             CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
         End Try
+    End Function
+    '------------------------------------------------------------------------------------------------------------------
+    Private Function QuotaValoreConnessione(ByVal strValore As String) As String
+        If strValore.IndexOfAny(New Char() {";"c, "="c, """"c, "'"c}) < 0 Then Return strValore
+        Return """" & strValore.Replace("""", """""") & """"
     End Function
     '------------------------------------------------------------------------------------------------------------------
     Public Overridable Function TestPreCrea() As Boolean
