@@ -906,7 +906,7 @@ Public Class CLDCXRIBA
             ' pbr_codtcdc, and otherwise stays -1. Group, type, year and revision are
             ' constants taken from the parameters, and an empty strCoddica is written as a
             ' single space.
-            strSQL = "SELECT year(pa2_datini), month(pa2_datini), sum(" & strImporto & ") as xx_importo, -1 as pb_riga, -1 as pb_codtcdc, " & _
+            strSQL = "SELECT year(pac_datini), month(pac_datini), sum(" & strImporto & ") as xx_importo, -1 as pb_riga, -1 as pb_codtcdc, " & _
                     IIf(strDitta <> "", " busvw_priana2.codditt, ", " '' as codditt, ").ToString & _
                     IIf(strTiporkDest = "E", "pa2_codcena, ", "0 as pa2_codcena, ").ToString & _
                     IIf(strTiporkDest = "L", "pa2_codcfam, ", "' ' as pa2_codcfam, ").ToString & _
@@ -982,7 +982,7 @@ Public Class CLDCXRIBA
             ' pa2_conto and tb_azcodpcca are grouped here so that the copy loop can match link
             ' rows per account. The second grouping leaves them out, so they are summed away
             ' there.
-            strSQL &= " GROUP BY pa2_conto, tb_azcodpcca, year(pa2_datini), month(pa2_datini) " & _
+            strSQL &= " GROUP BY pa2_conto, tb_azcodpcca, year(pac_datini), month(pac_datini) " & _
                       IIf(strDitta <> "", ", busvw_priana2.codditt", "").ToString & _
                       IIf(strTiporkDest = "E", ", pa2_codcena ", "").ToString & _
                       IIf(strTiporkDest = "L", ", pa2_codcfam ", "").ToString & _
