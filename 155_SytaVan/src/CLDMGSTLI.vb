@@ -2497,7 +2497,7 @@ Public Class CLDMGSTLI
                      " tabtpro1.tb_destpro AS xx_descpromo, tabtpro2.tb_destpro AS xx_descpromo_2, " &
                      " tabtpro3.tb_destpro AS xx_descpromo_3, tabtpro4.tb_destpro AS xx_descpromo_4, " &
                      " tabtpro5.tb_destpro AS xx_descpromo1, tabtpro6.tb_destpro AS xx_descpromo2, " &
-                     " tabtpro7.tb_destpro AS xx_descpromo4, tabtpro8.tb_destpro AS xx_descpromo3, " &
+                     " tabtpro7.tb_destpro AS xx_descpromo3, tabtpro8.tb_destpro AS xx_descpromo4, " &
                      " tabtpro9.tb_destpro AS xx_descpromo5, " &
                      " tabcscl.tb_descscl AS xx_clscan, tabcsar.tb_descsar AS xx_clscar, " &
                      " 'N' AS xx_sync1, 'N' AS xx_sync2, 'N' AS xx_sync3, 'N' AS xx_sync4, 'N' AS xx_sync5, " &
