@@ -225,34 +225,31 @@ Public Class CLEMGANLO
         Try
             If Not bDelete Then
                 If Not TestPreSalva() Then Return False
-            Else
-                ' Deleted rows only expose DataRowVersion.Original; reading their current values
-                ' raises DeletedRowInaccessibleException. The quality values of every deleted lot
-                ' are removed first. If any removal fails, the method returns before anything is
-                ' deleted from ANALOTTI.
-                Dim dvrTmp As DataRow() = dsShared.Tables("ANALOTTI").Select(Nothing, Nothing, DataViewRowState.Deleted)
-                For i As Integer = 0 To dvrTmp.Length - 1
-                    If Not CancellaVallotti(CLN__STD.NTSCStr(dvrTmp(i).Item("alo_codart", DataRowVersion.Original)), CLN__STD.NTSCInt(dvrTmp(i).Item("alo_lotto", DataRowVersion.Original))) Then
-                        Return False
-                    End If
-                Next
             End If
 
             'Cancellazione Lotto
             If bDelete = True Then
-                ' Only the first deleted row is passed to DeleteAnalotti.
+                ' Deleted rows only expose DataRowVersion.Original; reading their current values
+                ' raises DeletedRowInaccessibleException. Each deleted row is passed to
+                ' DeleteAnalotti, and its quality values are removed only after the lot itself
+                ' was deleted.
                 dvr = dsShared.Tables("ANALOTTI").Select("", "", DataViewRowState.Deleted)
-                If Not oCldAnlo.DeleteAnalotti(strDittaCorrente, CLN__STD.NTSCStr(dvr(0).Item("alo_codart", DataRowVersion.Original)), CLN__STD.NTSCInt(dvr(0).Item("alo_lotto", DataRowVersion.Original)), lRighe) Then
-                    Return False
-                End If
-                ' lRighe = 0 means no ANALOTTI row was deleted. The VALLOTTI values of the deleted
-                ' rows were already removed in the step above.
-                If lRighe = 0 Then
-                    ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130063443260747646, "Anagrafica lotto non cancellata. Il lotto risulta essere utilizzato in un altra tabella")))
-                    Return False
-                Else
-                    bOk = True
-                End If
+                For i As Integer = 0 To dvr.Length - 1
+                    Dim strArtDel As String = CLN__STD.NTSCStr(dvr(i).Item("alo_codart", DataRowVersion.Original))
+                    Dim lLottoDel As Integer = CLN__STD.NTSCInt(dvr(i).Item("alo_lotto", DataRowVersion.Original))
+                    lRighe = 0
+                    If Not oCldAnlo.DeleteAnalotti(strDittaCorrente, strArtDel, lLottoDel, lRighe) Then
+                        Return False
+                    End If
+                    ' lRighe = 0 means no ANALOTTI row was deleted; its VALLOTTI values are kept.
+                    If lRighe = 0 Then
+                        ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130063443260747646, "Anagrafica lotto non cancellata. Il lotto risulta essere utilizzato in un altra tabella")))
+                        Return False
+                    End If
+                    If Not CancellaVallotti(strArtDel, lLottoDel) Then Return False
+                    dvr(i).AcceptChanges()
+                Next
+                bOk = True
             Else
                 If strActLog <> "-1" Then
                     bOk = ocldBase.ScriviTabellaSemplice(strDittaCorrente, strNomeTabella, dsShared.Tables(strNomeTabella), "", "", "")
