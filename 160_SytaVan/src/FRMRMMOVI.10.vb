@@ -61,6 +61,7 @@ Partial Public Class FRMRMMOVI
         Dim cSelFormula As String
         Dim Dr() As DataRow
         Dim drNew As DataRow
+        Dim bPrinterSet As Boolean = False
 
         Try
             '---------------ID--------------------------
@@ -81,15 +82,17 @@ Partial Public Class FRMRMMOVI
             ' Yes prints only the focused row, and No prints every row of MOVUBIC, whatever grid
             ' filter is applied.
             If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128835872733758612, "Stampo solo la riga selezionata (""SI"") o tutto (""NO"")")) = Windows.Forms.DialogResult.Yes Then
-                Dr = dsMovi.Tables("MOVUBIC").Select("")
-                ' The focused row handle is used directly as an index into the MOVUBIC rows, so
-                ' the grid must show the rows in table order.
-                RigheSelezionate(0) = Dr(grvMovi.FocusedRowHandle)
+                ' The focused data row is taken from the grid, whatever sorting or filter it shows.
+                If grvMovi.NTSGetCurrentDataRow Is Nothing Then
+                    RigheSelezionate = New DataRow() {}
+                Else
+                    RigheSelezionate(0) = grvMovi.NTSGetCurrentDataRow
+                End If
             Else
                 RigheSelezionate = dsMovi.Tables("MOVUBIC").Select("")
             End If
 
-            ' This can only trigger on the "all rows" path, when MOVUBIC has no rows.
+            ' This triggers when MOVUBIC has no rows, or when no data row is focused.
             If RigheSelezionate.Length = 0 Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 128835873912836204, "Non c'è nulla da stampare"))
                 Exit Sub
@@ -116,6 +119,7 @@ Partial Public Class FRMRMMOVI
 
             oMenu.ReportUseLastPrinter = True
             oMenu.ReportSetprinter = False
+            bPrinterSet = True
 
             'Vado aggiungere anche il filtro (sulla colonna instId)
             cSelFormula = "{TTSTMATS.codditt} = '" & DittaCorrente & "'" & _
@@ -134,24 +138,25 @@ Partial Public Class FRMRMMOVI
                 IdRep = oMenu.PESetSelectionFormula(NTSCInt(source(0, igg)), CrpeResolveFormula(Me, CStr(source(2, igg)), cSelFormula))
                 IdRep = oMenu.ReportPEVai(NTSCInt(source(0, igg)))
             Next
-            ' This restores the printer flags set before the jobs ran, so later prints go back to
-            ' the usual printer choice.
-            oMenu.ReportSetprinter = True
-            oMenu.ReportUseLastPrinter = False
 
             '--------------------------------------
 
             System.Threading.Thread.Sleep(2000)
 
             '-------------------------------------------
-            'dopo aver terminato la stampe svuotiamo la struttura TTSTMATS (Tabella temporanea di stampa)
-            oMenu.ResetTblInstId("TTSTMATS", False, iID)
-
-            '-------------------------------------------
 
         Catch ex As Exception
             cError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
             Exit Sub
+        Finally
+            If bPrinterSet Then
+                ' This restores the printer flags set before the jobs ran, so later prints go back to
+                ' the usual printer choice.
+                oMenu.ReportSetprinter = True
+                oMenu.ReportUseLastPrinter = False
+                'dopo aver terminato la stampe svuotiamo la struttura TTSTMATS (Tabella temporanea di stampa)
+                oMenu.ResetTblInstId("TTSTMATS", False, iID)
+            End If
         End Try
     End Sub
 
@@ -164,6 +169,7 @@ Partial Public Class FRMRMMOVI
         Dim cSelFormula As String
         Dim cError As String
         Dim IdTemp As Integer
+        Dim bPrinterSet As Boolean = False
 
         Try
             'Controllo che ci sia una riga selezionata
@@ -186,6 +192,7 @@ Partial Public Class FRMRMMOVI
 
             oMenu.ReportUseLastPrinter = True
             oMenu.ReportSetprinter = False
+            bPrinterSet = True
 
             ' The report selection is limited to the current company and the pallet id of the
             ' focused row.
@@ -198,12 +205,15 @@ Partial Public Class FRMRMMOVI
                 IdTemp = oMenu.PESetSelectionFormula(NTSCInt(source(0, igg)), CrpeResolveFormula(Me, NTSCStr(source(2, igg)), cSelFormula))
                 IdTemp = oMenu.ReportPEVai(NTSCInt(source(0, igg)))
             Next
-            oMenu.ReportSetprinter = True
-            oMenu.ReportUseLastPrinter = False
 
         Catch ex As Exception
             cError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
             Exit Sub
+        Finally
+            If bPrinterSet Then
+                oMenu.ReportSetprinter = True
+                oMenu.ReportUseLastPrinter = False
+            End If
         End Try
     End Sub
 
