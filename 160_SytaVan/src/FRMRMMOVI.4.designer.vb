@@ -13,7 +13,7 @@ Partial Class FRMRMMOVI
         '
         Me.edQta.Anchor = (System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right
-        Me.edQta.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edQta.Cursor = System.Windows.Forms.Cursors.Default
         Me.edQta.EditValue = "1"
         Me.edQta.Location = New System.Drawing.Point(151, 3)
         Me.edQta.Name = "edQta"
@@ -186,7 +186,7 @@ Partial Class FRMRMMOVI
         Me.pnMenuApri.Controls.Add(Me.cmdAnnullaApri)
         Me.pnMenuApri.Controls.Add(Me.cmdGiuApri)
         Me.pnMenuApri.Controls.Add(Me.cmdSuApri)
-        Me.pnMenuApri.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.pnMenuApri.Cursor = System.Windows.Forms.Cursors.Default
         Me.pnMenuApri.Location = New System.Drawing.Point(0, 224)
         Me.pnMenuApri.Name = "pnMenuApri"
         Me.pnMenuApri.NTSActiveTrasparency = True
