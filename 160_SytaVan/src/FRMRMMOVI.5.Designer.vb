@@ -169,7 +169,7 @@ Partial Class FRMRMMOVI
         'ckPrelColl
         '
         Me.ckPrelColl.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.ckPrelColl.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckPrelColl.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckPrelColl.Location = New System.Drawing.Point(3, 2)
         Me.ckPrelColl.Name = "ckPrelColl"
         Me.ckPrelColl.NTSCheckValue = "S"
