@@ -478,7 +478,7 @@ Partial Public Class FRMRMMOVI
       End If
 
       If pnUbic.Visible Then
-        If pnArtico.Visible Then
+        If pnArtico.Visible And pnArtico.Enabled Then
           ' If the field already has focus, it receives the key itself. Replaying the key would
           ' type it twice.
           If edArtico.Focused And pnArtico.Enabled Then
