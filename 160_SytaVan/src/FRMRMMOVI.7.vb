@@ -54,7 +54,7 @@ Partial Public Class FRMRMMOVI
                     Exit Sub
                 Else
                     strTaglia = cbTagl.SelectedValue
-                    ProssimaRichiestaPrel("", dttDati.Rows(0))
+                    ProssimaRichiestaColl("", dttDati.Rows(0))
                 End If
 
             End If
