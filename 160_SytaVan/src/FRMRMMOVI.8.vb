@@ -188,7 +188,7 @@ Partial Public Class FRMRMMOVI
                     ' Without fast placement the target is lRiga, not the focused row.
                     If edUbic.Text <> "".PadLeft(12, "-"c) Then
                         If Not ckCommecaa.Checked And edUbic.Text = NTSCStr(Me.grvMovi.GetDataRow(lRiga).Item("mu_ubicazp")) _
-                            And NTSCInt(edMagaDest.Text) = NTSCInt(Me.grvMovi.GetDataRow(Me.grvMovi.FocusedRowHandle).Item("mu_magaz1")) Then
+                            And NTSCInt(edMagaDest.Text) = NTSCInt(Me.grvMovi.GetDataRow(lRiga).Item("mu_magaz1")) Then
                             lbUbic.BackColor = Color.Red
                             edUbic.Text = ""
                             SuonoErrore()
