@@ -203,7 +203,7 @@ Partial Public Class FRMRMMOVI
             ' Turns a dot into a comma so either key can be used as the decimal separator.
             strQuant = strQuant.Replace(".", ",")
 
-            If Not IsNumeric(strQuant) Or NTSCInt(strQuant) <= 0 Then
+            If Not IsNumeric(strQuant) Or NTSCDec(strQuant) <= 0 Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 128819534612906525, "Non è stato inserito un numero valido"))
                 Exit Sub
             End If
@@ -224,7 +224,7 @@ Partial Public Class FRMRMMOVI
             ' Sets every row to Unchanged, so the rows produced by the split do not count as
             ' pending changes for a later SalvaMovi.
             dsMovi.AcceptChanges()
-            grInfo.DataSource = dcMovi
+            grvMovi.GridControl.DataSource = dcMovi
 
             ImpostaColoriGriglia()
             MostraColonneEssenziali()
