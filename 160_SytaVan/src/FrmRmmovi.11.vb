@@ -79,7 +79,7 @@ Partial Public Class FRMRMMOVI
                             ' an empty table the index is -1, and the exception ends up in the
                             ' Catch below.
                             dsMovi.Tables("MOVUBIC").Rows(dsMovi.Tables("MOVUBIC").Rows.Count - 1).Item("mu_fase") = oCleMovi.nFaseArticoloDaBarcode
-                            ProssimaRichiestaPrel("lotto", dtrDati)
+                            ProssimaRichiestaPrel("comm", dtrDati)
                             Exit Sub
 
                         End If
