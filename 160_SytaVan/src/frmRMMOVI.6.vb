@@ -23,8 +23,8 @@ Partial Public Class FRMRMMOVI
                 If Not (oMenu.ValCodiceDb(edMagapar.Text, DittaCorrente, "TABMAGA", "N", _
                             lbMagapar.Text)) Then
                     oApp.MsgBoxErr(oApp.Tr(Me, 128814131234661964, "Magazzino inesistente"))
-                    edMagaDest.Text = "0"
-                    lbMagadest.Text = ""
+                    edMagapar.Text = "0"
+                    lbMagapar.Text = ""
                     Exit Sub
                 End If
 
