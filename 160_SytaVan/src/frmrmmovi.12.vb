@@ -506,6 +506,9 @@ Partial Public Class FRMRMMOVI
 
         Catch ex As Exception
             Dim strMsg As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            oMenu.ReportSetprinter = True
+            oMenu.ReportUseLastPrinter = False
         End Try
 
     End Function
