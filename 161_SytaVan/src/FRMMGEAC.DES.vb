@@ -254,7 +254,7 @@ Partial Class FRMMGPEAC
     Me.lbXx_caustomac.TabIndex = 99
     Me.lbXx_caustomac.Tooltip = ""
     Me.lbXx_caustomac.UseMnemonic = False
-    Me.edTb_caustomac.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edTb_caustomac.Cursor = System.Windows.Forms.Cursors.Default
     Me.edTb_caustomac.Location = New System.Drawing.Point(236, 69)
     Me.edTb_caustomac.Name = "edTb_caustomac"
     Me.edTb_caustomac.NTSDbField = ""
