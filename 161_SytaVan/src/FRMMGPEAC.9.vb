@@ -137,6 +137,7 @@ Partial Public Class FRMMGPEAC
 
             If oClePeac.File_Apri(DittaCorrente, dsPeac) = False Then
                 Me.Close()
+                Exit Sub
             End If
 
             dcPeac.DataSource = dsPeac.Tables("TABPEAC")
