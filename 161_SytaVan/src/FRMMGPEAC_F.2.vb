@@ -241,7 +241,7 @@ Partial Public Class FRMMGPEAC_F
             Me.InitControls()
 
             ' Close raises FormClosing, which runs Salva before the form goes away.
-            If Not oClePeac.File_Apri(DittaCorrente, dsPeac) Then Me.Close()
+            If Not oClePeac.File_Apri(DittaCorrente, dsPeac) Then Me.Close() : Exit Sub
             ' The table is assigned before Bindcontrols, so the bindings attach to the loaded
             ' data.
             dcPeac.DataSource = dsPeac.Tables("TABPEAC")
@@ -312,7 +312,7 @@ Partial Public Class FRMMGPEAC_F
                     Return False
                 End If
 
-                ris = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128437381259155971, "Salvo la personalizzazione?"))
+                ris = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 128437381259155971, "Salvo la personalizzazione?"))
 
                 ' Cancel returns False without saving or reverting, so a close triggered from
                 ' FormClosing is aborted.
