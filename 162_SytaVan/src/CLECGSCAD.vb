@@ -169,8 +169,8 @@ Public Class CLECGSCAD
             bNonvalidare = False
 
         Catch ex As Exception
+            bNonvalidare = False
             If GestErrorCallThrow() Then
-                bNonvalidare = False
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             End If
             ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
@@ -2026,7 +2026,7 @@ Public Class CLECGSCAD
 
             ' LightCoral marks an amount whose sign contradicts Dare/Avere, such as a positive
             ' Avere or a negative Dare. Every other amount is green.
-            If (NTSCStr(dtrT("sc_darave")) = "A" AndAlso NTSCDec(dtrT("sc_importoda")) > 0) OrElse (NTSCStr(dtrT("sc_darave")) = "D" AndAlso NTSCDec(dtrT("sc_importoda")) < 0) Then
+            If (NTSCStr(dtrT("sc_darave")) = "A" AndAlso NTSCDec(dtrT("sc_importo")) > 0) OrElse (NTSCStr(dtrT("sc_darave")) = "D" AndAlso NTSCDec(dtrT("sc_importo")) < 0) Then
                 dtrT("backcolor_sc_importoda") = Color.LightCoral.ToArgb
                 dtrT("backcolor_sc_impvalda") = dtrT("backcolor_sc_importoda")
             Else
