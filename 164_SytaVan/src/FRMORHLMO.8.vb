@@ -370,7 +370,7 @@ Partial Public Class FRMORHLMO
             End If
 
             strMenuParam = "O;" & dvrCurr("mo_tipork").ToString & ";" & NTSCInt(dvrCurr("mo_anno")).ToString & _
-                ";" & dvrCurr("mo_tipork").ToString & ";" & NTSCInt(dvrCurr("mo_numord")).ToString.PadLeft(9, "0") & _
+                ";" & dvrCurr("mo_serie").ToString & ";" & NTSCInt(dvrCurr("mo_numord")).ToString.PadLeft(9, "0") & _
                 ";" & NTSCInt(dvrCurr("mo_riga")).ToString.PadLeft(9, "0") & ";" & dvrCurr("mo_codart").ToString.PadRight(CodartMaxLen) & _
                 ";" & NTSCInt(dvrCurr("mo_fase")).ToString.PadLeft(4, "0")
 
