@@ -26,7 +26,7 @@ Partial Public Class CLEF4GEST
         Dim lTotaleCodFiscali As Decimal
         Dim i As Integer
         Dim intContarighe As Integer
-        Dim fs As StreamWriter
+        Dim fs As StreamWriter = Nothing
 
         Dim lAnno As Integer
 
@@ -679,6 +679,7 @@ Partial Public Class CLEF4GEST
                 ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError)))
             End If
         Finally
+            If fs IsNot Nothing Then fs.Close()
             ' The data tables are released whether the file was completed or not.
             rstTabAna.Clear()
             rstTabAna.Dispose()
