@@ -34,6 +34,7 @@ Partial Public Class CLEF4GEST
       Dim strSoggV As String = ""
 
       Dim bVerSoc As Boolean = False
+      Dim sw As System.IO.StreamWriter = Nothing
 
       ' *** 16/6/2014 - modifiche modelli 2013
       Dim nSaltoSez As Integer = 0, nVerifica As Integer = 0
@@ -79,7 +80,6 @@ Partial Public Class CLEF4GEST
             ' and nothing is written.
             Kill(strNomeFile)
          End If
-         Dim sw As System.IO.StreamWriter
          sw = New System.IO.StreamWriter(strNomeFile)
 
          ' Testata F24: record "A"
@@ -606,8 +606,8 @@ Partial Public Class CLEF4GEST
          strRecord = strRecord & "".PadLeft(1864) & "A"
          sw.WriteLine(strRecord)
 
-         ' The writer is flushed and closed only on the success path, just before the result is
-         ' set to True.
+         ' On success the writer is flushed and closed here, just before the result is set to
+         ' True; on error it is closed in Catch and the partial file is removed.
          sw.Flush()
          sw.Close()
 
@@ -615,6 +615,13 @@ Partial Public Class CLEF4GEST
 
 
       Catch ex As Exception
+         If sw IsNot Nothing Then
+            Try
+               sw.Close()
+               IO.File.Delete(strNomeFile)
+            Catch
+            End Try
+         End If
          ' On error the exception is either thrown again as NTSException or raised as a remote
          ' event. In the second case the method returns False.
          If GestErrorCallThrow() Then
