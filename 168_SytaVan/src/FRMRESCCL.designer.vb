@@ -460,7 +460,7 @@ Partial Class FRMRESCCL
         Me.xx_despag.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
         Me.xx_despag.Caption = "Des. pagamento"
         Me.xx_despag.Enabled = True
-        Me.xx_despag.FieldName = "xx_despag2"
+        Me.xx_despag.FieldName = "xx_despag"
         Me.xx_despag.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.xx_despag.Name = "xx_despag"
         Me.xx_despag.NTSRepositoryComboBox = Nothing
