@@ -436,9 +436,9 @@ Public Class CLDORCHIU
         If strOpt = "OP" And NTSCStr(dttMov.Rows(k).Item("mo_tipork")) = "H" Or strOpt = "OF" Or strOpt = "OFA" Or strOpt = "IT" Then
           dtrTmp = dttMov.Rows(k)
           ' Quantities and values come from dttMov as read before the transaction opened and are
-          ' not re-read here. Each goes through NTSCInt before it is subtracted.
-          strSQL = "UPDATE artpro SET ap_ordin = ap_ordin - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                   ", ap_vordin = ap_vordin - " & NTSCInt(dtrTmp.Item("mo_valore")) & _
+          ' not re-read here. Each is converted before it is subtracted.
+          strSQL = "UPDATE artpro SET ap_ordin = ap_ordin - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                   ", ap_vordin = ap_vordin - " & CDblSQL(dtrTmp.Item("mo_valore")) & _
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND ap_codart = " & CStrSQL(dtrTmp.Item("mo_codart")) & _
                    " AND ap_magaz = " & NTSCInt(IIf(strOpt = "IT", dtrTmp.Item("mo_magaz2"), dtrTmp.Item("mo_magaz"))) & _
@@ -446,14 +446,14 @@ Public Class CLDORCHIU
           Execute(strSQL, , dbODB)
           ' artprox is keyed by article and phase only, so this total drops no matter which
           ' warehouse the row uses.
-          strSQL = "UPDATE artprox SET apx_ordin = apx_ordin - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                   ", apx_vordin = apx_vordin - " & NTSCInt(dtrTmp.Item("mo_valore")) & _
+          strSQL = "UPDATE artprox SET apx_ordin = apx_ordin - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                   ", apx_vordin = apx_vordin - " & CDblSQL(dtrTmp.Item("mo_valore")) & _
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND apx_codart = " & CStrSQL(dtrTmp.Item("mo_codart")) & _
                    " AND apx_fase = " & NTSCInt(dtrTmp.Item("mo_fase"))
           Execute(strSQL, , dbODB)
-          strSQL = "UPDATE lotcpro SET lp_ordin = lp_ordin - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                   ", lp_vordin = lp_vordin - " & NTSCInt(dtrTmp.Item("mo_valore")) & _
+          strSQL = "UPDATE lotcpro SET lp_ordin = lp_ordin - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                   ", lp_vordin = lp_vordin - " & CDblSQL(dtrTmp.Item("mo_valore")) & _
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND lp_codart = " & CStrSQL(dtrTmp.Item("mo_codart")) & _
                    " AND lp_magaz = " & NTSCInt(IIf(strOpt = "IT", dtrTmp.Item("mo_magaz2"), dtrTmp.Item("mo_magaz"))) & _
@@ -470,21 +470,21 @@ Public Class CLDORCHIU
         ' "IT" do it on every row, so "IT" releases both ordered and committed stock.
         If strOpt = "OP" And NTSCStr(dttMov.Rows(k).Item("mo_tipork")) = "Y" Or strOpt = "IC" Or strOpt = "ICA" Or strOpt = "IT" Then
           dtrTmp = dttMov.Rows(k)
-          strSQL = "UPDATE artpro SET ap_impeg = ap_impeg - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                   ", ap_vimpeg = ap_vimpeg - " & NTSCInt(dtrTmp.Item("mo_valore")) & _
+          strSQL = "UPDATE artpro SET ap_impeg = ap_impeg - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                   ", ap_vimpeg = ap_vimpeg - " & CDblSQL(dtrTmp.Item("mo_valore")) & _
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND ap_codart = " & CStrSQL(dtrTmp.Item("mo_codart")) & _
                    " AND ap_magaz = " & NTSCInt(dtrTmp.Item("mo_magaz")) & _
                    " AND ap_fase = " & NTSCInt(dtrTmp.Item("mo_fase"))
           Execute(strSQL, , dbODB)
-          strSQL = "UPDATE artprox SET apx_impeg = apx_impeg - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                   ", apx_vimpeg = apx_vimpeg - " & NTSCInt(dtrTmp.Item("mo_valore")) & _
+          strSQL = "UPDATE artprox SET apx_impeg = apx_impeg - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                   ", apx_vimpeg = apx_vimpeg - " & CDblSQL(dtrTmp.Item("mo_valore")) & _
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND apx_codart = " & CStrSQL(dtrTmp.Item("mo_codart")) & _
                    " AND apx_fase = " & NTSCInt(dtrTmp.Item("mo_fase"))
           Execute(strSQL, , dbODB)
-          strSQL = "UPDATE lotcpro SET lp_impeg = lp_impeg - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                   ", lp_vimpeg = lp_vimpeg - " & NTSCInt(dtrTmp.Item("mo_valore")) & _
+          strSQL = "UPDATE lotcpro SET lp_impeg = lp_impeg - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                   ", lp_vimpeg = lp_vimpeg - " & CDblSQL(dtrTmp.Item("mo_valore")) & _
                    " WHERE codditt = " & CStrSQL(strDitta) & _
                    " AND lp_codart = " & CStrSQL(dtrTmp.Item("mo_codart")) & _
                    " AND lp_magaz = " & NTSCInt(dtrTmp.Item("mo_magaz")) & _
@@ -550,6 +550,7 @@ Public Class CLDORCHIU
       If IsInTrans = True Then
         AnnullaTrans()
       End If
+      If Not dbODB Is Nothing Then dbODB.Close()
       Throw New NTSException(GestError(Err, Me, strSQL, Me.oApp.InfoError))
 
     End Try
@@ -578,15 +579,15 @@ Public Class CLDORCHIU
 
       For k = 0 To dttMov.Rows.Count - 1
         dtrTmp = dttMov.Rows(k)
-        strSQL = "UPDATE artpro SET ap_prenot = ap_prenot - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                 ", ap_vprenot = ap_vprenot - " & NTSCInt(dtrTmp.Item("mm_nprvalore")) & _
+        strSQL = "UPDATE artpro SET ap_prenot = ap_prenot - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                 ", ap_vprenot = ap_vprenot - " & CDblSQL(dtrTmp.Item("mm_nprvalore")) & _
                  " WHERE codditt = " & CStrSQL(strDitta) & _
                  " AND ap_codart = " & CStrSQL(dtrTmp.Item("mm_codart")) & _
                  " AND ap_magaz = " & NTSCInt(dtrTmp.Item("mm_magaz")) & _
                  " AND ap_fase = " & NTSCInt(dtrTmp.Item("mm_fase"))
         Execute(strSQL, , dbODB)
-        strSQL = "UPDATE artprox SET apx_prenot = apx_prenot - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                 ", apx_vprenot = apx_vprenot - " & NTSCInt(dtrTmp.Item("mm_nprvalore")) & _
+        strSQL = "UPDATE artprox SET apx_prenot = apx_prenot - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                 ", apx_vprenot = apx_vprenot - " & CDblSQL(dtrTmp.Item("mm_nprvalore")) & _
                  " WHERE codditt = " & CStrSQL(strDitta) & _
                  " AND apx_codart = " & CStrSQL(dtrTmp.Item("mm_codart")) & _
                  " AND apx_fase = " & NTSCInt(dtrTmp.Item("mm_fase"))
@@ -594,8 +595,8 @@ Public Class CLDORCHIU
         ' dttTmp must get the article's row from ValCodiceDb. If it has none, Rows(0) throws and
         ' the whole note is rolled back.
         Me.ValCodiceDb(NTSCStr(dtrTmp.Item("mm_codart")), strDitta, "ARTICO", "S", , dttTmp)
-        strSQL = "UPDATE lotcpro SET lp_prenot = lp_prenot - " & NTSCInt(dtrTmp.Item("QtaResidua")) & _
-                 ", lp_vprenot = lp_vprenot - " & NTSCInt(dtrTmp.Item("mm_nprvalore")) & _
+        strSQL = "UPDATE lotcpro SET lp_prenot = lp_prenot - " & CDblSQL(dtrTmp.Item("QtaResidua")) & _
+                 ", lp_vprenot = lp_vprenot - " & CDblSQL(dtrTmp.Item("mm_nprvalore")) & _
                  " WHERE codditt = " & CStrSQL(strDitta) & _
                  " AND lp_codart = " & CStrSQL(dtrTmp.Item("mm_codart")) & _
                  " AND lp_magaz = " & NTSCInt(dtrTmp.Item("mm_magaz")) & _
@@ -637,6 +638,7 @@ Public Class CLDORCHIU
       If IsInTrans = True Then
         AnnullaTrans()
       End If
+      If Not dbODB Is Nothing Then dbODB.Close()
       Throw New NTSException(GestError(Err, Me, strSQL, Me.oApp.InfoError))
 
     End Try
@@ -683,6 +685,7 @@ Public Class CLDORCHIU
       If Me.IsInTrans = True Then
         Me.AnnullaTrans()
       End If
+      If Not dbODB Is Nothing Then dbODB.Close()
       Throw New NTSException(GestError(Err, Me, strSQL, Me.oApp.InfoError))
 
     End Try
