@@ -162,6 +162,7 @@ Public Class CLDXXSOCI
                 Execute(strSQL)
             End If
 
+            Return True
 
         Catch ex As Exception
 
@@ -1158,7 +1159,7 @@ Public Class CLDXXSOCI
             Execute(strSQL, , cnDB)
 
             'Cancella file orfani
-            If NTSCStr(dttFiles.Rows(0).Item("spd_tipo")) = "F" Then
+            If dttFiles.Rows.Count > 0 AndAlso NTSCStr(dttFiles.Rows(0).Item("spd_tipo")) = "F" Then
                 strSQL = "SELECT supostd.* FROM supostd " & _
                                  " WHERE spd_path LIKE " & CStrSQL(dttFiles.Rows(0).Item("spd_path")) & _
                                  " AND spd_idfile = " & CStrSQL(dttFiles.Rows(0).Item("spd_idfile"))
@@ -1256,6 +1257,8 @@ Public Class CLDXXSOCI
                 Next
 
             End If
+
+            Return True
 
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, ""))
@@ -2388,6 +2391,7 @@ Public Class CLDXXSOCI
             strSQL = "SELECT sur_opnome2 FROM surelaz " & _
                     " INNER JOIN supostt ON sur_opnome = spt_opnome " & _
                     " AND spt_postid = " & lPostId & _
+                    " AND sur_attiva = 'S'" & _
                     " UNION " & _
                     "SELECT spt_opnome AS sur_opnome2 FROM supostt " & _
                     " WHERE spt_postid = " & lPostId
