@@ -257,7 +257,7 @@ Partial Public Class CLDVEPNFA
 
   ''' <summary>
   ''' Returns the register's movements strictly before the closing's date and time, starting at the
-  ''' first cause V movement at or before the closing. With no such V movement, the inner join
+  ''' latest cause V movement at or before the closing. With no such V movement, the inner join
   ''' returns no rows.
   ''' </summary>
   Public Overridable Function TrovaMovimentiDiCassa(ByVal dtrChiusura As DataRow, bContabilizzati As Boolean) As DataTable
@@ -275,7 +275,7 @@ Partial Public Class CLDVEPNFA
                                   " AND mc_oramovi <= " & CDblSQL(NTSCDec(dtrChiusura("mc_oramovi"))) & ") " & _
                "                OR mc_datmov < " & CDataSQL(NTSCDate(dtrChiusura("mc_datmov"))) & ")" & _
                "                AND mc_causale = 'V'" & _
-               "              ORDER BY mc_datmov, mc_oramovi) AS tmp ON tmp.codditt = movcassa.codditt AND ((movcassa.mc_datmov = tmp.mc_datmov AND movcassa.mc_oramovi >= tmp.mc_oramovi) " & _
+               "              ORDER BY mc_datmov DESC, mc_oramovi DESC) AS tmp ON tmp.codditt = movcassa.codditt AND ((movcassa.mc_datmov = tmp.mc_datmov AND movcassa.mc_oramovi >= tmp.mc_oramovi) " & _
                "                                                                                        OR  movcassa.mc_datmov > tmp.mc_datmov)" & _
                " WHERE movcassa.codditt = " & CStrSQL(dtrChiusura("codditt")) & _
                "   AND movcassa.mc_codrepc = " & CStrSQL(dtrChiusura("mc_codrepc")) & _
