@@ -267,30 +267,30 @@ Partial Public Class CLDVEPNFA
                     & " AND tm_flelvuo = 'S'" _
                     & " AND tm_numrgin <> 0"
                 rec = OpenRecordset(strSQL, , dbConn)
-                ' The row count only decides how often the deletes run; their keys come from
-                ' strDatregin and lNumregin, not from the rows read. The loop reuses i.
+                ' Each row read gives the keys (tm_datregin, tm_numrgin) of one registration to
+                ' delete. The loop reuses i.
                 For i = 0 To rec.Rows.Count - 1
                     strSQL = "DELETE princomp " _
                         & " FROM princomp INNER JOIN prinot ON princomp.codditt = prinot.codditt " _
                         & " AND princomp.pnc_datreg = prinot.pn_datreg " _
                         & " AND princomp.pnc_numreg = prinot.pn_numreg " _
                         & " WHERE prinot.codditt = " & CStrSQL(strDitta) _
-                        & " AND pn_datreg = " & CDataSQL(strDatregin) _
-                        & " AND pn_numreg = " & lNumregin.ToString _
+                        & " AND pn_datreg = " & CDataSQL(NTSCDate(rec.Rows(i)("tm_datregin"))) _
+                        & " AND pn_numreg = " & NTSCInt(rec.Rows(i)("tm_numrgin")).ToString _
                         & " AND pn_integr = " & CStrSQL(strInt)
                     Execute(strSQL, , dbConn)
 
                     strSQL = "DELETE FROM prinot " _
                         & " WHERE codditt = " & CStrSQL(strDitta) _
-                        & " AND pn_datreg = " & CDataSQL(strDatregin) _
-                        & " AND pn_numreg = " & lNumregin.ToString _
+                        & " AND pn_datreg = " & CDataSQL(NTSCDate(rec.Rows(i)("tm_datregin"))) _
+                        & " AND pn_numreg = " & NTSCInt(rec.Rows(i)("tm_numrgin")).ToString _
                         & " AND pn_integr = " & CStrSQL(strInt)
                     Execute(strSQL, , dbConn)
 
                     strSQL = "DELETE FROM priana " _
                         & " WHERE codditt = " & CStrSQL(strDitta) _
-                        & " AND pa_datreg = " & CDataSQL(strDatregin) _
-                        & " and pa_numreg = " & lNumregin.ToString _
+                        & " AND pa_datreg = " & CDataSQL(NTSCDate(rec.Rows(i)("tm_datregin"))) _
+                        & " and pa_numreg = " & NTSCInt(rec.Rows(i)("tm_numrgin")).ToString _
                         & " and pa_integr = " & CStrSQL(strInt) & " "
                     Execute(strSQL, , dbConn)
                 Next i
@@ -363,7 +363,7 @@ Partial Public Class CLDVEPNFA
 					strSQL = "SELECT DISTINCT pa2_progr " _
 						& " FROM priana2 " _
 						& " WHERE codditt = " & CStrSQL(strDitta) _
-						& " And pa2_mmtiporkt = 'T' And pa2_mmanno = " & dtr("pa2_mmanno").ToString _
+						& " And pa2_mmtipork = 'T' And pa2_mmanno = " & dtr("pa2_mmanno").ToString _
 						& " And pa2_mmserie = " & CStrSQL(dtr("pa2_mmserie")) _
 						& " And pa2_mmnumdoc = " & dtr("pa2_mmnumdoc").ToString
 					rec00 = OpenRecordset(strSQL)
