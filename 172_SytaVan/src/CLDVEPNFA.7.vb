@@ -30,6 +30,7 @@ Partial Public Class CLDVEPNFA
 				dttCa2 = CType(oCustomParams(34), DataTable)
 				dttTmOrig = CType(oCustomParams(36), DataTable)
 				dttScadRielab = CType(oCustomParams(39), DataTable)
+				dsCove = CType(oCustomParams(44), DataSet)
 				' The extension's result arrives in oUserParam; Nothing converts to False.
 				Return CBool(oUserParam)
 			End If
