@@ -710,7 +710,7 @@ Partial Public Class CLDVEPNFA
       ' Runs on every exit, including the early Return False paths.
       If Not dbErp Is Nothing AndAlso (dbErp.State = ConnectionState.Open) Then
         If IsInTrans() Then
-          ChiudiTrans()
+          AnnullaTrans()
         End If
         dbErp.Close()
       End If
