@@ -660,8 +660,8 @@ Public Class CLDMGSTBO
             ' With bSeldocumenti there is one row per document type. bUsaReportStandard adds
             ' tm_valuta and tm_scorpo to the keys.
             If bSeldocumenti Or bUsaReportStandard Then
-                strQueryGetDocUnico = strQueryGetDocUnico & " GROUP BY " & NTSCStr(IIf(bSeldocumenti, "tm_tipork", "")) & IIf(bUsaReportStandard, ", tm_valuta, tm_scorpo ", "").ToString & _
-                                                        " ORDER BY " & NTSCStr(IIf(bSeldocumenti, "tm_tipork", "")) & IIf(bUsaReportStandard, ", tm_valuta, tm_scorpo ", "").ToString
+                strQueryGetDocUnico = strQueryGetDocUnico & " GROUP BY " & NTSCStr(IIf(bSeldocumenti, "tm_tipork", "")) & IIf(bUsaReportStandard, NTSCStr(IIf(bSeldocumenti, ", ", "")) & "tm_valuta, tm_scorpo ", "").ToString & _
+                                                        " ORDER BY " & NTSCStr(IIf(bSeldocumenti, "tm_tipork", "")) & IIf(bUsaReportStandard, NTSCStr(IIf(bSeldocumenti, ", ", "")) & "tm_valuta, tm_scorpo ", "").ToString
             End If
 
             ' One row per account, tm_valuta and tm_scorpo, preceded by document type when
