@@ -46,6 +46,13 @@ Partial Public Class CLDMGARTV
             'Cancello tutte le associazioni alla base, le rigenererò puntualmente.
             'In linea di principio so che le cose non stanno così percchè ci potrebbero essere altre relazioni che hanno artcolo non presente fra le figlie. In questo caso non vengono cancellate, ma vi provvedrà la funzione di salvataggio di claricematacca.
             strSQL = "DELETE FROM artacce WHERE codditt = " & CStrSQL(strDitta) & " AND apa_codartas = " & CStrSQL(strCodart)
+            If Not (bAcc And bSucc) Then
+                If bAcc Then
+                    strSQL = strSQL & " AND apa_tipo = 'A'"
+                ElseIf bSucc Then
+                    strSQL = strSQL & " AND apa_tipo = 'S'"
+                End If
+            End If
             Execute(strSQL, , cnConTrans)
 
             For i = 0 To dttIn.Rows.Count - 1
