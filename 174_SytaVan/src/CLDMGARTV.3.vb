@@ -264,11 +264,13 @@ Partial Public Class CLDMGARTV
 
         Catch exc As Exception
             If IsInTrans Then AnnullaTrans()
-            If objCmd.State = ConnectionState.Open Then objCmd.Close()
+            If objCmd IsNot Nothing AndAlso objCmd.State = ConnectionState.Open Then objCmd.Close()
 
             ' strSQL still holds the last statement attempted, so the wrapped error carries the
             ' SQL that failed.
             Throw New NTSException(GestError(exc, Me, strSQL, oApp.InfoError))
+        Finally
+            If objCmd IsNot Nothing AndAlso objCmd.State = ConnectionState.Open Then objCmd.Close()
         End Try
 
     End Function
