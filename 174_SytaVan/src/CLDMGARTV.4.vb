@@ -237,8 +237,8 @@ Partial Public Class CLDMGARTV
 
     ''' <summary>
     ''' Deletes every article row under the root, one variant at a time, and then the root row
-    ''' itself. Failures come back as False instead of being thrown. strError is set only when a
-    ''' variant delete is refused or does not remove exactly one row.
+    ''' itself. Failures come back as False instead of being thrown. strError describes the failure:
+    ''' a variant delete that is refused or does not remove exactly one row, or the error message.
     ''' </summary>
     Public Overridable Function CancellaAllArticoli(ByVal strDitta As String, ByVal strArtvCodroot As String, ByRef strError As String, ByVal dbConn As DbConnection) As Boolean
         Dim rsData As Data.DataSet
@@ -320,6 +320,7 @@ Partial Public Class CLDMGARTV
 
         Catch ex As Exception
 
+            strError = ex.Message
             Return False
 
         End Try
