@@ -396,7 +396,7 @@ Partial Public Class CLDMGARTV
             'There was an Error so on correct
             If IsInTrans Then AnnullaTrans()
             'porto con me la connessione
-            If dbConn.State = ConnectionState.Open Then dbConn.Close()
+            If dbConn IsNot Nothing AndAlso dbConn.State = ConnectionState.Open Then dbConn.Close()
             Throw New NTSException( _
                 CLN__STD.GestError(Exception, Me, strQuery, oApp.InfoError, "", False))
         End Try
