@@ -208,7 +208,7 @@ Partial Public Class CLDMGARTV
             ' IsInTrans guards the rollback against failures raised before ApriTrans ran.
             If IsInTrans Then AnnullaTrans()
 
-            If objCn.State = ConnectionState.Open Then objCn.Close()
+            If objCn IsNot Nothing AndAlso objCn.State = ConnectionState.Open Then objCn.Close()
 
             ' strSQL holds the last statement built, so the error report shows the query that was
             ' being run.
@@ -223,7 +223,7 @@ Partial Public Class CLDMGARTV
     public overridable function Var3Aggiungi(ByVal strDitta As String, ByVal strPrefixEAN13 as String, ByVal bIndicod as Boolean, ByVal strArtvCodroot as String, ByVal bCreaBarcodeE13 as Boolean, ByVal dtrTmp as DataRow, ByVal dtrVarTmp as DataRow, ByVal nVar as Integer, ByVal ds as DataSet) as Boolean
 		try
 			
-            Var3Aggiungi(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVarTmp, nVar, ds, "")
+            Return Var3Aggiungi(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVarTmp, nVar, ds, "")
 
 		catch ex as Exception
 			throw new NTSException(CLN__STD.GestError(ex, me, "", oApp.InfoError, "", False))
@@ -407,7 +407,7 @@ Partial Public Class CLDMGARTV
 
             If IsInTrans Then AnnullaTrans()
 
-            If objCn.State = ConnectionState.Open Then objCn.Close()
+            If objCn IsNot Nothing AndAlso objCn.State = ConnectionState.Open Then objCn.Close()
 
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
@@ -421,7 +421,7 @@ Partial Public Class CLDMGARTV
                                             ByVal bCreaBarcodeE13 As Boolean, ByVal dtrTmp As DataRow, ByVal dtrVar1Tmp As DataRow, ByVal ds As DataSet) As Boolean
         Try
 
-            Var1Esplodi(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVar1Tmp, ds, "")
+            Return Var1Esplodi(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVar1Tmp, ds, "")
 
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
