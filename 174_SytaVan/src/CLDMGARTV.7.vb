@@ -125,7 +125,7 @@ Partial Public Class CLDMGARTV
                 AnnullaTrans()
             End If
 
-            If oDB.State = ConnectionState.Open Then oDB.Close()
+            If oDB IsNot Nothing AndAlso oDB.State = ConnectionState.Open Then oDB.Close()
             ' sSQL holds the last statement that was built, so the error report shows the query
             ' that was running when it failed.
             Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError, "", False))
@@ -140,7 +140,7 @@ Partial Public Class CLDMGARTV
     Public Overridable Function Var2Esplodi(ByVal strDitta As String, ByVal strPrefixEAN13 As String, ByVal bIndicod As Boolean, ByVal strArtvCodroot As String, ByVal bCreaBarcodeE13 As Boolean, ByVal dtrTmp As DataRow, ByVal dtrVarTmp As DataRow, ByVal ds As DataSet) As Boolean
         Try
             Dim strMsg As String = ""
-            Var2Esplodi(strDitta, strPrefixEAN13, _
+            Return Var2Esplodi(strDitta, strPrefixEAN13, _
               bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, _
               dtrVarTmp, ds, strMsg)
         Catch ex As Exception
@@ -262,7 +262,7 @@ Partial Public Class CLDMGARTV
                 AnnullaTrans()
             End If
 
-            If oDB.State = ConnectionState.Open Then oDB.Close()
+            If oDB IsNot Nothing AndAlso oDB.State = ConnectionState.Open Then oDB.Close()
             Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError, "", False))
         End Try
 
@@ -275,7 +275,7 @@ Partial Public Class CLDMGARTV
     Public Overridable Function Var3Esplodi(ByVal strDitta As String, ByVal strPrefixEAN13 As String, ByVal bIndicod As Boolean, ByVal strArtvCodroot As String, ByVal bCreaBarcodeE13 As Boolean, ByVal dtrTmp As DataRow, ByVal dtrVarTmp As DataRow, ByVal ds As DataSet) As Boolean
         Try
             Dim strMsg As String = ""
-            Var3Esplodi(strDitta, strPrefixEAN13, _
+            Return Var3Esplodi(strDitta, strPrefixEAN13, _
               bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, _
               dtrVarTmp, ds, strMsg)
         Catch ex As Exception
