@@ -121,7 +121,7 @@ Partial Public Class CLDMGARTV
 		Catch Err As Exception
 			' Rollback leaves no partial set of variant items or barcodes.
 			If IsInTrans() Then AnnullaTrans()
-			If cnDB.State = ConnectionState.Open Then cnDB.Close()
+			If cnDB IsNot Nothing AndAlso cnDB.State = ConnectionState.Open Then cnDB.Close()
 			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
@@ -130,7 +130,7 @@ Partial Public Class CLDMGARTV
 		Try
 			' strMsg is passed as a literal, so messages about failed barcodes do not reach
 			' callers of this overload.
-			Var1EspSel(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVar1Tmp, dttVar1, ds, "")
+			Return Var1EspSel(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVar1Tmp, dttVar1, ds, "")
 		Catch Err As Exception
 			Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 		End Try
@@ -239,7 +239,7 @@ Partial Public Class CLDMGARTV
 
 		Catch Err As Exception
 			If IsInTrans() Then AnnullaTrans()
-			If cnDB.State = ConnectionState.Open Then cnDB.Close()
+			If cnDB IsNot Nothing AndAlso cnDB.State = ConnectionState.Open Then cnDB.Close()
 			Throw New NTSException(GestError(Err, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 	End Function
@@ -249,7 +249,7 @@ Partial Public Class CLDMGARTV
 	''' </summary>
 	Public Overridable Function Var2EspSel(ByVal strDitta As String, ByVal strPrefixEAN13 As String, ByVal bIndicod As Boolean, ByVal strArtvCodroot As String, ByVal bCreaBarcodeE13 As Boolean, ByVal dtrTmp As DataRow, ByVal dtrVarTmp As DataRow, ByVal dttVar1 As DataTable, ByVal dttVar2 As DataTable, ByVal ds As DataSet) As Boolean
 		Try
-			Var2EspSel(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVarTmp, dttVar1, dttVar2, ds, "")
+			Return Var2EspSel(strDitta, strPrefixEAN13, bIndicod, strArtvCodroot, bCreaBarcodeE13, dtrTmp, dtrVarTmp, dttVar1, dttVar2, ds, "")
 		Catch Err As Exception
 			Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
 		End Try
