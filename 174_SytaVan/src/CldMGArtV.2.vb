@@ -166,7 +166,7 @@ Partial Public Class CLDMGARTV
 			' Fine transazione
 			If IsInTrans Then AnnullaTrans()
 
-			If cn.State = ConnectionState.Open Then cn.Close()
+			If cn IsNot Nothing AndAlso cn.State = ConnectionState.Open Then cn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
 		End Try
 
@@ -270,30 +270,35 @@ Partial Public Class CLDMGARTV
                     ' The first helper that fails stops the remaining deletions for this and all
                     ' later rows.
                     If IsInTrans Then AnnullaTrans()
+                    cn.Close()
                     Return False
                 End If
 
                 ' Cancello gli articoli
                 If Not CancellaArticoli(strDitta, strArticoSelTmp, strError, cn) Then
                     If IsInTrans Then AnnullaTrans()
+                    cn.Close()
                     Return False
                 End If
 
                 ' Elimino i controlli articoli clienti / fornitori
                 If Not CancellaCodarfo(strDitta, strArticoSelTmp, strError, cn) Then
                     If IsInTrans Then AnnullaTrans()
+                    cn.Close()
                     Return False
                 End If
 
                 ' Eliminazione dell' articoli magazzino
                 If Not CancellaArtmaga(strDitta, strArticoSelTmp, strError, cn) Then
                     If IsInTrans Then AnnullaTrans()
+                    cn.Close()
                     Return False
                 End If
 
                 ' Eliminazione dei kit
                 If Not CancellaKit(strDitta, strArticoSelTmp, strError, cn) Then
                     If IsInTrans Then AnnullaTrans()
+                    cn.Close()
                     Return False
                 End If
 
@@ -367,7 +372,7 @@ Partial Public Class CLDMGARTV
             ' Fine transazione
             If IsInTrans Then AnnullaTrans()
 
-            If cn.State = ConnectionState.Open Then cn.Close()
+            If cn IsNot Nothing AndAlso cn.State = ConnectionState.Open Then cn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
 
