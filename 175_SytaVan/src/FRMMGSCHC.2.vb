@@ -244,7 +244,7 @@ Partial Public Class FRMMGSCHC
                         strImpostazioniTestata = strImpostazioniTestata & dsTestata.Tables("FILTRI1").Rows(i).Item("xx_nome").ToString & ";"
                     Next
                     ' Drop the trailing separator, so "a;b;" is saved as "a;b".
-                    strImpostazioniTestata = strImpostazioniTestata.Substring(0, strImpostazioniTestata.Length - 1)
+                    If strImpostazioniTestata.Length > 0 Then strImpostazioniTestata = strImpostazioniTestata.Substring(0, strImpostazioniTestata.Length - 1)
                     oMenu.SaveSettingBus("BNMGSCHC", "RECENT", ".", "FiltriTestata", strImpostazioniTestata, " ", "NS.", "NS.", "...")
                 End If
                 dsTestata.Dispose()
@@ -262,7 +262,7 @@ Partial Public Class FRMMGSCHC
                         strImpostazioniCorpo = strImpostazioniCorpo & dsCorpo.Tables("FILTRI1").Rows(numcampicorpo).Item("xx_corponome").ToString & ";"
                     Next
                     ' This trims the trailing ";" in the same way as the header list.
-                    strImpostazioniCorpo = strImpostazioniCorpo.Substring(0, strImpostazioniCorpo.Length - 1)
+                    If strImpostazioniCorpo.Length > 0 Then strImpostazioniCorpo = strImpostazioniCorpo.Substring(0, strImpostazioniCorpo.Length - 1)
                     oMenu.SaveSettingBus("BNMGSCHC", "RECENT", ".", "FiltriCorpo", strImpostazioniCorpo, " ", "NS.", "NS.", "...")
                 End If
                 dsCorpo.Dispose()
