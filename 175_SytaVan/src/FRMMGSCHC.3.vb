@@ -236,7 +236,7 @@ Partial Public Class FRMMGSCHC
         Try
             If NTSCDate(edDadata.Text) > NTSCDate(edAldata.Text) Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 128644734760000000, "'Dalla data' deve essere precedente o uguale a 'Alla data'"))
-                edAldata.Text = "01/01/" & NTSCStr(Now.Year)
+                edAldata.Text = "31/12/" & NTSCStr(Now.Year)
             End If
         Catch ex
             strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
