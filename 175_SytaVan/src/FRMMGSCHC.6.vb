@@ -316,7 +316,6 @@ Partial Public Class FRMMGSCHC
                 lRetPE = Me.oMenu.PESetSelectionFormula(NTSCInt(param(0, j)), Me.CrpeResolveFormula(Me, CStr(param(2, j)), strFormula))
                 ' DATA shows the dates as typed, not as parsed.
                 lRetPE = Me.oMenu.PESetFormula(NTSCInt(param(0, j)), "DATA", "'Dal : " & Me.edDadata.Text & " al : " & Me.edAldata.Text & "'")
-                lRetPE = Me.oMenu.ReportPEVai(NTSCInt(param(0, j)))
 
                 ' Rows 3 to 12 hold formula names, and rows 13 to 22 hold their values (i + 10).
                 ' Blank names are skipped.
@@ -325,6 +324,7 @@ Partial Public Class FRMMGSCHC
                         lRetPE = Me.oMenu.PESetFormula(NTSCInt(param(0, j)), CStr(param(i, j)), Me.CrpeResolveFormula(Me, CStr(param(i + 10, j)), ""))
                     End If
                 Next
+                lRetPE = Me.oMenu.ReportPEVai(NTSCInt(param(0, j)))
 
             Next
 
