@@ -778,7 +778,7 @@ Partial Class FRMMGSCHC
         '
         'edDamaga
         '
-        Me.edDamaga.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDamaga.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDamaga.EditValue = "0"
         Me.edDamaga.Location = New System.Drawing.Point(111, 36)
         Me.edDamaga.Name = "edDamaga"
