@@ -821,12 +821,12 @@ Public Class FRMMGSCHC_F
                 nRis = oMenu.PESetSelectionFormula(NTSCInt(matReports(0, i)), CrpeResolveFormula(Me, matReports(2, i), strRis))
                 ' The DATA formula prints the date range as the user typed it.
                 nRis = oMenu.PESetFormula(NTSCInt(matReports(0, i)), "DATA", "'" & "Dal : " & Me.edDadata.Text & " al : " & Me.edAldata.Text & "'")
-                nRis = oMenu.ReportPEVai(NTSCInt(matReports(0, i)))
                 For k = 3 To 12
                     If Not Trim(matReports(k, i)) = "" Then
                         nRis = oMenu.PESetFormula(NTSCInt(matReports(0, i)), matReports(k, i), CrpeResolveFormula(Me, matReports(k + 10, i), ""))
                     End If
                 Next
+                nRis = oMenu.ReportPEVai(NTSCInt(matReports(0, i)))
             Next
 
 
