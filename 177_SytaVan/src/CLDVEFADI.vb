@@ -318,7 +318,7 @@ Public Class CLDVEFADI
                                   "INNER JOIN anagra ON testmag.codditt = anagra.codditt AND testmag.tm_conto = anagra.an_conto  " & _
                                   "INNER JOIN tabpaga ON testmag.tm_codpaga = tabpaga.tb_codpaga  " & _
                                   "LEFT JOIN tabtpbf ON testmag.tm_tipobf = tabtpbf.tb_codtpbf AND testmag.codditt = tabtpbf.codditt " & _
-                                  "WHERE tabpaga.tb_ggcalend IN ('A', 'B')  AND tabpaga.tb_decpaga = 4 " & _
+                                  "WHERE testmag.codditt = " & CStrSQL(strDitta) & " AND tabpaga.tb_ggcalend IN ('A', 'B')  AND tabpaga.tb_decpaga = 4 " & _
                                   CalcolaWhere(strDitta, strWhereTestmag, strWhereAnagra, nWhereLista, lWhereNumdocDa, lWhereNumdocA, strWhereSerieDa, strWhereSerieA)
 
                     Execute(strSQLUnion)
@@ -611,7 +611,7 @@ Public Class CLDVEFADI
 
             For i = 0 To drwSelectNumdoc.Length - 1
                 If i > 0 Then strSQLGroup &= " OR "
-                strSQLGroup &= " tm_numdoc = " & drwSelectNumdoc(i).Item("tm_numdoc").ToString
+                strSQLGroup &= " (tm_serie = " & CStrSQL(drwSelectNumdoc(i).Item("tm_serie")) & " AND tm_numdoc = " & drwSelectNumdoc(i).Item("tm_numdoc").ToString & ")"
             Next
             strSQLGroup &= ")"
 
@@ -880,6 +880,8 @@ Public Class CLDVEFADI
                                                       NTSCStr(rowFadi("tm_serie").ToString), NTSCInt(rowFadi("tm_numdoc")), NTSCStr(rowFadi("tm_datdoc")), _
                                                       dbCon, lIITtkeys) Then
 
+                            If IsInTrans Then AnnullaTrans()
+                            dbCon.Close()
                             Return False
 
                         End If
