@@ -588,6 +588,16 @@ Public Class CLDTXIEDF
 
         Catch ex As Exception
 
+            Try
+
+                If Not sr Is Nothing Then
+                    sr.Close()
+                End If
+
+            Catch ex1 As Exception
+
+            End Try
+
             Throw New NTSException(GestError(ex, Me, ""))
 
         End Try
