@@ -10,7 +10,7 @@ Public Class CLDREGTES
     Public Overridable Function ApriTessera(ByVal strDitta As String, ByVal lConto As Integer, ByRef dsOut As DataSet) As Boolean
         Try
             ' Runs with no agent filter and with every validity period included.
-            ApriTessera(strDitta, lConto, dsOut, 0, True)
+            Return ApriTessera(strDitta, lConto, dsOut, 0, True)
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
         End Try
@@ -393,7 +393,7 @@ Public Class CLDREGTES
                 Call Execute(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
                 If strLogga = "-1" Then
                     strLogCampi = CStrSQL(strDitta) & ", " & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original))
-                    If Not ScriviActLog(strDitta, "BSRETIPT", "tabrett", "tabrett", strLogCampi, "A", "D", oApp.Tr(Me, 128388105998858000, "Modifica del tipo tessera '|" & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original)) & "| sulla promozione |" & NTSCInt(rwPromo("rel_codrepr", DataRowVersion.Original)) & "|"), False) Then Return False
+                    If Not ScriviActLog(strDitta, "BSRETIPT", "tabrett", "tabrett", strLogCampi, "M", "D", oApp.Tr(Me, 128388105998858000, "Modifica del tipo tessera '|" & NTSCInt(rwPromo("rel_codrett", DataRowVersion.Original)) & "| sulla promozione |" & NTSCInt(rwPromo("rel_codrepr", DataRowVersion.Original)) & "|"), False) Then Return False
                 End If
             Next
 
