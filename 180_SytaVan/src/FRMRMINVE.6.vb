@@ -366,9 +366,9 @@ Partial Public Class FRMRMINVE
 
             ' A dot typed on the keypad is turned into a comma before the numeric checks.
             strMsg = strMsg.Replace(".", ",")
-            ' The zero-or-less test converts to an integer, while the comparison with lsa_esist
-            ' below converts to a decimal.
-            If (Not IsNumeric(strMsg) Or NTSCInt(strMsg) <= 0) Then
+            ' The zero-or-less test and the comparison with lsa_esist below both convert to a
+            ' decimal.
+            If (Not IsNumeric(strMsg) Or NTSCDec(strMsg) <= 0) Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 128819534612906525, "Non è stato inserito un numero valido"))
                 Exit Sub
             End If
