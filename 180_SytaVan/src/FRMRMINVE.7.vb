@@ -97,7 +97,7 @@ Partial Public Class FRMRMINVE
                 lbDettaglioArtico.Left = lbInfoArt.Left + lbInfoArt.Width
                 lbDettaglioArtico.Text = ""
                 If NTSCStr(grvInve.NTSGetCurrentDataRow()("xx_lottox")) <> "" Then
-                    lbDettaglioArtico.Text &= oApp.Tr(Me, 129192510104910364, "Lotto: ") & NTSCInt(grvInve.NTSGetCurrentDataRow()("xx_lottox"))
+                    lbDettaglioArtico.Text &= oApp.Tr(Me, 129192510104910364, "Lotto: ") & NTSCStr(grvInve.NTSGetCurrentDataRow()("xx_lottox"))
                 End If
                 If NTSCInt(grvInve.NTSGetCurrentDataRow()("lsa_commeca")) <> 0 Then
                     lbDettaglioArtico.Text &= oApp.Tr(Me, 129192510314441614, "Comm: ") & NTSCInt(grvInve.NTSGetCurrentDataRow()("lsa_commeca"))
@@ -186,7 +186,7 @@ Partial Public Class FRMRMINVE
             If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128835872733758612, "Stampo solo la riga selezionata (""SI"") o tutto (""NO"")")) = Windows.Forms.DialogResult.Yes Then
                 dtrArr2 = dsInve.Tables("LISTSAR").Select("")
 
-                dtrArr(0) = dtrArr2(grvInve.FocusedRowHandle)
+                dtrArr(0) = grvInve.NTSGetCurrentDataRow()
             Else
                 dtrArr = dsInve.Tables("LISTSAR").Select("")
             End If
@@ -206,10 +206,11 @@ Partial Public Class FRMRMINVE
 
             If Not oCleInve.InserisciTTSTMATS(nNum, intNumAReport, dtrArr) Then Exit Sub
 
-            ' The printer flags are switched only for this print and set back after the loop. An
-            ' exception skips that restore.
+            ' The printer flags are switched only for this print and set back after the loop, also
+            ' when the report setup or a report call does not complete.
             oMenu.ReportUseLastPrinter = True
             oMenu.ReportSetprinter = False
+            Try
 
             ' The report selection keeps only the current company's rows with this run's instance
             ' id, so other runs' rows are not printed.
@@ -227,8 +228,10 @@ Partial Public Class FRMRMINVE
                 iEtic = oMenu.ReportPEVai(NTSCInt(rptinfo(0, intLoop)))
             Next
 
+            Finally
             oMenu.ReportSetprinter = True
             oMenu.ReportUseLastPrinter = False
+            End Try
 
             ' The pause comes before the reset, so the label rows stay in place for two seconds
             ' after the last report is started.
@@ -274,6 +277,9 @@ Partial Public Class FRMRMINVE
             ' The box is reset to the full panel size before fitting. Without this, the previous
             ' picture's shrunk size would carry over.
             imArtico.Size = pnImgArti.Size
+            Dim imgOld As System.Drawing.Image = imArtico.Image
+            imArtico.Image = Nothing
+            If imgOld IsNot Nothing Then imgOld.Dispose()
 
             If Not strImg.Trim = "" Then
                 strImg = oCleInve.SetImagesDir & strImg
@@ -318,7 +324,9 @@ Partial Public Class FRMRMINVE
             pnImage.Enabled = True
             imFullScreen.Size = pnImage.Size
             ' Works on a copy, so rotating does not change the picture in imArtico.
+            Dim imgOld As System.Drawing.Image = imFullScreen.Image
             imFullScreen.Image = New Bitmap(imArtico.Image)
+            If imgOld IsNot Nothing Then imgOld.Dispose()
 
             ' Turns the picture 90 degrees when its orientation differs from the screen panel, so
             ' a tall picture fills a wide panel better.
