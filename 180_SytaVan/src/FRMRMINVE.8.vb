@@ -137,6 +137,7 @@ Partial Public Class FRMRMINVE
       pnGrigliaDett.Visible = False : pnGrigliaDett.Enabled = False
       pnImage.Visible = False : pnImage.Enabled = False
 
+      pnArtico.Visible = False : pnArtico.Enabled = False
       pnFase.Visible = False : pnFase.Enabled = False
       pnComm.Visible = False : pnComm.Enabled = False
       pnTagl.Visible = False : pnTagl.Enabled = False
