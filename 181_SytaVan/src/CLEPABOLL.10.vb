@@ -92,9 +92,13 @@ Partial Public Class CLEPABOLL
             If ValCodice(e, "COVG", "xx_controp", oApp.Tr(Me, 128517054671070000, "Codice CONTROPARTITA |" & NTSCInt(e.ProposedValue).ToString & "| non corretto"), "N") Then
                 If NTSCInt(e.ProposedValue) > 0 And dttEC.Rows.Count > 0 Then
                     ea = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 128740035773445000, "Modificare il Codice contropartita vendite/acquisti su tutte le righe di questo documento?"))
-                    ' Unlike the zero case above, this prompt is shown even when bInDuplicadoc is
-                    ' set.
-                    Me.ThrowRemoteEvent(ea)
+                    ' As in the zero case above, the prompt is skipped and treated as YES when
+                    ' bInDuplicadoc is set.
+                    If bInDuplicadoc Then
+                        ea.RetValue = "YES"
+                    Else
+                        Me.ThrowRemoteEvent(ea)
+                    End If
                     If ea.RetValue = "YES" Then
                         ' The account goes in the second argument of CambioDatiTestataInGriglia.
                         ' The first is the VAT code, the third the job order and the fourth the
