@@ -159,7 +159,7 @@ Partial Public Class CLEPABOLL
             ' A non-zero collection charge is refused unless et_flspinc is "S". The value is reset
             ' to 0 and the user is told why.
             If NTSCDec(e.ProposedValue) <> Decimal.Zero And e.Row.Item("et_flspinc").ToString <> "S" Then
-                e.ProposedValue = 0
+                e.Row.Item("et_speinc") = 0
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128665680036250000, "Le spese incasso devono essere a 0 quando è disattivata l'opzione di addebito delle spese incasso.")))
             End If
 
