@@ -229,12 +229,14 @@ Partial Public Class CLEPABOLL
                         strDescascom = CLN__STD.NTSCStr(drwTabvpar.Item("tb_desvpar"))          'variabile descrizione spese comuni per BSLEPANEW (ListInfo)
                         strTestocascom = CLN__STD.NTSCStr(drwTabvpar.Item("tb_pnote"))          'variabile note riepilogative spese comuni per BSLEPANEW (ListInfo)
                     End If
-                    If Not (strCodvparsg = "" Or strCodvparsg = " ") Then
-                        nCodivaspegenSTD = CLN__STD.NTSCInt(drwTabvpar.Item("tb_pcodiva"))      'variabile codice iva spese generali standard per BSLEPANEW (ListInfo)
-                        strDesspegen = CLN__STD.NTSCStr(drwTabvpar.Item("tb_desvpar"))          'variabile descrizione spese generali standard per BSLEPANEW (ListInfo)
-                        strTestospegen = CLN__STD.NTSCStr(drwTabvpar.Item("tb_pnote"))          'variabile note riepilogative spese generali standard per BSLEPANEW (ListInfo)
-                    End If
 
+                    drwTabvpar = Nothing
+                End If
+                If Not (strCodvparsg = "" Or strCodvparsg = " ") AndAlso oCldBoll.ValCodiceDb(strCodvparsg, strDittaCorrente, "TABVPAR", "S", "", dtrAnaditpa, "", "", "") = True Then
+                    drwTabvpar = dtrAnaditpa.Rows(0)
+                    nCodivaspegenSTD = CLN__STD.NTSCInt(drwTabvpar.Item("tb_pcodiva"))      'variabile codice iva spese generali standard per BSLEPANEW (ListInfo)
+                    strDesspegen = CLN__STD.NTSCStr(drwTabvpar.Item("tb_desvpar"))          'variabile descrizione spese generali standard per BSLEPANEW (ListInfo)
+                    strTestospegen = CLN__STD.NTSCStr(drwTabvpar.Item("tb_pnote"))          'variabile note riepilogative spese generali standard per BSLEPANEW (ListInfo)
                     drwTabvpar = Nothing
                 End If
             Else
