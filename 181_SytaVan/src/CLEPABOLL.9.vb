@@ -218,9 +218,11 @@ Partial Public Class CLEPABOLL
                     End If
                 End If
             End If
-            ' Runs for every accepted value, including zero, so clearing the destination brings
-            ' back the customer's own price list.
-            e.Row("et_listino") = CType(Me.oCleComm, CLELBMENU).RitornaListinoDaAnagraDestdiv(strDittaCorrente, NTSCInt(dttEt_conto.Rows(0).Item("an_conto")), NTSCInt(e.ProposedValue))
+            ' Runs for every accepted value, including zero, when the customer data is loaded, so
+            ' clearing the destination brings back the customer's own price list.
+            If dttEt_conto IsNot Nothing AndAlso dttEt_conto.Rows.Count > 0 Then
+                e.Row("et_listino") = CType(Me.oCleComm, CLELBMENU).RitornaListinoDaAnagraDestdiv(strDittaCorrente, NTSCInt(dttEt_conto.Rows(0).Item("an_conto")), NTSCInt(e.ProposedValue))
+            End If
             Return True
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow Then Throw New NTSException(GestError(ex, Me, , Me.oApp.InfoError))
