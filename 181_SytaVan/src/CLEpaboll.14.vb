@@ -73,9 +73,10 @@ Partial Public Class CLEPABOLL
                                 dtrCurRow.Item("ec_valore") = NTSCDec(dttAttGroup.Rows(0).Item("ValoreSel"))
                         End Select
 
-                        ' This accepts the new amounts, so RowState no longer reports this line as
-                        ' modified.
-                        dtrCurRow.AcceptChanges()
+                        ' This saves the new code and amounts of the existing line.
+                        If Not RecordSalva(dttEC.Rows.IndexOf(dtrCurRow), False, Nothing) Then
+                            Return False
+                        End If
 
                         ' This drops every link that points to this line before the current
                         ' selection is linked again. After AcceptChanges the deleted rows are
