@@ -184,7 +184,7 @@ Partial Public Class CLEPABOLL
             End With
             Return True
         Catch ex As Exception
-            e.ProposedValue = "D"
+            e.ProposedValue = e.Row("ec_codvpar")
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, ""))
             Else
@@ -222,6 +222,7 @@ Partial Public Class CLEPABOLL
             End If
             If Not oCldBoll.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "TABCOVG", "N", strMsg) Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129997956638693042, "Attenzione!" & vbCrLf & "Codice contropartita vendite |" & NTSCInt(e.ProposedValue).ToString & "| non corretta.")))
+                e.ProposedValue = e.Row(e.Column.ColumnName)
                 Return False
             End If
 
