@@ -322,7 +322,9 @@ Partial Public Class CLEPABOLL
             LeggiRegistroDoc(strTipoDoc)
 
             ' ResetVar sets bNew to False, so it has to run before bNew is set to True below.
+            Dim strTiporkfatRichiesto As String = strTiporkfat
             ResetVar()
+            strTiporkfat = strTiporkfatRichiesto
 
             bNew = True
 
