@@ -212,7 +212,7 @@ Partial Public Class CLEPABOLL
                 oGrpBy = New CLEGROUPBY
                 dttContr.Clear()
                 'Filtro il dataTable sui campi di raggruppamento in modo da avere un rif per ogni contropartita
-                If Not oGrpBy.NTSGroupBy(dttEC, dttContr, "ec_controp, ec_codvpar", "ec_datini >= ec_datfin", "ec_controp") Then Return False
+                If Not oGrpBy.NTSGroupBy(dttEC, dttContr, "ec_controp, ec_codvpar", "ec_codvpar <> 'D' AND ec_datini >= ec_datfin", "ec_controp") Then Return False
                 For nRecC = 0 To dttContr.Rows.Count - 1
                     'se non è una voce D 
                     If NTSCStr(dttContr.Rows(nRecC)("ec_codvpar")) <> "D" Then
