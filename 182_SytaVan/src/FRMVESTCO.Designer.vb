@@ -519,7 +519,7 @@ Partial Class FRMVESTCO
         '
         'edDalser
         '
-        Me.edDalser.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDalser.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDalser.EditValue = " "
         Me.edDalser.Location = New System.Drawing.Point(175, 76)
         Me.edDalser.Name = "edDalser"
