@@ -490,7 +490,7 @@ Partial Public Class FRMCSICHI
          ' A call stays editable only while its status is "D" and its type code is 9999. Each
          ' later check runs only if the previous ones passed.
          If Me.cbOp_status.SelectedValue <> "D" Then bModificabile = False
-         If CInt(Me.edOp_codtchi.Text) <> 9999 Then bModificabile = False
+         If CLN__STD.NTSCInt(Me.edOp_codtchi.Text) <> 9999 Then bModificabile = False
 
          ' Any row in ATTPREVC, ATTCONSC or NNRICAMBI for this call locks it, so the dataset is
          ' queried only while the call is still editable.
