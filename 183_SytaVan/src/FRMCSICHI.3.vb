@@ -18,7 +18,7 @@ Partial Public Class FRMCSICHI
         End Try
     End Sub
 
-    Public Overridable Sub opPersona1_CheckedChanged(sender As Object, e As EventArgs) Handles opPersona0.CheckedChanged
+    Public Overridable Sub opPersona1_CheckedChanged(sender As Object, e As EventArgs) Handles opPersona1.CheckedChanged
         Try
             ' Option 1 resets the responsible code to 0 and clears its description, so no stale
             ' contact stays on screen.
