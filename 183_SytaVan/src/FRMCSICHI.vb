@@ -88,10 +88,9 @@ Partial Public Class FRMCSICHI
     Try
       dtOp_prior.Columns.Add("cod", GetType(Decimal))
       dtOp_prior.Columns.Add("val", GetType(String))
-      ' The string "0,5" is converted to Decimal under the table's locale, which follows the
-      ' current culture by default, so this row becomes 0.5 only where the comma is the decimal
-      ' separator.
-      dtOp_prior.Rows.Add(New Object() {"0,5", "Bassa"})
+      ' The low priority is given as a Decimal literal, so its value does not depend on the
+      ' table's locale or the current culture's decimal separator.
+      dtOp_prior.Rows.Add(New Object() {0.5D, "Bassa"})
       dtOp_prior.Rows.Add(New Object() {"1", "Normale"})
       dtOp_prior.Rows.Add(New Object() {"2", "Alta"})
       ' AcceptChanges leaves the lookup rows Unchanged so that they never count as edits.
