@@ -682,7 +682,7 @@ Public Class CLDCGDCST
 			If (strTipoConto = "F" AndAlso bSoloOrdiniConf) OrElse (strTipoConto <> "F" AndAlso bSoloImpegniConf) Then
 				strSQL = strSQL & " AND mo_confermato = 'S'"
 			End If
-			strSQL = strSQL & IIf(bEscludiOrdiniSospesi, " AND td_sospeso = 'N'", "").ToString
+			strSQL = strSQL & IIf((strTipoConto = "F" AndAlso bEscludiOrdiniSospesi) OrElse (strTipoConto <> "F" AndAlso bEscludiImpegniSospesi), " AND td_sospeso = 'N'", "").ToString
 			Select Case strTipork
 				Case "O", "R", "H"
 					' When the passed document is itself an order (O, R, H), it is left out of the
@@ -1007,7 +1007,7 @@ Public Class CLDCGDCST
 			' says.
 			dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 			If (dttTemp.Rows.Count > 0) Then
-				dSaldoRD = NTSCInt(dttTemp.Rows(0)("Somma"))
+				dSaldoRD = NTSCDec(dttTemp.Rows(0)("Somma"))
 			End If
 			dttTemp.Clear()
 
@@ -1033,7 +1033,7 @@ Public Class CLDCGDCST
 				" AND pn_conto = " & lConto & IIf(bEscludiIntegrative, " AND pn_integr = 'N'", "").ToString
 			dttTemp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
 			If (dttTemp.Rows.Count > 0) Then
-				decImportoInsoluti = NTSCInt(dttTemp.Rows(0)("Somma"))
+				decImportoInsoluti = NTSCDec(dttTemp.Rows(0)("Somma"))
 			End If
 			dttTemp.Clear()
 
