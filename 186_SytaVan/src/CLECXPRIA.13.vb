@@ -165,10 +165,16 @@ Partial Public Class CLECXPRIA
 						ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129235849376103515, "Totale non corrispondente (CG: |" + dImportoCG.ToString(oApp.FormatImporti) + "|, CA: |" + dTotImporto.ToString(oApp.FormatImporti) + "|).")))
 						Return False
 					End If
-				ElseIf dTotImpval <> dImpvalCG Then
-					ntsM = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 129231609890214843, "Totale in valuta non corrispondente (CG: |" + dImpvalCG.ToString(oApp.FormatImporti) + "|, CA: |" + dTotImpval.ToString(oApp.FormatImporti) + "|): confermi ugualmente ?"))
-					ThrowRemoteEvent(ntsM)
-					If ntsM.RetValue = "NO" Then Return False
+				End If
+				If dTotImpval <> dImpvalCG Then
+					If strChiamante = "PRIN" Then
+						ntsM = New NTSEventArgs("MSG_YESNO", oApp.Tr(Me, 129231609890214843, "Totale in valuta non corrispondente (CG: |" + dImpvalCG.ToString(oApp.FormatImporti) + "|, CA: |" + dTotImpval.ToString(oApp.FormatImporti) + "|): confermi ugualmente ?"))
+						ThrowRemoteEvent(ntsM)
+						If ntsM.RetValue = "NO" Then Return False
+					Else
+						ThrowRemoteEvent(New NTSEventArgs("", "Totale in valuta non corrispondente (CG: |" + dImpvalCG.ToString(oApp.FormatImporti) + "|, CA: |" + dTotImpval.ToString(oApp.FormatImporti) + "|)."))
+						Return False
+					End If
 				End If
 			End If
 
@@ -349,6 +355,8 @@ Partial Public Class CLECXPRIA
 				drCurr("xx2_importo") = NTSCDec(drCurr("xx2_importoda")) * -1
 
 				drCurr = Nothing
+
+				If Not Salva(False) Then Return False
 
 			End If
 			' This marks every row Unchanged, so CompilaCampi will no longer select these rows.
