@@ -263,7 +263,7 @@ Partial Public Class CLECXPRIA
                     'es. ho fatto 3 prom a 200 euro ciascuno. 2 alla commessa, 1 al cdr.
                     'al secondo inserimento: 1000 - 200 = 800
                     'al terzo: 1000 - 400 = 600
-                    For Each Dtrrigexc In dsShared.Tables("PRIANA2").Rows
+                    For Each Dtrrigexc In dsShared.Tables("PRIANA2").Select()
                         nImportoAnaliticoSpeseDivise += NTSCDec(Dtrrigexc("pa2_importoda"))
                         nImpValAnaliticoSpeseDivise += NTSCDec(Dtrrigexc("pa2_impvalda"))
                     Next
