@@ -53,6 +53,7 @@ Partial Public Class CLECXPRIA
 				' case-insensitive and trims the rule's code only.
 				If Tabella.Rows(0).Item("tb_codpcca").ToString.Trim.ToUpper <> dttDitta.Rows(0).Item("tb_azcodpcca").ToString.ToUpper Then
 					ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129229041833251953, "La causale selezionata (|" & e.ProposedValue.ToString & "|) è associata ad un piano dei conti diverso da quello utilizzato dalla ditta in uso!")))
+					e.ProposedValue = e.Row.Item("pa2_codcaca")
 					Return False
 				End If
 			End If
