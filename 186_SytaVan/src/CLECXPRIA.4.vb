@@ -141,7 +141,7 @@ Partial Public Class CLECXPRIA
             End If
 
             'Codice         AVERE  --> 
-            If NTSCStr(e.Row("pa2_codart")).Trim = "" Then
+            If NTSCStr(e.Row("xx2_codart")).Trim = "" Then
                 MemTabcaca(e.Row)
                 If dttCaca.Rows.Count > 0 Then
                     ' Same copy rule as the division, driven by tb_acodart and xxa_richarti.
