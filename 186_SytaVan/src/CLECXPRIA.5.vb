@@ -188,10 +188,10 @@ Partial Public Class CLECXPRIA
         Dim strChiave As String = ""
         Try
 
-            ' An empty entry is written to the row as a single space and accepted without a
+            ' An empty entry becomes a single space and is accepted without a
             ' lookup.
             If NTSCStr(e.ProposedValue) = "" Then
-                e.Row("xx2_subcommeca") = " "
+                e.ProposedValue = " "
                 e.Row("xx2_idwbs") = 0
                 Return True
 
