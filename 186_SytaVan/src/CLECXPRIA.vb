@@ -156,7 +156,8 @@ Partial Public Class CLECXPRIA
         Try
 
             If Not ocldBase.ValCodiceDb(strDitta, strDitta, "TABANAZ", "S", "", dttOut) Then
-
+                LeggiDatiDitta = False
+                Exit Function
             Else
                 nSoc = NTSCStr(dttOut.Rows(0)("tb_azcodpcca"))
 
