@@ -403,7 +403,7 @@ Partial Public Class FRMREGTES
         End If
 
         objPars2 = New CLE__PATB
-        Call SetFastZoom(edRet_coddest.Text, objPars2)
+        Call SetFastZoom(edRet_destgruppo.Text, objPars2)
         NTSZOOM.strIn = edRet_destgruppo.Text
         objPars2.lContoCF = edRet_contogruppo.TextInt
         NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, objPars2)
