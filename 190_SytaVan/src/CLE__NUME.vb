@@ -244,7 +244,7 @@ Public Class CLE__NUME
             ' the one the grid used. Any failure, such as nRow out of range, returns False with no
             ' message.
             dsShared.Tables("TABNUMA").Select(strFilter)(nRow).RejectChanges()
-            bHasChanges = False
+            bHasChanges = Not (dsShared.Tables("TABNUMA").GetChanges() Is Nothing)
             Ripristina = True
         Catch ex As Exception
 
@@ -528,11 +528,11 @@ Public Class CLE__NUME
 
                 ' Types in the "varie" list keep a single row. DataTable.Rows.Count still counts
                 ' rows marked Deleted until changes are accepted. Once the table holds more than
-                ' one row, the row being checked is deleted and False stops the save, so the
-                ' deleted row is not written in this pass.
+                ' one row that is not deleted, the row being checked is deleted and False stops
+                ' the save, so the deleted row is not written in this pass.
                 If IsInCodiceVarie(strTipoSelected) = True Then
                     ' tengo solo la prima riga e cancello le altre righe
-                    If dsShared.Tables("TABNUMA").Rows.Count > 1 Then
+                    If dsShared.Tables("TABNUMA").Select(Nothing, Nothing, DataViewRowState.CurrentRows).Length > 1 Then
                         tmpRows(intRow).Delete()
                         Return False ' cos' non salva la riga cancellata 
                     End If
