@@ -447,7 +447,7 @@ Partial Class FRMDBAVEX
         '
         'edQtaScartata
         '
-        Me.edQtaScartata.Cursor = System.Windows.Forms.Cursors.WaitCursor
+        Me.edQtaScartata.Cursor = System.Windows.Forms.Cursors.Default
         Me.edQtaScartata.EditValue = "0"
         Me.edQtaScartata.Location = New System.Drawing.Point(433, 148)
         Me.edQtaScartata.Name = "edQtaScartata"
@@ -465,7 +465,7 @@ Partial Class FRMDBAVEX
         Me.edQtaScartata.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.edQtaScartata.Size = New System.Drawing.Size(56, 20)
         Me.edQtaScartata.TabIndex = 12
-        Me.edQtaScartata.UseWaitCursor = True
+        Me.edQtaScartata.UseWaitCursor = False
         '
         'lbQtaTotale
         '
