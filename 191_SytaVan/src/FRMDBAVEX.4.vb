@@ -151,7 +151,7 @@ Partial Public Class FRMDBAVEX
                         bExecute = True
                     Case "H1900 00000100010029"
                         If cbCausSosp.Enabled Then cbCausSosp.SelectedValue = "9"
-                        edIdRiga.Text = ""
+                        edIdRiga.Text = edIdRiga.OldEditValue.ToString
                         bExecute = True
                     Case "H1900 00000100010030"
                         If cbCausSosp.Enabled Then cbCausSosp.SelectedValue = "10"
