@@ -139,6 +139,7 @@ Public Class FRMDBSECO
             ' Errors during disposal are ignored so closing the form never fails.
             dcSeco.Dispose()
             dsSeco.Dispose()
+            If oCleAvex IsNot Nothing Then RemoveHandler oCleAvex.RemoteEvent, AddressOf GestisciEventiEntity
         Catch
         End Try
     End Sub
@@ -185,6 +186,7 @@ Public Class FRMDBSECO
 
             If (CType(Me.oCleAvex, CLEDBAVST).SecoApri(DittaCorrente, dsSeco) = False) Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' Clearing the source first makes the binding pick up the reloaded table.
