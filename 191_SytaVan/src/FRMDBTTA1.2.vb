@@ -228,7 +228,7 @@ Partial Public Class FRMDBTTA1
             ' The allowed centres are a comma-separated list, compared as text against the centre
             ' of the selected row.
             aAbil = Split(oCleAvex.strCentriAbil, ",")
-            For i = 0 To UBound(aAbil) - 1
+            For i = 0 To UBound(aAbil)
                 If NTSCStr(grvTtat.NTSGetCurrentDataRow("as_codcent")) = aAbil(i) Then
                     bTro = True
                 End If
@@ -333,7 +333,7 @@ Partial Public Class FRMDBTTA1
             ' not shown as if it applied.
             If ckSerie.Checked Then
                 If edSerie.Text = "" Then
-                    edSerie.Text = ""
+                    edSerie.Text = " "
                 End If
             Else
                 edSerie.Text = ""
@@ -374,6 +374,8 @@ Partial Public Class FRMDBTTA1
                                    dsTtat) Then
                 ' The form is closed when the entity cannot open the activity set.
                 Me.Close()
+                bret = False
+                Return bret
             End If
 
             ' The binding source is pointed at the table before the grid is bound to it.
