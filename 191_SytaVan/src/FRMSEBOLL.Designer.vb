@@ -156,7 +156,7 @@ Partial Class FRMSEBOLL
         '
         'edDurata
         '
-        Me.edDurata.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDurata.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDurata.EditValue = "0"
         Me.edDurata.Location = New System.Drawing.Point(327, 168)
         Me.edDurata.Name = "edDurata"
@@ -310,7 +310,7 @@ Partial Class FRMSEBOLL
         '
         'edRigada
         '
-        Me.edRigada.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edRigada.Cursor = System.Windows.Forms.Cursors.Default
         Me.edRigada.EditValue = "0"
         Me.edRigada.Location = New System.Drawing.Point(124, 116)
         Me.edRigada.Name = "edRigada"
@@ -570,7 +570,7 @@ Partial Class FRMSEBOLL
         '
         'edOpeda
         '
-        Me.edOpeda.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edOpeda.Cursor = System.Windows.Forms.Cursors.Default
         Me.edOpeda.EditValue = "0"
         Me.edOpeda.Location = New System.Drawing.Point(144, 12)
         Me.edOpeda.Name = "edOpeda"
