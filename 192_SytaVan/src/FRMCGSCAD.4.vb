@@ -330,7 +330,7 @@ Partial Public Class FRMCGSCAD
 
             ' Account and counter-account both use the registry lookup. Credit rows ("A") look up
             ' suppliers, all others look up customers.
-            If grvScad.FocusedColumn.Name.ToLower = "sc_conto" Or grvScad.FocusedColumn.Name.ToLower = "sc_controp" Then
+            If grScad.ContainsFocus = True And (grvScad.FocusedColumn.Name.ToLower = "sc_conto" Or grvScad.FocusedColumn.Name.ToLower = "sc_controp") Then
                 SetFastZoom(NTSCStr(grvScad.EditingValue), oParZoom)
                 NTSZOOM.strIn = NTSCStr(grvScad.EditingValue)
                 If NTSCStr(grvScad.GetRowCellValue(grvScad.FocusedRowHandle, sc_darave)) = "A" Then
