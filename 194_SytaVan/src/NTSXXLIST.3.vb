@@ -241,6 +241,7 @@ Partial Public Class NTSXXLIST
     Public Property LcConto() As Integer
         Get
             If strNomeCampo = "" Then Return 0
+            If oCleList Is Nothing Then Return 0
             Return Me.oCleList.lConto
         End Get
         Set(ByVal Value As Integer)
@@ -270,6 +271,7 @@ Partial Public Class NTSXXLIST
     Public Property LcCodart() As String
         Get
             If strNomeCampo = "" Then Return ""
+            If oCleList Is Nothing Then Return ""
             Return oCleList.strCodart
         End Get
         Set(ByVal Value As String)
@@ -299,6 +301,7 @@ Partial Public Class NTSXXLIST
     Public Property LcCodartRoot() As String
         Get
             If strNomeCampo = "" Then Return ""
+            If oCleList Is Nothing Then Return ""
             Return oCleList.strCodartRoot
         End Get
         Set(ByVal Value As String)
@@ -311,6 +314,7 @@ Partial Public Class NTSXXLIST
     Public Property LcFaseArticolo() As Integer
         Get
             If strNomeCampo = "" Then Return 0
+            If oCleList Is Nothing Then Return 0
             Return Me.oCleList.nFase
         End Get
         Set(ByVal Value As Integer)
