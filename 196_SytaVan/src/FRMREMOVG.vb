@@ -425,7 +425,7 @@ Public Class FRMREMOVG
 
 
   Public Overridable Sub cmdBlocco_Click(sender As System.Object, e As System.EventArgs) Handles cmdBlocco.Click
-    Dim frmRech As FRMRECHIM
+    Dim frmRech As FRMRECHIM = Nothing
     Dim oCleParAz As New CLE__CLDP
     Dim strCodAzie As String = ""
 
@@ -456,12 +456,14 @@ Public Class FRMREMOVG
     Catch ex As Exception
       Dim bolEsito As String
       bolEsito = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    Finally
+      If Not frmRech Is Nothing Then frmRech.Dispose()
     End Try
 
   End Sub
 
   Public Overridable Sub cmdRimborso_Click(sender As System.Object, e As System.EventArgs) Handles cmdRimborso.Click
-    Dim frmRech As FRMRECHIM
+    Dim frmRech As FRMRECHIM = Nothing
     Dim oCleParAz As New CLE__CLDP
     Dim strCodAzie As String = ""
 
@@ -490,6 +492,8 @@ Public Class FRMREMOVG
     Catch ex As Exception
       Dim bolEsito As String
       bolEsito = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+    Finally
+      If Not frmRech Is Nothing Then frmRech.Dispose()
     End Try
 
   End Sub
