@@ -44,7 +44,7 @@ Partial Public Class CLDCGPRIN
         Try
             Dim oRet As Object = Nothing
             Dim oParam As New ArrayList(New Object() {dbConn, strDitta, ds, dImporto, dImpval, dPerc, nCodvalu, bAggevregstorniinded, _
-                                                      lRigaevregstorn, dImportorigaevstorn, strSegnoContoCf})
+                                                      lRigaevregstorn, dImportorigaevstorn, strSegnoContoCf, bCa2})
             ' A custom override, if one is registered, replaces this whole method. The ByRef
             ' connection and dataset are copied back from its parameter list, and its result is
             ' returned as is.
