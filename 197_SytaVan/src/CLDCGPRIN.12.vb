@@ -75,13 +75,13 @@ Partial Public Class CLDCGPRIN
             For i = 0 To dttLastPrin.Rows.Count - 1
                 Dim dr As DataRow = dttLastPrin.Rows(i)
                 ' The CASE re-adds the amount rather than reading rx_nettoinc, because in an SQL
-                ' UPDATE the right-hand side sees the pre-update value. Abs makes every group add
-                ' a positive amount, so a grouped sum of -250.00 still raises rx_nettoinc by
+                ' UPDATE the right-hand side sees the pre-update value. Each group adds its signed
+                ' sum, so a grouped sum of -250.00 lowers rx_nettoinc by
                 ' 250.00. The invoice is flagged 'S' once the rounded total reaches rx_netto.
                 strQuery = "UPDATE prfatt SET " & _
-                           "rx_nettoinc = round(rx_nettoinc + " & CDblSQL(System.Math.Abs(NTSCDec(dr("tot"))).ToString) & _
+                           "rx_nettoinc = round(rx_nettoinc + " & CDblSQL(NTSCDec(dr("tot")).ToString) & _
                            ", 2), " & _
-                           " rx_flchiu = CASE WHEN round(rx_nettoinc + " & CDblSQL(System.Math.Abs(NTSCDec(dr("tot"))).ToString) & _
+                           " rx_flchiu = CASE WHEN round(rx_nettoinc + " & CDblSQL(NTSCDec(dr("tot")).ToString) & _
                            ", 2) >= rx_netto THEN 'S' ELSE 'N' END " & _
                            " WHERE rx_datreg = " & CDataSQL(NTSCDate(dr("rxp_datregr"))) & _
                            " AND rx_numreg = " & dr("rxp_numregr").ToString & _
