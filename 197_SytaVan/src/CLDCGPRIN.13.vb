@@ -241,7 +241,7 @@ Partial Public Class CLDCGPRIN
 
                         strSQL = "INSERT INTO ritenut " & GetQueryInsertField(ds.Tables("RITENUT"), "rt_", "")
 
-                        For ii = 0 To ds.Tables("RITENUT").Rows.Count - 1
+                        For ii = i To i
                             strSQL1 = GetQueryInsertValue(ds.Tables("RITENUT"), ds.Tables("RITENUT").Rows(ii), "rt_", "")
 
                             Execute(strSQL & " VALUES " & strSQL1, , dbConn)
