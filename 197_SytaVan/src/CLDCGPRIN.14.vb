@@ -28,10 +28,10 @@ Partial Public Class CLDCGPRIN
 
             dtTmp = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, Nothing)
             If dtTmp.Rows.Count > 0 Then
-                ' The loop stops once lAct passes MAXARRAYITEM, so template lines beyond that
+                ' The loop stops once lAct reaches MAXARRAYITEM, so template lines beyond that
                 ' point are not loaded. lAct always holds the index of the last row copied and
                 ' stays -1 when the query returns nothing.
-                Do While lLast < dtTmp.Rows.Count And lAct <= MAXARRAYITEM
+                Do While lLast < dtTmp.Rows.Count And lAct < MAXARRAYITEM
                     lAct += 1
                     ds.Tables("CAUCSET").Rows.Add(ds.Tables("CAUCSET").NewRow())
                     rw = ds.Tables("CAUCSET").Rows(ds.Tables("CAUCSET").Rows.Count - 1)
