@@ -52,7 +52,7 @@ Partial Public Class CLDCGPRIN
                 End If
             Else
                 '------ se T.R. 2 = T.R. che si sta caricando oppure  T.R. 2 = "" 
-                If dttIn.Rows(nRow).Item("pn_tregiva").ToString = strTregiva2 Or strTregiva1.Trim = "" Then
+                If dttIn.Rows(nRow).Item("pn_tregiva").ToString = strTregiva2 Or strTregiva2.Trim = "" Then
                     If nRegiva2 = 0 Then
                         nRegiva2 = CLN__STD.NTSCInt(dttIn.Rows(nRow).Item("pn_nregiva"))
                     Else
