@@ -606,7 +606,12 @@ Partial Public Class CLDCGPRIN
 
             ' This hook runs on the same connection inside the open transaction, so whatever it
             ' writes is committed together with the entry.
-            If Not Salva_Pers(strDitta, ds, strState, strDatreg, lNumreg, nIvaDiff, bRegistrazIva, strPnint, lConto, nAnnpar, strAlfpar, lNumpar, lModuliAbilitatiDitta, dttTprin, bProfessionista, bRitenute, bCespiti, strMargine, bNoGiroContiSospesi, bGiroAutom, lCurContiva2, strSegnoContiva2, strTregiva2, nRegiva2, lNumpro2, strAlfpro2, strObbnpro, bForzaProt1, bForzaProt2, dTiporelProtNum, dTiporelProtNum2, strTregiva1, nRegiva1, strAlfpro1, lNumpro1, strObbndoc, bConfnumdoc, strAlfdoc, lNumdoc, strDescauc, nCodCcos, strError, bCa2, bGestPrincomp, lContoClientiCRB, dbConn) Then Return False
+            If Not Salva_Pers(strDitta, ds, strState, strDatreg, lNumreg, nIvaDiff, bRegistrazIva, strPnint, lConto, nAnnpar, strAlfpar, lNumpar, lModuliAbilitatiDitta, dttTprin, bProfessionista, bRitenute, bCespiti, strMargine, bNoGiroContiSospesi, bGiroAutom, lCurContiva2, strSegnoContiva2, strTregiva2, nRegiva2, lNumpro2, strAlfpro2, strObbnpro, bForzaProt1, bForzaProt2, dTiporelProtNum, dTiporelProtNum2, strTregiva1, nRegiva1, strAlfpro1, lNumpro1, strObbndoc, bConfnumdoc, strAlfdoc, lNumdoc, strDescauc, nCodCcos, strError, bCa2, bGestPrincomp, lContoClientiCRB, dbConn) Then
+                If IsInTrans() = True Then
+                    AnnullaTrans()
+                End If
+                Return False
+            End If
 
             ' The commit happens only after every step above has succeeded. Nothing is committed
             ' earlier.
