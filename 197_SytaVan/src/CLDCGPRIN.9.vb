@@ -580,6 +580,10 @@ Partial Public Class CLDCGPRIN
                 strSQL = strSQLInsert & strSQLValues
 
                 lRet = Execute(strSQL, , dbConn)
+                If lRet = -1 Then
+                    ds.RejectChanges()
+                    Return False
+                End If
             End If
 
 
@@ -638,6 +642,7 @@ Partial Public Class CLDCGPRIN
                             AnnullaTrans()
                         End If
                         dbConn.Close()
+                        ds.RejectChanges()
                         Return False
 
                     End If
@@ -645,7 +650,7 @@ Partial Public Class CLDCGPRIN
             End If
 
             ' Dataset changes are accepted only after every write succeeded. Every earlier failure
-            ' path rejects them, except the declaration-flag failure above, which instead cancels
+            ' path rejects them, and the declaration-flag failure above also cancels
             ' the transaction and closes the connection.
             ds.AcceptChanges()
 
