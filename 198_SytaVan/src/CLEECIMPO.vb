@@ -328,10 +328,10 @@ Public Class CLEECIMPO
                 strbMiss.AppendLine(oApp.Tr(Me, 130453104442141532, "--> la data ordine"))
                 bOk = False
             End If
-            ' This check adds a line to the list but does not clear bOk. The list is printed only
-            ' when another field fails.
+            ' The VAT-inclusive flag must be "N" or "S".
             If NTSCStr(dtrImpegno("td_scorpo")).Trim.Length = 0 OrElse (NTSCStr(dtrImpegno("td_scorpo")) <> "N" AndAlso NTSCStr(dtrImpegno("td_scorpo")) <> "S") Then
                 strbMiss.AppendLine(oApp.Tr(Me, 130453106126069336, "--> il flag 'Scorpora IVA' (N/S)"))
+                bOk = False
             End If
             If NTSCDate(dtrImpegno("td_dtins")) = NTSCDate("01/01/1900") Then
                 strbMiss.AppendLine(oApp.Tr(Me, 130453106599669148, "--> la data inserimento ordine"))
@@ -861,6 +861,9 @@ Public Class CLEECIMPO
                                                               NTSCStr(drwMovordx("mo_rigax")) & "|'" & _
                                                               " dell'impegno."))
                         End If
+
+                        oCleGsor.dttEC.Rows.Remove(drvGeneraDoc)
+                        Continue For
 
                     Else
 
@@ -1949,6 +1952,7 @@ Public Class CLEECIMPO
                         ' An existing destination of this account whose dd_turno equals the
                         ' external destination code counts as already imported. The source row is
                         ' then marked "X" and nothing is written.
+                        dttDestDiverseCliente = oCldImpo.GetDestinazioniDiverse(strBusDitta, lContoCliente)
                         arrDest = dttDestDiverseCliente.Select("dd_conto = " & lContoCliente & " AND dd_turno = " & CStrSQL(strCoddestEx))
 
                         If arrDest.Length > 0 Then
