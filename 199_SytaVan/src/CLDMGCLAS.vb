@@ -195,6 +195,8 @@ Public Class CLDMGCLAS
 						sSQL = "DELETE FROM artclas5 WHERE codditt = " & CStrSQL(dtrRow.Item("codditt", DataRowVersion.Original)) _
 						& " AND acl_codcla1 = " & CStrSQL(dtrRow.Item("acl_codcla1", DataRowVersion.Original))
 						Select Case nLivello - 1
+							Case Is = 1
+								sSQL = sSQL & " AND acl_codcla2 = " & CStrSQL(dtrRow.Item("acl_codcla", DataRowVersion.Original))
 							Case Is = 2
 								sSQL = sSQL & " AND acl_codcla2 = " & CStrSQL(dtrRow.Item("acl_codcla2", DataRowVersion.Original)) _
 								& " AND acl_codcla3 = " & CStrSQL(dtrRow.Item("acl_codcla", DataRowVersion.Original))
@@ -215,6 +217,8 @@ Public Class CLDMGCLAS
 						sSQL = "DELETE FROM artclas4 WHERE codditt = " & CStrSQL(dtrRow.Item("codditt", DataRowVersion.Original)) _
 						& " AND acl_codcla1 = " & CStrSQL(dtrRow.Item("acl_codcla1", DataRowVersion.Original))
 						Select Case nLivello - 1
+							Case Is = 1
+								sSQL = sSQL & " AND acl_codcla2 = " & CStrSQL(dtrRow.Item("acl_codcla", DataRowVersion.Original))
 							Case Is = 2
 								sSQL = sSQL & " AND acl_codcla2 = " & CStrSQL(dtrRow.Item("acl_codcla2", DataRowVersion.Original)) _
 								& " AND acl_codcla3 = " & CStrSQL(dtrRow.Item("acl_codcla", DataRowVersion.Original))
@@ -452,12 +456,12 @@ Public Class CLDMGCLAS
 
 			strSQL = "SELECT " & strDesTable & ".*, tb_desling AS xx_codvalu FROM " & strDesTable _
 			& " INNER JOIN tabling ON " & strDesTable & ".acx_codvalu = tabling.tb_codling WHERE codditt = " & CStrSQL(strDitta)
-			' Only the code of the requested level is filtered here, not the codes of the upper
-			' levels.
-			If nLivello = 1 Then strSQL = strSQL & " AND acx_codcla1 = " & CStrSQL(strCodcla1)
-			If nLivello = 2 Then strSQL = strSQL & " AND acx_codcla2 = " & CStrSQL(strCodcla2)
-			If nLivello = 3 Then strSQL = strSQL & " AND acx_codcla3 = " & CStrSQL(strCodcla3)
-			If nLivello = 4 Then strSQL = strSQL & " AND acx_codcla4 = " & CStrSQL(strCodcla4)
+			' The code of the requested level is filtered here together with the codes of the
+			' upper levels.
+			If nLivello >= 1 Then strSQL = strSQL & " AND acx_codcla1 = " & CStrSQL(strCodcla1)
+			If nLivello >= 2 Then strSQL = strSQL & " AND acx_codcla2 = " & CStrSQL(strCodcla2)
+			If nLivello >= 3 Then strSQL = strSQL & " AND acx_codcla3 = " & CStrSQL(strCodcla3)
+			If nLivello >= 4 Then strSQL = strSQL & " AND acx_codcla4 = " & CStrSQL(strCodcla4)
 			If nLivello = 5 Then strSQL = strSQL & " AND acx_codcla5 = " & CStrSQL(strCodcla5)
 
 			OpenRecordset(strSQL, , strDesTable, dsArtClasLin)
