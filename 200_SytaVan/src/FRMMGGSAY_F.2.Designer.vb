@@ -526,13 +526,13 @@ Partial Class FRMMGGSAY_F
 		'edAdx_esist
 		'
 		Me.edAdx_esist.Cursor = System.Windows.Forms.Cursors.Default
-		Me.edAdx_esist.EditValue = "5"
+		Me.edAdx_esist.EditValue = "0"
 		Me.edAdx_esist.Location = New System.Drawing.Point(148, 28)
 		Me.edAdx_esist.Name = "edAdx_esist"
 		Me.edAdx_esist.NTSDbField = ""
 		Me.edAdx_esist.NTSFormat = "0"
 		Me.edAdx_esist.NTSForzaVisZoom = False
-		Me.edAdx_esist.NTSOldValue = "5"
+		Me.edAdx_esist.NTSOldValue = ""
 		Me.edAdx_esist.Properties.Appearance.Options.UseTextOptions = True
 		Me.edAdx_esist.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
 		Me.edAdx_esist.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -678,7 +678,7 @@ Partial Class FRMMGGSAY_F
 		'
 		'edAdx_lprezzo
 		'
-		Me.edAdx_lprezzo.Cursor = System.Windows.Forms.Cursors.Hand
+		Me.edAdx_lprezzo.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edAdx_lprezzo.EditValue = "0"
 		Me.edAdx_lprezzo.Location = New System.Drawing.Point(527, 82)
 		Me.edAdx_lprezzo.Name = "edAdx_lprezzo"
@@ -907,7 +907,7 @@ Partial Class FRMMGGSAY_F
 		'
 		'edAdx_lvalesi
 		'
-		Me.edAdx_lvalesi.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+		Me.edAdx_lvalesi.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edAdx_lvalesi.EditValue = "0"
 		Me.edAdx_lvalesi.Location = New System.Drawing.Point(235, 28)
 		Me.edAdx_lvalesi.Name = "edAdx_lvalesi"
