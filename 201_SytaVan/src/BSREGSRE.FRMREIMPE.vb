@@ -305,7 +305,10 @@ Partial Public Class FRMREIMPE
                     .InitialDirectory = strPath
 
                     .FileName = Mid(strNomeFile, 2)
-                    .ShowDialog()
+                    If .ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                        .Dispose()
+                        Exit Sub
+                    End If
 
                     If .FileName <> "" Then strImportazione(3) = .FileName
 
