@@ -698,7 +698,7 @@ Partial Class FRMREAPRI
         'edNum
         '
         Me.edNum.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.edNum.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edNum.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNum.EditValue = "0"
         Me.edNum.Location = New System.Drawing.Point(502, 41)
         Me.edNum.Name = "edNum"
