@@ -65,7 +65,7 @@ Partial Public Class FRMVEBOLL_T
         Select Case t(i).Substring(0, 10)
 
           Case "PRINTWORD:"
-            Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") & e.TipoEvento.Substring(10)
+            Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") & t(i).Substring(10)
 
           Case "edDtPrimoP"
             If (t(i).Substring(11, 1) = "N") Then
