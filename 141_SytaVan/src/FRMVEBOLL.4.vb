@@ -201,9 +201,7 @@ Partial Public Class FRMVEBOLL
             Call NTSProcessStart("notepad", e.Message)
 
           Case "PRINTWORD:"
-            ' The caption uses the text after index 10 of the whole event string, not of this
-            ' part.
-            Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") & e.TipoEvento.Substring(10)
+            Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") & strarrParam(i).Substring(10)
 
           Case "edDtPrimoP"
             ' A flag of "N" disables the payment date directly. Any other value leaves the
