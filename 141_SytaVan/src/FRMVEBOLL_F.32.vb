@@ -54,9 +54,7 @@ Partial Public Class FRMVEBOLL_F
             For i = 0 To aCodici.Length - 1
                 Select Case aCodici(i).Substring(0, 10)
                     Case "PRINTWORD:"
-                        ' The key "PRINTWORD:" includes the colon, so the title text is taken from
-                        ' index 10 of the whole event string, not from this segment.
-                        Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") + e.TipoEvento.Substring(10)
+                        Me.Text = oApp.Tr(Me, 127826697267656250, "Elaborazione documento ") + aCodici(i).Substring(10)
                     Case "edDtPrimoP"
                         If aCodici(i).Substring(11, 1) = "N" Then
                             edEt_datapag.Enabled = False
