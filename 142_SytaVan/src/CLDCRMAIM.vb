@@ -471,7 +471,7 @@ Public Class CLDCRMAIM
                                         "anagra_2.an_website AS an_website_2, anagra_2.an_usaem AS an_usaem_2, anagra.an_contatt as tb_descont, '' as tb_descont2, '' as tb_titolo, '' as og_sede, " & _
                                         "anagra.an_contatt as og_divis, '' as og_rep, anagra.an_telef as og_telef, " & _
                                         "anagra.an_faxtlx as og_fax, anagra.an_email as og_email, " & _
-                                        "'' As og_descont, '' As og_descont2, '' As og_titolo, Null AS og_progr, lse_ogprogr, " & CLN__STD.NTSCStr(IIf(bGestAnaExtAnagra, " anaext.*", "")) & _
+                                        "'' As og_descont, '' As og_descont2, '' As og_titolo, Null AS og_progr, lse_ogprogr" & CLN__STD.NTSCStr(IIf(bGestAnaExtAnagra, ", anaext.*", "")) & _
                                         " FROM"
 
 
@@ -540,7 +540,7 @@ Public Class CLDCRMAIM
                             "organig.og_rep as og_rep, organig.og_telef as og_telef, " & _
                             "organig.og_fax as og_fax, organig.og_email as og_email, " & _
                             "organig.og_descont As og_descont, organig.og_descont2 As og_descont2, " & _
-                            "organig.og_titolo As og_titolo, organig.og_progr, lse_ogprogr, " & CLN__STD.NTSCStr(IIf(bGestAnaExtAnagra, " anaext.*", "")) & _
+                            "organig.og_titolo As og_titolo, organig.og_progr, lse_ogprogr" & CLN__STD.NTSCStr(IIf(bGestAnaExtAnagra, ", anaext.*", "")) & _
                             " FROM"
 
                         strSQLAnagraW = strSQLAnagraW & " ((((((((((anagra INNER JOIN organig ON anagra.codditt = organig.codditt " & _
@@ -608,7 +608,7 @@ Public Class CLDCRMAIM
                                             "anagra.an_contatt as og_divis, '' as og_rep, anagra.an_telef as og_telef, " & _
                                             "anagra.an_faxtlx as og_fax, anagra.an_email as og_email, " & _
                                              "'' As og_descont, '' As og_descont2, '' As og_titolo, dd_nomdest, tb_descana, tb_descptr, anagra_3.an_descr1 As an_descr1_3, " & _
-                                            "tb_desperv, tb_desling, Null AS og_progr, lse_ogprogr, " & CLN__STD.NTSCStr(IIf(bGestAnaExtLeads, " anaext.*", "")) & _
+                                            "tb_desperv, tb_desling, Null AS og_progr, lse_ogprogr" & CLN__STD.NTSCStr(IIf(bGestAnaExtLeads, ", anaext.*", "")) & _
                                             " FROM"
 
                         strSQLLeads = " (((((((((((((leads LEFT JOIN tabzone ON leads.codditt = tabzone.codditt AND leads.le_zona = tabzone.tb_codzone) " & _
@@ -684,7 +684,7 @@ Public Class CLDCRMAIM
                             "organig.og_fax as og_fax, organig.og_email as og_email, " & _
                             "organig.og_descont As og_descont, organig.og_descont2 As og_descont2, " & _
                             "organig.og_titolo As og_titolo, dd_nomdest, tb_descana, tb_descptr, " & _
-                            "anagra_3.an_descr1 As an_descr1_3, tb_desperv, tb_desling, organig.og_progr, lse_ogprogr, " & CLN__STD.NTSCStr(IIf(bGestAnaExtLeads, " anaext.*", "")) & _
+                            "anagra_3.an_descr1 As an_descr1_3, tb_desperv, tb_desling, organig.og_progr, lse_ogprogr" & CLN__STD.NTSCStr(IIf(bGestAnaExtLeads, ", anaext.*", "")) & _
                             " FROM"
 
                         strSQLLeadsW = strSQLLeadsW & " (((((((((((((((leads INNER JOIN organig ON leads.codditt = organig.codditt " & _
