@@ -1576,7 +1576,7 @@ Partial Public Class NTSXXFLDO
                 Try
                     pnFldo.DrawToBitmap(bmp, New Rectangle(0, 0, pnNodi.Width, pnNodi.Height))
 
-                    bmp.Save(oApp.AscDir & "\tmp.bmp")
+                    bmp.Save(oApp.AscDir & "\tmp.bmp", ImageFormat.Bmp)
 
                     ' Only IsBis shows the path; otherwise, including bForzaFormX, the image is opened
                     ' with the associated program.
