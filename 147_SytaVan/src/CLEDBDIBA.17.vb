@@ -29,15 +29,17 @@ Partial Public Class CLEDBDIBA
                     Exit Function
                 End If
             Next i
-            ' Only the first added or modified row is checked for duplicates. That row matches its
-            ' own filter, so more than one match means another row has the same five key fields.
-            rowKeys = Me.dsChciShared.Tables("CICLICHI").Select("codditt = " & CLN__STD.CStrSQL(rowDiff(0).Item("codditt").ToString) & " AND ddc_coddb = " & CLN__STD.CStrSQL(rowDiff(0).Item("ddc_coddb").ToString) _
-                    & " AND ddc_riga = " & CLN__STD.NTSCInt(rowDiff(0).Item("ddc_riga").ToString) & " AND ddc_codchia = " & CLN__STD.CStrSQL(rowDiff(0).Item("ddc_codchia").ToString) & " AND ddc_valchia = " & CLN__STD.CStrSQL(rowDiff(0).Item("ddc_valchia").ToString))
+            ' Every added or modified row is checked for duplicates. A row matches its own
+            ' filter, so more than one match means another row has the same five key fields.
+            For i = 0 To rowDiff.Length - 1
+            rowKeys = Me.dsChciShared.Tables("CICLICHI").Select("codditt = " & CLN__STD.CStrSQL(rowDiff(i).Item("codditt").ToString) & " AND ddc_coddb = " & CLN__STD.CStrSQL(rowDiff(i).Item("ddc_coddb").ToString) _
+                    & " AND ddc_riga = " & CLN__STD.NTSCInt(rowDiff(i).Item("ddc_riga").ToString) & " AND ddc_codchia = " & CLN__STD.CStrSQL(rowDiff(i).Item("ddc_codchia").ToString) & " AND ddc_valchia = " & CLN__STD.CStrSQL(rowDiff(i).Item("ddc_valchia").ToString))
             If rowKeys.Length > 1 Then
                 Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129132338180635963, "Esiste gia una riga con le stesse caratteristiche")))
                 ChciTestPreSalva = False
                 Exit Function
             End If
+            Next i
 
             ChciTestPreSalva = True
 
@@ -178,7 +180,12 @@ Partial Public Class CLEDBDIBA
                 ' previous key.
                 e.ProposedValue = UCase(CLN__STD.NTSCStr(e.ProposedValue))
                 If CLN__STD.NTSCStr(e.ProposedValue) <> CLN__STD.NTSCStr(e.Row(e.Column.ColumnName)) Then
-                    e.Row("ddc_valchia") = ""
+                    RemoveHandler e.Row.Table.ColumnChanging, AddressOf ChciBeforeColUpdate
+                    Try
+                        e.Row("ddc_valchia") = ""
+                    Finally
+                        AddHandler e.Row.Table.ColumnChanging, AddressOf ChciBeforeColUpdate
+                    End Try
                     e.Row("xx_valchia") = ""
                 End If
             End If
