@@ -127,12 +127,14 @@ STD:
         Try
 
             ' nRow indexes the rows matching strFilter, not the table's rows; any error, including
-            ' an index out of range, just returns False.
+            ' an index out of range, raises the error message and returns False.
             dsShared.Tables("DISTBAS").Select(strFilter)(nRow).RejectChanges()
             bHasChanges = False
 
             Return True
         Catch ex As Exception
+            If GestErrorCallThrow() Then Throw New SytaVan.NTSException(GestError(ex, Me, , oApp.InfoError))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, , oApp.InfoError)))
             Return False
         End Try
     End Function
