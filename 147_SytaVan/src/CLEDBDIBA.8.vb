@@ -234,11 +234,13 @@ Partial Public Class CLEDBDIBA
 
         Try
             ' nRow indexes the rows matching strFilter, not the whole table. A bad index or filter
-            ' is swallowed and the function returns False with no message.
+            ' raises the error message and the function returns False.
             dsCicliShared.Tables("CICLI").Select(strFilter)(nRow).RejectChanges()
             bCicliHasChanges = False
             CicliRipristina = True
         Catch exErr As Exception
+            If CLN__STD.GestErrorCallThrow() Then Throw New NTSException(CLN__STD.GestError(exErr, Me, "", oApp.InfoError, "", False))
+            Call ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(exErr, Me, "", oApp.InfoError, "", False)))
         End Try
     End Function
 
