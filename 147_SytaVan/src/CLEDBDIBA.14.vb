@@ -489,12 +489,14 @@ Partial Public Class CLEDBDIBA
         Try
             aryRowsFound = dsAbtcShared.Tables("MOVDISTC").Select(strFilter)
             ' nRow indexes the rows matching strFilter, not the whole table; any failure, such as
-            ' nRow out of range, ends up returning False with no error raised.
+            ' nRow out of range, raises the error message and returns False.
             aryRowsFound(nRow).RejectChanges()
             ' The flag is cleared for the whole set, whatever other rows still hold.
             bAbtcHasChanges = False
             Return True
         Catch ex As Exception
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
             Exit Function
         End Try
     End Function
