@@ -270,11 +270,13 @@ Partial Public Class CLEDBDIBA
     Public Overridable Function AbttRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
             ' nRow indexes the rows that match strFilter. Any failure, such as an index out of
-            ' range, returns False with no message.
+            ' range, raises the error message and returns False.
             dsAbttShared.Tables("MOVDISTT").Select(strFilter)(nRow).RejectChanges()
             bAbttHasChanges = False
             Return True
         Catch ex As Exception
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Function
 	
