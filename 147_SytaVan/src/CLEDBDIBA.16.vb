@@ -312,6 +312,8 @@ Partial Public Class CLEDBDIBA
             Return True
             '
         Catch Ex As Exception
+            If GestErrorCallThrow() Then Throw New NTSException(GestError(Ex, Me, "", oApp.InfoError, "", False))
+            ThrowRemoteEvent(New NTSEventArgs("", GestError(Ex, Me, "", oApp.InfoError, "", False)))
             Return False
             '
         End Try
