@@ -74,13 +74,14 @@ Partial Public Class CLEDBDIBA
     'Chiamata dal programma per annullare le modifiche correnti.
     Public Overridable Function ChciRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
-            ' nRow indexes into the rows matching strFilter, not the whole table. Any error leaves
-            ' the result at its default False.
+            ' nRow indexes into the rows matching strFilter, not the whole table. Any error raises
+            ' the error message and leaves the result at its default False.
             Me.dsChciShared.Tables("CICLICHI").Select(strFilter)(nRow).RejectChanges()
             Me.bChciHasChanges = False
             ChciRipristina = True
         Catch ex As Exception
-
+            If CLN__STD.GestErrorCallThrow Then Throw (New NTSException(CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
+            Me.ThrowRemoteEvent(New NTSEventArgs("", CLN__STD.GestError(ex, Me, "", oApp.InfoError, "", False)))
         End Try
     End Function
 
