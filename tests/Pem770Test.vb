@@ -59,6 +59,55 @@ Public Class Pem770Test
     End Try
   End Sub
 
+  ''' <summary>Two rows with the expropriation tax code and no expropriation amounts: the check blocks, and the log keeps the message of both.</summary>
+  <Fact>
+  Public Sub TestPreGenerazioneFileTelematico_DueRigheEsproprioSenzaSomme_BloccaELoggaEntrambe()
+    Dim oCle As CLEPEM770 = Entity()
+    Try
+      Riga(oCle, 8, 1, 0)
+      Riga(oCle, 8, 2, 0)
+      oCle.oCldM770.ExecutePar("UPDATE curighe SET cu_hcfpartesproprio = 'RSSMRA80A01H501U' WHERE codditt = @p0 AND cu_idelab = 8", CLE__APP.DBTIPO.DBAZI, Ditta146)
+      oCle.nRighAnno = 2025
+      Dim bBloccante As Boolean = False
+      Assert.False(oCle.TestPreGenerazioneFileTelematico(8, bBloccante))
+      Assert.True(bBloccante)
+      Dim strLog As String = File.ReadAllText(Path.Combine(oCle.oApp.Dir, "BSPEM770.log"))
+      Assert.Contains("Progressivo N°1, Il:", strLog)
+      Assert.Contains("Progressivo N°2, Il:", strLog)
+    Finally
+      oCle.oCldM770.ExecutePar("DELETE FROM curighe WHERE codditt = @p0", CLE__APP.DBTIPO.DBAZI, Ditta146)
+    End Try
+  End Sub
+
+  ''' <summary>The page 7 of model 1 (template "CU_<year>_mod_p7a.pdf" of the rows' year) for two rows: a file each, with the template's bytes.</summary>
+  <Fact>
+  Public Sub GeneraPdf_ElaboraFile_PaginaSetteModello1_UnFilePerRigaComeIlModello()
+    Dim oCle As CLEPEM770 = Entity()
+    Dim strRpt As String = oCle.oApp.RptDir
+    Directory.CreateDirectory(strRpt)
+    Dim nModello As Byte() = Text.Encoding.ASCII.GetBytes("%PDF-1.4 modello pagina 7a" & vbLf)
+    File.WriteAllBytes(Path.Combine(strRpt, "CU_2025_mod_p7a.pdf"), nModello)
+    oCle.strPathPDF = Path.Combine(Path.GetTempPath, "sytavan", "cu146")
+    If Directory.Exists(oCle.strPathPDF) Then Directory.Delete(oCle.strPathPDF, True)
+    Directory.CreateDirectory(oCle.strPathPDF)
+    oCle.nDatiTipoModello = 1
+    Dim dtt As New DataTable
+    For Each strCol As String In {"cu_anno", "cu_idelab", "cu_dprogr", "cu_riga"}
+      dtt.Columns.Add(strCol, GetType(Integer))
+    Next
+    dtt.Rows.Add(2025, 3, 1, 1)
+    dtt.Rows.Add(2025, 3, 1, 2)
+    Dim arFiles As New ArrayList
+    For Each dtr As DataRow In dtt.Rows
+      Assert.True(oCle.GeneraPdf_ElaboraFile(arFiles, 7, 0, 1, dtr))
+    Next
+    Assert.Equal(2, arFiles.Count)
+    Assert.NotEqual(arFiles(0).ToString, arFiles(1).ToString)
+    For Each strFile As String In arFiles
+      Assert.Equal(nModello, File.ReadAllBytes(strFile))
+    Next
+  End Sub
+
   ''' <summary>
   ''' Two rows of one recipient's progressive: AggiornaDataiDaANAGRA merges them into the first, which
   ''' carries the sum of their withholdings of the years before (cu_hritprec) as of their other amounts.
