@@ -27,6 +27,7 @@ Public Class DbdibaTest
     Sql("DELETE FROM movdis WHERE md_coddb LIKE 'T147%'")
     Sql("DELETE FROM distbas WHERE db_coddb LIKE 'T147%'")
     Sql("DELETE FROM artico WHERE ar_codart LIKE 'T147%'")
+    Sql("DELETE FROM artfasi WHERE af_codart LIKE 'T147%'")
   End Sub
 
   Private Sub Articolo(ByVal strCodart As String, ByVal strDescr As String)
@@ -66,6 +67,44 @@ Public Class DbdibaTest
       ' Opened again, the bill shows its material with the component's description.
       Assert.True(oCle.MovdisApri(strKey, "", "T147P", "", "", "", "", dsMov))
       Assert.Equal("Gamba", CLN__STD.NTSCStr(dsMov.Tables("MOVDIS").Rows(0)!xx_codfigli))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>A bill of an article managed by phases, with two materials of articles without phases: the second row, with no start phase, is refused.</summary>
+  <Fact>
+  Public Sub MovdisSalva_DistintaAFasiSecondaRigaSenzaFaseIniziale_Rifiuta()
+    Entity()
+    Try
+      Pulisci()
+      Articolo("T147P", "Tavolo")
+      Articolo("T147C", "Gamba")
+      Articolo("T147D", "Piano")
+      Sql("UPDATE artico SET ar_gesfasi = 'S', ar_ultfase = 10 WHERE ar_codart = 'T147P'")
+      Sql("INSERT INTO artfasi (codditt, af_codart, af_fase, af_descr) VALUES ('DEMO', 'T147P', 10, 'Montaggio')")
+      oCle.strDibaCoddb = "T147P"
+      oCle.strFirstDibaCoddb = "T147P"
+      Dim ds As New DataSet
+      Assert.True(oCle.NuovoStato0(ds, ""))
+      Dim strKey As String = "T147P" & Chr(10) & vbTab & "T147P"
+      Assert.True(oCle.Salva(False, strKey, "T147P"))
+      Dim dsMov As New DataSet
+      Assert.True(oCle.MovdisApri(strKey, "", "T147P", "", "", "", "", dsMov))
+      Dim dtt As DataTable = dsMov.Tables("MOVDIS")
+      For Each a As Object() In {New Object() {1, "T147C", 10}, New Object() {2, "T147D", 0}}
+        Dim dtr As DataRow = dtt.NewRow
+        dtt.Rows.Add(dtr)
+        dtr!md_coddb = "T147P"
+        dtr!md_riga = a(0)
+        dtr!md_codfigli = a(1)
+        dtr!md_faseiniz = a(2)
+        dtr!md_quant = 1
+        dtr!md_tctipo = " "
+      Next
+      Assert.False(oCle.MovdisSalva(False))
+      Assert.Contains(lstMsg, Function(s) s.Contains("Fase iniziale obbligatoria"))
+      Assert.Equal(0, oCle.oCldDiba.OpenRecordset("SELECT md_riga FROM movdis WHERE md_coddb = 'T147P'").Rows.Count)
     Finally
       Pulisci()
     End Try
