@@ -253,12 +253,13 @@ Partial Public Class FRMVEBOLL_F
 
   Public Overridable Function AbilitaCellaCodart() As Boolean
     Dim sMsg As String
+    Dim bImpostato As Boolean = False
     Try
 
       If oCleBoll Is Nothing Then Return True
 
       ' Reentrancy guard: opening the editor and sending keys can raise the focus events that call
-      ' back here. Finally always clears it.
+      ' back here. Finally clears it only in the call that set it.
       If bInAbilitaCellaEnter Then Return True
 
       If oCleBoll.bCodartDaBarcode Then
@@ -267,10 +268,11 @@ Partial Public Class FRMVEBOLL_F
            ec_codart.Enabled AndAlso grvRighe.Enabled Then
           If NTSCStr(grvRighe.GetRowCellValue(grvRighe.FocusedRowHandle, "ec_codart")) = "" Then
             bInAbilitaCellaEnter = True
+            bImpostato = True
             grvRighe.ShowEditorByMouse()
             If Not grvRighe.ActiveEditor Is Nothing Then
               ' Down is sent only if an editor actually opened.
-              NTSSendKeys.Send(0, "{Down}")
+              NTSSendKeys.SendWait(0, "{Down}")
             End If
           End If
         End If
@@ -281,7 +283,7 @@ Partial Public Class FRMVEBOLL_F
     Catch Ex As Exception
       sMsg = CLN__STD.GestError(Ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     Finally
-      bInAbilitaCellaEnter = False
+      If bImpostato Then bInAbilitaCellaEnter = False
     End Try
   End Function
 
