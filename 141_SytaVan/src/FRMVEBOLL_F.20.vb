@@ -186,6 +186,7 @@ Partial Public Class FRMVEBOLL_F
             ' key, so TESTA, TESTAC and CORPO exist before NuovoDocumento.
             If dsBoll.Tables.Count < 4 Then
                 If Not oCleBoll.ApriDoc(DittaCorrente, True, "B", 0, " ", 0, dsBoll) Then
+                    bInLoadDoc = False
                     Exit Sub
                 End If
             End If
@@ -316,6 +317,7 @@ Partial Public Class FRMVEBOLL_F
 
             NTSFormClearDataBinding(Me)
             If Not oCleBoll.ApriDoc(DittaCorrente, False, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text), dsBoll) Then
+                bInLoadDoc = False
                 Exit Sub
             End If
             dsBoll.Tables("TESTA").AcceptChanges()
