@@ -361,7 +361,7 @@ Partial Public Class FRMVEBOLL_F
                 GctlSetRoules()
             End If
 
-            NTSGetDataAutocompletamentoTipork = cbTipoDoc.SelectedValue
+            NTSGetDataAutocompletamentoTipork = strTiporkNew
 
             If oCleBoll.DuplicaDoc(strTiporkNew, nAnno, strSerieNew, nNumDoc, 0, 0) Then
 
