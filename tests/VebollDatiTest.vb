@@ -302,4 +302,39 @@ Public Class VebollDatiTest
       Pulisci()
     End Try
   End Sub
+  ''' <summary>
+  ''' The save's check of a production load's worked quantities (TestPreSalvaTestmag_CheckSequenzaQtaLavorate): the
+  ''' first row, with no processing rows, doesn't end the check; the second, whose processing executed 6 of the 10
+  ''' loaded, is refused.
+  ''' </summary>
+  <Fact>
+  Public Sub CaricoProduzione_QtaLavorataDellaSecondaRigaControllata()
+    Prepara()
+    Try
+      Dim lNum As Integer = oCle.LegNuma("T", Serie, Anno)
+      Assert.True(oCle.NuovoDocumento("DEMO", "T", Anno, Serie, lNum, ""), String.Join(" | ", lstMsg))
+      For i As Integer = 1 To 2
+        Assert.True(oCle.AggiungiRigaCorpo(False, "VEB310A", 0, 0, 0, 0), String.Join(" | ", lstMsg))
+        oCle.dttEC.Rows(oCle.dttEC.Rows.Count - 1)!ec_quant = 10
+      Next
+      oCle.dttLAVCENT = oCle.oCldBoll.OpenRecordset("SELECT * FROM lavcent WHERE 1 = 0")
+      Dim dtrL As DataRow = oCle.dttLAVCENT.NewRow
+      dtrL!codditt = "DEMO"
+      dtrL!lce_tipork = "T"
+      dtrL!lce_anno = Anno
+      dtrL!lce_serie = Serie
+      dtrL!lce_numdoc = lNum
+      dtrL!lce_riga = oCle.dttEC.Rows(1)!ec_riga
+      dtrL!lce_rigaa = 1
+      dtrL!lce_ornum = 0
+      dtrL!lce_qtaes = 6
+      dtrL!lce_qtascart = 0
+      oCle.dttLAVCENT.Rows.Add(dtrL)
+      lstMsg.Clear()
+      Assert.False(oCle.TestPreSalvaTestmag_CheckSequenzaQtaLavorate())
+      Assert.Contains(lstMsg, Function(m) m.Contains("effettivamente caricata in magazzino"))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
