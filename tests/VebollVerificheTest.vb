@@ -316,4 +316,23 @@ Public Class VebollVerificheTest
       Pulisci()
     End Try
   End Sub
+  ''' <summary>
+  ''' A point-of-sale DDT already taken into a cash closure (tm_progchiu), with the option that locks such documents on
+  ''' (BloccoDocumentiInChiusura, stored -1 as the options are): its deletion is refused (TestPreCancellaTestmag_GPV).
+  ''' </summary>
+  <Fact>
+  Public Sub DocumentoInChiusuraDiCassa_CancellazioneRifiutata()
+    Prepara(9531)
+    Try
+      Opzione("BSREGSRE", "OPZIONI", ".", "BloccoDocumentiInChiusura", "-1")
+      Nuovo()
+      oCle.dttETC.Rows(0)!tm_retail = "S"
+      oCle.dttETC.Rows(0)!tm_progchiu = 7
+      lstMsg.Clear()
+      Assert.False(oCle.TestPreCancellaTestmag_GPV())
+      Assert.Contains(lstMsg, Function(m) m.Contains("chiusura di cassa"))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
