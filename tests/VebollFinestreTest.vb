@@ -22,7 +22,8 @@ Public Class VebollFinestreTest
     Next
     Sql("DELETE FROM tabnuma WHERE codditt = @p0 AND tb_numserie = @p1 AND tb_numcodl = @p2", Ditta, Serie, Anno)
     Sql("DELETE FROM anagra WHERE codditt = @p0 AND an_conto IN (@p1, @p2)", Ditta, Cliente, Cliente + 1)
-    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'VB46A'", Ditta)
+    Sql("DELETE FROM artico WHERE codditt = @p0 AND ar_codart IN ('VB46A', 'VB46D')", Ditta)
+    Sql("DELETE FROM movdis WHERE codditt = @p0 AND md_coddb = 'VB46D'", Ditta)
     For Each t As String In New String() {"tabmaga WHERE tb_codmaga", "tabtpbf WHERE tb_codtpbf"}
       Sql("DELETE FROM " & t & " = @p1 AND codditt = @p0", Ditta, Cod)
     Next
@@ -318,6 +319,40 @@ Public Class VebollFinestreTest
         End Using
         Assert.Empty(lstAltre)
         Assert.True(CLN__STD.NTSCDec(frm.oCleBoll.dttEC.Rows(0)!ec_prezzo) < 10.5D)
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+  ''' <summary>
+  ''' FRMVEBOLL_T, Inserisci righe da figli di DB on a new DDT: the bill VB46D (2 of VB46A each) typed in FRMVESEAR for 3
+  ''' and Annulla pressed adds no row; typed again and confirmed, it adds VB46A for 6.
+  ''' </summary>
+  <Fact>
+  Public Sub AltreVersioni_RigheDaFigliDB_SoloSeConfermate()
+    Prepara()
+    Sql("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_tipo, ar_coddb) VALUES (@p0, 'VB46D', 'Distinta finestre 46', 'PZ', @p1, 'N', 'VB46D')", Ditta, Cod)
+    Sql("INSERT INTO movdis (codditt, md_coddb, md_riga, md_codfigli, md_quant) VALUES (@p0, 'VB46D', 1, 'VB46A', 2)", Ditta)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Dim lstAltre As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = Apri(New FRMVEBOLL_T, host, 0)
+        For Each bConferma As Boolean In New Boolean() {False, True}
+          Using tmr As Timer = AlDialogo("FRMVESEAR", Sub(f)
+                                                        f.edCodart.Text = "VB46D"
+                                                        f.edColli.Text = "3"
+                                                        If bConferma Then f.cmdOk.PerformClick() Else f.cmdAnnulla.PerformClick()
+                                                      End Sub, lstAltre)
+            frm.tlbInsRigheDaFigliDB.PerformClick()
+          End Using
+          Dim aRighe() As DataRow = frm.oCleBoll.dttEC.Select("ec_codart = 'VB46A'")
+          Assert.Equal(If(bConferma, 1, 0), aRighe.Length)
+        Next
+        Assert.Equal(6D, CLN__STD.NTSCDec(frm.oCleBoll.dttEC.Select("ec_codart = 'VB46A'")(0)!ec_quant))
+        Assert.Empty(lstAltre)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()
