@@ -209,7 +209,7 @@ Partial Public Class FRMMGPEAC
 
                 ' The caption is looked up by this numeric id, and the quoted text is the
                 ' fallback.
-                Dim ris As DialogResult = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128437381259155971, "Salvo la personalizzazione?"))
+                Dim ris As DialogResult = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 128437381259155971, "Salvo la personalizzazione?"))
                 If ris = Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
