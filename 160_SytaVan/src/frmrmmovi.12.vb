@@ -115,11 +115,11 @@ Partial Public Class FRMRMMOVI
 
                 Case "fase"
                     If NTSCStr(dtrDati("gesfase")) = "S" Then
-                        ' A phase taken from the barcode goes straight to the lot step, bypassing
+                        ' A phase taken from the barcode skips the phase panel and goes on to
                         ' the job-order step.
                         If oCleMovi.nFaseArticoloDaBarcode > 0 Then
                             dtrDati("mu_fase") = oCleMovi.nFaseArticoloDaBarcode
-                            ProssimaRichiestaColl("lotto", dtrDati)
+                            ProssimaRichiestaColl("comm", dtrDati)
 
                         Else
                             pnFase.Visible = True
