@@ -235,7 +235,7 @@ Partial Public Class FRMRMMOVI
                             End If
                         End If
                     Else
-                        ProssimaRichiestaPrel("art", dttDati.Rows(0))
+                        ProssimaRichiestaColl("art", dttDati.Rows(0))
                     End If
                 End If
                 '
