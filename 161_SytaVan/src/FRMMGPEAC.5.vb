@@ -131,7 +131,7 @@ Partial Class FRMMGPEAC
         '
         'edTb_amagazz
         '
-        Me.edTb_amagazz.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_amagazz.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_amagazz.Location = New System.Drawing.Point(236, 53)
         Me.edTb_amagazz.Name = "edTb_amagazz"
         Me.edTb_amagazz.NTSDbField = ""
@@ -380,7 +380,7 @@ Partial Class FRMMGPEAC
         '
         'edTb_aconriac
         '
-        Me.edTb_aconriac.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_aconriac.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_aconriac.Location = New System.Drawing.Point(236, 183)
         Me.edTb_aconriac.Name = "edTb_aconriac"
         Me.edTb_aconriac.NTSDbField = ""
@@ -610,7 +610,7 @@ Partial Class FRMMGPEAC
         '
         'edTb_aconabat
         '
-        Me.edTb_aconabat.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_aconabat.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_aconabat.Location = New System.Drawing.Point(236, 53)
         Me.edTb_aconabat.Name = "edTb_aconabat"
         Me.edTb_aconabat.NTSDbField = ""
