@@ -1728,7 +1728,7 @@ Partial Class FRMMGPEAC_F
         '
         'edTb_aconomag
         '
-        Me.edTb_aconomag.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_aconomag.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_aconomag.Location = New System.Drawing.Point(236, 91)
         Me.edTb_aconomag.Name = "edTb_aconomag"
         Me.edTb_aconomag.NTSDbField = ""
