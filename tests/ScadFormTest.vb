@@ -177,6 +177,28 @@ Public Class ScadFormTest
     End Using
   End Sub
 
+  ''' <summary>A new due date turned to Avere (its amount stored negated): its amount is shown green, not in the colour of a sign against Dare/Avere.</summary>
+  <Fact>
+  Public Sub RigaAvere_ImportoNormale_ColoreVerde()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCGSCAD, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        Dim drv As DataRowView = NuovaRiga(frm, 12, 1, 80D)
+        drv("sc_darave") = "A"
+        drv.EndEdit()
+        Assert.Equal(-80D, NTSCDec(drv("sc_importo")))
+        Assert.Equal(Color.MediumSeaGreen.ToArgb, NTSCInt(drv("backcolor_sc_importoda")))
+      Finally
+        frm.dsScad.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A saved due date, Ctrl+Del on its row in the grid: Cancella riga's question (Yes), and the due date leaves scaden (issue 82 item 1).</summary>
   <Fact>
   Public Sub CtrlCanc_Scadenza_CancellaRiga()
