@@ -38,6 +38,30 @@ Public Class MgpeacFormTest
     End Using
   End Sub
 
+  ''' <summary>The reduced window FRMMGPEAC_F, a reason changed, then Esci: the question to save answered Cancel (Esc) keeps the window open with the change, and nothing is saved.</summary>
+  <Fact>
+  Public Sub Ridotta_TlbEsci_Annulla_RestaAperta()
+    Dim nOld As Integer
+    Dim oCld As CLD__BASE = Dati(nOld)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNMGPEAC", "FRMMGPEAC_F", host)
+      Try
+        DirectCast(frm.dcPeac.Current, DataRowView)("tb_caurcft") = 9871
+        op.Tasto = Keys.Escape
+        frm.tlbEsci.PerformClick()
+        op.Tasto = Keys.None
+        Assert.False(frm.IsDisposed)
+        Assert.True(DirectCast(frm.oClePeac, CLEMGPEAC).RecordIsChanged)
+        Assert.Equal(nOld, NTSCInt(oCld.OpenRecordsetPar("SELECT tb_caurcft FROM tabpeac WHERE codditt = @p0 AND tb_codpeac = 1", CLE__APP.DBTIPO.DBAZI, Ditta).Rows(0)!tb_caurcft))
+      Finally
+        frm.dsPeac.RejectChanges()
+        ChiudiForm(frm, host)
+        Ripristina(oCld, nOld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub CausaleInesistente_Rifiutata()
     Dim nOld As Integer
