@@ -87,6 +87,59 @@ Public Class RmmoviFormTest
     End Using
   End Sub
 
+  ''' <summary>Dividi on the pending move of 10, with 0.4 typed as the quantity of the new move: the move is split into 9.6 and 0.4.</summary>
+  <Fact>
+  Public Sub Spezza_QuantitaDecimale_Divisa()
+    Dim oCld As CLD__BASE = Dati(" ")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If f.Modal AndAlso f.Controls.OfType(Of TextBox).Any Then
+                                 tmr.Stop()
+                                 f.Controls.OfType(Of TextBox).First.Text = "0.4"
+                                 DirectCast(f.AcceptButton, Button).PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
+      Try
+        Dim dtt As DataTable = CType(frm.dsMovi, DataSet).Tables("MOVUBIC")
+        frm.grvMovi.FocusedRowHandle = dtt.Rows.IndexOf(dtt.Select("mu_codart = '" & Art & "'")(0))
+        tmr.Start()
+        frm.cmdSpezza_Click(frm.cmdSpezza, EventArgs.Empty)
+        Application.DoEvents()
+        Dim aQuant As Decimal() = CType(frm.dsMovi, DataSet).Tables("MOVUBIC").Select("mu_codart = '" & Art & "'", "mu_quant").Select(Function(r) NTSCDec(r!mu_quant)).ToArray
+        Assert.Equal(New Decimal() {0.4D, 9.6D}, aQuant)
+      Finally
+        frm.bPuoiUscire = True
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A source warehouse that does not exist, left (Validated): the message, and the source warehouse goes back to 0 while the destination one stays as typed.</summary>
+  <Fact>
+  Public Sub MagazzinoDiPartenzaInesistente_TornaAZero()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMRMMOVI, host)
+      Try
+        frm.edMagaDest.Text = "1"
+        frm.edMagapar.Text = "9169"
+        frm.edMagapar_Validated(frm.edMagapar, EventArgs.Empty)
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("Magazzino inesistente"))
+        Assert.Equal("0", frm.edMagapar.Text)
+        Assert.Equal("1", frm.edMagaDest.Text)
+      Finally
+        frm.bPuoiUscire = True
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' The locations are worked only with the company's "Logistica estesa" module (ModuliExt 32768):
   ''' with it the location field is open and located articles are accepted; with the "Easy" bit 4096
