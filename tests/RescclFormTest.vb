@@ -72,6 +72,32 @@ Public Class RescclFormTest
     End Using
   End Sub
 
+  ''' <summary>An open sale document paid with a payment code: the documents' grid shows the payment's description in its Des. pagamento column.</summary>
+  <Fact>
+  Public Sub DocVendita_DescrizionePagamentoInGriglia()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9168")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_descr1, an_partite, an_scaden) VALUES (@p0, @p1, @p2, @p3, @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, CONTO, "Cliente 168", "N")
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9168, 'Pagamento 168')")
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_totdoc, tm_codpaga, tm_pagato, tm_pagato2, tm_resto, tm_flcont)" & _
+                 " VALUES ('DEMO', 'C', 2026, 'R', 916802, @p0, '2026-10-05', 50, 9168, 30, 0, 0, 'N')", CLE__APP.DBTIPO.DBAZI, CONTO)
+    Dim host As Form = Nothing
+    Dim lstMsg As New List(Of String)
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(CONTO, lstMsg, host)
+      Try
+        frm.opDocVendita.Checked = True
+        Assert.Equal("Pagamento 168", NTSCStr(frm.grvDoc.GetRowCellValue(0, frm.xx_despag)))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga = 9168")
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub ClienteInesistente_Segnalato()
     Dim oCld As New CLD__BASE
