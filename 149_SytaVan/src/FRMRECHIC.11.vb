@@ -96,6 +96,8 @@ Partial Public Class FRMRECHIC
 
         Catch ex As Exception
             strErrore = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            sFormat.Dispose()
         End Try
     End Sub
 
@@ -161,6 +163,8 @@ Partial Public Class FRMRECHIC
 
         Catch ex As Exception
             strErrore = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If sFormat IsNot Nothing Then sFormat.Dispose()
         End Try
     End Sub
 
