@@ -138,6 +138,31 @@ Public Class VepnsxFormTest
     End Using
   End Sub
 
+  ''' <summary>With reversal entries chosen, a new registration date typed moves the reversal date to the day after it.</summary>
+  <Fact>
+  Public Sub EdDatreg_DataCambiataConStorno_DataStornoRicalcolata()
+    Prepara()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMVEPNSX, host)
+      Try
+        Selezione(frm)
+        frm.edDatreg.Text = New Date(Anno, 6, 14).ToShortDateString
+        frm.ckStorno.Checked = False
+        frm.ckStorno.Checked = True
+        Assert.Equal(New Date(Anno, 6, 15), NTSCDate(frm.edDatregst.Text))
+        frm.edDatreg.SelectAll()
+        frm.edDatreg.Paste(New Date(Anno, 6, 20).ToShortDateString)
+        frm.edDatreg_Validated(frm.edDatreg, EventArgs.Empty)
+        Assert.Equal(New Date(Anno, 6, 21), NTSCDate(frm.edDatregst.Text))
+        Assert.Equal(Anno, NTSCInt(frm.edEscompSt.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>A kind of note that doesn't exist: the entity says so and the field goes back.</summary>
   <Fact>
   Public Sub EdCodtpbf_Inesistente_Rifiutato()
