@@ -40,6 +40,8 @@ Public Class MganloFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.ExecutePar("DELETE FROM analotti WHERE alo_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM vallotti WHERE alv_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("DELETE FROM movmag WHERE mm_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
     oCld.ExecutePar("DELETE FROM artico WHERE ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art)
   End Sub
 
@@ -172,6 +174,36 @@ Public Class MganloFormTest
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT alo_codpqua FROM analotti WHERE alo_codart = @p0 AND alo_lotto = 18", CLE__APP.DBTIPO.DBAZI, Art)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal(0, NTSCInt(dtt.Rows(0)!alo_codpqua))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>A lot of a stock movement is not deleted and keeps its analysis values; an unused lot goes with its values.</summary>
+  <Fact>
+  Public Sub TlbCancella_LottoUsato_LottoEValoriRestano()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO analotti (codditt, alo_codart, alo_lotto, alo_lottox, alo_descr) VALUES ('DEMO', @p0, 21, '000000021', 'Usato'), ('DEMO', @p0, 22, '000000022', 'Libero')", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("INSERT INTO vallotti (codditt, alv_codart, alv_lotto, alv_ncampo) VALUES ('DEMO', @p0, 21, 1), ('DEMO', @p0, 22, 1)", CLE__APP.DBTIPO.DBAZI, Art)
+    oCld.ExecutePar("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_lotto) VALUES ('DEMO', 'Z', 2026, ' ', 9171, 1, @p0, 21)", CLE__APP.DBTIPO.DBAZI, Art)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = Apri(host)
+      Try
+        Using dlg As New SuDialogo("FRMMGSELO", Sub(f)
+                                                  f.edCodart.Text = Art
+                                                  f.cmdOk.PerformClick()
+                                                End Sub)
+          frm.tlbApri.PerformClick()
+        End Using
+        For Each nLotto As Integer In New Integer() {22, 21}
+          frm.dcAnlo.Position = frm.dcAnlo.Find("alo_lotto", nLotto)
+          frm.tlbCancella.PerformClick()
+        Next
+        Assert.Equal({21}, oCld.OpenRecordsetPar("SELECT alo_lotto FROM analotti WHERE alo_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows.Cast(Of DataRow).Select(Function(r) NTSCInt(r!alo_lotto)))
+        Assert.Equal({21}, oCld.OpenRecordsetPar("SELECT alv_lotto FROM vallotti WHERE alv_codart = @p0", CLE__APP.DBTIPO.DBAZI, Art).Rows.Cast(Of DataRow).Select(Function(r) NTSCInt(r!alv_lotto)))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
