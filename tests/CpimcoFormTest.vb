@@ -8,6 +8,7 @@ Imports Xunit
 ''' </summary>
 Public Class CpimcoFormTest
   Private Const Codice As String = "ZZ152CONF"
+  Private Const Copia As String = "ZZ152COPIA"
 
   ''' <summary>Answers the choice dialog FRMCPSE2P with the article strCodice.</summary>
   Private Class SceltaConfiguratore
@@ -53,6 +54,9 @@ Public Class CpimcoFormTest
     oCld.ExecutePar("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
     oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
     oCld.Execute("DELETE FROM confproc WHERE codditt = 'DEMO' AND pr_codice BETWEEN 91520 AND 91540")
+    oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Copia)
+    oCld.ExecutePar("DELETE FROM artconf WHERE codditt = 'DEMO' AND ac_codart = @p0", CLE__APP.DBTIPO.DBAZI, Copia)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, Copia)
   End Sub
 
   ''' <summary>
@@ -205,6 +209,47 @@ Public Class CpimcoFormTest
         Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT lc_codcas, lc_tipo, lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice)
         Assert.Equal(1, dtt.Rows.Count)
         Assert.Equal("ZZC1|K|25", NTSCStr(dtt.Rows(0)!lc_codcas).Trim & "|" & NTSCStr(dtt.Rows(0)!lc_tipo) & "|" & NTSCDec(dtt.Rows(0)!lc_prezzo))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Duplica, "Duplica Listini" ticked with the configurator to duplicate: the new configurator's save writes its prices.</summary>
+  <Fact>
+  Public Sub TlbDuplica_DuplicaListini_PrezziNelNuovoConfiguratore()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', @p0, 'Armadio copia 152')", CLE__APP.DBTIPO.DBAZI, Copia)
+    oCld.ExecutePar("INSERT INTO artconf (codditt, ac_codart, ac_insobbcas, ac_codcas, ac_formgencod, ac_formgendes, ac_fvalconf, ac_fvalini, ac_fpostcreaz, ac_ultagg, ac_opnome) " &
+                    "VALUES ('DEMO', @p0, 'O', ' ', 0, 0, 0, 0, 0, @p1, 'Admin')", CLE__APP.DBTIPO.DBAZI, Codice, New Date(2026, 1, 15))
+    oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_codcas, lc_tipo, lc_listino, lc_prezzo) VALUES ('DEMO', @p0, 'ZZC1', 'K', 1, 25)", CLE__APP.DBTIPO.DBAZI, Codice)
+    Dim host As Form = Nothing
+    Dim nPasso As Integer = 0
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      ' The first dialog picks the configurator to duplicate, with the copy options; the second the new one.
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               If TypeOf f Is FRMCPSE2P AndAlso f.Visible Then
+                                 Dim dlg As FRMCPSE2P = DirectCast(f, FRMCPSE2P)
+                                 nPasso += 1
+                                 dlg.edConfiguratore.Text = If(nPasso = 1, Codice, Copia)
+                                 dlg.edConfiguratore_Validated(dlg.edConfiguratore, EventArgs.Empty)
+                                 If nPasso = 1 Then dlg.ckListini.Checked = True
+                                 dlg.cmdOk.PerformClick()
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      tmr.Start()
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbDuplica.PerformClick()
+        Assert.Equal(2, nPasso)
+        frm.tlbSalva.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT lc_codcas, lc_prezzo FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Copia)
+        Assert.Equal(1, dtt.Rows.Count)
+        Assert.Equal("ZZC1|25", NTSCStr(dtt.Rows(0)!lc_codcas).Trim & "|" & NTSCDec(dtt.Rows(0)!lc_prezzo))
       Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
