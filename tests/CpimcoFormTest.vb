@@ -112,6 +112,37 @@ Public Class CpimcoFormTest
   End Sub
 
   ''' <summary>A casella typed by the user in the grid's new row (at its bottom) is taken with the row's save and the configurator's.</summary>
+  ''' <summary>Salva with a casella typed and not yet saved, Annulla to "Salvare le modifiche?": nothing is written, the casella stays in the grid.</summary>
+  <Fact>
+  Public Sub TlbSalva_AnnullaAlSalvataggioDellaRiga_NonScriveIlConfiguratore()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, dlg As New SceltaConfiguratore(Codice)
+      Dim frm As Object = ApriDietroLicenza(New FRMCPIMCO, host)
+      Try
+        frm.tlbNuovo.PerformClick()
+        frm.tlbRecordNuovo.PerformClick()
+        Dim drv As DataRowView = DirectCast(frm.dcImco.Current, DataRowView)
+        drv("ca_codcas") = "ZZC1"
+        drv("ca_descase") = "Colore anta"
+        drv.EndEdit()
+        ' Yes to the update of the configurator, Annulla to saving the row.
+        Dim nBox As Integer = 0
+        op.AllaDomanda = Sub(f)
+                           nBox += 1
+                           op.Risposta = If(nBox = 1, DialogResult.Yes, DialogResult.Cancel)
+                         End Sub
+        frm.tlbSalva.PerformClick()
+        Assert.Equal(2, nBox)
+        Assert.Equal(0, oCld.OpenRecordsetPar("SELECT ac_codart FROM artconf WHERE codditt = 'DEMO' AND ac_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codice).Rows.Count)
+        Assert.Equal(1, DirectCast(frm.dsImco, DataSet).Tables("CASELLX").Select("ca_codcas = 'ZZC1'").Length)
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   <Fact>
   Public Sub GrigliaRigaNuova_CasellaDigitata_InCasellx()
     Dim oCld As CLD__BASE = Dati()
