@@ -124,7 +124,7 @@ Partial Public Class CLDMGARTV
             Return True
         Catch ex As Exception
             If IsInTrans Then AnnullaTrans()
-            If conn.State = ConnectionState.Open Then conn.Close()
+            If conn IsNot Nothing AndAlso conn.State = ConnectionState.Open Then conn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
 
