@@ -137,7 +137,7 @@ Partial Public Class CLDMGARTV
 				AnnullaTrans()
 			End If
 			'''trovato in alcuni casi nel vb6 causava impossibilità di leggere dalle tabelle!
-			If dbConn.State = ConnectionState.Open Then
+			If dbConn IsNot Nothing AndAlso dbConn.State = ConnectionState.Open Then
 				dbConn.Close()
 			End If
 			' The last SQL text is passed on so the error shows which statement failed.
