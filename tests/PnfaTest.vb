@@ -86,4 +86,25 @@ Public Class PnfaTest
       Pulisci(oCld)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' CLDVEPNFA.CancellaRegistrazione of a deferred invoice with accruals: the storno of the accrual of the
+  ''' delivery note it invoiced, the registration the note carries (tm_datregin, tm_numrgin), goes too.
+  ''' </summary>
+  <Fact>
+  Public Sub CancellaRegistrazione_FatturaDifferita_CancellaLoStornoDelloStanziamentoDellaBolla()
+    Dim oCle As CLEVEPNFA = Entity(NuovaApp())
+    Dim oCld As CLDVEPNFA = oCle.oCldPnfa
+    Pulisci(oCld)
+    Dim dtReg As New Date(Anno, 5, 20)
+    oCld.ExecutePar("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_tiporkfat, tm_annfat, tm_alffat, tm_numfat, tm_flelvuo, tm_datregin, tm_numrgin)" &
+                    " VALUES ('DEMO', 'B', @p0, @p1, 4, 'D', @p0, @p1, 5, 'S', @p2, 917201)", CLE__APP.DBTIPO.DBAZI, Anno, Serie, dtReg)
+    oCld.ExecutePar("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_integr, pn_tmanno) VALUES ('DEMO', @p0, 917201, 1, 'N', @p1)", CLE__APP.DBTIPO.DBAZI, dtReg, Anno)
+    Try
+      Assert.True(oCld.CancellaRegistrazione("DEMO", "N", dtReg.ToShortDateString, 917202, "", 0, "", 0, True, "D", Anno, Serie, 5, 0, 0, "", 0, Nothing))
+      Assert.Equal(0, oCld.OpenRecordsetPar("SELECT pn_riga FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = 917201", CLE__APP.DBTIPO.DBAZI).Rows.Count)
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class
