@@ -137,4 +137,28 @@ Public Class RegtesTest
       Pulisci(oCle.oCldGtes)
     End Try
   End Sub
+
+  ''' <summary>SalvaPromozioni with the activity log on: a changed link of a card type to a promotion is logged as a change.</summary>
+  <Fact>
+  Public Sub SalvaPromozioni_LinkCambiato_ActlogDiModifica()
+    Dim oCle As CLEREGTES = Entity()
+    Dim oCld As CLDREGTES = oCle.oCldGtes
+    Dim strChiave As String = "'DEMO', 9099"
+    Try
+      oCld.Execute("INSERT INTO relinkpt (codditt, rel_codrett, rel_codrepr, rel_abilitato, rel_prior) VALUES ('DEMO', 9099, 9098, 'S', 1)")
+      oCld.Execute("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_nomprop, rp_valprop) VALUES ('BSRETIPT', 'OPZIONI', '.', ' ', 'ScriviActlog', '-1')")
+      Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM relinkpt WHERE codditt = 'DEMO' AND rel_codrett = 9099")
+      dtt.Rows(0)!rel_prior = 2
+      Assert.True(oCld.SalvaPromozioni("DEMO", dtt))
+      Dim dttLog As DataTable = oCld.OpenRecordsetPar("SELECT al_tipo, al_oper FROM actlog WHERE al_prog = 'BSRETIPT' AND al_chiave = @p0", CLE__APP.DBTIPO.DBAZI, strChiave)
+      Assert.Equal(1, dttLog.Rows.Count)
+      Assert.Equal("M", dttLog.Rows(0)!al_tipo.ToString)
+      Assert.Equal("D", dttLog.Rows(0)!al_oper.ToString)
+    Finally
+      oCld.Execute("DELETE FROM relinkpt WHERE codditt = 'DEMO' AND rel_codrett = 9099")
+      oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSRETIPT' AND rp_nomprop = 'ScriviActlog'")
+      oCld.ExecutePar("DELETE FROM actlog WHERE al_prog = 'BSRETIPT' AND al_chiave = @p0", CLE__APP.DBTIPO.DBAZI, strChiave)
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class
