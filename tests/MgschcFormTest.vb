@@ -300,4 +300,21 @@ Public Class MgschcFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>"Alla data" before "Dalla data" in the current year: it is set back so that the range holds.</summary>
+  <Fact>
+  Public Sub AllaDataPrimaDellaDallaData_IntervalloRimessoInOrdine()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMMGSCHC, host)
+      Try
+        frm.edDadata.Text = "01/06/" & Now.Year
+        frm.edAldata.Text = "01/02/" & Now.Year
+        frm.edAldata_Validated(frm.edAldata, EventArgs.Empty)
+        Assert.True(NTSCDate(frm.edAldata.Text) >= NTSCDate(frm.edDadata.Text), frm.edAldata.Text)
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class
