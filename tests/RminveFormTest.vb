@@ -105,4 +105,39 @@ Public Class RminveFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Spezza, a quantity below one typed with a comma (0,4 of the 3 counted): the row is split in two, 2.6 and 0.4.</summary>
+  <Fact>
+  Public Sub Spezza_QuantitaSottoUno_RigaDivisa()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms
+                               Dim ed As TextBox = f.Controls.OfType(Of TextBox).FirstOrDefault
+                               If f.Modal AndAlso ed IsNot Nothing Then
+                                 ed.Text = "0,4"
+                                 f.DialogResult = DialogResult.OK
+                                 Exit For
+                               End If
+                             Next
+                           End Sub
+      Dim frm As Object = ApriDietroLicenza(New FRMRMINVE, host)
+      Try
+        NuovaListaELettura(frm, "Z630ART")
+        frm.cbUm.SelectedValue = "PZ"
+        frm.edQta.Text = "3"
+        frm.edQta_KeyDown(frm.edQta, New KeyEventArgs(Keys.Enter))
+        tmr.Start()
+        frm.cmdSpezza_Click(frm.cmdSpezza, EventArgs.Empty)
+        tmr.Stop()
+        Dim dtt As DataTable = oCld.OpenRecordset("SELECT lsa_esist FROM listsar INNER JOIN tablsar ON listsar.codditt = tablsar.codditt AND lsa_codlsar = tb_codlsar " & _
+                                                  "WHERE tablsar.codditt = 'DEMO' AND tb_deslsar = 'Lista Z630' ORDER BY lsa_riga")
+        Assert.Equal({2.6D, 0.4D}, dtt.Rows.Cast(Of DataRow).Select(Function(r) NTSCDec(r!lsa_esist)))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
