@@ -99,4 +99,22 @@ Public Class PabollTest
       Pulisci(oCle)
     End Try
   End Sub
+
+  ''' <summary>A collection charge typed on a document that doesn't charge it goes back to 0, as the message tells.</summary>
+  <Fact>
+  Public Sub SpeseIncasso_SenzaAddebito_TornanoAZero()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "1", 2091, "T", 1, ds))
+      Dim dtrT As DataRow = ds.Tables("TESTA").Rows(0)
+      dtrT!et_flspinc = "N"
+      dtrT!et_speinc = 5
+      Assert.Contains(lstMsg, Function(s) s.Contains("spese incasso devono essere a 0"))
+      Assert.Equal(0D, CLN__STD.NTSCDec(dtrT!et_speinc))
+    Finally
+      Pulisci(oCle)
+    End Try
+  End Sub
 End Class
