@@ -117,4 +117,28 @@ Public Class PabollTest
       Pulisci(oCle)
     End Try
   End Sub
+
+  ''' <summary>A line whose sales account asks for an accrual period is refused without one, also when a "D" line on that account comes first.</summary>
+  <Fact>
+  Public Sub CheckContropartite_VoceDPrima_RigaSenzaPeriodoRifiutata()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    With oCle.oCldBoll
+      .Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 91811")
+      .Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 91812")
+      .Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_accperi) VALUES ('DEMO', 91812, 'G', 'Ricavi a competenza', 'S')")
+      .Execute("INSERT INTO tabcove (codditt, tb_codcove, tb_descove, tb_concove) VALUES ('DEMO', 91811, 'Ricavi', 91812)")
+      .Execute("UPDATE movpar SET mm_codvpar = CASE mm_riga WHEN 1 THEN 'D' ELSE 'CONS' END, mm_controp = 91811, mm_datini = '2091-03-10', mm_datfin = '2091-03-10'" & Chiave.Replace("tm_", "mm_"))
+    End With
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "1", 2091, "T", 1, ds))
+      Assert.False(oCle.TestPreSalva_CheckContropartite())
+      Assert.Contains(lstMsg, Function(s) s.Contains("CONS") AndAlso s.Contains("competenza economica"))
+    Finally
+      oCle.oCldBoll.Execute("DELETE FROM tabcove WHERE codditt = 'DEMO' AND tb_codcove = 91811")
+      oCle.oCldBoll.Execute("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = 91812")
+      Pulisci(oCle)
+    End Try
+  End Sub
 End Class
