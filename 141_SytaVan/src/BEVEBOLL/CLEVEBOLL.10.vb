@@ -211,7 +211,7 @@ Partial Public Class CLEVEBOLL
             ' both currencies. The base handler still runs afterwards either way.
             If CLN__STD.NTSCDec(e.ProposedValue) <> 0 And e.Row("et_flspinc").ToString <> "S" Then
                 e.Row("et_speincv") = 0
-                e.ProposedValue = 0
+                e.Row("et_speinc") = 0
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128665680036250000, "Le spese incasso devono essere a 0 quando è disattivata l'opzione di addebito delle spese incasso.")))
             End If
 
