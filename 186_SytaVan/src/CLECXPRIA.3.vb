@@ -347,7 +347,7 @@ Partial Public Class CLECXPRIA
 			' An empty value is stored as a single space, the blank form used for codes in this
 			' row; both blank forms clear the WBS id.
 			If NTSCStr(e.ProposedValue) = "" Then
-				e.Row.Item("pa2_subcommeca") = " "
+				e.ProposedValue = " "
 				e.Row.Item("pa2_idwbs") = 0
 				Return True
 			ElseIf NTSCStr(e.ProposedValue) = " " Then
