@@ -182,6 +182,7 @@ Partial Public Class FRMDBTTA1
 
     Public Overridable Sub FRMDBTTA1_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
+            If oCleAvex IsNot Nothing Then RemoveHandler oCleAvex.RemoteEvent, AddressOf GestisciEventiEntity
             ' If no search ever ran, these objects may not exist. The empty Catch keeps closing
             ' from raising an error.
             dcTtat.Dispose()
