@@ -179,4 +179,32 @@ Public Class CxpriaTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>An article typed on the debit side goes to the credit side only while that side has none.</summary>
+  <Fact>
+  Public Sub BeforeColUpdate_ArticoloDare_LasciaLArticoloAvere()
+    Try
+      Entity()
+      Riga("artico", "codditt = 'DEMO' AND ar_codart = 'Z186D'", "(codditt, ar_codart, ar_descr, ar_unmis) VALUES ('DEMO', 'Z186D', 'Dare 186', 'PZ')")
+      Riga("artico", "codditt = 'DEMO' AND ar_codart = 'Z186A'", "(codditt, ar_codart, ar_descr, ar_unmis) VALUES ('DEMO', 'Z186A', 'Avere 186', 'PZ')")
+      Sql("UPDATE tabcaca SET tb_acodart = 'S' WHERE codditt = 'DEMO' AND tb_codcaca = 9186")
+      Dim ds As New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      oCle.strDatregNewRow = New Date(2024, 6, 15).ToShortDateString
+      Dim dtr As DataRow = ds.Tables("PRIANA2").NewRow
+      ds.Tables("PRIANA2").Rows.Add(dtr)
+      dtr!pa2_datreg = New Date(2024, 6, 15)
+      dtr!pa2_codcaca = 9186
+      dtr!pa2_conto = 91861
+      dtr!xx2_conto = 91862
+      dtr!xx2_codart = "Z186A"
+      dtr!pa2_codart = "Z186D"
+      Assert.Equal("Z186D", CLN__STD.NTSCStr(dtr!pa2_codart))
+      Assert.Equal("Z186A", CLN__STD.NTSCStr(dtr!xx2_codart))
+      Assert.Empty(lstMsg)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
 End Class
