@@ -207,4 +207,36 @@ Public Class CxpriaTest
     End Try
   End Sub
 
+  ''' <summary>
+  ''' Called from the general ledger (PRIN), a new row proposes the ledger amount less what the other rows hold; a row deleted
+  ''' there holds nothing any more.
+  ''' </summary>
+  <Fact>
+  Public Sub OnAddNewRow_DaPrimaNota_RigaCancellataNonConta()
+    Try
+      Entity()
+      Dim ds As New DataSet
+      Assert.True(oCle.Apri(Ditta, "pa2_codcaca = 9186", ds))
+      ' As the ledger's entry hands them over.
+      oCle.strChiamante = "PRIN"
+      oCle.dImportoCG = 100D
+      oCle.strDatiniCG = New Date(2024, 6, 15).ToShortDateString
+      oCle.strDatfinCG = oCle.strDatiniCG
+      oCle.strDatregNewRow = oCle.strDatiniCG
+      Dim dtt As DataTable = ds.Tables("PRIANA2")
+      Dim dtr As DataRow = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr!pa2_codcaca = 9186
+      Assert.Equal(100D, CLN__STD.NTSCDec(dtr!pa2_importoda))
+      dtt.AcceptChanges()
+      dtr.Delete()
+      dtr = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr!pa2_codcaca = 9186
+      Assert.Empty(lstMsg)
+      Assert.Equal(100D, CLN__STD.NTSCDec(dtr!pa2_importoda))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
