@@ -95,4 +95,48 @@ Public Class DbavexZoomTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>With the station's work centres listed (CentriAbilitati), a phase of the last centre of the list is picked like any other.</summary>
+  <Fact>
+  Public Sub TlbZoom_FaseDellUltimoCentroAbilitato_DiventaLIdRiga()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Pulisci(oCld)
+    oCld.Execute("INSERT INTO tabcope (codditt, tb_codcope, tb_descope) VALUES ('DEMO', 9881, 'Operaio 988')")
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', 98801001, 'C', 'Cliente 988')")
+    oCld.Execute("INSERT INTO testord (codditt, td_tipork, td_anno, td_serie, td_numord, td_conto) VALUES ('DEMO', 'H', 2026, 'Z', 988, 98801001)")
+    oCld.Execute("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_quant) VALUES ('DEMO', 'H', 2026, 'Z', 988, 1, ' ', 10)")
+    oCld.Execute("INSERT INTO attivit (codditt, at_tipork, at_anno, at_serie, at_numord, at_riga, at_fase, at_codlavo, at_qtapr, at_qtaes, at_flevas, at_tempattpr, at_tempesepr, at_terzista, at_datcons) " &
+                 "VALUES ('DEMO', 'H', 2026, 'Z', 988, 1, 10, 0, 10, 0, 'C', 0, 0, 'N', '2026-12-31')")
+    oCld.Execute("INSERT INTO assris (codditt, as_tipork, as_anno, as_serie, as_numord, as_riga, as_fase, as_codcent, as_unlav) VALUES ('DEMO', 'H', 2026, 'Z', 988, 1, 10, 9881, '1')")
+    Dim host As Form = Nothing
+    Dim bVisto As Boolean
+    Using op As New OperatoreCheRisponde, tmr As New Timer With {.Interval = 100}
+      AddHandler tmr.Tick, Sub()
+                             Dim f As Object = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "FRMDBTTA1" AndAlso x.Visible)
+                             If f Is Nothing Then Return
+                             If bVisto Then f.cmdCancel.PerformClick() : Return
+                             bVisto = True
+                             f.edAnno.Text = "2026"
+                             f.edSerie.Text = "Z"
+                             f.cmdContinue.PerformClick()
+                             f.cmdOk.PerformClick()
+                           End Sub
+      tmr.Start()
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        frm.edCodcope.Text = "9881"
+        frm.edCodcope_Validated(frm.edCodcope, EventArgs.Empty)
+        frm.oCleAvex.strElencoCentri = "9880,9881"
+        Digita(frm.edIdRiga, "")
+        frm.tlbZoom.PerformClick()
+        Assert.True(bVisto)
+        Assert.Empty(op.lstTesti)
+        Assert.Equal("H2026Z00098800010010", CStr(frm.edIdRiga.Text))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
