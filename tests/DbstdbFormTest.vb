@@ -195,4 +195,35 @@ Public Class DbstdbFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Two bills exploded together: the one whose article has no size table writes its rows with no size, whatever the one before had.</summary>
+  <Fact>
+  Public Sub TlbStampa_ArticoloSenzaTaglieDopoUnoConTaglie_RigheSenzaTaglia()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("DELETE FROM tabtagl WHERE codditt = 'DEMO' AND tb_codtagl = 9136")
+    oCld.Execute("INSERT INTO tabtagl (codditt, tb_codtagl, tb_dest01) VALUES ('DEMO', 9136, 'XL')")
+    oCld.Execute("UPDATE artico SET ar_codtagl = 9136 WHERE codditt = 'DEMO' AND ar_codart = 'ZZ136PF'")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMDBSTDB = DirectCast(ApriDietroLicenza(New FRMDBSTDB, host), FRMDBSTDB)
+      Try
+        Articolo(frm, "ZZ136PF")
+        Digita(frm.edAcodart, "ZZ136SL")
+        PremiTasto(frm.edAcodart, Keys.Tab)
+        frm.tlbStampa.PerformClick()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT tt_codart, tt_tcindtagl FROM ttstdb WHERE codditt = 'DEMO' AND instid = @p0 ORDER BY tt_progr",
+                                                  CLE__APP.DBTIPO.DBAZI, frm.oCleStdb.nIITTstdb)
+        Dim lstPf As List(Of DataRow) = dtt.Rows.Cast(Of DataRow).Where(Function(r) NTSCStr(r!tt_codart).Trim = "ZZ136PF").ToList
+        Dim lstSl As List(Of DataRow) = dtt.Rows.Cast(Of DataRow).Where(Function(r) NTSCStr(r!tt_codart).Trim = "ZZ136SL").ToList
+        Assert.NotEmpty(lstPf)
+        Assert.All(lstPf, Sub(r) Assert.Equal(1, NTSCInt(r!tt_tcindtagl)))
+        Assert.NotEmpty(lstSl)
+        Assert.All(lstSl, Sub(r) Assert.Equal(0, NTSCInt(r!tt_tcindtagl)))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+        oCld.Execute("DELETE FROM tabtagl WHERE codditt = 'DEMO' AND tb_codtagl = 9136")
+      End Try
+    End Using
+  End Sub
 End Class
