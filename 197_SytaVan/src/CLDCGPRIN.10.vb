@@ -218,7 +218,7 @@ Partial Public Class CLDCGPRIN
                                ByVal dImportorigaevstorn As Decimal, _
                                ByVal strSegnoContoCf As String) As Boolean
         Try
-            Return RegStornoInded(dbConn, strDitta, ds, dImporto, dImpval, dPerc, nCodvalu, bAggevregstorniinded, lRigaevregstorn, dImportorigaevstorn, strSegnoContoCf)
+            Return RegStornoInded(dbConn, strDitta, ds, dImporto, dImpval, dPerc, nCodvalu, bAggevregstorniinded, lRigaevregstorn, dImportorigaevstorn, strSegnoContoCf, False)
         Catch ex As Exception
             Throw New NTSException(GestError(ex, Me))
         End Try
