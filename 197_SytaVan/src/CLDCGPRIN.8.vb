@@ -213,11 +213,11 @@ Partial Public Class CLDCGPRIN
 
             ' One row per invoice line. The summed amount is subtracted from that line's collected
             ' net, and the line is reopened. Example: collections of 100.00 and 50.50 on the same
-            ' line give TOT 150.50, so a net of 400.00 becomes 249.50. Math.Abs subtracts the
-            ' magnitude whatever the sign of the total.
+            ' line give TOT 150.50, so a net of 400.00 becomes 249.50. A negative total, as a
+            ' reversed collection gives, adds its amount back.
             For intInd = 0 To dbt.Rows.Count - 1
                 strsql = "UPDATE prfatt SET rx_flchiu = 'N', " & _
-                         "rx_nettoinc = round(rx_nettoinc - " & CDblSQL(Math.Abs(CLN__STD.NTSCDec(dbt.Rows(intInd)("tot"))).ToString) & ", 2) " & _
+                         "rx_nettoinc = round(rx_nettoinc - " & CDblSQL(CLN__STD.NTSCDec(dbt.Rows(intInd)("tot")).ToString) & ", 2) " & _
                          "WHERE rx_datreg = " & CDataSQL(dbt.Rows(intInd)("rxp_datregr").ToString) & " AND rx_numreg = " & dbt.Rows(intInd)("rxp_numregr").ToString & _
                          " AND rx_rigareg = " & dbt.Rows(intInd)("rxp_rigaregr").ToString & _
                          " AND codditt = " & CStrSQL(strDitta)
