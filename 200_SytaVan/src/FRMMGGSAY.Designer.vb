@@ -478,7 +478,7 @@ Partial Class FRMMGGSAY
         '
         'edAdx_vgiaini
         '
-        Me.edAdx_vgiaini.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAdx_vgiaini.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAdx_vgiaini.EditValue = "0"
         Me.edAdx_vgiaini.Location = New System.Drawing.Point(235, 50)
         Me.edAdx_vgiaini.Name = "edAdx_vgiaini"
@@ -529,7 +529,7 @@ Partial Class FRMMGGSAY
         '
         'edAdx_valesi
         '
-        Me.edAdx_valesi.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAdx_valesi.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAdx_valesi.EditValue = "0"
         Me.edAdx_valesi.Location = New System.Drawing.Point(235, 28)
         Me.edAdx_valesi.Name = "edAdx_valesi"
@@ -550,13 +550,13 @@ Partial Class FRMMGGSAY
         'edAdx_esist
         '
         Me.edAdx_esist.Cursor = System.Windows.Forms.Cursors.Default
-        Me.edAdx_esist.EditValue = "5"
+        Me.edAdx_esist.EditValue = "0"
         Me.edAdx_esist.Location = New System.Drawing.Point(148, 28)
         Me.edAdx_esist.Name = "edAdx_esist"
         Me.edAdx_esist.NTSDbField = ""
         Me.edAdx_esist.NTSFormat = "0"
         Me.edAdx_esist.NTSForzaVisZoom = False
-        Me.edAdx_esist.NTSOldValue = "5"
+        Me.edAdx_esist.NTSOldValue = ""
         Me.edAdx_esist.Properties.Appearance.Options.UseTextOptions = True
         Me.edAdx_esist.Properties.Appearance.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Far
         Me.edAdx_esist.Properties.AppearanceDisabled.ForeColor = System.Drawing.Color.Black
@@ -822,7 +822,7 @@ Partial Class FRMMGGSAY
         '
         'edAdx_lvqtalif
         '
-        Me.edAdx_lvqtalif.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edAdx_lvqtalif.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAdx_lvqtalif.EditValue = "0"
         Me.edAdx_lvqtalif.Location = New System.Drawing.Point(235, 72)
         Me.edAdx_lvqtalif.Name = "edAdx_lvqtalif"
@@ -873,7 +873,7 @@ Partial Class FRMMGGSAY
         '
         'edAdx_lvgiaini
         '
-        Me.edAdx_lvgiaini.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAdx_lvgiaini.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAdx_lvgiaini.EditValue = "0"
         Me.edAdx_lvgiaini.Location = New System.Drawing.Point(235, 50)
         Me.edAdx_lvgiaini.Name = "edAdx_lvgiaini"
@@ -924,7 +924,7 @@ Partial Class FRMMGGSAY
         '
         'edAdx_lvalesi
         '
-        Me.edAdx_lvalesi.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.edAdx_lvalesi.Cursor = System.Windows.Forms.Cursors.Default
         Me.edAdx_lvalesi.EditValue = "0"
         Me.edAdx_lvalesi.Location = New System.Drawing.Point(235, 28)
         Me.edAdx_lvalesi.Name = "edAdx_lvalesi"
