@@ -49,4 +49,26 @@ Public Class CgprinTest
       Pulisci(oCld)
     End Try
   End Sub
+
+  <Fact>
+  Public Sub AggiornaRegProfess_IncassoStornato_RiduceLIncassatoELaCancellazioneLoRende()
+    Dim oCld As CLDCGPRIN = Dati()
+    Try
+      ' Invoice Fattura: net 1000.00, 600.00 collected so far. Entry Incasso reverses 250.00 of it.
+      oCld.ExecutePar("INSERT INTO prfatt (codditt, rx_datreg, rx_numreg, rx_rigareg, rx_totdoc, rx_netto, rx_nettoinc, rx_flchiu) VALUES ('DEMO', @p0, @p1, 1, 1000, 1000, 600, 'N')",
+                      CLE__APP.DBTIPO.DBAZI, New Date(2097, 1, 10), Fattura)
+      Dim ds As New DataSet
+      ds.Tables.Add(Tabella("PRINCPAG", "codditt", GetType(String), "rxp_datreg", GetType(Date), "rxp_numreg", GetType(Integer), "rxp_rigareg", GetType(Integer),
+                            "rxp_datregr", GetType(Date), "rxp_numregr", GetType(Integer), "rxp_rigaregr", GetType(Integer), "rxp_tipork", GetType(String), "rxp_totincpag", GetType(Decimal)))
+      ds.Tables("PRINCPAG").Rows.Add("DEMO", New Date(2097, 2, 10), Incasso, 1, New Date(2097, 1, 10), Fattura, 1, "2", -250D)
+      Dim strDatreg As String = New Date(2097, 2, 10).ToShortDateString
+      Assert.True(oCld.AggiornaRegProfess(Ditta, ds, False, Nothing, strDatreg, Incasso, "", 0, Nothing))
+      Dim strSQL As String = "SELECT rx_nettoinc, rx_flchiu FROM prfatt WHERE codditt = 'DEMO' AND rx_numreg = @p0"
+      Assert.Equal(350D, CDec(oCld.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, Fattura).Rows(0)!rx_nettoinc))
+      Assert.True(oCld.DeleteRegProfess(Ditta, strDatreg, Incasso, Nothing))
+      Assert.Equal(600D, CDec(oCld.OpenRecordsetPar(strSQL, CLE__APP.DBTIPO.DBAZI, Fattura).Rows(0)!rx_nettoinc))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class
