@@ -140,4 +140,37 @@ Public Class EcimpoTest
       Pulisci(oCld)
     End Try
   End Sub
+  <Fact>
+  Public Sub ImportaDestdivx_DestinazioniGiaImportateDiDueClienti_NonRiscritte()
+    Dim oCle As CLEECIMPO = Entity()
+    Dim oCld As CLD__BASE = oCle.oCldImpo
+    Dim lConti() As Integer = {Conto, Conto + 1}
+    Dim pulisciDest = Sub()
+                        For Each lConto As Integer In lConti
+                          oCld.ExecutePar("DELETE FROM destdivx WHERE codditt = 'DEMO' AND dd_contox = @p0", CLE__APP.DBTIPO.DBAZI, CStr(lConto))
+                          oCld.ExecutePar("DELETE FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto)
+                          oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto)
+                        Next
+                      End Sub
+    Pulisci(oCld)
+    pulisciDest()
+    Try
+      ' Two customers whose destination D1 was imported before (destination 1, dd_turno D1); the site sends it again.
+      Dati(oCld, True, 0)
+      oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente e-commerce 198')", CLE__APP.DBTIPO.DBAZI, Conto + 1)
+      For Each lConto As Integer In lConti
+        oCld.ExecutePar("INSERT INTO destdiv (codditt, dd_conto, dd_coddest, dd_nomdest, dd_turno) VALUES ('DEMO', @p0, 1, 'Magazzino', 'D1')", CLE__APP.DBTIPO.DBAZI, lConto)
+        oCld.ExecutePar("INSERT INTO destdivx (codditt, dd_contox, dd_coddestx, dd_nomdest, dd_dtins, dd_impbus) VALUES ('DEMO', @p0, 'D1', 'Magazzino', @p1, 'N')",
+                        CLE__APP.DBTIPO.DBAZI, CStr(lConto), New Date(Anno, 5, 2))
+      Next
+      Dim bLog As Boolean = False, strLog As String = "", strbMess As StringBuilder = Nothing
+      Assert.True(oCle.Importa(Connessione(), Nothing, bLog, strLog, strbMess), String.Join(" | ", lstMsg))
+      For Each lConto As Integer In lConti
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT dd_coddest FROM destdiv WHERE codditt = 'DEMO' AND dd_conto = @p0", CLE__APP.DBTIPO.DBAZI, lConto).Rows.Count)
+      Next
+    Finally
+      pulisciDest()
+      Pulisci(oCld)
+    End Try
+  End Sub
 End Class
