@@ -241,11 +241,9 @@ Partial Public Class CLDCGPRIN
 
                         strSQL = "INSERT INTO ritenut " & GetQueryInsertField(ds.Tables("RITENUT"), "rt_", "")
 
-                        For ii = i To i
-                            strSQL1 = GetQueryInsertValue(ds.Tables("RITENUT"), ds.Tables("RITENUT").Rows(ii), "rt_", "")
+                        strSQL1 = GetQueryInsertValue(ds.Tables("RITENUT"), ds.Tables("RITENUT").Rows(i), "rt_", "")
 
-                            Execute(strSQL & " VALUES " & strSQL1, , dbConn)
-                        Next
+                        Execute(strSQL & " VALUES " & strSQL1, , dbConn)
 
                     End If
 
