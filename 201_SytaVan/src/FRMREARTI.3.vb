@@ -165,11 +165,11 @@ Partial Public Class FRMREARTI
                 If edEc_codart.Focused Then
                     ' strIn is cleared first so a value left over from an earlier lookup is not
                     ' taken as the result. The field is written only when the lookup returned
-                    ' something different.
+                    ' a non-empty value that is different.
                     NTSZOOM.strIn = ""
                     oCliboPara.bFlag1 = True
                     NTSZOOM.ZoomStrIn("ZOOMRETAILARTICO", DittaCorrente, oCliboPara)
-                    If edEc_codart.Text <> NTSZOOM.strIn Then
+                    If NTSZOOM.strIn <> "" AndAlso edEc_codart.Text <> NTSZOOM.strIn Then
                         edEc_codart.NTSTextDB = NTSZOOM.strIn
                     End If
                 Else
@@ -480,9 +480,9 @@ Partial Public Class FRMREARTI
         Try
 
             oPanel = NTSFindControlByName(Me, "pnKeyb")
-            ' Any height strictly between 0 and 227 counts as open. The toggle then collapses
+            ' Any height above 0 and up to 227 counts as open. The toggle then collapses
             ' pnKeyb to 0, adds 227 to pnTouch and hides pcBack.
-            If oPanel.Height > 0 And oPanel.Height < 227 Then
+            If oPanel.Height > 0 And oPanel.Height <= 227 Then
                 cmdTastiera_Click(Me, Nothing)
                 oCtlBack = NTSFindControlByName(Me, "pcBack")
                 If Not oCtlBack Is Nothing Then
@@ -563,6 +563,7 @@ Partial Public Class FRMREARTI
                     Me.edEc_scontv.Enabled = False
                 End If
             End If
+            Return True
 
         Catch ex As Exception
             Dim strAppoggio As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
