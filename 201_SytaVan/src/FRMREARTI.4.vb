@@ -46,6 +46,7 @@ Partial Public Class FRMREARTI
 
         Try
             pnImage.Visible = False
+            If Not (pbArti.Image Is Nothing) Then pbArti.Image.Dispose()
             pbArti.Image = Nothing
 
             If oMenu.ValCodiceDb(NTSCStr(dtrRow.Item("ec_codart")), DittaCorrente, "ARTICO", "S", "", dttPath, "", "", "") Then
@@ -61,7 +62,9 @@ Partial Public Class FRMREARTI
 
                     sErr = oCleGsre.SetImagesDir & sErr
                     If File.Exists(sErr) Then
-                        pbArti.Image = New Bitmap(sErr)
+                        Using bmpFile As New Bitmap(sErr)
+                            pbArti.Image = New Bitmap(bmpFile)
+                        End Using
 
                         ' When the panel is wider than tall, the height is fitted first. With a
                         ' 400x300 panel and an 800x400 picture, height = 400*400/800 = 200 and
