@@ -103,6 +103,7 @@ Partial Public Class FRMREGIFT
             If dFont <> 8.25 Or strFont <> "Tahoma" Then
                 ImpostaFont(Me, strFont, dFont)
             End If
+            Return True
 
         Catch ex As Exception
             Dim Tst As String = GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
@@ -209,7 +210,7 @@ Partial Public Class FRMREGIFT
             If Not bEnter And dY < pControl.Y And dX < pControl.X Then
                 Me.Close()
                 Exit Sub
-            ElseIf Not bEnter And dY < pControl.Y And dX > pControl.X + 170 Then
+            ElseIf Not bEnter And dY < pControl.Y And dX > pControl.X + Me.Width Then
                 Me.Close()
                 Exit Sub
             ElseIf pControl.X - 20 <= dX And pControl.X + Me.Width + 20 >= dX And
