@@ -40,9 +40,9 @@ Partial Public Class FRMREGSRE
             Dim pnKeyb As NTSPanel
 
             pnKeyb = NTSFindControlByName(Me, "pnKeyb")
-            ' A height between 1 and 226 means the keyboard is only partly open. Because the
+            ' A height above 0 means the keyboard is open. Because the
             ' height is not 0, the toggle below closes it fully and returns 227 pixels to pnTouch.
-            If pnKeyb.Height > 0 And pnKeyb.Height < 227 Then
+            If pnKeyb.Height > 0 Then
                 cmdTastiera_Click(Me, Nothing)
                 oPanel = NTSFindControlByName(Me, "pcBack")
                 If Not oPanel Is Nothing Then
