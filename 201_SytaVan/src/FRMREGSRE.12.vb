@@ -350,7 +350,7 @@ Partial Public Class FRMREGSRE
                 NTSZOOM.ZoomStrIn("ZOOMCOMUNI", DittaCorrente, oPat)
                 oMenu.ValCodiceDb(NTSZOOM.strIn, DittaCorrente, "COMUNI", "S", "", dttTemp, "", "", "")
                 If dttTemp.Rows.Count > 0 Then
-                    edEt_ancap.NTSTextDB = NTSCStr(NTSCInt(dttTemp.Rows(0).Item("co_cap")))
+                    edEt_ancap.NTSTextDB = NTSCStr(dttTemp.Rows(0).Item("co_cap"))
                     ' Town names longer than 50 characters are cut to their first 50.
                     If NTSCStr(dttTemp.Rows(0).Item("co_denom")).Length > 50 Then
                         edEt_ancitta.NTSTextDB = NTSCStr(dttTemp.Rows(0).Item("co_denom")).Substring(0, 50)
