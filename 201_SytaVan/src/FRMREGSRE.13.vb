@@ -117,19 +117,22 @@ Partial Public Class FRMREGSRE
 
             If grvRighe.NTSGetCurrentDataRow.RowState = DataRowState.Added Then
                 ' Detached while the row is restored, so focus changes during the restore do not
-                ' run the handler. It is attached again at the end and called once by hand.
+                ' run the handler. It is attached again on every exit path and called once by hand.
                 RemoveHandler grvRighe.NTSFocusedRowChanged, AddressOf grvRighe_NTSFocusedRowChanged
-                If grvRighe.NTSRipristinaRigaCorrenteBefore(dcCorpo, True) = False Then
-                    Exit Sub
-                End If
-                If oCleGsre.RecordRipristina(dcCorpo.Position, dcCorpo.Filter) Then
-                    grvRighe.NTSRipristinaRigaCorrenteAfter()
-                End If
-                'azzero il prezzo della progressiva se rifaccio i conteggi mi ricalcola i prezzi e mi si perde l'associazione giftcard
-                oCleGsre.AzzeraPrezziGiftCard()
-                oCleGsre.CalcolaTotali()
-                oCleGsre.CancellaSubTotale(nRiga)
-                AddHandler grvRighe.NTSFocusedRowChanged, AddressOf grvRighe_NTSFocusedRowChanged
+                Try
+                    If grvRighe.NTSRipristinaRigaCorrenteBefore(dcCorpo, True) = False Then
+                        Exit Sub
+                    End If
+                    If oCleGsre.RecordRipristina(dcCorpo.Position, dcCorpo.Filter) Then
+                        grvRighe.NTSRipristinaRigaCorrenteAfter()
+                    End If
+                    'azzero il prezzo della progressiva se rifaccio i conteggi mi ricalcola i prezzi e mi si perde l'associazione giftcard
+                    oCleGsre.AzzeraPrezziGiftCard()
+                    oCleGsre.CalcolaTotali()
+                    oCleGsre.CancellaSubTotale(nRiga)
+                Finally
+                    AddHandler grvRighe.NTSFocusedRowChanged, AddressOf grvRighe_NTSFocusedRowChanged
+                End Try
                 grvRighe_NTSFocusedRowChanged(Me, Nothing)
             Else
                 If grvRighe.NTSDeleteRigaCorrente(dcCorpo, True, Nothing) = False Then
