@@ -338,6 +338,8 @@ Partial Public Class FRMREGSRE
         Catch ex As Exception
             Dim strErr As String
             strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If Not objTess Is Nothing Then objTess.Dispose()
         End Try
     End Sub
     Public Overridable Sub cmdPrecAcquisti_Click(sender As Object, e As EventArgs) Handles cmdPrecAcquisti.Click
@@ -389,6 +391,8 @@ Partial Public Class FRMREGSRE
         Catch ex As Exception
             Dim strErr As String
             strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If Not objFrm Is Nothing Then objFrm.Dispose()
         End Try
     End Sub
 
