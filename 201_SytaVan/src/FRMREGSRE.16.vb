@@ -217,7 +217,7 @@ Partial Public Class FRMREGSRE
 
     Public Overridable Function RicercaGrafica() As Boolean
         Try
-            RicercaGrafica(Nothing)
+            Return RicercaGrafica(Nothing)
         Catch oEx As Exception
             Dim strMsgErr As String
             strMsgErr = GestError(oEx, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -335,7 +335,10 @@ Partial Public Class FRMREGSRE
                             Exit For
                         End If
                     Next
-                    If lSelTabIndex = 0 Then Return False
+                    If lSelTabIndex = 0 Then
+                        oCleGsre.bReqAuth = False
+                        Return False
+                    End If
                     bBloccoTotali = True
                 End If
             Next
@@ -402,6 +405,7 @@ Partial Public Class FRMREGSRE
             Return True
 
         Catch oEx
+            oCleGsre.bReqAuth = False
             strMsgErr = GestError(oEx, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Function
