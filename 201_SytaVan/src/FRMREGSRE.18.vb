@@ -210,6 +210,7 @@ Partial Public Class FRMREGSRE
         Try
             ' Needs at least one customer row, and zero points hides both point labels.
             If NTSCInt(oCleGsre.dttClie.Rows(0).Item("xx_punti")) = 0 Then
+                Me.lbPunti.Text = NTSCStr(NTSCInt(oCleGsre.dttClie.Rows(0).Item("xx_punti")))
                 Me.lbPunti.Visible = False
                 Me.lbDescPunti.Visible = False
             Else
