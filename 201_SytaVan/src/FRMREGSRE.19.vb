@@ -220,7 +220,7 @@ Partial Public Class FRMREGSRE
                     ' The per-article list is built only while ec_unmis has focus and the
                     ' article code is not blank.
                     If grvRighe.FocusedColumn.Name = "ec_unmis" And _
-                            Not grvRighe.GetFocusedRowCellValue(ec_codart).ToString = "" And
+                            Not NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)) = "" And
                             NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)).Trim <> "" Then
 
                         ' The list is hidden while its source is rebuilt.
@@ -269,7 +269,7 @@ Partial Public Class FRMREGSRE
                 CType(ec_tctaglia.ColumnEdit, NTSRepositoryItemComboBox).DataSource = dttTaglie
                 If Not grvRighe.FocusedColumn Is Nothing Then
                     If grvRighe.FocusedColumn.Name = "ec_tctaglia" And _
-                            Not grvRighe.GetFocusedRowCellValue(ec_codart).ToString = "" Then
+                            Not NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)) = "" Then
 
                         grvRighe.liListCmb.Visible = False
                         grRighe.Refresh()
