@@ -141,6 +141,7 @@ Partial Public Class FRMREGSRE
                 DisattivaVenditaGiftCard()
             End If
             edCodart.Focus()
+            Return True
 
         Catch ex As Exception
             strError = GestError(ex, Me)
@@ -347,10 +348,12 @@ Partial Public Class FRMREGSRE
                 grvRighe.NTSGetCurrentDataRow.Item("ec_flprznet") = drCur.Item("lc_netto")
             End If
             dListino = oCleDp.dPar4
-            oCleGsre.CalcolaPrezzoIva(NTSCInt(drCur.Item("lc_listino")), _
-                                            NTSCStr(drCur.Item("tb_ivato")), _
-                                            grvRighe.NTSGetCurrentDataRow, _
-                                            dListino)
+            If Not drCur Is Nothing Then
+                oCleGsre.CalcolaPrezzoIva(NTSCInt(drCur.Item("lc_listino")), _
+                                                NTSCStr(drCur.Item("tb_ivato")), _
+                                                grvRighe.NTSGetCurrentDataRow, _
+                                                dListino)
+            End If
 
             ' nTipoCol 0 writes the net price, and any other value writes the VAT-inclusive price.
             If nTipoCol = 0 Then
