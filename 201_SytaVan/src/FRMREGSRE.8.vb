@@ -168,7 +168,10 @@ Partial Public Class FRMREGSRE
                   Dim frmTess As FRMRETESS
                   frmTess = Nothing
                   frmTess = NTSNewFormModal("FRMRETESS")
-                  If Not frmTess.Init(oMenu, cleDp, Me.DittaCorrente, Nothing) Then Exit Sub
+                  If Not frmTess.Init(oMenu, cleDp, Me.DittaCorrente, Nothing) Then
+                    frmTess.Dispose()
+                    Exit Sub
+                  End If
                   frmTess.InitEntity(Me.oCleGsre)
                   frmTess.ShowDialog()
                   If frmTess.bOk Then
@@ -202,11 +205,17 @@ Partial Public Class FRMREGSRE
                 If oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 129814606056873740, "Esistono degli acconti per questo cliente. Selezionarli?")) = Windows.Forms.DialogResult.Yes Then
                   frmImpe = NTSNewFormModal("FRMREIMPE")
                   cleDp.bPar1 = True
-                  If Not frmImpe.Init(oMenu, cleDp, Me.DittaCorrente, Nothing) Then Exit Sub
+                  If Not frmImpe.Init(oMenu, cleDp, Me.DittaCorrente, Nothing) Then
+                    frmImpe.Dispose()
+                    Exit Sub
+                  End If
                   frmImpe.InitEntity(Me.oCleGsre)
                   frmImpe.ShowDialog()
                   If frmImpe.bOk Then
-                    If Not oCleGsre.ImportaOrdini(frmImpe.strTipo, frmImpe.dttZoom) Then Exit Sub
+                    If Not oCleGsre.ImportaOrdini(frmImpe.strTipo, frmImpe.dttZoom) Then
+                      frmImpe.Dispose()
+                      Exit Sub
+                    End If
                     If frmImpe.strTipo = "A" Then BlocchiSaldoAcconto()
                   End If
                   frmImpe.Dispose()
