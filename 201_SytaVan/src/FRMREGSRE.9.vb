@@ -424,10 +424,10 @@ Partial Public Class FRMREGSRE
 
     Public Overridable Sub FRMREGSRE_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' If saving fails or is refused, the close is cancelled. RemoveHandlerEntity still
-            ' runs in either case.
+            ' If saving fails or is refused, the close is cancelled. RemoveHandlerEntity
+            ' runs only when the close goes ahead.
             If Not Salva(True) Then e.Cancel = True
-            oCleGsre.RemoveHandlerEntity()
+            If Not e.Cancel Then oCleGsre.RemoveHandlerEntity()
         Catch ex As Exception
             Dim sMsg As String = GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
         End Try
