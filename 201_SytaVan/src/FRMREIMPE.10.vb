@@ -186,7 +186,7 @@ Partial Public Class FRMREIMPE
       tm_magaz2.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129628964223846052, "Magaz. 2"), "0", 4, 0, 9999)
       xxa_magaz2.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129628964224002190, "Descr. magaz. 2"), 0, True)
       tm_magimp.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129628964224158328, "Magaz. impegni"), "0", 4, 0, 9999)
-      xxa_magimp.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129628964224314466, "Descr. magaz. imp."), "0", 4)
+      xxa_magimp.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129628964224314466, "Descr. magaz. imp."), 0, True)
       tm_coddest.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129628964224470604, "Cod. destinaz."), "0", 9, 0, 999999999)
       tm_codpaga.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129628964224626742, "Cod. pagamento"), "0", 4, 0, 9999)
       xxa_codpaga.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129628964224782880, "Descr. pagamento"), 0)
