@@ -156,14 +156,14 @@ Partial Public Class FRMREIMPE
 			If e.Column.Name = "xx_seleziona" Then
 				If NTSCStr(grvRighe.GetRowCellValue(e.RowHandle, "xx_seleziona")) = "S" Then
 					' Assegno la qta' da evadere/scaricare uguale alla qta' rimanente
-					If NTSCInt(grvRighe.GetRowCellValue(e.RowHandle, "xx_quadaeva")) = 0 Then
+					If NTSCDec(grvRighe.GetRowCellValue(e.RowHandle, "xx_quadaeva")) = 0 Then
 						' The remaining quantity is filled in only when nothing has been entered,
 						' so a typed quantity is kept.
 						grvRighe.SetRowCellValue(e.RowHandle, "xx_quadaeva", grvRighe.GetRowCellValue(e.RowHandle, "xx_qtares"))
 					End If
 					intI = 1
 					For intI = 1 To 24
-						If NTSCInt(grvRighe.GetRowCellValue(e.RowHandle, "xx_quadaeva" & oCleGsre.strSuffisso00(intI))) = 0 Then
+						If NTSCDec(grvRighe.GetRowCellValue(e.RowHandle, "xx_quadaeva" & oCleGsre.strSuffisso00(intI))) = 0 Then
 							' Each size still at zero gets ordered minus shipped: mo_quant 10 and
 							' mo_quaeva 4 give 6.
 							grvRighe.SetRowCellValue(e.RowHandle, "xx_quadaeva" & oCleGsre.strSuffisso00(intI), NTSCDec(grvRighe.GetRowCellValue(e.RowHandle, "mo_quant" & oCleGsre.strSuffisso00(intI))) - NTSCDec(grvRighe.GetRowCellValue(e.RowHandle, "mo_quaeva" & oCleGsre.strSuffisso00(intI))))
