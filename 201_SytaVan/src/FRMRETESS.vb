@@ -118,6 +118,7 @@ Partial Public Class FRMRETESS
                 ImpostaFont(Me, Carattere, Font)
             End If
             '
+            Return True
         Catch ex As Exception
             Dim strMessage As String = GestError(ex, Me, , Me.oApp.InfoError, Me.oApp.ErrorLogFile, True)
         End Try
@@ -204,8 +205,8 @@ Partial Public Class FRMRETESS
 
             Next
 
-            ' Next stays visible only when all six slots on this page were filled.
-            cmdNext.Visible = bRet
+            ' Next stays visible only when all six slots on this page were filled and more rows follow.
+            cmdNext.Visible = bRet AndAlso ((nStart + 1) * nCodiciPerPagina) < dRows.Length
 
             Return True
         Catch ex As Exception
