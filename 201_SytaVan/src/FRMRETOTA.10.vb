@@ -87,7 +87,7 @@ Partial Public Class FRMRETOTA
             lbXx_codcli.NTSDbField = "TESTA.xx_codcli"
             edEt_codcli.NTSDbField = "TESTA.et_codcli"
 
-            lbXx_coddivi.NTSDbField = "tabella.xx_coddivi"
+            lbXx_coddivi.NTSDbField = "TESTA.xx_coddivi"
             edEt_coddivi.NTSDbField = "TESTA.et_coddivi"
             edEt_subcommeca.NTSDbField = "TESTA.et_subcommeca"
             lbXx_commeca.NTSDbField = "TESTA.xx_commeca"
