@@ -8,7 +8,7 @@ Partial Public Class FRMRETOTA
       Try
         Dim oCtlPnKeyb As NTSPanel = NTSFindControlByName(Me, "pnKeyb")
 
-        If oCtlPnKeyb.Height > 0 And oCtlPnKeyb.Height < 227 Then
+        If oCtlPnKeyb.Height > 0 Then
           cmdTastiera_Click(Me, Nothing)
           Dim oCtlBack = NTSFindControlByName(Me, "pcBack")
           If Not oCtlBack Is Nothing Then
@@ -382,6 +382,11 @@ Partial Public Class FRMRETOTA
 
       Catch ex As Exception
         GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      Finally
+        If Not oFrmCastellet Is Nothing Then
+          oFrmCastellet.Dispose()
+          oFrmCastellet = Nothing
+        End If
       End Try
     End Sub
 
