@@ -226,10 +226,10 @@ Partial Public Class FRMRETOTA
             If Me.ckPrnDocReso.Checked = True Then
                 If CLN__STD.IsBis() Then
                     Me.ckPrnScreenReso.Enabled = False
-                    Me.ckPrnScreenReso.Checked = Me.ckPrnDoc.Checked
+                    Me.ckPrnScreenReso.Checked = Me.ckPrnDocReso.Checked
                 Else
                     Me.ckPrnScreenReso.Enabled = True
-                    If Me.ckPrnScreen.Checked = False And oCleGsre.LeggiPers("RetailStpVideoSel", dttaux) Then
+                    If Me.ckPrnScreenReso.Checked = False And Not sender Is Me.ckPrnScreenReso And oCleGsre.LeggiPers("RetailStpVideoSel", dttaux) Then
                         Me.ckPrnScreenReso.Checked = dttaux.Rows(0)("val")
                     End If
                 End If
