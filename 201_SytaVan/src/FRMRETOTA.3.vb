@@ -529,7 +529,7 @@ Partial Public Class FRMRETOTA
 		'
 		'edEt_annotco
 		'
-		Me.edEt_annotco.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+		Me.edEt_annotco.Cursor = System.Windows.Forms.Cursors.Default
 		Me.edEt_annotco.EditValue = "1900"
 		Me.edEt_annotco.Location = New System.Drawing.Point(43, 21)
 		Me.edEt_annotco.Name = "edEt_annotco"
