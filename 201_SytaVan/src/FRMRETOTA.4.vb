@@ -62,7 +62,7 @@ Partial Public Class FRMRETOTA
     Me.edEt_magaz2.RightToLeft = System.Windows.Forms.RightToLeft.No
     Me.edEt_magaz2.Size = New System.Drawing.Size(66, 24)
     Me.edEt_magaz2.TabIndex = 126
-    Me.edEt_listino.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edEt_listino.Cursor = System.Windows.Forms.Cursors.Default
     Me.edEt_listino.EditValue = "0"
     Me.edEt_listino.Location = New System.Drawing.Point(94, 211)
     Me.edEt_listino.Name = "edEt_listino"
@@ -170,7 +170,7 @@ Partial Public Class FRMRETOTA
     Me.edEt_codese.RightToLeft = System.Windows.Forms.RightToLeft.No
     Me.edEt_codese.Size = New System.Drawing.Size(66, 24)
     Me.edEt_codese.TabIndex = 120
-    Me.edEt_codagen.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+    Me.edEt_codagen.Cursor = System.Windows.Forms.Cursors.Default
     Me.edEt_codagen.EditValue = "0"
     Me.edEt_codagen.Location = New System.Drawing.Point(94, 55)
     Me.edEt_codagen.Name = "edEt_codagen"
