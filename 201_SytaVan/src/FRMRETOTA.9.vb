@@ -352,6 +352,7 @@ Partial Public Class FRMRETOTA
             End If
             'Gestione validità CA/CI
             If Not (oCleGsre.bModCAE Or oCleGsre.bModCI) Then fmCa.Enabled = False
+            Return True
         Catch ex As Exception
             Dim strRis As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
