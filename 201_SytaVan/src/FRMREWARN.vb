@@ -142,7 +142,7 @@ Partial Public Class FRMREWARN
         Try
  
             ' The criterion limits the report to this customer within the current company.
-            strCrit = "{ANAGRA.an_conto} = " & NTSCInt(oCleGsre.dttClie.Rows(0).Item("an_conto")) & "AND {ANAGRA.codditt} = " & CStrSQL(DittaCorrente)
+            strCrit = "{ANAGRA.an_conto} = " & NTSCInt(oCleGsre.dttClie.Rows(0).Item("an_conto")) & " AND {ANAGRA.codditt} = " & CStrSQL(DittaCorrente)
             ' Chiamo la funzione che mi dice come e quante volte lanciare il report 
             LRetPE = oMenu.ReportPEInit(DittaCorrente, Me, "BSREGSRE", "REPORTS1", ".", 0, 0, "BSREWARN.RPT", False, "Stampa documento", False)
             ' BSREGSRE è il Bo , REPORTS1 è il Codice modello , . è per selezionare tutte le data di inizio e fine
