@@ -271,6 +271,7 @@ Partial Public Class FRMRETOTA
       AndAlso NTSCStr(oCleGsre.dttet.Rows(0).Item("et_flfatt")) = "S") _
       AndAlso Not (NTSCDec(oCleGsre.dttet.Rows(0).Item("et_pagato")) <> 0 _
       AndAlso (oCleGsre.dttPaga1 IsNot Nothing _
+      AndAlso oCleGsre.dttPaga1.Rows.Count > 0 _
       AndAlso NTSCInt(oCleGsre.dttPaga1.Rows(0).Item("tb_tippaga")) <> 4)) Then
 
         Dim dttPers As DataTable = Nothing
@@ -350,8 +351,8 @@ Partial Public Class FRMRETOTA
         Exit Sub
       End If
 
-      If oCleGsre.strTipiPagamentoRicaricaTessera.IndexOf(strTipInc1, StringComparison.CurrentCultureIgnoreCase) = -1 _
-      AndAlso oCleGsre.strTipiPagamentoRicaricaTessera.IndexOf(strTipInc2, StringComparison.CurrentCultureIgnoreCase) = -1 Then
+      If (strTipInc1 = "" OrElse oCleGsre.strTipiPagamentoRicaricaTessera.IndexOf(strTipInc1, StringComparison.CurrentCultureIgnoreCase) = -1) _
+      AndAlso (strTipInc2 = "" OrElse oCleGsre.strTipiPagamentoRicaricaTessera.IndexOf(strTipInc2, StringComparison.CurrentCultureIgnoreCase) = -1) Then
         ckUsaResto.Visible = False
         Me.ckUsaResto.Checked = False
         Exit Sub
