@@ -21,7 +21,7 @@ Partial Public Class CLDDBAVST
         Try
             'Query per leggere l'ordine impegnato con il suo articolo
             strSQL = _
-                "SELECT ar_codart, ar_descr, ar_geslotti, ar_gestmatr, mo_riga, mo_fase, mo_magaz, af_descr, " & _
+                "SELECT ar_codart, ar_descr, ar_geslotti, ar_gestmatr, mo_riga, mo_fase, mo_magaz, mo_ubicaz, af_descr, " & _
                 " mo_oqanno as mo_anno, mo_oqnum as mo_numord, mo_quant " & _
                 " FROM (artico INNER JOIN motrans ON artico.codditt = motrans.codditt AND artico.ar_codart = motrans.mo_codart) " & _
                 " LEFT JOIN artfasi ON motrans.codditt = artfasi.codditt AND motrans.mo_codart = artfasi.af_codart AND motrans.mo_fase = artfasi.af_fase " & _
