@@ -227,7 +227,7 @@ Partial Public Class CLDDBAVST
                     Else
                         ' Incremented before each insert so every extra lot gets its own line
                         ' number.
-                        nRiga += 1
+                        nRiga += nIncremContatoreRiga
                         rec.Tables("MMTRANS").Rows(0).Item("mm_riga") = nRiga
                         rec.Tables("MMTRANS").Rows(0).Item("mm_colli") = 0
                         rec.Tables("MMTRANS").Rows(0).Item("mm_quant") = NTSCDec(.Item("ar_scomin"))
