@@ -152,6 +152,10 @@ Public Class CLDSQCOLL
                             " AND collaudi.ce_annocoll = keycoll.cm_annocoll" & _
                             " AND collaudi.ce_progrcoll = keycoll.cm_progrcoll)" & _
                             " INNER JOIN lavcent ON keycoll.codditt = lavcent.codditt" & _
+                            " AND keycoll.cm_tipork = lavcent.lce_tipork" & _
+                            " AND keycoll.cm_anno = lavcent.lce_anno" & _
+                            " AND keycoll.cm_serie = lavcent.lce_serie" & _
+                            " AND keycoll.cm_numdoc = lavcent.lce_numdoc" & _
                             " AND keycoll.cm_riga = lavcent.lce_riga" & _
                             " AND keycoll.cm_rigaa = lavcent.lce_rigaa)" & _
                             " INNER JOIN artico ON lavcent.codditt = artico.codditt" & _
