@@ -107,6 +107,7 @@ Public Class CLDRETIPT
          ' A transaction is only open during a deletion, so only that step can be rolled back
          ' here.
          If IsInTrans Then AnnullaTrans()
+         If Not cmdMioCommand Is Nothing Then cmdMioCommand.Close()
          Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
       End Try
 
