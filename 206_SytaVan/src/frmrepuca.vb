@@ -589,6 +589,8 @@ Partial Public Class FRMREPUCA
         Catch ex As Exception
             Dim w As String
             w = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If Not frmpg Is Nothing Then frmpg.Dispose()
         End Try
     End Sub
 #End Region
