@@ -18,6 +18,7 @@ Partial Public Class FRMICSDAT
             SetStato(StatoDialog.nLEGGENDO)
 
             LeggiDatiDitta()
+            If DittaCorrente = "" Then Return
 
             If Not oCallParams Is Nothing Then
                 ' strParam is split on ";" and fields 1 to 19 are read by position, so a string
@@ -443,6 +444,7 @@ Partial Public Class FRMICSDAT
             ' closed.
             If DittaCorrente = "" Then
                 Me.Close()
+                Return
             End If
             ' The change-company button is shown only when both flags come back True.
             If bPaghe = False Or bMagaz = False Then
