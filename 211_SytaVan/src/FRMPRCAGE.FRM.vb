@@ -243,7 +243,7 @@ Partial Public Class FRMPRCAGE_F
 
             ' Loads the commissions of the record now current, after any positioning done by the
             ' call parameters.
-            ApriGriglia(False)
+            ApriGriglia(edTb_codcage.Enabled)
 
             GctlSetRoules()
 
@@ -597,6 +597,7 @@ Partial Public Class FRMPRCAGE_F
         Dim s As String
         Dim nAns As MsgBoxResult
         Dim bSingleNew As Boolean = False
+        Dim nCodcage As Integer
 
         Try
 
@@ -612,13 +613,18 @@ Partial Public Class FRMPRCAGE_F
                         bSingleNew = True
                         NTSFormClearDataBinding(Me)
                     End If
-                    ' The agent's commissions are deleted by the code shown in the text box, read
-                    ' before RemoveAt moves the position to another row.
-                    oCleCage.CancellaProv(NTSCInt(edTb_codcage.Text))
+                    ' The agent code is read from the text box before RemoveAt moves the position
+                    ' to another row; its commissions are deleted once the removal is stored.
+                    nCodcage = NTSCInt(edTb_codcage.Text)
                     dcCage.RemoveAt(dcCage.Position)
                     ' The removal reaches the database only here. RemoveAt alone changes just the
                     ' in-memory table.
-                    oCleCage.Salva(True)
+                    If Not oCleCage.Salva(True) Then
+                        dsCage.Tables("TABCAGE").RejectChanges()
+                        If bSingleNew Then NTSFormAddDataBinding(dcCage, Me)
+                        Return False
+                    End If
+                    oCleCage.CancellaProv(nCodcage)
 
                     If bSingleNew Then
                         tlbNuovo_ItemClick(tlbNuovo, Nothing)
