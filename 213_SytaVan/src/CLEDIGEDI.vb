@@ -320,7 +320,7 @@
                     Case "C"
                         strwhere = " AND an_numdicp = " & CLN__STD.CStrSQL(Right("0000" & CLN__STD.NTSCStr(dr(i)("di_numero", DataRowVersion.Original)), 4) + "/" + Right(CLN__STD.NTSCStr(dr(i)("di_anno", DataRowVersion.Original)), 2))
                     Case "F"
-                        strwhere = " AND an_numdic = " & CLN__STD.CStrSQL(Right("0000" & CLN__STD.NTSCStr(dr(i)("di_numero", DataRowVersion.Original)), 4) + "/" + Right(CLN__STD.NTSCStr(dr(i)("di_anno", DataRowVersion.Original)), 2))
+                        strwhere = " AND an_tipo = 'F' AND an_numdic = " & CLN__STD.CStrSQL(Right("0000" & CLN__STD.NTSCStr(dr(i)("di_numero", DataRowVersion.Original)), 4) + "/" + Right(CLN__STD.NTSCStr(dr(i)("di_anno", DataRowVersion.Original)), 2))
                 End Select
                 ' True is the bAzzeraCodese switch that AzzeraDati also exposes; the shorter
                 ' AzzeraDati overload passes False.
@@ -521,7 +521,7 @@
             ' A marker left by BeforeColUpdate means the value did not really change.
             ' bHasChanges keeps its value and no GRIAGG event is raised.
             If strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";") > -1 Then
-                strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.ToUpper.Length - 1) 'Rimuovo il nome della colonna da cui ero rientrato precedentemente
+                strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.ToUpper.Length + 1) 'Rimuovo il nome della colonna da cui ero rientrato precedentemente
                 Exit Sub
             End If
 
@@ -1045,7 +1045,7 @@
             ' before the end so that pos + 3 stays inside the buffer.
             For pos = 0 To readbuf.Length - 4
                 If ChrW(readbuf(pos)) = "A" AndAlso ChrW(readbuf(pos + 3)) = "-" Then
-                    If Asc(ChrW(readbuf(pos + 2))) > 47 And Asc(ChrW(readbuf(pos + 3))) < 58 And _
+                    If Asc(ChrW(readbuf(pos + 2))) > 47 And Asc(ChrW(readbuf(pos + 1))) < 58 And _
                        Asc(ChrW(readbuf(pos + 1))) > 47 And Asc(ChrW(readbuf(pos + 2))) < 58 Then
                         ' pos1 marks the first byte of the placeholder. pos3 ends on the ')',
                         ' which is not part of it, so the field width is pos3 - pos1. Example:
