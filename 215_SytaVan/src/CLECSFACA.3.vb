@@ -9,6 +9,7 @@ Partial Public Class CLECSFACA
         Dim ds As DataSet = Nothing
         Dim dtT As New DataTable
         Dim strNumRifProf As String = ""
+        Dim dtrNonSalvata As DataRow = Nothing
 
         Try
 
@@ -38,6 +39,7 @@ Partial Public Class CLECSFACA
                 ' AggiungiRigaCorpo appends the new line at the end of dttEC. Every later step
                 ' relies on the last row being this line.
                 dtrNew = Me.oCleBoll.dttEC.Rows(Me.oCleBoll.dttEC.Rows.Count - 1)
+                dtrNonSalvata = dtrNew
 
                 dtrNew("ec_magaz2") = 0
                 dtrNew("ec_causale2") = 0
@@ -167,6 +169,7 @@ Partial Public Class CLECSFACA
                 bAggiungiRigaCorpo = False
 
                 dtrNew = Me.oCleBoll.dttEC.Rows(Me.oCleBoll.dttEC.Rows.Count - 1)
+                dtrNonSalvata = dtrNew
                 dtrNew("ec_magaz2") = 0
                 dtrNew("ec_causale2") = 0
 
@@ -306,6 +309,7 @@ Partial Public Class CLECSFACA
                 Me.oCleBoll.dttEC.Rows(Me.oCleBoll.dttEC.Rows.Count - 1).Delete()
                 Return False
             End If
+            dtrNonSalvata = Nothing
 
 salta:
 
@@ -341,9 +345,9 @@ salta:
 
         Catch ex As Exception
 
-            ' Any error removes the last row of dttEC. When the error-handling mode does not
-            ' throw, the function returns its default False.
-            Me.oCleBoll.dttEC.Rows(Me.oCleBoll.dttEC.Rows.Count - 1).Delete()
+            ' Any error removes the row added by this call if it was not yet saved. When the
+            ' error-handling mode does not throw, the function returns its default False.
+            If Not dtrNonSalvata Is Nothing Then dtrNonSalvata.Delete()
 
             If GestErrorCallThrow() Then
 
