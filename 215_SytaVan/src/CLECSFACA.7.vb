@@ -278,7 +278,8 @@ Partial Public Class CLECSFACA
 
 				' Each pass looks for a start reading at strFat23 and then in the range strFat23
 				' to strFat22. If neither is found, strFat23 steps back one more period. The loop
-				' stops at the first hit, or once strFat23 falls before nnc_datadec1.
+				' stops at the first hit, once strFat23 falls before nnc_datadec1, or after one
+				' pass when the period is not in months (lMesi = 0).
 				Do
 					' --- Estrae le letture contatori del lConto selezionato con data
 					' --- di inizio periodo = strFat22 e con data di fine periodo compresa
@@ -306,6 +307,10 @@ Partial Public Class CLECSFACA
 							dprzTemp1(i) = NTSCDec(dtsTemp.Tables("NNMATRCONT").Rows(0).Item("mc_cont" & NTSCStr(i + 1)))
 						Next i
 						strDat2 = CLN__STD.NTSCDate(dtsTemp.Tables("NNMATRCONT").Rows(0).Item("mc_dataril")).ToShortDateString
+						Exit Do
+					End If
+
+					If lMesi = 0 Then
 						Exit Do
 					End If
 
