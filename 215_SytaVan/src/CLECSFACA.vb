@@ -333,9 +333,9 @@ Partial Public Class CLECSFACA
                     ' prefix.
                     If Not e.Message = "" Then
                         If e.TipoEvento = "MSG_INFO" Then
-                            LogWrite("INFO: " & e.Message, True)
+                            LogWrite("INFO: " & e.Message & " " & strMessage, True)
                         Else
-                            LogWrite("ERROR: " & e.Message, True)
+                            LogWrite("ERROR: " & e.Message & " " & strMessage, True)
                         End If
                     End If
 
