@@ -70,7 +70,7 @@ Partial Public Class CLDRMPICK
                     "mp_quant = " & CDblSQL(lDQtaRis) &
                     ", mp_colli = " & CDblSQL(ldColliNewRiscr) &
                     " WHERE mp_idpall = " & CStrSQL(dtrRow("mp_idpall")) &
-                    " AND mp_riga = " & CStrSQL(dtrRow("mp_riga")) &
+                    " AND mp_riga = " & NTSCInt(dTb1.Rows(0).Item("mp_rigapall")) &
                     " AND codditt = " & CStrSQL(strDitta)
                 Execute(strSQL, DBTIPO.DBAZI, dbConn)
             Else
@@ -82,7 +82,7 @@ Partial Public Class CLDRMPICK
                 Execute(strSQL, DBTIPO.DBAZI, dbConn)
                 strSQL = "DELETE FROM mpallet " &
                     " WHERE mp_idpall = " & CStrSQL(dtrRow("mp_idpall")) &
-                    " AND mp_riga = " & CStrSQL(dtrRow("mp_riga")) &
+                    " AND mp_riga = " & NTSCInt(dTb1.Rows(0).Item("mp_rigapall")) &
                     " AND codditt = " & CStrSQL(strDitta)
                 Execute(strSQL, DBTIPO.DBAZI, dbConn)
             End If
@@ -148,6 +148,7 @@ Partial Public Class CLDRMPICK
             If IsInTrans Then
                 AnnullaTrans()
             End If
+            If dbConn IsNot Nothing Then dbConn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
     End Function
@@ -207,6 +208,10 @@ Partial Public Class CLDRMPICK
                 ' Every picked row needs its source document header, whose account and destination
                 ' go onto the pallet row. Without it the method returns False.
                 If dt.Rows.Count = 0 Then
+                    If IsInTrans Then
+                        AnnullaTrans()
+                    End If
+                    dbConn.Close()
                     Return False
                 End If
 
@@ -267,6 +272,7 @@ Partial Public Class CLDRMPICK
             If IsInTrans Then
                 AnnullaTrans()
             End If
+            If dbConn IsNot Nothing Then dbConn.Close()
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
         End Try
     End Function
