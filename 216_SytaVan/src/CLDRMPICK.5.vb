@@ -14,16 +14,15 @@ Partial Public Class CLDRMPICK
 	Public Overridable Function LeggiTestPic(ByVal strDitta As String, ByVal strPacco As String, ByRef dttOut As DataTable) As Boolean
 		Dim k As String = ""
 		Try
-			' The two IN filters are applied separately, so a row qualifies when its tp_idpick and
-			' its tp_rigapick each occur among the package lines, not necessarily on the same
-			' movpic row.
+			' A row qualifies only when one movpic line of the package carries both its tp_idpick
+			' and its tp_rigapick.
 			k = "SELECT testpic.*, " & _
 				"(SELECT SUM(mp_colliriscr) FROM movpic WHERE codditt = " & CStrSQL(strDitta) & " AND mp_idpall = " & CStrSQL(strPacco) & ") AS xx_colli " & _
 				" FROM testpic WHERE testpic.codditt = " & CStrSQL(strDitta) & _
-				" AND tp_idpick IN (SELECT mp_idpick FROM movpic WHERE codditt = " & _
-				" " & CStrSQL(strDitta) & " AND mp_idpall = " & CStrSQL(strPacco) & ")" & _
-				" AND tp_rigapick IN (SELECT mp_rigapick FROM movpic WHERE codditt = " & CStrSQL(strDitta) & _
-				" AND mp_idpall = " & CStrSQL(strPacco) & ") ORDER BY tp_rigapick"
+				" AND EXISTS (SELECT 1 FROM movpic WHERE movpic.codditt = " & _
+				" " & CStrSQL(strDitta) & " AND movpic.mp_idpall = " & CStrSQL(strPacco) & _
+				" AND movpic.mp_idpick = testpic.tp_idpick AND movpic.mp_rigapick = testpic.tp_rigapick" & _
+				") ORDER BY tp_rigapick"
 			dttOut = OpenRecordset(k)
 			Return True
 		Catch ex As Exception
@@ -70,7 +69,7 @@ Partial Public Class CLDRMPICK
 		Dim dtrCliDest As DataRow
 		Try
 			dtrCliDest = dttDati.Rows(0)
-			i = 0
+			i = 1
 			lgh = lQuant
 			While i <= lgh
 				' Columns are filled by position: tmt_desvet2 receives mp_riga and tmt_tippaga
@@ -92,7 +91,7 @@ Partial Public Class CLDRMPICK
 				", " & CStrSQL(dtrCliDest("xx_descr1")) & _
 				", " & CStrSQL(IIf(NTSCStr(dtrCliDest("xx_descr2")).Length > 50, NTSCStr(dtrCliDest("xx_descr2")).PadLeft(50).Substring(0, 50), dtrCliDest("xx_descr2"))) & _
 				", " & CStrSQL(dtrCliDest("xx_indir")) & _
-				", " & NTSCInt(dtrCliDest("xx_cap")) & _
+				", " & CStrSQL(dtrCliDest("xx_cap")) & _
 				", " & CStrSQL(dtrCliDest("xx_citta")) & _
 				", " & CStrSQL(dtrCliDest("xx_prov")) & _
 				", " & CStrSQL(strDesvett) & _
