@@ -129,7 +129,7 @@ Partial Public Class CLDRMPICK
                                        ByVal lMax As Integer, _
                                        ByVal strPaccoDest As String) As Boolean
 
-        Dim cnLocal As DbConnection
+        Dim cnLocal As DbConnection = Nothing
         Dim dttOK As DataTable
         Dim sSQL As String = ""
         Try
@@ -172,6 +172,7 @@ Partial Public Class CLDRMPICK
             If Me.IsInTrans Then
                 Me.AnnullaTrans()
             End If
+            If cnLocal IsNot Nothing Then cnLocal.Close()
             Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError, "", False))
         End Try
     End Function
@@ -242,7 +243,7 @@ Partial Public Class CLDRMPICK
                                          ByVal lIdPIck As Integer) As Boolean
         Dim sSQL As String = ""
         Dim dttOK As DataTable
-        Dim cnLocal As DbConnection
+        Dim cnLocal As DbConnection = Nothing
         Dim i As Integer
         Dim strTipoCanc As String
         Dim bNoCancella As Boolean
@@ -280,7 +281,8 @@ Partial Public Class CLDRMPICK
                     ' in delete mode.
                     sSQL = "UPDATE testprb SET tm_vistato = " & CStrSQL(strTipoCanc) & _
                            ", tm_idpick = 0, tm_ultagg = " & CDataOraSQL(Now) & _
-                           " WHERE tm_tipork = " & CStrSQL(dttOK.Rows(i).Item("tp_mxtipork")) & _
+                           " WHERE codditt = " & CStrSQL(strDitta) & _
+                           " AND tm_tipork = " & CStrSQL(dttOK.Rows(i).Item("tp_mxtipork")) & _
                            " AND tm_anno = " & NTSCInt(dttOK.Rows(i).Item("tp_mxanno")) & _
                            " AND tm_serie = " & _
                             CStrSQL(dttOK.Rows(i).Item("tp_mxserie")) & _
@@ -357,6 +359,7 @@ Partial Public Class CLDRMPICK
             If Me.IsInTrans Then
                 Me.AnnullaTrans()
             End If
+            If cnLocal IsNot Nothing Then cnLocal.Close()
             Throw New NTSException(GestError(ex, Me, sSQL, oApp.InfoError, "", False))
         End Try
     End Function
