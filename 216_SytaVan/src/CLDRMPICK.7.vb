@@ -119,10 +119,10 @@ Partial Public Class CLDRMPICK
 
             ' Stock is read from the size column named by the suffix, e.g. a suffix of 3 reads
             ' apt_esist3. Reserved quantities are matched on size and skip the tm_vistato check.
-            ' Only the outer filter on net stock applies, so a location with zero gross stock is
-            ' kept when reserved quantities bring its total above zero.
+            ' Only the outer filter on net stock applies, so a location is kept only when stock
+            ' remains after reserved quantities are subtracted.
             strConnection = "SELECT * FROM (SELECT apt_ubicaz AS lp_ubicaz, apt_esist" & strColTaglia & "  " & _
-                       " + ISNULL((SELECT SUM(mp_quantriscr) FROM movpic  " & _
+                       " - ISNULL((SELECT SUM(mp_quantriscr) FROM movpic  " & _
                          " LEFT JOIN testprb ON mp_mxtipork = tm_tipork AND mp_mxanno = tm_anno AND mp_mxserie = tm_serie  " & _
                          " AND mp_mxnumdoc = tm_numdoc AND testprb.codditt = movpic.codditt  " & _
                          " WHERE movpic.codditt = " & CStrSQL(strDitta) & _
@@ -164,7 +164,7 @@ Partial Public Class CLDRMPICK
         Dim dtb As DataTable
         Dim arrRows As DataRow(), drCurr As DataRow
         Dim i As Integer
-        Dim cnn As DbConnection
+        Dim cnn As DbConnection = Nothing
 
         Try
             'nuova connessione
@@ -230,7 +230,7 @@ Partial Public Class CLDRMPICK
                         dtb.AcceptChanges()
                         'aggiorna la riga sul pallet
                         arrRows(i).Item("mp_rigapall") = dtb.Compute("MAX(mp_rigapall) + 1", _
-                                                                    "mp_idpall = " & NTSCInt(CType(arrRows(i), System.Data.DataRow).Item("mp_idpall")))
+                                                                    "mp_idpall = " & CStrSQL(CType(arrRows(i), System.Data.DataRow).Item("mp_idpall")))
                     Next
                     dtb.AcceptChanges()
 
@@ -291,6 +291,7 @@ Partial Public Class CLDRMPICK
             ' The rollback only runs if a transaction was opened, so an error while opening the
             ' connection is only rethrown.
             If IsInTrans Then AnnullaTrans()
+            If cnn IsNot Nothing Then cnn.Close()
             Throw New NTSException(GestError(Err, Me, strConnection, oApp.InfoError))
         End Try
 
