@@ -138,7 +138,7 @@ Partial Public Class CLDRMPICK
 
 
    Public Overridable Function SetStatus(ByVal strDitta As String, ByVal lIdPick As Integer, ByVal strNome As String, ByVal strStatus As String) As Boolean
-      Dim cnMov As DbConnection
+      Dim cnMov As DbConnection = Nothing
       Dim dttRork As DataTable
       Dim i As Integer
       Dim strSQL As String = ""
@@ -181,6 +181,7 @@ Partial Public Class CLDRMPICK
          Return True
       Catch ex As Exception
          If IsInTrans Then Me.AnnullaTrans()
+         If cnMov IsNot Nothing Then cnMov.Close()
          Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError, "", False))
       End Try
    End Function
