@@ -357,8 +357,12 @@ Public Class CLEMGETTE
             End If
             Return RiempiTmpTable(bPrezzi, bDatamod, dtDatamod, bSolobar, strSolobar, strUmBC, bArtbar, strOrigine, bBD_DaCodarfo, lLista, bColli, bNEtichetteBarCode, bPrezzival, lListino, dtValidita, lValuta, bMoltdiv, strQualeOpt, bMisura1, lNumMolt, bDividiQuantConfez, lIIstMatr, lIIstMats, bUsaTtstMatr, lNumEtiche, nBD_Listino, bModTCO, strTaglia, lIIstMatrTmp, bStampaNegativi, dttOut, dttTmp, dttTmp2, bDocMagazz, bDaDoc, strCode, strCodartList, strCodart, bAvvisare, nEtichetteAggPerTC, bUsaNoteDaLista, False)
         Catch Err As Exception
-            ' Errors here are only logged and not raised, so the function returns False.
-            Dim strErr As String = GestError(Err, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            ' Errors are rethrown or raised as a remote event, depending on GestErrorCallThrow.
+            If GestErrorCallThrow() Then
+                Throw New NTSException(GestError(Err, Me, "", oApp.InfoError, "", False))
+            Else
+                ThrowRemoteEvent(New NTSEventArgs("", GestError(Err, Me, "", oApp.InfoError, "", False)))
+            End If
         End Try
     End Function
 
@@ -686,6 +690,7 @@ Public Class CLEMGETTE
                         ' Without a foreign currency, the second price is taken from list
                         ' nBD_Listino when that list is not zero.
                         If nBD_Listino <> 0 Then
+                            oCentraline.SvuotaOutput()
                             With oCentraline
                                 .Input.strCodart = strCodart
                                 .Input.nListino = nBD_Listino
