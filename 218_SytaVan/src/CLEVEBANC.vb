@@ -949,6 +949,7 @@ Inherits CLE__BASN
                 If bRet = False Then
                     e.ProposedValue = e.Row(e.Column.ColumnName)
                     Call ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128399392980742000, "Codice causale non corretto")))
+                    Exit Try
                 Else
                     e.Row("xx_descauc") = strCodice
                 End If
