@@ -1572,6 +1572,7 @@ Public Class CLDMGARTI
             Return True
         Catch ex As Exception
             If IsInTrans() Then AnnullaTrans()
+            If dbConn IsNot Nothing AndAlso dbConn.State = ConnectionState.Open Then dbConn.Close()
 
             Throw New NTSException(GestError(ex, Me, strSQL, oApp.InfoError))
         End Try
@@ -1678,7 +1679,8 @@ Public Class CLDMGARTI
 
             s = "SELECT ar_codart AS cod, (ar_codart + ' - ' + ar_descr) AS val " & _
                 " FROM artico " & _
-                " WHERE ar_codart LIKE 'MODELLO_%'"
+                " WHERE codditt = " & CStrSQL(strDitta) & _
+                " AND ar_codart LIKE 'MODELLO_%'"
 
             Return OpenRecordset(s)
 
@@ -1716,7 +1718,7 @@ Public Class CLDMGARTI
 
                 If ds.Tables("BARCODE").Rows.Count = 0 Then
                     dtmData = Now
-                    strOraSys = Format(dtmData.ToShortTimeString, "hh:mm:ss")
+                    strOraSys = Format(dtmData, "HH:mm:ss")
 
                     nIndice = CLN__STD.NTSCInt(Mid(strOraSys, 1, 2)) * 10000
                     nIndice = nIndice + CLN__STD.NTSCInt(Mid(strOraSys, 4, 2)) * 100
@@ -1724,7 +1726,11 @@ Public Class CLDMGARTI
 
                     'generazione EAN13
                     strEan13 = GeneraEAN13(strDitta, strPrefixEAN13, bIndicod, dbConn)
-                    If strEan13 = "" Then Return False
+                    If strEan13 = "" Then
+                        If IsInTrans() Then AnnullaTrans()
+                        dbConn.Close()
+                        Return False
+                    End If
 
                     strSQL = "INSERT INTO barcode (codditt, bc_codart, bc_datins, " _
                             & "bc_code, bc_unmis, bc_quant, bc_orins, bc_datagg, bc_oragg, bc_tipo) " _
