@@ -846,7 +846,7 @@ SaltaAllaStampaVB6:
                 If cbPeriodicita.SelectedValue = "T" Then strDatiAggiornamento = strDatiAggiornamento & "'Trimestrale'" & vbCrLf
                 If cbPeriodicita.SelectedValue = "A" Then strDatiAggiornamento = strDatiAggiornamento & "'Annuale'" & vbCrLf
                 strDatiAggiornamento = strDatiAggiornamento & " - Anno.......................................................: '" & edAnno.Text & "'" & vbCrLf & _
-                                                            " - Periodo....................................................: '" & cbPeriodoT.Text & "'" & vbCrLf & _
+                                                            " - Periodo....................................................: '" & IIf(cbPeriodicita.SelectedValue = "A", "ANNUALE", IIf(cbPeriodicita.SelectedValue = "T", cbPeriodoT.Text, cbPeriodo.Text)).ToString & "'" & vbCrLf & _
                                                             " - Tipo stampa................................................: '" & cbTipostampa.Text & "'" & vbCrLf & _
                                                             " - Genera registrazione Erario c/to IVA.......................: " & IIf(bGenRegErario, "'Sì'", "'No'").ToString & vbCrLf & _
                                                             " - Stampa Registro Riepilogativo..............................: " & IIf(bLiquSuRegriep, "'Sì'", "'No'").ToString & vbCrLf & _
