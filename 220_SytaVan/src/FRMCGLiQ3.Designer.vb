@@ -327,7 +327,7 @@ Partial Class FRMCGLIQ3
         '
         'edVersdata
         '
-        Me.edVersdata.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edVersdata.Cursor = System.Windows.Forms.Cursors.Default
         Me.edVersdata.EditValue = "01/01/1900"
         Me.edVersdata.Location = New System.Drawing.Point(137, 29)
         Me.edVersdata.Name = "edVersdata"
