@@ -783,7 +783,7 @@ Inherits SytaVan.CLE__BASN
                 End If
 
                 For Each rqsta In dttEsito.Rows
-                    strEsito = strEsito & NTSCStr(rqsta("an_conto")) & " - " & NTSCStr(rqsta("an_descr1")) & vbCrLf
+                    If dttEsito.Rows.IndexOf(rqsta) < 20 Then strEsito = strEsito & NTSCStr(rqsta("an_conto")) & " - " & NTSCStr(rqsta("an_descr1")) & vbCrLf
                 Next
                 Me.ThrowRemoteEvent(New NTSEventArgs("", strEsito)) ' Segnalazione messaggio di presenzaerrori
             End If
