@@ -662,7 +662,7 @@ Public Class CLEXXVMAI
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128988790974313144, "Offerta inesistente")))
                 e.Row.Item("em_anno") = "0"
                 e.Row.Item("em_serie") = ""
-                e.Row.Item("em_vers") = "0"
+                e.ProposedValue = 0
                 e.Row.Item("em_numord") = "0"
             End If
             e.Row.Item("xx_offerta") = strDescr
@@ -828,9 +828,9 @@ Public Class CLEXXVMAI
             If Not oCldVmai.ValCodiceDb(NTSCStr(e.ProposedValue), strDittaCorrente, "TABCAMP", "N", strDescr) Then
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128928097947905856, "Codice campagna non valido")))
                 e.ProposedValue = e.Row.Item("em_codcamp")
+            Else
+                e.Row.Item("xx_codcamp") = strDescr
             End If
-
-            e.Row.Item("xx_codcamp") = strDescr
         Catch ex As Exception
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
