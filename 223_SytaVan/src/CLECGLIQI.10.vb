@@ -143,7 +143,7 @@ Partial Public Class CLECGLIQI
               If NTSCStr(dr("tb_lpmentri")) = "A" Then
                 dVivacompannoCap = NTSCDec(dr("RESIDUO"))
               Else
-                If dVivacompmesetrimCap = -0.00001D Then dVivacompannoCap = 0
+                If dVivacompmesetrimCap = -0.00001D Then dVivacompmesetrimCap = 0
                 dVivacompmesetrimCap += NTSCDec(dr("RESIDUO"))
               End If
             Next
