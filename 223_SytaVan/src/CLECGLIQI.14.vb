@@ -247,8 +247,11 @@ Partial Public Class CLECGLIQI
                             nConterario, nContinter, ntipreg, nnregi, strDCauc, _
                             nNumpro, strPnerr, nContivasplit, dTotIvasplit)
 
-       ' Errors reported by the write are only logged, and the function still returns True.
-       If strPnerr <> "" Then LogWrite(strPnerr, True)
+       ' Errors reported by the write are logged, and the function returns False.
+       If strPnerr <> "" Then
+         LogWrite(strPnerr, True)
+         Return False
+       End If
 
        Return True
      Catch ex As Exception
