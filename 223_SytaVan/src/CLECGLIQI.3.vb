@@ -231,9 +231,11 @@ Partial Public Class CLECGLIQI
             ' per decrementare il credito Iva eventualmente usato nella attività precedente
             '*********************************************************************************
             nAnnocredperiodoprec = nAnno
-            ' This is the month of the period end date, e.g. 31/03 gives 3. It is passed to the
+            ' This is the month of the period end date, e.g. 31/03 gives 3, or the period number
+            ' itself for the December advance and annual summary periods. It is passed to the
             ' form as the period month.
             nMesecredperiodoprec = NTSCDate(stredDatregfin).Month
+            If nPeriodo = ACCONTODICEMBRE Or nPeriodo = 14 Then nMesecredperiodoprec = nPeriodo
             '16/05/2007 credito anche se liq definitiva
             If (nPeriodo = 12 Or nPeriodo = 14) And dCrivacomp - dCrivaCut <> 0 Then
                 ' riaggiorna dcrcompus cpn il cr.iva compensato solo su quell'aliquota
