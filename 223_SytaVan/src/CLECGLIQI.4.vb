@@ -192,7 +192,7 @@ Partial Public Class CLECGLIQI
 
         If oCldLiqi.GetDATIFromTTLIQUSATQ1(strDitta, lIITtliqusat, dts) Then
           If Not (dts.Rows(0)("VEND").Equals(System.DBNull.Value)) Then dQtatot = CLN__STD.ArrDbl(CLN__STD.NTSCDec(dts.Rows(0)("VEND")), oCldLiqi.TrovaNdec(0))
-          If Not (dts.Rows(0)("ACQ").Equals(System.DBNull.Value)) Then dCapitolovend = CLN__STD.ArrDbl(dQtatot - CLN__STD.NTSCDec(dts.Rows(0)("ACQ")), oCldLiqi.TrovaNdec(0))
+          If Not (dts.Rows(0)("ACQ").Equals(System.DBNull.Value)) Then dCapitolovend = CLN__STD.ArrDbl(dQtatot - CLN__STD.NTSCDec(dts.Rows(0)("ACQ")), oCldLiqi.TrovaNdec(0)) Else dCapitolovend = dQtatot
         End If
         dts.Clear()
         dts.Dispose()
