@@ -383,6 +383,7 @@ Partial Public Class CLECGLIQI
                                                  NTSCInt(rwDatiInc("pn_riga")), strDtfin, dtResiduo)
                     rwDatiInc = Nothing
 
+                    dPercIncasso = 0
                     If Not dtResiduo.Rows(0).Item("RESIDUO").Equals(System.DBNull.Value) Then
                         ' This is the share of the residual settled by this payment, with signs
                         ' dropped and rounded to 6 decimals: paid 610 on a residual of 1220 gives
