@@ -437,7 +437,7 @@ Partial Public Class CLECGLIQI
                             ' share the pro-rata VAT. When no row matches, no "importo" is
                             ' changed.
                             If i = drTot.Length - 1 Then
-                                dImpSaldo = dImpErarioDaGirare * -1
+                                dImpSaldo = dImpErarioDaGirare
                             Else
                                 ' Each row's share is its impattcorr times dedPercesen, rounded to
                                 ' TrovaNdec(0) decimals. The share is also taken off the amount
