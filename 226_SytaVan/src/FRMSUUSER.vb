@@ -251,6 +251,11 @@ Public Class FRMSUUSER
     Public Overridable Sub FRMSUUSER_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         Try
+            ' Rilascio immagine dell'operatore
+            Dim oImg As System.Drawing.Image = Me.imgUser.Image
+            Me.imgUser.Image = Nothing
+            If oImg IsNot Nothing Then oImg.Dispose()
+
             ' Reset dei datasource
             Me.dcUser.Dispose()
             ' If Load closed the form before dsUser was filled, the Nothing error here falls into
