@@ -277,7 +277,7 @@ Partial Class FRMMGCMMA
         Me.lbAnord.Text = "a numero ordine"
         Me.lbAnord.Tooltip = ""
         Me.lbAnord.UseMnemonic = False
-        Me.edDanumord.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDanumord.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDanumord.EditValue = "0"
         Me.edDanumord.Location = New System.Drawing.Point(114, 113)
         Me.edDanumord.Name = "edDanumord"
