@@ -411,7 +411,7 @@ Partial Class FRMMGCMMA_F
         '
         'ckFatime
         '
-        Me.ckFatime.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckFatime.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckFatime.EditValue = True
         Me.ckFatime.Location = New System.Drawing.Point(8, 2)
         Me.ckFatime.Name = "ckFatime"
@@ -495,7 +495,7 @@ Partial Class FRMMGCMMA_F
         '
         'ckDdteme
         '
-        Me.ckDdteme.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckDdteme.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckDdteme.EditValue = True
         Me.ckDdteme.Location = New System.Drawing.Point(8, 24)
         Me.ckDdteme.Name = "ckDdteme"
