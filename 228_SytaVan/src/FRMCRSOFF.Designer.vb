@@ -695,7 +695,7 @@ Partial Class FRMCRSOFF
         '
         'edNewMagazzino
         '
-        Me.edNewMagazzino.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edNewMagazzino.Cursor = System.Windows.Forms.Cursors.Default
         Me.edNewMagazzino.EditValue = "0"
         Me.edNewMagazzino.Location = New System.Drawing.Point(135, 158)
         Me.edNewMagazzino.Name = "edNewMagazzino"
