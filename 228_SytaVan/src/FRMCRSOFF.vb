@@ -364,9 +364,9 @@ Public Class FRMCRSOFF
             '----------------------------------------------------
             oMenu.SaveSettingBusDitt(DittaCorrente, "BSCRSOFF", "RECENT", ".", "CodiceMastroCliente", edCodmast.Text, " ", ".S.", ".S.", ".N.")
             If bModTCO Then
-                ' This stores edNewAnno.Text under the AnnoTCOrdineNuovo key of BSCRSOFF, while
+                ' This stores edNewAnnoTc.Text under the AnnoTCOrdineNuovo key of BSCRSOFF, while
                 ' ActivatedFirst reads that key from Bsorgsor.
-                oMenu.SaveSettingBusDitt(DittaCorrente, "BSCRSOFF", "RECENT", ".", "AnnoTCOrdineNuovo", edNewAnno.Text, " ", ".S.", ".S.", ".N.")
+                oMenu.SaveSettingBusDitt(DittaCorrente, "BSCRSOFF", "RECENT", ".", "AnnoTCOrdineNuovo", edNewAnnoTc.Text, " ", ".S.", ".S.", ".N.")
                 oMenu.SaveSettingBusDitt(DittaCorrente, "BSCRSOFF", "RECENT", ".", "StagioneOrdineNuovo", edNewStagione.Text, " ", ".S.", ".S.", ".N.")
             End If
             oMenu.SaveSettingBusDitt(DittaCorrente, "BSCRSOFF", "RECENT", ".", "MagazzinoOrdineNuovo", edNewMagazzino.Text, " ", ".S.", ".S.", ".N.")
