@@ -403,13 +403,13 @@ Partial Public Class FRMTEBUVE
         Try
             If grvBuve.NTSGetCurrentDataRow Is Nothing Then Exit Sub
 
-            ' The row is looked up by dcBuve.Position in the table itself. This holds only because
-            ' sorting and filtering are disabled on every column, so view order equals table
-            ' order. Enabling sort or filter would delete details of the wrong row. Detail rows
-            ' are removed before the grid row, and Salva(True) then persists both.
-            oCleBuve.CancellaBUDVENDeP(dsBuve.Tables("BUDVEN").Rows(dcBuve.Position))
+            ' Detail rows are removed after the grid row, using the copy of it (state and stored
+            ' key included) that the grid hands back, and Salva(True) then persists both.
+            Dim drDel As DataRow = Nothing
 
-            If Not grvBuve.NTSDeleteRigaCorrente(dcBuve, True, Nothing) Then Exit Sub
+            If Not grvBuve.NTSDeleteRigaCorrente(dcBuve, True, drDel) Then Exit Sub
+
+            oCleBuve.CancellaBUDVENDeP(drDel)
 
             oCleBuve.Salva(True)
 
@@ -620,6 +620,7 @@ Partial Public Class FRMTEBUVE
                 oFrmVenditeDettaglio.Dispose()
             End If
             oFrmVenditeDettaglio = Nothing
+            oCleBuve.strTabella = "BUDVEN"
             dt.Clear()
             dt.Dispose()
 
