@@ -839,7 +839,7 @@ Partial Class FRMTESEBV
         '
         'ckCodage
         '
-        Me.ckCodage.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckCodage.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckCodage.Location = New System.Drawing.Point(22, 49)
         Me.ckCodage.Name = "ckCodage"
         Me.ckCodage.NTSCheckValue = "S"
@@ -852,7 +852,7 @@ Partial Class FRMTESEBV
         '
         'ckMagaz
         '
-        Me.ckMagaz.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.ckMagaz.Cursor = System.Windows.Forms.Cursors.Default
         Me.ckMagaz.Location = New System.Drawing.Point(22, 27)
         Me.ckMagaz.Name = "ckMagaz"
         Me.ckMagaz.NTSCheckValue = "S"
