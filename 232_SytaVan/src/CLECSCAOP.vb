@@ -493,19 +493,19 @@ Public Class CLECSCAOP
 
         Try
             ' One "X" per half-hour slot. The run is cut only when it is longer than the whole
-            ' template minus one. It then holds the cells from nPartenza to the end plus a closing
-            ' "0". For example, with length 10, nPartenza 5 and dDurata 12, it becomes 6 X's and
-            ' "0".
+            ' template minus one. It then fills the cells from nPartenza to the end, the last of
+            ' them with a closing "0". For example, with length 10, nPartenza 5 and dDurata 12, it
+            ' becomes 5 X's and "0".
             strX = "".PadLeft(NTSCInt(dDurata), "X"c)
 
             If bMattino Then
                 'partenza giusta
                 If Len(strX) > Len(strStringaMattino) - 1 Then
-                    strX = "".PadLeft(Len(strStringaMattino) - nPartenza + 1, "X"c) & "0"
+                    strX = "".PadLeft(Len(strStringaMattino) - nPartenza, "X"c) & "0"
                 End If
             Else
                 If Len(strX) > Len(strStringaPomeriggio) - 1 Then
-                    strX = "".PadLeft(Len(strStringaPomeriggio) - nPartenza + 1, "X"c) & "0"
+                    strX = "".PadLeft(Len(strStringaPomeriggio) - nPartenza, "X"c) & "0"
                 End If
             End If
 
@@ -558,11 +558,10 @@ Public Class CLECSCAOP
                     If bFuoriOrario Then
                         If nPartenza = 1 Then
 
-                            ' A time before the morning start puts "0" in front of the whole
-                            ' value, so the stored string becomes one character longer than
-                            ' before.
+                            ' A time before the morning start replaces the first character
+                            ' (the before-hours cell) with "0". The rest of the value is kept.
                             strParte1 = "0"
-                            strParte2 = Mid(strValoreCampo, 1)
+                            strParte2 = Mid(strValoreCampo, 2)
 
                         Else
 
@@ -655,14 +654,14 @@ Public Class CLECSCAOP
 
             For j = 1 To 14 'devo leggere il mese ma i giorni li ho già in hleadaat
 
-                ' Reset once per day, not per row. A row that skips the duration lookup below
-                ' (time before 8, or a CS activity with no detail row) keeps the previous row's
-                ' duration.
+                ' Reset for each day and again for each row. A row that skips the duration lookup
+                ' below (time before 8, or a CS activity with no detail row) uses half an hour.
                 dDurata = NTSCDec("0,5")
                 oCldCaop.RiempiTmpTableHlea(strDittaCorrente, lHleaCodorga, strData, ds, bAncheNonConfermato)
 
                 nRiga = 0
                 For Each dtrCurRow As DataRow In ds.Tables("ATTPREVC").Rows
+                    dDurata = NTSCDec("0,5")
                     'individua riga tabella
                     k = NumeroRiga(NTSCStr(dtrCurRow("ap_oraprev")))
 
@@ -685,7 +684,7 @@ Public Class CLECSCAOP
                     strTesto = Me.ComponiStringaAttivitaTecnico(dtrCurRow, bDescrizioneAlternativaAttivitTecnico)
 
                     ' Duration is looked up only for times from 8 onward. Earlier rows land in row
-                    ' 1 and keep the current dDurata.
+                    ' 1 and keep the default dDurata.
                     If NTSCInt(dtrCurRow("ap_oraprev")) >= 8 Then
 
                         'cerco la durata sull'attivita
