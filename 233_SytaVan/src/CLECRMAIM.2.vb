@@ -467,7 +467,7 @@ Partial Public Class CLECRMAIM
                 bHasChanges = False
 
             End If
-            Return True
+            Return bSalvato
         Catch ex As Exception
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, , oApp.InfoError))
