@@ -318,7 +318,7 @@ Partial Public Class CLECRMAIM
                         End While
 
                         'Non cambiare le due sottostanti istruzioni e unica che assegna a Y il testo js oReader
-                        If strPathFileAlle IsNot Nothing Then
+                        If oReader IsNot Nothing Then
                             y = oReader.ReadToEnd
                             'TR FIX - Avendo eliminato i <P> il prodotto ora genera delle src senza il path completo delle immagini (relativo)
                             'Devo quindi sostituire questi valori
@@ -524,13 +524,13 @@ Partial Public Class CLECRMAIM
                                  strStawCodruolo, _
                                  bStampaAlternativa, False, strTestoSempliceHtml, "BNCRMAIM", bModaleOutlook)
                 ' The per-user .htm file and its _file folder are removed only after a mail or fax
-                ' send, and under the user name that is current at this point.
-                If IO.File.Exists(oApp.Dir & "\" & Me.oApp.User.Nome & ".htm") Then
-                    IO.File.Delete(oApp.Dir & "\" & oApp.User.Nome & ".htm")
+                ' send, and under the user name saved at the start.
+                If IO.File.Exists(oApp.Dir & "\" & strOldUser & ".htm") Then
+                    IO.File.Delete(oApp.Dir & "\" & strOldUser & ".htm")
                 End If
 
-                If IO.Directory.Exists(oApp.Dir & "\" & Me.oApp.User.Nome & "_file") Then
-                    IO.Directory.Delete(oApp.Dir & "\" & oApp.User.Nome & "_file", True)
+                If IO.Directory.Exists(oApp.Dir & "\" & strOldUser & "_file") Then
+                    IO.Directory.Delete(oApp.Dir & "\" & strOldUser & "_file", True)
                 End If
 
                 RemoveHandler oSend.RemoteEvent, AddressOf GestisciEventiEntity
