@@ -168,17 +168,15 @@ Partial Public Class CLECRMAIM
     ''' </summary>
     Public Overridable Sub Nuovo()
         Try
-            ' The row is added before its code is set, so it is the last row when read back. Its
-            ' index is also what the code calculation relies on.
+            ' The row is added before its code is set, so it is the last row when read back.
             dsShared.Tables("TABMAIM").Rows.Add(dsShared.Tables("TABMAIM").NewRow)
             bHasChanges = True
             Dim row As DataRow = dsShared.Tables("TABMAIM").Rows(dsShared.Tables("TABMAIM").Rows.Count - 1)
             If dsShared.Tables("TABMAIM").Rows.Count > 1 Then
-                dsShared.Tables("TABMAIM").Select(Nothing, "tb_codmaim DESC")
-                ' The new code is one more than the code of the row just before the new one in the
-                ' table's current row order, not the highest code. For example, with rows coded 3
-                ' and 7 in that order, the new row gets 8.
-                row("tb_codmaim") = CLN__STD.NTSCInt(dsShared.Tables("TABMAIM").Rows(dsShared.Tables("TABMAIM").Rows.Count - 2).Item("tb_codmaim").ToString) + 1
+                Dim dtrOrd() As DataRow = dsShared.Tables("TABMAIM").Select(Nothing, "tb_codmaim DESC")
+                ' The new code is one more than the highest code among the rows. For example, with
+                ' rows coded 7 and 3, the new row gets 8.
+                row("tb_codmaim") = CLN__STD.NTSCInt(dtrOrd(0).Item("tb_codmaim").ToString) + 1
             Else
                 ' The only row is the new one, so numbering starts at 1.
                 row("tb_codmaim") = 1
