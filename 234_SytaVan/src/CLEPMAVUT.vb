@@ -672,6 +672,7 @@ Public Class CLEPMAVUT
             Next nRow
             ' After the loop, the key codditt + instid + pa_progr of the first changed row is
             ' searched again. More than one match means another row already holds that key.
+            If drMod.Length = 0 Then Return True
             drMod = dsShared.Tables("TTPRIANAX").Select("codditt = " & CStrSQL(drMod(0)("codditt").ToString) & " AND instid = " & drMod(0)("instid").ToString & " AND pa_progr = " & drMod(0)("pa_progr").ToString)
             If drMod.Length > 1 Then
                 Me.ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 129610655476759798, "Esiste gia una riga con le stesse caratteristiche")))
@@ -863,7 +864,7 @@ Public Class CLEPMAVUT
                     dtrTmp("pa_PMQTADISDA") = NTSCDec(dtrTmp("pa_PMQTARES"))
                 ElseIf NTSCStr(dtrTmp("pa_PMSALCON")) = "Q" Then
                     If oCldAvut.LegGestCostPadreDao(strDittaCorrente, NTSCInt(dtrTmp("pa_COMMECA")), NTSCInt(dtrTmp("pa_PMTASKID"))) = "2" Then
-                        dtrTmp("pa_PMQTADISDA") = NTSCInt(dtrTmp("pa_PMQTARES"))
+                        dtrTmp("pa_PMQTADISDA") = NTSCDec(dtrTmp("pa_PMQTARES"))
                     Else
                         dtrTmp("pa_PMQTADISDA") = NTSCDec(dtrTmp("pa_PMQTARES")) - NTSCDec(dtrTmp("pa_PMQTARIM"))
                     End If
@@ -1799,7 +1800,7 @@ Public Class CLEPMAVUT
                 bRet = ocldBase.ScriviTabellaSemplice(strDittaCorrente, "VALTASK", dsAgcsShared.Tables("VALTASK"), strActLogProg, strActLogNomOggLog, strActLogDesLog)
             End If
             If bRet Then
-                bHasChanges = False
+                bAgcsHasChanges = False
             End If
 
             Return bRet
@@ -1821,9 +1822,9 @@ Public Class CLEPMAVUT
     Overridable Function AgcsRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
         Try
 
-            dsShared.Tables("VALTASK").Select(strFilter)(nRow).RejectChanges()
+            dsAgcsShared.Tables("VALTASK").Select(strFilter)(nRow).RejectChanges()
 
-            bHasChanges = False
+            bAgcsHasChanges = False
             Return True
 
             'gestione errori
