@@ -76,7 +76,7 @@ Partial Public Class CLERMRICM
 
 					Else
 						If oCldRicm.ValCodiceDb(NTSCStr(.Item("mm_magaz")), strDittaCorrente, "ARTMAGA", "N", "", dttAsar, NTSCStr(.Item("mp_codart")), NTSCStr(.Item("mp_fase")), "") Then
-							If NTSCStr(dttAsar.Rows(0)("tb_dubicri")).Trim.Trim(New Char() {CType("-", Char)}) <> "" Then
+							If NTSCStr(dttAsar.Rows(0)("am_ubicaz")).Trim.Trim(New Char() {CType("-", Char)}) <> "" Then
 								.Item("mp_ubicaz") = NTSCStr(dttAsar.Rows(0)("am_ubicaz")).PadRight(12, "-"c)
 							End If
 						End If
