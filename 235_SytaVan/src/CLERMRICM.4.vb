@@ -109,6 +109,7 @@ Partial Public Class CLERMRICM
 
             Return True
         Catch ex As Exception
+            bInDuplica = False
             If GestErrorCallThrow() Then
                 Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             Else
