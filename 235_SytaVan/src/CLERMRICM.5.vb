@@ -344,8 +344,8 @@ Partial Public Class CLERMRICM
                   ' Filters only on the document keys, not on the line, so it takes the first
                   ' snapshot line of that document; with no match, indexing (0) throws.
                   .Item("xxo_salcon") = dttEcSugPrel.Select("ec_anno = " & NTSCInt(dttEcAppogg.Rows(0).Item("mm_anno")) & _
-                                                      " AND ec_serie = '" & NTSCStr(dttEcAppogg.Rows(0).Item("mm_serie")) & _
-                                                      "' AND ec_numdoc = " & NTSCInt(dttEcAppogg.Rows(0).Item("mm_numdoc")) & _
+                                                      " AND ec_serie = " & CStrSQL(dttEcAppogg.Rows(0).Item("mm_serie")) & _
+                                                      " AND ec_numdoc = " & NTSCInt(dttEcAppogg.Rows(0).Item("mm_numdoc")) & _
                                                       " AND ec_tipork = '" & NTSCStr(dttEcAppogg.Rows(0).Item("mm_tipork")) & "'")(0).Item("ec_salcon")
                 End If
               Else
@@ -388,7 +388,7 @@ Partial Public Class CLERMRICM
               ' is deleted so the outer loop skips it. Example: serials A, B, C with quantity 1
               ' each give one line with quantity 3 and serial rows 1, 2, 3.
               For p = i + 1 To dtrEc.Length - 1
-                If dtrEc(p).RowState = DataRowState.Deleted Then
+                If dtrEc(p).RowState = DataRowState.Deleted OrElse dtrEc(p).RowState = DataRowState.Detached Then
                   Continue For
                 End If
 
