@@ -203,8 +203,8 @@ Partial Public Class CLERMRICM
             ' while dQtaDesimp is then left unchanged.
             strSalcon = "C"
 
-            dtrTmpOld = dttOldGr.Select("ec_codart = '" & NTSCStr(dtrWho("ec_codart")) & "' AND ec_fase = " & NTSCInt(dtrWho("ec_fase")) & " AND ec_oranno = " & NTSCInt(dtrWho("ec_oranno")) & " AND ec_ortipo = '" & NTSCStr(dtrWho("ec_ortipo")) & "' AND ec_ornum = " & NTSCInt(dtrWho("ec_ornum")) & " AND ec_orserie = '" & NTSCStr(dtrWho("ec_orserie")) & "' AND ec_orriga = " & NTSCInt(dtrWho("ec_orriga")))
-            dtrTmpNew = dttGr.Select("ec_codart = '" & NTSCStr(dtrWho("ec_codart")) & "' AND ec_fase = " & NTSCInt(dtrWho("ec_fase")) & " AND ec_oranno = " & NTSCInt(dtrWho("ec_oranno")) & " AND ec_ortipo = '" & NTSCStr(dtrWho("ec_ortipo")) & "' AND ec_ornum = " & NTSCInt(dtrWho("ec_ornum")) & " AND ec_orserie = '" & NTSCStr(dtrWho("ec_orserie")) & "' AND ec_orriga = " & NTSCInt(dtrWho("ec_orriga")))
+            dtrTmpOld = dttOldGr.Select("ec_codart = " & CStrSQL(NTSCStr(dtrWho("ec_codart"))) & " AND ec_fase = " & NTSCInt(dtrWho("ec_fase")) & " AND ec_oranno = " & NTSCInt(dtrWho("ec_oranno")) & " AND ec_ortipo = " & CStrSQL(NTSCStr(dtrWho("ec_ortipo"))) & " AND ec_ornum = " & NTSCInt(dtrWho("ec_ornum")) & " AND ec_orserie = " & CStrSQL(NTSCStr(dtrWho("ec_orserie"))) & " AND ec_orriga = " & NTSCInt(dtrWho("ec_orriga")))
+            dtrTmpNew = dttGr.Select("ec_codart = " & CStrSQL(NTSCStr(dtrWho("ec_codart"))) & " AND ec_fase = " & NTSCInt(dtrWho("ec_fase")) & " AND ec_oranno = " & NTSCInt(dtrWho("ec_oranno")) & " AND ec_ortipo = " & CStrSQL(NTSCStr(dtrWho("ec_ortipo"))) & " AND ec_ornum = " & NTSCInt(dtrWho("ec_ornum")) & " AND ec_orserie = " & CStrSQL(NTSCStr(dtrWho("ec_orserie"))) & " AND ec_orriga = " & NTSCInt(dtrWho("ec_orriga")))
             'Modifica riga in evasione (Opz)
             If Not oCldRicm.QuantOrdine(strDittaCorrente, dtrRow, dttTmp) Then
                 ' QuantOrdine failing stops the evaluation before any quantity is read.
