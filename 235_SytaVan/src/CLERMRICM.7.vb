@@ -83,11 +83,11 @@ Partial Public Class CLERMRICM
 				Return False
 			End If
 			' The code must be "01" at index 0 and "10" at index 16. The barcode is the 13
-			' characters from index 2, so index 15 is skipped. The lot is everything from index 18
+			' characters from index 3, so index 2 is skipped. The lot is everything from index 18
 			' on: "01" + 14 characters + "10" + "ABC" gives lot "ABC", and an 18-character code
 			' gives an empty lot.
 			If strCode.IndexOf("01") = 0 And strCode.IndexOf("10", 16) = 16 Then
-				strBarcodeOut = strCode.Substring(2, 13)
+				strBarcodeOut = strCode.Substring(3, 13)
 				strLottoOut = strCode.Substring(18)
 				Dim strErr As String = ""
 				If oCldRicm.ValCodiceDb(strBarcodeOut, strDittaCorrente, "BARCODE", "S", strErr, dtt, "", "", "") Then
