@@ -263,7 +263,7 @@ Partial Public Class CLERMRICM
                                           ByVal bDdt As Boolean, _
                                           ByRef dttOut As System.Data.DataTable) As Boolean
         Try
-            TrovaDocu(strConto, dttOut)
+            Return TrovaDocu(strConto, dttOut)
         Catch ex As Exception
             If CLN__STD.GestErrorCallThrow() Then
                 Throw New NTSException(CLN__STD.GestError(ex, Me, , oApp.InfoError))
