@@ -627,7 +627,7 @@ Public Class CLERMMOVI
 
         Try
 
-            If IsNumeric(strArt) And strArt.Substring(0, 1) = "8" Then
+            If IsNumeric(strArt) AndAlso strArt.Substring(0, 1) = "8" Then
 
                 foundRows = dsShared.Tables("MOVUBIC").Select("mu_idpall = " & CStrSQL(strArt))
 
@@ -666,7 +666,7 @@ Public Class CLERMMOVI
 
             End If
 
-            foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = '" & strArt & "'")
+            foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = " & CStrSQL(strArt))
 
             ' False means the article has no pending row, i.e. it was not picked in this session.
             If foundRows.Length = 0 Then Return False
@@ -734,8 +734,8 @@ Public Class CLERMMOVI
 
     ''' <summary>
     ''' Reads a GS1 code made of AI 01, then a 14-character value, then AI 10, then the batch. For
-    ''' example, "01" + "12345678901234" + "10" + "L42" looks up barcode "1234567890123" (13
-    ''' characters from index 2) with batch "L42". A custom override runs first, and its output
+    ''' example, "01" + "12345678901234" + "10" + "L42" looks up barcode "2345678901234" (13
+    ''' characters from index 3) with batch "L42". A custom override runs first, and its output
     ''' arguments are read back from alOut.
     ''' </summary>
     Public Overridable Function VerificaGS1(strCode As String, ByRef strBarcodeOut As String, ByRef lLottoOut As Integer, ByRef strLottOut As String) As Boolean
@@ -766,7 +766,7 @@ Public Class CLERMMOVI
             ' past the end. At exactly 18 characters the batch is empty.
             If strCode.Length < 18 Then Return False
             If strCode.IndexOf("01") = 0 And strCode.IndexOf("10", 16) = 16 Then
-                strBarcodeOut = strCode.Substring(2, 13)
+                strBarcodeOut = strCode.Substring(3, 13)
                 If oCldMovi.ValCodiceDb(strBarcodeOut, strDittaCorrente, "BARCODE", "S", "", dttBarcode, "", "", "") Then
                     strLottOut = strCode.Substring(18)
                     ' True only when the barcode exists and the batch resolves to a lot of that
@@ -923,6 +923,7 @@ Public Class CLERMMOVI
                     If Not oCldMovi.AggiornaUser(strDittaCorrente, strUser, oApp.User.Nome) Then Return False
                     If Not oCldMovi.AggiornaStatoSospeso(strDittaCorrente, oApp.User.Nome, "S") Then Return False
                     If Not ApriMovi(oApp.User.Nome, dsOut) Then Return False
+                    Return True
                 End If
             End If
 
@@ -1062,6 +1063,8 @@ Public Class CLERMMOVI
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128820343370420029, "Non tutti i valori di registro sono stati impostati correttamente." & vbCrLf & "Impossibile continuare")))
                 Return False
             End If
+
+            If dsShared.Tables("MOVUBIC").Rows.Count = 0 Then Return False
 
             If Not oCleBoll.ApriDoc(strDittaCorrente, True, "Z", Now.Year, strSerie, 0, dsTmp) Then Return False
 
@@ -1703,7 +1706,7 @@ Public Class CLERMMOVI
 
         Try
 
-            UbicazioneConsigliata(lMaga, dtrDati, strTesto, New DataTable)
+            Return UbicazioneConsigliata(lMaga, dtrDati, strTesto, New DataTable)
 
         Catch E As Exception
 
@@ -1748,7 +1751,7 @@ Public Class CLERMMOVI
 
             If dttAbba.Rows.Count > 0 Then
 
-                foundRows = dttAbba.Select("mm_codart = '" & NTSCStr(dtrDati("mu_codart")) & "' AND mm_lotto = " & NTSCInt(dtrDati("mu_lotto")) & " AND mm_fase = " & NTSCInt(dtrDati("mu_fase")))
+                foundRows = dttAbba.Select("mm_codart = " & CStrSQL(dtrDati("mu_codart")) & " AND mm_lotto = " & NTSCInt(dtrDati("mu_lotto")) & " AND mm_fase = " & NTSCInt(dtrDati("mu_fase")))
 
                 If foundRows.Length > 0 Then
                     strTesto = oApp.Tr(Me, 129670317367542500, "Ubicazione") & vbCrLf & NTSCStr(foundRows(0)("xx_ubica"))
@@ -1930,7 +1933,7 @@ Public Class CLERMMOVI
 
                     For lIndex2 = 0 To dttTmp1.Rows.Count - 1
 
-                        foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = '" & NTSCStr(.Item("mm_codart")) & "' AND " & _
+                        foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = " & CStrSQL(.Item("mm_codart")) & " AND " & _
                                                                       "mu_lotto = " & NTSCInt(.Item("mm_lotto")) & " AND " & _
                                                                       "mu_fase = " & NTSCInt(.Item("mm_fase")))
 
@@ -1948,12 +1951,12 @@ Public Class CLERMMOVI
 
                         ' When stock covers the need, the row is dropped. Otherwise only the
                         ' shortfall is kept, e.g. need 50 and stock 30 leaves 20.
-                        If NTSCDec(.Item("xx_quantabba")) <= NTSCDec(dttTmp1.Rows(0)("xx_esist")) Then
+                        If NTSCDec(.Item("xx_quantabba")) <= NTSCDec(dttTmp1.Rows(lIndex2)("xx_esist")) Then
                             .Delete()
                             Exit For
                         End If
 
-                        .Item("xx_quantabba") = NTSCDec(.Item("xx_quantabba")) - NTSCDec(dttTmp1.Rows(0)("xx_esist"))
+                        .Item("xx_quantabba") = NTSCDec(.Item("xx_quantabba")) - NTSCDec(dttTmp1.Rows(lIndex2)("xx_esist"))
 
                     Next
 
@@ -1970,7 +1973,7 @@ Public Class CLERMMOVI
                 If Not oCldMovi.AssociaUbicazioneStockMigliore(strDittaCorrente, lMaga, NTSCStr(dttQtaNec.Rows(lIndex1)("mm_codart")), NTSCInt(dttQtaNec.Rows(lIndex1)("mm_lotto")), NTSCInt(dttQtaNec.Rows(lIndex1)("mm_fase")), dttTmp2) Then Return False
                 lMaxIndexUbic = dttTmp2.Rows.Count - 1
                 For lIndex2 = 0 To lMaxIndexUbic
-                    foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = '" & NTSCStr(dttQtaNec.Rows(lIndex1)("mm_codart")) & "' AND " & _
+                    foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = " & CStrSQL(dttQtaNec.Rows(lIndex1)("mm_codart")) & " AND " & _
                                                                   "mu_lotto = " & NTSCInt(dttQtaNec.Rows(lIndex1)("mm_lotto")) & " AND " & _
                                                                   "mu_fase = " & NTSCInt(dttQtaNec.Rows(lIndex1)("mm_fase")) & " AND " & _
                                                                   "mu_ubicazp = '" & NTSCStr(dttTmp2.Rows(lIndex2)("lp_ubicaz")) & "'")
@@ -1981,7 +1984,7 @@ Public Class CLERMMOVI
                         dttTmp2.Rows(lIndex2)("lp_esist") = NTSCDec(dttTmp2.Rows(lIndex2)("lp_esist")) - NTSCDec(foundRows(lIndex3)("mu_quant"))
                     Next
 
-                    foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = '" & NTSCStr(dttQtaNec.Rows(lIndex1)("mm_codart")) & "' AND " & _
+                    foundRows = dsShared.Tables("MOVUBIC").Select("mu_codart = " & CStrSQL(dttQtaNec.Rows(lIndex1)("mm_codart")) & " AND " & _
                                                                   "mu_lotto = " & NTSCInt(dttQtaNec.Rows(lIndex1)("mm_lotto")) & " AND " & _
                                                                   "mu_fase = " & NTSCInt(dttQtaNec.Rows(lIndex1)("mm_fase")) & " AND " & _
                                                                   "mu_ubicaza = '" & NTSCStr(dttTmp2.Rows(lIndex2)("lp_ubicaz")) & "'")
