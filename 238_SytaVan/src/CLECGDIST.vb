@@ -648,8 +648,6 @@ Public Class CLECGDIST
                 Return False
             End If
 
-            dttContoSpese = dttTemp
-
             If Not bInApri Then
 
                 If dttContoSpese.Rows.Count = 0 And dsShared.Tables.Count > 0 Then
@@ -672,6 +670,7 @@ Public Class CLECGDIST
                 End If
 
             End If
+            dttContoSpese = dttTemp
             Return True
 
         Catch ex As Exception
@@ -1390,7 +1389,7 @@ Public Class CLECGDIST
                         strSpuntaAcc = dsDist.Tables("PRINOT").Rows(1)("pn_spunta").ToString
                         strChiusecbAcc = dsDist.Tables("PRINOT").Rows(1)("pn_chiusecb").ToString
 
-                        oCldDist.ValCodiceDb(dsDist.Tables("PRINOT").Rows(0)("pn_conto").ToString, strDittaCorrente, "ANAGRA", "N", "", dttContoSpese, "", "", "")
+                        oCldDist.ValCodiceDb(dsDist.Tables("PRINOT").Rows(i)("pn_conto").ToString, strDittaCorrente, "ANAGRA", "N", "", dttContoSpese, "", "", "")
 
                     End If
 
@@ -1986,7 +1985,7 @@ Public Class CLECGDIST
 
             ' The column is skipped because BeforeColUpdate found its value unchanged.
             If strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";") > -1 Then
-                strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.ToUpper.Length - 1)
+                strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.ToUpper.Length + 1)
                 Exit Sub
             End If
 
