@@ -319,10 +319,14 @@ Partial Public Class CLDCSGSER
             If CLN__STD.NTSCInt(strSnncFiltroEsclTchi3) <> 0 Then strQueryBasic += CLN__STD.NTSCInt(strSnncFiltroEsclTchi3) & ","
             If CLN__STD.NTSCInt(strSnncFiltroEsclTchi4) <> 0 Then strQueryBasic += CLN__STD.NTSCInt(strSnncFiltroEsclTchi4) & ","
             ' This drops the last character, which is the comma after the final listed code,
-            ' before the list is closed.
-            strQueryBasic = Left(strQueryBasic, Len(strQueryBasic) - 1)
+            ' before the list is closed. With no code kept, the opening of the clause is removed.
+            If Right(strQueryBasic, 1) = "," Then
+              strQueryBasic = Left(strQueryBasic, Len(strQueryBasic) - 1)
 
-            strQueryBasic += ")"
+              strQueryBasic += ")"
+            Else
+              strQueryBasic = Left(strQueryBasic, Len(strQueryBasic) - Len(" AND op_codtchi NOT IN ("))
+            End If
 
           End If
 
