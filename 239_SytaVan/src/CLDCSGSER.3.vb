@@ -125,8 +125,8 @@ Partial Public Class CLDCSGSER
 				strDescr1 = strDescr1.Replace("*", "%")
 				strDescr1 = strDescr1.Replace("?", "_")
 				If strDescr1.Length < 28 Then
-					If Left(strDescr1, 1) <> "%" Or Left(strDescr1, 1) <> "_" Then
-						If Right(strDescr1, strDescr1.Length) <> "%" Or Right(strDescr1, strDescr1.Length) <> "_" Then strDescr1 = strDescr1 & "%"
+					If Left(strDescr1, 1) <> "%" And Left(strDescr1, 1) <> "_" Then
+						If Right(strDescr1, 1) <> "%" And Right(strDescr1, 1) <> "_" Then strDescr1 = strDescr1 & "%"
 					End If
 				End If
 				strSQL = strSQL & " AND le_citta LIKE " & CLN__STD.CStrSQL(strDescr1)
