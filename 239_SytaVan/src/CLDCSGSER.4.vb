@@ -387,11 +387,12 @@ Partial Public Class CLDCSGSER
                 add = strSatcFiltroCitta.ToUpper
                 add = add.Replace("*", "%")
                 add = add.Replace("?", "_")
-                ' City text shorter than 28 characters gets a trailing %, so it matches as a
-                ' prefix: "ROM" becomes "ROM%". Longer text is passed to LIKE as given.
+                ' City text shorter than 28 characters with no wildcard at either end gets a
+                ' trailing %, so it matches as a prefix: "ROM" becomes "ROM%". Other text is
+                ' passed to LIKE as given.
                 If add.Length < 28 Then
-                    If Left(add, 1) <> "%" Or Left(add, 1) <> "_" Then
-                        If Right(add, add.Length) <> "%" Or Right(add, add.Length) <> "_" Then
+                    If Left(add, 1) <> "%" And Left(add, 1) <> "_" Then
+                        If Right(add, 1) <> "%" And Right(add, 1) <> "_" Then
                             add = add + "%"
                         End If
                     End If
