@@ -226,9 +226,11 @@ Partial Public Class CLDCSGSER
             End If
             ' Closes both brackets opened when N and S are both set.
             If bSatpFiltroSchedulateN And bSatpFiltroSchedulateS Then strSQL &= "))"
+            If bSatpFiltroSchedulateN And Not bSatpFiltroSchedulateS Then strSQL &= ")"
 
             ' The city is uppercased and wildcards are mapped as for the subject. Under 28
-            ' characters a % is added at the end, so "ROM" becomes "ROM%" and matches as a prefix.
+            ' characters, with no wildcard at either end, a % is added at the end, so "ROM" becomes
+            ' "ROM%" and matches as a prefix.
             If strSatpFiltroCitta.Trim <> "" Then
                 strSearch = strSatpFiltroCitta.ToUpper
 
@@ -236,8 +238,8 @@ Partial Public Class CLDCSGSER
                 strSearch = strSearch.Replace("?", "_")
 
                 If strSearch.Length < 28 Then ' se la stringa è troppo lunga va in errore la stringa delle condizioni
-                    If Left(strSearch, 1) <> "%" Or Left(strSearch, 1) <> "_" Then
-                        If Right(strSearch, strSearch.Length) <> "%" Or Right(strSearch, strSearch.Length) <> "_" Then
+                    If Left(strSearch, 1) <> "%" And Left(strSearch, 1) <> "_" Then
+                        If Right(strSearch, 1) <> "%" And Right(strSearch, 1) <> "_" Then
                             strSearch &= "%"
                         End If
                     End If
