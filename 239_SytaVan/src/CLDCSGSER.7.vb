@@ -181,7 +181,7 @@ Partial Public Class CLDCSGSER
                      "WHERE nnchiam.codditt = " & CLN__STD.CStrSQL(strDitta) & _
                      IIf(strElencoChiamate <> "", " AND op_codchia IN (" & strCodiciChiamate & ")", "").ToString & _
                      " AND op_codchia NOT IN" & _
-                     " (SELECT ap_codchia FROM attprevc WHERE attprevc.codditt = " & CLN__STD.CStrSQL(strDitta) & ")"
+                     " (SELECT ap_codchia FROM attprevc WHERE attprevc.codditt = " & CLN__STD.CStrSQL(strDitta) & " AND attprevc.ap_flevas = 'C')"
 
             ' Later steps look the table up by the name DATI, so the name here must match.
             ds = OpenRecordset(strSQL, , "DATI")
@@ -420,12 +420,12 @@ Partial Public Class CLDCSGSER
                 strSDLFiltroDescr1 = strSleaFiltroCitta.ToUpper
                 strSDLFiltroDescr1 = strSDLFiltroDescr1.Replace("*", "%")
                 strSDLFiltroDescr1 = strSDLFiltroDescr1.Replace("?", "_")
-                ' Below 28 characters a trailing % is always appended, so "ROMA" searches "ROMA%"
-                ' and "ROMA%" searches "ROMA%%". From 28 characters on, the value is used as
-                ' typed.
+                ' Below 28 characters a trailing % is appended when neither end is a wildcard, so
+                ' "ROMA" searches "ROMA%" and "ROMA%" stays as typed. From 28 characters on, the
+                ' value is used as typed.
                 If strSDLFiltroDescr1.Length < 28 Then
-                    If Left(strSDLFiltroDescr1, 1) <> "%" Or Left(strSDLFiltroDescr1, 1) <> "_" Then
-                        If Right(strSDLFiltroDescr1, strSDLFiltroDescr1.Length) <> "%" Or Right(strSDLFiltroDescr1, strSDLFiltroDescr1.Length) <> "_" Then
+                    If Left(strSDLFiltroDescr1, 1) <> "%" And Left(strSDLFiltroDescr1, 1) <> "_" Then
+                        If Right(strSDLFiltroDescr1, 1) <> "%" And Right(strSDLFiltroDescr1, 1) <> "_" Then
                             strSDLFiltroDescr1 = strSDLFiltroDescr1 & "%"
                         End If
                     End If
