@@ -135,8 +135,8 @@ Partial Public Class CLDCSGSER
                 strOggetto = strOggetto.Replace("*", "%")
                 strOggetto = strOggetto.Replace("?", "_")
                 If strOggetto.Length < 28 Then
-                    If (Left(strOggetto, 1) <> "%" Or Left(strOggetto, 1) <> "_") Then
-                        If (Right(strOggetto, strOggetto.Length) <> "%" Or Right(strOggetto, strOggetto.Length) <> "_") Then
+                    If (Left(strOggetto, 1) <> "%" And Left(strOggetto, 1) <> "_") Then
+                        If (Right(strOggetto, 1) <> "%" And Right(strOggetto, 1) <> "_") Then
                             strOggetto = strOggetto & "%"
                         End If
                     End If
@@ -378,6 +378,8 @@ Partial Public Class CLDCSGSER
             ' planned date stay included whatever the date range.
             If bSatpFiltroSchedulateN And bSatpFiltroSchedulateS Then
                 strSQL = strSQL & "))"
+            ElseIf bSatpFiltroSchedulateN Then
+                strSQL = strSQL & ")"
             End If
 
             If strSatpFiltroCitta.Trim <> "" Then
@@ -385,8 +387,8 @@ Partial Public Class CLDCSGSER
                 strOggetto = strOggetto.Replace("*", "%")
                 strOggetto = strOggetto.Replace("?", "_")
                 If strOggetto.Length < 28 Then
-                    If (Left(strOggetto, 1) <> "%" Or Left(strOggetto, 1) <> "_") Then
-                        If (Right(strOggetto, strOggetto.Length) <> "%" Or Right(strOggetto, strOggetto.Length) <> "_") Then
+                    If (Left(strOggetto, 1) <> "%" And Left(strOggetto, 1) <> "_") Then
+                        If (Right(strOggetto, 1) <> "%" And Right(strOggetto, 1) <> "_") Then
                             strOggetto = strOggetto & "%"
                         End If
                     End If
