@@ -202,6 +202,9 @@ Partial Public Class FRMCXBUDG
             frmColl.ShowDialog()
         Catch ex As Exception
             Dim strErr As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If Not frmColl Is Nothing Then frmColl.Dispose()
+            frmColl = Nothing
         End Try
     End Sub
 
