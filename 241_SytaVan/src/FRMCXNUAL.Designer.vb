@@ -254,7 +254,7 @@ Partial Class FRMCXNUAL
         '
         'edPbt_rev
         '
-        Me.edPbt_rev.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edPbt_rev.Cursor = System.Windows.Forms.Cursors.Default
         Me.edPbt_rev.EditValue = "0"
         Me.edPbt_rev.Enabled = False
         Me.edPbt_rev.Location = New System.Drawing.Point(128, 113)
