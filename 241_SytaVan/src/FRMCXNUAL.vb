@@ -275,11 +275,11 @@ Public Class FRMCXNUAL
     Public Overridable Sub edPbt_coddica_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles edPbt_coddica.Validated
         Dim Blocco As String = ""
         Try
-            If CLN__STD.NTSCInt(edPbt_coddica.Text) Then
-                If oMenu.ValCodiceDb(edPbt_coddica.Text, DittaCorrente, "TABDICA", "N", Blocco, Nothing, "", "", "") = False Then
+            If edPbt_coddica.Text.Trim <> "" Then
+                If oMenu.ValCodiceDb(edPbt_coddica.Text, DittaCorrente, "TABDICA", "S", Blocco, Nothing, "", "", "") = False Then
                     edPbt_coddica.Focus()
                     oApp.MsgBoxErr(oApp.Tr(Me, 129273896348957843, "Codice aggregazione budget inesistente."))
-                    edPbt_coddica.Text = "0"
+                    edPbt_coddica.Text = ""
                     lbXx_coddica.Text = ""
                 Else
                     lbXx_coddica.Text = Blocco
