@@ -488,6 +488,13 @@ Partial Public Class FRMCXNUBU
             End If
           End If
 
+          'Stabilimento\Filiale
+        Case "S"
+          If Me.edEsercizio.Text = "0" Or Me.edCodNum.Text = "0" Then
+            oApp.MsgBoxErr(oApp.Tr(Me, 129284263833296744, "Per poter proseguire è necessario specificare l'Esericizio") & vbCrLf & lbCodNum.Text)
+            Exit Sub
+          End If
+
           'Valore di Aggregazione
         Case "Y"
           If Me.edEsercizio.Text = "0" Then
