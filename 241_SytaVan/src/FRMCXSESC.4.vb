@@ -380,7 +380,7 @@ Partial Public Class FRMCXSESC
                 If oMenu.ValCodiceDb(edPbt_coddica.Text, DittaCorrente, "TABDICA", "S", sDesc, Nothing, "", "", "") = False Then
                     edPbt_coddica.Focus()
                     oApp.MsgBoxErr(oApp.Tr(Me, 129273896348957843, "Codice aggregazione budget inesistente."))
-                    edPbt_coddica.Text = "0"
+                    edPbt_coddica.Text = ""
                     lbXx_coddica.Text = ""
                 Else
                     lbXx_coddica.Text = sDesc
