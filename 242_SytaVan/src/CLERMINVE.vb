@@ -567,7 +567,7 @@ Public Class CLERMINVE
 
       'Verifica codici a barre GS1-128 (solo applicazione 01 lotto 10) lettura automatica
       If strCode.IndexOf("01") = 0 And strCode.IndexOf("10", 16) = 16 Then
-        strBarcodeOut = strCode.Substring(2, 13)
+        strBarcodeOut = strCode.Substring(3, 13)
         If oCldInve.ValCodiceDb(strBarcodeOut, strDittaCorrente, "BARCODE", "S", "", dttTmp) Then
           Return VerificaLotto(strCode.Substring(18), NTSCStr(dttTmp.Rows(0).Item("bc_codart")), lLottoOut)
         End If
@@ -666,8 +666,8 @@ Public Class CLERMINVE
           ' Reads columns tb_dest01..tb_dest24. Example: 7 becomes "tb_dest07".
           If Not dttApp.Rows(0).Item("tb_dest" & lTco.ToString.PadLeft(2, "0")).ToString.Trim = "" Then
             dttTco.Rows.Add()
-            dttTco.Rows(lTco - 1).Item("val") = dttApp.Rows(0).Item("tb_dest" & lTco.ToString.PadLeft(2, "0"))
-            dttTco.Rows(lTco - 1).Item("cod") = dttApp.Rows(0).Item("tb_dest" & lTco.ToString.PadLeft(2, "0"))
+            dttTco.Rows(dttTco.Rows.Count - 1).Item("val") = dttApp.Rows(0).Item("tb_dest" & lTco.ToString.PadLeft(2, "0"))
+            dttTco.Rows(dttTco.Rows.Count - 1).Item("cod") = dttApp.Rows(0).Item("tb_dest" & lTco.ToString.PadLeft(2, "0"))
           End If
         Next
       End If
@@ -812,10 +812,11 @@ Public Class CLERMINVE
         ' file with the same name is deleted and then rewritten in full.
         If strDir = "" Then strDir = oApp.AscDir
         System.IO.File.Delete(strDir & "\" & strNomeFile & strEst)
-        Dim oWr As New System.IO.StreamWriter(strDir & "\" & strNomeFile & strEst)
-        oWr.Write(strApp)
-        oWr.Flush()
-        oWr.Close()
+        Using oWr As New System.IO.StreamWriter(strDir & "\" & strNomeFile & strEst)
+          oWr.Write(strApp)
+          oWr.Flush()
+          oWr.Close()
+        End Using
       End If
 
       ' The list code is read from the first row, so at least one row must be present at this
@@ -1189,9 +1190,10 @@ Public Class CLERMINVE
       Dim dOrig As Date
       Dim lOrig As Integer = 0
 
-      dOrig = Now.Date
+      Dim dAdesso As Date = Now
+      dOrig = dAdesso.Date
       ' Encodes the current time as an HHMMSS integer. Example: 14:05:09 becomes 140509.
-      lOrig = Now.Second + (Now.Minute * 100) + (Now.Hour * 10000)
+      lOrig = dAdesso.Second + (dAdesso.Minute * 100) + (dAdesso.Hour * 10000)
 
       If Not oCldInve.MemorizzaBC(strDittaCorrente, strBC, strCodart, lFase, strUnmis, lOrig, dOrig) Then
         Return False
@@ -1226,14 +1228,14 @@ Public Class CLERMINVE
       ' phase, lot, job, size index and location, plus serial and size only when those are filled
       ' in. The location is resolved first because it is part of this key.
       If bAggiungi Then
-        arrDtrLst = dsShared.Tables("LISTSAR").Select("lsa_codart = '" & NTSCStr(dtrDati.Item("lsa_codart")) & "' AND " & _
+        arrDtrLst = dsShared.Tables("LISTSAR").Select("lsa_codart = " & CStrSQL(NTSCStr(dtrDati.Item("lsa_codart"))) & " AND " & _
                                                       "lsa_fase = " & NTSCInt(dtrDati.Item("lsa_fase")) & " AND " & _
                                                       "lsa_lotto = " & NTSCInt(dtrDati.Item("lsa_lotto")) & " AND " & _
                                                       "lsa_commeca = " & NTSCInt(dtrDati.Item("lsa_commeca")) & _
-                                                      NTSCStr(IIf(NTSCStr(dtrDati.Item("lsa_matric")).Trim <> "", " AND lsa_matric = '" & NTSCStr(dtrDati.Item("lsa_matric")) & "'", "")) & _
-                                                      NTSCStr(IIf(NTSCStr(dtrDati.Item("lsa_tctaglia")).Trim <> "", " AND lsa_tctaglia = '" & NTSCStr(dtrDati.Item("lsa_tctaglia")) & "'", "")) & _
+                                                      NTSCStr(IIf(NTSCStr(dtrDati.Item("lsa_matric")).Trim <> "", " AND lsa_matric = " & CStrSQL(NTSCStr(dtrDati.Item("lsa_matric"))), "")) & _
+                                                      NTSCStr(IIf(NTSCStr(dtrDati.Item("lsa_tctaglia")).Trim <> "", " AND lsa_tctaglia = " & CStrSQL(NTSCStr(dtrDati.Item("lsa_tctaglia"))), "")) & _
                                                       " AND lsa_tcindtagl = " & NTSCInt(dtrDati.Item("lsa_tcindtagl")) & _
-                                                      " AND lsa_ubicaz = '" & NTSCStr(dtrDati.Item("lsa_ubicaz")) & "'")
+                                                      " AND lsa_ubicaz = " & CStrSQL(NTSCStr(dtrDati.Item("lsa_ubicaz"))))
         Select Case arrDtrLst.Length
           Case 0
             dtrRigaListsar = AggiungiNuovaRiga()
