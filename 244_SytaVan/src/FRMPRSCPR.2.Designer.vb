@@ -1516,7 +1516,7 @@ Partial Class FRMPRSCPR
         '
         'edTb_pprov_7
         '
-        Me.edTb_pprov_7.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edTb_pprov_7.Cursor = System.Windows.Forms.Cursors.Default
         Me.edTb_pprov_7.Location = New System.Drawing.Point(288, 4)
         Me.edTb_pprov_7.Name = "edTb_pprov_7"
         Me.edTb_pprov_7.NTSDbField = ""
