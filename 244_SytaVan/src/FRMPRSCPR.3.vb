@@ -174,7 +174,10 @@ Partial Public Class FRMPRSCPR
       ' Controls are configured before the data is opened and bound.
       InitControls()
 
-      If Not oCleScpr.Apri(DittaCorrente, dsScpr) Then Me.Close()
+      If Not oCleScpr.Apri(DittaCorrente, dsScpr) Then
+        Me.Close()
+        Exit Sub
+      End If
 
       ' The data source must be set before Bindcontrols, which binds every editor to dcScpr.
       dcScpr.DataSource = dsScpr.Tables("TABSCPR")
