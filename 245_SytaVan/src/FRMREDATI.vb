@@ -86,13 +86,13 @@ Partial Public Class FRMREDATI
             ' Finally clears it even on error, and ProponiNumerazione is called once explicitly at
             ' the end instead.
             bOnLoading = True
-            edAnnoOrd.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BSREGNOR", "Recent", ".", "AnnoOrd", Now.Year.ToString, " ", Now.Year.ToString)
+            edAnnoOrd.Text = oMenu.GetSettingBus("BSREGNOR", "RECENT", ".", "AnnoOrd", Now.Year.ToString, ".", Now.Year.ToString)
             ' A blank series is kept as a single space, which is the same form used by the handler
             ' and cmdOk_Click.
-            edSerieOrd.Text = oMenu.GetSettingBusDitt(DittaCorrente, "BSREGNOR", "Recent", ".", "SerieOrd", " ", " ", " ").PadLeft(1)
+            edSerieOrd.Text = oMenu.GetSettingBus("BSREGNOR", "RECENT", ".", "SerieOrd", " ", ".", " ").PadLeft(1)
             edDatordOrd.Text = Now.ToShortDateString
-            ' The series and year are remembered per company, but the type and the TCO values are
-            ' read and saved without the company.
+            ' The series, the year, the type and the TCO values are all read and saved without
+            ' the company.
             edTipoBf.Text = oMenu.GetSettingBus("BSREGNOR", "RECENT", ".", "TipoBf", "0", ".", "0")
             ' A remembered type that no longer exists in TABTPBF is reset to 0, so cmdOk_Click
             ' asks for one.
