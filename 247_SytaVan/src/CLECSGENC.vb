@@ -454,9 +454,10 @@ Saltamatrica:
                         decLoop = 0
                         ' decLoop climbs from 0 in steps of xx_nanni to the first multiple
                         ' strictly above the billed reading. With billed 2500 and step 1000 it
-                        ' stops at 3000; with billed exactly 3000 it goes on to 4000. The loop
-                        ' ends only when xx_nanni is greater than zero, and the date-mode period
+                        ' stops at 3000; with billed exactly 3000 it goes on to 4000. Rows whose
+                        ' xx_nanni is not greater than zero are skipped, and the date-mode period
                         ' check does not run in counter mode.
+                        If decNumGgGeneraz <= 0 Then GoTo SaltoMatrica
                         Do While decLoop <= decStrdCont
                             decLoop = decLoop + decNumGgGeneraz
                         Loop
@@ -947,6 +948,7 @@ saltoaprossimamatrica:
             Dim lrlContoRif As Integer = 0
             Dim lrlCoddestRif As Integer = 0
             lCount = 0
+            lPrimaChiamataElaborazione = 0
             Dim rows() As DataRow
             Dim row As DataRow = Nothing
             Dim lCodchia As Integer
@@ -1089,7 +1091,7 @@ saltoaprossimamatrica:
 
                     ' Registers the new call for the group match above.
                     dttElencochia.Rows.Add(New Object() {lCodchia, _
-                                                  lContoLead, lCoddestLead, CLN__STD.NTSCStr(row("rl_codart")), CLN__STD.NTSCInt(row("xx_codtaco")), _
+                                                  CLN__STD.NTSCInt(row("RL_CONTO")), CLN__STD.NTSCInt(row("RL_CODDEST")), CLN__STD.NTSCStr(row("rl_codart")), CLN__STD.NTSCInt(row("xx_codtaco")), _
                                                   CLN__STD.NTSCDate(row("xx_datascad"))})
 
 
@@ -1355,6 +1357,7 @@ scrivisuvistat:
                     dttCauscaric.Clear()
 
                     If Trim(CLN__STD.NTSCStr(dttArtico.Rows(0).Item("ar_unmis"))) = "" And Not (NTSCStr(oRows("nnm_codart")) = "D" Or NTSCStr(oRows("nnm_codart")) = "M") Then
+                        dttRicambi.Rows(dttRicambi.Rows.Count - 1).Delete()
                         GoTo prossimo
                     End If
 
