@@ -1291,13 +1291,14 @@ Public Class CLDRMRICM
 
             '*** aggiunto residuo ordine
             If CLN__STD.NTSCInt(dtrCurr.Item("mm_ornum")) <> 0 Then
-                ' The order query has no line filter, so dResiduo takes mo_quant from the first
-                ' row returned. A missing order throws at Rows(0).
-                strSQL = "SELECT mo_quant AS xx_quares FROM movord " & _
+                ' dResiduo takes the remaining quantity of the referenced order line. A missing
+                ' order line throws at Rows(0).
+                strSQL = "SELECT (mo_quant - mo_quaeva) AS xx_quares FROM movord " & _
                         " WHERE mo_anno = " & CLN__STD.NTSCInt(dtrCurr.Item("mm_oranno")) & _
                         " AND mo_serie = " & CLN__STD.CStrSQL(dtrCurr.Item("mm_orserie")) & _
                         " AND mo_numord = " & CLN__STD.NTSCInt(dtrCurr.Item("mm_ornum")) & _
                         " AND mo_tipork = " & CLN__STD.CStrSQL(dtrCurr.Item("mm_ortipo")) & _
+                        " AND mo_riga = " & CLN__STD.NTSCInt(dtrCurr.Item("mm_orriga")) & _
                         " AND codditt = " & CLN__STD.CStrSQL(strDitta)
                 dttOrd = OpenRecordset(strSQL)
                 dResiduo = CLN__STD.NTSCDec(dttOrd.Rows(0).Item("xx_quares"))
