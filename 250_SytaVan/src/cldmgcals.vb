@@ -45,7 +45,7 @@ Public Class CLDMGCALS
                 lrec = OpenRecordset(strSQL)
 
 
-                If lrec.Rows.Count > 0 Then
+                If lrec.Rows.Count > 0 AndAlso Not IsDBNull(lrec.Rows(0).Item("dtagg")) Then
                     ' One day before that start, so the extended list ends just before the next
                     ' one begins and the two do not overlap.
                     dtData = NTSCDate(lrec.Rows(0).Item("dtagg")).AddDays(-1)
@@ -154,12 +154,19 @@ Public Class CLDMGCALS
                          " AND anagra.codditt = " & CStrSQL(strDitta)
 
                 ' Only account lists (lc_conto <> 0, lc_listino 0) can point to an anagra row.
-                ' lc_tipo is 'C' when bopTipolist1 is set and 'F' otherwise.
+                ' lc_tipo follows the same bopTipolist1 and bopTipolist2 conditions as the DELETE.
                 strSQL &= " AND lc_datagg = " & CDataSQL(stredDtinval) & _
                           " AND lc_codvalu = " & NTSCInt(stredCodvalu) & _
                           " AND lc_codlavo = " & NTSCInt(stredCodlavo) & _
-                          " AND lc_conto <> 0 AND lc_listino = 0" & _
-                          " AND lc_tipo = " & CStrSQL(IIf(bopTipolist1, "C", "F"))
+                          " AND lc_conto <> 0 AND lc_listino = 0"
+
+                If bopTipolist1 Then
+                    strSQL &= " AND lc_tipo = 'C'"
+                End If
+
+                If bopTipolist2 Then
+                    strSQL &= " AND lc_tipo = 'F'"
+                End If
 
                 ' Choosing a specific account also fixes the destination. With the default
                 ' lCoddest of 0, only lists without a destination match.
@@ -283,8 +290,15 @@ Public Class CLDMGCALS
                 strSQL &= " AND lc_codvalu = " & NTSCInt(stredCodvalu) & _
                           " AND lc_codlavo = " & NTSCInt(stredCodlavo) & _
                           " AND lc_conto <> 0 AND lc_listino = 0" & _
-                          " AND lc_datscad <= " & CDataSQL(stredDtfival) & _
-                          " AND lc_tipo = " & CStrSQL(NTSCStr(IIf(bopTipolist1, "C", "F")))
+                          " AND lc_datscad <= " & CDataSQL(stredDtfival)
+
+                If bopTipolist1 Then
+                    strSQL &= " AND lc_tipo = 'C'"
+                End If
+
+                If bopTipolist2 Then
+                    strSQL &= " AND lc_tipo = 'F'"
+                End If
 
                 If NTSCInt(stredConto) <> 0 Then
                     strSQL &= " AND lc_conto = " & NTSCInt(stredConto) & _
