@@ -348,7 +348,7 @@ Partial Public Class FRMTFSTTE
       '
       'opStatLavoro
       '
-      Me.opStatLavoro.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+      Me.opStatLavoro.Cursor = System.Windows.Forms.Cursors.Default
       Me.opStatLavoro.Location = New System.Drawing.Point(6, 117)
       Me.opStatLavoro.Name = "opStatLavoro"
       Me.opStatLavoro.NTSCheckValue = "S"
@@ -550,7 +550,7 @@ Partial Public Class FRMTFSTTE
       '
       'edVoceA
       '
-      Me.edVoceA.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+      Me.edVoceA.Cursor = System.Windows.Forms.Cursors.Default
       Me.edVoceA.EditValue = "ZZZZ"
       Me.edVoceA.Location = New System.Drawing.Point(201, 53)
       Me.edVoceA.Name = "edVoceA"
