@@ -423,11 +423,10 @@ Inherits CLDDBAVST
          lNumord & ", " & lRiga & ", " & nFase & ", " & _
          CStrSQL(NTSCStr(dtrTmp("mo_codart"))) & ", " & NTSCStr(dtrTmp("at_codlavo")) & ","
 
-      ' Same setup-flag rule as in InserisciRiga, but here the times are read with NTSCInt rather
-      ' than NTSCDec.
-      If NTSCInt(dtrTmp("at_tempattpr")) <> 0 And NTSCInt(dtrTmp("at_tempesepr")) = 0 Then
+      ' Same setup-flag rule as in InserisciRiga, with the times read with NTSCDec.
+      If NTSCDec(dtrTmp("at_tempattpr")) <> 0 And NTSCDec(dtrTmp("at_tempesepr")) = 0 Then
         strSQL = strSQL & " 'S', "
-      ElseIf NTSCInt(dtrTmp("at_tempattpr")) = 0 And NTSCInt(dtrTmp("at_tempesepr")) <> 0 Then
+      ElseIf NTSCDec(dtrTmp("at_tempattpr")) = 0 And NTSCDec(dtrTmp("at_tempesepr")) <> 0 Then
         strSQL = strSQL & " 'N', "
       Else
         strSQL = strSQL & " 'N', "
@@ -1463,13 +1462,13 @@ ByRef ds As DataSet) As Boolean
       If Me.IsInTrans Then
         Me.AnnullaTrans()
       End If
-      If dbConn.State = ConnectionState.Open Then dbConn.Close()
+      If dbConn IsNot Nothing AndAlso dbConn.State = ConnectionState.Open Then dbConn.Close()
       Throw New NTSException(GestError(objEx, Me, strSQL, oApp.InfoError, "", False))
     Finally
       ' Without bopAzione2 nothing above ends the transaction, so for the single update this
       ' ChiudiTrans is where it is closed.
       If Me.IsInTrans Then Me.ChiudiTrans()
-      If dbConn.State = ConnectionState.Open Then dbConn.Close()
+      If dbConn IsNot Nothing AndAlso dbConn.State = ConnectionState.Open Then dbConn.Close()
     End Try
 
     Return False
@@ -1701,6 +1700,7 @@ ByRef ds As DataSet) As Boolean
 
       'prima riga
       j = 1 'cioè il primo che ho fatto ora
+      tTimeStart = dtStart
       ' Share of slot j = elapsed × weight(j) / sum of weights, rounded to 4 decimals. For
       ' example, an elapsed 3.0 with weights 1.0 (main), 0.5 and 1.5 gives a total of 3.0 and
       ' shares of 1.0, 0.5 and 1.5.
@@ -2613,7 +2613,7 @@ ByRef ds As DataSet) As Boolean
       ' For versato rows ('V') every filter is always applied, series included. An empty series
       ' therefore matches only rows stored with that empty value.
       If bVersato Then
-        strQyerySelect = "SELECT avlavp.*, '' as xx_tempvers, '' as xx_codcopesup, '' as xx_causosp, " & _
+        strQyerySelect = "SELECT avlavp.*, '' as xx_tempvers, '' as xx_causosp, " & _
                           strDatCons & " AS xx_codcopesup " & _
                           "FROM avlavp " & strJoinTestord & strJoinMovord & _
                          " WHERE avlavp.codditt = " & CStrSQL(strDitta) & _
@@ -2634,7 +2634,7 @@ ByRef ds As DataSet) As Boolean
                          " ORDER BY avlavp.codditt, lce_progr "
 
       Else
-        strQyerySelect = "SELECT avlavp.*, '' as xx_tempvers, '' as xx_codcopesup, '' as xx_causosp, " & _
+        strQyerySelect = "SELECT avlavp.*, '' as xx_tempvers, '' as xx_causosp, " & _
                            strDatCons & " AS xx_codcopesup " & _
                             "FROM avlavp " & strJoinTestord & strJoinMovord & _
                             " WHERE avlavp.codditt = " & CStrSQL(strDitta) & _
