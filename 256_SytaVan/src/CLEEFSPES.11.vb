@@ -32,6 +32,7 @@ Partial Public Class CLEEFSPES
 
             For Each dr As DataRow In dttFiles.Rows
                 Dim sr As New StreamReader(dr.Item("NomeFile").ToString)
+                Try
                 While Not sr.EndOfStream
                     sTmp = sr.ReadLine
                     If Not sTmp.StartsWith("D") Then
@@ -80,9 +81,11 @@ Partial Public Class CLEEFSPES
                         iRow += 1
                     End While
                 End While
+                Finally
                 sr.Close()
                 sr.Dispose()
                 sr = Nothing
+                End Try
             Next
             dttFR.AcceptChanges()
             Return True
