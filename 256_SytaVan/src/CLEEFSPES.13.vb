@@ -22,7 +22,8 @@ Partial Public Class CLEEFSPES
          dttNE.Columns.Add("C008", GetType(Decimal))
          dttNE.Columns.Add("C009", GetType(Decimal))
          For Each r In dttFiles.Rows ' per ogni file
-            With New StreamReader(r("NomeFile").ToString)
+            Using rdr As New StreamReader(r("NomeFile").ToString)
+            With rdr
                Do While Not .EndOfStream
                   tmpStr = .ReadLine
                   If Not tmpStr.StartsWith("D") Then Continue Do
@@ -64,6 +65,7 @@ Partial Public Class CLEEFSPES
                .Close()
                .Dispose()
             End With
+            End Using
          Next
          dttNE.AcceptChanges()
          Return True
