@@ -95,6 +95,8 @@ Partial Public Class CLEEFSPES
 
         Catch ex As Exception
 
+            If r IsNot Nothing Then r.Dispose()
+
             If GestErrorCallThrow() Then Throw New NTSException(GestError(ex, Me, "", oApp.InfoError, "", False))
             ThrowRemoteEvent(New NTSEventArgs("", GestError(ex, Me, "", oApp.InfoError, "", False)))
 
