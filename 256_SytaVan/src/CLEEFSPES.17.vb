@@ -40,6 +40,7 @@ Partial Public Class CLEEFSPES
 
       For Each drwFile As DataRow In dttFiles.Rows
         Dim objStrReader As New System.IO.StreamReader(drwFile.Item("NomeFile").ToString)
+        Try
         While Not objStrReader.EndOfStream
           strLine = objStrReader.ReadLine()
           ' Only records starting with "D" carry the slots. All other records are skipped.
@@ -77,9 +78,11 @@ Partial Public Class CLEEFSPES
             lngIndex += 1
           Loop Until lngIndex > 74
         End While
+        Finally
         objStrReader.Close()
         objStrReader.Dispose()
         objStrReader = Nothing
+        End Try
       Next
       ' Marks the collected rows as unchanged so later change tracking starts from this state.
       dttDF.AcceptChanges()
