@@ -50,6 +50,7 @@ Partial Public Class CLEEFSPES
       Dim intIndexFn As Integer = -1
       For Each dRow As System.Data.DataRow In dttFiles.Rows()
         Dim objSR As StreamReader = New StreamReader(dRow("NomeFile").ToString())
+        Try
         While Not objSR.EndOfStream ' Leggo tutte le righe
           sRiga = objSR.ReadLine()
           'Controllo che sia un record di dettaglio
@@ -74,7 +75,7 @@ Partial Public Class CLEEFSPES
               Case "001" 'determinazione
                 ' A new row starts only when there is no row yet or the current row already holds
                 ' an amount. Every other code writes into the row at intIndexFn.
-                If ((intIndexFn = -1) OrElse (NTSCInt(dttFN.Rows(intIndexFn)("C017")) <> 0) OrElse (NTSCInt(dttFN.Rows(intIndexFn)("C018")) <> 0)) Then
+                If ((intIndexFn = -1) OrElse (NTSCDec(dttFN.Rows(intIndexFn)("C017")) <> 0) OrElse (NTSCDec(dttFN.Rows(intIndexFn)("C018")) <> 0)) Then
                   ' The values follow the column order: 14 empty strings, then the two amounts.
                   dttFN.Rows.Add("", "", "", "", "", "", "", "", "", "", "", "", "", "", 0.0, 0.0)
                   intIndexFn += 1
@@ -107,7 +108,7 @@ Partial Public Class CLEEFSPES
               Case "006" 'riferimento esterno
                 dttFN.Rows(intIndexFn)("C008") = sRec.Substring(8).Trim
               Case "007" 'numero progressivo di gara
-                If ((intIndexFn = -1) OrElse (NTSCInt(dttFN.Rows(intIndexFn)("C017")) <> 0) OrElse (NTSCInt(dttFN.Rows(intIndexFn)("C018")) <> 0)) Then
+                If ((intIndexFn = -1) OrElse (NTSCDec(dttFN.Rows(intIndexFn)("C017")) <> 0) OrElse (NTSCDec(dttFN.Rows(intIndexFn)("C018")) <> 0)) Then
                   dttFN.Rows.Add("", "", "", "", "", "", "", "", "", "", "", "", "", "", 0.0, 0.0)
                   intIndexFn += 1
                 End If
@@ -153,9 +154,11 @@ Partial Public Class CLEEFSPES
 
 
         End While
+        Finally
         objSR.Close()
         objSR.Dispose()
         objSR = Nothing
+        End Try
       Next
       ' This marks every added row Unchanged before the table is returned.
       dttFN.AcceptChanges()
