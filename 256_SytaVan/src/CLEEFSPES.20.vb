@@ -48,6 +48,7 @@ Partial Public Class CLEEFSPES
             For Each row In dttFiles.Rows
 
                 objFile = New StreamReader(row("NomeFile").ToString())
+                Try
                 Do While Not objFile.EndOfStream
                     strRec = objFile.ReadLine()
                     ' Only lines starting with "D" are data records.
@@ -71,8 +72,8 @@ Partial Public Class CLEEFSPES
                                 Case "001"
                                     'nome fornitore
                                     If (numRecSE = -1) OrElse _
-                                       ((NTSCInt(dttSE.Rows(numRecSE)("C017")) <> 0) OrElse _
-                                        (NTSCInt(dttSE.Rows(numRecSE)("C018")) <> 0)) Then
+                                       ((NTSCDec(dttSE.Rows(numRecSE)("C017")) <> 0) OrElse _
+                                        (NTSCDec(dttSE.Rows(numRecSE)("C018")) <> 0)) Then
                                         'nuova riga
                                         dttSE.Rows.Add(New Object() {"", "", "", "", "", "", "", "", "", "", "", "", "", "", 0.0, 0.0})
                                         numRecSE += 1
@@ -116,8 +117,8 @@ Partial Public Class CLEEFSPES
                                 Case "007"
                                     'indrizzo sede secondaria
                                     If (numRecSE = -1) OrElse _
-                                       ((NTSCInt(dttSE.Rows(numRecSE)("C017")) <> 0) OrElse _
-                                        (NTSCInt(dttSE.Rows(numRecSE)("C018")) <> 0)) Then
+                                       ((NTSCDec(dttSE.Rows(numRecSE)("C017")) <> 0) OrElse _
+                                        (NTSCDec(dttSE.Rows(numRecSE)("C018")) <> 0)) Then
                                         'nuova riga
                                         dttSE.Rows.Add(New Object() {"", "", "", "", "", "", "", "", "", "", "", "", "", "", 0.0, 0.0})
                                         numRecSE += 1
@@ -177,8 +178,10 @@ Partial Public Class CLEEFSPES
                     Next
 
                 Loop
+                Finally
                 objFile.Close()
                 objFile.Dispose()
+                End Try
                 objFile = Nothing
             Next
 
