@@ -40,6 +40,7 @@ Partial Public Class CLEEFSPES
 
             For Each row1 As DataRow In dttFiles.Rows
                 Dim objReader As New System.IO.StreamReader(row1("NomeFile").ToString)
+                Try
                 Do While objReader.EndOfStream = False
                     row = objReader.ReadLine()
                     ' Only lines starting with "D" hold blocks, and all other record types are
@@ -55,11 +56,13 @@ Partial Public Class CLEEFSPES
                         If tu.StartsWith("TU00") Then
                             Select Case tu.Substring(5, 3).ToUpper
                                 Case "001"
-                                    ' Only block 001 opens a new row. Every other code writes into
-                                    ' the current row, so 001 must come before the fields that
-                                    ' belong to its group.
-                                    dttTU.Rows.Add("", "", "", "", "", "", "", "", "", "", "", 0.0, 0.0)
-                                    cont += 1
+                                    ' Only block 001 opens a new row, unless it is a continuation.
+                                    ' Every other code writes into the current row, so 001 must come
+                                    ' before the fields that belong to its group.
+                                    If tu.Substring(8, 1) <> "+" OrElse cont = -1 Then
+                                        dttTU.Rows.Add("", "", "", "", "", "", "", "", "", "", "", 0.0, 0.0)
+                                        cont += 1
+                                    End If
                                     ' A "+" at position 8 marks a continuation. The text from
                                     ' position 9 is appended to the current value. Otherwise the
                                     ' text from position 8 replaces it, so a second block without
@@ -170,9 +173,11 @@ Partial Public Class CLEEFSPES
                         z += 1
                     Next
                 Loop
+                Finally
                 objReader.Close()
                 objReader.Dispose()
                 objReader = Nothing
+                End Try
             Next
             ' The added rows are marked Unchanged before the table is handed back.
             dttTU.AcceptChanges()
