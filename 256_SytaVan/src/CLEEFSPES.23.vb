@@ -208,6 +208,7 @@ Partial Public Class CLEEFSPES
             ' oCldSpes must be assigned before this call. If it is Nothing, the resulting
             ' exception is handled by the Catch below like any other error.
             oCldSpes.AggiornaAnagrafiche(strDittaCorrente, lIdelab, bModuloANG, bAggiornaDaANASTO)
+            AggiornaAnagrafiche = True
         Catch Err As Exception
             ' Failures are rethrown or raised as a remote event, never swallowed silently.
             If GestErrorCallThrow() Then
