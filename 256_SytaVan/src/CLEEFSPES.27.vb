@@ -550,6 +550,9 @@ Partial Public Class CLEEFSPES
             ' however the method ends.
             dtrTmp.Clear()
             dtrTmp.Dispose()
+            If Not swLOG Is Nothing Then
+                swLOG.Close()
+            End If
         End Try
 
     End Function
