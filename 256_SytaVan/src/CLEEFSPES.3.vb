@@ -184,6 +184,7 @@ Partial Public Class CLEEFSPES
             With e.Row
 
                 If NTSCInt(e.ProposedValue) = 0 Then
+                    e.ProposedValue = e.Row(e.Column.ColumnName)
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130245900290527190, "Attenzione!" & vbCrLf & "Inserire un numero Conto valido.")))
                     Exit Sub
                 End If
@@ -239,6 +240,7 @@ Partial Public Class CLEEFSPES
 
             If NTSCStr(e.ProposedValue).Trim <> "" Then
                 If Not IsNumeric(e.ProposedValue) Then
+                    e.ProposedValue = e.Row(e.Column.ColumnName)
                     ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130245961360133264, "Attenzione!" & vbCrLf & "La Partita Iva può contenere solo numeri.")))
                     Exit Sub
                 End If
