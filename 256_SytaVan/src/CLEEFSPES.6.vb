@@ -44,7 +44,7 @@ Partial Public Class CLEEFSPES
 
             'Leggo il file di modello dalla RptDir entro uno stream
             FS = New FileStream(oApp.RptDir & "\" & strFileName, FileMode.Open, FileAccess.Read)
-            ReDim bBuffQuadro(FS.Length)
+            ReDim bBuffQuadro(FS.Length - 1)
             FS.Read(bBuffQuadro, 0, FS.Length)
             FS.Close()
 
@@ -92,6 +92,7 @@ Partial Public Class CLEEFSPES
             FS.Close()
             Return True
         Catch ex As Exception
+            If Not FS Is Nothing Then FS.Close()
             ' When the error is not rethrown, execution falls through and the function returns
             ' False.
             If GestErrorCallThrow() Then
