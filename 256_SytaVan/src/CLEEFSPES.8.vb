@@ -331,6 +331,7 @@ Partial Public Class CLEEFSPES
 
             For Each r As DataRow In dttFiles.Rows
                 Dim sr As New StreamReader(r("NomeFile").ToString)
+                Try
                 Do While Not sr.EndOfStream
 
                     strRec = sr.ReadLine
@@ -372,9 +373,11 @@ Partial Public Class CLEEFSPES
 
 
                 Loop
+                Finally
                 sr.Close()
                 sr.Dispose()
                 sr = Nothing
+                End Try
             Next
 
 
