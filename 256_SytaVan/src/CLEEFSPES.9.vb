@@ -44,6 +44,7 @@ Partial Public Class CLEEFSPES
             For Each drFile In dttFiles.Rows
 
                 Dim srFile As New StreamReader(drFile("NomeFile").ToString)
+                Try
                 Do While Not srFile.EndOfStream
 
                     StringaRiga = srFile.ReadLine
@@ -110,9 +111,11 @@ Partial Public Class CLEEFSPES
                         End If
                     Next
                 Loop
+                Finally
                 srFile.Close()
                 srFile.Dispose()
                 srFile = Nothing
+                End Try
             Next
 
             ' Rows are marked unchanged before the table is handed back.
