@@ -749,12 +749,14 @@ Partial Public Class NTSXXPIVT
             pvPivotGrid.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False
             pvPivotGrid.OptionsPrint.PrintDataHeaders = DefaultBoolean.False
             pvPivotGrid.OptionsPrint.MergeRowFieldValues = bUnionrow
-            ' A failed Excel export is reported in this inner block. AfterExportXls and the
-            ' completion message still run, and the function returns True.
+            ' A failed Excel export is reported in this inner block. AfterExportXls still runs
+            ' and the function returns False without the completion message.
             Try
                 pvPivotGrid.ExportToXls(strPath)
             Catch exExport As Exception
                 oApp.MsgBoxErr(oApp.Tr(Me, 130978678257562795, "Non è stato possibile esportare il Pivot su excel." & vbCrLf & "Questo problema può capitare quando si esporta una quantità eccessiva di dati." & vbCrLf & "Si consiglia di provare ad esportare un minor numero di righe o di passare alla versione di |" & oApp.NomeProcedura & "| a 64bit e di utilizzare le versioni di Excel 2007 o successive."))
+                oClePivt.AfterExportXls()
+                Return False
             End Try
             oClePivt.AfterExportXls()
             If bvisMsgEnd Then
@@ -783,12 +785,14 @@ Partial Public Class NTSXXPIVT
             pvPivotGrid.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False
             pvPivotGrid.OptionsPrint.PrintDataHeaders = DefaultBoolean.False
             pvPivotGrid.OptionsPrint.MergeRowFieldValues = bUnionrow
-            ' Same rule as the xls export: a failed export is only reported, and the function
-            ' still returns True.
+            ' Same rule as the xls export: a failed export is reported, AfterExportXlsx still
+            ' runs and the function returns False without the completion message.
             Try
                 pvPivotGrid.ExportToXlsx(strPath)
             Catch exExport As Exception
                 oApp.MsgBoxErr(oApp.Tr(Me, 130978678257562793, "Non è stato possibile esportare il Pivot su excel." & vbCrLf & "Questo problema può capitare quando si esporta una quantità eccessiva di dati." & vbCrLf & "Si consiglia di provare ad esportare un minor numero di righe o di passare alla versione di |" & oApp.NomeProcedura & "| a 64bit e di utilizzare le versioni di Excel 2007 o successive."))
+                oClePivt.AfterExportXlsx()
+                Return False
             End Try
             oClePivt.AfterExportXlsx()
             If bvisMsgEnd Then
@@ -1210,13 +1214,13 @@ Partial Public Class NTSXXPIVT
     End Function
 
     ''' <summary>
-    ''' These five codes are treated as percentages. NTSGetCellValueByDataField and NTSGetCellsValue
+    ''' These four codes are treated as percentages. NTSGetCellValueByDataField and NTSGetCellsValue
     ''' multiply their values by 100.
     ''' </summary>
     Public Overridable Function NTSIsFieldPercentule(ByVal nIndex As Integer) As Boolean
         Try
             Dim strTipo As String = CType(listPivot(nIndex).Tag, oTag).strTipo
-            Return strTipo = "UNS" OrElse strTipo = "UNT" OrElse strTipo = "UNV" OrElse strTipo = "UNC" OrElse strTipo = "UNR"
+            Return strTipo = "UNS" OrElse strTipo = "UNT" OrElse strTipo = "UNC" OrElse strTipo = "UNR"
         Catch ex As Exception
             Dim strEx As String
             strEx = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -1611,6 +1615,7 @@ Partial Public Class NTSXXPIVT
                     listPivot(CLN__STD.NTSCInt(strIndex)).FilterValues.FilterType = DevExpress.Data.PivotGrid.PivotFilterType.Excluded
                 End If
             End If
+            Return True
         Catch ex As Exception
             Dim strEx As String
             strEx = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -1702,6 +1707,7 @@ Partial Public Class NTSXXPIVT
                     listPivot(CLN__STD.NTSCInt(strIndex)).Visible = False
                 End If
             End If
+            Return True
         Catch ex As Exception
             Dim strEx As String
             strEx = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -1712,6 +1718,7 @@ Partial Public Class NTSXXPIVT
         Try
             pvPivotGrid.OptionsView.ShowColumnGrandTotals = bGrandTotals
             pvPivotGrid.OptionsView.ShowRowGrandTotals = bGrandTotals
+            Return True
         Catch ex As Exception
             Dim strEx As String
             strEx = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -1785,7 +1792,9 @@ Partial Public Class NTSXXPIVT
                 Dim img As Image = Nothing
                 Using ms As New System.IO.MemoryStream
                     pvPivotGrid.ExportToImage(ms)
-                    img = Image.FromStream(ms)
+                    Using imgTmp As Image = Image.FromStream(ms)
+                        img = New Bitmap(imgTmp)
+                    End Using
                 End Using
                 Me.Tag = img
                 Me.OnMouseEnter(New EventArgs)
