@@ -589,6 +589,7 @@ Partial Public Class FRMPRCAGE
     Public Overridable Function Cancella() As Boolean
 
         Dim bRielaboraGriglia As Boolean = False
+        Dim nCodcage As Integer
 
         Try
 
@@ -604,12 +605,17 @@ Partial Public Class FRMPRCAGE
                         NTSFormClearDataBinding(Me)
                     End If
 
-                    ' Commission data for the code is removed before the row itself, while the
-                    ' code text still shows the row being deleted.
-                    oCleCage.CancellaProv(CLN__STD.NTSCInt(edTb_codcage.Text))
+                    ' The code is read while the code text still shows the row being deleted;
+                    ' its commission data is removed once the removal of the row is stored.
+                    nCodcage = CLN__STD.NTSCInt(edTb_codcage.Text)
                     dcCage.RemoveAt(dcCage.Position)
                     ' The removal only reaches storage through this save.
-                    oCleCage.Salva(True)
+                    If Not oCleCage.Salva(True) Then
+                        dsCage.Tables("TABCAGE").RejectChanges()
+                        If bRielaboraGriglia Then NTSFormAddDataBinding(dcCage, Me)
+                        Return False
+                    End If
+                    oCleCage.CancellaProv(nCodcage)
 
                     If bRielaboraGriglia Then
                         tlbNuovo_ItemClick(Me.tlbNuovo, Nothing)
@@ -621,7 +627,7 @@ Partial Public Class FRMPRCAGE
                     End If
             End Select
 
-            ' Any answer other than No, including Yes, returns True.
+            ' Any answer other than No, including Yes, returns True unless the save above fails.
             Return True
 
         Catch ex As Exception
