@@ -24,7 +24,7 @@ Public Class DigediTest
   Private Sub Pulisci()
     Sql("DELETE FROM dichint WHERE di_anno = 2091")
     Sql("DELETE FROM prinot WHERE pn_dianno = 2091")
-    Sql("DELETE FROM anagra WHERE an_conto = @p0", CONTO)
+    Sql("DELETE FROM anagra WHERE an_conto IN (@p0, @p1)", CONTO, CONTO + 1)
   End Sub
 
   Private Function Apri() As DataSet
@@ -74,6 +74,23 @@ Public Class DigediTest
       Assert.True(oCle.TestPreCancella("F", 2091, 1))
       Sql("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_tregiva, pn_dianno, pn_dinumero) VALUES ('DEMO', '2091-03-01', 9213, 1, 'A', 2091, 1)")
       Assert.False(oCle.TestPreCancella("F", 2091, 1))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>Deleting a supplier's declaration 1/91 leaves alone a customer whose own declaration number is 0001/91.</summary>
+  <Fact>
+  Public Sub Cancella_DichiarazioneFornitore_IlClienteConLoStessoNumeroResta()
+    Try
+      Entity()
+      Pulisci()
+      Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_numdic, an_codese) VALUES ('DEMO', @p0, 'C', 'Cliente prova', '0001/91', 8)", CONTO + 1)
+      Sql("INSERT INTO dichint (codditt, di_tipo, di_anno, di_numero, di_conto, di_tipodich, di_impmaxplaf, di_revocata) VALUES ('DEMO', 'F', 2091, 1, @p0, '1', 1000, 'N')", CONTO)
+      Apri().Tables("DICHINT").Rows(0).Delete()
+      Assert.True(oCle.Salva(True, 0))
+      Dim dtrAn As DataRow = oCle.oCldGedi.OpenRecordsetPar("SELECT an_numdic, an_codese FROM anagra WHERE an_conto = @p0", CLE__APP.DBTIPO.DBAZI, CONTO + 1).Rows(0)
+      Assert.Equal("0001/91|8", dtrAn!an_numdic.ToString & "|" & CLN__STD.NTSCInt(dtrAn!an_codese))
     Finally
       Pulisci()
     End Try
