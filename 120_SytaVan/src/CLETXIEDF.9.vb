@@ -244,7 +244,7 @@ Partial Public Class CLETXIEDF
             ' This consumes the marker that BeforeColUpdate_RITENUT leaves for a value that did
             ' not change.
             If strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";") > -1 Then
-                strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.ToUpper.Length - 1)
+                strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), e.Column.ColumnName.ToUpper.Length + 1)
                 Exit Sub
             Else
                 bPrinHasChanges = True
