@@ -260,7 +260,7 @@ Public Class CLEDBAVEX
                ' The marker left by BeforeColUpdate for an unchanged value ends the processing
                ' here.
                If strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";") > -1 Then
-                   strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), CType(e.Column.ColumnName.ToUpper.Length - 1, Integer))
+                   strPrevCelValue = strPrevCelValue.Remove(strPrevCelValue.IndexOf(e.Column.ColumnName.ToUpper & ";"), CType(e.Column.ColumnName.ToUpper.Length + 1, Integer))
                    Exit Sub
                End If
 
