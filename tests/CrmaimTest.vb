@@ -59,4 +59,18 @@ Public Class CrmaimTest
     Assert.Contains(lstMsg, Function(s) s.Contains("compreso tra 1 e 999999999"))
     Assert.Equal(0, oCle.oCldMaim.OpenRecordset("SELECT tb_codmaim FROM tabmaim WHERE codditt = 'DEMO' AND tb_codmaim = 0").Rows.Count)
   End Sub
+
+  ''' <summary>A new mailing after one given a lower code by hand takes the highest code plus one, not that row's code plus one.</summary>
+  <Fact>
+  Public Sub Nuovo_DopoCodiceMinore_CodiceMassimoPiuUno()
+    Dim ds As DataSet = Nothing
+    Dim oCle As CLECRMAIM = Entity(ds)
+    Dim dtt As DataTable = ds.Tables("TABMAIM")
+    oCle.Nuovo()
+    dtt.Rows(dtt.Rows.Count - 1)!tb_codmaim = 7903
+    oCle.Nuovo()
+    dtt.Rows(dtt.Rows.Count - 1)!tb_codmaim = 7901
+    oCle.Nuovo()
+    Assert.Equal(7904, NTSCInt(dtt.Rows(dtt.Rows.Count - 1)!tb_codmaim))
+  End Sub
 End Class
