@@ -178,4 +178,19 @@ Public Class CscaopFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>The morning 8-12 (10 cells, the first before hours): a 12-slot activity from 9:30 and one before 8 keep the half-day string at its template's length.</summary>
+  <Fact>
+  Public Sub Mattino_AttivitaTagliataEPrimaDelleOtto_StessaLunghezza()
+    Dim oCle As New CLECSCAOP
+    oCle.strStringaMattino = "----------"
+    Dim strX As String = ""
+    oCle.ConvertiDurataInStringa(12, True, 5, strX)
+    Dim strValore As String = oCle.strStringaMattino
+    oCle.ConvertiValoreCampo(True, False, 5, strX, 12, strValore)
+    Assert.Equal("----XXXXX0", strValore)
+    strValore = oCle.strStringaMattino
+    oCle.ConvertiValoreCampo(True, True, 1, "X", 1, strValore)
+    Assert.Equal("0---------", strValore)
+  End Sub
 End Class
