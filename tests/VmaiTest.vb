@@ -74,4 +74,26 @@ Public Class VmaiTest
       oCld.ExecutePar("DELETE FROM emails WHERE em_id = @p0", CLE__APP.DBTIPO.DBAZI, Id)
     End Try
   End Sub
+
+  ''' <summary>A version of an offer that does not exist: refused with the rest of the offer's key, the row keeps version 0.</summary>
+  <Fact>
+  Public Sub Versione_OffertaInesistente_Azzerata()
+    Dim oCle As CLEXXVMAI = Entity()
+    Dim oCld As CLDXXVMAI = oCle.oCldVmai
+    Messaggio(oCld)
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.Apri(Id, "", ds), String.Join(" | ", lstMsg))
+      Dim dtr As DataRow = ds.Tables("EMAILS").Rows(0)
+      dtr!em_anno = 2099
+      dtr!em_serie = "Z"
+      dtr!em_numord = 97019
+      dtr!em_vers = 3
+      Assert.Contains(lstMsg, Function(s) s.Contains("Offerta inesistente"))
+      Assert.Equal(0, CLN__STD.NTSCInt(dtr!em_numord))
+      Assert.Equal(0, CLN__STD.NTSCInt(dtr!em_vers))
+    Finally
+      oCld.ExecutePar("DELETE FROM emails WHERE em_id = @p0", CLE__APP.DBTIPO.DBAZI, Id)
+    End Try
+  End Sub
 End Class
