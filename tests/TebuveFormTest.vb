@@ -201,6 +201,7 @@ Public Class TebuveFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.ExecutePar("DELETE FROM budven WHERE codditt = 'DEMO' AND bv_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO)
+    oCld.ExecutePar("DELETE FROM budvend WHERE codditt = 'DEMO' AND bvd_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO)
     oCld.Execute("DELETE FROM tabcage WHERE codditt = 'DEMO' AND tb_codcage IN (9871, 9872)")
     oCld.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSTEBUVE'")
     oCld.ExecutePar("DELETE FROM regdir WHERE rd_liv1 = @p0", CLE__APP.DBTIPO.DBAZI, "BSTEBUVE")
@@ -238,6 +239,31 @@ Public Class TebuveFormTest
         Assert.True(frm.pnForm.Visible)
       Finally
         frm.dsBuve.RejectChanges()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Deleting a stored row, refused at the prompt: the row and its article details stay.</summary>
+  <Fact>
+  Public Sub TlbRecordCancella_Rifiutata_DettagliRestano()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO budven (codditt, bv_tipork, bv_anno, bv_mese, bv_settim, bv_magaz, bv_codage, bv_codcfam, bv_conto, bv_codgmer, bv_qtaini, bv_valini)" &
+                 " VALUES ('DEMO', 'M', @p0, 3, 0, 0, 9871, ' ', 0, 0, 10, 250)", CLE__APP.DBTIPO.DBAZI, ANNO)
+    oCld.ExecutePar("INSERT INTO budvend (codditt, bvd_tipork, bvd_anno, bvd_mese, bvd_codage, bvd_codart, bvd_qtaini) VALUES ('DEMO', 'M', @p0, 3, 9871, 'ART231', 10)", CLE__APP.DBTIPO.DBAZI, ANNO)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Risposta = DialogResult.No}
+      Dim frm As Object = ApriDietroLicenza(New FRMTEBUVE, host)
+      Try
+        Using sel As New Selezione(True)
+          frm.tlbApri.PerformClick()
+        End Using
+        frm.tlbRecordCancella.PerformClick()
+        Assert.Contains(op.lstTesti, Function(s) s.StartsWith("Confermi la cancellazione"))
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT bv_anno FROM budven WHERE codditt = 'DEMO' AND bv_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO).Rows.Count)
+        Assert.Equal(1, oCld.OpenRecordsetPar("SELECT bvd_anno FROM budvend WHERE codditt = 'DEMO' AND bvd_anno = @p0", CLE__APP.DBTIPO.DBAZI, ANNO).Rows.Count)
+      Finally
         ChiudiForm(frm, host)
         Pulisci(oCld)
       End Try
