@@ -20,6 +20,7 @@ Public Class RmpickTest
     c.Execute("DELETE FROM testprb WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = 2091 AND tm_serie = 'P' AND tm_numdoc = 55")
     c.Execute("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = 2091 AND mm_serie = 'P' AND mm_numdoc = 55")
     c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ART055'")
+    c.ExecutePar("DELETE FROM mpallet WHERE codditt = 'DEMO' AND mp_idpall = @p0", CLE__APP.DBTIPO.DBAZI, Udc)
   End Sub
 
   ''' <summary>The entity as its screen makes it, and a list of one note row of 5 ART055 to pick.</summary>
@@ -106,4 +107,25 @@ Public Class RmpickTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>A split of a picking row whose pallet row is 2 (its own row 1) changes pallet row 2, not row 1.</summary>
+  <Fact>
+  Public Sub Spezza_RigaPalletDiversa_AggiornaLaSuaRiga()
+    Prepara()
+    Try
+      c.ExecutePar("UPDATE movpic SET mp_rigapall = 2, mp_quantriscr = 5, mp_colliriscr = 1 WHERE codditt = 'DEMO' AND mp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
+      For Each r As Integer In New Integer() {1, 2}
+        c.ExecutePar("INSERT INTO mpallet (codditt, mp_idpall, mp_riga, mp_codart, mp_unmis, mp_quant, mp_colli, mp_matric) VALUES ('DEMO', @p0, @p1, 'ART055', 'PZ', @p2, 1, ' ')",
+                     CLE__APP.DBTIPO.DBAZI, Udc, r, 5 + 2 * (r Mod 2))
+      Next
+      Dim dtrRow As DataRow = c.OpenRecordsetPar("SELECT * FROM movpic WHERE codditt = 'DEMO' AND mp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick).Rows(0)
+      Assert.True(oCle.oCldPick.Spezza("DEMO", dtrRow, 2D))
+      Dim dtt As DataTable = c.OpenRecordsetPar("SELECT mp_quant FROM mpallet WHERE codditt = 'DEMO' AND mp_idpall = @p0 ORDER BY mp_riga", CLE__APP.DBTIPO.DBAZI, Udc)
+      Assert.Equal(7D, CLN__STD.NTSCDec(dtt.Rows(0)!mp_quant))
+      Assert.Equal(3D, CLN__STD.NTSCDec(dtt.Rows(1)!mp_quant))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
 End Class
