@@ -21,6 +21,8 @@ Public Class RmpickTest
     c.Execute("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = 2091 AND mm_serie = 'P' AND mm_numdoc = 55")
     c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ART055'")
     c.ExecutePar("DELETE FROM mpallet WHERE codditt = 'DEMO' AND mp_idpall = @p0", CLE__APP.DBTIPO.DBAZI, Udc)
+    c.Execute("DELETE FROM lotcprotc WHERE codditt = 'DEMO' AND apt_codart = 'ART055'")
+    c.Execute("DELETE FROM anaubic WHERE codditt = 'DEMO' AND au_ubicaz LIKE 'U145%'")
   End Sub
 
   ''' <summary>The entity as its screen makes it, and a list of one note row of 5 ART055 to pick.</summary>
@@ -123,6 +125,26 @@ Public Class RmpickTest
       Dim dtt As DataTable = c.OpenRecordsetPar("SELECT mp_quant FROM mpallet WHERE codditt = 'DEMO' AND mp_idpall = @p0 ORDER BY mp_riga", CLE__APP.DBTIPO.DBAZI, Udc)
       Assert.Equal(7D, CLN__STD.NTSCDec(dtt.Rows(0)!mp_quant))
       Assert.Equal(3D, CLN__STD.NTSCDec(dtt.Rows(1)!mp_quant))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>A size location whose 5 are all checked on another open picking is not proposed; one with free stock is.</summary>
+  <Fact>
+  Public Sub AssociaUbicazioneMiglioreTCO_UbicazioneRiservata_NonProposta()
+    Prepara()
+    Try
+      c.Execute("UPDATE testprb SET tm_flevas = 'N' WHERE codditt = 'DEMO' AND tm_tipork = 'W' AND tm_anno = 2091 AND tm_serie = 'P' AND tm_numdoc = 55")
+      c.ExecutePar("UPDATE movpic SET mp_quantriscr = 5, mp_tctaglia = 'S', mp_ubicaz = 'U145A' WHERE codditt = 'DEMO' AND mp_idpick = @p0", CLE__APP.DBTIPO.DBAZI, IdPick)
+      For Each u As String In New String() {"U145A", "U145B"}
+        c.ExecutePar("INSERT INTO lotcprotc (codditt, apt_codart, apt_magaz, apt_lotto, apt_commeca, apt_fase, apt_ubicaz, apt_esist01) VALUES ('DEMO', 'ART055', 1, 0, 0, 0, @p0, 5)", CLE__APP.DBTIPO.DBAZI, u)
+        c.ExecutePar("INSERT INTO anaubic (codditt, au_magaz, au_ubicaz, au_tipo, au_bloccata, au_percorso, au_indrot) VALUES ('DEMO', 1, @p0, 'P', 'N', 1, 1)", CLE__APP.DBTIPO.DBAZI, u)
+      Next
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCle.oCldPick.AssociaUbicazioneMiglioreTCO("DEMO", 1, "ART055", 0, 0, "01", "S", dtt))
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal("U145B", dtt.Rows(0)!lp_ubicaz.ToString)
     Finally
       Pulisci()
     End Try
