@@ -23,6 +23,7 @@ Public Class RmpickTest
     c.ExecutePar("DELETE FROM mpallet WHERE codditt = 'DEMO' AND mp_idpall = @p0", CLE__APP.DBTIPO.DBAZI, Udc)
     c.Execute("DELETE FROM lotcprotc WHERE codditt = 'DEMO' AND apt_codart = 'ART055'")
     c.Execute("DELETE FROM anaubic WHERE codditt = 'DEMO' AND au_ubicaz LIKE 'U145%'")
+    c.Execute("DELETE FROM testprb WHERE codditt = 'ZZ145'")
   End Sub
 
   ''' <summary>The entity as its screen makes it, and a list of one note row of 5 ART055 to pick.</summary>
@@ -150,4 +151,16 @@ Public Class RmpickTest
     End Try
   End Sub
 
+  ''' <summary>Deleting the pick resets its order in DEMO only, not another company's order of the same key.</summary>
+  <Fact>
+  Public Sub Cancella_OrdineUgualeInAltraDitta_Resta()
+    Prepara()
+    Try
+      c.ExecutePar("INSERT INTO testprb (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_vistato, tm_idpick) VALUES ('ZZ145', 'W', 2091, 'P', 55, 'T', @p0)", CLE__APP.DBTIPO.DBAZI, IdPick)
+      Assert.True(oCle.oCldPick.Cancella("DEMO", IdPick))
+      Assert.Equal("T", c.OpenRecordset("SELECT tm_vistato FROM testprb WHERE codditt = 'ZZ145'").Rows(0)(0).ToString)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class
