@@ -186,9 +186,8 @@ Partial Public Class CLDCSGSER
         strSQLWHERE &= " AND op_commeca BETWEEN " & lSnncFiltroCommecaIni & " AND " & lSnncFiltroCommecaFin
       End If
 
-      ' Entries that NTSCInt turns into 0 are left out of the list. At least one of the four must
-      ' give a nonzero code, because the trim below removes the last character, and that is the
-      ' trailing comma only when a code was added.
+      ' Entries that NTSCInt turns into 0 are left out of the list. When none of the four gives a
+      ' nonzero code, the clause is left out too.
       If bSnncFiltroEsclTchi Then
         strSQLWHERE &= " AND op_codtchi NOT IN ("
         If CLN__STD.NTSCInt(strSnncFiltroEsclTchi1) <> 0 Then strSQLWHERE &= CLN__STD.NTSCInt(strSnncFiltroEsclTchi1) & ","
@@ -196,8 +195,12 @@ Partial Public Class CLDCSGSER
         If CLN__STD.NTSCInt(strSnncFiltroEsclTchi3) <> 0 Then strSQLWHERE &= CLN__STD.NTSCInt(strSnncFiltroEsclTchi3) & ","
         If CLN__STD.NTSCInt(strSnncFiltroEsclTchi4) <> 0 Then strSQLWHERE &= CLN__STD.NTSCInt(strSnncFiltroEsclTchi4) & ","
         ' Drops the comma after the last code, so " NOT IN (3,8," becomes " NOT IN (3,8".
-        strSQLWHERE = Left(strSQLWHERE, Len(strSQLWHERE) - 1)
-        strSQLWHERE &= ")"
+        If Right(strSQLWHERE, 1) = "," Then
+          strSQLWHERE = Left(strSQLWHERE, Len(strSQLWHERE) - 1)
+          strSQLWHERE &= ")"
+        Else
+          strSQLWHERE = Left(strSQLWHERE, Len(strSQLWHERE) - Len(" AND op_codtchi NOT IN ("))
+        End If
       End If
 
       ' Exact, case-sensitive match. Any other value loads the calls with their planned
