@@ -128,4 +128,29 @@ Public Class RmricmTest
       Chiudi()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A located article received into a located warehouse, without the receiving warehouse's default
+  ''' (bUsaMagaRice off): its location in that warehouse (artmaga) is taken, padded with dashes.
+  ''' </summary>
+  <Fact>
+  Public Sub AssegnaUbicazione_DallArticoloNelMagazzino()
+    Prepara()
+    Try
+      c.Execute("INSERT INTO tabmaga (codditt, tb_codmaga, tb_desmaga, tb_gestubi) VALUES ('DEMO', 9235, 'Magazzino 235', 'S')")
+      c.Execute("INSERT INTO artmaga (codditt, am_codmaga, am_codart, am_fase, am_ubicaz) VALUES ('DEMO', 9235, 'ART235', 0, 'B7')")
+      Dim dtt As New DataTable
+      For Each s As String In {"ar_gesubic", "mm_magaz", "mp_codart", "mp_fase", "mp_ubicaz", "ar_ubicaz", "mm_ubicaz"}
+        dtt.Columns.Add(s)
+      Next
+      Dim dtr As DataRow = dtt.Rows.Add("S", 9235, "ART235", 0, " ", " ", " ")
+      Assert.True(oCle.AssegnaUbicazione(dtr), String.Join(" | ", lstMsg))
+      Assert.Equal("B7----------", dtr!mp_ubicaz.ToString)
+    Finally
+      c.Execute("DELETE FROM artmaga WHERE codditt = 'DEMO' AND am_codmaga = 9235")
+      c.Execute("DELETE FROM tabmaga WHERE codditt = 'DEMO' AND tb_codmaga = 9235")
+      Chiudi()
+    End Try
+  End Sub
+
 End Class
