@@ -153,4 +153,17 @@ Public Class RmricmTest
     End Try
   End Sub
 
+  ''' <summary>A GS1 scan: "01", the 14-digit trade item number (packaging digit 0), "10", the lot: the barcode looked up is the EAN-13 with its check digit.</summary>
+  <Fact>
+  Public Sub VerificaGS1_BarcodeEan13()
+    Prepara()
+    Try
+      Dim strBarcode As String = "", strLotto As String = "", lLotto As Integer = 0
+      Assert.True(oCle.VerificaGS1("01" & "08009160000013" & "10" & "L235", strBarcode, strLotto, lLotto))
+      Assert.Equal("8009160000013", strBarcode)
+      Assert.Equal("L235", strLotto)
+    Finally
+      Chiudi()
+    End Try
+  End Sub
 End Class
