@@ -12,6 +12,7 @@ Public Class CgdistTest
   Private Const Banca As Integer = 9381
   Private Const NumDist As Integer = 9381
   Private Const NumReg As Integer = 938101
+  Private Const Spese As Integer = 93810009
   Private lstMsg As New List(Of String)
   Private oCle As CLECGDIST
   Private lstPulizia As New List(Of String)
@@ -65,7 +66,7 @@ Public Class CgdistTest
   Private Sub Pulisci()
     Sql("DELETE FROM scaden WHERE codditt = 'DEMO' AND sc_conto IN (@p0, @p1)", Cliente1, Cliente2)
     Sql("DELETE FROM prinot WHERE codditt = 'DEMO' AND pn_numreg = @p0", NumReg)
-    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (@p0, @p1)", Cliente1, Cliente2)
+    Sql("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (@p0, @p1, @p2)", Cliente1, Cliente2, Spese)
     Sql("DELETE FROM tabbanc WHERE codditt = 'DEMO' AND tb_codbanc = @p0", Banca)
     Sql("DELETE FROM tabcauc WHERE tb_codcauc = 9381")
     For Each s As String In lstPulizia
@@ -139,6 +140,21 @@ Public Class CgdistTest
         Assert.False(oCle.GenAbiBonifRiba(Operatore, New Date(2024, 3, 31).ToShortDateString, "", strFile))
         Assert.Contains(lstMsg, Function(s) s.Contains("codice SIA"))
       End If
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>The batch with a line of bank charges (pn_riga 2) on its own account: opened, the charges' account is that line's.</summary>
+  <Fact>
+  Public Sub Apri_DistintaConSpese_ContoSpeseDellaSuaRiga()
+    Prepara()
+    Try
+      Sql("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_partite) VALUES ('DEMO', @p0, 'S', 'Spese bancarie', 'N')", Spese)
+      Sql("INSERT INTO prinot (codditt, pn_datreg, pn_numreg, pn_riga, pn_conto, pn_causale, pn_darave, pn_dare, pn_avere, pn_datdoc, pn_descr, pn_scadenz, pn_escomp, pn_numdoc) " &
+          "VALUES ('DEMO', '2024-03-31', @p0, 2, @p1, 9381, 'D', 2, 0, '2024-03-31', 'Spese', 'N', 2024, 0)", NumReg, Spese)
+      ApriDistinta()
+      Assert.Equal(Spese, CLN__STD.NTSCInt(oCle.dttContoSpese.Rows(0)!an_conto))
     Finally
       Pulisci()
     End Try
