@@ -244,4 +244,48 @@ Public Class PmavutFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' The task row edited, then in the attributes window a value changed and tlbRipristina: the value
+  ''' goes back and no attribute change is left, while the task row's edit stays to be saved.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbSpeciali_RipristinaValore_ModificaDelTaskResta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO valtask (codditt, alv_commeca, alv_taskid, alv_codttas, alv_ncampo, alv_descamp, alv_tipcamp, alv_valtext) VALUES (@p0, @p1, 1, 'ZZ', 1, 'Colore', 10, 'Rosso')",
+                    CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMPMAVUT, host)
+      Try
+        Nuova(frm, Ope).Rows(0)!xx_quant = 2
+        Dim strValore As String = "", bAgcs As Boolean = True
+        Dim tmr As New Timer With {.Interval = 150}
+        AddHandler tmr.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                 If f.GetType.Name = "FRMPMAGCS" AndAlso f.Visible Then
+                                   tmr.Stop()
+                                   Dim g As Object = f
+                                   g.dsAgcs.Tables("VALTASK").Rows(0)!xx_valore = "Blu"
+                                   g.tlbRipristina.PerformClick()
+                                   strValore = NTSCStr(g.dsAgcs.Tables("VALTASK").Rows(0)!xx_valore)
+                                   bAgcs = frm.oCleAvut.bAgcsHasChanges
+                                   f.Close()
+                                   Exit For
+                                 End If
+                               Next
+                             End Sub
+        tmr.Start()
+        frm.tlbSpeciali.PerformClick()
+        tmr.Dispose()
+        Assert.Equal("Rosso", strValore)
+        Assert.False(bAgcs)
+        Assert.True(frm.oCleAvut.bHasChanges)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM valtask WHERE codditt = @p0 AND alv_commeca = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Comm)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
