@@ -57,9 +57,9 @@ Partial Public Class CLERMPICK
             ' characters at 2-15, "10" at 16-17, lot text from 18 on. For example, "01" + 14
             ' digits + "10" + "L55" gives lot text "L55".
             If strCode.IndexOf("01") = 0 And strCode.IndexOf("10", 16) = 16 Then
-                ' Takes the 13 characters starting at index 2. This is the code looked up in the
-                ' BARCODE table; it is not the full 14-character field.
-                strBarcodeOut = strCode.Substring(2, 13)
+                ' Takes the 13 characters starting at index 3, the EAN-13 with its check digit. This
+                ' is the code looked up in the BARCODE table; it is not the full 14-character field.
+                strBarcodeOut = strCode.Substring(3, 13)
                 ' + Leggo codice articolo
                 If oCldPick.ValCodiceDb(strBarcodeOut, strDittaCorrente, "BARCODE", "S", "", dttTmp, "", "", "") Then
                     ' The lot is checked against the article that the barcode resolved to, not
