@@ -190,12 +190,14 @@ Partial Public Class CLEEFSPES
                 Return False
             End If
         Finally
-            ' Only the work tables are released here. The log writer is closed only on the success
-            ' path above.
+            ' The work tables are released here, and the log writer is closed on the error path too.
             dttTabSpRighe.Clear()
             dttTabSpRighe.Dispose()
             dttTabSpRighe2.Clear()
             dttTabSpRighe2.Dispose()
+            If Not lw1 Is Nothing Then
+                lw1.Close()
+            End If
         End Try
     End Function
 
