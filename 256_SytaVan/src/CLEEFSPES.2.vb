@@ -16,9 +16,8 @@ Partial Public Class CLEEFSPES
 
 #Region "Colonne dei descrittori"
     ''' <summary>
-    ''' On an invalid or sub-account code the proposed value is set back to the current one, which
-    ''' cancels the change and leaves the row's derived fields as they were. On a zero code only the
-    ''' message is raised.
+    ''' On a zero, invalid or sub-account code the proposed value is set back to the current one,
+    ''' which cancels the change and leaves the row's derived fields as they were.
     ''' </summary>
     Public Overridable Sub TestateBeforeColUpdate_spt_conto(ByVal sender As Object, ByVal e As System.Data.DataColumnChangeEventArgs)
         Dim dtbAnagra As New DataTable
@@ -31,6 +30,7 @@ Partial Public Class CLEEFSPES
         Try
 
             If NTSCInt(e.ProposedValue) = 0 Then
+                e.ProposedValue = e.Row.Item(e.Column.ColumnName)
                 ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 130239930553685488, "Attenzione!" & vbCrLf & "Inserire un numero Conto valido.")))
                 Exit Sub
             End If
