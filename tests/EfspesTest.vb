@@ -50,4 +50,31 @@ Public Class EfspesTest
     Assert.False(oCle.TestatePreSalva(dtr))
     Assert.Contains(lstMsg, Function(s) s.Contains("Indicare un numero Conto valido"))
   End Sub
+
+  ''' <summary>A file with one "D" line of 75 slots of 24 characters from offset 89 (slots given first, the rest blank), as the GeneraPdf_GetFile* read it.</summary>
+  Private Function FileD(ByVal ParamArray aSlot() As String) As DataTable
+    Dim strFile As String = IO.Path.GetTempFileName()
+    Dim strRiga As String = "D".PadRight(89)
+    For i As Integer = 0 To 74
+      strRiga &= If(i < aSlot.Length, aSlot(i), "").PadRight(24)
+    Next
+    IO.File.WriteAllText(strFile, strRiga & vbCrLf)
+    Dim dttFiles As New DataTable
+    dttFiles.Columns.Add("NomeFile", GetType(String))
+    dttFiles.Rows.Add(strFile)
+    Return dttFiles
+  End Function
+
+  <Fact>
+  Public Sub GetFileFR_RigaCorta_FileNonResta_Aperto()
+    Dim oCle As CLEEFSPES = Entity()
+    Dim dttFiles As DataTable = FileD()
+    Dim strFile As String = NTSCStr(dttFiles.Rows(0)!NomeFile)
+    IO.File.WriteAllText(strFile, "D".PadRight(200) & vbCrLf)
+    Assert.Throws(Of NTSException)(Function() oCle.GeneraPdf_GetFileFR(dttFiles, New DataTable))
+    ' The reader was closed although the line was too short: the file opens for exclusive use.
+    Using New IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+    End Using
+    IO.File.Delete(strFile)
+  End Sub
 End Class
