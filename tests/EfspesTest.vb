@@ -77,4 +77,15 @@ Public Class EfspesTest
     End Using
     IO.File.Delete(strFile)
   End Sub
+
+  <Fact>
+  Public Sub GetFileTU_Continuazione_NellaStessaRiga()
+    Dim oCle As CLEEFSPES = Entity()
+    Dim dttFiles As DataTable = FileD("TU000001ASSICURAZIONI GE", "TU000001+NERALI")
+    Dim dttTU As New DataTable
+    Assert.True(oCle.GeneraPdf_GetFileTU(dttFiles, dttTU))
+    IO.File.Delete(NTSCStr(dttFiles.Rows(0)!NomeFile))
+    Assert.Equal(1, dttTU.Rows.Count)
+    Assert.Equal("ASSICURAZIONI GENERALI", NTSCStr(dttTU.Rows(0)!C003))
+  End Sub
 End Class
