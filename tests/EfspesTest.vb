@@ -88,4 +88,15 @@ Public Class EfspesTest
     Assert.Equal(1, dttTU.Rows.Count)
     Assert.Equal("ASSICURAZIONI GENERALI", NTSCStr(dttTU.Rows(0)!C003))
   End Sub
+
+  <Fact>
+  Public Sub GetFileSE_OreSottoUno_ChiudonoLaSede()
+    Dim oCle As CLEEFSPES = Entity()
+    Dim dttFiles As DataTable = FileD("SE000001FORNITORE A", "SE000015           0,4", "SE000001FORNITORE B")
+    Dim dttSE As New DataTable
+    Assert.True(oCle.GeneraPdf_GetFileSE(dttFiles, dttSE))
+    IO.File.Delete(NTSCStr(dttFiles.Rows(0)!NomeFile))
+    Assert.Equal(New String() {"FORNITORE A", "FORNITORE B"}, dttSE.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!C003)).ToArray)
+    Assert.Equal(0.4D, NTSCDec(dttSE.Rows(0)!C017))
+  End Sub
 End Class
