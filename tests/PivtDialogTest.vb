@@ -80,4 +80,26 @@ Public Class PivtDialogTest
       End Try
     End Using
   End Sub
+
+  <Fact>
+  Public Sub VariazioneAssoluta_NonPercentuale_EExportXlsFallito()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRM__CHIL = DirectCast(ApriForm("BN__CIVA", "FRM__CIVA", host), FRM__CHIL)
+      Try
+        Dim ctl As NTSXXPIVT = Pivot(frm)
+        ' importo's change from the year before (UNV): 2026 against 2025.
+        Assert.True(ctl.NTSCreaColonnaPivotGridField("Variazione", "importo", "variaz", "1", "S", "UNV"))
+        Assert.True(ctl.NTSAddGridControlPivotGridField(4))
+        Assert.True(ctl.NTSSetVarPivotGridField(4, "UNV", "0.00", "", Nothing, "Variazione"))
+        Dim ds As DataSet = Nothing
+        Assert.True(ctl.NTSGetCellsValue(ds))
+        Assert.Equal(New Decimal() {-8, 17, 9}, ds.Tables("PIVOT1").Rows.Cast(Of DataRow).Select(Function(r) NTSCDec(r!variaz)).ToArray)
+        ' An export that fails is reported and is no success.
+        Assert.False(ctl.NTSExportXls(IO.Path.Combine(IO.Path.GetTempPath(), "pivt_no_dir", "zz.xls"), False))
+      Finally
+        ChiudiForm(frm, host)
+      End Try
+    End Using
+  End Sub
 End Class
