@@ -115,6 +115,7 @@ Public Class FRMCXCOLL
             ' result closes the window.
             If Not ocleBudg.ApriCollegati(CType(oCallParams.ctlPar1, DataRow), dsColl) Then
                 Me.Close()
+                Exit Sub
             End If
 
             Me.dcColl.DataSource = dsColl.Tables("ANAGCA2")
