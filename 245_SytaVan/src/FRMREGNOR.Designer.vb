@@ -850,7 +850,7 @@ Partial Class FRMREGNOR
         '
         'opEsistenza
         '
-        Me.opEsistenza.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.opEsistenza.Cursor = System.Windows.Forms.Cursors.Default
         Me.opEsistenza.EditValue = True
         Me.opEsistenza.Location = New System.Drawing.Point(82, 70)
         Me.opEsistenza.Name = "opEsistenza"
@@ -882,7 +882,7 @@ Partial Class FRMREGNOR
         '
         'edDaData
         '
-        Me.edDaData.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.edDaData.Cursor = System.Windows.Forms.Cursors.Default
         Me.edDaData.EditValue = "22/12/2011"
         Me.edDaData.Location = New System.Drawing.Point(39, 66)
         Me.edDaData.Name = "edDaData"
