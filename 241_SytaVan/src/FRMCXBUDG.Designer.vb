@@ -1003,7 +1003,7 @@ Partial Public Class FRMCXBUDG
         Me.pnDettaglio.BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
         Me.pnDettaglio.Controls.Add(Me.lbEsco)
         Me.pnDettaglio.Controls.Add(Me.lbDettaglio)
-        Me.pnDettaglio.Cursor = System.Windows.Forms.Cursors.SizeNWSE
+        Me.pnDettaglio.Cursor = System.Windows.Forms.Cursors.Default
         Me.pnDettaglio.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnDettaglio.Location = New System.Drawing.Point(0, 0)
         Me.pnDettaglio.Name = "pnDettaglio"
