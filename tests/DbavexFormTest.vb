@@ -81,6 +81,37 @@ Public Class DbavexFormTest
     End Using
   End Sub
 
+  ''' <summary>Issue 145: a work started and another grouped under it, the phase with no planned time: completing lays the grouped row from the main row's start, not from year 1.</summary>
+  <Fact>
+  Public Sub CmdElabora_CompletaConRigaRaggruppata_PartenzaDellaPrincipale()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMDBAVEX, host)
+      Try
+        Imposta(frm, IdRiga)
+        frm.cmdElabora.PerformClick()
+        Application.DoEvents()
+        Dim dtt As DataTable = oCld.OpenRecordsetPar("SELECT lce_progr, lce_start FROM avlavp WHERE codditt = 'DEMO' AND lce_codcope = @p0", CLE__APP.DBTIPO.DBAZI, Codcope)
+        oCld.ExecutePar("INSERT INTO avlavp (codditt, lce_progr, lce_progrgrup, lce_barcode, lce_ortipo, lce_oranno, lce_orserie, lce_ornum, lce_orriga, lce_orfase, lce_codcope, lce_codcopesup, lce_stato, lce_flattrezz, lce_qtaes, lce_start) " &
+                        "VALUES ('DEMO', @p0 + 1000, @p0, 'H2026Q00098700010020', 'H', 2026, 'Q', 987, 1, 20, @p1, @p1, 'A', 'N', 0, @p2)", CLE__APP.DBTIPO.DBAZI, dtt.Rows(0)!lce_progr, Codcope, dtt.Rows(0)!lce_start)
+        Imposta(frm, IdRiga)
+        frm.opAzione2.Checked = True
+        frm.edQtaBuona.Text = "10"
+        frm.edQtaBuona_Validated(frm.edQtaBuona, EventArgs.Empty)
+        frm.edTempoImpiegato.Text = "1"
+        frm.cmdElabora.PerformClick()
+        Application.DoEvents()
+        Dim dttGrup As DataTable = oCld.OpenRecordsetPar("SELECT lce_start, lce_stato FROM avlavp WHERE codditt = 'DEMO' AND lce_progr = @p0", CLE__APP.DBTIPO.DBAZI, NTSCInt(dtt.Rows(0)!lce_progr) + 1000)
+        Assert.Equal("C", NTSCStr(dttGrup.Rows(0)!lce_stato))
+        Assert.Equal(NTSCDate(dtt.Rows(0)!lce_start), NTSCDate(dttGrup.Rows(0)!lce_start))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
   ''' <summary>
   ''' A valid row id typed over the one the box holds (entering the box selects it): the typed id replaces it and is
   ''' taken, though the window holds back its first H (the start of a scanned command) and puts it back with the next key.
