@@ -12,8 +12,8 @@ Public Class CxbudgFormTest
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
     oCld.ExecutePar("DELETE FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG)
-    oCld.ExecutePar("DELETE FROM caschebud WHERE pb_tipork IN ('Y', 'K') AND pb_codgrua = 0 AND pb_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
-    oCld.ExecutePar("DELETE FROM caschebut WHERE pbt_tipork IN ('Y', 'K') AND pbt_codgrua = 0 AND pbt_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
+    oCld.ExecutePar("DELETE FROM caschebud WHERE pb_tipork IN ('Y', 'K', 'S') AND pb_codgrua = 0 AND pb_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
+    oCld.ExecutePar("DELETE FROM caschebut WHERE pbt_tipork IN ('Y', 'K', 'S') AND pbt_codgrua = 0 AND pbt_escompg = @p0", CLE__APP.DBTIPO.DBAZI, ESCOMPG)
     oCld.ExecutePar("DELETE FROM tabesco WHERE codditt = @p0 AND tb_codesco = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESERCIZIO)
     oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE)
     oCld.ExecutePar("DELETE FROM artfasi WHERE codditt = @p0 AND af_codart = 'ART241'", CLE__APP.DBTIPO.DBAZI, Ditta)
@@ -27,7 +27,7 @@ Public Class CxbudgFormTest
     Pulisci(oCld)
     oCld.ExecutePar("INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser, tb_codescg, tb_desesco) VALUES (@p0, @p1, @p2, @p3, @p4, 'Test 241')",
                     CLE__APP.DBTIPO.DBAZI, Ditta, ESERCIZIO, New Date(ESERCIZIO, 1, 1), New Date(ESERCIZIO, 12, 31), ESCOMPG)
-    For Each strTipo As String In New String() {"Y", "K"}
+    For Each strTipo As String In New String() {"Y", "K", "S"}
       oCld.ExecutePar("INSERT INTO caschebut (pbt_codgrua, pbt_tipork, pbt_codtcdc, pbt_coddica, pbt_escompg, pbt_rev, pbt_descr) VALUES (0, @p1, 0, '', @p0, 0, @p2)",
                       CLE__APP.DBTIPO.DBAZI, ESCOMPG, strTipo, "Schema test 241 " & strTipo)
       For Each r As Object() In New Object() {New Object() {1, 10, "I", "D"}, New Object() {2, 20, "I", "A"}, New Object() {3, 30, "T", "D"}}
@@ -126,6 +126,51 @@ Public Class CxbudgFormTest
         Assert.Equal(New String() {"FRMCXSESC", "FRMCXNUBU"}, lstAperte.ToArray)
         Assert.Equal(36, NTSCInt(oCld.OpenRecordsetPar("SELECT COUNT(*) FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1 AND bu_tipork = 'K' AND bu_codcli = @p2",
                                                        CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG, CLIENTE).Rows(0)(0)))
+      Finally
+        tmr.Dispose()
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>Issue 145: Nuovo, the store schema picked, in FRMCXNUBU the year but no store, Conferma: refused, no budget is made.</summary>
+  <Fact>
+  Public Sub TlbNuovo_StabilimentoMancante_NonCrea()
+    Dim oCld As CLD__BASE = Dati()
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriDietroLicenza(New FRMCXBUDG, host)
+      Dim lstAperte As New List(Of String)
+      Dim tmr As New Timer With {.Interval = 150}
+      AddHandler tmr.Tick, Sub()
+                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                               If Not f.Visible OrElse lstAperte.Contains(f.GetType.Name) Then Continue For
+                               Dim d As Object = f
+                               Select Case f.GetType.Name
+                                 Case "FRMCXSESC"
+                                   d.edPbt_escompg.Text = ESCOMPG.ToString
+                                   d.edPbt_descr.Text = "241 S"
+                                   d.cmdRicerca.PerformClick()
+                                 Case "FRMCXNUBU"
+                                   d.edEsercizio.Focus()
+                                   d.edEsercizio.Text = ESERCIZIO.ToString
+                                   d.cmdAnnulla.Focus()
+                                 Case Else
+                                   Continue For
+                               End Select
+                               lstAperte.Add(f.GetType.Name)
+                               d.cmdConferma.PerformClick()
+                               If f.Visible Then f.Close()
+                             Next
+                           End Sub
+      Try
+        tmr.Start()
+        frm.tlbNuovo.PerformClick()
+        tmr.Stop()
+        Assert.Equal(New String() {"FRMCXSESC", "FRMCXNUBU"}, lstAperte.ToArray)
+        Assert.Equal(0, NTSCInt(oCld.OpenRecordsetPar("SELECT COUNT(*) FROM cabudget WHERE codditt = @p0 AND bu_escompg = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, ESCOMPG).Rows(0)(0)))
+        Assert.Contains(op.lstTesti, Function(s) s.Contains("necessario specificare l'Esericizio"))
       Finally
         tmr.Dispose()
         ChiudiForm(frm, host)
