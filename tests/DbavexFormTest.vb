@@ -112,6 +112,25 @@ Public Class DbavexFormTest
     End Using
   End Sub
 
+  ''' <summary>Issue 145: the posted rows' query (CaricaQuery) gives the order line's delivery date under xx_codcopesup, the grid's 'Data consegna'.</summary>
+  <Fact>
+  Public Sub CaricaQuery_Versati_DataConsegnaNellaColonnaDellaGriglia()
+    Dim oCld As CLD__BASE = Dati()
+    Dim oCldAvex As New CLDDBAVEX
+    oCldAvex.Init(NuovaApp())
+    Try
+      oCld.ExecutePar("INSERT INTO avlavp (codditt, lce_progr, lce_ortipo, lce_oranno, lce_orserie, lce_ornum, lce_orriga, lce_orfase, lce_codcope, lce_stato, lce_stop, lce_tempese) " &
+                      "VALUES ('DEMO', 98710001, 'H', 2026, 'Q', 987, 1, 10, @p0, 'V', '2026-06-01', 1)", CLE__APP.DBTIPO.DBAZI, Codcope)
+      Dim strQuery As String = ""
+      Assert.True(oCldAvex.CaricaQuery(Ditta, True, strQuery, Codcope.ToString, Codcope.ToString, "01/01/1900", "31/12/2099", "01/01/1900", "31/12/2099", "0", "999999", "0", "9999", "0", "9999", "Q", "0"))
+      Dim dtt As DataTable = oCldAvex.OpenRecordset(strQuery)
+      Assert.Equal(1, dtt.Rows.Count)
+      Assert.Equal(New Date(2026, 12, 31), NTSCDate(dtt.Rows(0)!xx_codcopesup))
+    Finally
+      Pulisci(oCld)
+    End Try
+  End Sub
+
   ''' <summary>
   ''' A valid row id typed over the one the box holds (entering the box selects it): the typed id replaces it and is
   ''' taken, though the window holds back its first H (the start of a scanned command) and puts it back with the next key.
