@@ -180,9 +180,8 @@ Public Class FRMREMNOM
                 Exit Sub
             End If
 
-            ' Also before entering, a cursor above the form and more than 170 px right of its left
-            ' edge closes it.
-            If ((bEnter = False) And (py < puntoR.Y) And (px > puntoR.X + 170)) Then
+            ' Also before entering, a cursor above the form and right of its right edge closes it.
+            If ((bEnter = False) And (py < puntoR.Y) And (px > puntoR.X + Me.Width)) Then
                 Close()
                 Exit Sub
             End If
