@@ -120,6 +120,8 @@ Partial Public Class FRMREGSRE
             oCleGsre.RettificaTotdoc(TotExista)
         Catch ex As Exception
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+        Finally
+            If Not IsNothing(wFrm) Then wFrm.Dispose()
         End Try
     End Sub
 #End Region
