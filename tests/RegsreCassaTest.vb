@@ -598,6 +598,26 @@ Public Class RegsreCassaTest
     End Using
   End Sub
 
+  ''' <summary>F5 on the article box of the line's detail (FRMREARTI), the zoom left with Annulla: the box keeps the line's article.</summary>
+  <Fact>
+  Public Sub Dettaglio_F5Annullato_ArticoloResta()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            Dim strCod As String = Nothing
+            Using tmr As Timer = Quando("FRMREARTI", Sub(d)
+                                                       d.edEc_codart.Focus()
+                                                       Application.DoEvents()
+                                                       Using z As New SceltaDaZoom("ar_codart", "Z201NESSUNO")
+                                                         PremiTasto(d.edEc_codart, Keys.F5)
+                                                       End Using
+                                                       strCod = NTSCStr(d.edEc_codart.Text)
+                                                       d.cmdEsci.PerformClick()
+                                                     End Sub)
+              Batti(frm.edCodart, RegsreFormTest.ART)
+            End Using
+            Assert.Equal(RegsreFormTest.ART, strCod)
+          End Sub)
+  End Sub
+
   ''' <summary>Evadi (FRMREIMPE), its orders: the order's line comes into the sale as the order holds it, at its price (11,00) and its 5 % (20,90 for 2).</summary>
   <Fact>
   Public Sub Evadi_RigaComeNellaComanda()
