@@ -618,6 +618,20 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
+  ''' <summary>Annulla on the sale's new line answered No keeps it; the focus then moved to the first line shows that line's quantity.</summary>
+  <Fact>
+  Public Sub AnnullaRigaNo_AltraRigaMostraLaSuaQuantita()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            BattiArticolo(frm)
+            BattiArticolo(frm)
+            Batti(frm.edQuant, "3")
+            op.Risposta = DialogResult.No
+            frm.cmdAnnulla.PerformClick()
+            frm.grvRighe.FocusedRowHandle = 0
+            Assert.Equal(1D, NTSCDec(frm.edQuant.Text))
+          End Sub)
+  End Sub
+
   ''' <summary>Evadi (FRMREIMPE), its orders: the order's line comes into the sale as the order holds it, at its price (11,00) and its 5 % (20,90 for 2).</summary>
   <Fact>
   Public Sub Evadi_RigaComeNellaComanda()
