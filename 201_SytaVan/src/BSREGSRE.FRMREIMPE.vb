@@ -145,6 +145,7 @@ Partial Public Class FRMREIMPE
 			If dDimFont <> 8.25 Or strFont <> "Tahoma" Then
 				ImpostaFont(Me, strFont, dDimFont)
 			End If
+			Return True
 
 		Catch Ex As Exception
 			GestError(Ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
