@@ -291,6 +291,7 @@ Partial Public Class FRMREAPRI
             If dblFont <> 8.25 Or strFont <> "Tahoma" Then
                 ImpostaFont(Me, strFont, dblFont)
             End If
+            Return True
 
         Catch ex As Exception
             strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
