@@ -228,6 +228,7 @@ Public Class FRMREDETP
             If decDimFont <> 8.25 Or sFont <> "Tahoma" Then
                 ImpostaFont(Me, sFont, decDimFont)
             End If
+            Return True
 
 
         Catch ex As Exception
