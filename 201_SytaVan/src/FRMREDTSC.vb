@@ -346,6 +346,7 @@ Partial Public Class FRMREDTSC
                 ImpostaFont(Me, strFont, dFont)
             End If
             '---------------------------------------------------------------------------------------------------
+            Return True
 
         Catch ex As Exception
             Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
