@@ -72,6 +72,7 @@ Public Class FRMREINRE
             If dFont <> 8.25 Or strFont <> "Tahoma" Then
                 ImpostaFont(Me, strFont, dFont)
             End If
+            Return True
         Catch ex As Exception
             Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
