@@ -221,6 +221,7 @@ Public Class FRMREMNOM
             If CDbl(dFonte) <> 8.25 Or strFont <> "Tahoma" Then
                 Call ImpostaFont(Me, strFont, dFonte)
             End If
+            Return True
            
         Catch ex As Exception
             CLN__STD.GestError(ex, Me, , oApp.InfoError, oApp.ErrorLogFile)
