@@ -203,6 +203,7 @@ Partial Public Class FRMREGSRE
 
                 End If
             End If
+            Return True
 
         Catch ex As Exception
 
