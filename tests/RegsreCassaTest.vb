@@ -15,7 +15,7 @@ Public Class RegsreCassaTest
   ''' <summary>The rows of these tests beside RegsreFormTest's.</summary>
   Private Sub PulisciAltro(ByVal oCld As CLD__BASE)
     oCld.ExecutePar("DELETE FROM anagra WHERE codditt = @p0 AND an_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, CLIENTE2)
-    oCld.ExecutePar("DELETE FROM refites WHERE codditt = @p0 AND ret_codtes IN (9211, 9212)", CLE__APP.DBTIPO.DBAZI, Ditta)
+    oCld.ExecutePar("DELETE FROM refites WHERE codditt = @p0 AND ret_codtes BETWEEN 9211 AND 9216", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("DELETE FROM tabrett WHERE codditt = @p0 AND tb_codrett = 9211", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("DELETE FROM relinkpt WHERE codditt = @p0 AND rel_codrett = 9211", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo = 'RetailBloccoVisPrezzi' AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
@@ -556,6 +556,25 @@ Public Class RegsreCassaTest
             End Using
             Assert.Equal("9211 Tessera 9211", strTesto)
             Assert.Equal(9212, CInt(frm.oCleGsre.lTessera))
+          End Sub)
+  End Sub
+
+  ''' <summary>Tessera (FRMRETESS): six cards fill the first page, so no Avanti leads to an empty page.</summary>
+  <Fact>
+  Public Sub Tessere_SeiTessere_SenzaAvanti()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            For n As Integer = 9211 To 9216
+              oCld.ExecutePar("INSERT INTO refites (codditt, ret_codtes, ret_destes, ret_conto, ret_coddest) VALUES (@p0, @p1, @p2, @p3, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, n, "Tessera " & n, RegsreFormTest.CLIENTE)
+            Next
+            Dim bAvanti As Boolean = True
+            Using tmr As Timer = Quando("FRMRETESS", Sub(d)
+                                                       bAvanti = DirectCast(d, Form).Controls.Find("cmdNext", True)(0).Visible
+                                                       DirectCast(DirectCast(d, Form).Controls.Find("cmdTess6", True)(0), Button).PerformClick()
+                                                     End Sub)
+              frm.cmdTessera.PerformClick()
+            End Using
+            Assert.False(bAvanti)
+            Assert.Equal(9216, CInt(frm.oCleGsre.lTessera))
           End Sub)
   End Sub
 
