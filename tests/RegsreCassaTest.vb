@@ -18,7 +18,7 @@ Public Class RegsreCassaTest
     oCld.ExecutePar("DELETE FROM refites WHERE codditt = @p0 AND ret_codtes BETWEEN 9211 AND 9216", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("DELETE FROM tabrett WHERE codditt = @p0 AND tb_codrett = 9211", CLE__APP.DBTIPO.DBAZI, Ditta)
     oCld.ExecutePar("DELETE FROM relinkpt WHERE codditt = @p0 AND rel_codrett = 9211", CLE__APP.DBTIPO.DBAZI, Ditta)
-    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo = 'RetailBloccoVisPrezzi' AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+    oCld.ExecutePar("DELETE FROM repers WHERE codditt = @p0 AND re_tipo IN ('RetailBloccoVisPrezzi', 'RetailStpVideoSel') AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
     oCld.ExecutePar("DELETE FROM repratresi WHERE codditt = @p0 AND pr_conto = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, RegsreFormTest.CLIENTE)
     oCld.ExecutePar("DELETE FROM artico WHERE codditt = @p0 AND ar_codart = 'Z201AR2'", CLE__APP.DBTIPO.DBAZI, Ditta)
   End Sub
@@ -350,6 +350,34 @@ Public Class RegsreCassaTest
             Dim drC() As DataRow = frm.dsGsre.Tables("CORPO").Select("")
             Assert.Single(drC)
             Assert.Equal(1D, NTSCDec(drC(0)!ec_quant))
+          End Sub)
+  End Sub
+
+  ''' <summary>
+  ''' A return's totals, its document ticked and the sale's not: the return's preview the operator ticks stays
+  ''' ticked (personal default RetailStpVideoSel 0), and unticked stays so (default -1).
+  ''' </summary>
+  <Fact>
+  Public Sub Reso_AnteprimaSceltaDallOperatore()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            oCld.ExecutePar("INSERT INTO repers (codditt, re_tipo, re_opnome, re_valnum) VALUES (@p0, 'RetailStpVideoSel', @p1, 0)", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+            frm.cmdReso.PerformClick()
+            BattiArticolo(frm)
+            Dim lst As New List(Of Boolean)
+            Totali(frm, Sub(f As Form)
+                          If f.GetType.Name <> "FRMRETOTA" Then Return
+                          Dim w As Object = f
+                          w.ckPrnDoc.Checked = False
+                          w.ckPrnDocReso.Checked = True
+                          w.ckPrnScreenReso.Checked = False
+                          Clicca(w.ckPrnScreenReso, 5)
+                          lst.Add(CBool(w.ckPrnScreenReso.Checked))
+                          oCld.ExecutePar("UPDATE repers SET re_valnum = -1 WHERE codditt = @p0 AND re_tipo = 'RetailStpVideoSel' AND re_opnome = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operatore)
+                          Clicca(w.ckPrnScreenReso, 5)
+                          lst.Add(CBool(w.ckPrnScreenReso.Checked))
+                          f.Close()
+                        End Sub)
+            Assert.Equal({True, False}, lst.ToArray)
           End Sub)
   End Sub
 
