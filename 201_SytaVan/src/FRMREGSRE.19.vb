@@ -220,7 +220,6 @@ Partial Public Class FRMREGSRE
                     ' The per-article list is built only while ec_unmis has focus and the
                     ' article code is not blank.
                     If grvRighe.FocusedColumn.Name = "ec_unmis" And _
-                            Not NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)) = "" And
                             NTSCStr(grvRighe.GetFocusedRowCellValue(ec_codart)).Trim <> "" Then
 
                         ' The list is hidden while its source is rebuilt.

@@ -61,9 +61,6 @@ Partial Public Class CLEEFSPES
                      End If
                   Next
                Loop
-
-               .Close()
-               .Dispose()
             End With
             End Using
          Next

@@ -755,10 +755,10 @@ Partial Public Class NTSXXPIVT
                 pvPivotGrid.ExportToXls(strPath)
             Catch exExport As Exception
                 oApp.MsgBoxErr(oApp.Tr(Me, 130978678257562795, "Non è stato possibile esportare il Pivot su excel." & vbCrLf & "Questo problema può capitare quando si esporta una quantità eccessiva di dati." & vbCrLf & "Si consiglia di provare ad esportare un minor numero di righe o di passare alla versione di |" & oApp.NomeProcedura & "| a 64bit e di utilizzare le versioni di Excel 2007 o successive."))
-                oClePivt.AfterExportXls()
                 Return False
+            Finally
+                oClePivt.AfterExportXls()
             End Try
-            oClePivt.AfterExportXls()
             If bvisMsgEnd Then
                 oApp.MsgBoxInfo(oApp.Tr(Me, 129218472209140504, "Elaborazione terminata. Generato file |" & strPath & "|"))
             End If
@@ -791,10 +791,10 @@ Partial Public Class NTSXXPIVT
                 pvPivotGrid.ExportToXlsx(strPath)
             Catch exExport As Exception
                 oApp.MsgBoxErr(oApp.Tr(Me, 130978678257562793, "Non è stato possibile esportare il Pivot su excel." & vbCrLf & "Questo problema può capitare quando si esporta una quantità eccessiva di dati." & vbCrLf & "Si consiglia di provare ad esportare un minor numero di righe o di passare alla versione di |" & oApp.NomeProcedura & "| a 64bit e di utilizzare le versioni di Excel 2007 o successive."))
-                oClePivt.AfterExportXlsx()
                 Return False
+            Finally
+                oClePivt.AfterExportXlsx()
             End Try
-            oClePivt.AfterExportXlsx()
             If bvisMsgEnd Then
                 oApp.MsgBoxInfo(oApp.Tr(Me, 129218472236162585, "Elaborazione terminata. Generato file |" & strPath & "|"))
             End If
