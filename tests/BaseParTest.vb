@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' 104 CLD__BASE: the members that the data parts call as base members and that no window's test reaches, with
-''' their values as parameters (issue 96 item 3): counterpart account, table cache date, VAT settlements made
+''' their values as parameters: counterpart account, table cache date, VAT settlements made
 ''' void, account type, provisional analytic rows of a document.
 ''' </summary>
 Public Class BaseParTest

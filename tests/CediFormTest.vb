@@ -124,9 +124,9 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 79 item 1: everything ticked, every area deleted to the end (the .PIK folder beside Rpt missing stopped the
+  ''' Everything ticked, every area deleted to the end (the .PIK folder beside Rpt missing stopped the
   ''' run, and so did columns and tables missing from db/: the budget tables, tasks.tsk_basedur, the kept progressives).
-  ''' Issue 84 item 6: the .PIK folder is there as the build ships it (out/asc), and its .PIK files are deleted.
+  ''' The .PIK folder is there as the build ships it (out/asc), and its .PIK files are deleted.
   ''' </summary>
   <Fact>
   Public Sub CmdElimina_OgniArea_FinoAllaFine()
@@ -249,7 +249,7 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 137: "Sovrascrivi a parità di codice", a zone the destination has already: the insert's duplicate key gives way
+  ''' "Sovrascrivi a parità di codice", a zone the destination has already: the insert's duplicate key gives way
   ''' to the update of its row (CLD__CEDI.CopiaDatiEsegui), and the import goes on to its end.
   ''' </summary>
   <Fact>
@@ -283,7 +283,7 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 67 item 2: "Tutti i dati" imports the origin company into the one shown, table by table in the order of
+  ''' "Tutti i dati" imports the origin company into the one shown, table by table in the order of
   ''' ordertbl (which db/ left empty: "Tabella 'OrderTbl' vuota"): the destination's rows give way to the origin's, and
   ''' the origin keeps its own.
   ''' </summary>
@@ -328,7 +328,7 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 73 item 3: "Alcuni dati", "Seleziona tutto": every table the list offers is imported, those after "Classi
+  ''' "Alcuni dati", "Seleziona tutto": every table the list offers is imported, those after "Classi
   ''' provvigioni clienti" too (tabcpcl was not in db/: 42P01, and the import stopped there).
   ''' </summary>
   <Fact>
@@ -360,7 +360,7 @@ Public Class CediFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 76 item 4: "Importa dati da altra ditta", wider than its 24 pixel button, reads on one line: the caption marks one
+  ''' "Importa dati da altra ditta", wider than its 24 pixel button, reads on one line: the caption marks one
   ''' band of rows clear of the face's top (wrapped, the button showed the foot of one line and, below a gap, the head of the next).
   ''' </summary>
   <Fact>

@@ -54,7 +54,7 @@ Public Class CivaTest
     Assert.Equal(0, oCle.oCldCiva.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE tb_codciva = 7002").Rows.Count)
   End Sub
 
-  ''' <summary>Issue 137: the deletion check refuses a code in the VAT summary of a point-of-sale header (testcom), naming it.</summary>
+  ''' <summary>The deletion check refuses a code in the VAT summary of a point-of-sale header (testcom), naming it.</summary>
   <Fact>
   Public Sub TestPreCancella_CodiceInUnaComanda_Segnalato()
     Dim oCle As CLE__CIVA = Entity()

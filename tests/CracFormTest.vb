@@ -84,7 +84,7 @@ Public Class CracFormTest
     End Using
   End Sub
 
-  ''' <summary>A saved activity, Ctrl+Del on its operator in the operators grid: Cancella riga's question (Yes), not the activity's; the activity stays (issue 82 item 1).</summary>
+  ''' <summary>A saved activity, Ctrl+Del on its operator in the operators grid: Cancella riga's question (Yes), not the activity's; the activity stays.</summary>
   <Fact>
   Public Sub GrigliaOperatori_CtrlCanc_CancellaRigaNonLAttivita()
     Dim oCld As CLD__BASE = Dati()

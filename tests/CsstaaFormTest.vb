@@ -222,7 +222,7 @@ Public Class CsstaaFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 67 item 4: "Chiamate" printed on screen by a CRM operator (a crmop row of his) who may see the test's lead: its
+  ''' "Chiamate" printed on screen by a CRM operator (a crmop row of his) who may see the test's lead: its
   ''' report BSCSSTA1 links ttsubqcrm, which the selection names for him, and prints the calls of that lead alone
   ''' (PostgreSQL answered "missing FROM-clause entry for table ttsubqcrm").
   ''' </summary>
@@ -330,7 +330,7 @@ Public Class CsstaaFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 73 item 4: "Chiamate" printed on screen by an operator who is not a CRM one, while two CRM windows have the
+  ''' "Chiamate" printed on screen by an operator who is not a CRM one, while two CRM windows have the
   ''' test's lead in ttsubqcrm under their instances: each call of the lead is printed once (once per instance before).
   ''' </summary>
   <Fact>

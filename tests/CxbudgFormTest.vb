@@ -85,7 +85,7 @@ Public Class CxbudgFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 79 item 4: Nuovo, the customer schema picked in FRMCXSESC, year and customer in FRMCXNUBU, Conferma: the
+  ''' Nuovo, the customer schema picked in FRMCXSESC, year and customer in FRMCXNUBU, Conferma: the
   ''' customer's budget is made (anagra.an_codtcdc, its entity type, was missing from db/: a .NET error).
   ''' </summary>
   <Fact>
@@ -134,7 +134,7 @@ Public Class CxbudgFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 145: Nuovo, the store schema picked, in FRMCXNUBU the year but no store, Conferma: refused, no budget is made.</summary>
+  ''' <summary>Nuovo, the store schema picked, in FRMCXNUBU the year but no store, Conferma: refused, no budget is made.</summary>
   <Fact>
   Public Sub TlbNuovo_StabilimentoMancante_NonCrea()
     Dim oCld As CLD__BASE = Dati()
@@ -180,7 +180,7 @@ Public Class CxbudgFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 84 item 5: Apri, in FRMCXSESC the type Articolo/Fase, an article and one of its phases: the entity type shown is
+  ''' Apri, in FRMCXSESC the type Articolo/Fase, an article and one of its phases: the entity type shown is
   ''' the phase's (artfasi.af_codtcdc was missing from db/: a .NET error, and the article's stayed).
   ''' </summary>
   <Fact>

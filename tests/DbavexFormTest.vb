@@ -81,7 +81,7 @@ Public Class DbavexFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 145: a work started and another grouped under it, the phase with no planned time: completing lays the grouped row from the main row's start, not from year 1.</summary>
+  ''' <summary>A work started and another grouped under it, the phase with no planned time: completing lays the grouped row from the main row's start, not from year 1.</summary>
   <Fact>
   Public Sub CmdElabora_CompletaConRigaRaggruppata_PartenzaDellaPrincipale()
     Dim oCld As CLD__BASE = Dati()
@@ -112,7 +112,7 @@ Public Class DbavexFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 145: the posted rows' query (CaricaQuery) gives the order line's delivery date under xx_codcopesup, the grid's 'Data consegna'.</summary>
+  ''' <summary>The posted rows' query (CaricaQuery) gives the order line's delivery date under xx_codcopesup, the grid's 'Data consegna'.</summary>
   <Fact>
   Public Sub CaricaQuery_Versati_DataConsegnaNellaColonnaDellaGriglia()
     Dim oCld As CLD__BASE = Dati()

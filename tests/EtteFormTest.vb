@@ -280,7 +280,7 @@ Public Class EtteFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 137: a barcode of a fractional quantity (1.5) goes into the work table TTSTMATR as it is, in the program's culture (decimal comma).</summary>
+  ''' <summary>A barcode of a fractional quantity (1.5) goes into the work table TTSTMATR as it is, in the program's culture (decimal comma).</summary>
   <Fact>
   Public Sub InsertBarcodeTTstmatr_QuantitaDecimale()
     Dim oEtte As New CLDMGETTE

@@ -57,7 +57,7 @@ Public Class GaccFormTest
   End Function
 
   ''' <summary>
-  ''' Issue 67 item 1: the tree that CreaTreeview builds from the menu's levels 1 to 3 (db/rows.sql) has each program under
+  ''' The tree that CreaTreeview builds from the menu's levels 1 to 3 (db/rows.sql) has each program under
   ''' its own heading, Tabelle > Magazzino > the stores, not every one under Tabelle generali.
   ''' </summary>
   <Fact>
@@ -157,9 +157,9 @@ Public Class GaccFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 73 item 2: "Accesso per Operatore" on the test's program: the operator enabled shows ticked; his tick clicked
+  ''' "Accesso per Operatore" on the test's program: the operator enabled shows ticked; his tick clicked
   ''' off and Conferma writes "N" in accopeu (Mono's check column showed and wrote True/False: "Abilitazione True non ammessa").
-  ''' Issue 76 item 5: the tick is drawn (Mono drew every "S" box blank), and gone once clicked off.
+  ''' The tick is drawn (Mono drew every "S" box blank), and gone once clicked off.
   ''' </summary>
   <Fact>
   Public Sub AccessoPerOperatore_TolgoLaSpunta_ScriveN()

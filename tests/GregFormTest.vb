@@ -177,7 +177,7 @@ Public Class GregFormTest
   ''' DEMO's LastTipoDoc set here in a folder BNVEBOLL\Recent depending on company: DEMO's Documenti di vendita shows it, and
   ''' the type chosen and the window closed change DEMO's row and no other. With no folders, the window's save makes BNVEBOLL\Recent
   ''' with its caller's dependencies (True, True, False: on operator and company), and the folder shows here with that row; the
-  ''' upper folders it makes, BNVEBOLL and BSVEBOLL, depend on nothing (issue 112 item 1: they took the Boolean's S too).
+  ''' upper folders it makes, BNVEBOLL and BSVEBOLL, depend on nothing (they took the Boolean's S too).
   ''' </summary>
   <Fact>
   Public Sub ProprietaDiDitta_LaLeggeLaDittaEIlSalvaDellaFinestraLaCambia()

@@ -124,7 +124,7 @@ Public Class GsayFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 95 item 4: after Nuovo the empty required "Data ultimo carico" entered and left held the focus ("Data
+  ''' After Nuovo the empty required "Data ultimo carico" entered and left held the focus ("Data
   ''' obbligatoria", its blank put back); now the article's box takes it and the progressive saves with no date. A date
   ''' box that had a date and is emptied gets it back.
   ''' </summary>
@@ -151,7 +151,7 @@ Public Class GsayFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 99 item 3: a progressive saved with its "Data ultimo carico", the focus left in that box, Nuovo: the new record's box is empty, with no message.</summary>
+  ''' <summary>A progressive saved with its "Data ultimo carico", the focus left in that box, Nuovo: the new record's box is empty, with no message.</summary>
   <Fact>
   Public Sub Nuovo_FocusNellaData_NuovoSenzaData()
     Dim oCld As CLD__BASE = Dati()

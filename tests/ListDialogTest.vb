@@ -131,7 +131,7 @@ Public Class ListDialogTest
     Next
   End Sub
 
-  ''' <summary>Ctrl+Del on a row of the list's grid: the list's own Cancella, its question (Yes) and its save; the row goes from listini (issue 87 item 4).</summary>
+  ''' <summary>Ctrl+Del on a row of the list's grid: the list's own Cancella, its question (Yes) and its save; the row goes from listini.</summary>
   <Fact>
   Public Sub GrigliaListini_CtrlCanc_ChiedeECancellaDalDb()
     Dim oCld As CLD__BASE = Dati()

@@ -61,7 +61,7 @@ Public Class LoginTest
     Assert.Equal(0, oMenu.LeggiAziendeOperatore(Operatore, "sbagliata").Tables(0).Rows.Count)
   End Sub
 
-  ''' <summary>Issue 137: an operator of language 1 keeps a program translated only into language 2, under its own description.</summary>
+  ''' <summary>An operator of language 1 keeps a program translated only into language 2, under its own description.</summary>
   <Fact>
   Public Sub LegMenu_VoceTradottaSoloInAltraLingua_Elencata()
     Dim oMenu As CLD__MENU = NuovoMenu(NuovaApp())

@@ -164,7 +164,7 @@ Public Class MagaFormTest
     End Using
   End Sub
 
-  ''' <summary>Ctrl+Del on store 9125 (a progressive in it) in the grid, then Salva: Cancella's question and refusal, the store kept (issue 76 item 1).</summary>
+  ''' <summary>Ctrl+Del on store 9125 (a progressive in it) in the grid, then Salva: Cancella's question and refusal, the store kept.</summary>
   <Fact>
   Public Sub CtrlCanc_MagazzinoConProgressivi_NonCancellato()
     Dim oCld As CLD__BASE = Dati()
@@ -273,7 +273,7 @@ Public Class MagaFormTest
 
   ''' <summary>
   ''' A letter typed in a store's description (its editor opened by the click), then Esc, that closes the editor: the grid keeps
-  ''' the focus, and Up (as the keyboard sends it, to the control that has the focus) moves to the store above (issue 82 item 2).
+  ''' the focus, and Up (as the keyboard sends it, to the control that has the focus) moves to the store above.
   ''' </summary>
   <Fact>
   Public Sub Griglia_EscNellaCella_LaGrigliaPrendeITasti()

@@ -273,7 +273,7 @@ Public Class MgschcFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 76 item 6: "Dalla data" 870002, then Stampa a video: the box refuses the date ("Data non valida") and puts back its
+  ''' "Dalla data" 870002, then Stampa a video: the box refuses the date ("Data non valida") and puts back its
   ''' last valid one, which the print reads (it read the text: "String was not recognized as a valid DateTime.").
   ''' </summary>
   <Fact>

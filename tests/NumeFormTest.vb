@@ -239,7 +239,7 @@ Public Class NumeFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 67 item 3: the CRM activities' counter (C7) that db/ makes, its last number changed in the grid and saved: the
+  ''' The CRM activities' counter (C7) that db/ makes, its last number changed in the grid and saved: the
   ''' row is written (db/ left its other numeric columns NULL, which the save wrote as nothing: "42601: syntax error").
   ''' </summary>
   <Fact>
@@ -269,7 +269,7 @@ Public Class NumeFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 73 item 1: a numerator that a document's save creates (CLD__BASE.AggNuma, its last number only), its last
+  ''' A numerator that a document's save creates (CLD__BASE.AggNuma, its last number only), its last
   ''' number changed in the grid and saved: the row is written (the table left its other numbers NULL: "42601").
   ''' </summary>
   <Fact>
@@ -327,7 +327,7 @@ Public Class NumeFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 111: a blank series is one series whether it is stored or asked for as '' or ' '. A D.D.T. series typed and
+  ''' A blank series is one series whether it is stored or asked for as '' or ' '. A D.D.T. series typed and
   ''' erased in the grid (stored '') is the counter that a document of that year takes its number from (it asks for ' '); the
   ''' attachments' counter (OO) saved with its series left blank (stored ' ') is the one its callers read (they ask for "").
   ''' </summary>
@@ -363,7 +363,7 @@ Public Class NumeFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 115: tabnuma's series compares as SQL Server compares it, so '' and ' ' are one blank counter. A D.D.T.
+  ''' Tabnuma's series compares as SQL Server compares it, so '' and ' ' are one blank counter. A D.D.T.
   ''' counter of 2081 with its series erased (stored ''), then with Nuovo another of 2081 with the series left blank (' '):
   ''' Numeratori refuses the second (CLD__NUME.CheckTable asks for ' ') and tabnuma keeps one row. Of 2082 the first is
   ''' left blank (' ') and the second erased: CheckTable, given '', finds the first and refuses the second too.
@@ -403,7 +403,7 @@ Public Class NumeFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 115: "Inizializza nuovo anno" from 2089, whose D.D.T. counter was stored with series '', to 2090, which has the
+  ''' "Inizializza nuovo anno" from 2089, whose D.D.T. counter was stored with series '', to 2090, which has the
   ''' D.D.T. counter of series ' ': CLD__NUME.FileElaboraSetTabNuma, given '', finds the counter of 2090 and adds no row.
   ''' </summary>
   <Fact>

@@ -589,8 +589,7 @@ Public Class OrgsorFormTest
 
   ''' <summary>
   ''' Order 3 opened in FRMORGSOR, FRMORGSOR_T and FRMORGSOR_F, its row of ORG074A at 7,25: ORG074NOPE, no article, typed
-  ''' over the code and the row left: the window says so and the row stays as it was, its article and its price
-  ''' (issue 65 item 3).
+  ''' over the code and the row left: the window says so and the row stays as it was, its article and its price.
   ''' </summary>
   <Fact>
   Public Sub Riaperto_ArticoloInesistente_RigaComEra()
@@ -850,7 +849,7 @@ Public Class OrgsorFormTest
 
   ''' <summary>
   ''' Order 3 reopened, its row's quantity typed from 5 to 3, a click on the grid's new line and ORG074B typed there: the row
-  ''' changed is saved and the new row takes its article as any other, with no "indicare il codice articolo" (issue 70 item 4).
+  ''' changed is saved and the new row takes its article as any other, with no "indicare il codice articolo".
   ''' </summary>
   <Fact>
   Public Sub Riaperto_RigaNuovaDopoUnaCambiata_Digitata()

@@ -395,7 +395,7 @@ Public Class PagaFormTest
 
   ''' <summary>
   ''' Esci chosen from the toolbar's overflow list (▾) on a changed payment: the list is closed before Esci runs, so it is
-  ''' not drawn under "Salvo la forma di pagamento?" (issue 82 item 3).
+  ''' not drawn under "Salvo la forma di pagamento?".
   ''' </summary>
   <Fact>
   Public Sub Barra_EsciDallaListaDiOverflow_ListaChiusaPrimaDellaDomanda()

@@ -127,7 +127,7 @@ Public Class PapnpaFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 79 item 3: the entry date left empty, each document is registered on its own date (it was refused).</summary>
+  ''' <summary>The entry date left empty, each document is registered on its own date (it was refused).</summary>
   <Fact>
   Public Sub TlbElabora_SenzaData_OgniDocumentoAllaSuaData()
     Dim oCld As CLD__BASE = Dati()

@@ -86,7 +86,7 @@ Public Class PrcageFormTest
     End Using
   End Sub
 
-  ''' <summary>A saved agent with a rule of 5%, Ctrl+Del on the rule in the commission grid: the rule goes, the agent stays (issue 82 item 1).</summary>
+  ''' <summary>A saved agent with a rule of 5%, Ctrl+Del on the rule in the commission grid: the rule goes, the agent stays.</summary>
   <Fact>
   Public Sub GrigliaProvvigioni_CtrlCanc_CancellaLaRegolaNonLAgente()
     Dim oCld As CLD__BASE = Dati()

@@ -102,7 +102,7 @@ Public Class PrcaprFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 82 item 4: Da agente above A agente, Tab: after the refusal's message the box, reset, is drawn as it is, enabled
+  ''' Da agente above A agente, Tab: after the refusal's message the box, reset, is drawn as it is, enabled
   ''' (reset while the message box disabled the window behind, it kept the greyed look until clicked).
   ''' </summary>
   <Fact>

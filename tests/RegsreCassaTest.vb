@@ -765,7 +765,7 @@ Public Class RegsreCassaTest
     End Using
   End Sub
 
-  ''' <summary>A sale with a line, a click into the Cod. Art. cell of the grid's new row (its editor opens), F5 there: the zoom's article comes in as the second line (issue 76 item 3).</summary>
+  ''' <summary>A sale with a line, a click into the Cod. Art. cell of the grid's new row (its editor opens), F5 there: the zoom's article comes in as the second line.</summary>
   <Fact>
   Public Sub CellaArticoloInModifica_F5_ZoomNellaCella()
     Prova(Sub(frm, lstMsg, op, oCld)
@@ -1035,7 +1035,7 @@ Public Class RegsreCassaTest
     Return gr.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) NTSCDec(r.Cells(nCol).Value)).ToArray
   End Function
 
-  ''' <summary>A saved order of three lines (2, 3 and 4 pieces) opened by Apri, a click on the second line, Cancella riga, Yes: that line alone goes, on screen (73,20 to pay) and in MOVCOM after Sospendi, Salva (issue 91 item 3).</summary>
+  ''' <summary>A saved order of three lines (2, 3 and 4 pieces) opened by Apri, a click on the second line, Cancella riga, Yes: that line alone goes, on screen (73,20 to pay) and in MOVCOM after Sospendi, Salva.</summary>
   <Fact>
   Public Sub Apri_CancellaRiga_SoloQuellaRigaAncheDopoSalva()
     Prova(Sub(frm, lstMsg, op, oCld)
@@ -1069,7 +1069,7 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>A new sale of three lines of the article, a click on the second line, Cancella riga, Yes: no error box, the line goes and the total is of the two left (issue 91 item 4).</summary>
+  ''' <summary>A new sale of three lines of the article, a click on the second line, Cancella riga, Yes: no error box, the line goes and the total is of the two left.</summary>
   <Fact>
   Public Sub VenditaNuova_CancellaRiga_NessunErrore()
     Prova(Sub(frm, lstMsg, op, oCld)
@@ -1089,7 +1089,7 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>Two lines typed, a code refused on the new line (the cell left on it, untouched), Cancella riga: no line goes, the total stays 24,40 (issue 95 item 1).</summary>
+  ''' <summary>Two lines typed, a code refused on the new line (the cell left on it, untouched), Cancella riga: no line goes, the total stays 24,40.</summary>
   <Fact>
   Public Sub RigaNuovaIntatta_CancellaRiga_NessunaRigaTolta()
     Prova(Sub(frm, lstMsg, op, oCld)
@@ -1104,7 +1104,7 @@ Public Class RegsreCassaTest
           End Sub)
   End Sub
 
-  ''' <summary>Two lines sold, Dettaglio (the current row on *: the last line), its quantity changed and Esci: no error box, the line stays as it was (1 piece), the total counts it (24,40), and Salva writes both lines, tc_totdoc 24,40 (issue 99 item 1).</summary>
+  ''' <summary>Two lines sold, Dettaglio (the current row on *: the last line), its quantity changed and Esci: no error box, the line stays as it was (1 piece), the total counts it (24,40), and Salva writes both lines, tc_totdoc 24,40.</summary>
   <Fact>
   Public Sub Dettaglio_Esci_LaRigaRestaComeEra()
     Prova(Sub(frm, lstMsg, op, oCld)

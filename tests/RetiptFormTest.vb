@@ -151,7 +151,7 @@ Public Class RetiptFormTest
 
   ''' <summary>
   ''' Esci on the window just opened on an empty table, as the menu opens it and as F9 on a card type's code does (NUOV;,
-  ''' an untouched blank row): no question, the window closes and nothing is written (issue 59 item 2).
+  ''' an untouched blank row): no question, the window closes and nothing is written.
   ''' </summary>
   <Fact>
   Public Sub TlbEsci_AppenaAperta_NessunaDomanda()

@@ -199,7 +199,7 @@ Public Class ScadFormTest
     End Using
   End Sub
 
-  ''' <summary>A saved due date, Ctrl+Del on its row in the grid: Cancella riga's question (Yes), and the due date leaves scaden (issue 82 item 1).</summary>
+  ''' <summary>A saved due date, Ctrl+Del on its row in the grid: Cancella riga's question (Yes), and the due date leaves scaden.</summary>
   <Fact>
   Public Sub CtrlCanc_Scadenza_CancellaRiga()
     Dim oCld As CLD__BASE = Dati()
@@ -410,7 +410,7 @@ Public Class ScadFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 99 item 4: a date past the column's limits typed in a cell, then a click outside the grid: its message once, the cell kept in edit.</summary>
+  ''' <summary>A date past the column's limits typed in a cell, then a click outside the grid: its message once, the cell kept in edit.</summary>
   <Fact>
   Public Sub GrigliaDataFuoriLimiti_ClicFuori_UnMessaggio()
     Dim oCld As CLD__BASE = Dati()

@@ -34,7 +34,7 @@ Public Class SotcTest
     End Try
   End Sub
 
-  ''' <summary>Issue 137: DeleteDataPDC with counterpart code 9107 deletes that code's tabcovp row, not the one whose account is 9107.</summary>
+  ''' <summary>DeleteDataPDC with counterpart code 9107 deletes that code's tabcovp row, not the one whose account is 9107.</summary>
   <Fact>
   Public Sub DeleteDataPDC_CancellaLaContropartitaDelCodice()
     Dim oCld As New CLD__SOTC

@@ -104,7 +104,7 @@ Public Class VebollDaPrecedenteTest
   End Sub
 
   ''' <summary>
-  ''' Issue 116: DDT 1 with an attached object (allole), Ctrl+F2 with "No" to dropping the objects: DDT 2, saved, has its own
+  ''' DDT 1 with an attached object (allole), Ctrl+F2 with "No" to dropping the objects: DDT 2, saved, has its own
   ''' copy of the attachment (a number of the attachments' counter of its own), and DDT 1 keeps its.
   ''' </summary>
   <Fact>

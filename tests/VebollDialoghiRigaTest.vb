@@ -164,7 +164,7 @@ Public Class VebollDialoghiRigaTest
   ''' The Matricole button on the row of 3 pieces of an article with serial numbers of a DDT opened, which has one (VDR000):
   ''' FRMMGMATR takes two serial numbers typed in its grid's new-item row (a click on the line, the keys), Conferma clicked;
   ''' they go back into the document's serial numbers for that row and Salva writes the three to movmatr with the row, each
-  ''' once; Cancella documento deletes them with the document (issue 65 item 1).
+  ''' once; Cancella documento deletes them with the document.
   ''' </summary>
   <Fact>
   Public Sub Matricole_NelDocumentoDellaRiga()
@@ -303,7 +303,7 @@ Public Class VebollDialoghiRigaTest
 
   ''' <summary>
   ''' FRMMGMATR on a DDT's row with serial VDR000: VDR009 typed in the grid's new line by mistake, its note cell clicked and
-  ''' Ctrl+Delete: the serial goes, and Conferma gives back the row's VDR000 alone (issue 70 item 8).
+  ''' Ctrl+Delete: the serial goes, and Conferma gives back the row's VDR000 alone.
   ''' </summary>
   <Fact>
   Public Sub Matricole_DigitataCancellataConCtrlCanc()
@@ -378,7 +378,7 @@ Public Class VebollDialoghiRigaTest
     Return String.Join(" ", DirectCast(f.dttMatr, DataTable).Select().Select(Function(r) CLN__STD.NTSCStr(r!mma_matric)))
   End Function
 
-  ''' <summary>FRMMGMATR, the focus on 81S000, a click on 81S009's row indicator and Ctrl+Del: 81S009 goes (issue 76 item 2).</summary>
+  ''' <summary>FRMMGMATR, the focus on 81S000, a click on 81S009's row indicator and Ctrl+Del: 81S009 goes.</summary>
   <Fact>
   Public Sub Matricole_ClicSullIndicatore_CtrlCancLaSuaRiga()
     Dim host As Form = Nothing
@@ -395,7 +395,7 @@ Public Class VebollDialoghiRigaTest
     End Try
   End Sub
 
-  ''' <summary>FRMMGMATR, 81S001's note being typed in its cell's editor, Ctrl+Del there: 81S001 goes (issue 76 item 3).</summary>
+  ''' <summary>FRMMGMATR, 81S001's note being typed in its cell's editor, Ctrl+Del there: 81S001 goes.</summary>
   <Fact>
   Public Sub Matricole_CtrlCancNellEditorDellaCella()
     Dim host As Form = Nothing

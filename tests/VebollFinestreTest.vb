@@ -271,7 +271,7 @@ Public Class VebollFinestreTest
   End Sub
 
   ''' <summary>
-  ''' Issue 116: Seleziona righe progetto on a new DDT reads its causal's link to a project (tabcaum tb_flimpiant) and goes on
+  ''' Seleziona righe progetto on a new DDT reads its causal's link to a project (tabcaum tb_flimpiant) and goes on
   ''' to the zoom of the project rows (ZOOMRIGHEPROGETTO) with no error box on the way. That zoom has no list of its own yet
   ''' (NTSZOOM takes its name for a table): its own box, that it is not available, is the only one let through.
   ''' </summary>

@@ -473,7 +473,7 @@ Public Class VebollFormTest
   ''' <summary>
   ''' DDT 1 made here (row 1: 1 of VEB570A at 10,50; row 2: 1 of VEB570B at 8), opened: the quantity of row 1, the row
   ''' focused as the grid fills, typed 2 in its cell and Salva clicked: the row is valued again (21,00) and saved so, with
-  ''' the goods total (29,00) (issue 65 item 2).
+  ''' the goods total (29,00).
   ''' </summary>
   <Fact>
   Public Sub Apri_PrimaRigaCambiata_RivalutataESalvata()

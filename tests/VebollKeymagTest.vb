@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Issue 120 (1): a DDT saved in the sales documents window FRMVEBOLL shows in the customer cards FRMMGSCHC (which read
+''' A DDT saved in the sales documents window FRMVEBOLL shows in the customer cards FRMMGSCHC (which read
 ''' the stock rows through keymag) with no rebuild of the keys, and is gone from them once deleted in FRMVEBOLL. Both
 ''' windows are opened behind the purchase check as RunChild does next (ApriDietroLicenza).
 ''' </summary>

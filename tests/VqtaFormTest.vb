@@ -121,7 +121,7 @@ Public Class VqtaFormTest
   End Sub
 
   ''' <summary>
-  ''' Issue 73 item 5: after a run with messages, "Visualizzare il file?" Yes: the file the window opens, BSMGVQTA.log in
+  ''' After a run with messages, "Visualizzare il file?" Yes: the file the window opens, BSMGVQTA.log in
   ''' the program's folder, is the log of this run (the run wrote BSMGVQTA_operator.log).
   ''' </summary>
   <Fact>
@@ -148,7 +148,7 @@ Public Class VqtaFormTest
     End Using
   End Sub
 
-  ''' <summary>Issue 137: the multiplier 1 to 10 rescales the cost accounting movements too (movcona: 2.5 each becomes 25 per 10).</summary>
+  ''' <summary>The multiplier 1 to 10 rescales the cost accounting movements too (movcona: 2.5 each becomes 25 per 10).</summary>
   <Fact>
   Public Sub Elabora_Moltiplicatore_MovimentiContoEconomico()
     Dim oCld As CLD__BASE = Dati()
