@@ -1,4 +1,4 @@
--- Part 013 (CLDCGDIST), and the project-progress tables of CLD__BASE.p013.cs (Caricattproesebappo,
+-- Part 013 (CLDCGDIST), and the project-progress tables of CLD__BASE.TaskCommesse.cs (Caricattproesebappo,
 -- TrovaEsecIdDaPriana, LegTasksCompleteDao, AggProeseb), which parts 013, 141, 186, 197 and 234 call.
 -- proeseb: the executions of the tasks (one per analytic row that draws on a task).
 CREATE TABLE IF NOT EXISTS proeseb (codditt varchar(12), pes_esecid integer, PRIMARY KEY (codditt, pes_esecid));

@@ -340,7 +340,7 @@ ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_numpar integer;
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_numrata integer;
 ALTER TABLE ttscaden2 ADD COLUMN IF NOT EXISTS sc_numreg integer;
 
--- CLD__BASE.DBCacheAggDBCacheDate and TrovaContoDaCodcontr (CLD__BASE.p015.cs), called here.
+-- CLD__BASE.DBCacheAggDBCacheDate and TrovaContoDaCodcontr (CLD__BASE.DbCache.cs), called here.
 CREATE TABLE IF NOT EXISTS dbcache (dbc_tabella varchar(30), PRIMARY KEY (dbc_tabella));
 ALTER TABLE dbcache ADD COLUMN IF NOT EXISTS dbc_data timestamp;
 

@@ -1,5 +1,5 @@
 -- 044 CLE__SEND (sending documents by e-mail and fax): the organisation-chart contacts it reads
--- (CLD__BASE.p044.cs) and the default e-mail of each print type and document type.
+-- (CLD__BASE.Organigramma.cs) and the default e-mail of each print type and document type.
 CREATE TABLE IF NOT EXISTS organig (codditt varchar(12), og_progr integer, PRIMARY KEY (codditt, og_progr));
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_conto integer;
 ALTER TABLE organig ADD COLUMN IF NOT EXISTS og_codlead integer;

@@ -1,7 +1,7 @@
 -- Part 056 (CLEVEPACK, the packing lists, on CLDVEPACK of 184): the columns of the list's header
 -- (testpac) and rows (movpac) that the entity fills and its data class writes, and the units of
--- measure (tabumis) that CLD__BASE.CaricaUmMis (104_SytaVan/src/CLD__BASE.p056.cs) reads, and the
--- lots that CLELBMENU.CreaAnalottiDaLottox (267_SytaVan/src/CLELBMENU.p056.vb) makes.
+-- measure (tabumis) that CLD__BASE.CaricaUmMis (104_SytaVan/src/CLD__BASE.UnitaMisura.cs) reads, and the
+-- lots that CLELBMENU.CreaAnalottiDaLottox (267_SytaVan/src/CLELBMENU.UMPrincipale.vb) makes.
 -- Shared tables merge with the other parts' files.
 
 CREATE TABLE IF NOT EXISTS testpac (codditt varchar(12));

@@ -1,5 +1,5 @@
 -- Part 094 (CLDMGCMMA): the tables and columns that its SQL reads and writes, in their plainest form.
--- Also the columns that CLD__BASE.ScriviPriana2DaTestmag (104, CLD__BASE.p094.cs) reads and writes.
+-- Also the columns that CLD__BASE.ScriviPriana2DaTestmag (104, CLD__BASE.Priana2.cs) reads and writes.
 -- Types from the code; shared tables merge with the other parts' files.
 
 CREATE TABLE IF NOT EXISTS anacent2 (codditt varchar(12));

@@ -1,5 +1,5 @@
 -- 100 CLEDBAVST (production progress posting): the article's second Intrastat unit, which
--- CLELBMENU.ConvQuantUMIntra2 (267_SytaVan/src/CLELBMENU.p100.vb) reads for the load rows.
+-- CLELBMENU.ConvQuantUMIntra2 (267_SytaVan/src/CLELBMENU.UMIntrastat.vb) reads for the load rows.
 ALTER TABLE artico ADD COLUMN IF NOT EXISTS ar_umintra2 varchar(3);
 -- The head of the production load that the posting (SettaTestataT) copies from the production order's (the picking
 -- notes' heads, testprb, keep the columns of testmag).

@@ -1,5 +1,5 @@
 -- Part 223 (CLECGLIQI, the VAT settlement) with its screen 220 (FRMCGLIQI) and the members of
--- 015 CLDCGLIQI written for them (CLDCGLIQI.p223.vb): the columns they read that no other file
+-- 015 CLDCGLIQI written for them (CLDCGLIQI.MovimentiIva.vb): the columns they read that no other file
 -- gives.
 
 ALTER TABLE tabciva ADD COLUMN IF NOT EXISTS tb_nocalcint varchar(1);

@@ -1,7 +1,7 @@
--- Part 238 (CLECGDIST): the exchange rates of CLD__BASE.p238.cs (CercaCambioDiOggi, AggiornaCambio, ConvImpValuta).
+-- Part 238 (CLECGDIST): the exchange rates of CLD__BASE.Cambi.cs (CercaCambioDiOggi, AggiornaCambio, ConvImpValuta).
 CREATE TABLE IF NOT EXISTS cambi (wx_codvalu integer, wx_dtvalid timestamp, PRIMARY KEY (wx_codvalu, wx_dtvalid));
 ALTER TABLE cambi ADD COLUMN IF NOT EXISTS wx_cambio numeric(18,6);
--- The company's banks as the bank-file generators of CLELBMENU (CLELBMENU.p238.vb) read them, named
+-- The company's banks as the bank-file generators of CLELBMENU (CLELBMENU.Distinte.vb) read them, named
 -- as the banks program (075, FRMVEBANC) binds them: SIA code, account number, IBAN, BIC, CUC and
 -- RID creditor identifier.
 ALTER TABLE tabbanc ADD COLUMN IF NOT EXISTS tb_rifriba varchar(12);

@@ -1,5 +1,5 @@
 -- Part 308 (CLDCRLEAD, the data class of the CRM leads of 083) and what CLECRLEAD calls on the
--- common entity (267_SytaVan/src/CLELBMENU.p083.vb): the tables and columns their SQL reads and
+-- common entity (267_SytaVan/src/CLELBMENU.AttivitaContatti.vb): the tables and columns their SQL reads and
 -- writes. Shared tables merge with the other parts' files.
 
 CREATE TABLE IF NOT EXISTS leads (codditt varchar(12), le_codlead integer, PRIMARY KEY (codditt, le_codlead));

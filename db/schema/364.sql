@@ -1,5 +1,5 @@
 -- Part 364 (CLDDWQVDA, the data class of 139 CLEDWQVDA, the data-warehouse analyses) and the
--- data-warehouse members of CLELBMENU (267, CLELBMENU.p139.vb): the scenarios (tabscen), their
+-- data-warehouse members of CLELBMENU (267, CLELBMENU.AnalisiDw.vb): the scenarios (tabscen), their
 -- dimensions and facts (tabdime), the saved analyses (tabdwim) with their selected dimensions
 -- (dwselect), filters (dwfilt), calculated fields (dwcamcal), detail visibility (dwselvis),
 -- dashboards (dwcrus), layouts (dwlayoute) and exclusions (dwescl), and the history copies of each

@@ -7,7 +7,7 @@ Imports System.Drawing
 
 ''' <summary>
 ''' What no piece of FRMORGSOR_F holds though its pieces call it or its controls' names call for:
-''' the copy of FRMORGSOR_T's own (FRMORGSOR_T.p074.vb and its pieces) for this version of the
+''' the copy of FRMORGSOR_T's own (FRMORGSOR_T.Stato.vb and its pieces) for this version of the
 ''' window, without the lines on controls this version lacks (and its page of post-it notes);
 ''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click. The state, restore, save
 ''' and head handlers run the logic FRMORGSOR.Versioni.vb holds for the three versions, with this window's controls.

@@ -26,7 +26,7 @@ Imports SytaVan.CLE__PREZZOUNMIS
 
 ' The members the pieces of FRMVEBOLL_F call and none of them holds. This window is the version of
 ' FRMVEBOLL_T: its state, currency fields and order selection are as the FRMVEBOLL_T pieces have them
-' (SetStato in FRMVEBOLL_T_cancel.vb, SettaCampiValuta in FRMVEBOLL_T.37.vb, SelezionaOrdini in FRMVEBOLL_T.37.vb, RigaConArticoloOk in FRMVEBOLL_T.37.vb); the rest as FRMVEBOLL has them, fitted to this window as in FRMVEBOLL_T.p141.vb
+' (SetStato in FRMVEBOLL_T_cancel.vb, SettaCampiValuta in FRMVEBOLL_T.37.vb, SelezionaOrdini in FRMVEBOLL_T.37.vb, RigaConArticoloOk in FRMVEBOLL_T.37.vb); the rest as FRMVEBOLL has them, fitted to this window as in FRMVEBOLL_T.SalvaRipristina.vb
 ' (lines on the controls the FRMVEBOLL_F window does not have, and NumeroPost of its ceColl, left out):
 ' Salva, RipristinaDocumento, SetUnboundFiled, InizProtocollo, SetBlocchiRetail, CheckRiapriDocSuSalva,
 ' Ripristina, RiapriDoc, RiapriFattDopoDDTSalvato (all but InizProtocollo run their logic in FRMVEBOLL.Versioni.vb,
