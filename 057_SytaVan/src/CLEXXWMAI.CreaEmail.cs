@@ -65,11 +65,9 @@ namespace SytaVan
 				// The Message-ID is made from the time of day, the day of year and a few lengths,
 				// wrapped in angle brackets. strMessageID below is a separate value that is only
 				// passed on to storage.
-				string[] argVals = new string[]{"<", DateAndTime.Now.Minute.ToString(), strAllegatiDir.Length.ToString(), DateAndTime.Now.DayOfYear.ToString(), strTesto.Length.ToString(), DateAndTime.Now.Hour.ToString(), sbHeader.Length.ToString(), DateAndTime.Now.Millisecond.ToString(), oApp.User.Nome.Length.ToString(), DateAndTime.Now.Second.ToString(), strTesto.Length.ToString(), "@mailhost.example>"};
 				// creo messageid
-				string MessaggioID = String.Concat(argVals);
-				string[] argVals1 = new string[]{"BNET", strTesto.Length.ToString(), strAllegatiDir.Length.ToString(), DateAndTime.Now.DayOfYear.ToString(), strTesto.Length.ToString(), strAllegatiDir.Length.ToString(), sbHeader.Length.ToString(), DateAndTime.Now.Minute.ToString(), DateAndTime.Now.Millisecond.ToString(), oApp.User.Nome.Length.ToString(), DateAndTime.Now.Hour.ToString(), DateAndTime.Now.Second.ToString()};
-				strMessageID = String.Concat(argVals1);
+				string MessaggioID = String.Concat(new string[]{"<", DateAndTime.Now.Minute.ToString(), strAllegatiDir.Length.ToString(), DateAndTime.Now.DayOfYear.ToString(), strTesto.Length.ToString(), DateAndTime.Now.Hour.ToString(), sbHeader.Length.ToString(), DateAndTime.Now.Millisecond.ToString(), oApp.User.Nome.Length.ToString(), DateAndTime.Now.Second.ToString(), strTesto.Length.ToString(), "@mailhost.example>"});
+				strMessageID = String.Concat(new string[]{"BNET", strTesto.Length.ToString(), strAllegatiDir.Length.ToString(), DateAndTime.Now.DayOfYear.ToString(), strTesto.Length.ToString(), strAllegatiDir.Length.ToString(), sbHeader.Length.ToString(), DateAndTime.Now.Minute.ToString(), DateAndTime.Now.Millisecond.ToString(), oApp.User.Nome.Length.ToString(), DateAndTime.Now.Hour.ToString(), DateAndTime.Now.Second.ToString()});
 				
 				//carico l\'organizzazione aziendale dell\'utente corrente
 				oCldWmai.CaricaOrganizzazioneUtenteCorrente(strDittaCorrente, oApp.User.Nome, ref dtbOrganiz);

@@ -57,8 +57,7 @@ namespace SytaVan
 				Exception ex = exc;
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
-					Exception argexc = ex;
-					throw new NTSException(CLN__STD.GestError(argexc, ref oThis, "", oApp.InfoError, "", false));
+					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				}
 				NTSEventArgs oArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				ThrowRemoteEvent(ref oArgs);
@@ -109,8 +108,7 @@ namespace SytaVan
 				Exception ex = exc;
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
-					Exception argexc = ex;
-					throw new NTSException(CLN__STD.GestError(argexc, ref oThis, "", oApp.InfoError, "", false));
+					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				}
 				NTSEventArgs oArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				ThrowRemoteEvent(ref oArgs);
@@ -218,7 +216,6 @@ namespace SytaVan
 				}
 				catch (Exception exc) {
 					ProjectData.SetProjectError(exc);
-					Exception ex = exc;
 					ProjectData.ClearProjectError();
 				}
 				result = true;
@@ -228,8 +225,7 @@ namespace SytaVan
 				Exception ex = exc;
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
-					Exception argexc = ex;
-					throw new NTSException(CLN__STD.GestError(argexc, ref oThis, "", oApp.InfoError, "", false));
+					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				}
 				NTSEventArgs oArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				ThrowRemoteEvent(ref oArgs);
@@ -287,7 +283,6 @@ namespace SytaVan
 				}
 				catch (Exception exc) {
 					ProjectData.SetProjectError(exc);
-					Exception ex = exc;
 					strContentType = "application/octet-stream";
 					ProjectData.ClearProjectError();
 				}
@@ -307,8 +302,7 @@ namespace SytaVan
 				Exception ex = exc;
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
-					Exception argexc = ex;
-					throw new NTSException(CLN__STD.GestError(argexc, ref oThis, "", oApp.InfoError, "", false));
+					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				}
 				NTSEventArgs oArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 				ThrowRemoteEvent(ref oArgs);
@@ -497,8 +491,7 @@ namespace SytaVan
 				} else {
 					object oThis = this;
 					if (CLN__STD.GestErrorCallThrow()) {
-						Exception argexc = ex;
-						throw new NTSException(CLN__STD.GestError(argexc, ref oThis, "", oApp.InfoError, "", false));
+						throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 					} else {
 						NTSEventArgs oArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
 						ThrowRemoteEvent(ref oArgs);

@@ -962,20 +962,20 @@ Partial Public Class FRMORGSOR_F
         Try
             ' With no promotion table, no promotion rows or no rows in dttEC there is nothing to
             ' recalculate, so the save goes ahead without asking.
-            If CType(oCleGsor, CLEMGDOCU).dttPromozioni Is Nothing OrElse CType(oCleGsor, CLEMGDOCU).dttPromozioni.Rows.Count = 0 OrElse CType(oCleGsor, CLEMGDOCU).dttEC.Rows.Count = 0 Then
+            If oCleGsor.dttPromozioni Is Nothing OrElse oCleGsor.dttPromozioni.Rows.Count = 0 OrElse oCleGsor.dttEC.Rows.Count = 0 Then
                 Return True
             End If
             ' When this flag is set, promotions are applied straight away without asking the user.
-            If CType(oCleGsor, CLEMGDOCU).bSalvaNuovoDocApplicaPromo Then
-                CType(oCleGsor, CLEMGDOCU).ApplicaPromozioni()
+            If oCleGsor.bSalvaNuovoDocApplicaPromo Then
+                oCleGsor.ApplicaPromozioni()
             Else
 
                 ' All rows still have backcolor_row = -1, which means no promotion has been
                 ' applied yet.
-                If CType(oCleGsor, CLEMGDOCU).dttPromozioni.Select("backcolor_row = -1").Length = CType(oCleGsor, CLEMGDOCU).dttPromozioni.Rows.Count Then
+                If oCleGsor.dttPromozioni.Select("backcolor_row = -1").Length = oCleGsor.dttPromozioni.Rows.Count Then
                     sMsg = oApp.Tr(Me, 130602744612769343, "Non sono state applicate le promozioni associate ai contratti presenti." & vbCrLf & _
                        "Procedere ora l'applicazione delle promozioni?")
-                ElseIf CType(oCleGsor, CLEMGDOCU).dttPromozioni.Select("backcolor_row = " & Color.MistyRose.ToArgb).Length > 0 Then
+                ElseIf oCleGsor.dttPromozioni.Select("backcolor_row = " & Color.MistyRose.ToArgb).Length > 0 Then
                     sMsg = oApp.Tr(Me, 130602744700534334, "Sono state apportate delle modifiche al documento dopo aver calcolato le promozioni." & vbCrLf & _
                        "Procedere con il ricalcolo delle promozioni?" & vbCrLf & _
                        "NOTA: Eventuali rettifiche alle righe generate da una promozione saranno perse.")
@@ -988,7 +988,7 @@ Partial Public Class FRMORGSOR_F
                     Case MsgBoxResult.Cancel
                         Return False
                     Case MsgBoxResult.Yes
-                        CType(oCleGsor, CLEMGDOCU).ApplicaPromozioni()
+                        oCleGsor.ApplicaPromozioni()
                 End Select
             End If
             Return True

@@ -16,7 +16,7 @@ Partial Public Class CLE__MENU
         If LettereCf(strCognome) = "" OrElse LettereCf(strNome) = "" OrElse Not IsDate(strDatnasc) _
            OrElse (strSesso <> "M" AndAlso strSesso <> "F") OrElse strComune.Length <> 4 Then
             Throw New NTSException(App.Tr(Me, 130100000000000110, "Per calcolare il codice fiscale indicare cognome, nome, sesso, data di nascita e codice del comune di nascita" & _
-                                          IIf(CLN__STD.NTSCStr(strDescomn & strPronasc & strStanasc).Trim <> "", " (|" & (strDescomn & " " & strPronasc & " " & strStanasc).Trim & "|)", "").ToString & "."))
+                                          IIf((strDescomn & strPronasc & strStanasc).Trim <> "", " (|" & (strDescomn & " " & strPronasc & " " & strStanasc).Trim & "|)", "").ToString & "."))
         End If
 
         Dim strCf As String = TreLettereCf(strCognome, False) & TreLettereCf(strNome, True)

@@ -36,7 +36,7 @@ Partial Public Class CLE__BASE
     ' the row at nRow of the table's view (the window's list, its filter and sort), else of one with strFilter and that sort;
     ' a new row the grid dropped before it was added leaves none there to restore
     Dim dv As DataView = dsShared.Tables(strNomeTabella).DefaultView
-    If NTSCStr(dv.RowFilter) <> NTSCStr(strFilter) Then dv = New DataView(dsShared.Tables(strNomeTabella), strFilter, dv.Sort, DataViewRowState.CurrentRows)
+    If dv.RowFilter <> strFilter Then dv = New DataView(dsShared.Tables(strNomeTabella), strFilter, dv.Sort, DataViewRowState.CurrentRows)
     If nRow >= 0 AndAlso nRow < dv.Count Then dv(nRow).Row.RejectChanges()
     bHasChanges = False
     Return True
