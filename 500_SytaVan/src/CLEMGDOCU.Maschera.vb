@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Members of the document entity that the sales document forms (141 FRMVEBOLL and its dialogs)
-''' set and call, written from their callers (part 570's helper). Settings and flags the form
+''' set and call, written from their callers. Settings and flags the form
 ''' hands over; the lookups run on the data class; the side jobs whose tables and exchange
 ''' formats no part holds (terminal files, CRM access, product configurator) say that they are
 ''' not available here (NonDisponibile) and give False/Nothing; the MES is read through its stand-in.

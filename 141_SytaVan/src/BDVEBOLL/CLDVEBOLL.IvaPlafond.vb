@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.Data.Common
 
 ''' <summary>
-''' Members of CLDVEBOLL that 141 CLEVEBOLL calls (written by helper 500): VAT of amounts, the
+''' Members of CLDVEBOLL that 141 CLEVEBOLL calls: VAT of amounts, the
 ''' activity-log text of a row, the declarations of intent (plafond) of a document, a foreign
 ''' destination, the VAT-inclusive rows of the company, and the members of modules the company's key
 ''' does not hold (ICY link, OSS/IOSS), which answer as the module being off. The project tasks and the
