@@ -3,7 +3,7 @@ Imports Xunit
 
 ''' <summary>A legacy program as the legacy menu (stubs/bsmenun) finds it: by its ProgId "server.class".</summary>
 <Runtime.InteropServices.ProgId("BSTEST41.CLSPROVA")>
-Public Class ProgrammaLegacy041
+Public Class ProgrammaLegacyDiProva
 End Class
 
 ''' <summary>041: CLE__GESC, the bridge to the legacy menu (CreateObject("bsmenun.clsmenun"), stubs/bsmenun).</summary>
