@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' 068 (FRM__SPAR): what the window asks of the entity beyond the first commit's files: the setups
+''' 068 (FRM__SPAR): what the window asks of the entity: the setups
 ''' the operator may use, the run of an action query, the value picked for a parameter, and the
 ''' checks of the filter and order values against the types of the setup's fields
 ''' (pz_tipoN / pz_tiposN: 3 to 7 numbers, 8 dates, 10 and 11 text).

@@ -1,5 +1,4 @@
-' The layout of the authorisation batches window (the designer file of FRMCGAUTO was not in the
-' first commit): the toolbar, the batch's data on top (bank, operator, date, currency), the grid of
+' The layout of the authorisation batches window: the toolbar, the batch's data on top (bank, operator, date, currency), the grid of
 ' its due dates, the totals and buttons below.
 Partial Public Class FRMCGAUTO
     Inherits SytaVan.FRM__CHIL

@@ -1,4 +1,4 @@
-' The layout of the service call entry (no file of the first commit held it): the toolbar with the
+' The layout of the service call entry: the toolbar with the
 ' items FRMCSICHI.vb declares and tlbImpostaStampante, which its print handler names and no file
 ' declared; the call's fields (nnchiam) one under the other, each with its caption and the
 ' description beside its code; the bottom panel with the fields of a call already made.

@@ -1,6 +1,6 @@
 Imports SytaVan.CLN__STD
 
-' The members of the due-dates window that its handlers call and the first commit did not hold
+' The members of the due-dates window that its handlers call
 ' (state of the toolbar, save, company data, colours, total of the ticked rows), and the handlers
 ' of the toolbar items that no code joined (Strumenti menu, e-mail, exit).
 Partial Public Class FRMCGSCAD

@@ -1,4 +1,4 @@
-' The layout of the due-dates window (the designer file of FRMCGSCAD was not in the first commit): the
+' The layout of the due-dates window: the
 ' toolbar with its items, the grid of the due dates with its columns, the panel of the selected total.
 Partial Public Class FRMCGSCAD
     Inherits FRM__CHIL

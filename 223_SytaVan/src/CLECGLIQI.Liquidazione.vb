@@ -2,7 +2,7 @@ Imports SytaVan.CLN__STD
 
 ''' <summary>
 ''' The settlement of one company as FRMCGLIQI (220) runs it: CalcolaLiquidazione and, after a run
-''' that ended well, CalcolaLiqIvaAggdef. No file of the first commit held them; they join the
+''' that ended well, CalcolaLiqIvaAggdef. They join the
 ''' steps the class has: per VAT activity EseguiElaborazioni (and Ventilazione), saved with
 ''' AggTablipe; then the activities summed (EseguiElabMultatt), the previous credit
 ''' (TrovaCredivaPrec), the balance (TrattaSaldoIva) and the company row (AggTablipe, activity 0),

@@ -143,7 +143,7 @@ Public Module NTSZOOM
   ''' The zooms whose name is no table (zoom, table, its key with the code last ("" for the table's own), the columns
   ''' shown beside it, the condition on its rows, with {member} for the value of the caller's oParam member, and the
   ''' member of oParam that holds the caller's own condition on the table): the customers' and suppliers' accounts
-  ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the first commit reads
+  ''' (ZOOMANAGRAC, ZOOMANAGRAF: anagra but the subaccounts; ZOOMANAGRAS: the subaccounts), as the autocomplete reads
   ''' ANAGRAC, ANAGRAF and ANAGRAS (CLD__MENU.GetDataAutocompletamento); the CAB codes (abicab; ZOOMABICAB: of the ABI in strDescr); the series of a
   ''' document type (strDescr) in a year (lContoCF: tabnuma's tb_numcodl); the locations (anaubic) of the warehouse
   ''' nMagaz; the contracts (nncontras) the caller's strAlfpar selects; the tasks of the job lCommessa; the configurator's

@@ -4,7 +4,7 @@ Imports System.Data
 ''' <summary>
 ''' The bank's rates by validity date (table TASSI), the dialog that FRMVEBANC (075) opens from its
 ''' "Tassi" button (NTSNewFormModal("FRMTETASS"), Init, InitEntity with its CLEVEBANC, ShowDialog).
-''' No file of the first commit defines it: written here on the entity's Tass* members (TassApri,
+''' It works on the entity's Tass* members (TassApri,
 ''' TassNuovo, TassSalva, TassRipristina, TassRecordIsChanged). The grid shows the table's columns
 ''' as the database holds them; the bank code is fixed (the entity sets it on new rows).
 ''' </summary>
