@@ -88,7 +88,7 @@ Public Class VebollGiacenzaImpegniTest
         Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
         Dim dtr As DataRow = oCle.dttEC.Rows(0)
         dtr!ec_magaz = 9688
-        Using New NuoveFinestreTest.SuFinestra("FRMRMGIUB", Sub(f)
+        Using New DialoghiDaiChiamantiTest.SuFinestra("FRMRMGIUB", Sub(f)
                                                                For Each r As DataRow In f.dttGiub.Rows
                                                                  lstUbic.Add(NTSCStr(r!xx_ubicaz) & " " & NTSCStr(r!xx_codart) & " " & NTSCDec(r!xx_esist))
                                                                Next
@@ -122,7 +122,7 @@ Public Class VebollGiacenzaImpegniTest
         Assert.True(oCle.AggiungiRigaCorpo(False, "", 0, 0, 0, 0))
         oCle.dttEC.Rows(0)!ec_magaz = 9688
         Assert.False(CBool(frm.tlbGiub.Visible))
-        Using fin As New NuoveFinestreTest.SuFinestra("FRMRMGIUB", Sub(f) f.Close())
+        Using fin As New DialoghiDaiChiamantiTest.SuFinestra("FRMRMGIUB", Sub(f) f.Close())
           PremiTasto(frm, Keys.Alt Or Keys.F5)
           For i As Integer = 1 To 5
             Threading.Thread.Sleep(100)
@@ -158,7 +158,7 @@ Public Class VebollGiacenzaImpegniTest
       Try
         frm = NuovoDdt(host, "HL")
         Dim nListate As Integer = 0
-        Using New NuoveFinestreTest.SuFinestra("FRMORHLIP", Sub(f)
+        Using New DialoghiDaiChiamantiTest.SuFinestra("FRMORHLIP", Sub(f)
                                                                nListate = f.dttImp.Rows.Count
                                                                For Each r As DataRow In f.dttImp.Rows
                                                                  r!xx_seleziona = "S"
@@ -201,7 +201,7 @@ Public Class VebollGiacenzaImpegniTest
         dtr!ec_magaz = 9688
         frm.tsBoll.SelectedTabPageIndex = 1
         Application.DoEvents()
-        Using New NuoveFinestreTest.SuFinestra("FRMORHLIP", Sub(f)
+        Using New DialoghiDaiChiamantiTest.SuFinestra("FRMORHLIP", Sub(f)
                                                                For Each r As DataRow In f.dttImp.Rows
                                                                  r!xx_seleziona = "S"
                                                                Next

@@ -5,7 +5,7 @@ Imports Xunit
 ''' button (FRMVEBOLL / FRMORGSOR opened behind the purchase check, as RunChild does next): a timer finds the dialog,
 ''' makes a choice and confirms it while the button's click runs; then the caller's document is read.
 ''' </summary>
-Public Class MgdocuDialog2Test
+Public Class MgdocuDialoghiRigheTest
   Private Const Serie As String = "M6"
   Private Const Anno As Integer = 2026
   Private Const Cliente As Integer = 91760001

@@ -8,7 +8,7 @@ Imports Xunit
 ''' of a row over its task's budget, FRM__STW3 (BN__STWO) by FRMORGSOR's Word print. The screens' modules are not in
 ''' the licence: they are opened behind the purchase check, as their own tests do.
 ''' </summary>
-Public Class NuoveFinestreTest
+Public Class DialoghiDaiChiamantiTest
   Private Const Anno As Integer = 2026
   Private Const Cliente As Integer = 96820001
   Private Const Comm As Integer = 968501

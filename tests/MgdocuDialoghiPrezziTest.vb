@@ -6,7 +6,7 @@ Imports Xunit
 ''' 141 FRMVEBOLL opened behind the purchase check: a timer finds the dialog, makes a choice and confirms it while the
 ''' button's click runs; the caller's job goes on with the answer.
 ''' </summary>
-Public Class MgdocuDialog3Test
+Public Class MgdocuDialoghiPrezziTest
   Private Const Serie As String = "D3"
   Private Const Anno As Integer = 2026
   Private Const Cliente As Integer = 91763001

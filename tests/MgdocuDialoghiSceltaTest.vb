@@ -4,7 +4,7 @@ Imports Xunit
 ''' 176 BNMGDOCU's dialogs opened by their callers' buttons (each caller behind the purchase check, as its own tests open
 ''' it): a timer finds the dialog among the open windows, makes a choice and confirms it; the caller's job goes on.
 ''' </summary>
-Public Class MgdocuDialog1Test
+Public Class MgdocuDialoghiSceltaTest
   Private oCld As CLD__BASE
 
   Private Sub Sql(ByVal strSQL As String, ByVal ParamArray par() As Object)
