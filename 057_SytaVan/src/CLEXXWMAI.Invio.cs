@@ -52,9 +52,8 @@ namespace SytaVan
 
 				result = true;
 			}
-			catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
 					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
@@ -103,9 +102,8 @@ namespace SytaVan
 				}
 				result = true;
 			}
-			catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
 					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
@@ -220,9 +218,8 @@ namespace SytaVan
 				}
 				result = true;
 			}
-			catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
 					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
@@ -253,9 +250,9 @@ namespace SytaVan
 					// When the file is missing the client is asked whether to go on; a YES returns
 					// true with an empty name, which callers use to skip the attachment, and any
 					// other answer stops the send.
-					var _with1 = new NTSEventArgs("MSG_YESNO", oApp.Tr(ref oThis, 129563319943437500L, "L'allegato |" + strPercorso + "| non è stato trovato e non potrà essere spedito." + "\r\n" + "Si vuole procedere ugualmente con l'invio dell'e-mail?"));
-					ThrowRemoteEvent(ref _with1);
-					if ((String.Equals(_with1.RetValue, "YES"))) {
+					var oArgs = new NTSEventArgs("MSG_YESNO", oApp.Tr(ref oThis, 129563319943437500L, "L'allegato |" + strPercorso + "| non è stato trovato e non potrà essere spedito." + "\r\n" + "Si vuole procedere ugualmente con l'invio dell'e-mail?"));
+					ThrowRemoteEvent(ref oArgs);
+					if ((String.Equals(oArgs.RetValue, "YES"))) {
 						strNome = "";
 						return true;
 					} else {
@@ -297,9 +294,8 @@ namespace SytaVan
 				stReader.Close();
 				result = true;
 			}
-			catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				if (CLN__STD.GestErrorCallThrow()) {
 					throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
@@ -475,9 +471,8 @@ namespace SytaVan
 
 				// 2 marks a send that ran through every step; 1 marks a failure after login.
 				lFineThread = 2;
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				// While the thread runs, errors are collected rather than sent to the client,
 				// because the client channel may already be closed.
 				if (bInThread) {

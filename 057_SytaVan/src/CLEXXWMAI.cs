@@ -20,13 +20,12 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
                 // Depending on GestErrorCallThrow, the error is either rethrown or reported
                 // through a remote event. In the second case the method returns its default value
                 // (false here).
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -44,10 +43,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -65,10 +63,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -86,10 +83,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -157,10 +153,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -197,10 +192,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -265,7 +259,6 @@ namespace SytaVan
                                 catch (Exception ex)
                                 {
                                     ProjectData.SetProjectError(ex);
-                                    Exception ex2 = ex;
                                     // Errore: non riesce a ricodificare il testo per la codifica indicata
                                     ProjectData.ClearProjectError();
                                 }
@@ -322,10 +315,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -355,10 +347,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -400,10 +391,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -438,10 +428,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
@@ -492,10 +481,9 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 object oThis = this;
-                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
-                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex2, ref oThis, "", oApp.InfoError, "", false));
+                if (CLN__STD.GestErrorCallThrow()) throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
+                var evArgs = new NTSEventArgs("", CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }

@@ -43,10 +43,9 @@ namespace SytaVan
                         e.Row["xx_organig"] = "0";
                 }
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
 
                 if (CLN__STD.GestErrorCallThrow())
@@ -240,9 +239,9 @@ namespace SytaVan
 
                 return true;
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
+                ProjectData.SetProjectError(ex);
                 if (swOutImap != null)
                 {
                     try
@@ -254,7 +253,6 @@ namespace SytaVan
                     }
                     swOutImap = null;
                 }
-                Exception ex = exc;
 
                 if (CLN__STD.GestErrorCallThrow())
                     throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
@@ -301,7 +299,6 @@ namespace SytaVan
                     catch (Exception ex)
                     {
                         ProjectData.SetProjectError(ex);
-                        Exception mod1 = ex;
                         try
                         {
                             // In caso di errore riprovo la connessione con la validazione del certificato personalizzata
@@ -312,10 +309,9 @@ namespace SytaVan
                             svr = new System.Net.Security.SslStream((System.IO.Stream)oTcpClient.GetStream(), false, CertificateValidationCallback);
                             svr.AuthenticateAsClient(strServer);
                         }
-                        catch (Exception ex2)
+                        catch (Exception ex1)
                         {
-                            ProjectData.SetProjectError(ex2);
-                            Exception ex1 = ex2;
+                            ProjectData.SetProjectError(ex1);
                             svr.Close();
                             throw ex1;
                         }
@@ -364,9 +360,8 @@ namespace SytaVan
                     catch (Exception ex)
                     {
                         ProjectData.SetProjectError(ex);
-                        Exception ex1a = ex;
                         ServerTls.Close();
-                        throw ex1a;
+                        throw ex;
                     }
                     // ...FINE
 
@@ -409,10 +404,9 @@ namespace SytaVan
                 ThrowRemoteEvent(ref evArgs);
                 ProjectData.ClearProjectError();
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
 
                 if (CLN__STD.GestErrorCallThrow())
                     throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
@@ -450,10 +444,9 @@ namespace SytaVan
                 swOutImap = null;
                 return true;
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
 
                 if (CLN__STD.GestErrorCallThrow())
@@ -476,10 +469,9 @@ namespace SytaVan
                 functionReturnValue = Imap_Response();
                 return functionReturnValue;
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
 
                 if (CLN__STD.GestErrorCallThrow())
@@ -508,10 +500,9 @@ namespace SytaVan
                 while (!(strRiga.StartsWith(strImapPref + " OK") || strRiga.StartsWith(strImapPref + " NO ") || strRiga.StartsWith(strImapPref + " BAD ")));
                 strRisp = sb.ToString();
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
 
                 if (CLN__STD.GestErrorCallThrow())
@@ -537,10 +528,9 @@ namespace SytaVan
                 if (v.Length > 1)
                     strDitta = v[1];
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
 
                 if (CLN__STD.GestErrorCallThrow())
