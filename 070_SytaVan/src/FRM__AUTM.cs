@@ -497,10 +497,9 @@ namespace SytaVan
 		#region "InitControls"
 		public virtual void InitControls()
 		{
-			Control ctrlThis = this;
 			// Initialisation is suspended while the controls are reconfigured and resumed at the
 			// end, even if an error was logged in between.
-			InitControlsBeginEndInit(ctrlThis, false);
+			InitControlsBeginEndInit(this, false);
 
 			try
 			{
@@ -537,9 +536,7 @@ namespace SytaVan
 				// off.
 				this.grvAutm.NTSAllowInsert = false;
 
-				objThis = this;
-				object objParams = null;
-				NTSScriptExec("InitControls", objThis, objParams);
+				NTSScriptExec("InitControls", this, null);
 
 			}
 			catch (Exception Err)
@@ -548,8 +545,7 @@ namespace SytaVan
 				CLN__STD.GestError(Err, ref objThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 			}
 
-			ctrlThis = this;
-			InitControlsBeginEndInit(ctrlThis, true);
+			InitControlsBeginEndInit(this, true);
 
 		}
 

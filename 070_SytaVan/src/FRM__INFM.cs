@@ -303,13 +303,10 @@ namespace SytaVan
 
 		public void  InitControls()
 		{
-			Control ctlThis = this;
-			this.InitControlsBeginEndInit(ctlThis, false);
+			this.InitControlsBeginEndInit(this, false);
 			try
 			{
-				object oSender = this;
-				object oArgs = null;
-				this.NTSScriptExec("InitControls", oSender, oArgs);
+				this.NTSScriptExec("InitControls", this, null);
 			}
 			catch (System.Exception excep)
 			{
@@ -321,8 +318,7 @@ namespace SytaVan
 			}
 			// The end-init call runs even when the script fails, because the catch swallows the
 			// exception. Begin and end calls therefore stay paired.
-			ctlThis = this;
-			this.InitControlsBeginEndInit(ctlThis, true);
+			this.InitControlsBeginEndInit(this, true);
 		}
 		
 		public virtual void  InitEntity(ref CLE__VAAN cleVaan)
