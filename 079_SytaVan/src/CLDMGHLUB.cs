@@ -50,10 +50,9 @@ namespace SytaVan
 				
 				ArrayList args = new ArrayList(new object[] {strDitta, strCodart, nFase, nMagaz, strDatreg, dsHlub, bAnaubic});
 				object ret = null;
-				object tempRefThis = this;
 				// When a custom function handles the call, its result and the DataSet it puts in
 				// args[5] are returned, and the standard calculation is skipped.
-				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, tempRefThis, System.Reflection.MethodBase.GetCurrentMethod(), ref args, ref ret))
+				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, this, System.Reflection.MethodBase.GetCurrentMethod(), ref args, ref ret))
 				{
 					dsHlub = (DataSet) args[5];
 					return Conversions.ToBoolean(ret);
@@ -167,9 +166,8 @@ namespace SytaVan
                                     WHERE TTSTLOCS.codditt = " + CLN__STD.CStrSQL(strDitta) + @"
                                       AND TTSTLOCS.instid = " + ntInstId;
                                       
-				DataSet dsTmp = null;
 				// The DataSet table is named "UBICAZ", and callers read the rows from it.
-				dsHlub = OpenRecordset(sqlString, CLE__APP.DBTIPO.DBAZI, "UBICAZ", dsTmp);
+				dsHlub = OpenRecordset(sqlString, CLE__APP.DBTIPO.DBAZI, "UBICAZ", null);
 				//*************INIZIO RETURN **********************
 				return true;
 				//*************FINE RETURN **********************
