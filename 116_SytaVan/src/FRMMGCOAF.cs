@@ -433,10 +433,8 @@ namespace SytaVan
 		{
 			string sTmp;
 			object oThis = this;
-			object oNull = null;
 
-			Control oCtl = this;
-			InitControlsBeginEndInit(oCtl, false);
+			InitControlsBeginEndInit(this, false);
 
 			try
 			{
@@ -446,20 +444,18 @@ namespace SytaVan
 				edAl_fase.ArtiPerFase = edAl_codart;
 
 				//HOOK - INIZIO - NON MODIFICARE RIGHE SEGUENTI
-				NTSScriptExec("InitControls", oThis, oNull);
+				NTSScriptExec("InitControls", oThis, null);
 				//HOOK - FINE
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 
 				sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 
-			oCtl = this;
-			InitControlsBeginEndInit(oCtl, true);
+			InitControlsBeginEndInit(this, true);
 		}
 
 		public virtual void FRMMGCOAF_Load(System.Object sender, System.EventArgs e)
@@ -475,10 +471,9 @@ namespace SytaVan
 				GctlSetRoules();
 				edAl_codart.Focus();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -499,10 +494,9 @@ namespace SytaVan
 					e.Handled = true;
 				}
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -517,10 +511,9 @@ namespace SytaVan
 				// zoom.
 				e.ZoomHandled = true;
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -559,10 +552,9 @@ namespace SytaVan
 					return;
 				}
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 
 				Cursor = Cursors.Default;
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
@@ -598,10 +590,9 @@ namespace SytaVan
 					return;
 				}
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 
 				Cursor = Cursors.Default;
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
@@ -628,8 +619,7 @@ namespace SytaVan
 				CLE__CLDP oParam = null;
 				CLE__EVNT oShared = null;
 				frmSec.Init(ref oMenu, ref oParam, DittaCorrente, ref oShared);
-				IWin32Window oOwner = this;
-				frmSec.ShowDialog(oOwner);
+				frmSec.ShowDialog(this);
 
 				// A cancelled selection leaves the article field unchanged.
 				if (frmSec.bAnnullato == true) return;
@@ -642,10 +632,9 @@ namespace SytaVan
 				oCleGsal.DecodificaCodarfo(DittaCorrente, sCodice, ref sCodart);
 				edAl_codart.Text = sCodart;
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -759,10 +748,9 @@ namespace SytaVan
 				//Rimetto il fuoco sul controllo di partenza
 				oCtl.Focus();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				string sTmp = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}

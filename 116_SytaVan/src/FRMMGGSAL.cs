@@ -868,10 +868,9 @@ namespace SytaVan
 		
 		public virtual void InitControls()
 		{
-			System.Windows.Forms.Control ctlForm = this;
 			// Control setup is wrapped in begin and end calls. The end call sits outside the try
 			// so it always runs, even when setup fails.
-			this.InitControlsBeginEndInit(ctlForm, false);
+			this.InitControlsBeginEndInit(this, false);
 			try
 			{
 				// Toolbar images are optional. A missing file is ignored so the rest of the setup
@@ -916,10 +915,9 @@ namespace SytaVan
 				// column set up here.
 				al_tipval.NTSSetRichiesto();
 
-				object oNull = null;
 				// The script hook runs after the standard setup, so a script can adjust the
 				// columns configured above.
-				NTSScriptExec("InitControls", oMe, oNull);
+				NTSScriptExec("InitControls", oMe, null);
 			}
 			catch (Exception ex)
 			{
@@ -929,8 +927,7 @@ namespace SytaVan
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
 			
-			ctlForm = this;
-			this.InitControlsBeginEndInit(ctlForm, true);
+			this.InitControlsBeginEndInit(this, true);
 			
 		}
 		
@@ -1364,10 +1361,9 @@ namespace SytaVan
 				SetStato0();
 				GctlSetRoules();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1408,10 +1404,9 @@ namespace SytaVan
 					return ;
 				}
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1450,8 +1445,7 @@ namespace SytaVan
 
 				oFrmPrep.Text = "Nuovo Storico LIFO";
 				oFrmPrep.InitEntity(ref oCleGsal);
-				System.Windows.Forms.IWin32Window oOwner = this;
-				oFrmPrep.ShowDialog(oOwner);
+				oFrmPrep.ShowDialog(this);
 				// Cancelling the dialog returns before strCodart and nFase are touched, so they
 				// keep their last values.
 				if (oFrmPrep.bAnnullato)
@@ -1485,10 +1479,9 @@ namespace SytaVan
 				grvGsal.NTSNuovo("");
 				return ;
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1534,8 +1527,7 @@ namespace SytaVan
 
 				oFrmPrep.Text = "Apri Storico LIFO";
 				oFrmPrep.InitEntity(ref oCleGsal);
-				System.Windows.Forms.IWin32Window oOwner = this;
-				oFrmPrep.ShowDialog(oOwner);
+				oFrmPrep.ShowDialog(this);
 				if (oFrmPrep.bAnnullato)
 				{
 					return ;
@@ -1562,10 +1554,9 @@ namespace SytaVan
 				return ;
 				
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1592,10 +1583,9 @@ namespace SytaVan
 			{
 				Salva();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1622,10 +1612,9 @@ namespace SytaVan
 				// Must follow the entity restore so the grid refreshes from the reverted row.
 				grvGsal.NTSRipristinaRigaCorrenteAfter();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1641,10 +1630,9 @@ namespace SytaVan
 			{
 				NTSCallStandardZoom();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1669,10 +1657,9 @@ namespace SytaVan
 				// Salva(true), without going through the confirmation prompt.
 				oCleGsal.Salva(true);
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1695,10 +1682,9 @@ namespace SytaVan
 				}
 				dcGsal.MoveFirst();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1719,10 +1705,9 @@ namespace SytaVan
 				}
 				dcGsal.MovePrevious();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1743,10 +1728,9 @@ namespace SytaVan
 				}
 				dcGsal.MoveNext();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1767,10 +1751,9 @@ namespace SytaVan
 				}
 				dcGsal.MoveLast();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1800,10 +1783,9 @@ namespace SytaVan
 				// saved or discarded, the second prompt should find nothing left to confirm.
 				Close();
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1824,10 +1806,9 @@ namespace SytaVan
 					e.Allow = false;
 				}
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1858,10 +1839,9 @@ namespace SytaVan
 					GctlSetVisEnab(al_anno, false);
 				}
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;
@@ -1974,10 +1954,9 @@ namespace SytaVan
 				}
 				return true;
 			}
-			catch (Exception tmpException)
+			catch (Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(tmpException);
-				Exception ex = tmpException;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				
 				string strErrore;
 				object oMe = this;

@@ -230,32 +230,27 @@ namespace SytaVan
             //==================================================
             //INIZIALIZZAZIONE CONTROLLI e imposta attributi
             //==================================================
-            System.Windows.Forms.Control ctlThis = this;
             // The false/true pair wraps the control setup; the closing call runs even when the
             // setup throws, because the catch swallows the exception.
-            InitControlsBeginEndInit(ctlThis, false);
+            InitControlsBeginEndInit(this, false);
             try
             {
                 object oThis = this;
                 // The last argument is the maximum length the editor accepts, narrower than the
                 // designer's MaxLength.
                 edCodarfo.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128559425120760252L, "Codice Articolo Cliente/Fornitore"), 18);
-                oThis = this;
-                object oNull = null;
                 // Runs after the editor is configured so the script can override those settings.
-                NTSScriptExec("InitControls", oThis, oNull);
+                NTSScriptExec("InitControls", this, null);
             }
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception exc = ex;
                 object oForm = this;
                 // The error is reported and logged, then swallowed; loading carries on.
-                string szMsg = CLN__STD.GestError(exc, ref oForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
+                string szMsg = CLN__STD.GestError(ex, ref oForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
             }
-            ctlThis = this;
-            InitControlsBeginEndInit(ctlThis, true);
+            InitControlsBeginEndInit(this, true);
         }
 
         public virtual void FRMMGSECF_Load(object sender, System.EventArgs e)
@@ -270,9 +265,8 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception exc = ex;
                 object oForm = this;
-                string szMsg = CLN__STD.GestError(exc, ref oForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
+                string szMsg = CLN__STD.GestError(ex, ref oForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
             }
         }
@@ -289,11 +283,10 @@ namespace SytaVan
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception exc = ex;
                 // Restores the cursor in case it was left busy before the error is shown.
                 Cursor = Cursors.Default;
                 object oForm = this;
-                string szMsg = CLN__STD.GestError(exc, ref oForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
+                string szMsg = CLN__STD.GestError(ex, ref oForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
             }
         }
