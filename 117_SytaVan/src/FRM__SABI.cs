@@ -479,12 +479,10 @@ namespace SytaVan
         private static System.Collections.ArrayList __ENCList = new System.Collections.ArrayList();
         public virtual void InitControls()
         {
-            Control ctlThis = this;
             object oThis = this;
-            object oNull = null;
             // This is paired with the call that passes true after the try block. Both must run for
             // the controls to leave init state.
-            base.InitControlsBeginEndInit(ctlThis, false);
+            base.InitControlsBeginEndInit(this, false);
             try       // ERR
             {
                 // INIZIALIZZO I CONTROLLI
@@ -493,7 +491,7 @@ namespace SytaVan
                 edAbcabi.NTSSetParamTabe(oMenu, oApp.Tr(ref oThis, 128867052142551581L, "Codice Abi"), 48);
                 edAbcCab.NTSSetRichiesto();
                 edAbcabi.NTSSetRichiesto();
-                NTSScriptExec("InitControls", oThis, oNull);
+                NTSScriptExec("InitControls", oThis, null);
             }
             catch (Exception ex)
             {
@@ -501,8 +499,7 @@ namespace SytaVan
                 // below still runs after a failure.
                 string sErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
             }
-            ctlThis = this;
-            base.InitControlsBeginEndInit(ctlThis, true);
+            base.InitControlsBeginEndInit(this, true);
         }
 
         public virtual void InitEntity(ref CLE__ABIC cleAbic)
