@@ -1550,12 +1550,10 @@ namespace SytaVan
 
 		public virtual void InitControls()
 		{
-			System.Windows.Forms.Control ctlThis = this;
 			object oThis = this;
-			object oNull = null;
 			// Control initialisation is bracketed by begin and end calls. The end call at the
 			// bottom runs even if the try block fails, because the catch does not rethrow.
-			InitControlsBeginEndInit(ctlThis, false);
+			InitControlsBeginEndInit(this, false);
 			try {
 				try {
 					// Missing toolbar images are swallowed on purpose. The form still opens
@@ -1568,7 +1566,6 @@ namespace SytaVan
 					this.tlbEsci.GlyphPath = oApp.ChildImageDir + "\\exit.gif";
 				} catch (Exception exc0) {
 					ProjectData.SetProjectError(exc0);
-					Exception exc = exc0;
 					ProjectData.ClearProjectError();
 				}
 				this.tlbMain.NTSSetToolTip();
@@ -1606,16 +1603,14 @@ namespace SytaVan
 
 				// Script hooks run after every control has its parameters, so they can override
 				// any of them.
-				NTSScriptExec("InitControls", oThis, oNull);
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				NTSScriptExec("InitControls", oThis, null);
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
-			ctlThis = this;
-			InitControlsBeginEndInit(ctlThis, true);
+			InitControlsBeginEndInit(this, true);
 		}
 
 		public override void GestisciEventiEntity(object sender, ref NTSEventArgs e)
@@ -1642,9 +1637,8 @@ namespace SytaVan
 					this.lbStatus.Text = e.Message;
 					this.lbStatus.Refresh();
 				}
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -1676,9 +1670,8 @@ namespace SytaVan
 				// year defaults set just above.
 				GctlSetRoules();
 				GctlApplicaDefaultValue(false);
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -1826,9 +1819,8 @@ namespace SytaVan
 
 					e.Handled = true;
 				}
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1896,9 +1888,8 @@ namespace SytaVan
 				oClePnfa.strPrgParent = "BNPAPNPA";
 
 				Elabora();
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -1916,9 +1907,8 @@ namespace SytaVan
 				}
 				CLE__PATB ptcTabe = new CLE__PATB();
 				NTSCallStandardZoom();
-			} catch (Exception exc2) {
-				ProjectData.SetProjectError(exc2);
-				Exception exc = exc2;
+			} catch (Exception exc) {
+				ProjectData.SetProjectError(exc);
 				string argstrMsgError = CLN__STD.GestError(exc, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -1933,9 +1923,8 @@ namespace SytaVan
 				} else {
 					oApp.MsgBoxErr(oApp.Tr(ref oThis, 128765681106560000L, "File di log '|" + oClePnfa.LogFileName + "| non trovato."));
 				}
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1966,9 +1955,8 @@ namespace SytaVan
 					this.edDtcomiva.Text = "";
 				}
 
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -1993,9 +1981,8 @@ namespace SytaVan
 				} else {
 					this.lbEscomp.Text = sDescr;
 				}
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -2019,9 +2006,8 @@ namespace SytaVan
 					this.lbTipobf.Text = descrizione;
 				}
 
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -2042,9 +2028,8 @@ namespace SytaVan
 					this.edSeriedoc.Text = " ";
 				}
 
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -2060,9 +2045,8 @@ namespace SytaVan
 				if (Operators.CompareString(sVal, this.edSeriedoc.Text, false) != 0)
 					this.edSeriedoc.Text = sVal;
 
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
@@ -2090,9 +2074,8 @@ namespace SytaVan
 				}
 
 				result = true;
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -2152,9 +2135,8 @@ namespace SytaVan
 				s.Close();
 				oApp.MsgBoxInfo(oApp.Tr(ref oThis, 130923160567564359L, "Creato file |" + oApp.AscDir + "\\BNNPIENP.BUB| correttamente"));
 
-			} catch (Exception exc) {
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
 				string argstrMsgError = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
