@@ -99,22 +99,16 @@ namespace SytaVan
         public virtual void InitControls()
         {
             string StrErrore;
-            var _with1 = this;
-            System.Windows.Forms.Control argoContainer = this;
-            _with1.InitControlsBeginEndInit(argoContainer, false);
+            InitControlsBeginEndInit(this, false);
             try
             {
                 object _oSender = this;
                 try
                 {
-                    var _with2 = tlbSalva;
-                    _with2.GlyphPath = oApp.ChildImageDir + "\\" + "save.gif";
-                    _with2 = tlbRipristina;
-                    _with2.GlyphPath = oApp.ChildImageDir + "\\" + "restore.gif";
-                    _with2 = tlbGuida;
-                    _with2.GlyphPath = oApp.ChildImageDir + "\\" + "help.gif";
-                    _with2 = tlbEsci;
-                    _with2.GlyphPath = oApp.ChildImageDir + "\\" + "exit.gif";
+                    tlbSalva.GlyphPath = oApp.ChildImageDir + "\\" + "save.gif";
+                    tlbRipristina.GlyphPath = oApp.ChildImageDir + "\\" + "restore.gif";
+                    tlbGuida.GlyphPath = oApp.ChildImageDir + "\\" + "help.gif";
+                    tlbEsci.GlyphPath = oApp.ChildImageDir + "\\" + "exit.gif";
                 }
                 catch (Exception einner)
                 {
@@ -123,23 +117,18 @@ namespace SytaVan
                 }
                 tlbMain.NTSSetToolTip();
 
-                var _with3 = edConfermaPwd;
-                _with3.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
+                edConfermaPwd.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
                 128305405600342621, "Ripeti nuova Password"), 14, true);
                 _oSender = this;
-                var _with4 = edNuovaPwd;
-                _with4.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
+                edNuovaPwd.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
                 128305405600521625, "Nuova Password"), 14, true);
                 _oSender = this;
-                var _with5 = edOpPasswd;
-                _with5.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
+                edOpPasswd.NTSSetParam(oMenu, oApp.Tr(ref _oSender,
                 128305405600700629, "Password esistente"), 14, true);
                 ((RepositoryItemTextEdit)edConfermaPwd.Properties).PasswordChar = '*';
                 ((RepositoryItemTextEdit)edNuovaPwd.Properties).PasswordChar = '*';
                 ((RepositoryItemTextEdit)edOpPasswd.Properties).PasswordChar = '*';
-                object argoSender = this;
-                object argoNull = null;
-                NTSScriptExec("InitControls", argoSender, argoNull);
+                NTSScriptExec("InitControls", this, null);
             }
             catch (Exception eouter)
             {
@@ -148,9 +137,7 @@ namespace SytaVan
                 StrErrore = CLN__STD.GestError(eouter, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
             }
-            var _with6 = this;
-            System.Windows.Forms.Control argoContainer1 = this;
-            _with6.InitControlsBeginEndInit(argoContainer1, true);
+            InitControlsBeginEndInit(this, true);
         }
 
         public bool Init(ref CLE__MENU Menu, ref CLE__CLDP Param, [Optional, DefaultParameterValue("")] string Ditta, [Optional, DefaultParameterValue(null)] ref CLE__EVNT SharedControls)
@@ -181,10 +168,9 @@ namespace SytaVan
             oCleChgp = (CLE__CHGP)oEntity;
 
             bRemoting = Menu.Remoting("BN__CHGP", ref strRemoteServer, ref strRemotePort);
-            var _with7 = oCleChgp;
-            _with7.RemoteEvent += GestisciEventiEntity;
+            oCleChgp.RemoteEvent += GestisciEventiEntity;
             INT__SCRIPT argoScript = NTSScript;
-            bool bInit = _with7.Init(ref oApp, ref argoScript, ref oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort);
+            bool bInit = oCleChgp.Init(ref oApp, ref argoScript, ref oMenu.oCleComm, "", bRemoting, strRemoteServer, strRemotePort);
             NTSScript = argoScript;
             if (!bInit)
             {
@@ -202,10 +188,9 @@ namespace SytaVan
             {
                 InitControls();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -217,10 +202,9 @@ namespace SytaVan
             {
                 Apri();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -233,10 +217,9 @@ namespace SytaVan
             {
                 FileCambia();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -249,10 +232,9 @@ namespace SytaVan
             {
                 Close();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -270,10 +252,9 @@ namespace SytaVan
             {
                 Close();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -304,10 +285,9 @@ namespace SytaVan
 
                 functionReturnValue = true;
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -340,10 +320,9 @@ namespace SytaVan
                     }
                 }
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -356,10 +335,9 @@ namespace SytaVan
             {
                 FileCambia();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -372,10 +350,9 @@ namespace SytaVan
             {
                 Close();
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -397,10 +374,9 @@ namespace SytaVan
                     tlbSalva.Enabled = false;
                 }
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -422,10 +398,9 @@ namespace SytaVan
                     tlbSalva.Enabled = false;
                 }
             }
-            catch (Exception eouter)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(eouter);
-                Exception ex = eouter;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string StrErrore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
