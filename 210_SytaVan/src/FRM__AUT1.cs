@@ -790,8 +790,7 @@ namespace SytaVan
 
         public virtual void InitControls()
         {
-            Control ctlForm = this;
-            InitControlsBeginEndInit(ctlForm, false);
+            InitControlsBeginEndInit(this, false);
             try
             {
                 try
@@ -811,7 +810,6 @@ namespace SytaVan
                 catch (Exception exc)
                 {
                     ProjectData.SetProjectError(exc);
-                    Exception ex = exc;
                     ProjectData.ClearProjectError();
                 }
 
@@ -831,15 +829,12 @@ namespace SytaVan
                 grvAutm.NTSAllowInsert = false;
 
 
-                oThis = this;
-                object oNull = null;
                 // The script hook runs last, so it can change any setting made above.
-                this.NTSScriptExec("InitControls", oThis, oNull);
+                this.NTSScriptExec("InitControls", this, null);
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oErr = this;
                 string ErrorMsg = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -847,8 +842,7 @@ namespace SytaVan
 
             // Closes the begin-init state opened at the top. This runs even after an error, so the
             // form is not left in init mode.
-            ctlForm = this;
-            InitControlsBeginEndInit(ctlForm, true);
+            InitControlsBeginEndInit(this, true);
 
         }
 
@@ -905,10 +899,9 @@ namespace SytaVan
                 }
 				Salva = true;
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -942,10 +935,9 @@ namespace SytaVan
 
 
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -964,10 +956,9 @@ namespace SytaVan
 
                 InizializzaControlli();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1018,10 +1009,9 @@ namespace SytaVan
 
                 this.Close();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1036,10 +1026,9 @@ namespace SytaVan
 				// is asked, before the window shuts.
 				this.Close();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1052,10 +1041,9 @@ namespace SytaVan
 			{
 				Salva();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1074,10 +1062,9 @@ namespace SytaVan
                 oCleVaar.AutmSalva(true);
 
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -1099,10 +1086,9 @@ namespace SytaVan
 
                 this.grvAutm.NTSRipristinaRigaCorrenteAfter();
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1196,10 +1182,9 @@ namespace SytaVan
                     this.NTSCallStandardZoom();
                 }
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -1233,10 +1218,9 @@ namespace SytaVan
 					e.Allow = false;
 				}
 			}
-			catch (Exception exc)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(exc);
-				Exception ex = exc;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
@@ -1533,10 +1517,9 @@ namespace SytaVan
                 // to the editor configured above.
                 SettaTabellaZoom();
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
@@ -1691,10 +1674,9 @@ namespace SytaVan
 
                 SettaTabellaZoom = true;
             }
-            catch (Exception exc)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exc);
-                Exception ex = exc;
+                ProjectData.SetProjectError(ex);
                 object oThis = this;
                 string ErrorMsg = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
                 ProjectData.ClearProjectError();
