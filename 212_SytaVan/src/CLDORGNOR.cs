@@ -27,7 +27,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, oApp.InfoError));
 			}
 			finally
 			{
@@ -48,7 +48,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, "", ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, "", oApp.InfoError));
 			}
 		}
 
@@ -62,11 +62,10 @@ namespace SytaVan
 				var tmpArgs = new object[]{strDitta, strOrdlistTipork, strWhereOutArtico, bModRA, strOrdlistProgressiviDaElab, lConto, lCommeca, nMagaz, strDatordini, strDatordfin, strDatconsini, strDatconsfin, bGenerato, bConfermato, bCongelato, bEmRDA, bAppRDA, bEmRDO, bRaggruppa, bRaggrRigheComm, nCodStabilimento, dttOut, nSvalOpzione};
 				var tmpParams = new ArrayList(tmpArgs);
 				object tmpRetValue = null;
-				object oThis = this;
 				// A customisation class may replace this method entirely; its returned table is
 				// read back from position 21 of the argument list, which matches dttOut in
 				// tmpArgs.
-				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
+				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, this, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
 				{
 					// Index 21 must stay aligned with dttOut's position in tmpArgs if parameters
 					// are added or reordered.
@@ -138,14 +137,13 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, OLTMPSQL, ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, OLTMPSQL, oApp.InfoError));
 			}
 		}
 
 		public virtual bool GetData_CreaWhere(string strDitta, string strOrdlistTipork, string strWhereOutArtico, bool bModRA, string strOrdlistProgressiviDaElab, int lConto, int lCommeca, int nMagaz, string strDatordini, string strDatordfin, string strDatconsini, string strDatconsfin, bool bGenerato, bool bConfermato, bool bCongelato, bool bEmRDA, bool bAppRDA, bool bEmRDO, int nCodStabilimento, ref string strWhereOut)
 		{
 			string strSQL = "";
-			Exception Err = null;
 
 			try
 			{
@@ -235,11 +233,10 @@ namespace SytaVan
 					strWhereOut += " AND ordlist.ol_commen = " + Convert.ToString(nCodStabilimento);
 				return true;
 			}
-			catch (Exception Err_)
+			catch (Exception Err)
 			{
-				Err = Err_;
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, oApp.InfoError));
 			}
 		}
 
@@ -255,8 +252,7 @@ namespace SytaVan
 				// Existence is checked on the full document key of type, year, series and number
 				// within the company.
 				strSQL = "SELECT top 1 testord.td_numord FROM testord WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND td_tipork = " + CLN__STD.CStrSQL(strTipoDoc) + " AND td_anno = " + Convert.ToString(nAnno) + " AND td_serie = " + CLN__STD.CStrSQL(strSerie) + " AND td_numord = " + lNumdoc.ToString();
-				System.Data.DataSet dsTmp = null;
-				objRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TEST", dsTmp);
+				objRecordset = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TEST", null);
 				if (objRecordset.Tables["TEST"].Rows.Count > 0)
 					functionReturnValue = true;
 				objRecordset.Dispose();
@@ -265,7 +261,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, "", ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, "", oApp.InfoError));
 			}
 		}
 
@@ -280,7 +276,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, "", ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, "", oApp.InfoError));
 			}
 		}
 
@@ -298,10 +294,9 @@ namespace SytaVan
 				var tmpArgs = new object[]{strDitta, strOrdlistTipork, strWhereOutArtico, bModRA, strOrdlistProgressiviDaElab, lConto, lCommeca, nMagaz, bRaggruppa, strDatordini, strDatordfin, strDatconsini, strDatconsfin, bGenerato, bConfermato, bCongelato, bEmRDA, bAppRDA, bEmRDO, bRaggrRigheComm, dtrOl, bOrdinaperprogrRDO, dttOut, nSvalOpzione};
 				var tmpParams = new ArrayList(tmpArgs);
 				object tmpRetValue = null;
-				object oThis = this;
 				// Positions 20 and 22 in tmpParams correspond to dtrOl and dttOut; keep them in
 				// step with tmpArgs.
-				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
+				if (CLN__STD.CheckInvokeCustomFunction(CustomClass, this, System.Reflection.MethodBase.GetCurrentMethod(), ref tmpParams, ref tmpRetValue))
 				{
 					dtrOl = (System.Data.DataRow) tmpParams[20];
 					dttOut = (System.Data.DataTable) tmpParams[22];
@@ -454,7 +449,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, ((CLE__APP) oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, oApp.InfoError));
 			}
 		}
 
@@ -568,7 +563,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, oApp.InfoError));
 			}
 		}
 
@@ -602,7 +597,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, oApp.InfoError));
 			}
 		}
 
@@ -645,7 +640,7 @@ namespace SytaVan
 			catch (Exception Err)
 			{
 				object argerr = this;
-				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, ((CLE__APP)oApp).InfoError));
+				throw new NTSException(CLN__STD.GestError(Err, ref argerr, strSQL, oApp.InfoError));
 			}
 		}
 
