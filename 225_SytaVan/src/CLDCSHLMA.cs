@@ -22,9 +22,8 @@ namespace SytaVan
             {
                 argretGetData = GetData(strDitta, strHlmaCodart, lHlmaConto, strHlmaQuery, bckCoddest, stredCoddest, bckPadre, stredPadre, stredMatricolaP, strDescr, strFxaxWhere, "", ref dsHlma);
             }
-            catch (Exception e)
+            catch (Exception ex)
             {
-                Exception ex = e;
                 object oThis = this;
                 throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, "", false));
             }
@@ -48,8 +47,7 @@ namespace SytaVan
 
             try
             {
-                object oThis = this;
-                if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, oThis, System.Reflection.MethodBase.GetCurrentMethod(), ref Args, ref oResult))
+                if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, this, System.Reflection.MethodBase.GetCurrentMethod(), ref Args, ref oResult))
                 {
                     dsHlma = (DataSet)Args[12];
                     return Convert.ToBoolean(oResult);
@@ -86,8 +84,7 @@ namespace SytaVan
                 if (!string.IsNullOrEmpty(strFxaxWhere))
                     TraduciWhere(strFxaxWhere, ref strSQL);
 
-                DataSet dsTmp = null;
-                dsHlma = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", dsTmp, null);
+                dsHlma = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", null, null);
                 for (int n = 0; n <= dsHlma.Tables["NNMATRICS"].Rows.Count - 1; n++)
                 {
                     DataRow rowHlma = dsHlma.Tables["NNMATRICS"].Rows[n];
@@ -132,9 +129,8 @@ namespace SytaVan
                 dsHlma.Tables["NNMATRICS"].AcceptChanges();
                 return true;
             }
-            catch (Exception e)
+            catch (Exception ex)
             {
-                Exception ex = e;
                 object oThis = this;
                 throw new NTSException(CLN__STD.GestError(ex, ref oThis, strSQL, oApp.InfoError, "", false));
             }
@@ -153,15 +149,13 @@ namespace SytaVan
             try
             {
                 strSQL = "SELECT * FROM tabaext WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND tb_tipork = " + CLN__STD.CStrSQL(strTipoConto);
-                DataSet dsTmp = null;
-                dsTabaext = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABAEXT", dsTmp, null);
+                dsTabaext = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "TABAEXT", null, null);
                 if (dsTabaext.Tables["TABAEXT"].Rows.Count > 0)
                     bolRetVal = true;
                 return bolRetVal;
             }
-            catch (Exception e)
+            catch (Exception ex)
             {
-                Exception ex = e;
                 object oThis = this;
                 throw new NTSException(CLN__STD.GestError(ex, ref oThis, strSQL, oApp.InfoError, "", false));
             }
@@ -183,13 +177,11 @@ namespace SytaVan
                 strSQL = strSQL + " AND rlc_matric = " + CLN__STD.CStrSQL(strMtcoMatric);
                 strSQL = strSQL + " ORDER BY codditt, rlc_codart, rlc_matric, rlc_riga";
 
-                DataSet dsTmp = null;
-                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRCOM", dsTmp, null);
+                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRCOM", null, null);
                 return true;
             }
-            catch (Exception e)
+            catch (Exception ex)
             {
-                Exception ex = e;
                 object oThis = this;
                 throw new NTSException(CLN__STD.GestError(ex, ref oThis, strSQL, oApp.InfoError, "", false));
             }
@@ -211,13 +203,11 @@ namespace SytaVan
                 strSQL = strSQL + " AND rlc_matric = " + CLN__STD.CStrSQL(strMatric);
                 strSQL = strSQL + " ORDER BY codditt, rlc_codart, rlc_matric, rlc_riga";
 
-                DataSet dsTmp = null;
-                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", dsTmp, null);
+                ds = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "NNMATRICS", null, null);
                 return true;
             }
-            catch (Exception e)
+            catch (Exception ex)
             {
-                Exception ex = e;
                 object oThis = this;
                 throw new NTSException(CLN__STD.GestError(ex, ref oThis, strSQL, oApp.InfoError, "", false));
             }
