@@ -961,8 +961,7 @@ namespace SytaVan
 		public void InitControls()
 		{
 			object oThis = this;
-			Control ctrlThis = this;
-			InitControlsBeginEndInit(ctrlThis, false);
+			InitControlsBeginEndInit(this, false);
 			try {
 				try {
 					tlbNuovo.GlyphPath = oApp.ChildImageDir + @"\new.gif";
@@ -974,7 +973,6 @@ namespace SytaVan
 					tlbEsci.GlyphPath = oApp.ChildImageDir + @"\exit.gif";
 				} catch (Exception exbad) {
 					ProjectData.SetProjectError(exbad);
-					Exception exImg = exbad;
 					//Ignora l'errore
 					ProjectData.ClearProjectError();
 				}
@@ -1023,18 +1021,15 @@ namespace SytaVan
 				grvDati.NTSAllowInsert = false;
 				grvDati.NTSAllowUpdate = false;
 
-				object oNull = null;
-				NTSScriptExec("InitControls", oThis, oNull);
+				NTSScriptExec("InitControls", oThis, null);
 
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oErr = this;
-				string str = CLN__STD.GestError(exThis, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
-			ctrlThis = this;
-			InitControlsBeginEndInit(ctrlThis, true);
+			InitControlsBeginEndInit(this, true);
 		}
 
 
@@ -1045,11 +1040,10 @@ namespace SytaVan
 				GctlSetRoules();
 
 				liTipo.SelectedIndex = 0;
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1061,7 +1055,6 @@ namespace SytaVan
 				dsNumg.Dispose();
 			} catch (Exception exbad) {
 				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
 				//Ignora gli errori di chiusura
 				ProjectData.ClearProjectError();
 			}
@@ -1073,11 +1066,10 @@ namespace SytaVan
 				if (! Salva()) {
 					e.Cancel = true;
 				}
-			} catch (Exception exbad) { 
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) { 
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1089,11 +1081,10 @@ namespace SytaVan
 			try {
 				grDati.Focus(); // Solo per eventuali controlli Uscita
 				grvDati.NTSNuovo();
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1102,11 +1093,10 @@ namespace SytaVan
 		{
 			try {
 				Salva();
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string strErr = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string strErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1130,11 +1120,10 @@ namespace SytaVan
 					}
 				}
 
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1147,11 +1136,10 @@ namespace SytaVan
 				}
 				oCleNumg.Ripristina(dcNumg.Position, dcNumg.Filter);
 				grvDati.NTSRipristinaRigaCorrenteAfter();
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1220,11 +1208,10 @@ namespace SytaVan
 					}
 				}
 
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				errore = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				errore = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1241,11 +1228,10 @@ namespace SytaVan
 					return;
 				}
 				Close();
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1260,11 +1246,10 @@ namespace SytaVan
 				if (! Salva()) {
 					e.Allow = false;
 				}
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1281,11 +1266,10 @@ namespace SytaVan
 						tb_numcodlg.Enabled = false;
 					}
 				}
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1339,11 +1323,10 @@ namespace SytaVan
 					tb_numcodlg.Enabled = false;
 				}
 
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -1389,11 +1372,10 @@ namespace SytaVan
 
 				return true;
 
-			} catch (Exception exbad) {
-				ProjectData.SetProjectError(exbad);
-				Exception exThis = exbad;
+			} catch (Exception ex) {
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
-				string str = CLN__STD.GestError(exThis, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
+				string str = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile);
 				ProjectData.ClearProjectError();
 				return Salva;
 			}
