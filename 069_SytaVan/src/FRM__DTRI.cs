@@ -574,10 +574,9 @@ namespace SytaVan
 
 		public virtual void InitControls()
 		{
-			System.Windows.Forms.Control ctrlThis = this;
 			// Initialization of the controls is bracketed by the begin/end calls. Exceptions are
 			// caught inside, so the closing call at the end always runs.
-			InitControlsBeginEndInit(ctrlThis, false);
+			InitControlsBeginEndInit(this, false);
 			object oThis = this;
 			try
 			{
@@ -588,21 +587,18 @@ namespace SytaVan
 				opCopia2.NTSSetParam(oMenu, oApp.Tr(ref oThis, 130553320145610018L, "Copia i riferimenti da quelli CEE del PDC sotto specificato"), "2");
 				opCopia3.NTSSetParam(oMenu, oApp.Tr(ref oThis, 130553320169699816L, "Copia i riferimenti da quelli RICLASSIFICATI del PDC sotto specificato"), "3");
 				((NTSTextBox)edCodtric).NTSSetParamZoom("");
-				object oNull = null;
 				// The script hook runs last, after every control has its parameters, so a script
 				// can override them.
-				NTSScriptExec("InitControls", oThis, oNull);
+				NTSScriptExec("InitControls", oThis, null);
 			}
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
-			ctrlThis = this;
-			InitControlsBeginEndInit(ctrlThis, true);
+			InitControlsBeginEndInit(this, true);
 		}
 
 		public virtual void InitEntity(ref CLE__TRIC cleTric)
@@ -635,9 +631,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -719,9 +714,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -735,9 +729,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -751,9 +744,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -767,9 +759,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -783,9 +774,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -812,9 +802,8 @@ namespace SytaVan
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
 				object oErr = this;
-				string text = CLN__STD.GestError(ex2, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
+				string text = CLN__STD.GestError(ex, ref oErr, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				ProjectData.ClearProjectError();
 			}
 			return result;
