@@ -529,11 +529,9 @@ namespace SytaVan
 		{
 			System.Data.DataTable dttTemp;
 			
-			System.Exception ex;
             string stErr;
 			object oThis = this;
-			System.Windows.Forms.Control oC = this;
-			oParent.InitControlsBeginEndInit(oC, false);
+			oParent.InitControlsBeginEndInit(this, false);
 			dttTemp = new System.Data.DataTable();
 			try
 			{
@@ -569,24 +567,21 @@ namespace SytaVan
 				this.grvFilt.NTSAllowInsert = false;
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				oThis = this;
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
 			
-			oC = this;
-			oParent.InitControlsBeginEndInit(oC, true);
+			oParent.InitControlsBeginEndInit(this, true);
 			return;
 		}
 		
 		
 		public virtual void GestisciEventiEntity(object sender, ref NTSEventArgs e)
 		{
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -595,10 +590,9 @@ namespace SytaVan
 				oParent.GestisciEventiEntity(sender, ref e);
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
@@ -611,7 +605,6 @@ namespace SytaVan
 		{
 			object obj;
 			string st;
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			INT__SCRIPT oScript;
@@ -649,10 +642,9 @@ namespace SytaVan
 				xx_tipo.Width = 100;
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				oThis = this;
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -671,10 +663,9 @@ namespace SytaVan
 				functionReturnValue = oCleFilt.AggiungiTabella(strTabella);
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				System.Exception ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -693,10 +684,9 @@ namespace SytaVan
 				functionReturnValue = oCleFilt.RimuoviTabella(strTabella);
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				System.Exception ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -721,10 +711,9 @@ namespace SytaVan
 				functionReturnValue = true;
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				System.Exception ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -749,10 +738,9 @@ namespace SytaVan
 				functionReturnValue = true;
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				System.Exception ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				object oThis = this;
 				string stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -764,7 +752,6 @@ namespace SytaVan
 		
 		public virtual void grvFilt_NTSFocusedColumnChanged(object sender, DevExpress.XtraGrid.Views.Base.FocusedColumnChangedEventArgs e)
 		{
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -772,10 +759,9 @@ namespace SytaVan
 				FocusedRowColumnChanged();
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
@@ -786,7 +772,6 @@ namespace SytaVan
 		
 		public virtual void grvFilt_NTSFocusedRowChanged(object sender, DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs e)
 		{
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -794,10 +779,9 @@ namespace SytaVan
 				FocusedRowColumnChanged();
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
@@ -808,7 +792,6 @@ namespace SytaVan
 		
 		public virtual void FocusedRowColumnChanged()
 		{
-			System.Exception ex;
             string stErr;
 			string st;
 			object oThis = this;
@@ -879,10 +862,9 @@ namespace SytaVan
 				}
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				oThis = this;
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -894,7 +876,6 @@ namespace SytaVan
 		
 		public virtual void Zoom()
 		{
-			System.Exception ex;
             string stErr, stCol, stTemp;
 			object oThis = this;
 			try
@@ -919,10 +900,9 @@ namespace SytaVan
 				}
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
@@ -933,7 +913,6 @@ namespace SytaVan
 		
 		public virtual void cmdBloccoFiltri_Click(object sender, System.EventArgs e)
 		{
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -941,10 +920,9 @@ namespace SytaVan
 				ImpostaBloccoFiltri(! bFiltriSbloccati);
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 			}
@@ -955,7 +933,6 @@ namespace SytaVan
 		
 		public virtual void cmdSalvaFiltri_Click(object sender, System.EventArgs e)
 		{
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -968,10 +945,9 @@ namespace SytaVan
 				
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				oThis = this;
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -983,7 +959,6 @@ namespace SytaVan
 		
 		public virtual void ImpostaBloccoFiltri(bool bSblocca)
 		{
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -1003,10 +978,9 @@ namespace SytaVan
 				
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				oThis = this;
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -1019,7 +993,6 @@ namespace SytaVan
 		public virtual string GeneraQuerySQL()
 		{
 			string functionReturnValue = "";
-            System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -1028,10 +1001,9 @@ namespace SytaVan
 				functionReturnValue = oCleFilt.GeneraQuerySQL(dttFilt.Select("xx_nome <> '-'"));
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 				return "";
@@ -1045,7 +1017,6 @@ namespace SytaVan
 		{
 			string functionReturnValue = "";
 			
-            System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -1054,10 +1025,9 @@ namespace SytaVan
 				functionReturnValue = oCleFilt.GeneraQueryReport(dttFilt.Select("xx_nome <> '-'"));
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 				return "";
@@ -1075,7 +1045,6 @@ namespace SytaVan
 			
 			obj = new CLE__PATB();
 			
-			System.Exception ex;
             string stErr;
 			object oThis = this;
 			try
@@ -1138,10 +1107,9 @@ namespace SytaVan
 				
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				oThis = this;
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
@@ -1157,7 +1125,6 @@ namespace SytaVan
 		{
 			FRMXXNOMC frmModal;
 			CLE__CLDP dp = new CLE__CLDP();
-			System.Exception ex;
 			string stErr;
 			CLE__EVNT oEvnt;
 			object oThis = this;
@@ -1180,10 +1147,9 @@ namespace SytaVan
 				frmModal.Dispose();
 			}
 			
-			catch (System.Exception ex1)
+			catch (System.Exception ex)
 			{
-				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex1);
-				ex = ex1;
+				Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
 				stErr = CLN__STD.GestError(ex, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
 				Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
 				return;
