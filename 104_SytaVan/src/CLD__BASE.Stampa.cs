@@ -29,10 +29,9 @@ namespace SytaVan
 					}
 				}
 			}
-			catch (Exception e)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(e);
-				Exception ex = e;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", this.oApp_P.InfoError, "", false));
 			}

@@ -117,13 +117,12 @@ namespace SytaVan
 				localApriTrans = true;
 				return localApriTrans;
 			}
-			catch (Exception e)
+			catch (Exception ex)
 			{
 				// Records the error for the Visual Basic runtime, then rethrows it wrapped in
 				// NTSException through GestError, so callers see NTSException rather than the
 				// provider exception.
-				ProjectData.SetProjectError(e);
-				Exception ex = e;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", this.oApp_P.InfoError, "", false));
 			}
@@ -140,10 +139,9 @@ namespace SytaVan
 				localChiudiTrans = true;
 				return localChiudiTrans;
 			}
-			catch (Exception e)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(e);
-				Exception ex = e;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", this.oApp_P.InfoError, "", false));
 			}
@@ -159,10 +157,9 @@ namespace SytaVan
 				localAnnullaTrans = true;
 				return localAnnullaTrans;
 			}
-			catch (Exception e)
+			catch (Exception ex)
 			{
-				ProjectData.SetProjectError(e);
-				Exception ex = e;
+				ProjectData.SetProjectError(ex);
 				object oThis = this;
 				throw new NTSException(CLN__STD.GestError(ex, ref oThis, "", this.oApp_P.InfoError, "", false));
 			}
