@@ -661,15 +661,13 @@ namespace SytaVan {
 		#region " InitControls() "
 		public virtual void InitControls()
 		{
-			System.Windows.Forms.Control ctrlThis = this;
 			// Begin and end init bracket all control setup. The end call is outside the try, so it
 			// runs even when setup throws.
-			this.InitControlsBeginEndInit(ctrlThis, false);
+			this.InitControlsBeginEndInit(this, false);
 			
 			string strErrore = "";
 			object oThis = this;
 			try {
-				object oDummy = null;
 				this.LoadImage();
 				this.tlbMain.NTSSetToolTip();
 				// The financial year field accepts at most 4 digits, with a range of 1 to 9999.
@@ -682,13 +680,12 @@ namespace SytaVan {
 				this.edEscomp.NTSSetParamZoom("");
 				this.edDtulap.NTSSetParamZoom("");
 				
-				this.NTSScriptExec("InitControls", oThis, oDummy);
+				this.NTSScriptExec("InitControls", oThis, null);
 			} catch (Exception exc) {
 				oThis = this;
 				strErrore = CLN__STD.GestError(exc, ref oThis, "", oApp.InfoError, oApp.ErrorLogFile, true);
             }
-            ctrlThis = this;
-            this.InitControlsBeginEndInit(ctrlThis, true);
+            this.InitControlsBeginEndInit(this, true);
         }
 		#endregion
 		
