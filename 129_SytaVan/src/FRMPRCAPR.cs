@@ -518,7 +518,7 @@ namespace SytaVan
 			{
 				object objThis = this;
 				
-				oApp.MsgBoxErr((string) (oApp.Tr(ref objThis, 128589409211093750L, "ERRORE in fase di creazione Entity:\r\n|" + strInstErr + "|")));
+				oApp.MsgBoxErr(oApp.Tr(ref objThis, 128589409211093750L, "ERRORE in fase di creazione Entity:\r\n|" + strInstErr + "|"));
 				return false;
 			}
 			
@@ -794,8 +794,7 @@ namespace SytaVan
 		// Sezione Init componenti dopo le variabili dll
 		public virtual void InitControls()
 		{
-			Control ctlThis = this;
-			InitControlsBeginEndInit(ctlThis, false);
+			InitControlsBeginEndInit(this, false);
 			
 			try
 			{
@@ -823,10 +822,7 @@ namespace SytaVan
 				objThis = this;
 				edDtelaborazione.NTSSetParam(oMenu, oApp.Tr(ref objThis, 128612698605625000L, "Data"), false);
 				//in fondo a initcontrols
-				object objNothing = null;
-				objThis = this;
-				
-				NTSScriptExec("InitControls", objThis, objNothing);
+				NTSScriptExec("InitControls", this, null);
 			}
 			catch (Exception ex)
 			{
@@ -836,8 +832,7 @@ namespace SytaVan
 				ProjectData.ClearProjectError();
 			}
 			
-			ctlThis = this;
-			InitControlsBeginEndInit(ctlThis, true);
+			InitControlsBeginEndInit(this, true);
 		}
 		
 		public virtual void FRMPRCAPR_Load(object sender, EventArgs e)
@@ -874,7 +869,7 @@ namespace SytaVan
 			{
 				ValidaLastControl();
 				objThis = this;
-				dr = oApp.MsgBoxInfoYesNo_DefNo((string) (oApp.Tr(ref objThis, 128612821648437500L, "ATTENZIONE! Saranno cancellate tutte le provvigioni in base ai dati impostati, procedere?")));
+				dr = oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(ref objThis, 128612821648437500L, "ATTENZIONE! Saranno cancellate tutte le provvigioni in base ai dati impostati, procedere?"));
 				if (dr == DialogResult.No)
 				{
 					return;
@@ -886,7 +881,7 @@ namespace SytaVan
 				
 				//messaggio finale
 				objThis = this;
-				oApp.MsgBoxInfo((string) (oApp.Tr(ref objThis, 128612822032343750L, "Elaborazione Completata. Cancellate |" + CLN__STD.NTSCStr(I) + "| provvigioni")));
+				oApp.MsgBoxInfo(oApp.Tr(ref objThis, 128612822032343750L, "Elaborazione Completata. Cancellate |" + CLN__STD.NTSCStr(I) + "| provvigioni"));
 			}
 			catch (Exception ex)
 			{
@@ -961,7 +956,7 @@ namespace SytaVan
 					else
 					{
 						edCodageda.Text = strCodagedaOld;
-						oApp.MsgBoxErr((string) ("Il codice agente iniziale non può essere superiore a quello finale"));
+						oApp.MsgBoxErr("Il codice agente iniziale non può essere superiore a quello finale");
 					}
 				}
 				else
@@ -1005,7 +1000,7 @@ namespace SytaVan
 					else
 					{
 						edCodagea.Text = strCodageaOld;
-						oApp.MsgBoxErr((string) ("Il codice agente iniziale non può essere superiore a quello finale"));
+						oApp.MsgBoxErr("Il codice agente iniziale non può essere superiore a quello finale");
 					}
 				}
 				else
