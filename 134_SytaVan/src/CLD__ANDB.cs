@@ -886,7 +886,6 @@ namespace SytaVan
             {
                 // Records the error in the Visual Basic runtime before it is wrapped and rethrown.
                 ProjectData.SetProjectError(ex);
-                Exception limberr = ex;
                 // The rollback is guarded because the failure may come from ApriDB or ApriTrans,
                 // before any transaction exists.
                 if (this.IsInTrans)
@@ -897,7 +896,7 @@ namespace SytaVan
                 // strSQL still holds the statement that was running when the failure occurred, so
                 // the error report names the failing SQL. If the failure happened before the first
                 // statement was built, it is the empty string.
-                throw new NTSException(CLN__STD.GestError(limberr, ref CompareString, strSQL, this.oApp.InfoError, "", false));
+                throw new NTSException(CLN__STD.GestError(ex, ref CompareString, strSQL, this.oApp.InfoError, "", false));
             }
         }
     }
