@@ -145,10 +145,8 @@ namespace SytaVan
 
 		public virtual void InitControls()
 		{
-			Control Container = this;
-			this.InitControlsBeginEndInit(Container, false);
+			this.InitControlsBeginEndInit(this, false);
 			object oThis;
-			object oParam;
 			try
 			{
 				try
@@ -182,9 +180,7 @@ namespace SytaVan
 				ckPreven.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624190584218750L, "Preventivo"), "S", "N");
 				oThis = this;
 				ckImpcli.NTSSetParam(oMenu, oApp.Tr(ref oThis, 128624190584375000L, "Impegno cliente"), "S", "N");
-				oThis = this;
-				oParam = null;
-				NTSScriptExec("InitControls", oThis, oParam);
+				NTSScriptExec("InitControls", this, null);
 			}
 			catch (Exception exc)
 			{
@@ -194,8 +190,7 @@ namespace SytaVan
 				ProjectData.ClearProjectError();
 			}
 
-			Container = this;
-			InitControlsBeginEndInit(Container, true);
+			InitControlsBeginEndInit(this, true);
 
 		}
 
