@@ -43,10 +43,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -60,9 +59,8 @@ namespace SytaVan
 
 				object objResult = default(object);
 				ArrayList paramArray = new ArrayList(new object[] {strDitta, strCodart, lLotto, strLottox});
-				object objThis = this;
 				// A custom class may take over this check, and its result is returned unchanged.
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, this, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
 				{
 					functionReturnValue = Conversions.ToBoolean(objResult);
 					return functionReturnValue;
@@ -100,10 +98,9 @@ namespace SytaVan
 			{
 				
 				// Any exception is raised as a handled error.
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 			return functionReturnValue;
 		}
@@ -122,17 +119,15 @@ namespace SytaVan
 					strSql = strSql + " AND alo_lotto = " + lLotto.ToString();
 				}
 				strSql = strSql + " ORDER BY analotti.codditt, alo_codart, alo_lottox";
-				DataSet dsTmp = null;
-				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "ANALOTTI", dsTmp);
+				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "ANALOTTI", null);
 				return true;
 
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -164,10 +159,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -186,10 +180,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, oApp.InfoError, "", false));
 			}
 		}
 
@@ -208,10 +201,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -230,10 +222,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 
 		}
@@ -326,10 +317,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 			
 		}
@@ -343,17 +333,15 @@ namespace SytaVan
 				// CaricaCombo, so a stored choice matches its list entry. For example, value "B"
 				// on field 3 gives "B.3". xx_valore is an empty column that the caller fills.
 				strSql = "SELECT vallotti.*, CAST('' AS Text) AS xx_valore, alv_valcombo + '.' + cast(alv_ncampo as varchar(9)) as xx_combo  FROM vallotti " + " WHERE codditt = " + CLN__STD.CStrSQL(strDitta) + " AND alv_codart = " + CLN__STD.CStrSQL(strValoCodart) + " AND alv_lotto = " + Conversions.ToString(lValoLotto) + " ORDER BY alv_codart, alv_lotto, alv_ncampo";
-				DataSet dsTmp = null;
-				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "VALLOTTI", dsTmp);
+				dsOut = OpenRecordset(strSql, CLE__APP.DBTIPO.DBAZI, "VALLOTTI", null);
 				return true;
 
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -384,10 +372,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -414,10 +401,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 
 		}
@@ -433,10 +419,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 
 		}
@@ -451,8 +436,7 @@ namespace SytaVan
 
 				object objResult = default(object);
 				ArrayList paramArray = new ArrayList(new object[] {strDitta, strCodart, lLotto, nRecDeleted});
-				object objThis = this;
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, this, System.Reflection.MethodBase.GetCurrentMethod(), ref paramArray, ref objResult))
 				{
 					// A custom override reports its delete count back through the fourth parameter
 					// slot, so the count must be read from paramArray and not from the local.
@@ -531,10 +515,9 @@ namespace SytaVan
 			}
 			catch (Exception ex)
 			{
-				Exception exc = ex;
 				object objThis = this;
 				//ERRORE GESTITO
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSql, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSql, this.oApp.InfoError, "", false));
 			}
 		}
 	}
