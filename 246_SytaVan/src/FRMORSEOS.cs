@@ -1021,12 +1021,10 @@ namespace SytaVan
 
         public virtual void InitControls()
         {
-            Control ctlForm = this;
             object oForm = this;
-            object oNull = null;
             // Initialisation is bracketed by the begin/end helper. The end call sits outside the
             // try so it still runs if a setup step throws.
-            InitControlsBeginEndInit(ctlForm, false);
+            InitControlsBeginEndInit(this, false);
             try
             {
                 // Order types offered are fixed: "O" supplier, "H" production and "X" transfer
@@ -1054,15 +1052,14 @@ namespace SytaVan
                 ckOpInterni.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128607823731718750L, "Ordini interni di prod."), "S", "N");
                 edDatdoc.NTSSetParam(oMenu, oApp.Tr(ref oForm, 128607823732187500L, "Data documento"), false);
                 ckPrivilegiaTipoBF_CF.NTSSetParam(oMenu, oApp.Tr(ref oForm, 130433193399001928L, "Privilegia tipo bolla/fattura indicato in Anagrafica Clienti/Fornitori"), "S", "N");
-                NTSScriptExec("InitControls", oForm, oNull);
+                NTSScriptExec("InitControls", oForm, null);
             }
             catch (Exception ex)
             {
                 object oErrForm = this;
                 var cError = CLN__STD.GestError(ex, ref oErrForm, "", oApp.InfoError, oApp.ErrorLogFile, true);
             }
-            ctlForm = this;
-            InitControlsBeginEndInit(ctlForm, true);
+            InitControlsBeginEndInit(this, true);
         }
 
         public virtual void FRMORSEOS_Load(object sender, EventArgs e)
