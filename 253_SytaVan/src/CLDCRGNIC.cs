@@ -63,9 +63,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			finally
 			{
@@ -95,9 +94,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 		}
 		
@@ -151,16 +149,14 @@ namespace SytaVan
 			{
 				object p;
 				ArrayList pars;
-				object objThis;
 				p = null;
 				//
 				// MODIFICA TURISTA
 				//
 				// array con i parametri della routine
 				pars = new ArrayList(new object[] {strDitta, lCodlead, nCodmast, nCodpaga, nListino, bGestAnaext, lContoOut, bCreaAnagen});
-				objThis = this;
 				// codice che verifica se esiste un custom della funzione, se esiste la esegue
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, this, MethodInfo.GetCurrentMethod(), ref pars, ref p))
 				{
 					// vedo se la funzione del figlio restituisce un codice conto
 					lContoOut = CLN__STD.NTSCInt(pars[6]);
@@ -356,12 +352,11 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				//se c'è una transazione aperta la rollo
 				if (this.IsInTrans)
 					this.AnnullaTrans();
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			finally
 			{
@@ -417,9 +412,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 			finally
 			{
@@ -449,9 +443,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 			
 		}
@@ -486,9 +479,8 @@ namespace SytaVan
 				p = null;
 				// array con i parametri della routine
 				pars = new ArrayList(new object[] {strDitta, nAnno, strSerie, lNumord, lVers, dttOut, strSoloConfermate});
-				objThis = this;
 				// codice che verifica se esiste un custom della funzione, se esiste la esegue
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, this, MethodInfo.GetCurrentMethod(), ref pars, ref p))
 				{
 					// passo i parametri al ritorno
 					dttOut = (DataTable)pars[5];
@@ -573,9 +565,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			
 		}
@@ -665,9 +656,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 		}
 		#endregion
@@ -695,9 +685,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 			
 		}
@@ -727,8 +716,7 @@ namespace SytaVan
 			{
 				p = null;
 				pars = new ArrayList(new object[] {strDitta, bSerie, strSerie, strDatordini, strDatordfin, strDatrilaini, strDatrilafin, nCodlead, nCodagen, dttOut, nAnno, lNumoff, nRevis});
-				objThis = this;
-				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, objThis, MethodInfo.GetCurrentMethod(), ref pars, ref p))
+				if (CLN__STD.CheckInvokeCustomFunction(this.CustomClass, this, MethodInfo.GetCurrentMethod(), ref pars, ref p))
 				{
 					dttOut = (DataTable)pars[9];
 					return Conversions.ToBoolean(p);
@@ -768,9 +756,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			//
 		}
@@ -799,9 +786,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			
 			
@@ -831,9 +817,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			
 		}
@@ -870,9 +855,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			
 		}
@@ -908,9 +892,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, "", this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, "", this.oApp.InfoError, "", false));
 			}
 			finally
 			{
@@ -966,9 +949,8 @@ namespace SytaVan
 			catch (Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				Exception exc = ex;
 				object objThis = this;
-				throw new NTSException(CLN__STD.GestError(exc, ref objThis, strSQL, this.oApp.InfoError, "", false));
+				throw new NTSException(CLN__STD.GestError(ex, ref objThis, strSQL, this.oApp.InfoError, "", false));
 			}
 			finally
 			{
