@@ -1,5 +1,5 @@
 -- Part 149 (FRMRECHIC, the cash closings, on 054 CLERECHIC / 374 CLDRECHIC, whose tables are in 374.sql):
--- what the new closing (CLERECHIC.GeneraDataTable, CLDRECHIC.p149) reads besides. The means of payment
+-- what the new closing (CLERECHIC.GeneraDataTable, CLDRECHIC.PeriodoAperto.vb) reads besides. The means of payment
 -- of a payment code for the cash register (tabpaga.tb_tipincecr: C cash, A cheques, V credit cards,
 -- B debit cards, F financing, P meal vouchers, T card, Z other) and of a cash movement (mc_tipincecr);
 -- a document's second payment taken in a foreign currency (tm_pagato2valu the currency, tm_pagato2v

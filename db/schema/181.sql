@@ -1,5 +1,5 @@
 -- Part 181 (CLEPABOLL): what its calls on the common entity read beyond the other parts' tables
--- (CLDLBMENU.p181: the payment terms by account and document type, the price list of an address).
+-- (CLDLBMENU.CondizioniCliente.vb: the payment terms by account and document type, the price list of an address).
 -- Its documents' tables are in 323.sql (CLDPABOLL).
 
 CREATE TABLE IF NOT EXISTS clitipb (codditt varchar(12));

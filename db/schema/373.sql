@@ -1,4 +1,4 @@
--- Part 373 (CLERECORE, with the members of CLDRECORE.p373): the cash point a computer works as
+-- Part 373 (CLERECORE, with the members of CLDRECORE.Cassa.vb): the cash point a computer works as
 -- (tabrepc: tb_codrepc the cash point, tb_nomepc the real computer that impersonates it) and the
 -- open cash-register period (movcassa: the opening movement, mc_causale 'V', not yet taken by a
 -- closing, mc_idchiusura 0).

@@ -1,4 +1,4 @@
--- 574 (CLEMGDOCU.p570b): columns of the order head/rows read by the DDT's order import (CLEVEBOLL.ImportaOrdini),
+-- 574 (CLEMGDOCU.DistintaCommessa.vb): columns of the order head/rows read by the DDT's order import (CLEVEBOLL.ImportaOrdini),
 -- typed as their twins in testmag/movmag.
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codagen3 integer;
 ALTER TABLE testord ADD COLUMN IF NOT EXISTS td_codagen4 integer;
