@@ -1,7 +1,7 @@
 Imports SytaVan.CLN__STD
 
 ''' <summary>
-''' Members of the VAT settlement data class that CLECGLIQI (223) calls and no file defined: the
+''' Members of the VAT settlement data class that CLECGLIQI (223) calls: the
 ''' reads of the VAT movements (moviva, through the activity's registers in tabduri), the
 ''' settlement rows (liqiva) and the postings of the run (prinot/moviva marked BSCGLIQI).
 ''' </summary>

@@ -1,6 +1,6 @@
 Imports SytaVan.CLN__STD
 
-' Members of CLDXXFLDO that CLEXXFLDO (522) calls for 167 NTSXXFLDO and the class lacked.
+' Members of CLDXXFLDO that CLEXXFLDO (522) calls for 167 NTSXXFLDO.
 Partial Public Class CLDXXFLDO
   ''' <summary>A stock document made by the retail program: its head extension testmagc carries tm_retail = 'S'.</summary>
   Public Overridable Function IsDocRetailNew(ByVal strDitta As String, ByVal strTipork As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer) As Boolean

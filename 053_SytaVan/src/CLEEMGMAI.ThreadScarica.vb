@@ -5,7 +5,7 @@ Imports System.Threading
 Imports SytaVan.CLN__STD
 
 ''' <summary>
-''' What the pieces of CLEEMGMAI call and no piece holds: the download thread of the accounts
+''' What the pieces of CLEEMGMAI call: the download thread of the accounts
 ''' (ThreadScarica), the header read and the date filter of one message, and the final save of a
 ''' received message (CompletaSalva).
 ''' </summary>

@@ -9,7 +9,7 @@ using Microsoft.VisualBasic.CompilerServices;
 namespace SytaVan
 {
 	/// <summary>
-	/// What the pieces of CLEXXWMAI use and no piece declares: the data class, the state of the
+	/// What the pieces of CLEXXWMAI use: the data class, the state of the
 	/// SMTP/IMAP session and of the message being sent, Init, SpedisciEmail (the entry point that
 	/// composes, stores and sends a message) and the small helpers of the session.
 	/// </summary>

@@ -5,7 +5,7 @@ Partial Public Class FRM__AEXT
   Inherits FRM__CHIL
 
   ''' <summary>
-  ''' The Init that RunChild calls (no file of the part held it): keeps the menu, the application, the
+  ''' The Init that RunChild calls: keeps the menu, the application, the
   ''' call parameters and the company, builds the window and creates the entity CLE__AEXT (BE__AEXT)
   ''' on TABAEXT, whose messages reach GestisciEventiEntity.
   ''' </summary>

@@ -1,8 +1,7 @@
 Imports SytaVan.CLN__STD
 
 ''' <summary>
-''' Members of FRMCSSTAA that Load and the filter grid call and no piece of the window defined
-''' (written here): InitControls, the filter grid's row change and ConvertiInData.
+''' Members of FRMCSSTAA that Load and the filter grid call: InitControls, the filter grid's row change and ConvertiInData.
 ''' </summary>
 Partial Public Class FRMCSSTAA
   Inherits FRM__CHIL

@@ -4,7 +4,7 @@ Option Explicit On
 Imports SytaVan.CLN__STD
 
 ''' <summary>
-''' What no piece of FRMORGSOR holds though its pieces call it, written here: the state of the
+''' What the pieces of FRMORGSOR call: the state of the
 ''' window (SetStato 0: the home panel, type/year/series/number to type; 1: an order open), the
 ''' unbound fields, restoring an order, and the handlers its controls' names call for. Salva and
 ''' RipristinaDocumento and CreaNota (the picking note, CLEORGNNO) are the copy of the other

@@ -6,7 +6,7 @@ Imports DevExpress.XtraBars
 Imports System.Drawing
 
 ''' <summary>
-''' What no piece of FRMORGSOR_F holds though its pieces call it or its controls' names call for:
+''' What the pieces of FRMORGSOR_F call or its controls' names call for:
 ''' the copy of FRMORGSOR_T's own (FRMORGSOR_T.Stato.vb and its pieces) for this version of the
 ''' window, without the lines on controls this version lacks (and its page of post-it notes);
 ''' cmdPiedeTrasporto_Click, which no version holds, is written after cmdPiedeTotali_Click. The state, restore, save

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports SytaVan.CLN__STD
 ''' <summary>
-''' What no piece of FRMORGSOR_T holds though its pieces call it: the copy of FRMORGSOR's own
+''' What the pieces of FRMORGSOR_T call: the copy of FRMORGSOR's own
 ''' (FRMORGSOR.Stato.vb) for this version of the window: the state of the window (SetStato), the
 ''' unbound fields, restoring an order, and the handlers its controls' names call for. Salva,
 ''' RipristinaDocumento and CreaNota are in frmorgsor_t.27.vb. The members here run the logic FRMORGSOR.Versioni.vb holds

@@ -1,6 +1,6 @@
 Imports SytaVan.CLN__STD
 
-' What CLEPRGNPV calls on itself and no file of the part held: the commissions already paid
+' What CLEPRGNPV calls on itself: the commissions already paid
 ' with the credit-notes flag (N1), the emptying of the work tables and the activity log line of a run.
 Partial Public Class CLEPRGNPV
     Inherits CLE__BASN

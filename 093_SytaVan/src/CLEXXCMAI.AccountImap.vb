@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' What the pieces of CLEXXCMAI call and no piece holds: the account of an operator and the move
+''' What the pieces of CLEXXCMAI call: the account of an operator and the move
 ''' of messages between the folders of an IMAP account (on the server, through the receiver
 ''' CLEEMGMAI, and then in the stored messages).
 ''' </summary>

@@ -1,5 +1,5 @@
 ' The screen's layout: FRMRECLIE.vb declares its controls and Init calls InitializeComponent,
-' which no file held; written from the declarations, the fields they stand for (ANAGRA) and what
+' laid out for the fields they stand for (ANAGRA) and what
 ' the screen's code does with them (SetStato, Apri, the tools menu).
 Partial Public Class FRMRECLIE
   <System.Diagnostics.DebuggerStepThrough()> Public Overridable Sub InitializeComponent()

@@ -5,7 +5,7 @@ Public Enum CLEAPPSTA As Integer
   MODIFICA = 2
 End Enum
 
-' What FRMRECLIE needs and no file held: its Init (as the other retail screens have it: the layout,
+' What FRMRECLIE needs: its Init (as the other retail screens have it: the layout,
 ' the entity CLERECLIE of BERECLIE, the controls), the company's data it reads before opening a
 ' customer (LeggiDatiDitta), the binding of the fields (Bindcontrols) and the descriptions beside
 ' the codes (CaricaColonneUnbound), and its Load (the controls, as the other retail screens set

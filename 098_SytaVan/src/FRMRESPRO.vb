@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The promotions of a retail customer (opened by FRMRECLIE's "Promozioni"): the promotions linked
-''' to the types of the customer's loyalty cards valid today, read through CLERECLIE. No file of the
-''' program held it: written from FRMRECLIE's call (Init, InitEntity, ShowDialog).
+''' to the types of the customer's loyalty cards valid today, read through CLERECLIE; FRMRECLIE
+''' opens it (Init, InitEntity, ShowDialog).
 ''' </summary>
 Public Class FRMRESPRO
   Inherits SytaVan.FRM__CHIL

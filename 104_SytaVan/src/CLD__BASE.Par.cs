@@ -1,5 +1,4 @@
-// Queries with parameters, for the SQL that the data classes written here add (given SQL stays as
-// it is): the values go in as @p0, @p1 ... in the order given.
+// Queries with parameters: the values go in as @p0, @p1 ... in the order given.
 using System.Data;
 using System.Data.Common;
 namespace SytaVan

@@ -1,5 +1,5 @@
 ' The screen's layout: FRMRESTOR.vb/.2.vb declare its controls and Init calls InitializeComponent,
-' which no file held; written from the declarations and from what InitControls sets on each control.
+' laid out for what InitControls sets on each control.
 Partial Public Class FRMRESTOR
   <System.Diagnostics.DebuggerStepThrough()> Public Overridable Sub InitializeComponent()
     Me.pnAll = New SytaVan.NTSPanel

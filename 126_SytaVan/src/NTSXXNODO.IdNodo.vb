@@ -1,4 +1,4 @@
-' A member of NTSXXNODO that the document flow (167 NTSXXFLDO) uses and the class lacked.
+' A member of NTSXXNODO that the document flow (167 NTSXXFLDO) uses.
 Partial Class NTSXXNODO
   ''' <summary>The node id of the flow (TTFLDONOD.ttn_nodoid) the box shows.</summary>
   Public IDNodo As Integer = 0

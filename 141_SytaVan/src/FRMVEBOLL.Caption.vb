@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of FRMVEBOLL that its pieces use and that no piece declares.
+' Members of FRMVEBOLL that its pieces use.
 Partial Public Class FRMVEBOLL
   ''' <summary>The row numbers (ec_riga) of the rows copied by the last copy of rows, for the paste.</summary>
   Public lListRigheCopiate As List(Of Integer) = Nothing

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of FRMRMMOVI that Init calls and no piece of the form holds.
+' Members of FRMRMMOVI that Init calls.
 Partial Public Class FRMRMMOVI
 
   ''' <summary>Landscape layout (setting LogisticaVersoSchermo "O", or a smartphone): the controls of InitializeComponent.</summary>

@@ -1,4 +1,4 @@
-' The handler NTSXXFLDO.DisegnaFlusso joins to a node's MouseDown, which no file had.
+' The handler NTSXXFLDO.DisegnaFlusso joins to a node's MouseDown.
 Partial Public Class NTSXXFLDO
   ''' <summary>Keeps where the left button went down on the picture: Nodo_PcImage_MouseMove moves the node by the pointer's distance from it.</summary>
   Overridable Sub Nodo_PcImage_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

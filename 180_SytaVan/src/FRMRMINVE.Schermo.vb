@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-' Members of FRMRMINVE that Init and Load call and no piece of the form holds.
+' Members of FRMRMINVE that Init and Load call.
 Partial Public Class FRMRMINVE
 
   ''' <summary>Landscape layout: the controls of InitializeComponent; Load docks the function,

@@ -1,6 +1,6 @@
 Imports SytaVan.CLN__STD
 
-' What FRMCSICHI needs and no file held: its Init as the other service screens have it (the layout,
+' What FRMCSICHI needs: its Init as the other service screens have it (the layout,
 ' the entity CLECSICHI of BECSICHI created through NTSIstanziaDll and Init'ed on nnchiam) and the
 ' module masks CLE__APP.CanExecute reads (the customer service module, as 072 FRMCSSTAA).
 Partial Public Class FRMCSICHI

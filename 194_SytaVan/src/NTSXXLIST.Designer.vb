@@ -1,6 +1,5 @@
 ''' <summary>
-''' The layout of the price lists control: the part ships the control's fields (NTSXXLIST.vb) but no
-''' InitializeComponent, so it is written here: the toolbar (new, save, restore, delete, zoom, exit),
+''' The layout of the price lists control, whose fields NTSXXLIST.vb declares: the toolbar (new, save, restore, delete, zoom, exit),
 ''' the grid of the price rows with its columns, and on the right the list type, the currency, the
 ''' promotion flag, the validity and the linked discount button.
 ''' </summary>

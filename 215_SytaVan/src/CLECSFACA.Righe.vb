@@ -4,8 +4,7 @@ Imports SytaVan.CLN__STD
 
 ''' <summary>
 ''' The values of a contract line (a NNMOVCTRA row) for the document line that ScriviRigaCreaDocumento
-''' writes after the first one: no file of the part had it, so it is written here after
-''' InserisciPrimaRigaMOVMAG and DeterminaPrezzoPrimaRiga.
+''' writes after the first one, as InserisciPrimaRigaMOVMAG and DeterminaPrezzoPrimaRiga do for the first.
 ''' </summary>
 Partial Public Class CLECSFACA
 

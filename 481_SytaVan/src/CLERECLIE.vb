@@ -3,8 +3,7 @@
 ''' (the new customer's ledger and code) and FRMRESTRU (the tools menu): it opens a customer's
 ''' account (ANAGRA) with its other addresses (DESTDIV), proposes the code of a new one under a
 ''' ledger of the company's chart, finds the customer of a loyalty card, reads the operator's retail
-''' settings (CLERECORE.LeggiPers) and saves. No file of the program held it: written from the
-''' screen's calls, on CLDRECLIE (480).
+''' settings (CLERECORE.LeggiPers) and saves, on CLDRECLIE (480).
 ''' </summary>
 Public Class CLERECLIE
     Inherits CLERECORE

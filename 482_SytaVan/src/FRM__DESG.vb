@@ -2,8 +2,8 @@
 ''' The other addresses (destinations, DESTDIV) of an account, edited in the caller's dataset (098
 ''' FRMRECLIE's "Altri indirizzi"): the caller hands over the rows with InitEntity, shows the window
 ''' and takes back the rows with a code. New rows get the next free code of the account (among these
-''' rows and those the entity's dataset keeps apart). No file of the program held it: written from
-''' FRMRECLIE's calls (Init, InitEntity, tlbCancella, ShowDialog).
+''' rows and those the entity's dataset keeps apart). FRMRECLIE opens it
+''' (Init, InitEntity, tlbCancella, ShowDialog).
 ''' </summary>
 Public Class FRM__DESG
   Inherits SytaVan.FRM__CHIL

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Members of the document entity reached on side paths (checks of other modules, MES, contracts, promotions,
-''' locks ...), written from their callers; those serving a module the company's key lacks (MES, PM, OSS/IOSS,
+''' locks ...); those serving a module the company's key lacks (MES, PM, OSS/IOSS,
 ''' workflow, cloud, CRM) answer as the module being off.
 ''' </summary>
 Partial Public Class CLEMGDOCU

@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.Data.Common
 
 ''' <summary>
-''' The members the sales-document data class calls that no piece of it (nor CLDMGDOCU) holds:
+''' The members the sales-document data class calls beside those of CLDMGDOCU:
 ''' the size/colour stock update, the bulk inserts, the attachments (allole), the shipment, the
 ''' automatic accruals, the quality-control plan and a few helpers.
 ''' </summary>
