@@ -654,13 +654,12 @@ Public Class CLECSCAOP
 
             For j = 1 To 14 'devo leggere il mese ma i giorni li ho già in hleadaat
 
-                ' Reset for each day and again for each row. A row that skips the duration lookup
-                ' below (time before 8, or a CS activity with no detail row) uses half an hour.
-                dDurata = NTSCDec("0,5")
                 oCldCaop.RiempiTmpTableHlea(strDittaCorrente, lHleaCodorga, strData, ds, bAncheNonConfermato)
 
                 nRiga = 0
                 For Each dtrCurRow As DataRow In ds.Tables("ATTPREVC").Rows
+                    ' Reset for each row. A row that skips the duration lookup below (time before 8, or a
+                    ' CS activity with no detail row) uses half an hour.
                     dDurata = NTSCDec("0,5")
                     'individua riga tabella
                     k = NumeroRiga(NTSCStr(dtrCurRow("ap_oraprev")))

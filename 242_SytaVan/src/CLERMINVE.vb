@@ -814,8 +814,6 @@ Public Class CLERMINVE
         System.IO.File.Delete(strDir & "\" & strNomeFile & strEst)
         Using oWr As New System.IO.StreamWriter(strDir & "\" & strNomeFile & strEst)
           oWr.Write(strApp)
-          oWr.Flush()
-          oWr.Close()
         End Using
       End If
 
