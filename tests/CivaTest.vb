@@ -54,6 +54,29 @@ Public Class CivaTest
     Assert.Equal(0, oCle.oCldCiva.OpenRecordset("SELECT tb_codciva FROM tabciva WHERE tb_codciva = 7002").Rows.Count)
   End Sub
 
+  ''' <summary>The operator that the option OperatoreRiservati (Bs--civa) names may give a code of the reserved range.</summary>
+  <Fact>
+  Public Sub OperatoreRiservati_DaIlCodiceRiservato()
+    Dim oCld As New CLD__BASE
+    oCld.Init(NuovaApp())
+    Dim par As Object() = {"Bs--civa", "Opzioni", ".", "OperatoreRiservati", " ", Operatore}
+    Dim strDel As String = "DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3"
+    oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC, par)
+    Try
+      oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p4, @p4, @p4, @p3, @p5)",
+                      CLE__APP.DBTIPO.DBPRC, par)
+      Dim oCle As CLE__CIVA = Entity()
+      Dim dtt As DataTable = Apri(oCle).Tables("TABCIVA")
+      Dim dtr As DataRow = dtt.NewRow
+      dtt.Rows.Add(dtr)
+      dtr!tb_codciva = 1500
+      Assert.Equal(1500, CLN__STD.NTSCInt(dtr!tb_codciva))
+      Assert.Empty(lstMsg)
+    Finally
+      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC, par)
+    End Try
+  End Sub
+
   ''' <summary>The deletion check refuses a code in the VAT summary of a point-of-sale header (testcom), naming it.</summary>
   <Fact>
   Public Sub TestPreCancella_CodiceInUnaComanda_Segnalato()

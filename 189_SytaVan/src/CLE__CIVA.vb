@@ -67,7 +67,8 @@ Public Class CLE__CIVA
       oCldCiva = ocldBase
       oCldCiva.Init(oApp)
 
-      If oApp.User.Nome.ToUpper = "SOLNONEX" And oApp.User.Pwd.ToUpper = "SOLNONEX" Then
+      ' The operator that the option OperatoreRiservati names (none unless it is set) may work on the reserved codes.
+      If oApp.User.Nome.ToUpper = oCldCiva.GetSettingBus("Bs--civa", "Opzioni", ".", "OperatoreRiservati", "", " ", "").ToUpper Then
          bAllowOperation = True
       Else
          bAllowOperation = False
