@@ -222,7 +222,7 @@ Partial Public Class CLEEMGMAI
           'NOTE: SSL times out after 1 minute with no data exchange.
           'Loops are running to keep beyond 1 minute,can also use KeepAlive
           Try
-            slIn.AuthenticateAsClient(strServer, Nothing, Security.Authentication.SslProtocols.Tls, False)
+            slIn.AuthenticateAsClient(strServer)
             'Assign the SSL stream to local stream
             locSw = New IO.StreamWriter(slIn)
             locSr = New IO.StreamReader(slIn, True)
