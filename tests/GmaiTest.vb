@@ -97,6 +97,58 @@ Public Class GmaiTest
     End Try
   End Sub
 
+  ''' <summary>
+  ''' With the secure password option (AUTHSECURE) set, the download logs in with the secure password: a POP3 server whose
+  ''' greeting offers none is answered "Password sicura non supportata dal server.", with no USER sent.
+  ''' </summary>
+  <Fact>
+  Public Sub Scarica_PasswordSicura_UsataAlCollegamento()
+    Dim oGmai As CLEEMGMAI = Entity()
+    Dim oCld As CLDEMGMAI = oGmai.oCldGmai
+    Dim par As Object() = {"BSEMGMAI", "OPZIONIUT", ".", "AUTHSECURE", " ", "-1"}
+    Dim strDel As String = "DELETE FROM regprop WHERE rp_liv1 = @p0 AND rp_liv2 = @p1 AND rp_liv3 = @p2 AND rp_nomprop = @p3"
+    Pulisci(oCld)
+    oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC, par)
+    Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+    l.Start()
+    Try
+      oCld.ExecutePar("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_idut, rp_idaz, rp_idtdoc, rp_nomprop, rp_valprop) VALUES (@p0, @p1, @p2, @p4, @p4, @p4, @p3, @p5)",
+                      CLE__APP.DBTIPO.DBPRC, par)
+      oCld.ExecutePar("INSERT INTO emailconf (em_email, em_user, em_nomeserv, em_portaserv, em_securec, em_useimap, em_pwdmail) VALUES (@p0, @p1, '127.0.0.1', @p2, 'N', 'N', 'x')",
+                      CLE__APP.DBTIPO.DBAZI, Account, Operatore, CType(l.LocalEndpoint, Net.IPEndPoint).Port)
+      ' The server greets, takes one line (or none in 5 seconds) and closes.
+      Dim lstRicevute As New List(Of String)
+      Dim tServer As Threading.Tasks.Task = Threading.Tasks.Task.Run(
+        Sub()
+          Using c As Net.Sockets.TcpClient = l.AcceptTcpClient
+            c.ReceiveTimeout = 5000
+            Dim sr As New StreamReader(c.GetStream)
+            Dim sw As New StreamWriter(c.GetStream)
+            sw.WriteLine("+OK POP3 pronto")
+            sw.Flush()
+            Try
+              lstRicevute.Add(sr.ReadLine)
+            Catch ex As IOException
+            End Try
+          End Using
+        End Sub)
+      oGmai.Scarica(Account)
+      Dim dtFine As Date = Now.AddSeconds(30)
+      While oGmai.bInThread AndAlso Now < dtFine
+        Threading.Thread.Sleep(100)
+      End While
+      Assert.False(oGmai.bInThread)
+      Assert.True(tServer.Wait(10000))
+      Dim lstErr As List(Of String) = oGmai.strErrorMsgBox.Cast(Of String).ToList
+      Assert.Contains(lstErr, Function(s) s.Contains("Password sicura non supportata dal server."))
+      Assert.DoesNotContain(lstRicevute, Function(s) s IsNot Nothing AndAlso s.StartsWith("USER"))
+    Finally
+      l.Stop()
+      Pulisci(oCld)
+      oCld.ExecutePar(strDel, CLE__APP.DBTIPO.DBPRC, par)
+    End Try
+  End Sub
+
   ''' <summary>A quoted-printable text whose second-to-last character is "=" keeps its decoded text.</summary>
   <Fact>
   Public Sub DecodeQP_UgualePenultimo_TestoConservato()

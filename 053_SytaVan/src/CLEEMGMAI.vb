@@ -292,7 +292,7 @@ Partial Public Class CLEEMGMAI
 
                 '03/09/2018: Gestione tls
                 bImapUseTLS = oCldGmai.GetSettingBusDitt(strDittaInCorso, "BSEMGMAI", "OPZIONI", ".", "UsaTls_" & NTSCStr(.Item("em_email")), "0", ".", "0")
-                bDMPwdSecure = (NTSCStr(.Item("em_nomeserv")) = "S")
+                bDMPwdSecure = oCldGmai.GetSettingBus("BSEMGMAI", "OPZIONIUT", ".", "AUTHSECURE", "0", " ", "0")
                 strDMServer = NTSCStr(.Item("em_nomeserv"))
                 nDMServerPorta = NTSCInt(.Item("em_portaserv"))
                 strDMPwd = NTSCStr(.Item("em_pwdmail"))
