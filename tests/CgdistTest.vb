@@ -159,4 +159,25 @@ Public Class CgdistTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A delete of the batch on its own (bPerModif False) that fails after its first statements (project progress asked
+  ''' without the batch's rows): what it had done is undone, so the batch stands whole and a second delete goes through.
+  ''' </summary>
+  <Fact>
+  Public Sub DeleteReg_FallitaAnnullaQuantoFatto()
+    Prepara()
+    Dim dbConn As System.Data.Common.DbConnection = Nothing
+    Try
+      Assert.Throws(Of NTSException)(Function() oCle.oCldDist.DeleteReg(Ditta, "N", "31/03/2024", NumReg, False, dbConn, True, Nothing))
+      Dim t As Threading.Tasks.Task(Of Boolean) = Threading.Tasks.Task.Run(Function() oCle.oCldDist.DeleteReg(Ditta, "N", "31/03/2024", NumReg, False))
+      Assert.True(t.Wait(TimeSpan.FromSeconds(20)), "the second delete waits on the first one's rows")
+      Assert.True(t.Result)
+      Assert.Equal(0, oCle.oCldDist.OpenRecordsetPar("SELECT * FROM scaden WHERE codditt = 'DEMO' AND sc_rgsaldato = @p0", CLE__APP.DBTIPO.DBAZI, NumReg).Rows.Count)
+    Finally
+      If dbConn IsNot Nothing Then dbConn.Close()
+      Sql("DELETE FROM actlog WHERE codditt = 'DEMO' AND al_prog = 'BSCGDIST' AND al_chiave LIKE @p0", "%," & NumReg)
+      Pulisci()
+    End Try
+  End Sub
 End Class

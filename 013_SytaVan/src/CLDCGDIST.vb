@@ -1737,7 +1737,8 @@ Public Class CLDCGDIST
             Return True
 
         Catch ex As Exception
-            If IsInTrans And bPerModif Then AnnullaTrans()
+            If IsInTrans Then AnnullaTrans()
+            If Not bPerModif AndAlso dbConn IsNot Nothing Then dbConn.Close()
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQLKEY, oApp.InfoError, "", False))
         End Try
 
