@@ -24,4 +24,30 @@ Public Class CgliqiTest
       pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' AggiornaTablipe, which writes the settlement of a period: a row saved again (the update) stores the other amounts
+  ''' (tb_altriimpo) that the row holds, as its first save (the insert) does.
+  ''' </summary>
+  <Fact>
+  Public Sub AggiornaTablipe_AggiornamentoScriveAltriImporti()
+    Dim oCld As New CLDCGLIQI
+    oCld.Init(NuovaApp())
+    Dim pulisci As Action = Sub() oCld.ExecutePar("DELETE FROM tablipe WHERE codditt = @p0 AND tb_lipeanno = 2039", CLE__APP.DBTIPO.DBAZI, Ditta)
+    pulisci()
+    Try
+      Dim dtt As DataTable = oCld.OpenRecordset("SELECT * FROM tablipe WHERE 1 = 0")
+      Dim dtr As DataRow = dtt.NewRow
+      dtr!codditt = Ditta : dtr!tb_lipeanno = 2039 : dtr!tb_lipemese = 3 : dtr!tb_lipecodatti = 0 : dtr!tb_lpmentri = "M"
+      dtr!tb_prodef = "D" : dtr!tb_tipoimp = "V" : dtr!tb_darielab = "N" : dtr!tb_altriimpo = 12.5D
+      dtt.Rows.Add(dtr)
+      Assert.True(oCld.AggiornaTablipe(Ditta, 2039, True, False, 3, dtt))
+      dtr!tb_altriimpo = 20D
+      Assert.True(oCld.AggiornaTablipe(Ditta, 2039, False, False, 3, dtt))
+      Assert.Equal(20D, NTSCDec(oCld.OpenRecordsetPar("SELECT tb_altriimpo FROM tablipe WHERE codditt = @p0 AND tb_lipeanno = 2039 AND tb_lipemese = 3",
+                                                      CLE__APP.DBTIPO.DBAZI, Ditta).Rows(0)!tb_altriimpo))
+    Finally
+      pulisci()
+    End Try
+  End Sub
 End Class

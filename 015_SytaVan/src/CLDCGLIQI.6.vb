@@ -193,8 +193,7 @@ Partial Public Class CLDCGLIQI
                              CDblSQL(NTSCDec(.Item("tb_fill3val"))) & ")"
                 Else
                     ' The update leaves the key columns (codditt, year, month, activity,
-                    ' tb_lpmentri) unchanged and always writes tb_altriimpo as 0, whatever the row
-                    ' holds. The insert instead takes tb_altriimpo from the row.
+                    ' tb_lpmentri) unchanged.
                     strSQL = "UPDATE tablipe" & _
                              " SET tb_versimpo = " & CDblSQL(NTSCDec(.Item("tb_versimpo"))) & _
                              ", tb_versdata = " & CDataSQL(NTSCStr(.Item("tb_versdata"))) & _
@@ -207,7 +206,7 @@ Partial Public Class CLDCGLIQI
                              ", tb_totivadednoint = " & CDblSQL(NTSCDec(.Item("tb_totivadednoint"))) & _
                              ", tb_credebpre = " & CDblSQL(NTSCDec(.Item("tb_credebpre"))) & _
                              ", tb_interessi = " & CDblSQL(NTSCDec(.Item("tb_interessi"))) & _
-                             ", tb_altriimpo = 0" & _
+                             ", tb_altriimpo = " & CDblSQL(NTSCDec(.Item("tb_altriimpo"))) & _
                              ", tb_ivadavers = " & CDblSQL(NTSCDec(.Item("tb_ivadavers"))) & _
                              ", tb_totivaindes = " & CDblSQL(NTSCDec(.Item("tb_totivaindes"))) & _
                              ", tb_acdicembre = " & CDblSQL(NTSCDec(.Item("tb_acdicembre"))) & _
