@@ -90,4 +90,26 @@ Public Class CpconpTest
       pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' LeggiTTCompcaxCodcas, by which a nested level of the configuration finds its branch in the caller's instance, on the
+  ''' caller's connection and in its transaction: the row of the code written in that transaction is found.
+  ''' </summary>
+  <Fact>
+  Public Sub LeggiTTCompcaxCodcas_SullaConnessioneDelChiamante()
+    Dim oComm As CLDLBMENU = Nothing
+    Dim oCld As CLDCPCONP = Dati(oComm)
+    Dim nInst As Integer = 91602
+    Dim dbConn As Common.DbConnection = oCld.ApriDB(CLE__APP.DBTIPO.DBAZI)
+    Try
+      oCld.ApriTrans(dbConn)
+      oCld.ExecuteParConn("INSERT INTO ttcompcax (instid, codditt, cca_codconf, cca_casid, cca_codcas, cca_livello) VALUES (@p0, @p1, 'ZZ016N', 3, 'RAMO', 1)", dbConn, nInst, "DEMO")
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCld.LeggiTTCompcaxCodcas(nInst, "DEMO", "RAMO", dtt, dbConn))
+      Assert.Equal(3, CLN__STD.NTSCInt(Assert.Single(dtt.Rows.Cast(Of DataRow))!cca_casid))
+    Finally
+      If oCld.IsInTrans Then oCld.AnnullaTrans()
+      dbConn.Close()
+    End Try
+  End Sub
 End Class

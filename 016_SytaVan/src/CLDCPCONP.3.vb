@@ -400,7 +400,7 @@ Partial Public Class CLDCPCONP
                      " WHERE instid = " & lInstidTTCompcax & _
                      " AND codditt = " & CStrSQL(strDitta) & _
                      " And cca_codcas = " & CStrSQL(strCodcas)
-            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI)
+            dttTmp = OpenRecordset(strSQL, DBTIPO.DBAZI, dbConn)
             Return True
         Catch ex As Exception
             Throw New NTSException(CLN__STD.GestError(ex, Me, strSQL, oApp.InfoError, "", False))
