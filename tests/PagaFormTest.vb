@@ -433,4 +433,32 @@ Public Class PagaFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>
+  ''' A stored payment's description changed, then Esci: at the question whether to save, the operator steps back with Esc
+  ''' (No when the box has no way back): the window stays open with the change on screen, unsaved.
+  ''' </summary>
+  <Fact>
+  Public Sub TlbEsci_ConModifiche_EscAllaDomanda_ModificaResta()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.Execute("INSERT INTO tabpaga (tb_codpaga, tb_despaga) VALUES (9871, 'Test prima')")
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde With {.Tasto = Keys.Escape, .Risposta = DialogResult.No}
+      Dim frm As Object = ApriForm("BN__PAGA", "FRM__PAGA", host)
+      Try
+        frm.tlbUltimo.PerformClick()
+        Assert.Equal("9871", NTSCStr(frm.edTb_codpaga.Text).Trim)
+        Digita(frm.edTb_despaga, "Test dopo")
+        frm.tlbEsci.PerformClick()
+        Assert.False(DirectCast(frm, Form).IsDisposed)
+        Assert.Contains("Test dopo", NTSCStr(frm.edTb_despaga.Text))
+        Assert.Equal("Test prima", NTSCStr(oCld.OpenRecordset("SELECT tb_despaga FROM tabpaga WHERE tb_codpaga = 9871").Rows(0)!tb_despaga).Trim)
+      Finally
+        ' No drops the change, so the window closes.
+        op.Tasto = Keys.None
+        ChiudiForm(frm, host)
+        oCld.Execute("DELETE FROM tabpaga WHERE tb_codpaga IN (9871, 9872)")
+      End Try
+    End Using
+  End Sub
 End Class

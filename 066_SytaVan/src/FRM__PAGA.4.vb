@@ -420,12 +420,12 @@ Partial Public Class FRM__PAGA
       Me.ValidaLastControl()
       If oClePaga.RecordIsChanged Then
         ' This check runs before the question is shown, so a record that fails it never reaches
-        ' the Yes/No prompt.
+        ' the Yes/No/Cancel prompt.
         If Not GctlControllaOutNotEqual() Then
           Salva = False
           Exit Function
         End If
-        Dim resp As DialogResult = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 127791952559218750, "Salvo la forma di pagamento?"))
+        Dim resp As DialogResult = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 127791952559218750, "Salvo la forma di pagamento?"))
         ' Cancel is handled apart from No: it neither saves nor reverts, and it blocks the caller
         ' with the edits left pending.
         If resp = Windows.Forms.DialogResult.Cancel Then
