@@ -481,7 +481,7 @@ Partial Public Class FRM__PAGA_F
           Return False
         End If
 
-        nRes = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 127791952559218750, "Salvo la forma di pagamento?"))
+        nRes = oApp.MsgBoxInfoYesNoCancel_DefYes(oApp.Tr(Me, 127791952559218750, "Salvo la forma di pagamento?"))
 
         ' Cancel keeps the record as it is and blocks the caller's navigation or print.
         If nRes = Windows.Forms.DialogResult.Cancel Then
