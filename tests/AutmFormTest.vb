@@ -38,6 +38,9 @@ Public Class AutmFormTest
   <Fact>
   Public Sub TlbElabora_NuovaProvincia_InAnagra()
     Dim oApp As CLE__APP = NuovaApp()
+    ' Not batch, where the question whether to save the row gets no answer (a Cancel): the operator answers Yes.
+    oApp.Batch = False
+    Dim op As New OperatoreCheRisponde
     Dim oCld As CLD__BASE = Db(oApp)
     oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_prov, an_tipo) VALUES ('DEMO', 99391001, 'Cliente 070 A', 'MI', 'C'), ('DEMO', 99391002, 'Cliente 070 B', 'TO', 'C')")
     Dim oMenu As New CLE__MENU
@@ -55,6 +58,32 @@ Public Class AutmFormTest
       Assert.Equal("TO", NTSCStr(dtt.Rows(1)!an_prov))
     Finally
       ChiudiForm(frm, host)
+      op.Dispose()
+      Db(oApp)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub TlbElabora_SalvataggioAnnullato_NonElabora()
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.Batch = False
+    Dim op As New OperatoreCheRisponde With {.Risposta = DialogResult.Cancel}
+    Dim oCld As CLD__BASE = Db(oApp)
+    oCld.Execute("INSERT INTO anagra (codditt, an_conto, an_descr1, an_prov, an_tipo) VALUES ('DEMO', 99391001, 'Cliente 070 A', 'MI', 'C'), ('DEMO', 99391002, 'Cliente 070 B', 'TO', 'C')")
+    Dim oMenu As New CLE__MENU
+    oMenu.Init(oApp)
+    Dim host As Form = Nothing
+    Dim frm As FRM__AUTM = Apri(oMenu, Entita(oApp, oMenu, "an_prov"), host)
+    Try
+      frm.dcAutm.Position = 0
+      DirectCast(frm.dcAutm.Current, DataRowView)("xx_valorenew") = "RM"
+      frm.tlbElabora.PerformClick()
+      Assert.Equal("MI", NTSCStr(oCld.OpenRecordset("SELECT an_prov FROM anagra WHERE codditt = 'DEMO' AND an_conto = 99391001").Rows(0)!an_prov))
+    Finally
+      ' No drops the edit, so the window closes.
+      op.Risposta = DialogResult.No
+      ChiudiForm(frm, host)
+      op.Dispose()
       Db(oApp)
     End Try
   End Sub

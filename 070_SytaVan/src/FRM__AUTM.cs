@@ -727,9 +727,12 @@ namespace SytaVan
 			try
 			{
 
-				// The result of Salva is not checked. ElaboraGriglia runs whatever the save
-				// outcome was.
-				Salva();
+				// The row being edited is saved first; a cancelled or failed save stops here,
+				// before ElaboraGriglia.
+				if (!Salva())
+				{
+					return;
+				}
 
 				// The window closes only when the bulk update reports success. Otherwise it stays
 				// open so the grid can be corrected.
