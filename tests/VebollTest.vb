@@ -563,6 +563,43 @@ Public Class VebollTest
   End Sub
 
   ''' <summary>
+  ''' The document type's options (LeggiRegistroDoc) read while the company has no document settings (anaditac): the
+  ''' read fails; once the settings are there, the next read of the same type reads them (protocol numbering, ac_protdocric).
+  ''' </summary>
+  <Fact>
+  Public Sub RegistroDoc_LetturaFallita_LettoAlTentativoSeguente()
+    Prepara()
+    Dim oProtdocric As Object = Leggi("SELECT ac_protdocric FROM anaditac WHERE codditt = 'DEMO'").Rows(0)!ac_protdocric
+    Try
+      Sql("UPDATE anaditac SET codditt = @p0 WHERE codditt = 'DEMO'", "DEMO-")
+      oCle.strLastTiporkRegistroDoc = "."
+      Assert.False(oCle.LeggiRegistroDoc("B"))
+      Sql("UPDATE anaditac SET codditt = 'DEMO', ac_protdocric = @p0 WHERE codditt = @p1", "S", "DEMO-")
+      Assert.True(oCle.LeggiRegistroDoc("B"), String.Join(" | ", lstMsg))
+      Assert.Equal("S", oCle.strAutoNumProt)
+    Finally
+      Sql("UPDATE anaditac SET codditt = 'DEMO' WHERE codditt = @p0", "DEMO-")
+      Sql("UPDATE anaditac SET ac_protdocric = @p0 WHERE codditt = 'DEMO'", oProtdocric)
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>The documents listed by a where clause alone (GetElencoDocumenti without a page): all of them, the DDT among them.</summary>
+  <Fact>
+  Public Sub ElencoDocumentiSenzaPagina()
+    Prepara()
+    Try
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_datdoc, tm_conto) VALUES ('DEMO', 'B', @p0, @p1, 1, '2026-03-10', @p2)", Anno, Serie, Cliente)
+#Disable Warning BC40000
+      Dim ds As DataSet = oCle.GetElencoDocumenti("tm_tipork = 'B' AND tm_anno = 2026 AND tm_serie = 'V'")
+#Enable Warning BC40000
+      Assert.Equal(1, CLN__STD.NTSCInt(Assert.Single(ds.Tables("TESTMAG").Select())!tm_numdoc))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
   ''' Rows taken from production commitments (ImportaRigheImpProd, the screen's pick of commitments): numbered on from the
   ''' last row by the company's step (IncremContatoreRiga, 10 here), each with its commitment's link and quantity.
   ''' </summary>

@@ -26,10 +26,6 @@ Partial Public Class CLEVEBOLL
             If strTipodoc = strLastTiporkRegistroDoc Then
                 LeggiRegistroDoc = True
                 Exit Function
-            Else
-                ' The cache key is stored here, before any option is read. A later call with the
-                ' same type takes the early exit above, whatever happens in the rest of this read.
-                strLastTiporkRegistroDoc = strTipodoc
             End If
 
             ' Loads every BSVEBOLL option stored for this company and document type into one
@@ -58,8 +54,7 @@ Partial Public Class CLEVEBOLL
             With oCldBoll
                 Dim strMsgCldBoll As String = ""
                 ' Loads the company record into dttAnaditac. On failure the method returns False
-                ' with no further options read, while the cache key above already holds this
-                ' document type.
+                ' with no further options read, and the next call reads them again.
                 If .ValCodiceDb(strDittaCorrente, strDittaCorrente, _
                                 "ANADITAC", "S", strMsgCldBoll, dttAnaditac) = False Then
                     Return False
@@ -1044,7 +1039,9 @@ Partial Public Class CLEVEBOLL
             bAggiornaCommeca2DaCommeca = CBool(oCldBoll.GetSettingBus("BSVEBOLL", "OPZIONI", ".", "AggiornaCommeca2DaCommeca ", "0", " ", "0"))
 
 
-            ' Reached only when every option above was read without an exception.
+            ' Reached only when every option above was read without an exception: only then is the
+            ' type kept for the early exit above.
+            strLastTiporkRegistroDoc = strTipodoc
             LeggiRegistroDoc = True
 
         Catch exc As Exception

@@ -200,7 +200,7 @@ Partial Public Class CLEVEBOLL
     <Obsolete("Il metodo è stato modificato col Book 21. Utilizzare l'overload che prevede il parametro 'nNumPag'.")>
     Public Overridable Function GetElencoDocumenti(ByVal strWhere As String) As DataSet
         Try
-            Return GetElencoDocumenti(strWhere)
+            Return GetElencoDocumenti(strWhere, 0)
         Catch ex As Exception
             Call GestErr(ex, Me)
         End Try
