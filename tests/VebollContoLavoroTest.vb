@@ -349,4 +349,23 @@ Public Class VebollContoLavoroTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A load of 10 of the material at the subcontractor (DDT 900) of which another DDT (901) already unloaded 4: with the
+  ''' option RendiBloccantiAlertCLavoro the load's deletion is refused (CheckCancelDocRiga), with the message that says so.
+  ''' </summary>
+  <Fact>
+  Public Sub CaricoGiaScaricato_CancellazioneBloccata()
+    Prepara(False)
+    Try
+      Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_fase, mm_magaz, mm_causale, mm_quant, mm_commeca, mm_lotto, mm_cltipo, mm_clanno, mm_clserie, mm_clnum, mm_clriga) " &
+          "VALUES ('DEMO', 'B', @p0, @p1, 900, 1, 'VEB523C', 0, 9525, 9526, 10, 0, 0, 'B', @p0, @p1, 900, 1), ('DEMO', 'B', @p0, @p1, 901, 1, 'VEB523C', 0, 9525, 9526, 4, 0, 0, 'B', @p0, @p1, 900, 1)", Anno, Serie)
+      oCle.bRendiBloccantiAlertCLavoro = True
+      lstMsg.Clear()
+      Assert.False(oCle.CheckCancelDocRiga("B", Anno, Serie, 900))
+      Assert.Contains(lstMsg, Function(m) m.Contains("numero 901") AndAlso m.Contains("Impossibile procedere alla cancellazione."))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

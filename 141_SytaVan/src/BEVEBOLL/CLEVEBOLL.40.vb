@@ -165,8 +165,8 @@ Partial Public Class CLEVEBOLL
     End Function
 
     ''' <summary>
-    ''' Returns False when the data read fails or when the user answers NO. Each of the three checks
-    ''' quotes only the first document found in its table.
+    ''' Returns False when the data read fails, when a link blocks the deletion or when the user answers
+    ''' NO. Each of the three checks quotes only the first document found in its table.
     ''' </summary>
     Public Overridable Function CheckCancelDocRiga(ByVal strTipo As String, ByVal nAnno As Integer, ByVal strSerie As String, ByVal lNumdoc As Integer, Optional ByVal lRiga As Integer = 0) As Boolean
         Dim dtDocRic As New DataTable, dtDocRes As New DataTable, dtDocCons As New DataTable
@@ -186,6 +186,7 @@ Partial Public Class CLEVEBOLL
                 If bRendiBloccantiAlertCLavoro = True Then
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888552827839, "Impossibile procedere alla cancellazione.")
                     ThrowRemoteEvent(New NTSEventArgs("", strMsg))
+                    Return False
                 Else
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128661151011718750, "Procedere ugualmente alla cancellazione?")
                     evMsg = New NTSEventArgs("MSG_NOYES", strMsg)
@@ -201,6 +202,7 @@ Partial Public Class CLEVEBOLL
                 If bRendiBloccantiAlertCLavoro = True Then
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888616631839, "Impossibile procedere alla cancellazione.")
                     ThrowRemoteEvent(New NTSEventArgs("", strMsg))
+                    Return False
                 Else
                     strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888694943839, "Procedere ugualmente alla cancellazione?")
                     evMsg = New NTSEventArgs("MSG_NOYES", strMsg)
@@ -216,6 +218,7 @@ Partial Public Class CLEVEBOLL
                     If bRendiBloccantiAlertCLavoro = True Then
                         strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128661150871562500, "Impossibile procedere alla cancellazione.")
                         ThrowRemoteEvent(New NTSEventArgs("", strMsg))
+                        Return False
                     Else
                         strMsg &= vbCrLf & vbCrLf & oApp.Tr(Me, 128734888713663839, "Procedere ugualmente alla cancellazione?")
                         evMsg = New NTSEventArgs("MSG_NOYES", strMsg)
