@@ -32,13 +32,14 @@ Public Class VebollOrdineNuovoTest
   End Sub
 
   ''' <summary>The order head as a new order makes it: every column its default, then the order's own values.</summary>
-  Private Sub TestataOrdineNuova()
+  Private Sub TestataOrdineNuova(Optional ByVal lNumord As Integer = 1, Optional ByVal nMagimp As Integer = 0)
     Dim dtt As DataTable = Nothing
     oCld.GetTableStructure("testord", False, dtt)
     oCld.SetTableDefaultValueFromDB("TESTORD", dtt.DataSet)
     Dim dtr As DataRow = dtt.NewRow
-    dtr!td_tipork = "R" : dtr!td_anno = Anno : dtr!td_serie = Serie : dtr!td_numord = 1 : dtr!td_conto = Cliente
+    dtr!td_tipork = "R" : dtr!td_anno = Anno : dtr!td_serie = Serie : dtr!td_numord = lNumord : dtr!td_conto = Cliente
     dtr!td_datord = New Date(Anno, 3, 1) : dtr!td_flevas = "C" : dtr!td_scorpo = "N" : dtr!td_tipobf = 9581 : dtr!td_magaz = 9581
+    dtr!td_magimp = nMagimp
     ' The port as the order's customer gives it (an_porto), a code the order keeps as text.
     dtr!td_porto = "0"
     Dim lstCol As New List(Of String), lstPar As New List(Of String), lstVal As New List(Of Object)
@@ -49,8 +50,8 @@ Public Class VebollOrdineNuovoTest
     Sql("INSERT INTO testord (" & String.Join(", ", lstCol) & ") VALUES (" & String.Join(", ", lstPar) & ")", lstVal.ToArray)
   End Sub
 
-  <Fact>
-  Public Sub SelezionaOrdini_TestataCoiValoriDiUnNuovoOrdine_RigaNelDdt()
+  ''' <summary>The company's tables, a customer, an article and order 1 (its head as a new order makes it, a row of 5 VEBONU1).</summary>
+  Private Sub Prepara()
     oCld = New CLD__BASE
     oCld.Init(NuovaApp())
     Pulisci()
@@ -67,22 +68,34 @@ Public Class VebollOrdineNuovoTest
     TestataOrdineNuova()
     Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
         " VALUES (@p0, 'R', @p1, @p2, 1, 1, 'VEBONU1', 'Articolo ordine nuovo', 'PZ', 0, 9581, 5, 2, 10, 9582, 0, 0, 'C')", Ditta, Anno, Serie)
+  End Sub
+
+  ''' <summary>The documents' screen with a new DDT of the customer, its head set as a user sets it.</summary>
+  Private Function NuovoDdt(ByRef host As Form) As Object
+    Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+    Dim frm As Object = ApriDietroLicenza(New FRMVEBOLL, host)
+    frm.cbTipoDoc.SelectedValue = "B"
+    frm.edAnnoDoc.Text = Anno.ToString
+    frm.edSerieDoc.Text = Serie
+    frm.edNumDoc.Text = "0"
+    frm.tlbNuovo.PerformClick()
+    Dim oCle As CLEVEBOLL = frm.oCleBoll
+    oCle.dttET.Rows(0)!et_conto = Cliente
+    oCle.dttET.Rows(0)!et_magaz = 9581
+    oCle.dttET.Rows(0)!et_causale = 9581
+    oCle.dttET.Rows(0)!et_tipobf = 9581
+    Return frm
+  End Function
+
+  <Fact>
+  Public Sub SelezionaOrdini_TestataCoiValoriDiUnNuovoOrdine_RigaNelDdt()
+    Prepara()
     Dim host As Form = Nothing
     Dim frm As Object = Nothing
     Using op As New OperatoreCheRisponde
       Try
-        Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
-        frm = ApriDietroLicenza(New FRMVEBOLL, host)
-        frm.cbTipoDoc.SelectedValue = "B"
-        frm.edAnnoDoc.Text = Anno.ToString
-        frm.edSerieDoc.Text = Serie
-        frm.edNumDoc.Text = "0"
-        frm.tlbNuovo.PerformClick()
+        frm = NuovoDdt(host)
         Dim oCle As CLEVEBOLL = frm.oCleBoll
-        oCle.dttET.Rows(0)!et_conto = Cliente
-        oCle.dttET.Rows(0)!et_magaz = 9581
-        oCle.dttET.Rows(0)!et_causale = 9581
-        oCle.dttET.Rows(0)!et_tipobf = 9581
         Using z As New SceltaDaZoom("td_numord", "1")
           frm.tlbSelOrdini.PerformClick()
         End Using
@@ -91,6 +104,35 @@ Public Class VebollOrdineNuovoTest
         Assert.Equal(1, dtr.Length)
         Assert.Equal(5D, CLN__STD.NTSCDec(dtr(0)!ec_quant))
         Assert.Equal(1, CLN__STD.NTSCInt(dtr(0)!ec_ornum))
+      Finally
+        If frm IsNot Nothing Then ChiudiForm(frm, host)
+        Pulisci()
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' Seleziona Ordini picking two orders, the second with a commitments warehouse (td_magimp) the DDT's head doesn't have:
+  ''' the question lists it, and the operator's yes (keep the document's head) is kept for the rows (bMantieniDatiDiTestata).
+  ''' </summary>
+  <Fact>
+  Public Sub SelezionaOrdini_MagazzinoImpegniDiverso_TestataMantenuta()
+    Prepara()
+    TestataOrdineNuova(2, 9581)
+    Sql("INSERT INTO movord (codditt, mo_tipork, mo_anno, mo_serie, mo_numord, mo_riga, mo_codart, mo_descr, mo_unmis, mo_fase, mo_magaz, mo_quant, mo_prezzo, mo_valore, mo_codiva, mo_quaeva, mo_coleva, mo_flevas)" &
+        " VALUES (@p0, 'R', @p1, @p2, 2, 1, 'VEBONU1', 'Articolo ordine nuovo', 'PZ', 0, 9581, 3, 2, 6, 9582, 0, 0, 'C')", Ditta, Anno, Serie)
+    Dim host As Form = Nothing
+    Dim frm As Object = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        frm = NuovoDdt(host)
+        Dim oCle As CLEVEBOLL = frm.oCleBoll
+        Using z As New SceltaDaZoom("td_numord", "1", "2")
+          frm.tlbSelOrdini.PerformClick()
+        End Using
+        Assert.Contains(op.lstTesti, Function(t) t.Contains("Codice magazzino impegni 9581"))
+        Assert.Equal(2, oCle.dttEC.Select("ec_codart = 'VEBONU1'").Length)
+        Assert.True(oCle.bMantieniDatiDiTestata)
       Finally
         If frm IsNot Nothing Then ChiudiForm(frm, host)
         Pulisci()

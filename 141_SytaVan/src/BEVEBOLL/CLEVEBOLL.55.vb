@@ -19,7 +19,7 @@ Partial Public Class CLEVEBOLL
                                                              ByVal dttSelord As DataTable, ByVal strTipodoc As String,
                                                              ByVal nDecpaga As Integer, ByVal bDaDropShipping As Boolean,
                                                              ByVal bTipoBFProforma As Boolean,
-                                                             ByVal bMessaggioSuMagimp As Boolean,
+                                                             ByRef bMessaggioSuMagimp As Boolean,
                                                              ByRef strHead As String,
                                                              ByRef strMess As String)
     Dim dtrTt As DataRow
