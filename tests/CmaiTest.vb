@@ -63,6 +63,25 @@ Public Class CmaiTest
     End Try
   End Sub
 
+  ''' <summary>The unread count of the folders shared with an operator (ContaEmailDaLeggere with bNoCartelle) leaves out the read messages.</summary>
+  <Fact>
+  Public Sub ContaEmailDaLeggere_CartellaCondivisa_SoloNonLette()
+    Dim oCle As CLEXXCMAI = Entity()
+    Dim Sql = Sub(s As String) oCle.oCldCmai.ExecutePar(s, CLE__APP.DBTIPO.DBAZI, Ditta, Account, "Condivisa 9703", "cmai9703", Id, Id + 1)
+    Sql("DELETE FROM emails WHERE em_id IN (@p4, @p5)")
+    Sql("DELETE FROM emaildac WHERE eda_mailserver = @p1")
+    Try
+      Sql("INSERT INTO emaildac (codditt, eda_mailserver, eda_cartella, eda_operat) VALUES (@p0, @p1, @p2, @p3)")
+      Sql("INSERT INTO emails (em_id, codditt, em_mailserver, em_cartella, em_letta) VALUES (@p4, @p0, @p1, @p2, 'N'), (@p5, @p0, @p1, @p2, 'S')")
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCle.oCldCmai.ContaEmailDaLeggere(Ditta, "", Account, "", "", "", "cmai9703", "-", 0, "", 0, 0, 0, 0, 0, 0, 0, 0, True, dtt))
+      Assert.Equal(1, CLN__STD.NTSCInt(dtt.Rows(1)!xx_count))
+    Finally
+      Sql("DELETE FROM emails WHERE em_id IN (@p4, @p5)")
+      Sql("DELETE FROM emaildac WHERE eda_mailserver = @p1")
+    End Try
+  End Sub
+
   ''' <summary>The agenda of an operator (GetDataAgenda): its activities of March 2097, to be done by the planned date and done by the date done; April's left out.</summary>
   <Fact>
   Public Sub GetDataAgenda_AttivitaDelPeriodo()

@@ -613,7 +613,7 @@ Public Class CLDXXCMAI
                 strMySQL = strMySQL & " UNION ALL SELECT COUNT(em_id) as xx_count FROM emails " & _
                 " INNER JOIN emaildac ON emails.codditt = emaildac.codditt AND " & _
                 " em_mailserver = eda_mailserver AND em_cartella = eda_cartella " & _
-                 " WHERE eda_operat = " & CLN__STD.CStrSQL(strOperat)
+                 " WHERE eda_operat = " & CLN__STD.CStrSQL(strOperat) & " AND em_letta = 'N'"
                 If strDitta <> "" Then strMySQL = strMySQL & " AND emails.codditt = " & CLN__STD.CStrSQL(strDitta)
                 CreaFiltro(strTipoFiltro, strFiltroEmail, strCod, strMySQL)
                 CreaFiltroDoc(strTipoRk, lAnno, strSerie, lNum, lVers, lRata, lOppo, lAtt, lContr, lChiam, lConto, strMySQL, lCampagna)
