@@ -563,7 +563,6 @@ Public Class CLDORCONF
 
             ' Passes list code 0. strQueryGetDocUnico is ByRef and is filled by this call.
             Dim strSQLGetQueryStampaPDF As String = GetQueryStampaPDF(strDitta, strTipork, stredSerie, stredNumordini, stredNumordfin, stredContoini, stredContofin, strDatordini, strDatordfin, strConsOrdini, strConsOrdFin, stredCommecaini, stredCommecafin, strRiga, strRigafin, stredAnno, bedCoddestini, stredCoddestini, stredCoddestfin, stredCodagen, stredZona, bopStorico0, bopStorico1, bopStampati0, bopStampati1, bopRiga0, bopRiga1, stredCodcfam, bModTCO, bckSelAnnoStag, stredAnnotco, stredCodstag, bUsaKeyOrdWord, bckCliForn, strQueryGetDocUnico, strQuery, bNonConfermato, bConfermato, 0)
-            strSQLGetQueryStampaPDF = "SELECT testord.*, movord.*, tmp.*  "
 
             Return strSQLGetQueryStampaPDF
         Catch Err As Exception
