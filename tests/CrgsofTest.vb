@@ -214,4 +214,42 @@ Public Class CrgsofTest
       Pulisci(oCld)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' The below-cost check of a new quotation's row (mode B, on the rows, against list 5): a row sold at 10 that costs 50 on
+  ''' list 5 is refused; at 60 it is kept.
+  ''' </summary>
+  <Fact>
+  Public Sub RecordSalva_RigaSottoCostoRifiutata()
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Pulisci(oCld)
+    oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr, ar_unmis, ar_codiva, ar_perqta, ar_gesfasi, ar_tipoopz, ar_blocco, ar_codtagl, ar_sostit, ar_clascon," &
+                 " ar_gesubic, ar_geslotti, ar_gestmatr, ar_tipokit) VALUES ('DEMO', @p0, 'Articolo offerta 132', 'PZ', 0, 1, 'N', ' ', 'N', 0, '', 0, 'N', 'N', 'N', ' ')", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO listini (codditt, lc_codart, lc_listino, lc_codvalu, lc_conto, lc_coddest, lc_codtpro, lc_codlavo, lc_fase, lc_unmis, lc_daquant, lc_aquant, lc_prezzo, lc_netto)" &
+                    " VALUES ('DEMO', @p0, 5, 0, 0, 0, 0, 0, 0, '', 0, 0, 50, 'N')", CLE__APP.DBTIPO.DBAZI, Codart)
+    oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', @p0, 'Lead offerta 132', 0, 0, 0, 0, 0)", CLE__APP.DBTIPO.DBAZI, Lead)
+    Try
+      oCle.strTestSottoCosto = "B"
+      oCle.strTestSottoCostoQuando = "A"
+      oCle.strTestSottoCostoTipo = "5"
+      Dim ds As DataSet = Nothing
+      NuovaOfferta(oCle, ds)
+      oCle.dttET.Rows(0)!et_codlead = Lead
+      Dim dtr As DataRow = oCle.dttEC.NewRow
+      oCle.dttEC.Rows.Add(dtr)
+      dtr!ec_codart = Codart
+      dtr!ec_quant = 1D
+      dtr!ec_prezzo = 10D
+      Assert.False(oCle.RecordSalva(0, False, Nothing))
+      Assert.Contains(lstMsg, Function(m) m.Contains("è inferiore al listino costo") AndAlso m.Contains("Impossibile continuare"))
+      lstMsg.Clear()
+      dtr!ec_prezzo = 60D
+      Assert.True(oCle.RecordSalva(0, False, Nothing), String.Join(" | ", lstMsg))
+    Finally
+      Pulisci(oCld)
+      oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
+    End Try
+  End Sub
 End Class

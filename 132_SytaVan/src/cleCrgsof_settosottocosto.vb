@@ -126,6 +126,7 @@ Partial Public Class CLECRGSOF
                         End If
                     End If
             End Select
+            oCleComm.CercaCondCommerciali(oCondCommerciali)
 
             With oCondCommerciali
                 dPrezzoCostoStd = .OutputPrezzo.dPrezzo
