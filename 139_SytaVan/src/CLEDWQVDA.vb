@@ -260,7 +260,8 @@ Partial Public Class CLEDWQVDA
 
         oCldQvda.Init(oApp)
 
-        If oApp.User.Nome.ToUpper = "SOLNONEX" And oApp.User.Pwd.ToUpper = "SOLNONEX" Then
+        ' The operator that the option OperatoreAvanzato names (none unless it is set) may insert by number.
+        If oApp.User.Nome.ToUpper = ocldBase.GetSettingBus("BSDWQVDA", "OPZIONI", ".", "OperatoreAvanzato", "", " ", "").ToUpper Then
             bAllowOperation = True
         Else
             bAllowOperation = False
