@@ -37,6 +37,8 @@ Public Class VebollFormTest
     Sql("DELETE FROM movord WHERE codditt = @p0 AND mo_anno = @p1 AND mo_serie = @p2", Ditta, Anno, Serie)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = @p0", Ditta) : bAnaditac = False
     Sql("DELETE FROM regprop WHERE rp_liv1 = 'BSVEBOLL' AND rp_nomprop = 'NoWing'")
+    Sql("DELETE FROM tabesco WHERE codditt = @p0 AND tb_codesco = 9570", Ditta)
+    Sql("DELETE FROM priana2 WHERE codditt = @p0 AND pa2_progr = 9570", Ditta)
   End Sub
 
   Private Sub Prepara()
@@ -881,6 +883,42 @@ Public Class VebollFormTest
         Pulisci()
       End Try
     End Using
+  End Sub
+
+  ''' <summary>
+  ''' DDT 1 (not made at the till) of a company with the double analytic accounts (bit 128 of its masks), its causal linked
+  ''' to them, its year kept in them and the DDT already posted: opened in FRMVEBOLL, FRMVEBOLL_T and FRMVEBOLL_F, the window
+  ''' says it may be changed only where the analytic values stay, and its head (customer, causal) is locked.
+  ''' </summary>
+  <Fact>
+  Public Sub Apri_DdtContabilizzatoInAnalitica_TestataBloccata()
+    For Each fNuova As Func(Of Form) In New Func(Of Form)() {Function() New FRMVEBOLL, Function() New FRMVEBOLL_T, Function() New FRMVEBOLL_F}
+      Prepara()
+      Sql("INSERT INTO regprop (rp_liv1, rp_liv2, rp_liv3, rp_nomprop, rp_valprop, rp_idut) VALUES ('BSVEBOLL', 'OPZIONI', '.', 'NoWing', '1', ' ')")
+      Sql("UPDATE tabcaum SET tb_codcacadd = 1 WHERE tb_codcaum = 9571")
+      Sql("INSERT INTO tabesco (codditt, tb_codesco, tb_dtineser, tb_dtfieser, tb_gestcadp) VALUES (@p0, 9570, @p1, @p2, 'S')", Ditta, New Date(Anno, 1, 1), New Date(Anno, 12, 31))
+      Sql("INSERT INTO priana2 (codditt, pa2_progr, pa2_numreg, pa2_mmtipork, pa2_mmanno, pa2_mmserie, pa2_mmnumdoc) VALUES (@p0, 9570, 1, 'B', @p1, @p2, 1)", Ditta, Anno, Serie)
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc, tm_tipobf, tm_magaz, tm_causale, tm_codpaga, tm_scorpo, tm_valuta, tm_flcont, tm_flprov, tm_intra, tm_codntra, tm_proforma)" &
+          " VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4, 9571, 9571, 9571, 9571, 'N', 0, 'N', 'N', 'N', 0, 'N')", Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+      Sql("INSERT INTO movmag (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_descr, mm_unmis, mm_magaz, mm_causale, mm_quant, mm_prezzo, mm_valore, mm_codiva, mm_stasino) VALUES " &
+          "(@p0, 'B', @p1, @p2, 1, 1, 'VEB570A', 'Articolo A', 'PZ', 9571, 9571, 1, 10.5, 10.5, 9572, 'S')", Ditta, Anno, Serie)
+      Dim host As Form = Nothing
+      Dim frm As Object = Nothing
+      Using op As New OperatoreCheRisponde
+        Try
+          frm = Apri(host, fNuova())
+          frm.oCleBoll.lModuliSupDittaDitt = frm.oCleBoll.lModuliSupDittaDitt Or 128
+          frm.edNumDoc.Text = "1"
+          frm.tlbApri.PerformClick()
+          Assert.Contains(op.lstTesti, Function(t) t.Contains("Duplice contabile"))
+          Assert.False(frm.edEt_conto.Enabled)
+          Assert.False(frm.edEt_causale.Enabled)
+        Finally
+          If frm IsNot Nothing Then ChiudiForm(frm, host)
+          Pulisci()
+        End Try
+      End Using
+    Next
   End Sub
 
   ''' <summary>F5 (Zoom) on the head's CAB of a new DDT, the zoom left with Annulla: the CAB stays.</summary>

@@ -343,10 +343,9 @@ Partial Public Class FRMVEBOLL
                 bRetail = True
             Else
                 fmGPV.Visible = False
-                ' This Else overwrites any True set from bCa2InCG just above. The locks below,
-                ' including the bCa2InCG block, therefore apply only to documents whose tm_retail
-                ' is "S".
-                bRetail = False
+                ' A document not made at the till gets the locks below only when bCa2InCG is set
+                ' just above.
+                bRetail = bCa2InCG
             End If
 
             ' The retail locks only disable controls and never hide them. The reset branch above

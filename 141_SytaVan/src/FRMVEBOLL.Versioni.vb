@@ -5,8 +5,8 @@ Imports SytaVan.CLN__STD
 Partial Public Class FRMVEBOLL
   ''' <summary>
   ''' SetBlocchiRetail (FRMVEBOLL.44.vb) of FRMVEBOLL_T and FRMVEBOLL_F on the screen frm: a document made at the till
-  ''' (tm_retail "S") gets ctrls, ctrlsTipo and fms disabled and no new rows, and with bCa2InCG (the company's bit 128)
-  ''' ctrlsCa and tlbRicalcPrz too; bReset gives them back (ctrlsTipo only when cbTipo's type is neither W nor ")",
+  ''' (tm_retail "S") or one bCa2InCG locks (the company's bit 128) gets ctrls, ctrlsTipo and fms disabled and no new rows,
+  ''' and with bCa2InCG ctrlsCa and tlbRicalcPrz too; bReset gives them back (ctrlsTipo only when cbTipo's type is neither W nor ")",
   ''' tlbSelectDeselect too), with the rows' columns cols (colsCa with bCa2InCG) of a retail document.
   ''' </summary>
   Public Shared Function BlocchiRetail(ByVal frm As FRM__CHIL, ByVal oCle As CLEVEBOLL, ByVal bReset As Boolean, ByRef bCa2InCG As Boolean,
@@ -71,10 +71,9 @@ Partial Public Class FRMVEBOLL
         frm.oApp.MsgBoxInfo(frm.oApp.Tr(frm, 129588241428593750, "Attenzione!" & vbCrLf & "Il documento selezionato è stato creato con il programma" & vbCrLf & "'Gestione punto vendita'." & vbCrLf & "Non sarà possibile modificare tutto ciò che potrebbe influire " & vbCrLf & "sulla determinazione dei valori del documento." & vbCrLf & "Alcune informazione specifiche del retail non saranno visualizzate"), True)
         bRetail = True
       Else
-        ' This Else overwrites any True set from bCa2InCG just above. The locks below,
-        ' including the bCa2InCG block, therefore apply only to documents whose tm_retail
-        ' is "S".
-        bRetail = False
+        ' A document not made at the till gets the locks below only when bCa2InCG is set
+        ' just above.
+        bRetail = bCa2InCG
       End If
 
       ' The retail locks only disable controls and never hide them. The reset branch above
