@@ -861,28 +861,32 @@ Public Class VebollFormTest
   End Sub
 
   ''' <summary>
-  ''' Nuovo with the number of a DDT already there typed on the home panel: the entity refuses it, and the window is
-  ''' not left loading (bInLoadDoc), which keeps the account's and the entity's handlers from running.
+  ''' Nuovo with the number of a DDT already there typed on the home panel of FRMVEBOLL, FRMVEBOLL_T and FRMVEBOLL_F: the
+  ''' entity refuses it, and the window is not left loading (bInLoadDoc, private in the last two), which keeps the account's
+  ''' and the entity's handlers from running.
   ''' </summary>
   <Fact>
   Public Sub Nuovo_NumeroGiaUsato_NonRestaInCaricamento()
-    Prepara()
-    Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4)",
-        Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
-    Dim host As Form = Nothing
-    Dim frm As Object = Nothing
-    Using op As New OperatoreCheRisponde
-      Try
-        frm = Apri(host)
-        frm.edNumDoc.Text = "1"
-        frm.tlbNuovo.PerformClick()
-        Assert.Contains(op.lstTesti, Function(t) t.Contains("stesse caratteristiche"))
-        Assert.False(frm.bInLoadDoc)
-      Finally
-        If frm IsNot Nothing Then ChiudiForm(frm, host)
-        Pulisci()
-      End Try
-    End Using
+    For Each fNuova As Func(Of Form) In New Func(Of Form)() {Function() New FRMVEBOLL, Function() New FRMVEBOLL_T, Function() New FRMVEBOLL_F}
+      Prepara()
+      Sql("INSERT INTO testmag (codditt, tm_tipork, tm_anno, tm_serie, tm_numdoc, tm_conto, tm_datdoc) VALUES (@p0, 'B', @p1, @p2, 1, @p3, @p4)",
+          Ditta, Anno, Serie, Cliente, New Date(Anno, 3, 1))
+      Dim host As Form = Nothing
+      Dim frm As Object = Nothing
+      Using op As New OperatoreCheRisponde
+        Try
+          frm = Apri(host, fNuova())
+          frm.edNumDoc.Text = "1"
+          frm.tlbNuovo.PerformClick()
+          Assert.Contains(op.lstTesti, Function(t) t.Contains("stesse caratteristiche"))
+          Dim fi As Reflection.FieldInfo = CObj(frm).GetType.GetField("bInLoadDoc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+          Assert.False(CBool(fi.GetValue(frm)))
+        Finally
+          If frm IsNot Nothing Then ChiudiForm(frm, host)
+          Pulisci()
+        End Try
+      End Using
+    Next
   End Sub
 
   ''' <summary>

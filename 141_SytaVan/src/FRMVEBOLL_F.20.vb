@@ -195,6 +195,7 @@ Partial Public Class FRMVEBOLL_F
             ' is at midnight.
             oCleBoll.dtDataNewDoc = CDate(Now.ToShortDateString)
             If Not oCleBoll.NuovoDocumento(DittaCorrente, cbTipoDoc.SelectedValue.ToString, NTSCInt(edAnnoDoc.Text), edSerieDoc.Text, NTSCInt(edNumDoc.Text)) Then
+                bInLoadDoc = False
                 Exit Sub
             End If
 
