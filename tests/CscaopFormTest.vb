@@ -27,14 +27,14 @@ Public Class CscaopFormTest
   End Function
 
   ''' <summary>A service activity of the operator tomorrow at 9:00, confirmed or not by customer service.</summary>
-  Private Sub Attivita(ByVal oCld As CLD__BASE, ByVal nCod As Integer, ByVal strConfermato As String)
+  Private Sub Attivita(ByVal oCld As CLD__BASE, ByVal nCod As Integer, ByVal strConfermato As String, Optional ByVal lOperaio As Integer = Operaio)
     oCld.ExecutePar("INSERT INTO attprevc (codditt, ap_codattp, ap_opinc, ap_opinc1, ap_opinc2, ap_opinc3, ap_opinc4, ap_opinc5, ap_opinc6, ap_opinc7, ap_opinc8, ap_flevas, ap_dataprev, ap_oraprev, ap_confermato, ap_oggetto, ap_codchia, ap_codlead, ap_codtaco)" &
-                    " VALUES (@p0, @p1, @p2, 0, 0, 0, 0, 0, 0, 0, 0, 'C', @p3, 9, @p4, 'INTERVENTO 076', @p2, @p2, @p5)", CLE__APP.DBTIPO.DBAZI, Ditta, nCod, Operaio, Date.Today.AddDays(1), strConfermato, Cope)
+                    " VALUES (@p0, @p1, @p2, 0, 0, 0, 0, 0, 0, 0, 0, 'C', @p3, 9, @p4, 'INTERVENTO 076', @p6, @p6, @p5)", CLE__APP.DBTIPO.DBAZI, Ditta, nCod, lOperaio, Date.Today.AddDays(1), strConfermato, Cope, Operaio)
   End Sub
 
   Private Sub Pulisci(ByVal oCld As CLD__BASE)
-    oCld.ExecutePar("DELETE FROM attprevc WHERE codditt = @p0 AND ap_opinc = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
-    oCld.ExecutePar("DELETE FROM organig WHERE codditt = @p0 AND og_progr = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
+    oCld.ExecutePar("DELETE FROM attprevc WHERE codditt = @p0 AND ap_opinc BETWEEN @p1 AND @p2", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio, Operaio + 30)
+    oCld.ExecutePar("DELETE FROM organig WHERE codditt = @p0 AND og_progr BETWEEN @p1 AND @p2", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio, Operaio + 30)
     oCld.ExecutePar("DELETE FROM nnchiam WHERE codditt = @p0 AND op_codchia = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
     oCld.ExecutePar("DELETE FROM leads WHERE codditt = @p0 AND le_codlead = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio)
     oCld.ExecutePar("DELETE FROM tabtaco WHERE codditt = @p0 AND tb_codtaco = @p1", CLE__APP.DBTIPO.DBAZI, Ditta, Cope)
@@ -171,6 +171,43 @@ Public Class CscaopFormTest
           frmPiano.cmdDettaglio.PerformClick()
         End Using
         Assert.Equal("M076", strMatric)
+      Finally
+        If hostPiano IsNot Nothing Then hostPiano.Close() : hostPiano.Dispose()
+        If host IsNot Nothing Then host.Close() : host.Dispose()
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  ''' <summary>
+  ''' The daily plan of a company with 31 technicians on call, each with an activity tomorrow: it is built with no error,
+  ''' its 30 columns (as many as the plan has) each show a technician and his activity.
+  ''' </summary>
+  <Fact>
+  Public Sub PianoGiornaliero_TrentunoTecnici_TrentaColonneSenzaErrore()
+    Dim oCld As CLD__BASE = Dati("8", "12")
+    Dim host As Form = Nothing, hostPiano As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Try
+        For i As Integer = 1 To 30
+          oCld.ExecutePar("INSERT INTO organig (codditt, og_progr, og_tipork, og_conto, og_codcope, og_descont, og_descont2) VALUES (@p0, @p1, 'I', 0, @p2, 'TECNICO', @p3)", CLE__APP.DBTIPO.DBAZI, Ditta, Operaio + i, Cope, "076-" & i.ToString)
+        Next
+        For i As Integer = 0 To 30
+          Attivita(oCld, 99800 + i, "S", Operaio + i)
+        Next
+        Dim frm As Object = ApriZoom(New CLE__PATB, host)
+        Dim oCle As CLECSCAOP = frm.oCleCaop
+        oCle.strHlpgData = Date.Today.AddDays(1).ToShortDateString
+        Dim frmPiano As New FRMCSHLPG
+        frmPiano.Init(frm.oMenu, New CLE__CLDP, Ditta, Nothing)
+        frmPiano.InitEntity(oCle)
+        Mostra(frmPiano, hostPiano)
+        Assert.Empty(op.lstTesti)
+        Dim dtt As DataTable = DirectCast(frmPiano.dsHlpg, DataSet).Tables("TTHLEA")
+        For n As Integer = 1 To 30
+          Assert.Contains("TECNICO", frmPiano.grvHlpg.Columns("tt_testo" & n.ToString("00")).Caption)
+          Assert.NotEmpty(dtt.Select("tt_testo" & n.ToString("00") & " LIKE '%INTERVENTO 076%'"))
+        Next
       Finally
         If hostPiano IsNot Nothing Then hostPiano.Close() : hostPiano.Dispose()
         If host IsNot Nothing Then host.Close() : host.Dispose()

@@ -61,10 +61,12 @@ Partial Public Class CLDCSCAOP
 			End If
 			
 			nOperai = 0
-			For nIndOperai = 0 To dsOrganig.Tables("ORGANIG").Rows.Count - 1
+			' TTHLEA has 30 technician columns (tt_testo01 to tt_testo30), so only the first 30
+			' technicians are taken.
+			For nIndOperai = 0 To Math.Min(dsOrganig.Tables("ORGANIG").Rows.Count, 30) - 1
 				With dsOrganig.Tables("ORGANIG").Rows(nIndOperai)
 					' lCodOperaio and strDescrOperaio are written by index, so the caller must
-					' size them for every row GetOrganig2 returns.
+					' size them for 30 technicians.
 					lCodOperaio(nIndOperai) = CLN__STD.NTSCInt(.Item("og_progr"))
 					strDescrOperaio(nIndOperai) = CLN__STD.NTSCStr(.Item("og_descont")) & " " & CLN__STD.NTSCStr(.Item("og_descont2"))
 					nOperai = nOperai + 1
