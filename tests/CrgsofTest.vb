@@ -252,4 +252,39 @@ Public Class CrgsofTest
       oCld.ExecutePar("DELETE FROM listini WHERE codditt = 'DEMO' AND lc_codart = @p0", CLE__APP.DBTIPO.DBAZI, Codart)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' A lead whose customer keeps an exemption (a VAT code of rate 0) with a declaration of intent that ran out before the
+  ''' new quotation's date: the lead's check on the quotation warns of it. The check is called as the header's column
+  ''' handler calls it, with the other columns' own checks off while it copies the customer's values.
+  ''' </summary>
+  <Fact>
+  Public Sub BeforeColUpdate_TESTA_et_codlead_DichiarazioneScadutaPrimaDelDocumento()
+    Dim oCle As CLECRGSOF = Entity()
+    Dim oCld As CLDCRGSOF = oCle.oCldGsof
+    Const Conto As Integer = 91320
+    Pulisci(oCld)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+    oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 91323")
+    oCld.Execute("INSERT INTO tabciva (tb_codciva, tb_desciva, tb_aliq) VALUES (91323, 'Esente dichiarazione 132', 0)")
+    oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1, an_blocco, an_valuta, an_porto, an_codese, an_numdic, an_scaddic)" &
+                    " VALUES ('DEMO', @p0, 'C', 'Cliente esente 132', 'N', 0, 0, 91323, '7/2096', @p1)",
+                    CLE__APP.DBTIPO.DBAZI, Conto, New Date(Anno, 1, 31))
+    oCld.ExecutePar("INSERT INTO leads (codditt, le_codlead, le_descr1, le_conto, le_coddest, le_codling, le_clascon, le_listino) VALUES ('DEMO', @p0, 'Lead esente 132', @p1, 0, 0, 0, 0)",
+                    CLE__APP.DBTIPO.DBAZI, Lead, Conto)
+    Try
+      Dim ds As DataSet = Nothing
+      NuovaOfferta(oCle, ds)
+      oCle.bNonValidare = True
+      Dim e As New DataColumnChangeEventArgs(oCle.dttET.Rows(0), oCle.dttET.Columns("et_codlead"), Lead)
+      Assert.True(oCle.BeforeColUpdate_TESTA_et_codlead(oCle.dttET, e), String.Join(" | ", lstMsg))
+      oCle.bNonValidare = False
+      Assert.Equal(91323, CInt(oCle.dttET.Rows(0)!et_codese))
+      Assert.Contains(lstMsg, Function(m) m.Contains("data scadenza della dichiarazione intenti"))
+    Finally
+      Pulisci(oCld)
+      oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto = @p0", CLE__APP.DBTIPO.DBAZI, Conto)
+      oCld.Execute("DELETE FROM tabciva WHERE tb_codciva = 91323")
+    End Try
+  End Sub
 End Class

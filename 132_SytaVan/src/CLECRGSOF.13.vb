@@ -128,7 +128,7 @@ Partial Public Class CLECRGSOF
                                 ' Only an exemption whose tb_aliq is 0 is checked for an expired
                                 ' declaration.
                                 If oCldGsof.ValCodiceDb(CLN__STD.NTSCStr(e.Row.Item("et_codese")), strDittaCorrente, "TABCIVA", "N", "", dttLetti, "", "", "") Then
-                                    If CLN__STD.NTSCInt(dttLetti.Rows(0).Item("tb_aliq")) = 0 And CLN__STD.NTSCDate(dsLead.Tables("LEADS").Rows(0).Item("an_scaddic")) < CLN__STD.NTSCDate(e.ProposedValue.ToString) Then
+                                    If CLN__STD.NTSCInt(dttLetti.Rows(0).Item("tb_aliq")) = 0 And CLN__STD.NTSCDate(dsLead.Tables("LEADS").Rows(0).Item("an_scaddic")) < CLN__STD.NTSCDate(e.Row.Item("et_datdoc")) Then
                                         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 128931791854373530, "Attenzione! Sul cliente associato al LEAD è ancora presente un codice di esenzione (|" + CLN__STD.NTSCStr(e.Row.Item("et_codese")) + "|), mentre la data scadenza della dichiarazione intenti (|" + CLN__STD.NTSCStr(dsLead.Tables("LEADS").Rows(0).Item("an_scaddic")) + "|) è antecedente alla data del nuovo documento che si stà creando.")))
                                     End If
                                 End If
