@@ -255,8 +255,8 @@ Public Class CrgsofTest
 
   ''' <summary>
   ''' A lead whose customer keeps an exemption (a VAT code of rate 0) with a declaration of intent that ran out before the
-  ''' new quotation's date: the lead's check on the quotation warns of it. The check is called as the header's column
-  ''' handler calls it, with the other columns' own checks off while it copies the customer's values.
+  ''' new quotation's date: the lead typed on the quotation brings the customer's exemption (its own check reads it
+  ''' from its short table name, "CIVA") and warns of the declaration.
   ''' </summary>
   <Fact>
   Public Sub BeforeColUpdate_TESTA_et_codlead_DichiarazioneScadutaPrimaDelDocumento()
@@ -275,11 +275,9 @@ Public Class CrgsofTest
     Try
       Dim ds As DataSet = Nothing
       NuovaOfferta(oCle, ds)
-      oCle.bNonValidare = True
-      Dim e As New DataColumnChangeEventArgs(oCle.dttET.Rows(0), oCle.dttET.Columns("et_codlead"), Lead)
-      Assert.True(oCle.BeforeColUpdate_TESTA_et_codlead(oCle.dttET, e), String.Join(" | ", lstMsg))
-      oCle.bNonValidare = False
+      oCle.dttET.Rows(0)!et_codlead = Lead
       Assert.Equal(91323, CInt(oCle.dttET.Rows(0)!et_codese))
+      Assert.Equal("Esente dichiarazione 132", CStr(oCle.dttET.Rows(0)!xx_codese))
       Assert.Contains(lstMsg, Function(m) m.Contains("data scadenza della dichiarazione intenti"))
     Finally
       Pulisci(oCld)

@@ -260,6 +260,8 @@ namespace SytaVan
 				strDescr = "";
 				return true;
 			}
+			// A table named short, as the entities' ValCodice pass it ("CIVA"), is its TAB table (tabciva).
+			if (strTabella.ToLower() != "cab" && OpenRecordsetPar("SELECT 1 FROM information_schema.tables WHERE table_name = @p0", CLE__APP.DBTIPO.DBAZI, strTabella.ToLower()).Rows.Count == 0) strTabella = "TAB" + strTabella;
 			bool? bPerNome = ValCodiceDbPerNome(strCodice, strDitta, strTabella, strTipo, ref strDescr, ref dttOut, dbConn, strPar1, strPar2);
 			if (bPerNome.HasValue) return bPerNome.Value;
 			DataTable dttStru = OpenRecordset("SELECT * FROM " + strTabella + " WHERE 1 = 0", CLE__APP.DBTIPO.DBAZI, dbConn);
