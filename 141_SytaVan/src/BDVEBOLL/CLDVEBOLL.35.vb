@@ -136,8 +136,9 @@ Partial Public Class CLDVEBOLL
 
             ' State "N" skips both deletes. Every other state, including "D", runs them.
             If strState <> "N" Then
-                ' An empty ACCONTI table removes every stored down-payment of this document.
-                If ds.Tables("ACCONTI").Rows.Count = 0 Then
+                ' An ACCONTI table with no stored row (empty, or only new rows at -1) removes every
+                ' stored down-payment of this document.
+                If ds.Tables("ACCONTI").Select("ac_progr > -1").Length = 0 Then
                     With ds.Tables("TESTA").Rows(0)
                         strSQL = "DELETE FROM acconti " &
                             "WHERE codditt = " & CStrSQL(NTSCStr(.Item("codditt"))) & " AND " &
@@ -151,7 +152,7 @@ Partial Public Class CLDVEBOLL
                 Else
                     ' Rows with ac_progr -1 are not stored yet. The rows kept here carry a real
                     ' progr, and every stored down-payment of this document whose progr is missing
-                    ' from the list is deleted. If every row has -1, nothing is deleted here.
+                    ' from the list is deleted.
                     dtrAcconti = ds.Tables("ACCONTI").Select("ac_progr > -1")
                     If dtrAcconti.Length > 0 Then
                         With ds.Tables("TESTA").Rows(0)
