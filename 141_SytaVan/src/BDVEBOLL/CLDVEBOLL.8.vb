@@ -598,6 +598,8 @@ Partial Public Class CLDVEBOLL
 
             cn.Close()
 
+            CancellaConsuntivazioneProgettoImpiantisti = True
+
         Catch ex As Exception
 
             ' Any failure rolls back every update and delete above, so the project rows are left
