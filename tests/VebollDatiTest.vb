@@ -33,6 +33,7 @@ Public Class VebollDatiTest
     Sql("DELETE FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'T' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie)
     Sql("DELETE FROM tabnuma WHERE codditt = 'DEMO' AND tb_numtipo = 'T' AND tb_numserie = @p0 AND tb_numcodl = @p1", Serie, Anno)
     Sql("DELETE FROM movcla WHERE codditt = 'DEMO' AND mc_inanno = @p0 AND mc_inserie = @p1", Anno, Serie)
+    Sql("DELETE FROM acconti WHERE codditt = 'DEMO' AND ac_conto = @p0", Cliente)
     If bAnaditac Then Sql("DELETE FROM anaditac WHERE codditt = 'DEMO'")
     bAnaditac = False
   End Sub
@@ -333,6 +334,61 @@ Public Class VebollDatiTest
       lstMsg.Clear()
       Assert.False(oCle.TestPreSalvaTestmag_CheckSequenzaQtaLavorate())
       Assert.Contains(lstMsg, Function(m) m.Contains("effettivamente caricata in magazzino"))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
+  ''' A saved DDT's down payments changed as FRMVEBOLL's Acconti hands them back (FRMMGGACC on its copy of the rows): the
+  ''' stored one removed and a new one typed (ac_progr -1). Saved, the DDT holds the new one only.
+  ''' </summary>
+  <Fact>
+  Public Sub Acconti_SostituitiDaUnoNuovo()
+    Prepara()
+    Try
+      Dim lNum As Integer = DdtSalvato()
+      Sql("INSERT INTO acconti (codditt, ac_conto, ac_datacc, ac_impacc1, ac_codciva1, ac_impacc2, ac_codciva2, ac_descrizione, ac_note, ac_codvalu, ac_cambio, ac_tdtipork," &
+          " ac_tdanno, ac_tdserie, ac_tdnumord, ac_tmtipork, ac_tmanno, ac_tmserie, ac_tmnumdoc, ac_tmtiporkfatt, ac_tmannofatt, ac_tmseriefatt, ac_tmnumdocfatt, ac_numreg)" &
+          " VALUES ('DEMO', @p0, @p1, 50, 9531, 0, 0, 'Acconto vecchio', ' ', 0, 0, ' ', 0, ' ', 0, 'B', @p2, @p3, @p4, ' ', 0, ' ', 0, 0)", Cliente, New Date(Anno, 2, 1), Anno, Serie, lNum)
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "B", Anno, Serie, lNum, ds), String.Join(" | ", lstMsg))
+      Assert.True(oCle.ApriDocumento(ds), String.Join(" | ", lstMsg))
+      oCle.bNew = False
+      Dim dtt As DataTable = oCle.dsShared.Tables("ACCONTI")
+      Assert.Equal(1, dtt.Rows.Count)
+      ' The dialog's copy: the stored row removed, a new one typed (cmdElimina, cmdAggiungi).
+      Dim dttDialogo As DataTable = dtt.Copy
+      dttDialogo.Rows.RemoveAt(0)
+      Dim dtrNuovo As DataRow = dttDialogo.NewRow
+      For Each dc As DataColumn In dttDialogo.Columns
+        If dc.DataType Is GetType(String) Then dtrNuovo(dc) = " " Else If dc.DataType IsNot GetType(Date) Then dtrNuovo(dc) = 0
+      Next
+      dtrNuovo!codditt = "DEMO"
+      dtrNuovo!ac_progr = -1
+      dtrNuovo!ac_conto = Cliente
+      dtrNuovo!ac_tmtipork = "B"
+      dtrNuovo!ac_tmanno = Anno
+      dtrNuovo!ac_tmserie = Serie
+      dtrNuovo!ac_tmnumdoc = lNum
+      dtrNuovo!ac_datacc = New Date(Anno, 3, 1)
+      dtrNuovo!ac_descrizione = "Acconto nuovo"
+      dtrNuovo!ac_impacc1 = 30
+      dtrNuovo!ac_codciva1 = 9531
+      dttDialogo.Rows.Add(dtrNuovo)
+      dttDialogo.AcceptChanges()
+      ' cmdAcconti puts the dialog's rows in place of the document's.
+      dtt.Clear()
+      For Each dtr As DataRow In dttDialogo.Rows
+        dtt.ImportRow(dtr)
+      Next
+      oCle.dsShared.AcceptChanges()
+      Assert.True(oCle.oCldBoll.SalvaDocumento(oCle.dsShared, "U", False, False, False), String.Join(" | ", lstMsg))
+      dtt = oCle.oCldBoll.OpenRecordsetPar("SELECT ac_descrizione, ac_impacc1 FROM acconti WHERE codditt = 'DEMO' AND ac_tmtipork = 'B' AND ac_tmanno = @p0 AND ac_tmserie = @p1 AND ac_tmnumdoc = @p2",
+                                           CLE__APP.DBTIPO.DBAZI, Anno, Serie, lNum)
+      Assert.Single(dtt.Rows)
+      Assert.Equal("Acconto nuovo", CLN__STD.NTSCStr(dtt.Rows(0)!ac_descrizione))
+      Assert.Equal(30D, CLN__STD.NTSCDec(dtt.Rows(0)!ac_impacc1))
     Finally
       Pulisci()
     End Try
