@@ -263,6 +263,19 @@ Public Class VebollDatiTest
     End Try
   End Sub
 
+  ''' <summary>The check of a row's existence (EsisteMovmagRiga) finds the row of a picking note ("W"), which is kept in movprb.</summary>
+  <Fact>
+  Public Sub EsisteRigaNotaPrelievo()
+    Prepara()
+    Try
+      Sql("INSERT INTO movprb (codditt, mm_tipork, mm_anno, mm_serie, mm_numdoc, mm_riga, mm_codart, mm_quant) VALUES ('DEMO', 'W', @p0, @p1, 95313, 1, 'VEB310A', 2)", Anno, Serie)
+      Assert.True(oCle.oCldBoll.EsisteMovmagRiga("DEMO", "W", Anno, Serie, 95313, 1))
+    Finally
+      Sql("DELETE FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = @p0 AND mm_serie = @p1 AND mm_numdoc = 95313", Anno, Serie)
+      Pulisci()
+    End Try
+  End Sub
+
   ''' <summary>A DDT whose type (tm_tipobf) is no longer in its table opens all the same.</summary>
   <Fact>
   Public Sub DocumentoTipoBfMancante()

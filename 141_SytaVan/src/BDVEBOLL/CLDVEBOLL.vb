@@ -188,9 +188,9 @@ Partial Public Class CLDVEBOLL
 
 		Try
 
-			' This query always reads movmag and matches the exact type, not its family, even for
-			' W and ).
-			strSQL = "SELECT top 1 mm_tipork FROM movmag " & _
+			' Types W and ) are read from movprb, every other type from movmag. The exact type is
+			' matched, not its family.
+			strSQL = "SELECT top 1 mm_tipork FROM " & IIf(strTipoDoc = "W" Or strTipoDoc = ")", "movprb", "movmag").ToString & _
 					 " WHERE codditt = " & CStrSQL(strDitta) & _
 					 " AND mm_tipork = " & CStrSQL(strTipoDoc) & _
 					 " AND mm_anno = " & nAnno & _
