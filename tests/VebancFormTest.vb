@@ -243,6 +243,26 @@ Public Class VebancFormTest
   End Sub
 
   <Fact>
+  Public Sub TestPreCancella_BancaDiUnaScadenzaExtracontabile_NonCancellabile()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("INSERT INTO tabbanc (codditt, tb_codbanc, tb_desbanc) VALUES ('DEMO', @p0, 'Banca di prova 075')", CLE__APP.DBTIPO.DBAZI, COD)
+    oCld.ExecutePar("INSERT INTO scadenec (codditt, sc_progr, sc_conto, sc_annpar, sc_alfpar, sc_numpar, sc_codbanc) VALUES ('DEMO', @p0, 98710001, 2026, '', 7, @p0)", CLE__APP.DBTIPO.DBAZI, COD)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As Object = ApriForm("BNVEBANC", "FRMVEBANC", host)
+      Try
+        Dim strMsg As String = ""
+        Assert.False(frm.oCleBanc.TestPreCancella(COD, strMsg))
+        Assert.Contains("Scadenza Extra contabile", strMsg)
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM scadenec WHERE codditt = 'DEMO' AND sc_progr = @p0", CLE__APP.DBTIPO.DBAZI, COD)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub VebancF_TlbSalva_NuovaBanca_InTabbanc()
     Dim oCld As CLD__BASE = Dati()
     Dim host As Form = Nothing

@@ -336,7 +336,7 @@ Public Class CLDVEBANC
 
 
       strSQL = "SELECT TOP 1 sc_conto, sc_annpar, sc_alfpar, sc_numpar" & _
-               " FROM scaden" & _
+               " FROM scadenec" & _
                " WHERE codditt = " & CStrSQL(strDitta) & " AND sc_codbanc = " & CStr(nCodBanc)
 
       dt = Me.OpenRecordset(strSQL, DBTIPO.DBAZI)
