@@ -605,9 +605,8 @@ Public Class CLDORCHIU
                  " AND lp_fase = " & NTSCInt(dtrTmp.Item("mm_fase")) & _
                  " AND lp_ubicaz = " & CStrSQL(dtrTmp.Item("mm_ubicaz"))
         Execute(strSQL, , dbODB)
-        ' The reserved value is read from mm_nprvalore, but the column zeroed here is mm_valore.
         strSQL = "UPDATE movprb SET mm_nprflevas = 'S'" & _
-                 ", mm_valore = 0, mm_ultagg = " & CDataOraSQL(Now()) & _
+                 ", mm_nprvalore = 0, mm_ultagg = " & CDataOraSQL(Now()) & _
                  " WHERE codditt = " & CStrSQL(strDitta) & _
                  " AND mm_tipork = " & CStrSQL(dttTest.Rows(i).Item("td_tipork")) & _
                  " AND mm_anno = " & NTSCInt(dttTest.Rows(i).Item("td_anno")) & _
