@@ -91,4 +91,38 @@ Public Class VepackTest
       c.Execute("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = 'ZZ056M'")
     End Try
   End Sub
+
+  ''' <summary>The packing list's data layer with its commit refused once, as the server may refuse it.</summary>
+  Private Class CldPackCommitRifiutato
+    Inherits CLDVEPACK
+    Private bRifiutato As Boolean
+    Public Overrides Function ChiudiTrans() As Boolean
+      If Not bRifiutato Then
+        bRifiutato = True
+        Throw New Exception("Commit rifiutato")
+      End If
+      Return MyBase.ChiudiTrans()
+    End Function
+  End Class
+
+  ''' <summary>A new row whose commit is refused: nothing is written, the row stays to be saved and the save tried again writes it.</summary>
+  <Fact>
+  Public Sub ScriviSuMovPac_CommitRifiutato_RigaScrittaAlNuovoTentativo()
+    Dim c As New CldPackCommitRifiutato
+    c.Init(NuovaApp())
+    Dim dtt As DataTable = Nothing
+    Assert.True(c.LeggiTabellaMovPac(dtt))
+    Dim dtr As DataRow = dtt.NewRow
+    dtr!codditt = Ditta : dtr!mp_anno = 2026 : dtr!mp_serie = "Z" : dtr!mp_numdoc = 7401 : dtr!mp_riga = 1 : dtr!mp_codart = "ZZ056C"
+    dtt.Rows.Add(dtr)
+    Const strRighe As String = "SELECT mp_codart FROM movpac WHERE codditt = @p0 AND mp_serie = 'Z' AND mp_numdoc = 7401"
+    Try
+      Assert.ThrowsAny(Of Exception)(Function() c.ScriviSuMovPac(Ditta, dtt))
+      Assert.Equal(0, c.OpenRecordsetPar(strRighe, CLE__APP.DBTIPO.DBAZI, Ditta).Rows.Count)
+      Assert.True(c.ScriviSuMovPac(Ditta, dtt))
+      Assert.Equal(1, c.OpenRecordsetPar(strRighe, CLE__APP.DBTIPO.DBAZI, Ditta).Rows.Count)
+    Finally
+      c.ExecutePar("DELETE FROM movpac WHERE codditt = @p0 AND mp_serie = 'Z' AND mp_numdoc = 7401", CLE__APP.DBTIPO.DBAZI, Ditta)
+    End Try
+  End Sub
 End Class

@@ -379,11 +379,11 @@ Public Class CLDVEPACK
         Next
       End If
 
-			' AcceptChanges clears the Deleted, Added and Modified states, so calling again with
-			' the same table writes nothing. It is reached only when every statement ran without
-			' error; after a failure the row states stay as they were.
-			dttMovPac.AcceptChanges()
       ChiudiTrans()
+			' AcceptChanges clears the Deleted, Added and Modified states, so calling again with
+			' the same table writes nothing. It is reached only when every statement ran and the
+			' commit succeeded; after a failure the row states stay as they were.
+			dttMovPac.AcceptChanges()
       cnOpened.Close()
 			ScriviSuMovPac = True
 		Catch Err As Exception
