@@ -155,7 +155,8 @@ Partial Public Class CLDMGARTV
 		Dim strOra As String
 		
 		Try
-            ' The counter is kept to five digits, the width used by Format "00000" in GeneraEAN13.
+            ' The counter is kept to five digits, the width used by Format "00000" in GeneraEAN13;
+            ' past 99999 no barcode is made and False is returned.
             If LegNuma(strDitta, "BC", " ", 0, True, dbConn) <= 99999 Then
                 strSQL = "SELECT bc_codart FROM barcode" & " WHERE codditt = " & CStrSQL(strDitta) & " AND bc_codart = " & CStrSQL(strCodart) & _
                         " ORDER BY codditt, bc_code"
@@ -173,7 +174,7 @@ Partial Public Class CLDMGARTV
                     
                     strBCCode = GeneraEAN13(strDitta, strPrefixEAN13, bIndicod, dbConn)
                     
-                    ' The only False result, when no EAN-13 could be built.
+                    ' False also when no EAN-13 could be built.
                     If strBCCode = "" Then
                         Return False
                     End If
@@ -182,6 +183,8 @@ Partial Public Class CLDMGARTV
                     
                     Execute(strSQL, DBTIPO.DBAZI, dbConn)
                 End If
+            Else
+                Return False
             End If
             Return True
 		Catch ex As Exception
