@@ -101,10 +101,25 @@ Partial Public Class CLDDBAVST
 
             End Select
 
+            strSQL = "SELECT sum(mm_valore) as valore, sum(mm_valorev) as valorev" & _
+                    " FROM mmtrans " & _
+                    " WHERE codditt = " & CStrSQL(strDitta) & "  AND mmtrans.instid = " & lIIMmtransU & " AND mmtrans.mm_tipork = 'U' AND mmtrans.mm_anno = " & nAnno & _
+                    " AND mmtrans.mm_serie = " & CStrSQL(strSerie) & " AND mmtrans.mm_numdoc = " & lNumdoc & " AND mmtrans.mm_prriga = " & lRiga
+            rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "MOVMAG")
+            ' SUM over no matching 'U' line yields NULL, and the update is then skipped.
+            If NTSCStr(rec.Tables("MOVMAG").Rows(0).Item("valore")) <> "" And NTSCStr(rec.Tables("MOVMAG").Rows(0).Item("valorev")) <> "" Then
+                strSQL = "UPDATE mmtrans SET mm_valore = round(mm_valore + " & CDblSQL(NTSCDec(rec.Tables("MOVMAG").Rows(0).Item("valore"))) & ", " & TrovaNdecSuPrzUn(0) & ")" & _
+                        ", mm_valorev = round(mm_valorev + " & CDblSQL(NTSCDec(rec.Tables("MOVMAG").Rows(0).Item("valorev"))) & ", " & TrovaNdecSuPrzUn(nValuta) & ") " & _
+                        " WHERE codditt = " & CStrSQL(strDitta) & _
+                        "  AND mmtrans.instid = " & lIIMmtransT & " AND mmtrans.mm_tipork = 'T' AND mmtrans.mm_anno = " & nAnno & _
+                        " AND mmtrans.mm_serie = " & CStrSQL(strSerie) & " AND mmtrans.mm_numdoc = " & lNumdoc & " AND mmtrans.mm_riga = " & lRiga
+                Execute(strSQL)
+            End If
+
             If Not bTerzista Then
                 ' Unit price is value per quantity scaled by the price unit, e.g. 120 / 40 × 1 =
-                ' 3. It is derived before the material values below are added, so it reflects only
-                ' the processing value.
+                ' 3. It is derived after the material values above are added, so it matches the
+                ' whole value.
                 strSQL = "UPDATE mmtrans SET " & _
                         "mm_prezzo = Round((mm_valore / mm_quant) * mm_perqta, 5), " & _
                         " mm_prezvalc = Round((mm_valorev / mm_quant) * mm_perqta, 5)" & _
@@ -132,21 +147,6 @@ Partial Public Class CLDDBAVST
                         "  AND mmtrans.instid = " & lIIMmtransT & " AND mmtrans.mm_tipork = 'T' AND mmtrans.mm_anno = " & nAnno & _
                         " AND mmtrans.mm_serie = " & CStrSQL(strSerie) & " AND mmtrans.mm_numdoc = " & lNumdoc & " AND mmtrans.mm_riga = " & lRiga & _
                         " AND mm_quant = 0"
-                Execute(strSQL)
-            End If
-
-            strSQL = "SELECT sum(mm_valore) as valore, sum(mm_valorev) as valorev" & _
-                    " FROM mmtrans " & _
-                    " WHERE codditt = " & CStrSQL(strDitta) & "  AND mmtrans.instid = " & lIIMmtransU & " AND mmtrans.mm_tipork = 'U' AND mmtrans.mm_anno = " & nAnno & _
-                    " AND mmtrans.mm_serie = " & CStrSQL(strSerie) & " AND mmtrans.mm_numdoc = " & lNumdoc & " AND mmtrans.mm_prriga = " & lRiga
-            rec = OpenRecordset(strSQL, CLE__APP.DBTIPO.DBAZI, "MOVMAG")
-            ' SUM over no matching 'U' line yields NULL, and the update is then skipped.
-            If NTSCStr(rec.Tables("MOVMAG").Rows(0).Item("valore")) <> "" And NTSCStr(rec.Tables("MOVMAG").Rows(0).Item("valorev")) <> "" Then
-                strSQL = "UPDATE mmtrans SET mm_valore = round(mm_valore + " & CDblSQL(NTSCDec(rec.Tables("MOVMAG").Rows(0).Item("valore"))) & ", " & TrovaNdecSuPrzUn(0) & ")" & _
-                        ", mm_valorev = round(mm_valorev + " & CDblSQL(NTSCDec(rec.Tables("MOVMAG").Rows(0).Item("valorev"))) & ", " & TrovaNdecSuPrzUn(nValuta) & ") " & _
-                        " WHERE codditt = " & CStrSQL(strDitta) & _
-                        "  AND mmtrans.instid = " & lIIMmtransT & " AND mmtrans.mm_tipork = 'T' AND mmtrans.mm_anno = " & nAnno & _
-                        " AND mmtrans.mm_serie = " & CStrSQL(strSerie) & " AND mmtrans.mm_numdoc = " & lNumdoc & " AND mmtrans.mm_riga = " & lRiga
                 Execute(strSQL)
             End If
 
