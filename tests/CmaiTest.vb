@@ -97,4 +97,26 @@ Public Class CmaiTest
       Sql("DELETE FROM cract WHERE codditt = @p0 AND ca_codcrac IN (@p1, @p2, @p3)")
     End Try
   End Sub
+
+  ''' <summary>A folder shared with an operator deleted (CancellaCartella): its share goes with it.</summary>
+  <Fact>
+  Public Sub CancellaCartella_CartellaCondivisa_CancellaLaCondivisione()
+    Dim oCle As CLEXXCMAI = Entity()
+    Dim Sql = Sub(s As String) oCle.oCldCmai.ExecutePar(s, CLE__APP.DBTIPO.DBAZI, Ditta, Account, "Condivisa 9703", "cmai9703")
+    Dim Pulisci = Sub()
+                    Sql("DELETE FROM emaildac WHERE eda_mailserver = @p1")
+                    Sql("DELETE FROM emaildir WHERE ed_mailserver = @p1")
+                  End Sub
+    Pulisci()
+    Try
+      Sql("INSERT INTO emaildir (codditt, ed_mailserver, ed_cartella, ed_liv1) VALUES (@p0, @p1, @p2, @p2)")
+      Sql("INSERT INTO emaildac (codditt, eda_mailserver, eda_cartella, eda_operat) VALUES (@p0, @p1, @p2, @p3)")
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCle.oCldCmai.CancellaCartella(Account, Ditta, dtt, "Condivisa 9703"))
+      Assert.Equal(0, oCle.oCldCmai.OpenRecordsetPar("SELECT eda_operat FROM emaildac WHERE eda_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account).Rows.Count)
+      Assert.Equal(0, oCle.oCldCmai.OpenRecordsetPar("SELECT ed_cartella FROM emaildir WHERE ed_mailserver = @p0", CLE__APP.DBTIPO.DBAZI, Account).Rows.Count)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

@@ -1162,14 +1162,14 @@ Public Class CLDXXCMAI
                 " AND ed_liv1 = " & CLN__STD.CStrSQL(strL1) & strW
             Execute(strMySQL, , objDB)
 
-            strMySQL = "DELETE emaildir FROM emaildir" & _
-                " WHERE ed_mailserver = " & CLN__STD.CStrSQL(strEmail) & _
-                " AND ed_liv1 = " & CLN__STD.CStrSQL(strL1) & strW
-            Execute(strMySQL, , objDB)
-
             strMySQL = "DELETE emaildac FROM emaildac" & _
                 " INNER JOIN emaildir ON eda_cartella = ed_cartella AND eda_mailserver = ed_mailserver" & _
                 " WHERE eda_mailserver = " & CLN__STD.CStrSQL(strEmail) & _
+                " AND ed_liv1 = " & CLN__STD.CStrSQL(strL1) & strW
+            Execute(strMySQL, , objDB)
+
+            strMySQL = "DELETE emaildir FROM emaildir" & _
+                " WHERE ed_mailserver = " & CLN__STD.CStrSQL(strEmail) & _
                 " AND ed_liv1 = " & CLN__STD.CStrSQL(strL1) & strW
             Execute(strMySQL, , objDB)
 
