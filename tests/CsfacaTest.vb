@@ -104,8 +104,8 @@ Public Class CsfacaTest
     oCle.strDatiNote = ""
   End Sub
 
-  ''' <summary>The window's run: each renewal to bill with its lines, one invoice each.</summary>
-  Private Function Elabora() As Integer
+  ''' <summary>The window's run: each renewal to bill with its lines, one invoice each (whether CreaDocumento made it, in lstCreati).</summary>
+  Private Function Elabora(ByVal lstCreati As List(Of Boolean)) As Integer
     Dim ds As DataSet = Nothing
     oCle.LogStart("BSCSFACA", "Fatturazione contratti")
     Assert.True(oCle.ApriRecordsetRinnovi(ds), String.Join(" | ", lstMsg))
@@ -114,7 +114,7 @@ Public Class CsfacaTest
       Dim dsRighe As DataSet = Nothing
       Assert.True(oCle.GeneraDocGetNnmovctra(dtr!nnr_numcontr.ToString, dtr!nnr_rinnid.ToString, dsRighe))
       Assert.True(oCle.GetVariabiliElab(dtr))
-      Assert.True(oCle.CreaDocumento(dtr, dsRighe.Tables("NNMOVCTRA")), String.Join(" | ", lstMsg))
+      lstCreati.Add(oCle.CreaDocumento(dtr, dsRighe.Tables("NNMOVCTRA")))
     Next
     Return ds.Tables("NNCONTRAS").Rows.Count
   End Function
@@ -167,7 +167,7 @@ Public Class CsfacaTest
     End Try
   End Sub
 
-  ''' <summary>A renewal already billed to its end: the invoice would be zero, so none is saved and the contract stays.</summary>
+  ''' <summary>A renewal already billed to its end: the invoice would be zero, so none is saved, CreaDocumento says so and the contract stays.</summary>
   <Fact>
   Public Sub CreaDocumento_NienteDaFatturare_NessunaFattura()
     oCle = Entity()
@@ -179,7 +179,9 @@ Public Class CsfacaTest
       ' The documents' settings, as the documents' screen reads them (CLEMGDOCU.InitExt doesn't yet).
       Assert.True(oCle.oCleBoll.LeggePevePeac())
       Finestra()
-      Assert.Equal(1, Elabora())
+      Dim lstCreati As New List(Of Boolean)
+      Assert.Equal(1, Elabora(lstCreati))
+      Assert.Equal({False}, lstCreati)
       Assert.Equal(0, oCle.lGiaFat)
       Assert.Equal(0, Leggi("SELECT tm_numdoc FROM testmag WHERE codditt = 'DEMO' AND tm_tipork = 'A' AND tm_anno = @p0 AND tm_serie = @p1", Anno, Serie).Rows.Count)
       Assert.Equal(1199D, CLN__STD.NTSCDec(Leggi("SELECT nnr_canonefat FROM nnrinnovi WHERE codditt = 'DEMO' AND nnr_numcontr = @p0", Contratto).Rows(0)!nnr_canonefat))

@@ -430,8 +430,7 @@ Partial Public Class CLECSFACA
 
 
             ' The contract, the invoicing history, the progressive number and lGiaFat advance only
-            ' after a successful save. A skipped or unsaved document still returns True, so the
-            ' log and lGiaFat are the only trace of the difference.
+            ' after a successful save. A skipped or unsaved document returns False.
             If retVal = True Then
                 'Aggiornare il TCO
                 oCldFaca.AggiornaContratti(strDittaCorrente, dtrRinnovi, nDatiTipoStampa, dPrezzoPrimaRiga, strDatfin)
@@ -451,7 +450,7 @@ Partial Public Class CLECSFACA
 
             End If
 
-            Return True
+            Return retVal
 
         Catch ex As Exception
             If GestErrorCallThrow() = True Then
