@@ -68,6 +68,19 @@ Public Class RetiptTest
     End Try
   End Sub
 
+  ''' <summary>A prepaid Card type turned to No Card is refused: the type stays Card.</summary>
+  <Fact>
+  Public Sub TipoNoCard_SuPrepagata_Rifiutato()
+    Dim oCle As CLERETIPT = Entity()
+    Dim ds As New DataSet
+    Assert.True(oCle.Apri(Ditta, ds))
+    Dim dtr As DataRow = NuovoTipo(ds, 9243, "C")
+    dtr!tb_prepagata = "S"
+    dtr!tb_tipo = "N"
+    Assert.Contains(lstMsg, Function(s) s.Contains("non possono essere 'Prepagate'"))
+    Assert.Equal("C", NTSCStr(dtr!tb_tipo))
+  End Sub
+
   ''' <summary>CLERECORE.CompatibilitaTipoTesseraPromozioni: an agents' commission is refused on a card type.</summary>
   <Fact>
   Public Sub ApriPromo_ProvvigioneAgenteSuTessera_Rifiutata()

@@ -158,8 +158,8 @@ Public Class CLERETIPT
 
     Public Overridable Sub BeforeColUpdate_tb_tipo(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
         Try
-            If (Not VerificaAbilitaTesseraPrepagata(NTSCStr(e.ProposedValue), NTSCStr(e.Row.Item("tb_tipo")))) Then
-                e.ProposedValue = "N"
+            If (Not VerificaAbilitaTesseraPrepagata(NTSCStr(e.Row.Item("tb_prepagata")), NTSCStr(e.ProposedValue))) Then
+                e.ProposedValue = e.Row.Item("tb_tipo")
             End If
         Catch exCLE As Exception
             Dim strMsgErr As String
