@@ -678,7 +678,7 @@ Public Class CLDVEGNBF
     ''' <summary>
     ''' Returns the staged lines of one note, joined to movprb for mm_coddivi.
     ''' </summary>
-    Public Overridable Function GetMovmag(ByVal strDitta As String, ByVal dtrTestMag As DataRow, ByVal lIIGegnbmm As Integer, ByVal bScriviRigheZero As Boolean, ByRef dttTmp As DataTable) As Boolean
+    Public Overridable Function GetMovmag(ByVal strDitta As String, ByVal dtrTestMag As DataRow, ByVal lIIGegnbf As Integer, ByVal lIIGegnbmm As Integer, ByVal bScriviRigheZero As Boolean, ByRef dttTmp As DataTable) As Boolean
         Dim strSQL As String = ""
         Try
             ' The join to GEGNBF includes the order keys, so lines come back only for note/order
@@ -689,7 +689,7 @@ Public Class CLDVEGNBF
                      & " inner join movprb on GEGNBMM.codditt = movprb.codditt " _
                      & " AND GEGNBMM.mm_tipork = movprb.mm_tipork AND GEGNBMM.mm_anno = movprb.mm_anno AND GEGNBMM.mm_serie = movprb.mm_serie AND GEGNBMM.mm_numdoc = movprb.mm_numdoc AND GEGNBMM.mm_riga = movprb.mm_riga" _
                      & " INNER JOIN GEGNBF" _
-                     & " ON GEGNBMM.codditt = GEGNBF.codditt AND GEGNBMM.instid = GEGNBF.instid " _
+                     & " ON GEGNBMM.codditt = GEGNBF.codditt AND GEGNBF.instid = " & lIIGegnbf & " " _
                      & " AND GEGNBMM.mm_anno = GEGNBF.fd_anno AND GEGNBMM.mm_serie = GEGNBF.fd_serie " _
                      & " AND GEGNBMM.mm_numdoc = GEGNBF.fd_numdoc " _
                      & " AND ISNULL(GEGNBMM.mm_ortipo, '') = GEGNBF.fd_ortipo" _
