@@ -94,4 +94,46 @@ Public Class GencTest
       Pulisci(oDcst.oCldDcst)
     End Try
   End Sub
+
+  Private Const ArtMatr As String = "ZZ251ART"
+
+  Private Sub PulisciMatricole(ByVal oCld As CLD__BASE)
+    oCld.ExecutePar("DELETE FROM anaext WHERE codditt = 'DEMO' AND ax_codart = @p0", CLE__APP.DBTIPO.DBAZI, ArtMatr)
+    oCld.ExecutePar("DELETE FROM nnmatrics WHERE codditt = 'DEMO' AND rl_codart = @p0", CLE__APP.DBTIPO.DBAZI, ArtMatr)
+    oCld.ExecutePar("DELETE FROM artico WHERE codditt = 'DEMO' AND ar_codart = @p0", CLE__APP.DBTIPO.DBAZI, ArtMatr)
+    oCld.ExecutePar("DELETE FROM anagra WHERE codditt = 'DEMO' AND an_conto IN (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, Conto, Conto + 1)
+  End Sub
+
+  ''' <summary>
+  ''' The serials of two customers, each with an extension: the customer-master filter keeps the
+  ''' serial of its customer, the extensions' filter the serial whose extension it names.
+  ''' </summary>
+  <Fact>
+  Public Sub GetMatrics_FiltroAnagraficaEFiltroEstensioni()
+    Dim oCle As CLECSGENC = Entity()
+    Dim oCld As CLDCSGENC = oCle.oCldGenc
+    PulisciMatricole(oCld)
+    Try
+      oCld.ExecutePar("INSERT INTO artico (codditt, ar_codart, ar_descr) VALUES ('DEMO', @p0, 'Articolo a matricola')", CLE__APP.DBTIPO.DBAZI, ArtMatr)
+      For Each o As Object() In {New Object() {Conto, "M1", "BLU"}, New Object() {Conto + 1, "M2", "ROSSO"}}
+        oCld.ExecutePar("INSERT INTO anagra (codditt, an_conto, an_tipo, an_descr1) VALUES ('DEMO', @p0, 'C', 'Cliente matricole')", CLE__APP.DBTIPO.DBAZI, o(0))
+        oCld.ExecutePar("INSERT INTO nnmatrics (codditt, rl_codart, rl_matric, rl_conto, rl_coddest, rl_status, rl_tipomatr, rl_dtrilascio) VALUES ('DEMO', @p0, @p1, @p2, 0, ' ', 'P', @p3)",
+                        CLE__APP.DBTIPO.DBAZI, ArtMatr, o(1), o(0), New Date(2024, 1, 1))
+        oCld.ExecutePar("INSERT INTO anaext (codditt, ax_conto, ax_coddest, ax_codlead, ax_tipork, ax_codart, ax_matric, ax_descr1) VALUES ('DEMO', 0, 0, 0, 'M', @p0, @p1, @p2)",
+                        CLE__APP.DBTIPO.DBAZI, ArtMatr, o(1), o(2))
+      Next
+      Dim d As String = New Date(2024, 1, 1).ToShortDateString
+      Dim ds As DataSet = Nothing
+      ' The customer-master group on, the extensions' group off.
+      Assert.True(oCld.GetMatrics(Ditta, "", False, d, d, False, d, d, False, d, d, False, "", False, "anaext.ax_descr1 = 'ROSSO'", True, "anagra.an_conto = " & Conto,
+                                  False, d, d, True, True, False, False, ds))
+      Assert.Equal({"M1"}, ds.Tables("NNMATRICS").Rows.Cast(Of DataRow).Select(Function(r) r!rl_matric.ToString))
+      ' The extensions' group on, the customer-master group off.
+      Assert.True(oCld.GetMatrics(Ditta, "", False, d, d, False, d, d, False, d, d, False, "", True, "anaext.ax_descr1 = 'ROSSO'", False, "anagra.an_conto = " & Conto,
+                                  False, d, d, True, True, False, False, ds))
+      Assert.Equal({"M2"}, ds.Tables("NNMATRICS").Rows.Cast(Of DataRow).Select(Function(r) r!rl_matric.ToString))
+    Finally
+      PulisciMatricole(oCld)
+    End Try
+  End Sub
 End Class

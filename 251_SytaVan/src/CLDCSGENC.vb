@@ -93,14 +93,14 @@ Public Class CLDCSGENC
                 TraduciWhere(strWhereFiarSQL, strWhere)
             End If
 
-            ' Under bckSelestensioni the text merged is strWhereFian. strFxaxWhereSQL is merged
-            ' under bckSelAnagra below, with no blank check.
-            If bckSelestensioni = True And Trim(strWhereFian) <> "" Then
-                TraduciWhere(strWhereFian, strWhere)
+            ' Under bckSelestensioni the extensions' filter strFxaxWhereSQL is merged. The
+            ' customer master's strWhereFian is merged under bckSelAnagra below, with no blank check.
+            If bckSelestensioni = True And Trim(strFxaxWhereSQL) <> "" Then
+                TraduciWhere(strFxaxWhereSQL, strWhere)
             End If
 
             If bckSelAnagra = True Then
-                TraduciWhere(strFxaxWhereSQL, strWhere)
+                TraduciWhere(strWhereFian, strWhere)
             End If
 
             ' This range is also on rl_dtrilascio. When bckDtrilascio is set too, both BETWEEN
