@@ -137,4 +137,28 @@ Public Class CronFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>Opened on a lead, the panel shows the types as they were saved at the last opening.</summary>
+  <Fact>
+  Public Sub NTSSetParam_LeadPassato_SceltePrecedentiRipristinate()
+    Dim oCld As CLD__BASE = Dati()
+    OperatoreCrm(oCld, True)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRM__CHIL = DirectCast(ApriForm("BN__CIVA", "FRM__CIVA", host), FRM__CHIL)
+      Try
+        frm.oMenu.SaveSettingBus("BSXXCRON", "RECENT", ".", "ckAppuntamenti", "S", ".", "NS.", "...", "...")
+        frm.oMenu.SaveSettingBus("BSXXCRON", "RECENT", ".", "ckTelefonate", "N", ".", "NS.", "...", "...")
+        Dim ctl As NTSXXCRON = Cronologia(frm)
+        Assert.True(ctl.ckAppuntamenti.Checked)
+        Assert.False(ctl.ckTelefonate.Checked)
+        Assert.Equal("S", frm.oMenu.GetSettingBus("BSXXCRON", "RECENT", ".", "ckAppuntamenti", "N", ".", "N"))
+        ' The lead's activities of the saved types: the appointment, not the phone calls.
+        Assert.Equal({"724903"}, ctl.dttCron.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!ca_codcrac)))
+      Finally
+        ChiudiForm(frm, host)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class

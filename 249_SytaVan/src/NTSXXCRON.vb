@@ -228,11 +228,15 @@ Public Class NTSXXCRON
             'Pannello MOSTRA: stile di ordinamento delle attività
             oCleCron.bCronologico = oMenu.GetSettingBus("BSXXCRON", "RECENT", ".", "Ordinamento", "0", ".", "0")
 
+            ' The saved settings are restored before the view handlers below, whose load saves
+            ' the checkboxes and the filter option back as the recent settings.
+            CaricaRecent()
+
             'Pannello MOSTRA: definisce se creare pure il pannello Diario
             If oMenu.GetSettingBus("BSXXCRON", "RECENT", ".", "Diario", "0", ".", "0") Then
 
                 ' These handlers also set bDiario, the button state and the saved Diario value,
-                ' then load data with the checkbox values as they are before CaricaRecent runs.
+                ' then load data with the restored checkbox values.
                 tlbDiario_ItemClick(Nothing, Nothing)
 
             Else
