@@ -166,4 +166,27 @@ Public Class RmricmTest
       Chiudi()
     End Try
   End Sub
+
+  ''' <summary>
+  ''' Labels of the checked serials (lItem 1: one per checked unit): a row with 2 checked gives two
+  ''' ttstmats rows of its serial, numbered 1 and 2 in tt_magaz as the label print counts them.
+  ''' </summary>
+  <Fact>
+  Public Sub InserisciTTSTMATS_UnaEtichettaPerUnitaDaUno()
+    Prepara()
+    Const InstId As Integer = 92350
+    Try
+      Dim dtt As New DataTable
+      For Each s As String In {"mp_codart", "mp_matric", "mp_fase", "mp_quantriscr", "mp_colliriscr"}
+        dtt.Columns.Add(s)
+      Next
+      dtt.Rows.Add("ART235", "M235", 0, 2, 1)
+      Assert.True(oCle.InserisciTTSTMATS(InstId, 1, dtt.Select()), String.Join(" | ", lstMsg))
+      Dim dttEt As DataTable = c.OpenRecordsetPar("SELECT tt_magaz, tt_matric FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0 ORDER BY tt_magaz", CLE__APP.DBTIPO.DBAZI, InstId)
+      Assert.Equal({"1 M235", "2 M235"}, dttEt.Rows.Cast(Of DataRow).Select(Function(r) CLN__STD.NTSCInt(r!tt_magaz) & " " & r!tt_matric.ToString))
+    Finally
+      c.ExecutePar("DELETE FROM ttstmats WHERE codditt = 'DEMO' AND instid = @p0", CLE__APP.DBTIPO.DBAZI, InstId)
+      Chiudi()
+    End Try
+  End Sub
 End Class

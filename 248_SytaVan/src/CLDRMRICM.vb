@@ -1486,7 +1486,7 @@ Public Class CLDRMRICM
                         CLN__STD.CStrSQL(strDitta) & ", " & _
                         lInstID & ", " & _
                         CLN__STD.CStrSQL(dtrRow(i).Item("mp_codart")) & ", " & _
-                        lCont + 1 & ", " & _
+                        lCont & ", " & _
                         CLN__STD.CStrSQL(dtrRow(i).Item("mp_matric")) & ", " & _
                         CLN__STD.NTSCInt(dtrRow(i).Item("mp_fase")) & ")"
                     Execute(strSQL)
