@@ -158,6 +158,9 @@ Public Class VebollChiusuraIpTest
       Assert.Contains("Impossibile forzare la chiusura della nota di prelievo anno 2026, serie 'Y', numero: 1, riga: 2", strLog)
       Assert.Contains("Impossibile forzare la chiusura dell'Impegno di produzione anno 2026, serie 'Y', numero: 1, riga: 1", strLog)
       Assert.Equal("S", Np(1))
+      ' The closed row's reserved value is zeroed; its value stays.
+      Assert.Equal(8D, CLN__STD.NTSCDec(Leggi("SELECT mm_valore FROM movprb WHERE codditt = 'DEMO' AND mm_tipork = 'W' AND mm_anno = @p0 AND mm_serie = @p1" &
+                                              " AND mm_numdoc = 1 AND mm_riga = 1", Anno, Serie).Rows(0)(0)))
       Assert.Equal("C", Np(2))
       Assert.Equal("C", Ip(1))
       Assert.Equal("C", Ip(2))

@@ -49,7 +49,7 @@ Partial Public Class CLDMGDOCU
   ''' <summary>
   ''' Closes at balance the pick note row nAnno/strSerie/lNumdoc/nRiga (movprb "W") in one transaction, as
   ''' TransazionePRB closes each row of a note: its residual (mm_quant - mm_nprquaeva) and mm_nprvalore leave the
-  ''' reserved progressives, the row gets mm_nprflevas 'S' and mm_valore 0. A row already fulfilled is left as it is
+  ''' reserved progressives, the row gets mm_nprflevas 'S' and mm_nprvalore 0. A row already fulfilled is left as it is
   ''' (True). Its article must exist: an error rolls everything back and is thrown.
   ''' </summary>
   Public Overridable Function ChiudiNpASaldo(ByVal strDitta As String, ByVal nAnno As Integer, ByVal strSerie As String,
@@ -69,7 +69,7 @@ Partial Public Class CLDMGDOCU
           If IsDBNull(!ar_codart) Then Throw New Exception("Articolo '" & NTSCStr(!mm_codart) & "' inesistente")
           TogliDaiProgressivi(dbConn, strDitta, dtt.Rows(0), "mm", "prenot", NTSCDec(!QtaResidua), NTSCDec(!mm_nprvalore))
         End With
-        ExecuteParConn("UPDATE movprb SET mm_nprflevas = 'S', mm_valore = 0, mm_ultagg = @p5 WHERE codditt = @p0 AND mm_tipork = 'W' AND mm_anno = @p1" &
+        ExecuteParConn("UPDATE movprb SET mm_nprflevas = 'S', mm_nprvalore = 0, mm_ultagg = @p5 WHERE codditt = @p0 AND mm_tipork = 'W' AND mm_anno = @p1" &
                        " AND mm_serie = @p2 AND mm_numdoc = @p3 AND mm_riga = @p4", dbConn, strDitta, nAnno, strSerie, lNumdoc, nRiga, Now)
       End If
       ChiudiTrans()
