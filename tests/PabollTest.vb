@@ -141,4 +141,23 @@ Public Class PabollTest
       Pulisci(oCle)
     End Try
   End Sub
+
+  ''' <summary>Opening a numbered document reads the document options: the re-proposed date and the first note each land in their own flag.</summary>
+  <Fact>
+  Public Sub ApriDoc_OpzioniDoc_RiproponiDataENote1Distinte()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    Try
+      oCle.oCldBoll.SaveSettingBus("BSPABOLL", "OpzioniDoc", ".", "RiportaNote1CF", "0")
+      oCle.oCldBoll.SaveSettingBus("BSPABOLL", "OpzioniDoc", ".", "RiproponiDataDoc", "1")
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "1", 2091, "T", 1, ds))
+      Assert.True(oCle.bRiproponiDataDoc)
+      Assert.False(oCle.bRiportaNote1CF)
+    Finally
+      oCle.oCldBoll.Execute("DELETE FROM regprop WHERE rp_liv1 = 'BSPABOLL' AND rp_liv2 = 'OpzioniDoc'", CLE__APP.DBTIPO.DBPRC)
+      oCle.oCldBoll.Execute("DELETE FROM regdir WHERE rd_liv1 = 'BSPABOLL'", CLE__APP.DBTIPO.DBAZI)
+      Pulisci(oCle)
+    End Try
+  End Sub
 End Class

@@ -256,7 +256,7 @@ Partial Public Class CLEPABOLL
             If strStringaBus.Length <> 0 Then bRiportaNote2CF = Val(strStringaBus)
 
             strStringaBus = oCldBoll.GetSettingBus("BSPABOLL", "OpzioniDoc", ".", "RiproponiDataDoc", "0", " ", "")
-            If strStringaBus.Length <> 0 Then bRiportaNote1CF = Val(strStringaBus)
+            If strStringaBus.Length <> 0 Then bRiproponiDataDoc = Val(strStringaBus)
 
             strStringaBus = oCldBoll.GetSettingBus("BSPABOLL", "OpzioniDoc", ".", "RicalcolaPrezziNote", "0", " ", "")
             If strStringaBus.Length <> 0 Then nRicalcPrezziNota = Val(strStringaBus)
