@@ -347,7 +347,7 @@ Partial Public Class CLEPABOLL
                     Case "Q"
                         .Item("ec_quant") = 1
                         .Item("ec_prezzo") = 0
-                        .Item("ec_valore") = 0
+                        .Item("ec_valore") = (nImp * -1)
                     Case "P"
                         .Item("ec_quant") = 1
                         .Item("ec_prezzo") = (nImp * -1)
