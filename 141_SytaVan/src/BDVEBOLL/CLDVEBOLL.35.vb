@@ -138,7 +138,8 @@ Partial Public Class CLDVEBOLL
             If strState <> "N" Then
                 ' An ACCONTI table with no stored row (empty, or only new rows at -1) removes every
                 ' stored down-payment of this document.
-                If ds.Tables("ACCONTI").Select("ac_progr > -1").Length = 0 Then
+                dtrAcconti = ds.Tables("ACCONTI").Select("ac_progr > -1")
+                If dtrAcconti.Length = 0 Then
                     With ds.Tables("TESTA").Rows(0)
                         strSQL = "DELETE FROM acconti " &
                             "WHERE codditt = " & CStrSQL(NTSCStr(.Item("codditt"))) & " AND " &
@@ -153,7 +154,6 @@ Partial Public Class CLDVEBOLL
                     ' Rows with ac_progr -1 are not stored yet. The rows kept here carry a real
                     ' progr, and every stored down-payment of this document whose progr is missing
                     ' from the list is deleted.
-                    dtrAcconti = ds.Tables("ACCONTI").Select("ac_progr > -1")
                     If dtrAcconti.Length > 0 Then
                         With ds.Tables("TESTA").Rows(0)
                             strSQL = "DELETE FROM acconti " &
