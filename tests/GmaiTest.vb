@@ -155,4 +155,55 @@ Public Class GmaiTest
     Dim oGmai As CLEEMGMAI = Entity()
     Assert.StartsWith("Testo ricevuto = 9702", oGmai.DecodeQP("Testo ricevuto =3D 9702=0".ToCharArray))
   End Sub
+
+  ''' <summary>
+  ''' A POP3 server on this machine: it greets with strSaluto, answers each line it gets with fRisposta
+  ''' (keeping the lines in lstRicevute) and closes when the client does or after 3 seconds of silence.
+  ''' </summary>
+  Private Shared Function ServerPop3(ByVal l As Net.Sockets.TcpListener, ByVal strSaluto As String, ByVal fRisposta As Func(Of String, String),
+                                     ByVal lstRicevute As List(Of String)) As Threading.Tasks.Task
+    Return Threading.Tasks.Task.Run(
+      Sub()
+        Using c As Net.Sockets.TcpClient = l.AcceptTcpClient
+          c.ReceiveTimeout = 3000
+          Dim sr As New StreamReader(c.GetStream)
+          Dim sw As New StreamWriter(c.GetStream)
+          sw.WriteLine(strSaluto)
+          sw.Flush()
+          Try
+            Dim strRiga As String = sr.ReadLine
+            While strRiga IsNot Nothing
+              lstRicevute.Add(strRiga)
+              sw.WriteLine(fRisposta(strRiga))
+              sw.Flush()
+              strRiga = sr.ReadLine
+            End While
+          Catch ex As IOException
+          End Try
+        End Using
+      End Sub)
+  End Function
+
+  ''' <summary>In thread mode the 9-argument Connessione hands the session's streams to the caller.</summary>
+  <Fact>
+  Public Sub Connessione_ModoThread_StreamAlChiamante()
+    Dim oGmai As CLEEMGMAI = Entity()
+    Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+    l.Start()
+    Dim tServer As Threading.Tasks.Task = ServerPop3(l, "+OK POP3 pronto", Function(s) "-ERR utente sconosciuto", New List(Of String))
+    Dim sw As StreamWriter = Nothing
+    Dim sr As StreamReader = Nothing
+    Try
+      Assert.False(oGmai.Connessione("127.0.0.1", CType(l.LocalEndpoint, Net.IPEndPoint).Port, Account, "x", False, False, True, sw, sr))
+      Assert.NotNull(sw)
+      Assert.NotNull(sr)
+      Assert.Null(oGmai.swOut)
+    Finally
+      If sw IsNot Nothing Then sw.Close()
+      If oGmai.swOut IsNot Nothing Then oGmai.swOut.Close()
+      Assert.True(tServer.Wait(10000))
+      l.Stop()
+    End Try
+  End Sub
+
 End Class

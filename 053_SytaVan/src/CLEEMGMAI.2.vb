@@ -94,7 +94,7 @@ Partial Public Class CLEEMGMAI
 
       End If
 
-      Return Me.Connessione(strServer, lPorta, strEmail, strPassCript, bSSL, bSecurePwd, False, swOut1, srIn1, False)
+      Return Me.Connessione(strServer, lPorta, strEmail, strPassCript, bSSL, bSecurePwd, bThreadMail, swOut1, srIn1, False)
 
 
     Catch ex As Exception
