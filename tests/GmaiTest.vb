@@ -206,4 +206,17 @@ Public Class GmaiTest
     End Try
   End Sub
 
+  ''' <summary>A reconnection to a server that can't be reached reports the failure.</summary>
+  <Fact>
+  Public Sub Riconnessione_ServerNonRaggiungibile_Fallisce()
+    Dim oGmai As CLEEMGMAI = Entity()
+    Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+    l.Start()
+    oGmai.lPortaGLOB = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+    l.Stop()
+    oGmai.strServerGLOB = "127.0.0.1"
+    oGmai.strEmailGLOB = Account
+    Assert.False(oGmai.Riconnessione(Nothing, Nothing))
+  End Sub
+
 End Class

@@ -386,8 +386,7 @@ Partial Public Class CLEEMGMAI
   Public Overridable Function Riconnessione(ByRef swOut1 As IO.StreamWriter, _
                                             ByRef srIn1 As IO.StreamReader) As Boolean
     Try
-      Connessione(strServerGLOB, lPortaGLOB, strEmailGLOB, strPassCriptGLOB, bSSLGLOB, bSecurePwdGLOB, False, swOut1, srIn1, bUseImapGLOB)
-      Riconnessione = True
+      Riconnessione = Connessione(strServerGLOB, lPortaGLOB, strEmailGLOB, strPassCriptGLOB, bSSLGLOB, bSecurePwdGLOB, False, swOut1, srIn1, bUseImapGLOB)
     Catch ex As Exception
 
       GestioneErroriThread(ex)
