@@ -311,7 +311,7 @@ Partial Public Class CLEEMGMAI
           If lPosIni > -1 And lPosFin > lPosIni Then
             Decodifica(strPassCript)
             strIdSeparator = strAck.Substring(lPosIni, (lPosFin - lPosIni) + 1) & strPassCript
-            strAckRead = System.Convert.ToBase64String((New System.Security.Cryptography.MD5CryptoServiceProvider).ComputeHash((New System.Text.UnicodeEncoding).GetBytes(strIdSeparator)))
+            strAckRead = System.BitConverter.ToString((New System.Security.Cryptography.MD5CryptoServiceProvider).ComputeHash((New System.Text.UTF8Encoding).GetBytes(strIdSeparator))).Replace("-", "").ToLower()
             InviaRichiestaPOP3("APOP " & strEmail & " " & strAckRead, locSw)
             If Not GestioneErrorePOP3("", locSr) Then Return False
           Else
