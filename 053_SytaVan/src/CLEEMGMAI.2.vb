@@ -274,7 +274,7 @@ Partial Public Class CLEEMGMAI
           locSw = New IO.StreamWriter(sslStream)
           locSr = New IO.StreamReader(sslStream, True)
 
-          If Not GestioneErrorePOP3("", locSr) Then
+          If Not GestioneErrorePOP3(strAck, locSr) Then
             Return False
           End If
 
