@@ -219,4 +219,35 @@ Public Class GmaiTest
     Assert.False(oGmai.Riconnessione(Nothing, Nothing))
   End Sub
 
+  ''' <summary>The id of one message (UIDL n) is read from the server's one-line reply.</summary>
+  <Fact>
+  Public Sub IdEmail_UnMessaggio_RispostaSuUnaRiga()
+    Dim dttID As DataTable = Nothing
+    Dim lstRicevute As List(Of String) = ConServerPop3("+OK 2 uid9702", Sub(oGmai) Assert.True(oGmai.IdEmail(dttID, 2)))
+    Assert.Equal({"UIDL 2"}, lstRicevute)
+    Assert.Equal(1, dttID.Rows.Count)
+    Assert.Equal("2", dttID.Rows(0)!strMsg.ToString)
+    Assert.Equal("uid9702", dttID.Rows(0)!strId.ToString)
+  End Sub
+
+  ''' <summary>Runs aAzione on an entity whose session is open on ServerPop3, which answers strRisposta; returns the lines the server got.</summary>
+  Private Function ConServerPop3(ByVal strRisposta As String, ByVal aAzione As Action(Of CLEEMGMAI)) As List(Of String)
+    Dim oGmai As CLEEMGMAI = Entity()
+    Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+    l.Start()
+    Dim lstRicevute As New List(Of String)
+    Dim tServer As Threading.Tasks.Task = ServerPop3(l, "+OK POP3 pronto", Function(s) strRisposta, lstRicevute)
+    Dim c As New Net.Sockets.TcpClient("127.0.0.1", CType(l.LocalEndpoint, Net.IPEndPoint).Port)
+    Try
+      oGmai.srIn = New StreamReader(c.GetStream)
+      oGmai.swOut = New StreamWriter(c.GetStream)
+      oGmai.srIn.ReadLine()
+      aAzione(oGmai)
+    Finally
+      c.Close()
+      Assert.True(tServer.Wait(10000))
+      l.Stop()
+    End Try
+    Return lstRicevute
+  End Function
 End Class

@@ -512,17 +512,19 @@ Partial Public Class CLEEMGMAI
     Try
       Dim SplStr() As String
       Dim scStr As String
+      Dim strRisp As String = ""
       If Not NoConnessioneServer() Then Return False
       swOut.WriteLine("UIDL" & NTSCStr(IIf(lMsg = 0, "", " " & CStr(lMsg))))
       MailLogWrite("IdEmail -> UIDL" & NTSCStr(IIf(lMsg = 0, "", " " & CStr(lMsg))))
       swOut.Flush()
-      If Not GestioneErrorePOP3() Then Return False
+      If Not GestioneErrorePOP3(strRisp) Then Return False
       dttID = Nothing
       dttID = New DataTable
       dttID.Columns.Add("strMsg")
       dttID.Columns.Add("strId")
       dttID.Columns.Add("Folder")
-      scStr = srIn.ReadLine
+      ' UIDL n has a one-line reply ("+OK n id"); the full UIDL list ends with ".".
+      scStr = If(lMsg = 0, srIn.ReadLine, strRisp.Substring(4))
       While scStr <> "." And Not scStr Is Nothing
         If Not scStr.Contains("+OK") Then
           dttID.Rows.Add()
@@ -532,7 +534,7 @@ Partial Public Class CLEEMGMAI
         Else
           '+OK, salta la prima riga, es.: +OK 5920 messages (17657598 octets)
         End If
-        scStr = srIn.ReadLine
+        scStr = If(lMsg = 0, srIn.ReadLine, ".")
       End While
       Return True
     Catch ex As Exception
