@@ -230,6 +230,16 @@ Public Class GmaiTest
     Assert.Equal("uid9702", dttID.Rows(0)!strId.ToString)
   End Sub
 
+  ''' <summary>The mailbox's totals (STAT) are read from the server's one-line reply.</summary>
+  <Fact>
+  Public Sub StatEmail_RispostaSuUnaRiga()
+    Dim lTot, lByte As Integer
+    Dim lstRicevute As List(Of String) = ConServerPop3("+OK 3 9702", Sub(oGmai) Assert.True(oGmai.StatEmail(lTot, lByte)))
+    Assert.Equal({"STAT"}, lstRicevute)
+    Assert.Equal(3, lTot)
+    Assert.Equal(9702, lByte)
+  End Sub
+
   ''' <summary>Runs aAzione on an entity whose session is open on ServerPop3, which answers strRisposta; returns the lines the server got.</summary>
   Private Function ConServerPop3(ByVal strRisposta As String, ByVal aAzione As Action(Of CLEEMGMAI)) As List(Of String)
     Dim oGmai As CLEEMGMAI = Entity()

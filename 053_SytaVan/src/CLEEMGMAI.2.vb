@@ -548,13 +548,14 @@ Partial Public Class CLEEMGMAI
   Public Overridable Function StatEmail(ByRef lTotEmail As Integer, Optional ByRef lTotByte As Integer = 0) As Boolean
     Try
       Dim SplStr() As String
+      Dim strRisp As String = ""
       If Not NoConnessioneServer() Then Return False
 
       swOut.WriteLine("STAT")
       MailLogWrite("StatEmail -> STAT")
       swOut.Flush()
-      If Not GestioneErrorePOP3() Then Return False
-      SplStr = srIn.ReadLine.Split(New Char() {" "c})
+      If Not GestioneErrorePOP3(strRisp) Then Return False
+      SplStr = strRisp.Split(New Char() {" "c})
       lTotEmail = NTSCInt(SplStr(1))
       lTotByte = NTSCInt(SplStr(2))
       Return True
