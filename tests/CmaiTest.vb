@@ -119,4 +119,25 @@ Public Class CmaiTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>A message moved to a folder of another company (SpostaEmailCartella): the message row goes to that company with its recipients.</summary>
+  <Fact>
+  Public Sub SpostaEmailCartella_AltraDitta_SpostaIlMessaggio()
+    Dim oCle As CLEXXCMAI = Entity()
+    Dim Sql = Sub(s As String) oCle.oCldCmai.ExecutePar(s, CLE__APP.DBTIPO.DBAZI, Id, Ditta, "T9703")
+    Dim Pulisci = Sub()
+                    Sql("DELETE FROM emails WHERE em_id = @p0")
+                    Sql("DELETE FROM emaildes WHERE emd_id = @p0")
+                  End Sub
+    Pulisci()
+    Try
+      Sql("INSERT INTO emails (em_id, codditt, em_cartella) VALUES (@p0, @p1, 'Posta in arrivo')")
+      Sql("INSERT INTO emaildes (emd_id, emd_riga, codditt, emd_tipodes, emd_dest) VALUES (@p0, 1, @p1, 'A', 'x9703@example.test')")
+      Assert.True(oCle.oCldCmai.SpostaEmailCartella("", "Archivio 9703", "T9703", Ditta, Id))
+      Assert.Equal("T9703", oCle.oCldCmai.OpenRecordsetPar("SELECT codditt FROM emails WHERE em_id = @p0", CLE__APP.DBTIPO.DBAZI, Id).Rows(0)!codditt.ToString)
+      Assert.Equal("T9703", oCle.oCldCmai.OpenRecordsetPar("SELECT codditt FROM emaildes WHERE emd_id = @p0", CLE__APP.DBTIPO.DBAZI, Id).Rows(0)!codditt.ToString)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

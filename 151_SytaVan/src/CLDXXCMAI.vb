@@ -1320,8 +1320,8 @@ Public Class CLDXXCMAI
     Public Overridable Function SpostaEmailCartella(ByVal strEmail As String, ByVal strCartella As String, _
             ByVal strNewDitta As String, ByVal strDitta As String, ByVal lId As Integer, ByVal strNewID As String) As Boolean
         ' An empty strEmail keeps the account, and an empty strNewID keeps em_idmsgserver. When
-        ' the company changes, the recipient and attachment rows are moved to strNewDitta in the
-        ' same transaction.
+        ' the company changes, the message, recipient and attachment rows are moved to strNewDitta
+        ' in the same transaction.
         Dim objDB As System.Data.Common.DbConnection, strMySQL As String = ""
 
         Try
@@ -1335,6 +1335,7 @@ Public Class CLDXXCMAI
             strMySQL = "UPDATE emails SET em_cartella = " & CLN__STD.CStrSQL(strCartella)
             If strEmail <> "" Then strMySQL = strMySQL & ", em_mailserver = " & CLN__STD.CStrSQL(strEmail)
             If strNewID <> "" Then strMySQL = strMySQL & ", em_idmsgserver = " & CLN__STD.CStrSQL(strNewID)
+            If strNewDitta <> strDitta Then strMySQL = strMySQL & ", codditt = " & CLN__STD.CStrSQL(strNewDitta)
             strMySQL = strMySQL & " WHERE em_id = " & lId
             Execute(strMySQL, , objDB)
 
