@@ -140,4 +140,21 @@ Public Class CmaiTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>The search of a folder's messages without a campaign (CaricaEmailDaCerca) answers True and lists them.</summary>
+  <Fact>
+  Public Sub CaricaEmailDaCerca_SenzaCampagna_True()
+    Dim oCle As CLEXXCMAI = Entity()
+    Messaggio(oCle.oCldCmai, "N")
+    Try
+      Dim dttCart As New DataTable
+      dttCart.Columns.Add("email") : dttCart.Columns.Add("cartella")
+      dttCart.Rows.Add(Account, "Posta in arrivo")
+      Dim ds As DataSet = Nothing
+      Assert.True(oCle.oCldCmai.CaricaEmailDaCerca(dttCart, "", "", "", Operatore, "", 0, "", 0, 0, 0, 0, 0, 0, 0, 0, 9999, ds))
+      Assert.Single(ds.Tables("EMAILS").Select("em_id = " & Id))
+    Finally
+      Pulisci(oCle.oCldCmai)
+    End Try
+  End Sub
 End Class

@@ -447,7 +447,7 @@ Public Class CLDXXCMAI
                  ByVal lChiam As Integer, ByVal lConto As Integer, ByVal lUltimiMesi As Integer, ByRef dsOut As DataSet) As Boolean
         Try
 
-            CaricaEmailDaCerca(dttCart, strFiltroEmail, strTipoFiltro, strCod, strOperat, strTipoRk, lAnno, strSerie, _
+            Return CaricaEmailDaCerca(dttCart, strFiltroEmail, strTipoFiltro, strCod, strOperat, strTipoRk, lAnno, strSerie, _
                  lNum, lVers, lRata, lOppo, lAtt, lContr, lChiam, lConto, lUltimiMesi, dsOut, 0)
 
         Catch Err As Exception
