@@ -157,4 +157,24 @@ Public Class CmaiTest
       Pulisci(oCle.oCldCmai)
     End Try
   End Sub
+
+  ''' <summary>An agenda access row whose operator is changed (Salva) is stored with the new operator, in place of the old.</summary>
+  <Fact>
+  Public Sub Salva_OperatoreCambiato_Aggiornato()
+    Dim oCle As CLEXXCMAI = Entity()
+    Dim Sql = Sub(s As String) oCle.oCldCmai.ExecutePar(s, CLE__APP.DBTIPO.DBAZI, Ditta, Operatore, "cmai9703a", "cmai9703b")
+    Sql("DELETE FROM acccrm WHERE codditt = @p0 AND opcr_alopnome = @p1 AND opcr_opnome IN (@p2, @p3)")
+    Try
+      Sql("INSERT INTO acccrm (codditt, opcr_opnome, opcr_alopnome, opcr_crmvis, opcr_crmmod) VALUES (@p0, @p2, @p1, 'S', 'N')")
+      Dim ds As DataSet = Nothing
+      Assert.True(oCle.oCldCmai.GetData(Ditta, ds))
+      ds.Tables("ACCCRM").Select("opcr_opnome = 'cmai9703a'")(0)!opcr_opnome = "cmai9703b"
+      Assert.True(oCle.oCldCmai.Salva(Ditta, ds.Tables("ACCCRM"), "", "", ""))
+      Dim dtt As DataTable = oCle.oCldCmai.OpenRecordsetPar("SELECT opcr_opnome FROM acccrm WHERE codditt = @p0 AND opcr_alopnome = @p1 AND opcr_opnome IN (@p2, @p3)",
+                                                            CLE__APP.DBTIPO.DBAZI, Ditta, Operatore, "cmai9703a", "cmai9703b")
+      Assert.Equal({"cmai9703b"}, dtt.Rows.Cast(Of DataRow).Select(Function(r) r!opcr_opnome.ToString))
+    Finally
+      Sql("DELETE FROM acccrm WHERE codditt = @p0 AND opcr_alopnome = @p1 AND opcr_opnome IN (@p2, @p3)")
+    End Try
+  End Sub
 End Class

@@ -2455,8 +2455,8 @@ Public Class CLDXXCMAI
                 strExec = "UPDATE acccrm SET " & _
                                 GetQueryUpdate(dttTable, drrTemp(intLoop), "opcr_") & _
                             " WHERE codditt = " & CLN__STD.CStrSQL(strDitta) & _
-                            " AND opcr_opnome = " & CLN__STD.CStrSQL(drrTemp(intLoop)("opcr_opnome")) & _
-                            " AND opcr_alopnome = " & CLN__STD.CStrSQL(drrTemp(intLoop)("opcr_alopnome"))
+                            " AND opcr_opnome = " & CLN__STD.CStrSQL(drrTemp(intLoop)("opcr_opnome", DataRowVersion.Original)) & _
+                            " AND opcr_alopnome = " & CLN__STD.CStrSQL(drrTemp(intLoop)("opcr_alopnome", DataRowVersion.Original))
                 Execute(strExec, , Nothing)
                 drrTemp(intLoop).AcceptChanges()
             Next
