@@ -177,4 +177,14 @@ Public Class CmaiTest
       Sql("DELETE FROM acccrm WHERE codditt = @p0 AND opcr_alopnome = @p1 AND opcr_opnome IN (@p2, @p3)")
     End Try
   End Sub
+
+  ''' <summary>Deleting a message that is not there (CancellaEmail) answers False and leaves no transaction open.</summary>
+  <Fact>
+  Public Sub CancellaEmail_Assente_NessunaTransazioneAperta()
+    Dim oCle As CLEXXCMAI = Entity()
+    Pulisci(oCle.oCldCmai)
+    Dim dtt As DataTable = Nothing
+    Assert.False(oCle.oCldCmai.CancellaEmail(Account, "9703", Id, dtt))
+    Assert.False(oCle.oCldCmai.IsInTrans)
+  End Sub
 End Class

@@ -1012,7 +1012,11 @@ Public Class CLDXXCMAI
             ' ema_nomf) for the caller, since they are gone from the database after the commit.
             dttOut = OpenRecordset(strMySQL, , objDB)
 
-            If dttOut.Rows.Count = 0 Then Return False
+            If dttOut.Rows.Count = 0 Then
+                AnnullaTrans()
+                objDB.Close()
+                Return False
+            End If
 
             ' The LEFT JOIN gives one row per attachment, all with the same codditt and em_id, so
             ' row 0 is enough for the keys.
