@@ -187,4 +187,19 @@ Public Class CmaiTest
     Assert.False(oCle.oCldCmai.CancellaEmail(Account, "9703", Id, dtt))
     Assert.False(oCle.oCldCmai.IsInTrans)
   End Sub
+
+  ''' <summary>An account whose server is empty (ControllaConfigurazione) does not count as configured.</summary>
+  <Fact>
+  Public Sub ControllaConfigurazione_ServerVuoto_NonConfigurato()
+    Dim oCle As CLEXXCMAI = Entity()
+    Pulisci(oCle.oCldCmai)
+    Try
+      oCle.oCldCmai.ExecutePar("INSERT INTO emailconf (em_email, em_user, em_nomeserv, em_pwdmail) VALUES (@p0, @p1, '', 'x')", CLE__APP.DBTIPO.DBAZI, Account, "cmai9703")
+      Dim dtt As DataTable = Nothing
+      Assert.True(oCle.oCldCmai.ControllaConfigurazione(Ditta, "cmai9703", dtt))
+      Assert.Equal(0, dtt.Rows.Count)
+    Finally
+      Pulisci(oCle.oCldCmai)
+    End Try
+  End Sub
 End Class

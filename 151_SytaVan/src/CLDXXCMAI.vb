@@ -1437,9 +1437,9 @@ Public Class CLDXXCMAI
         Try
             strMySQL = "SELECT emailconf.* FROM emailconf " & _
                 " WHERE em_user = " & CLN__STD.CStrSQL(strUser) & _
-                "   AND (NOT em_email IS NULL OR em_email <> '')" & _
-                "   AND (NOT em_nomeserv IS NULL OR em_nomeserv <> '')" & _
-                "   AND (NOT em_pwdmail IS NULL OR em_pwdmail <> '')"
+                "   AND (NOT em_email IS NULL AND em_email <> '')" & _
+                "   AND (NOT em_nomeserv IS NULL AND em_nomeserv <> '')" & _
+                "   AND (NOT em_pwdmail IS NULL AND em_pwdmail <> '')"
 
             dttOut = OpenRecordset(strMySQL)
 
