@@ -215,6 +215,31 @@ Public Class ElarFormTest
       End Try
     End Using
   End Sub
+
+  ''' <summary>A currency picked for the starting list: its rate of the update date (CAMBI) fills the rate box.</summary>
+  <Fact>
+  Public Sub EdValpar_Validated_CambioDelGiorno()
+    Dim oCld As CLD__BASE = Dati()
+    oCld.ExecutePar("DELETE FROM cambi WHERE wx_codvalu = @p0", CLE__APP.DBTIPO.DBAZI, 9106)
+    oCld.ExecutePar("DELETE FROM tabvalu WHERE tb_codvalu = @p0", CLE__APP.DBTIPO.DBAZI, 9106)
+    oCld.ExecutePar("INSERT INTO tabvalu (codditt, tb_codvalu, tb_desvalu) VALUES ('DEMO', @p0, 'Valuta listini')", CLE__APP.DBTIPO.DBAZI, 9106)
+    oCld.ExecutePar("INSERT INTO cambi (wx_codvalu, wx_dtvalid, wx_cambio) VALUES (@p0, @p1, @p2)", CLE__APP.DBTIPO.DBAZI, 9106, New Date(2031, 1, 1), 1.25D)
+    Dim host As Form = Nothing
+    Using op As New OperatoreCheRisponde
+      Dim frm As FRMMGELAR = Apri(host)
+      Try
+        frm.edDatagg.Text = dtNuovo.ToShortDateString
+        frm.edValpar.Text = "9106"
+        frm.edValpar_Validated(frm.edValpar, EventArgs.Empty)
+        Assert.Equal(1.25D, NTSCDec(frm.edCambiopar.Text))
+      Finally
+        ChiudiForm(frm, host)
+        oCld.ExecutePar("DELETE FROM cambi WHERE wx_codvalu = @p0", CLE__APP.DBTIPO.DBAZI, 9106)
+        oCld.ExecutePar("DELETE FROM tabvalu WHERE tb_codvalu = @p0", CLE__APP.DBTIPO.DBAZI, 9106)
+        Pulisci(oCld)
+      End Try
+    End Using
+  End Sub
 End Class
 
 ''' <summary>

@@ -1186,11 +1186,11 @@ CancellaRiga:
     End Function
 
     ''' <summary>
-    ''' This reads the exchange rate from oCldElar for nCod and strValid.
+    ''' This reads the exchange rate from oCldElar for nCod and strValid into strCambio.
     ''' </summary>
     Public Overridable Function CercaCambioDiOggi(ByVal nCod As Integer, _
                                                   ByVal strValid As String, _
-                                                  ByVal strCambio As String) As Boolean
+                                                  ByRef strCambio As String) As Boolean
         Try
 
             Dim dCambio As Decimal
