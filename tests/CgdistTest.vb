@@ -180,4 +180,19 @@ Public Class CgdistTest
       Pulisci()
     End Try
   End Sub
+
+  ''' <summary>A typed rate of a foreign currency, not stored in the rate table (NO): the batch takes it all the same.</summary>
+  <Fact>
+  Public Sub EdCambio_Validated_NonInTabella_CambioDellaDistinta()
+    Prepara()
+    Try
+      AddHandler oCle.RemoteEvent, Sub(sender As Object, ByRef e As NTSEventArgs) If e.TipoEvento = "MSG_YESNO" Then e.RetValue = "NO"
+      oCle.nValuta = 9381
+      Assert.True(oCle.edCambio_Validated(1.25D, "31/03/2024"))
+      Assert.Equal(1.25D, oCle.dCambio)
+      Assert.Equal(0, oCle.oCldDist.OpenRecordsetPar("SELECT * FROM cambi WHERE wx_codvalu = @p0", CLE__APP.DBTIPO.DBAZI, 9381).Rows.Count)
+    Finally
+      Pulisci()
+    End Try
+  End Sub
 End Class

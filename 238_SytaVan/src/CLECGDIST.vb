@@ -517,8 +517,8 @@ Public Class CLECGDIST
 
     ''' <summary>
     ''' For a foreign currency (nValuta &gt; 0), a non-zero rate is offered for the exchange-rate
-    ''' table on strDatDoc. dCambio changes only on YES; on NO the call still returns True and
-    ''' dCambio keeps its earlier value. With nValuta 0 nothing is stored.
+    ''' table on strDatDoc, stored there only on YES; dCambio takes the rate either way. With
+    ''' nValuta 0 nothing is stored.
     ''' </summary>
     Public Overridable Function edCambio_Validated(ByRef dCambioIn As Decimal, strDatDoc As String) As Boolean
         Dim dApp As Decimal = 0, evento As NTSEventArgs
@@ -533,8 +533,8 @@ Public Class CLECGDIST
                         ThrowRemoteEvent(evento)
                         If evento.RetValue = "YES" Then
                             oCldDist.AggiornaCambio(nValuta, strDatDoc, dCambioIn, True)
-                            dCambio = dCambioIn
                         End If
+                        dCambio = dCambioIn
                     Else
                         ThrowRemoteEvent(New NTSEventArgs("", oApp.Tr(Me, 127979722607588704, "Digitare il valore del cambio")))
                         Return False
