@@ -1119,6 +1119,8 @@ Public Class CLD__DUPA
                             End If
                         End If
                     End If
+                Catch
+                Finally
                     Try
                         dbimportaconn.Close()
                         dbimportaconn.Dispose()
@@ -1129,7 +1131,6 @@ Public Class CLD__DUPA
                         dbOrigineConn.Dispose()
                     Catch
                     End Try
-                Catch
                 End Try
             End If
 
