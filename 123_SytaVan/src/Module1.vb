@@ -25,7 +25,7 @@ Module Module1
 
     <StructLayout(LayoutKind.Sequential)> Structure SECURITY_ATTRIBUTES
         Dim nLength As Integer
-        Dim lpSecurityDescriptor As Integer
+        Dim lpSecurityDescriptor As IntPtr
         Dim bInheritHandle As Integer
     End Structure
 
@@ -84,7 +84,7 @@ Module Module1
     Private Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hWnd As Integer, ByVal lpString As String, ByVal nMaxCount As Integer) As Integer
 
     ' Named mutex
-    Private Declare Function CreateMutex Lib "kernel32" Alias "CreateMutexA" (ByVal lpMutexAttributes As Integer, ByVal bInitialOwner As Integer, ByVal lpName As String) As Integer
+    Private Declare Function CreateMutex Lib "kernel32" Alias "CreateMutexA" (ByVal lpMutexAttributes As IntPtr, ByVal bInitialOwner As Integer, ByVal lpName As String) As Integer
     Private Declare Function OpenMutex Lib "kernel32" Alias "OpenMutexA" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal lpName As String) As Integer
     Private Declare Function ReleaseMutex Lib "kernel32" (ByVal hMutex As Integer) As Integer
     Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Integer) As Integer
@@ -546,13 +546,13 @@ Module Module1
 
         tSec.lpSecurityDescriptor = ptrTmp
         tSec.bInheritHandle = 1
-        tSec.nLength = Len(tSec)
+        tSec.nLength = Marshal.SizeOf(tSec)
         ptrSec = Marshal.AllocCoTaskMem(Marshal.SizeOf(tSec))
         Marshal.StructureToPtr(tSec, ptrSec, False)
         ' The "Global\" name is visible across all sessions, and initial ownership goes to this
         ' thread. The second mutex at the next step uses the plain name in the current session's
         ' namespace and is created unowned.
-        iRet = CreateMutex(ptrSec.ToInt32(), 1, "Global\" & strMutexName)
+        iRet = CreateMutex(ptrSec, 1, "Global\" & strMutexName)
         iErr = Err.LastDllError
         ' If the mutex already exists, CreateMutex still returns a handle to it without ownership.
         ' That handle is stored anyway, so NtsMutexElimina closes it as well.
@@ -560,7 +560,7 @@ Module Module1
         'Memorizza il mutex sia a livello globale che locale
         glNtsMutexGlobal = iRet
 
-        iRet = CreateMutex(ptrSec.ToInt32(), 0, strMutexName)
+        iRet = CreateMutex(ptrSec, 0, strMutexName)
         iErr = Err.LastDllError
         glNtsMutexLocal = iRet
         Marshal.FreeCoTaskMem(ptrSec)
