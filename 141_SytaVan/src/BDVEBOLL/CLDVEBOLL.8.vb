@@ -50,7 +50,8 @@ Partial Public Class CLDVEBOLL
             If bCancellaDoc Then
 
                 ' TOP 1 means only one project is taken, even if the document feeds several. Its
-                ' keys drive both the ipr_totfatt update and the per-row invoicing updates below.
+                ' keys drive both the ipr_totfatt update and the per-row invoicing updates below,
+                ' and with no project found neither of them runs.
                 strSQL = " SELECT TOP 1 ipr_anno, ipr_serie, ipr_idproj, ipr_vers " & _
                          " FROM impreven " & _
                          " INNER JOIN imprevmov ON (impreven.codditt = imprevmov.codditt AND ipr_anno = ivm_anno AND ipr_serie = ivm_serie AND ipr_idproj = ivm_idproj AND ipr_vers = ivm_vers) " & _
@@ -120,7 +121,7 @@ Partial Public Class CLDVEBOLL
                 End If
                 Execute(strSQL, CLE__APP.DBTIPO.DBAZI, cn)
 
-                If strFlImpiant = "" Then
+                If strFlImpiant = "" AndAlso rsdoc.Rows.Count > 0 Then
                     For Each rigaM In ds.Tables("CORPO").Rows
                         If NTSCInt(rigaM("ec_ivmid")) <> 0 Then
                             ' For a kit parent ('A' or 'S'), the parent's own values are not used.
