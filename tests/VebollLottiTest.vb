@@ -105,6 +105,33 @@ Public Class VebollLottiTest
   End Sub
 
   ''' <summary>
+  ''' The save's lot check on a new DDT (CheckEsistenzaLotto_RaggruppaArticoli): two rows of one lot short of stock make one
+  ''' group with both quantities (10 + 4), and no original quantity.
+  ''' </summary>
+  <Fact>
+  Public Sub LottoSuDueRighe_GruppoConEntrambeLeQuantita()
+    Try
+      Dim dtr As DataRow = NuovaRiga()
+      Assert.True(oCle.AggiungiRigaCorpo(False, "VEBLOT1"), String.Join(" | ", lstMsg))
+      Dim dtr2 As DataRow = oCle.dttEC.Rows(1)
+      dtr2!ec_quant = 4D
+      Assert.True(oCle.RecordSalva(1, False, Nothing), String.Join(" | ", lstMsg))
+      For Each dtrR As DataRow In {dtr, dtr2}
+        dtrR!ec_lotto = 5
+        dtrR!xxo_geslotti = "S"
+        dtrR!xxo_esist = -1
+      Next
+      Dim dttGr As DataTable = Nothing
+      Assert.True(oCle.CheckEsistenzaLotto_RaggruppaArticoli("", dttGr, False), String.Join(" | ", lstMsg))
+      Assert.Equal(1, dttGr.Rows.Count)
+      Assert.Equal(14D, CLN__STD.NTSCDec(dttGr.Rows(0)!xx_quant))
+      Assert.Equal(0D, CLN__STD.NTSCDec(dttGr.Rows(0)!xx_quantorig))
+    Finally
+      Pulisci()
+    End Try
+  End Sub
+
+  ''' <summary>
   ''' The stock by size of a lot of the row's article, as the save's lot check asks it (CLDVEBOLL.TrovaEsistDaLotproTC):
   ''' with a job, only that job's stock counts (6 of job 7, not the 2 of job 8).
   ''' </summary>

@@ -86,9 +86,8 @@ Partial Public Class CLEVEBOLL
                             ' the second row leaves it at 7.
                             Continue For
                         Else
-                            ' Outside picking, each further row adds its quantity. With an
-                            ' existing document and bCheckLottiInScaricoModif set, rows of 3 and 2
-                            ' on one key give xx_quant 5.
+                            ' Outside picking, each further row adds its quantity: rows of 3
+                            ' and 2 on one key give xx_quant 5.
                             MyrowsLottDtd(0)("xx_quant") = CLN__STD.NTSCDec(MyrowsLottDtd(0)("xx_quant")) + CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
 
                             ' Original quantities are gathered only when editing an existing
@@ -143,34 +142,31 @@ Partial Public Class CLEVEBOLL
                         nrigaS("xxo_lottox") = CLN__STD.NTSCStr(MyrowsTG(m)("xxo_lottox"))
 
                         'qta riga totale
-                        If bNew = False AndAlso bCheckLottiInScaricoModif Then
-                            ' Picking case: sum every row in dttTmpLott with the same key, not
-                            ' only rows with negative stock, so the group starts complete and the
-                            ' Continue For above can drop later matches. Select with a filter
-                            ' returns current rows only, so deleted lines are not summed.
-                            If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
-                                Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
-                                                " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
-                                                " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
-                                                " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
-                                                If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
+                        ' Picking case: sum every row in dttTmpLott with the same key, not
+                        ' only rows with negative stock, so the group starts complete and the
+                        ' Continue For above can drop later matches. Select with a filter
+                        ' returns current rows only, so deleted lines are not summed.
+                        If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
+                            Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
+                                            " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
+                                            " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
+                                            " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
+                                            If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
 
-                                For jj As Integer = 0 To TgMyR2.Length - 1
-                                    Dim TgMyR As DataRow = TgMyR2(jj)
-                                    nrigaS("xx_quant") = CLN__STD.NTSCDec(nrigaS("xx_quant")) + CLN__STD.NTSCDec(TgMyR("ec_quant"))
-                                Next
+                            For jj As Integer = 0 To TgMyR2.Length - 1
+                                Dim TgMyR As DataRow = TgMyR2(jj)
+                                nrigaS("xx_quant") = CLN__STD.NTSCDec(nrigaS("xx_quant")) + CLN__STD.NTSCDec(TgMyR("ec_quant"))
+                            Next
 
-                                ' The last argument is 1 in the first-warehouse pass and 2 in the
-                                ' second-warehouse and committed passes.
-                                nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), 0, 1) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
-                            Else
-                                ' Outside picking, the group starts from this row's quantity and
-                                ' original quantity. When bNew is True or
-                                ' bCheckLottiInScaricoModif is False, neither is written here and
-                                ' xx_quant starts as DBNull. Later rows add to it through NTSCDec.
-                                nrigaS("xx_quant") = CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
-                                nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), 0)
-                            End If
+                            ' The last argument is 1 in the first-warehouse pass and 2 in the
+                            ' second-warehouse and committed passes.
+                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), 0, 1) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
+                        Else
+                            ' Outside picking, the group starts from this row's quantity, and
+                            ' from its original quantity only when editing with
+                            ' bCheckLottiInScaricoModif set. Later rows add theirs the same way.
+                            nrigaS("xx_quant") = CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
+                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), 0)
                         End If
 
                         If bRaggPerTaglia Then
@@ -178,32 +174,30 @@ Partial Public Class CLEVEBOLL
                                 MyrowsLK = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(MyrowsTG(m)("ec_riga")))
                                 If MyrowsLK.Length > 0 Then
                                     For i = 1 To 24
-                                        ' Size slots follow the same rule as the totals. They are
-                                        ' written at creation only when editing with
-                                        ' bCheckLottiInScaricoModif set.
-                                        If bNew = False AndAlso bCheckLottiInScaricoModif Then
-                                            If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
-                                                Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
-                                                " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
-                                                " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
-                                                " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
-                                                If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
-                                                For jj As Integer = 0 To TgMyR2.Length - 1
-                                                    Dim TgMyR As DataRow = TgMyR2(jj)
-                                                    Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
-                                                    'quant normale
-                                                    If TgMyLK.Length > 0 Then nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
-                                                Next
-
-                                                'qta originale
-                                                nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), i, 1) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
-                                            Else
+                                        ' Size slots follow the same rule as the totals. Their
+                                        ' original quantities are written at creation only when
+                                        ' editing with bCheckLottiInScaricoModif set.
+                                        If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
+                                            Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
+                                            " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
+                                            " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
+                                            " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
+                                            If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
+                                            For jj As Integer = 0 To TgMyR2.Length - 1
+                                                Dim TgMyR As DataRow = TgMyR2(jj)
+                                                Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
                                                 'quant normale
-                                                nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+                                                If TgMyLK.Length > 0 Then nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
+                                            Next
 
-                                                'qta originale
-                                                nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), i) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
-                                            End If
+                                            'qta originale
+                                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), i, 1) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
+                                        Else
+                                            'quant normale
+                                            nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+
+                                            'qta originale
+                                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), i) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
                                         End If
                                     Next
                                 End If
@@ -273,25 +267,23 @@ Partial Public Class CLEVEBOLL
                         nrigaS("xxo_lottox") = CLN__STD.NTSCStr(MyrowsTG(m)("xxo_lottox"))
 
                         'qta riga totale
-                        If bNew = False AndAlso bCheckLottiInScaricoModif Then
-                            If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
-                                Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
-                                                    " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
-                                                    " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz2")) & _
-                                                    " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
-                                                    If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
+                        If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
+                            Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
+                                                " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
+                                                " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz2")) & _
+                                                " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
+                                                If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
 
-                                For jj As Integer = 0 To TgMyR2.Length - 1
-                                    Dim TgMyR As DataRow = TgMyR2(jj)
-                                    nrigaS("xx_quant") = CLN__STD.NTSCDec(nrigaS("xx_quant")) + CLN__STD.NTSCDec(TgMyR("ec_quant"))
-                                Next
+                            For jj As Integer = 0 To TgMyR2.Length - 1
+                                Dim TgMyR As DataRow = TgMyR2(jj)
+                                nrigaS("xx_quant") = CLN__STD.NTSCDec(nrigaS("xx_quant")) + CLN__STD.NTSCDec(TgMyR("ec_quant"))
+                            Next
 
-                                ' 2 marks the second-warehouse pass.
-                                nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), 0, 2)
-                            Else
-                                nrigaS("xx_quant") = CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
-                                nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), 0)
-                            End If
+                            ' 2 marks the second-warehouse pass.
+                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), 0, 2)
+                        Else
+                            nrigaS("xx_quant") = CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
+                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), 0)
                         End If
 
                         If bRaggPerTaglia Then
@@ -299,29 +291,27 @@ Partial Public Class CLEVEBOLL
                                 MyrowsLK = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(MyrowsTG(m)("ec_riga")))
                                 If MyrowsLK.Length > 0 Then
                                     For i = 1 To 24
-                                        If bNew = False AndAlso bCheckLottiInScaricoModif Then
-                                            If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
-                                                Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
-                                                    " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
-                                                    " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz2")) & _
-                                                    " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
-                                                    If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
-                                                For jj As Integer = 0 To TgMyR2.Length - 1
-                                                    Dim TgMyR As DataRow = TgMyR2(jj)
-                                                    Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
-                                                    'quant normale
-                                                    If TgMyLK.Length > 0 Then nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
-                                                Next
-
-                                                'qta originale
-                                                nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), i, 2)
-                                            Else
+                                        If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
+                                            Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
+                                                " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
+                                                " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz2")) & _
+                                                " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
+                                                If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
+                                            For jj As Integer = 0 To TgMyR2.Length - 1
+                                                Dim TgMyR As DataRow = TgMyR2(jj)
+                                                Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
                                                 'quant normale
-                                                nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+                                                If TgMyLK.Length > 0 Then nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(nrigaS("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
+                                            Next
 
-                                                'qta originale
-                                                nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), i)
-                                            End If
+                                            'qta originale
+                                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), i, 2)
+                                        Else
+                                            'quant normale
+                                            nrigaS("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+
+                                            'qta originale
+                                            If bNew = False AndAlso bCheckLottiInScaricoModif Then nrigaS("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), i)
                                         End If
                                     Next
                                 End If
@@ -403,28 +393,26 @@ Partial Public Class CLEVEBOLL
                             .Item("xxo_lottox") = CLN__STD.NTSCStr(MyrowsTG(m)("xxo_lottox"))
 
                             'qta riga totale
-                            If bNew = False AndAlso bCheckLottiInScaricoModif Then
-                                If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
+                            If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
 
-                                    Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
-                                                    " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
-                                                    " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
-                                                    " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
-                                                    If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
+                                Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
+                                                " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
+                                                " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
+                                                " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
+                                                If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
 
-                                    For jj As Integer = 0 To TgMyR2.Length - 1
-                                        Dim TgMyR As DataRow = TgMyR2(jj)
-                                        .Item("xx_quant") = CLN__STD.NTSCDec(.Item("xx_quant")) + CLN__STD.NTSCDec(TgMyR("ec_quant"))
-                                    Next
+                                For jj As Integer = 0 To TgMyR2.Length - 1
+                                    Dim TgMyR As DataRow = TgMyR2(jj)
+                                    .Item("xx_quant") = CLN__STD.NTSCDec(.Item("xx_quant")) + CLN__STD.NTSCDec(TgMyR("ec_quant"))
+                                Next
 
-                                    ' Committed rows pass 2 as well, the same value as the
-                                    ' second-warehouse pass.
-                                    .Item("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), 0, 2)
+                                ' Committed rows pass 2 as well, the same value as the
+                                ' second-warehouse pass.
+                                If bNew = False AndAlso bCheckLottiInScaricoModif Then .Item("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), 0, 2)
 
-                                Else
-                                    .Item("xx_quant") = CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
-                                    .Item("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), 0)
-                                End If
+                            Else
+                                .Item("xx_quant") = CLN__STD.NTSCDec(MyrowsTG(m)("ec_quant"))
+                                If bNew = False AndAlso bCheckLottiInScaricoModif Then .Item("xx_quantorig") = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), 0)
                             End If
 
                             If bRaggPerTaglia Then
@@ -434,30 +422,28 @@ Partial Public Class CLEVEBOLL
                                     MyrowsLK = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(MyrowsTG(m)("ec_riga")))
                                     If MyrowsLK.Length > 0 Then
                                         For i = 1 To 24
-                                            If bNew = False AndAlso bCheckLottiInScaricoModif Then
-                                                If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
-                                                    Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
-                                                " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
-                                                " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
-                                                " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
-                                                If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
+                                            If Not strProgChiamante Is Nothing AndAlso strProgChiamante.EndsWith("RMPICK") AndAlso "W)".Contains(CLN__STD.NTSCStr(dttET.Rows(0)("et_tipork"))) Then
+                                                Dim TgMyR2() As DataRow = dttTmpLott.Select("ec_codart = " & CStrSQL(MyrowsTG(m)("ec_codart")) & _
+                                            " AND ec_fase = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_fase")) & _
+                                            " AND ec_magaz = " & CLN__STD.NTSCStr(MyrowsTG(m)("ec_magaz")) & _
+                                            " AND ec_lotto = " & CStrSQL(MyrowsTG(m)("ec_lotto")) & _
+                                            If(bRaggPerTaglia, " AND xxo_codtagl = " & CLN__STD.NTSCInt(MyrowsTG(m)("xxo_codtagl")), ""))
 
-                                                    For jj As Integer = 0 To TgMyR2.Length - 1
-                                                        Dim TgMyR As DataRow = TgMyR2(jj)
-                                                        Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
-                                                        'quant normale
-                                                        If TgMyLK.Length > 0 Then dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
-                                                    Next
-
-                                                    'qta originale
-                                                    .Item("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), i, 2) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
-                                                Else
+                                                For jj As Integer = 0 To TgMyR2.Length - 1
+                                                    Dim TgMyR As DataRow = TgMyR2(jj)
+                                                    Dim TgMyLK() As DataRow = dttECTC.Select("ec_riga = " & CLN__STD.NTSCInt(TgMyR("ec_riga")))
                                                     'quant normale
-                                                    dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+                                                    If TgMyLK.Length > 0 Then dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00"))) + CLN__STD.NTSCDec(TgMyLK(0)("ec_quant" & i.ToString("00")))
+                                                Next
 
-                                                    'qta originale
-                                                    .Item("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), i)
-                                                End If
+                                                'qta originale
+                                                If bNew = False AndAlso bCheckLottiInScaricoModif Then .Item("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigineLotto_Picking(MyrowsTG(m), i, 2) 'ASPORTO QTA VIRTUALE PIK AGGIORNATA DEL PORTAFOGLIO PER EVENTUALE VARIAZIONE QTA DOCUMENTO
+                                            Else
+                                                'quant normale
+                                                dttGr.Rows(dttGr.Rows.Count - 1)("xx_quant" & i.ToString("00")) = CLN__STD.NTSCDec(MyrowsLK(0)("ec_quant" & i.ToString("00")))
+
+                                                'qta originale
+                                                If bNew = False AndAlso bCheckLottiInScaricoModif Then .Item("xx_quantorig" & i.ToString("00")) = oCldDocu.RitornaQuantRigaDiOrigine(BORDINI, MyrowsTG(m), i)
                                             End If
                                         Next
                                     End If
