@@ -160,4 +160,32 @@ Public Class PabollTest
       Pulisci(oCle)
     End Try
   End Sub
+
+  ''' <summary>
+  ''' The document total corrected (RettificaTotdoc) on an invoice of 122 (a line of 100 at 22% VAT) with a second line
+  ''' given away at a 100% discount: the correction lowers the first line's price, the free line keeps its own.
+  ''' </summary>
+  <Fact>
+  Public Sub RettificaTotdoc_RigaScontataAlCento()
+    Dim oCle As CLEPABOLL = Entity()
+    CreaFattura(oCle)
+    With oCle.oCldBoll
+      .ExecutePar("DELETE FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, 9183)
+      .ExecutePar("INSERT INTO tabciva (tb_codciva, tb_aliq) VALUES (@p0, @p1)", CLE__APP.DBTIPO.DBAZI, 9183, 22)
+      .ExecutePar("UPDATE testpar SET tm_totdoc = @p0" & Chiave, CLE__APP.DBTIPO.DBAZI, 122)
+      .ExecutePar("UPDATE movpar SET mm_codiva = @p0, mm_controp = @p1, mm_stasino = @p2, mm_quant = @p3, mm_prezzo = @p4, mm_scont1 = @p5, mm_scont2 = @p5, mm_scont3 = @p5" & Chiave.Replace("tm_", "mm_"),
+                  CLE__APP.DBTIPO.DBAZI, 9183, 1, "S", 1, 100, 0)
+      .ExecutePar("UPDATE movpar SET mm_prezzo = @p0, mm_scont1 = @p1, mm_valore = @p2" & Chiave.Replace("tm_", "mm_") & " AND mm_riga = @p3", CLE__APP.DBTIPO.DBAZI, 50, 100, 0, 2)
+    End With
+    Try
+      Dim ds As New DataSet
+      Assert.True(oCle.ApriDoc("DEMO", False, "1", 2091, "T", 1, ds))
+      Assert.True(oCle.RettificaTotdoc(110D), String.Join(" | ", lstMsg))
+      Assert.True(CLN__STD.NTSCDec(oCle.dttEC.Rows(0)!ec_prezzo) < 100D)
+      Assert.Equal(50D, CLN__STD.NTSCDec(oCle.dttEC.Rows(1)!ec_prezzo))
+    Finally
+      oCle.oCldBoll.ExecutePar("DELETE FROM tabciva WHERE tb_codciva = @p0", CLE__APP.DBTIPO.DBAZI, 9183)
+      Pulisci(oCle)
+    End Try
+  End Sub
 End Class

@@ -126,11 +126,11 @@ Partial Public Class CLEPABOLL
 
                         dretPrezzo = RettificaTotdoc_ScorporaImponibile(dImportoCalcolato, NTSCInt(.Item("ec_codiva")))
 
-                        If NTSCDec(.Item("ec_quant")) <> 0 Then
+                        If NTSCDec(.Item("ec_quant")) <> 0 AndAlso NTSCDec(.Item("ec_scont1")) <> 100 AndAlso NTSCDec(.Item("ec_scont2")) <> 100 AndAlso NTSCDec(.Item("ec_scont3")) <> 100 Then
                             ' Converts the net correction into a unit-price correction by undoing
                             ' the quantity and the three cascaded discounts. Example: 5.00 net,
                             ' qty 2, scont1 10 gives 5 / 2 / 0.9 = 2.777778. Lines with zero
-                            ' quantity are left unchanged.
+                            ' quantity or a full (100) discount are left unchanged.
                             dRetPrezzo = ArrDbl(dRetPrezzo / NTSCDec(.Item("ec_quant")) / ((100 - NTSCDec(.Item("ec_scont1"))) / 100) / ((100 - NTSCDec(.Item("ec_scont2"))) / 100) / ((100 - NTSCDec(.Item("ec_scont3"))) / 100), 6)
                         Else
                             dRetPrezzo = 0
@@ -162,7 +162,7 @@ Partial Public Class CLEPABOLL
             If aryRowTest.Length > 0 Then
                 With aryRowTest(0)
                     dRetPrezzo = RettificaTotdoc_ScorporaImponibile(dDiff, NTSCInt(.Item("ec_codiva")))
-                    If NTSCDec(.Item("ec_quant")) <> 0 Then
+                    If NTSCDec(.Item("ec_quant")) <> 0 AndAlso NTSCDec(.Item("ec_scont1")) <> 100 AndAlso NTSCDec(.Item("ec_scont2")) <> 100 AndAlso NTSCDec(.Item("ec_scont3")) <> 100 Then
                         dRetPrezzo = ArrDbl(dRetPrezzo / NTSCDec(.Item("ec_quant")) / ((100 - NTSCDec(.Item("ec_scont1"))) / 100) / ((100 - NTSCDec(.Item("ec_scont2"))) / 100) / ((100 - NTSCDec(.Item("ec_scont3"))) / 100), 6)
                     Else
                         dRetPrezzo = 0
