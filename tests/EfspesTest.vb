@@ -79,6 +79,16 @@ Public Class EfspesTest
   End Sub
 
   <Fact>
+  Public Sub GetFileFR_TipoEIdentificativo_NellaStessaRiga()
+    Dim oCle As CLEEFSPES = Entity()
+    Dim dttFiles As DataTable = FileD("FR000001POD", "FR0000021", "FR000001PDR")
+    Dim dttFR As New DataTable
+    Assert.True(oCle.GeneraPdf_GetFileFR(dttFiles, dttFR))
+    IO.File.Delete(NTSCStr(dttFiles.Rows(0)!NomeFile))
+    Assert.Equal(New String() {"POD|1", "PDR|0"}, dttFR.Rows.Cast(Of DataRow).Select(Function(r) NTSCStr(r!C003) & "|" & NTSCStr(r!C004)).ToArray)
+  End Sub
+
+  <Fact>
   Public Sub GetFileTU_Continuazione_NellaStessaRiga()
     Dim oCle As CLEEFSPES = Entity()
     Dim dttFiles As DataTable = FileD("TU000001ASSICURAZIONI GE", "TU000001+NERALI")

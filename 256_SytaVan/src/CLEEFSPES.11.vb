@@ -49,17 +49,15 @@ Partial Public Class CLEEFSPES
                             ' is in 5-7 and the value starts at 8.
                             Select Case sTag.Substring(5, 3).ToUpper
                                 Case "001"
-                                    ' Both "001" and "002" add a new row. Codes 003 to 009 fill
-                                    ' whichever row was added last.
+                                    ' "001" adds a new row. Codes 002 to 009 fill whichever row
+                                    ' was added last.
                                     dttFR.Rows.Add("", 0, "", "", 0, 0, 0, 0.0, 0.0)
                                     iRowFR += 1
                                     dttFR.Rows(iRowFR).Item("C003") = sTag.Substring(8).Trim 'tipo Insieme
                                 Case "002"
-                                    dttFR.Rows.Add("", 0, "", "", 0, 0, 0, 0.0, 0.0)
-                                    iRowFR += 1
                                     dttFR.Rows(iRowFR).Item("C004") = NTSCInt(sTag.Substring(8).Trim) 'identificativo Insieme
-                                ' A code from 003 on, seen before any 001 or 002, leaves iRowFR at
-                                ' -1 and the row lookup throws.
+                                ' A code from 002 on, seen before any 001, leaves iRowFR at -1 and
+                                ' the row lookup throws.
                                 Case "003"
                                     ' Characters 16-23 are split 2/2/4, so "01022020" becomes
                                     ' "01/02/2020".
