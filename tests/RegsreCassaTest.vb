@@ -1130,4 +1130,32 @@ Public Class RegsreCassaTest
             Assert.Equal(24.4D, NTSCDec(dtt.Rows(0)!tc_totdoc))
           End Sub)
   End Sub
+
+  ''' <summary>Two gift cards on the sale, the second clicked in the promotions' window (FRMREDETP) and Cancella Gift Card: the second goes, the first stays.</summary>
+  <Fact>
+  Public Sub Promozioni_CancellaGiftCard_QuellaCliccata()
+    Prova(Sub(frm, lstMsg, op, oCld)
+            Dim dttEc As DataTable = frm.oCleGsre.dttEc
+            For Each strMatric As String In {"Z201GIFT1", "Z201GIFT2"}
+              Dim dr As DataRow = dttEc.NewRow
+              dr!ec_riga = dttEc.Rows.Count + 1
+              dr!ec_descr = "Gift card " & strMatric
+              dr!ec_matric = strMatric
+              dr!ec_prezzo = -5D
+              dr!xxo_giftres = 50D
+              dr!xxo_gift = "U"
+              dttEc.Rows.Add(dr)
+            Next
+            Using tmr As Timer = Quando("FRMREDETP", Sub(d)
+                                                      Dim gr As DataGridView = d.grGift
+                                                      Dim rc As Drawing.Rectangle = gr.GetCellDisplayRectangle(0, 1, False)
+                                                      CliccaColMouse(gr, rc.X + 5, rc.Y + 5)
+                                                      d.cmdCancGiftCard.PerformClick()
+                                                    End Sub)
+              ' The promotions' module is not in the demo licence and hides the button: its handler, as the button runs it.
+              frm.cmdPromo_Click(frm.cmdPromo, EventArgs.Empty)
+            End Using
+            Assert.Equal({"Z201GIFT1"}, dttEc.Select("xxo_gift <> 'N'").Select(Function(r) NTSCStr(r!ec_matric)).ToArray)
+          End Sub)
+  End Sub
 End Class

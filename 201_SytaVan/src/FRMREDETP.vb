@@ -145,7 +145,7 @@ Public Class FRMREDETP
             grvGift.NTSAllowUpdate = False
             grvGift.NTSAllowInsert = False
             ' The gift grid is display-only; removal goes through cmdCancGiftCard.
-            grGift.Enabled = False
+            grvGift.Enabled = False
             ' The script runs last, so it sees the fully configured controls.
             NTSScriptExec("InitControls", Me)
 
